@@ -454,5 +454,85 @@ namespace OPUS.UI.Dental
                 _dialogResult = DialogResult.OK;
             }
         }
+
+        /// <summary>
+        /// Same flow as version 3 but with the V7 validated save and V7 send call.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V7(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V7();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V7(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+        }
+
+        /// <summary>
+        /// Same flow as version 3 but with the V6 validated save and V6 send call.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V6(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V6();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V6(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+        }
     }
 }

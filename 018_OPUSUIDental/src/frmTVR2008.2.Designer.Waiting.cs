@@ -8,8 +8,6 @@ namespace OPUS.UI.Dental
         {
             // frmTVR2008.2.Designer.cs line 667
             this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
-            // frmTVR2008.2.Designer.cs line 681
-            this.cmdSavePreassessment.Click += new System.EventHandler(this.cmdSavePreassessment_Click);
             // frmTVR2008.2.Designer.cs line 876
             this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
             // frmTVR2008.2.Designer.cs line 910
@@ -18,8 +16,6 @@ namespace OPUS.UI.Dental
             this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
             // frmTVR2008.2.Designer.cs line 962
             this.btnValidateRequest.Click += new System.EventHandler(this.btnValidateRequest_Click);
-            // frmTVR2008.2.Designer.cs line 976
-            this.cmdSubmitPreassessment.Click += new System.EventHandler(this.cmdSubmitPreassessment_Click);
             // frmTVR2008.2.Designer.cs line 990
             this.cmdValidatePreassessment.Click += new System.EventHandler(this.cmdValidatePreassessment_Click);
         }

@@ -677,6 +677,7 @@ namespace OPUS.UI.Dental {
             this.cmdSavePreassessment.Text = "Spara FHP (skickas ej)";
             this.cmdSavePreassessment.UseVisualStyleBackColor = false;
             this.cmdSavePreassessment.Visible = false;
+            this.cmdSavePreassessment.Click += new System.EventHandler(this.cmdSavePreassessment_Click);
             // 
             // txtPreassessmentResponse
             // 
@@ -967,6 +968,7 @@ namespace OPUS.UI.Dental {
             this.cmdSubmitPreassessment.Text = "Skicka FHP";
             this.cmdSubmitPreassessment.UseVisualStyleBackColor = false;
             this.cmdSubmitPreassessment.Visible = false;
+            this.cmdSubmitPreassessment.Click += new System.EventHandler(this.cmdSubmitPreassessment_Click);
             // 
             // cmdValidatePreassessment
             // 

@@ -801,5 +801,62 @@ namespace OPUS.UI.Dental
                 }
             }
         }
+
+        private void SendPreAssessmentClaimRequest(
+            ref General.frmSynchronousStatusInfo frmInfo)
+        {
+            // Dispatches on the configured agency service version: V08_00 maps to the _V2 methods
+            // and each later version to the next suffix, up to V14_00 and _V8. For any other
+            // version value nothing is sent and no message is shown.
+            if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V08_00)
+            {
+                SendPreAssessmentClaimRequest_V2(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V09_00)
+            {
+                SendPreAssessmentClaimRequest_V3(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V10_00)
+            {
+                SendPreAssessmentClaimRequest_V4(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V11_00)
+            {
+                SendPreAssessmentClaimRequest_V5(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V12_00)
+            {
+                SendPreAssessmentClaimRequest_V6(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V13_00)
+            {
+                SendPreAssessmentClaimRequest_V7(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V14_00)
+            {
+                SendPreAssessmentClaimRequest_V8(ref frmInfo);
+            }
+        }
+
+        private void SendPreAssessmentRequest()
+        {
+            // The status window is created before the send so the catch can close it before the
+            // error is handled. If verifyToothCount fails, the send is skipped and the window is
+            // left to the caller of the send path.
+            General.frmSynchronousStatusInfo f
+                = new General.frmSynchronousStatusInfo(1);
+            try
+            {
+                // The argument false is passed to the tooth-count check; the request is sent only
+                // when the check returns true.
+                if (verifyToothCount(false))
+                    SendPreAssessmentClaimRequest(ref f);
+            }
+            catch (System.Exception error)
+            {
+                f.Close();
+                HandleError(error);
+            }
+        }
     }
 }

@@ -44,88 +44,6 @@ namespace OPUS.UI.Dental
     public partial class frmTVR2008 : OPUS.UI.General.frmBase
     {
 
-        // from frmTVR2008.2.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenPreAssessmentClaimRequest_V7' and n
-        /// <summary>
-        /// Same flow as version 3 but with the V7 validated save and V7 send call.
-        /// </summary>
-        private void SendPreAssessmentClaimRequest_V7(ref frmSynchronousStatusInfo infoFrm)
-        {
-            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
-            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
-            if (_claim.HasClaim)
-            {
-                int? teethCount = null;
-                if (txtTeethCount.Enabled)
-                    teethCount = int.Parse(txtTeethCount.Text);
-                int? untreatedTeethCount = null;
-                if (txtUntreatedTeethCount.Enabled)
-                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
-
-                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
-                if (_claim.SeClaimMessageID <= 0)
-                {
-                    SaveValidatedPreassessmentRequest_V7();
-                }
-                if (_claim.SeClaimMessageID > 0)
-                {
-                    infoFrm.Show();
-                    Application.DoEvents();
-                    DataSet resultSet = _claim.dsTVR;
-                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V7(orgNo, ref resultSet);
-                    _claim.dsTVR = resultSet;
-                    infoFrm.Close();
-                    if (tcOutId != Guid.Empty)
-                    {
-                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
-                    }
-                }
-                SetButtonsAndText();
-                _dialogResult = DialogResult.OK;
-            }
-        }
-
-        // from frmTVR2008.2.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenPreAssessmentClaimRequest_V6' and n
-        /// <summary>
-        /// Same flow as version 3 but with the V6 validated save and V6 send call.
-        /// </summary>
-        private void SendPreAssessmentClaimRequest_V6(ref frmSynchronousStatusInfo infoFrm)
-        {
-            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
-            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
-            if (_claim.HasClaim)
-            {
-                int? teethCount = null;
-                if (txtTeethCount.Enabled)
-                    teethCount = int.Parse(txtTeethCount.Text);
-                int? untreatedTeethCount = null;
-                if (txtUntreatedTeethCount.Enabled)
-                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
-
-                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
-                if (_claim.SeClaimMessageID <= 0)
-                {
-                    SaveValidatedPreassessmentRequest_V6();
-                }
-                if (_claim.SeClaimMessageID > 0)
-                {
-                    infoFrm.Show();
-                    Application.DoEvents();
-                    DataSet resultSet = _claim.dsTVR;
-                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V6(orgNo, ref resultSet);
-                    _claim.dsTVR = resultSet;
-                    infoFrm.Close();
-                    if (tcOutId != Guid.Empty)
-                    {
-                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
-                    }
-                }
-                SetButtonsAndText();
-                _dialogResult = DialogResult.OK;
-            }
-        }
-
         // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V5' and no accessible ext
         /// <summary>
         /// Same steps as V4, against version 5. The final approval goes through
@@ -361,43 +279,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.4.2.cs: CS0103 The name 'SendPreAssessmentClaimRequest_V4' does not exist in the current context
-        private void SendPreAssessmentClaimRequest(
-            ref General.frmSynchronousStatusInfo frmInfo)
-        {
-            // Dispatches on the configured agency service version: V08_00 maps to the _V2 methods
-            // and each later version to the next suffix, up to V14_00 and _V8. For any other
-            // version value nothing is sent and no message is shown.
-            if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V08_00)
-            {
-                SendPreAssessmentClaimRequest_V2(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V09_00)
-            {
-                SendPreAssessmentClaimRequest_V3(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V10_00)
-            {
-                SendPreAssessmentClaimRequest_V4(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V11_00)
-            {
-                SendPreAssessmentClaimRequest_V5(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V12_00)
-            {
-                SendPreAssessmentClaimRequest_V6(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V13_00)
-            {
-                SendPreAssessmentClaimRequest_V7(ref frmInfo);
-            }
-            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V14_00)
-            {
-                SendPreAssessmentClaimRequest_V8(ref frmInfo);
-            }
-        }
-
         // from frmTVR2008.5.2.cs: CS1061 'frmTVR2008' does not contain a definition for 'OpenFKFileManagement' and no accessible ex
         private void btnFKFileStatusInfo_Click(object sender, EventArgs e)
         {
@@ -449,28 +330,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.4.2.cs: CS0103 The name 'SendPreAssessmentClaimRequest' does not exist in the current context
-        private void SendPreAssessmentRequest()
-        {
-            // The status window is created before the send so the catch can close it before the
-            // error is handled. If verifyToothCount fails, the send is skipped and the window is
-            // left to the caller of the send path.
-            General.frmSynchronousStatusInfo f
-                = new General.frmSynchronousStatusInfo(1);
-            try
-            {
-                // The argument false is passed to the tooth-count check; the request is sent only
-                // when the check returns true.
-                if (verifyToothCount(false))
-                    SendPreAssessmentClaimRequest(ref f);
-            }
-            catch (System.Exception error)
-            {
-                f.Close();
-                HandleError(error);
-            }
-        }
-
         // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SuperValidateTVR_V2' and no accessible ext
         private void SuperValidateTVR(ref frmSynchronousStatusInfo frmInfo)
         {
@@ -510,39 +369,6 @@ namespace OPUS.UI.Dental
                 this.SuperValidateTVR_V8(ref frmInfo);
                 return;
             }
-        }
-
-        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SaveValidatedPreassessmentRequest' and no
-        private void cmdSavePreassessment_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                if (!CheckSTBAmountAndGroup()) return;
-                if (!verifyToothCount(false)) return;
-                // Nothing happens without a claim. Answering No saves the pre-assessment locally
-                // without sending it to FK.
-                if (_claim.HasClaim)
-                {
-                    if (UserMessage.ShowQuestion(this, "Opus rekommenderar att skicka in förhandsprövningen till FK!\nVill du skicka förhandsprövningen till FK nu?") == DialogResult.Yes)
-                    {
-                        this.SendPreAssessmentRequest();                    
-                    }
-                    else
-                    {
-                        this.SaveValidatedPreassessmentRequest();
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
-        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SendPreAssessmentRequest' and no accessibl
-        private void cmdSubmitPreassessment_Click(object sender, EventArgs e)
-        {
-            this.SendPreAssessmentRequest();
         }
 
         // from frmTVR2008.Written.cs: written; dispatches to the waiting ValidateRequest_V2..V8

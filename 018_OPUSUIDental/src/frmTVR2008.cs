@@ -746,5 +746,36 @@ namespace OPUS.UI.Dental
                 return;
             }
         }
+
+        private void cmdSavePreassessment_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (!CheckSTBAmountAndGroup()) return;
+                if (!verifyToothCount(false)) return;
+                // Nothing happens without a claim. Answering No saves the pre-assessment locally
+                // without sending it to FK.
+                if (_claim.HasClaim)
+                {
+                    if (UserMessage.ShowQuestion(this, "Opus rekommenderar att skicka in förhandsprövningen till FK!\nVill du skicka förhandsprövningen till FK nu?") == DialogResult.Yes)
+                    {
+                        this.SendPreAssessmentRequest();                    
+                    }
+                    else
+                    {
+                        this.SaveValidatedPreassessmentRequest();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
+        private void cmdSubmitPreassessment_Click(object sender, EventArgs e)
+        {
+            this.SendPreAssessmentRequest();
+        }
     }
 }

@@ -560,5 +560,30 @@ namespace OPUS.Server.Facade
             tandenFacade.LoginInfo = LoginInfo;
             return tandenFacade.FileSendAttachment_V6(businessID, clinicId, orgNumber, userId, filename, contentType, base64Content, externalId, transactionid, endflag, requestId, cert);
         }
+
+		/// <summary>
+		/// This returns an Int32 rather than a request Guid like the pre-assessment claim call, so
+		/// the two results cannot be used in place of each other.
+		/// </summary>
+		public Int32 TandenPreAssessmentSTBRequest_V6(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate,
+		                                              string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = LoginInfo;
+			return tandenFacade.TandenPreAssessmentSTBRequest_V6(strUserSSN, businessID, organizationNumber, ref dsToValidate,
+			                                                     country, displayedPersonalNo, euCertificate, passportNo, cause);
+		}
+
+		/// <summary>
+		/// dsToValidate is by ref here too, so the caller's reference may change after the call.
+		/// </summary>
+		public Guid TandenPreAssessmentClaimRequest_V6(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate,
+		                                               string country, string displayedPersonalNo, string euCertificate, string passportNo)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = LoginInfo;
+			return tandenFacade.TandenPreAssessmentClaimRequest_V6(strUserSSN, businessID, organizationNumber, ref dsToValidate,
+			                                                       country, displayedPersonalNo, euCertificate, passportNo);
+		}
     }
 }

@@ -13,40 +13,5 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental : Base
     {
-
-        /// <summary>
-        /// Registrera förhandsbedömning av inskick tandvårdsersättningsanspråk
-        /// </summary>
-        /// <param name="businessID"><c>BusinessLicense.ID</c> av den nuvarande affärsenheten.</param>
-        /// <param name="organizationNumber">Das Kleniken's organisationsnummer.</param>
-        /// <param name="dsToValidate">The dentalcare claim to pre-assess.</param>
-        /// <param name="strUserSSN">The UseSSN.</param>
-        public Guid TandenPreAssessmentClaimRequest_V7(string strUserSSN, int businessID,
-            string organizationNumber, ref DataSet dsToValidate, string country,
-            string displayedPersonalNo, string euCertificate, string passportNo)
-		{
-			TandenFacade df = new TandenFacade();
-			df.LoginInfo = this.LoginInfo;
-            // dsToValidate is passed by reference and may be replaced. The returned Guid
-            // identifies the request, and responses can later be fetched by it through
-            // TandenGetMessage_V7.
-            return df.TandenPreAssessmentClaimRequest_V7(strUserSSN, businessID, organizationNumber, ref dsToValidate, country,
-                displayedPersonalNo, euCertificate, passportNo);
-		}
-
-        /// <summary>
-        /// Registrera förhandsbedömning av STB/STE
-        /// </summary>
-        public int TandenPreAssessmentSTBRequest_V7(string strUserSSN, int businessID,
-			string organizationNumber, ref DataSet dsToValidate, string country,
-            string displayedPersonalNo, string euCertificate, string passportNo, string cause)
-		{
-			TandenFacade df = new TandenFacade();
-			df.LoginInfo = this.LoginInfo;
-			// dsToValidate is passed by reference and may be replaced. The int result is whatever
-			// the data layer returns for the request.
-			return df.TandenPreAssessmentSTBRequest_V7(strUserSSN, businessID, organizationNumber, ref dsToValidate, country,
-                displayedPersonalNo, euCertificate, passportNo, cause);
-		}
     }
 }

@@ -21,24 +21,5 @@ namespace OPUS.WebService
 {
     public partial class DentalWebService : BaseServer
     {
-        [WebMethod(Description = "")]
-        public Guid TandenPreAssessmentClaimRequest_V6(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, String displayedPersonalNo, String euCertificate, String passportNo) {
-            Server.Facade.Dental dental = new Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-
-            String userID = _opusGlb.ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenPreAssessmentClaimRequest_V6(userID, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
-        }
-
-        [WebMethod(Description = "")]
-        public int TandenPreAssessmentSTBRequest_V6(int businessID, string organizationNumber, ref DataSet dsToValidate, String country, String displayedPersonalNo, String euCertificate, String passportNo, string cause) {
-            Server.Facade.Dental dental = new Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-
-            String userID = _opusGlb.ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenPreAssessmentSTBRequest_V6(userID, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, cause);
-        }
     }
 }

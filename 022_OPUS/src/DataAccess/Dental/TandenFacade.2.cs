@@ -279,5 +279,356 @@ namespace OPUS.DataAccess.Dental
 
         #endregion
         #endregion
+
+        /// <summary>
+        /// Creates a new OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimRequest4Type and populates it with data fetched from the database output parameter ds.
+        /// The request is sent out via the webservice and if successfully sent a guid(call id) is returned.
+        /// Otherwise an exception is thrown by the method.
+        /// </summary>
+        /// <param name="strUserSSN">The social insurance number for the current user</param>
+        /// <param name="businessID">The business unit identifier</param>
+        /// <param name="organizationNo">The organization number</param>
+        /// <param name="ds">A dataset containing PreAssessmentClaim information in all 3 database tables</param>
+        /// <returns></returns>
+        public System.Guid TandenPreAssessmentClaimRequest_V7(string strUserSSN, int businessID, string organizationNo, ref System.Data.DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            V7.PreAssessmentClaimRequest4Type request = new V7.PreAssessmentClaimRequest4Type();
+            #region Init Variables
+            OpusException webException = null;
+
+            V7.ResponseType response = null;
+            #endregion
+
+            try
+            {
+                #region Return Value 
+                #endregion
+
+                #region Webservice Objects
+                // An empty claim message table returns Guid.Empty, and nothing is sent.
+                if (ds.Tables["SEClaimMessage"].Rows.Count < 1)
+                {
+                    return System.Guid.Empty;
+                }
+
+                V7.ItemChoiceType4 patientIdentityType = V7.ItemChoiceType4.socialsecuritynumber;
+                V7.TandenService service = new V7.TandenService(UrlEndpoint, WSCriticalTimeout);
+                service.ClientCertificates.Add(GetTandenCertificate_V7(businessID));
+                #endregion
+
+                #region Variablers och Objekt
+                DataRow drFak = null;
+                DataRow drFakRec = null;
+                string strFakID = "";
+                drFak = ds.Tables["SEClaimMessage"].Rows[0];
+                // Chooses which patient identifier is sent and sets which element name marks it:
+                // social security number, or one of the foreign or passport alternatives.
+                strFakID = GetPatientIdentity_V7((int)drFak["PatientActor_ID"], ref patientIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+                #endregion
+
+                #region Receipt
+                if (drFak["RequestID"] != DBNull.Value)
+                {
+                    request.requestid = drFak["RequestID"].ToString();
+                }
+                else
+                {
+                    request.requestid = Guid.NewGuid().ToString();
+                    drFak["RequestID"] = new Guid(request.requestid);
+                }
+                // The external id is the same value as the request id, so the agency can return it
+                // for matching.
+                request.externalid = request.requestid;
+                request.productname = this._productname;
+                request.versionnumber = this._productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.organizationnumber = request.organizationnumber.Replace(" ", "");
+
+                // OPUS-815 : Changed from decimal to int
+                request.clinicid = Functions.NotDBNullInt(drFak["ClinicID"]).ToString();
+                request.vendorname = this._vendorname;
+                request.userid = strUserSSN.Replace("-", "");
+                request.dentistid = Functions.NotDBNullString(drFak["ProviderSocialInsuranceNo"]).Replace("-", "");
+                request.shsinvokedinterface = V7.RequestTypeShsinvokedinterface.PreAssessmentClaimv4.ToString();
+                request.ItemElementName = patientIdentityType;
+                request.Item = strFakID;
+                request.reason = drFak["PreAssessmentReason"].ToString();
+                #endregion
+
+                #region Add Treatment records
+                // There is one treatment entry per row in SEClaimMessageTreatments. An empty table
+                // sends an empty array.
+                request.treatment = new V7.PreAssessmentClaimRequest4TypeTreatment[ds.Tables["SEClaimMessageTreatments"].Rows.Count];
+                for (int j = 0; j < ds.Tables["SEClaimMessageTreatments"].Rows.Count; j++)
+                {
+                    drFakRec = ds.Tables["SEClaimMessageTreatments"].Rows[j];
+                    request.treatment[j] = new V7.PreAssessmentClaimRequest4TypeTreatment();
+                    request.treatment[j].itemid = Functions.NotDBNullInt(drFakRec["Record_ID"]).ToString();
+                    // Diagnosis codes are left-padded with zeros to four characters, so "12" is
+                    // sent as "0012". Longer codes are sent unchanged.
+                    request.treatment[j].diagnosis = Functions.NotDBNullString(drFakRec["DiagnosisCode"]).PadLeft(4, '0');
+
+                    if (drFakRec["TreatmentCode"] != DBNull.Value)
+                    {
+                        request.treatment[j].treatment = Functions.NotDBNullString(drFakRec["TreatmentCode"]);
+                    }
+                    if (drFakRec["Tooth"] != DBNull.Value)
+                    {
+                        request.treatment[j].tooth = Functions.NotDBNullString(drFakRec["Tooth"]);
+                    }
+                    else
+                    {
+                        // A missing tooth is sent as "NA". A missing or empty position is also
+                        // sent as "NA". Treatment is left unset when it is null.
+                        request.treatment[j].tooth = "NA";
+                    }
+                    if (drFakRec["Position"] != DBNull.Value)
+                    {
+                        if (drFakRec["Position"].ToString().Length != 0)
+                        {
+                            request.treatment[j].position = Functions.NotDBNullString(drFakRec["Position"]);
+                        }
+                        else
+                        {
+                            request.treatment[j].position = "NA";
+                        }
+                    }
+                    else
+                    {
+                        request.treatment[j].position = "NA";
+                    }
+                    // The price is rounded to a whole number before it is sent. Math.Round on
+                    // decimal rounds half to even, so 10.5 becomes "10" and 11.5 becomes "12".
+                    request.treatment[j].price = Math.Round(Functions.NotDBNullDecimal(drFakRec["Price"])).ToString();
+                }
+                #endregion
+
+                response = service.FKTVPreAssessmentClaimv4(request);
+
+                #region Respond
+                if (response == null)
+                {
+                    webException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                }
+                else
+                {
+                    if (response.GetType() == typeof(V7.ErrorResponseType))
+                    {
+                        webException = GetOpusException_V7((V7.ErrorResponseType)response, true);
+                    }
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (webException != null)
+            {
+                throw webException;
+            }
+
+            try
+            {
+                #region Save Tanden
+                // Only a ReceiptType reply saves the row. Any other reply that is not an error
+                // returns Guid.Empty and stores nothing.
+                if (response.GetType() == typeof(V7.ReceiptType))
+                {
+                    SqlTransaction trans = null;
+                    SqlConnection sqlCon = null;
+                    try
+                    {
+                        #region Init Variables
+                        DataRow drSeClaimMessage = null;
+                        #endregion
+
+                        drSeClaimMessage = ds.Tables["SeClaimMessage"].Rows[0];
+                        // The patient identifier that was actually sent is stored, which may be a
+                        // foreign number or a passport number rather than a personal number.
+                        drSeClaimMessage["PatientID"] = request.Item;
+                        drSeClaimMessage["RequestID"] = request.requestid;
+                        drSeClaimMessage["Submitted"] = true;
+                        drSeClaimMessage["SubmittedDate"] = DateTime.Now;
+                        // Status 2 is stored on every accepted pre-assessment. The same value is
+                        // also used by the special treatment approval request.
+                        drSeClaimMessage["PreAssessmentClaimStatus"] = 2;
+
+                        sqlCon = new SqlConnection(this.LoginInfo.ConnectionString);
+                        sqlCon.Open();
+                        trans = sqlCon.BeginTransaction();
+
+                        UpdateSeClaimMessageTable_V7(ref sqlCon, ref trans, ref ds);
+
+                        // Unlike the reverse call, this method owns its connection and commits the
+                        // transaction itself before returning.
+                        trans.Commit();
+
+                        return new Guid(request.requestid);
+                    }
+                    catch (Exception ex)
+                    {
+                        if (trans != null)
+                        {
+                            trans.Rollback();
+                        }
+                        throw ex;
+                    }
+                }
+                else
+                {
+                    return System.Guid.Empty;
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Creates a new OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBRequest3Type and populates it with data fetched from the database output parameter ds.
+        /// The request is sent out via the webservice and if successfully sent the SeClaimMessageID is returned.
+        /// Otherwise an exception is thrown by the method.
+        /// </summary>
+        /// <param name="strUserSSN">The social insurance number for the current user</param>
+        /// <param name="businessID">The business unit identifier</param>
+        /// <param name="organizationNo">The organization number</param>
+        /// <param name="ds">A dataset containing PreAssessmentClaim information in all 3 database tables</param>
+        /// <returns></returns>
+        public int TandenPreAssessmentSTBRequest_V7(string strUserSSN, int businessID, string organizationNo,
+            ref System.Data.DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
+        {
+            V7.PreAssessmentSTBRequest3Type request = new V7.PreAssessmentSTBRequest3Type();
+            #region Init Variables
+            OpusException webException = null;
+
+            V7.ResponseType response = null;
+            #endregion
+            try
+            {
+                #region Return Value 
+                #endregion
+
+                #region Webservice Objects
+                // -1 means nothing was sent, either because there was no claim message row or
+                // because the reply was not a receipt.
+                if (ds.Tables["SEClaimMessage"].Rows.Count < 1)
+                {
+                    return -1;
+                }
+                V7.ItemChoiceType5 patientIdentityType = V7.ItemChoiceType5.socialsecuritynumber;
+                V7.TandenService service = new V7.TandenService(UrlEndpoint, WSCriticalTimeout);
+                service.ClientCertificates.Add(GetTandenCertificate_V7(businessID));
+                #endregion
+
+                #region Variablers och Objekt
+                DataRow drFak = null;
+                string strFakID = "";
+                drFak = ds.Tables["SEClaimMessage"].Rows[0];
+                strFakID = GetPatientIdentity_V7((int)drFak["PatientActor_ID"], ref patientIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+                #endregion
+
+                #region Receipt
+                request.shsinvokedinterface = V7.RequestTypeShsinvokedinterface.PreAssessmentSTBv3.ToString();
+                if (drFak["RequestID"] != DBNull.Value)
+                {
+                    request.requestid = drFak["RequestID"].ToString();
+                }
+                else
+                {
+                    request.requestid = Guid.NewGuid().ToString();
+                    drFak["RequestID"] = new Guid(request.requestid);
+                }
+                request.vendorname = this._vendorname;
+                request.productname = this._productname;
+                request.versionnumber = this._productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.organizationnumber = request.organizationnumber.Replace(" ", "");
+                request.userid = strUserSSN.Replace("-", "");
+                request.externalid = request.requestid;
+                request.clinicid = Functions.NotDBNullInt(drFak["ClinicID"]).ToString();
+                request.Item = strFakID;
+                request.ItemElementName = patientIdentityType;
+                // Unlike the other requests, the special treatment cause is taken from the caller
+                // instead of from the row.
+                request.stbcause = cause;
+                #endregion
+
+                response = service.FKTVPreAssessmentSTBv3(request);
+                #region Respond
+                if (response == null)
+                {
+                    webException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                }
+                else
+                {
+                    if (response.GetType() == typeof(V7.ErrorResponseType))
+                    {
+                        webException = GetOpusException_V7((V7.ErrorResponseType)response, true);
+                    }
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (webException != null)
+            {
+                throw webException;
+            }
+
+            try
+            {
+                if (response.GetType() == typeof(V7.ReceiptType))
+                {
+                    SqlTransaction trans = null;
+                    SqlConnection sqlCon = null;
+                    try
+                    {
+                        DataRow drSeClaimMessage = null;
+
+                        drSeClaimMessage = ds.Tables["SeClaimMessage"].Rows[0];
+                        drSeClaimMessage["PatientID"] = request.Item;
+                        drSeClaimMessage["RequestID"] = request.requestid;
+                        drSeClaimMessage["Submitted"] = true;
+                        drSeClaimMessage["SubmittedDate"] = DateTime.Now;
+                        drSeClaimMessage["PreAssessmentClaimStatus"] = 2;
+
+                        sqlCon = new SqlConnection(this.LoginInfo.ConnectionString);
+                        sqlCon.Open();
+                        trans = sqlCon.BeginTransaction();
+
+                        UpdateSeClaimMessageTable_V7(ref sqlCon, ref trans, ref ds);
+
+                        trans.Commit();
+
+                        // The id is read from the row after the save, so any value the database
+                        // assigned has been written back by then.
+                        return int.Parse(drSeClaimMessage["SeClaimMessageID"].ToString());
+                    }
+                    catch (Exception ex)
+                    {
+                        if (trans != null)
+                        {
+                            trans.Rollback();
+                        }
+                        throw ex;
+                    }
+                }
+                else
+                {
+                    return -1;
+                }
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
     }
 }
