@@ -8,10 +8,6 @@ namespace OPUS.UI.Dental
         {
             // frmTVR2008.2.Designer.cs line 667
             this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
-            // frmTVR2008.2.Designer.cs line 876
-            this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
-            // frmTVR2008.2.Designer.cs line 910
-            this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
             // frmTVR2008.2.Designer.cs line 936
             this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
             // frmTVR2008.2.Designer.cs line 962

@@ -872,6 +872,7 @@ namespace OPUS.UI.Dental {
             this.btnFKFileStatusInfo.TabIndex = 2;
             this.btnFKFileStatusInfo.TabStop = false;
             this.btnFKFileStatusInfo.UseVisualStyleBackColor = true;
+            this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
             // 
             // lblFileStatusInformation
             // 
@@ -905,6 +906,7 @@ namespace OPUS.UI.Dental {
             this.btnAttachment.Text = "Bifoga filer";
             this.btnAttachment.UseVisualStyleBackColor = false;
             this.btnAttachment.Visible = false;
+            this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
             // 
             // cmdGetMessage
             // 

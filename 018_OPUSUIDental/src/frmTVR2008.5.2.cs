@@ -695,5 +695,64 @@ namespace OPUS.UI.Dental
 
             return succeed;
         }
+
+        private void OpenFKFileManagement(bool readOnly, Permission permission)
+        {
+            if (_claimMode == FKClaimMode.CentralAssessment)
+            {
+                // Central assessment prefers rows with treatment code 22260. When there are none,
+                // it falls back to every row. Either way the first row supplies the record ID, so
+                // an empty treatment table throws here.
+                var treatments = _claim.ClaimMessageTreatmentsTable.Select("Kode = 22260");
+                if(treatments.Length == 0)
+                {
+                    treatments = _claim.ClaimMessageTreatmentsTable.Select();
+                }
+                var arguments = new OpenFileManagementFKEventArgs()
+                {
+                    ClaimId = _claim.ClaimID,
+                    ClaimMessageID = _claim.SeClaimMessageID.ToString(),
+                    DentalRecordId = treatments[0]["Record_ID"].ToString(),
+                    ReadOnly = readOnly,
+                    Permission = permission
+                };
+                // The central-assessment path posts to the main queue and does not refresh file
+                // status, unlike the grid path below.
+                MessageBroker.Instance().PostMessage(this, arguments, MessageQueues.Main);
+                return;
+            }
+
+            var r = gridTVRRows.SelectedRows;
+            // Attachments are opened only for exactly one selected row. No selection or a
+            // multi-row selection does nothing.
+            if (r.Count == 1)
+            {
+                int treatmentID = int.Parse(r[0].Cells["SeClaimMessageTreatmentsID"].Value.ToString());
+
+                var dr = _claim.ClaimMessageTreatmentsTable.Select("SeClaimMessageTreatmentsID = " + treatmentID.ToString());
+
+                OpenFileManagementFKEventArgs openFileManagementArguments = new OpenFileManagementFKEventArgs();
+                openFileManagementArguments.ClaimId = _claim.ClaimID.ToString();
+                openFileManagementArguments.ClaimMessageID = _claim.SeClaimMessageID.ToString();
+                openFileManagementArguments.DentalRecordId = dr[0]["Record_ID"].ToString();
+                openFileManagementArguments.ReadOnly = readOnly;
+                openFileManagementArguments.Permission = permission;
+
+
+                MessageBroker.Instance().PostMessage(this, openFileManagementArguments);
+
+                RefreshFKFileStatusInfo(_claim.SeClaimMessageID);
+            }
+        }
+
+        private void btnFKFileStatusInfo_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(true, getPermissionForActiveBusiness());
+        }
+
+        private void btnAttachment_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(false, getPermissionForActiveBusiness());
+        }
     }
 }

@@ -211,5 +211,26 @@ namespace OPUS.UI.Dental
                 HandleError(ex);
             }
         }
+        // Written from its callers (OpenFKFileManagement, after the attachment screen is posted): the claim's attachments
+        // sent to FK, from 022's FileController.GetClaimMessageFilesInformation (Status, RegDate, ErrorCode), in the
+        // designer's text of lblFileStatusInformation (the number of sent files and the latest date); the box stays
+        // hidden while the claim has none.
+        private string _fileStatusInformationFormat;
+
+        private void RefreshFKFileStatusInfo(int seClaimMessageID)
+        {
+            if (_fileStatusInformationFormat == null)
+                _fileStatusInformationFormat = lblFileStatusInformation.Text;
+            DataSet files = new OPUS.BusinessLogic.Controllers.FileController().GetClaimMessageFilesInformation(seClaimMessageID);
+            DataTable sent = files != null && files.Tables.Count > 0 ? files.Tables[0] : null;
+            grpFKFileStatus.Visible = sent != null && sent.Rows.Count > 0;
+            if (!grpFKFileStatus.Visible)
+                return;
+            DateTime latest = DateTime.MinValue;
+            foreach (DataRow file in sent.Rows)
+                if (file["RegDate"] != DBNull.Value && (DateTime)file["RegDate"] > latest)
+                    latest = (DateTime)file["RegDate"];
+            lblFileStatusInformation.Text = string.Format(_fileStatusInformationFormat, sent.Rows.Count, latest.ToShortDateString());
+        }
     }
 }
