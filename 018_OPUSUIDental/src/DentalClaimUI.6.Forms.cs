@@ -33,37 +33,6 @@ namespace OPUS.UI.Dental
                 return new OpusDialogResult(DialogResult.Cancel, -1);
         }		
 
-        public DialogResult OpenDentalCareContract2008List(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
-        {
-            frmSubscription2008List dcc = new frmSubscription2008List();
-            return dcc.ShowDialog();
-        }
-
-        public Form GetDentalCareContract2008ListForm()
-		{
-			return new frmSubscription2008List();
-		}
-
-		public Form GetTVRListForm(bool isStatisticalVisitMode = false, string clinicID = "", bool isStartedFromElderix = false)
-		{
-			frmTVR2008List tvrList = null;
-			// clinicID is used only in statistical visit mode.
-			if (isStatisticalVisitMode)
-				tvrList = new frmTVR2008List(clinicID);
-			else
-				tvrList = new frmTVR2008List();
-			tvrList.IsStartedFromElderix = isStartedFromElderix;
-			return tvrList;
-		}
-
-		public void OpenTVR2008List(Form mdiparent)
-		{
-			frmTVR2008List tvrlst = new frmTVR2008List();
-			tvrlst.MdiParent = mdiparent;
-			tvrlst.Show();
-			
-		}
-
 		public void OpenCertificateList(Form parentForm)
 		{
 			// Measurement is paused while the modal list is open, so time spent in the dialog is

@@ -177,6 +177,64 @@ namespace OPUS.UI.Dental
 			tvr.MdiParent  = mdiparent;
 			return tvr.ShowDialog();
 		}
+
+		public Form GetTVRListForm(bool isStatisticalVisitMode = false, string clinicID = "", bool isStartedFromElderix = false)
+		{
+			frmTVR2008List tvrList = null;
+			// clinicID is used only in statistical visit mode.
+			if (isStatisticalVisitMode)
+				tvrList = new frmTVR2008List(clinicID);
+			else
+				tvrList = new frmTVR2008List();
+			tvrList.IsStartedFromElderix = isStartedFromElderix;
+			return tvrList;
+		}
+
+		public void OpenTVR2008List(Form mdiparent)
+		{
+			frmTVR2008List tvrlst = new frmTVR2008List();
+			tvrlst.MdiParent = mdiparent;
+			tvrlst.Show();
+			
+		}
+
+		public void CheckNecessaryFKParameters()
+		{
+
+            // An employee with a non-blank country code other than "SE" is identified by OrgNo.
+            // Blank or "SE" requires the displayed personal number instead.
+            if (OpusGlobal.Instance().ActiveEmployee.CountryCode != "" && OpusGlobal.Instance().ActiveEmployee.CountryCode != "SE")
+            {
+                if ((OpusGlobal.Instance().ActiveEmployee.OrgNo == ""))
+                    throw new OpusException("För att kunna kommunicera med försäkringskassan måste behandlarens personnummer anges i registerkortet!", OpusExceptionType.Invalid, OpusExceptionSubType.InvalidType);
+            }
+            else 
+            {
+                if ((OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo == ""))
+                    throw new OpusException("För att kunna kommunicera med försäkringskassan måste behandlarens personnummer anges i registerkortet!", OpusExceptionType.Invalid, OpusExceptionSubType.InvalidType);
+            }
+
+			if(OpusGlobal.Instance().ActiveBusiness.ClinicNo=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste Klinik ID anges i företagets registerkort!"); 
+			
+			if(OpusGlobal.Instance().ActiveBusiness.OrgNo=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste organisationsnummer anges i registerkortet!"); 
+			
+			if(OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste personnummer anges för aktiv opusanvändare!"); 
+			
+		}
+
+        public DialogResult OpenDentalCareContract2008List(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+        {
+            frmSubscription2008List dcc = new frmSubscription2008List();
+            return dcc.ShowDialog();
+        }
+
+        public Form GetDentalCareContract2008ListForm()
+		{
+			return new frmSubscription2008List();
+		}
 	}
 
 

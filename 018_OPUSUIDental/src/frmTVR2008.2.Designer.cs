@@ -296,6 +296,7 @@ namespace OPUS.UI.Dental {
             this.btnEditNotes.TabIndex = 25;
             this.btnEditNotes.Text = "Ändra";
             this.btnEditNotes.UseVisualStyleBackColor = true;
+            this.btnEditNotes.Click += new System.EventHandler(this.btnEditNotes_Click);
             // 
             // txtNotes
             // 
@@ -676,6 +677,7 @@ namespace OPUS.UI.Dental {
             this.cmdSavePreassessment.Text = "Spara FHP (skickas ej)";
             this.cmdSavePreassessment.UseVisualStyleBackColor = false;
             this.cmdSavePreassessment.Visible = false;
+            this.cmdSavePreassessment.Click += new System.EventHandler(this.cmdSavePreassessment_Click);
             // 
             // txtPreassessmentResponse
             // 
@@ -870,6 +872,7 @@ namespace OPUS.UI.Dental {
             this.btnFKFileStatusInfo.TabIndex = 2;
             this.btnFKFileStatusInfo.TabStop = false;
             this.btnFKFileStatusInfo.UseVisualStyleBackColor = true;
+            this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
             // 
             // lblFileStatusInformation
             // 
@@ -903,6 +906,7 @@ namespace OPUS.UI.Dental {
             this.btnAttachment.Text = "Bifoga filer";
             this.btnAttachment.UseVisualStyleBackColor = false;
             this.btnAttachment.Visible = false;
+            this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
             // 
             // cmdGetMessage
             // 
@@ -915,6 +919,7 @@ namespace OPUS.UI.Dental {
             this.cmdGetMessage.Text = "Sök efter svar från FK";
             this.cmdGetMessage.UseVisualStyleBackColor = false;
             this.cmdGetMessage.Visible = false;
+            this.cmdGetMessage.Click += new System.EventHandler(this.cmdGetMessage_Click);
             // 
             // cmdSuperValidateTVR
             // 
@@ -939,6 +944,7 @@ namespace OPUS.UI.Dental {
             this.btnSubmitClaim.TabIndex = 29;
             this.btnSubmitClaim.Text = "Skicka ";
             this.btnSubmitClaim.UseVisualStyleBackColor = false;
+            this.btnSubmitClaim.Click += new System.EventHandler(this.btnSubmitClaim_Click);
             // 
             // btnValidateRequest
             // 
@@ -964,6 +970,7 @@ namespace OPUS.UI.Dental {
             this.cmdSubmitPreassessment.Text = "Skicka FHP";
             this.cmdSubmitPreassessment.UseVisualStyleBackColor = false;
             this.cmdSubmitPreassessment.Visible = false;
+            this.cmdSubmitPreassessment.Click += new System.EventHandler(this.cmdSubmitPreassessment_Click);
             // 
             // cmdValidatePreassessment
             // 

@@ -566,5 +566,297 @@ namespace OPUS.UI.Dental
                 fillFormData(_claim);
             }
         }
+
+        private void SuperValidateTVR_V6(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V6(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V6(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V6(false, false);
+                        else
+                            SaveValidatedClaimRequest_V6(true, false);
+
+                        SubmitClaim_V6(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V3(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                // Here the current ATB amount is read through GetATBAmountFromGUI, not
+                // GetATBAmount as in the V2 path. Keep each version path consistent with what its
+                // own save step stored in _claim.ATBAmount.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V3(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V3(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V3(false, false);
+                        else
+                            SaveValidatedClaimRequest_V3(true, false);
+
+                        SubmitClaim_V3(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V2(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            // Nothing is validated, saved or submitted unless Check14DayRule passes; the form then
+            // stays open.
+            if (Check14DayRule())
+            {
+                // A claim that already carries a validation date is submitted without validating
+                // again, but only while the stored ATB amount still equals the current one. Any
+                // change in ATB forces a new validation and save before submitting.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmount())
+                {
+                    SubmitClaim_V2(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V2(true, false))
+                    {
+                        // An already stored claim that is not tied to a pre-assessment, or is only
+                        // connected to one, is updated in place. Otherwise the full claim record
+                        // is created with comment, journal text and amounts.
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V2(false, false);
+                        else
+                            SaveValidatedClaimRequest_V2(true, false);
+
+                        // Submit follows the save so the request carries the validated, stored
+                        // state. The dialog result is taken from _dialogResult, which the save
+                        // step sets to OK.
+                        SubmitClaim_V2(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SaveValidatedPreassessmentRequest_V4()
+        {
+            if (_claim.HasClaim)
+            {
+                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
+                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
+
+                if (claimResponse4Type == null)
+                {
+                    FilterSelectedRows_V2();
+                    claimResponse4Type = GetEmptyResponseType_V4(0);
+
+                    _claim.SaveDataAsUnvalidated(
+                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
+                }
+
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR,
+                        claimResponse4Type,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        0,
+                        "Förhandsprövning",
+                        "",
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse4Type.claimamount,
+                        GetATBAmount(),
+                        true,
+                        GetSTBAmount());
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type);
+                }
+
+                _dialogResult = DialogResult.OK;
+                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
+                SetButtonsAndText();
+
+                fillFormData(_claim);
+            }
+        }
+
+        private void SuperValidateTVR_V4(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V4(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V4(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V4(false, false);
+                        else
+                            SaveValidatedClaimRequest_V4(true, false);
+
+                        SubmitClaim_V4(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V7(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V7(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V7(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V7(false, false);
+                        else
+                            SaveValidatedClaimRequest_V7(true, false);
+
+                        SubmitClaim_V7(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V8(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V8(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V8(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V8(false, false);
+                        else
+                            SaveValidatedClaimRequest_V8(true, false);
+
+                        SubmitClaim_V8(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SendPreAssessmentClaimRequest(
+            ref General.frmSynchronousStatusInfo frmInfo)
+        {
+            // Dispatches on the configured agency service version: V08_00 maps to the _V2 methods
+            // and each later version to the next suffix, up to V14_00 and _V8. For any other
+            // version value nothing is sent and no message is shown.
+            if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V08_00)
+            {
+                SendPreAssessmentClaimRequest_V2(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V09_00)
+            {
+                SendPreAssessmentClaimRequest_V3(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V10_00)
+            {
+                SendPreAssessmentClaimRequest_V4(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V11_00)
+            {
+                SendPreAssessmentClaimRequest_V5(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V12_00)
+            {
+                SendPreAssessmentClaimRequest_V6(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V13_00)
+            {
+                SendPreAssessmentClaimRequest_V7(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V14_00)
+            {
+                SendPreAssessmentClaimRequest_V8(ref frmInfo);
+            }
+        }
+
+        private void SendPreAssessmentRequest()
+        {
+            // The status window is created before the send so the catch can close it before the
+            // error is handled. If verifyToothCount fails, the send is skipped and the window is
+            // left to the caller of the send path.
+            General.frmSynchronousStatusInfo f
+                = new General.frmSynchronousStatusInfo(1);
+            try
+            {
+                // The argument false is passed to the tooth-count check; the request is sent only
+                // when the check returns true.
+                if (verifyToothCount(false))
+                    SendPreAssessmentClaimRequest(ref f);
+            }
+            catch (System.Exception error)
+            {
+                f.Close();
+                HandleError(error);
+            }
+        }
     }
 }

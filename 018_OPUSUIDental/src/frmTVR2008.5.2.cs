@@ -546,5 +546,213 @@ namespace OPUS.UI.Dental
 
             return result;
         }
+
+        private void TandenGetMessageAndProcessClaimResponses(Guid requestID, int businessID, string orgNo, string clinicID, ref FKResponseResultType result)
+        {
+            // An FKServiceVersion not listed here leaves result unchanged and processes nothing.
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.FKServiceVersionFi52:
+                    result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi521SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi524SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi4250:
+                    result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi610:
+                    result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V6(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi74:
+                    result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi80:
+                    result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+                    break;
+            }
+        }
+
+        private void GetMessage()
+        {
+            if (!_claim.HasClaim)
+            {
+                return;
+            }
+            if (_claim.RequestID == Guid.Empty)
+            {
+                return;
+            }
+            FKResponseResultType previousResult = _claim.FKResponseResultType;
+            // A claim that was submitted and already has an accepted answer is not fetched again,
+            // which keeps the stored answer from being overwritten.
+            if (_claim.SubmittedDate > DateTime.MinValue)
+            {
+                if (previousResult == FKResponseResultType.Accepted || previousResult == FKResponseResultType.AcceptedWithSuspicion)
+                {
+                    UserMessage.ShowWarning("Det finns redan ett godkänt svar på denna begäran!\nSvar kommer inte att hämtas på nytt.");
+                    return;
+                }
+            }
+
+            Cursor = Cursors.WaitCursor;
+
+            Guid tempRequestID = _claim.RequestID;
+            int tandvardsIntygsID = _claim.SeClaimMessageID;
+            int businessID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+            string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+            string clinicID = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+
+            // The first call passes false and only reads the current result. The full fetch and
+            // response processing run only when the result differs from what is stored.
+            var result = TandenGetMessage(tempRequestID, orgNo, clinicID);
+
+            // if updated answer from fk
+            if (result != previousResult)
+            {
+                TandenGetMessageAndProcessClaimResponses(tempRequestID, businessID, orgNo, clinicID, ref result);
+
+                // Process the claimed response
+                // Update the form using the newly arrived claimresponse
+                fillFormData(tandvardsIntygsID);
+            }
+        }
+
+        private void ApplySio10T()
+        {
+            foreach (var treatment in _claim.Treatments)
+            {
+                var stbValue = 0;
+                // Without a response, every treatment is set to subsidy type 0 (ATE). With one, a
+                // treatment missing from the results throws on FirstOrDefault.
+                if (_sioValdationResponse != null)
+                {
+                    stbValue = Convert.ToInt16(_sioValdationResponse.ValidationResults.FirstOrDefault(row => row.Treatment.Id == treatment.Record_ID).EligibleForSpecialSubsidy);
+                }
+
+                treatment.Row["SubsidyType"] = stbValue;
+                treatment.Row["SubsidyTypeText"] = GetSubsityTypeText(stbValue);
+            }
+        }
+
+        private bool UpdateSio10T()
+        {
+            var currentCustomer = _opusGlb.ActiveCustomerHandler;
+            // Customers outside the IsCompentation67 range skip external validation and count as
+            // success.
+            if (!SioValidatorHelper.IsCompentation67(((MainActor)currentCustomer.Data).BirthDate))
+            {
+                return true;
+            }
+
+            var treatments = new List<SioValidationHttpClient.TreatmentDto>();
+
+            foreach (var a in _claim.Treatments)
+            {
+                int tooth = 0;
+                // A position that is not a number is sent as tooth 0.
+                int.TryParse(a.Position, out tooth);
+
+                object evaluation = a.Row["Referral"];
+
+                treatments.Add(new SioValidationHttpClient.TreatmentDto
+                {
+                    Id = a.Record_ID,
+                    ProcedureCode = a.TreatmentCode,
+                    ConditionCode = Convert.ToString(a.Row["DiagnosisCode"]),
+                    PriceType = !Convert.IsDBNull(evaluation) ? Convert.ToInt16(evaluation) : 0,
+                    Fee = Convert.ToDouble(a.Price),
+                    ToothPosition = tooth,
+                    TreatmentDate = a.TreatmentDate.ToString("yyyy-MM-dd")
+                });
+            }
+
+            // Age is the difference in calendar years only, so it can be one higher than the real
+            // age before the birthday.
+            var age = DateTime.Now.Year - ((MainActor)currentCustomer.Data).BirthDate.Year;
+            var succeed = false;
+            Cursor = Cursors.WaitCursor;
+            try
+            {
+                var sioClient = new SioValidationHttpClient();
+                _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, ((MainActor)currentCustomer.Data).BirthDate, treatments);
+                succeed = true;
+            }
+            catch
+            {
+            }
+            Cursor = Cursors.Default;
+
+            return succeed;
+        }
+
+        private void OpenFKFileManagement(bool readOnly, Permission permission)
+        {
+            if (_claimMode == FKClaimMode.CentralAssessment)
+            {
+                // Central assessment prefers rows with treatment code 22260. When there are none,
+                // it falls back to every row. Either way the first row supplies the record ID, so
+                // an empty treatment table throws here.
+                var treatments = _claim.ClaimMessageTreatmentsTable.Select("Kode = 22260");
+                if(treatments.Length == 0)
+                {
+                    treatments = _claim.ClaimMessageTreatmentsTable.Select();
+                }
+                var arguments = new OpenFileManagementFKEventArgs()
+                {
+                    ClaimId = _claim.ClaimID,
+                    ClaimMessageID = _claim.SeClaimMessageID.ToString(),
+                    DentalRecordId = treatments[0]["Record_ID"].ToString(),
+                    ReadOnly = readOnly,
+                    Permission = permission
+                };
+                // The central-assessment path posts to the main queue and does not refresh file
+                // status, unlike the grid path below.
+                MessageBroker.Instance().PostMessage(this, arguments, MessageQueues.Main);
+                return;
+            }
+
+            var r = gridTVRRows.SelectedRows;
+            // Attachments are opened only for exactly one selected row. No selection or a
+            // multi-row selection does nothing.
+            if (r.Count == 1)
+            {
+                int treatmentID = int.Parse(r[0].Cells["SeClaimMessageTreatmentsID"].Value.ToString());
+
+                var dr = _claim.ClaimMessageTreatmentsTable.Select("SeClaimMessageTreatmentsID = " + treatmentID.ToString());
+
+                OpenFileManagementFKEventArgs openFileManagementArguments = new OpenFileManagementFKEventArgs();
+                openFileManagementArguments.ClaimId = _claim.ClaimID.ToString();
+                openFileManagementArguments.ClaimMessageID = _claim.SeClaimMessageID.ToString();
+                openFileManagementArguments.DentalRecordId = dr[0]["Record_ID"].ToString();
+                openFileManagementArguments.ReadOnly = readOnly;
+                openFileManagementArguments.Permission = permission;
+
+
+                MessageBroker.Instance().PostMessage(this, openFileManagementArguments);
+
+                RefreshFKFileStatusInfo(_claim.SeClaimMessageID);
+            }
+        }
+
+        private void btnFKFileStatusInfo_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(true, getPermissionForActiveBusiness());
+        }
+
+        private void btnAttachment_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(false, getPermissionForActiveBusiness());
+        }
     }
 }

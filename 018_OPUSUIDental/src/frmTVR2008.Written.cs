@@ -33,6 +33,8 @@ namespace OPUS.UI.Dental
         private DataSet dsFkPatient;
         // 007's classic service, as frmTVR2008List and frmOPUS reach it: the FK compensation (GetDentalCompensationSumTVR2008)
         private OPUS.Original.Service _objService = new OPUS.Original.Service();
+        // the special-subsidy validation's last answer (UpdateSio10T sets it from 022's SioValidationHttpClient, ApplySio10T reads it)
+        private OPUS.UI.Dental.Services.SioValidationHttpClient.ValidationResponse _sioValdationResponse;
 
         public frmTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
             : this(patientHandler, claimMode)
@@ -173,5 +175,62 @@ namespace OPUS.UI.Dental
             _ph.FkPatientData.ATB2Reserved = chkATB2.Checked;
         }
 
+
+        private void SaveValidatedClaimRequest(bool createClaimRecord, bool showSaveMsg)
+        {
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.VersionFKInterface2ab_1: SaveValidatedClaimRequest_V2(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2ab_2: SaveValidatedClaimRequest_V3(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_1: SaveValidatedClaimRequest_V4(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_2: SaveValidatedClaimRequest_V5(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_3: SaveValidatedClaimRequest_V6(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_5: SaveValidatedClaimRequest_V7(createClaimRecord, showSaveMsg); break;
+            }
+        }
+
+        private void btnSubmitClaim_Click(object sender, EventArgs e)
+        {
+            frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
+            try
+            {
+                switch (_opusGlb.App.FKServiceVersion)
+                {
+                    case FKServiceVersion.VersionFKInterface2ab_1: SubmitClaim_V2(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2ab_2: SubmitClaim_V3(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_1: SubmitClaim_V4(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_2: SubmitClaim_V5(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_3: SubmitClaim_V6(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_5: SubmitClaim_V7(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_8: SubmitClaim_V8(ref frm); break;
+                }
+            }
+            catch (Exception ex)
+            {
+                frm.Close();
+                HandleError(ex);
+            }
+        }
+        // Written from its callers (OpenFKFileManagement, after the attachment screen is posted): the claim's attachments
+        // sent to FK, from 022's FileController.GetClaimMessageFilesInformation (Status, RegDate, ErrorCode), in the
+        // designer's text of lblFileStatusInformation (the number of sent files and the latest date); the box stays
+        // hidden while the claim has none.
+        private string _fileStatusInformationFormat;
+
+        private void RefreshFKFileStatusInfo(int seClaimMessageID)
+        {
+            if (_fileStatusInformationFormat == null)
+                _fileStatusInformationFormat = lblFileStatusInformation.Text;
+            DataSet files = new OPUS.BusinessLogic.Controllers.FileController().GetClaimMessageFilesInformation(seClaimMessageID);
+            DataTable sent = files != null && files.Tables.Count > 0 ? files.Tables[0] : null;
+            grpFKFileStatus.Visible = sent != null && sent.Rows.Count > 0;
+            if (!grpFKFileStatus.Visible)
+                return;
+            DateTime latest = DateTime.MinValue;
+            foreach (DataRow file in sent.Rows)
+                if (file["RegDate"] != DBNull.Value && (DateTime)file["RegDate"] > latest)
+                    latest = (DateTime)file["RegDate"];
+            lblFileStatusInformation.Text = string.Format(_fileStatusInformationFormat, sent.Rows.Count, latest.ToShortDateString());
+        }
     }
 }

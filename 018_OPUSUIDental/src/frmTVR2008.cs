@@ -667,5 +667,115 @@ namespace OPUS.UI.Dental
             }
             SaveValidatedClaimRequest_V8(true, true);
         }
+
+        private void cmdGetMessage_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                GetMessage();
+                this.Cursor = Cursors.Default;
+            }
+            catch (Exception ex)
+            {
+                // The cursor is reset on both paths, since GetMessage may leave it changed.
+                this.Cursor = Cursors.Default;
+                this.HandleError(ex);
+            }
+        }
+
+        private void btnEditNotes_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                string notes = null;
+                string teethNotes = null;
+                var frmNotes = new frmEditTVRNotes(_claim.dsTVR, false);
+                if (frmNotes.ShowDialog(ref notes, ref teethNotes) == DialogResult.OK)
+                {
+                    // Setting the text raises txtNotes_TextChanged, which copies the notes into
+                    // the claim.
+                    if (notes != null)
+                    {
+                        txtNotes.Text = notes;
+                    }
+                }
+
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
+        private void SaveValidatedPreassessmentRequest()
+        {
+            // Dispatches on FK service version. A version not listed here does nothing.
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V2();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_09)
+            {
+                this.SaveValidatedPreassessmentRequest_V3();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2010_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V4();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2012_10)
+            {
+                this.SaveValidatedPreassessmentRequest_V5();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2014_02)
+            {
+                this.SaveValidatedPreassessmentRequest_V6();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2018_04)
+            {
+                SaveValidatedPreassessmentRequest_V7();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2023_01)
+            {
+                SaveValidatedPreassessmentRequest_V8();
+                return;
+            }
+        }
+
+        private void cmdSavePreassessment_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (!CheckSTBAmountAndGroup()) return;
+                if (!verifyToothCount(false)) return;
+                // Nothing happens without a claim. Answering No saves the pre-assessment locally
+                // without sending it to FK.
+                if (_claim.HasClaim)
+                {
+                    if (UserMessage.ShowQuestion(this, "Opus rekommenderar att skicka in förhandsprövningen till FK!\nVill du skicka förhandsprövningen till FK nu?") == DialogResult.Yes)
+                    {
+                        this.SendPreAssessmentRequest();                    
+                    }
+                    else
+                    {
+                        this.SaveValidatedPreassessmentRequest();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
+        private void cmdSubmitPreassessment_Click(object sender, EventArgs e)
+        {
+            this.SendPreAssessmentRequest();
+        }
     }
 }

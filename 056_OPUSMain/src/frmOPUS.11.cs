@@ -886,5 +886,29 @@ namespace OPUS.Main
                 return false;
             }
         }
+
+        private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
+        {
+            try
+            {
+                this.OpenTVR2008List(e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
+
+        private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.CheckNecessaryFKParameters(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

@@ -41,10 +41,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 823
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
-            // line 847
-            this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
-            // line 853
-            this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
             // line 885
             this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 907
@@ -166,8 +162,6 @@ namespace OPUS.Main
         // frmOPUS.Written.cs
         private void WaitingHandlers_frmOPUS_Written_cs()
         {
-            // line 51 (after the lines above were moved)
-            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             // line 50 (after the lines above were moved)
             _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
             // line 49 (after the lines above were moved)

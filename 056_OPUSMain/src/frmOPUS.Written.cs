@@ -48,6 +48,7 @@ namespace OPUS.Main
             _objGlobal.PatientOPGDateRefreshed += OpusGlobal_PatientOPGDateRefreshed;
             _objGlobal.PatientXRayDateRefreshed += OpusGlobal_PatientXRayDateRefreshed;
             _objGlobal.TeamsRefreshed += OpusGlobal_TeamsRefreshed;
+            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
@@ -70,6 +71,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;

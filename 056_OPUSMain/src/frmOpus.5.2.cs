@@ -941,5 +941,15 @@ namespace OPUS.Main
         {
             RestoreDatabase();
         }
+
+        private void mnuFKTVR2008List_Click(object sender, EventArgs e)
+        {
+            OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
+        }
+
+        private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
+        {
+          OpenDentalCareContract2008List(sender, e);
+        }
     }
 }

@@ -507,5 +507,220 @@ namespace OPUS.WebService
 
             return service.ProcessClaimResponses_V4(businessID, clinicID, requestID);
         }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenTestRoundTrip_V4(int businessID, string organizationNo, string clinicID, string dentistID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenTestRoundTrip_V4(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.TandenGetSubmitClaimResponse_V4(businessID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByClinicID_V4(string clinicID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByClinicID_V4(clinicID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSubscriptionInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSubscriptionInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByID_V4(int id)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByID_V4(id);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByRecordID_V4(List<int> recordID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByRecordID_V4(recordID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetNewClaimMessageByRecordID_V4(List<int> recordID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetNewClaimMessageByRecordID_V4(recordID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public int CountPreviousClaims_V4(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.CountPreviousClaims_V4(ClinicID, PatientID, date, onlyNonSubmitted);
+        }
+
+        /// To fill table DentalExamination
+        [System.Web.Services.WebMethod]
+        public DataSet GetDentalExaminationById_V4(int ExaminationID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetDentalExaminationById_V4(ExaminationID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.ProcessDentalCareContractResponses_V4(businessID, clinicID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenModifyDentalCareContract_V4(DataRow contractRow, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            int businessLicenseID = ((OData.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+
+            return service.TandenModifyDentalCareContract_V4(contractRow, personalIdentityNumber, businessLicenseID, country, displayedPersonalNo, euCertificate, passportNo);
+        }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenUpdateSubscription_V4(int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenUpdateSubscription_V4(personalIdentityNumber, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, Main.FKClaimMode claimMode)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenValidateClaimRequest_V4(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, 
+            DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType,
+            int employeeLicenseID,
+            int businessLicenseID,
+            int customerID,
+            int customerTVRID,           
+            string recordTextPatient,
+            string recordTextTVR,
+            int userID,
+            decimal claimAmount,
+            decimal atbAmount,
+            bool preassessment,
+            decimal stbAmount = 0)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+          return service.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenValidateAndSaveClaimRequest_V4(int businessID, string organizationNumber, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, Main.FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenValidateAndSaveClaimRequest_V4(personalIdentityNumber, businessID, organizationNumber, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenSubmitAndSaveClaimRequest_V4(int businessID, string organizationNumber,
+          int currentRow, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate,
+          string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenSubmitAndSaveClaimRequest_V4(personalIdentityNumber, businessID, organizationNumber, currentRow, dsToValidate,
+                country, displayedPersonalNo, euCertificate, passportNo);
+
+        }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenPreAssessmentClaimRequest_V4(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenPreAssessmentClaimRequest_V4(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
+            
+        }
+
+        [System.Web.Services.WebMethod]
+        public int TandenPreAssessmentSTBRequest_V4(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenPreAssessmentSTBRequest_V4(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, cause);
+        }
     }
 }

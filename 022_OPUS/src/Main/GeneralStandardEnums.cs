@@ -179,7 +179,11 @@ namespace OPUS.Main
         PreAssessmentDenied = PartOfSubscription,
         PreAssessmentOk = StatusLDeclinedDueToLateSubmission,
         // 007's JOURNAL1.RollBackTVR: a partly approved answer under another name.
-        SemiAccepted = PartiallyApproved
+        SemiAccepted = PartiallyApproved,
+        // 018's frmSubscription2008List: a contract's answer fetch (TandenGetMessage_Vn) gives None for an empty
+        // queue (sent, no answer); a rejection is an answer as an acceptance is
+        SubmittedNoAnswer = None,
+        AutomaticRejection = NotOk
     }
 
     public enum FKRfrStatus

@@ -89,6 +89,14 @@ namespace OPUS.BusinessLogic.Enums
         v5_0 = VersionFKInterface2b_2,
         v6_0 = VersionFKInterface2b_3,
         v7_0 = VersionFKInterface2b_5,
-        v8_0 = VersionFKInterface2b_8
+        v8_0 = VersionFKInterface2b_8,
+        // 018's frmSubscription2008List: the FK release dates, each dispatching to _V2 .. _V8 as the names above
+        R20080902 = VersionFKInterface2ab_1,
+        R20090410 = VersionFKInterface2ab_2,
+        R20091001 = VersionFKInterface2b_1,
+        R20100512 = VersionFKInterface2b_2,
+        R20111001 = VersionFKInterface2b_3,
+        R20140220 = VersionFKInterface2b_5,
+        R20170331 = VersionFKInterface2b_8
     }
 }
