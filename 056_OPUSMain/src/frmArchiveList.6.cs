@@ -713,5 +713,28 @@ namespace OPUS.Main
             }
             PerformanceLogger.Instance.LogPerformance("Display results", "End", "GetArchiveList");
         }
+
+        private void mnuRecallReminder_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Nothing to remind when no search has run yet or the result set holds no tables.
+                if (_dsSearchResult == null) return;
+                if (_dsSearchResult.Tables.Count <= 0) return;
+
+                // The question shows the patient count, so the user confirms how many reminders
+                // will be printed before any are sent.
+                if (UserMessage.ShowQuestion(string.Format("{0} {1} {2}\n{3}", OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder,
+                    _dsSearchResult.Tables["Patient"].Rows.Count.ToString(), OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder2, OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder3)) == DialogResult.Yes)
+                {
+                    UIScheduler uiScheduler = new UIScheduler(_rectangleClient);
+                    uiScheduler.printRecallReminder(_dsSearchResult);
+                }
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
     }
 }

@@ -1939,6 +1939,7 @@ namespace OPUS.Main
       // 
       this.mnuRecallReminder.Index = 0;
       this.mnuRecallReminder.Text = "Recall reminder";
+      this.mnuRecallReminder.Click += new System.EventHandler(this.mnuRecallReminder_Click);
       // 
       // mnuGeneralPrint
       // 

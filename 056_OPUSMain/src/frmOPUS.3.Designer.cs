@@ -424,6 +424,7 @@ namespace OPUS.Main
             this.mnuRecallData.Name = "mnuRecallData";
             this.mnuRecallData.Size = new System.Drawing.Size(218, 22);
             this.mnuRecallData.Text = "Recall Data";
+            this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             //
             // mnuSendSMS1
             // 
@@ -1048,6 +1049,7 @@ namespace OPUS.Main
             this.mnuPlannerAll.Name = "mnuPlannerAll";
             this.mnuPlannerAll.Size = new Size(251, 22);
             this.mnuPlannerAll.Text = "Manage appointment book views";
+            this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             //
             // mnuResources
             //
@@ -1068,12 +1070,14 @@ namespace OPUS.Main
             this.mnuPredefinedBookings.Name = "mnuPredefinedBookings";
             this.mnuPredefinedBookings.Size = new Size(251, 22);
             this.mnuPredefinedBookings.Text = "Predefined Bookings";
+            this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             //
             // mnuAppointmentBookTexts
             //
             this.mnuAppointmentBookTexts.Name = "mnuAppointmentBookTexts";
             this.mnuAppointmentBookTexts.Size = new Size(251, 22);
             this.mnuAppointmentBookTexts.Text = "Appointment Book Texts";
+            this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
             //
             // recallSettingsToolStripMenuItem
             //

@@ -701,18 +701,5 @@ namespace OPUS.Main
 
 
 
-        // waits for: OpenRecallUpdate, which waits itself
-        private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
-        {
-            try
-            {
-                return OpenRecallUpdate(e._patientID, e._bookingDate);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                return "";
-            }
-        }
     }
 }

@@ -215,5 +215,18 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
+        {
+            try
+            {
+                return OpenRecallUpdate(e._patientID, e._bookingDate);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return "";
+            }
+        }
     }
 }

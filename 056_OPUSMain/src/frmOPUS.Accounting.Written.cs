@@ -37,24 +37,5 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
-
-        private void OpenChildDentalCare()
-        {
-            try
-            {
-                Refresh();
-
-                Form frm = ClassicServiceObject.GetChildDentalCareForm();
-
-                if (frm != null)
-                {
-                    OpenForm(frm, true, false, true, false);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
     }
 }

@@ -88,8 +88,6 @@ namespace OPUS.Main
             this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
             // line 425
             this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 439
-            this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             // line 512
@@ -116,12 +114,6 @@ namespace OPUS.Main
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
-            // line 1076
-            this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
-            // line 1097
-            this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
-            // line 1104
-            this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             // line 1184

@@ -18,6 +18,7 @@ using OPUS.UI.Dental;
 using System.Drawing.Design;
 using System.Security.Permissions;
 using Resources = OPUS.Main.Properties.Resources;
+using eOpusError = OPUS.General.OpusExceptionSubType;
 
 namespace OPUS.Main
 {
@@ -62,139 +63,6 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
-
-
-        // waits for: The type or namespace name 'RecallUI' could not be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientsRecall</c> control.
-        /// </summary>
-        private void OpenRecall()
-        {
-            try
-            {
-                this.Refresh();
-
-                // The search opens only when no customer is active (ActorID 0). If it is
-                // cancelled, nothing opens. If a customer is already active, the search is
-                // skipped.
-                if (_objGlobal.ActiveCustomer.ActorID == 0 && this.OpenSearch().DialogResult != DialogResult.OK)
-                {
-                    return;
-                }
-
-                // An active actor with no positive customer number gets an information message
-                // instead of a recall window.
-                if (_objGlobal.ActiveCustomer.CustomerNumber <= 0)
-                {
-                    UserMessage.ShowInformation(Resources.OPUS_msgOpenRecallNotPatient_Text);
-                    return;
-                }
-
-                // Margin in pixels used on both sides and in the vertical offset.
-                int indent = 2;
-                // The top of the recall area is the window's non-client height (Height minus
-                // ClientSize.Height) plus the menu and both layout panels, less 4 * indent. For
-                // example, with Height 800, ClientSize.Height 770, menu 24, panels 40 and 30: 30 +
-                // 24 + 40 + 30 - 8 = 116.
-                int yPos = this.Height - this.ClientSize.Height + mainMenu1.Height + tableLayoutPanel2.Height + tableLayoutPanel3.Height - 4 * indent;
-                // The area is inset by indent on the left and right (x = 2, width =
-                // ClientSize.Width - 4) and runs from yPos to the client height. With ClientSize
-                // 1000 x 770 and yPos 116, that is 2, 116, 996 x 654.
-                Rectangle dispArea = new Rectangle(indent, yPos, this.ClientSize.Width - 2 * indent, this.ClientSize.Height - yPos);
-                RecallUI recall = new RecallUI(_objGlobal.ActiveCustomer.ActorID, false, dispArea, null);
-                recall.ShowButtonPanel(true);
-                this.OpenForm(recall.frm,false,false,true);
-            }
-            catch (OpusException ex)
-            {
-                // No recall candidates is an expected outcome, so it ends quietly without an error
-                // report. Every other OpusException subtype goes to HandleError.
-                if (ex.ExceptionSubType == eOpusError.NoRecallCandidatesFoundException)
-                {
-                    return;
-                }
-                HandleError(ex);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'RecallUI' could not be found
-        /// <summary>
-        /// Opens the recall dialog modally for patientID, with the flag set to true and bookingDate
-        /// passed in. It returns the chosen recall GUID. Every other path returns an empty string:
-        /// a cancelled search, a dialog closed without OK, no candidates, or any error. Callers
-        /// must treat "" as no recall chosen.
-        /// </summary>
-        private string OpenRecallUpdate(int patientID , DateTime bookingDate)
-        {
-            try
-            {
-                this.Refresh();
-
-                // The active-customer check still gates the dialog, even though the recall is
-                // built for patientID and not for the active customer.
-                if (_objGlobal.ActiveCustomer.ActorID == 0 && this.OpenSearch().DialogResult != DialogResult.OK)
-                {
-                    return "";
-                }
-
-                int indent = 2;
-                // Same placement as in OpenRecall: non-client height plus menu and both panels,
-                // minus 8 pixels.
-                int yPos = this.Height - this.ClientSize.Height + mainMenu1.Height + tableLayoutPanel2.Height + tableLayoutPanel3.Height - 4 * indent;
-                Rectangle dispArea = new Rectangle(indent, yPos, this.ClientSize.Width - 2 * indent, this.ClientSize.Height - yPos);
-                RecallUI recall = new RecallUI(patientID, true, dispArea,bookingDate);
-                recall.ShowButtonPanel(true);
-                
-                // Only an OK result yields a GUID. Any other dialog result falls through to the
-                // empty string.
-                if (recall.DisplayDialog(this) == DialogResult.OK)
-                {
-                    return recall.RecallGUID;
-                }
-                return "";
-
-            }
-            catch (OpusException ex)
-            {
-                if (ex.ExceptionSubType == eOpusError.NoRecallCandidatesFoundException)
-                {
-                    return "";
-                }
-                HandleError(ex);
-                return "";
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                return "";
-            }
-        }
-
-        // waits for: 'Service' does not contain a definition for 'GetChildDentalCareForm' and no accessible extension method 'GetChildDentalCareForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuChildDentalCare</c> control.
-        /// </summary>
-        private void OpenChildDentalCare()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetChildDentalCareForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, true, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
 
 
         // waits for: The type or namespace name 'frmWaitingListPatient' could not be found

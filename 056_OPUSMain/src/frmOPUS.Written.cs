@@ -69,6 +69,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelOpenRecallUpdate = OpusGlobal_OpenRecallUpdate;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
@@ -80,6 +81,7 @@ namespace OPUS.Main
             _objGlobal.EmployeesRefreshed += OpusGlobal_EmployeesRefreshed;
 
             WireToolBar();
+            WireHandlers();
             WireSelectors();
             SetPermissions();
             Translate();

@@ -97,36 +97,6 @@ namespace OPUS.Main
             OpenServiceFunctions();
         }
 
-        // waits for: The type or namespace name 'frmPreDefBookingText' could not be found
-        private void OpenAppointmentBookTexts()
-        {
-            try
-            {
-                var frmBookignText = new frmPreDefBookingText();
-                frmBookignText.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }            
-        }
-
-        // waits for: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
-        private void OpenPredefinedBookings()
-        {
-            try
-            {
-                // After the booking model dialog, the appointment view is refreshed so that any
-                // model changes appear at once.
-                ObjUIScheduler.OpenBookingModel(this);
-                ObjUIScheduler.RefreshAppointments(null);
-            }
-            catch (Exception ex)
-            {                
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'UpdateTranslations' does not exist in the current context
         /// <summary>
         /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
@@ -167,12 +137,6 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
-        }
-
-        // waits for: The name 'OpenPlannerEmployee' does not exist in the current context
-        private void mnuPlannerEmployee_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPlannerEmployee();
         }
 
         // waits for: 'Journal' does not contain a definition for 'PrintJournal' and no accessible extension method 'PrintJournal' accepting a first argument of type 'Journal' could be found
@@ -301,18 +265,6 @@ namespace OPUS.Main
         }
 
 
-
-        // waits for: OpenAppointmentBookTexts, which waits itself
-        private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
-        {
-            OpenAppointmentBookTexts();
-        }
-
-        // waits for: OpenPredefinedBookings, which waits itself
-        private void mnuPredefinedBookings_Click(object sender, EventArgs e)
-        {
-            OpenPredefinedBookings();
-        }
 
         // waits for: PrintPersonalData, which waits itself
         private void PrintPersonalDataActPrintOut()

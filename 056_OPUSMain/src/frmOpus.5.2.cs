@@ -941,5 +941,48 @@ namespace OPUS.Main
         {
             RestoreDatabase();
         }
+
+        private void OpenAppointmentBookTexts()
+        {
+            try
+            {
+                var frmBookignText = new frmPreDefBookingText();
+                frmBookignText.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }            
+        }
+
+        private void OpenPredefinedBookings()
+        {
+            try
+            {
+                // After the booking model dialog, the appointment view is refreshed so that any
+                // model changes appear at once.
+                ObjUIScheduler.OpenBookingModel(this);
+                ObjUIScheduler.RefreshAppointments(null);
+            }
+            catch (Exception ex)
+            {                
+                HandleError(ex);
+            }
+        }
+
+        private void mnuPlannerEmployee_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPlannerEmployee();
+        }
+
+        private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
+        {
+            OpenAppointmentBookTexts();
+        }
+
+        private void mnuPredefinedBookings_Click(object sender, EventArgs e)
+        {
+            OpenPredefinedBookings();
+        }
     }
 }

@@ -20,6 +20,8 @@ namespace OPUS.General
         UpdateCanceled = 12,
         OriginalUpdateCanceled = 13,
         Obsolete = 14,
-        GetBuildError = 15
+        GetBuildError = 15,
+        // 056's OpenRecall/OpenRecallUpdate end quietly on it (no recall to show); next free value.
+        NoRecallCandidatesFoundException = 16
     }
 }

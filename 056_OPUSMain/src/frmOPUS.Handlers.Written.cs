@@ -1,0 +1,90 @@
+// Written from their callers: menu items and buttons of the main window whose handlers stand nowhere in the first
+// commit (each named by a designer line, by the item's twin or by the job its name tells), with the openers they call.
+// WireHandlers (called by the constructor) wires the items no designer piece wires: the tool strip's buttons do what
+// their twins of the main tool bar do (the same texts: Patient, Health, Record, App.book ...).
+using System;
+using System.Windows.Forms;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        private void WireHandlers()
+        {
+            this.toolStripButton1.Click += new EventHandler(this.mnuRegCard_Click);
+            this.toolStripButton2.Click += new EventHandler(this.mnuHealthDeclaration1_Click);
+            this.toolStripButton3.Click += new EventHandler(this.mnuDentalRecord1_Click);
+            this.toolStripButton4.Click += new EventHandler(this.mnuAppointmentBook1_Click);
+            this.toolStripButton5.Click += new EventHandler(this.mnuSelectPatient_Click);
+            this.toolStripButton6.Click += new EventHandler(this.mnuToday_Click);
+            this.toolStripButton7.Click += new EventHandler(this._cmdRecall_Click);
+            this.toolStripButton8.Click += new EventHandler(this._cmdAppointments_Click);
+            this.toolStripButton9.Click += new EventHandler(this._cmdCash_Click);
+            this.toolStripButton10.Click += new EventHandler(this._cmdCard_Click);
+            this.toolStripButton11.Click += new EventHandler(this._cmdInvoice_Click);
+            this.toolStripButton12.Click += new EventHandler(this._cmdPayment_Click);
+            this._cmdRecall.Click += new EventHandler(this._cmdRecall_Click);
+            this.mnuInvoicing.Click += new EventHandler(this._cmdInvoice_Click);
+            this.mnuPlannerOwn.Click += new EventHandler(this.mnuPlannerAll_Click);
+            this.mnuPlannerEmployee.Click += new EventHandler(this.mnuPlannerEmployee_Click);
+            this.mnuSchema.Click += new EventHandler(this.mnuSchema_Click);
+        }
+
+        /// <summary>The Recall button (and Patient > Recall data): the active patient's recalls.</summary>
+        private void _cmdRecall_Click(object sender, EventArgs e)
+        {
+            OpenRecall();
+        }
+
+        /// <summary>Options > Appointment book > Planner (all providers and the active one): 055's planner dialog.</summary>
+        private void mnuPlannerAll_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                ObjUIScheduler.OpenPlannerDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - active provider > Planner - provider: 055's planner of the active provider.</summary>
+        private void OpenPlannerEmployee()
+        {
+            try
+            {
+                this.Refresh();
+                ObjUIScheduler.OpenPlannerEmployee(this, _objGlobal.ActiveEmployee.ActorID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - active provider > Schema: the provider's working schedule.</summary>
+        private void mnuSchema_Click(object sender, EventArgs e)
+        {
+            OpenWorkingSchedulerThisProvider(false);
+        }
+
+        /// <summary>
+        /// The active provider's working schedule (055's provider day), from the Schema item and Elderix's
+        /// "WorkingScheduler" function.
+        /// </summary>
+        private void OpenWorkingSchedulerThisProvider(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                ObjUIScheduler.OpenEmployeeDay(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
