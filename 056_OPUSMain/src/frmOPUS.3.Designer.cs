@@ -1156,6 +1156,7 @@ namespace OPUS.Main
             this.mnuDiscountGroups.Name = "mnuDiscountGroups";
             this.mnuDiscountGroups.Size = new Size(239, 22);
             this.mnuDiscountGroups.Text = "Discount groups";
+            this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             //
             // mnuPatientMedicines
             //

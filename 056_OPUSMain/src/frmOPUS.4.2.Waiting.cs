@@ -116,19 +116,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenDiscountGroups' does not exist in the current context
-        private void mnuDiscountGroups_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenDiscountGroups();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany' and no accessible extension method 'OpenActiveCompany' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
         {

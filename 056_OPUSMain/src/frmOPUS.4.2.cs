@@ -1110,6 +1110,18 @@ namespace OPUS.Main
         {
             OpenToolsExportPatOpus();
         }
+
+        private void mnuDiscountGroups_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenDiscountGroups();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

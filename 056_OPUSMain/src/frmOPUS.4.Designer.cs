@@ -378,6 +378,7 @@ namespace OPUS.Main
             this.cmdRestoreForm.Size = new System.Drawing.Size(18, 18);
             this.cmdRestoreForm.TabIndex = 0;
             this.cmdRestoreForm.UseVisualStyleBackColor = false;
+            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // cmnuClose
             // 
@@ -401,12 +402,14 @@ namespace OPUS.Main
             this.restoreDownToolStripMenuItem.Name = "restoreDownToolStripMenuItem";
             this.restoreDownToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.restoreDownToolStripMenuItem.Text = "Restore";
+            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // maximizeToolStripMenuItem
             // 
             this.maximizeToolStripMenuItem.Name = "maximizeToolStripMenuItem";
             this.maximizeToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.maximizeToolStripMenuItem.Text = "Maximize";
+            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
             // 
             // toolStrip1
             // 

@@ -116,8 +116,6 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1184
-            this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260
@@ -147,12 +145,6 @@ namespace OPUS.Main
         {
             // line 49
             this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
-            // line 382
-            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
-            // line 406
-            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
-            // line 413
-            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
             // line 592
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593

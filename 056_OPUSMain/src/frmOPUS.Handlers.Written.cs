@@ -28,6 +28,14 @@ namespace OPUS.Main
             this.mnuPlannerOwn.Click += new EventHandler(this.mnuPlannerAll_Click);
             this.mnuPlannerEmployee.Click += new EventHandler(this.mnuPlannerEmployee_Click);
             this.mnuSchema.Click += new EventHandler(this.mnuSchema_Click);
+            // the items of the options menus that do the job of a twin elsewhere in the menus
+            this.mnuPrescriptionListsOwn.Click += new EventHandler(this.mnuPrescriptionLists_Click);
+            this.mnuActiveEnterpriseTreatmentGroups.Click += new EventHandler(this.mnuTreatmentGroups_Click);
+            this.mnuAccountingSoftware1.Click += new EventHandler(this.mnuAccountingSoftware_Click);
+            this.mnuPatientBalanceReport.Click += new EventHandler(this.mnuPatientBalanceReport_Click);
+            this.mnuBusinessDimensions.Click += new EventHandler(this.mnuBusinessDimensions_Click);
+            this.cmdFKPatientInfo.Click += new EventHandler(this.cmdFKPatientInfo_Click);
+            this.cmdPediatric.Click += new EventHandler(this.cmdPediatric_Click);
         }
 
         /// <summary>The Recall button (and Patient > Recall data): the active patient's recalls.</summary>
@@ -80,6 +88,56 @@ namespace OPUS.Main
             {
                 this.Refresh();
                 ObjUIScheduler.OpenEmployeeDay(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+        /// <summary>Accounting > Patient balance report: 006's report window through the message broker.</summary>
+        private void mnuPatientBalanceReport_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this,
+                    new OPUS.BusinessLogic.EventArg.OpenView.OpenPatientBalanceReportEventArgs(), OPUS.BusinessLogic.Coordinators.MessageQueues.Common);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - all providers > Discount groups: 006's discount groups through the message broker.</summary>
+        private void OpenDiscountGroups()
+        {
+            this.Refresh();
+            OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this,
+                new OPUS.BusinessLogic.EventArg.OpenView.OpenDiscountGroupsEventArgs(), OPUS.BusinessLogic.Coordinators.MessageQueues.Common);
+        }
+
+        /// <summary>Options - active enterprise > Dimensions: the active business's dimensions (006) through the message broker.</summary>
+        private void mnuBusinessDimensions_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this,
+                    new OPUS.BusinessLogic.EventArg.OpenView.OpenBusinessDimensionsEventArgs(_objGlobal.ActiveBusiness.ActorID), OPUS.BusinessLogic.Coordinators.MessageQueues.Common);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - all providers > Personal info: the providers' archive, as the provider selection opens it.</summary>
+        private void mnuAllEmployeesInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenEmployeeArchive();
             }
             catch (Exception ex)
             {

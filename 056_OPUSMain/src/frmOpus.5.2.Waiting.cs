@@ -42,36 +42,6 @@ namespace OPUS.Main
             frm.Show(this);
         }
 
-        // waits for: The type or namespace name 'OpusFormTag' could not be found
-        /// <summary>
-        /// Maximizes by docking to fill with no border instead of FormWindowState.Maximized. The
-        /// current bounds are saved in OpusFormTag first so restore can return to them; a form
-        /// whose Tag is not OpusFormTag still fills but cannot be restored to its old bounds.
-        /// </summary>
-        private void maximizeToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            if (sender.GetType() == typeof(ToolStripMenuItem)) {
-                ContextMenuStrip menu = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
-                if (menu.SourceControl.GetType() == typeof(RadioButton)) {
-                    Form frm = (Form)((RadioButton)menu.SourceControl).Tag;
-                    if (frm.Tag is OpusFormTag) {
-                        OpusFormTag tag = (OpusFormTag)frm.Tag;
-                        tag.RestoreLocation = frm.Location;
-                        tag.RestoreSize = frm.Size;
-                        // Reassigning Tag keeps the saved bounds even if OpusFormTag is a value
-                        // type, where changes to the cast copy would otherwise be lost.
-                        frm.Tag = tag;
-                    }
-
-                    frm.FormBorderStyle = FormBorderStyle.None;
-                    frm.WindowState = FormWindowState.Normal;
-                    frm.Dock = DockStyle.Fill;
-                    frm.BringToFront();
-                    frm.Select();
-                }
-            }
-        }
-
 
 
 
@@ -208,45 +178,6 @@ namespace OPUS.Main
         private void mnuInitialComp2008_Click(object sender, EventArgs e)
         {
             OpenInitialBalance(BalanceLoadType.ForTVR2008);
-        }
-
-        // waits for: The type or namespace name 'OpusFormTag' could not be found
-        /// <summary>
-        /// Undoes the fill-style maximize done by maximizeToolStripMenuItem_Click: restores border,
-        /// undocks, and puts back the location and size saved in OpusFormTag.
-        /// </summary>
-        private void RestoreDown_ToolStripMenuItem_Click(System.Object sender, System.EventArgs e)
-        {
-            Form frm = null;
-            if (sender.GetType() == typeof(ToolStripMenuItem)) {
-                var menuStrip = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
-                if ((menuStrip.SourceControl as RadioButton) != null) {
-                    frm = (Form)((RadioButton)menuStrip.SourceControl).Tag;
-                }
-            }
-            else if (sender is Button) {
-                frm = this.ActiveForm;
-            }
-
-            if (frm != null) {
-                frm.SuspendLayout();
-                frm.FormBorderStyle = FormBorderStyle.Sizable;
-                frm.Dock = DockStyle.None;
-                frm.WindowState = FormWindowState.Normal;
-                if (frm.Tag is OpusFormTag) {
-                    frm.Location = ((OpusFormTag)frm.Tag).RestoreLocation;
-                    var s = ((OpusFormTag)frm.Tag).RestoreSize;
-                    // An empty RestoreSize means no size was saved, so the current size is kept
-                    // rather than collapsing the form to 0x0.
-                    if (!s.IsEmpty) {
-                        frm.Size = ((OpusFormTag)frm.Tag).RestoreSize;
-                    }
-                }
-
-                frm.ResumeLayout();
-                frm.BringToFront();
-                frm.Select();
-            }
         }
 
 
