@@ -355,6 +355,147 @@ namespace OPUS.Main
             permissionProvider.SetState(mnuPatient, true);
             permissionProvider.ApplyPermissions();
         }
+
+        private void OpusGlobal_ActiveCustomerChanged(object sender, OpusCustomerChangedEventArgs e)
+        {
+            try
+            {
+                PerformanceLogger.Instance.LogPerformance("OpusGlobal_ActiveCustomerChanged",
+                    "Called", "OpusGlobal_ActiveCustomerChanged");
+                // All per-patient warning flags are cleared first so the warnings for the new
+                // patient fire again; they must be reset before the refresh calls below, which may
+                // raise them.
+                _patientClassWarningExecutedForActivePatient = false;
+                _patientClass67WarningExecutedForActivePatient = false;
+                _healthWarningExecutedForActivePatient = false;
+                _AlertActiveProviderExecutedForActivePatient = false;
+                _dentalRecordWaitingEventsHealth = false;
+                _dentalRecordWaitingAlertActiveProvider = false;
+                _dentalRecordWaitingEventsPatientClass = false;
+                _dentalRecordWaitingEventsPatientClass67 = false;
+                _xrayWarningExecutedForActivePatient = false;
+                _dentalRecordWaitingEventsXray = false;
+
+                PerformanceLogger.Instance.LogPerformance("OpusGlobal_ActiveCustomerChanged",
+                    "ChangeActiveCustomer", "OpusGlobal_ActiveCustomerChanged");
+                ChangeActiveCustomer();
+
+                PerformanceLogger.Instance.LogPerformance("OpusGlobal_ActiveCustomerChanged",
+                    "RefreshActiveCustomerData", "OpusGlobal_ActiveCustomerChanged");
+                RefreshActiveCustomerData(e.V8CustomerChange, true);
+
+
+                RefreshCustomerMenu();
+
+                // Patient actors get the default permissions after PatientActivated, so any
+                // dialogs there run before menus are re-enabled.
+                switch (_objGlobal.ActiveCustomer.ActorType)
+                {
+                    case ActorType.Patient:
+                        PatientActivated(e.V8CustomerChange);
+                        ApplyDefaultActorPermissions();
+                        break;
+                    case ActorType.Home:
+                        ApplyHomeActorPermissions();
+                        break;
+                    default:
+                        ApplyDefaultActorPermissions();
+                        break;
+                }
+                RefreshEPrescriptionAfterActiveCustomerChanged();
+
+                if (_dentalInfoController != null)
+                {
+                    if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
+                    {
+                        _dentalInfoController.SelectPatient(((MainActor)_objGlobal.ActiveCustomer).DisplayedName);
+                    }
+                    else
+                    {
+                        _dentalInfoController.DeselectPatient();
+                    }
+                }
+
+                // Import of online registration runs after everything else is refreshed, since
+                // accepting it calls RefreshActiveCustomer.
+                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
+                {
+
+                    HandleInternetRegistration(_objGlobal);
+
+                }
+
+                if (_objGlobal.App.Country == OpusCountry.Sweden)
+                {
+                    ModifyInvoiceButtonForOptin();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void PatientActivated(bool v8CustomerChange)
+        {
+            ChangePatientImaging();
+
+            // Remember-notes pop up only on a normal change, not one flagged as V8CustomerChange.
+            if (OpusGlobal.Instance().ActiveCustomer.HasRememberNotes && !v8CustomerChange)
+            {
+                bool askAutomaticallyWhenChangePatient = (bool)new SettingController().GetSetting(9000, (byte)18);
+                if (OpusGlobal.Instance().ActiveCustomer.PopupRememberNotes || askAutomaticallyWhenChangePatient)
+                {
+                    if (DialogResult.Yes == UserMessage.ShowWarningQuestion(Properties.Resources.frmOpus_ImportantNoteRegisteredOnPatient))
+                    {
+                        OpenPatientNotepad();
+                    }
+                }
+
+            }
+
+            // The cast yields null for a non-Patient actor; this method is only called from the
+            // Patient branch.
+            Patient patient = OpusGlobal.Instance().ActiveCustomer as Patient;
+
+            if (patient.ConnectedToCounty)
+            {
+                DateTime fromDate = DateTime.MinValue;
+                double fee = 0.0;
+
+                // PeriodStart 1 counts fees from 1 January of the current year, 2 from the
+                // examination date; any other value skips the fee check.
+                if (patient.CountySetting.PeriodStart == 1)
+                {
+                    fromDate = new DateTime(DateTime.Now.Year, 1, 1);
+                }
+                else if (patient.CountySetting.PeriodStart == 2)
+                {
+                    fromDate = patient.ExaminationDate;
+                }
+
+                if (fromDate != DateTime.MinValue)
+                {
+                    fee = new PatientController().CalculateEarnedFees(patient.ActorID, fromDate);
+
+                    // WarningLevel 0 disables the warning. Example: level 800, assessment level
+                    // 1000, fee 900 warns that 100 remains; fee 1100 warns it is exceeded by 100.
+                    if (fee >= patient.CountySetting.WarningLevel && patient.CountySetting.WarningLevel != 0)
+                    {
+                        double remainingAmount = patient.CountySetting.PreliminaryAssessmentLevel - fee;
+
+                        if (remainingAmount > 0.0)
+                        {
+                            UserMessage.ShowWarning(string.Format(Properties.Resources.frmOPUS_msgPatientFeeLargerThenWarningLevel, remainingAmount));
+                        }
+                        else
+                        {
+                            UserMessage.ShowWarning(string.Format(Properties.Resources.frmOPUS_msgPatientFeeLargerThenPreliminaryAssessmentLevel, remainingAmount * -1));
+                        }
+                    }
+                }
+            }
+        }
     }
 
 }

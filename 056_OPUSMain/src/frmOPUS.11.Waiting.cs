@@ -30,25 +30,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'frmOPUS' does not contain a definition for 'RefreshCustomerMenu' and no accessible extension method 'RefreshCustomerMenu' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_ActiveUserChanged(object sender, System.EventArgs e)
-        {            
-            try {
-                RefreshActiveUserData();    
-            
-                // Update application header
-                SetAppHeader();
-
-                this.SetTeamFooter();
-
-                // Update menu
-                this.RefreshCustomerMenu();
-            }
-            catch (Exception err) {
-                this.HandleError(err); 
-            }
-        }
-
         // waits for: 'SettingType' does not contain a definition for 'System'
         /// <summary>
         /// Start checking for user inactivity inside Opus.Main
@@ -71,165 +52,13 @@ namespace OPUS.Main
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
         }
 
-        // waits for: RefreshActiveCustomerData, which waits itself
-        private void OpusGlobal_ActivePatientRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                // update finnish eprescription patient medication history
-                if (this._finnishEPrescriptionController != null && this._finnishEPrescriptionController.IsLoggedIn)
-                {
-                    this._finnishEPrescriptionController.CheckForUpdates();
-                }
-
-                // Typed arguments allow a partial refresh. Untyped arguments, and change types not
-                // listed in the switch, fall back to different behaviour: the untyped case does a
-                // full refresh, while unlisted change types do nothing.
-                if (e is OpusCustomerChangedEventArgs)
-                {
-                    OpusCustomerChangedEventArgs myArgs = (OpusCustomerChangedEventArgs)e;
-                    switch (myArgs.CustomerChangedType)
-                    {
-                        // Completely new customer
-                        case enumCustomerChangedType.NewCustomer:
-                            this.RefreshActiveCustomerData(false, false);
-                            break;
-
-                        case enumCustomerChangedType.HasInvoice:
-                            SetCustomerHasInvoice();
-                            break;
-
-                        case enumCustomerChangedType.HasWaitingList:
-                            SetCustomerStatus();
-                            break;
-                    }
-                }
-                else
-                {
-                    this.RefreshActiveCustomerData(false, false);
-                }
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: The name 'ToggleEconomyButton' does not exist in the current context
-        private void RefreshActiveEmployeeData()
-        {            
-            ToggleEconomyButton();
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
         private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)
         {
             return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
         }
 
-        // waits for: 'MajorApplicationType' does not contain a definition for 'PasPodc'
-        private void SetCustomerStatus()
-        {
-            // The status button is cleared and hidden first, so a non-patient customer or an empty
-            // status always leaves it blank and hidden.
-            cmdNBStatus.Text = "";
-            cmdNBStatus.Visible = false;
 
-            if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
-            {
-                Patient patient = (Patient)_objGlobal.ActiveCustomer;
-                if (patient.HasQuitted)
-                {
-                    this.cmdNBStatus.Visible = true;
-                    this.cmdNBStatus.Text = Properties.Resources.OPUS_cmdNBStatus_1_Text;
-                    this.toolTip.SetToolTip(this.cmdNBStatus, patient.RegQuitted.ToShortDateString());
-                }
-                else if (patient.HasMoved)
-                {
-                    this.cmdNBStatus.Visible = true;
-                    this.cmdNBStatus.Text = Properties.Resources.OPUS_cmdNBStatus_2_Text1;
-                    this.toolTip.SetToolTip(this.cmdNBStatus, patient.RegMoved.ToShortDateString());
-                }
-                else
-                {
-                    string statusText = "";
-                    if (patient.OrthoRetention)
-                    {
-                        // Each mark carries its own surrounding spaces, so a patient in both
-                        // retention and active ortho shows " R  A ".
-                        statusText = " R ";
-                    }
-                    if (patient.OrthoActive)
-                    {
-                        statusText += " A ";
-                    }
-
-                    //Waiting List, Absentee List, Cancelled List, QC List
-                    string waitingListText = "";
-                    if (patient.HasWaitingList)
-                    {
-                        waitingListText = waitingListText + " " + Functions.GetLeftText(Properties.Resources.frmOpus_chkWaitingList_Text) + " ";
-                    }
-                    if (patient.HasAbsenteeList)
-                    {
-                        waitingListText = waitingListText + " " + Functions.GetLeftText(Properties.Resources.frmOpus_chkAbsentee_Text) + " ";
-                    }
-                    if (patient.HasCancelledList)
-                    {
-                        waitingListText = waitingListText + " " + Functions.GetLeftText(Properties.Resources.frmOpus_chkCancelled_Text) + " ";
-                    }
-                    if (patient.HasQSList)
-                    {
-                        waitingListText = waitingListText + " " + Functions.GetLeftText(Properties.Resources.frmOpus_chkQCS_Text) + " ";
-                    }
-                    // The watch list prefix is only added when at least one list matched, so a
-                    // patient on no list adds nothing to the status text.
-                    if (waitingListText.Length != 0)
-                        waitingListText = Properties.Resources.ResText_WatchListShort + ":" + waitingListText;
-
-                    statusText = statusText + waitingListText;
-
-                    //Treatment done
-                    if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden 
-                        && OpusGlobal.Instance().App.MajorType == MajorApplicationType.PasPodc 
-                        && OpusGlobal.Instance().App.MinorType == MinorApplicationType.BaseDental
-                        && patient.TreatmentDone)
-                    {
-                        // Treatment done replaces everything built so far, including the ortho
-                        // marks and the watch list text, rather than being appended to it.
-                        statusText = " F ";
-                    }
-
-                    if (statusText != "")
-                    {
-                        this.cmdNBStatus.Visible = true;
-                        this.cmdNBStatus.Text = statusText;
-                    }
-                    else
-                    {
-                        this.cmdNBStatus.Visible = false;
-                    }
-                }
-            }
-        }
-
-
-
-        // waits for: RefreshActiveEmployeeData, which waits itself
-        private void OpusGlobal_ActiveEmployeeRefreshed(object sender, System.EventArgs e)
-        {
-            // The flag is set before the refresh, so it stays true even when refreshing the
-            // employee data throws.
-            _activeEmployeeWasRefreshed = true;
-            try
-            {
-                RefreshActiveEmployeeData();
-            }
-            catch (Exception err)
-            {
-                HandleError(err);
-            }
-        }
 
         // waits for: OpenWaitingList, which waits itself
         private void OpusGlobal_OpenWaitingListPatient(object sender, OpusFormEventArgs e)
@@ -319,12 +148,6 @@ namespace OPUS.Main
                 // the new window is not opened.
                 return true;
             }
-        }
-
-        // waits for: SetCustomerStatus, which waits itself
-        private void OpusGlobal_CustomerHasWaitingList(object sender, EventArgs e)
-        {
-            SetCustomerStatus();
         }
 
         // waits for: CheckNecessaryFKParameters, which waits itself

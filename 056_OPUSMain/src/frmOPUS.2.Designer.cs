@@ -470,6 +470,7 @@ namespace OPUS.Main
             this.menuFile.Name = "menuFile";
             this.menuFile.Size = new System.Drawing.Size(37, 20);
             this.menuFile.Text = "File";
+            this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuSelectEmployee
             this.mnuSelectEmployee.Name = "mnuSelectEmployee";
             this.mnuSelectEmployee.ShortcutKeys = System.Windows.Forms.Keys.F3;
@@ -553,6 +554,7 @@ namespace OPUS.Main
             this.menuArchive.Name = "menuArchive";
             this.menuArchive.Size = new System.Drawing.Size(59, 20);
             this.menuArchive.Text = "Archive";
+            this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuNewCard
             this.mnuNewCard.Name = "mnuNewCard";
             this.mnuNewCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.N | System.Windows.Forms.Keys.Control)));
@@ -606,6 +608,7 @@ namespace OPUS.Main
             this.menuAccounting.Name = "menuAccounting";
             this.menuAccounting.Size = new System.Drawing.Size(81, 20);
             this.menuAccounting.Text = "Accounting";
+            this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuCashCardPayment
             this.mnuCashCardPayment.Name = "mnuCashCardPayment";
             this.mnuCashCardPayment.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.K | System.Windows.Forms.Keys.Control)));
@@ -865,6 +868,7 @@ namespace OPUS.Main
             this.menuPrint.Name = "menuPrint";
             this.menuPrint.Size = new System.Drawing.Size(44, 20);
             this.menuPrint.Text = "Print";
+            this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuPrescription
             this.mnuPrescription.Name = "mnuPrescription";
             this.mnuPrescription.Size = new System.Drawing.Size(215, 22);

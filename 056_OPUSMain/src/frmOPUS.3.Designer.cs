@@ -411,6 +411,7 @@ namespace OPUS.Main
             this.menuPatient.Name = "menuPatient";
             this.menuPatient.Size = new Size(56, 20);
             this.menuPatient.Text = "Patient";
+            this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             //
             // mnuStatus
             //
@@ -512,6 +513,7 @@ namespace OPUS.Main
             menuReports.Name = "menuReports";
             menuReports.Size = new Size(59, 20);
             menuReports.Text = "Reports";
+            menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
 
             // mnuArchiveList
             //
@@ -816,6 +818,7 @@ namespace OPUS.Main
             this.mnuTools.Name = "mnuTools";
             this.mnuTools.Size = new System.Drawing.Size(48, 20);
             this.mnuTools.Text = "Tools";
+            this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // 
             // mnuAutomaticRecall
             // 

@@ -47,6 +47,7 @@ namespace OPUS.Main
             this._cmdEconomy.TabIndex = 32;
             this._cmdEconomy.Text = "Economy";
             this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
+            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
             // 
             // _cmdPayment
             // 

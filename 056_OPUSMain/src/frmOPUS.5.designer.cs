@@ -228,5 +228,491 @@ namespace OPUS.Main
                 return "";
             }
         }
+
+        public void DeselectPatient()
+        {
+            lblPatient.Text = global::OPUS.Main.Properties.Resources.OPUS_lblPatient_Text;
+            SetPatientLabelStyle(lblPatient, System.Drawing.Color.Blue);
+            if (ClearActiveCustomer())
+            {
+                ClearCustomerData();
+            }
+        }
+
+        private void AlertHealth()
+        {
+            //Alert if first visit in 1Year regarding health.
+            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            {
+                if (_cmdHealth.Enabled)
+                {
+                    string text = "";
+                    if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.University)
+                    {
+                        text = global::OPUS.Main.Properties.Resources.OPUS_msgAlertHealth_Text_University.Replace("\\n", "\n");
+                    }
+                    else
+                    {
+                        text = global::OPUS.Main.Properties.Resources.OPUS_msgAlertHealth_Text.Replace("\\n", "\n");
+                    }
+
+                    if (UserMessage.ShowQuestion(text) == System.Windows.Forms.DialogResult.Yes)
+                    {
+                        OpenHealth();
+                    }
+                    _healthWarningExecutedForActivePatient = true;
+                }
+                else
+                    UserMessage.ShowInformation("Du har ikke nødvendig tilgang til helseskjema. Ta kontakt med autorisert personell for å utføre dette!");
+            }
+        }
+
+        private void AlertXray()
+        {
+            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            {
+                string xraySettingMonth = (OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertXrayNumberOfWeeks)).ToString();
+                UserMessage.ShowInformation(string.Format(global::OPUS.Main.Properties.Resources.frmOPUSGlobalEventsXrayWarningMessage, xraySettingMonth, (_objGlobal.ActiveCustomer as OPUS.Data.Main.MainActor).DisplayedName));
+                _xrayWarningExecutedForActivePatient = true;
+            }
+        }
+
+        private void mnuLastCustomer_Click(object sender, EventArgs e)
+        {
+            // Trap exceptions
+            try
+            {
+                if (sender is System.Windows.Forms.ToolStripMenuItem)
+                {
+                    System.Windows.Forms.ToolStripMenuItem mn = (System.Windows.Forms.ToolStripMenuItem)sender;
+                    if (mn.Tag is CustomerMenuObject)
+                    {
+                        OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureStarted("SelectPatient_RecentPatients");
+                        this.Refresh();
+                        CustomerMenuObject cmo = (CustomerMenuObject)mn.Tag;
+                        bool NPatientInfoVisible = Convert.ToBoolean(new OpusSetting(false).GetSetting(3000, (byte)27));
+                        _objGlobal.ChangeActiveCustomer(this, cmo.CustomerID, NPatientInfoVisible, false, false);
+                        OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureEnded();
+                    }
+                }
+            }
+
+            // Catch any exceptions
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuEmptyLastCustomer_Click(object sender, EventArgs e)
+        {
+            // Trap exceptions
+            try
+            {
+                OpusSetting setting = new OpusSetting(false);
+                General.GroupSetting gs = setting.GetSettingGroup(400);
+                for (int i = 1; i <= 10; i++)
+                {
+                    gs[i].Value = "";
+                }
+                setting.SaveSettingGroup(gs);
+                this.RefreshCustomerMenu();
+            }
+
+            // Catch any exceptions
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void RefreshActiveCustomerData(bool v8CustomerChange = false, bool activeCustomerChanged = false)
+        {
+            OPUS.Data.Main.Customer passiveCus = _objGlobal.ActiveCustomer;
+            string patientWithoutPhone = null;
+            if (passiveCus.CustomerNumber != 0)
+            {
+                int passiveCustomerInt = passiveCus.CustomerNumber;
+                string passiveCustomerString = passiveCustomerInt.ToString();
+                if ((passiveCus as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.TPFK)
+                    passiveCustomerString = passiveCustomerString + " FOLKETRYGDEN -";
+
+                string passiveCustomerName = passiveCustomerString + " " + (passiveCus as OPUS.Data.Main.MainActor).DisplayedName;
+
+                if ((passiveCus as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+                {
+                    #region Show date of birth or personal number
+
+                    if ((passiveCus as OPUS.Data.Main.MainActor).BirthDate > DateTime.MinValue)
+                    {
+                        if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber"]))
+                        {
+
+                            string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+
+                            if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
+                            {
+                                int isNumber = 0;
+                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                {
+                                    isNumber = isNumber + 4;
+                                    num = num.Remove(0, 1);
+                                    num = num.Insert(0, isNumber.ToString());
+                                }
+                            }
+                            int isNumber3 = 0;
+                            if (int.TryParse(num.Substring(3, 1), out isNumber3))
+                            {
+                                isNumber3 = isNumber3 + 8;
+                                num = num.Remove(3, 1);
+                                num = num.Insert(3, isNumber3.ToString());
+                            }
+                            passiveCustomerName = passiveCustomerName + " " + num;
+
+                            if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                            {
+                                passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                            }
+                        }
+                        else if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber65"]))
+                        {
+
+                            string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+
+                            if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
+                            {
+                                int isNumber = 0;
+                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                {
+                                    isNumber = isNumber + 4;
+                                    num = num.Remove(0, 1);
+                                    num = num.Insert(0, isNumber.ToString());
+                                }
+                            }
+                            int isNumber3 = 0;
+                            if (int.TryParse(num.Substring(3, 2), out isNumber3))
+                            {
+                                isNumber3 = isNumber3 + 65;
+                                num = num.Remove(3, 2);
+                                num = num.Insert(3, isNumber3.ToString());
+                            }
+                            passiveCustomerName = passiveCustomerName + " " + num;
+
+                            if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                            {
+                                passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                            }
+                        }
+                        else
+                        {
+                            if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
+                            {
+                                int isNumber = 0;
+                                string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                {
+                                    isNumber = isNumber + 4;
+                                    num = num.Remove(0, 1);
+                                    num = num.Insert(0, isNumber.ToString());
+                                }
+                                passiveCustomerName = passiveCustomerName + " " + num;
+
+                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                {
+                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                }
+                            }
+                            else if ((passiveCus as OPUS.Data.Main.Patient).HasHNumber)
+                            {
+                                int isNumber = 0;
+                                string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                if (int.TryParse(num.Substring(3, 1), out isNumber))
+                                {
+                                    isNumber = isNumber + 4;
+                                    num = num.Remove(3, 1);
+                                    num = num.Insert(3, isNumber.ToString());
+                                }
+                                passiveCustomerName = passiveCustomerName + " " + num;
+
+                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                {
+                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                }
+                            }
+                            else
+                            {
+                                passiveCustomerName = passiveCustomerName + " " + (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                {
+                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                }
+                            }
+                        }
+                    }
+                    else if ((passiveCus as OPUS.Data.Main.Patient).HasFHNumber)
+                    {
+                        var dNumber = (passiveCus as OPUS.Data.Main.MainActor).DisplayedPersonalNo;
+                        passiveCustomerName = passiveCustomerName + " " + dNumber;
+                    }
+                    OPUS.Data.Main.Patient cusPatient = passiveCus as OPUS.Data.Main.Patient;
+
+                    if (cusPatient.Protected == false)
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.Blue);
+                    }
+                    else
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.Red);
+                    }
+
+                    if (cusPatient.Protected == false && (passiveCus as OPUS.Data.Main.Patient).HasDNumber)
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.MediumVioletRed);
+                    }
+                    else if (cusPatient.Protected == false && (passiveCus as OPUS.Data.Main.Patient).HasHNumber)
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.MediumSeaGreen);
+                    }
+                    else if (cusPatient.Protected == false && (passiveCus as OPUS.Data.Main.Patient).HasFHNumber)
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.MediumOrchid);
+                    }
+
+                    if (BusinessLogic.Helpers.AddressProtection.HasAddressProtection(cusPatient.AddressProtection))
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.FromArgb(255, 153, 0));
+                    }
+
+                    if (cusPatient.HasQuitted)
+                    {
+                        SetPatientLabelStyle(lblPatient, System.Drawing.Color.Black, true);
+                    }
+
+                    var cPatient = (object)OpusGlobal.Instance().ActiveCustomer as OPUS.Data.Main.Patient;
+                    CheckForGuardianAccessUpdate(cPatient);
+                }
+                else
+                {
+                    SetPatientLabelStyle(lblPatient, System.Drawing.Color.Blue);
+                }
+
+                if (Convert.ToBoolean(_objGlobal.Setting.GetSetting(9000, (byte)1)))
+                {
+                    if (_objGlobal.App.MajorType == MajorApplicationType.TannhelseSky)
+                    {
+                        int age = -1;
+                        age = OPUS.General.Functions.CalculateAgeGroup((passiveCus as OPUS.Data.Main.MainActor).BirthDate);
+                        string gr = "";
+                        if (age != -1)
+                        {
+                            gr = age.ToString();
+                        }
+                        else
+                        {
+                            gr = "--";
+                        }
+                        passiveCustomerName = passiveCustomerName + string.Format("  {0}: {1}", OPUS.UI.General.Properties.Resources.ResText_AgeGroup, gr);
+                    }
+                    else
+                    {
+                        int age = -1;
+                        age = OPUS.General.Functions.CalculateAge((passiveCus as OPUS.Data.Main.MainActor).BirthDate);
+                        string gr = "";
+                        if (age != -1)
+                        {
+                            gr = age.ToString();
+                        }
+                        else
+                        {
+                            gr = "--";
+                        }
+                        passiveCustomerName = passiveCustomerName + string.Format("  {0}: {1}", OPUS.UI.General.Properties.Resources.ResText_Age, gr);
+                    }
+                }
+                #endregion
+                patientWithoutPhone = passiveCustomerName;
+                passiveCustomerName = passiveCustomerName + _objGlobal.ActiveCustomerHandler.DisplayedPhoneInCustomerList;
+                lblPatient.Text = passiveCustomerName;
+            }
+            else
+            {
+                SetPatientLabelStyle(lblPatient, System.Drawing.Color.Blue);
+                lblPatient.Text = global::OPUS.Main.Properties.Resources.OPUS_lblPatient_Text;
+            }
+
+            ClearCustomerData();
+
+            if (passiveCus.HaveNBActor == true)
+            {
+                NBActorVisible = true;
+                toolTip.SetToolTip(_cmdPatient, (passiveCus as OPUS.Data.Main.Actor).Notes);
+            }
+
+            #region Customer is Patient
+            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            {
+                if (_objGlobal.App.Country == OpusCountry.Finland && activeCustomerChanged == false)
+                {
+                    SFMRefresh();
+                }
+                OPUS.Data.Main.Patient cusPatient = (OPUS.Data.Main.Patient)_objGlobal.ActiveCustomer;
+
+
+                if ((cusPatient as OPUS.Data.Main.PatientBase).NBHealth == true)
+                {
+                    this.NBHealthVisible = true;
+                }
+                if ((cusPatient as OPUS.Data.Main.PatientBase).AnaesthesiaWanted == true)
+                {
+                    cmdNBAnaesthesiaWanted.Visible = true;
+                }
+                if ((cusPatient as OPUS.Data.Main.Customer).HasDeceased == true)
+                {
+                    cmdNBDeceased.Visible = true;
+                    toolTip.SetToolTip(cmdNBDeceased, (cusPatient as OPUS.Data.Main.Customer).RegDeceased.ToString());
+                }
+                if ((cusPatient as OPUS.Data.Main.Customer).HasRememberNotes == true)
+                {
+                    cmdNBNote.Visible = true;
+                }
+                if ((cusPatient as OPUS.Data.Main.Customer).HasTextRecord == true)
+                {
+                    cmdNBTextRecord.Visible = true;
+                }
+
+                SetCustomerStatus();
+                SetAppointments();
+                SetExaminationDate();
+                SetBWDate();
+                SetOPGDate();
+                SetXRayDate();
+                SetRecall();
+                SetNoToOfferedCare();
+                SetTHInsurance();
+
+                var rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds;
+                var width = rectangle.Width;
+                if (lblPatient.Width + flowLayoutPanel1.Width > width)
+                {
+                    if (!string.IsNullOrEmpty(patientWithoutPhone))
+                    {
+                        lblPatient.Text = patientWithoutPhone;
+                    }
+                }
+
+                if(Convert.ToBoolean(OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertHelse)) == true
+                    && v8CustomerChange == false)
+                {
+                    var isHealthRegistratedWithInAYear = OpusGlobal.Instance().DentalWebService.IsHealthRegistratedWithInAYear(OpusGlobal.Instance().ActiveCustomer.ActorID);
+                    if (isHealthRegistratedWithInAYear == false)
+                    {
+                        if (_healthWarningExecutedForActivePatient == false && _objGlobal.ActiveCustomer.CustomerNumber != 0)
+                        {
+                           bool found = false;
+                            foreach (System.Windows.Forms.Form frm in this.MdiChildren)
+                            {
+                                if (frm is OPUS.Original.Journal)
+                                {
+                                    if (frm.MdiParent.ActiveMdiChild == frm)
+                                    {
+
+                                        AlertHealth();
+                                        found = true;
+                                       
+                                    }
+                                    else _dentalRecordWaitingEventsHealth = true;
+                                }
+                            }
+                            if (found == false) _dentalRecordWaitingEventsHealth = true;
+                        }
+                    }
+                    else if (isHealthRegistratedWithInAYear == true)
+                    {
+                        _dentalRecordWaitingEventsHealth = false;
+
+                    }
+                }
+
+                if (Convert.ToBoolean(OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertActiveProvider)) == true &&
+                    v8CustomerChange == false &&
+                    OpusGlobal.Instance().ActiveCustomer.RespEmployee_ID != OpusGlobal.Instance().ActiveEmployee.ActorID &&
+                    _AlertActiveProviderExecutedForActivePatient==false)
+                {
+                     bool found = false;
+                    foreach (System.Windows.Forms.Form frm in this.MdiChildren)
+                    {
+                        if (frm is OPUS.Original.Journal)
+                        {
+                            
+                            AlertActiveProvider();
+                            found= true;
+                        }
+                    }
+                    if (found== false) _dentalRecordWaitingAlertActiveProvider = true;
+                }
+
+                //Close alert if a new patient is active
+                var frmNotepad = GetOpenedForm(ClassicServiceObject.GetNotepadForm().GetType());
+                if (frmNotepad != null)
+                    frmNotepad.Close();
+
+                if (Convert.ToBoolean(OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertXray)) == true
+                    && v8CustomerChange == false)
+                {
+                    int settingXraySetting = (int)OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertXrayNumberOfWeeks);
+                    bool CheckXrayPeriod = new BusinessLogic.Controllers.PatientController().TimeToAlertRegardingXray(OpusGlobal.Instance().ActiveCustomer.ActorID, settingXraySetting);
+                    if (CheckXrayPeriod == true)
+                    {
+                        if (_xrayWarningExecutedForActivePatient == false && _objGlobal.ActiveCustomer.CustomerNumber != 0)
+                        {
+                            bool found = false;
+                            foreach (System.Windows.Forms.Form frm in this.MdiChildren)
+                            {
+                                if (frm is OPUS.Original.Journal)
+                                {
+                                    if (frm.MdiParent.ActiveMdiChild == frm)
+                                    {
+
+                                        AlertXray();
+                                        found = true;
+
+                                    }
+                                    else _dentalRecordWaitingEventsXray = true;
+                                }
+                            }
+                            if (found == false) _dentalRecordWaitingEventsXray = true;
+                        }
+                    }
+                    else if (CheckXrayPeriod == false)
+                    {
+                        _dentalRecordWaitingEventsXray = false;
+
+                    }
+                }
+
+                cmdHelfoInfo.Visible = true;
+                var checkDate = cusPatient.FreeCardCheckDate;
+                cmdHelfoInfo.Enabled = !checkDate.HasValue || !DateIsToday(checkDate.Value);
+            }
+            #endregion
+
+            foreach (System.Windows.Forms.Form frm in this.MdiChildren)
+            {
+                if (frm is OPUS.Original.Journal)
+                {
+                    if (((OPUS.Original.Journal)frm).MdiParent.ActiveMdiChild == frm)
+                    {
+                        CreateTeeth(activeCustomerChanged);
+                    }
+                }
+            }
+
+            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType != OPUS.Data.Main.ActorType.Patient)
+            {
+                cmdFKPatientInfo.Visible = false;
+                cmdHelfoInfo.Visible = false;
+            }
+            SetCustomerHasInvoice();
+        }
     }
 }

@@ -129,15 +129,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
         }
 
-        // waits for: The name 'ToggleEconomyButton' does not exist in the current context
-        private void _cmdEconomy_EnabledChanged(object sender, EventArgs e)
-        {
-            if (((OpusButton)sender).Enabled)
-            {
-                ToggleEconomyButton();
-            }
-        }
-
         // waits for: The type or namespace name 'frmAuthorizationAssignment' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenAuthorizationAssignment()
         {

@@ -670,5 +670,13 @@ namespace OPUS.Main
                 UI.General.UserMessage.ShowError(this, ex.ToString());
             }
         }
+
+        private void _cmdEconomy_EnabledChanged(object sender, EventArgs e)
+        {
+            if (((OpusButton)sender).Enabled)
+            {
+                ToggleEconomyButton();
+            }
+        }
     }
 }

@@ -11,12 +11,6 @@ namespace OPUS.Main
         {
             // line 923 (after the lines above were moved)
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
-            // line 473
-            this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 557
-            this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 611
-            this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 657
             this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // line 728
@@ -45,8 +39,6 @@ namespace OPUS.Main
             this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // line 853
             this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
-            // line 885
-            this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 907
             this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
             // line 912
@@ -86,22 +78,16 @@ namespace OPUS.Main
             this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
             // line 402
             this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
-            // line 425
-            this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             // line 512
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
-            // line 529
-            menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 825
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
-            // line 836
-            this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 940
             this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             // line 949
@@ -143,8 +129,6 @@ namespace OPUS.Main
         // frmOPUS.4.Designer.cs
         private void WaitingHandlers_frmOPUS_4_Designer_cs()
         {
-            // line 49
-            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
             // line 592
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593

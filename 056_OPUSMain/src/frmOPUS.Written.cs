@@ -79,6 +79,11 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeChanged += OpusGlobal_ActiveEmployeeChanged;
             _objGlobal.BusinessesRefreshed += OpusGlobal_BusinessesRefreshed;
             _objGlobal.EmployeesRefreshed += OpusGlobal_EmployeesRefreshed;
+            _objGlobal.ActiveCustomerChanged += OpusGlobal_ActiveCustomerChanged;
+            _objGlobal.ActiveCustomerRefreshed += OpusGlobal_ActivePatientRefreshed;
+            _objGlobal.ActiveUserChanged += OpusGlobal_ActiveUserChanged;
+            _objGlobal.ActiveEmployeeRefreshed += OpusGlobal_ActiveEmployeeRefreshed;
+            _objGlobal.CustomerHasWaitingList += OpusGlobal_CustomerHasWaitingList;
 
             WireToolBar();
             WireHandlers();

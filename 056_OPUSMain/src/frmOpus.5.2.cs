@@ -1051,5 +1051,46 @@ namespace OPUS.Main
                 frm.Select();
             }
         }
+
+        /// <summary>
+        /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
+        /// only when it differs from the stored one, so the choice persists across restarts. The
+        /// live UI is rebuilt only when it differs from the current thread culture.
+        /// </summary>
+        private void mnuChangeLanguage_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                var currentLanguage = CultureInfo.CurrentUICulture;
+                var frmLanguage = new frmChangeLanguage();
+                var result = frmLanguage.ShowDialog(this, ref currentLanguage);
+                if (result == DialogResult.OK)
+                {
+                    if (currentLanguage.IetfLanguageTag != Properties.Settings.Default.UICulture)
+                    {
+                        Properties.Settings.Default.UICulture = currentLanguage.IetfLanguageTag;
+                        Properties.Settings.Default.Save();
+                    }
+                    if (currentLanguage.IetfLanguageTag != CultureInfo.CurrentUICulture.IetfLanguageTag)
+                    {
+                        // Only the UI thread's culture changes; Translate and the refresh calls
+                        // that follow must run after it so they pick up strings in the new
+                        // language.
+                        Thread.CurrentThread.CurrentUICulture = currentLanguage;
+                        Translate();
+                        UpdateTranslations();
+                        FillBusinessSelector();
+                        RefreshActiveUserData();
+                        RefreshActiveOfficeData();
+                        RefreshActiveCustomerData(false, false);
+                        RefreshCustomerMenu();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -273,6 +273,9 @@ namespace OPUS.Main
         Elderix = 13,
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
         Opus_N = 14,
+        // 056's SetCustomerStatus marks a finished treatment (" F ") in the Swedish PasPodc type with the BaseDental minor type;
+        // stands nowhere: new, the next unused number.
+        PasPodc = 19,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
         BookingSoftware = 15,
         // 007's frmJrLinje (s8) tells these apart: the public dental service is the public-sector install (ODP) under
@@ -339,6 +342,9 @@ namespace OPUS.Main
         // (Hjemmesykepleien) type, the rule frmBooking keeps for Planner: the same type.
         HomeCare = Planner,
         Opus = 33554432,
+        // 056's SetCustomerStatus (with the PasPodc major type); stands nowhere, and no single bit is free: the lowest
+        // value that no member has (the type is compared whole).
+        BaseDental = 3,
         // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type; stands
         // nowhere: new bit.
         PatientRecall = 67108864,
