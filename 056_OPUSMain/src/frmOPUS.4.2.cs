@@ -667,6 +667,7 @@ namespace OPUS.Main
                 LoadSettings();
                 SetWindowState();
                 EnableMdiMenuItems(true);
+                StartTimers();
             }
             catch
             {

@@ -549,34 +549,6 @@ namespace OPUS.Main
             _economicExportImportTimer.Start();
         }
 
-        // waits for: The name '_autoReadTimer' does not exist in the current context
-        /// <summary>
-        /// The timer is stopped during the work. The interval is read from settings on every tick,
-        /// so a changed setting applies from the next cycle.
-        /// </summary>
-        private void AutoReadTimerEventProcessor(Object myObject, EventArgs myEventArgs)
-        {
-            _autoReadTimer.Stop();
-
-            OpusSetting opusSetting = new OpusSetting(false);
-
-            // Optin Auto reading
-            Object objSettingValue = opusSetting.GetSetting(11000, 25);
-            // A missing setting means no Optin reading. A present value is cast to bool, so it
-            // must hold a bool.
-            if (objSettingValue != null)
-            {
-                // Optin auto reading runs only when the application country is Norway.
-                if (((bool)objSettingValue) && OpusGlobal.Instance().App.Country == OpusCountry.Norway)
-                {
-                    OptinAutoReading();
-                }
-            }
-            _autoReadTimer.Interval = this.GetAutoReadingInterval(opusSetting);
-            // From Setting
-            _autoReadTimer.Start();
-        }
-
 
 
         // waits for: EreceptNorwayStartInbox, which waits itself

@@ -87,6 +87,7 @@ namespace OPUS.Main
 
             WireToolBar();
             WireHandlers();
+            this.FormClosed += new FormClosedEventHandler(this.StopTimers);
             WireSelectors();
             SetPermissions();
             Translate();

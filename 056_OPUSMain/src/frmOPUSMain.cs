@@ -282,5 +282,131 @@ namespace OPUS.Main
         {
             OpenFrmSnomedToothHealthStatus();
         }
+
+        private void BelsavelAutoReadTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            // The timer stays stopped while the reading runs, so a long run cannot start a second
+            // one. It is restarted only after GeneralAutoReading returns.
+            _belsavelAutoReadTimer.Stop();
+
+            OpusCountry country = OpusGlobal.Instance().App.Country;
+            if (country == OpusCountry.Denmark || country == OpusCountry.Sweden)
+            {
+                GeneralAutoReading();
+            }
+
+            // From here on the period is fixed at one hour (1000 × 60 × 60 = 3,600,000 ms),
+            // whatever interval started the timer. If GeneralAutoReading throws, this line and the
+            // restart are skipped.
+            _belsavelAutoReadTimer.Interval = 1000 * 60 * 60;
+            _belsavelAutoReadTimer.Start();
+        }
+
+        private void SmartCardTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            // The timer stays stopped for the whole check, so a slow card query or a logout cannot
+            // overlap with the next tick.
+            _checkSmartCardTimer.Stop();
+
+            // This is set before the check, so the restart below always uses one minute (60 × 1000
+            // = 60,000 ms), whatever interval the first tick used.
+            _checkSmartCardTimer.Interval = 1000 * 60;
+
+            // A non-empty LastPKIUsername marks a card login. The && short-circuit keeps the card
+            // reader from being queried after a password login or after the name was cleared.
+            if (!String.IsNullOrWhiteSpace(OPUS.UI.Main.frmLogin.LastPKIUsername) && PKILogin.GetManager().IsCardPulledOut())
+            {
+                // The user name is cleared before anything else, so each card removal leads to one
+                // logout or one message. When an open modal window blocks the logout, later ticks
+                // see an empty name and do not retry.
+                OPUS.UI.Main.frmLogin.LastPKIUsername = "";
+                if (HasModalWindow())
+                {
+                    UserMessage.ShowInformation(Properties.Resources.frmOpus_MsgOpenedWindowsPreventsAutoLogout);
+                }
+                else
+                {
+                    // This handler may run off the UI thread, and Logout touches the form, so the
+                    // call is marshalled with Invoke. Invoke blocks this handler until the logout
+                    // has finished.
+                    if (InvokeRequired)
+                    {
+                        Invoke((MethodInvoker)delegate { Logout(true, true, false); });
+                    }
+                    else
+                    {
+                        Logout(true, true, false);
+                    }
+                }
+            }
+
+
+            _checkSmartCardTimer.Start();
+        }
+
+        /// <summary>
+        /// Check to see if there is an additional modal window open.
+        /// </summary>
+        /// <returns></returns>
+        private bool HasModalWindow()
+        {
+            foreach (Form frm in Application.OpenForms)
+            {
+                if (frm.Modal)
+                {
+                    // frmOpusStart is excluded as well, so only other modal dialogs count.
+                    if (!(frm is frmOPUS) && !(frm is frmOpusStart))
+                    {
+                        // frmOPUS is always open but is not modal
+                        return true;
+                    }
+                }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Check if the application is locked.
+        /// </summary>
+        private void LockCheckTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            _lockCheckTimer.Stop();
+            // Process.Responding tells whether the main window answers window messages. A new
+            // Process object is taken on every tick, so the value is never a cached one from an
+            // earlier tick.
+            if (!System.Diagnostics.Process.GetCurrentProcess().Responding)
+            {
+                _lockCount++;
+            }
+            else
+            {
+                _lockCount = 0;
+            }
+            // This fires on the fourth consecutive unresponsive tick (counts 1, 2, 3, 4). One
+            // responsive tick in between sets the count back to 0. The count is reset before
+            // EprescriptionClose, so another four unresponsive ticks are needed to call it again.
+            if (_lockCount > 3)
+            {
+                _lockCount = 0;
+                EprescriptionClose();
+            }
+            _lockCheckTimer.Start();
+        }
+
+        private int GetAutoReadingInterval(OpusSetting opusSetting)
+        {
+            // The setting is multiplied by 3,600,000 ms per hour, e.g. 10 gives 36,000,000 ms. The
+            // product is an int, so any setting above 596 exceeds int.MaxValue (2,147,483,647).
+            return ((int)opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadTimerIntervalIn10H)) * 60 * 60 * 1000;
+        }
+
+        private void ElderixDisableCustomerChangeInV7()
+        {
+            if (!OpusGlobal.Instance().IsCustomerChangeDisabledInElderix())
+            {
+                OpusSetting opusSetting = new OpusSetting(false);
+                opusSetting.SaveSetting((int)Categories.GeneralSetup, (byte)GeneralSetup.EnableChangePatientInJournalAccounts, "True");
+            }
+        }
     }
 }

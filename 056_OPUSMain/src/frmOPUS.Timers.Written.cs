@@ -1,0 +1,78 @@
+// Written from their callers: the main window's background timers, whose handlers (frmOPUSMain.cs, frmOPUS.6.cs) stop
+// their timer, do their job and start it again, but whose fields and start stand nowhere. StartTimers (called when the
+// window loads) starts them for a logged-in user: the auto reading of the Norwegian OCR files when setting 11000/25 is
+// on, every "auto reading interval in hours" (11000/26, GetAutoReadingInterval); the general auto reading in Denmark
+// and Sweden (its handler keeps it at one hour); the card check after a smart-card login (its handler keeps it at one
+// minute, and logs out when the card is pulled out); and, for a user of the Norwegian prescription module, the check that
+// closes it when the window stops answering (every minute, as the card check). The first ticks come after a minute, as the
+// handlers' own periods take over from there. The setting groups the handlers read: Categories.
+using System;
+using OPUS.Global;
+
+namespace OPUS.Main
+{
+    /// <summary>Setting groups of 070's seeded settings that the main window reads by name.</summary>
+    public enum Categories
+    {
+        GeneralSetup = 1000,
+        ReaderOpusMail = 11000
+    }
+
+    /// <summary>Codes in Categories.ReaderOpusMail (070: "Enable auto reading OCR files in the background", "Auto reading interval in hours").</summary>
+    public enum ReaderOpusMail
+    {
+        AutoReadInBackground = 25,
+        AutoReadTimerIntervalIn10H = 26
+    }
+
+    /// <summary>Codes in Categories.GeneralSetup (070: 1000/13 "Disable customer change in Elderix", which OpusGlobal reads).</summary>
+    public enum GeneralSetup
+    {
+        EnableChangePatientInJournalAccounts = 13
+    }
+
+    public sealed partial class frmOPUS
+    {
+        private System.Timers.Timer _autoReadTimer;
+        private System.Timers.Timer _belsavelAutoReadTimer;
+        private System.Timers.Timer _checkSmartCardTimer;
+        private System.Timers.Timer _lockCheckTimer;
+
+        private void StartTimers()
+        {
+            if (_objGlobal.ActiveUser == null || _objGlobal.ActiveUser.UserID == 0)
+                return;
+            const int firstTick = 1000 * 60;
+            OpusSetting opusSetting = new OpusSetting(false);
+            OpusCountry country = _objGlobal.App.Country;
+            object autoRead = opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadInBackground);
+            if (country == OpusCountry.Norway && autoRead is bool && (bool)autoRead && GetAutoReadingInterval(opusSetting) > 0)
+                _autoReadTimer = StartTimer(GetAutoReadingInterval(opusSetting), AutoReadTimerEventProcessor);
+            if (country == OpusCountry.Denmark || country == OpusCountry.Sweden)
+                _belsavelAutoReadTimer = StartTimer(firstTick, BelsavelAutoReadTimerEventProcessor);
+            if (!string.IsNullOrWhiteSpace(OPUS.UI.Main.frmLogin.LastPKIUsername))
+                _checkSmartCardTimer = StartTimer(firstTick, SmartCardTimerEventProcessor);
+            if (_objGlobal.ActiveUser.IsFMUser)
+                _lockCheckTimer = StartTimer(firstTick, LockCheckTimerEventProcessor);
+        }
+
+        private System.Timers.Timer StartTimer(int interval, EventHandler handler)
+        {
+            System.Timers.Timer timer = new System.Timers.Timer(interval);
+            timer.AutoReset = false;
+            timer.Elapsed += (sender, e) => handler(sender, e);
+            timer.Start();
+            return timer;
+        }
+
+        /// <summary>Stops the timers when the window closes (called from its FormClosed).</summary>
+        private void StopTimers(object sender, EventArgs e)
+        {
+            foreach (System.Timers.Timer timer in new[] { _autoReadTimer, _belsavelAutoReadTimer, _checkSmartCardTimer, _lockCheckTimer })
+            {
+                if (timer != null)
+                    timer.Dispose();
+            }
+        }
+    }
+}
