@@ -36,6 +36,9 @@ namespace OPUS.Main
             this.mnuBusinessDimensions.Click += new EventHandler(this.mnuBusinessDimensions_Click);
             this.cmdFKPatientInfo.Click += new EventHandler(this.cmdFKPatientInfo_Click);
             this.cmdPediatric.Click += new EventHandler(this.cmdPediatric_Click);
+            this.mnuChangeLanguage.Click += new EventHandler(this.mnuChangeLanguage_Click);
+            this.mnuSignatureDevice.Click += new EventHandler(this.mnuSignatureDevice_Click);
+            this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
         }
 
         /// <summary>The Recall button (and Patient > Recall data): the active patient's recalls.</summary>
@@ -143,6 +146,70 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
+        }
+        /// <summary>Options - this workstation > Signature device: 032's signature pad settings.</summary>
+        private void mnuSignatureDevice_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmSignatureDevice())
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Print > Insurance settlements: 006's list of the insurance settlements not transferred (a WPF window, made
+        /// by name so that this WinForms project needs no WPF reference; it does not run under Mono).
+        /// </summary>
+        private void OpenInsurenceSettlementList()
+        {
+            try
+            {
+                this.Refresh();
+                dynamic window = Activator.CreateInstance(Type.GetType("Rallavik.UI.Wpf.Windows.frmInsuranceSettlementList, Opus.UI.Wpf", true));
+                window.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Shows the business on the bar's business button and ticks it in its menu (Elderix's choice of business and
+        /// provider): refill fills the menu first, changeActive also makes it the active business.
+        /// </summary>
+        private void SetBusinessSelector(int businessID, bool changeActive, bool refill)
+        {
+            if (refill)
+                FillBusinessSelector();
+            foreach (MenuItem item in mnuBusiness.MenuItems)
+            {
+                item.Checked = (int)item.Tag == businessID;
+                if (item.Checked)
+                    cmdBusiness.Text = item.Text;
+            }
+            if (changeActive && businessID != _objGlobal.ActiveBusiness.ActorID)
+                _objGlobal.ChangeActiveBusiness(this, businessID);
+        }
+        /// <summary>Elderix's "ResourceManager": 055's resource screen, as the Resources menu item opens it.</summary>
+        private void OpenResources()
+        {
+            this.Refresh();
+            ObjUIScheduler.OpenResourceDialog();
+        }
+
+        /// <summary>Elderix's "RegistrationCard": the active provider's card, as Provider info opens it.</summary>
+        private void OpenRegistrationCardActiveEmployee()
+        {
+            mnuActiveProvInfo_Click(this, EventArgs.Empty);
         }
     }
 }

@@ -408,5 +408,56 @@ namespace OPUS.Main
                 opusSetting.SaveSetting((int)Categories.GeneralSetup, (byte)GeneralSetup.EnableChangePatientInJournalAccounts, "True");
             }
         }
+
+        /// <summary>
+        /// Selects the business and employee in V7. Will also fill the respective dropdown.
+        /// </summary>
+        /// <param name="businessId">The business to activate in V7.</param>
+        /// <param name="employeeId">The employee to activate in V7.</param>
+        private void ElderixSelectBusinessEmployee(int businessId, int employeeId)
+        {
+            // The selector is filled before it is set, so businessId is among its items. The
+            // employee selector is filled for that business before the employee is activated, so
+            // the business has to come first.
+            FillBusinessSelector();
+            SetBusinessSelector(businessId, false, false);
+
+            FillEmployeeSelector(businessId, false, false);
+            _objGlobal.ChangeActiveEmployee(this, employeeId, businessId, false);
+        }
+
+        /// <summary>
+        /// Selects the customer in V7 if one is present. Also select business and employee.
+        /// </summary>
+        /// <param name="customerId">The customer to activate in V7. Can be 0.</param>
+        /// <param name="businessId">The business to activate in V7.</param>
+        /// <param name="employeeId">The employee to activate in V7.</param>
+        /// <param name="command">The command from v8.</param>
+        private void ElderixSelectPatientBusinessEmployee(int customerId, int businessId, int employeeId, string command)
+        {
+            // Mirror Provider is only allowed to care about businesses and employees and nothing else.
+            if (ElderixMirrorProviderRequest(command))
+            {
+                ElderixSelectBusinessEmployee(businessId, employeeId);
+
+                return;
+            }
+
+            // A customerId of 0 leaves the active customer unchanged, and business and employee
+            // are still applied.
+            if (customerId != 0)
+            {
+                // For a mirror customer request, any open Journal is closed before the customer
+                // changes.
+                if (ElderixMirrorCustomerRequest(command))
+                {
+                    V8CloseJournal();
+                }
+
+                _objGlobal.ChangeActiveCustomer(this, customerId, true, false, true);
+            }
+
+            ElderixSelectBusinessEmployee(businessId, employeeId);
+        }
     }
 }

@@ -81,14 +81,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenInsurenceSettlementList' does not exist in the current context
-        private void mnuInsuranceSettlement_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenInsurenceSettlementList();
-
-
-        }
-
         // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and

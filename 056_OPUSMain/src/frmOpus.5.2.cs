@@ -1092,5 +1092,12 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuInsuranceSettlement_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenInsurenceSettlementList();
+
+
+        }
     }
 }
