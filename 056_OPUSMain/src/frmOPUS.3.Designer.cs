@@ -497,6 +497,7 @@ namespace OPUS.Main
             this.mnuPatientLockDentalRecord.Name = "mnuPatientLockDentalRecord";
             this.mnuPatientLockDentalRecord.Size = new System.Drawing.Size(218, 22);
             this.mnuPatientLockDentalRecord.Text = "Lock Patient Record";
+            this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             //
             // toolStripSeparator4
             //

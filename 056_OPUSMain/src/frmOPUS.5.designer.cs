@@ -714,5 +714,117 @@ namespace OPUS.Main
             }
             SetCustomerHasInvoice();
         }
+
+        private bool OpusGlobal_LockPatient()
+        {
+            try
+            {
+                if (OpusGlobal.Instance().Permission.HasAccess(Entity.IEPatient, Permission.Unlock))
+                {
+                    if (OpusGlobal.Instance().ActiveCustomer.Locked == true)
+                    {
+                        UserMessage.ShowInformation("This patient is already locked.");
+                        return false;
+                    }
+                    var actorId = OpusGlobal.Instance().ActiveCustomer.ActorID;
+
+                    if (UserMessage.ShowWarningQuestion(string.Format(global::OPUS.Main.Properties.Resources.frmOpus_LockPatientDentalRecord, OpusGlobal.Instance().ActiveCustomer.CustomerNumber, (OpusGlobal.Instance().ActiveCustomer as OPUS.Data.Main.MainActor).FirstName, (OpusGlobal.Instance().ActiveCustomer as OPUS.Data.Main.MainActor).LastName)) == System.Windows.Forms.DialogResult.Yes)
+                    {
+                        var frm = new OPUS.UI.Main.frmActivateCustomerLock(actorId) as System.Windows.Forms.Form;
+                        frm.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
+                        if (frm.ShowDialog() == System.Windows.Forms.DialogResult.OK)
+                        {
+                            return HandleLockPatient(true, actorId);
+                        }
+                    }
+                }
+                return false;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return false;
+            }
+        }
+
+        private bool OpusGlobal_UnLockPatient(int patientId)
+        {
+            try
+            {
+                if (OpusGlobal.Instance().ActiveCustomer.Locked == false)
+                {
+                    UserMessage.ShowInformation("This patient is already unlocked.");
+                    return false;
+                }
+                int customerNumber;
+                string firstName;
+                string lastName;
+                bool locked;
+                GetPatientInfoForUnLock(patientId, out customerNumber, out firstName, out lastName, out locked);
+                if (UserMessage.ShowWarningQuestion(string.Format(OPUS.Main.Properties.Resources.frmOpus_LockPatientDentalRecordInformation, customerNumber, firstName, lastName)) == System.Windows.Forms.DialogResult.Yes)
+                {
+                    Logout(false, true, false);
+                    if (OpusGlobal.Instance().Permission.HasAccess(Entity.IEPatient, Permission.Unlock))
+                    {
+                        GetPatientInfoForUnLock(patientId, out customerNumber, out firstName, out lastName, out locked);
+                        if (!locked)
+                        {
+                            return false;
+                        }
+                        if (UserMessage.ShowWarningQuestion(string.Format(OPUS.Main.Properties.Resources.frmOpus_UnLockPatientDentalRecord, customerNumber, firstName, lastName)) == System.Windows.Forms.DialogResult.Yes)
+                        {
+                            var frm = new OPUS.UI.Main.frmActivateCustomerLock(patientId, false) as System.Windows.Forms.Form;
+                            frm.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
+                            if (frm.ShowDialog() == System.Windows.Forms.DialogResult.OK)
+                            {
+                                return HandleLockPatient(false, patientId);
+                            }
+                        }
+                        else
+                        {
+                            DeselectPatient();
+                        }
+                    }
+                    else
+                    {
+                        UserMessage.ShowError(global::OPUS.Main.Properties.Resources.frmOpus_LockPatientNoAccess);
+                        this.CloseAndResetOpus(true);
+                    }
+                }
+                else
+                {
+                    DeselectPatient();
+                }
+                return false;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return false;
+            }
+        }
+
+        private bool HandleLockPatient(bool locked, int patientId)
+        {
+            var oi = global::OPUS.Global.OpusGlobal.Instance();
+            var ret = oi.MainWebService.UpdateCustomerLocked(patientId, locked);
+            if (ret == true)
+            {
+                oi.RefreshActiveCustomer(this);
+                oi.DoRefreshDentalForms(this);
+
+                var ae = AuditEvent.CustomerEdited;
+                var txt = "Locked";
+                if (!locked)
+                {
+                    ae = AuditEvent.CustomerUnLocked;
+                    txt = "Unlocked";
+                }
+
+                oi.AuditAddRecord(null, new OpusAuditEventArgs(oi.ActiveEmployee.ActorID, oi.ActiveBusiness.ActorID, patientId, AuditTable.Master, default(byte), default(short), AuditType.Light, ae, AuditSeverity.Hard, "LoginID " + oi.ActiveUser.UserID.ToString() + " " + txt + " PatientID " + patientId.ToString()));
+            }
+
+            return ret;
+        }
     }
 }

@@ -217,27 +217,6 @@ namespace OPUS.Main
             e.Graphics.DrawString(actName, ((ComboBox)sender).Font, new SolidBrush(foreground), e.Bounds.X, e.Bounds.Y);
         }
 
-        // waits for: The name 'CloseAndResetOpus' does not exist in the current context
-        /// <summary>
-        /// Lock patient dental record
-        /// </summary>
-        private void mnuPatientLockDentalRecord_Click(object sender, EventArgs e)
-        {
-            if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0)
-                return;
-
-            if (OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Person)
-                return;
-
-            if (OpusGlobal_LockPatient())
-            {
-                OpusGlobal.Instance().RefreshActiveCustomer(this);
-                OpusGlobal.Instance().DoRefreshDentalForms(this);
-
-                CloseAndResetOpus(true);
-            }
-        }
-
         // waits for: The type or namespace name 'frmMacro' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenPredefinedMacros()
         {

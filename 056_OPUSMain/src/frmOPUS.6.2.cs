@@ -678,5 +678,25 @@ namespace OPUS.Main
                 ToggleEconomyButton();
             }
         }
+
+        /// <summary>
+        /// Lock patient dental record
+        /// </summary>
+        private void mnuPatientLockDentalRecord_Click(object sender, EventArgs e)
+        {
+            if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0)
+                return;
+
+            if (OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Person)
+                return;
+
+            if (OpusGlobal_LockPatient())
+            {
+                OpusGlobal.Instance().RefreshActiveCustomer(this);
+                OpusGlobal.Instance().DoRefreshDentalForms(this);
+
+                CloseAndResetOpus(true);
+            }
+        }
     }
 }

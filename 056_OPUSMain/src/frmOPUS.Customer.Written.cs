@@ -124,5 +124,15 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+        /// <summary>
+        /// Closes the open windows (closeWindows) and leaves the main window without a patient: after a patient's record is
+        /// locked, and when the user who logs in to unlock it lacks the right.
+        /// </summary>
+        private void CloseAndResetOpus(bool closeWindows)
+        {
+            if (closeWindows)
+                CloseOpenWindows();
+            DeselectPatient();
+        }
     }
 }

@@ -80,8 +80,6 @@ namespace OPUS.Main
             this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 512
-            this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 739

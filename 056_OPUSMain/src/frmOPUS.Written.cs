@@ -84,6 +84,8 @@ namespace OPUS.Main
             _objGlobal.ActiveUserChanged += OpusGlobal_ActiveUserChanged;
             _objGlobal.ActiveEmployeeRefreshed += OpusGlobal_ActiveEmployeeRefreshed;
             _objGlobal.CustomerHasWaitingList += OpusGlobal_CustomerHasWaitingList;
+            _objGlobal.DelLockPatient = OpusGlobal_LockPatient;
+            _objGlobal.DelUnLockPatient = OpusGlobal_UnLockPatient;
 
             WireToolBar();
             WireHandlers();

@@ -28,6 +28,8 @@ namespace OPUS.Main
         ModeratLoggableEvent = Medium,
         // 056's main window audits a refused attempt on a protected patient with this severity; no value in the first
         // commit: new.
-        Assertion = 18
+        Assertion = 18,
+        // 056's main window audits a patient's lock with the hard (high) severity.
+        Hard = High
     }
 }

@@ -38,6 +38,8 @@ namespace OPUS.Main
         Nothing = None,
         // 056's archive list audits its printed list (the customers) and its exported list (no table) under these names.
         Main_CustomerActor = Customer,
+        // 056's main window audits a patient's lock in the master data: the customer's table.
+        Master = Customer,
         UNDEFINED = NotDefined,
         // 056's main window: a health declaration's record (the health table) and an entry about no table.
         DCHealthDeclaration = Health_health,

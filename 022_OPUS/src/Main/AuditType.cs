@@ -43,6 +43,8 @@ namespace OPUS.Main
         PrintEvent = Print,
         SYSTEM = System,
         // 056's main window audits a row added.
-        Insert = AddRow
+        Insert = AddRow,
+        // 056's main window audits a patient's lock as a light change: an update.
+        Light = Update
     }
 }

@@ -558,6 +558,9 @@ namespace OPUS.Main
         RootAccess = FullControl,
         ListAndPreview = View,
         SpecialAccess = Yes,
+        // 056's main window locks and unlocks a patient's dental record with this right of the patient entity: its single
+        // execute-type right (as SpecialAccess); no bit is free.
+        Unlock = Yes,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
         // 007's BetAvt designer asks Insert: the right to create.
