@@ -60,19 +60,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: OpenWaitingList, which waits itself
-        private void OpusGlobal_OpenWaitingListPatient(object sender, OpusFormEventArgs e)
-        {
-            try
-            {
-                OpenWaitingList(e.DisplayDialog);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
-
         // waits for: OpenTVR2008List, which waits itself
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {

@@ -1057,5 +1057,17 @@ namespace OPUS.Main
         {
             SetCustomerStatus();
         }
+
+        private void OpusGlobal_OpenWaitingListPatient(object sender, OpusFormEventArgs e)
+        {
+            try
+            {
+                OpenWaitingList(e.DisplayDialog);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
     }
 }

@@ -448,6 +448,7 @@ namespace OPUS.Main
             this.mnuPatientWaitingList.Name = "mnuPatientWaitingList";
             this.mnuPatientWaitingList.Size = new System.Drawing.Size(218, 22);
             this.mnuPatientWaitingList.Text = "Waiting List";
+            this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             //
             // mnuImpressionTrays
             //

@@ -148,11 +148,5 @@ namespace OPUS.Main
 
 
 
-        // waits for: OpenWaitingList, which waits itself
-        private void mnuPatientWaitingList_Click(object sender, EventArgs e)
-        {
-            OpenWaitingList(false);
-        }
-
     }
 }

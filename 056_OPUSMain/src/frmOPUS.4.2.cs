@@ -1123,6 +1123,11 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuPatientWaitingList_Click(object sender, EventArgs e)
+        {
+            OpenWaitingList(false);
+        }
     }
 
 }

@@ -78,8 +78,6 @@ namespace OPUS.Main
             this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
             // line 402
             this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
-            // line 462
-            this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 739

@@ -65,35 +65,6 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The type or namespace name 'frmWaitingListPatient' could not be found
-        private void OpenWaitingList(bool showDialog)
-        {
-            try
-            {
-                this.Refresh();
-                // Nothing opens unless a patient is selected. The check itself decides how the
-                // user is informed.
-                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    var frmView = new frmWaitingListPatient(this.ObjUIScheduler);
-                    // With showDialog the waiting list blocks as a modal dialog owned by this
-                    // window. Otherwise it opens as a child form.
-                    if (showDialog)
-                    {
-                        frmView.ShowDialog(this);
-                    }
-                    else
-                    {
-                        this.OpenForm(frmView, true);
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmMunicipalityTypeSupport' could not be found
         private void OpenMunicipalityTypeSupport()
         {

@@ -1121,6 +1121,34 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpenWaitingList(bool showDialog)
+        {
+            try
+            {
+                this.Refresh();
+                // Nothing opens unless a patient is selected. The check itself decides how the
+                // user is informed.
+                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    var frmView = new frmWaitingListPatient(this.ObjUIScheduler);
+                    // With showDialog the waiting list blocks as a modal dialog owned by this
+                    // window. Otherwise it opens as a child form.
+                    if (showDialog)
+                    {
+                        frmView.ShowDialog(this);
+                    }
+                    else
+                    {
+                        this.OpenForm(frmView, true);
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

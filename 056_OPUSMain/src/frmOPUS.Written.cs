@@ -86,6 +86,7 @@ namespace OPUS.Main
             _objGlobal.CustomerHasWaitingList += OpusGlobal_CustomerHasWaitingList;
             _objGlobal.DelLockPatient = OpusGlobal_LockPatient;
             _objGlobal.DelUnLockPatient = OpusGlobal_UnLockPatient;
+            _objGlobal.DelOpenCustomerWaitingList = OpusGlobal_OpenWaitingListPatient;
 
             WireToolBar();
             WireHandlers();

@@ -21,6 +21,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
+        [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
+        [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
