@@ -39,6 +39,8 @@ namespace OPUS.Main
             this.mnuChangeLanguage.Click += new EventHandler(this.mnuChangeLanguage_Click);
             this.mnuSignatureDevice.Click += new EventHandler(this.mnuSignatureDevice_Click);
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
+            this.mnuAppmtsRecallSetup2.Click += new EventHandler(this.recallSettingsToolStripMenuItem_Click);
+            this.mnuAppointmentBook2.Click += new EventHandler(this.mnuAppointmentBook2_Click);
         }
 
         /// <summary>The Recall button (and Patient > Recall data): the active patient's recalls.</summary>
@@ -210,6 +212,20 @@ namespace OPUS.Main
         private void OpenRegistrationCardActiveEmployee()
         {
             mnuActiveProvInfo_Click(this, EventArgs.Empty);
+        }
+        /// <summary>Print > Appointment book: the active patient's appointments, printed by 055's appointment book.</summary>
+        private void mnuAppointmentBook2_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(OPUS.Data.Main.ActorType.Patient))
+                    ObjUIScheduler.PrintAppointmentsByPatientID(_objGlobal.ActiveCustomer.ActorID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
         }
     }
 }
