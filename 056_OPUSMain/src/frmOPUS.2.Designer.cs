@@ -890,10 +890,12 @@ namespace OPUS.Main
             this.mnuCreateEprescription.Name = "mnuCreateEprescription";
             this.mnuCreateEprescription.Size = new System.Drawing.Size(138, 22);
             this.mnuCreateEprescription.Text = "Print new";
+            this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
             // mnuViewEPrescriptionHistory
             this.mnuViewEPrescriptionHistory.Name = "mnuViewEPrescriptionHistory";
             this.mnuViewEPrescriptionHistory.Size = new System.Drawing.Size(138, 22);
             this.mnuViewEPrescriptionHistory.Text = "View history";
+            this.mnuViewEPrescriptionHistory.Click += new System.EventHandler(this.mnuViewEPrescriptionHistory_Click);
             // mnuEreceptNorwayStartPatient
             this.mnuEreceptNorwayStartPatient.Name = "mnuEreceptNorwayStartPatient";
             this.mnuEreceptNorwayStartPatient.Size = new System.Drawing.Size(138, 22);

@@ -698,5 +698,129 @@ namespace OPUS.Main
                 CloseAndResetOpus(true);
             }
         }
+
+        private void OpenEprescriptionCreateNew()
+        {
+            if (OpusGlobal.Instance().ActiveCustomer == null)
+                return;
+            try
+            {
+                if (OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Person)
+                    return;
+
+                if (!CheckPassword())
+                    return;
+
+                var hca = new OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent();
+                var patient = new OPUS.BusinessLogic.ServiceAlfaErecept.Patient();
+
+                hca.PersonalNumber = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+                patient.PNR = getEPrescriptionPatientPersonalNumber();
+                patient.IdScheme = (patient.PNR.Count() > 8 ? OPUS.BusinessLogic.ServiceAlfaErecept.IdScheme.Norwegian : OPUS.BusinessLogic.ServiceAlfaErecept.IdScheme.Finnish);
+                patient.FirstGivenName = OpusGlobal.Instance().ActiveCustomer.FirstName;
+                patient.FamilyName = OpusGlobal.Instance().ActiveCustomer.LastName;
+                patient.StreetName = OpusGlobal.Instance().ActiveCustomer.Address1;
+                patient.City = OpusGlobal.Instance().ActiveCustomer.City;
+                patient.PostalCode = OpusGlobal.Instance().ActiveCustomer.PostalCode;
+                patient.Sex = OpusGlobal.Instance().ActiveCustomer.Sex.ToString();
+
+                // Remember employee and provider numbers
+                var employeeNo = OpusGlobal.Instance().ActiveEmployee.ELID;      // Employee number    
+                var businessNo = OpusGlobal.Instance().ActiveBusiness.BLID;      // Provider number    
+                var actorId = OpusGlobal.Instance().ActiveCustomer.ActorID;     // Patient OPUS id-number
+
+                Guid sessionGuid = OpenEPrescriptionBrowserWindow(hca, patient);
+
+                if (sessionGuid != Guid.Empty)
+                {
+                    List<OPUS.BusinessLogic.ServiceAlfaErecept.PrescriptionItem> prescriptionList =
+                        ExternalServices.GetEreceptServiceInstance().GetPrescriptionBySessionGuid(sessionGuid);
+
+                    if (prescriptionList != null && prescriptionList.Count > 0)
+                    {
+                        this.Cursor = Cursors.WaitCursor;
+
+                        // Save created electronic prescriptions to journal
+                        int ePrescriptionId = ExternalServices.CreateEreceptJournalRecord(prescriptionList, employeeNo, businessNo, actorId);
+
+                        if (ePrescriptionId > -1)
+                        {
+                            foreach (OPUS.BusinessLogic.ServiceAlfaErecept.PrescriptionItem prescriptionItem in prescriptionList)
+                            {
+                                if (ExternalServices.CreateEPrescriptionItems(prescriptionItem, ePrescriptionId) > 0)
+                                {
+                                    Console.WriteLine("Row has been inserted.");
+                                }
+                                else
+                                {
+                                    Console.WriteLine("Row has not been inserted.");
+                                }
+                            }
+                        }
+                    }
+
+                    this.Cursor = Cursors.Default;
+                    OpusGlobal.Instance().DoRefreshDentalForms(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                this.Cursor = Cursors.Default;
+                UserMessage.ShowError(ex.Message);
+            }
+        }
+
+        private void OpenEPrescriptionHistory()
+        {
+            if (!CheckPassword())
+                return;
+
+            try
+            {
+                OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent hca = new OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent();
+                hca.PersonalNumber = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+
+                ExternalServices.CreateEReceptStatusBrowserWindow(hca);
+            }
+            catch (Exception ex)
+            {
+                Console.WriteLine(ex.Message);
+            }
+        }
+
+        private Guid OpenEPrescriptionBrowserWindow(OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent agent, OPUS.BusinessLogic.ServiceAlfaErecept.Patient patient)
+        {
+            if (OpusGlobal.Instance().GetInstalledIEVersion().Major < 10)
+            {
+                UserMessage.ShowError(Main.Properties.Resources.Alfa_Erecept_Error_Must_Install_IE_Browser_V10_Or_Higher);
+                return Guid.Empty;
+            }
+
+            OpusGlobal.Instance().ManageIEBrowserEmulation();
+
+            this.Cursor = Cursors.WaitCursor;
+
+            string resultUrl = ExternalServices.GetEreceptServiceInstance().AddPatient(agent, patient);
+            int guidStartIndex = resultUrl.IndexOf("guid=") + 5;
+            string sesionGuidString = resultUrl.Substring(guidStartIndex, 36);
+            ExternalServices.CreateBrowserWindow(resultUrl, "E-recept", 1100, 800);
+
+            this.Cursor = Cursors.Default;
+
+            if (sesionGuidString.Length == 36)
+                return new Guid(sesionGuidString);
+            else
+                return Guid.Empty;
+        }
+
+        private void mnuCreateEprescription_Click(object sender, EventArgs e)
+        {
+            OpenEprescriptionCreateNew();
+        }
+
+        private void mnuViewEPrescriptionHistory_Click(object sender, EventArgs e)
+        {
+            OpenEPrescriptionHistory();
+        }
     }
 }

@@ -39,10 +39,6 @@ namespace OPUS.Main
             this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // line 853
             this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
-            // line 907
-            this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
-            // line 912
-            this.mnuViewEPrescriptionHistory.Click += new System.EventHandler(this.mnuViewEPrescriptionHistory_Click);
             // line 918
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924

@@ -227,5 +227,20 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+        private OPUS.BusinessLogic.Controllers.ExternalServicesController _externalServices;
+
+        /// <summary>
+        /// The external services (022's ExternalServicesController) that the e-prescription members call under this name,
+        /// made on first use.
+        /// </summary>
+        private OPUS.BusinessLogic.Controllers.ExternalServicesController ExternalServices
+        {
+            get
+            {
+                if (_externalServices == null)
+                    _externalServices = new OPUS.BusinessLogic.Controllers.ExternalServicesController();
+                return _externalServices;
+            }
+        }
     }
 }

@@ -49,6 +49,11 @@ namespace OPUS.BusinessLogic.ServiceAlfaErecept {
         
         [System.Runtime.Serialization.EnumMemberAttribute()]
         FDA,
+
+        // 056's OpenEprescriptionCreateNew names the schemes by country: a personal number of more than 8 characters is
+        // the Norwegian one (PNR), a shorter one the other (FDA).
+        Norwegian = PNR,
+        Finnish = FDA,
     }
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")]
