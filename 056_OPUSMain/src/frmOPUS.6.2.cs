@@ -822,5 +822,41 @@ namespace OPUS.Main
         {
             OpenEPrescriptionHistory();
         }
+
+        private void cboEmployee_DrawItem(object sender, DrawItemEventArgs e)
+        {
+            if(_elderixPerformingLogout)
+            {
+                return;
+            }
+
+            if (e.Index < 0 ||
+                e.Index > cboEmployee.Items.Count - 1)
+                return;
+
+            var drv = cboEmployee.Items[e.Index] as System.Data.DataRowView;
+            if (drv == null)
+                return;
+
+            var actName = drv["DisplayedName"].ToString();
+            var employeeId = (int)drv["Employee_ID"];
+
+            Color foreground = Color.Black;
+            Color background = Color.White;
+
+            bool hasSpecialColor = false;
+            try
+            {
+                if ((bool)new OpusSetting(false).GetSettingGroup(10000)[GeneralGUISettings.SETTINGS_GeneralGUI_useEmployeeColorOnBackground].Value)
+                    hasSpecialColor = true;
+            }
+            catch { }
+
+            if (hasSpecialColor)
+                _objGlobal.SetColorOnEmployee(employeeId, ref foreground, ref background);
+
+            e.Graphics.FillRectangle(new SolidBrush(background), e.Bounds);
+            e.Graphics.DrawString(actName, ((ComboBox)sender).Font, new SolidBrush(foreground), e.Bounds.X, e.Bounds.Y);
+        }
     }
 }

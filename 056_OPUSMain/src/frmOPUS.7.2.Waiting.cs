@@ -32,30 +32,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'GUISettings' does not contain a definition for 'Reset'
-        private void mnuGradientGUI_Click(object sender, EventArgs e)
-        {
-                        try
-            {
-                OpusSetting objSetting = new OpusSetting(false);
-                OpusGlobal objGlobal = OpusGlobal.Instance();
-                // Settings are reset before the new value is saved. Refresh and Invalidate then
-                // redraw the form. The value is stored as the checked state, "True" or "False".
-                GUISettings.Reset();
-                objSetting.SaveSetting(10000,
-                    (byte)2,
-                    objGlobal.ActiveComputer.ComputerID,
-                    SettingType.BackColorFromFormSettings,
-                    mnuGradientGUI.Checked.ToString());
-                 Refresh();
-                Invalidate();
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(this, ex.ToString());
-            }
-        }
-
         // waits for: The name 'SFMLogin' does not exist in the current context
         /// <summary>
         /// Sikrer at Helsenorge sin SFM login blir åpnet.

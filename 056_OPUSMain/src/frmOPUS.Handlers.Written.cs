@@ -41,6 +41,11 @@ namespace OPUS.Main
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
             this.mnuAppmtsRecallSetup2.Click += new EventHandler(this.recallSettingsToolStripMenuItem_Click);
             this.mnuAppointmentBook2.Click += new EventHandler(this.mnuAppointmentBook2_Click);
+            this.mnuGradientGUI.CheckOnClick = true;
+            this.mnuGradientGUI.Click += new EventHandler(this.mnuGradientGUI_Click);
+            // the provider list paints each provider in the provider's colours (cboEmployee_DrawItem)
+            this.cboEmployee.DrawMode = DrawMode.OwnerDrawFixed;
+            this.cboEmployee.DrawItem += new DrawItemEventHandler(this.cboEmployee_DrawItem);
         }
 
         /// <summary>The Recall button (and Patient > Recall data): the active patient's recalls.</summary>

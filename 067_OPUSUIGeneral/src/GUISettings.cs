@@ -12,12 +12,26 @@ namespace OPUS.UI.General
 		private const int GeneralGUISettingGroup = 10000;
 		private GroupSetting _groupSetting;
 		private bool _groupRead;
+		// Reset (056's Gradient item, after it saved the theme) makes every instance read the group again.
+		private static int _resets;
+		private int _readAt;
+
+		public static void Reset()
+		{
+			_resets++;
+		}
 
 		private GroupSetting Group
 		{
 			get
 			{
 				// Read once, also when it fails (the login form paints before there is a database to read from).
+				if (_readAt != _resets)
+				{
+					_readAt = _resets;
+					_groupSetting = null;
+					_groupRead = false;
+				}
 				if (_groupSetting == null && !_groupRead)
 				{
 					_groupRead = true;

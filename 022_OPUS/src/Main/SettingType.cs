@@ -32,6 +32,8 @@ namespace OPUS.Main
         EmployeeBusiness = 15,
         GroupLocation = 20,
         Computer = 21,
+        // 056's Gradient item saves the gradient theme (10000/2, which 070 seeds with setting type 21) under this name.
+        BackColorFromFormSettings = Computer,
         Room = 22,
         Office = 23,
         UserComputer = 25,

@@ -7,7 +7,9 @@ namespace OPUS.Main
     {
         None = 0,
         ShowCboEmployeeWithColours = 1,
-        GradientBackgrounds = 2
+        GradientBackgrounds = 2,
+        // 056's provider list reads the first under this name.
+        SETTINGS_GeneralGUI_useEmployeeColorOnBackground = ShowCboEmployeeWithColours
     }
 
     [Serializable]
