@@ -335,60 +335,70 @@ namespace OPUS.Main
             this.mnuIcelandInjuryCertificate.Name = "mnuIcelandInjuryCertificate";
             this.mnuIcelandInjuryCertificate.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandInjuryCertificate.Text = "1 Iceland Injury certificate";
+            this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
             // 
             // mnuIcelandChangeOfApprovedApplication
             // 
             this.mnuIcelandChangeOfApprovedApplication.Name = "mnuIcelandChangeOfApprovedApplication";
             this.mnuIcelandChangeOfApprovedApplication.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandChangeOfApprovedApplication.Text = "2 Iceland Change of approved application";
+            this.mnuIcelandChangeOfApprovedApplication.Click += new System.EventHandler(this.mnuIcelandChangeOfApprovedApplication_Click);
             // 
             // mnuIcelandInquiriesToSjukra
             // 
             this.mnuIcelandInquiriesToSjukra.Name = "mnuIcelandInquiriesToSjukra";
             this.mnuIcelandInquiriesToSjukra.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandInquiriesToSjukra.Text = "3 Iceland Inquiries to Sjukra";
+            this.mnuIcelandInquiriesToSjukra.Click += new System.EventHandler(this.mnuIcelandInquiriesToSjukra_Click);
             // 
             // mnuIcelandConfirmationOfJawProsthesisSurgery
             // 
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Name = "mnuIcelandConfirmationOfJawProsthesisSurgery";
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Text = "4 Iceland Confirmation of jaw prosthesis surgery";
+            this.mnuIcelandConfirmationOfJawProsthesisSurgery.Click += new System.EventHandler(this.mnuIcelandConfirmationOfJawProsthesisSurgery_Click);
             // 
             // mnuIcelandReimbursementOfDentalCosts
             // 
             this.mnuIcelandReimbursementOfDentalCosts.Name = "mnuIcelandReimbursementOfDentalCosts";
             this.mnuIcelandReimbursementOfDentalCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandReimbursementOfDentalCosts.Text = "5 Iceland Reimbursement of dental costs";
+            this.mnuIcelandReimbursementOfDentalCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfDentalCosts_Click);
             // 
             // mnuIcelandReimbursementOfOrthodonticCosts
             // 
             this.mnuIcelandReimbursementOfOrthodonticCosts.Name = "mnuIcelandReimbursementOfOrthodonticCosts";
             this.mnuIcelandReimbursementOfOrthodonticCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandReimbursementOfOrthodonticCosts.Text = "6 Iceland Reimbursement of orthodontic costs";
+            this.mnuIcelandReimbursementOfOrthodonticCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfOrthodonticCosts_Click);
             // 
             // mnuIcelandParticipationInDentalCosts
             // 
             this.mnuIcelandParticipationInDentalCosts.Name = "mnuIcelandParticipationInDentalCosts";
             this.mnuIcelandParticipationInDentalCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandParticipationInDentalCosts.Text = "7 Iceland Participation in dental costs";
+            this.mnuIcelandParticipationInDentalCosts.Click += new System.EventHandler(this.mnuIcelandParticipationInDentalCosts_Click);
             // 
             // mnuIcelandRegistrationInCustomerRegister
             // 
             this.mnuIcelandRegistrationInCustomerRegister.Name = "mnuIcelandRegistrationInCustomerRegister";
             this.mnuIcelandRegistrationInCustomerRegister.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandRegistrationInCustomerRegister.Text = "8 Iceland Registration in customer register";
+            this.mnuIcelandRegistrationInCustomerRegister.Click += new System.EventHandler(this.mnuIcelandRegistrationInCustomerRegister_Click);
             // 
             // mnuIcelandAdditionalRegistrationInRegister
             // 
             this.mnuIcelandAdditionalRegistrationInRegister.Name = "mnuIcelandAdditionalRegistrationInRegister";
             this.mnuIcelandAdditionalRegistrationInRegister.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandAdditionalRegistrationInRegister.Text = "9 Iceland Additional registration in customer register";
+            this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
             // 
             // mnuIcelandAgreementBetweenSjukraAndUser
             // 
             this.mnuIcelandAgreementBetweenSjukraAndUser.Name = "mnuIcelandAgreementBetweenSjukraAndUser";
             this.mnuIcelandAgreementBetweenSjukraAndUser.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandAgreementBetweenSjukraAndUser.Text = "10 Iceland Agreement between Sjukra and user";
+            this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
 
             #region menuPatient
             //

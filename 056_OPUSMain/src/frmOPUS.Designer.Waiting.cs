@@ -54,26 +54,6 @@ namespace OPUS.Main
         {
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 339
-            this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
-            // line 346
-            this.mnuIcelandChangeOfApprovedApplication.Click += new System.EventHandler(this.mnuIcelandChangeOfApprovedApplication_Click);
-            // line 353
-            this.mnuIcelandInquiriesToSjukra.Click += new System.EventHandler(this.mnuIcelandInquiriesToSjukra_Click);
-            // line 360
-            this.mnuIcelandConfirmationOfJawProsthesisSurgery.Click += new System.EventHandler(this.mnuIcelandConfirmationOfJawProsthesisSurgery_Click);
-            // line 367
-            this.mnuIcelandReimbursementOfDentalCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfDentalCosts_Click);
-            // line 374
-            this.mnuIcelandReimbursementOfOrthodonticCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfOrthodonticCosts_Click);
-            // line 381
-            this.mnuIcelandParticipationInDentalCosts.Click += new System.EventHandler(this.mnuIcelandParticipationInDentalCosts_Click);
-            // line 388
-            this.mnuIcelandRegistrationInCustomerRegister.Click += new System.EventHandler(this.mnuIcelandRegistrationInCustomerRegister_Click);
-            // line 395
-            this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
-            // line 402
-            this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 739

@@ -23,6 +23,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
         [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
+        [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
