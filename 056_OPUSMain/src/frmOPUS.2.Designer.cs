@@ -654,6 +654,7 @@ namespace OPUS.Main
             this.menuAutomaticEntryOfPayments.Size = new System.Drawing.Size(248, 22);
             this.menuAutomaticEntryOfPayments.Text = "Automatic entry of payments";
             this.menuAutomaticEntryOfPayments.Visible = false;
+            this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // mnuReadFile
             this.mnuReadFile.Name = "mnuReadFile";
             this.mnuReadFile.Size = new System.Drawing.Size(143, 22);

@@ -586,6 +586,7 @@ namespace OPUS.Main
             this.MainMenuStrip = this.mainMenu1;
             this.Name = "frmOPUS";
             this.Text = "OPUS";
+            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);

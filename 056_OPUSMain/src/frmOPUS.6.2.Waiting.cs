@@ -34,38 +34,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.TVR2008);
         }
 
-        // waits for: 'eSchedulerView' does not contain a definition for 'NBStatus'
-        /// <summary>
-        /// Open Scheduler with view by NBStatus
-        /// </summary>
-        private void cmdNBStatus_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                if (OpusGlobal.Instance().Permission.HasAccess(Entity.ALVENIA_NewWaitingList, Permission.Read))
-                {
-                    OpenScheduler(eSchedulerView.NBStatus, false);
-
-                    
-                    foreach (Form f in MdiChildren)
-                    {   if (f is UI.Scheduler.frmScheduler)
-                        {
-                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = false;
-
-                            ((UI.Scheduler.frmScheduler)f).toolStrip_ItemClicked(this, new ToolStripItemClickedEventArgs(((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList));
-
-                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = true;
-                        }
-                            
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
         /// <summary>
         /// Open external services for the active provider
@@ -143,43 +111,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Permission' does not contain a definition for 'No2'
-        private void CheckDisableClipboard()
-        {
-            try
-            {
-                if (!appActive)
-                {
-                    if (!OpusGlobal.Instance().Permission.HasAccess(Entity.OPUS, Permission.No2))
-                    {
-                        if (Clipboard.GetText().Length > 0)
-                        {
-                            if (!clipboardCleared)
-                            {
-                                tempClipBoard = Clipboard.GetText();
-                                Clipboard.Clear();
-                                clipboardCleared = true;
-                            }
-                        }
-                    }
-                }
-                else if (appActive)
-                {
-                    if (clipboardCleared)
-                    {
-                        if (tempClipBoard.Length > 0)
-                        {
-                            Clipboard.SetText(tempClipBoard);
-                            clipboardCleared = false;
-                        }
-                    }
-                }
-            }
-            catch
-            {
-            }
-        }
-
         // waits for: The type or namespace name 'frmMacro' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenPredefinedMacros()
         {
@@ -238,12 +169,6 @@ namespace OPUS.Main
         private void mnuAuthorizationAssignment_Click(object sender, EventArgs e)
         {
             OpenAuthorizationAssignment();
-        }
-
-        // waits for: CheckDisableClipboard, which waits itself
-        private void frmOPUS_Paint(object sender, PaintEventArgs e)
-        {
-            CheckDisableClipboard();
         }
 
         // waits for: OpenPredefinedMacros, which waits itself

@@ -858,5 +858,77 @@ namespace OPUS.Main
             e.Graphics.FillRectangle(new SolidBrush(background), e.Bounds);
             e.Graphics.DrawString(actName, ((ComboBox)sender).Font, new SolidBrush(foreground), e.Bounds.X, e.Bounds.Y);
         }
+
+        /// <summary>
+        /// Open Scheduler with view by NBStatus
+        /// </summary>
+        private void cmdNBStatus_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (OpusGlobal.Instance().Permission.HasAccess(Entity.ALVENIA_NewWaitingList, Permission.Read))
+                {
+                    OpenScheduler(eSchedulerView.NBStatus, false);
+
+                    
+                    foreach (Form f in MdiChildren)
+                    {   if (f is UI.Scheduler.frmScheduler)
+                        {
+                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = false;
+
+                            ((UI.Scheduler.frmScheduler)f).toolStrip_ItemClicked(this, new ToolStripItemClickedEventArgs(((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList));
+
+                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = true;
+                        }
+                            
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void CheckDisableClipboard()
+        {
+            try
+            {
+                if (!appActive)
+                {
+                    if (!OpusGlobal.Instance().Permission.HasAccess(Entity.OPUS, Permission.No2))
+                    {
+                        if (Clipboard.GetText().Length > 0)
+                        {
+                            if (!clipboardCleared)
+                            {
+                                tempClipBoard = Clipboard.GetText();
+                                Clipboard.Clear();
+                                clipboardCleared = true;
+                            }
+                        }
+                    }
+                }
+                else if (appActive)
+                {
+                    if (clipboardCleared)
+                    {
+                        if (tempClipBoard.Length > 0)
+                        {
+                            Clipboard.SetText(tempClipBoard);
+                            clipboardCleared = false;
+                        }
+                    }
+                }
+            }
+            catch
+            {
+            }
+        }
+
+        private void frmOPUS_Paint(object sender, PaintEventArgs e)
+        {
+            CheckDisableClipboard();
+        }
     }
 }

@@ -11,8 +11,6 @@ namespace OPUS.Main
         {
             // line 923 (after the lines above were moved)
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
-            // line 657
-            this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // line 746
@@ -101,8 +99,6 @@ namespace OPUS.Main
         // frmOPUS.4.Designer.cs
         private void WaitingHandlers_frmOPUS_4_Designer_cs()
         {
-            // line 592
-            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593
             this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
         }

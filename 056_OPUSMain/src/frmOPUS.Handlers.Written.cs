@@ -36,6 +36,7 @@ namespace OPUS.Main
             this.mnuBusinessDimensions.Click += new EventHandler(this.mnuBusinessDimensions_Click);
             this.cmdFKPatientInfo.Click += new EventHandler(this.cmdFKPatientInfo_Click);
             this.cmdPediatric.Click += new EventHandler(this.cmdPediatric_Click);
+            this.cmdNBStatus.Click += new EventHandler(this.cmdNBStatus_Click);
             this.mnuChangeLanguage.Click += new EventHandler(this.mnuChangeLanguage_Click);
             this.mnuSignatureDevice.Click += new EventHandler(this.mnuSignatureDevice_Click);
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
@@ -247,5 +248,17 @@ namespace OPUS.Main
                 return _externalServices;
             }
         }
+        // CheckDisableClipboard (when the window paints): the text taken off the clipboard while the program is inactive
+        // and put back when it is active again.
+        private bool clipboardCleared;
+        private string tempClipBoard = "";
+
+        // The Automatic entry of payments menu shows the readers of the country as it opens
+        // (menuAutomaticEntryOfPayments_DropDownOpening): Payzmart and Rivr in Sweden, Credicare, Svea Finans and PayEx in Denmark.
+        private void ShowMenuPayzmart() { mnuPayzmart.Visible = true; }
+        private void ShowMenuRivr() { mnuRivr.Visible = true; }
+        private void ShowMenuCredicare() { mnuCredicare.Visible = true; }
+        private void ShowMenuSveaFinans() { mnuSveaFinans.Visible = true; }
+        private void ShowMenuPayEx() { mnuPayEx.Visible = true; }
     }
 }

@@ -67,24 +67,6 @@ namespace OPUS.Main
             JOURNAL1.CreditFeesForCredicare(e.JournalID);
         }
 
-        // waits for: The name 'ShowMenuPayzmart' does not exist in the current context
-        private void menuAutomaticEntryOfPayments_DropDownOpening(object sender, EventArgs e)
-        {
-            // This is evaluated each time the menu opens, so the items follow the current country.
-            // For any other country no Show method is called.
-            if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
-            {
-                ShowMenuPayzmart();
-                ShowMenuRivr();
-            }
-            else if (OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
-            {
-                ShowMenuCredicare();
-                ShowMenuSveaFinans();
-                ShowMenuPayEx();
-            }
-        }
-
         // waits for: 'frmCfgAccLink' does not contain a definition for 'CreateAccountsAccordingToStandard' and no accessible extension method 'CreateAccountsAccordingToStandard' accepting a first argument of type 'frmCfgAccLink' could be found
         private void UpdateAccountsToNorwegianStandard(bool onlyUpdate = false)
         {

@@ -459,5 +459,22 @@ namespace OPUS.Main
 
             ElderixSelectBusinessEmployee(businessId, employeeId);
         }
+
+        private void menuAutomaticEntryOfPayments_DropDownOpening(object sender, EventArgs e)
+        {
+            // This is evaluated each time the menu opens, so the items follow the current country.
+            // For any other country no Show method is called.
+            if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
+            {
+                ShowMenuPayzmart();
+                ShowMenuRivr();
+            }
+            else if (OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
+            {
+                ShowMenuCredicare();
+                ShowMenuSveaFinans();
+                ShowMenuPayEx();
+            }
+        }
     }
 }

@@ -561,6 +561,9 @@ namespace OPUS.Main
         // 056's main window locks and unlocks a patient's dental record with this right of the patient entity: its single
         // execute-type right (as SpecialAccess); no bit is free.
         Unlock = Yes,
+        // 056's main window keeps the clipboard while it is inactive for the users with the right numbered 2 (Create) of
+        // its own entity, under this name.
+        No2 = Create,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
         // 007's BetAvt designer asks Insert: the right to create.

@@ -44,6 +44,8 @@ namespace OPUS.Main
         Resource = 8,
         Column = 9,
         // 056's main window opens the book in its main view under this name.
-        SchedulerMainView = Scheduler
+        SchedulerMainView = Scheduler,
+        // 056's patient status button opens the book in its main view and then shows its waiting list.
+        NBStatus = Scheduler
     }
 }
