@@ -71,24 +71,24 @@ namespace OPUS.UI.Main
     /// </summary>
     void SetPermissions()
     {
-       permissionProvider.SetEntity(btnNew, (int)Entity.SYS_USERDEFINED);
-       permissionProvider.SetPermission(btnNew, (int)Permission.Stor);
+       permissionProvider.SetEntity(btnNew, Entity.SYS_USERDEFINED);
+       permissionProvider.SetPermission(btnNew, Permission.Stor);
        permissionProvider.SetState(btnNew, true);
 
-       permissionProvider.SetEntity(btnDelete, (int)Entity.SYS_USERDEFINED);
-       permissionProvider.SetPermission(btnDelete, (int)Permission.Stor);
+       permissionProvider.SetEntity(btnDelete, Entity.SYS_USERDEFINED);
+       permissionProvider.SetPermission(btnDelete, Permission.Stor);
        permissionProvider.SetState(btnDelete, true);
 
-       permissionProvider.SetEntity(btnChangeDataFilter, (int)Entity.SYS_USERDEFINED);
-       permissionProvider.SetPermission(btnChangeDataFilter, (int)Permission.Stor);
+       permissionProvider.SetEntity(btnChangeDataFilter, Entity.SYS_USERDEFINED);
+       permissionProvider.SetPermission(btnChangeDataFilter, Permission.Stor);
        permissionProvider.SetState(btnChangeDataFilter, true);
 
-       permissionProvider.SetEntity(cboReportType, (int)Entity.SYS_USERDEFINED);
-       permissionProvider.SetPermission(cboReportType, (int)Permission.Read);
+       permissionProvider.SetEntity(cboReportType, Entity.SYS_USERDEFINED);
+       permissionProvider.SetPermission(cboReportType, Permission.Read);
        permissionProvider.SetState(cboReportType, true);
 
-       permissionProvider.SetEntity(devExPopup, (int)Entity.SYS_USERDEFINED);
-       permissionProvider.SetPermission(devExPopup, (int)Permission.Read);
+       permissionProvider.SetEntity(devExPopup, Entity.SYS_USERDEFINED);
+       permissionProvider.SetPermission(devExPopup, Permission.Read);
        permissionProvider.SetState(devExPopup, true);
 
        ApplyPermissions();

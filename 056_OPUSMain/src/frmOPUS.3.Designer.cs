@@ -657,6 +657,7 @@ namespace OPUS.Main
             mnuPivotReports.Name = "mnuPivotReports";
             mnuPivotReports.Size = new System.Drawing.Size(238, 22);
             mnuPivotReports.Text = "Pivot reports";
+            mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // 
             // mnuDeviationStatistics
             // 

@@ -66,19 +66,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenPrivotReport' does not exist in the current context
-        private void OpusGlobal_OpenPivotReport(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenPrivotReport();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenTreatmentPlan' does not exist in the current context
         private void OpusGlobal_OpenTreatmentPlan(System.Collections.Generic.List<int> ints)
         {

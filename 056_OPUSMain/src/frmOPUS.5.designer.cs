@@ -826,5 +826,17 @@ namespace OPUS.Main
 
             return ret;
         }
+
+        private void OpusGlobal_OpenPivotReport(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenPrivotReport();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

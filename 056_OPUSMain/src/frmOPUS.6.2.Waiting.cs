@@ -118,12 +118,6 @@ namespace OPUS.Main
             f.ShowDialog();
         }
 
-        // waits for: The name 'OpenPrivotReport' does not exist in the current context
-        private void pivotReportsToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            OpenPrivotReport();
-        }
-
         // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)

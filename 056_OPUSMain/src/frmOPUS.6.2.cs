@@ -930,5 +930,10 @@ namespace OPUS.Main
         {
             CheckDisableClipboard();
         }
+
+        private void pivotReportsToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            OpenPrivotReport();
+        }
     }
 }

@@ -260,5 +260,18 @@ namespace OPUS.Main
         private void ShowMenuCredicare() { mnuCredicare.Visible = true; }
         private void ShowMenuSveaFinans() { mnuSveaFinans.Visible = true; }
         private void ShowMenuPayEx() { mnuPayEx.Visible = true; }
+        /// <summary>Reports > Pivot reports (and OpusGlobal's OpenPivotReportWindow): 032's pivot report window as a child window.</summary>
+        private void OpenPrivotReport()
+        {
+            try
+            {
+                this.Refresh();
+                this.OpenForm(new OPUS.UI.Main.frmPivotReport(), false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

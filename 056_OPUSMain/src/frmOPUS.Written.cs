@@ -87,6 +87,7 @@ namespace OPUS.Main
             _objGlobal.DelLockPatient = OpusGlobal_LockPatient;
             _objGlobal.DelUnLockPatient = OpusGlobal_UnLockPatient;
             _objGlobal.DelOpenCustomerWaitingList = OpusGlobal_OpenWaitingListPatient;
+            _objGlobal.DelOpenPivotReportWindow = OpusGlobal_OpenPivotReport;
 
             WireToolBar();
             WireHandlers();

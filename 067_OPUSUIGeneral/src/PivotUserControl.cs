@@ -606,6 +606,23 @@ namespace OPUS.UI.General
 
         #region UpdateField
 
+        // 032's frmPivotReport, after its date parameters changed: the data read again with them (UpdateDataFilter), then
+        // the grid's rows and its column fields laid out again for the new data.
+        public void UpdateFilterDate(OPUS.Main.PivotReportParameterType parameterType, XDocument xParams)
+        {
+            UpdateDataFilter(parameterType, xParams);
+        }
+
+        public void ChangeDataRowCount()
+        {
+            pivotGridControl1.RefreshData();
+        }
+
+        public void ChangeColumnFieldCount()
+        {
+            pivotGridControl1.FieldsCustomization();
+        }
+
         public void UpdateDataFilter(OPUS.Main.PivotReportParameterType parameterType, XDocument xParams)
         {
             DataSet ds = null;

@@ -155,12 +155,17 @@ namespace DevExpress.XtraEditors.Controls
 
 namespace DevExpress.XtraEditors.Repository
 {
+    /// <summary>Settings of an edit with buttons (032's frmPivotReport reads its popup's buttons under this type).</summary>
+    public class RepositoryItemButtonEdit
+    {
+        public EditorButtonCollection Buttons { get; } = new EditorButtonCollection();
+    }
+
     /// <summary>Settings of a popup container edit.</summary>
-    public class RepositoryItemPopupContainerEdit : ISupportInitialize
+    public class RepositoryItemPopupContainerEdit : RepositoryItemButtonEdit, ISupportInitialize
     {
         public bool AutoHeight { get; set; }
         public BorderStyles BorderStyle { get; set; }
-        public EditorButtonCollection Buttons { get; } = new EditorButtonCollection();
         public BorderStyles ButtonsStyle { get; set; }
         public bool CloseOnOuterMouseClick { get; set; } = true;
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();

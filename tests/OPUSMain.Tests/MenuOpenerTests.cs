@@ -19,6 +19,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuSkjemaTandbhdl14", "SkrivNoTrygdSkjema14")]     // Print > insurance form 2014
         [InlineData("mnuAppointments", "OpenAppointments")]             // Patient > Appointments
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
+        [InlineData("mnuPivotReports", "You are not logged in.")]       // Reports > Pivot reports: 032's window
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list

@@ -564,6 +564,9 @@ namespace OPUS.Main
         // 056's main window keeps the clipboard while it is inactive for the users with the right numbered 2 (Create) of
         // its own entity, under this name.
         No2 = Create,
+        // 032's frmPivotReport lets a user create, delete and change the filter of a report with this right: create and
+        // modify (WRITE).
+        Stor = WRITE,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
         // 007's BetAvt designer asks Insert: the right to create.
@@ -710,7 +713,9 @@ namespace OPUS.Main
         General = 1,
         // 067's PivotUserControl: ParamType 0 runs the query without parameters, 1 with the general ones.
         NoParams = None,
-        InParams = General
+        InParams = General,
+        // 032's frmPivotReport asks its report's dates (frmPivotGridParameters) for the general parameters under this name.
+        Date = General
     }
 
     [Serializable]
