@@ -1337,12 +1337,14 @@ namespace OPUS.Main
             this.mnuSFMEnterprisePortal.Name = "mnuSFMEnterprisePortal";
             this.mnuSFMEnterprisePortal.Size = new System.Drawing.Size(165, 22);
             this.mnuSFMEnterprisePortal.Text = "Enterprise portal";
+            this.mnuSFMEnterprisePortal.Click += new System.EventHandler(this.mnuSFMEnterprisePortal_Click);
             // 
             // mnuSFMHealthcarePortal
             // 
             this.mnuSFMHealthcarePortal.Name = "mnuSFMHealthcarePortal";
             this.mnuSFMHealthcarePortal.Size = new System.Drawing.Size(165, 22);
             this.mnuSFMHealthcarePortal.Text = "Healthcare portal";
+            this.mnuSFMHealthcarePortal.Click += new System.EventHandler(this.mnuSFMHealthcarePortal_Click);
             //
             // toolStripSeparator14
             //
@@ -1354,6 +1356,7 @@ namespace OPUS.Main
             this.mnuSfmSync.Name = "mnuSfmSync";
             this.mnuSfmSync.Size = new System.Drawing.Size(165, 22);
             this.mnuSfmSync.Text = "Sync to SFM";
+            this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
             this.mnuSfmSync.Visible = false;
             //
             // toolStripSeparator15
@@ -1367,6 +1370,7 @@ namespace OPUS.Main
             this.mnuSfmResetPin.Name = "mnuSfmResetPin";
             this.mnuSfmResetPin.Size = new System.Drawing.Size(165, 22);
             this.mnuSfmResetPin.Text = "Reset PIN";
+            this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
 
             #endregion menuTools
         }

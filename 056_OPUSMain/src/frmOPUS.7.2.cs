@@ -430,5 +430,84 @@ namespace OPUS.Main
                 UserMessage.ShowError(this, ex.ToString());
             }
         }
+
+        /// <summary>
+        /// Sikrer at Helsenorge sin SFM login blir åpnet.
+        /// </summary>
+        public void SFMActivate()
+        {
+            SFMLogin();
+        }
+
+        /// <summary>
+        /// Åpner SFM webview og henter pasientdata/forteller hvis funn
+        /// </summary>
+        /// <param name="hidePortal">true då vinduet med livsportalen skal skjules så fort vet er ferdig åpnet.</param>
+        public void SFMActivatePatient(bool hidePortal)
+        {
+            // Patient data is reset before any early return, so a failed or skipped open never
+            // leaves the previous patient's data behind.
+            _sfmController.ResetPatientData();
+            if (!_sfmController.IsActive())
+            {
+                return;
+            }
+
+            Customer cu = _objGlobal.ActiveCustomer;
+            if (cu.ActorType != ActorType.Person)
+            {
+                _sfmViewerController.HideViewer();
+                return;
+            }
+
+            DataRow sfmData = _sfmController.GetActorSfmData(cu.ActorID);
+
+            string SfmGUID = _sfmController.GetSfmGUID(sfmData);
+            // A hidden open stops when the patient has no SFM GUID. A visible open continues
+            // without one.
+            if (hidePortal && string.IsNullOrEmpty(SfmGUID))
+            {
+                _sfmViewerController.HideViewer();
+                return;
+            }
+
+            if (!_sfmController.HasAccessToPatientData)
+            {
+                if (!hidePortal)
+                {
+                    UserMessage.ShowWarning(_sfmController.WarningNotAuthorizedToAccessPatientData);
+                }
+
+                return;
+            }
+
+            string displayedPersonInfo = cu.CustomerNumber + " " + cu.DisplayedName + " " + cu.DisplayedPersonalNo + " " + _sfmController.BusinessName;
+            string json = _sfmViewerController.GetOpenPortalJson(Convert.ToString(cu.drActor["ActorGUID"]), OPUS.BusinessLogic.Enums.SFMPortal.Exportportalen, displayedPersonInfo, hidePortal);
+            string result = _sfmViewerController.TrySend(json);
+            // An empty reply means nothing was opened, so no audit record and no ticket are
+            // written.
+            if (string.IsNullOrEmpty(result))
+            {
+                return;
+            }
+
+            // Only opens the user can see are audited.
+            if (!hidePortal)
+            {
+                SFMAuditAddRecord(AuditEvent.ViewPatientList, "");
+            }
+
+            //get ticket value from result
+            string ticket = _sfmController.GetPatientTicket(result);
+            if (string.IsNullOrEmpty(ticket))
+            {
+                return;
+            }
+
+            // The ticket is stored against the actor id. SFMRefresh updates the controls that
+            // depend on it.
+            _sfmController.SetPatientTicket(ticket, cu.ActorID);
+            SFMRefresh(); // if control button has changed
+        }
     }
 }

@@ -84,14 +84,6 @@ namespace OPUS.Main
             this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
             // line 1340
             this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
-            // line 1356
-            this.mnuSFMEnterprisePortal.Click += new System.EventHandler(this.mnuSFMEnterprisePortal_Click);
-            // line 1363
-            this.mnuSFMHealthcarePortal.Click += new System.EventHandler(this.mnuSFMHealthcarePortal_Click);
-            // line 1376
-            this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
-            // line 1389
-            this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
         }
 
         // frmOPUS.4.Designer.cs

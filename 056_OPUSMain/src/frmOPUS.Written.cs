@@ -88,6 +88,9 @@ namespace OPUS.Main
             _objGlobal.DelUnLockPatient = OpusGlobal_UnLockPatient;
             _objGlobal.DelOpenCustomerWaitingList = OpusGlobal_OpenWaitingListPatient;
             _objGlobal.DelOpenPivotReportWindow = OpusGlobal_OpenPivotReport;
+            _objGlobal.DelGetSfmController = OpusGlobal_GetSfmController;
+            _objGlobal.DelSFMActivate = SFMActivate;
+            _objGlobal.DelSFMActivatePatient = SFMActivatePatient;
 
             WireToolBar();
             WireHandlers();

@@ -22,6 +22,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuPivotReports", "You are not logged in.")]       // Reports > Pivot reports: 032's window
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
+        [InlineData("mnuSFMEnterprisePortal", "OpenSfmPortal")]         // Tools > Options > SFM > Enterprise portal: the SFM login
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
         [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
         [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient

@@ -100,6 +100,8 @@ namespace OPUS.Main
         TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117,
         // new: 056's main window audits a patient's dental record locked (CustomerEdited) and unlocked.
         CustomerEdited = 122, CustomerUnLocked = 123,
+        // new: 056's main window audits a patient's data viewed in the SFM portal.
+        ViewPatientList = 124,
         // new: 056's archive list audits its printed and exported patient lists.
         PrintList = 118, ExportedPatientList = 119,
         // new: 056's archive list audits a search for patients with address protection (code 6/7).

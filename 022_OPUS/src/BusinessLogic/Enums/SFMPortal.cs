@@ -6,6 +6,8 @@ namespace OPUS.BusinessLogic.Enums
         None = 0,
         Patient = 1,
         Enterprise = 2,
-        HealthCare = 3
+        HealthCare = 3,
+        // 056's SFMActivatePatient opens a patient's data in the patient portal under this name.
+        Exportportalen = Patient
     }
 }
