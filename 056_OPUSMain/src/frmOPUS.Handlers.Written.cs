@@ -42,6 +42,8 @@ namespace OPUS.Main
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
             this.mnuAppmtsRecallSetup2.Click += new EventHandler(this.recallSettingsToolStripMenuItem_Click);
             this.mnuAppointmentBook2.Click += new EventHandler(this.mnuAppointmentBook2_Click);
+            this.mnuOfficeManager.Click += new EventHandler(this.mnuOfficeManager_Click);
+            this.mnuActiveOrgInfo.Click += new EventHandler(this.mnuActiveOrgInfo_Click);
             this.mnuGradientGUI.CheckOnClick = true;
             this.mnuGradientGUI.Click += new EventHandler(this.mnuGradientGUI_Click);
             // the provider list paints each provider in the provider's colours (cboEmployee_DrawItem)
@@ -267,6 +269,33 @@ namespace OPUS.Main
             {
                 this.Refresh();
                 this.OpenForm(new OPUS.UI.Main.frmPivotReport(), false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+        /// <summary>Options - active office > Offices: 032's offices window.</summary>
+        private void mnuOfficeManager_Click(object sender, EventArgs e)
+        {
+            OpenOfficeSettings(0);
+        }
+
+        /// <summary>Options - active office > Office info: the offices window on the active office.</summary>
+        private void mnuActiveOrgInfo_Click(object sender, EventArgs e)
+        {
+            OpenOfficeSettings(_objGlobal.ActiveOffice.OfficeID);
+        }
+
+        private void OpenOfficeSettings(int officeID)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmOfficeSettings(officeID))
+                {
+                    frm.ShowDialog(this);
+                }
             }
             catch (Exception ex)
             {
