@@ -1310,18 +1310,21 @@ namespace OPUS.Main
             this.mnuAccessionNumber.Name = "mnuAccessionNumber";
             this.mnuAccessionNumber.Size = new Size(238, 22);
             this.mnuAccessionNumber.Text = "Accession number";
+            this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
             //
             // mnuRadiographicExamType
             //
             this.mnuRadiographicExamType.Name = "mnuRadiographicExamType";
             this.mnuRadiographicExamType.Size = new Size(238, 22);
             this.mnuRadiographicExamType.Text = "Radiographic examination type";
+            this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
             //
             // mnuRadiographicLocation
             //
             this.mnuRadiographicLocation.Name = "mnuRadiographicLocation";
             this.mnuRadiographicLocation.Size = new Size(238, 22);
             this.mnuRadiographicLocation.Text = "Radiographic location";
+            this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
             //
             // SFM
             //

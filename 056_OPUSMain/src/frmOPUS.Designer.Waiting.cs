@@ -78,12 +78,6 @@ namespace OPUS.Main
             this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
-            // line 1326
-            this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
-            // line 1333
-            this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
-            // line 1340
-            this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
         }
 
         // frmOPUS.4.Designer.cs

@@ -302,5 +302,38 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+        /// <summary>Options - all providers > Sectra Pacs > Accession number: 032's accession number settings.</summary>
+        private void mnuAccessionNumber_Click(object sender, EventArgs e)
+        {
+            ShowDialogOf(() => new OPUS.UI.Main.frmSecraPacs());
+        }
+
+        /// <summary>Options - all providers > Sectra Pacs > Radiographic examination types: 032's list of them.</summary>
+        private void mnuRadiographicExamType_Click(object sender, EventArgs e)
+        {
+            ShowDialogOf(() => new OPUS.UI.Main.frmRadiographicExamType());
+        }
+
+        /// <summary>Options - all providers > Sectra Pacs > Radiographic locations: 032's list of them.</summary>
+        private void mnuRadiographicLocation_Click(object sender, EventArgs e)
+        {
+            ShowDialogOf(() => new OPUS.UI.Main.frmRadiographicLocation());
+        }
+
+        private void ShowDialogOf(Func<Form> makeForm)
+        {
+            try
+            {
+                this.Refresh();
+                using (Form frm = makeForm())
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
