@@ -1201,6 +1201,7 @@ namespace OPUS.Main
             this.mnuHealthID.Size = new Size(239, 22);
             this.mnuHealthID.Text = "HealthID";
             this.mnuHealthID.Visible = false;
+            this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             //
             // galbemexSamhandlingLinkToolStripMenuItem
             //

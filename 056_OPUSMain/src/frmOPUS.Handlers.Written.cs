@@ -335,5 +335,10 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+        /// <summary>Options - all providers > HealthID: 032's HelseID certificate window.</summary>
+        private void mnuHealthID_Click(object sender, EventArgs e)
+        {
+            ShowDialogOf(() => new OPUS.UI.Main.frmHealthID());
+        }
     }
 }
