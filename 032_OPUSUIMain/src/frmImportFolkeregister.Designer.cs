@@ -12,7 +12,7 @@ using System.Windows.Forms;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.Util;
+// stands nowhere (nothing here is used from it): using OPUS.Util;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Main.Properties;

@@ -935,6 +935,7 @@ namespace OPUS.Main
             this.mnuPatientData1.Name = "mnuPatientData1";
             this.mnuPatientData1.Size = new Size(174, 22);
             this.mnuPatientData1.Text = "Patient data";
+            this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             //
             //mnuPopulationRegister
             //
@@ -943,6 +944,7 @@ namespace OPUS.Main
             this.mnuPopulationRegister.Size = new Size(174, 22);
             this.mnuPopulationRegister.Text = "Population register";
             this.mnuPopulationRegister.Visible = false;
+            this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
             //
             // menuExport
             //

@@ -133,19 +133,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: OpenChildDentalCare, which waits itself
-        // waits for: OpenToolsImportPatPopulationRegister, which waits itself
-        private void mnuPopulationRegister_Click(object sender, EventArgs e)
-        {
-            OpenToolsImportPatPopulationRegister();
-        }
-
-        // waits for: OpenToolsImportPatOpus, which waits itself
-        private void mnuPatientData1_Click(object sender, EventArgs e)
-        {
-            OpenToolsImportPatOpus();
-        }
-
 
 
     }

@@ -1128,6 +1128,16 @@ namespace OPUS.Main
         {
             OpenWaitingList(false);
         }
+
+        private void mnuPopulationRegister_Click(object sender, EventArgs e)
+        {
+            OpenToolsImportPatPopulationRegister();
+        }
+
+        private void mnuPatientData1_Click(object sender, EventArgs e)
+        {
+            OpenToolsImportPatOpus();
+        }
     }
 
 }

@@ -56,10 +56,6 @@ namespace OPUS.Main
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 825
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
-            // line 940
-            this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
-            // line 949
-            this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
             // line 971
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985

@@ -25,45 +25,6 @@ namespace OPUS.Main
     public sealed partial class frmOPUS : frmBase
     {
 
-        // waits for: The type or namespace name 'frmImport' could not be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsImportPatPopulationRegister</c> control.
-        /// </summary>
-        private void OpenToolsImportPatPopulationRegister()
-        {
-            try
-            {
-                this.Refresh();
-                frmImport impForm = new frmImport();
-                if (impForm != null)
-                    this.OpenForm(impForm, false, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmImport' could not be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsImportPatOpus</c> control.
-        /// </summary>
-        private void OpenToolsImportPatOpus()
-        {
-            try
-            {
-                this.Refresh();
-                // Opens the same import form as the population-register menu entry.
-                frmImport impForm = new frmImport();
-                if (impForm != null)
-                    this.OpenForm(impForm, false, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
 
         // waits for: The type or namespace name 'frmMunicipalityTypeSupport' could not be found
         private void OpenMunicipalityTypeSupport()

@@ -1149,6 +1149,43 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuToolsImportPatPopulationRegister</c> control.
+        /// </summary>
+        private void OpenToolsImportPatPopulationRegister()
+        {
+            try
+            {
+                this.Refresh();
+                OPUS.UI.Main.frmImportFolkeregister impForm = new OPUS.UI.Main.frmImportFolkeregister();
+                if (impForm != null)
+                    this.OpenForm(impForm, false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuToolsImportPatOpus</c> control.
+        /// </summary>
+        private void OpenToolsImportPatOpus()
+        {
+            try
+            {
+                this.Refresh();
+                // Opens the same import form as the population-register menu entry.
+                OPUS.UI.Main.frmImportFolkeregister impForm = new OPUS.UI.Main.frmImportFolkeregister();
+                if (impForm != null)
+                    this.OpenForm(impForm, false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -20,6 +20,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuAppointments", "OpenAppointments")]             // Patient > Appointments
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
         [InlineData("mnuPivotReports", "You are not logged in.")]       // Reports > Pivot reports: 032's window
+        [InlineData("mnuPopulationRegister", "You are not logged in.")] // Tools > Import > Population register: 032's import
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
         [InlineData("mnuSFMEnterprisePortal", "OpenSfmPortal")]         // Tools > Options > SFM > Enterprise portal: the SFM login
