@@ -37,6 +37,8 @@ namespace OPUS.Main
             this.cmdFKPatientInfo.Click += new EventHandler(this.cmdFKPatientInfo_Click);
             this.cmdPediatric.Click += new EventHandler(this.cmdPediatric_Click);
             this.cmdNBStatus.Click += new EventHandler(this.cmdNBStatus_Click);
+            // the tool strip's P2P button ("Communicate with others over P2P"): the messenger
+            this.toolStripButtonP2P.Click += new EventHandler(this.mnuOpusMessenger_Click);
             this.mnuChangeLanguage.Click += new EventHandler(this.mnuChangeLanguage_Click);
             this.mnuSignatureDevice.Click += new EventHandler(this.mnuSignatureDevice_Click);
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
