@@ -25,43 +25,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'IdentificationType' does not contain a definition for 'SSN'
-        private PatientSelection CreatePatientSelectionInfo(Customer selectedCustomer)
-        {
-            PatientSelection result = new PatientSelection
-            {
-                IdType = IdentificationType.SSN,
-                PersonalNumber = selectedCustomer.DisplayedPersonalNo,
-                FirstName = selectedCustomer.FirstName,
-                LastName = selectedCustomer.LastName,
-                PmsId = selectedCustomer.ActorID,
-                BirthDate = selectedCustomer.BirthDate,
-                HasValidId = true
-            };
-
-            // A personal number of any length other than 11 is treated as no valid id; the patient
-            // is still identifiable by birth date and sex when both are set, e.g. sex 1 gives
-            // "male", any other positive value "female".
-            if (string.IsNullOrWhiteSpace(result.PersonalNumber) || result.PersonalNumber.Length != 11)
-            {
-                result.HasValidId = false;
-
-                DateTime birthDate = selectedCustomer.BirthDate;
-                int sex = selectedCustomer.Sex;
-                // Without a birth date or with sex 0 the selection keeps IdType SSN but HasValidId
-                // stays false.
-                if (birthDate > DateTime.MinValue && sex > 0)
-                {
-                    result.IdType = IdentificationType.None;
-                    result.BirthDate = birthDate;
-                    result.Gender = sex == 1 ? "male" : "female";
-                    result.HasValidId = true;
-                }
-            }
-
-            return result;    
-        }
-
 
         // waits for: The name 'EArchiveFunctions' does not exist in the current context
         public void DoEraChecksBeforeChangeOfCustomer(object sender, CancelEventArgs e, string questionUnsentPrescriptions, string questionForSyncError)

@@ -30,28 +30,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'SettingType' does not contain a definition for 'System'
-        /// <summary>
-        /// Start checking for user inactivity inside Opus.Main
-        /// - Get settings
-        /// - Add MessageFilter if settings say so        
-        /// </summary>
-        private static void StartUserInactivityCheck()
-        {
-            OpusSetting settings = new OpusSetting(false);
-                        
-            // The casts assume the settings store returns a boxed int and a boxed bool. A missing
-            // or differently typed value throws here, and nothing in this method catches it.
-            int inactivityTime = (int)settings.GetSetting(OpusSection.UserInactivity, (byte)OpusUserInactivitySetting.MaxTime, SettingType.System);
-            bool doCheckForInactivity =  (bool)settings.GetSetting(OpusSection.UserInactivity, (byte)OpusUserInactivitySetting.Active, SettingType.System);
-              
-            // The time is in minutes, so 15 gives 15 * 60 * 1000 = 900000 ms. The multiplication
-            // is done in int, which limits the setting to about 35791 minutes before it overflows.
-            if (doCheckForInactivity) 
-                // Inactivity is given in minutes, but the check is done in milliseconds, so have to convert inactivityTime to milliseconds 
-                Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
         private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)
         {

@@ -1069,5 +1069,26 @@ namespace OPUS.Main
                 this.HandleError(err);
             }        
         }
+
+        /// <summary>
+        /// Start checking for user inactivity inside Opus.Main
+        /// - Get settings
+        /// - Add MessageFilter if settings say so        
+        /// </summary>
+        private static void StartUserInactivityCheck()
+        {
+            OpusSetting settings = new OpusSetting(false);
+                        
+            // The casts assume the settings store returns a boxed int and a boxed bool. A missing
+            // or differently typed value throws here, and nothing in this method catches it.
+            int inactivityTime = (int)settings.GetSetting(9000, (byte)OtherSettings.InactiveUserExpiresMinutes, SettingType.Application);
+            bool doCheckForInactivity =  (bool)settings.GetSetting(9000, (byte)OtherSettings.UseInactiveUserExpires, SettingType.Application);
+              
+            // The time is in minutes, so 15 gives 15 * 60 * 1000 = 900000 ms. The multiplication
+            // is done in int, which limits the setting to about 35791 minutes before it overflows.
+            if (doCheckForInactivity) 
+                // Inactivity is given in minutes, but the check is done in milliseconds, so have to convert inactivityTime to milliseconds 
+                Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
+        }
     }
 }

@@ -312,44 +312,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: CreatePatientSelectionInfo, which waits itself
-        /// <summary>
-        /// Order matters. An open eRA window is only activated. A logged-in controller opens the
-        /// selected patient. In every other case, including a missing controller, a login is
-        /// started.
-        /// </summary>
-        private void OpenServiceEventFinland()
-        {
-            if (_finnishEPrescriptionController != null)
-            {
-                if (_finnishEPrescriptionController.HasOpenedWindow)
-                {
-                    _finnishEPrescriptionController.ActivatePrescriptionWindow();
-                    return;
-                }
-
-                if (_finnishEPrescriptionController.IsLoggedIn)
-                {
-                    Customer patient = _objGlobal.ActiveCustomer;
-                    if (patient == null || patient.ActorType != ActorType.Person)
-                    {
-                        UserMessage.ShowInformation(this, Resources.EPrescription_Fi_NoPatientSelected);
-                        return;
-                    }
-
-                    // The browser is shown before the patient is opened in it.
-                    _finnishEPrescriptionController.ShowBrowser();
-
-                    Rallavik.EPrescription.Finnish.PatientSelection pi = CreatePatientSelectionInfo(patient);
-                    _finnishEPrescriptionController.OpenPatient(pi);
-
-                    return;
-                }
-            }
-
-            LoginToEPrescriptionFinland();
-        }
-
         // waits for: BackgroundTask_SyncEArchiveFromPrescriptionController, which waits itself
         /// <summary>
         /// Handlers are attached with +=, so calling this again on the same controller attaches

@@ -509,5 +509,42 @@ namespace OPUS.Main
             _sfmController.SetPatientTicket(ticket, cu.ActorID);
             SFMRefresh(); // if control button has changed
         }
+
+        /// <summary>
+        /// Order matters. An open eRA window is only activated. A logged-in controller opens the
+        /// selected patient. In every other case, including a missing controller, a login is
+        /// started.
+        /// </summary>
+        private void OpenServiceEventFinland()
+        {
+            if (_finnishEPrescriptionController != null)
+            {
+                if (_finnishEPrescriptionController.HasOpenedWindow)
+                {
+                    _finnishEPrescriptionController.ActivatePrescriptionWindow();
+                    return;
+                }
+
+                if (_finnishEPrescriptionController.IsLoggedIn)
+                {
+                    Customer patient = _objGlobal.ActiveCustomer;
+                    if (patient == null || patient.ActorType != ActorType.Person)
+                    {
+                        UserMessage.ShowInformation(this, Resources.EPrescription_Fi_NoPatientSelected);
+                        return;
+                    }
+
+                    // The browser is shown before the patient is opened in it.
+                    _finnishEPrescriptionController.ShowBrowser();
+
+                    Rallavik.EPrescription.Finnish.PatientSelection pi = CreatePatientSelectionInfo(patient);
+                    _finnishEPrescriptionController.OpenPatient(pi);
+
+                    return;
+                }
+            }
+
+            LoginToEPrescriptionFinland();
+        }
     }
 }

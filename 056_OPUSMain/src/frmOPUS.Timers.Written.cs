@@ -54,6 +54,7 @@ namespace OPUS.Main
                 _checkSmartCardTimer = StartTimer(firstTick, SmartCardTimerEventProcessor);
             if (_objGlobal.ActiveUser.IsFMUser)
                 _lockCheckTimer = StartTimer(firstTick, LockCheckTimerEventProcessor);
+            StartUserInactivityCheck();
         }
 
         private System.Timers.Timer StartTimer(int interval, EventHandler handler)
