@@ -120,7 +120,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'Categories' does not exist in the current context
+        // waits for: 'Categories' does not contain a definition for 'Economic'
         private void UpdateAccountsToBellaren()
         {
             OpusSetting opusSetting = new OpusSetting(false);
@@ -154,7 +154,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: ElderixDisableCustomerChangeInV7, which waits itself
+        // waits for: ElderixRunFunction, which waits itself
         private void V8RunCommand(string command)
         {
             if (string.IsNullOrEmpty(command))
