@@ -44,6 +44,7 @@ namespace OPUS.Main
             this.mnuInsuranceSettlement.Click += new EventHandler(this.mnuInsuranceSettlement_Click);
             this.mnuAppmtsRecallSetup2.Click += new EventHandler(this.recallSettingsToolStripMenuItem_Click);
             this.mnuAppointmentBook2.Click += new EventHandler(this.mnuAppointmentBook2_Click);
+            this.mnuSMSMultipleAppointments.Click += new EventHandler(this.mnuSMSMultipleAppointments_Click);
             this.mnuOfficeManager.Click += new EventHandler(this.mnuOfficeManager_Click);
             this.mnuActiveOrgInfo.Click += new EventHandler(this.mnuActiveOrgInfo_Click);
             this.mnuGradientGUI.CheckOnClick = true;

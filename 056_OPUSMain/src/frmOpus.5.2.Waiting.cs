@@ -34,14 +34,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmSMSMultipleAppointments' could not be found
-        private void OpenSMSMultipleAppointments()
-        {
-            Refresh();
-            var frm = new frmSMSMultipleAppointments();
-            frm.Show(this);
-        }
-
 
 
 
@@ -131,19 +123,6 @@ namespace OPUS.Main
         }
 
 
-
-        // waits for: OpenSMSMultipleAppointments, which waits itself
-        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenSMSMultipleAppointments();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
 

@@ -1099,5 +1099,24 @@ namespace OPUS.Main
 
 
         }
+
+        private void OpenSMSMultipleAppointments()
+        {
+            Refresh();
+            var frm = new frmSMSMultipleAppointments();
+            frm.Show(this);
+        }
+
+        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenSMSMultipleAppointments();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
