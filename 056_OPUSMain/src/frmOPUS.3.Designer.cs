@@ -1250,6 +1250,7 @@ namespace OPUS.Main
             this.mnuAllProvInfo.Name = "mnuAllProvInfo";
             this.mnuAllProvInfo.Size = new Size(239, 22);
             this.mnuAllProvInfo.Text = "Personal information";
+            this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             //
             // mnuBusinessPassword
             //

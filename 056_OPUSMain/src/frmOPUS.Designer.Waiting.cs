@@ -66,8 +66,6 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1260
-            this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             // line 1290
             this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
