@@ -23,6 +23,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuPopulationRegister", "You are not logged in.")] // Tools > Import > Population register: 032's import
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
+        [InlineData("mnuAbout", "frmAbout")]                            // Help > About: 038's about box
         [InlineData("mnuSFMEnterprisePortal", "OpenSfmPortal")]         // Tools > Options > SFM > Enterprise portal: the SFM login
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
         [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
