@@ -335,60 +335,70 @@ namespace OPUS.Main
             this.mnuIcelandInjuryCertificate.Name = "mnuIcelandInjuryCertificate";
             this.mnuIcelandInjuryCertificate.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandInjuryCertificate.Text = "1 Iceland Injury certificate";
+            this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
             // 
             // mnuIcelandChangeOfApprovedApplication
             // 
             this.mnuIcelandChangeOfApprovedApplication.Name = "mnuIcelandChangeOfApprovedApplication";
             this.mnuIcelandChangeOfApprovedApplication.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandChangeOfApprovedApplication.Text = "2 Iceland Change of approved application";
+            this.mnuIcelandChangeOfApprovedApplication.Click += new System.EventHandler(this.mnuIcelandChangeOfApprovedApplication_Click);
             // 
             // mnuIcelandInquiriesToSjukra
             // 
             this.mnuIcelandInquiriesToSjukra.Name = "mnuIcelandInquiriesToSjukra";
             this.mnuIcelandInquiriesToSjukra.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandInquiriesToSjukra.Text = "3 Iceland Inquiries to Sjukra";
+            this.mnuIcelandInquiriesToSjukra.Click += new System.EventHandler(this.mnuIcelandInquiriesToSjukra_Click);
             // 
             // mnuIcelandConfirmationOfJawProsthesisSurgery
             // 
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Name = "mnuIcelandConfirmationOfJawProsthesisSurgery";
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandConfirmationOfJawProsthesisSurgery.Text = "4 Iceland Confirmation of jaw prosthesis surgery";
+            this.mnuIcelandConfirmationOfJawProsthesisSurgery.Click += new System.EventHandler(this.mnuIcelandConfirmationOfJawProsthesisSurgery_Click);
             // 
             // mnuIcelandReimbursementOfDentalCosts
             // 
             this.mnuIcelandReimbursementOfDentalCosts.Name = "mnuIcelandReimbursementOfDentalCosts";
             this.mnuIcelandReimbursementOfDentalCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandReimbursementOfDentalCosts.Text = "5 Iceland Reimbursement of dental costs";
+            this.mnuIcelandReimbursementOfDentalCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfDentalCosts_Click);
             // 
             // mnuIcelandReimbursementOfOrthodonticCosts
             // 
             this.mnuIcelandReimbursementOfOrthodonticCosts.Name = "mnuIcelandReimbursementOfOrthodonticCosts";
             this.mnuIcelandReimbursementOfOrthodonticCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandReimbursementOfOrthodonticCosts.Text = "6 Iceland Reimbursement of orthodontic costs";
+            this.mnuIcelandReimbursementOfOrthodonticCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfOrthodonticCosts_Click);
             // 
             // mnuIcelandParticipationInDentalCosts
             // 
             this.mnuIcelandParticipationInDentalCosts.Name = "mnuIcelandParticipationInDentalCosts";
             this.mnuIcelandParticipationInDentalCosts.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandParticipationInDentalCosts.Text = "7 Iceland Participation in dental costs";
+            this.mnuIcelandParticipationInDentalCosts.Click += new System.EventHandler(this.mnuIcelandParticipationInDentalCosts_Click);
             // 
             // mnuIcelandRegistrationInCustomerRegister
             // 
             this.mnuIcelandRegistrationInCustomerRegister.Name = "mnuIcelandRegistrationInCustomerRegister";
             this.mnuIcelandRegistrationInCustomerRegister.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandRegistrationInCustomerRegister.Text = "8 Iceland Registration in customer register";
+            this.mnuIcelandRegistrationInCustomerRegister.Click += new System.EventHandler(this.mnuIcelandRegistrationInCustomerRegister_Click);
             // 
             // mnuIcelandAdditionalRegistrationInRegister
             // 
             this.mnuIcelandAdditionalRegistrationInRegister.Name = "mnuIcelandAdditionalRegistrationInRegister";
             this.mnuIcelandAdditionalRegistrationInRegister.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandAdditionalRegistrationInRegister.Text = "9 Iceland Additional registration in customer register";
+            this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
             // 
             // mnuIcelandAgreementBetweenSjukraAndUser
             // 
             this.mnuIcelandAgreementBetweenSjukraAndUser.Name = "mnuIcelandAgreementBetweenSjukraAndUser";
             this.mnuIcelandAgreementBetweenSjukraAndUser.Size = new System.Drawing.Size(350, 22);
             this.mnuIcelandAgreementBetweenSjukraAndUser.Text = "10 Iceland Agreement between Sjukra and user";
+            this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
 
             #region menuPatient
             //
@@ -411,6 +421,7 @@ namespace OPUS.Main
             this.menuPatient.Name = "menuPatient";
             this.menuPatient.Size = new Size(56, 20);
             this.menuPatient.Text = "Patient";
+            this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             //
             // mnuStatus
             //
@@ -424,6 +435,7 @@ namespace OPUS.Main
             this.mnuRecallData.Name = "mnuRecallData";
             this.mnuRecallData.Size = new System.Drawing.Size(218, 22);
             this.mnuRecallData.Text = "Recall Data";
+            this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             //
             // mnuSendSMS1
             // 
@@ -446,6 +458,7 @@ namespace OPUS.Main
             this.mnuPatientWaitingList.Name = "mnuPatientWaitingList";
             this.mnuPatientWaitingList.Size = new System.Drawing.Size(218, 22);
             this.mnuPatientWaitingList.Text = "Waiting List";
+            this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             //
             // mnuImpressionTrays
             //
@@ -495,6 +508,7 @@ namespace OPUS.Main
             this.mnuPatientLockDentalRecord.Name = "mnuPatientLockDentalRecord";
             this.mnuPatientLockDentalRecord.Size = new System.Drawing.Size(218, 22);
             this.mnuPatientLockDentalRecord.Text = "Lock Patient Record";
+            this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             //
             // toolStripSeparator4
             //
@@ -511,6 +525,7 @@ namespace OPUS.Main
             menuReports.Name = "menuReports";
             menuReports.Size = new Size(59, 20);
             menuReports.Text = "Reports";
+            menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
 
             // mnuArchiveList
             //
@@ -642,6 +657,7 @@ namespace OPUS.Main
             mnuPivotReports.Name = "mnuPivotReports";
             mnuPivotReports.Size = new System.Drawing.Size(238, 22);
             mnuPivotReports.Text = "Pivot reports";
+            mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // 
             // mnuDeviationStatistics
             // 
@@ -815,6 +831,7 @@ namespace OPUS.Main
             this.mnuTools.Name = "mnuTools";
             this.mnuTools.Size = new System.Drawing.Size(48, 20);
             this.mnuTools.Text = "Tools";
+            this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // 
             // mnuAutomaticRecall
             // 
@@ -918,6 +935,7 @@ namespace OPUS.Main
             this.mnuPatientData1.Name = "mnuPatientData1";
             this.mnuPatientData1.Size = new Size(174, 22);
             this.mnuPatientData1.Text = "Patient data";
+            this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             //
             //mnuPopulationRegister
             //
@@ -926,6 +944,7 @@ namespace OPUS.Main
             this.mnuPopulationRegister.Size = new Size(174, 22);
             this.mnuPopulationRegister.Text = "Population register";
             this.mnuPopulationRegister.Visible = false;
+            this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
             //
             // menuExport
             //
@@ -1048,6 +1067,7 @@ namespace OPUS.Main
             this.mnuPlannerAll.Name = "mnuPlannerAll";
             this.mnuPlannerAll.Size = new Size(251, 22);
             this.mnuPlannerAll.Text = "Manage appointment book views";
+            this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             //
             // mnuResources
             //
@@ -1068,12 +1088,14 @@ namespace OPUS.Main
             this.mnuPredefinedBookings.Name = "mnuPredefinedBookings";
             this.mnuPredefinedBookings.Size = new Size(251, 22);
             this.mnuPredefinedBookings.Text = "Predefined Bookings";
+            this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             //
             // mnuAppointmentBookTexts
             //
             this.mnuAppointmentBookTexts.Name = "mnuAppointmentBookTexts";
             this.mnuAppointmentBookTexts.Size = new Size(251, 22);
             this.mnuAppointmentBookTexts.Text = "Appointment Book Texts";
+            this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
             //
             // recallSettingsToolStripMenuItem
             //
@@ -1153,6 +1175,7 @@ namespace OPUS.Main
             this.mnuDiscountGroups.Name = "mnuDiscountGroups";
             this.mnuDiscountGroups.Size = new Size(239, 22);
             this.mnuDiscountGroups.Text = "Discount groups";
+            this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             //
             // mnuPatientMedicines
             //
@@ -1181,6 +1204,7 @@ namespace OPUS.Main
             this.mnuHealthID.Size = new Size(239, 22);
             this.mnuHealthID.Text = "HealthID";
             this.mnuHealthID.Visible = false;
+            this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             //
             // galbemexSamhandlingLinkToolStripMenuItem
             //
@@ -1227,6 +1251,7 @@ namespace OPUS.Main
             this.mnuAllProvInfo.Name = "mnuAllProvInfo";
             this.mnuAllProvInfo.Size = new Size(239, 22);
             this.mnuAllProvInfo.Text = "Personal information";
+            this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             //
             // mnuBusinessPassword
             //
@@ -1291,18 +1316,21 @@ namespace OPUS.Main
             this.mnuAccessionNumber.Name = "mnuAccessionNumber";
             this.mnuAccessionNumber.Size = new Size(238, 22);
             this.mnuAccessionNumber.Text = "Accession number";
+            this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
             //
             // mnuRadiographicExamType
             //
             this.mnuRadiographicExamType.Name = "mnuRadiographicExamType";
             this.mnuRadiographicExamType.Size = new Size(238, 22);
             this.mnuRadiographicExamType.Text = "Radiographic examination type";
+            this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
             //
             // mnuRadiographicLocation
             //
             this.mnuRadiographicLocation.Name = "mnuRadiographicLocation";
             this.mnuRadiographicLocation.Size = new Size(238, 22);
             this.mnuRadiographicLocation.Text = "Radiographic location";
+            this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
             //
             // SFM
             //
@@ -1318,12 +1346,14 @@ namespace OPUS.Main
             this.mnuSFMEnterprisePortal.Name = "mnuSFMEnterprisePortal";
             this.mnuSFMEnterprisePortal.Size = new System.Drawing.Size(165, 22);
             this.mnuSFMEnterprisePortal.Text = "Enterprise portal";
+            this.mnuSFMEnterprisePortal.Click += new System.EventHandler(this.mnuSFMEnterprisePortal_Click);
             // 
             // mnuSFMHealthcarePortal
             // 
             this.mnuSFMHealthcarePortal.Name = "mnuSFMHealthcarePortal";
             this.mnuSFMHealthcarePortal.Size = new System.Drawing.Size(165, 22);
             this.mnuSFMHealthcarePortal.Text = "Healthcare portal";
+            this.mnuSFMHealthcarePortal.Click += new System.EventHandler(this.mnuSFMHealthcarePortal_Click);
             //
             // toolStripSeparator14
             //
@@ -1335,6 +1365,7 @@ namespace OPUS.Main
             this.mnuSfmSync.Name = "mnuSfmSync";
             this.mnuSfmSync.Size = new System.Drawing.Size(165, 22);
             this.mnuSfmSync.Text = "Sync to SFM";
+            this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
             this.mnuSfmSync.Visible = false;
             //
             // toolStripSeparator15
@@ -1348,6 +1379,7 @@ namespace OPUS.Main
             this.mnuSfmResetPin.Name = "mnuSfmResetPin";
             this.mnuSfmResetPin.Size = new System.Drawing.Size(165, 22);
             this.mnuSfmResetPin.Text = "Reset PIN";
+            this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
 
             #endregion menuTools
         }

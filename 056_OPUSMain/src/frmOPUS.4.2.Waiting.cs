@@ -103,19 +103,6 @@ namespace OPUS.Main
             new frmShowMessage().Show(e.OpusMessengerObject);
         }
 
-        // waits for: The name 'OpenDiscountGroups' does not exist in the current context
-        private void mnuDiscountGroups_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenDiscountGroups();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany' and no accessible extension method 'OpenActiveCompany' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
         {
@@ -133,26 +120,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: OpenChildDentalCare, which waits itself
-        // waits for: OpenToolsImportPatPopulationRegister, which waits itself
-        private void mnuPopulationRegister_Click(object sender, EventArgs e)
-        {
-            OpenToolsImportPatPopulationRegister();
-        }
 
-        // waits for: OpenToolsImportPatOpus, which waits itself
-        private void mnuPatientData1_Click(object sender, EventArgs e)
-        {
-            OpenToolsImportPatOpus();
-        }
-
-
-
-        // waits for: OpenWaitingList, which waits itself
-        private void mnuPatientWaitingList_Click(object sender, EventArgs e)
-        {
-            OpenWaitingList(false);
-        }
 
     }
 }

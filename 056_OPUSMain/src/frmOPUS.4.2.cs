@@ -678,6 +678,7 @@ namespace OPUS.Main
                 LoadSettings();
                 SetWindowState();
                 EnableMdiMenuItems(true);
+                StartTimers();
             }
             catch
             {
@@ -1120,6 +1121,33 @@ namespace OPUS.Main
         private void mnuPatientData2_Click(object sender, EventArgs e)
         {
             OpenToolsExportPatOpus();
+        }
+
+        private void mnuDiscountGroups_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenDiscountGroups();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuPatientWaitingList_Click(object sender, EventArgs e)
+        {
+            OpenWaitingList(false);
+        }
+
+        private void mnuPopulationRegister_Click(object sender, EventArgs e)
+        {
+            OpenToolsImportPatPopulationRegister();
+        }
+
+        private void mnuPatientData1_Click(object sender, EventArgs e)
+        {
+            OpenToolsImportPatOpus();
         }
     }
 

@@ -47,6 +47,7 @@ namespace OPUS.Main
             this._cmdEconomy.TabIndex = 32;
             this._cmdEconomy.Text = "Economy";
             this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
+            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
             // 
             // _cmdPayment
             // 
@@ -378,6 +379,7 @@ namespace OPUS.Main
             this.cmdRestoreForm.Size = new System.Drawing.Size(18, 18);
             this.cmdRestoreForm.TabIndex = 0;
             this.cmdRestoreForm.UseVisualStyleBackColor = false;
+            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // cmnuClose
             // 
@@ -401,12 +403,14 @@ namespace OPUS.Main
             this.restoreDownToolStripMenuItem.Name = "restoreDownToolStripMenuItem";
             this.restoreDownToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.restoreDownToolStripMenuItem.Text = "Restore";
+            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // maximizeToolStripMenuItem
             // 
             this.maximizeToolStripMenuItem.Name = "maximizeToolStripMenuItem";
             this.maximizeToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.maximizeToolStripMenuItem.Text = "Maximize";
+            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
             // 
             // toolStrip1
             // 
@@ -582,6 +586,7 @@ namespace OPUS.Main
             this.MainMenuStrip = this.mainMenu1;
             this.Name = "frmOPUS";
             this.Text = "OPUS";
+            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);

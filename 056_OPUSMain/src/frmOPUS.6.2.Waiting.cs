@@ -34,38 +34,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.TVR2008);
         }
 
-        // waits for: 'eSchedulerView' does not contain a definition for 'NBStatus'
-        /// <summary>
-        /// Open Scheduler with view by NBStatus
-        /// </summary>
-        private void cmdNBStatus_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                if (OpusGlobal.Instance().Permission.HasAccess(Entity.ALVENIA_NewWaitingList, Permission.Read))
-                {
-                    OpenScheduler(eSchedulerView.NBStatus, false);
-
-                    
-                    foreach (Form f in MdiChildren)
-                    {   if (f is UI.Scheduler.frmScheduler)
-                        {
-                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = false;
-
-                            ((UI.Scheduler.frmScheduler)f).toolStrip_ItemClicked(this, new ToolStripItemClickedEventArgs(((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList));
-
-                            ((UI.Scheduler.frmScheduler)f).toolStripButtonWaitingList.Checked = true;
-                        }
-                            
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
         /// <summary>
         /// Open external services for the active provider
@@ -129,15 +97,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
         }
 
-        // waits for: The name 'ToggleEconomyButton' does not exist in the current context
-        private void _cmdEconomy_EnabledChanged(object sender, EventArgs e)
-        {
-            if (((OpusButton)sender).Enabled)
-            {
-                ToggleEconomyButton();
-            }
-        }
-
         // waits for: The type or namespace name 'frmAuthorizationAssignment' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenAuthorizationAssignment()
         {
@@ -152,229 +111,11 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Permission' does not contain a definition for 'No2'
-        private void CheckDisableClipboard()
-        {
-            try
-            {
-                if (!appActive)
-                {
-                    if (!OpusGlobal.Instance().Permission.HasAccess(Entity.OPUS, Permission.No2))
-                    {
-                        if (Clipboard.GetText().Length > 0)
-                        {
-                            if (!clipboardCleared)
-                            {
-                                tempClipBoard = Clipboard.GetText();
-                                Clipboard.Clear();
-                                clipboardCleared = true;
-                            }
-                        }
-                    }
-                }
-                else if (appActive)
-                {
-                    if (clipboardCleared)
-                    {
-                        if (tempClipBoard.Length > 0)
-                        {
-                            Clipboard.SetText(tempClipBoard);
-                            clipboardCleared = false;
-                        }
-                    }
-                }
-            }
-            catch
-            {
-            }
-        }
-
-        // waits for: 'GeneralGUISettings' does not contain a definition for 'SETTINGS_GeneralGUI_useEmployeeColorOnBackground'
-        private void cboEmployee_DrawItem(object sender, DrawItemEventArgs e)
-        {
-            if(_elderixPerformingLogout)
-            {
-                return;
-            }
-
-            if (e.Index < 0 ||
-                e.Index > cboEmployee.Items.Count - 1)
-                return;
-
-            var drv = cboEmployee.Items[e.Index] as System.Data.DataRowView;
-            if (drv == null)
-                return;
-
-            var actName = drv["DisplayedName"].ToString();
-            var employeeId = (int)drv["Employee_ID"];
-
-            Color foreground = Color.Black;
-            Color background = Color.White;
-
-            bool hasSpecialColor = false;
-            try
-            {
-                if ((bool)new OpusSetting(false).GetSettingGroup(10000)[GeneralGUISettings.SETTINGS_GeneralGUI_useEmployeeColorOnBackground].Value)
-                    hasSpecialColor = true;
-            }
-            catch { }
-
-            if (hasSpecialColor)
-                _objGlobal.SetColorOnEmployee(employeeId, ref foreground, ref background);
-
-            e.Graphics.FillRectangle(new SolidBrush(background), e.Bounds);
-            e.Graphics.DrawString(actName, ((ComboBox)sender).Font, new SolidBrush(foreground), e.Bounds.X, e.Bounds.Y);
-        }
-
-        // waits for: The name 'CloseAndResetOpus' does not exist in the current context
-        /// <summary>
-        /// Lock patient dental record
-        /// </summary>
-        private void mnuPatientLockDentalRecord_Click(object sender, EventArgs e)
-        {
-            if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0)
-                return;
-
-            if (OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Person)
-                return;
-
-            if (OpusGlobal_LockPatient())
-            {
-                OpusGlobal.Instance().RefreshActiveCustomer(this);
-                OpusGlobal.Instance().DoRefreshDentalForms(this);
-
-                CloseAndResetOpus(true);
-            }
-        }
-
         // waits for: The type or namespace name 'frmMacro' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenPredefinedMacros()
         {
             UI.Main.frmMacro f = new UI.Main.frmMacro(this);
             f.ShowDialog();
-        }
-
-        // waits for: The name 'OpenPrivotReport' does not exist in the current context
-        private void pivotReportsToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            OpenPrivotReport();
-        }
-
-        // waits for: 'IdScheme' does not contain a definition for 'Finnish'
-        private void OpenEprescriptionCreateNew()
-        {
-            if (OpusGlobal.Instance().ActiveCustomer == null)
-                return;
-            try
-            {
-                if (OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Person)
-                    return;
-
-                if (!CheckPassword())
-                    return;
-
-                var hca = new OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent();
-                var patient = new OPUS.BusinessLogic.ServiceAlfaErecept.Patient();
-
-                hca.PersonalNumber = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-                patient.PNR = getEPrescriptionPatientPersonalNumber();
-                patient.IdScheme = (patient.PNR.Count() > 8 ? OPUS.BusinessLogic.ServiceAlfaErecept.IdScheme.Norwegian : OPUS.BusinessLogic.ServiceAlfaErecept.IdScheme.Finnish);
-                patient.FirstGivenName = OpusGlobal.Instance().ActiveCustomer.FirstName;
-                patient.FamilyName = OpusGlobal.Instance().ActiveCustomer.LastName;
-                patient.StreetName = OpusGlobal.Instance().ActiveCustomer.Address1;
-                patient.City = OpusGlobal.Instance().ActiveCustomer.City;
-                patient.PostalCode = OpusGlobal.Instance().ActiveCustomer.PostalCode;
-                patient.Sex = OpusGlobal.Instance().ActiveCustomer.Sex.ToString();
-
-                // Remember employee and provider numbers
-                var employeeNo = OpusGlobal.Instance().ActiveEmployee.ELID;      // Employee number    
-                var businessNo = OpusGlobal.Instance().ActiveBusiness.BLID;      // Provider number    
-                var actorId = OpusGlobal.Instance().ActiveCustomer.ActorID;     // Patient OPUS id-number
-
-                Guid sessionGuid = OpenEPrescriptionBrowserWindow(hca, patient);
-
-                if (sessionGuid != Guid.Empty)
-                {
-                    List<OPUS.BusinessLogic.ServiceAlfaErecept.PrescriptionItem> prescriptionList =
-                        ExternalServices.GetEreceptServiceInstance().GetPrescriptionBySessionGuid(sessionGuid);
-
-                    if (prescriptionList != null && prescriptionList.Count > 0)
-                    {
-                        this.Cursor = Cursors.WaitCursor;
-
-                        // Save created electronic prescriptions to journal
-                        int ePrescriptionId = ExternalServices.CreateEreceptJournalRecord(prescriptionList, employeeNo, businessNo, actorId);
-
-                        if (ePrescriptionId > -1)
-                        {
-                            foreach (OPUS.BusinessLogic.ServiceAlfaErecept.PrescriptionItem prescriptionItem in prescriptionList)
-                            {
-                                if (ExternalServices.CreateEPrescriptionItems(prescriptionItem, ePrescriptionId) > 0)
-                                {
-                                    Console.WriteLine("Row has been inserted.");
-                                }
-                                else
-                                {
-                                    Console.WriteLine("Row has not been inserted.");
-                                }
-                            }
-                        }
-                    }
-
-                    this.Cursor = Cursors.Default;
-                    OpusGlobal.Instance().DoRefreshDentalForms(this);
-                }
-            }
-            catch (Exception ex)
-            {
-                this.Cursor = Cursors.Default;
-                UserMessage.ShowError(ex.Message);
-            }
-        }
-
-        // waits for: The name 'ExternalServices' does not exist in the current context
-        private void OpenEPrescriptionHistory()
-        {
-            if (!CheckPassword())
-                return;
-
-            try
-            {
-                OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent hca = new OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent();
-                hca.PersonalNumber = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-
-                ExternalServices.CreateEReceptStatusBrowserWindow(hca);
-            }
-            catch (Exception ex)
-            {
-                Console.WriteLine(ex.Message);
-            }
-        }
-
-        // waits for: The name 'ExternalServices' does not exist in the current context
-        private Guid OpenEPrescriptionBrowserWindow(OPUS.BusinessLogic.ServiceAlfaErecept.HealthCareAgent agent, OPUS.BusinessLogic.ServiceAlfaErecept.Patient patient)
-        {
-            if (OpusGlobal.Instance().GetInstalledIEVersion().Major < 10)
-            {
-                UserMessage.ShowError(Main.Properties.Resources.Alfa_Erecept_Error_Must_Install_IE_Browser_V10_Or_Higher);
-                return Guid.Empty;
-            }
-
-            OpusGlobal.Instance().ManageIEBrowserEmulation();
-
-            this.Cursor = Cursors.WaitCursor;
-
-            string resultUrl = ExternalServices.GetEreceptServiceInstance().AddPatient(agent, patient);
-            int guidStartIndex = resultUrl.IndexOf("guid=") + 5;
-            string sesionGuidString = resultUrl.Substring(guidStartIndex, 36);
-            ExternalServices.CreateBrowserWindow(resultUrl, "E-recept", 1100, 800);
-
-            this.Cursor = Cursors.Default;
-
-            if (sesionGuidString.Length == 36)
-                return new Guid(sesionGuidString);
-            else
-                return Guid.Empty;
         }
 
         // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
@@ -424,28 +165,10 @@ namespace OPUS.Main
             OpenAuthorizationAssignment();
         }
 
-        // waits for: CheckDisableClipboard, which waits itself
-        private void frmOPUS_Paint(object sender, PaintEventArgs e)
-        {
-            CheckDisableClipboard();
-        }
-
         // waits for: OpenPredefinedMacros, which waits itself
         private void mnuEditMacros_Click(object sender, EventArgs e)
         {
             OpenPredefinedMacros();
-        }
-
-        // waits for: OpenEprescriptionCreateNew, which waits itself
-        private void mnuCreateEprescription_Click(object sender, EventArgs e)
-        {
-            OpenEprescriptionCreateNew();
-        }
-
-        // waits for: OpenEPrescriptionHistory, which waits itself
-        private void mnuViewEPrescriptionHistory_Click(object sender, EventArgs e)
-        {
-            OpenEPrescriptionHistory();
         }
 
     }

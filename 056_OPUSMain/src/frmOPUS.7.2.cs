@@ -407,5 +407,144 @@ namespace OPUS.Main
                 UserMessage.ShowError(this, ex.ToString());
             }
         }
+
+        private void mnuGradientGUI_Click(object sender, EventArgs e)
+        {
+                        try
+            {
+                OpusSetting objSetting = new OpusSetting(false);
+                OpusGlobal objGlobal = OpusGlobal.Instance();
+                // Settings are reset before the new value is saved. Refresh and Invalidate then
+                // redraw the form. The value is stored as the checked state, "True" or "False".
+                GUISettings.Reset();
+                objSetting.SaveSetting(10000,
+                    (byte)2,
+                    objGlobal.ActiveComputer.ComputerID,
+                    SettingType.BackColorFromFormSettings,
+                    mnuGradientGUI.Checked.ToString());
+                 Refresh();
+                Invalidate();
+            }
+            catch (Exception ex)
+            {
+                UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        /// <summary>
+        /// Sikrer at Helsenorge sin SFM login blir åpnet.
+        /// </summary>
+        public void SFMActivate()
+        {
+            SFMLogin();
+        }
+
+        /// <summary>
+        /// Åpner SFM webview og henter pasientdata/forteller hvis funn
+        /// </summary>
+        /// <param name="hidePortal">true då vinduet med livsportalen skal skjules så fort vet er ferdig åpnet.</param>
+        public void SFMActivatePatient(bool hidePortal)
+        {
+            // Patient data is reset before any early return, so a failed or skipped open never
+            // leaves the previous patient's data behind.
+            _sfmController.ResetPatientData();
+            if (!_sfmController.IsActive())
+            {
+                return;
+            }
+
+            Customer cu = _objGlobal.ActiveCustomer;
+            if (cu.ActorType != ActorType.Person)
+            {
+                _sfmViewerController.HideViewer();
+                return;
+            }
+
+            DataRow sfmData = _sfmController.GetActorSfmData(cu.ActorID);
+
+            string SfmGUID = _sfmController.GetSfmGUID(sfmData);
+            // A hidden open stops when the patient has no SFM GUID. A visible open continues
+            // without one.
+            if (hidePortal && string.IsNullOrEmpty(SfmGUID))
+            {
+                _sfmViewerController.HideViewer();
+                return;
+            }
+
+            if (!_sfmController.HasAccessToPatientData)
+            {
+                if (!hidePortal)
+                {
+                    UserMessage.ShowWarning(_sfmController.WarningNotAuthorizedToAccessPatientData);
+                }
+
+                return;
+            }
+
+            string displayedPersonInfo = cu.CustomerNumber + " " + cu.DisplayedName + " " + cu.DisplayedPersonalNo + " " + _sfmController.BusinessName;
+            string json = _sfmViewerController.GetOpenPortalJson(Convert.ToString(cu.drActor["ActorGUID"]), OPUS.BusinessLogic.Enums.SFMPortal.Exportportalen, displayedPersonInfo, hidePortal);
+            string result = _sfmViewerController.TrySend(json);
+            // An empty reply means nothing was opened, so no audit record and no ticket are
+            // written.
+            if (string.IsNullOrEmpty(result))
+            {
+                return;
+            }
+
+            // Only opens the user can see are audited.
+            if (!hidePortal)
+            {
+                SFMAuditAddRecord(AuditEvent.ViewPatientList, "");
+            }
+
+            //get ticket value from result
+            string ticket = _sfmController.GetPatientTicket(result);
+            if (string.IsNullOrEmpty(ticket))
+            {
+                return;
+            }
+
+            // The ticket is stored against the actor id. SFMRefresh updates the controls that
+            // depend on it.
+            _sfmController.SetPatientTicket(ticket, cu.ActorID);
+            SFMRefresh(); // if control button has changed
+        }
+
+        /// <summary>
+        /// Order matters. An open eRA window is only activated. A logged-in controller opens the
+        /// selected patient. In every other case, including a missing controller, a login is
+        /// started.
+        /// </summary>
+        private void OpenServiceEventFinland()
+        {
+            if (_finnishEPrescriptionController != null)
+            {
+                if (_finnishEPrescriptionController.HasOpenedWindow)
+                {
+                    _finnishEPrescriptionController.ActivatePrescriptionWindow();
+                    return;
+                }
+
+                if (_finnishEPrescriptionController.IsLoggedIn)
+                {
+                    Customer patient = _objGlobal.ActiveCustomer;
+                    if (patient == null || patient.ActorType != ActorType.Person)
+                    {
+                        UserMessage.ShowInformation(this, Resources.EPrescription_Fi_NoPatientSelected);
+                        return;
+                    }
+
+                    // The browser is shown before the patient is opened in it.
+                    _finnishEPrescriptionController.ShowBrowser();
+
+                    Rallavik.EPrescription.Finnish.PatientSelection pi = CreatePatientSelectionInfo(patient);
+                    _finnishEPrescriptionController.OpenPatient(pi);
+
+                    return;
+                }
+            }
+
+            LoginToEPrescriptionFinland();
+        }
     }
 }

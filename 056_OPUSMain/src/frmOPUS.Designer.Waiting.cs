@@ -11,14 +11,6 @@ namespace OPUS.Main
         {
             // line 923 (after the lines above were moved)
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
-            // line 473
-            this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 557
-            this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 611
-            this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 657
-            this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // line 746
@@ -41,12 +33,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 823
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
-            // line 885
-            this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 907
-            this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
-            // line 912
-            this.mnuViewEPrescriptionHistory.Click += new System.EventHandler(this.mnuViewEPrescriptionHistory_Click);
             // line 918
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
@@ -62,48 +48,10 @@ namespace OPUS.Main
         {
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 339
-            this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
-            // line 346
-            this.mnuIcelandChangeOfApprovedApplication.Click += new System.EventHandler(this.mnuIcelandChangeOfApprovedApplication_Click);
-            // line 353
-            this.mnuIcelandInquiriesToSjukra.Click += new System.EventHandler(this.mnuIcelandInquiriesToSjukra_Click);
-            // line 360
-            this.mnuIcelandConfirmationOfJawProsthesisSurgery.Click += new System.EventHandler(this.mnuIcelandConfirmationOfJawProsthesisSurgery_Click);
-            // line 367
-            this.mnuIcelandReimbursementOfDentalCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfDentalCosts_Click);
-            // line 374
-            this.mnuIcelandReimbursementOfOrthodonticCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfOrthodonticCosts_Click);
-            // line 381
-            this.mnuIcelandParticipationInDentalCosts.Click += new System.EventHandler(this.mnuIcelandParticipationInDentalCosts_Click);
-            // line 388
-            this.mnuIcelandRegistrationInCustomerRegister.Click += new System.EventHandler(this.mnuIcelandRegistrationInCustomerRegister_Click);
-            // line 395
-            this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
-            // line 402
-            this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
-            // line 425
-            this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 439
-            this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
-            // line 462
-            this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 512
-            this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
-            // line 529
-            menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 661
-            mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 825
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
-            // line 836
-            this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 940
-            this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
-            // line 949
-            this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
             // line 971
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
@@ -112,49 +60,13 @@ namespace OPUS.Main
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
-            // line 1076
-            this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
-            // line 1097
-            this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
-            // line 1104
-            this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
-            // line 1184
-            this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
-            // line 1213
-            this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
-            // line 1260
-            this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
-            // line 1326
-            this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
-            // line 1333
-            this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
-            // line 1340
-            this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
-            // line 1356
-            this.mnuSFMEnterprisePortal.Click += new System.EventHandler(this.mnuSFMEnterprisePortal_Click);
-            // line 1363
-            this.mnuSFMHealthcarePortal.Click += new System.EventHandler(this.mnuSFMHealthcarePortal_Click);
-            // line 1376
-            this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
-            // line 1389
-            this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
         }
 
         // frmOPUS.4.Designer.cs
         private void WaitingHandlers_frmOPUS_4_Designer_cs()
         {
-            // line 49
-            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
-            // line 382
-            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
-            // line 406
-            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
-            // line 413
-            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
-            // line 592
-            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593
             this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
         }

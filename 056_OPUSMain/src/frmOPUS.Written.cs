@@ -72,6 +72,7 @@ namespace OPUS.Main
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
+            _objGlobal.DelOpenRecallUpdate = OpusGlobal_OpenRecallUpdate;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
@@ -81,8 +82,22 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeChanged += OpusGlobal_ActiveEmployeeChanged;
             _objGlobal.BusinessesRefreshed += OpusGlobal_BusinessesRefreshed;
             _objGlobal.EmployeesRefreshed += OpusGlobal_EmployeesRefreshed;
+            _objGlobal.ActiveCustomerChanged += OpusGlobal_ActiveCustomerChanged;
+            _objGlobal.ActiveCustomerRefreshed += OpusGlobal_ActivePatientRefreshed;
+            _objGlobal.ActiveUserChanged += OpusGlobal_ActiveUserChanged;
+            _objGlobal.ActiveEmployeeRefreshed += OpusGlobal_ActiveEmployeeRefreshed;
+            _objGlobal.CustomerHasWaitingList += OpusGlobal_CustomerHasWaitingList;
+            _objGlobal.DelLockPatient = OpusGlobal_LockPatient;
+            _objGlobal.DelUnLockPatient = OpusGlobal_UnLockPatient;
+            _objGlobal.DelOpenCustomerWaitingList = OpusGlobal_OpenWaitingListPatient;
+            _objGlobal.DelOpenPivotReportWindow = OpusGlobal_OpenPivotReport;
+            _objGlobal.DelGetSfmController = OpusGlobal_GetSfmController;
+            _objGlobal.DelSFMActivate = SFMActivate;
+            _objGlobal.DelSFMActivatePatient = SFMActivatePatient;
 
             WireToolBar();
+            WireHandlers();
+            this.FormClosed += new FormClosedEventHandler(this.StopTimers);
             WireSelectors();
             SetPermissions();
             Translate();

@@ -39,128 +39,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name '_belsavelAutoReadTimer' does not exist in the current context
-        private void BelsavelAutoReadTimerEventProcessor(object myObject, EventArgs myEventArgs)
-        {
-            // The timer stays stopped while the reading runs, so a long run cannot start a second
-            // one. It is restarted only after GeneralAutoReading returns.
-            _belsavelAutoReadTimer.Stop();
-
-            OpusCountry country = OpusGlobal.Instance().App.Country;
-            if (country == OpusCountry.Denmark || country == OpusCountry.Sweden)
-            {
-                GeneralAutoReading();
-            }
-
-            // From here on the period is fixed at one hour (1000 × 60 × 60 = 3,600,000 ms),
-            // whatever interval started the timer. If GeneralAutoReading throws, this line and the
-            // restart are skipped.
-            _belsavelAutoReadTimer.Interval = 1000 * 60 * 60;
-            _belsavelAutoReadTimer.Start();
-        }
-
-        // waits for: The name '_checkSmartCardTimer' does not exist in the current context
-        private void SmartCardTimerEventProcessor(object myObject, EventArgs myEventArgs)
-        {
-            // The timer stays stopped for the whole check, so a slow card query or a logout cannot
-            // overlap with the next tick.
-            _checkSmartCardTimer.Stop();
-
-            // This is set before the check, so the restart below always uses one minute (60 × 1000
-            // = 60,000 ms), whatever interval the first tick used.
-            _checkSmartCardTimer.Interval = 1000 * 60;
-
-            // A non-empty LastPKIUsername marks a card login. The && short-circuit keeps the card
-            // reader from being queried after a password login or after the name was cleared.
-            if (!String.IsNullOrWhiteSpace(frmLogin.LastPKIUsername) && PKILogin.GetManager().IsCardPulledOut())
-            {
-                // The user name is cleared before anything else, so each card removal leads to one
-                // logout or one message. When an open modal window blocks the logout, later ticks
-                // see an empty name and do not retry.
-                frmLogin.LastPKIUsername = "";
-                if (HasModalWindow())
-                {
-                    UserMessage.ShowInformation(Properties.Resources.frmOpus_MsgOpenedWindowsPreventsAutoLogout);
-                }
-                else
-                {
-                    // This handler may run off the UI thread, and Logout touches the form, so the
-                    // call is marshalled with Invoke. Invoke blocks this handler until the logout
-                    // has finished.
-                    if (InvokeRequired)
-                    {
-                        Invoke((MethodInvoker)delegate { Logout(true, true, false); });
-                    }
-                    else
-                    {
-                        Logout(true, true, false);
-                    }
-                }
-            }
-
-
-            _checkSmartCardTimer.Start();
-        }
-
-        // waits for: The type or namespace name 'frmOpusStart' could not be found
-        /// <summary>
-        /// Check to see if there is an additional modal window open.
-        /// </summary>
-        /// <returns></returns>
-        private bool HasModalWindow()
-        {
-            foreach (Form frm in Application.OpenForms)
-            {
-                if (frm.Modal)
-                {
-                    // frmOpusStart is excluded as well, so only other modal dialogs count.
-                    if (!(frm is frmOPUS) && !(frm is frmOpusStart))
-                    {
-                        // frmOPUS is always open but is not modal
-                        return true;
-                    }
-                }
-            }
-            return false;
-        }
-
-        // waits for: The name '_lockCheckTimer' does not exist in the current context
-        /// <summary>
-        /// Check if the application is locked.
-        /// </summary>
-        private void LockCheckTimerEventProcessor(object myObject, EventArgs myEventArgs)
-        {
-            _lockCheckTimer.Stop();
-            // Process.Responding tells whether the main window answers window messages. A new
-            // Process object is taken on every tick, so the value is never a cached one from an
-            // earlier tick.
-            if (!System.Diagnostics.Process.GetCurrentProcess().Responding)
-            {
-                _lockCount++;
-            }
-            else
-            {
-                _lockCount = 0;
-            }
-            // This fires on the fourth consecutive unresponsive tick (counts 1, 2, 3, 4). One
-            // responsive tick in between sets the count back to 0. The count is reset before
-            // EprescriptionClose, so another four unresponsive ticks are needed to call it again.
-            if (_lockCount > 3)
-            {
-                _lockCount = 0;
-                EprescriptionClose();
-            }
-            _lockCheckTimer.Start();
-        }
-
-        // waits for: The name 'Categories' does not exist in the current context
-        private int GetAutoReadingInterval(OpusSetting opusSetting)
-        {
-            // The setting is multiplied by 3,600,000 ms per hour, e.g. 10 gives 36,000,000 ms. The
-            // product is an int, so any setting above 596 exceeds int.MaxValue (2,147,483,647).
-            return ((int)opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadTimerIntervalIn10H)) * 60 * 60 * 1000;
-        }
-
         // waits for: 'CredicareController' does not contain a definition for 'CredicareAutoExport' and no accessible extension method 'CredicareAutoExport' accepting a first argument of type 'CredicareController' could be found
         private void CredicareTimerEventProcessor()
         {
@@ -187,24 +65,6 @@ namespace OPUS.Main
         private void CredicareController_CreditFeesForCredicare(object sender, OPUS.BusinessLogic.EventArg.CreditFeesForCredicareEventArgs e)
         {
             JOURNAL1.CreditFeesForCredicare(e.JournalID);
-        }
-
-        // waits for: The name 'ShowMenuPayzmart' does not exist in the current context
-        private void menuAutomaticEntryOfPayments_DropDownOpening(object sender, EventArgs e)
-        {
-            // This is evaluated each time the menu opens, so the items follow the current country.
-            // For any other country no Show method is called.
-            if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
-            {
-                ShowMenuPayzmart();
-                ShowMenuRivr();
-            }
-            else if (OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
-            {
-                ShowMenuCredicare();
-                ShowMenuSveaFinans();
-                ShowMenuPayEx();
-            }
         }
 
         // waits for: 'frmCfgAccLink' does not contain a definition for 'CreateAccountsAccordingToStandard' and no accessible extension method 'CreateAccountsAccordingToStandard' accepting a first argument of type 'frmCfgAccLink' could be found
@@ -260,7 +120,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'Categories' does not exist in the current context
+        // waits for: 'Categories' does not contain a definition for 'Economic'
         private void UpdateAccountsToBellaren()
         {
             OpusSetting opusSetting = new OpusSetting(false);
@@ -294,7 +154,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: ElderixDisableCustomerChangeInV7, which waits itself
+        // waits for: ElderixRunFunction, which waits itself
         private void V8RunCommand(string command)
         {
             if (string.IsNullOrEmpty(command))
@@ -361,24 +221,6 @@ namespace OPUS.Main
             {
                 ElderixRunFunction(function, ids, parameters, guids, functionDecrypted);
             }
-        }
-
-        // waits for: The name 'SetBusinessSelector' does not exist in the current context
-        /// <summary>
-        /// Selects the business and employee in V7. Will also fill the respective dropdown.
-        /// </summary>
-        /// <param name="businessId">The business to activate in V7.</param>
-        /// <param name="employeeId">The employee to activate in V7.</param>
-        private void ElderixSelectBusinessEmployee(int businessId, int employeeId)
-        {
-            // The selector is filled before it is set, so businessId is among its items. The
-            // employee selector is filled for that business before the employee is activated, so
-            // the business has to come first.
-            FillBusinessSelector();
-            SetBusinessSelector(businessId, false, false);
-
-            FillEmployeeSelector(businessId, false, false);
-            _objGlobal.ChangeActiveEmployee(this, employeeId, businessId, false);
         }
 
 
@@ -1005,16 +847,6 @@ namespace OPUS.Main
             ElderixMinimizeToTaskBar();
         }
 
-        // waits for: The name 'Categories' does not exist in the current context
-        private void ElderixDisableCustomerChangeInV7()
-        {
-            if (!OpusGlobal.Instance().IsCustomerChangeDisabledInElderix())
-            {
-                OpusSetting opusSetting = new OpusSetting(false);
-                opusSetting.SaveSetting((int)Categories.GeneralSetup, (byte)GeneralSetup.EnableChangePatientInJournalAccounts, "True");
-            }
-        }
-
         // waits for: The type or namespace name 'ElderixBrowserRefresh' does not exist in the namespace 'OPUS.UI.Main'
         private void ElderixBrowserRefresh(string title)
         {
@@ -1073,39 +905,5 @@ namespace OPUS.Main
             V8RunCommand(command);
         }
 
-        // waits for: ElderixSelectBusinessEmployee, which waits itself
-        /// <summary>
-        /// Selects the customer in V7 if one is present. Also select business and employee.
-        /// </summary>
-        /// <param name="customerId">The customer to activate in V7. Can be 0.</param>
-        /// <param name="businessId">The business to activate in V7.</param>
-        /// <param name="employeeId">The employee to activate in V7.</param>
-        /// <param name="command">The command from v8.</param>
-        private void ElderixSelectPatientBusinessEmployee(int customerId, int businessId, int employeeId, string command)
-        {
-            // Mirror Provider is only allowed to care about businesses and employees and nothing else.
-            if (ElderixMirrorProviderRequest(command))
-            {
-                ElderixSelectBusinessEmployee(businessId, employeeId);
-
-                return;
-            }
-
-            // A customerId of 0 leaves the active customer unchanged, and business and employee
-            // are still applied.
-            if (customerId != 0)
-            {
-                // For a mirror customer request, any open Journal is closed before the customer
-                // changes.
-                if (ElderixMirrorCustomerRequest(command))
-                {
-                    V8CloseJournal();
-                }
-
-                _objGlobal.ChangeActiveCustomer(this, customerId, true, false, true);
-            }
-
-            ElderixSelectBusinessEmployee(businessId, employeeId);
-        }
     }
 }

@@ -19,10 +19,17 @@ namespace OPUSMain.Tests
         [InlineData("mnuSkjemaTandbhdl14", "SkrivNoTrygdSkjema14")]     // Print > insurance form 2014
         [InlineData("mnuAppointments", "OpenAppointments")]             // Patient > Appointments
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
+        [InlineData("mnuPivotReports", "You are not logged in.")]       // Reports > Pivot reports: 032's window
+        [InlineData("mnuPopulationRegister", "You are not logged in.")] // Tools > Import > Population register: 032's import
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
         [InlineData("mnuFKTVR2008List", "OpenTVR2008List")]             // Accounting > FK send/receive: 018's claim list
         [InlineData("mnuDentalCareContract2008list", "frmSubscription2008List_Load")] // Accounting > FK care contracts: the list opens
+        [InlineData("mnuAbout", "frmAbout")]                            // Help > About: 038's about box
+        [InlineData("mnuSFMEnterprisePortal", "OpenSfmPortal")]         // Tools > Options > SFM > Enterprise portal: the SFM login
+        [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
+        [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
+        [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))

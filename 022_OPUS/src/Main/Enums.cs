@@ -287,6 +287,9 @@ namespace OPUS.Main
         Elderix = 13,
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
         Opus_N = 14,
+        // 056's SetCustomerStatus marks a finished treatment (" F ") in the Swedish PasPodc type with the BaseDental minor type;
+        // stands nowhere: new, the next unused number.
+        PasPodc = 19,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
         BookingSoftware = 15,
         // 007's frmJrLinje (s8) tells these apart: the public dental service is the public-sector install (ODP) under
@@ -367,6 +370,9 @@ namespace OPUS.Main
         // (Hjemmesykepleien) type, the rule frmBooking keeps for Planner: the same type.
         HomeCare = Planner,
         Opus = 33554432,
+        // 056's SetCustomerStatus (with the PasPodc major type); stands nowhere, and no single bit is free: the lowest
+        // value that no member has (the type is compared whole).
+        BaseDental = 3,
         // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type; stands
         // nowhere: new bit.
         PatientRecall = 67108864,
@@ -621,6 +627,15 @@ namespace OPUS.Main
         RootAccess = FullControl,
         ListAndPreview = View,
         SpecialAccess = Yes,
+        // 056's main window locks and unlocks a patient's dental record with this right of the patient entity: its single
+        // execute-type right (as SpecialAccess); no bit is free.
+        Unlock = Yes,
+        // 056's main window keeps the clipboard while it is inactive for the users with the right numbered 2 (Create) of
+        // its own entity, under this name.
+        No2 = Create,
+        // 032's frmPivotReport lets a user create, delete and change the filter of a report with this right: create and
+        // modify (WRITE).
+        Stor = WRITE,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
         // 032's BusinessUI asks Allow of the general, patient, bank OCR and business entities (showing a group or
@@ -780,7 +795,9 @@ namespace OPUS.Main
         General = 1,
         // 067's PivotUserControl: ParamType 0 runs the query without parameters, 1 with the general ones.
         NoParams = None,
-        InParams = General
+        InParams = General,
+        // 032's frmPivotReport asks its report's dates (frmPivotGridParameters) for the general parameters under this name.
+        Date = General
     }
 
     [Serializable]
