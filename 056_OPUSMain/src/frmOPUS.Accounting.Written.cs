@@ -38,6 +38,28 @@ namespace OPUS.Main
             }
         }
 
+        private void OpenOutstandingSurvey(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetOutstandingSurvey(isStartedFromElderix);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuPayableSurvey_Click(object sender, EventArgs e)
+        {
+            OpenOutstandingSurvey(false);
+        }
+
         private void mnuDanmark_Click(object sender, EventArgs e)
         {
             try

@@ -59,22 +59,7 @@ namespace OPUS.BusinessLogic.Controllers
             return _accessor.GetEnterpriseSettings(entID);
         }
 
-        // 007's Journal (s8): an invoice (Betaling) row by its ID, whose PurreStatus tells whether it was handed on
-        // (exported); null when there is none.
-        public DataRow GetInvoiceRowFromID(int invoiceId)
-        {
-            var parameters = new System.Collections.Generic.List<SqlParameter> { new SqlParameter("@ID", invoiceId) };
-            DataTable t = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT * FROM Betaling WHERE ID = @ID", null, parameters).Tables[0];
-            return t.Rows.Count > 0 ? t.Rows[0] : null;
-        }
-
-        // 007's Journal (s8): the invoice was handed on (PurreStatus 4, exported, as 007's payment screen reads it).
-        public bool IsInvoiceExported(int invoiceId)
-        {
-            DataRow row = GetInvoiceRowFromID(invoiceId);
-            return row != null && row["PurreStatus"] != System.DBNull.Value && System.Convert.ToInt32(row["PurreStatus"]) == InvoiceExportedStatus;
-        }
-
+        // 007's Journal (s8): PurreStatus 4, exported, as 007's payment screen reads it.
         public const int InvoiceExportedStatus = 4;
     }
 }
