@@ -1,4 +1,4 @@
-// Members of the OpusConvert family moved unchanged out of their files, waiting: the classic licence reader BinReaderClassic (left out) and the Tanden message types of 022 (GetMessageResponseType, PaymentSpecificationResponseType).
+// Members of the OpusConvert family moved unchanged out of their files, waiting: the classic licence reader BinReaderClassic (left out).
 using System;
 using System.Windows.Forms;
 using System.Data.SqlClient;
@@ -202,98 +202,6 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6375_Update0AmountPaymentResponse", 6375, OpusAppVer.Opus60, 1447, OPUS.Main.OpusBuild.General)]
-        public void Convert6375_Update0AmountPaymentResponse()
-        {
-            string SQL = "SELECT SeFKResponseMessageID, XMLMessage FROM SeFKResponseMessage WHERE Handled = 1 AND ResponseType = " + (1).ToString();
-            string ErrorMessage = "";
-            int ErrorNumber = 0;
-            List<String> updateList = new List<string>();
-
-            DataSet dataSet = MSSQLDM.ExecuteSQLAdapter(SQL, ref ErrorNumber, ref ErrorMessage);
-            MemoryStream memoryStream = null;
-
-
-            for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
-            {
-                XmlSerializer xmlSer = new XmlSerializer(typeof(GetMessageResponseType));
-                BinaryFormatter formatter = new BinaryFormatter();
-                formatter.Binder = new ResponseMessageBinder();
-                memoryStream = new MemoryStream((byte[])dataSet.Tables[0].Rows[i]["XMLMessage"]);
-                // The stored bytes are a BinaryFormatter image of a GetMessageResponseType whose
-                // Item must be a PaymentSpecificationResponseType; any other Item type makes this
-                // cast throw and stops the whole step before anything is updated.
-                PaymentSpecificationResponseType paymentSpecificationResponseType = (PaymentSpecificationResponseType)((GetMessageResponseType)formatter.Deserialize(memoryStream)).Item;
-                memoryStream.Close();
-
-                // totalamount is a string; int.Parse throws on null, on decimals such as "0.00"
-                // and on values outside the Int32 range, which aborts the loop with no rows
-                // changed.
-                if (int.Parse(paymentSpecificationResponseType.totalamount) == 0)
-                    updateList.Add((string)dataSet.Tables[0].Rows[i]["SeFKResponseMessageID"].ToString()); 
-            }
-
-            // Builds a comma-separated list of the collected IDs, e.g. "12, 57, 301", for the IN
-            // clause below.
-            StringBuilder ids = new StringBuilder("");
-            for (int i = 0; i < updateList.Count; i++)
-            {
-                if (ids.Length > 0)
-                    ids.Append(", " + updateList[i]);
-                else
-                    ids.Append(updateList[i]);
-            }
-
-            SqlCommand Cmd;
-            SqlTransaction SqlTr;
-            SqlConnection Connection = new SqlConnection(LoginInfo.ConnectionString);
-            Connection.Open();
-
-            SqlTr = Connection.BeginTransaction();
-            try
-            {
-
-                // With no zero-amount responses the list is empty and "IN()" would be invalid SQL,
-                // so the update is skipped; the transaction is then left without a commit or
-                // rollback.
-                if (ids.Length > 0)
-                {
-                    Cmd = new SqlCommand("UPDATE SeFKResponseMessage SET Handled = 0 WHERE SeFKResponseMessageID in(" + ids.ToString() + ")", Connection, SqlTr);
-                    Cmd.CommandTimeout = 0;
-                    Cmd.CommandType = CommandType.Text;
-                    Cmd.ExecuteNonQuery();
-
-                    SqlTr.Commit();
-                }
-            }
-            catch (Exception exc)
-            {
-                SqlTr.Rollback();
-                throw exc;
-            }
-        }
-
-        /// <summary>
-        /// Limits what BinaryFormatter may create while reading stored responses to types from the
-        /// response type's assembly or the core library, excluding delegates and System.Security
-        /// types; any other type fails deserialization with a SerializationException.
-        /// </summary>
-        private sealed class ResponseMessageBinder : System.Runtime.Serialization.SerializationBinder
-        {
-            public override Type BindToType(string assemblyName, string typeName)
-            {
-                // Type.GetType returns null for a name it cannot resolve, which falls through to
-                // the exception below.
-                Type type = Type.GetType(typeName + ", " + assemblyName);
-                if (type != null
-                    && (type.Assembly == typeof(GetMessageResponseType).Assembly || type.Assembly == typeof(object).Assembly)
-                    && !typeof(Delegate).IsAssignableFrom(type)
-                    && (type.Namespace == null || !type.Namespace.StartsWith("System.Security")))
-                    return type;
-                throw new System.Runtime.Serialization.SerializationException("Type not allowed: " + typeName);
-            }
-        }
-
         /// <summary>
         /// Convert classic bin file to Rome compliant XML-license.
         /// </summary>

@@ -96,5 +96,20 @@ namespace DataAccess.Tests
             SqlException sql = Assert.IsAssignableFrom<SqlException>(ex.InnerException);
             Assert.Equal("DELETE FROM Prices WHERE PriceList_GUID = '0A59C942-843D-4337-A40F-0F3872B49738';", sql.Data["OriginalSql"]);
         }
+
+        [Fact]
+        public void Convert6375_RunByItsNumber_ReadsTheStoredPaymentResponses()
+        {
+            // The zero-amount payment step (first-schema responses) runs by its number; its SELECT
+            // reaches the connection (no server here) and the step fails under its own name.
+            LoginInfo login = new LoginInfo();
+            login.ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=Opus;User ID=opus;Password=a;Connect Timeout=1";
+            MSSQLDM dm = new MSSQLDM();
+            dm.LoginInfo = login;
+
+            var ex = Assert.Throws<OpusException>(() => dm.RunConvert((short)6375));
+
+            Assert.Equal("Convert6375_Update0AmountPaymentResponse", ex.Message);
+        }
     }
 }
