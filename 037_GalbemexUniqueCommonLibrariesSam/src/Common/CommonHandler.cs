@@ -50,6 +50,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return GetTarget<T>();
         }
 
+        /// <summary>The current target, or null when nothing is targeted.</summary>
+        protected object GetTarget()
+        {
+            return TargetStack.Count == 0 ? null : TargetStack.Peek();
+        }
+
         /// <summary>The type of the current target, or null when nothing is targeted.</summary>
         protected Type GetTargetType()
         {

@@ -11,7 +11,7 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MessageCodes;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Namespaces;
+using static Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Namespaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJLegemiddel

@@ -1,6 +1,6 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
 // (HenvisningHandler 1.0, SMSLinkHandler, EPJ Ekstrakt/Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
-// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Labsvar, Pomelding v15, EPJ Legemiddel,
+// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Labsvar, Pomelding v15,
 // EPJ MsgHead, Sysvak Sok, Rekvisisjon: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The name 'HenvisningHandler' does not exist in the current context
 using System;
@@ -91,8 +91,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new EPJCaveHandler(xmlMessage, verifySchema);
                 case MessageType.EPJJOURNALNOTAT:
                     return new EPJJournalnotatHandler(xmlMessage, verifySchema);
-                case MessageType.EPJLEGEMIDDEL:
-                    return new EPJLegemiddelHandler(xmlMessage, verifySchema);
                 case MessageType.EPJMSGHEAD:
                     return new EPJMsgHeadHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKHENDELSERESPONSE:
