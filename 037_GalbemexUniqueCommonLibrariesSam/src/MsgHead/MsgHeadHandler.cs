@@ -660,6 +660,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 contentType = doc.__ContentType.__V;
         }
         // OPUS (022 KITHXmlHelper) passes only the leading arguments of AddDocumentTarget and AddRefDocTarget.
+        /// <summary>A document with no content description (EPJMsgHeadHandler: one a payload).</summary>
+        public void AddDocumentTarget()
+        {
+            AddDocumentTarget(null, null, null, null);
+        }
+
+        /// <summary>A reference to a document with no issue date or type (EPJMsgHeadHandler: one a payload).</summary>
+        public void AddRefDocTarget()
+        {
+            AddRefDocTarget(null, null);
+        }
+
         public void AddDocumentTarget(string contentType, string contentDescription,
             string contentCategory, string consent, string annotation = null,
             DateTime? fromDate = null, DateTime? toDate = null, string oidRef = null, string enquiryRefId = null)

@@ -1,7 +1,6 @@
 // Gap: the content classes of the EPJ medication component (Legemidler, root in the epj3 namespace) that
 // EPJLegemiddelHandler reads and writes, absent from the first commit; written from the handler's uses. Element names
-// are the field names without "__"; the meta attributes are those of the EPJ components (EPJMessageHandler reads them by
-// name; tilleggsinfoEPJKomponent gives their form). Which parent holds which child follows the handler's targeting.
+// are the field names without "__"; the meta attributes are EPJKomponent's. Which parent holds which child follows the handler's targeting.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -14,26 +13,11 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJLegemiddel.XmlClasses
 {
     /// <summary>
-    /// The meta attributes every EPJ medication component carries.
+    /// An EPJ medication component: the EPJ meta attributes, marked as medication information.
     /// </summary>
     [Serializable]
-    public abstract class LegemiddelKomponent : ConvertToTypeBase, IMetaInfoContainer
+    public abstract class LegemiddelKomponent : EPJKomponent
     {
-        [XmlAttribute(AttributeName = "basiskomponenttype", Namespace = "http://www.kith.no/xmlstds/epj/meta/2008-02-20"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public basiskomponenttype __basiskomponenttype;
-        [XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool __basiskomponenttypeSpecified;
-        [XmlAttribute(AttributeName = "komponenttype", DataType = "string", Namespace = "http://www.kith.no/xmlstds/epj/meta/2008-02-20"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __komponenttype;
-        [XmlAttribute(AttributeName = "informasjonskategori", Namespace = "http://www.kith.no/xmlstds/epj/meta/2008-02-20"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public informasjonskategori __informasjonskategori;
-        [XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool __informasjonskategoriSpecified;
-        [XmlAttribute(AttributeName = "komponentID", Form = XmlSchemaForm.Unqualified, DataType = "string"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __komponentID;
-        [XmlAttribute(AttributeName = "referanseViktigTilleggsinfo", Form = XmlSchemaForm.Unqualified, DataType = "string"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __referanseViktigTilleggsinfo;
-
         /// <summary>
         /// Marks the component as medication information. No file gives the basic component type or the component type
         /// identifier of these components, so those stay unset.
@@ -41,20 +25,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public void setMetaData()
         {
             this.informasjonskategori = informasjonskategori.Legemidler;
-        }
-
-        [XmlIgnore]
-        public basiskomponenttype basiskomponenttype
-        {
-            get { return __basiskomponenttype; }
-            set { __basiskomponenttype = value; __basiskomponenttypeSpecified = true; }
-        }
-
-        [XmlIgnore]
-        public informasjonskategori informasjonskategori
-        {
-            get { return __informasjonskategori; }
-            set { __informasjonskategori = value; __informasjonskategoriSpecified = true; }
         }
     }
 

@@ -1,7 +1,7 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
-// (HenvisningHandler 1.0, SMSLinkHandler, EPJ Ekstrakt/Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
+// (HenvisningHandler 1.0, SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
 // HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Labsvar, Pomelding v15,
-// EPJ MsgHead, Sysvak Sok, Rekvisisjon: left out, their XML classes are absent). Moved unchanged; left out (README).
+// Sysvak Sok, Rekvisisjon: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The name 'HenvisningHandler' does not exist in the current context
 using System;
 using System.IO;
@@ -85,14 +85,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     // This handler takes no verifySchema argument, so schema checking is never
                     // applied on this branch.
                     return new SMSLinkHandler(xmlMessage);
-                case MessageType.EPJEKSTRAKT:
-                    return new EPJEkstraktHandler(xmlMessage, verifySchema);
                 case MessageType.EPJCAVE:
                     return new EPJCaveHandler(xmlMessage, verifySchema);
                 case MessageType.EPJJOURNALNOTAT:
                     return new EPJJournalnotatHandler(xmlMessage, verifySchema);
-                case MessageType.EPJMSGHEAD:
-                    return new EPJMsgHeadHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKHENDELSERESPONSE:
                     return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKKODEVERKREQUEST:

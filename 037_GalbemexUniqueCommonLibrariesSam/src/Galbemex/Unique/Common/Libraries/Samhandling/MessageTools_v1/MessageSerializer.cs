@@ -127,6 +127,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new EPJTilleggsinfoHandler(xmlMessage, verifySchema);
                 case MessageType.EPJLEGEMIDDEL:
                     return new EPJLegemiddelHandler(xmlMessage, verifySchema);
+                case MessageType.EPJEKSTRAKT:
+                    return new EPJEkstraktHandler(xmlMessage, verifySchema);
+                case MessageType.EPJMSGHEAD:
+                    return new EPJMsgHeadHandler(xmlMessage, verifySchema);
 
                 case MessageType.SYSVAKHENDELSEREQUEST:
                     return new SysvakHendelseRequestHandler(xmlMessage, verifySchema);

@@ -1,0 +1,34 @@
+using System.IO;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJEkstrakt;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJTilleggsinfo;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MsgHead;
+using Xunit;
+
+namespace Samhandling.Tests
+{
+    /// <summary>
+    /// The EPJ extract: a MsgHead whose first payload is the extract's node tree and whose next payload is the
+    /// component the node stands for; the extract is read back through MessageSerializer.
+    /// </summary>
+    public class EPJMsgHeadTests
+    {
+        [Fact]
+        public void Extract_is_sent_first_in_the_MsgHead_with_a_node_for_each_component()
+        {
+            var tilleggsinfo = new EPJTilleggsinfoHandler();
+            var msg = new EPJMsgHeadHandler();
+            string id = msg.AddTopLevelDocument(tilleggsinfo);
+
+            var sent = new MsgHeadHandler(msg.SerializeMessage(false), false);
+
+            Assert.Equal(2, sent.PayloadCount);
+            sent.GetPayloadAtIndex(0, out MemoryStream payload);
+            var extract = Assert.IsType<EPJEkstraktHandler>(MessageSerializer.DeserializeMessageAutoDetect(payload, true));
+            var node = extract.Find(id);
+            Assert.Equal((tilleggsinfo.KomponentId, "2.16.578.1.12.4.1.6.14.50302.0"), (node.__komponentID, node.__komponenttype));
+            Assert.Same(node, Assert.Single(extract.Node.__NodeCollection));
+        }
+    }
+}
