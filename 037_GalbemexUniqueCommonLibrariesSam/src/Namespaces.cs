@@ -905,7 +905,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages
 
 			[Serializable]
 			[XmlRoot(ElementName = "Message", IsNullable = false, Namespace = Henvisning_v11_2012_02_15.Namespace)]
-			public class RootTag : Henvisning11.XmlClasses.Henvisning11
+			public class RootTag : Henvisning11.Henvisning11
 			{
 			}
 

@@ -19,6 +19,8 @@ using MessageHelper = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_
 using BasicHcpInfo = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec.HcpInfo;
 using BasicInstInfo = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec.InstInfo;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.Interfaces;
+using IPatientParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11.XmlClasses.IPatientParent;
+using IAddressParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11.XmlClasses.IAddressParent;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11
 {
@@ -1900,9 +1902,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 				return null;
 
 			XmlDocument doc = new XmlDocument();
-			// Loading with a throwing resolver keeps external entities and DTDs referenced by the
+			// Loading with no resolver keeps external entities and DTDs referenced by the
 			// attachment from being fetched.
-			doc.XmlResolver = XmlResolver.ThrowingResolver;
+			doc.XmlResolver = null;
 			doc.LoadXml(xmlOuter);
 			MemoryStream memoryStream = new MemoryStream();
 			XmlWriter writer = XmlWriter.Create(memoryStream);

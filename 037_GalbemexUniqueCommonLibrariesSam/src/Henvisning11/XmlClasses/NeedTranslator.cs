@@ -3,8 +3,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	using System.Xml.Serialization;
 	using System;
 	using System.Xml.Schema;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.XmlValidation;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Abstract.Validation;
 	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 	using System.ComponentModel;
 	using System.CodeDom.Compiler;

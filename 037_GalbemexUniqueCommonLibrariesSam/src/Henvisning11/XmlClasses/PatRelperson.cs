@@ -3,8 +3,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	using System.Xml.Serialization;
 	using System;
 	using System.Xml.Schema;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.XmlValidation;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Abstract.Validation;
 	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 	using System.CodeDom.Compiler;
 
@@ -15,7 +13,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	/// </summary>
 	[Serializable]
 	[System.Xml.Serialization.XmlRootAttribute(ElementName="PatRelperson", IsNullable=false)]
-	public class PatRelperson : Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Okonomi18.XmlClasses.IConsentParent, Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Okonomi18.XmlClasses.IAddressParent {
+	public class PatRelperson : IConsentParent, IAddressParent {
 		
 		/// <summary>
 		/// Each public field maps to one qualified element. With IsNullable=false, a null field is
@@ -73,24 +71,24 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// The Address property reads and writes this field, so setting either one changes the same
 		/// element.
 		/// </summary>
-		[System.Xml.Serialization.XmlElementAttribute("Address", typeof(Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Address), Form=System.Xml.Schema.XmlSchemaForm.Qualified, IsNullable=false)]
+		[System.Xml.Serialization.XmlElementAttribute("Address", typeof(Address), Form=System.Xml.Schema.XmlSchemaForm.Qualified, IsNullable=false)]
 		[System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)]
-		public Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Address __Address;
+		public Address __Address;
 		
 		/// <summary>
 		/// The Consent property reads and writes this field. A null consent means no Consent
 		/// element is written.
 		/// </summary>
-		[System.Xml.Serialization.XmlElementAttribute("Consent", typeof(Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Consent), Form=System.Xml.Schema.XmlSchemaForm.Qualified, IsNullable=false)]
+		[System.Xml.Serialization.XmlElementAttribute("Consent", typeof(Consent), Form=System.Xml.Schema.XmlSchemaForm.Qualified, IsNullable=false)]
 		[System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)]
-		public Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Consent __Consent;
+		public Consent __Consent;
 		
 		/// <summary>
 		/// XmlIgnore keeps the serializer from writing Consent a second time next to the __Consent
 		/// field.
 		/// </summary>
 		[System.Xml.Serialization.XmlIgnore]
-		public Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Consent Consent {
+		public Consent Consent {
 			get {
 				return this.__Consent;
 			}
@@ -104,7 +102,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// field.
 		/// </summary>
 		[System.Xml.Serialization.XmlIgnore]
-		public Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.Address Address {
+		public Address Address {
 			get {
 				return this.__Address;
 			}

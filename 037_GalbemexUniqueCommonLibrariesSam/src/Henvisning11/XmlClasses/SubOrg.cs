@@ -3,8 +3,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	using System.Xml.Serialization;
 	using System;
 	using System.Xml.Schema;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.XmlValidation;
-	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Abstract.Validation;
 	using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 	using System.CodeDom.Compiler;
 
@@ -15,7 +13,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	/// </summary>
 	[Serializable]
 	[System.Xml.Serialization.XmlRootAttribute(ElementName="SubOrg", IsNullable=false)]
-	public class SubOrg : Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Okonomi18.XmlClasses.ISubOrgParent {
+	public class SubOrg : ISubOrgParent {
 		
 		[System.Xml.Serialization.XmlElementAttribute("Name", Form=System.Xml.Schema.XmlSchemaForm.Qualified, DataType="string", IsNullable=false)]
 		[System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)]

@@ -5,6 +5,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exception
 	class InvalidTargetException : ApplicationException
     {
 		/// <summary>
+		/// The current target is of a type that implements none of the interfaces the call needs.
+		/// </summary>
+		public InvalidTargetException(Type target, params Type[] requested)
+			: base("Invalid target " + (target == null ? "<no target>" : target.FullName) + "; expected one of: " + string.Join(", ", ToStringArray(requested)))
+		{
+		}
+
+		/// <summary>
 		/// A null or empty array becomes a single placeholder entry, so the joined output is never
 		/// empty.
 		/// </summary>
