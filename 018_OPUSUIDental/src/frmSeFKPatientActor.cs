@@ -1973,6 +1973,7 @@ namespace OPUS.UI.Dental
             this.cmdCheckPatient.Text = "Update from SIO";
             this.cmdCheckPatient.TextAlign = System.Drawing.ContentAlignment.MiddleRight;
             this.cmdCheckPatient.UseVisualStyleBackColor = false;
+            this.cmdCheckPatient.Click += new System.EventHandler(this.checkPatient_Click);
             // 
             // gridExtendedInfo
             // 
@@ -2323,5 +2324,150 @@ namespace OPUS.UI.Dental
 
         #endregion
 
+        private void checkPatient_Click(object sender, EventArgs e)
+        {
+            frmSynchronousStatusInfo frmssi = new frmSynchronousStatusInfo(1);
+            OPUS.Global.OpusGlobal opusMain = OPUS.Global.OpusGlobal.Instance();
+            bool isRegistred = true;
+
+            try
+            {
+                if (!CheckForeignID()) return;
+
+                frmssi.Show();
+                // This lets the status window paint before the blocking web service call freezes
+                // the UI thread.
+                Application.DoEvents();
+
+                DataSet dsf = null;
+
+                // The service method follows the configured service version. From Version5 on, the
+                // clinic number is also sent. If no branch matches, dsf stays null, and reading
+                // its tables below throws into the catch.
+                if (opusMain.App.FKServiceVersion == FKServiceVersion.Version1)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V2(
+                        opusMain.ActiveBusiness.ActorID,
+                        opusMain.ActiveBusiness.OrgNo,
+                        _actorID,
+                        this._ssn,
+                        this._country,
+                        this._EUCertificateNo,
+                        this._passportNo,
+                        true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version2)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V3(
+                        opusMain.ActiveBusiness.ActorID,
+                        opusMain.ActiveBusiness.OrgNo,
+                        _actorID,
+                        this._ssn,
+                        this._country,
+                        this._EUCertificateNo,
+                        this._passportNo,
+                        true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version3)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V4(
+                        opusMain.ActiveBusiness.ActorID,
+                        opusMain.ActiveBusiness.OrgNo,
+                        _actorID,
+                        this._ssn,
+                        this._country,
+                        this._EUCertificateNo,
+                        this._passportNo,
+                        true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version4)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V5(
+                       opusMain.ActiveBusiness.ActorID,
+                       opusMain.ActiveBusiness.OrgNo,
+                       _actorID,
+                       this._ssn,
+                       this._country,
+                       this._EUCertificateNo,
+                       this._passportNo,
+                       true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version5)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V6(
+                       opusMain.ActiveBusiness.ActorID,
+                       opusMain.ActiveBusiness.ClinicNo,
+                       opusMain.ActiveBusiness.OrgNo,
+                       _actorID,
+                       this._ssn,
+                       this._country,
+                       this._EUCertificateNo,
+                       this._passportNo,
+                       true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version6)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V7(
+                       opusMain.ActiveBusiness.ActorID,
+                       opusMain.ActiveBusiness.ClinicNo,
+                       opusMain.ActiveBusiness.OrgNo,
+                       _actorID,
+                       this._ssn,
+                       this._country,
+                       this._EUCertificateNo,
+                       this._passportNo,
+                       true
+                    );
+                }
+                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version7)
+                {
+                    dsf = opusMain.DentalWebService.TandenCheckPatient_V8(
+                       opusMain.ActiveBusiness.ActorID,
+                       opusMain.ActiveBusiness.ClinicNo,
+                       opusMain.ActiveBusiness.OrgNo,
+                       _actorID,
+                       this._ssn,
+                       this._country,
+                       this._EUCertificateNo,
+                       this._passportNo,
+                       true
+                    );
+                }
+
+                // The status window is closed before the form is refilled. The catch closes it
+                // too, so it never stays open after a failure.
+                frmssi.Close();
+
+                // The form is reloaded from stored data after the check. This call may itself show
+                // the create controls, so the lines below then set them again from the response.
+                this.FillFormData(_actorID);
+
+                // Registration is decided from the fresh response, not from the reloaded row. If
+                // the response holds no patient row, the patient counts as registered and the
+                // create controls are hidden.
+                if (dsf.Tables["SeFKPatientActor"].Rows.Count > 0 && !dsf.Tables["SeFKPatientActor"].Rows[0]["FkRegistered"].NotDBNullBool())
+                {
+                    isRegistred = false;
+                }
+
+                // Visa Skapa FK-patient knapp om patienten inte registrerad hos FK...
+                this.cmdCreatePatient.Visible = !isRegistred;
+                this.lblError.Visible = !isRegistred;
+                this.lblCreatePatient.Visible = !isRegistred;
+
+                // Informera att uppgifter har ändrats
+                opusMain.RefreshActiveCustomer(this, OPUS.Global.enumCustomerChangedType.InsuranceChanged);
+            }
+            catch (Exception ex)
+            {
+                frmssi.Close();
+                HandleError(ex);
+            }
+        }
     }
 }

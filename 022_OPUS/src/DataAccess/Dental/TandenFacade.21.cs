@@ -876,5 +876,29 @@ namespace OPUS.DataAccess.Dental
             modifier.SaveSeDentalcareContractMessage_V3(ref sqlConn, ref sqlTransaction, updatedDataSet);
         }
 
+
+        /// <summary>
+        /// Checks each patient in actors against the agency. The identity and its kind are worked
+        /// out per patient before the check.
+        /// </summary>
+        public void CheckPatients_V5(List<int> actors, int businessID, string userSSN, string orgNo, bool alwaysCheck)
+        {
+            TandenFetcher fet = new TandenFetcher();
+            fet.LoginInfo = LoginInfo;
+
+            DataSet ds = fet.GetPatientFKSubmitInfo(actors);
+            ItemChoiceType patIDType;
+            string patID;
+
+            foreach (DataRow dr in ds.Tables["Patient"].Rows)
+            {
+                // The kind is reset on every row because GetPatientIdentity_V5 may change it
+                // through ref. Without the reset, one patient's kind would carry over to the next.
+                patIDType = ItemChoiceType.socialsecuritynumber;
+                patID = this.GetPatientIdentity_V5(Int32.Parse(dr["ActorID"].ToString()), ref patIDType, dr["Country"].ToString(), dr["DisplayedPersonalNo"].ToString(), dr["EuCertificateNo"].ToString(), dr["PassportNo"].ToString());
+                TandenCheckPatient_V5(userSSN, businessID, Int32.Parse(dr["ActorID"].ToString()), patID, patIDType, orgNo, alwaysCheck);
+            }
+
+        }
     }
 }
