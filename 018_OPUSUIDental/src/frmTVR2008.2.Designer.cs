@@ -664,6 +664,7 @@ namespace OPUS.UI.Dental {
             this.cmdSave.TabIndex = 12;
             this.cmdSave.Text = "Spara (skickas ej)";
             this.cmdSave.UseVisualStyleBackColor = false;
+            this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
             // 
             // cmdSavePreassessment
             // 
@@ -932,6 +933,7 @@ namespace OPUS.UI.Dental {
             this.cmdSuperValidateTVR.TabIndex = 32;
             this.cmdSuperValidateTVR.Text = "Kontrollera, skicka och stäng";
             this.cmdSuperValidateTVR.UseVisualStyleBackColor = false;
+            this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
             // 
             // btnSubmitClaim
             // 
@@ -957,6 +959,7 @@ namespace OPUS.UI.Dental {
             this.btnValidateRequest.TabIndex = 28;
             this.btnValidateRequest.Text = "Kontrollera";
             this.btnValidateRequest.UseVisualStyleBackColor = false;
+            this.btnValidateRequest.Click += new System.EventHandler(this.btnValidateRequest_Click);
             // 
             // cmdSubmitPreassessment
             // 
@@ -984,6 +987,7 @@ namespace OPUS.UI.Dental {
             this.cmdValidatePreassessment.Text = "Validera FHP";
             this.cmdValidatePreassessment.UseVisualStyleBackColor = false;
             this.cmdValidatePreassessment.Visible = false;
+            this.cmdValidatePreassessment.Click += new System.EventHandler(this.cmdValidatePreassessment_Click);
             // 
             // gbSTB
             // 

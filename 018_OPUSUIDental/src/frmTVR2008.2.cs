@@ -840,5 +840,159 @@ namespace OPUS.UI.Dental
                 fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
             }
         }
+
+        /// <summary>
+        /// Same steps as V4, against version 5. The final approval goes through
+        /// IsClaimFullyApproved, which fails unvalidated claims and passes pre-assessed ones.
+        /// </summary>
+        private Boolean ValidateRequest_V5(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse4Type_V5 = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount=0;
+                int untreatedTeethCount=0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate= DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan || 
+                    _claimMode == FKClaimMode.PlanSend || 
+                    _claimMode == FKClaimMode.Correction || 
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+                
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgif
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V5(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. Any other response leaves
+                    // claimResponse4Type_V5 null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type))
+                    {
+                        claimResponse4Type_V5 = (OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        if (claimResponse4Type_V5 != null)
+                        {
+                            decimal fkAmount = decimal.Parse(claimResponse4Type_V5.claimamount.ToString().Replace(".", ","));
+                            decimal opusAmount = decimal.Parse(opusEstClaimAmount.ToString().Replace(".", ","));
+                        }
+                        SetClaimResponseIfNull_V5(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // If the service returns an amount of zero, the earlier ClaimAmountResult is
+                    // kept.
+                    if (claimResponse4Type_V5.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse4Type_V5.claimamount;
+                    }
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                        claimValidated = IsClaimFullyApproved();
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V5(totSelectedAmount, errorResponseCode);
+                }
+                
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
     }
 }

@@ -232,5 +232,46 @@ namespace OPUS.UI.Dental
                     latest = (DateTime)file["RegDate"];
             lblFileStatusInformation.Text = string.Format(_fileStatusInformationFormat, sent.Rows.Count, latest.ToShortDateString());
         }
+
+        /// <summary>Validates with the web method of the active FK version (_V2 .. _V8).</summary>
+        private bool ValidateRequest(bool showContinueMessage, bool showValidatedOkMsg)
+        {
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.VersionFKInterface2ab_1: return ValidateRequest_V2(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2ab_2: return ValidateRequest_V3(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_1: return ValidateRequest_V4(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_2: return ValidateRequest_V5(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_3: return ValidateRequest_V6(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_5: return ValidateRequest_V7(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_8: return ValidateRequest_V8(showContinueMessage, showValidatedOkMsg);
+            }
+            return false;
+        }
+
+        private void cmdSave_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (_opusGlb.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
+                    SaveClaim_V8();
+                else if (ValidateRequest(false, false))
+                    SaveValidatedClaimRequest(true, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void cmdValidatePreassessment_Click(object sender, EventArgs e)
+        {
+            ValidateRequest(true, true);
+        }
+
+        private void btnValidateRequest_Click(object sender, EventArgs e)
+        {
+            ValidateRequest(true, true);
+        }
     }
 }

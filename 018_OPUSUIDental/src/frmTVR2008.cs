@@ -777,5 +777,83 @@ namespace OPUS.UI.Dental
         {
             this.SendPreAssessmentRequest();
         }
+
+        private void cmdSuperValidateTVR_Click(object sender, EventArgs e)
+        {
+            // Sio10T must be refreshed from the validation service before it is applied. If the
+            // refresh fails, nothing else runs.
+            if (!UpdateSio10T())
+            {
+                UserMessage.ShowWarning(SioValidatorHelper.ValidationServiceIsOfflineTryAgain);
+                return;
+            }
+            ApplySio10T();
+            cmdSuperValidateTVR.Enabled = false;
+            var frmInfo = new frmSynchronousStatusInfo(1);
+            try
+            {
+                // Checks run in this order and stop at the first failure. The tooth count is
+                // checked with true here, while saving a pre-assessment passes false. The STB
+                // check runs only when STB is ticked.
+                if (!ShouldATBBeUsed()) return;
+                if (!CheckSTBAmountAndGroup()) return;
+                if (!verifyToothCount(true)) return;
+                if (cbUseSTB.Checked)
+                {
+                    if (!IsSTBOk()) return;                    
+                }
+                if (_claim.HasClaim)
+                {
+                    // frmInfo is passed by ref, so the version-specific method may replace or
+                    // close it. Here it is closed only when an exception is caught.
+                    SuperValidateTVR(ref frmInfo);
+                }
+            }
+            catch (Exception ex)
+            {
+                frmInfo.Close();
+                HandleError(ex);
+            }
+        }
+
+        private void SuperValidateTVR(ref frmSynchronousStatusInfo frmInfo)
+        {
+            // Dispatches on FK service version. A version not listed here does nothing.
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_03)
+            {
+                this.SuperValidateTVR_V2(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_09)
+            {
+                this.SuperValidateTVR_V3(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2010_03)
+            {
+                this.SuperValidateTVR_V4(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2012_10)
+            {
+                this.SuperValidateTVR_V5(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2014_02)
+            {
+                this.SuperValidateTVR_V6(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2018_04)
+            {
+                this.SuperValidateTVR_V7(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2023_01)
+            {
+                this.SuperValidateTVR_V8(ref frmInfo);
+                return;
+            }
+        }
     }
 }
