@@ -563,5 +563,34 @@ namespace OPUS.UI.Dental
             }
             catch (Exception ex) { HandleError(ex); }
         }
+
+        private void mnuSetClaimID_Click(object sender, EventArgs e)
+        {
+            if (gridTVRRows.CurrentCell == null) return;
+            try
+            {
+                DataRowView drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
+                string sDagenKod = "Kontakta Opus support för dagens kod\nKOD:" + (OpusGlobal.Instance().ActiveBusiness.BLID * 6).ToString();
+                double d = (OpusGlobal.Instance().ActiveBusiness.BLID * 6) * DateTime.Today.ToOADate();
+                string sNyttUpp = UserMessage.InputBox(this, "Dagen kod", sDagenKod, "", HorizontalAlignment.Left, 130);
+                if (sNyttUpp == "" || d != double.Parse(sNyttUpp))
+                {
+                    UserMessage.ShowWarning("Fel kod angiven!");
+                    return;
+                }
+                int _SeClaimmessageID = int.Parse(drv["SeClaimMessageID"].ToString());
+                string newvalue = "";
+                frmChangeValue fs = new frmChangeValue("Ändra claim ID", "Ange nytt värde för claim ID:");
+                if (fs.ShowDialog(this, ref newvalue) == DialogResult.OK)
+                {
+                    if (_uiTVR2008Dental.UpdateClaimIDBySeClaimMessageID(_SeClaimmessageID, newvalue))
+                    {
+                        drv["ClaimID"] = newvalue;
+                        drv.EndEdit();
+                    }
+                }
+            }
+            catch (Exception ex) { UserMessage.ShowError(ex.Message); }
+        }
     }
 }

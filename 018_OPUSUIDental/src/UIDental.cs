@@ -97,5 +97,16 @@ namespace OPUS.UI.Dental {
 
 
 
+		public void OpenInitialBalance(Form mdiParent, OPUS.Main.BalanceLoadType loadType, DateTime invoiceDueDate) {
+			if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient)) {
+				(new OPUS.Original.Service()).OpenInitialBalance(mdiParent, (short)loadType, invoiceDueDate);
+			}
+		}
+
+		public void OpenInitialBalance(Form mdiParent, OPUS.Main.BalanceLoadType loadType) {
+			if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient)) {
+				(new OPUS.Original.Service()).OpenInitialBalance(mdiParent, (short)loadType);
+			}
+		}
 	}
 }

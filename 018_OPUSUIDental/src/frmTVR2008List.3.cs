@@ -449,5 +449,174 @@ namespace OPUS.UI.Dental
             }
 
         }
+
+        private void SubmitAndSaveClaim(ref DataSet dsTemp, ref DataSet dsWithErrors)
+        {
+            OpusGlobal global = OpusGlobal.Instance();
+            // Patient identity data is added to the claim set before submit. The column names
+            // passed below tell the service where to find each identifier in the SEFKPatientActor
+            // table.
+            dsTemp = global.DentalWebService.GetSeFKPatientByActors(dsTemp, "SeClaimMessage", "PatientActor_ID");
+
+            // The version branches are exclusive. If the configured FKServiceVersion matches none
+            // of them, nothing is sent and dsWithErrors is left unchanged.
+            if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V2(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+            else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V3(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V4(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V5(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V6(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V7(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V8(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+		}
+
+        private void btnHandlePayment_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Processing is blocked while any payment specification window is open.
+                if (OpusGlobal.Instance().CheckOpenMDIWindow(null, new OpusWindowEventArgs(Guid.Empty, 0, OpusWindowType.PaymentSpecification)))
+                {
+                    UserMessage.ShowWarning("Ett betalspecifikation-fönster är öppet!\nDetta fönster måste stängas innan betalspecifikationen kan processas!");
+                    return;
+                }
+
+                // Returns quietly when there are no rows or no selection.
+                if (gridPayments.RowCount < 1 || gridPayments.SelectedRows.Count < 1)
+                    return;
+
+                // Only rows with a response request ID can be processed. Other rows are ignored
+                // without a message.
+                if (gridPayments.SelectedRows[0].Cells["SeFKResponseMessageRequestID"].Value != DBNull.Value)
+                {
+                    Guid seRequestMessageID = new Guid(gridPayments.SelectedRows[0].Cells["SeFKResponseMessageRequestID"].Value.ToString());
+                 
+
+                    // Holding Ctrl skips the discrepancy check and processes the payment directly.
+                    if ((Control.ModifierKeys & Keys.Control) == Keys.Control)
+                    {
+                        Cursor = Cursors.WaitCursor;
+                        HandlePayment();
+                        Cursor = Cursors.Default;
+                    }
+                    else
+                    {
+                        frmPaymentSpecification frm = new frmPaymentSpecification(seRequestMessageID, -1, -1);
+                        Cursor = Cursors.WaitCursor;
+                        // frm is created only to count discrepancies. It is shown only if the user
+                        // agrees to auto-correct. In that case HandlePayment is not called, and
+                        // the user must press the button again afterwards.
+                        int errors = frm.GetErrors();
+                        Cursor = Cursors.Default;
+                        if (errors > 0)
+                        {
+                            if (UserMessage.ShowQuestion("Betalspecifikationen innehåller avvikelser som måste autokorrigeras innan hantering.\nOBS! Belopp som autokorrigerats kommer att påverka patientens journal.\n\nVill du öppna betalspecifikation och autokorrigera avvikelser nu?\n\nOm Ja - Gör följande i betalspecifikationen:\nNotera patientnr/personnr på rader med korrigeringar.\nKlicka Korrigera alla - Stäng - Hantera betalning.") == DialogResult.Yes)
+                                frm.ShowDialog();
+                        }
+                        else
+                        {
+                            Cursor = Cursors.WaitCursor;
+                            HandlePayment();
+                            Cursor = Cursors.Default;
+                        }
+                    }
+                }
+
+            }
+            catch (Exception ex)
+            {
+                Cursor = Cursors.Default;
+                HandleError(ex);
+            }
+        }
+
+        private void submitClaim(bool submitAll)
+        {
+            // Clone copies only the schema, including the SeClaimMessage/SeClaimMessageTreatments
+            // tables, so ImportRow can add selected rows without touching the source set.
+            DataSet dsTemp = _dsClaimMessage.Clone();
+            DataSet dsToComplete = _dsClaimMessage.Clone();
+            List<int> oldTVR = new List<int>();
+            DataSet dsWithErrors = null;
+
+            //Clear error messages
+            ClearErrorMessagesInGrid();
+
+            if (submitAll) //Submit all untreated claims
+            {
+                foreach (DataGridViewRow dgwr in gridTVRRows.Rows)
+                {
+                    if (Convert.ToInt32(dgwr.Cells["Submitted"].Value) == 0)
+                    {
+                        DataRow[] filteredClaim = _dsClaimMessage.Tables["SeClaimMessage"].Select("SeClaimMessageID = " + dgwr.Cells["SeClaimMessageID"].Value);
+                        // Claims that fail the 14-day rule are not submitted. Their IDs are
+                        // collected so the grid can show the late-reason message on those rows
+                        // after the refresh.
+                        if (!Check14dayRule(dgwr))
+                        {
+                            oldTVR.Add(int.Parse(dgwr.Cells["SeClaimMessageID"].Value.ToString()));
+                        }
+                        else
+                        {
+                            // filteredClaim[0] assumes every grid row has a matching
+                            // SeClaimMessage row. An empty Select result would throw here.
+                            DataRow[] treatments = filteredClaim[0].GetChildRows("SeClaimMessageTreatments");
+                            AddClaim(filteredClaim[0], treatments, ref dsTemp, ref dsToComplete);
+                        }
+                    }
+                }
+            }//Submit all untreated claims
+            else
+            {//Submit all claims except today
+                foreach (DataGridViewRow dgwr in gridTVRRows.Rows)
+                {
+                    // Only unsent claims created on or before 23:59 yesterday qualify. Claims from
+                    // today stay in the list. Example: on the 10th, the cutoff is the 9th at
+                    // 23:59:00, so a claim created on the 9th at 23:59:30 is compared as later
+                    // than the cutoff and is left out.
+                    if (Convert.ToInt32(dgwr.Cells["Submitted"].Value) == 0 && (DateTime.Compare((DateTime)dgwr.Cells["CreatedDate"].Value, new DateTime(DateTime.Today.AddDays(-1).Year, DateTime.Today.AddDays(-1).Month, DateTime.Today.AddDays(-1).Day, 23, 59, 0)) <= 0))
+                    {
+                        DataRow[] filteredClaim = _dsClaimMessage.Tables["SeClaimMessage"].Select("SeClaimMessageID = " + dgwr.Cells["SeClaimMessageID"].Value);
+                        if (!Check14dayRule(dgwr))
+                        {
+                            oldTVR.Add(int.Parse(dgwr.Cells["SeClaimMessageID"].Value.ToString()));
+                        }
+                        else
+                        {
+                            DataRow[] treatments = filteredClaim[0].GetChildRows("SeClaimMessageTreatments");
+                            AddClaim(filteredClaim[0], treatments, ref dsTemp, ref dsToComplete);
+                        }
+                    }
+                }//Submit all claims except today
+            }
+
+            // The service is called only when at least one claim was collected. If nothing was
+            // collected, dsWithErrors stays null, and the later steps check for that.
+            if (dsTemp.Tables["SeClaimMessage"].Rows.Count > 0)
+            {
+                SubmitAndSaveClaim(ref dsTemp, ref dsWithErrors);
+            }
+
+            //Uppdatera gridTVRRow med klara och mottagna tvåer efter skick.
+            fillFormData();
+
+            //Set error messages in grid
+            SetGridTVRRowsErrors(dsWithErrors, ref oldTVR);
+            gridTVRRows.Refresh();
+
+            //Skriv ut en varning om det finns tvåer som inte kunde skickas.
+            if (dsWithErrors != null)
+                if (dsWithErrors.Tables["SeClaimMessage"].Rows.Count > 0)
+                    ShowSubmitErrors(dsWithErrors);
+
+            if (dsToComplete.Tables["SeClaimMessage"].Rows.Count > 0)
+                ShowMessageToCompleteClaim(dsToComplete);
+        }
     }
 }

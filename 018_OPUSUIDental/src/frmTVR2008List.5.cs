@@ -370,5 +370,342 @@ namespace OPUS.UI.Dental
                 response = opusGlobal.DentalWebService.TandenGetMessage_V8(businessID, orgNo, clinicID, gid, false);
             }
         }
+
+		private void gridTVRRows_CellFormatting(object sender, System.Windows.Forms.DataGridViewCellFormattingEventArgs e)
+		{             
+			try
+			{
+				if (e.ColumnIndex < 0)
+				{
+					return;
+				}
+
+				switch (gridTVRRows.Columns[e.ColumnIndex].Name.ToLower())
+				{
+					case "claimamountresult":
+						if (Convert.ToInt32(gridTVRRows["fkResponse", e.RowIndex].Value) != (int) FKResponseResultType.Success 
+							&& Convert.ToInt32(gridTVRRows["fkResponse", e.RowIndex].Value) != (int)FKResponseResultType.PartialApproval)
+						{
+							e.Value = "-";
+						}
+						break;
+
+					case "fkresponse": //Conditional column formatting
+                        string correctionText = "";
+                        string correctionToolTip = "begäran";
+
+                        if (gridTVRRows["ClaimType", e.RowIndex].Value.ToString() == "3")
+                        {
+                            correctionText = " (Å)";
+                            correctionToolTip = "återföring";
+                        }
+
+                        if (Convert.ToInt32(e.Value) == (int)FKResponseResultType.Refused || Convert.ToInt32(e.Value) == (int)FKResponseResultType.InternalError) 
+						{
+							e.Value = "FEL" + correctionText;
+							gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = "Denna " + correctionToolTip + " är skickad men FK har svarat med ett felmeddelande";
+							e.CellStyle.ForeColor = Color.Red;
+						}
+						else if (Convert.ToInt32(e.Value) == (int)FKResponseResultType.DifferencesFound) 
+						{
+							e.Value = "L" + correctionText;
+							gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = Properties.Resources.frmTVR2008_StatusLText;
+							e.CellStyle.ForeColor = Color.DarkGreen;
+						}
+						else if (Convert.ToInt32(e.Value) == (int)FKResponseResultType.Success) 
+						{
+							e.Value = "OK" + correctionText;
+							gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = "Inget felmeddelande har mottagits av FK för denna " + correctionToolTip;
+							e.CellStyle.ForeColor = Color.DarkGreen;
+                        }
+                        else if (Convert.ToInt32(e.Value) == (int)FKResponseResultType.ManualHandling)
+                        {
+                            e.Value = "MAN" + correctionText;
+                            gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = "Ärendet har gått till manuell handläggning";
+                            e.CellStyle.ForeColor = Color.DarkGreen;
+                        }
+                        else if (Convert.ToInt32(e.Value) == (int)FKResponseResultType.PartialApproval)
+                        {
+                            e.Value = "DELVIS";
+                            gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = "Endast vissa åtgärder är godkända i denna begäran";
+                            e.CellStyle.ForeColor = Color.Red;
+                        }
+                        else
+						{
+							e.Value = correctionText + "-";
+							e.CellStyle.ForeColor = Color.Black;
+						}
+
+						break;
+					case "validated":
+						if ((bool)e.Value == (bool)true)
+						{
+							e.Value = "Ja";
+						}
+						else
+						{
+							e.Value = "";
+						}
+
+						break;
+					case "submitted":
+						if ((byte)e.Value == (byte)1)
+						{
+							e.Value = "Ja";
+						}
+						else
+						{
+							e.Value = "";
+						}
+
+						break;
+					case "treated":
+						switch ( (FKClaimTreatedType) short.Parse( e.Value.ToString()))
+						{
+							case FKClaimTreatedType.ArchiveKeep:
+								e.Value = "KN";
+								gridTVRRows.Rows[e.RowIndex].DefaultCellStyle.BackColor = Color.Gray;
+								btnHandleInvoice.Visible = true;
+								break;
+							case FKClaimTreatedType.ArchiveRemove:
+								e.Value = "MN";
+								gridTVRRows.Rows[e.RowIndex].DefaultCellStyle.BackColor = Color.LightGray;
+								break;
+							case FKClaimTreatedType.ArcivedJ:
+								e.Value = "KJ";
+								break;
+							case FKClaimTreatedType.ArcivedDelete:
+								e.Value = "MJ";
+								break;
+							case FKClaimTreatedType.Created:
+								e.Value = "J";
+								break;
+							default:
+								e.Value = "-";
+								gridTVRRows.Rows[e.RowIndex].DefaultCellStyle.BackColor = Color.White;
+								break;
+						}
+
+						break;
+                    case "lasttreatmentdate":
+                        if (e.Value != DBNull.Value && (DateTime)e.Value < DateTime.Today && gridTVRRows["SubmittedDate", e.RowIndex].Value == DBNull.Value)
+                        {
+                            e.CellStyle.ForeColor = Color.Red;
+                            if ((DateTime)e.Value < _lastDayRule)
+                            {
+                                gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = "Sista behandlingsdatum har passerat 14 dagar!";
+                            }
+                        }
+                        break;
+					case "correctiontype":
+						e.Value = GetCorrectionText(OPUS.General.Functions.NotDBNullShort(e.Value));
+						break;
+					case "fileitemstatus":
+						if (e.Value == DBNull.Value) return;
+
+						string statusFil = "";
+
+						int antalFiler = (int) gridTVRRows["FileItemCount", e.RowIndex].Value;
+                        FileItemStatus statusFilObjekt = (FileItemStatus) e.Value;
+						DateTime? skickad = null;
+                        DataRowView r = (DataRowView)gridTVRRows.Rows[e.RowIndex].DataBoundItem;
+                        FileStatus filStatus = FileStatus.Added;
+
+                        if (r["FileItemLockedState"] != DBNull.Value)
+                        {
+                            filStatus = (FileStatus)((int)r["FileItemLockedState"]);
+                        }
+
+						if (gridTVRRows["FileSubmittedDate", e.RowIndex].Value != DBNull.Value) 
+						{
+							skickad = (DateTime)gridTVRRows["FileSubmittedDate", e.RowIndex].Value;
+						}
+
+						if (antalFiler == 0) 
+						{
+							statusFil = "Det finns inga bilagor bifogade till det här ärendet.";
+						} 
+						else 
+						{
+							statusFil = "Antal filer: " + antalFiler.ToString() + "\n";
+							if (skickad != null) 
+							{
+								statusFil += "Skickad: " + skickad.Value.ToString("yyyy-MM-dd HH:mm") + "\n";
+							}
+
+							statusFil += "Status: ";
+							switch (statusFilObjekt) 
+							{
+							case FileItemStatus.NotLocked:
+								if (filStatus == FileStatus.Locked)
+								{
+									statusFil += "Klarmarkerade filer.\nDet går inte längre att skicka in filer för detta ärende.\n";
+								}
+								else
+								{
+									statusFil += "Ej klarmarkerade filer.\nDet går fortfarande att skicka in filer för detta ärende.\n";
+								}
+								statusFil += "En eller flera filer har inte godkänts av FK. Var god kontrollera status för de bifogade filerna för det här ärendet.";
+								break;
+							case FileItemStatus.None:
+								statusFil += "Det finns inga bilagor bifogade till det här ärendet.";
+								break;
+							case FileItemStatus.Sent:
+								statusFil += "Ej klarmarkerade filer.\nDet går fortfarande att skicka in filer för detta ärende.";
+                                break;
+                            case FileItemStatus.Locked:
+                                statusFil += "Klarmarkerade filer.\nDet går inte längre att skicka in filer för detta ärende.";
+                                break;
+							default:
+								break;
+							}
+						}
+                        e.Value = statusFil;
+                        break;
+                    case "preassessementclaimtype":
+                        if (Convert.ToInt32(gridTVRRows["ClaimType", e.RowIndex].Value) == 1)
+                        {
+                            gridTVRRows["PreAssessementClaimType", e.RowIndex].Value = "Åtgärd";
+                        }
+                        else if (Convert.ToInt32(gridTVRRows["ClaimType", e.RowIndex].Value) == 6)
+                        {
+                            gridTVRRows["PreAssessementClaimType", e.RowIndex].Value = "STB";
+                        }
+                        break;
+                    case "fkresponsecommentaryicon":
+                        if (Convert.ToInt32(gridTVRRows["FKResponse", e.RowIndex].Value) == 4)
+                        {
+                            if (gridTVRRows["FKResponseCommentary", e.RowIndex].Value != null && gridTVRRows["FKResponseCommentary", e.RowIndex].Value.ToString() != "")
+                            {
+                                e.Value = Properties.Resources.information;
+                                gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = gridTVRRows["FKResponseCommentary", e.RowIndex].Value.ToString();
+                            }
+                            else
+                            {
+                                e.Value = new Bitmap(1, 1);
+                            }
+                        }
+                        else if (Convert.ToInt32(gridTVRRows["FKResponse", e.RowIndex].Value) == 9)
+                        {
+                            e.Value = Properties.Resources.information;
+                            gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = Properties.Resources.frmTVR2008_StatusLText;
+                        }
+                        else if ( Convert.ToInt32(gridTVRRows["FKResponse", e.RowIndex].Value) == 2 && gridTVRRows["ClaimID", e.RowIndex].Value.ToString() == "8999999999")
+                        {
+                            e.Value = Properties.Resources.information;
+                            gridTVRRows[e.ColumnIndex, e.RowIndex].ToolTipText = Properties.Resources.frmTVR2008_RefusedClaimCompensation;
+                        }
+                        else
+                        {
+                            e.Value = new Bitmap(1, 1);
+                        }
+                        break;
+				}
+			}
+			catch (Exception xx)
+			{
+				this.HandleError(xx);
+			}
+		}
+
+		private void mnuChangeTVRStatus_Click(object sender, System.EventArgs e)
+		{
+			FKResponseResultType response = (FKResponseResultType)0;
+
+			if (gridTVRRows.CurrentCell == null)
+			{
+				return;
+			}
+
+			OpusGlobal opusGlobal = OpusGlobal.Instance();
+			bool isBruceWillisPressed = (Control.ModifierKeys & Keys.Control) == Keys.Control;
+
+			try
+			{
+				DataRowView row = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
+
+                string digits = "Kontakta Opus support för dagens kod\nKOD:" + ((int)(opusGlobal.ActiveBusiness.BLID * 6)).ToString();
+				double today = (double)((int)(opusGlobal.ActiveBusiness.BLID) * 6) * DateTime.Today.ToOADate();
+
+				short fkResponse = Functions.NotDBNullShort(row["FKResponse"]);
+
+				int businessID = opusGlobal.ActiveBusiness.ActorID;
+				string clinicID = opusGlobal.ActiveBusiness.ClinicNo;
+				string orgNo = opusGlobal.ActiveBusiness.OrgNo;
+
+				//This must not be static. Each change transaction status needs a new connection and transaction.
+				SqlConnection sqlConn = null;
+				SqlTransaction sqlTrans = null;
+
+				if (fkResponse == 0 || fkResponse == (byte) FKResponseResultType.Success || isBruceWillisPressed)
+				{
+                    string state = UserMessage.InputBox(this, "Dagen kod", digits, "", HorizontalAlignment.Left, 130);
+
+					if (state.Length == 0 || today != (double.Parse(state)))
+					{
+						UserMessage.ShowWarning("Fel kod angiven!");
+						return;
+					}
+				}
+
+                Guid gid = new Guid(row["RequestID"].ToString());
+
+                ChangeTvrStatusGetMessage(ref response, opusGlobal, businessID, clinicID, orgNo, gid);
+
+				if ((response != FKResponseResultType.Success && fkResponse != (byte) FKResponseResultType.Success) || isBruceWillisPressed)
+				{		
+					row["Treated"] = 0;
+                    row["Submitted"] = 0;
+					row["SubmittedDate"] = DBNull.Value;
+					row["ClaimID"] = DBNull.Value;
+					row["FKResponse"] = 0;
+					row["FKResponseMessage"] = "-";
+					row["FKResponseDate"] = DBNull.Value;
+                    row.EndEdit();
+
+                    DataSet dsToUpdate = _dsClaimMessage.GetChanges();
+
+                    ChangeTvrStatusUpdateClaim(opusGlobal, ref sqlConn, ref sqlTrans, dsToUpdate);
+
+					_dsClaimMessage.Merge(dsToUpdate);
+				}
+				else if (response == FKResponseResultType.Success || response == FKResponseResultType.IsProcessed)
+				{
+					UserMessage.ShowError("Det finns ett godkänt svar på denna begäran. Högerklicka på rad och välj 'Sök efter svar från FK'!");
+				} 
+				else if (response == 0 && fkResponse != 0)
+				{
+					UserMessage.ShowError("Det finns redan ett svar på denna begäran. Status kan inte ändras!");
+				}
+			}
+			catch (Exception xx) 
+			{
+				this.HandleError(xx);
+			}
+		}
+
+		private void cmdSubmitYesterday_Click(object sender, System.EventArgs e)
+		{
+			try
+			{
+				this.submitClaim(false);
+			}
+			catch (Exception xx)
+			{
+				this.HandleError(xx);
+			}
+		}
+
+		private void cmdSubmitAll_Click(object sender, System.EventArgs e)
+		{
+			try
+			{
+				this.submitClaim(true);
+			}
+			catch (Exception xx)
+			{
+				this.HandleError(xx);
+			}
+		}
 	}
 }

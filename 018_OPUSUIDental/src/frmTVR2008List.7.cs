@@ -469,5 +469,96 @@ namespace OPUS.UI.Dental
                 HandleError(ex);                
             }
         }
+
+        private void mnuAfterCheck_Opening(object sender, CancelEventArgs e)
+        {
+           mnuDeleteAfterCheck.Visible = false;
+            bool isTreated = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
+            mnuMarkAsReady.Enabled = !isTreated;
+            mnuMarkAsNotReady.Enabled = isTreated;
+         
+            if((Control.ModifierKeys != Keys.None) && 
+               (Control.ModifierKeys == Keys.Control))
+            {
+               mnuDeleteAfterCheck.Visible = true;
+
+               DentalController ctrl = new DentalController();
+               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
+               if(ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID))
+               {
+                  mnuDeleteAfterCheck.Enabled = false;
+               }
+               else
+               {
+                  mnuDeleteAfterCheck.Enabled = true;
+               }
+            }
+        }
+
+        private void mnuMarkAsReady_Click(object sender, EventArgs e)
+        {
+          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
+          {
+              gridTVRRows.SelectedRows[0].Cells["Treated"].Value = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
+
+              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
+              drvSelected.BeginEdit();
+              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
+              drvSelected.EndEdit();
+
+              DentalWebService dentalService = new DentalWebService();
+              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
+              drvSelected.Row.AcceptChanges(); 
+          }
+          else
+          {
+              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.OK;
+          }
+        }
+
+        private void mnuMarkAsNotReady_Click(object sender, EventArgs e)
+        {
+          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
+          {
+              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
+              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.SendError;
+              drvSelected.EndEdit();
+
+              DentalWebService dentalService = new DentalWebService();
+              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
+              drvSelected.Row.AcceptChanges(); 
+          }
+          else
+          {
+              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.Waiting;
+          }
+
+        }
+
+        private void mnuPreAssessment_Opening(object sender, CancelEventArgs e)
+        {
+            try
+            {
+               bool isTretaed = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
+               mnuPreAssesmentMarkAsFinished.Enabled = !isTretaed;
+               mnuPreAssesmentMarkAsNotFinished.Enabled = isTretaed;
+               mnuDeletePreAssessment.Visible = false;
+               if (Control.ModifierKeys == Keys.None) return;
+               if (Control.ModifierKeys != Keys.Control) return;
+                 
+               mnuDeletePreAssessment.Visible = true;
+               DentalController ctrl = new DentalController();
+               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
+               mnuDeletePreAssessment.Enabled = !ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID);
+               
+
+            }
+            catch (Exception eee)
+            {
+                UserMessage.ShowError(this, "An error occured when opening the configuring the Pre-assessment context menu." +
+                    "The reported erorr is:  \r\n" + eee.Message);
+ 
+            }
+        }
     }
 }

@@ -161,6 +161,7 @@ namespace OPUS.UI.Dental
             this.gridTVRRows.TabIndex = 2;
             this.gridTVRRows.RowContextMenuStripNeeded += new System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventHandler(this.gridTVRRows_RowContextMenuStripNeeded);
             this.gridTVRRows.DoubleClick += new System.EventHandler(this.gridTVRRows_DoubleClick);
+            this.gridTVRRows.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridTVRRows_CellFormatting);
             // 
             // btnClose
             // 
@@ -262,6 +263,7 @@ namespace OPUS.UI.Dental
             this.btnHandlePayment.TabIndex = 5;
             this.btnHandlePayment.Text = "Hantera betalning";
             this.btnHandlePayment.UseVisualStyleBackColor = false;
+            this.btnHandlePayment.Click += new System.EventHandler(this.btnHandlePayment_Click);
             // 
             // grpPayments
             // 
@@ -286,6 +288,7 @@ namespace OPUS.UI.Dental
             this.cmdSubmitAll.TabIndex = 10;
             this.cmdSubmitAll.Text = "Skicka alla";
             this.cmdSubmitAll.UseVisualStyleBackColor = false;
+            this.cmdSubmitAll.Click += new System.EventHandler(this.cmdSubmitAll_Click);
             // 
             // cmdSubmitYesterday
             // 
@@ -299,6 +302,7 @@ namespace OPUS.UI.Dental
             this.cmdSubmitYesterday.Text = "Skicka alla tom igår";
             this.cmdSubmitYesterday.UseVisualStyleBackColor = false;
             this.cmdSubmitYesterday.Visible = false;
+            this.cmdSubmitYesterday.Click += new System.EventHandler(this.cmdSubmitYesterday_Click);
             // 
             // label1
             // 
@@ -426,6 +430,7 @@ namespace OPUS.UI.Dental
             this.mnuChangeTVRStatus.Name = "mnuChangeTVRStatus";
             this.mnuChangeTVRStatus.Size = new System.Drawing.Size(359, 22);
             this.mnuChangeTVRStatus.Text = "Markera som ej skickad";
+            this.mnuChangeTVRStatus.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
             // 
             // mnuStatusExistingPaymentSpec
             // 
@@ -454,6 +459,7 @@ namespace OPUS.UI.Dental
             this.mnuSetClaimID.Name = "mnuSetClaimID";
             this.mnuSetClaimID.Size = new System.Drawing.Size(359, 22);
             this.mnuSetClaimID.Text = "Ändra claim ID";
+            this.mnuSetClaimID.Click += new System.EventHandler(this.mnuSetClaimID_Click);
             // 
             // mnuGetClaimID
             // 
@@ -707,6 +713,7 @@ namespace OPUS.UI.Dental
             this.mnuDeleteAfterCheck});
             this.mnuAfterCheck.Name = "mnuAfterCheck";
             this.mnuAfterCheck.Size = new System.Drawing.Size(203, 158);
+            this.mnuAfterCheck.Opening += new System.ComponentModel.CancelEventHandler(this.mnuAfterCheck_Opening);
             // 
             // mnuOpenAfterCheck
             // 
@@ -727,12 +734,14 @@ namespace OPUS.UI.Dental
             this.mnuMarkAsReady.Name = "mnuMarkAsReady";
             this.mnuMarkAsReady.Size = new System.Drawing.Size(202, 22);
             this.mnuMarkAsReady.Text = "Markera som avslutad";
+            this.mnuMarkAsReady.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // 
             // mnuMarkAsNotReady
             // 
             this.mnuMarkAsNotReady.Name = "mnuMarkAsNotReady";
             this.mnuMarkAsNotReady.Size = new System.Drawing.Size(202, 22);
             this.mnuMarkAsNotReady.Text = "Markera som ej avslutad";
+            this.mnuMarkAsNotReady.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
             // 
             // mnuDeleteAfterCheck
             // 
@@ -864,6 +873,7 @@ namespace OPUS.UI.Dental
             this.mnuDeletePreAssessment});
             this.mnuPreAssessment.Name = "mnuAfterCheck";
             this.mnuPreAssessment.Size = new System.Drawing.Size(209, 202);
+            this.mnuPreAssessment.Opening += new System.ComponentModel.CancelEventHandler(this.mnuPreAssessment_Opening);
             // 
             // mnuSelectPatientPreAssement
             // 
@@ -884,18 +894,21 @@ namespace OPUS.UI.Dental
             this.mnuMarkPreassessmentAsNotSent.Name = "mnuMarkPreassessmentAsNotSent";
             this.mnuMarkPreassessmentAsNotSent.Size = new System.Drawing.Size(208, 22);
             this.mnuMarkPreassessmentAsNotSent.Text = "Markera som inte skickad";
+            this.mnuMarkPreassessmentAsNotSent.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
             // 
             // mnuPreAssesmentMarkAsFinished
             // 
             this.mnuPreAssesmentMarkAsFinished.Name = "mnuPreAssesmentMarkAsFinished";
             this.mnuPreAssesmentMarkAsFinished.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssesmentMarkAsFinished.Text = "Markera som avslutad";
+            this.mnuPreAssesmentMarkAsFinished.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // 
             // mnuPreAssesmentMarkAsNotFinished
             // 
             this.mnuPreAssesmentMarkAsNotFinished.Name = "mnuPreAssesmentMarkAsNotFinished";
             this.mnuPreAssesmentMarkAsNotFinished.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssesmentMarkAsNotFinished.Text = "Markera som ej avslutad";
+            this.mnuPreAssesmentMarkAsNotFinished.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
             // 
             // mnuPreAssementEditNotes
             // 

@@ -88,14 +88,6 @@ namespace OPUS.Server.Facade
 
         }
 
-        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string    patientPK)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
-        }
-
         public DataSet GetSeFKATBByActorID(int actorID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();

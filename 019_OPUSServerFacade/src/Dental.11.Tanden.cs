@@ -260,5 +260,13 @@ namespace OPUS.Server.Facade
             return tandenFacade.GetSeFKPatientByActorID(actorID);
 
         }
+
+        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string    patientPK)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
+        }
     }
 }

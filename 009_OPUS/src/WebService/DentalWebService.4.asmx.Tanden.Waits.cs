@@ -195,11 +195,5 @@ namespace OPUS.WebService
             return d.GetSeFKATBByActorID(actorID);
         }
 
-        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string patientPK)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
-        }
     }
 }

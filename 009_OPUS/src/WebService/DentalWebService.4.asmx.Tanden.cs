@@ -102,5 +102,12 @@ namespace OPUS.WebService
             d.LoginInfo = LoginInfo;
             return d.GetSeFKPatientByActorID(actorID);
         }
+
+        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string patientPK)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
+        }
     }
 }

@@ -504,7 +504,9 @@ namespace OPUS.Main
     public enum OpusWindowType
     {
         None = 0,
-        SePaymentSpec = 1
+        SePaymentSpec = 1,
+        // 018's frmTVR2008List asks under this name whether a payment specification window is open
+        PaymentSpecification = SePaymentSpec
     }
 
     public enum PermissionType

@@ -183,7 +183,9 @@ namespace OPUS.Main
         // 018's frmSubscription2008List: a contract's answer fetch (TandenGetMessage_Vn) gives None for an empty
         // queue (sent, no answer); a rejection is an answer as an acceptance is
         SubmittedNoAnswer = None,
-        AutomaticRejection = NotOk
+        AutomaticRejection = NotOk,
+        // 018's frmTVR2008List status change: an answer under manual handling (Processed) keeps the claim's status
+        IsProcessed = ManualHandling
     }
 
     public enum FKRfrStatus

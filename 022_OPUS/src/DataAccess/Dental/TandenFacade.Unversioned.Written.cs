@@ -1,6 +1,7 @@
 // Written from their callers: the unversioned 019 Dental members that 009 DentalWebService hands on for 018's
 // frmSePreDefDentalContract (GetSePreDefDentalContractByBusinessID, UpdateSePreDefDentalContract) and
-// frmSeFKPatientActor (GetSeFKPatientByActorID, GetExtendedSeFKInfoByActorID). They stood nowhere; they follow their
+// frmSeFKPatientActor (GetSeFKPatientByActorID, GetExtendedSeFKInfoByActorID) and frmTVR2008List's submit
+// (GetSeFKPatientByActors). They stood nowhere; they follow their
 // _V2 twins (TandenFacade.37.cs, TandenFacadeV2.cs) over the unversioned TandenFetcher/TandenModifier members.
 using System;
 using System.Data;
@@ -59,6 +60,18 @@ namespace OPUS.DataAccess.Dental
 			{
 				var tw = new TandenFetcher { LoginInfo = LoginInfo };
 				return tw.GetExtendedSeFKInfoByActorID(actorID);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
+		}
+		public virtual DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string patientPK)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
 			}
 			catch (Exception)
 			{
