@@ -26,6 +26,8 @@ namespace OPUS.UI.Main
         cPW_CompanyWorker = BusinessEmployee,
         // 056's main window asks the active provider's password and the prescription password under these names.
         ActiveEmployee = Employee,
-        Prescription = EmployeeEPrescription
+        Prescription = EmployeeEPrescription,
+        // 018's health declaration: the active employee signs it (frmHealth.sign stores ActiveEmployee as SignEmployee_ID)
+        SignHealth = Employee
     }
 }

@@ -421,5 +421,61 @@ namespace OPUS.UI.Dental.Health
             return res;
         }
         #endregion
+
+        /// <summary>
+        /// Signs the health declaration
+        /// </summary>
+        private void sign(int healthID)
+        {
+            bool signHealthDeclaration = true;
+
+            // In university mode only an employee who is not a student, and who is the logged-in
+            // user's own employee, may sign.
+            if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.University)
+            {
+                signHealthDeclaration = false;
+
+                if (
+                ((EmployeeBase)OpusGlobal.Instance().ActiveEmployee).EmployeeType != EmployeeType.Student
+                && ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID == OpusGlobal.Instance().ActiveUser.Employee_ID)
+                {
+                    signHealthDeclaration = true;
+                }
+                else
+                {
+                    UserMessage.ShowInformation("Du har inte behörighet att signera");
+                }
+            }
+
+            if (signHealthDeclaration)
+            {
+                if (GetHealthDocumentStatus(healthID) != HealthDocumentStatus.LockedSigned)
+                {
+                    //Ask for password
+                    if (new UIMain().CheckPassword(OpusPWType.SignHealth, -1, "-1", -1, "-1"))
+                    {
+                        System.Data.DataRow healthRow = null;
+
+                        //is the document existing?
+                        healthRow = _dsHealth.Tables["Health"].Rows.Find(healthID);
+
+                        if (healthRow != null)
+                        {
+                            //set signed and date
+                            healthRow["SignDate"] = DateTime.Now;
+                            healthRow["SignEmployee_ID"] = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+                            healthRow["locked"] = true;
+
+                            Save(true, true);
+                        }
+                        else
+                        {
+                            OpusGlobal.Instance().DentalWebService.SignHealth(healthID, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID);
+                            GetHealthByID(_patientID, chkShowDeleted.Checked);
+                        }
+                    }
+                }
+            }
+        }
     }
 }

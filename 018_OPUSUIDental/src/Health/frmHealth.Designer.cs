@@ -2148,6 +2148,7 @@ namespace OPUS.UI.Dental.Health
             this.cmdAddMedication.TabIndex = 78;
             this.cmdAddMedication.Text = "+";
             this.cmdAddMedication.UseVisualStyleBackColor = true;
+            this.cmdAddMedication.Click += new System.EventHandler(this.cmdAddMedication_Click);
             // 
             // txtUseOfMedicament
             // 
@@ -2464,6 +2465,7 @@ namespace OPUS.UI.Dental.Health
             this.cmdSign.Text = "Signera";
             this.cmdSign.UseVisualStyleBackColor = true;
             this.cmdSign.Visible = false;
+            this.cmdSign.Click += new System.EventHandler(this.cmdSign_Click);
             // 
             // lblSignDate
             // 

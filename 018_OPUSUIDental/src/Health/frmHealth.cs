@@ -596,5 +596,48 @@ namespace OPUS.UI.Dental.Health
 			label52.Tag = 10;
 		}
 		#endregion
+
+		/// <summary>
+		/// Generates a new medication
+		/// </summary>
+		public virtual void GenerateNewMedication()
+		{
+			try
+			{
+				var medicamentCboList = new List<CboItemOpus>();
+				var removedMedicaments = new List<int>();
+				var f = new frmMedicine(_dsHealth, ref medicamentCboList, ref removedMedicaments);
+
+				if(f.ShowDialog() == DialogResult.OK)
+				{
+					// Add all the new Medicaments in the selectionList to the Health. (no effect on those that already
+					// exist i the Health) 
+					foreach(var medicament in medicamentCboList)
+					{
+						AddMedicamentToHealth(medicament.ID, medicament.DisplayedName);
+					}
+
+					// Removes all deleted Medicaments from the Health
+					foreach(var medicament in removedMedicaments)
+					{
+						RemoveMedicamentFromHealth(medicament);
+					}
+
+					Fill_gridMedicaments(_selectedHealthID);
+
+					// Save is turned on only when the DataSet holds pending changes. Confirming
+					// the dialog with nothing added or removed leaves Save as it was.
+					if(_dsHealth.HasChanges())
+					{
+						// Save buttom activated when the note changes
+						buttonPanel.Save_Button.Enabled = true;
+					}
+				}
+			}
+			catch(Exception e)
+			{
+				HandleError(e);
+			}
+		}
 	}
 }

@@ -802,5 +802,42 @@ namespace OPUS.UI.Dental.Health
             this.txtSpecialMarks.ReadOnly = false;
         }
         #endregion Events
+
+        private void cmdSign_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                // Locked records may be signed as long as they are still unsigned. Every other
+                // state only gets a warning.
+                if (_state == HealthDocumentStatus.UnlockedUnsigned || _state == HealthDocumentStatus.LockedUnsigned) // allow signing of locked recores as well
+                    sign(this._selectedHealthID);
+                else
+                    UserMessage.ShowWarning(Resources.frmHealth_ErrMsg2_Text.Replace("\\n", "\n"));
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void cmdAddMedication_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                if (_state == HealthDocumentStatus.UnlockedUnsigned)
+                {
+                    GenerateNewMedication();
+
+                    if (_dsHealth.HasChanges())
+                        SetModified(true);
+                }
+                else
+                    UserMessage.ShowWarning(Resources.frmHealth_ErrMsg2_Text.Replace("\\n", "\n"));
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
