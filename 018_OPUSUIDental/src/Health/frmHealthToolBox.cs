@@ -183,6 +183,7 @@ namespace OPUS.UI.Dental.Health
             this.cmdEditCave.Size = new System.Drawing.Size(296, 24);
             this.cmdEditCave.TabIndex = 1;
             this.cmdEditCave.Text = "Rediger GenCave for standardsykdommer";
+            this.cmdEditCave.Click += new System.EventHandler(this.cmdEditCave_Click);
             // 
             // cmdOK
             // 
@@ -1519,5 +1520,32 @@ namespace OPUS.UI.Dental.Health
 
         }
         #endregion
+
+        /// <summary>
+        /// Edit the cave for a given health field (like "Diabetes")
+        /// </summary>
+        private void cmdEditCave_Click(object sender, System.EventArgs e)
+        {
+            frmGenCave frm = new frmGenCave();
+
+            // If there are unsaved changes and the user answers No, the cave editor is not opened
+            // at all.
+            if (_healthDS.HasChanges()) //ask the user if he/she wishes to save the changes made before going
+            {
+                if (UserMessage.ShowWarningQuestion(this, Properties.Resources.frmHealth_ErrMsg4_Text.Replace("\\n", "\n")) == DialogResult.Yes)
+                {
+                    Save();
+                    frm.ShowDialog(this);
+                    // The dataset is fetched again after the cave dialog so that changes it made
+                    // are picked up. The lists are not refilled here.
+                    _healthDS = _opusGlb.DentalWebService.GetHealthByID(_patientID, false, false);
+                }
+            }
+            else
+            {
+                frm.ShowDialog(this);
+                _healthDS = _opusGlb.DentalWebService.GetHealthByID(_patientID, false, false);
+            }
+        }
     }
 }
