@@ -354,4 +354,32 @@ Partial Public Class Journal
             rsStat.rs.Close()
         End If
     End Function
+
+    Friend Sub TreatmentMakroSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentMakroSelected
+        ' e(2) carries the display mode and e(0) the treatment group. Macros are offered only in
+        ' Maintenance or Planning mode.
+        If InCorrectDisplayModeForMacro(CType(e(2), DisplayMode)) = False Then
+            Return
+        End If
+
+        Dim macroController As MacroController = New MacroController
+        ' The codes are kept in a field so they are still available after this handler returns.
+        _macroCodes = e
+
+        Dim macroId As String = OpusGlobal.Instance().Setting.GetSetting(8001, CInt(TreatmentListTypeEnum.Present)).ToString()
+        Dim guidMacroID As Guid = Guid.Empty
+        ' A missing or unparseable setting leaves Guid.Empty, which is handled as "no treatment
+        ' list selected".
+        Guid.TryParse(macroId, guidMacroID)
+
+        If guidMacroID = Guid.Empty Then
+            UserMessage.ShowWarning(BusinessLogic.Properties.Resources.MacroController_NoTreatmentListSelected)
+            Return
+        End If
+
+        ctxMacro = macroController.GetContextMenu(guidMacroID, CType(_macroCodes(0), BusinessLogic.Enums.TreatmentGroupEnum), AddressOf macroMenu_Click)
+        ' The menu opens at the cursor, converted from screen to form coordinates.
+        ctxMacro.Show(Me, PointToClient(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y)))
+
+    End Sub
 End Class

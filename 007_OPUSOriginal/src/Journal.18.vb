@@ -587,4 +587,47 @@ Partial Public Class Journal
         End If
 
     End Sub
+
+    Private Sub mnuRecOrthoTreatContInRet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        InsertRecOrthoTreatContInRet()
+
+    End Sub
+
+    ''' <summary>
+    ''' Asks for the orthodontic contract, adds a child journal line with code 29371, and stores the
+    ''' new child's ID in the parent row's SubID.
+    ''' </summary>
+    Private Function InsertRecOrthoTreatContInRet()
+
+
+        Dim idJournadIND As Integer
+
+        Dim mfrm = New frmMottKjeveorto
+        Dim res As System.Windows.Forms.DialogResult = mfrm.ShowDialog()
+        ' The flag is copied from the dialog even when it is cancelled.
+        addFilesToKjeveortopediskAvtale = mfrm.addFilesToKjeveortopediskAvtale
+        Me.Refresh()
+        If res = System.Windows.Forms.DialogResult.OK Then
+
+            ' The parent ID has to be read now. The link step reads objJr.rs.Fields("ID") as the
+            ' child ID, so it relies on InitNyJrLn leaving the recordset on the new row.
+            idJournadIND = CType(objJr.rs.Fields("ID").Value, Integer) ' Remember the parent
+
+            InitNyJrLn(29371, 0, False, 0, Nothing, _
+                       0, 1, Nothing) ' Status 1 ble SKAL VÆRE!
+
+
+            ' Then link the child to it's parent ID, The idJournadIND
+            DatabaseFactory.ExecuteDataSet("UPDATE Journal SET SubID = @SubID WHERE ID = @ID", Nothing, _
+                                           New List(Of SqlParameter) From { _
+                                               New SqlParameter("@SubID", objJr.rs.Fields("ID").Value), _
+                                               New SqlParameter("@ID", idJournadIND)}, _
+                                           Nothing, 30, CommandType.Text)  ' Link the child to it's parent
+
+        End If
+
+        ' What did we want again? - Just to refresh the Bridge-screen (based on Txtkode1) here..
+        GlobalOpus.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+    End Function
 End Class

@@ -429,5 +429,208 @@ Partial Public Class Journal
 		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateNewAdverseReport
 		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
 	End Sub
+
+	Friend Sub mTeknikerseddel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTeknikerseddel.Click
+		Call InitNyJrLn(32100, 0, True, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub mTEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTEndo.Click
+		Call InitNyJrLn(30101, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub mTGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTGen.Click
+		Call InitNyJrLn(30100, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub mTPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTPerio.Click
+		Call InitNyJrLn(30102, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+    Public Sub OpenTraumaEpicrisis()
+        Call InitNyJrLn(22805, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+	Private Sub OralM_Click()
+		Call InitNyJrLn(12500, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub PerioM_Click() 'UPGRADE_NOTE: PerioM became PerioM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(12300, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub PorsM_Click() 'UPGRADE_NOTE: PorsM became PorsM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(26100, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub ProfyM_Click() 'UPGRADE_NOTE: ProfyM became ProfyM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(25000, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub ProteseM_Click() 'UPGRADE_NOTE: ProteseM became ProteseM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(26200, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub RetinertM_Click() 'UPGRADE_NOTE: RetinertM became RetinertM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(10400, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub RotrestM_Click() 'UPGRADE_NOTE: RotrestM became RotrestM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(10600, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub STannM_Click() 'UPGRADE_NOTE: STannM became STannM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(10100, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub TAmalgamM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TAmalgamM.Click
+        Call InitNyJrLn(20000, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub TannfargetM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TannfargetM.Click
+        Call InitNyJrLn(20100, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+	Friend Sub TBroleddM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TBroleddM.Click
+        Call InitNyJrLn(20700, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+	Friend Sub TBropilarM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TBropilarM.Click
+        Call InitNyJrLn(20600, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub TeknikerM_Click() 'UPGRADE_NOTE: TeknikerM became TeknikerM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(27500, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Private Sub TekstM_Click() 'UPGRADE_NOTE: TekstM became TekstM_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
+		Call InitNyJrLn(21000, 0, False, 0, Nothing, 0, 1, Nothing)
+	End Sub
+
+	Friend Sub TEndodoM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TEndodoM.Click
+        ' This is the only journal-line menu here that passes 1 as the second argument. The others
+        ' pass 0.
+        Call InitNyJrLn(20900, 1, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+	Friend Sub MotHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Click
+        OpenReceivedReferal()
+    End Sub
+
+	Friend Sub MotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Popup
+		MotEpikrise_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTeknikerseddel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTeknikerseddel.Popup
+		mTeknikerseddel_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTEndo.Popup
+		mTEndo_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTGen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTGen.Popup
+		mTGen_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTPerio_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTPerio.Popup
+		mTPerio_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTraume_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTraume.Click
+        OpenTraumaEpicrisis()
+    End Sub
+
+	Friend Sub TAmalgamM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TAmalgamM.Popup
+		TAmalgamM_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub TannfargetM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TannfargetM.Popup
+		TannfargetM_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub TBroleddM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TBroleddM.Popup
+		TBroleddM_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub TBropilarM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TBropilarM.Popup
+		Call TBropilarM_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub TEndodoM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TEndodoM.Popup
+		TEndodoM_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub MotHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Popup
+		MotHenvisning_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mTraume_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTraume.Popup
+		mTraume_Click(eventSender, eventArgs)
+	End Sub
+
+    ''' <summary>
+    ''' Registers a received referral. Users without Add permission on ReceivedReferral get an
+    ''' information message, and GLBLong is reset without opening the dialog.
+    ''' </summary>
+    Public Sub OpenReceivedReferal()
+        Dim f As frmMottaHenvisning
+        Dim Res As System.Windows.Forms.DialogResult
+        Dim d As Date?
+        If Not PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, Main.Entity.ReceivedReferral, Main.Permission.Add) Then
+            UI.General.UserMessage.ShowInformation(Me, LoadResString("NoPermissionReferenceRegistration"))
+            GLBLong = 0
+            Exit Sub
+        End If
+
+        GLBString = ""
+        f = New frmMottaHenvisning()
+        f.FrmType = frmMottaHenvisning.FormType.Referall
+        If (objWkr.KjOrt AndAlso objPas.KjOrt) Then
+            'Set referal date to today
+            f.dtpHenvisningsDato.Value = Today
+            f.dtpHenvisningsDato.Value = Nothing
+        End If
+        Res = f.ShowDialog()
+        ' Taken before the OK check, so a cancelled dialog also overwrites the previous value.
+        Me.addFilesToRemittance = f.addFilesToRemittance
+        Refresh()
+        If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+            ' The referral date is optional. When the picker is empty, d stays Nothing and is
+            ' passed on as such.
+            If (f.dtpHenvisningsDato.Value Is Nothing) = False Then
+                d = CType(f.dtpHenvisningsDato.Value, Date)
+            End If
+            ' The new line is created only on OK with a non-empty GLBString.
+            Call InitNyJrLn(22150, 0, True, Nothing, System.Guid.Empty, Nothing, 1, d)
+        End If
+        ' Reset after the dialog, whether or not a line was added.
+        GLBLong = 0
+    End Sub
+
+	''' <summary>
+	''' Registers a received epicrisis. A new journal line is added only when the dialog returns OK
+	''' and has left a non-empty GLBString.
+	''' </summary>
+	Friend Sub MotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Click
+        Try
+            Dim Res As System.Windows.Forms.DialogResult
+            ' Cleared first, so a value left behind by an earlier dialog cannot trigger a new
+            ' line.
+            GLBString = ""
+            Dim f As New frmMottaHenvisning()
+            f.FrmType = frmMottaHenvisning.FormType.Epicrise
+            Res = f.ShowDialog()
+            ' Repaints the journal after the modal dialog closes and before the new line is added.
+            Refresh()
+            If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+                Call InitNyJrLn(22850, 0, False, 0, Nothing, 0, 1, Nothing)
+            End If
+            ' Reset on every path that does not throw, whether or not a line was added.
+            GLBLong = 0
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+	End Sub
 End Class
 #End If

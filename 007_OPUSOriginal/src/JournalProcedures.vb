@@ -543,4 +543,17 @@ Partial Public Class Journal
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Only F2 is handled; other keys are ignored.
+    ''' </summary>
+    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+        Try
+            Select Case e.KeyCode
+                Case Keys.F2
+                    mSurgeryEpicrisis_Click(sender, e)
+            End Select
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

@@ -427,6 +427,42 @@ Partial Public Class Journal
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
+
+        diagnoseCheckedForMacro = False
+        Dim tempMarkedSurfaces As SurfaceCollection2 = New SurfaceCollection2
+        For i = 0 To JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Count - 1
+            Dim surf As ToothSurface = JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection(i)
+            tempMarkedSurfaces.Add(DirectCast(surf.Clone, ToothSurface))
+        Next
+
+        Dim cnt As Object = 1
+        For Each treatment In treatmentData
+            If Tannivå(CShort(treatment.TreatmentCodeID)) > 1 Then
+                JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, cnt, 1)
+                If cnt = 0 Then
+                    UserMessage.ShowWarning(LoadResString(320))
+                    Exit Sub
+                End If
+            End If
+        Next treatment
+
+        For Each treatment In treatmentData
+            _macroCodes(0) = treatment.TreatmentCodeID
+            MarkRootOrSurface(treatment.TreatmentCodeID)
+            JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, CByte(0), treatment.TreatmentNumber)
+            JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Clear() 'Note: This removes all surfaces
+            For i2 = 0 To tempMarkedSurfaces.Count - 1
+                Dim surf As ToothSurface = tempMarkedSurfaces(i2)
+                JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Add(DirectCast(surf.Clone, ToothSurface))
+            Next
+        Next treatment
+
+        ResettFlater(False)
+        GLBLong = 0
+        OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
+    End Sub
 End Class
 
 End Namespace
