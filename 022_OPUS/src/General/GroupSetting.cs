@@ -406,6 +406,36 @@ namespace OPUS.General
         case RecordSettings.ShowYearlyTreatment:
         case RecordSettings.ShowEmptyYTInvoices:
         case RecordSettings.ActivateInsurancePayeeWithSchool:
+        // The journal's settings (group 5000) that 007 reads (Journal, frmOpJour, frmKelaRpt, FKassen): admitted, else
+        // each read throws (s9).
+        case RecordSettings.rsFKUtskrift:
+        case RecordSettings.DocAlertNyJrLn:
+        case RecordSettings.ShowDocLineSepWin:
+        case RecordSettings.Soskenmoderarsjon:
+        case RecordSettings.SpecialistMode:
+        case RecordSettings.ExtendedTooth:
+        case RecordSettings.UseCaseCariesJournal:
+        case RecordSettings.NewGraphics:
+        case RecordSettings.kelaPrintReport:
+        case RecordSettings.ConsideredUnexaminedUnregisteredAuto:
+        case RecordSettings.ConsideredUnexaminedNotRegisteredAuto:
+        case RecordSettings.ConsideredUnexaminedEntirelyAuto:
+        case RecordSettings.ConsideredUnexaminedRegisteredAuto:
+        case RecordSettings.AutoHygiene:
+        case RecordSettings.WarningHealthMissing:
+        case RecordSettings.EasyTraumeType:
+        case RecordSettings.WarningRevisionNotUpdated:
+        case RecordSettings.WarningActivePatientProvider:
+        case RecordSettings.CreateToothAutomatically:
+        case RecordSettings.AutoInStatus:
+        case RecordSettings.UseNewGraphicCalculation:
+        case RecordSettings.UseICD10Diagnoses:
+        case RecordSettings.NotAllowPassThroughInvalidAction:
+        case RecordSettings.Perio:
+        case RecordSettings.AutoUpdateFromSIO:
+        case RecordSettings.CompareWithSIOAndSuggest:
+        case RecordSettings.XrayWarning:
+        case RecordSettings.XrayWeeks:
         case RecordSettings.DefaultPdf:
           isValid = true;
           break;

@@ -1,0 +1,82 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Runtime.Serialization
+Imports System.Windows.Forms
+Imports OPUS.Original
+Imports Xunit
+
+' A new journal line (InitNyJrLn) as the record's menu starts it (mnuExSuperfluousTooth: code 29860, a tooth-level code):
+' the marked tooth becomes the line editor's tooth choice, the editor opens for the code, and the marks are cleared after.
+Public Class JournalNewLineTests
+
+    Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    <Fact>
+    Public Sub MenuItemOpensTheLineEditorForTheMarkedTooth()
+        ' behind the login: settings, employee, clinic and combo lists (none), as the line editor's tests set them
+        Dim settings As New DataSet()
+        settings.Tables.Add("Setting")
+        GetType(OPUS.Global.OpusSetting).GetField("_dsSetting", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, settings)
+        Dim og = OPUS.Global.OpusGlobal.Instance()
+        Dim employee = CType(FormatterServices.GetUninitializedObject(GetType(OPUS.Global.EmployeeHandler)), OPUS.Global.EmployeeHandler)
+        employee.Data = New OPUS.Data.Main.Employee()
+        og.ActiveEmployeeHandler = employee
+        Dim business = CType(FormatterServices.GetUninitializedObject(GetType(OPUS.Global.BusinessHandler)), OPUS.Global.BusinessHandler)
+        business.Data = New OPUS.Data.Main.Business()
+        og.ActiveBusinessHandler = business
+        GetType(OPUS.Global.OpusGlobal).GetField("_dsControlFiller", Flags).SetValue(og, New OPUS.Data.Main.DSControlFiller())
+        Dim code As Short, teeth As String() = Nothing, editor As Form = Nothing
+        Try
+            Using j As New Journal(New Size(800, 600))
+                Journal.DefInstance = j
+                j.InitializeNoShow()
+                GetType(Journal).GetField("_recordSettings", Flags).SetValue(j, RecordSettingsOff()) ' what the main window's load reads
+                JOURNAL1.InitierJournalReg()
+                JOURNAL1.TArr(18, 1) = True
+                Using t As New Timer With {.Interval = 100}
+                    AddHandler t.Tick, Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               If f.Modal AndAlso TypeOf f Is frmJrLinje Then
+                                                   Dim l = DirectCast(f, frmJrLinje)
+                                                   editor = l
+                                                   code = l.GrpCode
+                                                   teeth = l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
+                                               End If
+                                               If f.Modal Then f.Close() ' the editor, and the load's server errors
+                                           Next
+                                       End Sub
+                    t.Start()
+                    j.mnuExSuperfluousTooth.PerformClick()
+                End Using
+                editor?.Dispose() ' a closed dialog stays undisposed
+                Assert.False(JOURNAL1.TArr(18, 1), "the marks are cleared once the line is done")
+                Journal.DefInstance = Nothing
+            End Using
+        Finally
+            og.ActiveEmployeeHandler = Nothing
+            og.ActiveBusinessHandler = Nothing
+            GetType(OPUS.Global.OpusGlobal).GetField("_dsControlFiller", Flags).SetValue(og, Nothing)
+            OPUS.Global.OpusSetting.Reset()
+        End Try
+        Assert.Equal(29860S, code)
+        Assert.Single(teeth)
+        Assert.StartsWith("18", teeth(0))
+        Assert.EndsWith("/20000", teeth(0)) ' surface 1 of 5 marked
+    End Sub
+
+    ' The record settings (group 5000) the new line reads, both off: no documentation alert, no separate diagnosis window.
+    Private Shared Function RecordSettingsOff() As OPUS.General.GroupSetting
+        Dim t As New DataTable("Setting")
+        For Each c As String In {"SettingId", "SettingGroupCode", "SettingDataType", "DefaultValue", "Description"}
+            t.Columns.Add(c)
+        Next
+        t.Columns.Add("SettingCode", GetType(Byte))
+        t.Columns.Add("SettingType", GetType(Short))
+        Dim group As New OPUS.General.GroupSetting()
+        For Each code In {OPUS.Main.RecordSettings.DocAlertNyJrLn, OPUS.Main.RecordSettings.ShowDocLineSepWin}
+            group(CInt(code)) = New OPUS.General.Setting(t.Rows.Add(0, 5000, "Boolean", "False", "", 0, 5S)) ' codes past a byte: by key
+        Next
+        Return group
+    End Function
+
+End Class
