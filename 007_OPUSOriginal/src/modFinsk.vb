@@ -1991,4 +1991,48 @@ ErrHandler:
         ErrMod.VisErr("FiPrintAll")
         Err.Clear()
     End Sub
+
+    Private Sub SetEArchiveFinlandData(ByVal eArchiveFunctions As EArchiveFunctions, ByVal rsJournalRow As ADODB.Recordset)
+        ' ID, BID, PID, Kode, Dato and Tekst are converted directly, so a NULL in any of them
+        ' throws. The other columns go through IkkeNull helpers.
+        eArchiveFunctions.SetData(
+                CInt(rsJournalRow.Fields("ID").Value),
+                CInt(rsJournalRow.Fields("BID").Value),
+                CInt(rsJournalRow.Fields("PID").Value),
+                CInt(rsJournalRow.Fields("Kode").Value),
+                DataKonv.IkkeNullInteger(rsJournalRow.Fields("CodeX").Value),
+                DataKonv.IkkeNullInteger(rsJournalRow.Fields("CodeY").Value),
+                CDate(rsJournalRow.Fields("Dato").Value),
+        DataKonv.IkkeNullDato(rsJournalRow.Fields("BehDato").Value),
+                CStr(rsJournalRow.Fields("Tekst").Value),
+                DataKonv.IkkeNullTall(rsJournalRow.Fields("Surface").Value),
+                DataKonv.IkkeNull(rsJournalRow.Fields("InternalCode").Value),
+        DataKonv.IkkeNullTall(rsJournalRow.Fields("Tann").Value),
+        DataKonv.IkkeNull(rsJournalRow.Fields("Status").Value),
+                DataKonv.IkkeNull(rsJournalRow.Fields("ICD10").Value),
+        DataKonv.IkkeNull(rsJournalRow.Fields("MaterialText").Value))
+    End Sub
+
+    Private Sub AddSV3_1015_SecondPage(ByVal rptFiSV3_1015 As rptFiSV3_1015, printInSwedish As Boolean, activeCustomer As OPUS.Data.Main.Patient, createdDate As Date)
+        Dim subReportSVCard As Sv127Report = GetCorrectFiKelaSV127ReportVersion(createdDate)
+        ' The phone number falls back from mobile to home to work.
+        Dim telephone As String = activeCustomer.PhoneMobile
+        If String.IsNullOrEmpty(telephone) Then
+            telephone = activeCustomer.PhoneHome
+        End If
+        If String.IsNullOrEmpty(telephone) Then
+            telephone = activeCustomer.PhoneWork
+        End If
+        subReportSVCard.PatientName = activeCustomer.DisplayedName
+        subReportSVCard.BirthDateString = activeCustomer.BirthDate
+        subReportSVCard.PhoneNumber = telephone
+        subReportSVCard.BirthDateString = activeCustomer.City
+        subReportSVCard.Email = activeCustomer.Email
+        subReportSVCard.ShowInSwedish = printInSwedish
+        ' The card is always printed as page 2 of 2 of the SV3 report.
+        subReportSVCard.PageNumber = 2
+        subReportSVCard.NumberOfPages = 2
+
+        rptFiSV3_1015.SetSubReport(subReportSVCard)
+    End Sub
 End Module
