@@ -26,7 +26,7 @@ namespace OPUS.Main
     public sealed partial class frmOPUS : frmBase
     {
 
-        // waits for: The name 'EArchiveFunctions' does not exist in the current context
+        // waits for: DoSyncWithEArchiveBeforeActorChange, which waits itself
         public void DoEraChecksBeforeChangeOfCustomer(object sender, CancelEventArgs e, string questionUnsentPrescriptions, string questionForSyncError)
         {
             if (_finnishEPrescriptionController != null)
@@ -64,7 +64,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'EArchiveFunctions' does not exist in the current context
+        // waits for: BackgroundTask_SyncEArchive_DoWork (frmOPUS.7.2.Waiting.cs), which waits for 018's OPUS.UI.Dental.EArchiveFunctions
         private void DoSyncWithEArchiveBeforeActorChange(object sender, CancelEventArgs e, string question)
         {
             int countRetries = 0;

@@ -39,34 +39,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'CredicareController' does not contain a definition for 'CredicareAutoExport' and no accessible extension method 'CredicareAutoExport' accepting a first argument of type 'CredicareController' could be found
-        private void CredicareTimerEventProcessor()
-        {
-            // Every exception from the export is swallowed here, and the caller gets no sign that
-            // the run failed.
-            try
-            {
-                CredicareController controller = new CredicareController();
-                // The handler is attached only for the length of the export, so fee credits raised
-                // by this run go to the journal. If the export throws, the detach below is
-                // skipped, but the controller is local and its subscription goes out of reach with
-                // it.
-                controller.CreditFeesForCredicare += CredicareController_CreditFeesForCredicare;
-                controller.CredicareAutoExport(_objGlobal.ActiveUser.UserID);
-                controller.CreditFeesForCredicare -= CredicareController_CreditFeesForCredicare;
-            }
-            catch
-            {
-
-            }
-        }
-
-        // waits for: 'JOURNAL1' does not contain a definition for 'CreditFeesForCredicare'
-        private void CredicareController_CreditFeesForCredicare(object sender, OPUS.BusinessLogic.EventArg.CreditFeesForCredicareEventArgs e)
-        {
-            JOURNAL1.CreditFeesForCredicare(e.JournalID);
-        }
-
         // waits for: 'frmCfgAccLink' does not contain a definition for 'CreateAccountsAccordingToStandard' and no accessible extension method 'CreateAccountsAccordingToStandard' accepting a first argument of type 'frmCfgAccLink' could be found
         private void UpdateAccountsToNorwegianStandard(bool onlyUpdate = false)
         {

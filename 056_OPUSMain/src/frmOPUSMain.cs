@@ -476,5 +476,32 @@ namespace OPUS.Main
                 ShowMenuPayEx();
             }
         }
+
+        private void CredicareTimerEventProcessor()
+        {
+            // Every exception from the export is swallowed here, and the caller gets no sign that
+            // the run failed.
+            try
+            {
+                CredicareController controller = new CredicareController();
+                // The handler is attached only for the length of the export, so fee credits raised
+                // by this run go to the journal. If the export throws, the detach below is
+                // skipped, but the controller is local and its subscription goes out of reach with
+                // it.
+                controller.CreditFeesForCredicare += CredicareController_CreditFeesForCredicare;
+                controller.CredicareAutoExport(_objGlobal.ActiveUser.UserID);
+                controller.CreditFeesForCredicare -= CredicareController_CreditFeesForCredicare;
+            }
+            catch
+            {
+
+            }
+        }
+
+        private void CredicareController_CreditFeesForCredicare(object sender, OPUS.BusinessLogic.EventArg.CreditFeesForCredicareEventArgs e)
+        {
+            JOURNAL1.CreditFeesForCredicare(e.JournalID);
+        }
+
     }
 }
