@@ -821,6 +821,7 @@ namespace OPUS.Main
             this.mnuChildAllowanceReport.Name = "mnuChildAllowanceReport";
             this.mnuChildAllowanceReport.Size = new System.Drawing.Size(238, 22);
             this.mnuChildAllowanceReport.Text = "Child allowance report";
+            this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             #endregion menuReports
 
             #region menuTools

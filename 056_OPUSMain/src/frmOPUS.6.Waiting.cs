@@ -454,11 +454,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenChildAllowanceReport' does not exist in the current context
-        private void mnuChildAllowanceReport_Click(object sender, EventArgs e)
-        {
-            OpenChildAllowanceReport();
-        }
 
         // waits for: The name '_fmInboxUpdateTimer' does not exist in the current context
         /// <summary>

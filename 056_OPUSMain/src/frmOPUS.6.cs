@@ -502,5 +502,10 @@ namespace OPUS.Main
             // From Setting
             _autoReadTimer.Start();
         }
+
+        private void mnuChildAllowanceReport_Click(object sender, EventArgs e)
+        {
+            OpenChildAllowanceReport();
+        }
     }
 }

@@ -11,8 +11,6 @@ namespace OPUS.Main
         {
             // line 923 (after the lines above were moved)
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
-            // line 728
-            this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // line 752
@@ -39,8 +37,6 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
             // line 969
             this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
-            // line 975
-            this.mnuInsuranceSettlement.Click += new System.EventHandler(this.mnuInsuranceSettlement_Click);
         }
 
         // frmOPUS.3.Designer.cs
@@ -50,8 +46,6 @@ namespace OPUS.Main
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
-            // line 825
-            this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 971
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985

@@ -164,6 +164,7 @@ namespace OPUS.Main
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
             this.mnuSMSInfo.Click += new EventHandler(this.mnuSMSInfo_Click);
             SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
+            this.mnuSMSSetting.Click += new EventHandler(this.mnuSMSSetting_Click);
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");

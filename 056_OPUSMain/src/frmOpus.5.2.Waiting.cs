@@ -21,18 +21,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'OpenSMSSetting' does not exist in the current context
-        private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSSetting(false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
 

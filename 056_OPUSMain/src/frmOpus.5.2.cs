@@ -1128,5 +1128,17 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSSetting(false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -30,6 +30,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
         [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
         [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient
+        [InlineData("mnuChildAllowanceReport", "OpenChildAllowanceReport")] // Reports > Child allowance report: 055's report
+        [InlineData("mnuSMSSetting", "OpenSMSSetting")]                 // Options > Active provider > SMS settings: 032's dialog
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))

@@ -1,0 +1,41 @@
+// Written from their callers: the openers of the main window's menus that frmOPUS calls and that stand nowhere.
+// OpenSMSSetting (Options > Active provider > SMS settings, and the Elderix function with true) shows 032's SMS settings
+// of the active business as a dialog, as the business screen's SMS tool button does (BusinessUI.cmdSMSTool_Click);
+// OpenChildAllowanceReport (Reports > Child allowance report) opens 055's report inside the main window, as the
+// scheduler's other screens open (OpenAppointments).
+using System;
+using System.Windows.Forms;
+using OPUS.UI.Main;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        /// <param name="isStartedFromElderix">true from the Elderix function; the dialog is the same.</param>
+        private void OpenSMSSetting(bool isStartedFromElderix)
+        {
+            this.Refresh();
+            using (var frm = new frmSMSSetting())
+            {
+                frm.ShowDialog(this);
+            }
+        }
+
+        private void OpenChildAllowanceReport()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = this.ObjUIScheduler.GetChildAllowanceReport();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
