@@ -507,5 +507,94 @@ namespace OPUS.Main
         {
             OpenChildAllowanceReport();
         }
+
+        /// <summary>
+        /// The early return comes before Stop, so the timer keeps ticking while no user is logged
+        /// in or the user is not an FM user.
+        /// </summary>
+        private void FMInboxUpdateTimerEventProcessor(Object myObject, EventArgs myEventArgs)
+        {
+            if (_objGlobal.ActiveUser.UserID == 0 || !_objGlobal.ActiveUser.IsFMUser)
+            {
+                return;
+            }
+            // The timer is stopped while FM is queried and restarted at the end, also after
+            // errors. The next interval therefore counts from the end of this run.
+            _fmInboxUpdateTimer.Stop();
+
+            int prescriptionMessages = 0;
+            int totalMessages = 0;
+
+            try
+            {
+                var fmOrganization = new OPUS.UI.Main.Helper.EPrescriptionNorwayFMHelper().GetFMOrganization();
+
+                if (!String.IsNullOrEmpty(fmOrganization.HerId))
+                {
+                    // FM inbox credentials are cached per employee and HerId. They are looked up
+                    // again only when either of these changes.
+                    if (_fmInboxUserId != this._objGlobal.ActiveEmployee.ActorID || _fmHerId != fmOrganization.HerId)
+                    {
+                        String epresUserName = this._objGlobal.ActiveEmployee.drActor["EPrescriptionUsername"].ToString();
+
+                        DataSet dsUser = this._objGlobal.MainWebService.GetUserByName(epresUserName, "");
+
+                        // When no ExternalUser row is found, the cached credentials are left
+                        // unchanged.
+                        if (dsUser.Tables["ExternalUser"].Rows.Count > 0)
+                        {
+                            _fmInboxUsername = dsUser.Tables["ExternalUser"].Rows[0]["Username"].ToString();
+                            _fmInboxPassword = dsUser.Tables["ExternalUser"].Rows[0]["Password"].ToString();
+                            _fmInboxUserId = this._objGlobal.ActiveEmployee.ActorID;
+                            _fmHerId = fmOrganization.HerId;
+                        }
+                    }
+                }
+
+                // All three values are needed. Otherwise the counts stay 0 and the button is shown
+                // black.
+                if (!string.IsNullOrWhiteSpace(_fmInboxUsername) && !String.IsNullOrWhiteSpace(_fmInboxPassword) && !string.IsNullOrWhiteSpace(_fmHerId))
+                {
+                    var eprHelper = new OPUS.UI.Main.Helper.EPrescriptionNorwayHelper(_fmInboxUsername, _fmInboxPassword, _fmHerId);
+
+                    // Counts are read only when the FM API responds as available; otherwise both
+                    // stay 0.
+                    if (eprHelper.IsFMApiAvailable())
+                    {
+                        var numberOfNotifications = eprHelper.GetNumberOfNotifications();
+                        prescriptionMessages = numberOfNotifications.Item1;
+                        totalMessages = numberOfNotifications.Item2;
+                    }
+                }
+            }
+            catch
+            {
+                // Ignore - timer will start again next time
+
+            }
+
+            // This also runs after an exception, in which case the button shows zero
+            // notifications.
+            SetFMNotificationsButton(prescriptionMessages, totalMessages);
+
+            _fmInboxUpdateTimer.Start();
+        }
+
+        /// <summary>
+        /// The timer is stopped before the Credicare work. After the first tick the interval is
+        /// fixed at 7,200,000 ms, which is 2 hours.
+        /// </summary>
+        private void EconomicTimerEventProcessor(Object myObject, EventArgs myEventArgs)
+        {
+
+            _economicExportImportTimer.Stop();
+
+            CredicareTimerEventProcessor();
+
+            _economicExportImportTimer.Interval = 7200000;
+            _economicExportImportTimer.Start();
+        }
+
+
     }
 }

@@ -4,7 +4,10 @@
 // on, every "auto reading interval in hours" (11000/26, GetAutoReadingInterval); the general auto reading in Denmark
 // and Sweden (its handler keeps it at one hour); the card check after a smart-card login (its handler keeps it at one
 // minute, and logs out when the card is pulled out); and, for a user of the Norwegian prescription module, the check that
-// closes it when the window stops answering (every minute, as the card check). The first ticks come after a minute, as the
+// closes it when the window stops answering (every minute, as the card check) and the count of its FM inbox on the
+// notifications button (FMInboxUpdateTimerEventProcessor); and the economic export (EconomicTimerEventProcessor: the
+// Credicare export of the businesses whose invoice export is scheduled, which CredicareAutoExport reads itself, every
+// two hours). The first ticks come after a minute, as the
 // handlers' own periods take over from there. The setting groups the handlers read: Categories.
 using System;
 using OPUS.Global;
@@ -37,6 +40,8 @@ namespace OPUS.Main
         private System.Timers.Timer _belsavelAutoReadTimer;
         private System.Timers.Timer _checkSmartCardTimer;
         private System.Timers.Timer _lockCheckTimer;
+        private System.Timers.Timer _fmInboxUpdateTimer;
+        private System.Timers.Timer _economicExportImportTimer;
 
         private void StartTimers()
         {
@@ -54,6 +59,9 @@ namespace OPUS.Main
                 _checkSmartCardTimer = StartTimer(firstTick, SmartCardTimerEventProcessor);
             if (_objGlobal.ActiveUser.IsFMUser)
                 _lockCheckTimer = StartTimer(firstTick, LockCheckTimerEventProcessor);
+            if (_objGlobal.ActiveUser.IsFMUser)
+                _fmInboxUpdateTimer = StartTimer(firstTick, FMInboxUpdateTimerEventProcessor);
+            _economicExportImportTimer = StartTimer(firstTick, EconomicTimerEventProcessor);
             StartUserInactivityCheck();
         }
 
@@ -69,7 +77,7 @@ namespace OPUS.Main
         /// <summary>Stops the timers when the window closes (called from its FormClosed).</summary>
         private void StopTimers(object sender, EventArgs e)
         {
-            foreach (System.Timers.Timer timer in new[] { _autoReadTimer, _belsavelAutoReadTimer, _checkSmartCardTimer, _lockCheckTimer })
+            foreach (System.Timers.Timer timer in new[] { _autoReadTimer, _belsavelAutoReadTimer, _checkSmartCardTimer, _lockCheckTimer, _fmInboxUpdateTimer, _economicExportImportTimer })
             {
                 if (timer != null)
                     timer.Dispose();
