@@ -30,12 +30,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
-        private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)
-        {
-            return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
-        }
-
 
 
         // waits for: OpenSeTVR2008ToothPosition, which waits itself

@@ -1114,5 +1114,11 @@ namespace OPUS.Main
                 // Inactivity is given in minutes, but the check is done in milliseconds, so have to convert inactivityTime to milliseconds 
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
         }
+
+        private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)
+        {
+            return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
+        }
+
     }
 }

@@ -54,6 +54,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
+            _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;
             _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
@@ -375,6 +376,16 @@ namespace OPUS.Main
         {
             this.Refresh();
             return new OPUS.UI.Main.SearchUI(typeOfActor, activateMode, changeSearch, searchField, searchTerm, null, OpenCustomerFormByID).SearchCustomer();
+        }
+
+        /// <summary>
+        /// Written from its caller (OpusGlobal_OpenNatRegSearch for OpusGlobal.OpenNatRegSearchWindow), as OpenSearch: shows
+        /// 032's population-register search for the actor type and returns what was chosen.
+        /// </summary>
+        private NatRegSearchResult OpenNatRegSearch(OPUS.Data.Main.ActorType typeOfActor, bool activateMode, bool changeSearch)
+        {
+            this.Refresh();
+            return new OPUS.UI.Main.SearchNatRegUI(typeOfActor, activateMode, changeSearch, null, OpenCustomerFormByID).SearchNatReg();
         }
     }
 }
