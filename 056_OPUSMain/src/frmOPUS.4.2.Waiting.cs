@@ -103,18 +103,6 @@ namespace OPUS.Main
             new frmShowMessage().Show(e.OpusMessengerObject);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany' and no accessible extension method 'OpenActiveCompany' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenActiveCompany(true);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
 
 
 

@@ -319,6 +319,17 @@ namespace OPUS.Main
         }
         #endregion
         #region mnuPaymentTerms_Click
+        private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenActiveCompany(true);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuArchiveSetup_Click
         #endregion

@@ -2,7 +2,10 @@
 // OpenSMSSetting (Options > Active provider > SMS settings, and the Elderix function with true) shows 032's SMS settings
 // of the active business as a dialog, as the business screen's SMS tool button does (BusinessUI.cmdSMSTool_Click);
 // OpenChildAllowanceReport (Reports > Child allowance report) opens 055's report inside the main window, as the
-// scheduler's other screens open (OpenAppointments).
+// scheduler's other screens open (OpenAppointments); OpenActiveCompany opens the active business's card (032's BusinessUI,
+// as the business archive's Registration card button does) on its economy page for Options > Active provider > Payment
+// terms, on its general page for Options > Active enterprise > Enterprise info (mnuActiveCompanyInfo, which had no
+// handler) and the Elderix function "CompanyInformation" (OpenActiveCompanyInfo).
 using System;
 using System.Windows.Forms;
 using OPUS.UI.Main;
@@ -37,5 +40,32 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
-    }
+    
+        private void mnuActiveCompanyInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenActiveCompanyInfo();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenActiveCompanyInfo()
+        {
+            OpenActiveCompany(false);
+        }
+
+        /// <param name="showEconomy">true: the card opens on its economy page (payment terms).</param>
+        private void OpenActiveCompany(bool showEconomy)
+        {
+            this.Refresh();
+            using (Form frm = new BusinessUI(_objGlobal.ActiveBusiness.ActorID, showEconomy).frm)
+            {
+                frm.ShowDialog(this);
+            }
+        }
+}
 }

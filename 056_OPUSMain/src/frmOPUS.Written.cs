@@ -168,6 +168,7 @@ namespace OPUS.Main
             this.mnuSMSSetting.Click += new EventHandler(this.mnuSMSSetting_Click);
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
+            this.mnuPaymentTerms.Click += new EventHandler(this.mnuPaymentTerms_Click);
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
             this.mnuArchiveSetup.Click += new EventHandler(this.mnuArchiveSetup_Click);
             SetUp(this.mnuStatus2, "mnuStatus2", "Status");
@@ -221,6 +222,7 @@ namespace OPUS.Main
             this.mnuDentalRecordTexts, this.mnuAppmtsRecallSetup2, this.mnuExternalServicesBusiness, this.mnuBusinessDimensions, this.menuPassword });
             SetUp(this.menuOptActiveEnterprise, "menuOptActiveEnterprise", "Options - Active enterprise");
             SetUp(this.mnuActiveCompanyInfo, "mnuActiveCompanyInfo", "Enterprise info");
+            this.mnuActiveCompanyInfo.Click += new EventHandler(this.mnuActiveCompanyInfo_Click);
             SetUp(this.mnuOptionsThisCompany, "mnuOptionsThisCompany", "Options");
             SetUp(this.mnuTreatmentGroups, "mnuTreatmentGroups", "Treatment groups");
             this.mnuTreatmentGroups.Click += new EventHandler(this.mnuTreatmentGroups_Click);

@@ -32,6 +32,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient
         [InlineData("mnuChildAllowanceReport", "OpenChildAllowanceReport")] // Reports > Child allowance report: 055's report
         [InlineData("mnuSMSSetting", "OpenSMSSetting")]                 // Options > Active provider > SMS settings: 032's dialog
+        [InlineData("mnuPaymentTerms", "You are not logged in.")]       // Options > Active provider > Payment terms: the business card
+        [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
