@@ -54,6 +54,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
+            _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;
             _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
@@ -164,8 +165,10 @@ namespace OPUS.Main
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
             this.mnuSMSInfo.Click += new EventHandler(this.mnuSMSInfo_Click);
             SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
+            this.mnuSMSSetting.Click += new EventHandler(this.mnuSMSSetting_Click);
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
+            this.mnuPaymentTerms.Click += new EventHandler(this.mnuPaymentTerms_Click);
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
             this.mnuArchiveSetup.Click += new EventHandler(this.mnuArchiveSetup_Click);
             SetUp(this.mnuStatus2, "mnuStatus2", "Status");
@@ -219,6 +222,7 @@ namespace OPUS.Main
             this.mnuDentalRecordTexts, this.mnuAppmtsRecallSetup2, this.mnuExternalServicesBusiness, this.mnuBusinessDimensions, this.menuPassword });
             SetUp(this.menuOptActiveEnterprise, "menuOptActiveEnterprise", "Options - Active enterprise");
             SetUp(this.mnuActiveCompanyInfo, "mnuActiveCompanyInfo", "Enterprise info");
+            this.mnuActiveCompanyInfo.Click += new EventHandler(this.mnuActiveCompanyInfo_Click);
             SetUp(this.mnuOptionsThisCompany, "mnuOptionsThisCompany", "Options");
             SetUp(this.mnuTreatmentGroups, "mnuTreatmentGroups", "Treatment groups");
             this.mnuTreatmentGroups.Click += new EventHandler(this.mnuTreatmentGroups_Click);
@@ -374,6 +378,16 @@ namespace OPUS.Main
         {
             this.Refresh();
             return new OPUS.UI.Main.SearchUI(typeOfActor, activateMode, changeSearch, searchField, searchTerm, null, OpenCustomerFormByID).SearchCustomer();
+        }
+
+        /// <summary>
+        /// Written from its caller (OpusGlobal_OpenNatRegSearch for OpusGlobal.OpenNatRegSearchWindow), as OpenSearch: shows
+        /// 032's population-register search for the actor type and returns what was chosen.
+        /// </summary>
+        private NatRegSearchResult OpenNatRegSearch(OPUS.Data.Main.ActorType typeOfActor, bool activateMode, bool changeSearch)
+        {
+            this.Refresh();
+            return new OPUS.UI.Main.SearchNatRegUI(typeOfActor, activateMode, changeSearch, null, OpenCustomerFormByID).SearchNatReg();
         }
     }
 }

@@ -30,6 +30,10 @@ namespace OPUSMain.Tests
         [InlineData("mnuPatientWaitingList", "OpenWaitingList")]        // Patient > Waiting list: the patient's waiting list
         [InlineData("mnuRecallData", "OpenRecall")]                     // Patient > Recall data: 055's recalls
         [InlineData("mnuIcelandInjuryCertificate", "PrintIcelandForm")] // Print > Iceland Sick Forms: the form for the patient
+        [InlineData("mnuChildAllowanceReport", "OpenChildAllowanceReport")] // Reports > Child allowance report: 055's report
+        [InlineData("mnuSMSSetting", "OpenSMSSetting")]                 // Options > Active provider > SMS settings: 032's dialog
+        [InlineData("mnuPaymentTerms", "You are not logged in.")]       // Options > Active provider > Payment terms: the business card
+        [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
