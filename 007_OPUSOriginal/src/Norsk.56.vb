@@ -318,6 +318,9 @@ Partial Public Module Norsk
         None = NoDefined
         Unknown = NoDefined
         Unknow = NoDefined
+        ' s9-norsk: frmNoEndreRefusjon's coverage change shows the working-time box for HTYPE beside IS2007, as its OK saves
+        ' None with IS2007: the unset system.
+        HTYPE = NoDefined
         ' s8-norsk: 056's collective claim menu items (mnuSamleregningTrygdekontor13-22) name the systems P2013 ... P2021.
         P2013 = IS2013
         P2014 = IS2014

@@ -54,4 +54,162 @@ Partial Friend Class frmNoEndreRefusjon
 
 
 
+
+    Private Sub cboRef_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboRef.SelectedIndexChanged
+
+        ' Stored before the bStartup check so the rate chosen while the form loads is still kept.
+        m_lNoRefSats = VB6.GetItemData(Me.cboRef, Me.cboRef.SelectedIndex)
+
+        If bStartup Then Exit Sub
+
+        If IsNumeric(Me.tBel.Text) Then
+            ' HentNoTrRef runs only when the shown reimbursement code value is above zero.
+            If BNum(Me.lblRefTakstVerdi.Text) > 0 Then HentNoTrRef(Me.lblRefTakstVerdi.Text)
+            SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+        Else
+            If Me.tBel.Text <> "" Then
+                ' Non-numeric amount text is replaced by 0 so the prices can still be
+                ' recalculated. Focus and selection then return to the field for retyping.
+                Me.tBel.Text = 0
+                If BNum(Me.lblRefTakstVerdi.Text) > 0 Then HentNoTrRef(Me.lblRefTakstVerdi.Text)
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                Me.tBel.Focus()
+                selText(Me.tBel)
+            Else
+                ' An empty amount prices as zero with no reimbursement code.
+                SettNoPriser(0, 0)
+            End If
+        End If
+
+
+    End Sub
+
+    Private Sub cboRefOrto_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboRefOrto.SelectedIndexChanged
+
+        ' Stored before the bStartup check, as in cboRef, so the load-time selection counts.
+        m_lNoRefSats = VB6.GetItemData(Me.cboRefOrto, Me.cboRefOrto.SelectedIndex)
+
+        ' Rate item data 3 gives PasProsent 100. Every other rate gives 0.
+        PasProsent = IIf(m_lNoRefSats = 3, 100, 0)
+
+        If bStartup Then Exit Sub
+
+        If IsNumeric(Me.tBel.Text) Then
+            SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+        Else
+            If Me.tBel.Text <> "" Then
+                Me.tBel.Text = 0
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                Me.tBel.Focus()
+                selText(Me.tBel)
+            Else
+                SettNoPriser(0, 0)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub cboTimeTillegg_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboTimeTillegg.SelectedIndexChanged
+
+        ' Changes made while bStartup is set do not trigger price recalculation.
+        If bStartup Then Exit Sub
+
+        If IsNumeric(Me.tBel.Text) Then
+            SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+        Else
+            If Me.tBel.Text <> "" Then
+                Me.tBel.Text = 0
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                Me.tBel.Focus()
+                selText(Me.tBel)
+            Else
+                SettNoPriser(0, 0)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub chkBrukFulltHon_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkBrukFulltHon.CheckStateChanged
+        If Not bStartup Then
+            If IsNumeric(Me.tBel.Text) Then
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+            Else
+                If Me.tBel.Text <> "" Then
+                    Me.tBel.Text = 0
+                    SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                    Me.tBel.Focus()
+                    selText(Me.tBel)
+                Else
+                    SettNoPriser(0, 0)
+                End If
+            End If
+        End If
+
+    End Sub
+
+    Private Sub chkFrikort_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFrikort.CheckStateChanged
+
+        If bStartup Then Exit Sub
+
+        ' When the exemption card is unchecked and a code is stored, HentNoTrRef runs with that
+        ' code before the prices are recalculated.
+        If CType(Me.chkFrikort, System.Windows.Forms.CheckBox).CheckState = System.Windows.Forms.CheckState.Unchecked And m_lNoRefTakst <> "" Then HentNoTrRef(m_lNoRefTakst)
+
+        If IsNumeric(Me.tBel.Text) Then
+            SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+        Else
+            If Me.tBel.Text <> "" Then
+                Me.tBel.Text = 0
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                Me.tBel.Focus()
+                selText(Me.tBel)
+            Else
+                SettNoPriser(0, 0)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub chkNoArbTid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkNoArbTid.CheckStateChanged
+
+        If Not bStartup Then
+            If IsNumeric(Me.tBel.Text) Then
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+            Else
+                If Me.tBel.Text <> "" Then
+                    Me.tBel.Text = 0
+                    SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                    Me.tBel.Focus()
+                    selText(Me.tBel)
+                Else
+                    SettNoPriser(0, 0)
+                End If
+            End If
+        End If
+
+    End Sub
+
+    Private Sub chkTilleggSpesialist_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkTilleggSpesialist.CheckStateChanged
+        If Not bStartup Then
+            If IsNumeric(Me.tBel.Text) Then
+                SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+            Else
+                If Me.tBel.Text <> "" Then
+                    Me.tBel.Text = 0
+                    SettNoPriser(CType(Me.tBel.Text, Double), BStr(Me.lblRefTakstVerdi.Text))
+                    Me.tBel.Focus()
+                    selText(Me.tBel)
+                Else
+                    SettNoPriser(0, 0)
+                End If
+            End If
+        End If
+
+    End Sub
+
+    Private Sub cmdFinnRefTakst_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFinnRefTakst.Click
+        VelgNoTrRef(m_lNoRefType)
+
+    End Sub
+
 End Class

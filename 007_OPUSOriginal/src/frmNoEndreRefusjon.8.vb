@@ -277,4 +277,12 @@ Partial Friend Class frmNoEndreRefusjon
         isDirtyDatoTid = True
     End Sub
 
+
+    Private Sub dtpBehDato_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpBehDato.ValueChanged
+        ' This also fires when VisRegBehTid or cmdFinnBehTid set Value in code. So the flag is set
+        ' and CheckInsurance runs even without a user change.
+        isDirtyDatoTid = True
+        CheckInsurance()
+    End Sub
+
 End Class

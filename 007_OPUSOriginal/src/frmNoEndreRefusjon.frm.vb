@@ -71,4 +71,239 @@ Partial Friend Class frmNoEndreRefusjon
         End Select
     End Sub
 
+
+	''' <summary>
+	''' Fills the labels and fee fields from a matching Trygdetakster row.
+	''' </summary>
+	Private Function HentNoTrRef_(ByRef sTakstNr As String) As Integer
+		
+		
+		Dim RsTrRef As ADODB.Recordset
+		Dim sSQL As String = ""
+		Dim retur As Boolean
+		Dim iTyp As Integer
+		
+		If sTakstNr <> "" Then
+			
+			RsTrRef = New ADODB.Recordset
+			RsTrRef.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+			
+			' Quotes are doubled so they stay inside the SQL string literal.
+			sSQL = "SELECT * FROM Trygdetakster WHERE Takstnr LIKE '" & sTakstNr.Replace("'", "''") & "'"
+			
+			RsTrRef.Open(sSQL, AdoCon)
+			
+			
+			' Only the first matching row is used.
+			If Not RsTrRef.EOF Then 'Oppfylte kriteriene
+				
+				m_lNoRefTakst = RsTrRef.Fields("TakstNr").Value
+				lblRefTakstVerdi.Text = RsTrRef.Fields("TakstNr").Value
+				lblRefTakstTekst.Text = DataKonv.IkkeNull(RsTrRef.Fields("Behandling").Value)
+				ToolTip1.SetToolTip(lblRefTakstTekst, DataKonv.IkkeNull(RsTrRef.Fields("Behandling").Value))
+				m_lNoOffHonL = DataKonv.IkkeNullTall(RsTrRef.Fields("HonLav").Value)
+				m_lNoOffHonM = DataKonv.IkkeNullTall(RsTrRef.Fields("Hon").Value)
+				m_lNoOffHonH = DataKonv.IkkeNullTall(RsTrRef.Fields("HonHoy").Value)
+				m_lNoOffTimeHon = DataKonv.IkkeNullTall(RsTrRef.Fields("HonTime").Value)
+				m_lNoOffRef = DataKonv.IkkeNullTall(RsTrRef.Fields("Bel").Value)
+				' A zero low fee falls back to the normal fee, as does a zero high fee below,
+				' so both bounds are nonzero whenever the normal fee is.
+				If m_lNoOffHonL = 0 Then m_lNoOffHonL = m_lNoOffHonM
+				If m_lNoOffHonH = 0 Then m_lNoOffHonH = m_lNoOffHonM
+				
+				retur = True
+				VisNoTrRef(retur)
+				
+				iTyp = CInt(DataKonv.IkkeNullTall(RsTrRef.Fields("RefType").Value))
+			Else
+				retur = False
+				VisNoTrRef(retur)
+				
+				RsTrRef.Close()
+				RsTrRef = Nothing
+			End If
+			
+		Else
+			retur = False
+			VisNoTrRef(retur)
+			
+		End If
+		' Returns 0 when the code is empty or not found, because iTyp is set only on a match.
+		Return iTyp
+	End Function
+
+    Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
+        On Error GoTo ErrHandler
+
+        Dim varMessage As String
+        varMessage = "Behandlingstidspunktet du har valg er ikke passert på nåværende tidspunkt. "
+        varMessage = varMessage & "Om du fortsetter vil dato og klokkeslett på journallinjen avvike fra behandlingstidspunktet du "
+        varMessage = varMessage & "har valgt. Dette kan medføre at refusjonen etterprøves som ikke godkjent ved en etterkontroll. "
+        varMessage = varMessage & "For å unngå dette anbefales at du klikker 'Nei' og sørger for at timeavtalens starttidspunkt er "
+        varMessage = varMessage & "passert ved enten å flytte timeavtalen i timeboken eller at du venter med å utføre behandlingen." & vbCrLf
+        varMessage = varMessage & "Vil du fortsette?"
+
+        ' The future-time warning applies only from reimbursement year 202001, with a coverage
+        ' entry other than the first selected and main group "U".
+        If InsuranceSystem >= 202001 AndAlso IIf(cboDekning.Items.Count >= 0, cboDekning.SelectedIndex, 0) > 0 AndAlso GrpMain = "U" Then
+            Dim behTime As Date = dtpBehDato.Value & " " & cboBehTime.Text
+            If behTime.ToString("G") > Now.ToString("G") Then
+                ' No is the default button, so Enter cancels. Answering No leaves without saving
+                ' and keeps the dialog open for editing.
+                If MessageBox.Show(varMessage, "Avvikende behandlingstidspunkt", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
+                    Exit Sub
+                End If
+            End If
+        End If
+
+        ' The stored fee is the unit price times the quantity, e.g. 450 × 3 = 1350. A blank or
+        ' non-numeric quantity stores the unit price alone.
+        If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then
+            objJr.rs.Fields("Hon").Value = CDbl(Val(tBel.Text) * Val(cboAntall.Text))
+        Else
+            objJr.rs.Fields("Hon").Value = Val(tBel.Text)
+        End If
+
+        ' While this is True, the change handlers return early, so controls altered by the year
+        ' routines do not trigger a price recalculation.
+        bStartup = True
+
+        ' The save rules follow the reimbursement year, and 2012 reuses the 2011 rules. From 2014
+        ' the rules run only when editMode is Undefined, and every value from 201501 up uses the
+        ' 2015 rules.
+        Select Case InsuranceSystem
+            Case Norsk.OpusNInsuranceSystem.IS2007, Norsk.OpusNInsuranceSystem.None
+                Call LagreNorsk()
+            Case Norsk.OpusNInsuranceSystem.IS2008
+                Call LagreNorsk08()
+            Case Norsk.OpusNInsuranceSystem.IS2009
+                Call LagreNorsk09()
+            Case Norsk.OpusNInsuranceSystem.IS2010
+                Call LagreNorsk10()
+            Case Norsk.OpusNInsuranceSystem.IS2011
+                Call LagreNorsk11()
+            Case Norsk.OpusNInsuranceSystem.IS2012
+                Call LagreNorsk11()
+            Case Norsk.OpusNInsuranceSystem.IS2013
+                Call LagreNorsk13()
+            Case Norsk.OpusNInsuranceSystem.IS2014
+                If editMode = _editMode.Undefined Then Call LagreNorsk14()
+            Case Is >= 201501
+                If editMode = _editMode.Undefined Then Call LagreNorsk15()
+        End Select
+
+        bStartup = False
+
+        ' The treatment date is rewritten only after the date or time was edited. It joins the
+        ' picker's date part with the time text.
+        If isDirtyDatoTid Then
+            Dim foo As Date = dtpBehDato.Value
+            objJr.rs.Fields("BehDato").Value = CDate(foo.Date & " " & cboBehTime.Text)
+        End If
+
+        ' The audit entry is written only after the update succeeds, and it uses the record's ID.
+        objJr.rs.Update()
+        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, objJr.rs.Fields("ID").Value, Nothing, clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record PatientID " & GLBPID, False)
+
+        ' This is reached only on a successful save. The error path closes without setting it.
+        GLBLong = 1
+
+        Me.Close()
+
+        Exit Sub
+' Any failure is reported, the pending record changes are cancelled and the dialog closes.
+ErrHandler:
+        Call VisErr("frmNoEndreRefusjon.OKPB")
+        objJr.rs.CancelUpdate()
+        Me.Close()
+
+    End Sub
+
+    ''' <summary>
+    ''' A non-numeric fee is reset to "0" and reselected. A blank fee is priced as 0 with a
+    ''' reference rate of "0".
+    ''' </summary>
+    Private Sub tBel_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tBel.TextChanged
+        Dim lBel As Double
+        If bStartup Then Exit Sub
+        Call SettDeb()
+        If IsNumeric(tBel.Text) Then
+            lBel = CDbl(tBel.Text)
+            Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+        Else
+            If tBel.Text <> "" Then
+                tBel.Text = "0"
+                lBel = CDbl(tBel.Text)
+                Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+                tBel.Focus()
+                selText(tBel)
+            Else
+                lBel = 0
+                Call SettNoPriser(lBel, "0")
+            End If
+        End If
+    End Sub
+
+    Private Sub txtDKdanmark_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDKdanmark.TextChanged
+        Dim lBel As Double
+
+        If bStartup Then Exit Sub
+
+        ' The coverage amount is cleared if it is not numeric and capped at the fee, e.g. a fee of
+        ' 800 with 950 typed becomes 800.
+        If Not IsNumeric(txtDKdanmark.Text) Then
+            txtDKdanmark.Text = ""
+        ElseIf Val(txtDKdanmark.Text) > Val(tBel.Text) Then
+            txtDKdanmark.Text = tBel.Text
+        End If
+
+        ' A manual entry sets all four price levels to the same amount. While bSettPriser is set,
+        ' the levels are left unchanged.
+        If Not bSettPriser Then
+            m_lNoOffHonL = Val(txtDKdanmark.Text)
+            m_lNoOffHonM = m_lNoOffHonL
+            m_lNoOffHonH = m_lNoOffHonL
+            m_lNoOffHonE = m_lNoOffHonL
+            Call SettDeb()
+            If IsNumeric(tBel.Text) Then
+                lBel = CDbl(tBel.Text)
+                Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+            Else
+                If tBel.Text <> "" Then
+                    tBel.Text = "0"
+                    lBel = CDbl(tBel.Text)
+                    Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+                    tBel.Focus()
+                    selText(tBel)
+                Else
+                    lBel = 0
+                    Call SettNoPriser(lBel, "0")
+                End If
+            End If
+        End If
+    End Sub
+
+    Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMin.SelectedIndexChanged
+        Dim lBel As Double
+
+        If bStartup Then Exit Sub
+
+        Call SettDeb()
+        If IsNumeric(tBel.Text) Then
+            lBel = CDbl(tBel.Text)
+            Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+        Else
+            If tBel.Text <> "" Then
+                tBel.Text = "0"
+                lBel = CDbl(tBel.Text)
+                Call SettNoPriser(lBel, BStr(lblRefTakstVerdi.Text))
+                tBel.Focus()
+                selText(tBel)
+            Else
+                lBel = 0
+                Call SettNoPriser(lBel, "0")
+            End If
+        End If
+    End Sub
+
 End Class
