@@ -32,6 +32,7 @@ namespace OPUS.UI.Main
         public frmPatientBase()
         {
             InitializeComponent();
+            InitializeWrittenComponent();
             Translate();
             SetPermissions();
             _privilixSearchService = new PersonService();
