@@ -222,6 +222,7 @@ namespace OPUS.UI.Main
                     
             }
 
+            SetGuardianRoleCaptions();
         }
         
         private DataRow CreateNewGuardianRow( int patientID, Stack<int> freeGuardianTypes, DataRow newGuardian, bool isAdult)
