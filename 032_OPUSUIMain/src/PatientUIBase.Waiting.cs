@@ -23,8 +23,6 @@ namespace OPUS.UI.Main
         private void WaitingHandlers_InitializeComponent()
         {
             this.frmPatient.PrivilixUpdate_Click += cmdPrivilixUpdate_Click;
-            this.frmPatient.InvoicingRefNo_Click += cmdInvoicingRefNo_Click;
-            this.frmPatient.cmdChangeLastName.Click += cmdChangeLastName_Click;
         }
     }
 }

@@ -603,6 +603,7 @@ namespace OPUS.UI.Main
             this.frmPatient.FormShown += FormShown_CheckGuardians;
             this.frmPatient.EmployeeText_Changed += txtEmployee_Changed;
             this.frmPatient.ProtectedBox_Click += chkProtected_Click;
+            this.frmPatient.InvoicingRefNo_Click += cmdInvoicingRefNo_Click;
             this.frmPatient.RegQuittedBox_Click += chkQuitted_Click;
             this.frmPatient.RegMovedBox_Click += chkMoved_Click;
             this.frmPatient.RegDeceasedBox_Click += chkDeceased_Click;
@@ -625,6 +626,7 @@ namespace OPUS.UI.Main
             this.frmPatient.PhoneChanged += PhoneChanged;
             this.frmPatient.Phone1_CheckedChanged += chkPhone1_CheckedChanged;
             this.frmPatient.Phone2_CheckedChanged += chkPhone2_CheckedChanged;
+            this.frmPatient.cmdChangeLastName.Click += cmdChangeLastName_Click;
 
             this.frmPatient.DeletePatientGroup_Click += frmPatient_DeletePatientGroup_Click;
             this.frmPatient.NewPatientGroup_Click += frmPatient_NewPatientGroup_Click;

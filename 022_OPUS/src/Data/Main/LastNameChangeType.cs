@@ -5,6 +5,9 @@ namespace OPUS.Data.Main
 {
     public enum LastNameChangeType : short
     {
-        Registration = 1
+        Registration = 1,
+        // PatientUIBase.cmdChangeLastName_Click: frmChangeLastName's new family name (1) and registration error (2, the table's).
+        MarriedAnnual = 1,
+        MarriedAlways = 2
     }
 }
