@@ -146,6 +146,7 @@ namespace OPUS.UI.Main
             this.cmdRestoreDefaultUserGroups.TabIndex = 6;
             this.cmdRestoreDefaultUserGroups.Text = "Restore default usergroups";
             this.cmdRestoreDefaultUserGroups.UseVisualStyleBackColor = false;
+            this.cmdRestoreDefaultUserGroups.Click += new System.EventHandler(this.cmdRestoreDefaultUserGroups_Click);
             // 
             // cmdUndo
             // 

@@ -36,6 +36,9 @@ namespace OPUS.Main
 
         DefaultUserGroup = 11,
         SetPermissionGroupDefault = 11,
+        // The restore of the default user groups under frmUserGroup's and frmUser's names.
+        rpUserGroup = 11,
+        SetActiveUsergroups = 11,
 
         NationalRegistryData = 12,
 

@@ -46,6 +46,8 @@ namespace OPUS.Main
         ChangeReferenceToStandarized = 28,
         BothUpdateWithoutStructuralChanges = 29,
         UpdateMaterialExpenseRemoval = 30,
-        UpdateExistingSocialInsuranceInformation = 31
+        UpdateExistingSocialInsuranceInformation = 31,
+        // frmUser's restore of the default user groups (replace those of the current database): the next free value.
+        CurrentDBReplaceAll = 32
     };
 }
