@@ -815,6 +815,7 @@ namespace OPUS.UI.Main
             this.cmdAddGroup.Text = "+";
             this.cmdAddGroup.UseVisualStyleBackColor = true;
             this.cmdAddGroup.Visible = false;
+            this.cmdAddGroup.Click += new System.EventHandler(this.cmdAddGroup_Click);
             // 
             // cmdRemoveGroup
             // 

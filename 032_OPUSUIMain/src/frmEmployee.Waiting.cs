@@ -20,12 +20,10 @@ namespace OPUS.UI.Main
 {
 	public partial class frmEmployee : frmMainActor
     {
-        // The designer statements (frmEmployee.2.2.cs) that wire the handler below and the Add group button, whose
-        // handler (choosing a group) stands nowhere: it needs frmActorGroup, which stands nowhere in this part.
+        // The designer statement (frmEmployee.2.2.cs) that wires the handler below.
         private void WaitingHandlers_InitializeComponent()
         {
             this.chkFiIndependentPractitioner.Click += new System.EventHandler(this.chkFiIndependentPractitioner_Click);
-            this.cmdAddGroup.Click += new System.EventHandler(this.cmdAddGroup_Click);
         }
 
         private void chkFiIndependentPractitioner_Click(object sender, EventArgs e)
