@@ -26,6 +26,24 @@ namespace OPUS.UI.Main
 {
 	public partial class PatientUIBase : CustomerUIBase
 	{
+		private void cmdPrivilixUpdate_Click(object sender,EventArgs e)
+		{
+			if (!_loadingData)
+			{
+				_dirty = true;
+				if (bmActor.Position >= 0)
+				{
+					if(Convert.ToBoolean(((DataRowView)bmActor.Current)["PRIVILIXImport"])==false)
+					{
+						UpdatePatientFromPRIVILIX(_dsUpdatePasient);
+					}
+					else
+					{
+						UserMessage.ShowInformation("Pasient satt inaktiv til å oppdatere fra Folkeregisteret!");
+					}
+				}
+			}
+		}
         private void cmdInvoicingRefNo_Click(object sender, EventArgs e)
         {
             bool newValsPresenet = true;

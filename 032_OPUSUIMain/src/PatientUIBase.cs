@@ -597,6 +597,7 @@ namespace OPUS.UI.Main
             
             //BUTTONS
             this.frmPatient.History_Click += cmdHistory_Click;   
+            this.frmPatient.PrivilixUpdate_Click += cmdPrivilixUpdate_Click;
 
             //CHECK BOXES
             this.frmPatient.PrivilixPatient_Click += chkPrivilixPatient_Click;

@@ -9,7 +9,7 @@ using OPUS.DataAccess.Main.ExternalService;
 
 namespace OPUS.UI.Main
 {
-    public class PersonService
+    public partial class PersonService
     {
         /// <summary>
         /// True when the person service is stored as active with a URL (the external-service settings of the database).

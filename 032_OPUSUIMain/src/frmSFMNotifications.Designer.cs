@@ -24,6 +24,32 @@ namespace OPUS.UI.Main
 {
     public partial class frmSFMNotifications : frmBase
     {
+        private void dgvNotifications_DoubleClick(object sender, EventArgs e)
+        {
+            if (dgvNotifications.SelectedRows.Count == 0)
+            {
+                return;
+            }
+            NotificationTask task = (NotificationTask)this.dgvNotifications.SelectedRows[0].DataBoundItem;
+            if (task.ActorId > 0 )
+            {
+                var message = string.Format(Properties.Resources.frmSFMNotification_OpenSFMQuestion, task.PatientName, task.SSN);
+                if (UserMessage.ShowQuestion(message) == DialogResult.Yes)
+                {
+                    _opusGlobal.ChangeActiveCustomer(sender, task.ActorId, false, false, false);
+                    if (PersonalServiceHelper.NeedUpdateFromPersonalService())
+                    {
+                        // trykket OK så går vi til personalservice og henter data for valgt person med ny design
+                        _opusGlobal.OpenPatientByID(sender, new OpusActorEventArgs(((Actor)_opusGlobal.ActiveCustomer).ActorID, ActorType.Customer, false, false, -1, -1));
+                    }
+                    else
+                    {
+                        _opusGlobal.OpenSFM(sender, e);
+                    }
+                }
+            }
+        }
+
         private List<NotificationTask> _tasks = new List<NotificationTask>();
         private List<SfmTaskProvider> _providers = new List<SfmTaskProvider>();
         private SfmFetcher _fetcher = new SfmFetcher();
@@ -498,6 +524,7 @@ namespace OPUS.UI.Main
             this.dgvNotifications.SelectionMode = DataGridViewSelectionMode.FullRowSelect;
             this.dgvNotifications.Size = new Size(1252, 440);
             this.dgvNotifications.TabIndex = 4;
+            this.dgvNotifications.DoubleClick += new EventHandler(this.dgvNotifications_DoubleClick);
             // 
             // grpSelection
             // 

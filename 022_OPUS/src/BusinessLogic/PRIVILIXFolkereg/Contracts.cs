@@ -61,6 +61,47 @@ namespace OPUS.BusinessLogic.PRIVILIXFolkereg
 
         [DataMember]
         public Address[] Addresses { get; set; }
+
+        // What 032's PersonService reads for the patient card's register update and import (PatientUIBase): contact
+        // data and its reservation, address protection, citizenship, residence permit, parental responsibility.
+        [DataMember]
+        public string Mobile { get; set; }
+
+        [DataMember]
+        public string Email { get; set; }
+
+        [DataMember]
+        public string Reservation { get; set; }
+
+        [DataMember]
+        public bool HasCommonContactRegisterInformation { get; set; }
+
+        [DataMember]
+        public System.Nullable<byte> AddressProtection { get; set; }
+
+        [DataMember]
+        public string Citizenship { get; set; }
+
+        [DataMember]
+        public System.Nullable<System.DateTime> CitizenshipFrom { get; set; }
+
+        [DataMember]
+        public System.Nullable<System.DateTime> CitizenshipTo { get; set; }
+
+        [DataMember]
+        public string ResidencePermitType { get; set; }
+
+        [DataMember]
+        public System.Nullable<System.DateTime> ResidencePermitFrom { get; set; }
+
+        [DataMember]
+        public System.Nullable<System.DateTime> ResidencePermitTo { get; set; }
+
+        [DataMember]
+        public System.Nullable<int> ParentalResponsibility { get; set; }
+
+        [DataMember]
+        public System.Nullable<System.DateTime> DateStatus { get; set; }
     }
 
     [DataContract(Name = "Address", Namespace = "http://register.privilix.no/PR")]
