@@ -50,6 +50,10 @@ namespace OPUS.Main
         // 007's frmJrLinje (s8) shows the deflection report button in this economy (the external Solvono one); new.
         ExtSolvono = 35,
         // 056's main window names its economy button after the SIE export in this type; no value in the first commit: new, the next unused number.
-        SIE5_UsingSIE5Only = 36
+        SIE5_UsingSIE5Only = 36,
+        // 007's frmCfgAccLink (s9) looks for the account file of these economies' exports; no value in the first commit:
+        // new, the next unused numbers.
+        UKVP = 37,
+        Ekspederingsapoteket = 38
     }
 }

@@ -877,6 +877,8 @@ namespace OPUS.Main
         Jr_Note_U = 1538,
         // 007's outstanding survey (Utestående.SetPermissions, s8-economy2) opens its selection with the approval rights of
         // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
-        Order = 1539
+        Order = 1539,
+        // 007's account setup (frmCfgAccLink, s9) asks the export right of the company's economy: the economy export entity.
+        CompanyECO = Economy_Export
     }
 }

@@ -418,6 +418,10 @@ namespace OPUS.Main
         ReportText = TannlegeOPUS,
         Student_Dental = DentEdu,
         LatestOPUSVersion = None,
+        // 007's frmCfgAccLink (s9) reads the Agresso export folder in these types; no bit is left: the lowest values that
+        // no member has (the type is compared whole, as BaseDental).
+        Karius = 5,
+        Kariusnord = 6,
         // 032's BusinessUI hides the company-texts box in the Swedish document-management type (SFM); no bit is left:
         // new, the first free value that no member holds (the type is compared whole).
         SFMDocMang = 3
@@ -626,6 +630,10 @@ namespace OPUS.Main
         GrantedAll = All,
         RootAccess = FullControl,
         ListAndPreview = View,
+        // 007's account setup (frmCfgAccLink, s9) asks the right to write (WRITE) and the right to export outside the
+        // program, the single right of an execute-type entity (Yes, as Execute): no bit is free.
+        WriteAccess = WRITE,
+        ExportOutsize = Yes,
         SpecialAccess = Yes,
         // 056's main window locks and unlocks a patient's dental record with this right of the patient entity: its single
         // execute-type right (as SpecialAccess); no bit is free.

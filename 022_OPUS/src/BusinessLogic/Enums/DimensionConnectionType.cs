@@ -3,9 +3,12 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum DimensionConnectionType
     {
-        CostCenter = 1,
-        Project = 2,
-        Employee = 3,
-        Title = 4
+        // The numbers of 006's dimension rows (ConnectionType 1 Account, 2 CostCenter, 3 Project, 4 Employee, 5 Title),
+        // which 022's GalbemexVoucherCreate reads back from the same column; 007's frmCfgAccLink fills Account's combo.
+        Account = 1,
+        CostCenter = 2,
+        Project = 3,
+        Employee = 4,
+        Title = 5
     }
 }
