@@ -5,7 +5,8 @@
 // scheduler's other screens open (OpenAppointments); OpenActiveCompany opens the active business's card (032's BusinessUI,
 // as the business archive's Registration card button does) on its economy page for Options > Active provider > Payment
 // terms, on its general page for Options > Active enterprise > Enterprise info (mnuActiveCompanyInfo, which had no
-// handler) and the Elderix function "CompanyInformation" (OpenActiveCompanyInfo).
+// handler) and the Elderix function "CompanyInformation" (OpenActiveCompanyInfo); OpenSetupWorkstationPaymentTerminal
+// (Options > This workstation > Payment terminal) shows 032's pay-terminal setup, as the business card's terminal button does.
 using System;
 using System.Windows.Forms;
 using OPUS.UI.Main;
@@ -65,6 +66,22 @@ namespace OPUS.Main
             using (Form frm = new BusinessUI(_objGlobal.ActiveBusiness.ActorID, showEconomy).frm)
             {
                 frm.ShowDialog(this);
+            }
+        }
+
+        private void OpenSetupWorkstationPaymentTerminal()
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new frmPayTerminalConfig())
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
             }
         }
 }

@@ -195,6 +195,7 @@ namespace OPUS.Main
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
             this.mnuAccountingSoftw.Click += new EventHandler(this.mnuAccountingSoftw_Click);
             SetUp(this.mnuPaymentTerminal, "mnuPaymentTerminal", "Payment terminal");
+            this.mnuPaymentTerminal.Click += new EventHandler(this.mnuPaymentTerminal_Click);
             SetUp(this.mnuSignatureDevice, "mnuSignatureDevice", "Signature device");
             SetUp(this.mnuPrinterSetup, "mnuPrinterSetup", "Printer setup");
             this.mnuPrinterSetup.Click += new EventHandler(this.mnuPrinterSetup_Click);

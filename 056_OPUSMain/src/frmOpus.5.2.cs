@@ -1140,5 +1140,11 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuPaymentTerminal_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationPaymentTerminal();
+        }
+
     }
 }

@@ -34,6 +34,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuSMSSetting", "OpenSMSSetting")]                 // Options > Active provider > SMS settings: 032's dialog
         [InlineData("mnuPaymentTerms", "You are not logged in.")]       // Options > Active provider > Payment terms: the business card
         [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
+        [InlineData("mnuPaymentTerminal", "OpenSetupWorkstationPaymentTerminal")] // Options > This workstation > Payment terminal
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
