@@ -747,6 +747,7 @@ namespace OPUS.Main
             this.mnuReprintReconciliation.Size = new System.Drawing.Size(248, 22);
             this.mnuReprintReconciliation.Text = "Reprint reconciliation";
             this.mnuReprintReconciliation.Visible = false;
+            this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
             // toolStripSeparator6
             this.toolStripSeparator6.Name = "toolStripSeparator6";
             this.toolStripSeparator6.Size = new System.Drawing.Size(245, 6);

@@ -13,8 +13,6 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
-            // line 752
-            this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
             // line 760
             this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
             // line 780

@@ -6,7 +6,9 @@
 // as the business archive's Registration card button does) on its economy page for Options > Active provider > Payment
 // terms, on its general page for Options > Active enterprise > Enterprise info (mnuActiveCompanyInfo, which had no
 // handler) and the Elderix function "CompanyInformation" (OpenActiveCompanyInfo); OpenSetupWorkstationPaymentTerminal
-// (Options > This workstation > Payment terminal) shows 032's pay-terminal setup, as the business card's terminal button does.
+// (Options > This workstation > Payment terminal) shows 032's pay-terminal setup, as the business card's terminal button does;
+// OpenReprintReconciliation (Accounting > Reprint reconciliation) shows 032's reprint of the terminals' reconciliations,
+// which prints through ReceiptPrinter.
 using System;
 using System.Windows.Forms;
 using OPUS.UI.Main;
@@ -82,6 +84,15 @@ namespace OPUS.Main
             catch (Exception ex)
             {
                 HandleError(ex);
+            }
+        }
+
+        private void OpenReprintReconciliation()
+        {
+            this.Refresh();
+            using (var frm = new frmReprintReconciliation(new ReceiptPrinter()))
+            {
+                frm.ShowDialog(this);
             }
         }
 }

@@ -840,18 +840,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenReprintReconciliation' does not exist in the current context
-        private void mnuReprintReconciliation_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenReprintReconciliation();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
 

@@ -503,5 +503,17 @@ namespace OPUS.Main
             JOURNAL1.CreditFeesForCredicare(e.JournalID);
         }
 
+
+        private void mnuReprintReconciliation_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenReprintReconciliation();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

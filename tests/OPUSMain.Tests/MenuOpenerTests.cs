@@ -35,6 +35,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuPaymentTerms", "You are not logged in.")]       // Options > Active provider > Payment terms: the business card
         [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         [InlineData("mnuPaymentTerminal", "OpenSetupWorkstationPaymentTerminal")] // Options > This workstation > Payment terminal
+        [InlineData("mnuReprintReconciliation", "OpenReprintReconciliation")] // Accounting > Reprint reconciliation: 032's reprint
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
