@@ -76,25 +76,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: CheckOpenWindow, which waits itself
-        /// <summary>
-        /// Check if window exists and wants to prevent opening of windows 
-        /// ex: Conv. in conditions, Encounter in declaration.
-        /// </summary>
-        private bool OpusGlobal_CheckOpenWindow(object sender, OpusWindowEventArgs e)
-        {
-            try
-            {
-                return this.CheckOpenWindow(e.guidArgument, e.intArgument, e.windowType);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                // On error, true is returned, and the caller treats that as a blocking window, so
-                // the new window is not opened.
-                return true;
-            }
-        }
 
         // waits for: OpenSeTVR2008Conditions, which waits itself
         private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)

@@ -1120,5 +1120,24 @@ namespace OPUS.Main
             return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
         }
 
+
+        /// <summary>
+        /// Check if window exists and wants to prevent opening of windows 
+        /// ex: Conv. in conditions, Encounter in declaration.
+        /// </summary>
+        private bool OpusGlobal_CheckOpenWindow(object sender, OpusWindowEventArgs e)
+        {
+            try
+            {
+                return this.CheckOpenWindow(e.guidArgument, e.intArgument, e.windowType);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // On error, true is returned, and the caller treats that as a blocking window, so
+                // the new window is not opened.
+                return true;
+            }
+        }
     }
 }

@@ -1275,6 +1275,38 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Check if window of TVR or Subscription is open.. 
+        /// </summary>
+        private bool CheckOpenWindow(Guid g, int id ,OpusWindowType windowType)
+        {
+            try
+            {
+                this.Refresh();
+
+                Form frm = null;
+                // Only payment specifications are looked up. For Tvr2008 and any other window
+                // type, frm stays null and the method returns false.
+                switch (windowType)
+                {
+                    case OpusWindowType.Tvr2008:
+                        break;
+                    case OpusWindowType.PaymentSpecification:
+                        frm = (frmPaymentSpecification)this.GetOpenedForm(typeof(frmPaymentSpecification));
+                        break;
+                }
+
+                return frm != null;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // A failed check reports the window as open, so callers act as if a window were
+                // already showing.
+                return true;
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -55,6 +55,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;
+            _objGlobal.DelCheckOpenWindow = OpusGlobal_CheckOpenWindow;
             _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;

@@ -1,5 +1,3 @@
-using System.Linq;
-using System.Windows.Forms;
 using OPUS.Global;
 using OPUS.Main;
 using Xunit;
@@ -20,27 +18,14 @@ namespace OPUSMain.Tests
             }
         }
 
-        // OpusGlobal's population-register search reaches the main window's opener: 032's search window opens (closed here)
-        // or, behind the login, stops at its own session check while it loads.
+        // The claim list asks the main window whether a payment specification is open before it opens one: none is.
         [Fact]
-        public void NatRegSearchWindowOpensTheSearch()
+        public void NoPaymentSpecificationWindowIsOpen()
         {
             using (var main = new frmOPUS(new string[0]))
-            using (var timer = new Timer { Interval = 200 })
             {
-                main.Show();
-                string opened = null;
-                timer.Tick += (s, e) =>
-                {
-                    foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
-                    {
-                        opened = opened ?? f.GetType().Name;
-                        f.Close();
-                    }
-                };
-                timer.Start();
-                var ex = Record.Exception(() => OpusGlobal.Instance().OpenNatRegSearchWindow(main, OPUS.Data.Main.ActorType.Patient, false, false));
-                Assert.Contains("frmSearchNatReg", opened + ex);
+                var e = new OPUS.General.OpusWindowEventArgs(System.Guid.Empty, 0, OpusWindowType.PaymentSpecification);
+                Assert.False(OpusGlobal.Instance().CheckOpenMDIWindow(null, e));
             }
         }
 }

@@ -504,7 +504,11 @@ namespace OPUS.Main
     public enum OpusWindowType
     {
         None = 0,
-        SePaymentSpec = 1
+        SePaymentSpec = 1,
+        // The window kinds the main window's CheckOpenWindow tells apart (018's claim list asks for the payment
+        // specification under this name); the TVR window has no number in the first commit: the next free one.
+        PaymentSpecification = SePaymentSpec,
+        Tvr2008 = 2
     }
 
     public enum PermissionType
