@@ -97,6 +97,26 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
         }
 
+        // waits for: OpenInitialBalance (frmOPUS.Menu.Dental.cs, left out until 018's UIDental.OpenInitialBalance builds)
+        // Written from their menu items (the designer wires them; no file held them), as their siblings above: Accounting >
+        // Initial balance and the two initial high-cost-protection amounts, by the load types of the same names.
+        private void menuInitialBalance_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialBalance);
+        }
+
+        // waits for: OpenInitialBalance, as menuInitialBalance_Click
+        private void mnuInitialComp1_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount);
+        }
+
+        // waits for: OpenInitialBalance, as menuInitialBalance_Click
+        private void mnuInitialComp2_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount65);
+        }
+
         // waits for: The type or namespace name 'frmAuthorizationAssignment' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenAuthorizationAssignment()
         {

@@ -196,7 +196,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenActiveCompanyInfo' does not exist in the current context
+        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context (its export is 007's Service.ExportDG, in Service.Gaps.vb); then OpenRecordText (032's frmRecordText, left out)
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>
