@@ -55,6 +55,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;
+            _objGlobal.DelCheckOpenWindow = OpusGlobal_CheckOpenWindow;
             _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
@@ -195,6 +196,7 @@ namespace OPUS.Main
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
             this.mnuAccountingSoftw.Click += new EventHandler(this.mnuAccountingSoftw_Click);
             SetUp(this.mnuPaymentTerminal, "mnuPaymentTerminal", "Payment terminal");
+            this.mnuPaymentTerminal.Click += new EventHandler(this.mnuPaymentTerminal_Click);
             SetUp(this.mnuSignatureDevice, "mnuSignatureDevice", "Signature device");
             SetUp(this.mnuPrinterSetup, "mnuPrinterSetup", "Printer setup");
             this.mnuPrinterSetup.Click += new EventHandler(this.mnuPrinterSetup_Click);

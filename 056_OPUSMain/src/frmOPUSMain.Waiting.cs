@@ -196,7 +196,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenActiveCompanyInfo' does not exist in the current context
+        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context (its export is 007's Service.ExportDG, in Service.Gaps.vb); then OpenRecordText (032's frmRecordText, left out)
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>
@@ -840,18 +840,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenReprintReconciliation' does not exist in the current context
-        private void mnuReprintReconciliation_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenReprintReconciliation();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
 

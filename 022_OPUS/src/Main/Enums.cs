@@ -509,8 +509,10 @@ namespace OPUS.Main
     {
         None = 0,
         SePaymentSpec = 1,
-        // 018's frmTVR2008List asks under this name whether a payment specification window is open
-        PaymentSpecification = SePaymentSpec
+        // The window kinds the main window's CheckOpenWindow tells apart (018's claim list asks for the payment
+        // specification under this name); the TVR window has no number in the first commit: the next free one.
+        PaymentSpecification = SePaymentSpec,
+        Tvr2008 = 2
     }
 
     public enum PermissionType
