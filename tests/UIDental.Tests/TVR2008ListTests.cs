@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Reflection;
 using System.Runtime.Serialization;
+using System.Windows.Forms;
 using OPUS.UI.Dental;
 using Xunit;
 
@@ -68,6 +69,40 @@ namespace UIDental.Tests
 
             // pre-assessments, claims, statistics, after-checks, file errors of claims, pre-assessments, after-checks
             Assert.Equal(new object[] { 1, 1, 1, 1, 1, 0, 0 }, counts);
+        }
+
+        // The attachment column tells the number of files, when they were sent, an error answer from FK and whether the
+        // files are locked (FileItemStatus and FileItemLockedState as 022's claim-list query gives them).
+        [Fact]
+        public void AttachmentCellTellsAnErrorAnswerAndWhetherTheFilesAreLocked()
+        {
+            DataTable claims = new DataTable("SeClaimMessage");
+            claims.Columns.Add("FileItemStatus", typeof(int));
+            claims.Columns.Add("FileItemCount", typeof(int));
+            claims.Columns.Add("FileSubmittedDate", typeof(DateTime));
+            claims.Columns.Add("FileItemLockedState", typeof(int));
+            claims.Rows.Add(1, 2, new DateTime(2024, 3, 1, 10, 5, 0), 2);
+            claims.Rows.Add(2, 1, DBNull.Value, 1);
+            claims.Rows.Add(3, 1, DBNull.Value, 2);
+            var grid = new OPUS.UI.General.OpusDataGridView { BindingContext = new BindingContext(), DataSource = claims };
+
+            object list = FormatterServices.GetUninitializedObject(typeof(frmTVR2008List));
+            GC.SuppressFinalize(list);
+            BindingFlags inner = BindingFlags.NonPublic | BindingFlags.Instance;
+            typeof(frmTVR2008List).GetField("gridTVRRows", inner).SetValue(list, grid);
+            MethodInfo format = typeof(frmTVR2008List).GetMethod("gridTVRRows_CellFormatting", inner);
+            string[] texts = new string[claims.Rows.Count];
+            for (int i = 0; i < texts.Length; i++)
+            {
+                var e = new DataGridViewCellFormattingEventArgs(grid.Columns["FileItemStatus"].Index, i, claims.Rows[i]["FileItemStatus"], typeof(string), new DataGridViewCellStyle());
+                format.Invoke(list, new object[] { grid, e });
+                texts[i] = (string)e.Value;
+            }
+
+            Assert.StartsWith("Antal filer: 2\nSkickad: 2024-03-01 10:05\nStatus: Klarmarkerade filer.", texts[0]);
+            Assert.Contains("inte godkänts av FK", texts[0]);
+            Assert.EndsWith("Status: Ej klarmarkerade filer.\nDet går fortfarande att skicka in filer för detta ärende.", texts[1]);
+            Assert.EndsWith("Status: Klarmarkerade filer.\nDet går inte längre att skicka in filer för detta ärende.", texts[2]);
         }
     }
 }
