@@ -63,16 +63,6 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Get info about on FK.respons
-        /// </summary>
-        /// <param name="SeFKResponseMessageID"></param>
-        /// <returns></returns>
-        public DataSet GetSeFKResponseMessageByID_V3(int SeFKResponseMessageID)
-        {
-            return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
-        }
-
-        /// <summary>
         /// Validate xml message in FK and if valid save it
         /// </summary>
         /// <param name="dsToValidate"></param>

@@ -524,5 +524,15 @@ namespace OPUS.UI.Dental
             }
 
         }
+
+        /// <summary>
+        /// Get info about on FK.respons
+        /// </summary>
+        /// <param name="SeFKResponseMessageID"></param>
+        /// <returns></returns>
+        public DataSet GetSeFKResponseMessageByID_V3(int SeFKResponseMessageID)
+        {
+            return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
+        }
     }
 }

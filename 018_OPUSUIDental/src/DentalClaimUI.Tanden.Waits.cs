@@ -52,9 +52,5 @@ public partial class UISeTVR2008 : BaseUI
         return Guid.Empty;
     }
 
-    public DataSet GetSeFKResponseMessageByID_V2(int SeFKResponseMessageID)
-    {
-        return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
-    }
     }
 }

@@ -508,5 +508,10 @@ public partial class UISeTVR2008 : BaseUI
             }
         }
     }
+
+    public DataSet GetSeFKResponseMessageByID_V2(int SeFKResponseMessageID)
+    {
+        return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
+    }
     }
 }

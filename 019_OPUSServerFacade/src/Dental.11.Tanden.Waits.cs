@@ -88,33 +88,6 @@ namespace OPUS.Server.Facade
 
         }
 
-        public DataSet GetSeFKATBByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeFKATBByActorID(actorID);
-
-        }
-
-        public DataSet GetSeDentalCareContractByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeDentalCareContractByActorID(actorID);
-
-        }
-
-        public DataSet GetSeFKResponseMessageByID(int messageID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeFKResponseMessageByID(messageID);
-
-        }
-
         public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();

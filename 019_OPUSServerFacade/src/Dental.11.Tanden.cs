@@ -268,5 +268,32 @@ namespace OPUS.Server.Facade
 
             return tandenFacade.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
         }
+
+        public DataSet GetSeFKResponseMessageByID(int messageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKResponseMessageByID(messageID);
+
+        }
+
+        public DataSet GetSeDentalCareContractByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeDentalCareContractByActorID(actorID);
+
+        }
+
+        public DataSet GetSeFKATBByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKATBByActorID(actorID);
+
+        }
     }
 }

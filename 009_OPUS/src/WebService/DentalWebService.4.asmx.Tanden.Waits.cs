@@ -174,26 +174,5 @@ namespace OPUS.WebService
             return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
         }
 
-        public DataSet GetSeFKResponseMessageByID(int messageID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKResponseMessageByID(messageID);
-        }
-
-        public DataSet GetSeDentalCareContractByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeDentalCareContractByActorID(actorID);
-        }
-
-        public DataSet GetSeFKATBByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKATBByActorID(actorID);
-        }
-
     }
 }

@@ -109,5 +109,26 @@ namespace OPUS.WebService
             d.LoginInfo = LoginInfo;
             return d.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
         }
+
+        public DataSet GetSeFKResponseMessageByID(int messageID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKResponseMessageByID(messageID);
+        }
+
+        public DataSet GetSeDentalCareContractByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeDentalCareContractByActorID(actorID);
+        }
+
+        public DataSet GetSeFKATBByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKATBByActorID(actorID);
+        }
     }
 }

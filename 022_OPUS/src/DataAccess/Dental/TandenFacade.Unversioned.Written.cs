@@ -1,7 +1,7 @@
 // Written from their callers: the unversioned 019 Dental members that 009 DentalWebService hands on for 018's
 // frmSePreDefDentalContract (GetSePreDefDentalContractByBusinessID, UpdateSePreDefDentalContract) and
 // frmSeFKPatientActor (GetSeFKPatientByActorID, GetExtendedSeFKInfoByActorID) and frmTVR2008List's submit
-// (GetSeFKPatientByActors). They stood nowhere; they follow their
+// (GetSeFKPatientByActors); the FK answer, contract and ATB fetches by ID that 009 hands on (007's journal, 018). They stood nowhere; they follow their
 // _V2 twins (TandenFacade.37.cs, TandenFacadeV2.cs) over the unversioned TandenFetcher/TandenModifier members.
 using System;
 using System.Data;
@@ -72,6 +72,44 @@ namespace OPUS.DataAccess.Dental
 			{
 				var tw = new TandenFetcher { LoginInfo = LoginInfo };
 				return tw.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
+		}
+		public virtual DataSet GetSeFKResponseMessageByID(int messageID)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetSeFKResponseMessageByID(messageID);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
+		}
+
+		public virtual DataSet GetSeDentalCareContractByActorID(int actorID)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetSeDentalCareContractByActorID(actorID);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
+		}
+
+		public virtual DataSet GetSeFKATBByActorID(int actorID)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetSeFKATBByActorID(actorID);
 			}
 			catch (Exception)
 			{
