@@ -173,6 +173,5 @@ namespace OPUS.WebService
             d.LoginInfo = LoginInfo;
             return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
         }
-
     }
 }
