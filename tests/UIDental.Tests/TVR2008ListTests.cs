@@ -104,5 +104,39 @@ namespace UIDental.Tests
             Assert.EndsWith("Status: Ej klarmarkerade filer.\nDet går fortfarande att skicka in filer för detta ärende.", texts[1]);
             Assert.EndsWith("Status: Klarmarkerade filer.\nDet går inte längre att skicka in filer för detta ärende.", texts[2]);
         }
+
+        // An after-check marked finished (Treated 1) offers only "not finished", one taken back (Treated -1, as the
+        // facade resets it) only "finished".
+        [Fact]
+        public void AfterCheckMenuOffersTheOtherMark()
+        {
+            DataTable claims = new DataTable("SeClaimMessage");
+            claims.Columns.Add("Treated", typeof(short));
+            claims.Rows.Add((short)1);
+            claims.Rows.Add((short)-1);
+            var grid = new OPUS.UI.General.OpusDataGridView { BindingContext = new BindingContext(), DataSource = claims };
+            object list = FormatterServices.GetUninitializedObject(typeof(frmTVR2008List));
+            GC.SuppressFinalize(list);
+            BindingFlags inner = BindingFlags.NonPublic | BindingFlags.Instance;
+            typeof(frmTVR2008List).GetField("gridTVRRows", inner).SetValue(list, grid);
+            var ready = new ToolStripMenuItem();
+            var notReady = new ToolStripMenuItem();
+            typeof(frmTVR2008List).GetField("mnuMarkAsReady", inner).SetValue(list, ready);
+            typeof(frmTVR2008List).GetField("mnuMarkAsNotReady", inner).SetValue(list, notReady);
+            typeof(frmTVR2008List).GetField("mnuDeleteAfterCheck", inner).SetValue(list, new ToolStripMenuItem());
+            MethodInfo opening = typeof(frmTVR2008List).GetMethod("mnuAfterCheck_Opening", inner);
+
+            bool[] offered = new bool[4];
+            for (int i = 0; i < 2; i++)
+            {
+                grid.ClearSelection();
+                grid.Rows[i].Selected = true;
+                opening.Invoke(list, new object[] { null, new System.ComponentModel.CancelEventArgs() });
+                offered[2 * i] = ready.Enabled;
+                offered[2 * i + 1] = notReady.Enabled;
+            }
+
+            Assert.Equal(new[] { false, true, true, false }, offered);
+        }
     }
 }
