@@ -9,12 +9,10 @@ using System.Reflection;
 using System.Windows.Forms;
 
 using OPUS.UI.General;
-using OPUS.BusinessLogic.Facade.Economy;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Attributes;
-using OPUS.BusinessLogic.Facility;
 using OPUS.General;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Global;

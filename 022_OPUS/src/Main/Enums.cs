@@ -638,6 +638,11 @@ namespace OPUS.Main
         Stor = WRITE,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
+        // 032's frmExportedInvoiceHistory: the licence of an execute-type entity is its single right (Yes, as Allow); a batch
+        // may be exported again or undone with the second-line right (Modify) or the second-line admin's (FullControl).
+        Licensed = Yes,
+        SecondLine = Modify,
+        SecondLineAdmin = FullControl,
         // 032's BusinessUI asks Allow of the general, patient, bank OCR and business entities (showing a group or
         // button): the single right of an execute-type entity, Yes (as Use); EnterpriseUI asks AdvancedSettings of the
         // organisation's extra settings: changing settings, Modify (as KassakompisSettings).

@@ -24,6 +24,11 @@ namespace OPUS.BusinessLogic.Enums
         // BusinessBase's default 0).
         Blank = 0,
         // 032's EnterpriseUI: the program's own default format, under its maker's name.
-        GALBEMEX = OPUS_DEFAULT
+        GALBEMEX = OPUS_DEFAULT,
+        // 032's frmExportedInvoiceHistory: the service formats under their short names, and its placeholder format (both
+        // branches overwrite it) the program's own default.
+        Svea = SveaFinans,
+        Credicare = CREDICARE,
+        EasyPrivateUnion = OPUS_DEFAULT
     }
 }

@@ -25,6 +25,8 @@ namespace OPUS.BusinessLogic.Enums
         // that shows the export date picker (the export waits for ExportInvoiceDate) is EXPORT_AT_SPECIFIC_DATE.
         None = NONE,
         Blank = NONE,
+        // 032's frmExportedInvoiceHistory: no status handed in (the export keeps the business's own) is NONE too.
+        Undefined = NONE,
         ManuelCreditInvoice = EXPORT_AT_SPECIFIC_DATE,
         LøbendeOgKommende = EXPORT_AT_SPECIFIC_DATE,
         // 032's EnterpriseUI stores these from its four status buttons (all, closed, open, after); no SQL or sibling
