@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: Journal members moved unchanged out of their pieces; each waits for what its comment names.
 ' Re-swept s9 (issue 37; InitNyJrLn and the rest came back into their pieces): cmdSFM_Click waits for 032's
-' PersonalServiceHelper, mnuShowXML_Click for the FK answer (DentalWebService.GetSeFKResponseMessageByID).
+' PersonalServiceHelper (left out of 032: the population register's search, PersonService.SearchPersonInPRIVILIX).
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart
@@ -113,31 +113,5 @@ Partial Public Class Journal
         _opusGlobal.OpenSFM(sender, e)
         Call CObj(New SfmJournalHelper()).RegisterMedicationsChecked()
     End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'GetSeFKResponseMessageByID' is not a member of 'DentalWebService'.
-	''' <summary>
-	''' Shows the stored XML reply linked to the current row through its RefTBID. The form opens
-	''' with Show, not ShowDialog, so it stays open while the journal is used.
-	''' </summary>
-	Friend Sub mnuShowXML_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Click
-		Dim ds As DataSet
-		Dim strXML As String
-
-		ds = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetSeFKResponseMessageByID(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
-		Dim f As frmWWWXML = New frmWWWXML
-		' Only the first row of SeFKPatientActor is read. An empty table throws here, and nothing
-		' in this method catches it.
-		Dim dataAsBinary As Byte() = CType(ds.Tables("SeFKPatientActor").Rows(0).Item("XMLMessage"), Byte())
-		' Encoding.Default is the machine's ANSI code page. The bytes are decoded with it, not
-		' with any encoding the XML itself declares.
-		strXML = System.Text.Encoding.Default.GetString(dataAsBinary)
-		f.strXML = strXML
-		f.Show()
-	End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'mnuShowXML_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mnuShowXML_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Popup
-		mnuShowXML_Click(eventSender, eventArgs)
-	End Sub
 
 End Class

@@ -632,5 +632,30 @@ Partial Public Class Journal
             HandleError(ex)
         End Try
 	End Sub
+
+	''' <summary>
+	''' Shows the stored XML reply linked to the current row through its RefTBID. The form opens
+	''' with Show, not ShowDialog, so it stays open while the journal is used.
+	''' </summary>
+	Friend Sub mnuShowXML_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Click
+		Dim ds As DataSet
+		Dim strXML As String
+
+		' The FK answer by its ID stands under its latest name (_V8: the same query, the same table name).
+		ds = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetSeFKResponseMessageByID_V8(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
+		Dim f As frmWWWXML = New frmWWWXML
+		' Only the first row of SeFKPatientActor is read. An empty table throws here, and nothing
+		' in this method catches it.
+		Dim dataAsBinary As Byte() = CType(ds.Tables("SeFKPatientActor").Rows(0).Item("XMLMessage"), Byte())
+		' Encoding.Default is the machine's ANSI code page. The bytes are decoded with it, not
+		' with any encoding the XML itself declares.
+		strXML = System.Text.Encoding.Default.GetString(dataAsBinary)
+		f.strXML = strXML
+		f.Show()
+	End Sub
+
+	Friend Sub mnuShowXML_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Popup
+		mnuShowXML_Click(eventSender, eventArgs)
+	End Sub
 End Class
 #End If
