@@ -2,8 +2,10 @@ Imports OPUS.Original
 Imports RALLAVIK.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
-Namespace Global.RALLAVIK.Original
 Partial Friend Class Reseptutskrift
+    ' s9: the base class and the fields below stand in the root pieces under their OPUS names (Reseptutskrift.designer.vb
+    ' and its parts, frmBase of OPUS.UI.General, the country in _opusDbCountry): this copy of them stays out of the build.
+#If False Then
     Inherits frmBase
     ''' <summary>
     ''' This value picks the report layout. Sverige, Danmark, Finland and Iceland have their own
@@ -46,6 +48,7 @@ Partial Friend Class Reseptutskrift
     ''' </summary>
     Friend WithEvents dtmValidDate As RALLAVIK.UI.General.RallavikDateTimePicker
 
+#End If
 #Region "Norway/International"
     ''' <summary>
     ''' Tittel kan være gyldig for denne resepten, men vises kun også..
@@ -62,8 +65,8 @@ Partial Friend Class Reseptutskrift
             Dim objFiRpt As New rptFiPrescriptionSV1_0117
             Dim objNORRpt As New rptResept
             Dim objNORRpt2 As New rptResept2
-            Select Case _rallavikDbCountry
-                Case Main.RallavikCountry.Sverige
+            Select Case _opusDbCountry
+                Case OPUS.Main.OpusCountry.Sverige
                     'Svensk Resept
                     With objRpt
                         SetupPrescription(objRpt, 0)
@@ -120,7 +123,7 @@ Partial Friend Class Reseptutskrift
                         PrintUI.PrintReport(objRpt, 7005)
                     End With
                     objRpt = Nothing
-                Case Main.RallavikCountry.Danmark
+                Case OPUS.Main.OpusCountry.Denmark
                     'Dansk Resept
                     With objDKRpt
                         ' WkrPrint is loaded here before the Danish address block reads from it.
@@ -159,7 +162,7 @@ Partial Friend Class Reseptutskrift
                         PrintUI.PrintReport(objDKRpt, 7005)
                     End With
                     objDKRpt = Nothing
-                Case Main.RallavikCountry.Finland
+                Case OPUS.Main.OpusCountry.Finland
                     With objFiRpt
                         If chkSwedish.Checked Then .bSwedish = True
 
@@ -205,7 +208,7 @@ Partial Friend Class Reseptutskrift
                     ' one starts unchecked.
                     chkSwedish.Checked = False
 
-                Case RALLAVIK.Main.RallavikCountry.Iceland
+                Case OPUS.Main.OpusCountry.Iceland
                     Dim objIsLyfseðill As New rptIsLyfsedill
                     objIsLyfseðill.artxtName.Text = _
                             objPas.PasFNavn & " " & objPas.PasENavn
@@ -430,4 +433,3 @@ Partial Friend Class Reseptutskrift
     End Sub
 #End Region
 End Class
-End Namespace
