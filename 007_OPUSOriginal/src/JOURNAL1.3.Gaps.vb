@@ -3,12 +3,9 @@ Option Explicit On
 ' Left out: a member moved unchanged out of JOURNAL1.3.vb (re-swept s8, the rest came back): RollBackTVR, the reversal of a
 ' Swedish FK claim, waits for OKToRollBackTVR, RollBackTVRGetClaimMessageById, ReverseSeClaimMessage and
 ' PatientHandler.GetMessageFromFKAsync (the FK reversal claim and its answer), which stand nowhere.
-Imports Microsoft.VisualBasic.Compatibility
-Imports OPUS.UI.General
-Imports System.Data.SqlClient
-Imports System.Data
-Imports OPUS.Helfo
-Imports OPUS.Global
+' Re-checked s9: those three still stand nowhere (the competing JOURNAL1.9.vb calls them too); GetMessageFromFKAsync stands
+' in 009's left-out Global/PatientHandler.cs; RollBackTVR's callers wait as well (Service.Forms.vb's RollBackTVR2008, 018's
+' frmTVR2008List.Waiting.cs).
 
 Partial Module JOURNAL1
 
