@@ -9,7 +9,7 @@ Friend Enum OpusSettingCategory
 End Enum
 
 ' The setting's code in its group: the first commit gives it no number; the next free one in group 5000 (the record
-' settings run to 78).
+' settings run to 78), seeded in 070's OpusDBPredef.
 Friend Enum OpusSettingNumber As Byte
     SNFrmEpikrise_AutoPrint = 79
 End Enum

@@ -362,6 +362,10 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      308,      308,     9000,       20,        5, "Boolean", "true", "If patient Invoice should be produced in automatic invoicing", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      309,      309,     9000,       21,       11, "Boolean", "false", "If the employee can use higher reference price", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      310,      310,     5000,       38,        5, "Boolean", "false", "SeShowCols", 71, CCountryNo, 32767, 0, 0);
+            // s9: the journal settings 007 reads that no row gave (next free IDs and codes): the general epicrisis' auto print
+            // (modPrintOuts) and the diagnosis line's own window (Journal.InitNyJrLn, RecordSettings.ShowDocLineSepWin).
+            SettingDataTabel.AddSettingRow(      443,      443,     5000,       79,        5, "Boolean", "false", "Print general epicrisis automatically", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      444,      444,     5000,       80,        5, "Boolean", "false", "ShowDocLineSepWin", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      311,      311,    10000,        2,       21, "Boolean", "true", "Gradient theme", 71, CCountryNo, 32767, 0, 0);
 

@@ -598,8 +598,9 @@ namespace OPUS.Main
         // last year is frmOpJour's "warning if diagnosis is not registered" (AlertDiagnose) under another name.
         DocAlertNyJrLn = AlertDiagnose,
         // new (s7-b): InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
-        // when this is set; no window sets it and the first commit gives it no value: an unused number.
-        ShowDocLineSepWin = 902,
+        // when this is set; no window sets it and the first commit gives it no value: the next free code of the journal's
+        // settings (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
+        ShowDocLineSepWin = 80,
         // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
         // gives it no value: an unused number.
         kelaPrintReport = 903,
