@@ -74,7 +74,7 @@ Public Class JournalNewLineTests
         t.Columns.Add("SettingType", GetType(Short))
         Dim group As New OPUS.General.GroupSetting()
         For Each code In {OPUS.Main.RecordSettings.DocAlertNyJrLn, OPUS.Main.RecordSettings.ShowDocLineSepWin}
-            group(CInt(code)) = New OPUS.General.Setting(t.Rows.Add(0, 5000, "Boolean", "False", "", 0, 5S)) ' codes past a byte: by key
+            group.Add(New OPUS.General.Setting(t.Rows.Add(0, 5000, "Boolean", "False", "", CByte(code), 5S)))
         Next
         Return group
     End Function
