@@ -565,4 +565,14 @@ Partial Public Class Journal
 
         _opusGlobal.RefreshActiveCustomer(Me)
     End Sub
+    Private Sub cmdSFM_Click(sender As System.Object, e As System.EventArgs) Handles cmdSFM.Click
+        ' When the personal service data needs updating, the patient is reopened instead, and SFM
+        ' is neither opened nor registered on this click.
+        If PersonalServiceHelper.NeedUpdateFromPersonalService Then
+            _opusGlobal.OpenPatientByID(sender, New Opus.Data.Main.OpusActorEventArgs(_opusGlobal.ActiveCustomer.ActorID(), Opus.Data.Main.ActorType.Person, False, False, -1, -1))
+            Return
+        End If
+        _opusGlobal.OpenSFM(sender, e)
+        Call CObj(New SfmJournalHelper()).RegisterMedicationsChecked()
+    End Sub
 End Class
