@@ -982,6 +982,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
          * defined in the henvisning v1.1 standard. 
          * Use AddHCPTarget in stead.
          */
+		/// <summary>A health care party with no medical speciality (OPUS's Remittance).</summary>
+		public void AddHCPTarget()
+		{
+			AddHCPTarget(null);
+		}
+
 		public void AddHCPTarget(string medSpeciality, string partyIdByRequester, string partyIdByServProv)
 		{
 			// The party ids are accepted for compatibility but dropped.
