@@ -72,6 +72,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return mo == null ? null : mo.__U;
         }
 
+        /// <summary>The value of a boolean as XML writes it ("true"/"false"), or null when it is not given.</summary>
+        public static string GetBLValue(BL bl)
+        {
+            return bl == null || !bl.__VSpecified ? null : System.Xml.XmlConvert.ToString(bl.__V);
+        }
+
         public static string GetPQValue(PQ pq, out string unit)
         {
             unit = pq == null ? null : pq.__U;

@@ -12,9 +12,10 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Comm
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec.Interfaces;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Logging;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
+using IPatientParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar.XmlClasses.IPatientParent;
+using IAddressParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar.XmlClasses.IAddressParent;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar
 {
@@ -699,6 +700,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public virtual MessageType MessageType { get { return MessageType.LABSVAR; } }
 
         public virtual MessageVersion MessageVersion { get { return MessageVersion.v12; } }
+
+        /// <summary>Checks the message against its schema, as the sibling handlers do.</summary>
+        public virtual void Validate()
+        {
+            SerializeMessage(true);
+        }
 
 
         public virtual string InternalMessageTypeId
