@@ -1970,7 +1970,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             System.Collections.IEnumerator enumerator = target.CopyDestRoleEnum;
             // Unlike the Target* methods, this only reads the next CopyDestRole and does not push
             // it, so the target stays on the CopyDest.
-            XmlClasses.CopyDestRole copyDestRole = GetNext(target.__CopyDestRoleCollection, ref enumerator); 
+            XmlClasses.CopyDestRole copyDestRole = GetNext<XmlClasses.CopyDestRole>(target.__CopyDestRoleCollection, ref enumerator); 
 			actComMethod = null;
 			reqComMethod = null;
 			msgType = null;
@@ -2129,9 +2129,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             }
 
             XmlDocument contentDoc = new XmlDocument();
-            // With the throwing resolver, external entities or DTDs referenced by the content make
+            // With no resolver, external entities or DTDs referenced by the content make
             // loading fail instead of being fetched.
-            contentDoc.XmlResolver = XmlResolver.ThrowingResolver;
+            contentDoc.XmlResolver = null;
             contentDoc.LoadXml(xml);
             MemoryStream sDoc = new MemoryStream();
             XmlWriter writer = XmlWriter.Create(sDoc);

@@ -1,7 +1,7 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
 // (HenvisningHandler 1.0, SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
 // HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Pomelding v15,
-// Sysvak Sok, Rekvisisjon: left out, their XML classes are absent). Moved unchanged; left out (README).
+// Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The name 'HenvisningHandler' does not exist in the current context
 using System;
 using System.IO;
@@ -97,8 +97,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new SysvakSokRequestHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKSOKRESPONSE:
                     return new SysvakSokResponseHandler(xmlMessage, verifySchema);
-                case MessageType.REKVISISJON:
-                   return new RekvisisjonHandler(xmlMessage, verifySchema);
             }
             return null;
             }
