@@ -66,6 +66,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// Pushes the next item of the collection; at the end the enumerator starts over and false is
         /// returned.
         /// </summary>
+        /// <summary>TargetNext for a collection of T items (EpikriseHandler's form).</summary>
+        protected bool TargetNext<T>(ICollection collection, ref IEnumerator enumerator)
+        {
+            return TargetNext(collection, ref enumerator);
+        }
+
         protected bool TargetNext(ICollection collection, ref IEnumerator enumerator)
         {
             if (collection == null)

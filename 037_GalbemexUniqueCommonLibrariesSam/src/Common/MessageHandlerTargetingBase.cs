@@ -78,6 +78,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return bl == null || !bl.__VSpecified ? null : System.Xml.XmlConvert.ToString(bl.__V);
         }
 
+        /// <summary>The value of a quantity without its unit.</summary>
+        public static string GetPQValue(PQ pq)
+        {
+            return GetPQValue(pq, out string unit);
+        }
+
         public static string GetPQValue(PQ pq, out string unit)
         {
             unit = pq == null ? null : pq.__U;

@@ -16,6 +16,8 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Comm
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MessageCodes;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
+using IPatientParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise.XmlClasses.IPatientParent;
+using IAddressParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise.XmlClasses.IAddressParent;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise
 {
@@ -2534,9 +2536,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 return null;
             }
-            // The element is reparsed as a standalone document. The throwing resolver makes any
-            // external DTD or entity reference fail instead of being fetched.
-            var doc = new XmlDocument { XmlResolver = XmlResolver.ThrowingResolver };
+            // The element is reparsed as a standalone document. With no resolver any
+            // external DTD or entity reference fails instead of being fetched.
+            var doc = new XmlDocument { XmlResolver = null };
             doc.LoadXml(outer);
             var s = new MemoryStream();
             var w = XmlWriter.Create(s);
@@ -2570,7 +2572,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             // With null content no Content element is written, so only the metadata is sent.
             if (content != null)
             {
-                XmlDocument doc = new XmlDocument { XmlResolver = XmlResolver.ThrowingResolver };
+                XmlDocument doc = new XmlDocument { XmlResolver = null };
                 // Loads from the stream's current position. Content that is not well-formed throws
                 // XmlException before anything is added.
                 doc.Load(content);

@@ -1,6 +1,6 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
 // (HenvisningHandler 1.0, SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
-// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Pomelding v15,
+// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Pomelding v15,
 // Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The name 'HenvisningHandler' does not exist in the current context
 using System;
@@ -57,8 +57,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                         return Henvisning20Handler.CreateHandler(xmlMessage, verifySchema);
                     else
                         return HenvisningHandler.CreateHandler(xmlMessage, verifySchema);
-                case MessageType.EPIKRISE:
-                    return EpikriseHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.INNLEGGELSESRAPPORT:
                     return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
                 // KONSULTASJON and HelseopplysningerTilLege share one handler, just as

@@ -125,6 +125,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return MedaxessHandler.Create(xmlMessage, verifySchema, out discardMessage);
                 case MessageType.EPJTILLEGGSINFO:
                     return new EPJTilleggsinfoHandler(xmlMessage, verifySchema);
+                case MessageType.EPIKRISE:
+                    return EpikriseHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.REKVISISJON:
                     return new RekvisisjonHandler(xmlMessage, verifySchema);
                 case MessageType.LABSVAR:
