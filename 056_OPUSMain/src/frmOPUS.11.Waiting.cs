@@ -32,36 +32,6 @@ namespace OPUS.Main
     {
 
 
-        // waits for: OpenSeTVR2008ToothPosition, which waits itself
-        private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
-        {
-            try
-            {
-                return this.OpenSeTVR2008ToothPosition(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                // On error, the caller's own table is handed back unchanged.
-                return e.Dt;
-            }        
-        }
-
-        // waits for: OpenSeDentalCareContract, which waits itself
-        private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
-        {
-            try
-            {
-                return this.OpenSeDentalCareContract(sender);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                // An error is reported as a cancelled dialog with id -1.
-                return new OpusDialogResult(DialogResult.Cancel, -1);
-            }
-        }
-
         // waits for: ValidateRequest, which waits itself
         private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
         {
@@ -77,43 +47,5 @@ namespace OPUS.Main
         }
 
 
-        // waits for: OpenSeTVR2008Conditions, which waits itself
-        private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
-        {
-            try
-            {
-                this.OpenSeTVR2008Conditions(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
-
-        // waits for: OpenCertificateList, which waits itself
-        private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
-        {
-            try
-            {
-                this.OpenCertificateList(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
-
-        // waits for: OpenCertificate, which waits itself
-        private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
-        {
-            try
-            {
-                this.OpenCertificate(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
     }
 }

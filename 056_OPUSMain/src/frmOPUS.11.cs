@@ -1139,5 +1139,69 @@ namespace OPUS.Main
                 return true;
             }
         }
+
+        private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
+        {
+            try
+            {
+                return this.OpenSeTVR2008ToothPosition(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // On error, the caller's own table is handed back unchanged.
+                return e.Dt;
+            }        
+        }
+
+        private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
+        {
+            try
+            {
+                return this.OpenSeDentalCareContract(sender);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // An error is reported as a cancelled dialog with id -1.
+                return new OpusDialogResult(DialogResult.Cancel, -1);
+            }
+        }
+
+        private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
+        {
+            try
+            {
+                this.OpenSeTVR2008Conditions(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
+
+        private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
+        {
+            try
+            {
+                this.OpenCertificateList(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
+
+        private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
+        {
+            try
+            {
+                this.OpenCertificate(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

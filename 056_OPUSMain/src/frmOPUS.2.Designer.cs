@@ -755,6 +755,7 @@ namespace OPUS.Main
             this.mnuInitialBalance.Name = "mnuInitialBalance";
             this.mnuInitialBalance.Size = new System.Drawing.Size(248, 22);
             this.mnuInitialBalance.Text = "Initial Balance";
+            this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
             // mnuCalculator
             this.mnuCalculator.Name = "mnuCalculator";
             this.mnuCalculator.Size = new System.Drawing.Size(248, 22);
@@ -774,16 +775,19 @@ namespace OPUS.Main
             this.mnuInitialComp2008.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp2008.Text = "Initial \'högkostnadsskydd 2008\'";
             this.mnuInitialComp2008.Visible = false;
+            this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
             // mnuInitialComp2
             this.mnuInitialComp2.Name = "mnuInitialComp2";
             this.mnuInitialComp2.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp2.Text = "Initial \'högkostnadsskydd 65+\'";
             this.mnuInitialComp2.Visible = false;
+            this.mnuInitialComp2.Click += new System.EventHandler(this.mnuInitialComp2_Click);
             // mnuInitialComp1
             this.mnuInitialComp1.Name = "mnuInitialComp1";
             this.mnuInitialComp1.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp1.Text = "Initial \'Karens\' Amount";
             this.mnuInitialComp1.Visible = false;
+            this.mnuInitialComp1.Click += new System.EventHandler(this.mnuInitialComp1_Click);
             // mnuPartialInvoice
             this.mnuPartialInvoice.Name = "mnuPartialInvoice";
             this.mnuPartialInvoice.Size = new System.Drawing.Size(248, 22);
@@ -801,6 +805,7 @@ namespace OPUS.Main
             this.mnuTreatmentPeriodTVR2008.Size = new System.Drawing.Size(238, 22);
             this.mnuTreatmentPeriodTVR2008.Text = "Start av ersättningsperiod  2008";
             this.mnuTreatmentPeriodTVR2008.Visible = false;
+            this.mnuTreatmentPeriodTVR2008.Click += new System.EventHandler(this.mnuTreatmentPeriodTVR2008_Click);
             // mnuTreatmentPeriod
             this.mnuTreatmentPeriod.Name = "mnuTreatmentPeriod";
             this.mnuTreatmentPeriod.Size = new System.Drawing.Size(238, 22);
@@ -811,6 +816,7 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod2.Size = new System.Drawing.Size(248, 22);
             this.mnuTreatmentPeriod2.Text = "Treatment period start";
             this.mnuTreatmentPeriod2.Visible = false;
+            this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
             // mnuIcelandSjukra
             this.mnuIcelandSjukra.Name = "mnuIcelandSjukra";
             this.mnuIcelandSjukra.Size = new System.Drawing.Size(248, 22);

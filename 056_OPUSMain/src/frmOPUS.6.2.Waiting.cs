@@ -28,12 +28,6 @@ namespace OPUS.Main
             OpenInfoChannel();
         }
 
-        // waits for: The name 'OpenInitialBalance' does not exist in the current context
-        private void mnuTreatmentPeriodTVR2008_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.TVR2008);
-        }
-
         // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
         /// <summary>
         /// Open external services for the active provider
@@ -89,32 +83,6 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
-        }
-
-        // waits for: The name 'OpenInitialBalance' does not exist in the current context
-        private void mnuTreatmentPeriod2_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.InheritedBalance2);
-        }
-
-        // waits for: OpenInitialBalance (frmOPUS.Menu.Dental.cs, left out until 018's UIDental.OpenInitialBalance builds)
-        // Written from their menu items (the designer wires them; no file held them), as their siblings above: Accounting >
-        // Initial balance and the two initial high-cost-protection amounts, by the load types of the same names.
-        private void menuInitialBalance_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.InitialBalance);
-        }
-
-        // waits for: OpenInitialBalance, as menuInitialBalance_Click
-        private void mnuInitialComp1_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount);
-        }
-
-        // waits for: OpenInitialBalance, as menuInitialBalance_Click
-        private void mnuInitialComp2_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount65);
         }
 
         // waits for: The type or namespace name 'frmAuthorizationAssignment' does not exist in the namespace 'OPUS.UI.Main'

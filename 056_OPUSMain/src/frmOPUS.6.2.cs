@@ -935,5 +935,32 @@ namespace OPUS.Main
         {
             OpenPrivotReport();
         }
+
+        private void mnuTreatmentPeriodTVR2008_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.TVR2008);
+        }
+
+        private void mnuTreatmentPeriod2_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InheritedBalance2);
+        }
+
+        // Written from their menu items (the designer wires them; no file held them), as their siblings above: Accounting >
+        // Initial balance and the two initial high-cost-protection amounts, by the load types of the same names.
+        private void menuInitialBalance_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialBalance);
+        }
+
+        private void mnuInitialComp1_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount);
+        }
+
+        private void mnuInitialComp2_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount65);
+        }
     }
 }

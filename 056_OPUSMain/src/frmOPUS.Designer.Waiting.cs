@@ -13,22 +13,10 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
-            // line 760
-            this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
-            // line 780
-            this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
-            // line 786
-            this.mnuInitialComp2.Click += new System.EventHandler(this.mnuInitialComp2_Click);
-            // line 792
-            this.mnuInitialComp1.Click += new System.EventHandler(this.mnuInitialComp1_Click);
             // line 798
             this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
-            // line 811
-            this.mnuTreatmentPeriodTVR2008.Click += new System.EventHandler(this.mnuTreatmentPeriodTVR2008_Click);
             // line 817
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
-            // line 823
-            this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
             // line 918
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
@@ -61,17 +49,6 @@ namespace OPUS.Main
         {
             // line 593
             this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
-        }
-
-        // frmOPUS.Written.cs
-        private void WaitingHandlers_frmOPUS_Written_cs()
-        {
-            // line 50 (after the lines above were moved)
-            _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
-            // line 49 (after the lines above were moved)
-            _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
-            // line 47 (after the lines above were moved)
-            _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
         }
 
     }

@@ -1,4 +1,4 @@
-// Waits for 018's UIDental.OpenInitialBalance (UIDental.Original.cs, left out of 018 until 007's Service.OpenInitialBalance builds); OPUS.Main.BalanceLoadType stands in 022.
+// Opens the initial balances through 018's UIDental.OpenInitialBalance (007's Service.OpenInitialBalance); OPUS.Main.BalanceLoadType stands in 022.
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;

@@ -49,74 +49,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Cost Analysis/Certificate.
-        /// </summary>
-        private void OpenCertificate(object sender, System.EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().OpenCertificate(this);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Certificates.
-        /// </summary>
-        private void OpenCertificateList(object sender, System.EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().OpenCertificateList(this);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: TVR validation conditions.
-        /// </summary>
-        private void OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().OpenSeTVR2008Conditions(e.ParentForm, e.ConditionText);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Tooth Position.
-        /// </summary>
-        private DataTable OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
-        {
-            try
-            {
-                return new UISeTVR2008().OpenSeTVR2008ToothPosition(e.Dt);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                // On failure the input table is returned unchanged, so the caller keeps its
-                // current tooth positions.
-                return e.Dt;
-            }
-        }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'UISeTVR2008' could be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' (018's ValidateRequest stands in the left-out DentalClaimUI.6.Tanden.Waits.cs; the built FK openers came back); OpusGlobal.DelValidateRequest gets OpusGlobal_ValidateRequest with it
         /// <summary>
         /// Validate a TVR.
         /// </summary>
@@ -134,31 +67,6 @@ namespace OPUS.Main
                 return null;
             }
         }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Contract Payment.
-        /// </summary>
-        private OpusDialogResult OpenSeDentalCareContract(object sender)
-        {
-            try
-            {
-                // The active business is passed as fkActorID and the active customer as the second
-                // actor. Neither ID is checked here, so 0 is passed on when none is selected.
-                int fkActorID = OpusGlobal.Instance().ActiveBusiness.ActorID;
-                int actorTaxArreastID = OpusGlobal.Instance().ActiveCustomer.ActorID;
-                return (new UISeTVR2008().OpenSeDentalCareContract(fkActorID, actorTaxArreastID));
-
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-
-                // Failure returns Cancel with -1 as the accompanying value.
-                return new OpusDialogResult(DialogResult.Cancel, -1);
-            }
-        }
-
 
         // waits for: OpenMunicipalityTypeSupport, which waits itself
         private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)

@@ -1307,6 +1307,92 @@ namespace OPUS.Main
                 return true;
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Cost Analysis/Certificate.
+        /// </summary>
+        private void OpenCertificate(object sender, System.EventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().OpenCertificate(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Certificates.
+        /// </summary>
+        private void OpenCertificateList(object sender, System.EventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().OpenCertificateList(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: TVR validation conditions.
+        /// </summary>
+        private void OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().OpenSeTVR2008Conditions(e.ParentForm, e.ConditionText);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Tooth Position.
+        /// </summary>
+        private DataTable OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
+        {
+            try
+            {
+                return new UISeTVR2008().OpenSeTVR2008ToothPosition(e.Dt);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // On failure the input table is returned unchanged, so the caller keeps its
+                // current tooth positions.
+                return e.Dt;
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Contract Payment.
+        /// </summary>
+        private OpusDialogResult OpenSeDentalCareContract(object sender)
+        {
+            try
+            {
+                // The active business is passed as fkActorID and the active customer as the second
+                // actor. Neither ID is checked here, so 0 is passed on when none is selected.
+                int fkActorID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+                int actorTaxArreastID = OpusGlobal.Instance().ActiveCustomer.ActorID;
+                return (new UISeTVR2008().OpenSeDentalCareContract(fkActorID, actorTaxArreastID));
+
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+
+                // Failure returns Cancel with -1 as the accompanying value.
+                return new OpusDialogResult(DialogResult.Cancel, -1);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -74,6 +74,11 @@ namespace OPUS.Main
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
+            _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
+            _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
+            _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
+            _objGlobal.DelOpenSeTVR2008ToothPosition = OpusGlobal_OpenSeTVR2008ToothPosition;
+            _objGlobal.DelOpenSeDentalCareContract = OpusGlobal_OpenSeDentalCareContract;
             _objGlobal.DelOpenRecallUpdate = OpusGlobal_OpenRecallUpdate;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;

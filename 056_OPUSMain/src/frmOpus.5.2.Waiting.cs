@@ -98,16 +98,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenInitialBalance' does not exist in the current context
-        private void mnuInitialComp2008_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.ForTVR2008);
-        }
-
-
-
-
-
         // waits for: PrintPersonalData, which waits itself
         private void PrintPersonalDataActPrintOut()
         {

@@ -1146,5 +1146,9 @@ namespace OPUS.Main
             OpenSetupWorkstationPaymentTerminal();
         }
 
+        private void mnuInitialComp2008_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.ForTVR2008);
+        }
     }
 }
