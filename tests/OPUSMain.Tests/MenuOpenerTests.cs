@@ -36,12 +36,40 @@ namespace OPUSMain.Tests
         [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         [InlineData("mnuPaymentTerminal", "OpenSetupWorkstationPaymentTerminal")] // Options > This workstation > Payment terminal
         [InlineData("mnuReprintReconciliation", "OpenReprintReconciliation")] // Accounting > Reprint reconciliation: 032's reprint
+        [InlineData("mnuInitialBalance", "OpenInitialBalance")]         // Accounting > Initial balance: 018's UIDental, 007's Balanse
+        [InlineData("mnuInitialComp2008", "OpenInitialBalance")]        // Accounting > Initial high cost 2008
+        [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
             {
                 main.Show();
                 Assert.Contains(reached, Click(main, item));
+            }
+        }
+
+        // The FK screens that 007's record lines and 032 open through OpusGlobal reach 018's openers through the main window
+        // (the care contract stops at the active business: not logged in).
+        [Theory]
+        [InlineData("frmCertificate", "frmCertificate ")]
+        [InlineData("frmCertificateList", "frmCertificateList ")]
+        [InlineData("frmSeTVR2008Conditions", "frmSeTVR2008Conditions ")]
+        [InlineData("frmSeTVR2008ToothPosition", "frmSeTVR2008ToothPosition ")]
+        [InlineData("frmDentalCareContract", "frmOPUS.OpenSeDentalCareContract")]
+        public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
+        {
+            var g = OPUS.Global.OpusGlobal.Instance();
+            using (var main = new frmOPUS(new string[0]))
+            {
+                main.Show();
+                Assert.Contains(reached, Dialogs(main, () =>
+                {
+                    if (screen == "frmCertificate") g.OpenCertificate(main, EventArgs.Empty);
+                    if (screen == "frmCertificateList") g.OpenCertificateList(main, EventArgs.Empty);
+                    if (screen == "frmSeTVR2008Conditions") g.OpenSeTVR2008Conditions(main, new OPUS.Global.OpusSeTVR2008ConditionsEventArgs(main, "x"));
+                    if (screen == "frmSeTVR2008ToothPosition") g.OpenSeTVR2008ToothPosition(main, new OPUS.Global.OpusSeTVR2008ToothPositionEventArgs(new System.Data.DataTable()));
+                    if (screen == "frmDentalCareContract") g.OpenSeDentalCareContractWindow(main);
+                }));
             }
         }
 
@@ -61,6 +89,12 @@ namespace OPUSMain.Tests
         {
             MenuStrip strip = main.MainMenuStrip ?? main.Controls.OfType<MenuStrip>().First();
             ToolStripItem item = Find(strip.Items, name);
+            item.Visible = true; // items that the country settings show
+            return Dialogs(main, item.PerformClick);
+        }
+
+        private static string Dialogs(frmOPUS main, Action act)
+        {
             var seen = new StringBuilder();
             var closed = new System.Collections.Generic.List<Form>();
             using (var timer = new Timer { Interval = 100 })
@@ -78,7 +112,7 @@ namespace OPUSMain.Tests
                     }
                 };
                 timer.Start();
-                item.PerformClick();
+                act();
             }
             // Dialogs closed above and screens left open are disposed here, not by the finalizer thread (Mono's GDI+ fails there).
             foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main).ToList().Concat(closed)) f.Dispose();
