@@ -49,7 +49,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'EArchiveWorkResult' could not be found
+        // waits for: SyncEArchiveAtOpenPatient and SyncEArchiveAtChangePatient, which wait themselves
         /// <summary>
         /// Argument 1 means opening a patient; any other value means changing patient. On open,
         /// e.Result stays an EArchiveWorkResult. On change, it is replaced by a bool that is true
@@ -95,7 +95,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'EArchiveWorkResult' could not be found
+        // waits for: SyncEArchiveAtOpenPatient and SyncEArchiveAtChangePatient, which wait themselves
         private void BackgroundTask_SyncEArchive_DoWork(object sender, DoWorkEventArgs e)
         {
             int src = (int)e.Argument;

@@ -39,41 +39,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'frmCfgAccLink' does not contain a definition for 'CreateAccountsAccordingToStandard' and no accessible extension method 'CreateAccountsAccordingToStandard' accepting a first argument of type 'frmCfgAccLink' could be found
-        private void UpdateAccountsToNorwegianStandard(bool onlyUpdate = false)
-        {
-            var externalServiceFetcher = new ExternalServiceFetcher();
-            List<int> businessesWithS2000 = externalServiceFetcher
-                .GetBusinessesWithLicence(Entity.ExternalServiceLicense.GetHashCode());
-
-            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
-            {
-                DataRow businessDataRow = businessRow;
-                int businessId = (int)businessDataRow["ActorID"];
-                // "BusinessLicenseId" and the "BusinessLicenseID" spelling used below resolve to
-                // the same column, because DataRow lookup by name falls back to a case-insensitive
-                // match.
-                int businessLicenseId = (int)businessDataRow["BusinessLicenseId"];
-                bool licensePresence = (bool)businessDataRow["ActiveLicense"];
-                // A business counts as licensed when its ActorID appears in the list. IndexOf is a
-                // linear scan for each business.
-                bool isBusinessWithS2000License = ! (businessesWithS2000.IndexOf(businessId) == -1);
-
-                // Only businesses with an active license and without the external service license
-                // get standard accounts. With onlyUpdate the existing accounts are kept, and
-                // CreateAccountsAccordingToStandard runs over them.
-                if (licensePresence && ! isBusinessWithS2000License)
-                {
-                    if (!onlyUpdate)
-                    {
-                        _objGlobal.MainWebService.DeleteAccountsForBusiness(businessLicenseId);
-                    }
-                    new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
-
-                }
-            }
-        }
-
         // waits for: 'EconomyController' does not contain a definition for 'AddHonRedGrpGAccount' and no accessible extension method 'AddHonRedGrpGAccount' accepting a first argument of type 'EconomyController' could be found
         private void UpdateAccountsNorwayAddHonRedGrpG()
         {

@@ -55,7 +55,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
+        // waits for: 'modPerio' is inaccessible due to its protection level (007's Friend module modPerio, PrintParod)
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and
         /// is reported once. The perio printout receives patientID -1 rather than actorID.
