@@ -79,7 +79,7 @@ Partial Friend Class Kostnadsoverslag
 
 
 
-	Private Sub AvbrytPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub AvbrytPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytPB.Click
 		Me.Close()
 
 	End Sub

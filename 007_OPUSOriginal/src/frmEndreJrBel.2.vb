@@ -73,7 +73,7 @@ er:
         UserMessage.ShowError(Me, Err.Number & " " & Err.Description + " frmEndreJrBel: SettFiPriser")
     End Sub
 
-    Private Sub TidsdebOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub TidsdebOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles TidsdebOpt.CheckedChanged
         If eventSender.Checked Then
             ' The old price is cleared when time billing is chosen, so a price-level amount does
             ' not carry over.
@@ -119,10 +119,10 @@ er:
     ''' <summary>
     ''' Both typed and selected minutes recalculate the fee, so both events are handled.
     ''' </summary>
-    Private Sub txtMin_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub txtMin_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtMin.TextChanged
         SettDeb()
     End Sub
-    Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtMin.SelectedIndexChanged
         SettDeb()
     End Sub
 
@@ -285,7 +285,7 @@ er:
 
     End Sub
 
-    Private Sub txtTandTeknik_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub txtTandTeknik_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtTandTeknik.TextChanged
 
         ' An empty field becomes "0" and is fully selected, so the next keystroke replaces it.
         ' Setting the text raises this event again, but "0" is not empty, so it stops there.

@@ -34,7 +34,7 @@ Partial Friend Class frmEndreJrBel
 
 
 
-    Private Sub cmdInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdInfo.Click
         OPUS.Global.OpusGlobal.Instance.OpenSeTVR2008Conditions(sender, New OPUS.Global.OpusSeTVR2008ConditionsEventArgs(Me, _seTvr2008ConditionsText))
     End Sub
     Private Sub optTVR2008_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008.CheckedChanged, optTVR2008Patient.CheckedChanged
@@ -192,7 +192,7 @@ Partial Friend Class frmEndreJrBel
         UpdateSio10T()
     End Sub
 
-    Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Leave
         UpdateSio10T()
     End Sub
 

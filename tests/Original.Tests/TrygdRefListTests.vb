@@ -8,8 +8,8 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ' out again.
 Public Class TrygdRefListTests
 
-    Private Shared Sub Raise(form As Object, handler As String)
-        form.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {form, EventArgs.Empty})
+    Private Shared Sub DoubleClick(list As System.Windows.Forms.Control)
+        list.GetType().GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, New Object() {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -17,16 +17,16 @@ Public Class TrygdRefListTests
         Using f As New frmTrygdRef()
             f.RefLst.Items.Add(New VB6.ListBoxItem("201a    " & New String("x"c, 80), 7))
             f.RefLst.SelectedIndex = 0
-            Raise(f, "RefLst_DoubleClick")
+            DoubleClick(f.RefLst)
             Assert.Equal(1, f.VRefLst.Items.Count)
             Assert.Equal(68, VB6.GetItemString(f.VRefLst, 0).Length)
             Assert.Equal(7, VB6.GetItemData(f.VRefLst, 0))
 
-            Raise(f, "RefLst_DoubleClick")
+            DoubleClick(f.RefLst)
             Assert.Equal(2, f.VRefLst.Items.Count)
 
             f.VRefLst.SelectedIndex = 0
-            Raise(f, "VRefLst_DoubleClick")
+            DoubleClick(f.VRefLst)
             Assert.Equal(1, f.VRefLst.Items.Count)
         End Using
     End Sub

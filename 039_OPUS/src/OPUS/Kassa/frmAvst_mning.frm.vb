@@ -241,6 +241,15 @@ ErrorHandler:
 
         ' Set last, so it is only true once loading has finished.
         Loaded = True
+        ' The payment-type buttons and the to-date reload the values from here on (their handlers stand in frmAvst_mning.vb);
+        ' joined once loaded, as the designer's own defaults (optKontant, the date) would load them before the layout is set.
+        AddHandler optKontant.CheckedChanged, AddressOf optKontant_CheckedChanged
+        AddHandler optCashkort.CheckedChanged, AddressOf optCashkort_CheckedChanged
+        AddHandler optBetalkort.CheckedChanged, AddressOf optBetalkort_CheckedChanged
+        AddHandler optPostgiro.CheckedChanged, AddressOf optPostgiro_CheckedChanged
+        AddHandler optBankgiro.CheckedChanged, AddressOf optBankgiro_CheckedChanged
+        AddHandler SSDateComboTom.ValueChanged, AddressOf SSDateComboTom_Change
+        AddHandler SSDateComboTom.Leave, AddressOf SSDateComboTom_Leave
 
     End Sub
 
