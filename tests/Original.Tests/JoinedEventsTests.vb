@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports OPUS.Original
@@ -41,6 +42,16 @@ Public Class JoinedEventsTests
             f.txtTandTeknik.Text = ""
             Assert.Equal("0", f.txtTandTeknik.Text)
         End Using
+    End Sub
+
+    ' rptNoTSoknad07: its page is bookmarked with the patient and the form's ID when the report runs.
+    <Fact>
+    Public Sub ApplicationFormIsBookmarkedWithItsId()
+        Dim rpt As New rptNoTSoknad07
+        rpt.lblName.Text = "Ola Nordmann"
+        rpt.lblID1.Text = "ID: 12"
+        rpt.Run()
+        Assert.Contains(rpt.Document.Bookmarks.Cast(Of DataDynamics.ActiveReports.Toc.Bookmark)(), Function(b) b.Label.EndsWith("Ola Nordmann - ID: 12"))
     End Sub
 
 End Class
