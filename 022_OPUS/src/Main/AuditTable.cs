@@ -45,6 +45,8 @@ namespace OPUS.Main
         DCHealthDeclaration = Health_health,
         NotSet = None,
         // 007 Journal's auto-reader status change names no table: NotDefined under another name.
-        Undefined = NotDefined
+        Undefined = NotDefined,
+        // new (s9): 007's Service audits the print of an external message under this table.
+        Business_License = 30
     }
 }

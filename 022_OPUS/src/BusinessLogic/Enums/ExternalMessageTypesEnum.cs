@@ -53,6 +53,13 @@ namespace OPUS.BusinessLogic.Enums
         // The dialogue types 006's frmDialogue offers beside question, update and note (a prescription change, a question
         // about a prescription); stored by name, the next free values
         PrescriptionChange = 45,
-        QuestionRegardingPrescription = 46
+        QuestionRegardingPrescription = 46,
+        // 007's Service prints these through HelfoReports.PrintHenvEpi (a Norwegian consultation, specialist service or
+        // cooperation report; a Swedish Galbemex notification or invoice); no SQL gives them a value: the next free ones (s9)
+        Consultation = 47,
+        SpecialistServiceReport = 48,
+        CooperationReport = 49,
+        GalbemexNotification = 50,
+        GalbemexInvoice = 51
     }
 }

@@ -12,6 +12,8 @@ namespace OPUS.BusinessLogic
         GalbemexLink = EXTERNAL,
         Local = INTERNAL,
         // 007's Journal (s8): a referral between the patient and the dentist; no SQL gives it a value: the next free one.
-        Patient_Dentist = 4
+        Patient_Dentist = 4,
+        // 007's Service audits the print of a Norwegian message routed by e2e SMTP; no SQL gives it a value: the next free one (s9).
+        E2eSmtp = 5
     }
 }
