@@ -562,4 +562,31 @@ L0:
 		End If
 	End Sub
 
+
+	Public Sub StartFDoctorCert(ByVal lngID As Integer, ByVal bDontShowSave As Boolean, ByVal showInSwedish As Boolean, reportVersion As Integer, journalRowId As Integer)
+
+		Dim reportToShow As Form
+
+		Select Case reportVersion
+			Case 0
+				reportToShow = New frmRptFDoctorCert With {
+					.lngID = lngID,
+				   .bDontShowSave = bDontShowSave
+				}
+			Case 1
+				reportToShow = New frmRptFDoctorCert2 With {
+					.ReportId = lngID,
+					.bDontShowSave = bDontShowSave,
+					.ShowInSwedish = showInSwedish,
+					.JournalRowId = journalRowId
+				}
+			Case Else
+				' The message reads CodeX from objJr's current record, so objJr.rs must be open
+				' when an unknown version is passed.
+				UserMessage.ShowError("PrintFDoctorCert: An invalid value CodeX (report version was detected). The bad value for CodeX is " & objJr.rs.Fields("CodeX").Value)
+				Exit Sub
+		End Select
+
+		reportToShow.ShowDialog()
+	End Sub
 End Module
