@@ -1,49 +1,74 @@
+Imports System.Linq
 Imports System.Reflection
 Imports OPUS.Original
 Imports Xunit
 
 ' The refund editor of a Norwegian line (frmNoEndreRefusjon, which Journal opens for a line of 2015 on): a coverage
-' with frikort shows the frikort box, and with it ticked the public fee is all refund (SettNoPriser); a coverage without
-' frikort hides and clears the box.
+' with frikort shows the frikort box, and with it ticked the public fee is all refund (SettNoPriser); OK saves the line's
+' coverage, frikort debit and refund (LagreNorsk15). A coverage without frikort hides and clears the box.
 Public Class NorskEndreRefusjonTests
 
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
     <Fact>
-    Public Sub FrikortMakesThePublicFeeAllRefund()
+    Public Sub FrikortMakesThePublicFeeAllRefundAndOkSavesIt()
         ' The journal line it edits (the ADODB stand-in's record set, no connection).
         Dim journal As New DataTable("Journal")
-        journal.Columns.Add("kode", GetType(Object)) : journal.Columns.Add("ForhojdErs", GetType(Object))
-        journal.Rows.Add(0, False)
+        For Each c As String In ("ID kode ForhojdErs Hon InsuranceSystem TakstIDRef Takst TidsDebTid RefHon RefBel CodeX Refusjon Fordeling " &
+                "Debitering FKHon FKHon1 FKHon2 FkHonTime AdditionalCharge TakstID TakstIDText BehDato").Split(" "c)
+            journal.Columns.Add(c, GetType(Object))
+        Next
+        journal.Rows.Add(7, 0, False)
         Dim rs As New ADODB.Recordset()
         GetType(ADODB.Recordset).GetMethod("OpenFromTable", Flags).Invoke(rs, {journal, Nothing, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, "Journal"})
         MainOpus.objJr = New Jr With {.rs = rs}
-        Using f As New frmNoEndreRefusjon
-            f.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2016
-            ' Its load ends at the price lists it asks the server for and leaves OK off.
-            f.Show()
-            Assert.False(f.OKPB.Enabled)
-            Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
-            GetType(frmNoEndreRefusjon).GetField("m_lNoOffHonM", Flags).SetValue(f, 500.0)
-            f.optPriceType(2).Checked = True
-            Dim pris = Sub(refType As Integer)
-                           GetType(frmNoEndreRefusjon).GetField("m_lNoRefType", Flags).SetValue(f, refType)
-                           GetType(frmNoEndreRefusjon).GetMethod("VisFrikort15", Flags).Invoke(f, {CType(refType, Norsk.OpusNRefType15)})
-                           GetType(frmNoEndreRefusjon).GetMethod("VisRefCombo", Flags).Invoke(f, {refType})
-                           GetType(frmNoEndreRefusjon).GetMethod("SettNoPriser", Flags).Invoke(f, {800.0, "0"})
-                       End Sub
-            ' Type 3 (consultation) has frikort: ticked, the public fee 500 is refunded and the patient pays none of it.
-            pris(3)
-            Assert.True(f.chkFrikort.Visible)
-            f.chkFrikort.Checked = True
-            pris(3)
-            Assert.Equal(New String() {"500", "500"}, New String() {f.txtDKdanmark.Text, f.txtDKSFU.Text})
-            Assert.NotEqual("500", f.txtPat.Text)
-            ' Type 9 has no frikort from 2016: the box is hidden and cleared, and the refund is no longer the whole fee.
-            pris(9)
-            Assert.False(f.chkFrikort.Visible Or f.chkFrikort.Checked)
-            Assert.NotEqual("500", f.txtDKSFU.Text)
+        Dim f As New frmNoEndreRefusjon With {.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2016}
+        Dim field = Sub(name As String, value As Object) GetType(frmNoEndreRefusjon).GetField(name, Flags).SetValue(f, value)
+        Dim prices = Sub() GetType(frmNoEndreRefusjon).GetMethod("SettNoPriser", Flags).Invoke(f, {800.0, "301"})
+        ' Its load ends at the price lists it asks the server for and leaves OK off.
+        f.Show()
+        Assert.False(f.OKPB.Enabled)
+
+        ' The coverage chosen as the user chooses it, with the tariff number already found (no tariff list asked for).
+        Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
+        f.lblRefTakstVerdi.Text = "301"
+        field("bSettPriser", True)
+        Dim choose = Sub(refType As Integer)
+                         For i As Integer = 0 To f.cboDekning.Items.Count - 1
+                             If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(f.cboDekning, i) = refType Then f.cboDekning.SelectedIndex = i
+                         Next
+                         GetType(frmNoEndreRefusjon).GetMethod("VisRefCombo", Flags).Invoke(f, {refType})
+                     End Sub
+        field("m_lNoOffHonM", 500.0)
+        f.optPriceType(2).Checked = True
+
+        ' Type 9 has no frikort from 2016: the box is hidden and cleared.
+        f.chkFrikort.Checked = True
+        choose(9)
+        Assert.False(f.chkFrikort.Visible Or f.chkFrikort.Checked)
+        ' Type 11 has it: ticked, the public fee 500 is all refund, debited to the frikort ("F").
+        choose(11)
+        Assert.True(f.chkFrikort.Visible)
+        f.chkFrikort.Checked = True
+        prices()
+        Assert.Equal(New String() {"500", "500"}, New String() {f.txtDKdanmark.Text, f.txtDKSFU.Text})
+
+        ' OK writes the line and then ends at the audit record, which needs the login (its error box, closed here).
+        f.tBel.Text = "800"
+        Dim shown As New List(Of String)
+        Using t As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each o In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
+                                       shown.Add(String.Join(" ", o.GetType().GetFields(Flags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(o)))))
+                                       o.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            GetType(frmNoEndreRefusjon).GetMethod("OKPB_Click", Flags).Invoke(f, {f, EventArgs.Empty})
         End Using
+        Assert.Contains("You are not logged in.", Assert.Single(shown))
+        Dim row As DataRow = journal.Rows(0)
+        Assert.Equal(New Object() {11, "F", 500.0, "301", 800.0}, New Object() {row("Fordeling"), row("Debitering"), row("FKHon1"), row("TakstIDRef"), row("Hon")})
     End Sub
 
 End Class
