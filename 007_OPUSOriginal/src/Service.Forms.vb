@@ -2,6 +2,7 @@
 ' Still waiting: GetSETVRForm for FKassen.cmdDebiter_Click (stands nowhere); GetChildDentalCareForm for frmAbonn.HentDataBarn (stands nowhere); both OpenInitialBalance for Balanse.Lagre (Balanse stands nowhere); the IA prints for Norsk's left-out SkrivNoSamleregning/08/09 (PrintIA050618, PrintIA050622, PrintIA050622_09/_10), SkrivNoTrygdRegnAnnen (PrintIA050614) and SkrivNoTrygdSkjema/08 (PrintIA050612, PrintIA050620); RollBackTVR2008 for RollBackTVR (left out). s7-T: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient build and stand in Service.vb (their 022 members in IClassicService.Screens.cs).
 ' s8-economy2: both OpenInitialBalance came back (Balanse.Lagre written; Service.vb).
 ' Re-checked s8-economy: GetSETVRForm (FKassen's debit) and GetChildDentalCareForm (frmAbonn.HentDataBarn written) came back (Service.vb; their 022 members in IClassicService.Screens.cs). Still waiting: both OpenInitialBalance for Balanse.Lagre (what an initial balance saves no caller tells); the IA prints for Norsk's left-out SkrivNo*; RollBackTVR2008 for RollBackTVR.
+' Re-checked s9-norsk: RollBackTVR2008 waits: BC30451 'RollBackTVR' is not declared (JOURNAL1.3.Gaps.vb: the FK reversal's OKToRollBackTVR ... stand nowhere); its 022 member waits in IClassicService.Forms.cs (018's DentalClaimUI calls it).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Service.vb. Re-checked s8: ExportDG waits for ExportDGXL, which stands nowhere (DoDividePayment, OKToOpenBalance and PrintIA050616 are back in Service.vb).
+' Re-checked s9-norsk: ExportDG waits: BC30451 'ExportDGXL' is not declared (stands nowhere; nothing calls ExportDG, its 022 member waits in IClassicService.Forms.cs).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service

@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Svensk.2.2.vb; they wait for members of left-out code pAterforJournal; what stands nowhere: UiTandenMain.
 ' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: RollBackDentalContractATB, RollBackDentalContractRow: BC30451 'CancelPatientDentalCareContract' is not declared; CancelPatientDentalCareContract: BC30002 Type 'UiTandenMain' is not defined.
+' Re-checked s9-norsk: 3 wait; first error: CancelPatientDentalCareContract: BC30002 Type 'UiTandenMain' is not defined (032 leaves both copies out: 009's DentalWebService.TandenModifyDentalCareContract_V4 waits).
 Imports OPUS.UI.General
 Imports OPUS.Data.Main
 Imports OPUS.DataAccess.Dental

@@ -4,6 +4,7 @@
 ' stands in any file (s8).
 Option Strict Off
 Option Explicit On
+' Re-checked s9-norsk: BC30002 Type 'OPUS.UI.Main.frmMessageBox' is not defined; the address of a code's information page still stands in no file or setting.
 Imports OPUS.Data
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

@@ -2,6 +2,7 @@
 ' user with its language code) stands nowhere.
 Option Strict Off
 Option Explicit On
+' Re-checked s9-norsk: BC30451 'objUser' is not declared; still nothing calls FormatAppointmentDate.
 
 Module TIMEBOK
 	Function FormatAppointmentDate(ByVal dtmDate As Date) As String
