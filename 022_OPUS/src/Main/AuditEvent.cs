@@ -110,8 +110,8 @@ namespace OPUS.Main
         InsertHealth = InsertHealthData, UpdateHealth = UpdateHealthData,
         // new: 056's main window audits an attempt to open a patient with address protection (code 6/7) without the right.
         AttemptWrongAdrProtLvl6Or7Pat = 121,
-        // new (s8): 007 Journal's file deletions and the auto-reader status change name these.
-        DeleteFileHandling = 122, DeleteFileHandlingPermanently = 123, DeleteFileHandlingReason = 124, JournalToAutoReaderStatus = 125,
+        // new: 007 Journal's file deletions and the auto-reader status change name these (the next free numbers).
+        DeleteFileHandling = 127, DeleteFileHandlingPermanently = 128, DeleteFileHandlingReason = 129, JournalToAutoReaderStatus = 125,
         // new (s9): 007's Service audits the print of an external message (OpusGlobal's PrintExternalMessage).
         PrintedEverything_ExternalMessage = 126
     }

@@ -37,6 +37,6 @@ namespace OPUS.Main
         // 007's Journal/JOURNAL1 (s8): the student under the name VB can tell from STUDENT (Student); the teacher who
         // approves students' rows stands nowhere: an unused number.
         StudentEmployee = Student,
-        StudentTeacher = 14
+        StudentTeacher = 16
     }
 }

@@ -302,7 +302,7 @@ namespace OPUS.Main
         AccountingProgram = 18,
         // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
         // first commit: new, the next unused number.
-        Schools = 19
+        Schools = 20
     }
 
     [Serializable]
@@ -424,7 +424,7 @@ namespace OPUS.Main
         Kariusnord = 6,
         // 032's BusinessUI hides the company-texts box in the Swedish document-management type (SFM); no bit is left:
         // new, the first free value that no member holds (the type is compared whole).
-        SFMDocMang = 3
+        SFMDocMang = 7
     }
 
     [Serializable]
