@@ -403,5 +403,22 @@ namespace OPUS.Server.Facade
 			tandenFacade.LoginInfo = this.LoginInfo;
 			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
 		}		
+
+		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
+		}
+
+		/// <summary>
+		/// Round-trip testing method TandenRTRequest
+		/// </summary>
+		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
+		}
     }
 }

@@ -287,6 +287,8 @@ namespace OPUS.UI.Main
             this.frmBusiness.DeleteCertificate_Click += new System.EventHandler(this.cmdDeleteCertificate_Click);
             this.frmBusiness.CertificatePasswordKey_TextChanged += new System.EventHandler(this.txtCertificatePasswordKey_TextChanged);
             this.frmBusiness.SMS_Click += new System.EventHandler(this.chkSMS_Click);
+            this.frmBusiness.testRoundTrip_Click += new System.EventHandler(this.testRoundTrip_Click);
+			this.frmBusiness.testConnection_Click +=new EventHandler(testConnection_Click);
             this.frmBusiness.SMSTool_Click += new System.EventHandler(this.cmdSMSTool_Click);
             this.frmBusiness.Panel2Button_Click += new System.EventHandler(this.cmdPanel2Button_Click);
             this.frmBusiness.Panel3Button_Click += new System.EventHandler(this.cmdPanel3Button_Click);
@@ -2572,5 +2574,170 @@ namespace OPUS.UI.Main
                 this.frmBusiness.cboInvoiceExportStatus.DataSource = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetAllStatusFormats((OPUS.BusinessLogic.Enums.ExportFormatEnum)this.frmBusiness.cboExportFileType.SelectedValue);
             }
 	    }
+
+        public void testRoundTrip_Click(object sender, System.EventArgs e)
+        {
+			frmSynchronousStatusInfo frmStatus = new frmSynchronousStatusInfo(1); //1 = Running
+
+            try
+            {
+                OpusGlobal opusGlobal = OpusGlobal.Instance();
+                DataSet ds = null;
+                frmStatus.Show();
+				Application.DoEvents();
+
+                Guid requestID = Guid.Empty;
+                TestRoundTripGetData(opusGlobal, ref ds, ref requestID);
+
+                Guid requestIDreceived = Guid.Empty;
+                DateTime receivedTime = new DateTime(1901, 1, 1);
+                for (int i = 0; i < ds.Tables["TestRoundTripResponse"].Rows.Count; i++)
+                {
+                    if ((Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"] == requestID)
+                    {
+                        requestIDreceived = (Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"];
+                        receivedTime = (DateTime)ds.Tables["TestRoundTripResponse"].Rows[i]["ReceivedTime"];
+                        this.frmBusiness.Cursor = Cursors.Default;
+						frmStatus.Close();
+                        UserMessage.ShowInformation("Answer from Försäkringskassan " + receivedTime.ToShortDateString() + " " + receivedTime.ToShortTimeString() + "\n" + "(requestID: " + requestIDreceived.ToString() + ")");
+                        return;
+                    }
+                }
+
+                System.Threading.Thread.Sleep(5000);
+
+                ds = TestRoundTripGetData2(opusGlobal, ds);
+
+                for (int i = 0; i < ds.Tables["TestRoundTripResponse"].Rows.Count; i++)
+                {
+                    if ((Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"] == requestID)
+                    {
+                        requestIDreceived = (Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"];
+                        receivedTime = (DateTime)ds.Tables["TestRoundTripResponse"].Rows[i]["ReceivedTime"];
+                        this.frmBusiness.Cursor = Cursors.Default;
+                        UserMessage.ShowInformation("Answer from Försäkringskassan " + receivedTime.ToShortDateString() + " " + receivedTime.ToShortTimeString() + "\n" + "(requestID: " + requestIDreceived.ToString() + ")");
+						frmStatus.Close();
+                        return;
+                    }
+                }
+                this.frmBusiness.Cursor = Cursors.Default;
+				frmStatus.Close();
+                UserMessage.ShowWarning("Answer from webservice not received!!");
+            }
+            catch (Exception ex)
+            {
+				frmStatus.Close();
+                HandleError(ex);
+            }
+        }
+        private void TestRoundTripGetData(OpusGlobal opusGlobal, ref DataSet ds, ref Guid requestID)
+        {
+            if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V1)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V2(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V2)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V3(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V3)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V4(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V4)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V5(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V5)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V6(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V6)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V7(opusGlobal.ActiveBusiness.ActorID);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V7)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
+                System.Threading.Thread.Sleep(5000);
+                opusGlobal.DentalWebService.TandenGetMessage_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
+                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V8(opusGlobal.ActiveBusiness.ActorID);
+            }
+		}
+		public void testConnection_Click(object sender, System.EventArgs e)
+		{
+			frmSynchronousStatusInfo frmStatus = new frmSynchronousStatusInfo(1); //1 = Running
+
+			try
+			{
+
+				OpusGlobal opusGlobal = OpusGlobal.Instance();
+				frmStatus.Show();
+				Application.DoEvents();
+
+				Guid requestID = Guid.Empty;
+				TandenTestConnectivity(opusGlobal, ref requestID);
+
+				frmStatus.Close();
+				this.frmBusiness.Cursor = Cursors.Default;
+				UserMessage.ShowInformation("Connection to Försäkringskassan OK!");
+				frmStatus.Close();
+			}
+			catch (Exception ex)
+			{
+                frmStatus.Close();
+				HandleError(ex);
+			}
+		}
+
+		private void TandenTestConnectivity(OpusGlobal opusGlobal, ref Guid requestID)
+		{
+            if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V1)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V2)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V3)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V4)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V5)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V6)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V7)
+            {
+                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
+            }
+		}
     }
 }

@@ -637,5 +637,26 @@ namespace OPUS.WebService
             dental.LoginInfo = LoginInfo;
             return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
         }
+
+        /// <summary>
+        /// A test call only. The returned Guid can be used to fetch the test round-trip response.
+        /// </summary>
+        public System.Guid TandenTestRoundTrip_V3(int businessID, string organizationNo, string clinicID, string dentistID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return dental.TandenTestRoundTrip_V3(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+        }
+
+        public System.Guid TandenTestConnectivity_V3(int businessID, string organizationNo)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return dental.TandenTestConnectivity_V3(personalIdentityNumber, businessID, organizationNo);
+        }
     }
 }
