@@ -629,5 +629,19 @@ namespace OPUS.Server.Facade
             facade.LoginInfo = LoginInfo;
             facade.CheckPatients_V5(actors, businessID, userSSN, orgNo, alwaysCheck);
         }
+
+        public void TandenStatisticalVisitRequest_V5(string strUserSSN, int businessID, string organizationNo,
+          string clinicID, string country, string displayedPersonalNo,
+          string euCertificate, string passportNo, DataRowView row,
+          DataSet dataset)
+        {
+
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            facade.TandenStatisticalVisitRequest_V5(strUserSSN, businessID, organizationNo, clinicID,
+                                            country, displayedPersonalNo, euCertificate, passportNo, row,
+                                            dataset);
+
+        }
     }
 }

@@ -103,6 +103,13 @@ namespace OPUS.DataAccess.Dental.TandenV5 {
         K,
         
         X,
+        
+        // the names TandenFacade.17.cs gives (another version's): F is K (kvinna), M the other one
+        [System.Xml.Serialization.XmlIgnore()]
+        F = K,
+        
+        [System.Xml.Serialization.XmlIgnore()]
+        M = X,
     }
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
