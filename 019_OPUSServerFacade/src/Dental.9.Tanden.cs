@@ -588,5 +588,12 @@ namespace OPUS.Server.Facade
 
 			return fkFacade.ProcessDentalCareContractResponses_V8(businessID, clinicID);
 		}
+
+		public void TandenStatisticalVisitRequest_V8(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, string displayedPersonalNo, string euCertificate, string passportNo, System.Data.DataRowView row, System.Data.DataSet dataset)
+		{
+			TandenFacade fkFacade = new TandenFacade();
+			fkFacade.LoginInfo = this.LoginInfo;
+			fkFacade.TandenStatisticalVisitRequest_V8(strUserSSN, businessID, organizationNo, clinicID, country, displayedPersonalNo, euCertificate, passportNo, row, dataset);
+		}
     }
 }

@@ -575,7 +575,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
 }
 
 namespace OPUS.DataAccess.Dental.TandenV8 {
-    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6)
+    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.6.cs and GetPatientIdentity_V8 give it
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -587,7 +587,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
         
         private string itemField;
         
-        private ItemChoiceType6 itemElementNameField;
+        private ItemChoiceType7 itemElementNameField;
         
         private System.DateTime dateField;
         
@@ -626,7 +626,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
         }
         
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public ItemChoiceType6 ItemElementName {
+        public ItemChoiceType7 ItemElementName {
             get {
                 return this.itemElementNameField;
             }
@@ -1155,6 +1155,13 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
         K,
         
         X,
+        
+        // the names TandenFacade.6.cs gives (another version's): Woman is K (kvinna), Man the other one
+        [System.Xml.Serialization.XmlIgnore()]
+        Woman = K,
+        
+        [System.Xml.Serialization.XmlIgnore()]
+        Man = X,
     }
 }
 
