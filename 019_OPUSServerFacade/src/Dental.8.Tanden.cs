@@ -536,5 +536,12 @@ namespace OPUS.Server.Facade
       df.LoginInfo = this.LoginInfo;
       return df.ProcessClaimResponses_V7(businessID, clinicID, requestID);
     }
+
+    public void TandenStatisticalVisitRequest_V7(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, string displayedPersonalNo, string euCertificate, string passportNo, DataRowView row, DataSet dataset)
+    {
+      DataAccess.Dental.TandenFacade f = new OPUS.DataAccess.Dental.TandenFacade();
+      f.LoginInfo = this.LoginInfo;
+      f.TandenStatisticalVisitRequest_V7(strUserSSN, businessID, organizationNo, clinicID, country, displayedPersonalNo, euCertificate, passportNo, row, dataset);
+    }
     }
 }

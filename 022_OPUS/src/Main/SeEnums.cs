@@ -80,4 +80,11 @@ namespace OPUS.Main
         No = 0,
         Yes = 1
     }
+
+    // The FKResponse a sent request is stored with (TandenFacade.2.cs's V7 statistical visit); OK is 1, as the V5/V8
+    // statistical visits store a receipt.
+    public enum SERequestResponse
+    {
+        OK = 1
+    }
 }

@@ -526,7 +526,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
 }
 
 namespace OPUS.DataAccess.Dental.TandenV7 {
-    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6)
+    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.2.cs and GetPatientIdentity_V7 give it
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -538,7 +538,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         
         private string itemField;
         
-        private ItemChoiceType6 itemElementNameField;
+        private ItemChoiceType7 itemElementNameField;
         
         private System.DateTime dateField;
         
@@ -577,7 +577,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         }
         
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public ItemChoiceType6 ItemElementName {
+        public ItemChoiceType7 ItemElementName {
             get {
                 return this.itemElementNameField;
             }
@@ -1106,6 +1106,13 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         K,
         
         X,
+        
+        // the names TandenFacade.2.cs gives (another version's): female is K (kvinna), male the other one
+        [System.Xml.Serialization.XmlIgnore()]
+        female = K,
+        
+        [System.Xml.Serialization.XmlIgnore()]
+        male = X,
     }
 }
 
