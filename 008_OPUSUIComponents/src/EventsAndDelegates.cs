@@ -527,7 +527,21 @@ namespace OPUS.UI.Components
         ///<summary>
         ///<para>oKodeExSuperfluousTooth </para>   [29860L]  
         ///</summary>
-        oKodeExSuperfluousTooth = 0x74A4
+        oKodeExSuperfluousTooth = 0x74A4,
+        // The paint styles that 032's RecordTextData (another version) fills the tooth-event list by; no value in the
+        // first commit: the next free ones, new.
+        RootArea = 0x74A5,
+        RootArea2 = 0x74A6,
+        RootArea3 = 0x74A7,
+        RootArea4 = 0x74A8,
+        RootArea5 = 0x74A9,
+        RootArea6 = 0x74AA,
+        Extraction = 0x74AB,
+        PhotoXray = 0x74AC,
+        PhotoOpgXray = 0x74AD,
+        Examined = 0x74AE,
+        NoExamined = 0x74AF,
+        Root = 0x74B0
     }
 
     /// <summary>

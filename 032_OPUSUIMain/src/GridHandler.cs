@@ -13,6 +13,7 @@ using Infragistics.Shared;
 using Infragistics.Win;
 using OPUS.UI.Main.TreatmentList;
 using System.Security.Cryptography;
+using ColumnStyle = Infragistics.Win.UltraWinGrid.ColumnStyle;
 
 namespace OPUS.UI.Main
 {

@@ -100,6 +100,8 @@ namespace OPUS.UI.Main
         public string COL_Surfaces { get { return Properties.Resources.frmRecordTexts_Col_Surfaces; } }
         public string COL_Pricecode { get { return Properties.Resources.frmRecordTexts_Col_Pricecode; } }
         public string COL_Insuranceid { get { return Properties.Resources.frmRecordTexts_Col_Insuranceid; } }
+        public string COL_Insuranceid2 { get { return Properties.Resources.frmRecordTexts_Col_Insuranceid2; } }
+        public string COL_Insuranceid3 { get { return Properties.Resources.frmRecordTexts_Col_Insuranceid3; } }
         public string COL_Insurancetype { get { return Properties.Resources.frmRecordTexts_Col_Insurancetype; } }
         public string COL_DiagnosisCode { get { return Properties.Resources.frmRecordTexts_Col_DiagnosisCode; } }
         public string COL_Own { get { return Properties.Resources.frmRecordTexts_Col_Own; } }

@@ -527,6 +527,8 @@ namespace Infragistics.Win.UltraWinGrid
         public DefaultableBoolean WrapText { get; set; }
         public int Height { get; set; }
         public UltraGridBand Band { get { return Column0 == null ? null : Column0.Band; } }
+        /// <summary>A column header's place (032's GridHandler sets it through a HeaderBase cast).</summary>
+        public int VisiblePosition { get { var c = this as ColumnHeader; return c == null ? 0 : c.VisiblePosition; } set { var c = this as ColumnHeader; if (c != null) c.VisiblePosition = value; } }
         internal virtual void Changed() { }
     }
 
@@ -537,7 +539,7 @@ namespace Infragistics.Win.UltraWinGrid
         internal ColumnHeader(UltraGridColumn column) { Column0 = column; }
         public UltraGridColumn Column { get { return Column0; } }
         public override string Caption { get { return base.Caption ?? Column0.Key; } set { base.Caption = value; } }
-        public int VisiblePosition { get { return visiblePosition; } set { visiblePosition = value; VisiblePositionSet = true; Changed(); } }
+        public new int VisiblePosition { get { return visiblePosition; } set { visiblePosition = value; VisiblePositionSet = true; Changed(); } }
         internal void SetVisiblePositionSilently(int p) { visiblePosition = p; }
         public string TextResolved { get { return Caption; } }
         public void SetVisiblePosition(int position, bool preventSwap) { VisiblePosition = position; }
@@ -636,7 +638,9 @@ namespace Infragistics.Win.UltraWinGrid
         public ColumnStyle Style { get { return style; } set { style = value; Changed(); } }
         public Activation CellActivation { get { return cellActivation; } set { cellActivation = value; Changed(); } }
         public IValueList ValueList { get { return valueList; } set { valueList = value; Changed(); } }
-        public object Editor { get; set; }
+        private Infragistics.Win.EmbeddableEditorBase editor;
+        /// <summary>The column's editor (032's RecordTextUI asks whether its cell is being edited and the typed text's length).</summary>
+        public Infragistics.Win.EmbeddableEditorBase Editor { get { return editor ?? (editor = new Infragistics.Win.EmbeddableEditorBase(this)); } set { editor = value; } }
         public Control EditorControl { get; set; }
         public Control EditorComponent { get; set; }
         public CellClickAction CellClickAction { get; set; }

@@ -599,5 +599,20 @@ namespace Infragistics.Win
     {
         public EmbeddableEditorBase(bool supportsSelectableText) { SupportsSelectableText = supportsSelectableText; }
         public bool SupportsSelectableText { get; private set; }
+        private readonly Infragistics.Win.UltraWinGrid.UltraGridColumn column;
+        internal EmbeddableEditorBase(Infragistics.Win.UltraWinGrid.UltraGridColumn column) { this.column = column; SupportsSelectableText = true; }
+        private Infragistics.Win.UltraWinGrid.UltraGridCell EditedCell
+        {
+            get
+            {
+                var grid = column == null || column.Band == null ? null : column.Band.layout.Grid;
+                var cell = grid == null ? null : grid.ActiveCell;
+                return cell != null && cell.Column == column && cell.IsInEditMode ? cell : null;
+            }
+        }
+        /// <summary>Whether a cell of this editor's column is being edited.</summary>
+        public bool IsInEditMode { get { return EditedCell != null; } }
+        /// <summary>The length of the text in the edited cell's editing box (0 when none is edited).</summary>
+        public int TextLength { get { var c = EditedCell; var ctl = c == null ? null : c.Row.Host.View.EditingControl; return ctl == null ? 0 : ctl.Text.Length; } }
     }
 }

@@ -141,7 +141,19 @@ namespace OPUS.Main
         Int = Internal,
         Fi = Finland,
         Nor = Norway,
-        Se = Sweden
+        Se = Sweden,
+        // Editions that 032's record-text grid (GridHandler, RecordTextData: other versions) tells apart; no value in the
+        // first commit and only two bits free: distinct new values above bit 29 (compared by equality only), no country
+        // maps to them.
+        Public = 0x20000001,
+        Electron = 0x20000002,
+        Malaga = 0x20000003,
+        Sevilla = 0x20000004,
+        DORRIDOR = 0x20000005,
+        QUADERA = 0x20000006,
+        GALLEMEX = 0x20000007,
+        PELTATO = 0x20000008,
+        Lanvidex = 0x20000009
     }
 
     /// <summary>
@@ -223,7 +235,10 @@ namespace OPUS.Main
         // OpusBuild flag uses.
         Italy = 0x40000,
         // 007's Journal (s8) reads Norway by its Norwegian name.
-        Norge = Norway
+        Norge = Norway,
+        // 032's RecordTextData (another version) orders the tooth events otherwise in Portugal; no value in the first
+        // commit: a new bit that no other country or OpusBuild flag uses.
+        Portugal = 0x100000
     }
 
     [Serializable]
@@ -623,6 +638,9 @@ namespace OPUS.Main
         AuditLog = All,
         // 007's import check windows (frmFRImpKontroll) give their buttons the window's own right: none of their own.
         Inherit = NotSet,
+        // 032's frmMacro asks the right to use the macros (DE_MACRO): no bit is free; using is the single right of an
+        // execute-type entity (Yes, as Execute).
+        USE = Yes,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).

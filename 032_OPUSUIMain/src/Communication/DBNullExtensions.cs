@@ -16,5 +16,11 @@ namespace OPUS.UI.Main
         {
             return Functions.NotDBNullInt(o);
         }
+
+        // RecordTextUI reads the insurance rates this way.
+        internal static decimal NotDBNullDecimal(this object o)
+        {
+            return Functions.NotDBNullDecimal(o);
+        }
     }
 }
