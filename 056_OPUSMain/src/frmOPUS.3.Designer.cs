@@ -1027,6 +1027,7 @@ namespace OPUS.Main
             this.mnuPredefinedRecordTexts.Name = "mnuPredefinedRecordTexts";
             this.mnuPredefinedRecordTexts.Size = new Size(239, 22);
             this.mnuPredefinedRecordTexts.Text = "Predefined Record Texts";
+            this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             //
             // mnuEditTemplates
             //
@@ -1040,6 +1041,7 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Name = "mnuPredefinedMacros";
             this.mnuPredefinedMacros.Size = new Size(239, 22);
             this.mnuPredefinedMacros.Text = "Predefined Macros";
+            this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             //
             // mnuPricelist
             //

@@ -71,32 +71,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText' and no accessible extension method 'OpenRecordText' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuPredefinedRecordTexts_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenRecordText(false, false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText' and no accessible extension method 'OpenRecordText' accepting a first argument of type 'frmOPUS' could be found
-        private void OpenPredefinedRecordTextsShowDialog(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenRecordText(true, false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The type or namespace name 'frmShowMessage' could not be found
         private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
         {

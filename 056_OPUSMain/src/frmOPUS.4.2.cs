@@ -1160,6 +1160,30 @@ namespace OPUS.Main
         {
             OpenToolsImportPatOpus();
         }
+
+        private void mnuPredefinedRecordTexts_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenRecordText(false, false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void OpenPredefinedRecordTextsShowDialog(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenRecordText(true, false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

@@ -99,13 +99,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmMacro' does not exist in the namespace 'OPUS.UI.Main'
-        private void OpenPredefinedMacros()
-        {
-            UI.Main.frmMacro f = new UI.Main.frmMacro(this);
-            f.ShowDialog();
-        }
-
         // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)
@@ -153,11 +146,6 @@ namespace OPUS.Main
             OpenAuthorizationAssignment();
         }
 
-        // waits for: OpenPredefinedMacros, which waits itself
-        private void mnuEditMacros_Click(object sender, EventArgs e)
-        {
-            OpenPredefinedMacros();
-        }
 
     }
 }

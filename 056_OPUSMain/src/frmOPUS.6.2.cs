@@ -962,5 +962,16 @@ namespace OPUS.Main
         {
             OpenInitialBalance(BalanceLoadType.InitialQualifyingAmount65);
         }
+
+        private void OpenPredefinedMacros()
+        {
+            UI.Main.frmMacro f = new UI.Main.frmMacro(this);
+            f.ShowDialog();
+        }
+
+        private void mnuEditMacros_Click(object sender, EventArgs e)
+        {
+            OpenPredefinedMacros();
+        }
     }
 }

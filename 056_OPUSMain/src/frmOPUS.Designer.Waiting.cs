@@ -36,10 +36,6 @@ namespace OPUS.Main
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
             this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
-            // line 1033
-            this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
-            // line 1047
-            this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
         }

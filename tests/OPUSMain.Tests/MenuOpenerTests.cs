@@ -39,6 +39,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuInitialBalance", "OpenInitialBalance")]         // Accounting > Initial balance: 018's UIDental, 007's Balanse
         [InlineData("mnuInitialComp2008", "OpenInitialBalance")]        // Accounting > Initial high cost 2008
         [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
+        [InlineData("mnuPredefinedRecordTexts", "You are not logged in.")] // Options - all providers > Predefined record texts: 032's screen
+        [InlineData("mnuPredefinedMacros", "frmMacro")]                 // Options - all providers > Predefined macros: 032's macros
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
@@ -112,7 +114,8 @@ namespace OPUSMain.Tests
                     }
                 };
                 timer.Start();
-                act();
+                try { act(); }
+                catch (Exception ex) { seen.AppendLine(ex.ToString()); } // what the message loop's error dialog would show
             }
             // Dialogs closed above and screens left open are disposed here, not by the finalizer thread (Mono's GDI+ fails there).
             foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main).ToList().Concat(closed)) f.Dispose();
