@@ -72,6 +72,7 @@ namespace OPUS.Main
             _objGlobal.AddressProtectionLogin = OpusGlobal_AddressProtectionLogin;
             _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
+            _objGlobal.HandleOpenPredefinedRecordTextsShowDialog += OpenPredefinedRecordTextsShowDialog;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
             _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;

@@ -58,6 +58,7 @@ namespace OPUSMain.Tests
         [InlineData("frmSeTVR2008Conditions", "frmSeTVR2008Conditions ")]
         [InlineData("frmSeTVR2008ToothPosition", "frmSeTVR2008ToothPosition ")]
         [InlineData("frmDentalCareContract", "frmOPUS.OpenSeDentalCareContract")]
+        [InlineData("RecordTexts", "You are not logged in.")] // the record-text dialog that 007's record line asks for
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -71,6 +72,7 @@ namespace OPUSMain.Tests
                     if (screen == "frmSeTVR2008Conditions") g.OpenSeTVR2008Conditions(main, new OPUS.Global.OpusSeTVR2008ConditionsEventArgs(main, "x"));
                     if (screen == "frmSeTVR2008ToothPosition") g.OpenSeTVR2008ToothPosition(main, new OPUS.Global.OpusSeTVR2008ToothPositionEventArgs(new System.Data.DataTable()));
                     if (screen == "frmDentalCareContract") g.OpenSeDentalCareContractWindow(main);
+                    if (screen == "RecordTexts") g.OpenPredefinedRecordTextsShowDialog(main, EventArgs.Empty);
                 }));
             }
         }
