@@ -39,6 +39,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuInitialBalance", "OpenInitialBalance")]         // Accounting > Initial balance: 018's UIDental, 007's Balanse
         [InlineData("mnuInitialComp2008", "OpenInitialBalance")]        // Accounting > Initial high cost 2008
         [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
+        [InlineData("mnuPredefinedRecordTexts", "You are not logged in.")] // Options - all providers > Predefined record texts: 032's screen
+        [InlineData("mnuPredefinedMacros", "frmMacro")]                 // Options - all providers > Predefined macros: 032's macros
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
@@ -56,6 +58,7 @@ namespace OPUSMain.Tests
         [InlineData("frmSeTVR2008Conditions", "frmSeTVR2008Conditions ")]
         [InlineData("frmSeTVR2008ToothPosition", "frmSeTVR2008ToothPosition ")]
         [InlineData("frmDentalCareContract", "frmOPUS.OpenSeDentalCareContract")]
+        [InlineData("RecordTexts", "You are not logged in.")] // the record-text dialog that 007's record line asks for
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -69,6 +72,7 @@ namespace OPUSMain.Tests
                     if (screen == "frmSeTVR2008Conditions") g.OpenSeTVR2008Conditions(main, new OPUS.Global.OpusSeTVR2008ConditionsEventArgs(main, "x"));
                     if (screen == "frmSeTVR2008ToothPosition") g.OpenSeTVR2008ToothPosition(main, new OPUS.Global.OpusSeTVR2008ToothPositionEventArgs(new System.Data.DataTable()));
                     if (screen == "frmDentalCareContract") g.OpenSeDentalCareContractWindow(main);
+                    if (screen == "RecordTexts") g.OpenPredefinedRecordTextsShowDialog(main, EventArgs.Empty);
                 }));
             }
         }
@@ -112,7 +116,8 @@ namespace OPUSMain.Tests
                     }
                 };
                 timer.Start();
-                act();
+                try { act(); }
+                catch (Exception ex) { seen.AppendLine(ex.ToString()); } // what the message loop's error dialog would show
             }
             // Dialogs closed above and screens left open are disposed here, not by the finalizer thread (Mono's GDI+ fails there).
             foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main).ToList().Concat(closed)) f.Dispose();
