@@ -817,7 +817,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			cityDistr = GetCSValue(address.__CityDistr);
 		}
 
-		public void AddAddress(string type, string streetAdr, string postalCode, string city, string county, string country, string cityDistr, string cityDistrText)
+		public void AddAddress(string type, string streetAdr, string postalCode, string city, string county, string country, string cityDistr = null, string cityDistrText = null)
 		{
 			IAddressParent parent = GetTarget<IAddressParent>();
 			Address address = new Address();

@@ -1,8 +1,8 @@
 // Written from its caller, the message service (028 MessageService: TransferMessage, the Navet receiver, the start's
 // notice to Galbemex, and TargetSystemController's AppRec routing): an incoming message is stored in the message
 // central as received; the Navet calls hand on to AnnouncementController, the service address to GalbemexExternalService.
-// The import of a stored message into its remittance, response or dialogue reads the KITH message through 037's
-// MessageSerializer chain (DialogueController.Send, Remittance.Kith ... left out), so that step waits.
+// A KITH referral is imported into its remittance (RemittanceController.ImportRemittance, which stores it and reads
+// its data from the KITH message).
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
@@ -50,6 +50,13 @@ namespace OPUS.BusinessLogic.Controllers
             if (Guid.TryParse(message.RefToConversationId, out guid))
                 em.RefToConversationGUID = guid;
             em.ExternalMessageId = message.RefToParentId;
+
+            // a referral becomes a remittance, read from its KITH message (the Remittance entity's name for it)
+            if (em.MessageType == ExternalMessageTypesEnum.Remittance)
+            {
+                em.MessageType = ExternalMessageTypesEnum.REMITTANCE_KITH;
+                return new RemittanceController().ImportRemittance(em);
+            }
 
             var sql = "INSERT INTO [MessageCentral] " +
                       "(MessageGUID, RefToParentGUID, RefToConversationGUID, XmlMessage, MessageBase64, MessageDate, MessageType, MessageStatus, " +

@@ -1,0 +1,50 @@
+using System;
+using System.Collections.ObjectModel;
+using System.Text;
+using OPUS.BusinessLogic.Controllers;
+using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.Enums;
+using Xunit;
+
+namespace OPUS.Core.Tests
+{
+    public class RemittanceKithTests
+    {
+        [Fact]
+        public void Remittance_built_as_KITH_referral_reads_back_as_the_message_service_imports_it()
+        {
+            var rem = new Remittance { MessageType = ExternalMessageTypesEnum.REMITTANCE_KITH };
+            rem.RemittanceInfo.ServReq_ServType = "N";
+            rem.RemittanceInfo.ServReq_IssueDate = new DateTime(2024, 3, 1);
+            rem.RemittanceInfo.ServReq_ID = "42";
+            rem.RemittanceInfo.PatientName = "Kari Nordmann";
+            rem.RemittanceInfo.PatientSSN = "17058012345";
+            rem.RemittanceInfo.PatientNumberType = "FNR";
+            rem.RemittanceInfo.Cave = "Penicillin";
+            rem.RemittanceInfo.Diagnosis = new Collection<Diagnosis>();
+            var header = new MessageHeaderInfo
+            {
+                MessageOriginalRecipients = new ObservableCollection<MessageRecipients>
+                {
+                    new MessageRecipients { InstName = "Tannklinikk", InstOrgNo = "974600951", PersonName = "Ola Lege", PersonHerId = "4711" }
+                },
+                MessageCopyRecipients = new ObservableCollection<MessageRecipients>(),
+                ListOfAttachements = new ObservableCollection<Attachements>()
+            };
+
+            string xml = rem.ToKITHXml(header);
+
+            // as ExternalMessageController.ReceiveMessage hands it to RemittanceController.ImportRemittance
+            var em = new ExternalMessage { XmlMessage = xml, MessageBase64 = Convert.ToBase64String(Encoding.UTF8.GetBytes(xml)) };
+            Assert.Equal(ExternalMessageTypesEnum.Remittance, em.GetMessageType());
+            em.MessageType = ExternalMessageTypesEnum.REMITTANCE_KITH;
+            var read = new Remittance(em);
+
+            var info = read.GetRemittanceInfoFromXml();
+            Assert.Equal("Kari Nordmann", info.PatientName);
+            Assert.Equal("17058012345", info.PatientSSN);
+            Assert.StartsWith("Penicillin", read.Cave);
+            Assert.Equal("974600951", new RemittanceController().GetOrganisationNumberFromXml(ExternalMessage.ConvertBase64ToXml(em.MessageBase64)));
+        }
+    }
+}
