@@ -1,5 +1,6 @@
-// Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
-// message were not in the first commit; its handler stays out of the build (README), so the root carries no members.
+// Gap: root element class(es) that the Namespaces registry derives its RootTag from (referral 1.0 and 0.91). The content
+// classes of this message were not in the first commit: it carries those of the referral 1.1 (Henvisning11), which
+// HenvisningHandler reads it with, in its own namespace.
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 
@@ -7,7 +8,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 {
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Henvisning : ConvertToTypeBase
+    public class Henvisning : Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11.Henvisning11
     {
     }
 }

@@ -1,8 +1,8 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
-// (HenvisningHandler 1.0, SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
+// (SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
 // HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Pomelding v15,
 // Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
-// waits for: The name 'HenvisningHandler' does not exist in the current context
+// waits for: The type or namespace name 'SMSLink' does not exist in the namespace
 using System;
 using System.IO;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
@@ -49,14 +49,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
             {
             switch (mt)
             {
-                case MessageType.HENVISNING:
-                    // Referrals share one message type but two schema versions; only this exact
-                    // namespace selects the newer handler, and any other namespace, including
-                    // null, falls back to the older one.
-                    if (MessageHandler.GetMessageNamespace(xmlMessage) == "http://ehelse.no/xmlstds/henvisning/2017-11-30")
-                        return Henvisning20Handler.CreateHandler(xmlMessage, verifySchema);
-                    else
-                        return HenvisningHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.INNLEGGELSESRAPPORT:
                     return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
                 // KONSULTASJON and HelseopplysningerTilLege share one handler, just as

@@ -127,6 +127,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new EPJTilleggsinfoHandler(xmlMessage, verifySchema);
                 case MessageType.EPIKRISE:
                     return EpikriseHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.HENVISNING:
+                    // Referrals share one message type but two schema versions; only this exact
+                    // namespace selects the newer handler, and any other namespace, including
+                    // null, falls back to the older one.
+                    if (MessageHandler.GetMessageNamespace(xmlMessage) == "http://ehelse.no/xmlstds/henvisning/2017-11-30")
+                        return Henvisning20Handler.CreateHandler(xmlMessage, verifySchema);
+                    else
+                        return HenvisningHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.REKVISISJON:
                     return new RekvisisjonHandler(xmlMessage, verifySchema);
                 case MessageType.LABSVAR:
