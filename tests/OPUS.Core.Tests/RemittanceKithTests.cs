@@ -1,5 +1,6 @@
 using System;
 using System.Collections.ObjectModel;
+using System.Linq;
 using System.Text;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Entities;
@@ -45,6 +46,33 @@ namespace OPUS.Core.Tests
             Assert.Equal("17058012345", info.PatientSSN);
             Assert.StartsWith("Penicillin", read.Cave);
             Assert.Equal("974600951", new RemittanceController().GetOrganisationNumberFromXml(ExternalMessage.ConvertBase64ToXml(em.MessageBase64)));
+        }
+        [Fact]
+        public void Remittance_response_built_as_KITH_discharge_summary_with_its_event_and_recipient()
+        {
+            var r = new RemittanceResponse { MessageType = ExternalMessageTypesEnum.REMITTANCE_RESPONSE, CAVE = "Penicillin", Findings = "", EarlierDiseases = "" };
+            r.RemittanceInfo.ServReq_ServType = r.RemittanceInfo.ServRprt_ServType = "N";
+            r.RemittanceInfo.ServReq_ID = "42";
+            r.RemittanceInfo.PatientName = "Kari Nordmann";
+            r.RemittanceInfo.CopyRecipients = new ObservableCollection<MessageRecipients>();
+            r.Diagnosis = new ObservableCollection<Diagnosis>();
+            r.Pharmaceuticals = new ObservableCollection<Medication>();
+            r.MsgHeadInfo = new MessageHeaderInfo
+            {
+                MessageOriginalRecipients = new ObservableCollection<MessageRecipients>
+                {
+                    new MessageRecipients { InstName = "Legekontor", InstOrgNo = "974600951", InstTypeId = "ENH", PersonName = "Ola Lege", PersonTypeId = "HER" }
+                },
+                ListOfAttachements = new ObservableCollection<Attachements>()
+            };
+
+            var xml = System.Xml.Linq.XDocument.Parse(r.ToKITHXml(r.MsgHeadInfo));
+            Assert.Equal(ExternalMessageTypesEnum.RemittanceResponse, ExternalMessage.GetMessageTypeFromXml(xml.ToString()));
+            var ns = xml.Root.Name.Namespace;
+            var rprt = xml.Root.Element(ns + "ServRprt");
+            Assert.Equal("42", (string)rprt.Element(ns + "ServReq").Element(ns + "Id"));
+            Assert.Equal("Penicillin", (string)rprt.Element(ns + "Event").Element(ns + "InfItem").Element(ns + "Observation").Element(ns + "Description"));
+            Assert.Equal("Ola Lege", (string)rprt.Element(ns + "Requester").Descendants(ns + "HCPerson").Single().Element(ns + "Name"));
         }
     }
 }

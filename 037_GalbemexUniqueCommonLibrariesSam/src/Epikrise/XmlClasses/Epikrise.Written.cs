@@ -241,8 +241,24 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     }
 
     [Serializable]
-    public class Event : IEventCollectionParent, IReportedEventParent
+    public class Event : IEventCollectionParent, IReportedEventParent, IRelServProviderCollectionParent, ICommentCollectionParent
     {
+        // the related service providers and the comments of the event (EpikriseHandler.AddRelServProviderTarget and
+        // AddCommentTarget with the event on top)
+        [XmlElement(Type=typeof(RelServProvider), ElementName="RelServProvider", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public RelServProviderCollection __RelServProviderCollection;
+        [XmlIgnore]
+        public RelServProviderCollection RelServProviderCollection { get { return __RelServProviderCollection; } set { __RelServProviderCollection = value; } }
+        private IEnumerator _RelServProviderEnumerator;
+        [XmlIgnore]
+        public IEnumerator RelServProviderEnumerator { get { if (__RelServProviderCollection == null) return null; return _RelServProviderEnumerator ?? (_RelServProviderEnumerator = __RelServProviderCollection.GetEnumerator()); } }
+        [XmlElement(Type=typeof(Comment), ElementName="Comment", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CommentCollection __CommentCollection;
+        [XmlIgnore]
+        public CommentCollection CommentCollection { get { return __CommentCollection; } set { __CommentCollection = value; } }
+        private IEnumerator _CommentEnum;
+        [XmlIgnore]
+        public IEnumerator CommentEnum { get { if (__CommentCollection == null) return null; return _CommentEnum ?? (_CommentEnum = __CommentCollection.GetEnumerator()); } }
         [XmlElement(Type=typeof(CS), ElementName="ServType", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __ServType;
         [XmlElement(Type=typeof(CS), ElementName="Recipient", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -510,8 +526,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     }
 
     [Serializable]
-    public class Inst : IAdditionalIdCollectionParent, IDeptCollectionParent
+    public class Inst : IAdditionalIdCollectionParent, IDeptCollectionParent, IHCPersonCollectionParent
     {
+        // the persons of the institution (EpikriseHandler.AddHCPersonTarget with the institution on top)
+        [XmlElement(Type=typeof(HCPerson), ElementName="HCPerson", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public HCPersonCollection __HCPersonCollection;
+        [XmlIgnore]
+        public HCPersonCollection HCPersonCollection { get { return __HCPersonCollection; } set { __HCPersonCollection = value; } }
+        private IEnumerator _HCPersonEnumerator;
+        [XmlIgnore]
+        public IEnumerator HCPersonEnumerator { get { if (__HCPersonCollection == null) return null; return _HCPersonEnumerator ?? (_HCPersonEnumerator = __HCPersonCollection.GetEnumerator()); } }
         [XmlElement(Type=typeof(CS), ElementName="TypeId", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __TypeId;
         [XmlElement(ElementName="Id", IsNullable=false, Form=XmlSchemaForm.Qualified, DataType="string"), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -790,8 +814,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     }
 
     [Serializable]
-    public class RelServProvider
+    public class RelServProvider : IHCPParent
     {
+        // the provider itself (EpikriseHandler.AddHCPTarget with the relation on top)
+        [XmlElement(Type=typeof(HCP), ElementName="Hcp", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public HCP __Hcp;
+        [XmlIgnore]
+        public HCP Hcp { get { return __Hcp; } set { __Hcp = value; } }
         [XmlElement(Type=typeof(CS), ElementName="Relation", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Relation;
         [XmlElement(Type=typeof(CS), ElementName="Role", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -920,8 +949,24 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     }
 
     [Serializable]
-    public class ServRprt : IPatientParent, IRequesterParent, IServProviderParent
+    public class ServRprt : IPatientParent, IRequesterParent, IServProviderParent, IServReqCollectionParent, IEventCollectionParent
     {
+        // the event(s) the report tells of (EpikriseHandler.AddEventTarget with the report on top)
+        [XmlElement(Type=typeof(Event), ElementName="Event", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public EventCollection __EventCollection;
+        [XmlIgnore]
+        public EventCollection EventCollection { get { return __EventCollection; } set { __EventCollection = value; } }
+        private IEnumerator _EventEnumerator;
+        [XmlIgnore]
+        public IEnumerator EventEnumerator { get { if (__EventCollection == null) return null; return _EventEnumerator ?? (_EventEnumerator = __EventCollection.GetEnumerator()); } }
+        // the referral(s) the report answers (EpikriseHandler.AddServReqTarget/TargetNextServReq with the report on top)
+        [XmlElement(Type=typeof(ServReq), ElementName="ServReq", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public ServReqCollection __ServReqCollection;
+        [XmlIgnore]
+        public ServReqCollection ServReqCollection { get { return __ServReqCollection; } set { __ServReqCollection = value; } }
+        private IEnumerator _ServReqEnumerator;
+        [XmlIgnore]
+        public IEnumerator ServReqEnumerator { get { if (__ServReqCollection == null) return null; return _ServReqEnumerator ?? (_ServReqEnumerator = __ServReqCollection.GetEnumerator()); } }
         [XmlElement(Type=typeof(CS), ElementName="ServType", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __ServType;
         [XmlElement(Type=typeof(TS), ElementName="IssueDate", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
