@@ -179,4 +179,11 @@ Partial Public Class frmOmsetn
 			Next
 		End If
 	End Sub
+    Private Sub KlinikkOpt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KlinikkOpt.CheckedChanged
+
+        ' This only reacts when the option becomes checked, not when it is cleared.
+        If KlinikkOpt.Checked = True Then
+            SetPermissions()
+        End If
+    End Sub
 End Class

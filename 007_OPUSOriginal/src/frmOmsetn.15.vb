@@ -153,4 +153,207 @@ Partial Public Class frmOmsetn
 
 
 
+    Private Sub PrintLineToSIE(ByRef fileWriterSE As IO.StreamWriter, _
+                               ByVal objAccounts As clsAccounts, _
+                               ByVal economyInternalAccountNo As EconomiAccountInternNo, _
+                               ByVal dblAmount As Double, _
+                               ByVal strEmployeeNo As String, _
+                               ByVal intEmployeeType As Integer, _
+                               ByVal strEmployeeType As String, _
+                               ByVal strCostCenter As String)
+
+        ' strCostCenter must not be Nothing, because Trim is called on it. A non-blank cost center
+        ' gets a trailing space to separate it from the "4" dimension inside the braces.
+        If (String.IsNullOrEmpty(strCostCenter.Trim)) Then
+        Else
+            strCostCenter = strCostCenter & " "
+        End If
+        If (makeMapping) Then
+
+            ' The amount has no group separators, and any comma decimal separator from the current
+            ' culture is replaced by a dot. For example, -1234.5 is written as -1234.50.
+            fileWriterSE.WriteLine("    #TRANS " & objAccounts.Item(economyInternalAccountNo).ExternNo & " " & "{" & strCostCenter & """4"" """ & strEmployeeNo & """ ""22"" """ & intEmployeeType & """} " & Replace(Format(dblAmount, "###0.00"), ",", "."))
+
+        Else
+
+            fileWriterSE.WriteLine("    #TRANS " & objAccounts.Item(economyInternalAccountNo).ExternNo & " " & "{" & strCostCenter & """4"" """ & strEmployeeNo & """ ""22"" """ & intEmployeeType & """} " & Replace(Format(dblAmount, "###0.00"), ",", "."))
+
+        End If
+    End Sub
+    ''' <summary>
+    ''' Writes one SIE #TRANS line per BID for a single day and a single account type. Rows are read
+    ''' ordered by BID, and each run of equal BIDs is summed. A run is written only when its total
+    ''' is non-zero.
+    ''' </summary>
+    Private Sub CreateSIEProvider(ByRef fileWriterSE As IO.StreamWriter, ByVal lngTransferID As Long, ByVal typeOfInternNo As EconomiAccountInternNo, ByVal objAccounts As clsAccounts, ByVal dtmTrans As DateTime, ByVal strCostcenter As String, ByVal startDateFinancialYear As DateTime, ByVal endDateFinancialYear As DateTime, ByVal lngSIEExportID As Long)
+        Dim rsJournal As ADODB.Recordset
+        Dim sqlStatement As String
+
+        Dim lngBID As Long
+        Dim dblAmount As Double
+        Dim lngJournalRecordNo As Long
+
+        Dim strEmployeeNo As String
+        Dim intEmployeeType As Main.EmployeeType
+
+        ' LEFT JOINs keep journal rows that have no CustomerActor or Employee match. Their missing
+        ' columns become 0 or an empty string through the NotDBNull and IkkeNullTall helpers
+        ' below.
+        sqlStatement = "SELECT CustomerNo, Kode, OrgKode, CodeX, Hon, FaktHon, TechnicanAmount, MvaSats, Bid, EmployeeNo, OptionalEmployeeNo, EmployeeType " & _
+                        "FROM Journal " & _
+                            "LEFT JOIN CustomerActor ON Journal.PID = CustomerActor.ActorID " & _
+                            "LEFT JOIN Employee ON Employee.EmployeeLicenseID = Journal.BID "
+
+        ' A positive lngTransferID selects the rows of an earlier transfer. Otherwise a positive
+        ' lngSIEExportID selects one export. With neither, it selects every export of this company
+        ' whose items have no Exported_ID yet.
+        If lngTransferID > 0 Then
+            sqlStatement += " WHERE EcoExport_ID IN (SELECT DISTINCT EcoExport_ID FROM EcoExportItem WHERE Exported_ID = " & lngTransferID & ")  "
+        ElseIf lngSIEExportID > 0 Then
+            sqlStatement += "  WHERE EcoExport_ID = " & lngSIEExportID & "   "
+        Else
+            sqlStatement += "  WHERE EcoExport_ID IN (SELECT DISTINCT EcoExport_ID FROM EcoExportItem LEFT JOIN EcoExport On EcoExportItem.EcoExport_ID = EcoExport.EcoExportID WHERE Company_ID = " & pubCID & " AND Exported_ID IS NULL)   "
+        End If
+
+        ' A row belongs to dtmTrans by RefDato when RefDato is set and by Dato otherwise, between
+        ' 00:00:00 and 23:59:59 of that day.
+        sqlStatement += " AND ((RefDato IS NULL AND " & _
+                            "Dato >= " & DataKonv.sqlDato(dtmTrans, , "00:00:00") & " AND " & _
+                            "Dato <= " & DataKonv.sqlDato(dtmTrans, , "23:59:59") & ") " & _
+                            " OR (RefDato IS NOT NULL AND " & _
+                            "RefDato >= " & DataKonv.sqlDato(dtmTrans, , "00:00:00") & " AND " & _
+                            "RefDato <= " & DataKonv.sqlDato(dtmTrans, , "23:59:59") & ")) " & _
+                            "ORDER BY BID"
+
+        rsJournal = New ADODB.Recordset
+        rsJournal.Open(sqlStatement, AdoConExp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+
+        ' With no rows nothing is written, so an empty day produces no #TRANS lines.
+        If Not rsJournal.EOF Then
+            Do Until rsJournal.EOF = True
+                ' lngBID starts at 0, so the first row never flushes a group.
+                If (lngBID <> 0) Then
+                    If (lngBID <> rsJournal.Fields("BID").Value) Then
+                        ' This flush runs before the employee fields are overwritten below. The
+                        ' line therefore carries the employee number and type of the group that
+                        ' just ended.
+                        If dblAmount <> 0 Then
+
+                            Select Case typeOfInternNo
+
+                                Case EconomiAccountInternNo.SFUInvoicedInsurance, _
+                                     EconomiAccountInternNo.SFUNotInvoicedInsurance, _
+                                     EconomiAccountInternNo.VatForPatientTreatment, _
+                                     EconomiAccountInternNo.VatForInsuranceTreatment, _
+                                     EconomiAccountInternNo.FeeAmount, _
+                                     EconomiAccountInternNo.MaterialSalesAmount, _
+                                     EconomiAccountInternNo.TechnicanAmount, _
+                                     EconomiAccountInternNo.MaterialSalesAmount12, _
+                                     EconomiAccountInternNo.MaterialSalesAmount25
+
+                                    ' The summed amount is written with its sign flipped. For
+                                    ' example, fees of 700 and 300 for one BID give a line of
+                                    ' -1000.00.
+                                    dblAmount = dblAmount * -1
+                                    PrintLineToSIE(fileWriterSE, objAccounts, typeOfInternNo, dblAmount, strEmployeeNo, intEmployeeType, GetEmployeeType(intEmployeeType), strCostcenter)
+
+                            End Select
+
+                        End If
+                        dblAmount = 0
+                    End If
+                End If
+
+                ' These values are overwritten on every row, so each group keeps the values from
+                ' its last row.
+                lngBID = rsJournal.Fields("BID").Value
+                strEmployeeNo = NotDBNullString(rsJournal.Fields("OptionalEmployeeNo").Value)
+                ' OptionalEmployeeNo takes precedence. Only the fallback EmployeeNo is left-padded
+                ' to four digits, e.g. "7" becomes "0007".
+                If (String.IsNullOrWhiteSpace(strEmployeeNo)) Then
+                    strEmployeeNo = NotDBNullString(rsJournal.Fields("EmployeeNo").Value)
+                    strEmployeeNo = strEmployeeNo.PadLeft(4, "0"c)
+                End If
+                strEmployeeNo = Trim(strEmployeeNo)
+                intEmployeeType = CType(DataKonv.IkkeNullTall(rsJournal.Fields("EmployeeType").Value), Main.EmployeeType)
+
+                Select Case typeOfInternNo
+
+                    Case EconomiAccountInternNo.FeeAmount
+                        dblAmount = dblAmount + GetFeeAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("CodeX").Value), DataKonv.IkkeNullTall(rsJournal.Fields("TechnicanAmount").Value))
+
+                    Case EconomiAccountInternNo.TechnicanAmount
+                        dblAmount = dblAmount + GetTechnicanAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("TechnicanAmount").Value))
+
+                    Case EconomiAccountInternNo.MaterialSalesAmount
+                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 0)
+
+                    Case EconomiAccountInternNo.MaterialSalesAmount12
+                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 12)
+
+                    Case EconomiAccountInternNo.MaterialSalesAmount25
+                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 25)
+
+                    Case EconomiAccountInternNo.VatForPatientTreatment
+                        dblAmount = dblAmount + GetVatAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), 7500)
+
+
+                    Case EconomiAccountInternNo.VatForInsuranceTreatment
+                        dblAmount = dblAmount + GetVatAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), 7501)
+
+                    Case EconomiAccountInternNo.SFUInvoicedInsurance
+                        dblAmount = dblAmount + GetSFUAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("FaktHon").Value))
+
+                    Case EconomiAccountInternNo.SFUNotInvoicedInsurance
+                        dblAmount = dblAmount + GetSFUNotInvoicedAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("FaktHon").Value))
+
+                End Select
+
+                ' The last group has no following BID to trigger a flush, so it is flushed here
+                ' once MoveNext reaches EOF.
+                rsJournal.MoveNext()
+
+                If (rsJournal.EOF = True) Then
+
+                    If dblAmount <> 0 Then
+
+                        Select Case typeOfInternNo
+
+                            Case EconomiAccountInternNo.SFUInvoicedInsurance, _
+                                 EconomiAccountInternNo.SFUNotInvoicedInsurance, _
+                                 EconomiAccountInternNo.VatForPatientTreatment, _
+                                 EconomiAccountInternNo.VatForInsuranceTreatment, _
+                                 EconomiAccountInternNo.FeeAmount, _
+                                 EconomiAccountInternNo.MaterialSalesAmount, _
+                                 EconomiAccountInternNo.TechnicanAmount, _
+                                 EconomiAccountInternNo.MaterialSalesAmount12, _
+                                 EconomiAccountInternNo.MaterialSalesAmount25
+
+                                dblAmount = dblAmount * -1
+                                PrintLineToSIE(fileWriterSE, objAccounts, typeOfInternNo, dblAmount, strEmployeeNo, intEmployeeType, GetEmployeeType(intEmployeeType), strCostcenter)
+
+                        End Select
+
+                    End If
+                    dblAmount = 0
+                End If
+
+            Loop
+        End If
+
+        rsJournal.Close()
+        rsJournal = Nothing
+
+    End Sub
+    Private Sub ToolStripMenuHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuHorizontal.Click
+
+        Utskrift(False, True)
+
+    End Sub
+    Private Sub ToolStripMenuLandscape_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuLandscape.Click
+
+        Utskrift(False, False)
+
+    End Sub
 End Class

@@ -285,4 +285,31 @@ Partial Public Class frmOmsetn
 	End Function
 
 
+	Private Sub RemoveUnfinishedExport(ByVal ecoExportRows As List(Of Integer))
+		For Each ecoExportRow As Integer In ecoExportRows
+			If IsUnmarkedExport(ecoExportRow) Then
+				' Items are deleted before their header so no item is left pointing at a removed
+				' EcoExport row.
+				OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExportItem WHERE EcoExport_ID = " & ecoExportRow)
+				OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExport WHERE EcoExportID = " & ecoExportRow)
+			End If
+		Next
+	End Sub
+	Private Function IsUnmarkedExport(ByVal ecoExportId As Integer) As Boolean
+		Dim sql As New Text.StringBuilder()
+		' An export counts as marked when an external-account item has RegBy set, or when an
+		' internal-account item exists while Journal rows carry this export's ID.
+		sql.AppendLine("DECLARE @HasMarkedRowsInJournal INT = (SELECT CASE WHEN EXISTS (SELECT TOP 1 ID FROM Journal J WHERE J.EcoExport_ID = @EcoExportID) THEN 1 ELSE 0 END);")
+		sql.AppendLine("SELECT COUNT(EE.EcoExportID) FROM EcoExportItem EEI INNER JOIN EcoExport EE ON EE.EcoExportID = EEI.EcoExport_ID")
+		sql.AppendLine("WHERE EE.EcoExportID = @EcoExportID")
+		sql.AppendLine("AND ((EEI.RegBy IS NOT NULL AND EEI.AccountIsExternal = 1) ")
+		sql.AppendLine("  OR (EEI.AccountIsExternal = 0 AND @HasMarkedRowsInJournal > 0))")
+
+		Dim parameters As New List(Of SqlClient.SqlParameter)
+		parameters.Add(New SqlClient.SqlParameter("@EcoExportID", ecoExportId))
+		Dim importedRows As Integer = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteScalar(sql.ToString, Nothing, parameters)
+
+		' True only when no such item is found, meaning the export may be deleted.
+		Return importedRows = 0
+	End Function
 End Class

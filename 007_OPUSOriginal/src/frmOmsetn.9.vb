@@ -362,4 +362,100 @@ Partial Public Class frmOmsetn
 			End If
 		End If
 	End Sub
+	Private Sub SetPermissions()
+		Try
+			PermissionProvider.SetState(VelgPB, True)
+			' The selected scope decides the entity checked for VelgPB. R is granted only when the
+			' active user is connected to that employee, business or enterprise. Otherwise the
+			' button falls back to R_E_Own.
+			If EgetOpt.Checked Then
+				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEmployee)
+                If OPUS.Global.OPUSPermission.IsActiveEmployeeConnectedToActiveUser() Then
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
+                Else
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
+                End If
+            ElseIf FellesOpt.Checked Then
+				PermissionProvider.SetEntity(VelgPB, Main.Entity.entBusiness)
+                If OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser() Then
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
+                Else
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
+                End If
+			ElseIf KlinikkOpt.Checked Then
+				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEnterprise)
+                If OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser() Then
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
+                Else
+                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
+                End If
+			End If
+			
+			PermissionProvider.SetEntity(cmdEvlevan, Main.Entity.entEcoExportTemp)
+			PermissionProvider.SetPermission(cmdEvlevan, Main.Permission.W)
+			PermissionProvider.SetState(cmdEvlevan, True)
+			
+			PermissionProvider.SetEntity(OverførPB, Main.Entity.entEcoExportItem)
+			PermissionProvider.SetPermission(OverførPB, Main.Permission.R)
+			PermissionProvider.SetState(OverførPB, True)
+			
+			PermissionProvider.SetEntity(cmdHistorik, Main.Entity.entEcoExportItem)
+			PermissionProvider.SetPermission(cmdHistorik, Main.Permission.R)
+			PermissionProvider.SetState(cmdHistorik, True)
+			
+			PermissionProvider.SetEntity(btnAgresso, Main.Entity.entEcoExportItem)
+			PermissionProvider.SetPermission(btnAgresso, Main.Permission.R)
+			PermissionProvider.SetState(btnAgresso, True)
+			
+			PermissionProvider.SetEntity(cmdSettings, Main.Entity.entFunctionSettings)
+			PermissionProvider.SetPermission(cmdSettings, Main.Permission.X)
+			PermissionProvider.SetState(cmdSettings, True)
+			
+			' Must run after every SetEntity, SetPermission and SetState call above.
+			PermissionProvider.ApplyPermissions()
+		Catch ex As Exception
+			HandleError(ex)
+		End Try
+	End Sub
+    Private Sub StartaSieProgram()
+
+        Dim progName As String = _opusSetting.GetSetting(9000, 14, OPUS.Global.OpusGlobal.Instance().ActiveComputer.ComputerID, Main.SettingType.SieProgram)
+
+		' Errors from reading the setting above are not caught by this handler. Only the Shell
+		' start is.
+		On Error GoTo ErrorHandler
+
+		' An empty program setting means no SIE program is configured, so nothing starts and no
+		' message appears.
+		If progName.Length <= 0 Then Return
+
+		Shell(progName, AppWinStyle.NormalFocus)
+
+		Return
+ErrorHandler: 
+		UI.General.UserMessage.ShowError(Me, UpgradeSupport.LoadResString(2454))
+	End Sub
+    Private Sub PrintKassaDagbokReceipt(ecoExportIDs As List(Of Integer))
+
+		' 130930 ny utskrift för kasseapparat utifrån hvilke data som finns i dataset
+		' samt som ski komma att ligge i to_dagbok vid godkjenning i übersikt paa dagbok + kassa
+		' Denna utskrift är knytta till to_dagbok_dagsrapport och skal bara utföras om funktionen er vald, och
+		' helst ikke vid automatisk export   7.0.84
+        If (Not IsAutomaticEcoExport) AndAlso (GlbUseKasseDagbok And _useKassadagbok And Not _dummyEcoExportFileCreated) Then
+            Dim rptTOKassaDagbok As rptTOKassaDagbokReciept = New rptTOKassaDagbokReciept(ecoExportIDs)
+
+            Dim dsData As DataSet = New DataSet()
+
+            dsData = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(rptTOKassaDagbok.SQLQuery, Nothing, Nothing, Nothing, 30, CommandType.Text)
+            ' An empty result prints nothing, but the report is still disposed.
+            If dsData.Tables(0).Rows.Count > 0 Then
+		        UI.General.PrintUI.PrintReport(rptTOKassaDagbok, UI.General.PrintType.Posts)
+            End If
+
+            rptTOKassaDagbok.Dispose()
+            rptTOKassaDagbok = Nothing
+
+        End If
+
+    End Sub
 End Class

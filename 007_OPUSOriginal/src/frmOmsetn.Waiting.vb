@@ -1,718 +1,14 @@
-' Left out: members moved unchanged out of frmOmsetn's pieces; they wait for what each one's note names.
-' AutomaticEcoReport/RunAutomaticEcoReport: the export kinds OPUS.Main.AutoEcoExport (SieExport, Bellaren) stand nowhere, and nothing calls RunAutomaticEcoReport.
-' Re-checked s7-T: SettOvfFil (frmOmsetn.9.vb) and cmdSettings_Click (frmOmsetn.frm.vb) came back. 45 wait; first errors: CreateSIE, PerformAgressoExport, PrepareSIE ...: BC30451 'HentData' is not declared; Utskrift, ToolStripMenuLandscape_Click, ToolStripMenuHorizontal_Click: BC30057 Too many arguments to 'Private Sub Utskrift(ByRef bExportEvlevan As Boolean)'; FellesOpt_CheckedChanged, KlinikkOpt_CheckedChanged, EgetOpt_CheckedChanged: BC30451 'SetPermissions' is not declared; RunAutomaticEcoReport, AutomaticEcoReport: BC30002 Type 'OPUS.Main.AutoEcoExport' is not defined; Omsetn_Load, cmdHistorik_Click: BC30002 Type 'frmOverfor' is not defined; CreateSIEFromSExport: BC30456 'Path' is not a member of 'SettingType'; 27 more with other first errors; IsInvoiceWithinPeriod (frmOmsetn.17.vb): BC30451 'DatabaseFactory' is not declared there.
-' Re-checked s8-economy: 022 OPUS.Main.AutoEcoExport written (SieExport, Bellaren); RunAutomaticEcoReport/AutomaticEcoReport still wait for what AutomaticEcoReport calls (HentData and the exports, below).
+' Left out: members moved unchanged out of frmOmsetn's pieces; each waits for what its note names (re-checked s9-economy: the
+' constructor, SetPermissions, the print, the column sizes, the SIE path and file from an export, the clinic list and 20 more came
+' back). Most wait for HentData (the turnover read and export writer: 15 callers pass it 9-12 arguments in differing orders, and
+' no piece or caller tells its query), for frmOverfor (left out: EconomyController.ReCreateFile/UpdateFileEcoExportStatus,
+' MinorApplicationType.Acos stand nowhere) and for EconomyController's export transaction (CommitExport/RollbackExport,
+' FillExportEconomyAccounts), which stand nowhere.
 Option Strict Off
 Option Explicit On
 
 Partial Public Class frmOmsetn
-    ' From frmOmsetn.16.vb: OPUS.Main.AutoEcoExport stands nowhere
-    Public Sub RunAutomaticEcoReport(ByVal directExport As Boolean, autoEcoExportObj As OPUS.Main.AutoEcoExport)
-
-        Dim country As OPUS.Main.OpusCountry = _opusGlobal.App.Country
-        ' Other export and country combinations leave _ecoExportLogFile as it was.
-        If (autoEcoExportObj = OPUS.Main.AutoEcoExport.SieExport AndAlso country = OPUS.Main.OpusCountry.Sweden) Then
-            _ecoExportLogFile = "C:\OpusLogFiles\Sie.log"
-        ElseIf (autoEcoExportObj = OPUS.Main.AutoEcoExport.Bellaren) Then
-            _ecoExportLogFile = "C:\OpusLogFiles\Bellaren.log"
-        End If
-
-        AutomaticEcoReport(directExport, autoEcoExportObj)
-
-    End Sub
-    ' From frmOmsetn.16.vb: OPUS.Main.AutoEcoExport stands nowhere
-    Private Sub AutomaticEcoReport(ByVal directExport As Boolean, ByVal autoEcoExport As OPUS.Main.AutoEcoExport)
-        IsAutomaticEcoExport = True
-        ' Save ID of businessLicense to reset it back at end of procedure
-        Dim oldCurrentCompanyId = _opusGlobal.ActiveBusiness.BLID
-        ' Save ID of Clinic to reset it back at end of procedure
-        Dim oldCurrentActorId = _opusGlobal.ActiveBusiness.ActorID
-
-        Dim businesses As OPUS.Data.Main.DSControlFiller.BusinessDataTable = _opusGlobal.DSControlFiller.Business
-        Dim totalNumberOfFiles As Integer
-
-        Dim autoEcoExportString = autoEcoExport.ToString()
-        Dim databaseName As String = _opusGlobal.LoginInfo.DatabaseName
-        Dim serverName As String = _opusGlobal.LoginInfo.DbServer
-
-        ' The file prefix is set only for direct exports. Scheduled runs keep whatever prefix was
-        ' set before.
-        If (directExport = True) Then
-            _ecoExportFilePrefix = serverName & "_" & databaseName & "_"
-            ' Replace \ with - in the filename. If user saves the file, windows may interpret the file as a path.
-            _ecoExportFilePrefix = _ecoExportFilePrefix.Replace("\", "-")
-        End If
-
-        ExportLoggerInfo("-----------------------------------")
-        If (directExport = True) Then
-            ExportLoggerInfo(String.Format("Starting direct export to {0}...", autoEcoExportString))
-        Else
-            ExportLoggerInfo(String.Format("Starting scheduled export to {0}...", autoEcoExportString))
-        End If
-        ExportLoggerInfo("Server:   " & serverName)
-        ExportLoggerInfo("Database: " & databaseName)
-
-        Dim externalServiceFetcher = New OPUS.DataAccess.Main.ExternalServiceFetcher()
-        Dim licensedForEntityBusinesses = externalServiceFetcher.GetBusinessesWithLicence(OPUS.Main.Entity.BusinessLicense.GetHashCode())
-        ' Bellaren exports only businesses holding the BusinessLicense entity licence. Every
-        ' other export type exports only businesses without it.
-        Dim isEcoExportEnabled = autoEcoExport = OPUS.Main.AutoEcoExport.Bellaren
-
-        For Each business As OPUS.Data.Main.DSControlFiller.BusinessRow In businesses
-            Dim actorId = business.ActorID
-            Dim isLicensedForEntityBusiness = licensedForEntityBusinesses.IndexOf(actorId) <> -1
-            Dim doExport = False
-
-            If isEcoExportEnabled Then
-                doExport = isLicensedForEntityBusiness
-            Else
-                doExport = Not isLicensedForEntityBusiness
-            End If
-
-            If (business.Active) Then
-                If (doExport = True) Then
-                    ExportLoggerInfo("-----------------------------------")
-                    ExportLoggerInfo("Exporting files for " & business.Item("CompanyName"))
-                    _opusGlobal.ActiveBusiness.BLID = business.Item("BusinessLicenseID")
-                    _opusGlobal.ActiveBusiness.ActorID = business.Item("ActorID")
-                    ' The counter is reset per business so the log line and the total count only
-                    ' this business's files.
-                    _numberOfExportedSieFiles = 0
-                    Call OverførPB_Click(Me, System.EventArgs.Empty)
-                    ExportLoggerInfo("Exported " & _numberOfExportedSieFiles & " files for " & business.Item("CompanyName"))
-                    totalNumberOfFiles += _numberOfExportedSieFiles
-                End If
-            End If
-        Next
-
-        ' Reset businessLicenseID to original value:
-        _opusGlobal.ActiveBusiness.BLID = oldCurrentCompanyId
-        _opusGlobal.ActiveBusiness.ActorID = oldCurrentActorId
-
-        ExportLoggerInfo(String.Format("Exported a total of {0} files", totalNumberOfFiles))
-        ExportLoggerInfo("-----------------------------------")
-        ExportLoggerInfo(String.Format("{0} export ended.", autoEcoExportString))
-        ExportLoggerInfo("-----------------------------------")
-        IsAutomaticEcoExport = False
-    End Sub
-    ' From frmOmsetn.vb: GetSIEPath waits: Client_Computer is not a member of SettingType.
-    Private Function GetSIEPath() As String
-        Dim strBasePath As String
-        _rallavikSetting = New OpusSetting(False)
-        Dim default_sie_importPath As String = CStr(_rallavikSetting.GetSetting(9000, 13, OpusGlobal.Instance().ActiveComputer.ComputerID, SettingType.Client_Computer))
-
-        Dim searchSI As String = ".SI"
-        ' The match is case-sensitive and must come after position 0, so ".si" paths stay
-        ' unchanged.
-        If default_sie_importPath.Length > 0 AndAlso default_sie_importPath.IndexOf(searchSI) > 0 Then
-            ' Keeps the text before the last backslash, e.g. "C:\Export\bok.SI" becomes
-            ' "C:\Export".
-            default_sie_importPath = Strings.Left(default_sie_importPath, InStrRev(default_sie_importPath, "\") - 1)
-
-        End If
-
-        strBasePath = default_sie_importPath
-
-        If Trim(strBasePath) = "" Then
-            strBasePath = "C:\SIE"
-            If Dir(strBasePath, vbDirectory) = "" Then MkDir(strBasePath)
-        Else
-            ' A configured folder that does not exist also falls back to C:\SIE.
-            If Dir(strBasePath, vbDirectory) = "" Then
-                strBasePath = "C:\SIE"
-                If Dir(strBasePath, vbDirectory) = "" Then MkDir(strBasePath)
-            End If
-        End If
-
-        If Not CheckPath(strBasePath) Then
-            strBasePath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-            If Not CheckPath(strBasePath) Then
-                'Överkurs att visa ett meddelande? Eller låta programmet visa ett Access denied meddelande vid filskrivning?
-                DisplayOrLogExportMessage("Du har inte tillgång till någon lagringsplats, kontakta systemansvarig!", False, True)
-                ' An empty result means no usable folder was found.
-                strBasePath = ""
-            End If
-        End If
-
-        Return strBasePath
-    End Function
-    ' From frmOmsetn.10.vb: CreateSIEFromSExport waits: Path is not a member of SettingType.
-    ''' <summary>
-    ''' Writes one SIE 4 file for transfer overforingsID. Returns 1 when the file was written, 2
-    ''' when the user confirmed cancelling the save, and 0 when the transfer has no rows, when
-    ''' required cost centers are missing, or on an error. The optional dates set #RAR only when
-    ''' splitSIEFiles is on and both are given.
-    ''' </summary>
-    Public Function CreateSIEFromSExport(ByVal overforingsID As Integer, Optional ByVal startDateFinancialYear As DateTime = Nothing, Optional ByVal endDateFinancialYear As DateTime = Nothing, Optional ByVal historyOnly As Boolean = False) As Integer
-        Dim fumsSum As Double
-        Dim tansSum As Double
-        Dim momsSum As Double
-        Dim drankSum As Double
-        Dim kronofogdeSum As Double
-        Dim tekSum As Double
-        Dim linjeSum As Double
-        Dim avdratYtaBtSum As Double
-        Dim betCKortSum As Double
-        Dim expokransSum As Double
-        Dim betPgSum As Double
-        Dim betBgSum As Double
-        Dim ftgKarensSum As Double
-        Dim ftgOfftiSum As Double
-        Dim ftgSomFabegwSum As Double
-        Dim omgSum As Double
-        Dim forsakringar100Sum As Double
-        Dim forsakringar45Sum As Double
-        Dim cKortSum As Double
-        Dim cyKortSum As Double
-        Dim momsfaktSum As Double
-        Dim faktSum As Double
-        Dim extendedSieFileWrite As clsAccounts
-        Dim costCenterString As String = ""
-        Err.Clear()
-        ' A failure while reading the stored path is ignored. SIEPath then stays empty, and the
-        ' default name has no folder.
-        On Error Resume Next
-        Dim SIEPath As String = GetSIEPath()
-        On Error GoTo ErrorHandler
-        ' The accounts are loaded for the current accounting ID. Their flags ExtendedSie,
-        ' CostCenter and Employee decide which optional parts are written.
-        extendedSieFileWrite = New clsAccounts()
-        With extendedSieFileWrite
-            .GetByAccountingID(PubCID)
-        End With
-        ' With extended SIE and cost centers, the export stops here and returns 0 unless cost
-        ' centers are set up. This happens before any dialog opens or any file is written.
-        If extendedSieFileWrite.ExtendedSie AndAlso extendedSieFileWrite.CostCenter Then
-            If Not HasExtendedSieCostCenters() Then
-                Exit Function
-            End If
-        End If
-        'Länk till exporttabellen
-        Dim Sql As String = "SELECT Business.OrgNo, Business.CostCenter AS BCostCenter, Business.UseEnterpriseEcoSettings, Business.CompanyName AS BusinessCompanyName, Enterprise.CostCenter AS " & _
-                "ECostcenter, Enterprise.CompanyName AS EnterpriseCompanyName, ImportID, FinancialYearFrom, FinancialYearTo, Datum, Arvode, Moms1, Moms2, " & _
-                    "FK_Andel, FinAvg, Ranta, Forsaljning, Avskrivningar, KontInbet, KortInbet, CashKortInbet, CentrInbet, " & _
-                    "Tekniker, PostGiroInbet, BankGiroInbet, Fakturerat, Utestaende, Landsting, AnBet, InbetMFaktura, FaktureratFK, BetalningFK, AvskrivningarFK, OverDato " & _
-                    "FROM SExport LEFT JOIN Business on SExport.RID = Business.BusinessLicenseID LEFT JOIN Enterprise ON Enterprise.ActorID = Business.Enterprise_ID " & _
-                    "WHERE overforingsid = " & overforingsID
-        Dim AdoExp As Recordset
-        AdoExp = New Recordset
-        ' The main connection is used when no separate export connection is set.
-        If Not IsReference(AdoConExp) Or AdoConExp Is Nothing Then
-            AdoConExp = AdoCon
-        End If
-        AdoExp.Open(Sql, AdoConExp, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-
-        ' With no rows for this transfer no dialog opens, and the function returns 0.
-        If Not AdoExp.EOF Then
-            Dim overforingsDato As Date = CType(AdoExp.Fields("OverDato").Value, Date)
-            ' Example: transfer 42 gives a name of the form OPUS<yyyyMMdd>ID42.SI in the stored
-            ' SIE folder.
-            Dim defaultFileName As String = SIEPath & "\OPUS" & overforingsDato.ToString("yyyyMMdd") & "ID" & overforingsID & ".SI"
-
-            Dim correctSIEFileNameSetted As Boolean = False
-            Dim diag As New SaveFileDialog
-            With diag
-                .Title = LoadResString(4957)
-                .CheckPathExists = True
-                .Filter = "(*.SI)|*.SI"
-                .FileName = defaultFileName
-
-            End With
-            Do Until correctSIEFileNameSetted
-                If diag.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    SIEPath = diag.FileName
-                Else
-                    ' In history-only mode a cancel asks nothing. The existence check below then
-                    ' runs on the current SIEPath.
-                    If Not historyOnly Then
-                        ' Confirming the cancel returns 2 without writing a file. Declining shows
-                        ' the dialog again.
-                        If UserMessage.ShowWarningQuestionOKCancel(Me, "Redan överförd data kommer inte att sparas i en fil. Är du säker på att du vill avbryta skapandet av filen? ") = Windows.Forms.DialogResult.OK Then
-                            CreateSIEFromSExport = 2
-                            Exit Function
-                        Else
-                            correctSIEFileNameSetted = False
-                            Continue Do
-                        End If
-                    End If
-                End If
-                ' Dir returns "" when no file matches. Otherwise the user is asked to confirm
-                ' overwriting, and answering No shows the dialog again.
-                If Dir(SIEPath, FileAttribute.Normal) <> "" Then
-                    'Kontrollera och fråga.
-                    Select Case UserMessage.ShowQuestion(Me, LoadResString(7149))
-                        Case Windows.Forms.DialogResult.No
-                            Cursor.Current = Cursors.Default
-                        Case Else
-                            correctSIEFileNameSetted = True
-                    End Select
-                Else
-                    correctSIEFileNameSetted = True
-                End If
-            Loop
-            ' The chosen file path is stored as a path setting for the active computer.
-            _opusSetting.SaveSetting(9000, 13, OpusGlobal.Instance().ActiveComputer.ComputerID, SettingType.Path, SIEPath)
-            Dim FileWrite As StreamWriter
-            ' Append is False, so a file the user agreed to overwrite is replaced, not extended.
-            FileWrite = My.Computer.FileSystem.OpenTextFileWriter(SIEPath, False, System.Text.Encoding.GetEncoding("ISO-8859-1"))
-
-            FileWrite.WriteLine("#FLAGGA 0") 'okända filer inte tidigare importerade
-            FileWrite.WriteLine("#FORMAT PC8") 'character set
-            FileWrite.WriteLine("#SIETYP 4") 'Typ 1-4
-
-            Dim line As String = "#FNAMN " & ChrW(34) & extendedSieFileWrite.CompanyName & ChrW(34)
-            ' Lines that carry names or other free text go through PrintToFileSIE. Keyword-only
-            ' and numeric lines are written directly.
-            PrintToFileSIE(FileWrite, line)
-            If extendedSieFileWrite.ExtendedSie Then
-                ' Header fields are read from the first row. They must be written before the
-                ' voucher loop advances the forward-only recordset. Ten characters get a hyphen
-                ' after the sixth, e.g. "1234567890" becomes "123456-7890". Any other length
-                ' writes no #ORGNR.
-                If NotDBNullString(AdoExp.Fields("orgno").Value).Length = 11 Then
-                    FileWrite.WriteLine("#ORGNR " & AdoExp.Fields("orgno").Value)
-                ElseIf NotDBNullString(AdoExp.Fields("orgno").Value).Length = 10 Then
-                    FileWrite.WriteLine("#ORGNR " & AdoExp.Fields("orgno").Value.ToString().Insert(6, "-"))
-                End If
-            End If
-            ' The build number is left out; the third part is Revision.
-            FileWrite.WriteLine("#PROGRAM " & ChrW(34) & "Opus Dental" & ChrW(34) & " " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
-
-            FileWrite.WriteLine("#GEN " & VB6.Format(Today, "YYYYMMDD"))
-            ' If either bound is missing, the calendar year of the transfer date is used, e.g.
-            ' "#RAR 0 Y0101 Y1231" for year Y.
-            If IsDBNull(AdoExp.Fields("FinancialYearFrom").Value) Or IsDBNull(AdoExp.Fields("FinancialYearTo").Value) Then
-                FileWrite.WriteLine("#RAR 0 " & Year(overforingsDato) & "0101 " & Year(overforingsDato) & "1231")
-            Else
-                ' An omitted optional date holds Nothing, which is DateTime.MinValue, so both
-                ' dates must be passed for this range to be used. Right("00" & n, 2) pads month
-                ' and day, so 5 becomes "05".
-                If splitSIEFiles And startDateFinancialYear <> Nothing And endDateFinancialYear <> Nothing Then
-                    FileWrite.WriteLine("#RAR 0 " & Year(startDateFinancialYear) & Right("00" & Month(startDateFinancialYear), 2) & Right("00" & Day(startDateFinancialYear), 2) & " " & Year(endDateFinancialYear) & Right("00" & Month(endDateFinancialYear), 2) & Right("00" & Day(endDateFinancialYear), 2))
-                Else
-                    FileWrite.WriteLine("#RAR 0 " & Year(CType(AdoExp.Fields("FinancialYearFrom").Value, Date)) & Right("00" & Month(CType(AdoExp.Fields("FinancialYearFrom").Value, Date)), 2) & Right("00" & Day(CType(AdoExp.Fields("FinancialYearFrom").Value, Date)), 2) & " " & Year(CType(AdoExp.Fields("FinancialYearTo").Value, Date)) & Right("00" & Month(CType(AdoExp.Fields("FinancialYearTo").Value, Date)), 2) & Right("00" & Day(CType(AdoExp.Fields("FinancialYearTo").Value, Date)), 2))
-                End If
-            End If
-            ' These dimension numbers must match the #OBJEKT lines and the "1" and "2" keys in
-            ' costCenterString. Dimensions 4 and 22 are declared only with employee objects.
-            If extendedSieFileWrite.ExtendedSie Then
-                line = "#DIM 1 " & ChrW(34) & "Kostnadsställe" & ChrW(34) & " "
-                PrintToFileSIE(FileWrite, line)
-
-                line = "#UNDERDIM 2 " & ChrW(34) & "Kostnadsbärare" & ChrW(34) & " 1"
-                PrintToFileSIE(FileWrite, line)
-                If extendedSieFileWrite.Employee Then
-                    line = "#UNDERDIM 4 " & ChrW(34) & "Anställningsnummer" & ChrW(34) & " 2"
-                    PrintToFileSIE(FileWrite, line)
-                    line = "#UNDERDIM 22 " & ChrW(34) & "Typ av anställd" & ChrW(34) & " 4"
-                    PrintToFileSIE(FileWrite, line)
-                End If
-            End If
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.VATSE).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.VATSE).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.VATSE).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.VATSE_Credit).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.VATSE_Credit).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.VATSE_Credit).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountDebtor).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountDebtor).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountDebtor).ExternNo & " S")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountCreditor).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountCreditor).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountCreditor).ExternNo & " S")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.VATDue).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.VATDue).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.VATDue).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.DentsplyPayment).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.DentsplyPayment).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.DentsplyPayment).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCreditCard_Kort).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.PaymentCreditCard_Kort).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCreditCard_Kort).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCashPc).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.PaymentCashPc).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCashPc).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.VATDue_Credit).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.VATDue_Credit).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.VATDue_Credit).ExternNo & " K")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Debtor).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Debtor).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Debtor).ExternNo & " K")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.PaymentBank).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.PaymentBank).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.PaymentBank).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.PostGiro).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.PostGiro).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.PostGiro).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.BankGiro).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.BankGiro).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.BankGiro).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCash).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.PaymentCash).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCash).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.CheckingAccount).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.CheckingAccount).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.CheckingAccount).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Transit).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Transit).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Transit).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.CountyCouncil).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.CountyCouncil).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.CountyCouncil).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.AccountsReceivable).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.AccountsReceivable).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.AccountsReceivable).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.InsuranceReceivable).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.InsuranceReceivable).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.InsuranceReceivable).ExternNo & " T")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount).ExternNo & " I")
-            line = "#KONTO " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount_ToSIE).ExternNo & " " & ChrW(34) & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount_ToSIE).AccountName & ChrW(34)
-            PrintToFileSIE(FileWrite, line)
-            FileWrite.WriteLine("#KTYP " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount_ToSIE).ExternNo & " I")
-
-            ' Accounts 3361 and 2439 exist only under this condition. The accumulation and the
-            ' postings test the same condition.
-            If OpusLang = 1 And objNet.Utg1 = 4 Then
-                line = "#KONTO 3361" & " " & ChrW(34) & "OPUS" & " " & "fakturerat" & ChrW(34)
-                PrintToFileSIE(FileWrite, line)
-                FileWrite.WriteLine("#KTYP 3361 I")
-
-                line = "#KONTO 2439" & " " & ChrW(34) & "Fakturerad försäljning" & ChrW(34)
-                PrintToFileSIE(FileWrite, line)
-                FileWrite.WriteLine("#KTYP 2439 I")
-            End If
-
-            ' This holds the text "True" or "False", not a Boolean. The CBool below and the If
-            ' further down convert it back, which Option Strict Off allows.
-            Dim extendedSieUseEnterpriseEcoSettings = Trim(NotDBNullBool(AdoExp.Fields("UseEnterpriseEcoSettings").Value))
-
-            ' Example: enterprise cost center 100 and business cost center 20 give "1" "100" "2"
-            ' "20". Without enterprise settings the result is only "2" "20".
-            If extendedSieFileWrite.ExtendedSie And extendedSieFileWrite.CostCenter Then
-                If CBool(extendedSieUseEnterpriseEcoSettings) Then
-                    costCenterString = Trim(NotDBNullString(AdoExp.Fields("Ecostcenter").Value))
-                End If
-                Dim businessCostCenter = Trim(NotDBNullString(AdoExp.Fields("Bcostcenter").Value))
-                If costCenterString.Length <> 0 Then
-                    costCenterString = ChrW(34) & "1" & ChrW(34) & " " & ChrW(34) & costCenterString & ChrW(34)
-                End If
-                If businessCostCenter.Length <> 0 Then
-                    If costCenterString.Length <> 0 Then
-                        costCenterString &= " "
-                    End If
-                End If
-                costCenterString &= ChrW(34) & "2" & ChrW(34) & " " & ChrW(34) & businessCostCenter & ChrW(34)
-            End If
-            ' Object lines are written for every extended export, also when the cost center flag
-            ' is off.
-            If extendedSieFileWrite.ExtendedSie Then
-                If extendedSieUseEnterpriseEcoSettings Then
-                    If Trim(NotDBNullString(AdoExp.Fields("Ecostcenter").Value)).Length <> 0 Then
-                        line = "#OBJEKT 1" & " " & ChrW(34) & Trim(NotDBNullString(AdoExp.Fields("Ecostcenter").Value)) & ChrW(34) & " " & ChrW(34) & Trim(NotDBNullString(AdoExp.Fields("EnterpriseCompanyName").Value)) & ChrW(34)
-                        PrintToFileSIE(FileWrite, line)
-                    End If
-                End If
-                If Trim(NotDBNullString(AdoExp.Fields("Bcostcenter").Value)).Length <> 0 Then
-                    line = "#OBJEKT 2" & " " & ChrW(34) & Trim(NotDBNullString(AdoExp.Fields("Bcostcenter").Value)) & ChrW(34) & " " & ChrW(34) & Trim(NotDBNullString(AdoExp.Fields("BusinessCompanyName").Value)) & ChrW(34)
-                    PrintToFileSIE(FileWrite, line)
-                End If
-                If extendedSieFileWrite.Employee Then
-                    ' One row per employee who has journal rows in this transfer.
-                    Sql = "SELECT (SELECT MAX(CAST(OptionalEmployeeNo AS Int)) from Employee) as maxemployyeno, EmployeeNo, OptionalEmployeeNo, FirstName, LastName from Journal LEFT JOIN Employee on Employee.EmployeeLicenseID = Journal.BID where EcoExport_ID = " & overforingsID & " GROUP BY EmployeeNo, OptionalEmployeeNo, FirstName, LastName"
-                    Dim AdoRecord As Recordset
-                    AdoRecord = New Recordset
-                    AdoRecord.Open(Sql, AdoConExp, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-                    If Not AdoRecord.EOF Then
-                        While Not AdoRecord.EOF
-                            ' A blank OptionalEmployeeNo falls back to EmployeeNo left-padded to
-                            ' four digits, e.g. "7" becomes "0007". Longer numbers stay as they
-                            ' are.
-                            Dim optEmployeeNo = NotDBNullString(AdoRecord.Fields("OptionalEmployeeNo").Value)
-                            If String.IsNullOrWhiteSpace(optEmployeeNo) Then
-                                optEmployeeNo = Trim(NotDBNullString(AdoRecord.Fields("EmployeeNo").Value))
-                                optEmployeeNo = optEmployeeNo.PadLeft(4, "0"c)
-                            End If
-                            optEmployeeNo = Trim(optEmployeeNo)
-                            line = "#OBJEKT 4" & " " & ChrW(34) & optEmployeeNo & ChrW(34) & " " & ChrW(34) & Trim(NotDBNullString(AdoRecord.Fields("FirstName").Value)) & " " & Trim(NotDBNullString(AdoRecord.Fields("LastName").Value)) & ChrW(34)
-                            PrintToFileSIE(FileWrite, line)
-                            AdoRecord.MoveNext()
-                        End While
-                    End If
-                    AdoRecord.Close()
-                    ' One #OBJEKT 22 line per distinct employee type among this transfer's journal
-                    ' rows.
-                    Sql = "SELECT EmployeeType from Journal LEFT JOIN Employee on Employee.EmployeeLicenseID = Journal.BID where EcoExport_ID = " & overforingsID & " GROUP BY EmployeeType"
-                    AdoRecord = New Recordset
-                    AdoRecord.Open(Sql, AdoConExp, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-                    If Not AdoRecord.EOF Then
-                        While Not AdoRecord.EOF
-                            line = "#OBJEKT 22" & " " & ChrW(34) & Trim(NotDBNullString(AdoRecord.Fields("EmployeeType").Value)) & ChrW(34) & " " & ChrW(34) & GetEmployeeType(NotDBNullInt(AdoRecord.Fields("EmployeeType").Value)) & ChrW(34)
-                            PrintToFileSIE(FileWrite, line)
-                            AdoRecord.MoveNext()
-                        End While
-                    End If
-                    AdoRecord.Close()
-                End If
-
-            End If
-
-            Dim omgangsId As Integer = 0
-            Dim datum As Date
-
-            Dim exportinraknasomTraknad As Boolean = False
-            While (Not AdoExp.EOF) Or exportinraknasomTraknad
-                If Not AdoExp.EOF Or exportinraknasomTraknad Then
-                    If Not AdoExp.EOF Then
-                        ' A voucher closes when Datum differs from the previous row's, so one
-                        ' voucher covers a run of consecutive rows with the same date. omgangsId
-                        ' is 0 only on the first row, when datum still holds its default and
-                        ' nothing has been summed yet.
-                        If datum <> AdoExp.Fields("Datum").Value And omgangsId <> 0 Then
-                            exportinraknasomTraknad = True
-                        End If
-                    End If
-                    ' The sums written here belong to datum, the previous row's date. The current
-                    ' row is added only after the reset below.
-                    If exportinraknasomTraknad Then
-                        ' Series and voucher number are left empty, and the voucher text is always
-                        ' "Opus".
-                        FileWrite.WriteLine("#VER " & ChrW(34) & ChrW(34) & " " & ChrW(34) & ChrW(34) & " " & VB6.Format(datum, "YYYYMMDD") & " " & ChrW(34) & "Opus" & ChrW(34))
-                        ' Formatting and assigning back rounds each sum to two decimals, e.g.
-                        ' 1234.567 becomes 1234.57. An amount such as 0.004 becomes 0 and gets no
-                        ' #TRANS line. momsfaktSum and faktSum are not rounded here.
-                        fumsSum = VB6.Format(fumsSum, "####0.00")
-                        tekSum = VB6.Format(tekSum, "####0.00")
-                        tansSum = VB6.Format(tansSum, "####0.00")
-                        momsSum = VB6.Format(momsSum, "####0.00")
-                        omgSum = VB6.Format(omgSum, "####0.00")
-                        expokransSum = VB6.Format(expokransSum, "####0.00")
-                        drankSum = VB6.Format(drankSum, "####0.00")
-                        kronofogdeSum = VB6.Format(kronofogdeSum, "####0.00")
-                        linjeSum = VB6.Format(linjeSum, "####0.00")
-                        avdratYtaBtSum = VB6.Format(avdratYtaBtSum, "####0.00")
-                        betCKortSum = VB6.Format(betCKortSum, "####0.00")
-                        betPgSum = VB6.Format(betPgSum, "####0.00")
-                        betBgSum = VB6.Format(betBgSum, "####0.00")
-                        cyKortSum = VB6.Format(cyKortSum, "####0.00")
-                        ftgKarensSum = VB6.Format(ftgKarensSum, "####0.00")
-                        cKortSum = VB6.Format(cKortSum, "####0.00")
-                        ftgOfftiSum = VB6.Format(ftgOfftiSum, "####0.00")
-                        ftgSomFabegwSum = VB6.Format(ftgSomFabegwSum, "####0.00")
-                        forsakringar100Sum = VB6.Format(forsakringar100Sum, "####0.00")
-                        forsakringar45Sum = VB6.Format(forsakringar45Sum, "####0.00")
-
-                        FileWrite.WriteLine("{")
-                        ' With employee objects, the seven accounts in this branch are written by
-                        ' CreateSIEProvider. The accounts after this If are written the same way
-                        ' in both modes.
-                        If extendedSieFileWrite.ExtendedSie AndAlso extendedSieFileWrite.Employee Then
-                            If fumsSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.VATSE, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If tekSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.VATSE_Credit, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If drankSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.PaymentCashPc, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If tansSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.Sales_AmountDebtor, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If momsSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.Sales_AmountCreditor, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If ftgKarensSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.VATDue, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                            If ftgSomFabegwSum <> 0 Then
-                                CreateSIEProvider(FileWrite, overforingsID, EconomiAccountInternNo.InsuranceReceivable, extendedSieFileWrite, datum, costCenterString, startDateFinancialYear, endDateFinancialYear, overforingsID)
-                            End If
-                        Else
-                            If fumsSum <> 0 Then
-                                ' SIE needs a dot as decimal separator, but Format follows the
-                                ' current culture, so "-1250,50" becomes "-1250.50". The braces
-                                ' hold the object list, which stays "{}" unless cost centers are
-                                ' in use.
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.VATSE).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(fumsSum, "###0.00"), ",", "."))
-                            End If
-                            If tekSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.VATSE_Credit).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(tekSum, "###0.00"), ",", "."))
-                            End If
-                            If drankSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCashPc).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(drankSum, "###0.00"), ",", "."))
-                            End If
-                            If tansSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountDebtor).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(tansSum, "###0.00"), ",", "."))
-                            End If
-                            If momsSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.Sales_AmountCreditor).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(momsSum, "###0.00"), ",", "."))
-                            End If
-                            If ftgKarensSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.VATDue).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(ftgKarensSum, "###0.00"), ",", "."))
-                            End If
-                            If ftgSomFabegwSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.InsuranceReceivable).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(ftgSomFabegwSum, "###0.00"), ",", "."))
-                            End If
-                        End If
-                        If omgSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.DentsplyPayment).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(omgSum, "###0.00"), ",", "."))
-                        End If
-                        If expokransSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCreditCard_Kort).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(expokransSum, "###0.00"), ",", "."))
-                        End If
-                        If kronofogdeSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.VATDue_Credit).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(kronofogdeSum, "###0.00"), ",", "."))
-                        End If
-                        If linjeSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.PaymentBank).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(linjeSum, "###0.00"), ",", "."))
-                        End If
-                        If avdratYtaBtSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.PostGiro).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(avdratYtaBtSum, "###0.00"), ",", "."))
-                        End If
-                        If betCKortSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.BankGiro).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(betCKortSum, "###0.00"), ",", "."))
-                        End If
-                        If betPgSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.PaymentCash).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(betPgSum, "###0.00"), ",", "."))
-                        End If
-                        If betBgSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.CheckingAccount).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(betBgSum, "###0.00"), ",", "."))
-                        End If
-                        If ftgOfftiSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.Transit).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(ftgOfftiSum, "###0.00"), ",", "."))
-                        End If
-                        If cyKortSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.CountyCouncil).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(cyKortSum, "###0.00"), ",", "."))
-                        End If
-                        If cKortSum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.AccountsReceivable).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(cKortSum, "###0.00"), ",", "."))
-                        End If
-                        If forsakringar100Sum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(forsakringar100Sum, "###0.00"), ",", "."))
-                        End If
-                        If forsakringar45Sum <> 0 Then
-                            FileWrite.WriteLine("    #TRANS " & extendedSieFileWrite(EconomiAccountInternNo.Has_Paid_Of_Patient_Amount_ToSIE).ExternNo & " {" & costCenterString & "} " & Replace(VB6.Format(forsakringar45Sum, "###0.00"), ",", "."))
-                        End If
-
-                        If OpusLang = 1 And objNet.Utg1 = 4 Then
-                            If faktSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS 3361 {" & costCenterString & "} " & Replace(VB6.Format(faktSum, "###0.00"), ",", "."))
-                            End If
-                            If momsfaktSum <> 0 Then
-                                FileWrite.WriteLine("    #TRANS 2439 {" & costCenterString & "} " & Replace(VB6.Format(momsfaktSum, "###0.00"), ",", "."))
-                            End If
-                        End If
-                        FileWrite.WriteLine("}")
-                        fumsSum = 0
-                        tekSum = 0
-                        tansSum = 0
-                        momsSum = 0
-                        omgSum = 0
-                        expokransSum = 0
-                        drankSum = 0
-                        kronofogdeSum = 0
-                        linjeSum = 0
-                        avdratYtaBtSum = 0
-                        betCKortSum = 0
-                        betPgSum = 0
-                        betBgSum = 0
-                        cyKortSum = 0
-                        ftgKarensSum = 0
-                        cKortSum = 0
-                        ftgOfftiSum = 0
-                        ftgSomFabegwSum = 0
-                        forsakringar100Sum = 0
-                        forsakringar45Sum = 0
-                        momsfaktSum = 0
-                        faktSum = 0
-                    End If
-                    exportinraknasomTraknad = False
-                    If Not AdoExp.EOF Then
-                        datum = CType(AdoExp.Fields("Datum").Value, Date)
-                        overforingsDato = CType(AdoExp.Fields("OverDato").Value, Date)
-                        ' The first seven sums negate their fields, which posts them as credits.
-                        ' The payment fields below keep their sign. Example: Arvode 1000, Tekniker
-                        ' 200, FK_Andel 300 and Landsting 0 give fumsSum -500, tekSum -200 and
-                        ' forsakringar100Sum -300.
-                        fumsSum += (IkkeNullTall(AdoExp.Fields("Arvode").Value) - IkkeNullTall(AdoExp.Fields("Tekniker").Value)) * -1
-                        tekSum += IkkeNullTall(AdoExp.Fields("Tekniker").Value) * -1
-                        tansSum += IkkeNullTall(AdoExp.Fields("Moms1").Value) * -1
-                        momsSum += IkkeNullTall(AdoExp.Fields("Moms2").Value) * -1
-                        omgSum += IkkeNullTall(AdoExp.Fields("FinAvg").Value) * -1
-                        expokransSum += IkkeNullTall(AdoExp.Fields("Ranta").Value) * -1
-                        drankSum += IkkeNullTall(AdoExp.Fields("Forsaljning").Value) * -1
-                        kronofogdeSum += IkkeNullTall(AdoExp.Fields("Avskrivningar").Value)
-                        linjeSum += IkkeNullTall(AdoExp.Fields("KontInbet").Value)
-                        avdratYtaBtSum += IkkeNullTall(AdoExp.Fields("KortInbet").Value)
-                        betCKortSum += IkkeNullTall(AdoExp.Fields("CashKortInbet").Value)
-                        betPgSum += IkkeNullTall(AdoExp.Fields("PostGiroInbet").Value)
-                        betBgSum += IkkeNullTall(AdoExp.Fields("BankGiroInbet").Value)
-                        cyKortSum += IkkeNullTall(AdoExp.Fields("Landsting").Value)
-                        ' Landsting always goes to cyKortSum and, negated, to forsakringar45Sum.
-                        ' It adds to fumsSum only when it is positive.
-                        If IkkeNullTall(AdoExp.Fields("Landsting").Value) > 0 Then
-                            fumsSum += IkkeNullTall(AdoExp.Fields("Landsting").Value)
-                        End If
-                        forsakringar45Sum += IkkeNullTall(AdoExp.Fields("Landsting").Value) * -1
-                        ' cKortSum and ftgOfftiSum move by opposite amounts except for Utestaende,
-                        ' so for each row the two add up to Utestaende. Example: Fakturerat 500,
-                        ' PostGiroInbet 100, Utestaende 400 and the rest 0 give cKortSum 0 and
-                        ' ftgOfftiSum 400.
-                        cKortSum = cKortSum + IkkeNullTall(AdoExp.Fields("Utestaende").Value) - IkkeNullTall(AdoExp.Fields("Fakturerat").Value) + IkkeNullTall(AdoExp.Fields("PostGiroInbet").Value)
-                        cKortSum = cKortSum + IkkeNullTall(AdoExp.Fields("BankGiroInbet").Value) + IkkeNullTall(AdoExp.Fields("InbetMFaktura").Value)
-                        cKortSum = cKortSum + IkkeNullTall(AdoExp.Fields("Avskrivningar").Value) - IkkeNullTall(AdoExp.Fields("AvskrivningarFK").Value)
-                        cKortSum = cKortSum - IkkeNullTall(AdoExp.Fields("BetalningFK").Value)
-                        ftgSomFabegwSum = ftgSomFabegwSum + IkkeNullTall(AdoExp.Fields("FK_Andel").Value) + IkkeNullTall(AdoExp.Fields("FaktureratFK").Value) * -1
-                        fumsSum += IkkeNullTall(AdoExp.Fields("FK_Andel").Value)
-                        forsakringar100Sum += IkkeNullTall(AdoExp.Fields("FK_Andel").Value) * -1
-                        ftgOfftiSum = ftgOfftiSum + IkkeNullTall(AdoExp.Fields("Fakturerat").Value) - IkkeNullTall(AdoExp.Fields("PostGiroInbet").Value)
-                        ftgOfftiSum = ftgOfftiSum - IkkeNullTall(AdoExp.Fields("BankGiroInbet").Value) - IkkeNullTall(AdoExp.Fields("InbetMFaktura").Value)
-                        ftgOfftiSum = ftgOfftiSum - IkkeNullTall(AdoExp.Fields("Avskrivningar").Value) + IkkeNullTall(AdoExp.Fields("AvskrivningarFK").Value)
-                        ftgOfftiSum = ftgOfftiSum + IkkeNullTall(AdoExp.Fields("BetalningFK").Value)
-                        ftgKarensSum = ftgKarensSum + IkkeNullTall(AdoExp.Fields("FaktureratFK").Value) - IkkeNullTall(AdoExp.Fields("BetalningFK").Value)
-                        ftgKarensSum = ftgKarensSum - IkkeNullTall(AdoExp.Fields("AvskrivningarFK").Value)
-                        ' This uses the same test as the 3361/2439 account declarations and their
-                        ' postings; the three places have to stay in step. Rows where both Moms1
-                        ' and Moms2 are zero add nothing here.
-                        If OpusLang = 1 And objNet.Utg1 = 4 Then
-                            If IkkeNullTall(AdoExp.Fields("Moms1").Value) <> 0 Or IkkeNullTall(AdoExp.Fields("Moms2").Value) <> 0 Then
-
-                                momsfaktSum = momsfaktSum + IkkeNullTall(AdoExp.Fields("Fakturerat").Value) - IkkeNullTall(AdoExp.Fields("Moms1").Value) - _
-                                IkkeNullTall(AdoExp.Fields("Moms2").Value) - IkkeNullTall(AdoExp.Fields("FinAvg").Value) - IkkeNullTall(AdoExp.Fields("Ranta").Value)
-                                ' faktSum is the negated running total, not a per-row amount, so
-                                ' the two sums always cancel. Example: Fakturerat 1250, Moms1 250
-                                ' and the rest 0 give momsfaktSum 1000 and faktSum -1000.
-                                faktSum = momsfaktSum * -1
-                            End If
-                        End If
-                        AdoExp.MoveNext()
-                        ' After the last row this flag forces one more pass. That pass writes the
-                        ' final day's voucher, and then the loop ends.
-                        If AdoExp.EOF Then
-                            exportinraknasomTraknad = True
-                        End If
-                    End If
-                    omgangsId = omgangsId + 1
-                End If
-            End While
-
-            ' Returns 1 once the file is closed.
-            FileWrite.Close()
-            Return 1
-        End If
-        AdoExp.Close()
-        AdoExp = Nothing
-        extendedSieFileWrite = Nothing
-        Exit Function
-' After the error is shown, the function returns its default of 0. Error 32755 is not shown.
-ErrorHandler:
-        Cursor.Current = Cursors.Default
-        FileClose(1)
-        If Err.Number <> 32755 Then VisErr("frmOmsetn, CreateSIE")
-    End Function
-    ' From frmOmsetn.11.vb: CreateSIE waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.11.vb: CreateSIE waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Writes one SIE 4 file with a voucher per day for the company in pubCID. Returns -1 on
     ''' failure or refusal, 1 when a file was written (or, with SIE and GlbUseKasseDagbok, a
@@ -1003,9 +299,9 @@ ErrorHandler:
                 If splitSIEFiles = True And startDateFinancialYear <> Nothing And endDateFinancialYear <> Nothing Then
                     ' Right("00" & n, 2) pads month and day to two digits, so March 1 becomes
                     ' 0301.
-                    varSI.WriteLine("#RAR 0 " & Year(startDateFinancialYear) & Strings.Right("00" & Month(startDateFinancialYear), 2) & Strings.Right("00" & Day(startDateFinancialYear), 2) & " " & Year(endDateFinancialYear) & Strings.Right("00" & Month(endDateFinancialYear), 2) & Strings.Right("00" & Day(endDateFinancialYear), 2))
+                    varSI.WriteLine("#RAR 0 " & Year(startDateFinancialYear) & Strings.Right("00" & Month(startDateFinancialYear), 2) & Strings.Right("00" & Microsoft.VisualBasic.Day(startDateFinancialYear), 2) & " " & Year(endDateFinancialYear) & Strings.Right("00" & Month(endDateFinancialYear), 2) & Strings.Right("00" & Microsoft.VisualBasic.Day(endDateFinancialYear), 2))
                 Else
-                    varSI.WriteLine("#RAR 0 " & Year(CDate(rsAccounts.Fields("FinancialYearFrom").Value)) & Strings.Right("00" & Month(CDate(rsAccounts.Fields("FinancialYearFrom").Value)), 2) & Strings.Right("00" & Day(CDate(rsAccounts.Fields("FinancialYearFrom").Value)), 2) & " " & Year(CDate(rsAccounts.Fields("FinancialYearTo").Value)) & Strings.Right("00" & Month(CDate(rsAccounts.Fields("FinancialYearTo").Value)), 2) & Strings.Right("00" & Day(CDate(rsAccounts.Fields("FinancialYearTo").Value)), 2))
+                    varSI.WriteLine("#RAR 0 " & Year(CDate(rsAccounts.Fields("FinancialYearFrom").Value)) & Strings.Right("00" & Month(CDate(rsAccounts.Fields("FinancialYearFrom").Value)), 2) & Strings.Right("00" & Microsoft.VisualBasic.Day(CDate(rsAccounts.Fields("FinancialYearFrom").Value)), 2) & " " & Year(CDate(rsAccounts.Fields("FinancialYearTo").Value)) & Strings.Right("00" & Month(CDate(rsAccounts.Fields("FinancialYearTo").Value)), 2) & Strings.Right("00" & Microsoft.VisualBasic.Day(CDate(rsAccounts.Fields("FinancialYearTo").Value)), 2))
                 End If
             End If
             '## 50701 Start ##
@@ -1622,7 +918,7 @@ Err_Renamed:
         Exit Function
 
     End Function
-    ' From frmOmsetn.12.vb: TransferGalbemex waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.12.vb: TransferGalbemex waits: BC30451 'strValgtDato' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Returns -1 when the transfer is stopped or the user reports a failed import. Otherwise it
     ''' keeps whatever HentData returned.
@@ -1853,149 +1149,7 @@ Err_Renamed:
         End If
 
     End Function
-    ' From frmOmsetn.13.vb: CreateEconomyFile waits: Type frmSplitSIEView is not defined.
-    Private Function CreateEconomyFile(ByRef bTransactionStarted As Boolean, ByVal journalRows As List(Of Integer), ByRef tempDtmStartDate As Date, ByRef tempDtmEndDate As Date, ByRef lngFileEcoExportID As Long, ByVal lngSIEExportID As Long) As Integer
-
-#If Not DEBUG Then
-        On Error GoTo ERR_Renamed
-#End If
-
-        ' Other economy types create no file and report success as 1.
-        If UpgradeSupport.IsEconomyTypeSie() Then
-
-            ' This is cleared before CreateSIE can fill it in.
-            lngFileEcoExportID = 0
-
-            Dim str As String = String.Join(",", journalRows)
-
-            Dim showSplitSIEFileMessage As MsgBoxResult
-
-            Dim fromJournalID As Integer = 0, toJournalID As Integer = 0
-            ' str is a string, so this is true whenever journalRows has any entries.
-            If str.Count > 0 Then
-                fromJournalID = journalRows.Min()
-                toJournalID = journalRows.Max()
-            End If
-
-            Dim tempDtmStartDate2 As Date
-            Dim tempDtmEndDate2 As Date
-
-            showSplitSIEFileMessage = CheckSplitSIEFile(tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
-
-            ' Yes or Ok means two files, No means one file, and anything else cancels the export.
-            If showSplitSIEFileMessage = MsgBoxResult.Yes Or showSplitSIEFileMessage = MsgBoxResult.Ok Then
-                splitSIEFiles = True
-            ElseIf showSplitSIEFileMessage = MsgBoxResult.No Then
-                splitSIEFiles = False
-            Else 'Cancel
-                Return -1
-            End If
-
-            Dim splitDialogResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.None
-
-            If splitSIEFiles Then
-                Dim ds As New DataSet
-                Dim dt As DataTable = arrGrid.DataTable.Copy()
-                ds.Tables.Add(dt)
-
-                Dim frm As New frmSplitSIEView(ds, tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
-
-                ' An automatic export accepts the proposed year limits without showing the split
-                ' view.
-                If IsAutomaticEcoExport Then
-                    splitDialogResult = Windows.Forms.DialogResult.OK
-                Else
-                    splitDialogResult = frm.ShowDialog()
-                End If
-
-                If splitDialogResult = Windows.Forms.DialogResult.OK Then
-
-                    tempDtmStartDate = frm.GetCurrentFinancialYearStart()
-                    tempDtmEndDate = frm.GetCurrentFinancialYearEnd()
-                    tempDtmStartDate2 = frm.GetOtherFinancialYearStart()
-                    tempDtmEndDate2 = frm.GetOtherFinancialYearEnd()
-
-                End If
-
-            End If
-
-            Dim tempFileID As Integer
-            Dim tempFileID2 As Integer
-
-            If splitSIEFiles And splitDialogResult = Windows.Forms.DialogResult.OK Then
-                Dim tempFilterString As String = String.Empty
-
-                If str.Count > 0 Then
-                    ' The range from the lowest to the highest ID marks every unexported 'U' row
-                    ' of this clinic in between, not just the listed rows. Unlike the single-file
-                    ' path, this runs even when lngEcoExportID is 0.
-                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
-                End If
-
-                tempDateSIEFrom = tempDtmStartDate
-                tempDateSIETo = tempDtmEndDate
-                ' The range is half-open: adding a day to the end keeps rows from any time on the
-                ' last day.
-                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate.AddDays(1), False)
-
-                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
-                ' Footers are recomputed so the totals match only the rows in this year's filter.
-                RefreshFooters()
-                tempFileID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, checkTransactionIsOk)
-
-                ' The second year's file is always created with this flag False.
-                checkTransactionIsOk = False
-
-                tempDateSIEFrom = tempDtmStartDate2
-                tempDateSIETo = tempDtmEndDate2
-                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate2, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate2.AddDays(1), False)
-
-                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
-                RefreshFooters()
-                tempFileID2 = CreateSIE(-1, lngSIEExportID, tempDtmStartDate2, tempDtmEndDate2, False, lngFileEcoExportID, checkTransactionIsOk)
-
-                arrGrid.DataTable.DefaultView.RowFilter = String.Empty
-                RefreshFooters()
-
-                If tempFileID = -1 Then
-                    If checkTransactionIsOk = True Then
-                        If tempFileID2 = -1 Then
-                            If checkTransactionIsOk = True Then
-                                DisplayOrLogExportMessage(UpgradeSupport.LoadResString(3357), False, False)
-                                Return -1
-                            End If
-                        End If
-                    End If
-                End If
-
-                ' The result is -1 only when both files failed. Otherwise it is the larger file
-                ' ID.
-                Return Math.Max(tempFileID, tempFileID2)
-
-            ElseIf splitDialogResult = Windows.Forms.DialogResult.Cancel Then
-                Return -1
-            Else
-                If str.Count > 0 And lngEcoExportID > 0 Then
-                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
-                End If
-                SisteID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, False)
-                Return SisteID
-            End If
-
-        Else
-            Return 1
-        End If
-
-#If Not DEBUG Then
-        Exit Function
-' Only release builds trap errors. Here they are reported through VisErr and the function returns
-' -1.
-ERR_Renamed:
-        Call VisErr("CreateEconomyFile")
-        Return -1
-#End If
-    End Function
-    ' From frmOmsetn.14.vb: CreateDevis waits: Day is an Enum type and cannot be used as an expression.
+    ' From frmOmsetn.14.vb: CreateDevis waits: BC30456 'Brilato' is not a member of 'EconomyController'.
     ''' <summary>
     ''' Returns 1 only when the export call reports success. Otherwise it returns 0: missing
     ''' responsibility number, no rows, an unbalanced file, a failed export or a trapped error.
@@ -2083,7 +1237,7 @@ ERR_Renamed:
             ' always replaced here.
             Dim overFrommid As Integer = overforingsID Mod 24
             Dim overFromRid As Integer = overforingsID Mod 60
-            dtmDate = New Date(Year(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), Month(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), Day(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), overFrommid, overFromRid, 0)
+            dtmDate = New Date(Year(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), Month(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), Microsoft.VisualBasic.Day(CType(strFoljeObj.Fields.Item("OverDato").Value, Date)), overFrommid, overFromRid, 0)
         End If
 
         'Skriver aktuell post inkl. block och avslutande rad
@@ -2152,7 +1306,7 @@ ERR_Renamed:
                         ' zero padding (1234 gives "001234"). Next come a two-digit year and
                         ' month, "00", and a two-digit day. The responsibility number follows,
                         ' left-aligned in 10 characters, then 10 spaces.
-                        Dim strRadStart As String = "20098010000000000780780780" & Strings.Right(New String("0", 6) & lngKundnummer, 6) & Strings.Right("00" & Year(dtmDate), 2) & Strings.Right("00" & Month(dtmDate), 2) & "00" & Strings.Right("00" & Day(dtmDate), 2) & Strings.Left(lngAnvandarnummer & Space(10), 10) & Space(10)
+                        Dim strRadStart As String = "20098010000000000780780780" & Strings.Right(New String("0", 6) & lngKundnummer, 6) & Strings.Right("00" & Year(dtmDate), 2) & Strings.Right("00" & Month(dtmDate), 2) & "00" & Strings.Right("00" & Microsoft.VisualBasic.Day(dtmDate), 2) & Strings.Left(lngAnvandarnummer & Space(10), 10) & Space(10)
 
                         ' Every date block writes all 14 account lines, zero amounts included, and
                         ' each is counted in sumStartAmount and added to sSumma. Layout:
@@ -2341,7 +1495,7 @@ ErrorHandler:
         ' value at 0.
         If Err.Number <> 32755 Then ErrMod.VisErr("frmOmsetn, CreateDevis")
     End Function
-    ' From frmOmsetn.15.vb: btnAgresso_Click waits: Type EconomyController is not defined.
+    ' From frmOmsetn.15.vb: btnAgresso_Click waits: BC30002 Type 'EconomyController' is not defined.
     Private Sub btnAgresso_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAgresso.Click
 
         Dim economyController As New EconomyController()
@@ -2392,7 +1546,7 @@ ErrorHandler:
 
                     ' The query takes only rows after the last exported ID that carry a fee, a
                     ' technician amount or code 22000.
-                    Dim rowsFromJournalTable As DataSet = DatabaseFactory.ExecuteDataSet("SELECT * FROM Journal WHERE ID > " & lastAgressoExportId & " AND RID = " & pubCID & " AND (Hon <> 0 OR KODE = 22000 OR TechnicanAmount <> 0) Order by RefDato ASC, Dato", Nothing, Nothing, Nothing, 30, CommandType.Text)
+                    Dim rowsFromJournalTable As DataSet = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT * FROM Journal WHERE ID > " & lastAgressoExportId & " AND RID = " & pubCID & " AND (Hon <> 0 OR KODE = 22000 OR TechnicanAmount <> 0) Order by RefDato ASC, Dato", Nothing, Nothing, Nothing, 30, CommandType.Text)
 
                     If rowsFromJournalTable.Tables(0).Rows.Count > 0 Then
 
@@ -2522,202 +1676,7 @@ ErrorHandler:
         performingAgressoExport = False
 
     End Sub
-    ' From frmOmsetn.15.vb: PrintLineToSIE waits: makeMapping is not declared. It may be inaccessible due to its protection level.
-    Private Sub PrintLineToSIE(ByRef fileWriterSE As IO.StreamWriter, _
-                               ByVal objAccounts As clsAccounts, _
-                               ByVal economyInternalAccountNo As EconomiAccountInternNo, _
-                               ByVal dblAmount As Double, _
-                               ByVal strEmployeeNo As String, _
-                               ByVal intEmployeeType As Integer, _
-                               ByVal strEmployeeType As String, _
-                               ByVal strCostCenter As String)
-
-        ' strCostCenter must not be Nothing, because Trim is called on it. A non-blank cost center
-        ' gets a trailing space to separate it from the "4" dimension inside the braces.
-        If (String.IsNullOrEmpty(strCostCenter.Trim)) Then
-        Else
-            strCostCenter = strCostCenter & " "
-        End If
-        If (makeMapping) Then
-
-            ' The amount has no group separators, and any comma decimal separator from the current
-            ' culture is replaced by a dot. For example, -1234.5 is written as -1234.50.
-            fileWriterSE.WriteLine("    #TRANS " & objAccounts.Item(economyInternalAccountNo).ExternNo & " " & "{" & strCostCenter & """4"" """ & strEmployeeNo & """ ""22"" """ & intEmployeeType & """} " & Replace(Format(dblAmount, "###0.00"), ",", "."))
-
-        Else
-
-            fileWriterSE.WriteLine("    #TRANS " & objAccounts.Item(economyInternalAccountNo).ExternNo & " " & "{" & strCostCenter & """4"" """ & strEmployeeNo & """ ""22"" """ & intEmployeeType & """} " & Replace(Format(dblAmount, "###0.00"), ",", "."))
-
-        End If
-    End Sub
-    ' From frmOmsetn.15.vb: CreateSIEProvider waits: NotDBNullString is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Writes one SIE #TRANS line per BID for a single day and a single account type. Rows are read
-    ''' ordered by BID, and each run of equal BIDs is summed. A run is written only when its total
-    ''' is non-zero.
-    ''' </summary>
-    Private Sub CreateSIEProvider(ByRef fileWriterSE As IO.StreamWriter, ByVal lngTransferID As Long, ByVal typeOfInternNo As EconomiAccountInternNo, ByVal objAccounts As clsAccounts, ByVal dtmTrans As DateTime, ByVal strCostcenter As String, ByVal startDateFinancialYear As DateTime, ByVal endDateFinancialYear As DateTime, ByVal lngSIEExportID As Long)
-        Dim rsJournal As ADODB.Recordset
-        Dim sqlStatement As String
-
-        Dim lngBID As Long
-        Dim dblAmount As Double
-        Dim lngJournalRecordNo As Long
-
-        Dim strEmployeeNo As String
-        Dim intEmployeeType As Main.EmployeeType
-
-        ' LEFT JOINs keep journal rows that have no CustomerActor or Employee match. Their missing
-        ' columns become 0 or an empty string through the NotDBNull and IkkeNullTall helpers
-        ' below.
-        sqlStatement = "SELECT CustomerNo, Kode, OrgKode, CodeX, Hon, FaktHon, TechnicanAmount, MvaSats, Bid, EmployeeNo, OptionalEmployeeNo, EmployeeType " & _
-                        "FROM Journal " & _
-                            "LEFT JOIN CustomerActor ON Journal.PID = CustomerActor.ActorID " & _
-                            "LEFT JOIN Employee ON Employee.EmployeeLicenseID = Journal.BID "
-
-        ' A positive lngTransferID selects the rows of an earlier transfer. Otherwise a positive
-        ' lngSIEExportID selects one export. With neither, it selects every export of this company
-        ' whose items have no Exported_ID yet.
-        If lngTransferID > 0 Then
-            sqlStatement += " WHERE EcoExport_ID IN (SELECT DISTINCT EcoExport_ID FROM EcoExportItem WHERE Exported_ID = " & lngTransferID & ")  "
-        ElseIf lngSIEExportID > 0 Then
-            sqlStatement += "  WHERE EcoExport_ID = " & lngSIEExportID & "   "
-        Else
-            sqlStatement += "  WHERE EcoExport_ID IN (SELECT DISTINCT EcoExport_ID FROM EcoExportItem LEFT JOIN EcoExport On EcoExportItem.EcoExport_ID = EcoExport.EcoExportID WHERE Company_ID = " & pubCID & " AND Exported_ID IS NULL)   "
-        End If
-
-        ' A row belongs to dtmTrans by RefDato when RefDato is set and by Dato otherwise, between
-        ' 00:00:00 and 23:59:59 of that day.
-        sqlStatement += " AND ((RefDato IS NULL AND " & _
-                            "Dato >= " & DataKonv.sqlDato(dtmTrans, , "00:00:00") & " AND " & _
-                            "Dato <= " & DataKonv.sqlDato(dtmTrans, , "23:59:59") & ") " & _
-                            " OR (RefDato IS NOT NULL AND " & _
-                            "RefDato >= " & DataKonv.sqlDato(dtmTrans, , "00:00:00") & " AND " & _
-                            "RefDato <= " & DataKonv.sqlDato(dtmTrans, , "23:59:59") & ")) " & _
-                            "ORDER BY BID"
-
-        rsJournal = New ADODB.Recordset
-        rsJournal.Open(sqlStatement, AdoConExp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-
-
-        ' With no rows nothing is written, so an empty day produces no #TRANS lines.
-        If Not rsJournal.EOF Then
-            Do Until rsJournal.EOF = True
-                ' lngBID starts at 0, so the first row never flushes a group.
-                If (lngBID <> 0) Then
-                    If (lngBID <> rsJournal.Fields("BID").Value) Then
-                        ' This flush runs before the employee fields are overwritten below. The
-                        ' line therefore carries the employee number and type of the group that
-                        ' just ended.
-                        If dblAmount <> 0 Then
-
-                            Select Case typeOfInternNo
-
-                                Case EconomiAccountInternNo.SFUInvoicedInsurance, _
-                                     EconomiAccountInternNo.SFUNotInvoicedInsurance, _
-                                     EconomiAccountInternNo.VatForPatientTreatment, _
-                                     EconomiAccountInternNo.VatForInsuranceTreatment, _
-                                     EconomiAccountInternNo.FeeAmount, _
-                                     EconomiAccountInternNo.MaterialSalesAmount, _
-                                     EconomiAccountInternNo.TechnicanAmount, _
-                                     EconomiAccountInternNo.MaterialSalesAmount12, _
-                                     EconomiAccountInternNo.MaterialSalesAmount25
-
-                                    ' The summed amount is written with its sign flipped. For
-                                    ' example, fees of 700 and 300 for one BID give a line of
-                                    ' -1000.00.
-                                    dblAmount = dblAmount * -1
-                                    PrintLineToSIE(fileWriterSE, objAccounts, typeOfInternNo, dblAmount, strEmployeeNo, intEmployeeType, GetEmployeeType(intEmployeeType), strCostcenter)
-
-                            End Select
-
-                        End If
-                        dblAmount = 0
-                    End If
-                End If
-
-                ' These values are overwritten on every row, so each group keeps the values from
-                ' its last row.
-                lngBID = rsJournal.Fields("BID").Value
-                strEmployeeNo = NotDBNullString(rsJournal.Fields("OptionalEmployeeNo").Value)
-                ' OptionalEmployeeNo takes precedence. Only the fallback EmployeeNo is left-padded
-                ' to four digits, e.g. "7" becomes "0007".
-                If (String.IsNullOrWhiteSpace(strEmployeeNo)) Then
-                    strEmployeeNo = NotDBNullString(rsJournal.Fields("EmployeeNo").Value)
-                    strEmployeeNo = strEmployeeNo.PadLeft(4, "0"c)
-                End If
-                strEmployeeNo = Trim(strEmployeeNo)
-                intEmployeeType = CType(DataKonv.IkkeNullTall(rsJournal.Fields("EmployeeType").Value), Main.EmployeeType)
-
-                Select Case typeOfInternNo
-
-                    Case EconomiAccountInternNo.FeeAmount
-                        dblAmount = dblAmount + GetFeeAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("CodeX").Value), DataKonv.IkkeNullTall(rsJournal.Fields("TechnicanAmount").Value))
-
-                    Case EconomiAccountInternNo.TechnicanAmount
-                        dblAmount = dblAmount + GetTechnicanAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("TechnicanAmount").Value))
-
-                    Case EconomiAccountInternNo.MaterialSalesAmount
-                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 0)
-
-                    Case EconomiAccountInternNo.MaterialSalesAmount12
-                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 12)
-
-                    Case EconomiAccountInternNo.MaterialSalesAmount25
-                        dblAmount = dblAmount + GetSalesAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("MvaSats").Value), 25)
-
-                    Case EconomiAccountInternNo.VatForPatientTreatment
-                        dblAmount = dblAmount + GetVatAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), 7500)
-
-
-                    Case EconomiAccountInternNo.VatForInsuranceTreatment
-                        dblAmount = dblAmount + GetVatAmount(DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), 7501)
-
-                    Case EconomiAccountInternNo.SFUInvoicedInsurance
-                        dblAmount = dblAmount + GetSFUAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("FaktHon").Value))
-
-                    Case EconomiAccountInternNo.SFUNotInvoicedInsurance
-                        dblAmount = dblAmount + GetSFUNotInvoicedAmount(DataKonv.IkkeNullTall(rsJournal.Fields("CustomerNo").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Kode").Value), DataKonv.IkkeNullTall(rsJournal.Fields("Hon").Value), DataKonv.IkkeNullTall(rsJournal.Fields("FaktHon").Value))
-
-                End Select
-
-                ' The last group has no following BID to trigger a flush, so it is flushed here
-                ' once MoveNext reaches EOF.
-                rsJournal.MoveNext()
-
-                If (rsJournal.EOF = True) Then
-
-                    If dblAmount <> 0 Then
-
-                        Select Case typeOfInternNo
-
-                            Case EconomiAccountInternNo.SFUInvoicedInsurance, _
-                                 EconomiAccountInternNo.SFUNotInvoicedInsurance, _
-                                 EconomiAccountInternNo.VatForPatientTreatment, _
-                                 EconomiAccountInternNo.VatForInsuranceTreatment, _
-                                 EconomiAccountInternNo.FeeAmount, _
-                                 EconomiAccountInternNo.MaterialSalesAmount, _
-                                 EconomiAccountInternNo.TechnicanAmount, _
-                                 EconomiAccountInternNo.MaterialSalesAmount12, _
-                                 EconomiAccountInternNo.MaterialSalesAmount25
-
-                                dblAmount = dblAmount * -1
-                                PrintLineToSIE(fileWriterSE, objAccounts, typeOfInternNo, dblAmount, strEmployeeNo, intEmployeeType, GetEmployeeType(intEmployeeType), strCostcenter)
-
-                        End Select
-
-                    End If
-                    dblAmount = 0
-                End If
-
-            Loop
-        End If
-
-        rsJournal.Close()
-        rsJournal = Nothing
-
-    End Sub
-    ' From frmOmsetn.16.vb: PerformAgressoExport waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.16.vb: PerformAgressoExport waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     Private Sub PerformAgressoExport(ByVal idOfLastExportedJournalRow As Integer, ByVal idOfFirstJournalRowToExport As Integer, ByVal idOfLastJournalRowToExport As Integer, ByVal startDate As DateTime, ByVal endDate As DateTime, ByVal refDate As DateTime)
         chkVisDag.CheckState = CheckState.Checked
         chkVisNavn.CheckState = CheckState.Unchecked
@@ -2786,113 +1745,7 @@ ErrorHandler:
             AdoConExp.RollbackTrans()
         End If
     End Sub
-    ' From frmOmsetn.17.vb: IsInvoiceWithinPeriod waits: DatabaseFactory is not declared. It may be inaccessible due to its protection level.
-    Private Function IsInvoiceWithinPeriod(ByVal journalID As Integer, ByVal FraDato As Date, ByVal TilDato As Date) As Boolean
-        Dim RS As DataSet
-        Dim paramList As List(Of SqlClient.SqlParameter)
-
-        'Faktura kan vara betald flera ggr och fordelas pa olika perioder.
-        'Oc den sista betalningsgangen kan ligga inom periodsgraenserna, trots att BetID pa denna betalning ar for gammal som inkluderas i peridosummeringen.
-        paramList = New List(Of SqlClient.SqlParameter)
-        paramList.Add(New SqlClient.SqlParameter("@ID", journalID))
-        RS = DatabaseFactory.ExecuteDataSet("SELECT FaktID, BetID FROM Journal WHERE ID = @ID ", Nothing, paramList, Nothing, 30, CommandType.Text)
-
-        ' Rows(0) assumes the journal row exists; an unknown journalID throws here instead of
-        ' returning False.
-        Dim FaktID As Integer = IkkeNullTall(RS.Tables(0).Rows(0)("FaktID"))
-        Dim BetID As Integer = IkkeNullTall(RS.Tables(0).Rows(0)("BetID"))
-
-        Dim invoiceDate As Date
-        ' FaktID is checked before BetID, so when both are set the date comes from Betaling and
-        ' BetID is ignored.
-        If FaktID > 0 Then
-            paramList = New List(Of SqlClient.SqlParameter)
-            paramList.Add(New SqlClient.SqlParameter("@FaktID", FaktID))
-            RS = DatabaseFactory.ExecuteDataSet("SELECT Dato FROM Betaling WHERE ID = @FaktID ", Nothing, paramList, Nothing, 30, CommandType.Text)
-
-            If RS.Tables(0).Rows.Count > 0 Then
-                invoiceDate = IkkeNullDato(RS.Tables(0).Rows(0)("Dato"))
-            Else
-                ' A missing Betaling row counts as outside the period.
-                Return False
-            End If
-        ElseIf BetID > 0 Then
-            paramList = New List(Of SqlClient.SqlParameter)
-            paramList.Add(New SqlClient.SqlParameter("@BetID", BetID))
-            RS = DatabaseFactory.ExecuteDataSet("SELECT Dato FROM Journal WHERE ID = @BetID ", Nothing, paramList, Nothing, 30, CommandType.Text)
-
-            If RS.Tables(0).Rows.Count > 0 Then
-                invoiceDate = IkkeNullDato(RS.Tables(0).Rows(0)("Dato"))
-            Else
-                Return False
-            End If
-        Else
-            Return False
-        End If
-
-        ' Only the date parts are compared and both ends count, so an invoice dated 31.03 at 23:59
-        ' is inside a period ending 31.03.
-        Return invoiceDate.Date >= FraDato.Date AndAlso invoiceDate.Date <= TilDato.Date
-
-    End Function
-    ' From frmOmsetn.17.vb: GetAccountListForEconomy waits: Plass is not a member of EconomiAccountInternNo.
-    ''' <summary>
-    ''' Branch order decides the list: the Agresso export flag wins over every economy type, and the
-    ''' first matching condition returns. If nothing matches, only the three accounts at the end are
-    ''' used.
-    ''' </summary>
-    Private Function GetAccountListForEconomy() As List(Of EconomiAccountInternNo)
-        If performingAgressoExport Then
-            Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentBankkort_Cashkort, EconomiAccountInternNo.PresidentKundekort, EconomiAccountInternNo.Metall, EconomiAccountInternNo.PresidentInnmeldtOvrig, EconomiAccountInternNo.PresidentCreditsCards, EconomiAccountInternNo.PresidentInnmeldtSentrKort, EconomiAccountInternNo.PresidentInnmeldtSentrCash, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Ando, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.PresidentBank_Renta, EconomiAccountInternNo.AgressoForsikring, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.PresidentBytning_Att_Bet, EconomiAccountInternNo.Debet, EconomiAccountInternNo.AgressoOtherProvider, EconomiAccountInternNo.AgressoAccountCredits, EconomiAccountInternNo.Kundelagerboksen, EconomiAccountInternNo.Bank_Svenska, EconomiAccountInternNo.AgressoConsultingRoom}
-        ElseIf IsBellaren() Then
-            ' The OpusLang = 0 list has NyGorr; the other list has
-            ' PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola in its place.
-            If OpusLang = 0 Then
-                Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.Kundelagerboksen, EconomiAccountInternNo.NyGorr, EconomiAccountInternNo.Eiendeler, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.Metall, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Ando, EconomiAccountInternNo.Omsetning_Tannl, EconomiAccountInternNo.Omsetning_Materiell, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.Legekreditt, EconomiAccountInternNo.Tapte_Konstatert, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Bank_Svenska}
-            Else
-                Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.Kundelagerboksen, EconomiAccountInternNo.Eiendeler, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola, EconomiAccountInternNo.Metall, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Ando, EconomiAccountInternNo.Omsetning_Tannl, EconomiAccountInternNo.Omsetning_Materiell, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.Legekreditt, EconomiAccountInternNo.Tapte_Konstatert, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Bank_Svenska}
-            End If
-        ElseIf IsEconomyTypePresident() Then
-            Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.PresidentInnmeldtSentrKort, EconomiAccountInternNo.PresidentInnmeldtSentrCash, EconomiAccountInternNo.PresidentInnmeldtOvrig, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola, EconomiAccountInternNo.PresidentBytning_Att_Bet, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Metall, EconomiAccountInternNo.PresidentBankkort_Cashkort, EconomiAccountInternNo.PresidentKundekort, EconomiAccountInternNo.PresidentCreditsCards, EconomiAccountInternNo.PresidentBank_Renta, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.PresidentOmsetning_Diagnostikk_forsikring, EconomiAccountInternNo.PresidentTannbehandling5, EconomiAccountInternNo.PresidentTapte_Kontant2, EconomiAccountInternNo.Omsetning_Tannl, EconomiAccountInternNo.Omsetning_Materiell}
-        ElseIf IsEconomyTypeSie() And objNet.Utg1 = 6 Then
-            Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.PresidentInnmeldtSentrKort, EconomiAccountInternNo.PresidentInnmeldtSentrCash, EconomiAccountInternNo.PresidentInnmeldtOvrig, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola, EconomiAccountInternNo.PresidentBytning_Att_Bet, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Metall, EconomiAccountInternNo.PresidentBankkort_Cashkort, EconomiAccountInternNo.PresidentKundekort, EconomiAccountInternNo.PresidentCreditsCards, EconomiAccountInternNo.PresidentBank_Renta, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.Omsetning_Tannl, EconomiAccountInternNo.Omsetning_Materiell, EconomiAccountInternNo.Kundelagerboksen, EconomiAccountInternNo.Ando}
-        ElseIf IsEconomyTypeSie() And Not OPUS.Global.OpusGlobal.Instance().App.MinorType = MinorApplicationType.Ingen Then
-            Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.PresidentInnmeldtSentrKort, EconomiAccountInternNo.PresidentInnmeldtSentrCash, EconomiAccountInternNo.PresidentInnmeldtOvrig, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.PresidentOmsetning_Diagnostikk_forsikring, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola, EconomiAccountInternNo.PresidentBytning_Att_Bet, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Metall, EconomiAccountInternNo.PresidentBankkort_Cashkort, EconomiAccountInternNo.PresidentKundekort, EconomiAccountInternNo.PresidentCreditsCards, EconomiAccountInternNo.PresidentBank_Renta, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Kundelager, EconomiAccountInternNo.Omsetning_Tannl, EconomiAccountInternNo.Omsetning_Materiell, EconomiAccountInternNo.Ando}
-        ElseIf ProgRegn10() OrElse ProgRegn11() Then
-            Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.BUN, EconomiAccountInternNo.Kundelagerboksen, EconomiAccountInternNo.NyGorr, EconomiAccountInternNo.KrAgBu, EconomiAccountInternNo.Ando, EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola, EconomiAccountInternNo.Metall, EconomiAccountInternNo.Debet, EconomiAccountInternNo.Diskonto, EconomiAccountInternNo.Kreditt, EconomiAccountInternNo.Eiendeler, EconomiAccountInternNo.PresidentInnmeldtSentrKort, EconomiAccountInternNo.PresidentInnmeldtSentrCash, EconomiAccountInternNo.Bank_Svenska}
-        End If
-        Return New List(Of EconomiAccountInternNo) From {EconomiAccountInternNo.Bank, EconomiAccountInternNo.Plass, EconomiAccountInternNo.PresidentOmsetning_Tannl_Avtale_Forening_Firma_Skola}
-    End Function
-    ' From frmOmsetn.4.vb: RemoveUnfinishedExport waits: DA is not declared. It may be inaccessible due to its protection level.
-	Private Sub RemoveUnfinishedExport(ByVal ecoExportRows As List(Of Integer))
-		For Each ecoExportRow As Integer In ecoExportRows
-			If IsUnmarkedExport(ecoExportRow) Then
-				' Items are deleted before their header so no item is left pointing at a removed
-				' EcoExport row.
-				DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExportItem WHERE EcoExport_ID = " & ecoExportRow)
-				DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExport WHERE EcoExportID = " & ecoExportRow)
-			End If
-		Next
-	End Sub
-    ' From frmOmsetn.4.vb: IsUnmarkedExport waits: DA is not declared. It may be inaccessible due to its protection level.
-	Private Function IsUnmarkedExport(ByVal ecoExportId As Integer) As Boolean
-		Dim sql As New Text.StringBuilder()
-		' An export counts as marked when an external-account item has RegBy set, or when an
-		' internal-account item exists while Journal rows carry this export's ID.
-		sql.AppendLine("DECLARE @HasMarkedRowsInJournal INT = (SELECT CASE WHEN EXISTS (SELECT TOP 1 ID FROM Journal J WHERE J.EcoExport_ID = @EcoExportID) THEN 1 ELSE 0 END);")
-		sql.AppendLine("SELECT COUNT(EE.EcoExportID) FROM EcoExportItem EEI INNER JOIN EcoExport EE ON EE.EcoExportID = EEI.EcoExport_ID")
-		sql.AppendLine("WHERE EE.EcoExportID = @EcoExportID")
-		sql.AppendLine("AND ((EEI.RegBy IS NOT NULL AND EEI.AccountIsExternal = 1) ")
-		sql.AppendLine("  OR (EEI.AccountIsExternal = 0 AND @HasMarkedRowsInJournal > 0))")
-
-		Dim parameters As New List(Of SqlClient.SqlParameter)
-		parameters.Add(New SqlClient.SqlParameter("@EcoExportID", ecoExportId))
-		Dim importedRows As Integer = DA.DatabaseFactory.ExecuteScalar(sql.ToString, Nothing, parameters)
-
-		' True only when no such item is found, meaning the export may be deleted.
-		Return importedRows = 0
-	End Function
-    ' From frmOmsetn.5.vb: GetDataForSIE waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.5.vb: GetDataForSIE waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     Private Sub GetDataForSIE(ByVal dateFrom As Date?, ByVal dateTo As Date?)
         'We will get all data from first day of the financial year to the last.
         'Do not check the Financial Year From and To dates
@@ -2941,7 +1794,7 @@ ErrorHandler:
         HentData(summarise, outputKas, outputReg, firstId, lastId, company, firstDate, lastDate, selectedAccounts, 0, False, True)
 
     End Sub
-    ' From frmOmsetn.5.vb: OpenEvlevan waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.5.vb: OpenEvlevan waits: BC30455 Argument not specified for parameter 'lngLastExportID' of 'Private Function CheckEvlevanData(Dto1 As Date, Dto2 As Date, ByRef lngID1 As Integer, ByRef lngID2 As Integer, lngLastExportID As Integer, ByRef sqlWhere As String) As Short'.
     Private Function OpenEvlevan(ByVal bShowMessage As Boolean, ByVal bExport As Boolean) As Integer
 
         Dim lngLast As Integer
@@ -3403,7 +2256,7 @@ Err_Renamed:
         Resume Exit_Renamed
 
     End Function
-    ' From frmOmsetn.6.vb: Omsetn_Load waits: Type frmOverfor is not defined.
+    ' From frmOmsetn.6.vb: Omsetn_Load waits: BC30002 Type 'frmOverfor' is not defined.
     Private Sub Omsetn_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim Lang As Short
 
@@ -3547,7 +2400,7 @@ Err_Renamed:
             OverførPB.Visible = False
         End If
     End Sub
-    ' From frmOmsetn.6.vb: Command1_Click waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.6.vb: Command1_Click waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim uID As Integer
         Dim DatoFra As Date
@@ -3569,7 +2422,7 @@ Err_Renamed:
             Call HentData(False, False, False, uID, 0, 0, Nothing, Nothing, List)
         End If
     End Sub
-    ' From frmOmsetn.6.vb: PrepareSIE waits: RollbackExport is not a member of EconomyController.
+    ' From frmOmsetn.6.vb: PrepareSIE waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     ''' <param name="patientDetailsForUntransferedBankPayments">Patientdata formaterat till visning 
     ''' i fel texten.</param>
     Private Function PrepareSIE(ByVal patientDetailsForUntransferedBankPayments As String) As List(Of Integer)
@@ -3708,481 +2561,7 @@ VisErrExit:
         rsList.Clear()
         Return rsList
     End Function
-    ' From frmOmsetn.7.vb: Utskrift waits: UsePrinterDialog is not a member of PrintType.
-    ''' <summary>
-    ''' Builds a title from the grid text, the chosen scope and the no-refresh note, then prints the
-    ''' grid through rptTurnover.
-    ''' </summary>
-    Private Sub Utskrift(ByRef bExportEvlevan As Boolean, ByRef landscape As Boolean)
-        Dim rptRapp As rptTurnover
-        Dim replaceMe As String
-        Dim hostVarible As Double
-		
-		' In automatic export nothing is printed and column widths are left as they are.
-		If IsAutomaticEcoExport Then Exit Sub
-
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-
-        Const crMinWidth As Short = 8 'Min following SS in widhts
-
-        Try
-
-            'Adjust column widths to text
-            If (SS.Columns.Count > 0) Then
-
-                Dim i As Short
-                Dim size As Short
-                Dim TextCount, space As Short
-                Dim Sum As Double
-
-                ' Only the left split's columns are resized; the first three are skipped.
-                For i = 0 To SS.Splits.Item(0).DisplayColumns.Count - 1
-
-                    'Skip the first ones with names
-                    If i > 2 Then
-                        Sum = 0
-                        TextCount = 0
-
-                        'Set size of column to largest text in any cell
-                        For size = 0 To SS.Splits.Item(0).Rows.Count
-
-                            ' Cells that do not parse as a number add nothing to the total or the
-                            ' width.
-                            If Double.TryParse(SS.Splits.Item(0).DisplayColumns(i).DataColumn.CellValue(size).ToString(), hostVarible) Then
-                                Sum += hostVarible
-                                TextCount = System.Math.Max(TextCount, hostVarible.ToString("N").Length)
-
-                            End If
-                        Next
-                        ' The column total is counted too, since its formatted text can be longer
-                        ' than any single cell.
-                        TextCount = System.Math.Max(TextCount, Sum.ToString("N").Length)
-
-                        If OpusLang = 3 Then
-                            'Compare text width to caption
-                            space = System.Math.Max(0, SS.Splits.Item(0).DisplayColumns(i).DataColumn.Caption.Length)
-                            TextCount = System.Math.Max(space, TextCount)
-                        End If
-                        ' Width is the font size in points times the character count, with at
-                        ' least 8 characters. For example, a 9 pt font with a longest figure of
-                        ' "123,456.00" (10 characters) gives 90.
-                        SS.Splits.Item(0).DisplayColumns(i).Width = SS.Splits.Item(0).DisplayColumns(i).Style.Font.SizeInPoints * (System.Math.Max(crMinWidth, TextCount))
-                    End If
-                Next
-
-            End If
-
-            replaceMe = SS.Text
-
-            ' The first checked option wins. If none is checked, the title is just the grid text.
-            Select Case True
-
-                Case EgetOpt.Checked
-                    replaceMe = replaceMe & vbTab & vbTab & LoadResString(3345) & " " & objWkr.DisplayedEmployeeNo & " " & objWkr.Name
-                Case FellesOpt.Checked
-                    If OpusLang = 3 Then
-                        ' OpusLang 3 puts a different label in front of the RF number than the
-                        ' other languages.
-                        replaceMe = replaceMe & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(7170) & objWkr.RFNo
-                    Else
-                        replaceMe = replaceMe & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
-                    End If
-                Case KlinikkOpt.Checked
-                    replaceMe = replaceMe & vbTab & vbTab & LoadResString(3348) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
-            End Select
-
-            'Possibly alter text if not refresh
-            If chkEjRefDato.CheckState = System.Windows.Forms.CheckState.Checked Then
-                replaceMe = replaceMe & vbTab & vbTab & LoadResString(3349)
-            End If
-				
-            ' The audit record is written before the report is built, so a print that fails or is
-            ' cancelled in the printer dialog is still logged.
-            MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.NoTable, 0, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintTurnoverSurvey, clsAudit.AuditSeverity.Low, "Print TurnoverSurvey", False)
-
-            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            rptRapp = New rptTurnover(SS, replaceMe)
-            OPUS.UI.General.PrintUI.PrintReport(rptRapp, OPUS.UI.General.PrintType.UsePrinterDialog, landscape)
-            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-
-
-        Catch ex As Exception
-
-            MyBase.HandleError(ex)
-
-        Finally
-            ' Resets the cursor also when building or printing the report throws.
-            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-
-        End Try
-    End Sub
-    ' From frmOmsetn.7.vb: ResizeKolonner waits: Maskinader is not a member of MinorApplicationType.
-	''' <summary>
-	''' Sets which grid columns show, by OpusLang, EVLEVAN export and print, in left split 0 and right
-	''' split 1. Columns not named in a branch keep the state they had from earlier calls.
-	''' </summary>
-	Private Sub ResizeKolonner(ByRef bPrint As Boolean, ByRef bExportEvlevan As Boolean)
-
-        ' Columns 16 to 18 and 21 start hidden and 19 starts shown; later branches only override
-        ' these. Columns 16 to 18 come back only for OpusLang 1 with specialCounty above zero.
-        SS.Splits.Item(1).DisplayColumns(16).Visible = False
-        SS.Splits.Item(1).DisplayColumns(17).Visible = False
-        SS.Splits.Item(1).DisplayColumns(18).Visible = False
-            SS.Splits.Item(1).DisplayColumns(19).Visible = True
-            SS.Splits.Item(1).DisplayColumns(21).Visible = False
-         
-
-        ''dette gjøres for å skaffe mer plass ... ''
-
-        If bExportEvlevan Then
-
-            ''For EVLEVAN:                                 ''
-            ''setter de nødvendige kolonner som synlig  ''
-            SS.Splits.Item(1).DisplayColumns(6).Visible = True
-            SS.Splits.Item(1).DisplayColumns(7).Visible = True
-
-            ' For EVLEVAN the whole left split is hidden, then only the date or the day column is
-            ' shown again. Right-split columns keep their earlier state, apart from 6 and 7 and
-            ' those set at the top.
-            For Each Column As C1.Win.C1TrueDBGrid.C1DisplayColumn In SS.Splits.Item(0).DisplayColumns
-                Column.Visible = False
-            Next
-
-            If chkVisDag.Checked Then
-                SS.Splits.Item(0).DisplayColumns(1).Visible = False
-                SS.Splits.Item(0).DisplayColumns(2).Visible = True
-            Else
-                SS.Splits.Item(0).DisplayColumns(1).Visible = True
-                SS.Splits.Item(0).DisplayColumns(2).Visible = False
-            End If
-
-            ' Column 19 was shown at the top, so for EVLEVAN it stays visible unless this condition
-            ' holds.
-            If (IsEconomyTypeSie() And (OPUS.[Global].OpusGlobal.Instance().App.MinorType <> OPUS.Main.MinorApplicationType.Maskinader)) Or OpusLang = 1 Then
-                'Sette navnefelt invisible for Sverige 
-                SS.Splits.Item(1).DisplayColumns(19).Visible = False
-            End If
-        Else
-
-            SS.Splits.Item(0).DisplayColumns(0).Visible = False
-
-            If chkVisDag.Checked Then
-
-                SS.Splits.Item(0).DisplayColumns(1).Visible = False
-                SS.Splits.Item(0).DisplayColumns(2).Visible = True
-            Else
-
-                SS.Splits.Item(0).DisplayColumns(1).Visible = True
-                SS.Splits.Item(0).DisplayColumns(2).Visible = False
-            End If
-
-            ' The name column shows only in the per-period view with names ticked.
-            If chkVisDag.Checked = True Or Not chkVisNavn.Checked Then
-                SS.Splits.Item(0).DisplayColumns(3).Visible = False
-            Else
-                SS.Splits.Item(0).DisplayColumns(3).Visible = True
-            End If
-
-            Select Case OpusLang
-
-                Case 0
-                    If bPrint And ProgRegn9() = True Then
-                        ''Endringer for Norge
-                        ''Justering av utskrift ''
-
-                        If chkVisDag.Checked Then
-                            SS.Splits.Item(0).DisplayColumns(1).Visible = False
-                            SS.Splits.Item(0).DisplayColumns(2).Visible = True
-                        Else
-
-                            SS.Splits.Item(0).DisplayColumns(1).Visible = True
-                            SS.Splits.Item(0).DisplayColumns(2).Visible = False
-                        End If
-
-                    End If
-
-                    With SS.Splits.Item(1)
-                        'Visible display columns
-                        'Brukerfinansiering
-                        .DisplayColumns(4).Visible = True
-                        .DisplayColumns(6).Visible = True
-                        .DisplayColumns(7).Visible = True
-                        .DisplayColumns(9).Visible = True
-                        .DisplayColumns(10).Visible = True
-                        ' Column 11 is only ever shown by this method, never hidden, so with
-                        ' bUsePostCol false it keeps its earlier state. The same holds in the
-                        ' other language branches.
-                        If bUsePostCol Then
-                            .DisplayColumns(11).Visible = True
-                        End If
-
-                        'Eldreomsorg
-                        .DisplayColumns(12).Visible = True
-                        .DisplayColumns(13).Visible = True
-                        .DisplayColumns(14).Visible = True
-                        .DisplayColumns(15).Visible = True
-                        .DisplayColumns(29).Visible = True
-
-                        'Forsikring
-                        If ProgRegn9() = True Then
-                            .DisplayColumns(25).Visible = True
-                            .DisplayColumns(30).Visible = True
-                        Else
-                            .DisplayColumns(25).Visible = False
-                            .DisplayColumns(30).Visible = False
-                        End If
-
-                        'Trygdeverket
-                        If objNet.Utg1 = 2 Then
-                            .DisplayColumns(20).Visible = True
-                            .DisplayColumns(21).Visible = True
-                        Else
-                            .DisplayColumns(20).Visible = False
-                        End If
-
-                        'Invisible display columns
-                        .DisplayColumns(5).Visible = False
-                        .DisplayColumns(23).Visible = False
-                        .DisplayColumns(24).Visible = False
-                        .DisplayColumns(26).Visible = False
-                        ' Despite the heading, 27 and 28 are shown here.
-                        .DisplayColumns(27).Visible = True
-                        .DisplayColumns(28).Visible = True
-                        .DisplayColumns(31).Visible = False
-                        .DisplayColumns(32).Visible = False
-                        .DisplayColumns(33).Visible = False
-                        .DisplayColumns(34).Visible = False
-                        .DisplayColumns(35).Visible = False
-                        .DisplayColumns(36).Visible = False
-
-                        If bPrint And ProgRegn9() = True Then
-
-                        End If
-                    End With
-                    
-                        
-                Case 1
-                    ' Shows every right-split column from 4 up, then hides the exceptions below.
-                    ' The order matters, since the later lines override the loop.
-                    For i = 4 To SS.Splits.Item(1).DisplayColumns.Count - 1
-                        SS.Splits.Item(1).DisplayColumns(i).Visible = True
-                    Next
-
-                    SS.Splits.Item(1).DisplayColumns(34).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(35).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(5).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(36).Visible = True
-                    SS.Splits.Item(1).DisplayColumns(16).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(17).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(18).Visible = False
-                    SS.Splits.Item(1).DisplayColumns(19).Visible = False
-
-                    SS.Splits.Item(1).DisplayColumns(21).Visible = False
-
-                    ' Columns 16 to 18 were hidden just above; they return only for a county above
-                    ' zero.
-                    If specialCounty > 0 Then
-                        SS.Splits.Item(1).DisplayColumns(16).Visible = True
-                        SS.Splits.Item(1).DisplayColumns(17).Visible = True
-                        SS.Splits.Item(1).DisplayColumns(18).Visible = True
-                    End If
-
-                    If chkVisDag.Checked = True Then
-
-                        ' In day view column 2 is relabelled and the left split is sized by
-                        ' SetLeftSplitAndColumnsWidth instead of by hand.
-                        SS.Columns(2).Caption = LoadResString(9)
-                        SetLeftSplitAndColumnsWidth()
-                        ' The right split takes whatever width the left split leaves.
-                        SS.Splits.Item(1).SplitSize = SS.Width - SS.Splits.Item(0).SplitSize
-
-                    Else
-
-                        SS.Splits.Item(0).DisplayColumns(0).Visible = False
-                        SS.Columns(1).Caption = LoadResString(3378)
-                        If chkVisNavn.CheckState = 0 Then
-                            SS.Splits.Item(0).DisplayColumns(3).Visible = False
-                            SS.Splits.Item(0).DisplayColumns(2).Visible = False
-                            SS.Splits.Item(0).DisplayColumns(1).Visible = True
-                            ' The left split width follows the visible left columns: column 1,
-                            ' plus column 3 when names are shown.
-                            SS.Splits.Item(0).SplitSize = (SS.Splits.Item(0).DisplayColumns(1).Width) + 18
-                        Else
-                            SS.Splits.Item(0).DisplayColumns(3).Visible = True
-                            SS.Splits.Item(0).DisplayColumns(1).FooterDivider = False
-                            SS.Splits.Item(0).SplitSize = (SS.Splits.Item(0).DisplayColumns(1).Width + SS.Splits.Item(0).DisplayColumns(3).Width) + 18
-                        End If
-
-                        SS.Splits.Item(1).SplitSize = VB6.PixelsToTwipsX(SS.Width) - SS.Splits.Item(0).SplitSize
-                    End If
-                Case 2, 3
-                    With SS.Splits.Item(1)
-
-                        ''Visible display columns   
-                        ''Brukerfininsiering     ''
-                        .DisplayColumns(4).Visible = True
-                        ' Column 5 is shown only for OpusLang 2 in this branch.
-                        If OpusLang = 2 Then
-                            .DisplayColumns(5).Visible = True
-                        End If
-                        .DisplayColumns(6).Visible = True
-                        .DisplayColumns(7).Visible = True
-                        .DisplayColumns(8).Visible = True
-                        .DisplayColumns(9).Visible = True
-                        .DisplayColumns(10).Visible = True
-                        If bUsePostCol Then
-                            .DisplayColumns(11).Visible = True
-                        End If
-                        ''Eldreomsorg
-                        .DisplayColumns(12).Visible = True
-                        .DisplayColumns(13).Visible = True
-                        .DisplayColumns(14).Visible = True
-                        .DisplayColumns(15).Visible = True
-                        .DisplayColumns(29).Visible = True
-
-                        .DisplayColumns(22).Visible = True
-
-                        .DisplayColumns(34).Visible = True
-
-                        'invisible display columns
-                        .DisplayColumns(20).Visible = False
-                        .DisplayColumns(23).Visible = False
-
-                        .DisplayColumns(24).Visible = False
-
-                        .DisplayColumns(30).Visible = False
-
-                        .DisplayColumns(26).Visible = False
-                        .DisplayColumns(31).Visible = False
-                        .DisplayColumns(32).Visible = False
-                        .DisplayColumns(33).Visible = False
-
-                        .DisplayColumns(36).Visible = False
-
-                        ' This inner choice runs after the shared lists above, so its settings
-                        ' win. For OpusLang 3, columns 5 and 34 end hidden and 23, 25 and 31 to 33
-                        ' end shown.
-                        Select Case OpusLang
-                            Case 2
-                                .DisplayColumns(35).Visible = False
-                            Case 3
-                                .DisplayColumns(34).Visible = False
-                                .DisplayColumns(5).Visible = False
-                                .DisplayColumns(25).Visible = True
-                                .DisplayColumns(31).Visible = True
-                                .DisplayColumns(23).Visible = True
-                                .DisplayColumns(32).Visible = True
-                                .DisplayColumns(33).Visible = True
-                        End Select
-                    End With
-
-                Case 4
-
-                    If bPrint And ProgRegn9() = True Then
-                        ''Endringer for Danmark ''
-                        ''Justering av utskrift
-
-                        If chkVisDag.Checked Then
-                            SS.Splits.Item(0).DisplayColumns(1).Visible = False
-                            SS.Splits.Item(0).DisplayColumns(2).Visible = True
-                        Else
-
-                            SS.Splits.Item(0).DisplayColumns(1).Visible = True
-                            SS.Splits.Item(0).DisplayColumns(2).Visible = False
-                        End If
-
-                    End If
-
-
-                    With SS.Splits.Item(1)
-                        'Visible display columns
-                        .DisplayColumns(4).Visible = True
-                        .DisplayColumns(5).Visible = True
-                        .DisplayColumns(6).Visible = True
-                        .DisplayColumns(7).Visible = True
-                        .DisplayColumns(9).Visible = True
-                        .DisplayColumns(10).Visible = True
-                        If bUsePostCol Then
-                            .DisplayColumns(11).Visible = True
-                        End If
-                        .DisplayColumns(12).Visible = True
-                        .DisplayColumns(13).Visible = True
-                        .DisplayColumns(14).Visible = True
-                        .DisplayColumns(15).Visible = True
-                        .DisplayColumns(29).Visible = True
-                        .DisplayColumns(25).Visible = False
-                        .DisplayColumns(36).Visible = False
-                        ' Column 30 follows ProgRegn9, as in Case 0; column 25 stays hidden for
-                        ' OpusLang 4.
-                        If ProgRegn9() = True Then
-                            .DisplayColumns(30).Visible = True
-                        Else
-                            .DisplayColumns(30).Visible = False
-                        End If
-                        .DisplayColumns(20).Visible = True
-                        .DisplayColumns(22).Visible = True
-
-                        'invisible display columns
-                        .DisplayColumns(23).Visible = False
-                        .DisplayColumns(24).Visible = False
-                        .DisplayColumns(26).Visible = False
-
-                        .DisplayColumns(27).Visible = False
-                        .DisplayColumns(28).Visible = False
-                        ' Despite the heading, 31 to 33 are shown for OpusLang 4.
-                        .DisplayColumns(31).Visible = True
-                        .DisplayColumns(32).Visible = True
-                        .DisplayColumns(33).Visible = True
-                        .DisplayColumns(34).Visible = False
-                        .DisplayColumns(35).Visible = False
-
-                    End With
-                Case Else
-                    With SS.Splits.Item(1)
-                        'visible display columns
-                        .DisplayColumns(4).Visible = True
-                        .DisplayColumns(6).Visible = True
-                        .DisplayColumns(7).Visible = True
-                        .DisplayColumns(9).Visible = True
-                        .DisplayColumns(10).Visible = True
-                        If bUsePostCol Then
-                            .DisplayColumns(11).Visible = True
-                        End If
-                        .DisplayColumns(12).Visible = True
-                        .DisplayColumns(13).Visible = True
-                        .DisplayColumns(14).Visible = True
-                        .DisplayColumns(15).Visible = True
-                        .DisplayColumns(29).Visible = True
-                        If objNet.Utg1 = 2 Then
-                            .DisplayColumns(20).Visible = True
-                        Else
-                            .DisplayColumns(20).Visible = False
-                        End If
-
-                        'invisible display columns
-                        .DisplayColumns(5).Visible = False
-                        .DisplayColumns(22).Visible = False
-
-                        .DisplayColumns(23).Visible = False
-                        .DisplayColumns(24).Visible = False
-                        .DisplayColumns(25).Visible = False
-
-                        .DisplayColumns(26).Visible = False
-                        .DisplayColumns(30).Visible = False
-                        .DisplayColumns(31).Visible = False
-                        .DisplayColumns(32).Visible = False
-                        .DisplayColumns(33).Visible = False
-                        .DisplayColumns(34).Visible = False
-                        .DisplayColumns(35).Visible = False
-                        .DisplayColumns(36).Visible = False
-
-                    End With
-            End Select
-        End If
-        ' Column 37 is hidden on every path, including Case 1, whose loop turns it on first.
-        SS.Splits.Item(1).DisplayColumns(37).Visible = False
-    End Sub
-    ' From frmOmsetn.8.vb: Transfer waits: CDate is not a member of Microsoft.VisualBasic.
+    ' From frmOmsetn.8.vb: Transfer waits: BC30456 'Bellaren_20' is not a member of 'ExternalServiceImplemenatation.ExternalServiceTypeID'.
 	Private Sub Transfer()
 		Dim forsteDato, sisteDato As Date
 		Dim lngOvfId As Integer
@@ -4280,7 +2659,7 @@ VisErrExit:
 						' Only the newest pending item is checked. CheckDate 1 means it was
 						' registered today and 2 means earlier. CheckDate stays 0 when nothing
 						' is pending, which leads to the "nothing to transfer" warning.
-						If DateDiff(DateInterval.Day, VB.CDate(ora.Fields("RegDate").Value), Today) = 0 Then
+						If DateDiff(DateInterval.Day, CDate(ora.Fields("RegDate").Value), Today) = 0 Then
 							CheckDate = 1 'transactions exists for today
 						Else
 							CheckDate = 2 'transactions not exist for today
@@ -4319,7 +2698,7 @@ VisErrExit:
 							' FinancialYearTo differ from the previous row's. f_dato and
 							' t_dato start at the default date, so the first row always
 							' qualifies.
-							If CBool(DateDiff(DateInterval.Day, f_dato, VB.CDate(ora.Fields("FinancialYearFrom").Value))) And DateDiff(DateInterval.Day, t_dato, VB.CDate(ora.Fields("FinancialYearTo").Value)) Then
+							If CBool(DateDiff(DateInterval.Day, f_dato, CDate(ora.Fields("FinancialYearFrom").Value))) And DateDiff(DateInterval.Day, t_dato, CDate(ora.Fields("FinancialYearTo").Value)) Then
 								If IsBellaren() Then
 									ExtractFormat = ExternalServiceTypeID.Bellaren_20
 								ElseIf ProgRegn11() Then
@@ -4328,7 +2707,7 @@ VisErrExit:
 									ExtractFormat = ExternalServiceTypeID.XML_BAS
 								End If
 								ExtractBarTekst = ""
-								sieResult = _opusGlobal.MainWebService.WriteSIETransactionFile(pubCID, VB.CDate(ora.Fields("FinancialYearFrom").Value), VB.CDate(ora.Fields("FinancialYearTo").Value), False, True, False, 0, "", "", ExtractFormat, ExtractBarTekst)
+								sieResult = _opusGlobal.MainWebService.WriteSIETransactionFile(pubCID, CDate(ora.Fields("FinancialYearFrom").Value), CDate(ora.Fields("FinancialYearTo").Value), False, True, False, 0, "", "", ExtractFormat, ExtractBarTekst)
 								Select Case sieResult
 									Case -1000
 										If GlbUseKasseDagbok Then
@@ -4372,8 +2751,8 @@ VisErrExit:
 								If sieResult <> 0 Then Exit Sub
 							End If
 
-							f_dato = VB.CDate(ora.Fields("FinancialYearFrom").Value)
-							t_dato = VB.CDate(ora.Fields("FinancialYearTo").Value)
+							f_dato = CDate(ora.Fields("FinancialYearFrom").Value)
+							t_dato = CDate(ora.Fields("FinancialYearTo").Value)
 							ora.MoveNext()
 						Loop
 					End If
@@ -4450,7 +2829,7 @@ VisErrExit:
 					' CheckDate 3 set above is kept, so a run that only exported earlier-year
 					' payments is not judged by today's items.
 					If Not ora.EOF And CheckDate <> 3 Then
-						If DateDiff(DateInterval.Day, VB.CDate(ora.Fields("RegDate").Value), Today) = 0 Then
+						If DateDiff(DateInterval.Day, CDate(ora.Fields("RegDate").Value), Today) = 0 Then
 							CheckDate = 1 'transactions exists for today
 						Else
 							CheckDate = 2 'transactions not exist for today
@@ -4496,15 +2875,15 @@ VisErrExit:
 							' FinancialYearTo can be NULL because of the LEFT JOIN.
 							' financialYearToLine then stays at the default DateTime, and that
 							' value is passed to the export.
-							If Not IsDBNull(ora.Fields("FinancialYearTo").Value) Then financialYearToLine = VB.CDate(ora.Fields("FinancialYearTo").Value)
+							If Not IsDBNull(ora.Fields("FinancialYearTo").Value) Then financialYearToLine = CDate(ora.Fields("FinancialYearTo").Value)
 
 							' An export runs only when this row's FinancialYearFrom differs
 							' from the previous row's, and either t_dato is still empty or
 							' FinancialYearTo differs too. CDate("00:00:00") is the default
 							' DateTime, which t_dato holds before the first row and after a
 							' row with NULL FinancialYearTo.
-							If CBool(DateDiff(DateInterval.Day, f_dato, VB.CDate(ora.Fields("FinancialYearFrom").Value))) And _
-							(VB.CDate(t_dato) = VB.CDate("00:00:00") Or (VB.CDate(t_dato) <> VB.CDate("00:00:00") And DateDiff(DateInterval.Day, t_dato, financialYearToLine))) Then
+							If CBool(DateDiff(DateInterval.Day, f_dato, CDate(ora.Fields("FinancialYearFrom").Value))) And _
+							(CDate(t_dato) = CDate("00:00:00") Or (CDate(t_dato) <> CDate("00:00:00") And DateDiff(DateInterval.Day, t_dato, financialYearToLine))) Then
 								If IsBellaren() Then
 									ExtractFormat = ExternalServiceTypeID.Bellaren_20
 								ElseIf ProgRegn11() Then
@@ -4520,7 +2899,7 @@ VisErrExit:
 
 								ExtractBarTekst = ""
 								sieResult = _opusGlobal.MainWebService.WriteSIETransactionFile(
-									pubCID, VB.CDate(ora.Fields("FinancialYearFrom").Value), financialYearToLine, True, False, True, clinicNo,
+									pubCID, CDate(ora.Fields("FinancialYearFrom").Value), financialYearToLine, True, False, True, clinicNo,
 									_opusGlobal.ActiveUser.FullName, _opusGlobal.ActiveUser.PersonalIdentityNumber, ExtractFormat, ExtractBarTekst)
 
 								Dim logBarTekst As String = ""
@@ -4585,9 +2964,9 @@ VisErrExit:
 
 							End If
 
-							f_dato = VB.CDate(ora.Fields("FinancialYearFrom").Value)
+							f_dato = CDate(ora.Fields("FinancialYearFrom").Value)
 							If Not IsDBNull(ora.Fields("FinancialYearTo").Value) Then
-								t_dato = VB.CDate(ora.Fields("FinancialYearTo").Value)
+								t_dato = CDate(ora.Fields("FinancialYearTo").Value)
 							Else
 								t_dato = New DateTime()
 							End If
@@ -5154,7 +3533,7 @@ ErrHandler:
 			President = False
 		End If
 	End Sub
-    ' From frmOmsetn.9.vb: TransSIE waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.9.vb: TransSIE waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
 	''' <summary>
 	''' lngLastID is returned to the caller, taken from the first-file or second-file counter. The
 	''' return value is the row count from HentData.
@@ -5189,142 +3568,14 @@ ErrHandler:
 
         TransSIE = intAnt
     End Function
-    ' From frmOmsetn.9.vb: SetPermissions waits: entEmployee is not a member of Entity.
-	Private Sub SetPermissions()
-		Try
-			PermissionProvider.SetState(VelgPB, True)
-			' The selected scope decides the entity checked for VelgPB. R is granted only when the
-			' active user is connected to that employee, business or enterprise. Otherwise the
-			' button falls back to R_E_Own.
-			If EgetOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEmployee)
-                If OPUS.Global.OPUSPermission.IsActiveEmployeeConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-            ElseIf FellesOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entBusiness)
-                If OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-			ElseIf KlinikkOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEnterprise)
-                If OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-			End If
-			
-			PermissionProvider.SetEntity(cmdEvlevan, Main.Entity.entEcoExportTemp)
-			PermissionProvider.SetPermission(cmdEvlevan, Main.Permission.W)
-			PermissionProvider.SetState(cmdEvlevan, True)
-			
-			PermissionProvider.SetEntity(OverførPB, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(OverførPB, Main.Permission.R)
-			PermissionProvider.SetState(OverførPB, True)
-			
-			PermissionProvider.SetEntity(cmdHistorik, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(cmdHistorik, Main.Permission.R)
-			PermissionProvider.SetState(cmdHistorik, True)
-			
-			PermissionProvider.SetEntity(btnAgresso, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(btnAgresso, Main.Permission.R)
-			PermissionProvider.SetState(btnAgresso, True)
-			
-			PermissionProvider.SetEntity(cmdSettings, Main.Entity.entFunctionSettings)
-			PermissionProvider.SetPermission(cmdSettings, Main.Permission.X)
-			PermissionProvider.SetState(cmdSettings, True)
-			
-			' Must run after every SetEntity, SetPermission and SetState call above.
-			PermissionProvider.ApplyPermissions()
-		Catch ex As Exception
-			HandleError(ex)
-		End Try
-	End Sub
-    ' From frmOmsetn.9.vb: VelgPB_Click waits: HentData is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.9.vb: VelgPB_Click waits: BC30451 'HentData' is not declared. It may be inaccessible due to its protection level.
     Private Sub VelgPB_Click(eventSender As Object, eventArgs As EventArgs) Handles VelgPB.Click
 
         HentData(False, False, False, 0, 0, 0, Nothing, Nothing, Nothing, 0, False, False)
         ' Cleared after every fetch.
         _isAuthenticated = False
     End Sub
-    ' From frmOmsetn.9.vb: StartaSieProgram waits: SieProgram is not a member of SettingType.
-    Private Sub StartaSieProgram()
-
-        Dim progName As String = _opusSetting.GetSetting(9000, 14, OPUS.Global.OpusGlobal.Instance().ActiveComputer.ComputerID, Main.SettingType.SieProgram)
-
-		' Errors from reading the setting above are not caught by this handler. Only the Shell
-		' start is.
-		On Error GoTo ErrorHandler
-
-		' An empty program setting means no SIE program is configured, so nothing starts and no
-		' message appears.
-		If progName.Length <= 0 Then Return
-
-		Shell(progName, AppWinStyle.NormalFocus)
-
-		Return
-ErrorHandler: 
-		UI.General.UserMessage.ShowError(Me, UpgradeSupport.LoadResString(2454))
-	End Sub
-    ' From frmOmsetn.9.vb: PrintKassaDagbokReceipt waits: Posts is not a member of PrintType.
-    Private Sub PrintKassaDagbokReceipt(ecoExportIDs As List(Of Integer))
-
-		' 130930 ny utskrift för kasseapparat utifrån hvilke data som finns i dataset
-		' samt som ski komma att ligge i to_dagbok vid godkjenning i übersikt paa dagbok + kassa
-		' Denna utskrift är knytta till to_dagbok_dagsrapport och skal bara utföras om funktionen er vald, och
-		' helst ikke vid automatisk export   7.0.84
-        If (Not IsAutomaticEcoExport) AndAlso (GlbUseKasseDagbok And _useKassadagbok And Not _dummyEcoExportFileCreated) Then
-            Dim rptTOKassaDagbok As rptTOKassaDagbokReciept = New rptTOKassaDagbokReciept(ecoExportIDs)
-
-            Dim dsData As DataSet = New DataSet()
-
-            dsData = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(rptTOKassaDagbok.SQLQuery, Nothing, Nothing, Nothing, 30, CommandType.Text)
-            ' An empty result prints nothing, but the report is still disposed.
-            If dsData.Tables(0).Rows.Count > 0 Then
-		        UI.General.PrintUI.PrintReport(rptTOKassaDagbok, UI.General.PrintType.Posts)
-            End If
-
-            rptTOKassaDagbok.Dispose()
-            rptTOKassaDagbok = Nothing
-
-        End If
-
-    End Sub
-    ' From frmOmsetn.frm.vb: FilterGridForAgressoExport waits: Agresso is not a member of MinorApplicationType.
-    ''' <summary>
-    ''' Hides every row whose shown amount columns are all zero. The leading columns and
-    ''' EcoExport_ID are left out because they are never amounts. It reads visibility from split
-    ''' 1, so it must run after IniSpread1.
-    ''' </summary>
-    Private Sub FilterGridForAgressoExport()
-        If OpusGlobal.Instance.IsKI AndAlso IsEconomyTypeSie() AndAlso OpusGlobal.Instance.App.MinorType = Opus.Main.MinorApplicationType.Agresso Then
-            Dim stringFilter = ""
-            Dim agressoGridColumns = New List(Of String)
-            agressoGridColumns.Add(SS.Columns(1).DataField)
-            agressoGridColumns.Add(SS.Columns(2).DataField)
-            agressoGridColumns.Add(SS.Columns(3).DataField)
-            agressoGridColumns.Add(SS.Columns(0).DataField)
-            agressoGridColumns.Add(SS.Columns(37).DataField)
-            For Each column In SS.Splits(1).DisplayColumns
-                If column.Visible AndAlso Not (agressoGridColumns.Contains(column.DataColumn.DataField)) Then
-                    ' The conditions are joined with OR, so a row stays if any visible amount
-                    ' is non-zero. If no column qualifies, the filter stays empty and all rows
-                    ' show.
-                    If Not String.IsNullOrEmpty(stringFilter) Then
-                        stringFilter += " OR "
-                    End If
-                    stringFilter += String.Format("([{0}] <> 0)", column.DataColumn.DataField)
-                End If
-            Next
-            arrGrid.DataTable.DefaultView.RowFilter = stringFilter
-        End If
-    End Sub
-    ' From frmOmsetn.vb: cmdHistorik_Click waits: Type frmOverfor is not defined.
+    ' From frmOmsetn.vb: cmdHistorik_Click waits: BC30002 Type 'frmOverfor' is not defined.
     Private Sub cmdHistorik_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdHistorik.Click
         Dim FraDato As DateTime
         Dim TilDato As DateTime
@@ -5387,128 +3638,156 @@ ErrorHandler:
         End Try
 
     End Sub
-    ' From frmOmsetn.vb: SetcboKlinikk waits: ALLE is not declared. It may be inaccessible due to its protection level.
-    Private Sub SetcboKlinikk()
-        ' Any failure below, including the query, is skipped silently and leaves the list as far
-        ' as it got.
-        On Error Resume Next
-        Dim InxN As Integer
-        Dim RS As ADODB.Recordset
+    ' From frmOmsetn.13.vb: CreateEconomyFile waits: BC30451 'CreateSIE' is not declared. It may be inaccessible due to its protection level.
+    Private Function CreateEconomyFile(ByRef bTransactionStarted As Boolean, ByVal journalRows As List(Of Integer), ByRef tempDtmStartDate As Date, ByRef tempDtmEndDate As Date, ByRef lngFileEcoExportID As Long, ByVal lngSIEExportID As Long) As Integer
 
-        RS = New ADODB.Recordset
+#If Not DEBUG Then
+        On Error GoTo ERR_Renamed
+#End If
 
-        RS.Open("Select * From Klinik Where Avdeling <> 0 Order By Navn", AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        ' Other economy types create no file and report success as 1.
+        If UpgradeSupport.IsEconomyTypeSie() Then
 
-        cboKlinikk.Items.Clear()
-        ' The two fixed entries always take indexes 0 and 1, before any clinic rows.
-        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3301)))
-        VB6.SetItemData(cboKlinikk, InxN, ALLE)
-        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3302)))
-        VB6.SetItemData(cboKlinikk, InxN, 1)
+            ' This is cleared before CreateSIE can fill it in.
+            lngFileEcoExportID = 0
 
-        If Not RS.EOF Then
-            Do While Not RS.EOF
-                cboKlinikk.Items.Add(New VB6.ListBoxItem(RS("Navn").Value, CInt(RS("KlinikkID").Value)))
-                RS.MoveNext()
-            Loop
+            Dim str As String = String.Join(",", journalRows)
 
-            ' With no clinic rows nothing is selected, not even the "all" entry.
-            cboKlinikk.SelectedIndex = 0
+            Dim showSplitSIEFileMessage As MsgBoxResult
+
+            Dim fromJournalID As Integer = 0, toJournalID As Integer = 0
+            ' str is a string, so this is true whenever journalRows has any entries.
+            If str.Count > 0 Then
+                fromJournalID = journalRows.Min()
+                toJournalID = journalRows.Max()
+            End If
+
+            Dim tempDtmStartDate2 As Date
+            Dim tempDtmEndDate2 As Date
+
+            showSplitSIEFileMessage = CheckSplitSIEFile(tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
+
+            ' Yes or Ok means two files, No means one file, and anything else cancels the export.
+            If showSplitSIEFileMessage = MsgBoxResult.Yes Or showSplitSIEFileMessage = MsgBoxResult.Ok Then
+                splitSIEFiles = True
+            ElseIf showSplitSIEFileMessage = MsgBoxResult.No Then
+                splitSIEFiles = False
+            Else 'Cancel
+                Return -1
+            End If
+
+            Dim splitDialogResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.None
+
+            If splitSIEFiles Then
+                Dim ds As New DataSet
+                Dim dt As DataTable = arrGrid.DataTable.Copy()
+                ds.Tables.Add(dt)
+
+                Dim frm As New frmSplitSIEView(ds, tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
+
+                ' An automatic export accepts the proposed year limits without showing the split
+                ' view.
+                If IsAutomaticEcoExport Then
+                    splitDialogResult = Windows.Forms.DialogResult.OK
+                Else
+                    splitDialogResult = frm.ShowDialog()
+                End If
+
+                If splitDialogResult = Windows.Forms.DialogResult.OK Then
+
+                    tempDtmStartDate = frm.GetCurrentFinancialYearStart()
+                    tempDtmEndDate = frm.GetCurrentFinancialYearEnd()
+                    tempDtmStartDate2 = frm.GetOtherFinancialYearStart()
+                    tempDtmEndDate2 = frm.GetOtherFinancialYearEnd()
+
+                End If
+
+            End If
+
+            Dim tempFileID As Integer
+            Dim tempFileID2 As Integer
+
+            If splitSIEFiles And splitDialogResult = Windows.Forms.DialogResult.OK Then
+                Dim tempFilterString As String = String.Empty
+
+                If str.Count > 0 Then
+                    ' The range from the lowest to the highest ID marks every unexported 'U' row
+                    ' of this clinic in between, not just the listed rows. Unlike the single-file
+                    ' path, this runs even when lngEcoExportID is 0.
+                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
+                End If
+
+                tempDateSIEFrom = tempDtmStartDate
+                tempDateSIETo = tempDtmEndDate
+                ' The range is half-open: adding a day to the end keeps rows from any time on the
+                ' last day.
+                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate.AddDays(1), False)
+
+                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
+                ' Footers are recomputed so the totals match only the rows in this year's filter.
+                RefreshFooters()
+                tempFileID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, checkTransactionIsOk)
+
+                ' The second year's file is always created with this flag False.
+                checkTransactionIsOk = False
+
+                tempDateSIEFrom = tempDtmStartDate2
+                tempDateSIETo = tempDtmEndDate2
+                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate2, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate2.AddDays(1), False)
+
+                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
+                RefreshFooters()
+                tempFileID2 = CreateSIE(-1, lngSIEExportID, tempDtmStartDate2, tempDtmEndDate2, False, lngFileEcoExportID, checkTransactionIsOk)
+
+                arrGrid.DataTable.DefaultView.RowFilter = String.Empty
+                RefreshFooters()
+
+                If tempFileID = -1 Then
+                    If checkTransactionIsOk = True Then
+                        If tempFileID2 = -1 Then
+                            If checkTransactionIsOk = True Then
+                                DisplayOrLogExportMessage(UpgradeSupport.LoadResString(3357), False, False)
+                                Return -1
+                            End If
+                        End If
+                    End If
+                End If
+
+                ' The result is -1 only when both files failed. Otherwise it is the larger file
+                ' ID.
+                Return Math.Max(tempFileID, tempFileID2)
+
+            ElseIf splitDialogResult = Windows.Forms.DialogResult.Cancel Then
+                Return -1
+            Else
+                If str.Count > 0 And lngEcoExportID > 0 Then
+                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
+                End If
+                SisteID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, False)
+                Return SisteID
+            End If
+
+        Else
+            Return 1
         End If
 
-        RS.Close()
-        RS = Nothing
-    End Sub
-    ' From frmOmsetn.vb: M80ConvNumber waits: Public Overloads ReadOnly Property Right As Integer has no parameters and its return type cannot be indexed.
-    ''' <summary>
-    ''' Formats to two decimals, then rebuilds the string with "." as the separator whatever the
-    ''' locale uses, e.g. 1234.5 becomes "1234.50" even where Format gives "1234,50". Sum is ByRef,
-    ''' so the caller's string is replaced by the formatted value.
-    ''' </summary>
-    Private Function M80ConvNumber(ByRef Sum As String) As Object
-        Dim Tmp As String
-        Dim RestBel As String
-
-        Sum = VB6.Format(Sum, "###0.00")
-
-        ' Format always yields at least "0.00", so there are always three characters to strip
-        ' before the decimals.
-        Tmp = Right(Sum, 2)
-        RestBel = Mid(Sum, 1, Len(Sum) - 3) & "." & Tmp
-
-        M80ConvNumber = RestBel
+#If Not DEBUG Then
+        Exit Function
+' Only release builds trap errors. Here they are reported through VisErr and the function returns
+' -1.
+ERR_Renamed:
+        Call VisErr("CreateEconomyFile")
+        Return -1
+#End If
     End Function
-    ' From frmOmsetn.vb: New waits: BILLING is not a member of Entity.
-    Public Sub New()
-        MyBase.New()
-
-        'This call is required by the Windows Form Designer.
-        InitializeComponent()
-
-        ' Translate and SetPermissions work on the controls, so they must run after
-        ' InitializeComponent.
-        Translate()
-        SetPermissions()
-
-        economyController = New EconomyController
-        economyController.HasPermissionSearchMasterLicense = OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.BILLING, OPUS.Main.Permission.SEARCH_MASTER_LICENSE)
-
-        Dim specialCountySetting As New OpusSetting(False)
-        specialCounty = CInt(specialCountySetting.GetSetting(8600, 1, OPUS.Main.SettingType.SYSTEM))
-        economyController.SpecialCounty = specialCounty
-
-        ' This runs last because it may hide cmdEvlevan, which must already exist.
-        GetKassadagbokSetting()
-    End Sub
-    ' From frmOmsetn.12.vb: FellesOpt_CheckedChanged waits: SetPermissions is not declared. It may be inaccessible due to its protection level.
-    Private Sub FellesOpt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FellesOpt.CheckedChanged
-
-        If Not FellesOpt.Checked Then Exit Sub
-
-        SetPermissions()
-
-    End Sub
-    ' From frmOmsetn.12.vb: EgetOpt_CheckedChanged waits: SetPermissions is not declared. It may be inaccessible due to its protection level.
-    Private Sub EgetOpt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EgetOpt.CheckedChanged
-
-        If Not EgetOpt.Checked Then Exit Sub
-
-        SetPermissions()
-
-    End Sub
-    ' From frmOmsetn.12.vb: SS_Resize waits: ResizeKolonner is not declared. It may be inaccessible due to its protection level.
-    Private Sub SS_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles SS.Resize
-        If Not _IsInitialized Then Exit Sub
-        ResizeKolonner(False, False)
-    End Sub
-    ' From frmOmsetn.13.vb: KlinikkOpt_CheckedChanged waits: SetPermissions is not declared. It may be inaccessible due to its protection level.
-    Private Sub KlinikkOpt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KlinikkOpt.CheckedChanged
-
-        ' This only reacts when the option becomes checked, not when it is cleared.
-        If KlinikkOpt.Checked = True Then
-            SetPermissions()
-        End If
-    End Sub
-    ' From frmOmsetn.15.vb: PerformAgressoExport waits: Too many arguments to Private Sub PerformAgressoExport(idOfLastExportedJournalRow As Integer, idOfFirstJournalRowToExport As Integer, idOfLastJournalRowToExport As Integer, startDate As Date, endDate As Date).
+    ' From frmOmsetn.15.vb: PerformAgressoExport waits: BC30057 Too many arguments to 'Private Sub PerformAgressoExport(idOfLastExportedJournalRow As Integer, idOfFirstJournalRowToExport As Integer, idOfLastJournalRowToExport As Integer, startDate As Date, endDate As Date)'.
     ''' <summary>
     ''' This overload passes the current time as the transaction date.
     ''' </summary>
     Private Sub PerformAgressoExport(ByVal idOfLastExportedJournalRow As Integer, ByVal idOfFirstJournalRowToExport As Integer, ByVal idOfLastJournalRowToExport As Integer, ByVal startDate As DateTime, ByVal endDate As DateTime)
         PerformAgressoExport(idOfLastExportedJournalRow, idOfFirstJournalRowToExport, idOfLastJournalRowToExport, startDate, endDate, DateTime.Now)
     End Sub
-    ' From frmOmsetn.15.vb: ToolStripMenuHorizontal_Click waits: Too many arguments to Private Sub Utskrift(ByRef bExportEvlevan As Boolean).
-    Private Sub ToolStripMenuHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuHorizontal.Click
-
-        Utskrift(False, True)
-
-    End Sub
-    ' From frmOmsetn.15.vb: ToolStripMenuLandscape_Click waits: Too many arguments to Private Sub Utskrift(ByRef bExportEvlevan As Boolean).
-    Private Sub ToolStripMenuLandscape_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuLandscape.Click
-
-        Utskrift(False, False)
-
-    End Sub
-    ' From frmOmsetn.16.vb: RunAutomaticAgressoReport waits: Omsetn_Load is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.16.vb: RunAutomaticAgressoReport waits: BC30451 'Omsetn_Load' is not declared. It may be inaccessible due to its protection level.
     Public Sub RunAutomaticAgressoReport()
         IsAutomaticAgressoExport = True
 
@@ -5544,12 +3823,12 @@ ErrorHandler:
         AgressoLoggerInfo(String.Format("Exported a total of {0} files", totalNumberOfSieFiles))
         IsAutomaticAgressoExport = False
     End Sub
-    ' From frmOmsetn.4.vb: cmdEvlevan_Click waits: OpenEvlevan is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.4.vb: cmdEvlevan_Click waits: BC30451 'OpenEvlevan' is not declared. It may be inaccessible due to its protection level.
 	Private Sub cmdEvlevan_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEvlevan.Click
 		OpenEvlevan(True, False)
 		_isAuthenticated = False
 	End Sub
-    ' From frmOmsetn.7.vb: OverførPB_Click waits: Transfer is not declared. It may be inaccessible due to its protection level.
+    ' From frmOmsetn.7.vb: OverførPB_Click waits: BC30451 'Transfer' is not declared. It may be inaccessible due to its protection level.
     Private Sub OverførPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OverførPB.Click
         Try
 
@@ -5567,13 +3846,93 @@ ErrorHandler:
         End Try
 
     End Sub
-    ' From frmOmsetn.7.vb: Utskrift waits: Too many arguments to Private Sub Utskrift(ByRef bExportEvlevan As Boolean).
-    Private Sub Utskrift(ByRef bExportEvlevan As Boolean)
-        ' Prints in landscape unless the caller uses the other overload.
-        Utskrift(bExportEvlevan, True)
+    ' From frmOmsetn.16.vb: AutomaticEcoReport waits: BC30451 'OverførPB_Click' is not declared. It may be inaccessible due to its protection level.
+    Private Sub AutomaticEcoReport(ByVal directExport As Boolean, ByVal autoEcoExport As OPUS.Main.AutoEcoExport)
+        IsAutomaticEcoExport = True
+        ' Save ID of businessLicense to reset it back at end of procedure
+        Dim oldCurrentCompanyId = _opusGlobal.ActiveBusiness.BLID
+        ' Save ID of Clinic to reset it back at end of procedure
+        Dim oldCurrentActorId = _opusGlobal.ActiveBusiness.ActorID
+
+        Dim businesses As OPUS.Data.Main.DSControlFiller.BusinessDataTable = _opusGlobal.DSControlFiller.Business
+        Dim totalNumberOfFiles As Integer
+
+        Dim autoEcoExportString = autoEcoExport.ToString()
+        Dim databaseName As String = _opusGlobal.LoginInfo.DatabaseName
+        Dim serverName As String = _opusGlobal.LoginInfo.DbServer
+
+        ' The file prefix is set only for direct exports. Scheduled runs keep whatever prefix was
+        ' set before.
+        If (directExport = True) Then
+            _ecoExportFilePrefix = serverName & "_" & databaseName & "_"
+            ' Replace \ with - in the filename. If user saves the file, windows may interpret the file as a path.
+            _ecoExportFilePrefix = _ecoExportFilePrefix.Replace("\", "-")
+        End If
+
+        ExportLoggerInfo("-----------------------------------")
+        If (directExport = True) Then
+            ExportLoggerInfo(String.Format("Starting direct export to {0}...", autoEcoExportString))
+        Else
+            ExportLoggerInfo(String.Format("Starting scheduled export to {0}...", autoEcoExportString))
+        End If
+        ExportLoggerInfo("Server:   " & serverName)
+        ExportLoggerInfo("Database: " & databaseName)
+
+        Dim externalServiceFetcher = New OPUS.DataAccess.Main.ExternalServiceFetcher()
+        Dim licensedForEntityBusinesses = externalServiceFetcher.GetBusinessesWithLicence(OPUS.Main.Entity.BusinessLicense.GetHashCode())
+        ' Bellaren exports only businesses holding the BusinessLicense entity licence. Every
+        ' other export type exports only businesses without it.
+        Dim isEcoExportEnabled = autoEcoExport = OPUS.Main.AutoEcoExport.Bellaren
+
+        For Each business As OPUS.Data.Main.DSControlFiller.BusinessRow In businesses
+            Dim actorId = business.ActorID
+            Dim isLicensedForEntityBusiness = licensedForEntityBusinesses.IndexOf(actorId) <> -1
+            Dim doExport = False
+
+            If isEcoExportEnabled Then
+                doExport = isLicensedForEntityBusiness
+            Else
+                doExport = Not isLicensedForEntityBusiness
+            End If
+
+            If (business.Active) Then
+                If (doExport = True) Then
+                    ExportLoggerInfo("-----------------------------------")
+                    ExportLoggerInfo("Exporting files for " & business.Item("CompanyName"))
+                    _opusGlobal.ActiveBusiness.BLID = business.Item("BusinessLicenseID")
+                    _opusGlobal.ActiveBusiness.ActorID = business.Item("ActorID")
+                    ' The counter is reset per business so the log line and the total count only
+                    ' this business's files.
+                    _numberOfExportedSieFiles = 0
+                    Call OverførPB_Click(Me, System.EventArgs.Empty)
+                    ExportLoggerInfo("Exported " & _numberOfExportedSieFiles & " files for " & business.Item("CompanyName"))
+                    totalNumberOfFiles += _numberOfExportedSieFiles
+                End If
+            End If
+        Next
+
+        ' Reset businessLicenseID to original value:
+        _opusGlobal.ActiveBusiness.BLID = oldCurrentCompanyId
+        _opusGlobal.ActiveBusiness.ActorID = oldCurrentActorId
+
+        ExportLoggerInfo(String.Format("Exported a total of {0} files", totalNumberOfFiles))
+        ExportLoggerInfo("-----------------------------------")
+        ExportLoggerInfo(String.Format("{0} export ended.", autoEcoExportString))
+        ExportLoggerInfo("-----------------------------------")
+        IsAutomaticEcoExport = False
     End Sub
-    ' From frmOmsetn.frm.vb: cmdPrint_Click waits: Utskrift is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        Utskrift(False)
+    ' From frmOmsetn.16.vb: RunAutomaticEcoReport waits: BC30451 'AutomaticEcoReport' is not declared. It may be inaccessible due to its protection level.
+    Public Sub RunAutomaticEcoReport(ByVal directExport As Boolean, autoEcoExportObj As OPUS.Main.AutoEcoExport)
+
+        Dim country As OPUS.Main.OpusCountry = _opusGlobal.App.Country
+        ' Other export and country combinations leave _ecoExportLogFile as it was.
+        If (autoEcoExportObj = OPUS.Main.AutoEcoExport.SieExport AndAlso country = OPUS.Main.OpusCountry.Sweden) Then
+            _ecoExportLogFile = "C:\OpusLogFiles\Sie.log"
+        ElseIf (autoEcoExportObj = OPUS.Main.AutoEcoExport.Bellaren) Then
+            _ecoExportLogFile = "C:\OpusLogFiles\Bellaren.log"
+        End If
+
+        AutomaticEcoReport(directExport, autoEcoExportObj)
+
     End Sub
 End Class

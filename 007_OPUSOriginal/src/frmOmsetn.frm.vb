@@ -322,4 +322,35 @@ Partial Public Class frmOmsetn
         ' without reopening the form.
         GetKassadagbokSetting()
     End Sub
+    ''' <summary>
+    ''' Hides every row whose shown amount columns are all zero. The leading columns and
+    ''' EcoExport_ID are left out because they are never amounts. It reads visibility from split
+    ''' 1, so it must run after IniSpread1.
+    ''' </summary>
+    Private Sub FilterGridForAgressoExport()
+        If OpusGlobal.Instance.IsKI AndAlso IsEconomyTypeSie() AndAlso OpusGlobal.Instance.App.MinorType = Opus.Main.MinorApplicationType.Agresso Then
+            Dim stringFilter = ""
+            Dim agressoGridColumns = New List(Of String)
+            agressoGridColumns.Add(SS.Columns(1).DataField)
+            agressoGridColumns.Add(SS.Columns(2).DataField)
+            agressoGridColumns.Add(SS.Columns(3).DataField)
+            agressoGridColumns.Add(SS.Columns(0).DataField)
+            agressoGridColumns.Add(SS.Columns(37).DataField)
+            For Each column In SS.Splits(1).DisplayColumns
+                If column.Visible AndAlso Not (agressoGridColumns.Contains(column.DataColumn.DataField)) Then
+                    ' The conditions are joined with OR, so a row stays if any visible amount
+                    ' is non-zero. If no column qualifies, the filter stays empty and all rows
+                    ' show.
+                    If Not String.IsNullOrEmpty(stringFilter) Then
+                        stringFilter += " OR "
+                    End If
+                    stringFilter += String.Format("([{0}] <> 0)", column.DataColumn.DataField)
+                End If
+            Next
+            arrGrid.DataTable.DefaultView.RowFilter = stringFilter
+        End If
+    End Sub
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+        Utskrift(False)
+    End Sub
 End Class

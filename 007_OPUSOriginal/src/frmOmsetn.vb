@@ -108,4 +108,114 @@ Partial Public Class frmOmsetn
 
 
 
+    Private Function GetSIEPath() As String
+        Dim strBasePath As String
+        _rallavikSetting = New OpusSetting(False)
+        Dim default_sie_importPath As String = CStr(_rallavikSetting.GetSetting(9000, 13, OpusGlobal.Instance().ActiveComputer.ComputerID, SettingType.Client_Computer))
+
+        Dim searchSI As String = ".SI"
+        ' The match is case-sensitive and must come after position 0, so ".si" paths stay
+        ' unchanged.
+        If default_sie_importPath.Length > 0 AndAlso default_sie_importPath.IndexOf(searchSI) > 0 Then
+            ' Keeps the text before the last backslash, e.g. "C:\Export\bok.SI" becomes
+            ' "C:\Export".
+            default_sie_importPath = Strings.Left(default_sie_importPath, InStrRev(default_sie_importPath, "\") - 1)
+
+        End If
+
+        strBasePath = default_sie_importPath
+
+        If Trim(strBasePath) = "" Then
+            strBasePath = "C:\SIE"
+            If Dir(strBasePath, vbDirectory) = "" Then MkDir(strBasePath)
+        Else
+            ' A configured folder that does not exist also falls back to C:\SIE.
+            If Dir(strBasePath, vbDirectory) = "" Then
+                strBasePath = "C:\SIE"
+                If Dir(strBasePath, vbDirectory) = "" Then MkDir(strBasePath)
+            End If
+        End If
+
+        If Not CheckPath(strBasePath) Then
+            strBasePath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+            If Not CheckPath(strBasePath) Then
+                'Överkurs att visa ett meddelande? Eller låta programmet visa ett Access denied meddelande vid filskrivning?
+                DisplayOrLogExportMessage("Du har inte tillgång till någon lagringsplats, kontakta systemansvarig!", False, True)
+                ' An empty result means no usable folder was found.
+                strBasePath = ""
+            End If
+        End If
+
+        Return strBasePath
+    End Function
+    Private Sub SetcboKlinikk()
+        ' Any failure below, including the query, is skipped silently and leaves the list as far
+        ' as it got.
+        On Error Resume Next
+        Dim InxN As Integer
+        Dim RS As ADODB.Recordset
+
+        RS = New ADODB.Recordset
+
+        RS.Open("Select * From Klinik Where Avdeling <> 0 Order By Navn", AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+
+        cboKlinikk.Items.Clear()
+        ' The two fixed entries always take indexes 0 and 1, before any clinic rows.
+        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3301)))
+        VB6.SetItemData(cboKlinikk, InxN, ALLE)
+        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3302)))
+        VB6.SetItemData(cboKlinikk, InxN, 1)
+
+        If Not RS.EOF Then
+            Do While Not RS.EOF
+                cboKlinikk.Items.Add(New VB6.ListBoxItem(RS("Navn").Value, CInt(RS("KlinikkID").Value)))
+                RS.MoveNext()
+            Loop
+
+            ' With no clinic rows nothing is selected, not even the "all" entry.
+            cboKlinikk.SelectedIndex = 0
+        End If
+
+        RS.Close()
+        RS = Nothing
+    End Sub
+    ''' <summary>
+    ''' Formats to two decimals, then rebuilds the string with "." as the separator whatever the
+    ''' locale uses, e.g. 1234.5 becomes "1234.50" even where Format gives "1234,50". Sum is ByRef,
+    ''' so the caller's string is replaced by the formatted value.
+    ''' </summary>
+    Private Function M80ConvNumber(ByRef Sum As String) As Object
+        Dim Tmp As String
+        Dim RestBel As String
+
+        Sum = VB6.Format(Sum, "###0.00")
+
+        ' Format always yields at least "0.00", so there are always three characters to strip
+        ' before the decimals.
+        Tmp = Strings.Right(Sum, 2)
+        RestBel = Mid(Sum, 1, Len(Sum) - 3) & "." & Tmp
+
+        M80ConvNumber = RestBel
+    End Function
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Translate and SetPermissions work on the controls, so they must run after
+        ' InitializeComponent.
+        Translate()
+        SetPermissions()
+
+        economyController = New EconomyController
+        economyController.HasPermissionSearchMasterLicense = OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.BILLING, OPUS.Main.Permission.SEARCH_MASTER_LICENSE)
+
+        Dim specialCountySetting As New OpusSetting(False)
+        specialCounty = CInt(specialCountySetting.GetSetting(8600, 1, OPUS.Main.SettingType.SYSTEM))
+        economyController.SpecialCounty = specialCounty
+
+        ' This runs last because it may hide cmdEvlevan, which must already exist.
+        GetKassadagbokSetting()
+    End Sub
 End Class

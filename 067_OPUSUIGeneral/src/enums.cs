@@ -310,7 +310,11 @@ namespace OPUS.UI.General
 		// 006's DeviationViewModel prints a journal line's deviation report (rptDeviationReport) with it: a plain report, the Standard profile.
 		AReport = Standard,
 		// 007's payment survey (frmPaymentView) prints its grid (rptTurnover) with it: a plain report, the Standard profile.
-		OpenDocument = Standard
+		OpenDocument = Standard,
+		// 007's turnover window (frmOmsetn, s9) prints its grid with UsePrinterDialog (a plain report, the Standard profile) and
+		// the cash diary receipt with Posts (the Receipt profile).
+		UsePrinterDialog = Standard,
+		Posts = Receipt
 	}
 
 	/// <summary>

@@ -879,6 +879,22 @@ namespace OPUS.Main
         // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
         Order = 1539,
         // 007's account setup (frmCfgAccLink, s9) asks the export right of the company's economy: the economy export entity.
-        CompanyECO = Economy_Export
+        CompanyECO = Economy_Export,
+        // 007's turnover window (frmOmsetn, s9): the selection button takes the enterprise's, the business's or the
+        // employee's entity (all, clinic, own), the export buttons the economy export's; the export kinds' history,
+        // temporary export, function settings, sales report, cash diary, file transfer, billing and business licence
+        // have no seed or upgrade step: new (clear of the last ones).
+        entEnterprise = Enterprise,
+        entBusiness = Business,
+        EcoExport = Economy_Export,
+        entEmployee = 1560,
+        entEcoExportItem = 1561,
+        entEcoExportTemp = 1562,
+        entFunctionSettings = 1563,
+        Salgsrapport_ = 1564,
+        Kassadagbok_ = 1565,
+        FileTransfer = 1566,
+        BILLING = 1567,
+        BusinessLicense = 1568
     }
 }

@@ -422,6 +422,13 @@ namespace OPUS.Main
         // no member has (the type is compared whole, as BaseDental).
         Karius = 5,
         Kariusnord = 6,
+        // 007's turnover window (frmOmsetn, s9) asks these types (Ingen: none); no bit is left: the next lowest values that
+        // no member has.
+        Ingen = None,
+        SieV4 = 7,
+        DentalOffice = 9,
+        Maskinader = 10,
+        Agresso = 11,
         // 032's BusinessUI hides the company-texts box in the Swedish document-management type (SFM); no bit is left:
         // new, the first free value that no member holds (the type is compared whole).
         SFMDocMang = 3
@@ -634,6 +641,15 @@ namespace OPUS.Main
         // program, the single right of an execute-type entity (Yes, as Execute): no bit is free.
         WriteAccess = WRITE,
         ExportOutsize = Yes,
+        // 007's turnover window (frmOmsetn, s9) asks these rights by their letters (read, write, execute), read of one's
+        // own (Own), input with write and delete, and the billing master licence search; no bit is free: the rights of
+        // those names (SEARCH_MASTER_LICENSE the right over all).
+        R = Read,
+        W = WRITE,
+        X = Yes,
+        R_E_Own = Own,
+        InputWriteAndDelete = WRITE | Delete,
+        SEARCH_MASTER_LICENSE = All,
         SpecialAccess = Yes,
         // 056's main window locks and unlocks a patient's dental record with this right of the patient entity: its single
         // execute-type right (as SpecialAccess); no bit is free.

@@ -84,6 +84,12 @@ namespace OPUS.Main
         GeneralTreatmentSettingsOfTypeString = Business,
         // 032's EnterpriseUI reads and saves the enterprise card's list defaults (groups 8001-8005, which 070 seeds as
         // economic-group settings, type 10) for the enterprise under this name: the enterprise's scope.
-        Setting = Enterprise
+        Setting = Enterprise,
+        // 007's turnover window (frmOmsetn, s9) reads and saves the SIE path and program (9000/13, 9000/14) per computer under
+        // these names, which frmCfgAccLink reads with setting type 21, the computer.
+        Client_Computer = Computer,
+        ComputerSetting = Computer,
+        SieProgram = Computer,
+        Path = Computer
     }
 }
