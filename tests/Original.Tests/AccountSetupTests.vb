@@ -4,7 +4,8 @@ Imports System.Windows.Forms
 Imports OPUS.Original
 Imports Xunit
 
-' The accounts link setup (frmCfgAccLink) as 056 opens it through Service (s9-economy).
+' The accounts link setup (frmCfgAccLink) as 056 opens it through Service, and the SIE lines of the turnover window's
+' exports (frmOmsetn) (s9-economy).
 Public Class AccountSetupTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -29,6 +30,27 @@ Public Class AccountSetupTests
         Assert.Equal("Utest ej fakt", table.Rows(1)("AccountId"))
         Assert.Equal(CStr(CInt(OPUS.Main.EconomiAccountInternNo.UtestEjFakt)), table.Rows(1)("Konto"))
         Assert.Equal("Försäljning 25 %", table.Rows(21)("AccountId"))
+    End Sub
+
+    <Fact>
+    Public Sub TurnoverSieLineCarriesTheAccountsNumberCostCenterEmployeeAndADotDecimalAmount()
+        ' The line needs no state of the window (its constructor's session checks end at the login).
+        Dim form = System.Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmOmsetn))
+        Dim accounts As New clsAccounts
+        accounts.add(New clsAccountItem With {.InternNo = OPUS.Main.EconomiAccountInternNo.Cash, .ExternNo = "1910"}, CStr(CInt(OPUS.Main.EconomiAccountInternNo.Cash)))
+        Using writer As New IO.StreamWriter(New IO.MemoryStream())
+            Dim saved = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sv-SE")
+            Try
+                Dim args As Object() = {writer, accounts, OPUS.Main.EconomiAccountInternNo.Cash, -1234.5, "7", 2, "T", "CC1"}
+                GetType(frmOmsetn).GetMethod("PrintLineToSIE", Flags).Invoke(form, args)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = saved
+            End Try
+            writer.Flush()
+            writer.BaseStream.Position = 0
+            Assert.Equal("    #TRANS 1910 {CC1 ""4"" ""7"" ""22"" ""2""} -1234.50", New IO.StreamReader(writer.BaseStream).ReadLine())
+        End Using
     End Sub
 
 End Class
