@@ -443,4 +443,225 @@ Partial Class InngGiro2
         mEndreForfall_Click(eventSender, eventArgs)
     End Sub
 
+
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        On Error GoTo ERR_SS_RightClick
+        Dim Rad As Integer, Rad2 As Integer
+
+        ' Row is the row under the last mouse-up, or -1 outside the rows. The menu handlers use it
+        ' later.
+        Row = DV.HitTest(e.X, e.Y).RowIndex
+
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
+            If DataLoaded Then
+                ' A drag over several cells marks the whole row range in top-to-bottom order. The
+                ' grid selection is then cleared, so only the grey colour keeps the marking.
+                If DV.SelectedCells.Count >= 2 Then
+                    Rad = DV.SelectedCells.Item(0).RowIndex
+                    Rad2 = DV.SelectedCells.Item(DV.SelectedCells.Count - 1).RowIndex
+
+                    If Rad <= Rad2 Then
+                        MerkDVLinjer(Rad, Rad2)
+                    Else
+                        MerkDVLinjer(Rad2, Rad)
+                    End If
+
+                    DV.ClearSelection()
+
+                End If
+            End If
+        End If
+
+        If Row > -1 And e.Button = System.Windows.Forms.MouseButtons.Right Then
+            ' Denne ble nødvendig for å fange MouseUp selv når List for datakilde ikke er satt på en ligne.
+            GLBLong = 0
+
+            Dim lngFaktID As Integer
+            Dim ColBeltID As Integer, ColBID As Integer
+            Dim strTekst As String, strP As String
+            Dim Rs As ADODB.Recordset
+            Dim Status As Integer
+            Dim blnAterfor As Boolean, lngAterfor As Long
+
+            lngFaktID = CInt(DV.Rows(Row).Cells.Item(11).Value.ToString)
+
+            ' The same context menu is reused for every row, so every conditional item is hidden
+            ' first and then shown again only if the clicked invoice qualifies.
+            mInnfriFaktura.Visible = False
+            mInnfriFakturaPurre.Visible = False
+            mEndreRest.Visible = False
+            mUndoExport.Visible = False
+
+            Rs = New ADODB.Recordset
+
+            Rs.Open("SELECT NoX, PL, PurreStatus FROM Betaling WHERE ID = " & lngFaktID, _
+                AdoCon, _
+                ADODB.CursorTypeEnum.adOpenStatic, _
+                ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not Rs.EOF Then
+                Status = CInt(DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value))
+
+                If GlbSuperBin Then
+                    If Status > 0 Then
+                        mInnfriFakturaPurre.Visible = True
+                    Else
+                        mInnfriFaktura.Visible = True
+                    End If
+                Else
+                    ' Without GlbSuperBin, settling is offered only when PL is true and NoX is
+                    ' either above zero or null.
+                    If (((DataKonv.IkkeNullTall(Rs.Fields("NoX").Value) > 0) And Rs.Fields("PL").Value) OrElse _
+                    IsDBNull(Rs.Fields("NoX").Value) AndAlso Rs.Fields("PL").Value) Then
+                        If Status > 0 Then
+                            mInnfriFakturaPurre.Visible = True
+                        Else
+                            mInnfriFaktura.Visible = True
+                        End If
+                    End If
+                End If
+            End If
+
+            Rs.Close()
+            Rs = Nothing
+
+            ' Changing the remainder is offered only for OpusLang 0 or 4, and only while Ctrl is
+            ' held during the right-click.
+            If (OpusLang = 0) OrElse OpusLang = 4 Then
+                If Control.ModifierKeys = Keys.Control Then
+                    mEndreRest.Visible = True
+                End If
+            End If
+
+            ' Undo export is checked only for OpusLang 0 and status 4.
+            If OpusLang = 0 Then
+                If Status = 4 Then
+                    mUndoExport.Visible = IsExportedToSvea(lngFaktID)
+                End If
+            End If
+
+            mnuInngGiro2.Show(Me, Me.PointToClient(New System.Drawing.Point(MousePosition.X, MousePosition.Y)))
+
+            ' Pending messages are processed so that a menu handler can set GLBLong before it is
+            ' read below. The Popup handlers call the Click handlers, so opening an item also sets
+            ' the code.
+            System.Windows.Forms.Application.DoEvents()
+
+            If GLBLong = 1 Then
+                ' Column 16 holds the PID used to select the patient.
+                lngFaktID = CInt(DV.Rows(Row).Cells.Item(16).Value.ToString)
+
+                ' setter hele manuelt
+                PasVelg(lngFaktID, False)
+
+            ElseIf GLBLong = 3 Or GLBLong = 4 Then
+                Dim strBeskjed As String, strAnt As String
+                lngFaktID = CInt(DV.Rows(Row).Cells(15).Value.ToString)
+
+                ReDim FaktRIDArr(DV.Rows.Count)
+                FaktRIDArr(Row) = lngFaktID
+
+                If pubCID = lngFaktID Or pubCID = 585265 Then
+
+                    strAnt = UserMessage.ShowQuestion(Me, LoadResString(4448))
+
+                    ' 6 is the Yes result of the question dialog.
+                    If strAnt = CStr(6) Then
+
+                        strBeskjed = " "
+                        strAnt = ""
+
+                        ' The prompt repeats while the answer is still the default single space.
+                        ' Cancel returns an empty string, which leaves the loop and skips the
+                        ' settlement.
+                        While strBeskjed = " "
+
+                            strBeskjed = InputBox(strAnt & " " & LoadResString(4449), , " ")
+                            strAnt = LoadResString(4450)
+
+                        End While
+
+                        If strBeskjed <> "" Then
+
+                            lngFaktID = CInt(DV.Rows(Row).Cells(11).Value.ToString)
+                            ColBeltID = lngFaktID
+
+                            lngFaktID = CInt(DV.Rows(Row).Cells(16).Value.ToString)
+                            ColBID = lngFaktID
+
+                            ' Only the settle-with-reminder choice (code 4) first reverses the
+                            ' Kode 3200 journal lines for this invoice, newest first.
+                            If GLBLong = 4 Then
+                                'Må slette eventuelle vanlige åpningsposter på fakturaen: (kan være på flere enn PurreStatus 4)
+                                strP = "SELECT ID FROM Journal WHERE PID = " & ColBID & _
+                                        " AND FaktID = " & ColBeltID & _
+                                        " AND Kode = 3200 ORDER BY Dato DESC"
+
+                                Rs = New ADODB.Recordset
+                                Rs.Open(strP, _
+                                       AdoCon, _
+                                       ADODB.CursorTypeEnum.adOpenForwardOnly, _
+                                       ADODB.LockTypeEnum.adLockReadOnly, _
+                                       -1)
+
+                                If Not Rs.EOF Then
+
+                                    While Not Rs.EOF
+                                        ' Rull bare tilbake hvis det ikke er gjort tidligere.
+                                        If Not JOURNAL1.RolledBackRecord(CInt(Rs.Fields("ID").Value), Nothing) Then
+                                            JOURNAL1.pAterforJournal(CInt(Rs.Fields("ID").Value), blnAterfor, lngAterfor, Nothing, -1)
+                                        End If
+
+                                        Rs.MoveNext()
+                                    End While
+
+                                End If
+
+                                Rs.Close()
+                                Rs = Nothing
+
+                            End If
+
+                            'hvis restbeløpet  ikke er 0, setter vi det = 0
+                            ' Må bruke sqlExec ettersom det ikke skal være unntak.
+                            Dim Ant As Integer
+                            Dim strSql As String
+
+                            ' The invoice is marked paid and its remainder is set to zero,
+                            ' whatever amount was left.
+                            strSql = "Update betaling set Betalt = 1,RestBel = 0 where ID = " & ColBeltID
+                            sqlExecute(strSql, Ant, True)
+
+                            strTekst = LoadResString(4451) & " - " & LoadResString(4423) & " " & DV.Rows(Row).Cells(2).Value.ToString & ". " & LoadResString(4272) & ": " & strBeskjed
+
+                            NewLineInJournal(Row, ColBeltID, strTekst)
+
+                        End If
+
+                    End If
+
+                    UserMessage.ShowWarning(Me, LoadResString(4452))
+                End If
+
+                Dim scrollLineIndex As Integer = DV.FirstDisplayedScrollingRowIndex
+                HentData()
+                If DV.Rows.Count > 0 Then
+                    DV.FirstDisplayedScrollingRowIndex = scrollLineIndex
+                End If
+            ElseIf GLBLong = 5 Then
+                Dim lngGiroPayAccess As Integer = DV.Rows(Row).Cells(15).Value
+                Dim intBusinessActorId As Integer = OPUS.Global.OpusGlobal.Instance().DSControlFiller.GetBusinessActorIDByLicenseID(lngGiroPayAccess)
+                DeleteExportSvea(lngFaktID, intBusinessActorId, Row)
+            End If
+
+            GLBLong = 0
+        End If
+
+        Exit Sub
+
+ERR_SS_RightClick:
+        VisErr("InngGiro2, SS_RightClick")
+
+        Err.Clear()
+    End Sub
 End Class

@@ -199,6 +199,7 @@ Partial Class InngGiro2
         AddHandler Me.DV.CellEnter, AddressOf DV_CellEnter
         AddHandler Me.DV.CellDoubleClick, AddressOf DV_CellDoubleClick
         AddHandler Me.DV.ColumnHeaderMouseClick, AddressOf DV_ColumnHeaderMouseClick
+        AddHandler Me.DV.MouseUp, AddressOf DV_MouseUp
         AddHandler Me.mVelgpas.Popup, AddressOf mVelgpas_Popup
         AddHandler Me.mVelgpas.Click, AddressOf mVelgpas_Click
         AddHandler Me.mInnfriFaktura.Popup, AddressOf mInnfriFaktura_Popup

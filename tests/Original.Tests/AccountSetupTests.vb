@@ -5,7 +5,7 @@ Imports OPUS.Original
 Imports Xunit
 
 ' The accounts link setup (frmCfgAccLink) as 056 opens it through Service, and the SIE lines of the turnover window's
-' exports (frmOmsetn) (s9-economy).
+' exports (frmOmsetn), and the payment list's row marking (InngGiro2) (s9-economy).
 Public Class AccountSetupTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -51,6 +51,23 @@ Public Class AccountSetupTests
             writer.BaseStream.Position = 0
             Assert.Equal("    #TRANS 1910 {CC1 ""4"" ""7"" ""22"" ""2""} -1234.50", New IO.StreamReader(writer.BaseStream).ReadLine())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PaymentListMarksTheRowsADragCoversAndSkipsOnesWithoutAnInvoice()
+        Dim terminal As OPUS.BusinessLogic.Entities.PayTerminal = Nothing
+        Dim form = CType(New Service().GetPaymentForm(terminal, "", Nothing, ""), InngGiro2)
+        form.GetType().GetField("DataLoaded", Flags).SetValue(form, True)
+        Dim grid = form.DV
+        For Each invoice In {"10", "", "12"}
+            grid.Rows(grid.Rows.Add()).Cells(2).Value = invoice
+        Next
+        grid.Rows(0).Cells(5).Selected = True
+        grid.Rows(2).Cells(5).Selected = True
+        ' A left button let go over the grid, as the designer joins the grid's MouseUp.
+        GetType(Control).GetMethod("OnMouseUp", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        Assert.Equal({Drawing.Color.Gray, Drawing.Color.Empty, Drawing.Color.Gray}, Enumerable.Range(0, 3).Select(Function(i) grid.Rows(i).DefaultCellStyle.BackColor).ToArray())
+        Assert.Equal(0, grid.SelectedCells.Count)
     End Sub
 
 End Class
