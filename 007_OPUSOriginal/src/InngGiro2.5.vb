@@ -271,4 +271,87 @@ Partial Friend Class InngGiro2
         End If
     End Sub
 
+	Private Sub mExportWithRules_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mExportWithRules.Click
+        Try
+            ' Business ids follow the active license; with no license the list is empty.
+            Dim businessIdList As List(Of Integer) = GetBlidsAccordingToLicenseProfile()
+            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetStatusSetting()
+            ' InvalidStatus means neither export license is active, or no export status is set.
+            If status = OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus Then
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoExportStatusSet"))
+                Exit Sub
+            End If
+            Dim invoiceIdList As New List(Of Integer)
+            Dim feil As Object = False
+            Dim invoices As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+            Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+            Dim dataset As DataSet = InvoiceExport.GetInvoiceRowsByStatus(businessIdList, status)
+            For Each row As DataRow In dataset.Tables(0).Rows
+                If CheckValidInvoiceData(row, feil, format) Then
+                    invoiceIdList.Add(CInt(row.Item("ID")))
+                    Dim invoiceData As OPUS.BusinessLogic.Structs.InvoiceData
+                    ' Only invoiceId is filled in. The OCR check and the OCR creation see nothing
+                    ' else of these invoices.
+                    invoiceData.invoiceId = CInt(row.Item("ID"))
+                    invoices.Add(invoiceData)
+                End If
+            Next
+            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
+                Exit Sub
+            End If
+            AddOcrWhenMissing(invoices)
+            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIdList, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus)
+            ' When nothing is left to export, the grid is not reloaded.
+            If frmExportedHistory.InvoicesToExport > 0 Then
+                frmExportedHistory.ShowDialog()
+            Else
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoRowsToExportForStatus"))
+                Exit Sub
+            End If
+            ' The grid is reloaded so exported invoices show their new state.
+            HentData()
+
+        Catch ex As Exception
+            Me.HandleError(ex)
+        End Try
+	End Sub
+
+    Private Sub mExportSelected_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mExportSelected.Click
+        Try
+            Dim activeHandler = OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler
+            Dim invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData) = GetSelectedInvoices()
+            If invoices.Count = 0 Then
+                Exit Sub
+            End If
+            If ContainsIllegalStatus(invoices) Then Exit Sub
+            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetBatchStatusFrom(invoices)
+            Dim invoiceIds As List(Of Integer) = GetInvoiceIdsFrom(invoices)
+            If Not ValidateExportData(invoices) Then Exit Sub
+            ' The export check runs before OCR references are created, so nothing is written when
+            ' export is refused.
+            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
+                Exit Sub
+            End If
+            AddOcrWhenMissing(invoices)
+            Dim setting As DataTable = GetEnterpriseOrBusinessSettings()
+            ' Fees are rolled back only when the export format in the settings is the collection
+            ' agency format. Either the stored setting or the user's answer must allow it.
+            If CredicareExportActive(setting) Then
+                If CredicareRollbackActive(invoices, setting) Then
+                    RollbackFeesForCredicare(invoices)
+                End If
+            End If
+            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIds, status)
+            frmExportedHistory.ShowDialog()
+            HentData()
+        Catch ex As Exception
+            Me.HandleError(ex)
+        End Try
+    End Sub
+
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' This runs after load, so it overrides any enabling done while the form was set up.
+        DisableSveaFinansExport()
+        Elderix()
+    End Sub
 End Class

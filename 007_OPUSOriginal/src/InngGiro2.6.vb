@@ -123,4 +123,77 @@ Partial Friend Class InngGiro2
  
 
 
+    ''' <summary>
+    ''' Runs one request from the other module: sets provider and patient scope, marks the given
+    ''' rows, then opens at most one function and closes the form.
+    ''' </summary>
+    Private Sub Elderix()
+        Dim parameterText As String = Me.ElderixParameter
+        Dim functionText As String = Me.ElderixFunction
+        Dim keyIds As List(Of Integer) = Me.ElderixIds
+        'Remove all previous information
+        Me.ElderixParameter = String.Empty
+        Me.ElderixFunction = String.Empty
+        Me.ElderixIds = Nothing
+
+        ' Both texts are needed. If either is empty, the request is only cleared and the form
+        ' stays as it is.
+        If Not String.IsNullOrEmpty(parameterText) AndAlso _
+        Not String.IsNullOrEmpty(functionText) Then
+            Dim bridge As New OPUS.UI.Main.ElderixBridge
+            'parameterText
+            Dim IsThisProvider As Boolean = bridge.IsParameterSet(parameterText, "ThisProvider")
+            Dim IsAllProviders As Boolean = bridge.IsParameterSet(parameterText, "AllProviders")
+            Dim IsActiveOrganization As Boolean = bridge.IsParameterSet(parameterText, "ActiveOrganization")
+            Dim IsThisPatient As Boolean = bridge.IsParameterSet(parameterText, "ThisPatient")
+            Dim IsAllPatients As Boolean = bridge.IsParameterSet(parameterText, "AllPatients")
+            Dim IsPatientInvoice As Boolean = bridge.IsParameterSet(parameterText, "PatientInvoice")
+            Dim IsAllInvoices As Boolean = bridge.IsParameterSet(parameterText, "AllInvoices")
+            ' If no known scope parameter is present, nothing further happens, IsStartedFromElderix
+            ' stays unchanged and the form is not closed.
+            If IsThisProvider OrElse IsAllProviders OrElse IsActiveOrganization _
+            OrElse IsThisPatient OrElse IsAllPatients OrElse IsPatientInvoice OrElse IsAllInvoices Then
+                IsStartedFromElderix = True
+                'Organization
+                If IsThisProvider Then
+                    'This provider
+                    DenneBehOpt.Checked = True
+                ElseIf IsAllProviders Then
+                    'All providers
+                    AlleBehOpt.Checked = True
+                ElseIf IsActiveOrganization Then
+                    'Active organization
+                    rdioBtnActiveOrganisation.Checked = True
+                End If
+                'Patient
+                If IsThisPatient Then
+                    HentetPasOpt.Checked = True
+                ElseIf IsAllPatients Then
+                    AllePasOpt.Checked = True
+                ElseIf IsPatientInvoice Then
+                    rdioBtnPatientInvoicesOpt.Checked = True
+                ElseIf IsAllInvoices Then
+                    rdioBtnAllInvoicesOpt.Checked = True
+                End If
+                'Gridrows
+                If Not keyIds Is Nothing AndAlso keyIds.Count > 0 Then
+                    ElderixSelectGridRows(keyIds)
+                End If
+
+                ' Export history is opened without checking a button. The other three run only if
+                ' their button is enabled when this line is reached. Only the first match runs.
+                If bridge.IsFunctionFound(functionText, "ExportedInvoiceHistory") Then
+                    OpenExportedInvoiceHistory()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentPlan") AndAlso BetAvtPB.Enabled Then
+                    OpenPaymentPlan()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentReminder") AndAlso PurringPB.Enabled Then
+                    OpenReminder()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentExport") AndAlso cmdExport.Enabled Then
+                    OpenMenuExport()
+                End If
+                ' Closes even when no function matched or its button was disabled.
+                Me.Close()
+            End If
+        End If
+    End Sub
 End Class

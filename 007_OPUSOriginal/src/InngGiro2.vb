@@ -1190,4 +1190,14 @@ ErrorHandler:
         End If
         Return ReminderQuestion(invoices)
     End Function
+    Public Sub OpenExportedInvoiceHistory()
+        Dim newExportedInvoiceHistoryForm As New OPUS.UI.Main.frmExportedInvoiceHistory()
+        newExportedInvoiceHistoryForm.ShowDialog()
+        ' Reload after the dialog closes so changes made to exports show in the list.
+        Me.HentData()
+    End Sub
+
+    Private Sub HistPB_Click(sender As Object, e As EventArgs) Handles HistPB.Click
+        OpenExportedInvoiceHistory()
+    End Sub
 End Class
