@@ -152,7 +152,7 @@ namespace Rallavik.UI.Wpf.UserControls
             byte[] data = Base64Helper.FromBase64(rem.MessageBase64);
             string decodedString = Encoding.UTF8.GetString(data);
 
-            if (rem.MessageType == OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.Response) { // response
+            if (rem.MessageType == OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.REMITTANCE_RESPONSE) { // response
                 XmlDocument xmldoc = new XmlDocument();
                 // With no resolver, no external DTDs or entities are fetched during load.
                 xmldoc.XmlResolver = null;

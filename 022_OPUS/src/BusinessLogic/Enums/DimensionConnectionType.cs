@@ -9,6 +9,10 @@ namespace OPUS.BusinessLogic.Enums
         CostCenter = 2,
         Project = 3,
         Employee = 4,
-        Title = 5
+        Title = 5,
+        // 006's DimensionRow: a row with no connection yet (the column's default), and a payroll connection that lists the
+        // accounts as Account does (another version's; no SQL gives it a value: the next free one)
+        None = 0,
+        Payroll = 6
     }
 }
