@@ -60,6 +60,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricResponsibility" } },
                 { typeof(OpenDialogueEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDialogue" } },
                 { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSearchFreeWorkPeriods" } },
+                { typeof(OpenFileManagementFKEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmFKFileManagement" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },

@@ -37,7 +37,7 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenDistrictEventArgs), new[] { "View.DistrictView", "ViewModel.DistrictViewModel" } },
             { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
             { typeof(OpenEprescriptionNorwayEventArgs), new[] { "View.EprescriptionNorwayView", "ViewModel.EprescriptionNorwayViewModel" } },
-            { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.FKFileManagement" } },
+            { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.frmFKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
             { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
             { typeof(OpenPatientCategoryEventArgs), new[] { "Windows.frmPatientCategory" } },

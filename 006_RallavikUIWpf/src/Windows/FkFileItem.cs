@@ -158,6 +158,34 @@ namespace Rallavik.UI.Wpf.Windows
             return (FKFileDescriptionDateType)Convert.ToInt32(row["DateType"]);
         }
 
+        /// <summary>
+        /// The error text for a file row that lacks its description or a date its description type asks for (a period's
+        /// start and end; an examination date for Date, an exposure date for SingleDate); null when it is complete.
+        /// </summary>
+        public static string GetFileDescriptionError(DataRow dr, FKFileDescriptionDateType dateType)
+        {
+            if (dr["FileDescription_Id"] == DBNull.Value)
+                return Properties.Resources.frmFKFileManagement_NoDescriptionError;
+            switch (dateType)
+            {
+                case FKFileDescriptionDateType.DateInterval:
+                    if (dr["FileDescriptionPeriodStart"] == DBNull.Value)
+                        return Properties.Resources.frmFKFileManagement_NoPeriodStartError;
+                    if (dr["FileDescriptionPeriodEnd"] == DBNull.Value)
+                        return Properties.Resources.frmFKFileManagement_NoPeriodEndError;
+                    break;
+                case FKFileDescriptionDateType.Date:
+                    if (dr["FileDescriptionDate"] == DBNull.Value)
+                        return Properties.Resources.frmFKFileManagement_NoExaminationDateError;
+                    break;
+                case FKFileDescriptionDateType.SingleDate:
+                    if (dr["FileDescriptionDate"] == DBNull.Value)
+                        return Properties.Resources.frmFKFileManagement_NoExposureDateError;
+                    break;
+            }
+            return null;
+        }
+
         private static DataRow FindFileDescription(int fileDescriptionId)
         {
             DataSet ds = new ForsakringskassanController().GetTableSeFkFileDescription();
