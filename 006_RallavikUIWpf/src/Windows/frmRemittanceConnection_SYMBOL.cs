@@ -11,11 +11,10 @@ using System.Windows;
 using System.Windows.Controls;
 using OPUS.UI.General;
 using System.Data.SqlClient;
-using Rallavik.UI.Wpf.Common;
 
 namespace Rallavik.UI.Wpf.Windows
 {
-    public partial class frmRemittanceConnection : frmBase
+    public partial class frmRemittanceConnection : Base.frmBase
     {
         #region Members
 
@@ -65,14 +64,14 @@ namespace Rallavik.UI.Wpf.Windows
 
                 if(businesses.Rows.Count == 0)
                 {
-                    UserMessage.ShowError(String.Format(Resources.frmRemittanceConnection_NoActiveService, serviceHerId));
+                    UserMessage.ShowError(String.Format(Properties.Resources.frmRemittanceConnection_NoActiveService, serviceHerId));
                     validated = false;
                     return;
                 }
 
                 if(businesses.Rows.Count > 1)
                 {
-                    UserMessage.ShowError(String.Format(Resources.frmRemittanceConnection_MoreThanOneActiveService, serviceHerId));
+                    UserMessage.ShowError(String.Format(Properties.Resources.frmRemittanceConnection_MoreThanOneActiveService, serviceHerId));
                     validated = false;
                     return;
                 }
@@ -213,13 +212,13 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void Translate()
         {
-            this.Title = Resources.frmRemittanceConnection_ConnectTo;
-            this.lblOrganization.Content = Resources.frmRemittanceConnection_Organization;
-            this.lblBusiness.Content = Resources.frmRemittanceConnection_Business;
-            this.lblService.Content = Resources.frmRemittanceConnection_Service;
-            this.lblProvider.Content = Resources.frmRemittanceConnection_Provider;
-            this.btnConnectTo.Content = Resources.frmRemittanceConnection_ConnectTo;
-            this.btnCancel.Content = Resources.cmdCancel;
+            this.Title = Properties.Resources.frmRemittanceConnection_ConnectTo;
+            this.lblOrganization.Content = Properties.Resources.frmRemittanceConnection_Organization;
+            this.lblBusiness.Content = Properties.Resources.frmRemittanceConnection_Business;
+            this.lblService.Content = Properties.Resources.frmRemittanceConnection_Service;
+            this.lblProvider.Content = Properties.Resources.frmRemittanceConnection_Provider;
+            this.btnConnectTo.Content = Properties.Resources.frmRemittanceConnection_ConnectTo;
+            this.btnCancel.Content = Properties.Resources.cmdCancel;
         }
         #endregion
 

@@ -7,11 +7,10 @@ using Rallavik.UI.Wpf.Properties;
 using OPUS.Global;
 using OPUS.UI.General;
 using OPUS.Data.Main;
-using Rallavik.UI.Wpf.Common;
 
 namespace Rallavik.UI.Wpf.Windows
 {
-    public partial class frmRemittanceSender : frmBase
+    public partial class frmRemittanceSender : Base.frmBase
     {
         #region Members
 
@@ -57,12 +56,12 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void Translate()
         {
-            this.Title = Resources.frmRemittanceSender_ConnectTo;
+            this.Title = Properties.Resources.frmRemittanceSender_ConnectTo;
 
-            txtDescription.Text = Resources.frmRemittanceSender_Description;
-            lblService.Content = Resources.frmRemittanceSender_Service + ":";
-            btnConnectTo.Content = Resources.frmRemittanceSender_ConnectTo;
-            btnCancel.Content = Resources.frmAddRecievers_btnCancel;
+            txtDescription.Text = Properties.Resources.frmRemittanceSender_Description;
+            lblService.Content = Properties.Resources.frmRemittanceSender_Service + ":";
+            btnConnectTo.Content = Properties.Resources.frmRemittanceSender_ConnectTo;
+            btnCancel.Content = Properties.Resources.frmAddRecievers_btnCancel;
         }
 
         /// <summary>
@@ -88,7 +87,7 @@ namespace Rallavik.UI.Wpf.Windows
             // user picks a service.
             if ((cboServices.SelectedValue == null) || ((Guid)(cboServices.SelectedValue) == Guid.Empty))
             {
-                MessageBox.Show(Resources.frmRemittanceSender_WarningSelectService);
+                MessageBox.Show(Properties.Resources.frmRemittanceSender_WarningSelectService);
                 return;
             }
             string customerTbaServiceTypeGuid = cboServices.SelectedValue.ToString();

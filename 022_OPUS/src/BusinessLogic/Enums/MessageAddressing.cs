@@ -5,6 +5,9 @@ namespace OPUS.BusinessLogic.Enums
     {
         Private = 1,
         Service = 2,
-        Original = 3
+        Original = 3,
+        // 006's frmRemittanceConnection: a referral with no service HER id goes to an organisation, business and provider,
+        // the addressing RemittanceToolTips calls Private (another version's name of the same)
+        Organization = Private
     }
 }
