@@ -1,10 +1,8 @@
 using System.Windows;
 using System.Windows.Controls;
-using Opus.Core;
 using Rallavik.UI.Wpf;
 using Rallavik.UI.Wpf.Base;
 using Rallavik.UI.Wpf.UserControls;
-using Rallavik.BusinessLogic;
 
 namespace Rallavik.UI.Wpf.View
 {
