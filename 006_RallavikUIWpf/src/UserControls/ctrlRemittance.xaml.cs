@@ -157,13 +157,13 @@ namespace Rallavik.UI.Wpf.UserControls
 
         private void FillCboPharmaceuticals()
         {
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("1", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Included));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("10", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Allergicto));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("2", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Prescribed));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("3", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Recommendedtotake));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("4", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Recommendedtostoptotake));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("5", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Usedsporadically));
-            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair("6", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Usedregularly));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("1", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Included));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("10", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Allergicto));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("2", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Prescribed));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("3", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Recommendedtotake));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("4", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Recommendedtostoptotake));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("5", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Usedsporadically));
+            cboPharmaceuticalsStatus.Items.Add(new KeyValuePair<string, string>("6", Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceCboPharma_Usedregularly));
             List<string> MedicationUnitValues = new List<string> { "mg", "g", "ml", "stk", "doser", "dråper", "cm", "cm2", "dose", "dosebeholder", "E", "GBq", "IE", "IU", "kg", "klyster", "kule", "kuler", "L", "m", "MBq", "mikrog", "mikroliter", "mill IE", "mol", "OMEQ", "par", "penn", "S", "spray", "sprøyte", "SQ-E/ml", "SQ-T", "time", "timer" };
             this.cboPharmaceuticalsUnit.ItemsSource = MedicationUnitValues;
         }
@@ -325,7 +325,7 @@ namespace Rallavik.UI.Wpf.UserControls
                 {
                     medUnit = this.cboPharmaceuticalsUnit.SelectedItem.ToString();
                 }
-                KeyValuePair selectedPharmaceuticalsStatus = (KeyValuePair)this.cboPharmaceuticalsStatus.SelectedItem;
+                KeyValuePair<string, string> selectedPharmaceuticalsStatus = (KeyValuePair<string, string>)this.cboPharmaceuticalsStatus.SelectedItem;
 
                 // Status stores the displayed text of the chosen status, not its numeric key.
                 _Pharmaceuticals.Add(new Medication

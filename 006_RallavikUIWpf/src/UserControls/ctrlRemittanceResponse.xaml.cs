@@ -15,16 +15,6 @@ using OPUS.Original;
 namespace Rallavik.UI.Wpf.UserControls
 {
     /// <summary>
-    /// Item shape for a service-type list; the combo boxes here are filled with dictionaries
-    /// instead, so nothing in this file builds one.
-    /// </summary>
-    public class ServReqType
-    {
-        public string Value { get; set; }
-        public string Text { get; set; }
-    }
-
-    /// <summary>
     /// Interaction logic for ctrlRemittanceResponse.xaml
     /// </summary>
     public partial class ctrlRemittanceResponse : Rallavik.UI.Wpf.Base.ctrlBase

@@ -1,0 +1,12 @@
+namespace Rallavik.UI.Wpf.UserControls
+{
+    /// <summary>
+    /// Item shape for a service-type list (ctrlRemittance's cboServReqType); moved unchanged from
+    /// ctrlRemittanceResponse.xaml.cs, whose combo boxes are filled with dictionaries instead.
+    /// </summary>
+    public class ServReqType
+    {
+        public string Value { get; set; }
+        public string Text { get; set; }
+    }
+}
