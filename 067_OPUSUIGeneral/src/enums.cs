@@ -310,7 +310,9 @@ namespace OPUS.UI.General
 		// 006's DeviationViewModel prints a journal line's deviation report (rptDeviationReport) with it: a plain report, the Standard profile.
 		AReport = Standard,
 		// 007's payment survey (frmPaymentView) prints its grid (rptTurnover) with it: a plain report, the Standard profile.
-		OpenDocument = Standard
+		OpenDocument = Standard,
+		// 006's ctrlAdverseReport prints the Norwegian adverse-reaction report (rpt_AdverseReport_NO) with it: a plain report, the Standard profile.
+		DynamicPrintout = Standard
 	}
 
 	/// <summary>

@@ -61,6 +61,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDialogueEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDialogue" } },
                 { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSearchFreeWorkPeriods" } },
                 { typeof(OpenFileManagementFKEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmFKFileManagement" } },
+                { typeof(OpenDynamicPrintoutEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDynamicPrintouts" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },

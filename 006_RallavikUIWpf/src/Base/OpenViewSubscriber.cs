@@ -34,6 +34,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenDeviationStatisticsEventArgs), new[] { "View.DeviationStatisticsView", "ViewModel.DeviationStatisticsViewModel" } },
             { typeof(OpenDeviationsHistoryEventArgs), new[] { "View.DeviationsHistory", "ViewModel.DeviationsHistoryViewModel" } },
             { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
+            // 007's journal: a new implant or adverse-reaction printout, or a stored one by its ID.
+            { typeof(OpenDynamicPrintoutEventArgs), new[] { "Windows.frmDynamicPrintouts" } },
             { typeof(OpenDistrictEventArgs), new[] { "View.DistrictView", "ViewModel.DistrictViewModel" } },
             { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
             { typeof(OpenEprescriptionNorwayEventArgs), new[] { "View.EprescriptionNorwayView", "ViewModel.EprescriptionNorwayViewModel" } },
@@ -118,10 +120,14 @@ namespace Rallavik.UI.Wpf.Base
         partial void HostPage(Page page);
 
         /// <summary>
-        /// The constructor taking the args, else (sender, args), else the parameterless one.
+        /// The screen's static Create taking the args (a screen with one constructor per kind of opening), else the
+        /// constructor taking the args, else (sender, args), else the parameterless one.
         /// </summary>
         private static object Create(Type type, object sender, EventArgs e)
         {
+            MethodInfo create = type.GetMethod("Create", BindingFlags.Public | BindingFlags.Static, null, new[] { e.GetType() }, null);
+            if (create != null)
+                return create.Invoke(null, new object[] { e });
             if (type.GetConstructor(new[] { e.GetType() }) != null)
                 return Activator.CreateInstance(type, e);
             if (type.GetConstructor(new[] { typeof(object), e.GetType() }) != null)

@@ -2,7 +2,7 @@ using System;
 using DataDynamics.ActiveReports;
 using DataDynamics.ActiveReports.Document;
 using OPUS.BusinessLogic.Entities.DynamicPrintouts;
-using OPUS.UI.Main.General;
+using OpusEnums = OPUS.Main;
 using OPUS.Global;
 using OPUS.Data.Main;
 

@@ -10,6 +10,9 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
         ADVERSE_REPORT_NO = 2,
         // 007's Journal (s8) asks for the implant report and the new adverse report under these names.
         CreateImplantPrintout = IMPLANT_REPORT_FIN,
-        CreateNewAdverseReport = ADVERSE_REPORT_NO
+        CreateNewAdverseReport = ADVERSE_REPORT_NO,
+        // 006's frmDynamicPrintouts (stored as the number in DynamicPrintouts.ReportType) names them so.
+        ImplantReport = IMPLANT_REPORT_FIN,
+        AdverseReaction = ADVERSE_REPORT_NO
     }
 }
