@@ -250,15 +250,6 @@ namespace Rallavik.UI.Wpf.Windows
             MessageBroker.Instance().PostMessage(this, eventArgs);
         }
 
-        /// <summary>
-        /// New dialogues and notes are not tied to a message, so no patient check is made.
-        /// </summary>
-        private void CreateDialogue(object sender, RoutedEventArgs e)
-        {
-                MessageBroker.Instance().PostMessage(this, new OpenDialogueEventArgs());
-                Refresh();
-
-        }
 
         private void UpdateDialogue(object sender, RoutedEventArgs e)
         {
@@ -379,32 +370,7 @@ namespace Rallavik.UI.Wpf.Windows
             AuditRemittanceChangeStatus("Read");
         }
 
-        private void SetDialogueStatusRead(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Dialogue OPUSmessage = (sender as MenuItem)
-																	.Tag as
-																OPUS.BusinessLogic.
-																	Entities.
-																	Dialogue;
-            OPUS.BusinessLogic.Facade.Dialogue.SetDialogStatus(
-				OPUS.BusinessLogic.Enums.DialogueStatusEnum.Read, OPUSmessage.MessageGUID);
-            Refresh();
-        }
 
-        /// <summary>
-        /// Dialogue status changes skip the patient check and write no audit entry. They need only
-        /// the GUID from the menu item's Tag.
-        /// </summary>
-        private void SetDialogueStatusUnread(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Dialogue OPUSmessage = (sender as MenuItem)
-                                                                    .Tag as
-                                                                OPUS.BusinessLogic.
-                                                                	Entities.
-                                                                	Dialogue;
-            OPUS.BusinessLogic.Facade.Dialogue.SetDialogStatus(OPUS.BusinessLogic.Enums.DialogueStatusEnum.Unread, OPUSmessage.MessageGUID);
-            Refresh();
-        }
 
         private void SetRemittanceStatusQueued(object sender, RoutedEventArgs e)
         {

@@ -114,5 +114,42 @@ namespace Rallavik.UI.Wpf.Windows
             return SSNandPatientNo;
         }
         #endregion
+
+        /// <summary>
+        /// New dialogues and notes are not tied to a message, so no patient check is made.
+        /// </summary>
+        private void CreateDialogue(object sender, RoutedEventArgs e)
+        {
+                MessageBroker.Instance().PostMessage(this, new OpenDialogueEventArgs());
+                Refresh();
+
+        }
+
+        private void SetDialogueStatusRead(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Dialogue OPUSmessage = (sender as MenuItem)
+																	.Tag as
+																OPUS.BusinessLogic.
+																	Entities.
+																	Dialogue;
+            OPUS.BusinessLogic.Facade.Dialogue.SetDialogStatus(
+				OPUS.BusinessLogic.Enums.DialogueStatusEnum.READ, OPUSmessage.MessageGUID);
+            Refresh();
+        }
+
+        /// <summary>
+        /// Dialogue status changes skip the patient check and write no audit entry. They need only
+        /// the GUID from the menu item's Tag.
+        /// </summary>
+        private void SetDialogueStatusUnread(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Dialogue OPUSmessage = (sender as MenuItem)
+                                                                    .Tag as
+                                                                OPUS.BusinessLogic.
+                                                                	Entities.
+                                                                	Dialogue;
+            OPUS.BusinessLogic.Facade.Dialogue.SetDialogStatus(OPUS.BusinessLogic.Enums.DialogueStatusEnum.UNREAD, OPUSmessage.MessageGUID);
+            Refresh();
+        }
     }
 }
