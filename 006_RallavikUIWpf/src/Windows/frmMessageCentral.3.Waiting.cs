@@ -1,4 +1,4 @@
-// Members of frmMessageCentral.3 moved unchanged: they call PreviewItem/SetPreviewItems (of another version's .4), the audit and patient helpers AuditRemittanceChangeStatus, GetPatientIdFromRemittanceInfo, SaveReceivedDialogueToJournal, CheckDialogueBelongToEmployee, and enum members/controller methods of another version (ExternalMessageTypesEnum.DialogueSend..., RemittanceStatusEnum, ESchedulerController.GetTimeBooking...), which stand nowhere; the list loader Refresh is written (frmMessageCentral.Written.cs).
+// Members of frmMessageCentral.3 moved unchanged: they call PreviewItem/SetPreviewItems (of another version's .4), the patient helpers GetPatientIdFromRemittanceInfo, SaveReceivedDialogueToJournal, CheckDialogueBelongToEmployee, and enum members/controller methods of another version (ExternalMessageTypesEnum.DialogueSend..., RemittanceStatusEnum.Cancel, ESchedulerController.GetTimeBooking...), which stand nowhere; the list loader Refresh is written (frmMessageCentral.Written.cs).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -361,182 +361,19 @@ namespace Rallavik.UI.Wpf.Windows
 			}
         }
 
-        private void SetRemittanceStatusRead(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage =
-				(sender as MenuItem).Tag as OPUS.BusinessLogic.Entities.Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Read, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Read");
-        }
 
 
 
-        private void SetRemittanceStatusQueued(object sender, RoutedEventArgs e)
-        {
-            try
-            {
-                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                          .Tag as
-                                                                      OPUS.BusinessLogic.
-                                                                          Entities.
-                                                                          Remittance;
-                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Queued, OPUSmessage.MessageGUID);
-                Refresh();
-                AuditRemittanceChangeStatus("Queued");
-            }
-            catch (Exception ex)
-            {
-
-                UserMessage.ShowError(ex.Message);
-            }
-        }
-
-        private void SetRemittanceStatusAllocated(object sender, RoutedEventArgs e)
-        {
-            try
-            {
-                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                          .Tag as
-                                                                      OPUS.BusinessLogic.
-                                                                          Entities.
-                                                                          Remittance;
-                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Allocated, OPUSmessage.MessageGUID);
-                Refresh();
-                AuditRemittanceChangeStatus("Allocated");
-            }
-            catch (Exception ex)
-            {
-
-                UserMessage.ShowError(ex.Message);
-             
-            }
-        }
-
-        /// <summary>
-        /// Only these three status handlers catch errors and show them, so a failure here does not
-        /// reach the caller.
-        /// </summary>
-        private void SetRemittanceStatusRefused(object sender, RoutedEventArgs e)
-        {
-            try
-            {
-                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                          .Tag as
-                                                                      OPUS.BusinessLogic.
-                                                                          Entities.
-                                                                          Remittance;
-                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Refused, OPUSmessage.MessageGUID);
-                Refresh();
-                AuditRemittanceChangeStatus("Refused");
-            }
-            catch (Exception ex)
-            {
 
 
-                UserMessage.ShowError(ex.Message);
-            }
-        }
 
-        private void SetRemittanceStatusRemittanceResponseReceived(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.RemittanceResponseReceived, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Remittance response received");
-        }
 
-        private void SetRemittanceStatusWaitingForRemittanceResponse(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.WaitingForRemittanceResponse, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Waiting for remittance response");
-        }
 
-        private void SetRemittanceStatusTreatmentComplete(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.TreatmentComplete, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Treatment complete");
-        }
 
-        private void SetRemittanceStatusUnderTreatment(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.UnderTreatment, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Under treatment");
-        }
 
-        private void SetRemittanceStatusWaitingForPatientTreatment(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.WaitingForPatientTreatment, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Waiting for therapy reatment");
-        }
 
-        private void SetRemittanceStatusWaitingForTherapyPlanning(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.WaitingForTherapyPlanning, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Waiting for therapy planning");
-        }
 
-        private void SetRemittanceStatusUnread(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Unread, OPUSmessage.MessageGUID);
-            Refresh();
-            AuditRemittanceChangeStatus("Unread");
-        }
 
-        /// <summary>
-        /// Unlike the other status handlers, this one writes no audit entry.
-        /// </summary>
-        private void SetRemittanceStatusRequested(object sender, RoutedEventArgs e)
-        {
-            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
-                                                                      .Tag as
-                                                                  OPUS.BusinessLogic.
-                                                                  	Entities.
-                                                                  	Remittance;
-            
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.Enums.RemittanceStatusEnum.Requested, OPUSmessage.MessageGUID);
-
-            Refresh();
-        }
 
         /// <summary>
         /// Stores a received dialogue in the patient journal and marks it read. It only does this

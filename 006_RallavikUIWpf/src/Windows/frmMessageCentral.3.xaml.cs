@@ -39,7 +39,180 @@ namespace Rallavik.UI.Wpf.Windows
 
         #region Status refused, allocated and queued
 
+        private void SetRemittanceStatusRead(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage =
+				(sender as MenuItem).Tag as OPUS.BusinessLogic.Entities.Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.READ, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Read");
+        }
 
+        private void SetRemittanceStatusQueued(object sender, RoutedEventArgs e)
+        {
+            try
+            {
+                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                          .Tag as
+                                                                      OPUS.BusinessLogic.
+                                                                          Entities.
+                                                                          Remittance;
+                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.QUEUED, OPUSmessage.MessageGUID);
+                Refresh();
+                AuditRemittanceChangeStatus("Queued");
+            }
+            catch (Exception ex)
+            {
+
+                UserMessage.ShowError(ex.Message);
+            }
+        }
+
+        private void SetRemittanceStatusAllocated(object sender, RoutedEventArgs e)
+        {
+            try
+            {
+                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                          .Tag as
+                                                                      OPUS.BusinessLogic.
+                                                                          Entities.
+                                                                          Remittance;
+                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.ALLOCATED, OPUSmessage.MessageGUID);
+                Refresh();
+                AuditRemittanceChangeStatus("Allocated");
+            }
+            catch (Exception ex)
+            {
+
+                UserMessage.ShowError(ex.Message);
+             
+            }
+        }
+
+        /// <summary>
+        /// Only these three status handlers catch errors and show them, so a failure here does not
+        /// reach the caller.
+        /// </summary>
+        private void SetRemittanceStatusRefused(object sender, RoutedEventArgs e)
+        {
+            try
+            {
+                OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                          .Tag as
+                                                                      OPUS.BusinessLogic.
+                                                                          Entities.
+                                                                          Remittance;
+                OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.REFUSED, OPUSmessage.MessageGUID);
+                Refresh();
+                AuditRemittanceChangeStatus("Refused");
+            }
+            catch (Exception ex)
+            {
+
+
+                UserMessage.ShowError(ex.Message);
+            }
+        }
+
+        private void SetRemittanceStatusRemittanceResponseReceived(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.REMITTANCE_RESPONSE_RECEIVED, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Remittance response received");
+        }
+
+        private void SetRemittanceStatusWaitingForRemittanceResponse(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.WAITING_FOR_REMITTANCE_RESPONSE, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Waiting for remittance response");
+        }
+
+        private void SetRemittanceStatusTreatmentComplete(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.TREATMENT_COMPLETE, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Treatment complete");
+        }
+
+        private void SetRemittanceStatusUnderTreatment(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.UNDER_TREATMENT, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Under treatment");
+        }
+
+        private void SetRemittanceStatusWaitingForPatientTreatment(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.WAITING_FOR_PATIENT_TREATMENT, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Waiting for therapy reatment");
+        }
+
+        private void SetRemittanceStatusWaitingForTherapyPlanning(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.WAITING_FOR_THERAPY_PLANNING, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Waiting for therapy planning");
+        }
+
+        private void SetRemittanceStatusUnread(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.UNREAD, OPUSmessage.MessageGUID);
+            Refresh();
+            AuditRemittanceChangeStatus("Unread");
+        }
+
+        /// <summary>
+        /// Unlike the other status handlers, this one writes no audit entry.
+        /// </summary>
+        private void SetRemittanceStatusRequested(object sender, RoutedEventArgs e)
+        {
+            OPUS.BusinessLogic.Entities.Remittance OPUSmessage = (sender as MenuItem)
+                                                                      .Tag as
+                                                                  OPUS.BusinessLogic.
+                                                                  	Entities.
+                                                                  	Remittance;
+            
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(OPUS.BusinessLogic.RemittanceStatusEnum.REQUESTED, OPUSmessage.MessageGUID);
+
+            Refresh();
+        }
 
         #endregion
 

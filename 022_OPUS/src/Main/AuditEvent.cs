@@ -113,6 +113,8 @@ namespace OPUS.Main
         // new: 007 Journal's file deletions and the auto-reader status change name these (the next free numbers).
         DeleteFileHandling = 127, DeleteFileHandlingPermanently = 128, DeleteFileHandlingReason = 129, JournalToAutoReaderStatus = 125,
         // new (s9): 007's Service audits the print of an external message (OpusGlobal's PrintExternalMessage).
-        PrintedEverything_ExternalMessage = 126
+        PrintedEverything_ExternalMessage = 126,
+        // new (s9): 006's message centre audits a referral's status set by hand (AuditRemittanceChangeStatus); the next free number.
+        REMITTANCE_CHANGE_STATUS = 130
     }
 }

@@ -1,0 +1,25 @@
+// Written from its callers (the referral status items of the message list, frmMessageCentral.3): the audit row of a
+// status set by hand, as the response window audits its send and save (frmRemittanceResponse's AuditRemittanceResponse*).
+using OPUS.Data.Main;
+using OPUS.Global;
+
+namespace Rallavik.UI.Wpf.Windows
+{
+    public partial class frmMessageCentral
+    {
+        private void AuditRemittanceChangeStatus(string status)
+        {
+            var global = OpusGlobal.Instance();
+
+            global.AuditAddRecord(null, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID,
+                                                               ((Actor)global.ActiveBusiness).ActorID,
+                                                               ((Actor)global.ActiveCustomer).ActorID,
+                                                               OPUS.Main.AuditTable.UNKNOWN,
+                                                               0, 0,
+                                                               OPUS.Main.AuditType.Update,
+                                                               OPUS.Main.AuditEvent.REMITTANCE_CHANGE_STATUS,
+                                                               OPUS.Main.AuditSeverity.Information,
+                                                               "Change remittance status: " + status, false));
+        }
+    }
+}
