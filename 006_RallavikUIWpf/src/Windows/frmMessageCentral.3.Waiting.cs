@@ -196,12 +196,6 @@ namespace Rallavik.UI.Wpf.Windows
             return messageIsForThisPatient;
         }
 
-        private void CreateNote(object sender, RoutedEventArgs e)
-        {
-            MessageBroker.Instance().PostMessage(this, new OpenDialogueEventArgs
-                                                           {Type = OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.DialogueNote});
-        }
-
         private void ViewDialogue(object sender, RoutedEventArgs e)
         {
             var dialogue = (sender as MenuItem).Tag as OPUS.BusinessLogic.Entities.Dialogue;

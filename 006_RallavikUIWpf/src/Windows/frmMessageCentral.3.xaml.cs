@@ -324,5 +324,11 @@ namespace Rallavik.UI.Wpf.Windows
             OPUS.BusinessLogic.Facade.Dialogue.SetDialogStatus(OPUS.BusinessLogic.Enums.DialogueStatusEnum.UNREAD, OPUSmessage.MessageGUID);
             Refresh();
         }
+
+        private void CreateNote(object sender, RoutedEventArgs e)
+        {
+            MessageBroker.Instance().PostMessage(this, new OpenDialogueEventArgs
+                                                           {Type = OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.DIALOGUE_NOTE});
+        }
     }
 }
