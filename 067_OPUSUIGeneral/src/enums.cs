@@ -314,7 +314,9 @@ namespace OPUS.UI.General
 		// 007's turnover window (frmOmsetn, s9) prints its grid with UsePrinterDialog (a plain report, the Standard profile) and
 		// the cash diary receipt with Posts (the Receipt profile).
 		UsePrinterDialog = Standard,
-		Posts = Receipt
+		Posts = Receipt,
+		// 006's ctrlAdverseReport prints the Norwegian adverse-reaction report (rpt_AdverseReport_NO) with it: a plain report, the Standard profile.
+		DynamicPrintout = Standard
 	}
 
 	/// <summary>
