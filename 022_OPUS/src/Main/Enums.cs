@@ -446,7 +446,7 @@ namespace OPUS.Main
         Agresso = 11,
         // 032's BusinessUI hides the company-texts box in the Swedish document-management type (SFM); no bit is left:
         // new, the first free value that no member holds (the type is compared whole).
-        SFMDocMang = 7
+        SFMDocMang = 12
     }
 
     [Serializable]
