@@ -15,6 +15,7 @@ using System.Windows.Forms;
 
 using OPUS.General;
 using OPUS.DataAccess.Dental.TandenV5;
+using Gender = OPUS.DataAccess.Dental.TandenV5.Gender; // 022 OPUS.Main has a Gender of its own (006)
 using OPUS.Main;
 #endregion
 namespace OPUS.DataAccess.Dental

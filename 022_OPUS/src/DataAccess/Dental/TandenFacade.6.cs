@@ -7,6 +7,7 @@ using System.Data;
 using System.Data.SqlClient;
 using System;
 using OPUS.DataAccess.Dental.TandenV8;
+using Gender = OPUS.DataAccess.Dental.TandenV8.Gender; // 022 OPUS.Main has a Gender of its own (006)
 using log4net;
 
 namespace OPUS.DataAccess.Dental
