@@ -879,6 +879,9 @@ namespace OPUS.Main
         // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
         Order = 1539,
         // 007's account setup (frmCfgAccLink, s9) asks the export right of the company's economy: the economy export entity.
-        CompanyECO = Economy_Export
+        CompanyECO = Economy_Export,
+        // 032's frmExternalService (s9) licenses the dental-care web service's tab by this right; no seed registers it: new,
+        // the next free number.
+        DentalpleieWeb = 1540
     }
 }

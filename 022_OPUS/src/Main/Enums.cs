@@ -61,6 +61,9 @@ namespace OPUS.Main
         // one's); the first commit gives them no number: new, the next unused numbers.
         JournalEntry = 8,
         Dental = 9,
+        // 032's ctrlWebServiceTab (s9) reads the whole database's scope and the logged-on user's under these names.
+        Global = Database,
+        AppLoggedOnUser = User,
     }
 
     /// <summary>
@@ -302,7 +305,10 @@ namespace OPUS.Main
         AccountingProgram = 18,
         // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
         // first commit: new, the next unused number.
-        Schools = 19
+        Schools = 19,
+        // 032's frmExternalService (s9) licenses the OPUSWeb/EhelseSSL tabs in this type; no value in the first commit: new,
+        // the next unused number.
+        Lavtrofast = 20
     }
 
     [Serializable]

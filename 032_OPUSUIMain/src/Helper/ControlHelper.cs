@@ -9,6 +9,16 @@ namespace OPUS.UI.Main.Helper
 {
     public class ControlHelper
     {
+        // Written from its caller (ctrlWebServiceTab, s9): a column's number as a member of the default's enum; a
+        // missing or unparsable value gives the default.
+        public object ParseIntToEnum(object value, Enum defaultValue)
+        {
+            int number;
+            if (value == null || value == DBNull.Value || !int.TryParse(value.ToString(), out number))
+                return defaultValue;
+            return Enum.ToObject(defaultValue.GetType(), number);
+        }
+
         public void FitTextToWinFormsLabel(int maxCharactersEachLine, Label label, int initialLabelHeight)
         {
             int labelHeight = initialLabelHeight;

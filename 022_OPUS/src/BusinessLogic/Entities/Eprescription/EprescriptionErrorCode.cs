@@ -8,6 +8,8 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         // The FM's return codes (Returkode) that 021's reply mapper converts: OK and AUT_FEIL are the two codes the
         // controllers above test under their own names; the first commit gives no number for the others (new).
         OK = NONE,
+        // 032's frmExternalService (s9) tests the FM user's creation under this name.
+        None = NONE,
         AUT_FEIL = USER_NOT_AUTHORIZED,
         ATA_FEIL = 2,
         POL_FEIL = 3,

@@ -56,7 +56,47 @@ namespace OPUS.DataAccess.Main.ExternalService
             SolvonoReportDeflection,
             PatientTransaksjonsJournal = LANVIVIO,
             // 007's Journal (s8): the e-prescription service under another name.
-            EPrecription = eRecept
+            EPrecription = eRecept,
+            // 032's frmExternalService/ctrlWebServiceTab (s9) name services of another version. The same service under
+            // another name: E-resept Forskrivningsmodul is ServiceID 9 (070's seed), the window's "ServiceID = 28"
+            // order-id row and the SFM-ID service are E-resept SFM (28, ExternalServiceModifier), the PACS host/port
+            // service is Sectra Pacs (25), the production PayEx is PayEx (18).
+            EreseptForskrivningsModul = eRecept_Norway,
+            Tadek = eRecept_SFM,
+            ExternalServiceAeoWebService = eRecept_SFM,
+            ExternalServicePacsWebService = Sectra,
+            PayExProduction = PayEx,
+            // The others: no SQL or seed row gives their ServiceID; new, the next free values.
+            OPUSWeb = 32,
+            EhelseSSL = 33,
+            EhelseTLS = 34,
+            Dentalweb = 35,
+            DentalwebV2 = 36,
+            OPUSMedHealth = 37,
+            ForskrivningsModul = 38,
+            OpusFake_Tillitsrammeverket = 39,
+            Dentalweb_Norge_Avtaleregister = 40,
+            Dentalweb_Norge_HelfoERV = 41,
+            HelseID = 42,
+            ExternalServiceHelseIDWebService = HelseID,
+            LaboratoryIntegration = 43,
+            TadekOrder = 44,
+            Dentalweb_Danmark = 45,
+            Dentalweb_Norge_Oversiktskort = 46,
+            EdifactFraSkatteetatenV3 = 47,
+            Dentalweb_Norge_EformidlingBasisForderingV3 = 48,
+            Dentalweb_Norge_EformidlingBasisForderingOppgjorsmeldingV3 = 49,
+            PayExLisa = 50,
+            PayExJonas = 51,
+            PayExMock = 52,
+            OPUS_Online_Boking = 53,
+            OPUS_Laboratorie = 54,
+            Azures_VALPro = 55,
+            WebServiceTeleDent = 56,
+            WebServiceForins = 57,
+            WebServiceExternalIdAuthorization = 58,
+            ExternalServiceMaskinportenWebService = 59,
+            WebServiceCertificateLogin = 60
         }
 
         public enum ButtonName
