@@ -1289,6 +1289,7 @@ namespace OPUS.Main
             this.mnuExternalServicesDatabase.Name = "mnuExternalServicesDatabase";
             this.mnuExternalServicesDatabase.Size = new Size(239, 22);
             this.mnuExternalServicesDatabase.Text = "External Services";
+            this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
             //
             // mnuArrivalRegister
             //

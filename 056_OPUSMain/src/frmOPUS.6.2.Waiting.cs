@@ -34,63 +34,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.TVR2008);
         }
 
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        /// <summary>
-        /// Open external services for the active provider
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesThisProvider_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Actor,
-                    OpusGlobal.Instance().ActiveEmployee.ActorID);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        /// <summary>
-        /// Open external services under database
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesDatabase_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Database, -1);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        private void OpenExternalService()
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Business,
-                    OpusGlobal.Instance().ActiveBusiness.ActorID);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenInitialBalance' does not exist in the current context
         private void mnuTreatmentPeriod2_Click(object sender, EventArgs e)
         {
@@ -167,17 +110,6 @@ namespace OPUS.Main
 
         }
 
-
-        // waits for: OpenExternalService, which waits itself
-        /// <summary>
-        /// Open external services under ALVENIA
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesBusiness_Click(object sender, EventArgs e)
-        {
-            OpenExternalService();
-        }
 
         // waits for: OpenAuthorizationAssignment, which waits itself
         private void mnuAuthorizationAssignment_Click(object sender, EventArgs e)

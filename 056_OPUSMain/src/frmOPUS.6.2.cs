@@ -926,6 +926,70 @@ namespace OPUS.Main
             }
         }
 
+        /// <summary>
+        /// Open external services for the active provider
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuExternalServicesThisProvider_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                UI.Main.frmExternalService frmExternalService =
+                    new UI.Main.frmExternalService(ExternalServiceValidFor.Actor,
+                    OpusGlobal.Instance().ActiveEmployee.ActorID);
+                frmExternalService.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Open external services under database
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuExternalServicesDatabase_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                UI.Main.frmExternalService frmExternalService =
+                    new UI.Main.frmExternalService(ExternalServiceValidFor.Database, -1);
+                frmExternalService.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenExternalService()
+        {
+            try
+            {
+                UI.Main.frmExternalService frmExternalService =
+                    new UI.Main.frmExternalService(ExternalServiceValidFor.Business,
+                    OpusGlobal.Instance().ActiveBusiness.ActorID);
+                frmExternalService.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Open external services under ALVENIA
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuExternalServicesBusiness_Click(object sender, EventArgs e)
+        {
+            OpenExternalService();
+        }
+
         private void frmOPUS_Paint(object sender, PaintEventArgs e)
         {
             CheckDisableClipboard();

@@ -179,6 +179,7 @@ namespace OPUS.Main
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
             this.mnuEmailSettings.Click += new EventHandler(this.mnuEmailSettings_Click);
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
+            this.mnuExternalServicesThisProvider.Click += new EventHandler(this.mnuExternalServicesThisProvider_Click);
             SetUp(this.mnuArrivalRegister2, "mnuArrivalRegister2", "Arrival register");
             this.mnuArrivalRegister2.Click += new EventHandler(this.mnuArrivalRegister2_Click);
 
@@ -232,6 +233,7 @@ namespace OPUS.Main
             SetUp(this.mnuDentalRecordTexts, "mnuDentalRecordTexts", "Dental record texts");
             SetUp(this.mnuAppmtsRecallSetup2, "mnuAppmtsRecallSetup2", "Appointments and recall");
             SetUp(this.mnuExternalServicesBusiness, "mnuExternalServicesBusiness", "External services");
+            this.mnuExternalServicesBusiness.Click += new EventHandler(this.mnuExternalServicesBusiness_Click);
             SetUp(this.mnuBusinessDimensions, "mnuBusinessDimensions", "Dimensions");
 
             // mnuALVENIA

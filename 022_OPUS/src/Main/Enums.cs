@@ -64,6 +64,8 @@ namespace OPUS.Main
         // 032's ctrlWebServiceTab (s9) reads the whole database's scope and the logged-on user's under these names.
         Global = Database,
         AppLoggedOnUser = User,
+        // 056's main window opens the active provider's services under this name.
+        Actor = Employee,
     }
 
     /// <summary>
