@@ -36,6 +36,9 @@ namespace OPUSMain.Tests
         [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         [InlineData("mnuPaymentTerminal", "OpenSetupWorkstationPaymentTerminal")] // Options > This workstation > Payment terminal
         [InlineData("mnuReprintReconciliation", "OpenReprintReconciliation")] // Accounting > Reprint reconciliation: 032's reprint
+        [InlineData("mnuExternalServicesThisProvider", "mnuExternalServicesThisProvider_Click")] // Options > Active provider > External services: 032's window
+        [InlineData("mnuExternalServicesDatabase", "mnuExternalServicesDatabase_Click")] // Options > All providers > External services
+        [InlineData("mnuExternalServicesBusiness", "OpenExternalService")] // ALVENIA > External services
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
