@@ -1,0 +1,64 @@
+using System;
+using System.Data;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using OPUS.General;
+using OPUS.Global;
+using OPUS.Main;
+using OPUS.UI.Main;
+using OPUS.WebService;
+using Xunit;
+
+namespace UIMain.Tests
+{
+    public class ExternalServiceTests
+    {
+        // The services as the server hands them (ExternalService joined with RegExternalService).
+        private class Services : MainWebService
+        {
+            public override DataSet GetExternalServices(ExternalServiceValidFor IsValidFor, int OwnerId)
+            {
+                var t = new DataTable("ExternalService");
+                t.Columns.Add("ExternalServiceGUID", typeof(Guid));
+                t.Columns.Add("ServiceID", typeof(short));
+                t.Columns.Add("DisplayFields", typeof(int));
+                t.Columns.Add("Active", typeof(bool));
+                t.Columns.Add("TestMode", typeof(bool));
+                t.Columns.Add("Certificate_GUID", typeof(Guid));
+                foreach (string c in ("ServiceName URL URL2 UserName Password Description CertificateType ValidFor DefaultUrl DefaultUrl2 " +
+                    "DefaultUrlPRIVILIX ButtonCaptions ExternalSourceId ProxyAddress ExternalOrderId BellarenExternalID BellarenDivision " +
+                    "BellarenVoucherType BellarenUserName MerchantID").Split(' '))
+                    t.Columns.Add(c);
+                t.Rows.Add(Guid.NewGuid(), (short)28, 4097, true, false, DBNull.Value, "E-resept SFM", "", "", "", "", "", null, "0");
+                t.Rows.Add(Guid.NewGuid(), (short)25, 1025, true, false, DBNull.Value, "Sectra Pacs", "", "", "", "", "", null, "0");
+                var ds = new DataSet();
+                ds.Tables.Add(t);
+                return ds;
+            }
+        }
+
+        [Fact]
+        public void OnlyTheServicesTheInstallIsLicensedForCanBeEdited()
+        {
+            OpusGlobal.Instance().LoginInfo = new LoginInfo { DatabaseName = "OPUS" };
+            OpusGlobal.Instance().MainWebService = new Services();
+            try
+            {
+                using (var form = new frmExternalService(ExternalServiceValidFor.Database, -1))
+                {
+                TabPage[] tabs = (TabPage[])typeof(frmExternalService).GetField("tabPages", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
+                Func<string, string, Control> field = (tab, name) => tabs.Single(p => p.Name == tab).Controls[0].Controls.Find(name, true)[0];
+                Assert.True(field("tp28", "txtUrl").Enabled);   // the SFM service (the other version's order-id service): licensed
+                Assert.False(field("tp25", "txtUrl").Enabled);  // the PACS service: no licence rule, read only
+                Assert.Equal("Hostname/IP", field("tp25", "lblUrl").Text);
+                }
+            }
+            finally
+            {
+                OpusGlobal.Instance().MainWebService = null;
+                OpusGlobal.Instance().LoginInfo = null;
+            }
+        }
+    }
+}
