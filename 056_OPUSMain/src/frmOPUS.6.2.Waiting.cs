@@ -28,63 +28,6 @@ namespace OPUS.Main
             OpenInfoChannel();
         }
 
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        /// <summary>
-        /// Open external services for the active provider
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesThisProvider_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Actor,
-                    OpusGlobal.Instance().ActiveEmployee.ActorID);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        /// <summary>
-        /// Open external services under database
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesDatabase_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Database, -1);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
-        private void OpenExternalService()
-        {
-            try
-            {
-                UI.Main.frmExternalService frmExternalService =
-                    new UI.Main.frmExternalService(ExternalServiceValidFor.Business,
-                    OpusGlobal.Instance().ActiveBusiness.ActorID);
-                frmExternalService.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmAuthorizationAssignment' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenAuthorizationAssignment()
         {
@@ -128,17 +71,6 @@ namespace OPUS.Main
 
         }
 
-
-        // waits for: OpenExternalService, which waits itself
-        /// <summary>
-        /// Open external services under ALVENIA
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuExternalServicesBusiness_Click(object sender, EventArgs e)
-        {
-            OpenExternalService();
-        }
 
         // waits for: OpenAuthorizationAssignment, which waits itself
         private void mnuAuthorizationAssignment_Click(object sender, EventArgs e)

@@ -41,6 +41,9 @@ namespace OPUSMain.Tests
         [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
         [InlineData("mnuPredefinedRecordTexts", "You are not logged in.")] // Options - all providers > Predefined record texts: 032's screen
         [InlineData("mnuPredefinedMacros", "frmMacro")]                 // Options - all providers > Predefined macros: 032's macros
+        [InlineData("mnuExternalServicesThisProvider", "mnuExternalServicesThisProvider_Click")] // Options > Active provider > External services: 032's window
+        [InlineData("mnuExternalServicesDatabase", "mnuExternalServicesDatabase_Click")] // Options > All providers > External services
+        [InlineData("mnuExternalServicesBusiness", "OpenExternalService")] // ALVENIA > External services
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))

@@ -895,6 +895,9 @@ namespace OPUS.Main
         Kassadagbok_ = 1565,
         FileTransfer = 1566,
         BILLING = 1567,
-        BusinessLicense = 1568
+        BusinessLicense = 1568,
+        // 032's frmExternalService (s9) licenses the dental-care web service's tab by this right; no seed registers it: new,
+        // the next free number.
+        DentalpleieWeb = 1540
     }
 }
