@@ -28,6 +28,10 @@ namespace OPUS.UI.Main
         ActiveEmployee = Employee,
         Prescription = EmployeeEPrescription,
         // 018's health declaration: the active employee signs it (frmHealth.sign stores ActiveEmployee as SignEmployee_ID)
-        SignHealth = Employee
+        SignHealth = Employee,
+        // 018's frmMunicipalityTypeSupport: the provider's own password, and the statistics password the business and
+        // organisation selections share (the turnover super password, Business3, as cPW_Super_Oms)
+        OpusDentalProvider = Employee,
+        OpusDentalStatistics = Business3
     }
 }

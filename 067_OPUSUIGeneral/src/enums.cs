@@ -316,7 +316,9 @@ namespace OPUS.UI.General
 		UsePrinterDialog = Standard,
 		Posts = Receipt,
 		// 006's ctrlAdverseReport prints the Norwegian adverse-reaction report (rpt_AdverseReport_NO) with it: a plain report, the Standard profile.
-		DynamicPrintout = Standard
+		DynamicPrintout = Standard,
+		// 018's frmMunicipalityTypeSupport prints its grid (rptDynamicDataset) with it: a plain report, the Standard profile.
+		GroupedByEntityType = Standard
 	}
 
 	/// <summary>

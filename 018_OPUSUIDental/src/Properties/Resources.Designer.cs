@@ -910,6 +910,204 @@ namespace OPUS.UI.Dental.Properties {
             }
         }
         
+        internal static string frmMunicipalityTypeSupport_NoAddress {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_NoAddress", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_NoStatusSelected {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_NoStatusSelected", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_OldTreatmentWarning {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_OldTreatmentWarning", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_Period {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_Period", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_RecentPeriodWarning {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_RecentPeriodWarning", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_StatusManualHandling {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_StatusManualHandling", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_StatusOK {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_StatusOK", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_StatusPartiallyApproved {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_StatusPartiallyApproved", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_Text {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_Text", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_ToBeforeFrom {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_ToBeforeFrom", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_Total {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_Total", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_chkStatusApproved {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_chkStatusApproved", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_chkStatusManualHandling {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_chkStatusManualHandling", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_chkTo {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_chkTo", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_cmdClose {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_cmdClose", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_cmdSelect {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_cmdSelect", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colClaimIDs {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colClaimIDs", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colDate {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colDate", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colDistrict {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colDistrict", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colName {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colName", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colNo {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colNo", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colReferencePrice {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colReferencePrice", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colStatus {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colStatus", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colSteReferencePrice {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colSteReferencePrice", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colSupportAmount {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colSupportAmount", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_colSupportPercent {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_colSupportPercent", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_lblFrom {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_lblFrom", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_lblStatus {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_lblStatus", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_optBusiness {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_optBusiness", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_optDailyTotals {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_optDailyTotals", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_optEnterprise {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_optEnterprise", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_optName {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_optName", resourceCulture);
+            }
+        }
+        
+        internal static string frmMunicipalityTypeSupport_optProvider {
+            get {
+                return ResourceManager.GetString("frmMunicipalityTypeSupport_optProvider", resourceCulture);
+            }
+        }
+        
         internal static string frmPaymentSpecification_MunicipalAmount {
             get {
                 return ResourceManager.GetString("frmPaymentSpecification_MunicipalAmount", resourceCulture);

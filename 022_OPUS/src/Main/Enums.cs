@@ -806,7 +806,11 @@ namespace OPUS.Main
         EditOthers = All,
         Administrate = Admin,
         ElderixDoEdit = Modify,
-        ElderixDoChangeJournal = Modify
+        ElderixDoChangeJournal = Modify,
+        // 018's frmMunicipalityTypeSupport disables its select button with it when the user is not connected to the
+        // chosen provider/clinic/organisation: a right no user holds; no bit is free, so every bit at once (HasAccess
+        // asks all the requested bits).
+        NoUserRight = ~NotSet
     }
 
     [Serializable]

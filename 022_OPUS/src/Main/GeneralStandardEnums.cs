@@ -185,7 +185,11 @@ namespace OPUS.Main
         SubmittedNoAnswer = None,
         AutomaticRejection = NotOk,
         // 018's frmTVR2008List status change: an answer under manual handling (Processed) keeps the claim's status
-        IsProcessed = ManualHandling
+        IsProcessed = ManualHandling,
+        // 018's frmMunicipalityTypeSupport: its "approved" box takes these with Accepted (an answer after the
+        // officer's individual handling, VF, and a partial approval) and shows each as approved/partly approved
+        AcceptedIndividual = OKByManual,
+        PartiallyApprovedIndividual = PartiallyApproved
     }
 
     public enum FKRfrStatus

@@ -10,6 +10,8 @@ namespace OPUS.BusinessLogic.Enums
         Enterprise = 4,
         EmployeeBusiness = 5,
         // 055's appointment statistics: one employee at the active provider clinic (business), EmployeeBusiness.
-        EmployeeAtProviderClinic = EmployeeBusiness
+        EmployeeAtProviderClinic = EmployeeBusiness,
+        // 018's frmMunicipalityTypeSupport: the active provider (employee) at the active clinic.
+        Provider = Employee
     }
 }
