@@ -43,6 +43,8 @@ namespace OPUS.Main
             this.mnuRivr = new System.Windows.Forms.ToolStripMenuItem();
             this.toolStripSeparator5 = new System.Windows.Forms.ToolStripSeparator();
             this.mnuTurnoverSurvey = new System.Windows.Forms.ToolStripMenuItem();
+            this.toolStripSeparatorMunicipalityTypeSupport = new System.Windows.Forms.ToolStripSeparator();
+            this.mnuMunicipalityTypeSupport = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuPaymentSurvey = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuPaymentSurvey2 = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuPayableSurvey = new System.Windows.Forms.ToolStripMenuItem();
@@ -588,6 +590,8 @@ namespace OPUS.Main
             this.mnuPaymentSurvey2,
             this.mnuPayableSurvey,
             this.mnuPatientBalanceReport,
+            this.toolStripSeparatorMunicipalityTypeSupport,
+            this.mnuMunicipalityTypeSupport,
             this.mnuOpusEconomy,
             this.mnuClaimFK_FK65Plus_Patient,
             this.mnuReconciliation,
@@ -704,6 +708,14 @@ namespace OPUS.Main
             this.mnuTurnoverSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuTurnoverSurvey.Text = "Turnover Survey";
             this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
+            // toolStripSeparatorMunicipalityTypeSupport
+            this.toolStripSeparatorMunicipalityTypeSupport.Name = "toolStripSeparatorMunicipalityTypeSupport";
+            this.toolStripSeparatorMunicipalityTypeSupport.Size = new System.Drawing.Size(245, 6);
+            // mnuMunicipalityTypeSupport
+            this.mnuMunicipalityTypeSupport.Name = "mnuMunicipalityTypeSupport";
+            this.mnuMunicipalityTypeSupport.Size = new System.Drawing.Size(248, 22);
+            this.mnuMunicipalityTypeSupport.Text = "Municipality Type Support";
+            this.mnuMunicipalityTypeSupport.Click += new System.EventHandler(this.mnuMunicipalityTypeSupport_Click);
             // mnuPaymentSurvey
             this.mnuPaymentSurvey.Name = "mnuPaymentSurvey";
             this.mnuPaymentSurvey.Size = new System.Drawing.Size(248, 22);

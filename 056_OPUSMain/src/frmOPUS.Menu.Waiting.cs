@@ -25,30 +25,6 @@ namespace OPUS.Main
     public sealed partial class frmOPUS : frmBase
     {
 
-
-        // waits for: The type or namespace name 'frmMunicipalityTypeSupport' could not be found
-        private void OpenMunicipalityTypeSupport()
-        {
-            try
-            {
-                this.Refresh();
-
-                // Only one instance is kept. An existing form is passed to OpenForm again, not
-                // recreated.
-                frmMunicipalityTypeSupport frm = (frmMunicipalityTypeSupport)this.GetOpenedForm(typeof(frmMunicipalityTypeSupport));
-                if (frm == null)
-                {
-                    frm = new frmMunicipalityTypeSupport();
-                }
-                // open the listform
-                this.OpenForm(frm, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' (018's ValidateRequest stands in the left-out DentalClaimUI.6.Tanden.Waits.cs; the built FK openers came back); OpusGlobal.DelValidateRequest gets OpusGlobal_ValidateRequest with it
         /// <summary>
         /// Validate a TVR.
@@ -66,12 +42,6 @@ namespace OPUS.Main
                 // result.
                 return null;
             }
-        }
-
-        // waits for: OpenMunicipalityTypeSupport, which waits itself
-        private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
-        {
-            OpenMunicipalityTypeSupport();
         }
     }
 }

@@ -250,7 +250,33 @@ namespace OPUS.Main
             }
         }
 
-        // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
+        // mnuMunicipalityTypeSupport_Click: from RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS
+        private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
+        {
+            OpenMunicipalityTypeSupport();
+        }
+
+        private void OpenMunicipalityTypeSupport()
+        {
+            try
+            {
+                this.Refresh();
+
+                // Only one instance is kept. An existing form is passed to OpenForm again, not
+                // recreated.
+                frmMunicipalityTypeSupport frm = (frmMunicipalityTypeSupport)this.GetOpenedForm(typeof(frmMunicipalityTypeSupport));
+                if (frm == null)
+                {
+                    frm = new frmMunicipalityTypeSupport();
+                }
+                // open the listform
+                this.OpenForm(frm, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
         private void OpenReportTexts()
         {
