@@ -16,6 +16,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuAppointmentBook1", "You are not logged in.")]   // File > Appointment book: 055's book
         [InlineData("mnuToday", "You are not logged in.")]              // Archive > Today: 055's day list
         [InlineData("mnuTurnoverSurvey", "OpenTurnoverSurvey")]         // Accounting > Turnover survey
+        [InlineData("mnuMunicipalityTypeSupport", "frmMunicipalityTypeSupport_Load")] // Accounting > Municipality type support: 018's window
         [InlineData("mnuSkjemaTandbhdl14", "SkrivNoTrygdSkjema14")]     // Print > insurance form 2014
         [InlineData("mnuAppointments", "OpenAppointments")]             // Patient > Appointments
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
