@@ -1435,6 +1435,7 @@ namespace OPUS.UI.Main
             this.chkFiIndependentPractitioner.UseVisualStyleBackColor = true;
             this.chkFiIndependentPractitioner.Visible = false;
             this.chkFiIndependentPractitioner.CheckedChanged += new System.EventHandler(this.chkFiIndependentPractitioner_CheckedChanged);
+            this.chkFiIndependentPractitioner.Click += new System.EventHandler(this.chkFiIndependentPractitioner_Click);
             // 
             // txtNationalRegistryId
             // 

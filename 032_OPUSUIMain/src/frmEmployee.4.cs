@@ -752,6 +752,19 @@ namespace OPUS.UI.Main
                 SetModified(true);
             }
         }
+        private void chkFiIndependentPractitioner_Click(object sender, EventArgs e)
+        {
+            if (chkFiIndependentPractitioner.Checked)
+            {
+                frmNoDisconnectBookingTreatment frm = new frmNoDisconnectBookingTreatment();
+                frm.ShowDialog();
+                // Unchecks the box unless the dialog reports that validation passed.
+                if (!frm.didValidate)
+                {
+                    chkFiIndependentPractitioner.Checked = false;
+                }
+            }
+        }
         private void chkFiIndependentPractitioner_CheckedChanged(object sender, EventArgs e)
         {
             if (!_updatingData)

@@ -42,5 +42,39 @@ namespace UIMain.Tests
                 Assert.True(card.cmdSave.Enabled);
             }
         }
+
+        // Marking the employee an independent practitioner asks for the confirmation that no booking or treatment is
+        // disconnected: closed without it, the box is unchecked again; confirmed, it stays checked.
+        [Fact]
+        public void TheIndependentPractitionerBoxStaysCheckedOnlyWhenConfirmed()
+        {
+            using (frmEmployee card = new frmEmployee(7))
+            {
+                CheckBox box = (CheckBox)typeof(frmEmployee).GetField("chkFiIndependentPractitioner", Members).GetValue(card);
+                foreach (bool confirm in new[] { false, true })
+                {
+                    using (Timer timer = new Timer { Interval = 50 })
+                    {
+                        timer.Tick += delegate
+                        {
+                            foreach (Form form in Application.OpenForms)
+                            {
+                                if (form is frmNoDisconnectBookingTreatment && form.Visible)
+                                {
+                                    timer.Stop();
+                                    ((CheckBox)typeof(frmNoDisconnectBookingTreatment).GetField("chkConfirm", Members).GetValue(form)).Checked = confirm;
+                                    ((Button)typeof(frmNoDisconnectBookingTreatment).GetField(confirm ? "cmdOK" : "cmdCancel", Members).GetValue(form)).PerformClick();
+                                    return;
+                                }
+                            }
+                        };
+                        timer.Start();
+                        box.Checked = true;
+                        typeof(frmEmployee).GetMethod("chkFiIndependentPractitioner_Click", Members).Invoke(card, new object[] { box, EventArgs.Empty });
+                    }
+                    Assert.Equal(confirm, box.Checked);
+                }
+            }
+        }
     }
 }
