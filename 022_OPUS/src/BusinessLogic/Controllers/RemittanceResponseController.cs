@@ -115,6 +115,18 @@ namespace OPUS.BusinessLogic.Controllers
             return new Adapters.RemittanceResponseAdapter().ToBusiness(ds);
         }
 
+        // 006's message centre (s9): a response opened from the list is linked to the patient found for it, so that it is
+        // opened by its Customer_ID the next time.
+        public void UpdateRemittanceResponse(Entities.RemittanceResponse response)
+        {
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter>
+            {
+                new System.Data.SqlClient.SqlParameter("@Customer_ID", response.Customer_ID),
+                new System.Data.SqlClient.SqlParameter("@MessageGUID", response.MessageGUID)
+            };
+            OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("UPDATE MessageCentral SET Customer_ID = @Customer_ID WHERE MessageGUID = @MessageGUID", null, parameters);
+        }
+
         private static int ToInt(object value)
         {
             return value == System.DBNull.Value ? 0 : System.Convert.ToInt32(value);

@@ -18,6 +18,10 @@ namespace OPUS.BusinessLogic.Enums
         Update = 6,
         // 007's Journal (s8): the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6, s8).
         MessagesView = 7,
-        SentInMessagesView = 8
+        SentInMessagesView = 8,
+        // 006's message centre (frmMessageCentral.3): viewing a dialogue read-only, a saved one, a reply to a received one
+        Readonly = Edit,
+        Saved = SavedDialogue,
+        Response = Reply
     }
 }

@@ -60,6 +60,18 @@ namespace OPUS.BusinessLogic.Enums
         SpecialistServiceReport = 48,
         CooperationReport = 49,
         GalbemexNotification = 50,
-        GalbemexInvoice = 51
+        GalbemexInvoice = 51,
+        // 006's message centre (frmMessageCentral.3, another version's names): a requested referral and its response, a
+        // dialogue sent and received, the time request applied, therapy time, treatment cancelled and booking messages;
+        // no SQL gives them a value: the next free ones (s9). Its DialogueUpdate/DialogueNote/TimeBooking/TimeRequest are
+        // DIALOGUE_UPDATE/DIALOGUE_NOTE/TIMEBOOKING/TIMEREQUEST (the type is stored by name, so no second name is given)
+        RequestRemittance = 52,
+        RequestRemittanceResponse = 53,
+        DialogueSend = 54,
+        DialogueReceive = 55,
+        TimerequestApplied = 56,
+        TherapyTime = 57,
+        TreatmentCanceled = 58,
+        booking = 59
     }
 }

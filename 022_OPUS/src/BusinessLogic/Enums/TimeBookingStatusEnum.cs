@@ -3,6 +3,9 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum TimeBookingStatusEnum
     {
-        Unread = 1
+        Unread = 1,
+        // 006's message centre (frmMessageCentral.3's UpdateTimeBooking): a booking accepted or declined; the next free values
+        Accepted = 2,
+        Decline = 3
     }
 }
