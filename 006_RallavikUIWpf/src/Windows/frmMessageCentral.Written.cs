@@ -20,6 +20,7 @@ namespace Rallavik.UI.Wpf.Windows
         {
             InitializeComponent();
             DataContext = _messages;
+            JoinContextMenus();
             Loaded += (sender, e) => Refresh();
         }
 
