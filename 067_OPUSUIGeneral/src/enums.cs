@@ -260,6 +260,8 @@ namespace OPUS.UI.General
 		// with Smart, as a plain report chosen without asking (Standard, as Automatic).
 		PreviewLocal = PrintPreview,
 		Smart = Standard,
+		// 006's frmPatinetBalanceReport prints the balance list (rptPatientBalanceReport) with it: a plain report (Standard), s9.
+		FormatOnly = Standard,
 		// 055's SchedulerUI prints the day, the view and the patients from-to as plain reports with it: the Standard profile.
 		PrintAll = Standard,
 		// 007's frmUtskriftFakturor prints its invoice list (rptPrintListInvoices) with it: the List type.

@@ -17,9 +17,11 @@ namespace Syncfusion.Windows.Controls.Grid
             _grid = grid;
         }
 
+        private GridDataTable table;
+
         public GridDataTable Table
         {
-            get { return new GridDataTable(); }
+            get { return table ?? (table = new GridDataTable(_grid)); }
         }
 
         public GridDataView View
@@ -128,6 +130,49 @@ namespace Syncfusion.Windows.Controls.Grid
     public class GridDataTable
     {
         /// <summary>
+        /// A column sorted by a header click is first handed to SortColumnsChanging (006's frmPatinetBalanceReport sets a
+        /// comparer there); a column given a CustomComparer is sorted with it in the direction the handler sets.
+        /// </summary>
+        public GridDataTable(GridDataControl grid)
+        {
+            grid.Sorting += (sender, e) =>
+            {
+                var column = new GridDataSortColumn
+                {
+                    ColumnName = e.Column.SortMemberPath,
+                    SortDirection = e.Column.SortDirection == ListSortDirection.Ascending ? ListSortDirection.Descending : ListSortDirection.Ascending
+                };
+                if (SortColumnsChanging != null)
+                    SortColumnsChanging(grid, new GridDataSortColumnsChangingEventArgs(new[] { column }));
+                var view = CollectionViewSource.GetDefaultView(grid.ItemsSource) as ListCollectionView;
+                if (column.CustomComparer == null || view == null)
+                    return;
+                e.Handled = true;
+                e.Column.SortDirection = column.SortDirection;
+                view.CustomSort = new DirectedComparer(column.CustomComparer, column.SortDirection);
+            };
+        }
+
+        public event GridDataSortColumnsChangingEventHandler SortColumnsChanging;
+
+        private class DirectedComparer : System.Collections.IComparer
+        {
+            private readonly IComparer<object> _comparer;
+            private readonly int _sign;
+
+            public DirectedComparer(IComparer<object> comparer, ListSortDirection direction)
+            {
+                _comparer = comparer;
+                _sign = direction == ListSortDirection.Ascending ? 1 : -1;
+            }
+
+            public int Compare(object x, object y)
+            {
+                return _sign * _comparer.Compare(x, y);
+            }
+        }
+
+        /// <summary>
         /// The stand-in grid (a DataGrid) does not group rows: every row is always shown, so there is nothing to expand.
         /// </summary>
         public void ExpandAllGroups()
@@ -154,4 +199,23 @@ namespace Syncfusion.Windows.Controls.Grid
                 view.Refresh();
         }
     }
+
+    public class GridDataSortColumn
+    {
+        public string ColumnName { get; set; }
+        public ListSortDirection SortDirection { get; set; }
+        public IComparer<object> CustomComparer { get; set; }
+    }
+
+    public class GridDataSortColumnsChangingEventArgs : System.EventArgs
+    {
+        public GridDataSortColumnsChangingEventArgs(IList<GridDataSortColumn> addedItems)
+        {
+            AddedItems = addedItems;
+        }
+
+        public IList<GridDataSortColumn> AddedItems { get; private set; }
+    }
+
+    public delegate void GridDataSortColumnsChangingEventHandler(object sender, GridDataSortColumnsChangingEventArgs args);
 }

@@ -79,6 +79,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenPerioStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.PerioStatisticsView", "Rallavik.UI.Wpf.ViewModel.PerioStatisticsViewModel" } },
                 { typeof(OpenPediatricStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricsStatistics" } },
                 { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmEconomicScedularStatistic" } },
+                { typeof(OpenPatientBalanceReportEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPatinetBalanceReport" } },
             };
             HashSet<string> built = BuiltTypes();
             Assert.Contains("Rallavik.UI.Wpf.Windows.frmMdiChild", built);

@@ -42,6 +42,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.frmFKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
             { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
+            // 056's menu (Economy): the patients' balance report (the class keeps its first-commit name).
+            { typeof(OpenPatientBalanceReportEventArgs), new[] { "Windows.frmPatinetBalanceReport" } },
             { typeof(OpenPatientCategoryEventArgs), new[] { "Windows.frmPatientCategory" } },
             { typeof(OpenPatientCategoryStatisticsEventArgs), new[] { "Windows.frmPatientCategoryStatistics" } },
             { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Windows.frmPediatricResponsibility" } },
