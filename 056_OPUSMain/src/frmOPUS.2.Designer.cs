@@ -917,6 +917,7 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartInbox.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartInbox.Text = "Start Inbox";
             this.mnuEreceptNorwayStartInbox.Visible = false;
+            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
             // mnuEreceptNorwayPresInUse
             this.mnuEreceptNorwayPresInUse.Name = "mnuEreceptNorwayPresInUse";
             this.mnuEreceptNorwayPresInUse.Size = new System.Drawing.Size(138, 22);

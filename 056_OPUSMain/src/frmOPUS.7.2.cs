@@ -546,5 +546,106 @@ namespace OPUS.Main
 
             LoginToEPrescriptionFinland();
         }
+
+        /// <summary>
+        /// Runs only with the FM API present and a user id above 0. Both the "User" and the
+        /// "ExternalUser" table must hold a row. A missing row throws, and the error goes to
+        /// HandleError.
+        /// </summary>
+        public void EprescriptionNorwayUpdateUserInfo(object sender, OpusUserEventArgs ePrescriptionUserInfo)
+        {
+            try
+            {
+                if (_ePrescriptionController.IsFMApiAvailable() && ePrescriptionUserInfo.UserID > 0)
+                {
+                    DataSet empDtstOut = null;
+                    DataSet dsUser = _objGlobal.MainWebService.GetUserById(ePrescriptionUserInfo.UserID);
+                    bool isPrescriber = OPUS.General.OpusConvertDBNull.NullToBool(dsUser.Tables["User"].Rows[0]["EprescriptionPrescriber"]);
+                    bool isAssistant = OPUS.General.OpusConvertDBNull.NullToBool(dsUser.Tables["User"].Rows[0]["EprescriptionAssistant"]);
+                    string userName = OPUS.General.OpusConvertDBNull.NullToString(dsUser.Tables["User"].Rows[0]["FullName"]);
+                    string uploadedUserName = OPUS.General.OpusConvertDBNull.NullToString(dsUser.Tables["ExternalUser"].Rows[0]["Username"]);
+                    string uploadedPassword = OPUS.General.OpusConvertDBNull.NullToString(dsUser.Tables["ExternalUser"].Rows[0]["Password"]);
+                    EPrescriptionNorwayFMHelper ePrescriptionNorwayFMHelper = new EPrescriptionNorwayFMHelper();
+                    FMOrganization fmOrg = ePrescriptionNorwayFMHelper.GetFMOrganizationActiveUser();
+                    OPUS.BusinessLogic.Entities.Eprescription.Response ePrescriptionResponse = new OPUS.BusinessLogic.Entities.Eprescription.Response();
+
+                    // Nothing is written unless both the stored user name and the password are
+                    // present.
+                    if (!string.IsNullOrWhiteSpace(uploadedUserName) && !string.IsNullOrWhiteSpace(uploadedPassword))
+                    {
+                        // A prescriber whose EmployeeID is 0 falls through to the assistant
+                        // branch. If that branch does not apply either, nothing is written.
+                        if(isPrescriber && ePrescriptionUserInfo.EmployeeID >0)
+                        { 
+                            empDtstOut = _objGlobal.MainWebService.GetEmployeeDynamicByID(OPUS.Data.Main.EmployeeDataSelection.AllFields, ePrescriptionUserInfo.EmployeeID);
+                            if(empDtstOut !=null && ValidateEmployeeInformationForEPrescription(empDtstOut, true))
+                            {
+                                 ePrescriptionResponse = _ePrescriptionController.WriteUserInfo(empDtstOut.Tables[0].Rows[0], uploadedUserName, uploadedPassword, isPrescriber, userName, fmOrg.HerId);
+                            }
+                            else
+                            {
+                                return;
+                            }
+                        }
+                        else if (isAssistant && !string.IsNullOrWhiteSpace(userName))
+                        {
+                            ePrescriptionResponse = _ePrescriptionController.WriteUserInfo(null, uploadedUserName, uploadedPassword, isPrescriber, userName, fmOrg.HerId);
+                        }
+                        else
+                        {
+                            return;
+                        }
+
+                        // Only a non-Ok return code is reported. Success is silent.
+                        if (ePrescriptionResponse.ReturnCode != OPUS.BusinessLogic.Entities.Eprescription.EprescriptionErrorCode.Ok)
+                        {
+                            HandleEPrescriptionResponse(ePrescriptionResponse, uploadedUserName);
+                        }
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void StartEPrescriptionNorway()
+        {
+            // Set before the checks so that any failure is shown to the user.
+            _openForskrivningsModul = true;
+
+            if (EprescriptionOKToUse())
+            {
+                EprescriptionNorwayStartPolling();
+            }
+        }
+
+        public void EprescriptionNorwayStartPollingNotOpenFM(object sender, System.EventArgs e)
+        {
+            // skal bare gå hvis FM er i bruk
+            if (!OPUS.BusinessLogic.Const.General.UseFM)
+            {
+                return;
+            }
+
+            if (!OpusGlobal.Instance().IsEprescriptionNorwayServiceRunning())
+            {
+                return;
+            }
+
+            // Cleared so that the checks here and in CanContinuePolling show no messages. Running
+            // polling is stopped before it is started again.
+            _openForskrivningsModul = false;
+            if (_pollerController != null && _pollerController.IsPolling)
+            {
+                _pollerController.StopPolling();
+            }
+
+            if (EprescriptionOKToUse())
+            {
+                EprescriptionNorwayStartPolling();
+            }
+        }
     }
 }

@@ -45,6 +45,8 @@ namespace OPUS.Main
         // 056's main window audits a row added.
         Insert = AddRow,
         // 056's main window audits a patient's lock as a light change: an update.
-        Light = Update
+        Light = Update,
+        // 056's main window audits the prescription module opened as a system event.
+        SystemEvent = System
     }
 }

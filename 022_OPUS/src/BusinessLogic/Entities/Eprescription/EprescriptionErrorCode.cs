@@ -24,6 +24,11 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         NoErrorOccurred = OK,
         // 007's Journal (s8): OK as CodeOk; the FM library not found has no FM code: new.
         CodeOk = OK,
-        FMLibNotFound = 11
+        FMLibNotFound = 11,
+        // 056's main window (the FM polling and inbox): OK as Success and Ok; the message service not reached has no FM
+        // code: new.
+        Success = OK,
+        Ok = OK,
+        UnableToCommunicateWithMessageService = 12
     }
 }

@@ -13,6 +13,15 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         URP = 5,
         FRP = 6,
         TRP = 7,
-        REG = 8
+        REG = 8,
+        // 056's main window audits a prescription by these kinds (None: no registration, no audit); no number given: new.
+        None = 0,
+        Eresept = 9,
+        Eresept_Send = 10,
+        Eresept_Print = 11,
+        Fax = 12,
+        Spoken = 13,
+        Local = 14,
+        Discontinued = 15
     }
 }
