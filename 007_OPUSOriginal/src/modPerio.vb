@@ -5,7 +5,7 @@ Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 
-Partial Module modPerio
+Partial Public Module modPerio
     
     ''' <summary>
     ''' Holds the last perio ID printed by PrintPerio. It is overwritten on every pass of the print

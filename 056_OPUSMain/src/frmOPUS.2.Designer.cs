@@ -962,6 +962,7 @@ namespace OPUS.Main
             this.mnuDentalRecord2.Name = "mnuDentalRecord2";
             this.mnuDentalRecord2.Size = new System.Drawing.Size(215, 22);
             this.mnuDentalRecord2.Text = "Dental Record";
+            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
             // mnuInsuranceSettlement
             this.mnuInsuranceSettlement.Name = "mnuInsuranceSettlement";
             this.mnuInsuranceSettlement.Size = new System.Drawing.Size(215, 22);
@@ -972,6 +973,7 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Size = new System.Drawing.Size(215, 22);
             this.mnuPersDataActPrOut.Text = "Personal Data Act-printout";
             this.mnuPersDataActPrOut.Visible = false;
+            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // mnuSocialSecurityClaim
             this.mnuSocialSecurityClaim.Name = "mnuSocialSecurityClaim";
             this.mnuSocialSecurityClaim.Size = new System.Drawing.Size(215, 22);

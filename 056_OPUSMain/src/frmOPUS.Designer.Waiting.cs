@@ -9,8 +9,6 @@ namespace OPUS.Main
         // frmOPUS.2.Designer.cs
         private void WaitingHandlers_frmOPUS_2_Designer_cs()
         {
-            // line 923 (after the lines above were moved)
-            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // line 798
@@ -19,8 +17,8 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 918
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
-            // line 969
-            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
+            // line 924
+            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
         }
 
         // frmOPUS.3.Designer.cs

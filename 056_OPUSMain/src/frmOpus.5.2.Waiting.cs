@@ -41,50 +41,6 @@ namespace OPUS.Main
             OpenServiceFunctions();
         }
 
-        // waits for: 'Journal' does not contain a definition for 'PrintJournal' and no accessible extension method 'PrintJournal' accepting a first argument of type 'Journal' could be found
-        /// <summary>
-        /// After opening the record for printing, the open Journal form is found by type and
-        /// printed; if no Journal is open, nothing prints.
-        /// </summary>
-        private void mnuDentalRecord2_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenDentalRecord(true, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
-            Journal frm = (Journal)GetOpenedForm(typeof(Journal));
-            if (frm != null) {
-                frm.PrintJournal();
-            }
-        }
-
-        // waits for: 'modPerio' is inaccessible due to its protection level (007's Friend module modPerio, PrintParod)
-        /// <summary>
-        /// Prints each section in turn. An exception in any step stops the remaining printouts and
-        /// is reported once. The perio printout receives patientID -1 rather than actorID.
-        /// </summary>
-        private void PrintPersonalData(int actorID)
-        {
-            Refresh();
-            int patientID = -1;
-            bool showTeeth = true;
-            bool dialogPeriod = false;
-            object reg = null;
-
-            try {
-                modPrintOuts.PrintPatientInfo();
-                ObjUIScheduler.PrintAppointmentsByPatientID(actorID);
-                modPrintOuts.PrintJourn();
-                new UIDental().PrintHealthHistoryByPatientID(actorID);
-                modPrintOuts.PrintTechnicalScheme();
-                modPrintOuts.PrintTraumaScheme();
-                modPrintOuts.PrintReferrals();
-                modPrintOuts.PrintEpicrisis();
-                modPerio.PrintParod(patientID, showTeeth, dialogPeriod, reg);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found
         private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
         {
@@ -98,26 +54,5 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: PrintPersonalData, which waits itself
-        private void PrintPersonalDataActPrintOut()
-        {
-            try {
-                Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    PrintPersonalData(_objGlobal.ActiveCustomer.ActorID);
-                }
-            }
-            catch (Exception ex)
-            {
-            	HandleError(ex);
-            }
-        }
-
-        // waits for: PrintPersonalDataActPrintOut, which waits itself
-        private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
-        {
-            PrintPersonalDataActPrintOut();
-        }
     }
 }

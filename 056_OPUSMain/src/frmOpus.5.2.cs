@@ -1150,5 +1150,67 @@ namespace OPUS.Main
         {
             OpenInitialBalance(BalanceLoadType.ForTVR2008);
         }
+
+        /// <summary>
+        /// After opening the record for printing, the open Journal form is found by type and
+        /// printed; if no Journal is open, nothing prints.
+        /// </summary>
+        private void mnuDentalRecord2_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenDentalRecord(true, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
+            Journal frm = (Journal)GetOpenedForm(typeof(Journal));
+            if (frm != null) {
+                frm.PrintJournal();
+            }
+        }
+
+        /// <summary>
+        /// Prints each section in turn. An exception in any step stops the remaining printouts and
+        /// is reported once. The perio printout receives patientID -1 rather than actorID.
+        /// </summary>
+        private void PrintPersonalData(int actorID)
+        {
+            Refresh();
+            int patientID = -1;
+            bool showTeeth = true;
+            bool dialogPeriod = false;
+            object reg = null;
+
+            try {
+                modPrintOuts.PrintPatientInfo();
+                ObjUIScheduler.PrintAppointmentsByPatientID(actorID);
+                modPrintOuts.PrintJourn();
+                new UIDental().PrintHealthHistoryByPatientID(actorID);
+                modPrintOuts.PrintTechnicalScheme();
+                modPrintOuts.PrintTraumaScheme();
+                modPrintOuts.PrintReferrals();
+                modPrintOuts.PrintEpicrisis();
+                modPerio.PrintParod(patientID, showTeeth, dialogPeriod, reg);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void PrintPersonalDataActPrintOut()
+        {
+            try {
+                Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    PrintPersonalData(_objGlobal.ActiveCustomer.ActorID);
+                }
+            }
+            catch (Exception ex)
+            {
+            	HandleError(ex);
+            }
+        }
+
+        private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
+        {
+            PrintPersonalDataActPrintOut();
+        }
     }
 }
