@@ -99,7 +99,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
+        // waits for: The name 'NumberOfUnreadMessages' does not exist in the current context (re-checked s9)
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)
         {

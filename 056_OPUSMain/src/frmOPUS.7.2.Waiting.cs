@@ -111,7 +111,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'EArchiveFunctions' does not exist in the namespace 'OPUS.UI.Dental'
+        // waits for: The type or namespace name 'EArchiveFunctions' does not exist in the namespace 'OPUS.UI.Dental' (re-checked s9: 032's OPUS.UI.Main.EArchiveFunctions builds; the Dental one, with BackgroundTask_SyncEArchive_HealthScheme, stands nowhere)
         /// <summary>
         /// The journal is synced only if the health scheme sync leaves the result OK to continue.
         /// </summary>
@@ -246,7 +246,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: BackgroundTask_SyncEArchiveFromPrescriptionController, which waits itself
+        // waits for: UnregisteredPrescriptionFound, which waits itself (SentPrescriptionAdapter); then BackgroundTask_SyncEArchiveFromPrescriptionController
         /// <summary>
         /// Handlers are attached with +=, so calling this again on the same controller attaches
         /// each one a second time. The two SyncEArchive delegates are assigned and replace any

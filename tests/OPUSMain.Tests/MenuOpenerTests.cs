@@ -41,6 +41,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
         [InlineData("mnuPredefinedRecordTexts", "You are not logged in.")] // Options - all providers > Predefined record texts: 032's screen
         [InlineData("mnuPredefinedMacros", "frmMacro")]                 // Options - all providers > Predefined macros: 032's macros
+        [InlineData("mnuDentalRecord2", "OpenDentalRecord")]            // Print > Dental record: the record opened for printing
+        [InlineData("mnuPersDataActPrOut", "PrintPersonalDataActPrintOut")] // Print > Personal Data Act printout: the patient's data
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
