@@ -912,6 +912,7 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartPatient.Text = "Start Patient";
             this.mnuEreceptNorwayStartPatient.Visible = false;
+            this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // mnuEreceptNorwayStartInbox
             this.mnuEreceptNorwayStartInbox.Name = "mnuEreceptNorwayStartInbox";
             this.mnuEreceptNorwayStartInbox.Size = new System.Drawing.Size(138, 22);

@@ -32,23 +32,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'OpusBuild' does not contain a definition for 'KP'
-        /// <summary>
-        /// Which service starts depends on the build. Any other build does nothing.
-        /// </summary>
-        private void mnuEreceptNorwayStartPatient_Click(object sender, EventArgs e)
-        {
-            if (OpusGlobal.Instance().App.Build == OpusBuild.KP)
-            {
-                StartEPrescriptionNorway();
-            }
-
-            if (OpusGlobal.Instance().App.Build == OpusBuild.DS)
-            {
-                OpenServiceEventFinland();
-            }
-        }
-
         // waits for: SyncEArchiveAtOpenPatient and SyncEArchiveAtChangePatient, which wait themselves
         /// <summary>
         /// Argument 1 means opening a patient; any other value means changing patient. On open,

@@ -647,5 +647,21 @@ namespace OPUS.Main
                 EprescriptionNorwayStartPolling();
             }
         }
+
+        /// <summary>
+        /// Which service starts depends on the build. Any other build does nothing.
+        /// </summary>
+        private void mnuEreceptNorwayStartPatient_Click(object sender, EventArgs e)
+        {
+            if (OpusGlobal.Instance().App.Build == OpusBuild.KP)
+            {
+                StartEPrescriptionNorway();
+            }
+
+            if (OpusGlobal.Instance().App.Build == OpusBuild.DS)
+            {
+                OpenServiceEventFinland();
+            }
+        }
     }
 }

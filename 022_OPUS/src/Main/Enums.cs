@@ -153,7 +153,11 @@ namespace OPUS.Main
         QUADERA = 0x20000006,
         GALLEMEX = 0x20000007,
         PELTATO = 0x20000008,
-        Lanvidex = 0x20000009
+        Lanvidex = 0x20000009,
+        // The editions whose Start Patient item (056's mnuEreceptNorwayStartPatient) starts the Norwegian prescription
+        // module (KP) or the Finnish service event (DS); no value in the first commit: distinct new values as above (s9).
+        KP = 0x2000000A,
+        DS = 0x2000000B
     }
 
     /// <summary>
