@@ -9,18 +9,12 @@ namespace OPUS.Main
         // frmOPUS.2.Designer.cs
         private void WaitingHandlers_frmOPUS_2_Designer_cs()
         {
-            // line 923 (after the lines above were moved)
-            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // line 798
             this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
             // line 817
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
-            // line 924
-            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
-            // line 969
-            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
         }
 
         // frmOPUS.3.Designer.cs
