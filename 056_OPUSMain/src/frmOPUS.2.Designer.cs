@@ -924,11 +924,13 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartPatient.Text = "Start Patient";
             this.mnuEreceptNorwayStartPatient.Visible = false;
+            this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // mnuEreceptNorwayStartInbox
             this.mnuEreceptNorwayStartInbox.Name = "mnuEreceptNorwayStartInbox";
             this.mnuEreceptNorwayStartInbox.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartInbox.Text = "Start Inbox";
             this.mnuEreceptNorwayStartInbox.Visible = false;
+            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
             // mnuEreceptNorwayPresInUse
             this.mnuEreceptNorwayPresInUse.Name = "mnuEreceptNorwayPresInUse";
             this.mnuEreceptNorwayPresInUse.Size = new System.Drawing.Size(138, 22);
@@ -973,6 +975,7 @@ namespace OPUS.Main
             this.mnuDentalRecord2.Name = "mnuDentalRecord2";
             this.mnuDentalRecord2.Size = new System.Drawing.Size(215, 22);
             this.mnuDentalRecord2.Text = "Dental Record";
+            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
             // mnuInsuranceSettlement
             this.mnuInsuranceSettlement.Name = "mnuInsuranceSettlement";
             this.mnuInsuranceSettlement.Size = new System.Drawing.Size(215, 22);
@@ -983,6 +986,7 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Size = new System.Drawing.Size(215, 22);
             this.mnuPersDataActPrOut.Text = "Personal Data Act-printout";
             this.mnuPersDataActPrOut.Visible = false;
+            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // mnuSocialSecurityClaim
             this.mnuSocialSecurityClaim.Name = "mnuSocialSecurityClaim";
             this.mnuSocialSecurityClaim.Size = new System.Drawing.Size(215, 22);

@@ -45,6 +45,8 @@ namespace OPUSMain.Tests
         [InlineData("mnuExternalServicesThisProvider", "mnuExternalServicesThisProvider_Click")] // Options > Active provider > External services: 032's window
         [InlineData("mnuExternalServicesDatabase", "mnuExternalServicesDatabase_Click")] // Options > All providers > External services
         [InlineData("mnuExternalServicesBusiness", "OpenExternalService")] // ALVENIA > External services
+        [InlineData("mnuDentalRecord2", "OpenDentalRecord")]            // Print > Dental record: the record opened for printing
+        [InlineData("mnuPersDataActPrOut", "PrintPersonalDataActPrintOut")] // Print > Personal Data Act printout: the patient's data
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
