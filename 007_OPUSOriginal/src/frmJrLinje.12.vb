@@ -623,4 +623,30 @@ Partial Public Class frmJrLinje
 
 
     End Sub
+
+    Private Sub cmdInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdInfo.Click
+
+        Dim sxList As New List(Of Tuple(Of String, String))
+
+        ' The alternate treatment takes precedence over the main treatment for the info lookup.
+        If cboAlternateTreatment.SelectedValue > 0 Then
+            sxList.Add(New Tuple(Of String, String)("Åtgärd", cboAlternateTreatment.SelectedValue.ToString))
+        ElseIf IsNumeric(cboTreatment.SelectedValue) AndAlso cboTreatment.SelectedValue > 0 Then
+            sxList.Add(New Tuple(Of String, String)("Åtgärd", cboTreatment.SelectedValue.ToString))
+        End If
+
+        If cboDiagnose.SelectedValue > 0 Then
+            sxList.Add(New Tuple(Of String, String)("Tillstånd", cboDiagnose.SelectedValue.ToString))
+        End If
+
+        If sxList.Count > 0 Then
+            Dim f As New OPUS.UI.Main.frmMessageBox(OPUS.UI.Main.MessageBoxMessageType.Information, sxList)
+            f.ShowDialog()
+            ' The chosen result is started as a process, so it opens with its default handler.
+            If f.Result <> "Cancel" And f.Result <> "" Then
+                Process.Start(f.Result)
+            End If
+        End If
+
+    End Sub
 End Class
