@@ -148,3 +148,22 @@ Module TIME
 		Days = DayNo.ToOADate - DateSerial(Year(DayNo), 1, 0).ToOADate
 	End Function
 End Module
+
+Module TIMEBOK
+	Function FormatAppointmentDate(ByVal dtmDate As Date) As String
+		On Error Resume Next
+		Dim s As String
+		Dim t As String
+		
+		Select Case objUser.vspraakKode
+			Case "NO1"
+				t = Format(dtmDate, "dddd dd MMMM yyyy") & "     " & LoadResString(773222) & ": " & Format(dtmDate, "HH:mm")
+				' Upper-cases only the first character and keeps the rest unchanged.
+				s = UCase(Left(t, 1)) & Mid(t, 2, Len(t) - 1)
+			Case Else
+				s = Format(dtmDate, "dddd dd. MMMM yyyy") & "     " & LoadResString(773222) & ": " & Format(dtmDate, "HH:mm")
+		End Select
+		
+		FormatAppointmentDate = s
+	End Function
+End Module
