@@ -469,6 +469,14 @@ Partial Public Class Service
         Return Result
     End Function
 
+    Sub ExportDG() Implements BusinessLogic.Interfaces.IClassicService.ExportDG
+        Try
+            ExportDGXL()
+        Catch ex As System.Exception
+            VisErr(ex)
+        End Try
+    End Sub
+
 
 #End Region
 

@@ -8,7 +8,6 @@ namespace OPUS.BusinessLogic.Interfaces
     public partial interface IClassicService
     {
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
-        void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
     }
 }

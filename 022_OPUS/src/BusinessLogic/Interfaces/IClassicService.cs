@@ -19,6 +19,7 @@ namespace OPUS.BusinessLogic.Interfaces
         string FindPayTerminalForBusiness(int businessActorID);
         void OpenCtaktLink();
         bool TestDentiGroup();
+        void ExportDG();
         bool IniAudit();
         System.Windows.Forms.Form GetOpusExportForm();
         bool AuditAddRecord(int WorkerID, int CompanyID, int PatientID, int TableID, int RecordID, int CodeID, int TypeID, int EventID, int SeverityID, string Comment = "", bool SetSessionID = false);
