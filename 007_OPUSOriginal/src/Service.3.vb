@@ -125,6 +125,15 @@ ErrorHandler:
         End Try
     End Function
 
+    Public Function GetGalbemexLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetGalbemexLinkSettings
+        Try
+            Return New OPUS.GalbemexLink.frm_LinkSettings
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
     Public Function GetHELFOLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetHELFOLinkSettings
         Try
             Return New OPUS.Helfo.frm_Settings

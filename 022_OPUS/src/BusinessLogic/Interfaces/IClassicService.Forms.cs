@@ -8,6 +8,5 @@ namespace OPUS.BusinessLogic.Interfaces
     public partial interface IClassicService
     {
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
-        System.Windows.Forms.Form GetGalbemexLinkSettings();
     }
 }

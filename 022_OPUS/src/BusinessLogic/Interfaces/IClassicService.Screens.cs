@@ -87,6 +87,7 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         // s8: the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
+        System.Windows.Forms.Form GetGalbemexLinkSettings();
         // s8-norsk: 007's Norwegian claim forms and collective claims of 2007-2010 (Service.PrintIA0506xx over Norsk's prints).
         void PrintIA050612();
         void PrintIA050620();
