@@ -161,7 +161,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context (its export is 007's Service.ExportDG, in Service.Gaps.vb); then OpenRecordText (032's frmRecordText, left out)
+        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context (its export is 007's Service.ExportDG, Service.vb); then OpenRecordText (032's frmRecordText, left out)
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>

@@ -1,5 +1,5 @@
 // Left out (see OPUS.BusinessLogic.csproj): the IClassicService members whose implementations in 007's Service are
-// left out with them (Service.Forms.vb, Service.3.Forms.vb): they open forms and reports of 007 that are not in the
+// left out with them (Service.Forms.vb): they open forms and reports of 007 that are not in the
 // build yet, or need what stands nowhere (the Balanse window, SnomedCTStat, ...); see 007's project file.
 using OPUS.BusinessLogic.Entities;
 
