@@ -967,6 +967,7 @@ namespace OPUS.Main
             this.mnuDentiGroup1.Size = new Size(137, 22);
             this.mnuDentiGroup1.Text = "DentiGroup";
             this.mnuDentiGroup1.Visible = false;
+            this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             //
             // mnuDatabaseConnections
             //

@@ -24,8 +24,6 @@ namespace OPUS.Main
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
-            // line 971
-            this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
             this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
         }

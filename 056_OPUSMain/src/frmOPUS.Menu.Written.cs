@@ -8,7 +8,8 @@
 // handler) and the Elderix function "CompanyInformation" (OpenActiveCompanyInfo); OpenSetupWorkstationPaymentTerminal
 // (Options > This workstation > Payment terminal) shows 032's pay-terminal setup, as the business card's terminal button does;
 // OpenReprintReconciliation (Accounting > Reprint reconciliation) shows 032's reprint of the terminals' reconciliations,
-// which prints through ReceiptPrinter.
+// which prints through ReceiptPrinter. OpenToolsExportDentiGroup (Tools > Export > DentiGroup, and the Elderix function)
+// hands the active patient to DentiGroup through 007's Service.ExportDG, as the classic screens are reached.
 using System;
 using System.Windows.Forms;
 using OPUS.UI.Main;
@@ -95,5 +96,18 @@ namespace OPUS.Main
                 frm.ShowDialog(this);
             }
         }
-}
+
+        private void OpenToolsExportDentiGroup()
+        {
+            try
+            {
+                this.Refresh();
+                ClassicServiceObject.ExportDG();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
 }

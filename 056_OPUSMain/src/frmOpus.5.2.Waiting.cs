@@ -29,12 +29,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context
-        private void mnuDentiGroup1_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenToolsExportDentiGroup();
-        }
-
         // waits for: The name 'OpenServiceFunctions' does not exist in the current context
         private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
         {

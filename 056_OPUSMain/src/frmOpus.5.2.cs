@@ -1212,5 +1212,10 @@ namespace OPUS.Main
         {
             PrintPersonalDataActPrintOut();
         }
+
+        private void mnuDentiGroup1_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenToolsExportDentiGroup();
+        }
     }
 }

@@ -47,6 +47,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuExternalServicesBusiness", "OpenExternalService")] // ALVENIA > External services
         [InlineData("mnuDentalRecord2", "OpenDentalRecord")]            // Print > Dental record: the record opened for printing
         [InlineData("mnuPersDataActPrOut", "PrintPersonalDataActPrintOut")] // Print > Personal Data Act printout: the patient's data
+        [InlineData("mnuDentiGroup1", "OpenToolsExportDentiGroup")]     // Tools > Export > DentiGroup: 007's Service.ExportDG
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
