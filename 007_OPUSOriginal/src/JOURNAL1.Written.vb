@@ -35,9 +35,12 @@ Partial Public Module JOURNAL1
         Dont_Invoice = 1
     End Enum
 
-    ''' <summary>The ClaimType of an SeClaimMessage reversed at FK: 022's SeClaimMessageType under the name RollBackTVR uses.</summary>
+    ''' <summary>
+    ''' The ClaimType of a claim reversed at FK: 022's SeClaimMessageType.Reversed under the name RollBackTVR uses (the
+    ''' reversal message it sends is of the kind ReverseClaim, which the claim list shows as "återföring").
+    ''' </summary>
     Public Enum enumFKGroupStatus
-        ReverseClaimingCode = OPUS.Main.SeClaimMessageType.ReverseClaim
+        ReverseClaimingCode = OPUS.Main.SeClaimMessageType.Reversed
     End Enum
 
     ''' <summary>

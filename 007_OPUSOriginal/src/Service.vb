@@ -1172,4 +1172,11 @@ ErrorHandler:
         SkrivNoTrygdRegnOrto(0, True)
     End Sub
 
+    ''' <summary>
+    ''' Wrapper over RollBackTVR, with the arguments passed in the same order.
+    ''' </summary>
+    Function RollBackTVR2008(ByVal recordID As Long, ByVal seClaimMessageID As Long, ByVal RID As Integer, ByVal insuranceSystem As Integer, ByVal sendReverseClaim As Boolean) As Boolean Implements BusinessLogic.Interfaces.IClassicService.RollBackTVR2008
+        Return RollBackTVR(recordID, seClaimMessageID, RID, insuranceSystem, sendReverseClaim)
+    End Function
+
 End Class

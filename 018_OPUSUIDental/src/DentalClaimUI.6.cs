@@ -17,6 +17,25 @@ namespace OPUS.UI.Dental
 {
 	public partial class UISeTVR2008 : BaseUI
 	{
+		public bool RollBackTVR2008AndSetP100(int SeClaimMEssageID, List<int> jrID)
+		{
+			try
+			{
+				int emplID=0;
+
+				// The patient-100 update runs only after a successful rollback. Any exception is
+				// shown to the user and yields false.
+				if (new Service().RollBackTVR2008( 0, SeClaimMEssageID, emplID, 200807, false))
+					return OpusGlobal.Instance().DentalWebService.SetPatient100ByJournalID(jrID);
+			}
+			catch (System.Exception ex)
+			{
+				UserMessage.ShowError(ex.Message);
+				return false;
+			}
+
+			return false;
+		}
 
 
 

@@ -592,5 +592,50 @@ namespace OPUS.UI.Dental
             }
             catch (Exception ex) { UserMessage.ShowError(ex.Message); }
         }
+
+        private void mnuRollbackItem_Click(object sender, EventArgs e)
+        {
+            if (gridTVRRows.CurrentCell == null) return;
+            try
+            {
+                var drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
+                DataRowView[] drv2 = null;
+                string sDagenKod = "Kontakta Opus support för dagens kod\nKOD:" + (OpusGlobal.Instance().ActiveBusiness.BLID * 6).ToString();
+                double d = (OpusGlobal.Instance().ActiveBusiness.BLID * 6) * DateTime.Today.ToOADate();
+                short state = Functions.NotDBNullShort(drv["FKResponse"]);
+                if (state == 2 || state == 3) // extra säkerhet
+                {
+                    if (UserMessage.ShowQuestion("Vill du verkligen återföra den valda raden?") != DialogResult.Yes) return;
+                }
+                else
+                {
+                    string sNyttUpp = UserMessage.InputBox(this, "Dagen kod", sDagenKod, "", HorizontalAlignment.Left, 130);
+                    if (sNyttUpp == "" || d != double.Parse(sNyttUpp))
+                    {
+                        UserMessage.ShowWarning("Fel kod angiven!");
+                        return;
+                    }
+                }
+                DataView dv = new DataView(_dsClaimMessage.Tables["SeClaimMessageTreatments"]);
+                List<int> sctIDs = new List<int>();
+                int seclaimmessageID = int.Parse(drv["SeClaimMessageID"].ToString());
+                dv.RowFilter = "SeClaimMessage_ID = " + seclaimmessageID;
+                for (int i = 0; i < dv.Count; i++) sctIDs.Add(int.Parse(dv[i]["Record_ID"].ToString()));
+
+                if (_uiTVR2008Dental.RollBackTVR2008AndSetP100(seclaimmessageID, sctIDs))
+                {
+                    drv2 = new DataRowView[dv.Count];
+                    for (int i = 0; i < dv.Count; i++) drv2[i] = dv[i];
+                    for (int i = 0; i < dv.Count; i++)
+                    {
+                        drv2[i].Row.Delete();
+                        drv2[i].Row.AcceptChanges();
+                    }
+                    drv.Row.Delete();
+                    drv.Row.AcceptChanges();
+                }
+            }
+            catch (Exception ex) { UserMessage.ShowError(ex.Message); }
+        }
     }
 }

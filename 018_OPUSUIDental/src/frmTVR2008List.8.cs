@@ -453,6 +453,7 @@ namespace OPUS.UI.Dental
             this.mnuRollbackItem.Name = "mnuRollbackItem";
             this.mnuRollbackItem.Size = new System.Drawing.Size(359, 22);
             this.mnuRollbackItem.Text = "Ej godkänd av FK (återför)";
+            this.mnuRollbackItem.Click += new System.EventHandler(this.mnuRollbackItem_Click);
             // 
             // mnuSetClaimID
             // 

@@ -29,5 +29,6 @@ namespace OPUS.BusinessLogic.Interfaces
         short GetSQLServerVersion();
         // 007 Service opens the dental record (Journal) for 056's main window.
         System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
+        bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
     }
 }
