@@ -14,18 +14,24 @@ Partial Public Module JOURNAL1
     ''' takes back first; 0 when there is none.
     ''' </summary>
     Public Function OKToRollBackTVR(ByVal lngJRID As Long, ByRef lngTVRID As Long, ByVal seClaimMessageID As Long) As Boolean
-        Dim rs As ADODB.Recordset = ClaimCommand("SELECT COUNT(*) FROM SeClaimMessage WHERE SeClaimMessageID = ? AND Active <> 0 AND ClaimType <> ?", seClaimMessageID, enumFKGroupStatus.ReverseClaimingCode).Execute()
-        Dim standing As Boolean = DataKonv.IkkeNullTall(rs.Fields(0).Value) > 0
-        rs.Close()
-        If Not standing Then
-            UserMessage.ShowInformation("Ersättningsbegäran är redan återförd.")
-            Return False
-        End If
+        Try
+            Dim rs As ADODB.Recordset = ClaimCommand("SELECT COUNT(*) FROM SeClaimMessage WHERE SeClaimMessageID = ? AND Active <> 0 AND ClaimType <> ?", seClaimMessageID, enumFKGroupStatus.ReverseClaimingCode).Execute()
+            Dim standing As Boolean = DataKonv.IkkeNullTall(rs.Fields(0).Value) > 0
+            rs.Close()
+            If Not standing Then
+                UserMessage.ShowInformation("Ersättningsbegäran är redan återförd.")
+                Return False
+            End If
 
-        rs = ClaimCommand("SELECT ID FROM Journal WHERE InsuranceSystem = 200807 AND Kode = 32001 AND TVRID = ? AND ID <> ?", seClaimMessageID, lngJRID).Execute()
-        lngTVRID = If(rs.EOF, 0, DataKonv.IkkeNullTall(rs.Fields("ID").Value))
-        rs.Close()
-        Return True
+            rs = ClaimCommand("SELECT ID FROM Journal WHERE InsuranceSystem = 200807 AND Kode = 32001 AND TVRID = ? AND ID <> ?", seClaimMessageID, lngJRID).Execute()
+            lngTVRID = If(rs.EOF, 0, DataKonv.IkkeNullTall(rs.Fields("ID").Value))
+            rs.Close()
+            Return True
+        Catch ex As Exception
+            ' As its sibling OKToMarkAsLoss: the failure is shown here and nothing is taken back.
+            UserMessage.ShowError(Err.Number & " " & Err.Description & vbCrLf & "Journal1: OKToRollBackTVR")
+            Return False
+        End Try
     End Function
 
     ''' <summary>
