@@ -103,6 +103,92 @@ namespace OPUS.Main
         }
         private void OpusGlobal_OkToChangeActiveCustomer(object sender, CancelEventArgs e)
         {
+            DoEraChecksBeforeChangeOfCustomer(sender, e, Main.Properties.Resources.FinnishEPrescription_QuestionUnsentPrescriptionsWhenChangePatient,
+                "The latest sync with e-archive had errors. Do you want to close the eRA window anyway?");
+        }
+
+        public void DoEraChecksBeforeChangeOfCustomer(object sender, CancelEventArgs e, string questionUnsentPrescriptions, string questionForSyncError)
+        {
+            if (_finnishEPrescriptionController != null)
+            {
+                if (_finnishEPrescriptionController.IsLoggedIn)
+                {
+                    if (_finnishEPrescriptionController.GetUnsentPrescriptionCount() > 0)
+                    {
+                        if (DialogResult.Yes == UserMessage.ShowQuestion(this, questionUnsentPrescriptions))
+                        {
+                            // Accepting closes the session with unsent prescriptions; declining
+                            // cancels the change and shows the unlock screen if the session is
+                            // locked.
+                            _finnishEPrescriptionController.CloseOrKillCurrentSession(409);
+                        }
+                        else
+                        {
+                            _finnishEPrescriptionController.ShowUnlockScreenIfLockedSession();
+                            e.Cancel = true;
+                            return;
+                        }
+                    }
+                }
+
+                // The e-archive sync still runs after the unsent-prescription question is
+                // accepted, and may cancel the change on its own.
+                if (_finnishEPrescriptionController.IsEArchiveOperationsPossible())
+                {
+                    DoSyncWithEArchiveBeforeActorChange(sender, e, questionForSyncError);
+                }
+                else
+                {
+                    OPUS.UI.Main.EArchiveFunctions.Instance().ResetSessionParameters();
+                }
+            }
+        }
+
+        private void DoSyncWithEArchiveBeforeActorChange(object sender, CancelEventArgs e, string question)
+        {
+            int countRetries = 0;
+            OPUS.UI.Main.EArchiveFunctions eArchiveFunctions = OPUS.UI.Main.EArchiveFunctions.Instance();
+
+            // Waiting for possible already running background-worker
+            Cursor.Current = Cursors.WaitCursor;
+            // Waits at most 30 × 2 seconds, one minute, for a running sync on the UI thread; the
+            // sync below then runs anyway.
+            while (eArchiveFunctions.IsSyncronizing && countRetries < 30)
+            {
+                System.Threading.Thread.Sleep(2000);
+                countRetries++;
+            }
+
+            DoWorkEventArgs _args = new DoWorkEventArgs(2);
+            _args.Result = new EArchiveWorkResult();
+            // The sync work method is called directly, synchronously, so its Result is read right
+            // after it returns.
+            BackgroundTask_SyncEArchive_DoWork(sender, _args);
+            Cursor.Current = Cursors.Default;
+
+            // background worker handling result
+            EArchiveWorkResult result = (EArchiveWorkResult)_args.Result;
+
+            if (result.DoNotChangeActorOrView)
+            {
+                e.Cancel = true;
+            }
+            else
+            {
+                // Only a reported failure asks the user; accepting resets the session and lets the
+                // change proceed.
+                if (result.HasResult && !result.Result)
+                {
+                    if (UserMessage.ShowQuestion(question) == DialogResult.Yes)
+                    {
+                        eArchiveFunctions.ResetSessionParameters();
+                    }
+                    else
+                    {
+                        e.Cancel = true;
+                    }
+                }
+            }
         }
 
 

@@ -13,6 +13,18 @@ namespace OPUS.UI.General
 		private Label lblStatus;
 
 		/// <summary>
+		/// What the window tells of: the e-archive sync (056's sync at patient change), the status text 2.
+		/// </summary>
+		public enum State
+		{
+			eArchive = 2
+		}
+
+		public frmSynchronousStatusInfo(State state) : this((int)state)
+		{
+		}
+
+		/// <summary>
 		/// statusType picks the text: 1 an FK request, 2 the e-archive sync.
 		/// </summary>
 		public frmSynchronousStatusInfo(int statusType)
