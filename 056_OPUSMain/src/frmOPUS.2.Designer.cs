@@ -754,6 +754,7 @@ namespace OPUS.Main
             this.mnuReconciliation.Size = new System.Drawing.Size(248, 22);
             this.mnuReconciliation.Text = "Reconciliation";
             this.mnuReconciliation.Visible = false;
+            this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // mnuReprintReconciliation
             this.mnuReprintReconciliation.Name = "mnuReprintReconciliation";
             this.mnuReprintReconciliation.Size = new System.Drawing.Size(248, 22);

@@ -18,7 +18,16 @@ namespace OPUS.Main
     public enum Categories
     {
         GeneralSetup = 1000,
-        ReaderOpusMail = 11000
+        ReaderOpusMail = 11000,
+        // The group 070 seeds "Update accounts to Bellaren in Sweden and Norway" in (1000/15, per business), which
+        // UpdateAccountsToBellaren reads under this name.
+        Economic = 1000
+    }
+
+    /// <summary>Codes in Categories.Economic (070: 1000/15 "Update accounts to Bellaren in Sweden and Norway", True until done).</summary>
+    public enum EconomicSetup
+    {
+        EkonomiWasSetup = 15
     }
 
     /// <summary>Codes in Categories.ReaderOpusMail (070: "Enable auto reading OCR files in the background", "Auto reading interval in hours").</summary>

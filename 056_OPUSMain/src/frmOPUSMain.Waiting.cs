@@ -39,58 +39,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'EconomyController' does not contain a definition for 'AddHonRedGrpGAccount' and no accessible extension method 'AddHonRedGrpGAccount' accepting a first argument of type 'EconomyController' could be found
-        private void UpdateAccountsNorwayAddHonRedGrpG()
-        {
-            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
-            {
-                var businessDataRow = (DataRow)businessRow;
-                var businessId = (int)businessDataRow["ActorID"];
-                var businessLicenseId = (int)businessDataRow["BusinessLicenseID"];
-
-                // No external service license list is consulted here. Every business with an
-                // active license gets the account.
-                if ((bool)businessDataRow["ActiveLicense"])
-                {
-                    BusinessLogic.Facade.Economy.AddHonRedGrpGAccount(businessId, businessLicenseId);
-                }
-            }
-        }
-
-        // waits for: 'Categories' does not contain a definition for 'Economic'
-        private void UpdateAccountsToBellaren()
-        {
-            OpusSetting opusSetting = new OpusSetting(false);
-            var externalServiceFetcher = new ExternalServiceFetcher();
-            // This is the same license list as in UpdateAccountsToNorwegianStandard, but here it
-            // is the licensed businesses whose accounts are rebuilt.
-            List<int> businessesWithBellaren = externalServiceFetcher
-                .GetBusinessesWithLicence(Entity.ExternalServiceLicense.GetHashCode());
-
-            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
-            {
-                int businessId = (int)((DataRow)businessRow)["ActorID"];
-                bool isBusinessWithBellarenLicense = ! (businessesWithBellaren.IndexOf(businessId) == -1);
-                bool bellarenAccountSettingUpdated = (bool)opusSetting.GetSetting(
-                    (int)Categories.Economic,
-                    (byte)EconomicSetup.EkonomiWasSetup,
-                    businessId,
-                    SettingType.Business);
-
-                // The rebuild runs only while EkonomiWasSetup is true for the business. The flag
-                // is saved as "False" after the new accounts exist, so each business is rebuilt
-                // once. If deletion or creation throws, the flag stays true and the next call
-                // tries again.
-                if (isBusinessWithBellarenLicense && bellarenAccountSettingUpdated)
-                {
-                    int businessLicenseId = (int)((DataRow)businessRow)["BusinessLicenseId"];
-                    _objGlobal.MainWebService.DeleteAccountsForBusiness(businessLicenseId);
-                    new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
-                    opusSetting.SaveSetting((int)Categories.Economic, (byte)EconomicSetup.EkonomiWasSetup, businessId, SettingType.Business, "False");
-                }
-            }
-        }
-
         // waits for: ElderixRunFunction, which waits itself
         private void V8RunCommand(string command)
         {
@@ -161,7 +109,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context (its export is 007's Service.ExportDG, Service.vb); then OpenRecordText (032's frmRecordText, left out)
+        // waits for: The name 'OpenAuthorizationAssignment' does not exist in the current context (frmOPUS.6.2.Waiting.cs; the rest of its chain builds: OpenToolsExportDentiGroup, OpenRecordText, ElderixBrowserRefresh)
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>
@@ -782,27 +730,6 @@ namespace OPUS.Main
             // Unknown commands end here, and so do commands whose id or guid count did not fit
             // their branch. The window is minimized only after the message is closed.
             ElderixMinimizeToTaskBar();
-        }
-
-        // waits for: The type or namespace name 'ElderixBrowserRefresh' does not exist in the namespace 'OPUS.UI.Main'
-        private void ElderixBrowserRefresh(string title)
-        {
-            new OPUS.UI.Main.ElderixBrowserRefresh().Refresh(title);
-        }
-
-        // waits for: The name 'OpenReconciliation' does not exist in the current context
-        private void mnuReconciliation_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Exceptions are passed to HandleError so that they do not escape the menu click
-                // handler.
-                OpenReconciliation();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
         }
 
 

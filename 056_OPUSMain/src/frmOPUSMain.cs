@@ -549,5 +549,74 @@ namespace OPUS.Main
                 }
             }
         }
+
+        private void UpdateAccountsNorwayAddHonRedGrpG()
+        {
+            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
+            {
+                var businessDataRow = (DataRow)businessRow;
+                var businessId = (int)businessDataRow["ActorID"];
+                var businessLicenseId = (int)businessDataRow["BusinessLicenseID"];
+
+                // No external service license list is consulted here. Every business with an
+                // active license gets the account.
+                if ((bool)businessDataRow["ActiveLicense"])
+                {
+                    BusinessLogic.Facade.Economy.AddHonRedGrpGAccount(businessId, businessLicenseId);
+                }
+            }
+        }
+
+        private void UpdateAccountsToBellaren()
+        {
+            OpusSetting opusSetting = new OpusSetting(false);
+            var externalServiceFetcher = new ExternalServiceFetcher();
+            // This is the same license list as in UpdateAccountsToNorwegianStandard, but here it
+            // is the licensed businesses whose accounts are rebuilt.
+            List<int> businessesWithBellaren = externalServiceFetcher
+                .GetBusinessesWithLicence(Entity.ExternalServiceLicense.GetHashCode());
+
+            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
+            {
+                int businessId = (int)((DataRow)businessRow)["ActorID"];
+                bool isBusinessWithBellarenLicense = ! (businessesWithBellaren.IndexOf(businessId) == -1);
+                bool bellarenAccountSettingUpdated = (bool)opusSetting.GetSetting(
+                    (int)Categories.Economic,
+                    (byte)EconomicSetup.EkonomiWasSetup,
+                    businessId,
+                    SettingType.Business);
+
+                // The rebuild runs only while EkonomiWasSetup is true for the business. The flag
+                // is saved as "False" after the new accounts exist, so each business is rebuilt
+                // once. If deletion or creation throws, the flag stays true and the next call
+                // tries again.
+                if (isBusinessWithBellarenLicense && bellarenAccountSettingUpdated)
+                {
+                    int businessLicenseId = (int)((DataRow)businessRow)["BusinessLicenseId"];
+                    _objGlobal.MainWebService.DeleteAccountsForBusiness(businessLicenseId);
+                    new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
+                    opusSetting.SaveSetting((int)Categories.Economic, (byte)EconomicSetup.EkonomiWasSetup, businessId, SettingType.Business, "False");
+                }
+            }
+        }
+
+        private void ElderixBrowserRefresh(string title)
+        {
+            new OPUS.UI.Main.ElderixBrowserRefresh().Refresh(title);
+        }
+
+        private void mnuReconciliation_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Exceptions are passed to HandleError so that they do not escape the menu click
+                // handler.
+                OpenReconciliation();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
