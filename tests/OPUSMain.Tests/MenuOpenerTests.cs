@@ -37,6 +37,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuActiveCompanyInfo", "You are not logged in.")]  // Options > Active enterprise > Enterprise info: the business card
         [InlineData("mnuPaymentTerminal", "OpenSetupWorkstationPaymentTerminal")] // Options > This workstation > Payment terminal
         [InlineData("mnuReprintReconciliation", "OpenReprintReconciliation")] // Accounting > Reprint reconciliation: 032's reprint
+        [InlineData("mnuReconciliation", "ReconciliationForm")]         // Accounting > Reconciliation: 052's day-end reconciliation
         [InlineData("mnuInitialBalance", "OpenInitialBalance")]         // Accounting > Initial balance: 018's UIDental, 007's Balanse
         [InlineData("mnuInitialComp2008", "OpenInitialBalance")]        // Accounting > Initial high cost 2008
         [InlineData("mnuTreatmentPeriodTVR2008", "OpenInitialBalance")] // Accounting > Start of compensation period 2008
