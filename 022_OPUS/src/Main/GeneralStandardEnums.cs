@@ -173,7 +173,7 @@ namespace OPUS.Main
         Makulated = ManualHandling,
         Published = PartiallyApproved,
         NoStatusFound = PartOfSubscription,
-        // The names 022's GetFKResponseResultType_V8 (TandenFacade.8.Waits.cs) gives the statuses "3", "S" and "L",
+        // The names 022's GetFKResponseResultType_V8 (TandenFacade.8.cs) gives the statuses "3", "S" and "L",
         // with the numbers its siblings _V6/_V7 store for them
         PartOk = 3,
         PreAssessmentDenied = PartOfSubscription,
@@ -189,7 +189,15 @@ namespace OPUS.Main
         // 018's frmMunicipalityTypeSupport: its "approved" box takes these with Accepted (an answer after the
         // officer's individual handling, VF, and a partial approval) and shows each as approved/partly approved
         AcceptedIndividual = OKByManual,
-        PartiallyApprovedIndividual = PartiallyApproved
+        PartiallyApprovedIndividual = PartiallyApproved,
+        // The names 022's GetFKResponseResultType_V5 (TandenFacade_V4.cs) gives the statuses, with the numbers its
+        // twin _V6 (TandenFacade.26.cs) stores: A/1 -> 1, D/2 -> 2, 3 -> 3, P -> 5, S -> 6, L -> 9
+        AuthorisationMessageSent = OK,
+        Disapproved = NotOk,
+        OtherInsurance = TechnicalError,
+        PayDentist = PartiallyApproved,
+        StopFromFK = PartOfSubscription,
+        VITAL = StatusLDeclinedDueToLateSubmission
     }
 
     public enum FKRfrStatus

@@ -873,5 +873,31 @@ namespace OPUS.DataAccess.Dental
         {
             return TandenGetMessage_V5(strUserSSN, businessID, organizationNo, clinicID, FKResoponseType.None, Guid.Empty);
         }
+
+
+        private Int16 GetFKResponseResultType_V5(String s)
+        {
+            switch (s.Trim().ToUpper())
+            {
+                case "A":
+                case "1":
+                    return (Int16)FKResponseResultType.AuthorisationMessageSent;
+                case "D":
+                case "2":
+                    return (Int16)FKResponseResultType.Disapproved;
+                case "3":
+                    return (Int16)FKResponseResultType.OtherInsurance;
+                case "P":
+                    return (Int16)FKResponseResultType.PayDentist;
+                case "M":
+                    return (Int16)FKResponseResultType.ManualHandling;
+                case "S":
+                    return (Int16)FKResponseResultType.StopFromFK;
+                case "L":
+                    return (Int16)FKResponseResultType.VITAL;
+                default:
+                    return (Int16)FKResponseResultType.OK;
+            }
+        }
     }
 }
