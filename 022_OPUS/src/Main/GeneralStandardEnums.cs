@@ -104,7 +104,7 @@ namespace OPUS.Main
         SendAttachmentResponse = 8,
         PreAssessmentSTB = 9,
         ReverseClaim2 = 10,
-        // The names 022's TandenGetMessage_V5 (Rallavik TandenFacade_V4.Waits.cs) stores the answer kinds under; the
+        // The names 022's TandenGetMessage_V5 (Rallavik TandenFacade_V4.cs) stores the answer kinds under; the
         // readers (GetSubmitClaimResponse_V4, GetAttachmentResponse_V4 ...) read the same answers under these
         SubmitClaim = Claim,
         PreAssesmentClaim = PreAssessment,
