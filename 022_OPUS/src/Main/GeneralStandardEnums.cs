@@ -110,6 +110,9 @@ namespace OPUS.Main
         PreAssesmentClaim = PreAssessment,
         SubscriptionDentalCare = Subscription,
         PaymentSpecification = Payment,
+        // The names 022's first-generation GetMessage (TandenFacade.32.cs) stores the answer kinds under
+        PaymetSpecification = Payment,
+        ErrorMessage = Error,
         ReverseClaimOrTransferClaim = ReverseClaim2,
         SendAttachment = SendAttachmentResponse,
         PreAssessmentSTBP = PreAssessmentSTB,

@@ -1,4 +1,4 @@
-namespace OPUS.DataAccess.Dental {
+namespace OPUS.DataAccess.Dental.TandenV1 {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;

@@ -3,7 +3,7 @@ using System.Diagnostics;
 using System.ComponentModel;
 using System.Xml.Serialization;
 using System;
-namespace OPUS.DataAccess.Dental
+namespace OPUS.DataAccess.Dental.TandenV1
 {
     [GeneratedCodeAttribute("wsdl", "2.0.50727.42")]
     [SerializableAttribute()]

@@ -5,11 +5,6 @@ namespace OPUS.DataAccess.Dental.TandenV1 {
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class RequestType : TandenMessageType {
-    }
-
-    [System.SerializableAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class TestRoundTripRequestType : RequestType {
     }
 
@@ -26,11 +21,6 @@ namespace OPUS.DataAccess.Dental.TandenV1 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SubmitClaimRequestType : ClaimType {
-    }
-
-    [System.SerializableAttribute()]
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class RegisterPatientRequestType : RequestType {
     }
 
     [System.SerializableAttribute()]
