@@ -116,5 +116,23 @@ namespace OPUS.Server.Facade
             tanFacade.LoginInfo = LoginInfo;
             return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
         }
+
+        public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.ProcessDentalCareContractResponses(businessID, clinicID);
+        }
+
+        /// <summary>
+        /// Processes the stored claim responses for one business and clinic and returns the
+        /// resulting DataSet unchanged. No error handling here, so exceptions reach the caller.
+        /// </summary>
+        public DataSet ProcessClaimResponses(int businessID, string clinicID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.ProcessClaimResponses(businessID, clinicID);
+        }
     }
 }

@@ -210,5 +210,38 @@ namespace OPUS.WebService
             dental.LoginInfo = LoginInfo;
             return dental.GetSePreDefDentalContractByBusinessID(businessID);
         }
+
+        public System.Data.DataSet GetPaymentSpecificationByRequestID(System.Guid requestID)
+        {
+            Dental dental = new Dental();
+            // LoginInfo is read from the global session at this moment; the facade carries it, not
+            // this object.
+            dental.LoginInfo = LoginInfo;
+            return dental.GetPaymentSpecificationByRequestID(requestID);
+        }
+
+        public System.Data.DataSet GetPaymentSpecificationByMessageID(int messageID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetPaymentSpecificationByMessageID(messageID);
+        }
+
+        /// <summary>
+        /// Response processing is scoped to one business and one clinic per call.
+        /// </summary>
+        public System.Data.DataSet ProcessClaimResponses(Int32 businessID, string clinicID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.ProcessClaimResponses(businessID, clinicID);
+        }
+
+        public System.Data.DataSet ProcessDentalCareContractResponses(Int32 businessID, string clinicID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.ProcessDentalCareContractResponses(businessID, clinicID);
+        }
     }
 }

@@ -110,5 +110,26 @@ namespace OPUS.DataAccess.Dental
         {
             return GetPreAssessmentClaimResponse_V2(businessID);
         }
+
+        // the stored-answer readers that 019's unversioned Dental members call
+        public DataSet GetPaymentSpecificationByID(Guid requestID, int SeFKResponseMessageID)
+        {
+            return GetPaymentSpecificationByID_V2(requestID, SeFKResponseMessageID);
+        }
+
+        public virtual DataSet GetPaymentSpecificationResponse(int businessID)
+        {
+            return GetPaymentSpecificationResponse_V2(businessID);
+        }
+
+        public virtual DataSet GetSubscriptionDentalCareNotificationResponse(int businessID)
+        {
+            return GetSubscriptionDentalCareNotificationResponse_V2(businessID);
+        }
+
+        public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
+        {
+            return ResetSeClaimMessageTreated_V2(seFKResponseID, faktID);
+        }
     }
 }
