@@ -1,4 +1,4 @@
-// Members of UISeTVR2008 moved unchanged out of DentalClaimUI.7.Tanden.Waits.cs (s7): the V3 save and validate calls. They name
+// Members of UISeTVR2008 moved unchanged out of DentalClaimUI.7.Tanden.Waits.cs: the V3 save, validate and validate-and-save calls. They name
 // ValidateClaimResponse3Type, which stands in both 022 TandenV3 and TandenV4; the 009 DentalWebService members they call take
 // TandenV3's, so this piece imports TandenV3 only.
 using System;
@@ -186,6 +186,21 @@ namespace OPUS.UI.Dental
                 }
             }
 
+        }
+
+        /// <summary>
+        /// Validate xml message in FK and if valid save it
+        /// </summary>
+        /// <param name="dsToValidate"></param>
+        /// <returns></returns>
+        public DataSet TandenValidateAndSaveClaimRequest_V3(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        {
+            ValidateClaimResponse3Type validateResponse = TandenValidateClaimRequest_V3(organizationNumber, ref dsToValidate, claimMode);
+            // Saving depends only on getting a response, not on its item statuses. A null response
+            // returns the dataset unsaved, and the STB amount is always saved as zero here.
+            if (validateResponse != null)
+                return TandenSaveClaimRequest_V3(dsToValidate, validateResponse, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, 0.0m);
+            return dsToValidate;
         }
     }
 }

@@ -534,5 +534,54 @@ namespace OPUS.UI.Dental
         {
             return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
         }
+
+
+        public DataSet TandenGetErrorResponse_V3(int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetErrorResponse(businessID);
+        }
+
+        public DataSet TandenGetSubscriptionDentalcareResponse_V3(int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetSubscriptionDentalcareResponse(businessID);
+        }
+
+        public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetTestRoundTripResponse(businessID);
+        }
+
+        public DataSet TandenGetPreAssessmentClaimResponse_V3(int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetPreAssessmentClaimResponse(businessID);
+        }
+
+        public DataSet TandenGetSubmitClaimResponse_V3(int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse(businessID);
+        }
+
+        public Guid TandenTestConnectivity_V3(string organizationNo)
+        {
+            // Connectivity is only tested when a License actor is selected, otherwise Guid.Empty
+            // is returned.
+            if (OpusGlobal.Instance().CheckIfCustomerIsSelected(OPUS.Data.Main.ActorType.License))
+            {
+                return OpusGlobal.Instance().DentalWebService.TandenTestConnectivity(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNo);
+            }
+            return System.Guid.Empty;
+        }
+
+        public Guid TandenTestRoundTrip_V3(string organizationNo, string clinicID, string dentistID)
+        {
+            // A round trip needs an active business with a positive ActorID, otherwise Guid.Empty
+            // is returned.
+            if (OpusGlobal.Instance().ActiveBusiness.ActorID > 0)
+            {
+                return OpusGlobal.Instance().DentalWebService.TandenTestRoundTrip_V3(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
+            }
+            return System.Guid.Empty;
+        }
+
     }
 }

@@ -513,5 +513,41 @@ public partial class UISeTVR2008 : BaseUI
     {
         return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
     }
+
+    public DataSet TandenGetErrorResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetErrorResponse(businessID);
+    }
+
+    public DataSet TandenGetSubscriptionDentalcareResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetSubscriptionDentalcareResponse(businessID);
+    }
+
+    public DataSet TandenGetTestRoundTripResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetTestRoundTripResponse(businessID);
+    }
+
+	public DataSet TandenGetPreAssessmentClaimResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetPreAssessmentClaimResponse(businessID);
+    }
+
+	public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse(businessID);
+    }
+
+    public Guid TandenTestConnectivity_V2(string organizationNo)
+    {
+        // Guid.Empty when no business is selected.
+        if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Business))
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenTestConnectivity(_opusGlb.ActiveBusiness.ActorID, organizationNo);
+        }
+        return Guid.Empty;
+    }
+
     }
 }
