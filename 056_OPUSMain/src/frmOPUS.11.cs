@@ -1203,5 +1203,22 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+
+
+        private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
+        {
+            try
+            {
+                return this.ValidateRequest(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                return null;
+            }
+        }
+
+
     }
 }

@@ -1419,6 +1419,25 @@ namespace OPUS.Main
                 return new OpusDialogResult(DialogResult.Cancel, -1);
             }
         }
+
+
+        /// <summary>
+        /// Validate a TVR.
+        /// </summary>
+        private object ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
+        {
+            try
+            {
+                return new UISeTVR2008().ValidateRequest(e.DsClaim,e.NoOfATBUsage,e.SetTeeth,e.TeethCount, e.UntreatedTeehCount, e.ResetHighCost, e.SetPlannedTreatmentDate, e.PlannedTreatmentDate, e.ClaimMode, this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // Null means validation could not run. Callers must not read it as a validation
+                // result.
+                return null;
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -74,6 +74,7 @@ namespace OPUS.Main
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.HandleOpenPredefinedRecordTextsShowDialog += OpenPredefinedRecordTextsShowDialog;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelValidateRequest = OpusGlobal_ValidateRequest;
             _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
             _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
             _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;

@@ -35,18 +35,5 @@ namespace OPUS.Main
             OpenServiceFunctions();
         }
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found
-        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().TandenCheckPatient();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
     }
 }

@@ -1217,5 +1217,18 @@ namespace OPUS.Main
         {
             OpenToolsExportDentiGroup();
         }
+
+
+        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().TandenCheckPatient();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
