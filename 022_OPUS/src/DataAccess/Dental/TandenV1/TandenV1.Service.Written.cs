@@ -46,7 +46,6 @@ namespace OPUS.DataAccess.Dental.TandenV1 {
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ClaimTypeTreatment))]
     public partial class TreatmentCombinationType {
 
         private string itemidField;
