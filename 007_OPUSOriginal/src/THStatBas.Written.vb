@@ -1,7 +1,7 @@
 ' THStatBas, the tooth-health statistics module, stood nowhere: written from its callers (frmRptTHD and frmrpttHD.frm.2,
 ' frmSnomedToothHealthStatus, frmTannlanradex, frm_KjeveOrt, Service.CheckToothHelathInfoByPatientID, 056 frmArchiveList).
 ' The registrations it reads are the ones frmTannlanradex's OKPB_Click writes to the Journal table (4000 finished,
-' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4360 chewing ability in CodeY, 44xx oral, 45xx fluor,
+' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4360 chewing ability in CodeY (4361 wants treatment: see its getter), 44xx oral, 45xx fluor,
 ' 46xx diet, 465x self-perceived oral health, 47xx/475x hygiene/tobacco, 48xx hygiene index, 485x TMDS, 4900 did not come,
 ' 5000/5001 declined), the examination 24000, the bookings and recalls, and the tooth codes of the record (10000 caries with
 ' its grade in CodeX, 10100/10200 permanent/primary tooth, 10300 missing, 28000 extraction, 28200 implant, 26500 bridge
@@ -154,6 +154,94 @@ Public Module THStatBas
 
     Public Function SetTMDS(ByVal ActorID As Integer, ByVal Dato As Date) As Short
         Return KodeValue(ActorID, Dato, 4850, 4899, "")
+    End Function
+
+    ' ---- the Libretto examination and the Symfoni figures (frmRptTHD.HentData) ----
+
+    ''' <summary>
+    ''' A Libretto examination (24000 with a Libretto tariff) within the period, as the record fetcher's GetExaminationDate
+    ''' finds it: SisteDato its date, LibrettoNr the examiner's national registry ID, SisteLib the examiner's personal number.
+    ''' </summary>
+    Public Function SettUsLibretto(ByVal ActorID As Integer, ByVal FraDato As String, ByVal TilDato As String, ByRef SisteDato As String, _
+                                   ByRef LibrettoNr As String, ByRef SisteLib As String, Optional ByVal sWhere As String = "") As Boolean
+        Dim exam As DataTable = OPUS.Global.OpusGlobal.Instance().DentalWebService.GetExaminationDate(ActorID, SqlDateValue(FraDato), SqlDateValue(TilDato), sWhere, True, UpgradeSupport.OpusLang = 1)
+        If exam Is Nothing OrElse exam.Rows.Count = 0 Then Return False
+        SisteDato = CStr(CDate(exam.Rows(0)("Dato")))
+        LibrettoNr = DataKonv.IkkeNull(exam.Rows(0)("NationalRegistryId"))
+        SisteLib = DataKonv.IkkeNull(exam.Rows(0)("EmployeeSSN"))
+        Return True
+    End Function
+
+    ' The Symfoni getters get the day after the period as their cutoff (rows dated before it count), as the record
+    ' fetcher's GetLastJournalCode/CodeY read; the built siblings above take the last day itself.
+
+    ''' <summary>The patient wants treatment offered: CodeY 1 of the latest 4361 row. No file gives its code: 4361 is the
+    ''' next free value after 4360 (chewing ability) of the record fields kept in CodeY.</summary>
+    Public Function GetPatientWantsTreatment(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
+        Return CodeYValue(ActorID, FoerDato.AddDays(-1), 4361) = 1
+    End Function
+
+    ''' <summary>The patient has a responsible dentist (Patient.RespEmployee_ID).</summary>
+    Public Function GetPatientHasPermanentContact(ByVal ActorID As Integer) As Boolean
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetPatientPermanentContact(ActorID) > 0
+    End Function
+
+    ''' <summary>Chewing ability as stored (4360's CodeY, 1-based); empty where none is registered.</summary>
+    Public Function GetChewingAbilityCode(ByVal ActorID As Integer, ByVal FoerDato As Date) As String
+        Dim value As Short = CodeYValue(ActorID, FoerDato.AddDays(-1), 4360)
+        Return If(value = -1, "", CStr(value))
+    End Function
+
+    ''' <summary>Dry mouth from the latest health declaration: "1" yes, "2" no.</summary>
+    Public Function GetDryMouth(ByVal ActorID As Integer, ByVal FoerDato As Date) As String
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetDryMouthHD(ActorID, FoerDato)
+    End Function
+
+    Public Function GetToothCountUpperJaw(ByVal ActorID As Integer) As Integer
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetToothCountUpperJaw(ActorID)
+    End Function
+
+    Public Function GetToothCountLowerJaw(ByVal ActorID As Integer) As Integer
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetToothCountLowerJaw(ActorID)
+    End Function
+
+    Public Function GetImplantsUpperJaw(ByVal ActorID As Integer) As Boolean
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetImplantsUpperJawCount(ActorID) > 0
+    End Function
+
+    Public Function GetImplantsLowerJaw(ByVal ActorID As Integer) As Boolean
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetImplantsLowerJawCount(ActorID) > 0
+    End Function
+
+    Public Function GetProsthesisUpperJaw(ByVal ActorID As Integer) As Boolean
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetProsthesisUpperJawCount(ActorID) > 0
+    End Function
+
+    Public Function GetProsthesisLowerJaw(ByVal ActorID As Integer) As Boolean
+        Return OPUS.Global.OpusGlobal.Instance().DentalWebService.GetProsthesisLowerJawCount(ActorID) > 0
+    End Function
+
+    ''' <summary>The hygiene index (48xx, SettHygI's field) as stored; empty where none is registered.</summary>
+    Public Function GetOralHygieneCode(ByVal ActorID As Integer, ByVal FoerDato As Date) As String
+        Dim value As Short = SettHygI(ActorID, FoerDato.AddDays(-1))
+        Return If(value = -1, "", CStr(value))
+    End Function
+
+    ''' <summary>Caries: a caries row (10000) of grade 3 or more, the grade SjekkPasient counts as decayed.</summary>
+    Public Function GetCaries(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
+        Dim ds As DataSet = Query("SELECT TOP 1 CodeX FROM Journal WHERE PID = @PID AND Kode = 10000 AND Dato < @Dato ORDER BY CodeX DESC", _
+                                  Param("@PID", ActorID), Param("@Dato", FoerDato.Date))
+        Return ds.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(ds.Tables(0).Rows(0)("CodeX")) AndAlso CInt(ds.Tables(0).Rows(0)("CodeX")) >= 3
+    End Function
+
+    ''' <summary>Mucous membranes: the oral field (44xx, SettOral's) holds a finding (a value above its first).</summary>
+    Public Function GetMucousMembrane(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
+        Return SettOral(ActorID, FoerDato.AddDays(-1)) > 0
+    End Function
+
+    ''' <summary>Periodontal: the CPITN field (SettCPITN's) holds a finding (a value above its first).</summary>
+    Public Function GetPeriodontal(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
+        Return SettCPITN(ActorID, FoerDato.AddDays(-1)) > 0
     End Function
 
     ' ---- the tooth counts ----

@@ -214,19 +214,19 @@ Partial Class frmRptTHD
     ''' lstBRO holds ids of one kind only: practitioner, account or organisation. Switching kind
     ''' clears it so ids of different kinds are never mixed.
     ''' </summary>
-    Private Sub optBehandler_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub optBehandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optBehandler.Click
         lstBRO.Items.Clear()
     End Sub
 
-    Private Sub optRegnskap_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub optRegnskap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optRegnskap.Click
         lstBRO.Items.Clear()
     End Sub
 
-    Private Sub optOrganisasjon_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub optOrganisasjon_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOrganisasjon.Click
         lstBRO.Items.Clear()
     End Sub
 
-    Private Sub cmdBROAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdBROAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBROAdd.Click
         Dim frm As frm_SelectBRO
 
         frm = New frm_SelectBRO()
@@ -271,7 +271,7 @@ Partial Class frmRptTHD
         End If 'HelpArray.Count > 0
     End Sub
 
-    Private Sub cmdBRODelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdBRODelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBRODelete.Click
         Try
             If lstBRO.Items.Count > 0 Then
                 ' Only the selected entry is removed. With nothing selected the list is unchanged,
@@ -285,14 +285,14 @@ Partial Class frmRptTHD
         End Try
     End Sub
 
-    Private Sub optFromTom_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub optFromTom_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optFromTom.CheckedChanged
         ' Date range and year are exclusive; only the active choice's controls stay enabled.
         _cboDato_0.Enabled = True
         _cboDato_1.Enabled = True
         cboYear.Enabled = False
     End Sub
 
-    Private Sub optYear_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub optYear_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optYear.CheckedChanged
         _cboDato_0.Enabled = False
         _cboDato_1.Enabled = False
         cboYear.Enabled = True
@@ -300,5 +300,200 @@ Partial Class frmRptTHD
 
 
 
+
+    Private Sub TransferSymfoni()
+        Try
+            ' The grid caption is the output file name without extension; ".xml" is added when the
+            ' generator is created.
+            Dim sOutputPath As String = gridSymfoni.Caption
+
+            ' If there are data in patients that can be exported to Libretto then export data
+            If TransferChildAllowed() Then
+                lblLibrettoStatus.Visible = True
+                lblLibrettoStatus.Text = ""
+
+                Dim dsTransfer As New DataSet
+                Dim dsClinic As New DataSet
+                Dim dt As New DataTable
+
+                dt = gridSymfoni.DataSource
+                dsTransfer.Tables.Add(dt.Copy)
+
+                ' Columns are renamed by fixed position, so the grid's column order must match the
+                ' positions the generator expects, including maxCol and maxColLibretto.
+                dsTransfer.Tables(0).Columns(0).ColumnName = "ClinicId"
+                dsTransfer.Tables(0).Columns(1).ColumnName = "PatientId"
+                dsTransfer.Tables(0).Columns(8).ColumnName = "date"
+                dsTransfer.Tables(0).Columns(3).ColumnName = "ssn"
+                dsTransfer.Tables(0).Columns(maxCol).ColumnName = "NationalRegistryId"
+
+                dsTransfer.Tables(0).Columns(47).ColumnName = "PatientWantsTreatment"
+                dsTransfer.Tables(0).Columns(48).ColumnName = "PatientHasPermanentContact"
+                dsTransfer.Tables(0).Columns(49).ColumnName = "ChewingAbilityCode"
+                dsTransfer.Tables(0).Columns(50).ColumnName = "DryMouth"
+
+                dsTransfer.Tables(0).Columns(51).ColumnName = "ToothCountUpperJaw"
+                dsTransfer.Tables(0).Columns(52).ColumnName = "ToothCountLowerJaw"
+                dsTransfer.Tables(0).Columns(53).ColumnName = "ImplantsUpperJaw"
+                dsTransfer.Tables(0).Columns(54).ColumnName = "ImplantsLowerJaw"
+                dsTransfer.Tables(0).Columns(55).ColumnName = "ProsthesisUpperJaw"
+                dsTransfer.Tables(0).Columns(56).ColumnName = "ProsthesisLowerJaw"
+                dsTransfer.Tables(0).Columns(57).ColumnName = "OralHygieneCode"
+                dsTransfer.Tables(0).Columns(58).ColumnName = "Caries"
+                dsTransfer.Tables(0).Columns(59).ColumnName = "MucousMembrane"
+                dsTransfer.Tables(0).Columns(60).ColumnName = "Periodontal"
+                dsTransfer.Tables(0).Columns(61).ColumnName = "Protetics"
+                dsTransfer.Tables(0).Columns(maxColLibretto).ColumnName = "OralAssessmentPerformed"
+
+                'Hämta byte kön per klinik.
+                Dim listOfClinicsLibretto As New List(Of Integer)
+
+                ' The copied table keeps its name and must be called "Table1". Otherwise the loop
+                ' throws and the empty catch ends the export with no message.
+                For Each dataRow As DataRow In dsTransfer.Tables("Table1").Rows
+                    Dim patientId As Integer = 0
+                    Dim clinicId As Integer = 0
+                    Integer.TryParse(dataRow("PatientId").ToString, patientId)
+                    Integer.TryParse(dataRow("ClinicId").ToString, clinicId)
+                    ' A single row with a missing, zero or non-numeric patient or clinic id aborts
+                    ' the whole export, so nothing is sent partially.
+                    If patientId = 0 Or clinicId = 0 Then
+                        NoRowsToExportLibretto()
+                        Exit Sub
+                    End If
+                    ' Business data is fetched once per distinct clinic, e.g. rows from clinics 4,
+                    ' 4 and 9 give two web calls.
+                    If listOfClinicsLibretto.IndexOf(clinicId) > -1 Then
+                        Continue For
+                    End If
+                    listOfClinicsLibretto.Add(clinicId)
+                    dsClinic = _opusGlb.MainWebService.GetBusinessByClinicId(clinicId)
+                    dsTransfer.Merge(dsClinic)
+                Next
+
+                _symfoniXmlGenerator = New OPUS.Data.Dental.Symfoni.SymfoniXmlGenerator(dsTransfer, sOutputPath & ".xml", "SymfoniEpiReport", "OPUS.General.Xml.Schemas")
+
+                _symfoniXmlGenerator.RegisteredBy = _opusGlb.ActiveEmployee.DisplayedPersonalNo
+
+                If _symfoniXmlGenerator.SendReport Then
+                    UI.General.UserMessage.ShowInformation("Export av Symfoni lyckades.")
+                Else
+                    UI.General.UserMessage.ShowError("Export av Symfoni ej ok.")
+                End If
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub TransferChild2011US()
+        Try
+            Dim sOutputPath As String = C1TDBGridChild2011US.Caption
+
+            ' If there are data in patients that can be exported to Libretto then export data
+            If TransferChildAllowed() Then
+                lblLibrettoStatus.Visible = True
+                lblLibrettoStatus.Text = ""
+
+                ' Both date boxes are parsed even when the year option is chosen, so they must
+                ' hold valid dates either way, or the catch ends the export silently.
+                Dim dFromDate As DateTime = DateTime.Parse(_cboDato_0.Text)
+                Dim dToDate As DateTime = DateTime.Parse(_cboDato_1.Text)
+                Dim dsTransfer As New DataSet
+                Dim dsPatientJournals As New DataSet
+                Dim dsClinic As New DataSet
+                Dim dt As New DataTable
+
+                dt = C1TDBGridChild2011US.DataSource
+                dsTransfer.Tables.Add(dt.Copy)
+
+                dsTransfer.Tables(0).Columns(0).ColumnName = "ClinicId"
+                dsTransfer.Tables(0).Columns(1).ColumnName = "PatientId"
+                dsTransfer.Tables(0).Columns(8).ColumnName = "date"
+                dsTransfer.Tables(0).Columns(10).ColumnName = "recalldate"
+                dsTransfer.Tables(0).Columns(3).ColumnName = "ssn"
+                dsTransfer.Tables(0).Columns(15).ColumnName = "risk"
+
+                'Hämta byte kön per klinik.
+                Dim listOfClinicsLibretto As New List(Of Integer)
+                Dim listOfPatients As New List(Of Integer)
+                Dim listOfDistinctPatients As New List(Of Integer)
+
+                For Each dataRow As DataRow In dsTransfer.Tables("Table1").Rows
+                    Dim patientId As Integer = 0
+                    Dim clinicId As Integer = 0
+                    Integer.TryParse(dataRow("PatientId").ToString, patientId)
+                    Integer.TryParse(dataRow("ClinicId").ToString, clinicId)
+                    If patientId = 0 Or clinicId = 0 Then
+                        NoRowsToExportLibretto()
+                        Exit Sub
+                    End If
+                    'add this patientId to list of patients
+                    listOfPatients.Add(patientId)
+                    If listOfClinicsLibretto.IndexOf(clinicId) > -1 Then
+                        Continue For
+                    End If
+                    listOfClinicsLibretto.Add(clinicId)
+                    dsClinic = _opusGlb.MainWebService.GetBusinessByClinicId(clinicId)
+                    dsTransfer.Merge(dsClinic)
+                Next
+
+                ' Loop throu list of patients and get journals in chunks.
+                For indexOfList As Integer = 1 To listOfPatients.Count
+                    listOfDistinctPatients.Add(listOfPatients(indexOfList - 1))
+
+                    ' Take 100 patients and get all journals.
+                    If indexOfList Mod 100 = 0 Or indexOfList = listOfPatients.Count Then
+                        lblLibrettoStatus.Text = "Hämtar data..."
+                        Dim tempDs As DataSet = _opusGlb.DentalWebService.GetPatientRecordsForLibrettoExport(listOfDistinctPatients).Copy
+                        ' Only the "Journal" table of each batch is merged into the transfer set.
+                        dsTransfer.Merge(tempDs.Tables("Journal"))
+                        dsTransfer.AcceptChanges()
+                        listOfDistinctPatients.Clear()
+                        ' Lets the status label repaint and keeps the form responsive between
+                        ' batches.
+                        Application.DoEvents()
+                    End If
+                Next
+
+                _Child2011USXmlGenerator = New OPUS.Data.Dental.Child2011.Child2011USXmlGenerator(dsTransfer, sOutputPath & ".xml", "Child2011US", "OPUS.General.Xml.Schemas")
+
+                _Child2011USXmlGenerator.RegisteredBy = _opusGlb.ActiveEmployee.DisplayedPersonalNo
+
+                ' The year option overrides the date boxes: year Y is sent as Y-1-1 to Y-12-31.
+                If optYear.Checked = True Then
+                    dFromDate = DateTime.Parse(cboYear.Text.ToString & "-1-1")
+                    dToDate = DateTime.Parse(cboYear.Text.ToString & "-12-31")
+                End If
+                If _Child2011USXmlGenerator.SendReport(dFromDate, dToDate) Then
+                    UI.General.UserMessage.ShowInformation("Export av tandhälsostatistik till Barn 2011 lyckades. ")
+                Else
+                    UI.General.UserMessage.ShowError("Export för Barn 2011 US-data ej ok")
+                End If
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub btnTransfer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTransfer.Click
+
+        Select Case SSTab.SelectedTab.Name
+            Case _SSTab_TabPage3.Name
+                TransferLibretto(LibrettoVersion.Standard)
+            Case _SSTab_TabPage4.Name
+                TransferChild2011EPI()
+            Case _SSTab_TabPage5.Name
+                TransferChild2011US()
+            Case tabSymfoni.Name
+                TransferSymfoni()
+        End Select
+
+    End Sub
 
 End Class

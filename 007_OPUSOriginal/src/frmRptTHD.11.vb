@@ -212,4 +212,275 @@ Partial Friend Class frmRptTHD
 
     End Function
 
+    Private WithEvents _librettoXmlGenerator As OPUS.Data.Dental.Libretto.LibrettoXmlGenerator
+
+    Private WithEvents _Child2011EPIXmlGenerator As OPUS.Data.Dental.Child2011.Child2011EPIXmlGenerator
+
+    Private Sub TransferChild2011EPI()
+        Dim gridCaption As String
+
+        Try
+            
+            gridCaption = Me.C1TDBGridChild2011EPI.Caption
+
+
+            If Me.TransferChildAllowed Then
+
+                lblLibrettoStatus.Visible = True
+                lblLibrettoStatus.Text = ""
+             
+                Dim dsLibrettoExportData As New DataSet
+                Dim dsPatientFromSingleClinic As New DataSet
+                Dim dtSourceData As New DataTable
+
+                ' Renaming and merging act on the copy, so the grid's own table keeps its column
+                ' names.
+                dtSourceData = CType(Me.C1TDBGridChild2011EPI.DataSource, DataTable)
+                dsLibrettoExportData.Tables.Add(dtSourceData.Copy)
+
+                ' Columns are renamed by position, so the EPI grid must keep this column order and
+                ' have at least 42 columns.
+                With dsLibrettoExportData
+                    .Tables(0).Columns(0).ColumnName = "ClinicId"
+                    .Tables(0).Columns(1).ColumnName = "PatientId"
+                    .Tables(0).Columns(8).ColumnName = "date"
+                    .Tables(0).Columns(3).ColumnName = "ssn"
+                    .Tables(0).Columns(40).ColumnName = "defs"
+                    .Tables(0).Columns(41).ColumnName = "dft"
+                    .Tables(0).Columns(36).ColumnName = "dmfs"
+                    .Tables(0).Columns(38).ColumnName = "dsa"
+                    .Tables(0).Columns(37).ColumnName = "fsa"
+                    .Tables(0).Columns(14).ColumnName = "tobacco"
+
+
+                End With
+
+
+                Dim arrClinicIDs As New List(Of Integer)
+
+                ' The table is looked up by the name "Table1", which Copy keeps from the grid's
+                ' DataTable, so the grid's table must carry that name.
+                For Each PatientRow As DataRow In dsLibrettoExportData.Tables("Table1").Rows
+                    Dim patientID As Integer = 0
+                    Dim clinicId As Integer = 0
+                    Integer.TryParse(PatientRow("PatientId").ToString, patientID)
+                    Integer.TryParse(PatientRow("ClinicId").ToString, clinicId)
+                    ' A single row with a missing, non-numeric or zero id cancels the whole export
+                    ' with the no-rows warning, even if other rows are valid.
+                    If patientID = 0 Or clinicId = 0 Then
+                        Me.NoRowsToExportLibretto()
+                        Return
+                    End If
+
+                    ' Business data is fetched once per distinct clinic. Merge adds the returned
+                    ' tables to the export set beside the patient rows.
+                    If arrClinicIDs.IndexOf(clinicId) > -1 Then
+                        Continue For
+                    End If
+                    arrClinicIDs.Add(clinicId)
+
+                    dsPatientFromSingleClinic = Me._opusGlb.MainWebService.GetBusinessByClinicId(clinicId)
+
+                    dsLibrettoExportData.Merge(dsPatientFromSingleClinic)
+                Next
+
+                ' The file name is the grid caption plus ".xml"; this export shows no save dialog.
+                Me._Child2011EPIXmlGenerator = New Child2011EPIXmlGenerator(dsLibrettoExportData, gridCaption + ".xml", "Child2011EPI", "OPUS.General.Xml.Schemas")
+
+                ' ActiveEmployee must be a MainActor, or CType throws before SendReport is
+                ' reached.
+                Me._Child2011EPIXmlGenerator.RegisteredBy = CType(Me._opusGlb.ActiveEmployee, MainActor).DisplayedPersonalNo
+
+                If Me._Child2011EPIXmlGenerator.SendReport = True Then
+                    UserMessage.ShowInformation("Export av tandhälsostatistik till Barn 2011 lyckades.")
+                Else
+                    UserMessage.ShowError("Export för Barn 2011 EPIdata ej ok")
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub TransferLibretto(ByVal version As LibrettoVersion)
+        Dim gridCaption As String
+
+        Try
+
+            gridCaption = Me.C1TDBGridLibretto.Caption
+            SaveDialogExportToLibretto.FileName = gridCaption
+
+            ' The dialog runs before any status is shown. Cancelling returns, and the Finally
+            ' block still hides the label and bar.
+            Dim modalResult As DialogResult = Me.SaveDialogExportToLibretto.ShowDialog()
+
+            If modalResult <> Windows.Forms.DialogResult.OK Then
+                Return
+
+            End If
+
+            lblLibrettoStatus.Visible = True
+            lblLibrettoStatus.Text = ""
+            PBar.Visible = True
+            PBar.Value = 0
+            PBar.Minimum = 0
+            PBar.Maximum = 100
+
+            Dim dsLibrettoExportData As New DataSet
+            Dim dsPatientFromSingleClinic As New DataSet
+            Dim dtSourceData As New DataTable
+
+            dtSourceData = CType(Me.C1TDBGridLibretto.DataSource, DataTable)
+            dsLibrettoExportData.Tables.Add(dtSourceData.Copy)
+
+            dsLibrettoExportData = Me.SetupLibrettoDataTable(dsLibrettoExportData)
+
+            Dim patientIDList As New List(Of Integer)
+            Dim clinicIDList As New List(Of Integer)
+            Dim loEx As New List(Of Integer)
+
+            Dim reportFromDate As DateTime
+            Dim reportEndDate As DateTime
+
+            If dsLibrettoExportData.Tables("Table1").Rows.Count > 0 Then
+
+                PBar.Value = 25
+
+                For Each PatientRow As DataRow In dsLibrettoExportData.Tables("Table1").Rows
+                    Dim patientID As Integer = 0
+                    Dim clinicId As Integer = 0
+                    Integer.TryParse(PatientRow("PatientId").ToString, patientID)
+                    Integer.TryParse(PatientRow("ClinicId").ToString, clinicId)
+                    If patientID = 0 Or clinicId = 0 Then
+                        Me.NoRowsToExportLibretto()
+                        Return
+                    End If
+                    ' One id is added per grid row, so a patient on several rows is sent more than
+                    ' once.
+                    patientIDList.Add(patientID)
+                    If clinicIDList.IndexOf(clinicId) > -1 Then
+                        Continue For
+                    End If
+                    clinicIDList.Add(clinicId)
+                    dsPatientFromSingleClinic = Me._opusGlb.MainWebService.GetBusinessByClinicId(clinicId)
+                    dsLibrettoExportData.Merge(dsPatientFromSingleClinic)
+                Next
+
+                PBar.Value = 30
+
+                For i As Integer = 1 To patientIDList.Count
+                    ' loEx collects up to 100 ids, is sent at every 100th id and at the last one,
+                    ' and is then cleared. 250 ids give calls of 100, 100 and 50.
+                    loEx.Add(patientIDList(i - 1))
+
+                    'Hämta journaluppgifter från webservice för var hundrade patient.
+                    If (i Mod 100 = 0) Or (i = patientIDList.Count) Then
+                        Dim ds As DataSet
+
+                        lblLibrettoStatus.Text = "Hämtar data..."
+
+                        ds = Me._opusGlb.DentalWebService.GetPatientRecordsForLibrettoExport(loEx).Copy
+                        dsLibrettoExportData.Merge(ds.Tables("Journal"))
+                        ' AcceptChanges marks all merged rows Unchanged before the generator reads
+                        ' the set.
+                        dsLibrettoExportData.AcceptChanges()
+
+                        loEx.Clear()
+
+                        ' The record batches fill 30–65 of the bar. At i = 100 of 400 patients,
+                        ' 100 / 400 * 35 + 30 = 38.75, which CInt shows as 39.
+                        Dim progress As Integer = CInt(((i) / patientIDList.Count) * 35 + 30)
+
+                        PBar.Value = progress
+
+                        ' DoEvents repaints the label and bar while the UI thread is busy, but it
+                        ' also runs queued user input on this form during the export.
+                        Application.DoEvents()
+                    End If
+                Next
+
+                Dim exportName As String = "Libretto"
+
+                If version = LibrettoVersion.Osterbrilato Then
+                    exportName = "LibrettoÖstergötland"
+                End If
+
+
+                Me._librettoXmlGenerator = New LibrettoXmlGenerator(dsLibrettoExportData, Me.SaveDialogExportToLibretto.FileName, exportName, "OPUS.General.Xml.Schemas", UserMessage.OpusCaption)
+                PBar.Value = 65
+                Try
+                    If optFromTom.Checked Then
+                        Me._librettoXmlGenerator.ReportStartYear = _cboDato_0.Value
+                        Me._librettoXmlGenerator.ReportEndYear = _cboDato_1.Value
+                    ElseIf optYear.Checked Then
+                        Dim thisYear As String = cboYear.SelectedItem.ToString()
+                        ' A selected item of any other length leaves the report years unassigned
+                        ' without a message.
+                        If thisYear.ToString().Length = 4 Then
+                            ' DateTime.Parse uses the current culture, so "12-31-yyyy" only parses
+                            ' where the month comes first. A FormatException goes to the catch
+                            ' below, which shows the message, and Write still runs without these
+                            ' years being assigned.
+                            reportFromDate = DateTime.Parse("01-01-" & thisYear.ToString())
+                            reportEndDate = DateTime.Parse("12-31-" & thisYear.ToString())
+
+                            Me._librettoXmlGenerator.ReportStartYear = reportFromDate
+                            Me._librettoXmlGenerator.ReportEndYear = reportEndDate
+
+                        End If
+                    End If
+                Catch ex As Exception
+                    UserMessage.ShowError("Det gick inte att skapa datum, kontrollera att valda datum för rapporten är korrekta.")
+                End Try
+                PBar.Value = 75
+                Dim result As Boolean = Me._librettoXmlGenerator.Write(True)
+                PBar.Value = 100
+                If result = True Then
+
+                    UserMessage.ShowInformation(String.Format("Export av tandhälsostatistik till Libretto XML lyckades. " & vbCrLf & vbCrLf & "Fil: {0}", SaveDialogExportToLibretto.FileName))
+                Else
+                    UserMessage.ShowError("Export för Libretto ej ok")
+                End If
+
+            Else
+                Me.NoRowsToExportLibretto()
+            End If
+
+            ' This runs after both the export and the no-rows warning, but not after the early
+            ' Return inside the patient loop.
+            Dim lWsizeX, lWsizeY, lWlocX, lWlocY As Long
+            Dim iMaxCol As Integer
+
+            Me.TranslateLibrettoGrid(lWsizeX, lWsizeY, lWlocX, lWlocY, iMaxCol)
+            Me.ResizeC1TDBGrid(Me.C1TDBGridLibretto, maxColLibretto)
+
+
+        Catch ex As System.Exception
+            Me.HandleError(ex)
+        Finally
+            Me.lblLibrettoStatus.Visible = False
+            Me.PBar.Value = 0
+            Me.PBar.Visible = False
+        End Try
+
+    End Sub
+
+    Private Sub LibrettoExportDocumentPrepared(ByVal sender As Object, ByVal e As System.EventArgs) Handles _librettoXmlGenerator.DocumentPrepared
+        Application.DoEvents()
+        lblLibrettoStatus.Text = "Förbereder filen för export..."
+        Application.DoEvents()
+    End Sub
+
+    Private Sub LibrettoExportStatusUpdated(ByVal sender As Object, ByVal e As OPUS.Data.Dental.Libretto.StatusUpdatedEventArgs) Handles _librettoXmlGenerator.StatusUpdated
+        Application.DoEvents()
+        ' Writing the file fills 75–95 of the bar. PercentageDone 50 gives 50 / 100 * 20 + 75 =
+        ' 85; the bar is set to 100 once Write returns.
+        Dim progress As Integer = CInt(((e.PercentageDone) / 100) * 20 + 75)
+        PBar.Value = progress
+        ' This is Double division, so TotalPatients = 0 puts NaN or Infinity in the text instead
+        ' of throwing. 37 of 120 patients is 30.83, floored to "30%".
+        lblLibrettoStatus.Text = Math.Floor((CDbl(e.PatientsAdded) / CDbl(e.TotalPatients)) * 100).ToString & "% skrivet till fil."
+        Application.DoEvents()
+    End Sub
+
 End Class

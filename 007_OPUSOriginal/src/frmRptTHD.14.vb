@@ -310,7 +310,7 @@ Partial Friend Class frmRptTHD
 
     End Sub
 
-    Private Sub btnLstSchoolAdd_Click(sender As Object, e As EventArgs)
+    Private Sub btnLstSchoolAdd_Click(sender As Object, e As EventArgs) Handles btnLstSchoolAdd.Click
         Try
             Dim choosenSchools As New OpenSchoolsEventArgs
             choosenSchools.MultipleSchools = True
@@ -357,7 +357,7 @@ Partial Friend Class frmRptTHD
         End Try
     End Sub
 
-    Private Sub btnLstSchoolRemove_Click(sender As Object, e As EventArgs)
+    Private Sub btnLstSchoolRemove_Click(sender As Object, e As EventArgs) Handles btnLstSchoolRemove.Click
         Try
             ' With nothing selected, the button offers to clear the whole list instead of removing
             ' one entry.
@@ -403,7 +403,7 @@ Partial Friend Class frmRptTHD
         Return ret
     End Function
 
-    Private Sub cmdAddMunicipality_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAddMunicipality_Click(sender As Object, e As EventArgs) Handles cmdAddMunicipality.Click
         Try
             Dim exist As Boolean = False
             Dim muniID As Integer = 0
@@ -434,7 +434,7 @@ Partial Friend Class frmRptTHD
         End Try
     End Sub
 
-    Private Sub cmdDeleteMunicipality_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDeleteMunicipality_Click(sender As Object, e As EventArgs) Handles cmdDeleteMunicipality.Click
         Try
             If lstMunicipality.SelectedIndex > -1 Then lstMunicipality.Items.Remove(lstMunicipality.SelectedItem)
             If lstMunicipality.Items.Count <= 0 Then cmdDeleteMunicipality.Enabled = False
@@ -576,5 +576,12 @@ Partial Friend Class frmRptTHD
     End Sub
 
 #End Region
+
+    Private Sub InitializeGridFissureSealing()
+        ' The data is reset before the rows are shown, so the display starts from zero counts.
+        ResetFSData()
+        DisplayFissureSealingRows(False)
+        TranslateGridFissureSealingHeader()
+    End Sub
 
 End Class

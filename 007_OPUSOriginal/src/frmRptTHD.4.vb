@@ -164,7 +164,7 @@ ErrorHandler:
         GetPIDStringTears2011 = retStr
     End Function
 
-    Private Sub GruppeOpt_CheckedChanged(eventSender As Object, eventArgs As EventArgs)
+    Private Sub GruppeOpt_CheckedChanged(eventSender As Object, eventArgs As EventArgs) Handles GruppeOpt.CheckedChanged
         If eventSender.Checked Then
             If GruppeOpt.Checked Then
                 GruppeCbo.Focus()
@@ -172,7 +172,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub cmdExcel_Click(sender As Object, e As EventArgs)
+    Private Sub cmdExcel_Click(sender As Object, e As EventArgs) Handles cmdExcel.Click
 
         Dim skjema As String = SSTab.SelectedTab.Name
         Select Case skjema
@@ -204,7 +204,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub KlasseOpt_CheckedChanged(eventSender As Object, eventArgs As EventArgs)
+    Private Sub KlasseOpt_CheckedChanged(eventSender As Object, eventArgs As EventArgs) Handles KlasseOpt.CheckedChanged
         If eventSender.Checked Then
             If KlasseOpt.Checked Then
                 KlasseT.Focus()
@@ -213,7 +213,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub LukkPB_Click(eventSender As Object, eventArgs As EventArgs)
+    Private Sub LukkPB_Click(eventSender As Object, eventArgs As EventArgs) Handles LukkPB.Click
 
         ' While data is being fetched, the button only raises Stopped so the fetch loop can end.
         ' The form is closed only when idle.
@@ -276,7 +276,7 @@ ErrorHandler:
 
     End Function
 
-    Private Sub SavePB_Click(eventSender As Object, eventArgs As EventArgs)
+    Private Sub SavePB_Click(eventSender As Object, eventArgs As EventArgs) Handles SavePB.Click
 
         Dim dlg As New SaveFileDialog
 
@@ -362,7 +362,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub SkrivPB_Click(sender As Object, e As EventArgs)
+    Private Sub SkrivPB_Click(sender As Object, e As EventArgs) Handles SkrivPB.Click
 
         Dim skjema As String = SSTab.SelectedTab.Name
         Select Case skjema

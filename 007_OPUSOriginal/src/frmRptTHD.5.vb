@@ -451,7 +451,7 @@ err_Renamed:
     ''' <summary>
     ''' Any non-numeric text is cleared at once, so the field holds only a number or nothing.
     ''' </summary>
-    Private Sub txtGrenseMT_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtGrenseMT_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGrenseMT.TextChanged
         If Not IsNumeric(txtGrenseMT.Text) Then
             txtGrenseMT.Text = ""
         End If
@@ -461,13 +461,13 @@ err_Renamed:
     ''' An empty or non-numeric field is refilled with GLBGrenseMT - 1. The fetch adds 1 back: with
     ''' GLBGrenseMT = 4 the field shows 3 and HentData receives 4.
     ''' </summary>
-    Private Sub txtGrenseMT_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtGrenseMT_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGrenseMT.Leave
         If Not IsNumeric(txtGrenseMT.Text) Then
             txtGrenseMT.Text = (GLBGrenseMT - 1)
         End If
     End Sub
 
-    Private Sub txtGrenseMT_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtGrenseMT_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGrenseMT.Enter
         Call selText(txtGrenseMT)
     End Sub
 
@@ -483,7 +483,7 @@ err_Renamed:
     End Function
 
 
-    Private Sub VisFormelChk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub VisFormelChk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles VisFormelChk.CheckStateChanged
 
         On Error GoTo err_Renamed
 
@@ -506,7 +506,7 @@ err_Renamed:
 
     End Sub
 
-    Private Sub VisDMFSChk_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VisDMFSChk_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VisDMFSChk.CheckStateChanged
 
         On Error GoTo err_Renamed
 
@@ -529,6 +529,79 @@ err_Renamed:
         VisErr("frmRptTHD, VisFormelChk_Click")
         Err.Clear()
 
+    End Sub
+
+    Private Sub VelgPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles VelgPB.Click
+        PBar.Value = 0
+        PBar.Visible = True
+        VelgPB.Enabled = False
+        FraFilPB.Enabled = False
+        BlankPB.Enabled = False
+        SkrivPB.Enabled = False
+        SavePB.Enabled = False
+        LukkPB.Text = LoadResString(2)
+        Stopped = False
+        HenterData = True
+
+        ' With a from-to range, an end date before the start date only shows a warning; no data is
+        ' fetched.
+        If optFromTom.Checked And Not dateIsLessOrEqual(_cboDato_0.Value, _cboDato_1.Value) Then
+            UserMessage.ShowWarning(LoadResString(3344))
+        ElseIf IsNorway() AndAlso SSTab.SelectedIndex = 3 Then
+            GetFissureSealingData()
+        Else
+            Select Case SSTab.SelectedIndex
+                ' All these tabs share C1TDBGrid0. It is emptied and set up again before each
+                ' fetch, so old rows never mix with new ones.
+                Case 0, 2, 3, 4, 5, 6 'TRUEDBGRID
+                    blnVelg = True
+                    C1TDBGrid0.Delete(0, C1TDBGrid0.RowCount)
+
+                    If VisFormelChk.CheckState = CheckState.Checked Then
+                        IniC1TDBGrid0()
+                    Else
+                        IniC1TDBGrid0()
+                    End If
+
+                    If _hasAccessToExtendedStatistics AndAlso SSTab.SelectedTab Is tabLagByClinic Then
+                        UpdateLagByClinicGrid()
+                    End If
+
+                    ' The grid has already been cleared and set up at this point even when Stopp
+                    ' blocks the fetch.
+                    If Not Stopp() Then
+
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.AppStarting
+
+                        SettHeading()
+
+                        ' The field holds one less than the limit that HentData expects, so 1 is
+                        ' added: a field value of 5 passes 6. A non-numeric field passes 0.
+                        If IsNumeric(txtGrenseMT.Text) Then
+                            HentData(True, 0, 0, 0, 0, CShort(txtGrenseMT.Text) + 1, 0)
+                        Else
+                            HentData(True, 0, 0, 0, 0, 0, 0)
+                        End If
+
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    End If
+                Case 1
+                    HentTHRapport()
+                    System.Windows.Forms.Application.DoEvents()
+            End Select
+        End If
+
+        PBar.Visible = False
+        ' Stopped is reset to False at the start, so rows are cleared only when it became True
+        ' during this fetch.
+        If Stopped = True Then C1TDBGrid0.Splits(0).Rows.Clear()
+        VelgPB.Enabled = True
+        FraFilPB.Enabled = True
+        BlankPB.Enabled = True
+        SkrivPB.Enabled = True
+        SavePB.Enabled = True
+        LukkPB.Text = LoadResString(4)
+        HenterData = False
     End Sub
 
 End Class

@@ -391,4 +391,12 @@ ErrIniC1TDBGrid1:
 
     End Sub
 
+    Private Sub PreIniC1TDBGrid()
+
+        ' Stopped is set to True before HentTHRapport runs, so that call sees it already set.
+        Stopped = True
+        HentTHRapport()
+
+    End Sub
+
 End Class

@@ -303,4 +303,208 @@ ErrorHandler:
 	End Sub
 	
 
+	Private Sub HentTHRapport()
+		
+		Dim pt, tannb, tannb_K, Neg6 As Long
+		
+		On Error GoTo ErrorHandler
+		'OK -2005
+		
+		Dim OPUSXarrayDB = New OPUS.Rome.Service.OPUSXarrayDB
+		Dim Index, ColSpan As Short
+		Dim sf As Integer = 14
+		Dim Col As Short
+		
+		
+		' Norwegian shows five cohorts and three extra columns, so the last column index is 17
+		' there and 14 otherwise; the columns written below must end exactly at sf.
+		Select Case OpusLang
+			Case LanguageCode.NO
+				sf = 17
+				ColSpan = 8
+			Case LanguageCode.EN
+				ColSpan = 6
+			Case Else
+				ColSpan = 4
+		End Select
+		
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.AppStarting
+		
+		OPUSXarrayDB.ReDim(0, 0, 0, sf)
+		
+		' Each cohort uses two rows, counts at Index and ratios or percentages at Index + 1.
+		' ColSpan is the counts row of the last cohort, so ColSpan + 2 rows are appended.
+		For Index = 0 To ColSpan + 1
+			OPUSXarrayDB.AppendRows()
+		Next Index
+		
+		PBar.Maximum = 1
+		
+		For Index = 0 To ColSpan Step 2
+			Select Case OpusLang
+				Case LanguageCode.NO
+					Select Case Index
+						Case 0
+							Kull3Opt.Checked = True
+							lblGruppe.Text = Kull3Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(0) & " " & LoadResString(4715)
+						Case 2
+							Kull5Opt.Checked = True
+							lblGruppe.Text = Kull5Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(1) & " " & LoadResString(4715)
+						Case 4
+							Kull12Opt.Checked = True
+							lblGruppe.Text = Kull12Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(2) & " " & LoadResString(4715)
+						Case 6
+							Kull15Opt.Checked = True
+							lblGruppe.Text = Kull15Opt.Text
+							' Norwegian lists the 15 cohort before 18, so IndKull(4) comes before
+							' IndKull(3); IndKull needs at least five entries for this language.
+							OPUSXarrayDB(Index, 0) = IndKull(4) & " " & LoadResString(4715)
+						Case 8
+							Kull18Opt.Checked = True
+							lblGruppe.Text = Kull18Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(3) & " " & LoadResString(4715)
+					End Select
+					
+				Case LanguageCode.EN
+					Select Case Index
+						Case 0
+							Kull3Opt.Checked = True
+							lblGruppe.Text = Kull3Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(0) & " " & LoadResString(4715)
+						Case 2
+							Kull5Opt.Checked = True
+							lblGruppe.Text = Kull5Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(1) & " " & LoadResString(4715)
+						Case 4
+							Kull12Opt.Checked = True
+							lblGruppe.Text = Kull12Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(2) & " " & LoadResString(4715)
+						Case 6
+							Kull18Opt.Checked = True
+							lblGruppe.Text = Kull18Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(3) & " " & LoadResString(4715)
+					End Select
+				Case Else
+					Select Case Index
+						Case 0
+							Kull5Opt.Checked = True
+							lblGruppe.Text = Kull5Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(1) & " " & LoadResString(4715)
+						Case 2
+							Kull12Opt.Checked = True
+							lblGruppe.Text = Kull12Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(2) & " " & LoadResString(4715)
+						Case 4
+							Kull18Opt.Checked = True
+							lblGruppe.Text = Kull18Opt.Text
+							OPUSXarrayDB(Index, 0) = IndKull(3) & " " & LoadResString(4715)
+					End Select
+			End Select
+			
+			' The cohort option and label are set before HentData runs; DoEvents repaints the
+			' label and lets pending clicks run before Stopped is checked.
+			lblGruppe.Visible = True
+			System.Windows.Forms.Application.DoEvents()
+			
+			If Not Stopped Then HentData(False, pt, tannb_K, tannb, Neg6, 0, 0)
+			
+			lblGruppe.Visible = False
+			
+			' With chkUS checked, tannb is added to tannb_K, and tannb_K is the denominator of
+			' every ratio and percentage below.
+			If chkUS.CheckState = CheckState.Checked Then tannb_K = tannb_K + tannb
+			
+			Col = 1
+			OPUSXarrayDB(Index, Col) = LoadResString(35) & ":"
+			OPUSXarrayDB(Index + 1, Col) = LoadResString(4718) & "/" & vbCr & LoadResString(4719)
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = pt
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = tannb_K
+			' Share of the patient count; pt 200 and tannb_K 150 give "75.0 %".
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(tannb_K, pt) * 100, "0.0") & " %"
+			Col = Col + 1
+			If OpusLang = LanguageCode.NO Then
+				OPUSXarrayDB(Index, Col) = _sumFluorineCoated
+				OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(_sumFluorineCoated, tannb_K), "0.0")
+				Col = Col + 1
+			End If
+			OPUSXarrayDB(Index, Col) = ST
+			' Average per patient; ST 30 over tannb_K 150 shows "0.2".
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(ST, tannb_K), "0.0")
+			Col = Col + 1
+			If OpusLang = LanguageCode.NO Then
+				OPUSXarrayDB(Index, Col) = _teethWithCariesD1AndD2
+				OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(_teethWithCariesD1AndD2, tannb_K), "0.0")
+				Col = Col + 1
+			End If
+			OPUSXarrayDB(Index, Col) = DT
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DT, tannb_K), "0.0")
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = MT
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(MT, tannb_K), "0.0")
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = FT
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(FT, tannb_K), "0.0")
+			Col = Col + 1
+			' DMFT is DT + MT + FT; 30 + 5 + 40 over 150 patients shows "0.5".
+			OPUSXarrayDB(Index, Col) = DT + MT + FT
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DT + MT + FT, tannb_K), "0.0")
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = DT0
+			' Percentage rows multiply by 100 before formatting; DT0 90 over 150 shows "60.0 %".
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DT0, tannb_K) * 100, "0.0") & " %"
+			Col = Col + 1
+			If OpusLang = LanguageCode.NO Then
+				OPUSXarrayDB(Index, Col) = _patientCountWithInitialCariesD1OrD2AndDMFT0
+				OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(_patientCountWithInitialCariesD1OrD2AndDMFT0, tannb_K) * 100, "0.0") & " %"
+				Col = Col + 1
+			End If
+			OPUSXarrayDB(Index, Col) = DMFT0
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DMFT0, tannb_K) * 100, "0.0") & " %"
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = DMFT1TIL4
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DMFT1TIL4, tannb_K) * 100, "0.0") & " %"
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = DMFT5TIL9
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DMFT5TIL9, tannb_K) * 100, "0.0") & " %"
+			Col = Col + 1
+			' The last DMFT band merges 10 to 14 and 15 or more into one column.
+			OPUSXarrayDB(Index, Col) = DMFT10TIL14 + DMFT15PLUSS
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(DMFT10TIL14 + DMFT15PLUSS, tannb_K) * 100, "0.0") & " %"
+			Col = Col + 1
+			OPUSXarrayDB(Index, Col) = Neg6
+			OPUSXarrayDB(Index + 1, Col) = VB6.Format(NullDiv(Neg6, tannb_K) * 100, "0.0") & " %"
+			
+		Next Index
+		
+		C1TDBGrid.DataSource = OPUSXarrayDB.DataTable
+		C1TDBGrid.Rebind(True)
+		
+		IniC1TDBGrid()
+		If optYear.Checked Then
+			C1TDBGrid.Splits(0).Caption = LoadResString(4720) & ": " & cboYear.Text
+		Else
+			C1TDBGrid.Splits(0).Caption = LoadResString(4721) & " " & _cboDato_0.Value & " - " & _cboDato_1.Value
+		End If
+		
+		' A stopped run drops the partly filled rows and rebinds an empty grid, so no partial
+		' report is shown; the caption set above stays.
+		If Stopped = True Then
+			OPUSXarrayDB.Clear()
+			OPUSXarrayDB.ReDim(0, 0, 0, maxCol)
+			C1TDBGrid.Rebind(True)
+		End If
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		
+		Exit Sub
+		
+ErrorHandler: 
+		Call ErrMod.VisErr("frmRptTHD, HentTHRapport")
+		Err.Clear()
+	End Sub
+
 End Class

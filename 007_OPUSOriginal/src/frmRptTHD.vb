@@ -170,4 +170,8 @@
 
 
 
+    Friend WithEvents _Child2011USXmlGenerator As OPUS.Data.Dental.Child2011.Child2011USXmlGenerator
+
+    Friend WithEvents _symfoniXmlGenerator As OPUS.Data.Dental.Symfoni.SymfoniXmlGenerator
+
 End Class
