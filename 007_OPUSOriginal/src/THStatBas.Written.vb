@@ -1,7 +1,7 @@
 ' THStatBas, the tooth-health statistics module, stood nowhere: written from its callers (frmRptTHD and frmrpttHD.frm.2,
 ' frmSnomedToothHealthStatus, frmTannlanradex, frm_KjeveOrt, Service.CheckToothHelathInfoByPatientID, 056 frmArchiveList).
 ' The registrations it reads are the ones frmTannlanradex's OKPB_Click writes to the Journal table (4000 finished,
-' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4360 chewing ability in CodeY (4361 wants treatment: see its getter), 44xx oral, 45xx fluor,
+' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4310-4360 the risks, subscription risk and chewing ability in CodeY (CodeX), 4370/4380 below, 44xx oral, 45xx fluor,
 ' 46xx diet, 465x self-perceived oral health, 47xx/475x hygiene/tobacco, 48xx hygiene index, 485x TMDS, 4900 did not come,
 ' 5000/5001 declined), the examination 24000, the bookings and recalls, and the tooth codes of the record (10000 caries with
 ' its grade in CodeX, 10100/10200 permanent/primary tooth, 10300 missing, 28000 extraction, 28200 implant, 26500 bridge
@@ -175,10 +175,10 @@ Public Module THStatBas
     ' The Symfoni getters get the day after the period as their cutoff (rows dated before it count), as the record
     ' fetcher's GetLastJournalCode/CodeY read; the built siblings above take the last day itself.
 
-    ''' <summary>The patient wants treatment offered: CodeY 1 of the latest 4361 row. No file gives its code: 4361 is the
-    ''' next free value after 4360 (chewing ability) of the record fields kept in CodeY.</summary>
+    ''' <summary>The patient wants treatment offered: CodeY 1 of the latest 4370 row. No file gives its code: 4370 is the
+    ''' next free value after 4310-4360 (the risks, subscription risk, chewing ability), the record fields kept in CodeY.</summary>
     Public Function GetPatientWantsTreatment(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
-        Return CodeYValue(ActorID, FoerDato.AddDays(-1), 4361) = 1
+        Return CodeYValue(ActorID, FoerDato.AddDays(-1), 4370) = 1
     End Function
 
     ''' <summary>The patient has a responsible dentist (Patient.RespEmployee_ID).</summary>
@@ -242,6 +242,23 @@ Public Module THStatBas
     ''' <summary>Periodontal: the CPITN field (SettCPITN's) holds a finding (a value above its first).</summary>
     Public Function GetPeriodontal(ByVal ActorID As Integer, ByVal FoerDato As Date) As Boolean
         Return SettCPITN(ActorID, FoerDato.AddDays(-1)) > 0
+    End Function
+
+    ''' <summary>Code of the CPI index of the six sextants. No file gives it: 4380 is the next free value of the record fields
+    ''' kept in CodeY and CodeX (4310 ... 4360, 4370 above).</summary>
+    Public Const CPIindexKode As Short = 4380
+
+    ''' <summary>The CPI index of the six sextants as frmTannlanradex.SettData unpacks it, one decimal digit each (18-14 the
+    ''' highest, then 13-23, 24-28, 48-44, 43-33, 34-38); 0 where none is registered. Stored as the caries and periodontitis
+    ''' risks are (4310/4320), one row with two values: the upper jaw's three digits in CodeX, the lower jaw's in CodeY.</summary>
+    Public Function SetCPIindex(ByVal ActorID As Integer, ByVal Dato As Date) As Integer
+        Return CPIindexOf(LatestRow(ActorID, Dato, CPIindexKode, CPIindexKode, ""))
+    End Function
+
+    ''' <summary>The index a stored CPI row holds (0 for none).</summary>
+    Public Function CPIindexOf(ByVal row As DataRow) As Integer
+        If row Is Nothing OrElse IsDBNull(row("CodeX")) OrElse IsDBNull(row("CodeY")) Then Return 0
+        Return CInt(row("CodeX")) * 1000 + CInt(row("CodeY"))
     End Function
 
     ' ---- the tooth counts ----

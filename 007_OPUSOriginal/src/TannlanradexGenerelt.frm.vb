@@ -245,6 +245,8 @@ Partial Friend Class frmTannlanradex
             MainOpus.objJr.rs.Update()
         End If
 
+        SaveCPIindex()
+
         ' Called on every save, whether or not any risk selection changed.
         SetRiskOffentlig()
 

@@ -475,4 +475,11 @@ Partial Friend Class frmTannlanradex
         End If
     End Sub
 
+    Private Sub ActorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Reloads only when a patient is selected.
+        If GLBPID > 0 Then
+            Call SettData()
+        End If
+    End Sub
+
 End Class

@@ -30,4 +30,23 @@ Partial Friend Class frmTannlanradex
 
 
 
+    ''' <summary>
+    ''' All four risk combos call the same update with firstTime set to False.
+    ''' </summary>
+    Private Sub cboCaries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCaries.SelectedIndexChanged
+        UpdateAbonnemangRisk(False)
+    End Sub
+
+    Private Sub cboParodontitis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboParodontitis.SelectedIndexChanged
+        UpdateAbonnemangRisk(False)
+    End Sub
+
+    Private Sub cboTechnical_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTechnical.SelectedIndexChanged
+        UpdateAbonnemangRisk(False)
+    End Sub
+
+    Private Sub cboGeneral_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGeneral.SelectedIndexChanged
+        UpdateAbonnemangRisk(False)
+    End Sub
+
 End Class

@@ -66,6 +66,9 @@ namespace OPUS.Main
         AppLoggedOnUser = User,
         // 056's main window opens the active provider's services under this name.
         Actor = Employee,
+        // 007's frmTannlanradex (s10) reads the risk-analysis service of the tooth-health data under this scope; the first
+        // commit gives it no number: new, the next unused number.
+        TannlanradexRiskEntry = 10,
     }
 
     /// <summary>

@@ -76,6 +76,13 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class RiscData
     {
+        // The risks and teeth 007's frmTannlanradex sends for a risk analysis (s10).
+        public int CariesRisc { get; set; }
+        public int PerioRisc { get; set; }
+        public int TechnicalRisc { get; set; }
+        public int GeneralRisc { get; set; }
+        public int TeethCount { get; set; }
+        public int IntactTeeth { get; set; }
     }
 
     /// <summary>The browser page the service answers with.</summary>
