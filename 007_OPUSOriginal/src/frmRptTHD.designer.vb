@@ -136,6 +136,10 @@ Partial Friend Class frmRptTHD
         '
         'C1TDBGrid0
         '
+        ' The summary's seven unbound columns that IniC1TDBGrid0 and HentData fill (its layout resource in plainest form).
+        For i As Integer = 0 To 6
+            Me.C1TDBGrid0.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+        Next
         Me.C1TDBGrid0.AllowColMove = False
         Me.C1TDBGrid0.AllowRowSelect = False
         Me.C1TDBGrid0.Dock = System.Windows.Forms.DockStyle.Fill
