@@ -33,18 +33,28 @@ namespace OPUS.Data.Dental
             return copy;
         }
 
+        /// <summary>The tables' rows with the columns the callers name: a statistics grid's other columns carry only their
+        /// position (007's frmRptTHD renames those it reports), so they are left out.</summary>
         public static XmlDocument Document(DataSet ds)
         {
+            DataSet named = ds.Copy();
+            int position;
+            foreach (DataTable table in named.Tables)
+                foreach (DataColumn column in table.Columns.Cast<DataColumn>().Where(c => int.TryParse(c.ColumnName, out position)).ToList())
+                    if (table.Columns.CanRemove(column)) table.Columns.Remove(column);
             XmlDocument doc = new XmlDocument();
-            doc.LoadXml(ds.GetXml());
+            doc.LoadXml(named.GetXml());
             return doc;
         }
 
         /// <summary>The number of patients whose journal rows are written.</summary>
         public static int Patients(DataSet ds)
         {
-            if (!ds.Tables.Contains("Journal") || !ds.Tables["Journal"].Columns.Contains("PID")) return 0;
-            return ds.Tables["Journal"].Rows.Cast<DataRow>().Select(r => r["PID"]).Distinct().Count();
+            if (!ds.Tables.Contains("Journal")) return 0;
+            // the record rows of 022's GetPatientRecordsForLibrettoExport name the patient PatientId
+            string column = ds.Tables["Journal"].Columns.Contains("PID") ? "PID" : "PatientId";
+            if (!ds.Tables["Journal"].Columns.Contains(column)) return 0;
+            return ds.Tables["Journal"].Rows.Cast<DataRow>().Select(r => r[column]).Distinct().Count();
         }
     }
 }
