@@ -21,6 +21,7 @@ namespace Rallavik.UI.Wpf.Windows
             InitializeComponent();
             DataContext = _messages;
             JoinContextMenus();
+            JoinTimeMenus();
             Loaded += (sender, e) => Refresh();
         }
 
@@ -34,6 +35,7 @@ namespace Rallavik.UI.Wpf.Windows
             OpusGlobal opusGlobal = OpusGlobal.Instance();
             _messages.ActivePatientId = opusGlobal.ActiveCustomer != null ? opusGlobal.ActiveCustomer.ActorID : 0;
             _messages.Load();
+            LoadTimeLists();
         }
     }
 }

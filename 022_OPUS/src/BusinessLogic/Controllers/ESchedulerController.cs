@@ -17,7 +17,7 @@ using OPUS.DataAccess.Main.ExternalService;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class ESchedulerController
+    public partial class ESchedulerController
     {
         public int ExportTimeSlotsToWeb(int employeeID, DateTime start, DateTime end, string employeeName, int stopAfter)
         {
