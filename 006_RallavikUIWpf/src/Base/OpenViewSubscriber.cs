@@ -57,6 +57,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenSchoolsEventArgs), new[] { "View.SchoolsView", "ViewModel.SchoolsViewModel" } },
             { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Windows.frmSelectHomeAndSection" } },
             { typeof(OpenSmsStatusEventArgs), new[] { "View.SmsStatusView" } },
+            // 007's journal: a new treatment request, or the recorded one read-only.
+            { typeof(OpenTreatmentRequestEventArgs), new[] { "Windows.frmTreatmentRequest" } },
         };
 
         /// <summary>

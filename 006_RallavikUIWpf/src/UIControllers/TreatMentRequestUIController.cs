@@ -195,7 +195,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             {
                 switch (_treatmentRequest.MessageStatus)
                 {
-                    case OPUS.BusinessLogic.Enums.MessageStatusEnum.Registered:
+                    case OPUS.BusinessLogic.MessageStatusEnum.Registered:
                         // A registered request is printed only in Edit mode. In any other mode
                         // this case posts nothing, so Print does nothing.
                         if (_gui._mode == OPUS.BusinessLogic.Enums.RemittanceFormModesEnum.Edit)
@@ -246,7 +246,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             var returnValue = true;
             switch (_treatmentRequest.MessageStatus)
             {
-                case OPUS.BusinessLogic.Enums.MessageStatusEnum.Registered:
+                case OPUS.BusinessLogic.MessageStatusEnum.Registered:
                     if (_treatmentRequest.Record_ID <= 0)
                     {
                         returnValue = false;
@@ -258,7 +258,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     }
                     break;
 
-                case OPUS.BusinessLogic.Enums.MessageStatusEnum.Sent:
+                case OPUS.BusinessLogic.MessageStatusEnum.Sent:
                     MessageBox.Show(Resources.frmTreatmentRequest_Message_SendTreatmentyRequest);
                     returnValue = true;
                     break;

@@ -77,7 +77,7 @@ namespace OPUS.BusinessLogic.Controllers
             new GalbemexExternalService().Send(CreateReceipt(tb, status), tb.ReceiverName);
         }
 
-        internal static MedaxessBookingReceipt CreateReceipt(TimeBooking tb, TimeBookingStatusEnum status)
+        public static MedaxessBookingReceipt CreateReceipt(TimeBooking tb, TimeBookingStatusEnum status)
         {
             XmlDocument doc = new XmlDocument();
             XmlElement root = doc.CreateElement("bookingmessage");

@@ -5,7 +5,7 @@ using OPUS.BusinessLogic.Helpers;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class RemittanceResponseController
+    public partial class RemittanceResponseController
     {
         private readonly bool _isSwedishRemittance;
 

@@ -7,6 +7,12 @@ namespace OPUS.BusinessLogic.Enums
         CreateNewFromAuto = 1,
         Cancel = 2,
         ViewingOnly = 3,
-        Create = 4
+        Create = 4,
+        // 006's treatment request window and its controller (another version's names for the modes 007's Journal posts):
+        // the new request (CreateNew, New) and the read-only view that prints and registers (Untitled, Edit)
+        CreateNew = Create,
+        New = Create,
+        Untitled = ViewingOnly,
+        Edit = ViewingOnly
     }
 }
