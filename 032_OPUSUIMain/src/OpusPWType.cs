@@ -32,6 +32,8 @@ namespace OPUS.UI.Main
         // 018's frmMunicipalityTypeSupport: the provider's own password, and the statistics password the business and
         // organisation selections share (the turnover super password, Business3, as cPW_Super_Oms)
         OpusDentalProvider = Employee,
-        OpusDentalStatistics = Business3
+        OpusDentalStatistics = Business3,
+        // 006's remittance window: a student's referral is sent on the clinic administrator's (the business's) password
+        PW_TYPE_ADMIN = Business
     }
 }

@@ -195,7 +195,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             {
                 switch (_treatmentRequest.MessageStatus)
                 {
-                    case OPUS.BusinessLogic.MessageStatusEnum.Registered:
+                    case OPUS.BusinessLogic.MessageStatusEnum.RECEIVED:
                         // A registered request is printed only in Edit mode. In any other mode
                         // this case posts nothing, so Print does nothing.
                         if (_gui._mode == OPUS.BusinessLogic.Enums.RemittanceFormModesEnum.Edit)
@@ -246,7 +246,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             var returnValue = true;
             switch (_treatmentRequest.MessageStatus)
             {
-                case OPUS.BusinessLogic.MessageStatusEnum.Registered:
+                case OPUS.BusinessLogic.MessageStatusEnum.RECEIVED:
                     if (_treatmentRequest.Record_ID <= 0)
                     {
                         returnValue = false;
@@ -258,7 +258,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     }
                     break;
 
-                case OPUS.BusinessLogic.MessageStatusEnum.Sent:
+                case OPUS.BusinessLogic.MessageStatusEnum.SENT:
                     MessageBox.Show(Resources.frmTreatmentRequest_Message_SendTreatmentyRequest);
                     returnValue = true;
                     break;

@@ -8,6 +8,7 @@ using System.Windows.Media;
 using System.Xml.Linq;
 using System.Xml.XPath;
 
+using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Controllers;
 //using OPUS.BusinessLogic.DataSets; (a namespace of another version that stands nowhere)
@@ -214,7 +215,7 @@ namespace Rallavik.UI.Wpf.Windows
                 case RemittanceServiceTypeEnum.SendSavedRemittance:
                     ctrlRemittance.cboServReqType.SelectedValue = "A";
                     break;
-                case RemittanceServiceTypeEnum.CancelMessage:
+                case RemittanceServiceTypeEnum.CANCELLATION:
                     ctrlRemittance.cboServReqType.SelectedValue = "C";
                     break;
                 case RemittanceServiceTypeEnum.NextMessage:
@@ -272,7 +273,7 @@ namespace Rallavik.UI.Wpf.Windows
             // null during construction, and the splash is set when LoadData calls this again.
             if (Rem != null)
             {
-                if (Rem.RemittanceStatus == RemittanceStatusEnum.Cancelled)
+                if (Rem.RemittanceStatus == RemittanceStatusEnum.CANCELLED)
                 {
                     ctrlCancelled.Visibility = Visibility.Visible;
                 }
@@ -347,7 +348,7 @@ namespace Rallavik.UI.Wpf.Windows
             var remController = new RemittanceController();
             Rem.Record_ID = InserRemittanceReceivedIntoRecords();
             remController.UpdateRemittance(Rem);
-            remController.SetRemittanceStatus(RemittanceStatusEnum.Registred, Rem.MessageGUID);
+            remController.SetRemittanceStatus(RemittanceStatusEnum.READ, Rem.MessageGUID);
 
             Close();
         }
@@ -407,7 +408,7 @@ namespace Rallavik.UI.Wpf.Windows
 
                 // A cancel or follow-up message points back to the original remittance through its
                 // GUID as ServReq ID.
-                if (_servType == RemittanceServiceTypeEnum.CancelMessage || _servType == RemittanceServiceTypeEnum.NextMessage)
+                if (_servType == RemittanceServiceTypeEnum.CANCELLATION || _servType == RemittanceServiceTypeEnum.NextMessage)
                     Rem.RemittanceInfo.OriginalRemittacne_ServReq_ID = Rem.MessageGUID.ToString();
 
                 #endregion
@@ -420,11 +421,11 @@ namespace Rallavik.UI.Wpf.Windows
 
                 // A cancellation carries no attachments, so any in the header are dropped before
                 // sending.
-                if (_servType == RemittanceServiceTypeEnum.CancelMessage) msgHeader.ListOfAttachements.Clear();
+                if (_servType == RemittanceServiceTypeEnum.CANCELLATION) msgHeader.ListOfAttachements.Clear();
 
                 // Ny remiss och sändsätt externt Skicka via KIT eller Sjukvårdscenral
                 // ELLER GAMMAL remiss med externt sändsätt
-                if (SearchExternalSendMode(msgHeader) || Rem.MessageRoutingType == MessageRoutingTypeEnum.External)
+                if (SearchExternalSendMode(msgHeader) || Rem.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL)
                 {
                     // External sending needs the link settings. When they are missing, the user is
                     // offered the settings view and nothing is sent.
@@ -437,11 +438,11 @@ namespace Rallavik.UI.Wpf.Windows
                         // error and leaves the window open. Any other status does nothing.
                         switch (Rem.MessageStatus)
                         {
-                            case MessageStatusEnum.Succeeded:
+                            case MessageStatusEnum.SENT:
                             {
                                 // A normal send writes the journal row first and then exports, so
                                 // the exported remittance carries the new Record_ID.
-                                if (_servType != RemittanceServiceTypeEnum.CancelMessage)
+                                if (_servType != RemittanceServiceTypeEnum.CANCELLATION)
                                 {
                                     //sparar journalrad
                                     Rem.Record_ID = SaveToJournal();
@@ -459,10 +460,10 @@ namespace Rallavik.UI.Wpf.Windows
 
                                     // The cancellation uses the Record_ID of the remittance loaded
                                     // for cancelling, not a new journal row.
-                                    remController.CancelRemittanceInJournal(Rem.Record_ID, RemittanceServiceTypeEnum.CancelMessage);
+                                    remController.CancelRemittanceInJournal(Rem.Record_ID, RemittanceServiceTypeEnum.CANCELLATION);
                                     OpusGlobal.Instance().DoRefreshAllForms(this);
 
-                                    remController.CancelRemittance(RemittanceStatusEnum.Cancelled, tempGuid);
+                                    remController.CancelRemittance(RemittanceStatusEnum.CANCELLED, tempGuid);
                                     System.Windows.MessageBox.Show(Rallavik.UI.Wpf.Properties.Resources.frmMessageCentral_Message_CancellationSent);
                                     AuditCancelRemittance();
                                 }
@@ -474,7 +475,7 @@ namespace Rallavik.UI.Wpf.Windows
                                 Close();
                                 break;
                             }
-                            case MessageStatusEnum.Failed:
+                            case MessageStatusEnum.SEND_FAILURE:
                             {
                                 remController.ExportRemittance(Rem);
                                 System.Windows.MessageBox.Show(Rem.ErrorMessage);
@@ -492,14 +493,14 @@ namespace Rallavik.UI.Wpf.Windows
                     // An internal cancellation applies only to a remittance whose status is
                     // already Succeeded. Otherwise the branch below sends it as a new internal
                     // message.
-                    if (Rem.MessageStatus == MessageStatusEnum.Succeeded && _servType == RemittanceServiceTypeEnum.CancelMessage)
+                    if (Rem.MessageStatus == MessageStatusEnum.SENT && _servType == RemittanceServiceTypeEnum.CANCELLATION)
                     {
                         CancelRemittance(remController);
                     }
                     else
                     {
                         bool isSwedishRemittance = IsSwedishRemittance();
-                        Rem.MessageType = (isSwedishRemittance == true ? ExternalMessageTypesEnum.SE_Remiss_SOS2010 : ExternalMessageTypesEnum.Remiss_EDIFACT);
+                        Rem.MessageType = (isSwedishRemittance == true ? ExternalMessageTypesEnum.Remittance_KI : ExternalMessageTypesEnum.REMITTANCE_KITH);
 
                         // Zero means "no student row". A student row is recognised before
                         // SaveToJournal replaces Rem.Record_ID.
@@ -554,7 +555,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void CancelRemittance(RemittanceController remittanceController)
         {
-            remittanceController.CancelRemittanceInJournal(Rem.Record_ID, RemittanceServiceTypeEnum.CancelMessage);
+            remittanceController.CancelRemittanceInJournal(Rem.Record_ID, RemittanceServiceTypeEnum.CANCELLATION);
             OpusGlobal.Instance().DoRefreshAllForms(this);
 
             // Every remittance in the same conversation is cancelled. RefToConversationGUID must
@@ -569,7 +570,7 @@ namespace Rallavik.UI.Wpf.Windows
                 // header, not from its own content. Only its ServType "C" differs from Rem.
                 remittance.XmlMessage = (IsSwedishRemittance() ? Rem.ToKiInternalXml(header) : Rem.ToInternalXml(header));
                 remittanceController.UpdateRemittance(remittance);
-                remittanceController.CancelRemittance(RemittanceStatusEnum.Cancelled, remittance.MessageGUID);
+                remittanceController.CancelRemittance(RemittanceStatusEnum.CANCELLED, remittance.MessageGUID);
             }
 
             System.Windows.MessageBox.Show(Rallavik.UI.Wpf.Properties.Resources.frmMessageCentral_Message_CancellationSent);
@@ -624,7 +625,7 @@ namespace Rallavik.UI.Wpf.Windows
                 Rem.Customer_ID = patient.ActorID;
                 Rem.Employee_ID = employee.ActorID;
                 Rem.User_ID = user.UserID;
-                Rem.MessageType = (IsSwedishRemittance() == true ? ExternalMessageTypesEnum.SE_Remiss_SOS2010 : ExternalMessageTypesEnum.Remiss_EDIFACT);
+                Rem.MessageType = (IsSwedishRemittance() == true ? ExternalMessageTypesEnum.Remittance_KI : ExternalMessageTypesEnum.REMITTANCE_KITH);
 
                 // For a service message the institution and referring-treater fields are left as
                 // they are, so service sender data is not overwritten by the logged-in user's
@@ -714,7 +715,7 @@ namespace Rallavik.UI.Wpf.Windows
         private bool ValidateUserInput(bool checkMedication = true)
         {
             // A cancellation is never validated.
-            if (_servType == RemittanceServiceTypeEnum.CancelMessage) return true;
+            if (_servType == RemittanceServiceTypeEnum.CANCELLATION) return true;
 
             bool isValidated = true;
             string noValue = string.Empty;
@@ -826,7 +827,7 @@ namespace Rallavik.UI.Wpf.Windows
         /// </summary>
         private bool IsKiRemittance()
         {
-            return (Rem.MessageType == ExternalMessageTypesEnum.SE_Remiss_SOS2010);
+            return (Rem.MessageType == ExternalMessageTypesEnum.Remittance_KI);
         }
 
         //eventhandler för när användaren ändrar i mottagarlistan.
@@ -1103,7 +1104,7 @@ namespace Rallavik.UI.Wpf.Windows
         {
             if (Rem != null)
             {
-                if (Rem.RemittanceStatus == RemittanceStatusEnum.Sent)
+                if (Rem.RemittanceStatus == RemittanceStatusEnum.REQUESTED)
                 {
                     ctrlRemittance.dtpRemittanceDeadline.IsEnabled = false;
                 }
@@ -1125,7 +1126,7 @@ namespace Rallavik.UI.Wpf.Windows
         /// </summary>
         private void SetUpdateGUI()
         {
-            if (_servType == RemittanceServiceTypeEnum.CancelMessage)
+            if (_servType == RemittanceServiceTypeEnum.CANCELLATION)
             {
                 // Remittent
                 this.Title = Rallavik.UI.Wpf.Properties.Resources.frmMessageCentral_Title_Cancel;
@@ -1314,10 +1315,10 @@ namespace Rallavik.UI.Wpf.Windows
                 Rem.Enterprise_ID = o.ActiveEnterprise.ActorID;
                 Rem.MessageBase64 = "";
                 Rem.MessageDate = DateTime.Now;
-                Rem.MessageDirection = MessageDirectionEnum.Outbox;
-                Rem.MessageStatus = MessageStatusEnum.Queued;
-                Rem.MessageType = (isSwedishRemittance == true ? ExternalMessageTypesEnum.SE_Remiss_SOS2010 : ExternalMessageTypesEnum.Remiss_EDIFACT);
-                Rem.RemittanceStatus = RemittanceStatusEnum.CreatedNotSent;
+                Rem.MessageDirection = MessageDirectionEnum.O;
+                Rem.MessageStatus = MessageStatusEnum.NOT_SENT;
+                Rem.MessageType = (isSwedishRemittance == true ? ExternalMessageTypesEnum.Remittance_KI : ExternalMessageTypesEnum.REMITTANCE_KITH);
+                Rem.RemittanceStatus = RemittanceStatusEnum.CREATED_NOT_SEND;
 
                 Rem.RemittanceInfo.PatientAddress1 = ctrlPatientInfo.lblPatient_StreetAddress.Content.ToString();
                 Rem.RemittanceInfo.PatientCity = ctrlPatientInfo.lblPatientPatient_City.Content.ToString();
@@ -1397,11 +1398,11 @@ namespace Rallavik.UI.Wpf.Windows
                 // (SetSendingModeForSavedRem and LoadRemittanceInfo) picks the same path.
                 if (SearchExternalSendMode(msgHeader))
                 {
-                    Rem.MessageRoutingType = MessageRoutingTypeEnum.External;
+                    Rem.MessageRoutingType = MessageRoutingTypeEnum.EXTERNAL;
                 }
                 else
                 {
-                    Rem.MessageRoutingType = MessageRoutingTypeEnum.Internal;
+                    Rem.MessageRoutingType = MessageRoutingTypeEnum.INTERNAL;
                 }
 
                 bool tempReceiver = false;
@@ -1420,7 +1421,7 @@ namespace Rallavik.UI.Wpf.Windows
 
 
 
-                if (Rem.MessageRoutingType == MessageRoutingTypeEnum.External)
+                if (Rem.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL)
                 {
                     Rem.XmlMessage = Rem.ToKITHXml(msgHeader);
                 }
@@ -1625,10 +1626,10 @@ namespace Rallavik.UI.Wpf.Windows
             {
                 switch (Rem.MessageRoutingType)
                 {
-                    case MessageRoutingTypeEnum.Internal:
+                    case MessageRoutingTypeEnum.INTERNAL:
                         ctrlMessageHeader.GetMsgHeaderInfo().MessageOriginalRecipients[0].MessageSendMode = MessageSendModeEnum.File;
                         break;
-                    case MessageRoutingTypeEnum.External:
+                    case MessageRoutingTypeEnum.EXTERNAL:
                         ctrlMessageHeader.GetMsgHeaderInfo().MessageOriginalRecipients[0].MessageSendMode = MessageSendModeEnum.SendViaSjukvardsradgivningen;
                         break;
                 }

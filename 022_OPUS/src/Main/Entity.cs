@@ -204,6 +204,9 @@ namespace OPUS.Main
         Application_eQulan_Settings = 192,
         Message_ShowMessageCentral = 193,
         Message_ElectronicRemittance = 194,
+        // 006's remittance window asks its rights under these names: the referral and its printout
+        Remiss = Message_ElectronicRemittance,
+        SkrivUtRemiss = Message_ElectronicRemittance_Prints,
         Message_ElectronicRemittanceResponse = 195,
         Message_ElectronicDialogue = 196,
         Message_ElectronicRemittance_ChangeStatus = 197,

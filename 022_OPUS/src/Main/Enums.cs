@@ -666,6 +666,8 @@ namespace OPUS.Main
         Lese = Read,
         Endre = Modify,
         Administrere = Admin,
+        // 006's remittance window: a student's referral may be sent (and referrals printed) with the admin right
+        Adminskrivbehörighet = Admin,
         ReadAccess = Read,
         Owner = Own,
         GrantedAll = All,

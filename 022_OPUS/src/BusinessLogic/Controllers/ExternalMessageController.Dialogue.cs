@@ -44,5 +44,12 @@ namespace OPUS.BusinessLogic.Controllers
             var parameters = new List<SqlParameter> { new SqlParameter("@Record_ID", recordID) };
             DatabaseFactory.ExecuteNonQuery("DELETE FROM MessageCentral WHERE Record_ID = @Record_ID", null, parameters);
         }
+
+        /// <summary>006's remittance window: removes the message central's row of a message (a sent draft's row) by its GUID.</summary>
+        public void DeleteMessageCentralRow(Guid messageGuid)
+        {
+            var parameters = new List<SqlParameter> { new SqlParameter("@MessageGUID", messageGuid) };
+            DatabaseFactory.ExecuteNonQuery("DELETE FROM MessageCentral WHERE MessageGUID = @MessageGUID", null, parameters);
+        }
     }
 }

@@ -11,6 +11,9 @@ namespace OPUS.BusinessLogic.Enums
         // and 006 frmAddRecievers' names: internal staff and internal TBA services go Norsk_Helsenett (internal when no HER id),
         // the external ones Galbemex
         Galbemex = SEND_GALBEMEX,
-        Norsk_Helsenett = SEND_INTERNALLY
+        Norsk_Helsenett = SEND_INTERNALLY,
+        // and 006 frmRemittance's: an internally routed referral is delivered in this database, an external one sent out
+        File = SEND_INTERNALLY,
+        SendViaSjukvardsradgivningen = SEND_GALBEMEX
     }
 }

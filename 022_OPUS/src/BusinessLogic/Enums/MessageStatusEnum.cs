@@ -12,9 +12,6 @@ namespace OPUS.BusinessLogic
         APPREC_REJECTED = 6,
         SENT_APPREC_OK = 7,
         SENT_APPREC_REJECTED = 8,
-        SENT_WAITING_FOR_APPREC = 9,
-        // 006's treatment request controller (another version's names): a received request and a sent one
-        Registered = RECEIVED,
-        Sent = SENT
+        SENT_WAITING_FOR_APPREC = 9
     }
 }

@@ -13,6 +13,12 @@ namespace OPUS.BusinessLogic.Enums
         CreateNew = Create,
         New = Create,
         Untitled = ViewingOnly,
-        Edit = ViewingOnly
+        Edit = ViewingOnly,
+        // 006's remittance window (another version's modes): the read-only view from the message centre, registering a
+        // received referral, updating one, sending a saved draft; the next free values
+        ReadFromMessageCentral = 5,
+        Register = 6,
+        Update = 7,
+        EditSavedMessage = 8
     }
 }

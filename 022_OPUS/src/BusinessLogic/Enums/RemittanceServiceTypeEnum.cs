@@ -9,6 +9,11 @@ namespace OPUS.BusinessLogic.Enums
         FromDB = 3,
         // 006's message centre (frmMessageCentral.3's CancelRemittance): the treatment of a referral cancelled in the journal;
         // the next free value
-        Treat = 4
+        Treat = 4,
+        // 006's remittance window: the kinds of request it sends (codes A, M, N of its request-type list; a cancellation is
+        // CANCELLATION, code C); the next free values
+        SendSavedRemittance = 5,
+        NextMessage = 6,
+        TreatmentPlanned = 7
     }
 }

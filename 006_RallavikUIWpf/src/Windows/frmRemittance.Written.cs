@@ -1,0 +1,22 @@
+using OPUS.BusinessLogic.Enums;
+using OPUS.BusinessLogic.EventArg.OpenView;
+
+namespace Rallavik.UI.Wpf.Windows
+{
+    public partial class frmRemittance
+    {
+        /// <summary>
+        /// Written from its opener (007's Journal posts a new referral, CreateNewFromAuto, or the cancel of one by its GUID):
+        /// the window for OpenViewSubscriber, through the window's own constructors (a new referral; the update of a stored
+        /// one as a cancellation, loaded by its journal record).
+        /// </summary>
+        public static frmRemittance Create(OpenRemittanceEventArgs e)
+        {
+            if (e.Mode != RemittanceFormModesEnum.Cancel)
+                return new frmRemittance(RemittanceFormModesEnum.CreateNew, e.ServType);
+            var window = new frmRemittance(RemittanceFormModesEnum.Update, RemittanceServiceTypeEnum.CANCELLATION);
+            window.LoadData(e.RecordId > 0 ? e.RecordId : OPUS.BusinessLogic.Facade.Remittance.GetRemittance(e.RemittanceGuid.Value).Record_ID);
+            return window;
+        }
+    }
+}
