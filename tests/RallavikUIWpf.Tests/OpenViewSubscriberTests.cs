@@ -62,6 +62,8 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSearchFreeWorkPeriods" } },
                 { typeof(OpenFileManagementFKEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmFKFileManagement" } },
                 { typeof(OpenDynamicPrintoutEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDynamicPrintouts" } },
+                { typeof(OpenTreatmentRequestEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmTreatmentRequest" } },
+                { typeof(OpenRemittanceEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmRemittance" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
