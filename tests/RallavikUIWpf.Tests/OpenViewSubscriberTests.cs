@@ -72,6 +72,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenEprescriptionNorwayEventArgs), new[] { "Rallavik.UI.Wpf.View.EprescriptionNorwayView", "Rallavik.UI.Wpf.ViewModel.EprescriptionNorwayViewModel" } },
                 { typeof(OpenDeviationEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationView", "Rallavik.UI.Wpf.ViewModel.DeviationViewModel" } },
                 { typeof(OpenSchoolsEventArgs), new[] { "Rallavik.UI.Wpf.View.SchoolsView", "Rallavik.UI.Wpf.ViewModel.SchoolsViewModel" } },
+                { typeof(OpenPermissionGridEventArgs), new[] { "Rallavik.UI.Wpf.View.PermissionGridView", "Rallavik.UI.Wpf.ViewModel.PermissionGrid" } },
                 // a view model that opens its own window
                 { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },
                 // pages, hosted in frmMdiChild

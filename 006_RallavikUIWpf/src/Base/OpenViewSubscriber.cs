@@ -49,6 +49,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Windows.frmPediatricResponsibility" } },
             { typeof(OpenPediatricStatisticsEventArgs), new[] { "Windows.frmPediatricsStatistics" } },
             { typeof(OpenPerioStatisticsEventArgs), new[] { "View.PerioStatisticsView", "ViewModel.PerioStatisticsViewModel" } },
+            // 032's user groups (Permissions): every group's rights side by side.
+            { typeof(OpenPermissionGridEventArgs), new[] { "View.PermissionGridView", "ViewModel.PermissionGrid" } },
             { typeof(OpenPreAssessmentSTBEventArgs), new[] { "Windows.frmPreAssessmentSTB" } },
             { typeof(OpenRemittanceEventArgs), new[] { "Windows.frmRemittance" } },
             { typeof(OpenRemittanceResponseEventArgs), new[] { "Windows.frmRemittanceResponse" } },

@@ -28,7 +28,7 @@ namespace Rallavik.UI.Wpf.ViewModel
     }
 
     // top element in the Permission Manager's nested DataGrid
-    public class PermissionGrid : ObservableObject
+    public partial class PermissionGrid : ObservableObject
     {
         ObservableCollection<PermissionEntityGroup> _permissionEntityGroup;
         DataSet ds;

@@ -1,0 +1,45 @@
+using System;
+using System.Data;
+using OPUS.Data.Main;
+using OPUS.Main;
+using Rallavik.UI.Wpf.ViewModel;
+using Xunit;
+using Res = Rallavik.UI.Wpf.Properties.Resources;
+
+namespace Rallavik.UI.Wpf.Tests
+{
+    public class PermissionGridTests
+    {
+        // The user groups' permission grid (032 frmUserGroup > Permissions): a row for each right an entity's type offers,
+        // the category and entity named once, a check box a group set where that group holds the right.
+        [Fact]
+        public void The_grid_shows_each_offered_right_with_each_groups_check_box()
+        {
+            var ds = new PermissionDS();
+            ds.PermissionEntityGroup.Rows.Add(5, "Journal", 0, 1);
+            ds.PermissionType.Rows.Add(3, (int)(Permission.Read | Permission.Modify), 1);
+            ds.PermissionEntity.Rows.Add(40, 3, 5, "Records", "The patient's records", 0, 1);
+            var groups = new UserGroupDS();
+            Guid nurses = groups.UserGroup.AddUserGroupRow("Nurses").UserGroupGUID;
+            Guid dentists = groups.UserGroup.AddUserGroupRow("Dentists").UserGroupGUID;
+            ds.Tables.Add(groups.UserGroup.Copy());
+            DataRow right = ds.Permission.NewRow();
+            right["PermissionEntity_ID"] = 40;
+            right["UserGroup_GUID"] = dentists;
+            right["Permission"] = (short)(Permission.Read | Permission.Modify);
+            ds.Permission.Rows.Add(right);
+            right = ds.Permission.NewRow();
+            right["PermissionEntity_ID"] = 40;
+            right["UserGroup_GUID"] = nurses;
+            right["Permission"] = (short)Permission.Read;
+            ds.Permission.Rows.Add(right);
+
+            DataTable table = new PermissionGrid(ds).PermissionGridDS;
+            Assert.Equal(2, table.Rows.Count);
+            Assert.Equal(new object[] { "Journal", "Records", (short)Permission.Read, true, true },
+                new[] { table.Rows[0][Res.PermissionGrid_CategoryName], table.Rows[0][Res.PermissionGrid_PermissionName], table.Rows[0]["PermissionInt"], table.Rows[0]["Nurses"], table.Rows[0]["Dentists"] });
+            Assert.Equal(new object[] { "", "", (short)Permission.Modify, false, true },
+                new[] { table.Rows[1][Res.PermissionGrid_CategoryName], table.Rows[1][Res.PermissionGrid_PermissionName], table.Rows[1]["PermissionInt"], table.Rows[1]["Nurses"], table.Rows[1]["Dentists"] });
+        }
+    }
+}
