@@ -7,13 +7,19 @@ namespace Rallavik.UI.Wpf.Windows
     {
         /// <summary>
         /// Written from its opener (007's Journal posts a new referral, CreateNewFromAuto, or the cancel of one by its GUID):
-        /// the window for OpenViewSubscriber, through the window's own constructors (a new referral; the update of a stored
-        /// one as a cancellation, loaded by its journal record).
+        /// the window for OpenViewSubscriber, through the window's own constructors (a new referral with the journal's cave
+        /// texts; the update of a stored one as a cancellation, loaded by its journal record).
         /// </summary>
         public static frmRemittance Create(OpenRemittanceEventArgs e)
         {
             if (e.Mode != RemittanceFormModesEnum.Cancel)
-                return new frmRemittance(RemittanceFormModesEnum.CreateNew, e.ServType);
+            {
+                var created = new frmRemittance(RemittanceFormModesEnum.CreateNew, e.ServType);
+                // The journal hands on the prescriptions' cave and library texts it read before posting.
+                if (e.FmCaveText != null || e.SfmLibText != null)
+                    created.FillFmCaveText(e.FmCaveText, e.SfmLibText);
+                return created;
+            }
             var window = new frmRemittance(RemittanceFormModesEnum.Update, RemittanceServiceTypeEnum.CANCELLATION);
             window.LoadData(e.RecordId > 0 ? e.RecordId : OPUS.BusinessLogic.Facade.Remittance.GetRemittance(e.RemittanceGuid.Value).Record_ID);
             return window;
