@@ -62,6 +62,8 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSearchFreeWorkPeriods" } },
                 { typeof(OpenFileManagementFKEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmFKFileManagement" } },
                 { typeof(OpenDynamicPrintoutEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDynamicPrintouts" } },
+                { typeof(OpenTreatmentRequestEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmTreatmentRequest" } },
+                { typeof(OpenRemittanceEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmRemittance" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
@@ -70,6 +72,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenEprescriptionNorwayEventArgs), new[] { "Rallavik.UI.Wpf.View.EprescriptionNorwayView", "Rallavik.UI.Wpf.ViewModel.EprescriptionNorwayViewModel" } },
                 { typeof(OpenDeviationEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationView", "Rallavik.UI.Wpf.ViewModel.DeviationViewModel" } },
                 { typeof(OpenSchoolsEventArgs), new[] { "Rallavik.UI.Wpf.View.SchoolsView", "Rallavik.UI.Wpf.ViewModel.SchoolsViewModel" } },
+                { typeof(OpenPermissionGridEventArgs), new[] { "Rallavik.UI.Wpf.View.PermissionGridView", "Rallavik.UI.Wpf.ViewModel.PermissionGrid" } },
                 // a view model that opens its own window
                 { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },
                 // pages, hosted in frmMdiChild

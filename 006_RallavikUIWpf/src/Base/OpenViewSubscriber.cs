@@ -49,6 +49,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Windows.frmPediatricResponsibility" } },
             { typeof(OpenPediatricStatisticsEventArgs), new[] { "Windows.frmPediatricsStatistics" } },
             { typeof(OpenPerioStatisticsEventArgs), new[] { "View.PerioStatisticsView", "ViewModel.PerioStatisticsViewModel" } },
+            // 032's user groups (Permissions): every group's rights side by side.
+            { typeof(OpenPermissionGridEventArgs), new[] { "View.PermissionGridView", "ViewModel.PermissionGrid" } },
             { typeof(OpenPreAssessmentSTBEventArgs), new[] { "Windows.frmPreAssessmentSTB" } },
             { typeof(OpenRemittanceEventArgs), new[] { "Windows.frmRemittance" } },
             { typeof(OpenRemittanceResponseEventArgs), new[] { "Windows.frmRemittanceResponse" } },
@@ -57,6 +59,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenSchoolsEventArgs), new[] { "View.SchoolsView", "ViewModel.SchoolsViewModel" } },
             { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Windows.frmSelectHomeAndSection" } },
             { typeof(OpenSmsStatusEventArgs), new[] { "View.SmsStatusView" } },
+            // 007's journal: a new treatment request, or the recorded one read-only.
+            { typeof(OpenTreatmentRequestEventArgs), new[] { "Windows.frmTreatmentRequest" } },
         };
 
         /// <summary>
