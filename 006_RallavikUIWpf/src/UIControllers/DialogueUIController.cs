@@ -89,7 +89,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
             // Edit mode on a locally routed dialogue hides the HER-id and company-number labels,
             // which do not apply to internal messages.
-            if (Dialogue.MessageRoutingType == MessageRoutingTypeEnum.Local && _mode == DialogueFormModesEnum.Edit)
+            if (Dialogue.MessageRoutingType == MessageRoutingTypeEnum.INTERNAL && _mode == DialogueFormModesEnum.Edit)
             {
                 HideHerFields();
             }
@@ -406,17 +406,17 @@ namespace Rallavik.UI.Wpf.UIControllers
                             }
                             // The send goes ahead even when the GalbemexLink settings check fails;
                             // the prompt only offers to open the settings window.
-                            Dialogue.MessageRoutingType = MessageRoutingTypeEnum.GalbemexLink;
-                            ok = dialogueController.SendDialogue(Dialogue, msgHeader, MessageRoutingTypeEnum.GalbemexLink, _mode);
+                            Dialogue.MessageRoutingType = MessageRoutingTypeEnum.EXTERNAL;
+                            ok = dialogueController.SendDialogue(Dialogue, msgHeader, MessageRoutingTypeEnum.EXTERNAL, _mode);
                         }
                         if (HasRecipientWithMessageSendMode(MessageSendModeEnum.Local))
                         {
-                            Dialogue.MessageRoutingType = MessageRoutingTypeEnum.Local;
+                            Dialogue.MessageRoutingType = MessageRoutingTypeEnum.INTERNAL;
                             // Local routing overwrites Sender.DepartmentId and PersonHerId with
                             // internal actor ids. It runs after the GalbemexLink send so that send
                             // keeps the addressing from InitDialogueSender.
                             InitDialogueSenderInternal();
-                            ok = dialogueController.SendDialogue(Dialogue, msgHeader, MessageRoutingTypeEnum.Local,  _mode);
+                            ok = dialogueController.SendDialogue(Dialogue, msgHeader, MessageRoutingTypeEnum.INTERNAL,  _mode);
                         }
 
                         // The journal row is written whether or not sending succeeded. Its id
@@ -592,7 +592,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             rec.PersonTypeId = parentDialogue.Sender.PersonTypeId;
             // Replies travel back over the same channel the parent arrived on, mapped from routing
             // type to send mode.
-            rec.MessageSendMode = parentDialogue.MessageRoutingType == MessageRoutingTypeEnum.GalbemexLink
+            rec.MessageSendMode = parentDialogue.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL
                 ? MessageSendModeEnum.GalbemexLink : MessageSendModeEnum.Local;
             rec.IsService = parentDialogue.Sender.IsService;
             
@@ -687,7 +687,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                 rec.PersonName = item.ReceiverTreaterName;
                 rec.PersonTypeId = item.ReceiverTreaterTypeId;
             }
-            rec.MessageSendMode = item.MessageRoutingType == MessageRoutingTypeEnum.GalbemexLink
+            rec.MessageSendMode = item.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL
                 ? MessageSendModeEnum.GalbemexLink : MessageSendModeEnum.Local;
 
             Dialogue.MessageOriginalRecipients.Add(rec);
@@ -940,12 +940,12 @@ namespace Rallavik.UI.Wpf.UIControllers
                     {
                         if (remittanceResponse != null)
                         {
-                            if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.GalbemexLink)
+                            if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL)
                             {
                                 rec.PersonHerId = dialogue.ReceiverTreaterId;
                                 rec.MessageSendMode = MessageSendModeEnum.GalbemexLink;
                             }
-                            else if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.Local)
+                            else if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.INTERNAL)
                             {
                                 rec.PersonId = dialogue.ReceiverTreaterId;
                                 rec.MessageSendMode = MessageSendModeEnum.Local;
@@ -953,12 +953,12 @@ namespace Rallavik.UI.Wpf.UIControllers
                         }
                         else if (_originalDialogue != null)
                         {
-                            if (_originalDialogue.MessageRoutingType == MessageRoutingTypeEnum.GalbemexLink)
+                            if (_originalDialogue.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL)
                             {
                                 rec.PersonHerId = dialogue.ReceiverTreaterHerId;
                                 rec.MessageSendMode = MessageSendModeEnum.GalbemexLink;
                             }
-                            else if (_originalDialogue.MessageRoutingType == MessageRoutingTypeEnum.Local)
+                            else if (_originalDialogue.MessageRoutingType == MessageRoutingTypeEnum.INTERNAL)
                             {
                                 rec.PersonId = dialogue.ReceiverTreaterId;
                                 rec.MessageSendMode = MessageSendModeEnum.Local;
@@ -978,12 +978,12 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                         // The department branch reads remittanceResponse without a null check, so
                         // it expects a remittance-response parent.
-                        if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.GalbemexLink)
+                        if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.EXTERNAL)
                         {
                             rec.DepartmentId = dialogue.ReceiverDepartmentHerId;
                             rec.MessageSendMode = MessageSendModeEnum.GalbemexLink;
                         }
-                        else if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.Local)
+                        else if (remittanceResponse.MessageRoutingType == MessageRoutingTypeEnum.INTERNAL)
                         {
                             rec.DepartmentActorId = dialogue.ReceiverDepartmentActorId;
                             rec.MessageSendMode = MessageSendModeEnum.Local;
@@ -1566,7 +1566,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                 if (HasRecipientWithMessageSendMode(MessageSendModeEnum.GalbemexLink))
                 {
-                    Dialogue.MessageRoutingType = MessageRoutingTypeEnum.GalbemexLink;
+                    Dialogue.MessageRoutingType = MessageRoutingTypeEnum.EXTERNAL;
                 }
 
                 if (_mode == DialogueFormModesEnum.New)

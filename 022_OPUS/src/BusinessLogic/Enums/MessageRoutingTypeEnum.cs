@@ -7,10 +7,6 @@ namespace OPUS.BusinessLogic
         INTERNAL = 2,
         // new (006 ctrlDialogueSender: a dialogue routed to a service shows the clinic's name and number; no SQL gives the value)
         Service = 3,
-        // other names of the same routings (006 DialogueUIController, of another version): DialogueController.SendDialogue sends
-        // EXTERNAL to Galbemex and delivers INTERNAL in this database
-        GalbemexLink = EXTERNAL,
-        Local = INTERNAL,
         // 007's Journal (s8): a referral between the patient and the dentist; no SQL gives it a value: the next free one.
         Patient_Dentist = 4,
         // 007's Service audits the print of a Norwegian message routed by e2e SMTP; no SQL gives it a value: the next free one (s9).
