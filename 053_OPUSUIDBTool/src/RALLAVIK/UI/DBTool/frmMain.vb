@@ -549,6 +549,19 @@ ErrorHandler:
         End Try
     End Sub
 
+    ' Open new window
+    Private Sub RALLAVIKServiceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RALLAVIKServiceToolStripMenuItem.Click
+        Me.Refresh()
+
+        Dim frm As DBTools.frmRALLAVIKService = Nothing
+
+        frm = New DBTools.frmRALLAVIKService
+
+        frm.MdiParent = Me
+        frm.Show()
+        Me.Refresh()
+    End Sub
+
     Private Sub ShowRALLAVIKService()
         ' Initialize RALLAVIKService menu to false
         RALLAVIKServiceToolStripMenuItem.Visible = False
