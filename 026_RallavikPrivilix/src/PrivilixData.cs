@@ -3,6 +3,7 @@ using Rallavik.Privilix.Helpers;
 using Rallavik.Privilix.Models;
 using System;
 using System.Collections.Generic;
+using System.Data;
 using System.Linq;
 
 namespace Rallavik.Privilix

@@ -1,14 +1,14 @@
 using System;
-using Rallavik.Privilix.Functions;
-using Rallavik.Privilix.Registers;
-using Rallavik.Privilix.Repositories;
-using Rallavik.Privilix.Services;
+// stands nowhere: using Rallavik.Privilix.Functions; (nothing here uses it)
+// stands nowhere: using Rallavik.Privilix.Registers; (nothing here uses it)
+// stands nowhere: using Rallavik.Privilix.Repositories; (nothing here uses it)
+// stands nowhere: using Rallavik.Privilix.Services; (nothing here uses it)
 using System.ServiceModel;
 using System.ServiceModel.Security;
 using System.Net.NetworkInformation;
 using System.ServiceModel.Description;
 using System.Security.Cryptography.X509Certificates;
-using Rallavik.Privilix.Miscellaneous;
+// stands nowhere: using Rallavik.Privilix.Miscellaneous; (nothing here uses it)
 using log4net;
 
 namespace Rallavik.Privilix.Commands

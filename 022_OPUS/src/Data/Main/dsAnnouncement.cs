@@ -51,7 +51,7 @@ namespace OPUS.Data.Main
                 Columns.Add("Mobile", typeof(string));
                 Columns.Add("Email", typeof(string));
                 Columns.Add("HasCCRInfo", typeof(bool));
-                Columns.Add("AddressProtection", typeof(bool));
+                Columns.Add("AddressProtection", typeof(byte)); // the register's protection level, as MainActor's
                 Columns.Add("ParentalResponsibilityType", typeof(int));
                 Columns.Add("GuardianName", typeof(string));
                 Columns.Add("GuardianFirstName", typeof(string));
@@ -294,9 +294,9 @@ namespace OPUS.Data.Main
                 set { this["HasCCRInfo"] = value; }
             }
 
-            public bool AddressProtection
+            public byte AddressProtection
             {
-                get { return (bool)this["AddressProtection"]; }
+                get { return (byte)this["AddressProtection"]; }
                 set { this["AddressProtection"] = value; }
             }
 
