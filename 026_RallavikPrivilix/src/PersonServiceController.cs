@@ -24,6 +24,11 @@ namespace Rallavik.Privilix
         private readonly string _scopes;
         private ApiAccessType _apiAccessType;
 
+        // The parts the person mapping reads: 060's list and the guardianships (PSPersonV3.ParseGuardianship).
+        private static readonly string[] InformationParts = { "Birth", "Death", "FamilyRelation", "Name",
+            "NorwegianIdentificationNumber", "ResidentialAddress", "AddressProtection", "CommonContactRegisterInformation",
+            "Citizenship", "ResidencePermit", "PresentAddress", "ParentalResponsibility", "GuardianshipOrFuturePowerOfAttorney" };
+
         /// <summary>
         /// helseId is the JSON of the HelseID client (authority, clientId, rsaPrivateKey, scopes, privateJwk), as 060
         /// reads it; the token is asked for at authorizationUrl.
@@ -69,6 +74,8 @@ namespace Rallavik.Privilix
                     return new Response(error);
             }
             string url = _url + Rallavik.PersonService.Helpers.ApiHelper.GetApiSubdirectory(_apiAccessType) + requestType;
+            if (!idsReply)
+                url += "?informationParts=" + string.Join("&informationParts=", InformationParts) + "&includeHistory=false";
             return new PersonHandler().Handle(new PersonHandler.PersonFunctions(_rsaPrivateKey), url, AuthorizeData.Access_token, parameters, idsReply, _apiAccessType);
         }
 
