@@ -805,6 +805,7 @@ namespace OPUS.Main
             this.mnuPartialInvoice.Size = new System.Drawing.Size(248, 22);
             this.mnuPartialInvoice.Text = "Partial Invoice Sent";
             this.mnuPartialInvoice.Visible = false;
+            this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
             // mnuStartTreatmentPeriod
             this.mnuStartTreatmentPeriod.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuTreatmentPeriodTVR2008,
@@ -823,6 +824,7 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Size = new System.Drawing.Size(238, 22);
             this.mnuTreatmentPeriod.Text = "Treatment Period Start Date";
             this.mnuTreatmentPeriod.Visible = false;
+            this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // mnuTreatmentPeriod2
             this.mnuTreatmentPeriod2.Name = "mnuTreatmentPeriod2";
             this.mnuTreatmentPeriod2.Size = new System.Drawing.Size(248, 22);

@@ -233,6 +233,7 @@ namespace OPUS.Main
             mnuNSBClaim.Size = new System.Drawing.Size(215, 22);
             mnuNSBClaim.Text = "Refusjonsskjema &NSB";
             mnuNSBClaim.Visible = false;
+            mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
             // 
             // mnuLabInstruction
             // 
@@ -736,6 +737,7 @@ namespace OPUS.Main
             this.mnuAuthorizationAssignment.Name = "mnuAuthorizationAssignment";
             this.mnuAuthorizationAssignment.Size = new System.Drawing.Size(238, 22);
             this.mnuAuthorizationAssignment.Text = "Authorization assignment";
+            this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             //
             // menuEmailList
             //
@@ -981,6 +983,7 @@ namespace OPUS.Main
             this.mnuServiceFunctions.Name = "mnuServiceFunctions";
             this.mnuServiceFunctions.Size = new Size(214, 22);
             this.mnuServiceFunctions.Text = "Service functions...";
+            this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
             //
             // mnuAuthoritySystem
             //

@@ -71,11 +71,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmShowMessage' could not be found
-        private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
-        {
-            new frmShowMessage().Show(e.OpusMessengerObject);
-        }
 
 
 

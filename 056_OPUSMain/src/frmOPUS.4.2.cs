@@ -262,6 +262,10 @@ namespace OPUS.Main
 
 
         #region OpusMessenger_ReceivedMessage
+        private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
+        {
+            new frmShowMessage().Show(e.OpusMessengerObject);
+        }
         #endregion
         #endregion
         #endregion
@@ -690,6 +694,7 @@ namespace OPUS.Main
                 SetWindowState();
                 EnableMdiMenuItems(true);
                 StartTimers();
+                StartNewMessagesTimer();
             }
             catch
             {

@@ -587,6 +587,7 @@ namespace OPUS.Main
             this.Name = "frmOPUS";
             this.Text = "OPUS";
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
+            this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);

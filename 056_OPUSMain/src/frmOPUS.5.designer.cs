@@ -838,5 +838,70 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpusGlobal_OpenInfoChannel(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenInfoChannel();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private System.Windows.Forms.DialogResult OpusGlobal_OpenFileManagement(long ID)
+        {
+            try
+            {
+                return OpenFileManagement(ID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return System.Windows.Forms.DialogResult.Cancel;
+            }
+        }
+
+        private System.Windows.Forms.DialogResult OpusGlobal_OpenFileManagementSpecificFile(OPUS.BusinessLogic.Entities.FileData fileData)
+        {
+            try
+            {
+                OPUS.UI.Dental.frmFileManagement frmFileManagement = new OPUS.UI.Dental.frmFileManagement();
+                (frmFileManagement as OPUS.BusinessLogic.Interfaces.IFileViewer).ShowFile(fileData, OPUS.BusinessLogic.Enums.FileViewModeEnum.EDIT);
+                return System.Windows.Forms.DialogResult.OK;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return System.Windows.Forms.DialogResult.Cancel;
+            }
+        }
+
+        private System.Collections.Generic.List<Guid> OpusGlobal_AddFileManagement(System.Collections.Generic.List<Guid> Files)
+        {
+            try
+            {
+                return AddFileManagement(Files);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return new System.Collections.Generic.List<Guid>();
+            }
+        }
+
+        private void OpusGlobal_OpenTreatmentPlan(System.Collections.Generic.List<int> ints)
+        {
+            try
+            {
+                OpenTreatmentPlan(ints);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -1037,5 +1037,56 @@ namespace OPUS.Main
         {
             OpenPredefinedMacros();
         }
+
+        private void mnuInfoChannel_Click(object sender, EventArgs e)
+        {
+            OpenInfoChannel();
+        }
+
+        private void OpenAuthorizationAssignment()
+        {
+            try
+            {
+                UI.Main.frmAuthorizationAssignment frm = new UI.Main.frmAuthorizationAssignment();
+                frm.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        public void TimerEventProcessor(Object myObject,
+                                        EventArgs myEventArgs)
+        {
+            try
+            {
+                NumberOfUnreadMessages = OPUS.BusinessLogic.Facade.ExternalMessages.GetAllUnreadMessages(
+                        _objGlobal.ActiveBusiness.ActorID,
+                        DateTime.Now);
+
+                if ((NumberOfUnreadMessages) <= 0)
+                {
+                    _cmdMessageCentral.ForeColor = Color.Black;
+                    _cmdMessageCentral.Text = Main.Properties.Resources.OPUS_cmdMessageCentral_Text;
+                }
+                else if ((NumberOfUnreadMessages) > 0)
+                {
+                    _cmdMessageCentral.ForeColor = Color.Red;
+                    _cmdMessageCentral.Text = Main.Properties.Resources.OPUS_cmdMessageCentral_Text + "(" + (NumberOfUnreadMessages).ToString() + ")";
+                }
+            }
+            catch (Exception ex)
+            {
+                _logger.Error("_NewMessagesTimer - Trying to find new Messages in MessageCentral", ex);
+                throw;
+            }
+
+        }
+
+        private void mnuAuthorizationAssignment_Click(object sender, EventArgs e)
+        {
+            OpenAuthorizationAssignment();
+        }
     }
 }

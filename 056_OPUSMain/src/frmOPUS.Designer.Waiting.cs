@@ -11,29 +11,6 @@ namespace OPUS.Main
         {
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
-            // line 798
-            this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
-            // line 817
-            this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
         }
-
-        // frmOPUS.3.Designer.cs
-        private void WaitingHandlers_frmOPUS_3_Designer_cs()
-        {
-            // line 236
-            mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 739
-            this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
-            // line 985
-            this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
-        }
-
-        // frmOPUS.4.Designer.cs
-        private void WaitingHandlers_frmOPUS_4_Designer_cs()
-        {
-            // line 593
-            this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
-        }
-
     }
 }

@@ -82,6 +82,11 @@ namespace OPUS.Main
             _objGlobal.DelOpenSeDentalCareContract = OpusGlobal_OpenSeDentalCareContract;
             _objGlobal.DelOpenRecallUpdate = OpusGlobal_OpenRecallUpdate;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
+            _objGlobal.DelOpenInfoChannel = OpusGlobal_OpenInfoChannel;
+            _objGlobal.DelOpenFileManagement = OpusGlobal_OpenFileManagement;
+            _objGlobal.DelOpenFileManagementAttachment = OpusGlobal_OpenFileManagementSpecificFile;
+            _objGlobal.DelAddFileManagement = OpusGlobal_AddFileManagement;
+            _objGlobal.DelOpenTreatmentPlan = OpusGlobal_OpenTreatmentPlan;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
@@ -291,6 +296,7 @@ namespace OPUS.Main
             this.mnuTechnicalSupportOnline.Click += new EventHandler(this.mnuTechnicalSupportOnline_Click);
             SetUp(this.mnuRemoteHelpBeyondTrust, "mnuRemoteHelpBeyondTrust", "Remote help");
             SetUp(this.mnuInfoChannel, "mnuInfoChannel", "Info channel");
+            this.mnuInfoChannel.Click += new EventHandler(this.mnuInfoChannel_Click);
             this.toolStripSeparator12.Name = "toolStripSeparator12";
             SetUp(this.mnuFBDOnline, "mnuFBDOnline", "FBD online");
             this.mnuFBDOnline.Click += new EventHandler(this.mnuFBDOnline_Click);

@@ -29,11 +29,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenServiceFunctions' does not exist in the current context
-        private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenServiceFunctions();
-        }
 
         // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found
         private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)

@@ -1217,5 +1217,10 @@ namespace OPUS.Main
         {
             OpenToolsExportDentiGroup();
         }
+
+        private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenServiceFunctions();
+        }
     }
 }

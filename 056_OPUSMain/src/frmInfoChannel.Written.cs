@@ -1,0 +1,22 @@
+// Written from its callers (frmOPUS.OpenInfoChannel: Help > Info channel and OpusGlobal.OpenInfoChannel): the info channel
+// window. No file holds what it shows (022 has only InfoChannelActionType), so it is the plainest window: its title (the
+// menu item's text, handed in) and Close.
+using System.Windows.Forms;
+
+namespace OPUS.Main
+{
+    public class frmInfoChannel : Form
+    {
+        private readonly Button cmdClose = new Button();
+
+        public frmInfoChannel(string title)
+        {
+            Text = title;
+            cmdClose.Dock = DockStyle.Bottom;
+            cmdClose.Text = OPUS.UI.General.Properties.Resources.cmdClose_Text;
+            cmdClose.Click += (sender, e) => Close();
+            Controls.Add(cmdClose);
+            CancelButton = cmdClose;
+        }
+    }
+}
