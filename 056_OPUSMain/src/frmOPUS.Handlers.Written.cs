@@ -38,6 +38,7 @@ namespace OPUS.Main
             this.mnuPatientBalanceReport.Click += new EventHandler(this.mnuPatientBalanceReport_Click);
             this.mnuBusinessDimensions.Click += new EventHandler(this.mnuBusinessDimensions_Click);
             this.cmdFKPatientInfo.Click += new EventHandler(this.cmdFKPatientInfo_Click);
+            this.cmdHelfoInfo.Click += new EventHandler(this.cmdHelfoInfo_Click);
             this.cmdPediatric.Click += new EventHandler(this.cmdPediatric_Click);
             this.cmdNBStatus.Click += new EventHandler(this.cmdNBStatus_Click);
             // the tool strip's P2P button ("Communicate with others over P2P"): the messenger

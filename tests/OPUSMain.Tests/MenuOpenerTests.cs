@@ -48,6 +48,12 @@ namespace OPUSMain.Tests
         [InlineData("mnuDentalRecord2", "OpenDentalRecord")]            // Print > Dental record: the record opened for printing
         [InlineData("mnuPersDataActPrOut", "PrintPersonalDataActPrintOut")] // Print > Personal Data Act printout: the patient's data
         [InlineData("mnuDentiGroup1", "OpenToolsExportDentiGroup")]     // Tools > Export > DentiGroup: 007's Service.ExportDG
+        [InlineData("mnuServiceFunctions", "frmServiceFunctions")]        // Tools > Service functions
+        [InlineData("mnuAuthorizationAssignment", "frmAuthorizationAssignment")] // Tools > Authorization assignment: 032's window
+        [InlineData("mnuInfoChannel", "frmInfoChannel")]                // Help > Info channel
+        [InlineData("mnuPartialInvoice", "OpenPrintInvoicesList")]      // Accounting > Partial invoice sent: 007's invoice printing list
+        [InlineData("mnuTreatmentPeriod", "OpenInitialBalance")]        // Accounting > Treatment period start date
+        [InlineData("mnuNSBClaim", "OpenDentalRecord")]                 // Print > NSB claim: the record opened for printing
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
@@ -66,6 +72,8 @@ namespace OPUSMain.Tests
         [InlineData("frmSeTVR2008ToothPosition", "frmSeTVR2008ToothPosition ")]
         [InlineData("frmDentalCareContract", "frmOPUS.OpenSeDentalCareContract")]
         [InlineData("RecordTexts", "You are not logged in.")] // the record-text dialog that 007's record line asks for
+        [InlineData("frmFileManagement", "frmFileManagement ")] // a message's attachment (006's message header): 018's file viewer
+        [InlineData("frmTreatmentPlan", "OpenTreatmentPlan")]  // the record's execute order: 055's treatment plan at its fetch
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -80,6 +88,8 @@ namespace OPUSMain.Tests
                     if (screen == "frmSeTVR2008ToothPosition") g.OpenSeTVR2008ToothPosition(main, new OPUS.Global.OpusSeTVR2008ToothPositionEventArgs(new System.Data.DataTable()));
                     if (screen == "frmDentalCareContract") g.OpenSeDentalCareContractWindow(main);
                     if (screen == "RecordTexts") g.OpenPredefinedRecordTextsShowDialog(main, EventArgs.Empty);
+                    if (screen == "frmFileManagement") g.OpenFileManagement(new OPUS.BusinessLogic.Entities.FileData { FileTitle = "a", FileType = "txt" });
+                    if (screen == "frmTreatmentPlan") g.OpenTreatmentPlanWindow(new System.Collections.Generic.List<int> { 1 });
                 }));
             }
         }

@@ -16,6 +16,14 @@ using OPUS.UI.General;
 using OPUS.Global;
 using OPUS.General;
 using OPUS.Helfo;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MsgHead.XmlClasses;
+using Rallavik.ERecept.Mappers;
+// the envelope is 037's MsgHead (KITH msghead 2006-05-24): its coded value and URL under the names the handler uses
+using CS1 = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.CS;
+using URL1 = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.URL;
+using Patient = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MsgHead.XmlClasses.Patient;
+using Address = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MsgHead.XmlClasses.Address;
 
 namespace OPUS.Main.NavEgenandel
 {

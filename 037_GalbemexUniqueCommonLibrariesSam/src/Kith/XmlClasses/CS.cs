@@ -18,6 +18,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		[XmlAttribute(AttributeName = "DN", Form = System.Xml.Schema.XmlSchemaForm.Unqualified, DataType = "string", Namespace = "http://www.kith.no/xmlstds"), EditorBrowsable(EditorBrowsableState.Advanced)]
 		public string __DN;
 
+		// the value and name as properties (056's exemption-card query sets them so)
+		[XmlIgnore] public string V { get { return __V; } set { __V = value; } }
+		[XmlIgnore] public string DN { get { return __DN; } set { __DN = value; } }
+
 		public CS()
 		{
 		}

@@ -23,6 +23,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		[XmlAttribute(AttributeName = "OT", Form = System.Xml.Schema.XmlSchemaForm.Unqualified, DataType = "string"), EditorBrowsable(EditorBrowsableState.Advanced)]
 		public string __OT;
+
+		// the value, system and name as properties (056's exemption-card query sets them so)
+		[XmlIgnore] public string V { get { return __V; } set { __V = value; } }
+		[XmlIgnore] public string S { get { return __S; } set { __S = value; } }
+		[XmlIgnore] public string DN { get { return __DN; } set { __DN = value; } }
 	}
 
 	/// <summary>

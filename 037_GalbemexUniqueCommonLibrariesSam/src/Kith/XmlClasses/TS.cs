@@ -16,6 +16,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		[XmlAttribute(AttributeName="V", Form=System.Xml.Schema.XmlSchemaForm.Unqualified, Namespace="http://www.kith.no/xmlstds"), EditorBrowsable(EditorBrowsableState.Advanced)]
 		public string __V;
+
+		// the value as a property (056's exemption-card query sets it so)
+		[XmlIgnore] public string V { get { return __V; } set { __V = value; } }
 		
     }
 }

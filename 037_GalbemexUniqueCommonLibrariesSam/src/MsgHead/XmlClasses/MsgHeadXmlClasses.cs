@@ -3,6 +3,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Linq;
 using System.ComponentModel;
 using System.Xml;
 using System.Xml.Schema;
@@ -35,6 +36,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlElement(ElementName = "Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public Signature __Signature;
+
+        // The xsd-style members 056's exemption-card query (NavEgenandelHandler) builds its envelope with.
+        [XmlIgnore] public MsgInfo MsgInfo { get { return __MsgInfo; } set { __MsgInfo = value; } }
+        /// <summary>The documents of the message (its Document elements).</summary>
+        [XmlIgnore]
+        public object[] Items
+        {
+            get { return __DocumentCollection == null ? null : __DocumentCollection.ToArray(); }
+            set { __DocumentCollection = value == null ? null : new DocumentCollection(); if (value != null) foreach (Document d in value) __DocumentCollection.Add(d); }
+        }
     }
 
     [Serializable, XmlType(Namespace = Declarations.SchemaVersion)]
@@ -79,6 +90,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         [XmlIgnore]
         public DateTime GenDate { get { return __GenDate; } set { __GenDate = value; } }
+        [XmlIgnore] public string MsgId { get { return __MsgId; } set { __MsgId = value; } }
+        [XmlIgnore] public Sender Sender { get { return __Sender; } set { __Sender = value; } }
+        [XmlIgnore] public Receiver Receiver { get { return __Receiver; } set { __Receiver = value; } }
         [XmlIgnore]
         public IPerson Patient { get { return __Patient; } set { __Patient = value == null || value is Patient ? (Patient)value : value.ConvertToType<Patient>(); } }
         public IPerson CreatePatient() { return new Patient(); }
@@ -107,6 +121,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public Organisation __Organisation;
 
         [XmlIgnore] public CS ComMethod { get { return __ComMethod; } set { __ComMethod = value; } }
+        [XmlIgnore] public Organisation Organisation { get { return __Organisation; } set { __Organisation = value; } }
         [XmlIgnore]
         public Organisation NextOrganisation { get { return __Organisation; } set { __Organisation = value; } }
         [XmlIgnore]
@@ -196,6 +211,20 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlIgnore]
         public IEnumerator TeleComEnumerator { get { return CollectionHelper.GetEnumerator(TeleComs, ref _teleComEnum); } }
         public ITeleCom CreateTeleCom() { return new TeleCom(); }
+
+        // The idents and telecoms as arrays (056's exemption-card query sets them so).
+        [XmlIgnore]
+        public Ident[] Ident
+        {
+            get { return Idents == null ? null : Idents.Cast<Ident>().ToArray(); }
+            set { var c = new IdentCollection(); if (value != null) c.AddRange(value); Idents = c; }
+        }
+        [XmlIgnore]
+        public TeleCom[] TeleCom
+        {
+            get { return TeleComs == null ? null : TeleComs.Cast<TeleCom>().ToArray(); }
+            set { var c = new TeleComCollection(); if (value != null) c.AddRange(value); TeleComs = c; }
+        }
     }
 
     [Serializable, XmlType(Namespace = Declarations.SchemaVersion)]
@@ -333,7 +362,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlIgnore] public string FamilyName { get { return __FamilyName; } set { __FamilyName = value; } }
         [XmlIgnore] public string MiddleName { get { return __MiddleName; } set { __MiddleName = value; } }
         [XmlIgnore] public string GivenName { get { return __GivenName; } set { __GivenName = value; } }
-        [XmlIgnore] public bool DateOfBirthSpecified { get { return __DateOfBirthSpecified; } }
+        [XmlIgnore] public bool DateOfBirthSpecified { get { return __DateOfBirthSpecified; } set { __DateOfBirthSpecified = value; } }
         [XmlIgnore]
         public DateTime? DateOfBirth
         {
@@ -456,6 +485,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlElement(ElementName = "RefDoc", IsNullable = false, Form = XmlSchemaForm.Qualified)]
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public RefDoc __RefDoc;
+
+        [XmlIgnore] public RefDoc RefDoc { get { return __RefDoc; } set { __RefDoc = value; } }
     }
 
     [Serializable]
@@ -488,6 +519,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlElement(ElementName = "FileReference", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "anyURI")]
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __FileReference;
+
+        // The xsd-style members 056's exemption-card query sets (Item: the content as text).
+        [XmlIgnore] public TS IssueDate { get { return __IssueDate; } set { __IssueDate = value; } }
+        [XmlIgnore] public CS MsgType { get { return __MsgType; } set { __MsgType = value; } }
+        [XmlIgnore] public string Id { get { return __Id; } set { __Id = value; } }
+        [XmlIgnore] public string Description { get { return __Description; } set { __Description = value; } }
+        [XmlIgnore]
+        public object Item
+        {
+            get { return __Content == null ? null : __Content.Text; }
+            set { __Content = value == null ? null : new Content { Text = value.ToString() }; }
+        }
     }
 
     /// <summary>The payload: any XML element of another namespace.</summary>
@@ -496,6 +539,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     {
         [XmlAnyElement]
         public XmlElement[] Any;
+        /// <summary>Content given as text (RefDoc.Item).</summary>
+        [XmlText]
+        public string Text;
     }
 
     [Serializable, XmlType(Namespace = Declarations.SchemaVersion)]
