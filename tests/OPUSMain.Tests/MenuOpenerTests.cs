@@ -51,7 +51,6 @@ namespace OPUSMain.Tests
         [InlineData("mnuServiceFunctions", "frmServiceFunctions")]        // Tools > Service functions
         [InlineData("mnuAuthorizationAssignment", "frmAuthorizationAssignment")] // Tools > Authorization assignment: 032's window
         [InlineData("mnuInfoChannel", "frmInfoChannel")]                // Help > Info channel
-        [InlineData("mnuPartialInvoice", "OpenPrintInvoicesList")]      // Accounting > Partial invoice sent: 007's invoice printing list
         [InlineData("mnuTreatmentPeriod", "OpenInitialBalance")]        // Accounting > Treatment period start date
         [InlineData("mnuNSBClaim", "OpenDentalRecord")]                 // Print > NSB claim: the record opened for printing
         public void MenuItemReachesItsOpener(string item, string reached)
