@@ -252,9 +252,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public HealthcareProfessional __HealthcareProfessional;
 
-        public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
-        public override Address AddressElement { get { return __Address; } set { __Address = value; } }
-        public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
+        [XmlIgnore] public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
+        [XmlIgnore] public override Address AddressElement { get { return __Address; } set { __Address = value; } }
+        [XmlIgnore] public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
         [XmlIgnore] public string OrganisationName { get { return __OrganisationName; } set { __OrganisationName = value; } }
         [XmlIgnore] public CV TypeOrganisation { get { return __TypeOrganisation; } set { __TypeOrganisation = value; } }
         [XmlIgnore]
@@ -304,9 +304,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public TeleComCollection __TeleComCollection;
 
-        public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
-        public override Address AddressElement { get { return __Address; } set { __Address = value; } }
-        public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
+        [XmlIgnore] public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
+        [XmlIgnore] public override Address AddressElement { get { return __Address; } set { __Address = value; } }
+        [XmlIgnore] public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
         [XmlIgnore] public CS TypeHealthcareProfessional { get { return __TypeHealthcareProfessional; } set { __TypeHealthcareProfessional = value; } }
         [XmlIgnore] public CV RoleToPatient { get { return __RoleToPatient; } set { __RoleToPatient = value; } }
         [XmlIgnore] public string FamilyName { get { return __FamilyName; } set { __FamilyName = value; } }
@@ -356,9 +356,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [EditorBrowsable(EditorBrowsableState.Advanced)]
         public TeleComCollection __TeleComCollection;
 
-        public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
-        public override Address AddressElement { get { return __Address; } set { __Address = value; } }
-        public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
+        [XmlIgnore] public override IdentCollection Idents { get { return __IdentCollection; } set { __IdentCollection = value; } }
+        [XmlIgnore] public override Address AddressElement { get { return __Address; } set { __Address = value; } }
+        [XmlIgnore] public override TeleComCollection TeleComs { get { return __TeleComCollection; } set { __TeleComCollection = value; } }
         [XmlIgnore] public string FamilyName { get { return __FamilyName; } set { __FamilyName = value; } }
         [XmlIgnore] public string MiddleName { get { return __MiddleName; } set { __MiddleName = value; } }
         [XmlIgnore] public string GivenName { get { return __GivenName; } set { __GivenName = value; } }
