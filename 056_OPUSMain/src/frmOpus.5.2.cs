@@ -1230,5 +1230,10 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenServiceFunctions();
+        }
     }
 }
