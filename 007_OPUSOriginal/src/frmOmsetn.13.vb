@@ -186,4 +186,146 @@ Partial Public Class frmOmsetn
             SetPermissions()
         End If
     End Sub
+    Private Function CreateEconomyFile(ByRef bTransactionStarted As Boolean, ByVal journalRows As List(Of Integer), ByRef tempDtmStartDate As Date, ByRef tempDtmEndDate As Date, ByRef lngFileEcoExportID As Long, ByVal lngSIEExportID As Long) As Integer
+
+#If Not DEBUG Then
+        On Error GoTo ERR_Renamed
+#End If
+
+        ' Other economy types create no file and report success as 1.
+        If UpgradeSupport.IsEconomyTypeSie() Then
+
+            ' This is cleared before CreateSIE can fill it in.
+            lngFileEcoExportID = 0
+
+            Dim str As String = String.Join(",", journalRows)
+
+            Dim showSplitSIEFileMessage As MsgBoxResult
+
+            Dim fromJournalID As Integer = 0, toJournalID As Integer = 0
+            ' str is a string, so this is true whenever journalRows has any entries.
+            If str.Count > 0 Then
+                fromJournalID = journalRows.Min()
+                toJournalID = journalRows.Max()
+            End If
+
+            Dim tempDtmStartDate2 As Date
+            Dim tempDtmEndDate2 As Date
+
+            showSplitSIEFileMessage = CheckSplitSIEFile(tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
+
+            ' Yes or Ok means two files, No means one file, and anything else cancels the export.
+            If showSplitSIEFileMessage = MsgBoxResult.Yes Or showSplitSIEFileMessage = MsgBoxResult.Ok Then
+                splitSIEFiles = True
+            ElseIf showSplitSIEFileMessage = MsgBoxResult.No Then
+                splitSIEFiles = False
+            Else 'Cancel
+                Return -1
+            End If
+
+            Dim splitDialogResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.None
+
+            If splitSIEFiles Then
+                Dim ds As New DataSet
+                Dim dt As DataTable = arrGrid.DataTable.Copy()
+                ds.Tables.Add(dt)
+
+                Dim frm As New frmSplitSIEView(ds, tempDtmStartDate, tempDtmEndDate, tempDtmStartDate2, tempDtmEndDate2)
+
+                ' An automatic export accepts the proposed year limits without showing the split
+                ' view.
+                If IsAutomaticEcoExport Then
+                    splitDialogResult = Windows.Forms.DialogResult.OK
+                Else
+                    splitDialogResult = frm.ShowDialog()
+                End If
+
+                If splitDialogResult = Windows.Forms.DialogResult.OK Then
+
+                    tempDtmStartDate = frm.GetCurrentFinancialYearStart()
+                    tempDtmEndDate = frm.GetCurrentFinancialYearEnd()
+                    tempDtmStartDate2 = frm.GetOtherFinancialYearStart()
+                    tempDtmEndDate2 = frm.GetOtherFinancialYearEnd()
+
+                End If
+
+            End If
+
+            Dim tempFileID As Integer
+            Dim tempFileID2 As Integer
+
+            If splitSIEFiles And splitDialogResult = Windows.Forms.DialogResult.OK Then
+                Dim tempFilterString As String = String.Empty
+
+                If str.Count > 0 Then
+                    ' The range from the lowest to the highest ID marks every unexported 'U' row
+                    ' of this clinic in between, not just the listed rows. Unlike the single-file
+                    ' path, this runs even when lngEcoExportID is 0.
+                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
+                End If
+
+                tempDateSIEFrom = tempDtmStartDate
+                tempDateSIETo = tempDtmEndDate
+                ' The range is half-open: adding a day to the end keeps rows from any time on the
+                ' last day.
+                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate.AddDays(1), False)
+
+                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
+                ' Footers are recomputed so the totals match only the rows in this year's filter.
+                RefreshFooters()
+                tempFileID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, checkTransactionIsOk)
+
+                ' The second year's file is always created with this flag False.
+                checkTransactionIsOk = False
+
+                tempDateSIEFrom = tempDtmStartDate2
+                tempDateSIETo = tempDtmEndDate2
+                tempFilterString = SS.Columns(2).DataField & " >= " & sqlDato(tempDtmStartDate2, False) & " AND " & SS.Columns(2).DataField & " < " & sqlDato(tempDtmEndDate2.AddDays(1), False)
+
+                arrGrid.DataTable.DefaultView.RowFilter = tempFilterString
+                RefreshFooters()
+                tempFileID2 = CreateSIE(-1, lngSIEExportID, tempDtmStartDate2, tempDtmEndDate2, False, lngFileEcoExportID, checkTransactionIsOk)
+
+                arrGrid.DataTable.DefaultView.RowFilter = String.Empty
+                RefreshFooters()
+
+                If tempFileID = -1 Then
+                    If checkTransactionIsOk = True Then
+                        If tempFileID2 = -1 Then
+                            If checkTransactionIsOk = True Then
+                                DisplayOrLogExportMessage(UpgradeSupport.LoadResString(3357), False, False)
+                                Return -1
+                            End If
+                        End If
+                    End If
+                End If
+
+                ' The result is -1 only when both files failed. Otherwise it is the larger file
+                ' ID.
+                Return Math.Max(tempFileID, tempFileID2)
+
+            ElseIf splitDialogResult = Windows.Forms.DialogResult.Cancel Then
+                Return -1
+            Else
+                If str.Count > 0 And lngEcoExportID > 0 Then
+                    AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & " AND ID >= " & fromJournalID & " AND ID <= " & toJournalID)
+                End If
+                SisteID = CreateSIE(-1, lngSIEExportID, tempDtmStartDate, tempDtmEndDate, False, lngFileEcoExportID, False)
+                Return SisteID
+            End If
+
+        Else
+            Return 1
+        End If
+
+#If Not DEBUG Then
+        Exit Function
+' Only release builds trap errors. Here they are reported through VisErr and the function returns
+' -1.
+ERR_Renamed:
+        Call VisErr("CreateEconomyFile")
+        Return -1
+#End If
+    End Function
+
 End Class

@@ -356,4 +356,192 @@ Partial Public Class frmOmsetn
         Utskrift(False, False)
 
     End Sub
+    Private Sub btnAgresso_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAgresso.Click
+
+        Dim economyController As New EconomyController()
+        Dim settingController As New SettingController()
+        Dim lastAgressoExportId As Integer
+
+        ' This flag and showingResultOfAgressoExport are reset only at the end of this method.
+        performingAgressoExport = True
+        _numberOfExportedAgressoFiles = 0
+
+        Cursor.Current = Cursors.WaitCursor
+
+        Dim folderPathAgresso As String = settingController.GetSetting(SettingKey.GlobalExportPath, Global.Opus.Common.Enums.SettingOwnerType.Global).ToString()
+        If (folderPathAgresso = "") Then
+            If (IsAutomaticAgressoExport) Then
+                AgressoLoggerInfo(ProjectResources.AgressoExportLogTextPrefix & " " & ProjectResources.frmOmsent_Info_NoExportFolder)
+            Else
+                MessageBox.Show(ProjectResources.frmOmsent_Info_NoExportFolder)
+            End If
+            Exit Sub
+        End If
+
+        Dim message As String = ProjectResources.frmOmsetn_Question_SaveFolder & " " & folderPathAgresso & System.Environment.NewLine
+        message += ProjectResources.frmOmsetn_Question_SaveFolder_Confirm
+        Dim MsgRetVal As DialogResult
+        ' The confirmation is asked only interactively. An automatic run proceeds as if Yes was
+        ' answered.
+        If (IsAutomaticAgressoExport = False) Then
+            MsgRetVal = MessageBox.Show(message, "", MessageBoxButtons.YesNo)
+        End If
+
+        If IsAutomaticAgressoExport OrElse MsgRetVal = Windows.Forms.DialogResult.Yes Then
+
+            ' The export uses its own connection built from AdoCon's connection string, so its
+            ' transaction and command timeout are kept apart from AdoCon.
+            AdoConExp = New ADODB.Connection
+            AdoConExp.ConnectionString = AdoCon.ConnectionString
+            AdoConExp.CommandTimeout = _adoCommandTimeout
+
+            AdoConExp.Open()
+
+            Try
+
+                lastAgressoExportId = HentSisteOvfID()
+
+                ' A zero result ends with the "no rows" message and writes no files.
+                If FinnOvfDatoer(Nothing, Nothing, lastAgressoExportId) <> 0 Then
+
+                    ' The query takes only rows after the last exported ID that carry a fee, a
+                    ' technician amount or code 22000.
+                    Dim rowsFromJournalTable As DataSet = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT * FROM Journal WHERE ID > " & lastAgressoExportId & " AND RID = " & pubCID & " AND (Hon <> 0 OR KODE = 22000 OR TechnicanAmount <> 0) Order by RefDato ASC, Dato", Nothing, Nothing, Nothing, 30, CommandType.Text)
+
+                    If rowsFromJournalTable.Tables(0).Rows.Count > 0 Then
+
+                        ' The lowest and highest IDs bound the range handed to every per-day
+                        ' export and to HentData.
+                        Dim idOfFirstJournalRowToExport As Integer = rowsFromJournalTable.Tables(0).AsEnumerable().Select(Function(n) CInt(n.Item("ID"))).Min()
+                        Dim idOfLastJournalRowToExport As Integer = rowsFromJournalTable.Tables(0).AsEnumerable().Select(Function(n) CInt(n.Item("ID"))).Max()
+
+                        ' Find the different RefDato
+                        Dim datesToExport As List(Of String) = New List(Of String)()
+
+                        Dim refDatoFixed As DateTime
+                        Dim refDatoFixedString As String
+                        Dim dateString As String
+
+                        For Each journalRow As DataRow In rowsFromJournalTable.Tables(0).Rows
+                            ' A row is grouped under RefDato when present and under Dato
+                            ' otherwise, matching the date filter in CreateSIEProvider.
+                            If Not IsDBNull(journalRow("Refdato")) Then
+                                refDatoFixed = Date.Parse(journalRow("Refdato"))
+                                refDatoFixedString = refDatoFixed.ToString("yyyy-MM-dd")
+                                If Not datesToExport.Contains(refDatoFixedString) Then
+                                    datesToExport.Add(refDatoFixedString)
+                                End If
+                            Else
+                                refDatoFixed = Date.Parse(journalRow("Dato"))
+                                dateString = refDatoFixed.ToString("yyyy-MM-dd")
+                                If Not datesToExport.Contains(dateString) Then
+                                    datesToExport.Add(dateString)
+                                End If
+                            End If
+                        Next
+
+                        ' The ISO "yyyy-MM-dd" strings sort in date order, so days are exported
+                        ' oldest first and datesToExport(0) is the earliest.
+                        datesToExport.Sort()
+
+                        For Each refDato As String In datesToExport
+
+                            ' Each day is exported on its own with start, end and transaction date
+                            ' all set to that day.
+                            PerformAgressoExport(lastAgressoExportId, idOfFirstJournalRowToExport, idOfLastJournalRowToExport, CDate(refDato), CDate(refDato), CDate(refDato))
+
+                        Next
+
+                        showingResultOfAgressoExport = True
+                        chkVisDag.CheckState = CheckState.Checked
+
+                        Dim typeAgr As Boolean = 0
+                        Dim Converted As Boolean = 0
+                        Dim dryRunOrPrint As Boolean = 0
+
+                        Dim firstIdToExport As Integer = idOfFirstJournalRowToExport
+                        Dim lastIdToExport As Integer = idOfLastJournalRowToExport
+                        Dim infoColumnId As Integer = 0
+                        ' These String-to-Date conversions rely on the ISO format written above.
+                        Dim firstDateInSelection As Date = datesToExport(0)
+                        Dim lastDateInSelection As Date = datesToExport(datesToExport.Count - 1)
+                        Dim startOfWeekList As List(Of Integer) = Nothing
+
+
+                        ' After all days are exported, the result is shown in the day view, since
+                        ' chkVisDag has just been checked.
+                        HentData(typeAgr, Converted, dryRunOrPrint, firstIdToExport, lastIdToExport, infoColumnId, firstDateInSelection, lastDateInSelection, startOfWeekList, 0, False, False)
+
+
+                        idOfLastJournalRowToExport = lastIdToExport
+                        idOfFirstJournalRowToExport = firstIdToExport
+
+
+                        ' Progress is saved only after every day has been exported. An exception
+                        ' before this point leaves the stored ID unchanged.
+                        settingController.SaveSetting(SettingKey.IdOfLastExportedJournalRow, Global.Opus.Common.Enums.SettingOwnerType.Company, SisteID)
+
+                        If (_numberOfExportedAgressoFiles > 0) Then
+                            If (IsAutomaticAgressoExport) Then
+                                AgressoLoggerInfo(ProjectResources.AgressoExportLogTextPrefix & " " & String.Format(ProjectResources.frmOmsent_Info_ExportedToFolder, _numberOfExportedAgressoFiles, folderPathAgresso))
+                            Else
+                                MessageBox.Show(String.Format(ProjectResources.frmOmsent_Info_ExportedToFolder, _numberOfExportedAgressoFiles, folderPathAgresso))
+                            End If
+                        Else
+                            If (IsAutomaticAgressoExport) Then
+                                AgressoLoggerInfo(ProjectResources.AgressoExportLogNoRowsToExport)
+                            Else
+                                UserMessage.ShowWarning(Me, "Det finns inga rader att överföra")
+                            End If
+                        End If
+
+                    Else
+
+                        If (IsAutomaticAgressoExport) Then
+                            AgressoLoggerInfo(ProjectResources.AgressoExportLogNoRowsToExport)
+                        Else
+                            UserMessage.ShowWarning(Me, "Det finns inga rader att överföra")
+                        End If
+
+                    End If
+
+                Else
+
+                    If (IsAutomaticAgressoExport) Then
+                        AgressoLoggerInfo(ProjectResources.AgressoExportLogNoRowsToExport)
+                    Else
+                        UserMessage.ShowWarning(Me, "Det finns inga rader att överföra")
+                    End If
+
+                End If
+
+            Catch ex As Exception
+                If IsAutomaticAgressoExport Then
+                    AgressoLoggerError(ProjectResources.AgressoExportLogTextPrefix & " " & ex.Message, ex)
+                Else
+                    MessageBox.Show(ex.Message)
+                End If
+                ' The rollback is attempted only when a transaction was marked as started.
+                If bTransactionStarted Then
+                    AdoConExp.RollbackTrans()
+                End If
+            End Try
+
+        Else
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+
+        showingResultOfAgressoExport = False
+        performingAgressoExport = False
+
+    End Sub
+
+    ''' <summary>
+    ''' This overload passes the current time as the transaction date.
+    ''' </summary>
+    Private Sub PerformAgressoExport(ByVal idOfLastExportedJournalRow As Integer, ByVal idOfFirstJournalRowToExport As Integer, ByVal idOfLastJournalRowToExport As Integer, ByVal startDate As DateTime, ByVal endDate As DateTime)
+        PerformAgressoExport(idOfLastExportedJournalRow, idOfFirstJournalRowToExport, idOfLastJournalRowToExport, startDate, endDate, DateTime.Now)
+    End Sub
+
 End Class

@@ -249,4 +249,198 @@ Partial Public Class frmOmsetn
 
 
 
+    Private Sub PerformAgressoExport(ByVal idOfLastExportedJournalRow As Integer, ByVal idOfFirstJournalRowToExport As Integer, ByVal idOfLastJournalRowToExport As Integer, ByVal startDate As DateTime, ByVal endDate As DateTime, ByVal refDate As DateTime)
+        chkVisDag.CheckState = CheckState.Checked
+        chkVisNavn.CheckState = CheckState.Unchecked
+
+        Dim exportDate As DateTime = refDate.Date
+        Dim exportCenterNumber As Integer
+        Dim centerNumber As String
+        Dim query As String
+        Dim rsNumberOfRows As Recordset
+
+        ' When refDate is not today, startDate becomes refDate, so HentData and the Dato filter
+        ' start at the reference date.
+        If Not exportDate = DateTime.Now.Date Then
+            startDate = refDate
+        End If
+
+        SisteID = HentData(False, True, False, idOfFirstJournalRowToExport, exportCenterNumber, idOfLastJournalRowToExport, startDate, endDate, Nothing, 0L, False, False)
+
+        ' The IF EXISTS guard is added only for KI with SIE economy type and SieV4. Then journal
+        ' rows are tagged only when EcoExportItem rows already exist for this export. In every
+        ' other case the BEGIN...END block always runs.
+        If OpusGlobal.Instance().IsKI() AndAlso IsEconomyTypeSie() AndAlso _
+            OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.SieV4 Then
+            query = "IF EXISTS (SELECT NULL FROM EcoExportItem WHERE EcoExport_ID = " & lngEcoExportID & ")" + Environment.NewLine
+        End If
+        query += "BEGIN" + Environment.NewLine
+        query += "UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & _
+                 " AND ID >= " & idOfLastExportedJournalRow & " And ID <= " & idOfLastJournalRowToExport
+        query &= " AND (Hon <> 0 OR KODE = 22000 OR TechnicanAmount <> 0) "
+        ' Codes 2000, 2100, 2200 and 2300 are selected by Refdato from refDate. All other codes
+        ' are selected by Dato from startDate.
+        query &= " AND ((Journal.Dato between " & sqlDato(startDate, False, "00:00:00") & "  And " & sqlDato(endDate, False, "23:59:59") & " AND Not Journal.KODE in (2000,2100,2200,2300)) "
+        query &= " OR (Journal.Refdato between " & sqlDato(refDate, False, "00:00:00") & " And " & sqlDato(endDate, False, "23:59:59") & " AND Journal.KODE in (2000,2100,2200,2300)))" + Environment.NewLine
+        query += "END"
+        AdoConExp.Execute(query)
+
+        query = "SELECT COUNT(*) AS NumberOfRows FROM Journal WHERE EcoExport_ID = " & lngEcoExportID
+        rsNumberOfRows = New Recordset
+        rsNumberOfRows.ActiveConnection = AdoConExp
+        rsNumberOfRows.Open(query)
+
+        ' CommitTrans and RollbackTrans need a transaction already open on AdoConExp. The tagging
+        ' is kept only when at least one journal row now carries this export ID.
+        If Not rsNumberOfRows.EOF Then
+            If (DataKonv.IkkeNullInteger(rsNumberOfRows.Fields("NumberOfRows").Value) > 0) Then
+                AdoConExp.CommitTrans()
+
+                ' A center number is passed only on the SieV4 path and only when HentData gave a
+                ' nonzero center. Otherwise Nothing is passed.
+                If Not (exportCenterNumber = 0) AndAlso OpusGlobal.Instance().IsKI() AndAlso IsEconomyTypeSie() AndAlso _
+                   OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.SieV4 Then
+                    centerNumber = exportCenterNumber.ToString
+                Else
+                    centerNumber = Nothing
+                End If
+                Dim status As Boolean = economyController.FillExportEconomyAccounts(lngEcoExportID, refDate, False, centerNumber)
+
+                If status = True Then
+                    ' The counter is raised only when filling export accounts succeeded.
+                    _numberOfExportedAgressoFiles += 1
+                End If
+            Else
+                AdoConExp.RollbackTrans()
+            End If
+        Else
+            AdoConExp.RollbackTrans()
+        End If
+    End Sub
+
+    Public Sub RunAutomaticAgressoReport()
+        IsAutomaticAgressoExport = True
+
+        Dim oldCurrentCompanyId = OpusGlobal.Instance.ActiveBusiness.BLID
+        Dim oldCurrentActorId = OpusGlobal.Instance.ActiveBusiness.ActorID
+
+        Dim businesses As OPUS.Data.Main.DSControlFiller.BusinessDataTable = OpusGlobal.Instance.DSControlFiller.Business
+        Dim totalNumberOfSieFiles As Integer
+
+        AgressoLoggerInfo("Starting scheduled export to Agresso...")
+
+        ' The form is loaded once before any business is made active.
+        Call Omsetn_Load(Me, System.EventArgs.Empty)
+        For Each business As OPUS.Data.Main.DSControlFiller.BusinessRow In businesses
+            If (business.Active) Then
+                AgressoLoggerInfo("Exporting files for " & business.Item("CompanyName"))
+                ' The global active business is switched so the button handler exports for this
+                ' business. The original values are restored after the loop.
+                OpusGlobal.Instance.ActiveBusiness.BLID = business.Item("BusinessLicenseID")
+                OpusGlobal.Instance.ActiveBusiness.ActorID = business.Item("ActorID")
+                Call btnAgresso_Click(Me, System.EventArgs.Empty)
+                AgressoLoggerInfo("Exported " & _numberOfExportedAgressoFiles & " files for " & business.Item("CompanyName"))
+                totalNumberOfSieFiles += _numberOfExportedAgressoFiles
+            End If
+        Next
+
+
+        ' Reset BLID to original value:
+        OpusGlobal.Instance.ActiveBusiness.BLID = oldCurrentCompanyId
+        ' Reset ActorID to original value:
+        OpusGlobal.Instance.ActiveBusiness.ActorID = oldCurrentActorId
+
+        AgressoLoggerInfo(String.Format("Exported a total of {0} files", totalNumberOfSieFiles))
+        IsAutomaticAgressoExport = False
+    End Sub
+
+    Private Sub AutomaticEcoReport(ByVal directExport As Boolean, ByVal autoEcoExport As OPUS.Main.AutoEcoExport)
+        IsAutomaticEcoExport = True
+        ' Save ID of businessLicense to reset it back at end of procedure
+        Dim oldCurrentCompanyId = _opusGlobal.ActiveBusiness.BLID
+        ' Save ID of Clinic to reset it back at end of procedure
+        Dim oldCurrentActorId = _opusGlobal.ActiveBusiness.ActorID
+
+        Dim businesses As OPUS.Data.Main.DSControlFiller.BusinessDataTable = _opusGlobal.DSControlFiller.Business
+        Dim totalNumberOfFiles As Integer
+
+        Dim autoEcoExportString = autoEcoExport.ToString()
+        Dim databaseName As String = _opusGlobal.LoginInfo.DatabaseName
+        Dim serverName As String = _opusGlobal.LoginInfo.DbServer
+
+        ' The file prefix is set only for direct exports. Scheduled runs keep whatever prefix was
+        ' set before.
+        If (directExport = True) Then
+            _ecoExportFilePrefix = serverName & "_" & databaseName & "_"
+            ' Replace \ with - in the filename. If user saves the file, windows may interpret the file as a path.
+            _ecoExportFilePrefix = _ecoExportFilePrefix.Replace("\", "-")
+        End If
+
+        ExportLoggerInfo("-----------------------------------")
+        If (directExport = True) Then
+            ExportLoggerInfo(String.Format("Starting direct export to {0}...", autoEcoExportString))
+        Else
+            ExportLoggerInfo(String.Format("Starting scheduled export to {0}...", autoEcoExportString))
+        End If
+        ExportLoggerInfo("Server:   " & serverName)
+        ExportLoggerInfo("Database: " & databaseName)
+
+        Dim externalServiceFetcher = New OPUS.DataAccess.Main.ExternalServiceFetcher()
+        Dim licensedForEntityBusinesses = externalServiceFetcher.GetBusinessesWithLicence(OPUS.Main.Entity.BusinessLicense.GetHashCode())
+        ' Bellaren exports only businesses holding the BusinessLicense entity licence. Every
+        ' other export type exports only businesses without it.
+        Dim isEcoExportEnabled = autoEcoExport = OPUS.Main.AutoEcoExport.Bellaren
+
+        For Each business As OPUS.Data.Main.DSControlFiller.BusinessRow In businesses
+            Dim actorId = business.ActorID
+            Dim isLicensedForEntityBusiness = licensedForEntityBusinesses.IndexOf(actorId) <> -1
+            Dim doExport = False
+
+            If isEcoExportEnabled Then
+                doExport = isLicensedForEntityBusiness
+            Else
+                doExport = Not isLicensedForEntityBusiness
+            End If
+
+            If (business.Active) Then
+                If (doExport = True) Then
+                    ExportLoggerInfo("-----------------------------------")
+                    ExportLoggerInfo("Exporting files for " & business.Item("CompanyName"))
+                    _opusGlobal.ActiveBusiness.BLID = business.Item("BusinessLicenseID")
+                    _opusGlobal.ActiveBusiness.ActorID = business.Item("ActorID")
+                    ' The counter is reset per business so the log line and the total count only
+                    ' this business's files.
+                    _numberOfExportedSieFiles = 0
+                    Call OverførPB_Click(Me, System.EventArgs.Empty)
+                    ExportLoggerInfo("Exported " & _numberOfExportedSieFiles & " files for " & business.Item("CompanyName"))
+                    totalNumberOfFiles += _numberOfExportedSieFiles
+                End If
+            End If
+        Next
+
+        ' Reset businessLicenseID to original value:
+        _opusGlobal.ActiveBusiness.BLID = oldCurrentCompanyId
+        _opusGlobal.ActiveBusiness.ActorID = oldCurrentActorId
+
+        ExportLoggerInfo(String.Format("Exported a total of {0} files", totalNumberOfFiles))
+        ExportLoggerInfo("-----------------------------------")
+        ExportLoggerInfo(String.Format("{0} export ended.", autoEcoExportString))
+        ExportLoggerInfo("-----------------------------------")
+        IsAutomaticEcoExport = False
+    End Sub
+
+    Public Sub RunAutomaticEcoReport(ByVal directExport As Boolean, autoEcoExportObj As OPUS.Main.AutoEcoExport)
+
+        Dim country As OPUS.Main.OpusCountry = _opusGlobal.App.Country
+        ' Other export and country combinations leave _ecoExportLogFile as it was.
+        If (autoEcoExportObj = OPUS.Main.AutoEcoExport.SieExport AndAlso country = OPUS.Main.OpusCountry.Sweden) Then
+            _ecoExportLogFile = "C:\OpusLogFiles\Sie.log"
+        ElseIf (autoEcoExportObj = OPUS.Main.AutoEcoExport.Bellaren) Then
+            _ecoExportLogFile = "C:\OpusLogFiles\Bellaren.log"
+        End If
+
+        AutomaticEcoReport(directExport, autoEcoExportObj)
+
+    End Sub
+
 End Class

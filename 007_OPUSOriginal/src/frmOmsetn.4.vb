@@ -312,4 +312,9 @@ Partial Public Class frmOmsetn
 		' True only when no such item is found, meaning the export may be deleted.
 		Return importedRows = 0
 	End Function
+	Private Sub cmdEvlevan_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEvlevan.Click
+		OpenEvlevan(True, False)
+		_isAuthenticated = False
+	End Sub
+
 End Class

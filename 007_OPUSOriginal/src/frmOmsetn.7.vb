@@ -515,4 +515,22 @@ ErrorHandler:
         ' Prints in landscape unless the caller uses the other overload.
         Utskrift(bExportEvlevan, True)
     End Sub
+    Private Sub OverførPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OverførPB.Click
+        Try
+
+            Transfer()
+
+        Catch ex As Exception
+
+            ' In automatic export the error goes to the export log instead of a dialog.
+            If (Me.IsAutomaticEcoExport) Then
+                ExportLoggerError("Transfer error", ex)
+            Else
+                ErrMod.VisErr("Transfer")
+            End If
+
+        End Try
+
+    End Sub
+
 End Class

@@ -458,4 +458,46 @@ ErrorHandler:
         End If
 
     End Sub
+	''' <summary>
+	''' lngLastID is returned to the caller, taken from the first-file or second-file counter. The
+	''' return value is the row count from HentData.
+	''' </summary>
+	Private Function TransSIE(ByRef overforingsID As Integer, ByRef lngLastID As Integer, ByRef dtmStartDate As Date, ByRef dtmEndDate As Date, Optional bSecondFile As Boolean = False) As Integer
+        Dim intAnt As Integer
+        Dim lTopJID As Integer
+
+        If Not bSecondFile Then
+            lngLastID = HentSisteOvfID()
+        Else
+            lngLastID = HentSisteOvfIDSecondFile()
+        End If
+
+
+        ' Need to find as highest JID number to get all preceding journals
+        Dim accounts As New clsAccounts
+        accounts.GetByAccountingID(pubCID)
+        Dim adoRsMax As ADODB.Recordset = New ADODB.Recordset
+        ' The highest journal ID dated on or after dtmStartDate bounds the fetch. It stays 0 when
+        ' no such journal exists.
+        Dim strSQLMax As String = "SELECT ID FROM Journal WHERE RID = " & pubCID _
+                   & " AND Journal.Dato >= " & sqlDato(dtmStartDate, False, "00:00:00") & " ORDER BY ID"
+        adoRsMax.Open(strSQLMax, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        If Not adoRsMax.EOF Then
+            adoRsMax.MoveLast()
+            lTopJID = adoRsMax.Fields("ID").Value
+        End If
+        adoRsMax.Close()
+        adoRsMax = Nothing
+        intAnt = HentData(False, True, True, lngLastID, overforingsID, lTopJID, dtmStartDate, dtmEndDate, Nothing, 0, False, False)
+
+        TransSIE = intAnt
+    End Function
+
+    Private Sub VelgPB_Click(eventSender As Object, eventArgs As EventArgs) Handles VelgPB.Click
+
+        HentData(False, False, False, 0, 0, 0, Nothing, Nothing, Nothing, 0, False, False)
+        ' Cleared after every fetch.
+        _isAuthenticated = False
+    End Sub
+
 End Class

@@ -218,4 +218,67 @@ Partial Public Class frmOmsetn
         ' This runs last because it may hide cmdEvlevan, which must already exist.
         GetKassadagbokSetting()
     End Sub
+    Private Sub cmdHistorik_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdHistorik.Click
+        Dim FraDato As DateTime
+        Dim TilDato As DateTime
+
+        Try
+            ' The dialog must close before the checks below, because frmOverfor fills
+            ' msOverforingsId through formOmsetn.
+            Dim newEcoExport As New frmOverfor
+            With newEcoExport
+                .formOmsetn = Me
+                .ShowDialog(Me)
+            End With
+
+            ' These setups export from frmOverfor itself, so nothing more is done here.
+            If ProgRegn10() OrElse ProgRegn11() OrElse IsBellaren() Then
+                'Egen metode for eksport av Klinikk fra kontroll til dbist. Se frmOverfor
+            ElseIf ProgRegn9() Then
+                NExportHistory(FraDato, TilDato)
+            Else
+                If ProgRegn5() Then
+                    SwedishHistory(FraDato, TilDato)
+                Else
+                    ' An empty id means no earlier transfer was picked, and the form is left
+                    ' unchanged.
+                    If msOverforingsId = "" Then Exit Sub
+
+                    ' Checking per day here also runs chkVisDag_CheckStateChanged, which clears
+                    ' and locks the name option.
+                    chkVisDag.CheckState = System.Windows.Forms.CheckState.Checked
+                    chkEjRefDato.CheckState = System.Windows.Forms.CheckState.Unchecked
+                    chkTOM.CheckState = System.Windows.Forms.CheckState.Checked
+                    chkVisDag.CheckState = System.Windows.Forms.CheckState.Checked
+                    chkVisNavn.CheckState = System.Windows.Forms.CheckState.Unchecked
+                    chkVisNavn.Enabled = False
+                    FellesOpt.Checked = True
+
+                    ' A reopened transfer shows only column 2 in the first split, captioned with
+                    ' resource 9.
+                    SS.Splits(0).DisplayColumns(0).Visible = False
+                    SS.Splits(0).DisplayColumns(1).Visible = False
+                    SS.Splits(0).DisplayColumns(2).Visible = True
+
+                    SS.Columns(2).Caption = LoadResString(9)
+                    ' The first split is just wide enough for column 2 plus a margin of 35, and
+                    ' the second split takes the rest of the grid width.
+                    SS.Splits(0).SplitSize = SS.Splits(0).DisplayColumns(2).Width + 35
+                    SS.Splits(1).SplitSize = CInt(VB6.PixelsToTwipsX(SS.Width) - SS.Splits(0).SplitSize)
+
+                    SS.Splits(0).DisplayColumns(3).Visible = False
+
+                    ' The transfer's dates are loaded into the pickers last. Setting the end date
+                    ' also fires cboDato_Change, which checks chkTOM again.
+                    cboDato_0.Value = FraDato
+                    cboDato_1.Value = TilDato
+                End If
+            End If
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+
+    End Sub
+
 End Class

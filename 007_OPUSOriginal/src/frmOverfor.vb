@@ -956,7 +956,7 @@ decrypt:
 
         Next
         reportInstance.GroupHeaderFinancialYears.SizeToFit()
-        PrintReport(reportInstance, 7000)
+        PrintUI.PrintReport(reportInstance, 7000)
 
     End Sub
 
@@ -1061,7 +1061,7 @@ decrypt:
         Next
         reportInstance.GroupHeaderFinancialYears.SizeToFit()
 
-        PrintReport(reportInstance, 7000)
+        PrintUI.PrintReport(reportInstance, 7000)
 
     End Sub
 
@@ -1125,7 +1125,7 @@ decrypt:
                     If IsBellaren() OrElse ProgRegn11() Then
                         Dim msg As String = ProjectResources.frmOverfor_SendAgainAskTodaysCode
                         If ShowQuestion(Me, msg) = DialogResult.Yes Then
-                            If CDbl(InputBox(LoadResString(2486) & vbLf & vbLf & LoadResString(2487) & CStr(Val(CStr(pubCID)) * 2))) = Val(CStr(pubCID)) * 2 * DateValue(Microsoft.VisualBasic.Compatibility.VB6.Format(Now, "Short Date")).ToOADate Then
+                            If CDbl(Interaction.InputBox(LoadResString(2486) & vbLf & vbLf & LoadResString(2487) & CStr(Val(CStr(pubCID)) * 2))) = Val(CStr(pubCID)) * 2 * DateValue(Microsoft.VisualBasic.Compatibility.VB6.Format(Now, "Short Date")).ToOADate Then
                                 doSend = True
                             Else
                                 doSend = False
@@ -1342,7 +1342,7 @@ decrypt:
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles changeStatusMenuItem.Click
-        Dim inputCode As String = InputBox("För att utföra denna ågärd krävs en kod." & vbCrLf & _
+        Dim inputCode As String = Interaction.InputBox("För att utföra denna ågärd krävs en kod." & vbCrLf & _
                    "Denna erhålles från Opus support." & vbCrLf & vbCrLf & _
                    LoadResString(5633) & ": " & CStr(Val(CStr(pubCID)) * 6))
 

@@ -418,6 +418,9 @@ namespace OPUS.Main
         // 007's frm_StatusSok (s7-O) heads the birth-date column "customer number" in this minor type; stands nowhere: new
         // bit, the last one free (the sign bit).
         Denit = int.MinValue,
+        // 007's turnover history (frmOverfor, s10) writes the Agresso file again in the Sie minor type Acos; stands nowhere and
+        // no bit is free: the next value that no member has (the type is compared whole, as BaseDental).
+        Acos = 13,
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
@@ -675,6 +678,8 @@ namespace OPUS.Main
         // program, the single right of an execute-type entity (Yes, as Execute): no bit is free.
         WriteAccess = WRITE,
         ExportOutsize = Yes,
+        // 007's turnover history (frmOverfor, s10) asks the right to make a SIE export: the export right (Export, Yes).
+        SIE_export = Yes,
         // 007's turnover window (frmOmsetn, s9) asks these rights by their letters (read, write, execute), read of one's
         // own (Own), input with write and delete, and the billing master licence search; no bit is free: the rights of
         // those names (SEARCH_MASTER_LICENSE the right over all).

@@ -16,7 +16,7 @@ namespace OPUS.BusinessLogic.Controllers
     /// employee, business, computer, room or office. When no owner id is passed, the owner comes
     /// from the active context at the moment of each call.
     /// </summary>
-    public class SettingController
+    public partial class SettingController
     {
         /// <summary>
         /// This is static, so the setting definitions are loaded once for the whole process. Every

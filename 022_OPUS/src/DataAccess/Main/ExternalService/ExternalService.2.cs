@@ -96,7 +96,13 @@ namespace OPUS.DataAccess.Main.ExternalService
             WebServiceForins = 57,
             WebServiceExternalIdAuthorization = 58,
             ExternalServiceMaskinportenWebService = 59,
-            WebServiceCertificateLogin = 60
+            WebServiceCertificateLogin = 60,
+            // 007's turnover transfer (frmOmsetn.Transfer, s10) names the SIE transaction file's format so: the Bellaren web
+            // service under another name; the ProgRegn11 (CM Connect) and plain XML (BAS) files go to no service: new, the next
+            // free values.
+            Bellaren_20 = BellarenEconomyWebService,
+            CM_Connect_ECO = 61,
+            XML_BAS = 62
         }
 
         public enum ButtonName
