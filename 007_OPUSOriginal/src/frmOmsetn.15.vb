@@ -368,7 +368,7 @@ Partial Public Class frmOmsetn
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim folderPathAgresso As String = settingController.GetSetting(SettingKey.GlobalExportPath, Global.Opus.Common.Enums.SettingOwnerType.Global).ToString()
+        Dim folderPathAgresso As String = settingController.GetSetting(SettingKey.GlobalExportPath, SettingOwnerType.Global).ToString()
         If (folderPathAgresso = "") Then
             If (IsAutomaticAgressoExport) Then
                 AgressoLoggerInfo(ProjectResources.AgressoExportLogTextPrefix & " " & ProjectResources.frmOmsent_Info_NoExportFolder)
@@ -479,7 +479,7 @@ Partial Public Class frmOmsetn
 
                         ' Progress is saved only after every day has been exported. An exception
                         ' before this point leaves the stored ID unchanged.
-                        settingController.SaveSetting(SettingKey.IdOfLastExportedJournalRow, Global.Opus.Common.Enums.SettingOwnerType.Company, SisteID)
+                        settingController.SaveSetting(SettingKey.IdOfLastExportedJournalRow, SettingOwnerType.Company, SisteID)
 
                         If (_numberOfExportedAgressoFiles > 0) Then
                             If (IsAutomaticAgressoExport) Then

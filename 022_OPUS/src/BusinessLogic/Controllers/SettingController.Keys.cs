@@ -2,20 +2,18 @@
 // owner. The Agresso export folder is setting 9000/17 (007's frmCfgAccLink writes it, frmOverfor reads it so), the last
 // exported journal row of the business setting 1500/1 (007's MainOpus.HentSisteOvfID/SettSisteOvfID).
 using System;
-using OPUS.Common.Enums;
+// The owner type stands beside the key: the caller's "Opus.Common.Enums" would be a namespace OPUS.Common, which hides
+// the SMO "Common" namespace that 053 names so (the caller's two lines are mended to this name).
 using OPUS.General;
 
-namespace OPUS.Common.Enums
+namespace OPUS.BusinessLogic.Controllers
 {
     public enum SettingOwnerType
     {
         Global,
         Company
     }
-}
 
-namespace OPUS.BusinessLogic.Controllers
-{
     // A class, not an enum: a number converts to no SettingKey, so the (group, code) overloads keep their callers.
     public sealed class SettingKey
     {
