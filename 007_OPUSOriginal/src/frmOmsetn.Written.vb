@@ -16,7 +16,7 @@ End Class
 ' columns as GridCons names them and the history reads (frmOmsetn.2/.3) fill them. The callers disagree on the order of
 ' the journal-ID bounds; HentData takes the lower and the upper of the two. When a caller asks for the export (any of the
 ' first three flags) on the export connection it opened (AdoConExp), the read opens the export's transaction, its EcoExport
-' header (the SQL of 039's SaveEcoExport) and an EcoExportItem per account amount of each row, and tells the company back;
+' header (the SQL of 039's SaveEcoExport) and an EcoExportItem per account amount of each row, and tells its ID back;
 ' the caller then marks the journal rows, commits or rolls back (with economyController.CommitExport/RollbackExport).
 Partial Public Class frmOmsetn
     ' The grid's amount columns that an export books, and their accounts.
@@ -38,10 +38,10 @@ Partial Public Class frmOmsetn
 
     ''' <summary>
     ''' Returns the highest journal ID read (0: none), -1 when the password is refused or the read fails. lngUtID gets the
-    ''' company when an export was written; lngTilID the highest ID read; lstIDer (a List(Of Integer)) the IDs read.
+    ''' EcoExport ID when an export was written; lstIDer (a List(Of Integer)) the IDs read.
     ''' </summary>
     Private Function HentData(ByVal bSummer As Boolean, ByVal bOverfor As Boolean, ByVal bSkriv As Boolean,
-                              Optional ByRef lngFraID As Integer = 0, Optional ByRef lngUtID As Integer = 0, Optional ByRef lngTilID As Integer = 0,
+                              Optional ByVal lngFraID As Integer = 0, Optional ByRef lngUtID As Integer = 0, Optional ByVal lngTilID As Integer = 0,
                               Optional ByVal datFra As Date = Nothing, Optional ByVal datTil As Date = Nothing, Optional ByVal lstIDer As Object = Nothing,
                               Optional ByVal lngEksportID As Long = 0, Optional ByVal bHistorikk As Boolean = False, Optional ByVal bSIE4 As Boolean = False) As Integer
         Try
@@ -101,10 +101,7 @@ Partial Public Class frmOmsetn
             End If
             Dim lngSiste As Integer = LesOmsetning(rs, bSummer Or Not chkVisNavn.Checked, bEksport, TryCast(lstIDer, List(Of Integer)))
             rs.Close()
-            If lngSiste > 0 Then
-                lngTilID = lngSiste
-                If bEksport Then lngUtID = pubCID
-            End If
+            If lngSiste > 0 And bEksport Then lngUtID = lngEcoExportID
             RefreshFooters()
             Return lngSiste
         Catch ex As Exception
