@@ -1,5 +1,5 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
-// (SMSLinkHandler, EPJ Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
+// (SMSLinkHandler, Sysvak responses/Kodeverk, Pomelding v15
 // HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Pomelding v15,
 // Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The type or namespace name 'SMSLink' does not exist in the namespace
@@ -73,10 +73,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     // This handler takes no verifySchema argument, so schema checking is never
                     // applied on this branch.
                     return new SMSLinkHandler(xmlMessage);
-                case MessageType.EPJCAVE:
-                    return new EPJCaveHandler(xmlMessage, verifySchema);
-                case MessageType.EPJJOURNALNOTAT:
-                    return new EPJJournalnotatHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKHENDELSERESPONSE:
                     return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKKODEVERKREQUEST:

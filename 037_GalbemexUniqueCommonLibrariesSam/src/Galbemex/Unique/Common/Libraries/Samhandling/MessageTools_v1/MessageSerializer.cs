@@ -141,6 +141,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return LabsvarHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.EPJLEGEMIDDEL:
                     return new EPJLegemiddelHandler(xmlMessage, verifySchema);
+                case MessageType.EPJCAVE:
+                    return new EPJCaveHandler(xmlMessage, verifySchema);
+                case MessageType.EPJJOURNALNOTAT:
+                    return new EPJJournalnotatHandler(xmlMessage, verifySchema);
                 case MessageType.EPJEKSTRAKT:
                     return new EPJEkstraktHandler(xmlMessage, verifySchema);
                 case MessageType.EPJMSGHEAD:
