@@ -1,5 +1,5 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
-// (SMSLinkHandler, Sysvak responses/Kodeverk, Pomelding v15
+// (SMSLinkHandler, Pomelding v15
 // HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Pomelding v15,
 // Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
 // waits for: The type or namespace name 'SMSLink' does not exist in the namespace
@@ -73,16 +73,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     // This handler takes no verifySchema argument, so schema checking is never
                     // applied on this branch.
                     return new SMSLinkHandler(xmlMessage);
-                case MessageType.SYSVAKHENDELSERESPONSE:
-                    return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKKODEVERKREQUEST:
-                    return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKKODEVERKRESPONSE:
-                    return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKSOKREQUEST:
                     return new SysvakSokRequestHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKSOKRESPONSE:
-                    return new SysvakSokResponseHandler(xmlMessage, verifySchema);
             }
             return null;
             }

@@ -152,6 +152,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 
                 case MessageType.SYSVAKHENDELSEREQUEST:
                     return new SysvakHendelseRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKHENDELSERESPONSE:
+                    return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKREQUEST:
+                    return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKRESPONSE:
+                    return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKRESPONSE:
+                    return new SysvakSokResponseHandler(xmlMessage, verifySchema);
                 case MessageType.VEDERLAGSTREKK:
                    return new VederlagstrekkHandler(xmlMessage, verifySchema);
                 case MessageType.INCOMEREQUEST:
