@@ -1,8 +1,7 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
-// (SMSLinkHandler, Pomelding v15
-// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Pomelding v15,
-// Sysvak Sok: left out, their XML classes are absent). Moved unchanged; left out (README).
-// waits for: The type or namespace name 'SMSLink' does not exist in the namespace
+// (Pomelding v15 HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; the other Pomelding v15/v16
+// handlers and Sysvak Sok request: left out, see the project file). Moved unchanged; left out (README).
+// waits for: The type or namespace name 'InnleggelsesrapportHandler' could not be found
 using System;
 using System.IO;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
@@ -69,10 +68,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
                 case MessageType.MEDISINSKE_OPPLYSNINGER:
                     return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
-                case MessageType.SMSLINK:
-                    // This handler takes no verifySchema argument, so schema checking is never
-                    // applied on this branch.
-                    return new SMSLinkHandler(xmlMessage);
                 case MessageType.SYSVAKSOKREQUEST:
                     return new SysvakSokRequestHandler(xmlMessage, verifySchema);
             }

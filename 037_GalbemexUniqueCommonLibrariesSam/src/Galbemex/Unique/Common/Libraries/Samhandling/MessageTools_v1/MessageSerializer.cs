@@ -141,6 +141,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return LabsvarHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.EPJLEGEMIDDEL:
                     return new EPJLegemiddelHandler(xmlMessage, verifySchema);
+                case MessageType.SMSLINK:
+                    // This handler takes no verifySchema argument, so schema checking is never
+                    // applied on this branch.
+                    return new SMSLinkHandler(xmlMessage);
                 case MessageType.EPJCAVE:
                     return new EPJCaveHandler(xmlMessage, verifySchema);
                 case MessageType.EPJJOURNALNOTAT:
