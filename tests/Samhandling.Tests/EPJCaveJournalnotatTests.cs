@@ -37,7 +37,7 @@ namespace Samhandling.Tests
         }
 
         [Fact]
-        public void Journal_notes_are_read_by_name()
+        public void Journal_notes_are_read_by_their_type()
         {
             var xml = Xml(@"<Notater xmlns='http://www.kith.no/xmlstds/epj/epj2/2008-02-20'><GenereltJournalnotat>
                 <Journaltekst><Overskriftskode V='1' S='2.16.578.1.12.4.1.1.7321' /><Notat>Kontroll</Notat></Journaltekst>
