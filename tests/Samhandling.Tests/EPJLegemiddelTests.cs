@@ -40,6 +40,8 @@ namespace Samhandling.Tests
             Assert.True(read.TargetNextEgenadministrering());
             Assert.True(read.GetNextUtlevertLegemiddel(out var doser));
             Assert.Equal("10", doser);
+            Assert.False(read.GetNextUtlevertLegemiddel(out _));
+            Assert.False(read.TargetNextLegemiddelinfo());
         }
     }
 }

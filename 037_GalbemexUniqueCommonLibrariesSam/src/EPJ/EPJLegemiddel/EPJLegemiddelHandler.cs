@@ -116,7 +116,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             ILegemiddelinfoCollectionParent target = GetTarget<ILegemiddelinfoCollectionParent>();
             IEnumerator enumerator = target.LegemiddelinfoEnum;
-            return TargetNext(target.LegemiddelinfoCollection, ref enumerator);
+            bool found = TargetNext(target.LegemiddelinfoCollection, ref enumerator);
+            target.LegemiddelinfoEnum = enumerator;
+            return found;
         }
 
         public bool TargetLegemidlerAdministrertVedOverforing()
@@ -133,7 +135,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             ILegemidlerAdministrertVedOverforingCollectionParent target = GetTarget<ILegemidlerAdministrertVedOverforingCollectionParent>();
             IEnumerator enumerator = target.LegemidlerAdministrertVedOverforingEnum;
-            return TargetNext(target.LegemidlerAdministrertVedOverforingCollection, ref enumerator);
+            bool found = TargetNext(target.LegemidlerAdministrertVedOverforingCollection, ref enumerator);
+            target.LegemidlerAdministrertVedOverforingEnum = enumerator;
+            return found;
         }
 
         public void TargetForenkletForskrivning()
@@ -462,9 +466,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             AntEnkeltdoser = null;
             Egenadministrering target = GetTarget<Egenadministrering>();
-            IEnumerator enumerator = target.UtlevertLegemiddelEnumerator;
             // Returns false once there are no more entries, with AntEnkeltdoser left null.
-            UtlevertLegemiddel utlevertLegemiddel = GetNext<UtlevertLegemiddel>(target.__UtlevertLegemiddelCollection, ref enumerator);
+            UtlevertLegemiddel utlevertLegemiddel = GetNext<UtlevertLegemiddel>(target.__UtlevertLegemiddelCollection, ref target.UtlevertLegemiddelEnumerator);
 
             if (utlevertLegemiddel != null)
             {

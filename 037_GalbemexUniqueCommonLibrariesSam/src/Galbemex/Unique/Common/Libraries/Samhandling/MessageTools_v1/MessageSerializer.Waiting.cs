@@ -1,6 +1,6 @@
 // Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
 // (Pomelding v15 HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; the other Pomelding v15/v16
-// handlers and Sysvak Sok request: left out, see the project file). Moved unchanged; left out (README).
+// handlers: left out, see the project file). Moved unchanged; left out (README).
 // waits for: The type or namespace name 'InnleggelsesrapportHandler' could not be found
 using System;
 using System.IO;
@@ -68,8 +68,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
                 case MessageType.MEDISINSKE_OPPLYSNINGER:
                     return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKSOKREQUEST:
-                    return new SysvakSokRequestHandler(xmlMessage, verifySchema);
             }
             return null;
             }

@@ -162,6 +162,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKKODEVERKRESPONSE:
                     return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKREQUEST:
+                    return new SysvakSokRequestHandler(xmlMessage, verifySchema);
                 case MessageType.SYSVAKSOKRESPONSE:
                     return new SysvakSokResponseHandler(xmlMessage, verifySchema);
                 case MessageType.VEDERLAGSTREKK:
