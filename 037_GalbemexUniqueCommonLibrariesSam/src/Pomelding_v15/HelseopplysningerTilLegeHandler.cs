@@ -13,7 +13,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// Handler for version 1.5 health information sent to a doctor, with the Konsultasjon element
     /// as root and a fallback to version 1.4 on read.
     /// </summary>
-    public class HelseopplysningerTilLegeHandler : poKomponentHandlerBase, IHelseopplysningerTilLegeHandler {
+    public class HelseopplysningerTilLegeHandler : poKomponentHandlerBaseV15, IHelseopplysningerTilLegeHandler {
         readonly Konsultasjon _konsultasjon;
 
         public HelseopplysningerTilLegeHandler() {

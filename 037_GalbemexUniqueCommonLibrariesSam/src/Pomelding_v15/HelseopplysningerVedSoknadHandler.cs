@@ -7,7 +7,7 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Comm
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJLegemiddel.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJJournalnotat.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.Interfaces;
-using Namespaces = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.Namespaces;
+using Namespaces = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Namespaces;
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Enums;
@@ -20,7 +20,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
    /// <summary>
    /// HelseopplysningerVedSoknad message handler
    /// </summary>
-   public class HelseopplysningerVedSoknadHandler : poKomponentHandlerBase, IHelseopplysningerVedSoknadHandler
+   public class HelseopplysningerVedSoknadHandler : poKomponentHandlerBaseV15, IHelseopplysningerVedSoknadHandler
    {
       /// <summary>
       /// Assigned only by the constructors. Unlike the other version 1.5 handlers, this one has no

@@ -13,7 +13,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// Handler for a version 1.5 transfer of medical information; if the input only parses as
     /// version 1.4, the 1.4 compatibility handler takes over.
     /// </summary>
-    public class MedisinskeOpplysningerHandler : poKomponentHandlerBase, IMedisinskeOpplysningerHandler {
+    public class MedisinskeOpplysningerHandler : poKomponentHandlerBaseV15, IMedisinskeOpplysningerHandler {
         readonly OverforingMedisinskeOpplysninger _overforingHelseopplysningPO;
 
         public MedisinskeOpplysningerHandler() {

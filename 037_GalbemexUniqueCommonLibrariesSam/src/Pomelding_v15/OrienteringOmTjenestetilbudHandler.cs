@@ -4,7 +4,7 @@ using System.Xml.Schema;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.Interfaces;
-using Namespaces = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.Namespaces;
+using Namespaces = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Namespaces;
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Enums;
@@ -17,7 +17,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
    /// <summary>
    /// poOrienteringOmTjenesteTilbud message handler
    /// </summary>
-   public class OrienteringOmTjenestetilbudHandler : poKomponentHandlerBase, IOrienteringOmTjenestetilbudHandler
+   public class OrienteringOmTjenestetilbudHandler : poKomponentHandlerBaseV15, IOrienteringOmTjenestetilbudHandler
    {
       /// <summary>
       /// Stays null when a stream was read only through the version 1.4 fallback. After that, every

@@ -14,7 +14,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// Handler for a version 1.5 interdisciplinary discharge summary; when the stream only parses
     /// as version 1.4, the work is handed to the 1.4 compatibility handler instead.
     /// </summary>
-    public class TverrfagligEpikriseHandler : poKomponentHandlerBase, ITverrfagligEpikriseHandler {
+    public class TverrfagligEpikriseHandler : poKomponentHandlerBaseV15, ITverrfagligEpikriseHandler {
         readonly TverrfagligEpikrise _tverrfagligEpikrise;
 
         public TverrfagligEpikriseHandler() {

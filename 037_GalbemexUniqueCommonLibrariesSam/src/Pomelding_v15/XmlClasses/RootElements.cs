@@ -1,6 +1,10 @@
 // Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
-// message were not in the first commit; its handler stays out of the build (README), so the root carries no members.
+// message were not in the first commit; the roots carry no members but Pasientlogistikk's notices, which its handler
+// reads and adds (the notices' content waits with the PO component's classes, README).
 using System;
+using System.ComponentModel;
+using System.Xml.Schema;
+using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
@@ -44,6 +48,51 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
     public class Pasientlogistikk : ConvertToTypeBase
+    {
+        [XmlElement(Type = typeof(OrienteringOmDod), ElementName = "OrienteringOmDod", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public OrienteringOmDod __OrienteringOmDod;
+        [XmlElement(Type = typeof(MeldingOmUtskrevetPasient), ElementName = "MeldingOmUtskrevetPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingOmUtskrevetPasient __MeldingOmUtskrevetPasient;
+        [XmlElement(Type = typeof(MeldingUtskrivningsklarPasient), ElementName = "MeldingUtskrivningsklarPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingUtskrivningsklarPasient __MeldingUtskrivningsklarPasient;
+        [XmlElement(Type = typeof(AvmeldingUtskrivningsklarPasient), ElementName = "AvmeldingUtskrivningsklarPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public AvmeldingUtskrivningsklarPasient __AvmeldingUtskrivningsklarPasient;
+        [XmlElement(Type = typeof(MeldingInnlagtPasient), ElementName = "MeldingInnlagtPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingInnlagtPasient __MeldingInnlagtPasient;
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public class OrienteringOmDod
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public class MeldingOmUtskrevetPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public class MeldingUtskrivningsklarPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public class AvmeldingUtskrivningsklarPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public class MeldingInnlagtPasient
     {
     }
 

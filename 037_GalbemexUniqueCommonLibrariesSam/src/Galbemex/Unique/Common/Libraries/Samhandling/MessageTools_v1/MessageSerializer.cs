@@ -39,7 +39,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
     /// <summary>
     /// Serializes and deserializes Samhandling messages
     /// </summary>
-    public static partial class MessageSerializer
+    public static class MessageSerializer
     {
 
         #region  Deserialize
@@ -117,6 +117,26 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return AppRecCommon.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.DIALOGMELDING:
                     return DialogmeldingHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.INNLEGGELSESRAPPORT:
+                    return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
+                // KONSULTASJON and HelseopplysningerTilLege share one handler, just as
+                // HelseopplysningerVedSoknad and HELSEOPPLYSNINGER do below.
+                case MessageType.KONSULTASJON:
+                case MessageType.HelseopplysningerTilLege:
+                    return new HelseopplysningerTilLegeHandler(xmlMessage, verifySchema);
+                case MessageType.HelseopplysningerVedSoknad:
+                case MessageType.HELSEOPPLYSNINGER:
+                    return new HelseopplysningerVedSoknadHandler(xmlMessage, verifySchema);
+                case MessageType.FRAVARSMELDING:
+                    return new MeldingFravarHandler(xmlMessage, verifySchema);
+                case MessageType.ORIENTERING_TJENESTETILBUD:
+                    return new OrienteringOmTjenestetilbudHandler(xmlMessage, verifySchema);
+                case MessageType.PASIENTLOGISTIKK:
+                    return new PasientlogistikkHandler(xmlMessage, verifySchema);
+                case MessageType.TVERRFAGLIG_EPIKRISE:
+                    return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
+                case MessageType.MEDISINSKE_OPPLYSNINGER:
+                    return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
                 case MessageType.BEHANDLERKRAV:
                     return new BehandlerKravHandler(xmlMessage, verifySchema);
                 case MessageType.HODEMELDING:
@@ -180,18 +200,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                    return DeserializeMessageAutoDetect(xmlMessage, verifySchema);
                 default:
                     // Types without a case return null rather than throwing, and callers turn null
-                    // into UnknownMessageTypeException. The cases whose handlers wait stand in
-                    // MessageSerializer.Waiting.cs; while it is left out, the call below is removed.
-                    IMessage waiting = null;
-                    DeserializeWaitingMessage(mt, xmlMessage, verifySchema, ref waiting);
-                    return waiting;
+                    // into UnknownMessageTypeException.
+                    return null;
             }
         }
-
-        /// <summary>
-        /// The switch cases of DeserializeMessage whose handlers wait (MessageSerializer.Waiting.cs).
-        /// </summary>
-        static partial void DeserializeWaitingMessage(MessageType mt, Stream xmlMessage, bool verifySchema, ref IMessage result);
 
         #endregion
 
