@@ -1,4 +1,6 @@
 using System.IO;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
 using System.Text;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16;
@@ -7,7 +9,8 @@ using Xunit;
 namespace Samhandling.Tests
 {
     /// <summary>
-    /// A PO message (patient logistics 1.6) read through MessageSerializer: the notice it carries.
+    /// PO messages read through MessageSerializer: the notice a patient-logistics 1.6 message carries; an admission
+    /// report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
@@ -20,6 +23,16 @@ namespace Samhandling.Tests
             var logistikk = Assert.IsType<PasientlogistikkHandler>(MessageSerializer.DeserializeMessage("log_innlagt", xml, true));
             logistikk.GetPasientlogistikk(out var dod, out var utskrevet, out var utskrivningsklar, out var avmeldt, out var innlagt);
             Assert.Equal((false, false, false, false, true), (dod, utskrevet, utskrivningsklar, avmeldt, innlagt));
+        }
+
+        [Fact]
+        public void Admission_report_of_version_1_4_is_read_by_the_fallback()
+        {
+            var xml = new MemoryStream(Encoding.UTF8.GetBytes(
+                "<Innleggelsesrapport xmlns='http://www.kith.no/xmlstds/po/Innleggelsesrapport/2008-02-20'/>"));
+
+            var rapport = Assert.IsType<InnleggelsesrapportHandler>(MessageSerializer.DeserializeMessage("innleggelsesrapport", xml, true));
+            Assert.Throws<MandatoryTagMissingException>(() => rapport.TargetInnleggelsesrapport());
         }
     }
 }
