@@ -1,7 +1,7 @@
 using System.IO;
+using System.Text;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
-using System.Text;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16;
 using Xunit;
@@ -9,20 +9,27 @@ using Xunit;
 namespace Samhandling.Tests
 {
     /// <summary>
-    /// PO messages read through MessageSerializer: the notice a patient-logistics 1.6 message carries; an admission
+    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch and notice; an admission
     /// report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
         [Fact]
-        public void Patient_logistics_message_tells_which_notice_it_carries()
+        public void Patient_logistics_message_tells_its_dispatch_and_which_notice_it_carries()
         {
-            var xml = new MemoryStream(Encoding.UTF8.GetBytes(
-                "<Pasientlogistikk xmlns='http://www.kith.no/xmlstds/po/Pasientlogistikk/2012-04-01'><MeldingInnlagtPasient/></Pasientlogistikk>"));
+            var built = new PasientlogistikkHandler();
+            built.AddInformasjonOmForsendelsen("N", true, null);
+            built.TargetPasientlogistikk();
+            built.AddMeldingInnlagtPasientTarget();
+            MemoryStream xml = built.SerializeMessage(true);
 
             var logistikk = Assert.IsType<PasientlogistikkHandler>(MessageSerializer.DeserializeMessage("log_innlagt", xml, true));
             logistikk.GetPasientlogistikk(out var dod, out var utskrevet, out var utskrivningsklar, out var avmeldt, out var innlagt);
             Assert.Equal((false, false, false, false, true), (dod, utskrevet, utskrivningsklar, avmeldt, innlagt));
+            logistikk.TargetInformasjonOmForsendelsen();
+            logistikk.GetInformasjonOmForsendelsen(out var status, out var forbehold, out var svar, out var harForesporsel);
+            Assert.Equal(("N", (bool?)true, (bool?)null, false), (status, forbehold, svar, harForesporsel));
+            Assert.False(logistikk.GetForesporsel(out _, out _, out _, out _, out _, out _, out _, out _, out _, out _, out _, out _));
         }
 
         [Fact]

@@ -170,13 +170,166 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
         #region Pomeldingsmetadata / InformasjonOmForsendelsen
 
+        /// <summary>
+        /// The InformasjonOmForsendelsen child is pushed as the new target. If the child is null,
+        /// what gets pushed depends on PushTarget.
+        /// </summary>
+        public void TargetInformasjonOmForsendelsen()
+        {
+            var target = GetTarget<IInformasjonOmForsendelsenParent>();
+            PushTarget(target.InformasjonOmForsendelsen);
+        }
+
+        /// <summary>
+        /// This reads from the current target, which must be an InformasjonOmForsendelsen. The two
+        /// flags come back as null when their Specified markers are unset. has_Foresporsel only
+        /// tells whether a Foresporsel child exists; read it with GetForesporsel.
+        /// </summary>
+        public void GetInformasjonOmForsendelsen(out string forsendelsesstatus, out bool? forbeholdOmVideresending, out bool? svarPaaForesporsel, out bool has_Foresporsel)
+        {
+            var informasjonOmForsendelsen = GetTarget<InformasjonOmForsendelsen>();
+
+            forbeholdOmVideresending = informasjonOmForsendelsen.__ForbeholdOmVideresendingSpecified
+                ? (bool?)informasjonOmForsendelsen.__ForbeholdOmVideresending
+                : null;
+
+            svarPaaForesporsel = informasjonOmForsendelsen.__SvarPaaForesporselSpecified
+                ? (bool?)informasjonOmForsendelsen.__SvarPaaForesporsel
+                : null;
+
+            forsendelsesstatus = MessageHandlerTargetingBase.GetCSValue(informasjonOmForsendelsen.__Forsendelsesstatus);
+            has_Foresporsel = informasjonOmForsendelsen.__Foresporsel != null;
+        }
+
+        /// <summary>
+        /// This builds a new InformasjonOmForsendelsen, replaces any existing one on the parent,
+        /// and then makes it the current target so that AddForesporsel can follow.
+        /// </summary>
+        public void AddInformasjonOmForsendelsen(string forsendelsesstatus, bool? forbeholdOmVideresending, bool? svarPaaForesporsel)
+        {
+            var informasjonOmForsendelsenParent = GetTarget<IInformasjonOmForsendelsenParent>();
+
+            var informasjonOmForsendelsen = new InformasjonOmForsendelsen();
+
+            // The status is coded against the 7309 list.
+            var f = GetCS(MessageCode.KithCode.code_7309_tjenestetype, forsendelsesstatus);
+            informasjonOmForsendelsen.__Forsendelsesstatus = f;
 
 
+            // A null flag leaves its Specified marker false, so the element is left out of the XML
+            // instead of being written as false.
+            if (forbeholdOmVideresending != null)
+            {
+                informasjonOmForsendelsen.__ForbeholdOmVideresending = forbeholdOmVideresending.Value;
+                informasjonOmForsendelsen.__ForbeholdOmVideresendingSpecified = true;
+            }
+
+
+            if (svarPaaForesporsel != null)
+            {
+                informasjonOmForsendelsen.__SvarPaaForesporsel = svarPaaForesporsel.Value;
+                informasjonOmForsendelsen.__SvarPaaForesporselSpecified = true;
+            }
+
+            informasjonOmForsendelsenParent.InformasjonOmForsendelsen = informasjonOmForsendelsen;
+
+            PushTarget(informasjonOmForsendelsen);
+        }
         #endregion
         
         #region Pomeldingsmetadata / InformasjonOmForsendelsen / Foresporsel
         
+        /// <summary>
+        /// This returns false, with every out value set to null, when the current
+        /// InformasjonOmForsendelsen has no Foresporsel.
+        /// </summary>
+        public bool GetForesporsel(out string typeForesp, out string typeForespKodeverk, out string formaal, out string formaalKodeverk, out string hastegrad, out string typeJournalinfo, out string typeJournalinfoKodeverk, out string sporsmal, out string begrunnelse, out DateTime? fraDato, out DateTime? tilDato, out string refDokIdForesp)
+        {   
+            var parent = GetTarget<InformasjonOmForsendelsen>();
+            var foresporsel = parent.__Foresporsel;
+            if (foresporsel == null)
+            {
+                typeForesp = null;
+                typeForespKodeverk = null;
+                formaal = null;
+                formaalKodeverk = null;
+                hastegrad = null;
+                typeJournalinfo = null;
+                typeJournalinfoKodeverk = null;
+                sporsmal = null;
+                begrunnelse = null;
+                fraDato = null;
+                tilDato = null;
+                refDokIdForesp = null;
+                return false;
+            }
 
+
+            // Each coded value is split into its code and its code-list pair, so the caller can
+            // rebuild it with AddForesporsel.
+            MessageHandlerTargetingBase.GetCV(foresporsel.__TypeForesp, out typeForesp, out typeForespKodeverk);
+            formaal = MessageHandlerTargetingBase.GetCVValue(foresporsel.__Formål);
+            formaalKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(foresporsel.__Formål);
+            hastegrad = MessageHandlerTargetingBase.GetCSValue(foresporsel.__Hastegrad);
+            MessageHandlerTargetingBase.GetCV(foresporsel.__TypeJournalinfo, out typeJournalinfo, out typeJournalinfoKodeverk);
+            sporsmal = foresporsel.Sporsmal;
+            begrunnelse = foresporsel.Begrunnelse;
+
+            // Dates are returned only when their Specified marker is set. Otherwise they are null.
+            fraDato = foresporsel.__FraDatoSpecified
+                ? (DateTime?)foresporsel.__FraDato
+                : null;
+
+            tilDato = foresporsel.__TilDatoSpecified
+                ? (DateTime?)foresporsel.__TilDato
+                : null;
+
+            refDokIdForesp = foresporsel.RefDokIdForesp;
+
+            return true;
+
+        }
+
+        /// <summary>
+        /// This replaces any existing Foresporsel on the current InformasjonOmForsendelsen. It does
+        /// not push a new target.
+        /// </summary>
+        public void AddForesporsel(string typeForesp, string typeForespKodeverk, string formaal, string formaalKodeverk, string hastegrad, string typeJournalinfo, string typeJournalinfoKodeverk, string sporsmal, string begrunnelse, DateTime? fraDato, DateTime? tilDato, string refDokIdForesp)
+        {
+            var parent = GetTarget<InformasjonOmForsendelsen>();
+            var foresporsel = new Foresporsel();
+
+            foresporsel.__TypeForesp = GetCV(typeForespKodeverk, typeForesp);
+
+            // The purpose is written only when both code and code list are non-empty. With either
+            // one missing, the element is omitted.
+            if (!string.IsNullOrEmpty(formaal) && !string.IsNullOrEmpty(formaalKodeverk))
+            {
+                var formaalCV = new CV {__V = formaal, __S = formaalKodeverk};
+                foresporsel.__Formål = formaalCV;
+            }
+            
+            // The urgency is coded against the 9067 list.
+            foresporsel.__Hastegrad = GetCS(MessageCode.KithCode.code_9067_HastegradForASvarePaForesporsel, hastegrad);
+            foresporsel.__TypeJournalinfo = GetCV(typeJournalinfoKodeverk, typeJournalinfo);
+            foresporsel.Sporsmal = sporsmal;
+            foresporsel.Begrunnelse = begrunnelse;
+
+            if (fraDato != null)
+            {
+                foresporsel.__FraDato = fraDato.Value;
+                foresporsel.__FraDatoSpecified = true;
+            }
+
+            if (tilDato != null)
+            {
+                foresporsel.__TilDato = tilDato.Value;
+                foresporsel.__TilDatoSpecified = true;
+            }
+
+            foresporsel.RefDokIdForesp = refDokIdForesp;
+            parent.__Foresporsel = foresporsel;
+        }
 
         #endregion
 
