@@ -9,16 +9,17 @@ using Xunit;
 namespace Samhandling.Tests
 {
     /// <summary>
-    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch and notice; an admission
-    /// report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
+    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin and notice;
+    /// an admission report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
         [Fact]
-        public void Patient_logistics_message_tells_its_dispatch_and_which_notice_it_carries()
+        public void Patient_logistics_message_tells_its_dispatch_next_of_kin_and_notice()
         {
             var built = new PasientlogistikkHandler();
             built.AddInformasjonOmForsendelsen("N", true, null);
+            built.AddParorendeForesatt(null, null, "2015", "Mor");
             built.TargetPasientlogistikk();
             built.AddMeldingInnlagtPasientTarget();
             MemoryStream xml = built.SerializeMessage(true);
@@ -30,6 +31,10 @@ namespace Samhandling.Tests
             logistikk.GetInformasjonOmForsendelsen(out var status, out var forbehold, out var svar, out var harForesporsel);
             Assert.Equal(("N", (bool?)true, (bool?)null, false), (status, forbehold, svar, harForesporsel));
             Assert.False(logistikk.GetForesporsel(out _, out _, out _, out _, out _, out _, out _, out _, out _, out _, out _, out _));
+            Assert.True(logistikk.TargetNextParorendeForesatt());
+            logistikk.GetParorendeForesatt(out _, out _, out var fodselsar, out var merknad);
+            Assert.Equal(("2015", "Mor"), (fodselsar, merknad));
+            Assert.False(logistikk.TargetNextParorendeForesatt());
         }
 
         [Fact]

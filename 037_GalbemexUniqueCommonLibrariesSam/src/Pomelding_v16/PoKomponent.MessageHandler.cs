@@ -335,27 +335,265 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         #region Pomeldingsmetadata / TilleggsopplysningPasient
         
+        /// <summary>
+        /// This returns false, with all outputs null, when the parent has no
+        /// TilleggsopplysningPasient.
+        /// </summary>
+        public bool GetTilleggsopplysningPasient(out string sivilStatus, out bool? borAlene, out string sprak)
+        {
+            sprak = null;
+            borAlene = null;
+            sivilStatus = null;
+            var t = GetTarget<ITilleggsopplysningPasientParent>().TilleggsopplysningPasient;
+            
+            if(t == null)
+                return false;
 
+            sivilStatus = MessageHandlerTargetingBase.GetCSValue(t.__SivilStatus);
+            // This reads the raw value without checking BorAleneSpecified, so an unset flag may
+            // come back as false rather than null.
+            borAlene = t.__BorAlene;
+            sprak = MessageHandlerTargetingBase.GetCSValue(t.__Sprak);
+
+            return true;
+        }
+
+        /// <summary>
+        /// This replaces any existing TilleggsopplysningPasient and does not change the target.
+        /// </summary>
+        public void AddTilleggsopplysningPasient(string sivilStatus, bool? borAlene, string sprak)
+        {
+            var parent  = GetTarget<ITilleggsopplysningPasientParent>();
+            var tillegg = new TilleggsopplysningPasient();
+
+            // Marital status uses list 8724, and language uses list 3303.
+            tillegg.__SivilStatus = GetCS(MessageCode.KithCode.code_8724_JuridiskSivilstatus, sivilStatus);
+
+            if (borAlene != null)
+            {
+                tillegg.__BorAlene = borAlene.Value;
+                tillegg.__BorAleneSpecified = true;
+            }
+            tillegg.__Sprak = GetCS(MessageCode.KithCode.code_3303_Spraak, sprak);
+
+            parent.TilleggsopplysningPasient = tillegg;
+        }
         #endregion
 
         #region Pomeldingsmetadata / TilleggsopplysningPasient / ParorendeForesatt
 
+        /// <summary>
+        /// Stepping out first lets repeated calls walk the siblings: the previous ParorendeForesatt
+        /// is popped before the next one is pushed.
+        /// </summary>
+        public bool TargetNextParorendeForesatt()
+        {
+            StepOutIfCurrentTargetTypeOf<ParorendeForesatt>();
 
+            var parent = GetTarget<IParorendeForesattCollectionParent>();
+            var enumeration = parent.ParorendeForesattCollectionEnum;
+
+            // The parent keeps its own enumerator, so successive calls continue where the last one
+            // stopped. This returns false when the collection is exhausted.
+            return TargetNext(parent.ParorendeForesattCollection, ref enumeration);
+        }
+        public void GetParorendeForesatt(out string slektskap, out string omsorgsfunksjon, out string fodselsarMindrearigParorende, out string merknad)
+        {
+            var parorendeForesatt = GetTarget<ParorendeForesatt>();
+            slektskap = MessageHandlerTargetingBase.GetCSValue(parorendeForesatt.__Slektskap);
+            omsorgsfunksjon = MessageHandlerTargetingBase.GetCSValue(parorendeForesatt.__Omsorgsfunksjon);
+            fodselsarMindrearigParorende = parorendeForesatt.__FodselsarMindrearigParorende;
+            merknad = parorendeForesatt.__Merknad;
+        }
+
+        /// <summary>
+        /// The collection is created on first add, and the new item becomes the current target.
+        /// </summary>
+        public void AddParorendeForesatt(string slektskap, string omsorgsfunksjon, string fodselsarMindrearigParorende, string merknad)
+        {
+            var parent = GetTarget<IParorendeForesattCollectionParent>();
+            var parorendeForesatt = new ParorendeForesatt();
+
+            // Relationship uses list 9033, and care function uses list 9050.
+            parorendeForesatt.__Slektskap = GetCS(MessageCode.KithCode.code_9033_Slektskap, slektskap);
+            parorendeForesatt.__Omsorgsfunksjon = GetCS(MessageCode.KithCode.code_9050_Omsorgsfunksjon, omsorgsfunksjon);
+            parorendeForesatt.__FodselsarMindrearigParorende = fodselsarMindrearigParorende;
+            parorendeForesatt.__Merknad = merknad;
+
+            if (parent.ParorendeForesattCollection == null)
+            {
+                parent.ParorendeForesattCollection = new System.Collections.ArrayList();
+            }
+
+            parent.ParorendeForesattCollection.Add(parorendeForesatt);
+
+            PushTarget(parorendeForesatt);
+        }
         #endregion
 
         #region Pomeldingsmetadata / KontaktpersonHelsepersonell
 
+        /// <summary>
+        /// This steps out of the current KontaktpersonHelsepersonell so that each call moves to the
+        /// next sibling.
+        /// </summary>
+        public bool TargetNextKontaktpersonHelsepersonell()
+        {
+            StepOutIfCurrentTargetTypeOf<KontaktpersonHelsepersonell>();
 
+            var parent = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+            var enumeration = parent.KontaktpersonHelsepersonellCollectionEnum;
+
+            return TargetNext(parent.KontaktpersonHelsepersonellCollection, ref enumeration);
+        }
+        public void GetKontaktpersonHelsepersonell(out string merknad)
+        {
+            var helsepersonell = GetTarget<KontaktpersonHelsepersonell>();
+            merknad = helsepersonell.__Merknad;
+        }
+
+        /// <summary>
+        /// The item is appended, the collection is created if it is missing, and the new item is
+        /// pushed as the target.
+        /// </summary>
+        public void AddKontaktpersonHelsepersonell(string merknad)
+        {
+            var parent = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+            var helsepersonell = new KontaktpersonHelsepersonell();
+            helsepersonell.__Merknad = merknad;
+
+            if (parent.KontaktpersonHelsepersonellCollection == null)
+            {
+                parent.KontaktpersonHelsepersonellCollection = new System.Collections.ArrayList();
+            }
+
+            parent.KontaktpersonHelsepersonellCollection.Add(helsepersonell);
+
+            PushTarget(helsepersonell);
+        }
         #endregion
 
         #region Pomeldingsmetadata / AnsvarForRapport
 
+        /// <summary>
+        /// This steps out of the previous AnsvarForRapport before advancing, the same pattern as
+        /// the other TargetNext methods.
+        /// </summary>
+        public bool TargetNextAnsvarForRapport()
+        {
+            StepOutIfCurrentTargetTypeOf<AnsvarForRapport>();
 
+            var parent = GetTarget<IAnsvarForRapportCollectionParent>();
+            var enumeration = parent.AnsvarForRapportCollectionEnum;
+
+            return TargetNext(parent.AnsvarForRapportCollection, ref enumeration);
+        }
+        public void GetAnsvarForRapport(out DateTime? godkjentDato, out string typeRelasjon, out string merknad)
+        {
+            var ansvarForRapport = GetTarget<AnsvarForRapport>();
+            // The approval date is read without checking GodkjentDatoSpecified.
+            godkjentDato = ansvarForRapport.__GodkjentDato;
+            typeRelasjon = MessageHandlerTargetingBase.GetCVValue(ansvarForRapport.__TypeRelasjon);
+            merknad = ansvarForRapport.__Merknad;
+        }
+
+        public void AddAnsvarForRapport(DateTime? godkjentDato, string typeRelasjon, string merknad)
+        {
+            var parent = GetTarget<IAnsvarForRapportCollectionParent>();
+            var ansvarForRapport = new AnsvarForRapport();
+
+            // An approval date is written only when one is given. GetDateTime normalizes the value
+            // before it is stored.
+            if (godkjentDato != null)
+            {
+                ansvarForRapport.__GodkjentDato = MessageHandlerTargetingBase.GetDateTime(godkjentDato.Value);
+                ansvarForRapport.__GodkjentDatoSpecified = true;
+            }
+            // The relation type is coded against list 8254.
+            ansvarForRapport.__TypeRelasjon = GetCV(MessageCode.KithCode.code_8254_TypeRelasjon, typeRelasjon);
+            ansvarForRapport.__Merknad = merknad;
+
+            if (parent.AnsvarForRapportCollection == null)
+            {
+                parent.AnsvarForRapportCollection = new System.Collections.ArrayList();
+            }
+
+            parent.AnsvarForRapportCollection.Add(ansvarForRapport);
+
+            PushTarget(ansvarForRapport);
+        }
         #endregion
 
         #region Pomeldingsmetadata / SendtDokument
 
+        /// <summary>
+        /// This walks the SendtDokument items one per call, using the parent's enumerator. It
+        /// returns false, with defaults, once no items remain.
+        /// </summary>
+        public bool GetNextSendtDokument(out string opplysning, out bool jaNei, out DateTime? datoSendt, out string typeMottager, out string navnMottager, out string merknad)
+        {
+            merknad = null;
+            navnMottager = null;
+            typeMottager = null;
+            datoSendt = null;
+            jaNei = false;
+            opplysning = null;
+            var parent = GetTarget<ISendtDokumentCollectionParent>();
+            var enumeration = parent.SendDokumentCollectionEnum;
+            
+            var sendtDokument = GetNext<SendtDokument>(parent.SendDokumentCollection, ref enumeration);
+            if (sendtDokument == null)
+                return false;
 
+            merknad = sendtDokument.__Merknad;
+            navnMottager = sendtDokument.__NavnMottaker;
+            typeMottager = MessageHandlerTargetingBase.GetCVValue(sendtDokument.__TypeMottaker);
+
+            if (sendtDokument.__DatoSendtSpecified)
+            {
+                datoSendt = sendtDokument.__DatoSendt;
+            }
+            
+            // jaNei stays false when its marker is unset, so "not given" reads the same as "no".
+            if (sendtDokument.__JaNeiSpecified)
+            {
+                jaNei = sendtDokument.__JaNei;
+            }
+            opplysning = MessageHandlerTargetingBase.GetCVValue(sendtDokument.__Opplysning);
+
+            return true;
+        }
+
+        /// <summary>
+        /// This appends without pushing a target. jaNei is always marked as specified, so it is
+        /// always written.
+        /// </summary>
+        public void AddSendtDokument(string opplysning, bool jaNei, DateTime? datoSendt, string typeMottager, string navnMottager, string merknad)
+        {
+            var parent = GetTarget<ISendtDokumentCollectionParent>();
+            var sendtDokument = new SendtDokument();
+
+            // Document type uses list 8329, and recipient type uses list 8330.
+            sendtDokument.__Opplysning = GetCV(MessageCode.KithCode.code_8329_Dokumenttype, opplysning);
+            sendtDokument.__JaNei = jaNei;
+            sendtDokument.__JaNeiSpecified = true;
+
+            if (datoSendt != null)
+            {
+                sendtDokument.__DatoSendt = MessageHandlerTargetingBase.GetDateTime(datoSendt.Value);
+                sendtDokument.__DatoSendtSpecified = true;
+            }
+            sendtDokument.__TypeMottaker = GetCV(MessageCode.KithCode.code_8330_Adressat, typeMottager);
+            sendtDokument.__NavnMottaker = navnMottager;
+            sendtDokument.__Merknad = merknad;
+
+            if (parent.SendDokumentCollection == null)
+            {
+                parent.SendDokumentCollection = new System.Collections.ArrayList();
+            }
+
+            parent.SendDokumentCollection.Add(sendtDokument);
+        }
         #endregion
 
         #region Pomeldingsmetadata / EksisterendeTjeneste

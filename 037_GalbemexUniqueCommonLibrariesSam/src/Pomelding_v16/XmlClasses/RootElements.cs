@@ -41,7 +41,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Pasientlogistikk : ConvertToTypeBase, IInformasjonOmForsendelsenParent
+    public partial class Pasientlogistikk : ConvertToTypeBase, IInformasjonOmForsendelsenParent
     {
         [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
