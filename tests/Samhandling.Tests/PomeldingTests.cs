@@ -9,17 +9,21 @@ using Xunit;
 namespace Samhandling.Tests
 {
     /// <summary>
-    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin and notice;
+    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin,
+    /// diagnosis and notice;
     /// an admission report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
         [Fact]
-        public void Patient_logistics_message_tells_its_dispatch_next_of_kin_and_notice()
+        public void Patient_logistics_message_tells_its_dispatch_next_of_kin_diagnosis_and_notice()
         {
             var built = new PasientlogistikkHandler();
             built.AddInformasjonOmForsendelsen("N", true, null);
             built.AddParorendeForesatt(null, null, "2015", "Mor");
+            built.TargetPasientlogistikk();
+            built.AddInfoMedisinskDiagnoseTarget();
+            built.AddDiagnosisWithCodeDescription(true, "K21", "Gastroøsofageal refluks", "7170", null);
             built.TargetPasientlogistikk();
             built.AddMeldingInnlagtPasientTarget();
             MemoryStream xml = built.SerializeMessage(true);
@@ -35,6 +39,10 @@ namespace Samhandling.Tests
             logistikk.GetParorendeForesatt(out _, out _, out var fodselsar, out var merknad);
             Assert.Equal(("2015", "Mor"), (fodselsar, merknad));
             Assert.False(logistikk.TargetNextParorendeForesatt());
+            Assert.True(logistikk.TargetNextInfoMedisinskDiagnose());
+            Assert.True(logistikk.GetNextMedisinskDiagnose(out var hoved, out var kode, out var kodeverk, out _));
+            Assert.Equal(((bool?)true, "K21", "2.16.578.1.12.4.1.1.7170"), (hoved, kode, kodeverk));
+            Assert.False(logistikk.GetNextMedisinskDiagnose(out _, out _, out _, out _));
         }
 
         [Fact]

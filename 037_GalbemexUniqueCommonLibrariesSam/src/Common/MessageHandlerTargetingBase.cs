@@ -1,6 +1,7 @@
 // Gap: MessageHandlerTargetingBase, the static value helpers the handlers call by that name or inherit through CommonHandler
 // (written from their calls: GetCSValue, GetCVValue, GetCVKodeverk, GetTS, GetTSValue, GetDateTime, GetNext ...).
 using System;
+using System.Xml;
 using System.Collections;
 using System.Globalization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
@@ -60,6 +61,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public static DateTime GetDateTimeExact(DateTime date)
         {
             return date;
+        }
+
+        /// <summary>A decimal as XML writes it (invariant culture), e.g. a number of units; PO's EksisterendeTjeneste.</summary>
+        public static string GetDecimal(decimal value)
+        {
+            return XmlConvert.ToString(value);
+        }
+
+        /// <summary>The caller's number text as a decimal, read as XML writes it.</summary>
+        public static decimal GetDecimal(string value)
+        {
+            return XmlConvert.ToDecimal(value);
         }
 
         public static decimal? GetMOValue(MO mo)

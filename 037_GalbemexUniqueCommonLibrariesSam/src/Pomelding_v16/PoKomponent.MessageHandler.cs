@@ -598,23 +598,320 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         #region Pomeldingsmetadata / EksisterendeTjeneste
 
+        /// <summary>
+        /// This reads the next EksisterendeTjeneste per call. privatTjeneste falls back to false
+        /// when it is unset.
+        /// </summary>
+        public bool GetNextEksisterendeTjeneste(out string iPlosTjenestetype, out string betegnelseTjeneste, out bool privatTjeneste, out string tjenestenLevertAv,
+            out string opplysningerOmTjenesten, out string antallEnheter, out string enhet, out DateTime? startDato, out DateTime? sluttDato, out string merknad)
+        {
+            var parent = GetTarget<IEksisterendeTjenesteCollectionParent>();
+            var enumeration = parent.EksisterendeTjenesteCollectionEnum;
 
+            merknad = null;
+            sluttDato = null;
+            startDato = null;
+            enhet = null;
+            antallEnheter = null;
+            opplysningerOmTjenesten = null;
+            tjenestenLevertAv = null;
+            privatTjeneste = false;
+            betegnelseTjeneste = null;
+            iPlosTjenestetype = null;
+
+            var eksisterende = GetNext<EksisterendeTjeneste>(parent.EksisterendeTjenesteCollection, ref enumeration);
+            if (eksisterende == null)
+                return false;
+
+            merknad = eksisterende.__Merknad;
+
+            if (eksisterende.__SluttdatoSpecified)
+            {
+                sluttDato = eksisterende.__Sluttdato;
+            }
+
+            if (eksisterende.__StartdatoSpecified)
+            {
+                startDato = eksisterende.__Startdato;
+            }
+            enhet = eksisterende.__Enhet;
+
+            if (eksisterende.__AntallEnheterSpecified)
+            {
+                // The unit count comes back as a string formatted by GetDecimal.
+                antallEnheter = MessageHandlerTargetingBase.GetDecimal(eksisterende.__AntallEnheter);
+            }
+            opplysningerOmTjenesten = eksisterende.__OpplysningerOmTjenesten;
+            tjenestenLevertAv = eksisterende.__TjenestenLevertAv;
+
+            if (eksisterende.__PrivatTjenesteSpecified)
+            {
+                privatTjeneste = eksisterende.__PrivatTjeneste;
+            }
+            betegnelseTjeneste = eksisterende.__BetegnelseTjeneste;
+            iPlosTjenestetype = MessageHandlerTargetingBase.GetCVValue(eksisterende.__IPLOStjenestetype);
+            
+            return true;
+        }
+
+        /// <summary>
+        /// This appends a service without changing the target. The private flag and the unit count
+        /// are always marked as specified.
+        /// </summary>
+        public void AddEksisterendeTjeneste(string iPlosTjenestetype, string betegnelseTjeneste, bool privatTjeneste, string tjenestenLevertAv,
+            string opplysningerOmTjenesten, string antallEnheter, string enhet, DateTime? startDato, DateTime? sluttDato, string merknad)
+        {
+            var eksisterende = new EksisterendeTjeneste();
+            // Service type is coded against list 9151.
+            eksisterende.__IPLOStjenestetype = GetCV(MessageCode.KithCode.code_9151_iPLOSTjenestetype, iPlosTjenestetype);
+            eksisterende.__BetegnelseTjeneste = betegnelseTjeneste;
+            eksisterende.__PrivatTjeneste = privatTjeneste;
+            eksisterende.__PrivatTjenesteSpecified = true;
+            eksisterende.__TjenestenLevertAv = tjenestenLevertAv;
+            eksisterende.__OpplysningerOmTjenesten = opplysningerOmTjenesten;
+            // The unit count is parsed from text by GetDecimal and is always flagged as present,
+            // even when it was given as null.
+            eksisterende.__AntallEnheter = MessageHandlerTargetingBase.GetDecimal(antallEnheter);
+            eksisterende.__AntallEnheterSpecified = true;
+            eksisterende.__Enhet = enhet;
+
+            if (startDato != null)
+            {
+                eksisterende.__Startdato = MessageHandlerTargetingBase.GetDateTime(startDato.Value);
+                eksisterende.__StartdatoSpecified = true;
+            }
+
+            if (sluttDato != null)
+            {
+                eksisterende.__Sluttdato = MessageHandlerTargetingBase.GetDateTime(sluttDato.Value);
+                eksisterende.__SluttdatoSpecified = true;
+            }
+            eksisterende.__Merknad = merknad;
+
+            var parent = GetTarget<IEksisterendeTjenesteCollectionParent>();
+            if (parent.EksisterendeTjenesteCollection == null)
+            {
+                parent.EksisterendeTjenesteCollection = new System.Collections.ArrayList();
+            }
+
+            parent.EksisterendeTjenesteCollection.Add(eksisterende);
+        }
         #endregion
 
         #region Pomeldingsmetadata / OpplysningerTilSoknad
 
+        /// <summary>
+        /// This returns false, with defaults, when the parent has no OpplysningerTilSoknad.
+        /// </summary>
+        public bool GetOpplysningerTilSoknad(out bool egensoknadSendt, out string merknad)
+        {
+            var parent = GetTarget<IOpplysningerTilSoknadParent>();
+            if (parent.OpplysningerTilSoknad == null)
+            {
+                egensoknadSendt = false;
+                merknad = null;
+                return false;
+            }
+            var op = parent.OpplysningerTilSoknad;
+            egensoknadSendt = op.__EgensoknadSendt;
+            merknad = op.__Merknad;
 
+            return true;
+        }
+
+        /// <summary>
+        /// This replaces any existing OpplysningerTilSoknad. The flag is always written.
+        /// </summary>
+        public void AddOpplysningerTilSoknad(bool egensoknadSendt, string merknad)
+        {
+            var parent = GetTarget<IOpplysningerTilSoknadParent>();
+            var op = new OpplysningerTilSoknad();
+
+
+            op.__EgensoknadSendt = egensoknadSendt;
+            op.__EgensoknadSendtSpecified = true;
+            op.__Merknad = merknad;
+
+            parent.OpplysningerTilSoknad = op;
+        }
 
         #endregion
 
         #region MedisinskfagligeOpplysninger / InfoMedisinskDiagnose / MedisinskDiagnose
 
 
+        /// <summary>
+        /// This pushes the single InfoMedisinskDiagnose child of the current parent and returns
+        /// PushTarget's result.
+        /// </summary>
+        public bool TargetInfoMedisinskDiagnose()
+        {
+            var infoMedisinskDiagnose = GetTarget<IInfoMedisinskDiagnoseParent>().InfoMedisinskDiagnose;
+            return PushTarget(infoMedisinskDiagnose);
+        }
+        /// <summary>
+        /// This is for parents that hold several InfoMedisinskDiagnose items. It steps out of the
+        /// previous one before advancing.
+        /// </summary>
+        public bool TargetNextInfoMedisinskDiagnose()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoMedisinskDiagnose>();
 
+            var parent = GetTarget<IInfoMedisinskDiagnoseCollectionParent>();
+            var enumeration = parent.InfoMedisinskDiagnoseEnum;
 
+            return TargetNext(parent.InfoMedisinskDiagnoseCollection, ref enumeration);
+        }
 
+        /// <summary>
+        /// The current target may hold one InfoMedisinskDiagnose or a collection of them. For a
+        /// single holder any existing item is replaced; for a collection holder the new item is
+        /// appended.
+        /// </summary>
+        public void AddInfoMedisinskDiagnoseTarget()
+        {
+            var currentTarget = GetTarget();
+            var infoMedisinskDiagnose = new InfoMedisinskDiagnose();
 
+            if (currentTarget is IInfoMedisinskDiagnoseParent)
+            {
+                var parent = (IInfoMedisinskDiagnoseParent)currentTarget;
+                parent.InfoMedisinskDiagnose = infoMedisinskDiagnose;
+            }
+            else if (currentTarget is IInfoMedisinskDiagnoseCollectionParent)
+            {
+                var parent = (IInfoMedisinskDiagnoseCollectionParent)currentTarget;
+                if (parent.InfoMedisinskDiagnoseCollection == null)
+                {
+                    parent.InfoMedisinskDiagnoseCollection = new System.Collections.ArrayList();
+                }
+                parent.InfoMedisinskDiagnoseCollection.Add(infoMedisinskDiagnose);
+            }
+            else
+            {
+                // Neither parent shape matched, so this throws and names both accepted interfaces.
+                throw new Exceptions.InvalidTargetException(currentTarget.GetType(),
+                    typeof(IInfoMedisinskDiagnoseParent),
+                    typeof(IInfoMedisinskDiagnoseCollectionParent));
+            }
 
+            PushTarget(infoMedisinskDiagnose);
+        }
+
+        /// <summary>
+        /// This reads the single diagnosis of the current TidsperiodeDiagnose. The
+        /// TidsperiodeDiagnose must hold one, since MedisinskDiagnose is dereferenced directly.
+        /// </summary>
+        public void GetMedisinskDiagnose(out bool? hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk, out string diagnoseBeskrivelse)
+        {
+            hovedDiagnose = null; // En medisinsk diagnose er obligatorisk for InfoMedisinskDiagnose-klassen, derfor nullable siden man vil at nullstillingen skal være dynamisk ved kall og ikke en default-verdi.
+
+            var parent = GetTarget<TidsperiodeDiagnose>();
+            var medisinskDiagnose = parent.__MedisinskDiagnose;
+            diagnoseBeskrivelse = medisinskDiagnose.__DiagnoseBeskrivelse;
+            diagnoseKode = MessageHandlerTargetingBase.GetCVValue(medisinskDiagnose.__Diagnosekode);
+            diagnoseKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(medisinskDiagnose.__Diagnosekode);
+
+            if (medisinskDiagnose.__HoveddiagnoseSpecified)
+            {
+                hovedDiagnose = medisinskDiagnose.__Hoveddiagnose;
+            }
+        }
+
+        /// <summary>
+        /// This walks the diagnosis collection of the current parent one item per call and returns
+        /// false when done.
+        /// </summary>
+        public bool GetNextMedisinskDiagnose(out bool? hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk, out string diagnoseBeskrivelse)
+        {
+            diagnoseBeskrivelse = null;
+            diagnoseKode = null;
+            hovedDiagnose = null;  // En medisinsk diagnose er obligatorisk for InfoMedisinskDiagnose-klassen, derfor nullable siden man vil at nullstillingen skal være dynamisk ved kall og ikke en default-verdi.
+            diagnoseKodeverk = null;
+            var parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+            var enumeration = parent.MedisinskDiagnoseEnum;
+
+            var medisinskDiagnose = GetNext<MedisinskDiagnose>(parent.MedisinskDiagnoseCollection, ref enumeration);
+
+            if (medisinskDiagnose == null)
+                return false;
+
+            diagnoseBeskrivelse = medisinskDiagnose.__DiagnoseBeskrivelse;
+            diagnoseKode = MessageHandlerTargetingBase.GetCVValue(medisinskDiagnose.__Diagnosekode);
+            diagnoseKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(medisinskDiagnose.__Diagnosekode);
+
+            if (medisinskDiagnose.__HoveddiagnoseSpecified)
+            {
+                hovedDiagnose = medisinskDiagnose.__Hoveddiagnose;
+            }
+
+            return true;
+        }
+
+        /// <summary>
+        /// The diagnosis code and its code list come straight from the caller and are not checked
+        /// against a fixed list.
+        /// </summary>
+        public void AddMedisinskDiagnose(bool? hovedDiagnose, string diagnoseKode, string diagnoseKodeverk, string diagnoseBeskrivelse)
+        {
+            var medisinskDiagnose = new MedisinskDiagnose();
+            if (hovedDiagnose != null)
+            {
+                medisinskDiagnose.__Hoveddiagnose = hovedDiagnose.Value;
+                medisinskDiagnose.__HoveddiagnoseSpecified = true;
+            }
+            medisinskDiagnose.__Diagnosekode = GetCV(diagnoseKodeverk, diagnoseKode);
+            medisinskDiagnose.__DiagnoseBeskrivelse = diagnoseBeskrivelse;
+
+            // Finn kontainer for MedisinskDiagnose:
+            var infoMedisinskDiagnose = GetNonMandatoryTarget<TidsperiodeDiagnose>();
+            if (infoMedisinskDiagnose != null)
+            {
+                infoMedisinskDiagnose.__MedisinskDiagnose = medisinskDiagnose;
+            }
+            else
+            {
+                // For klassene InfoMedisinskDiagnoseBase og TidsperiodeDiagnoseBase finnes begge MedisinskDiagnose og MedisinskDiagnoseCollection
+                var parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+                if (parent.MedisinskDiagnoseCollection == null)
+                {
+                    parent.MedisinskDiagnoseCollection = new MedisinskDiagnoseCollection();
+                }
+                parent.MedisinskDiagnoseCollection.Add(medisinskDiagnose);
+            }
+        }
+
+        /// <summary>
+        /// This is like AddMedisinskDiagnose, but it also stores a display text for the code and
+        /// expands the code list into its full OID with GetFullOID.
+        /// </summary>
+        public void AddDiagnosisWithCodeDescription(bool? hovedDiagnose, string diagnoseKode, string diagnoseKodeBeskrivelse, string diagnoseKodeverk, string diagnoseBeskrivelse)
+        {
+            var diagnosekode = new CV() {__DN = diagnoseKodeBeskrivelse, __V = diagnoseKode, __S = MessageCode.GetFullOID(diagnoseKodeverk)};
+            var medisinskDiagnose = new MedisinskDiagnose() { __Diagnosekode = diagnosekode, __DiagnoseBeskrivelse = diagnoseBeskrivelse};
+            if (hovedDiagnose != null)
+            {
+                medisinskDiagnose.__Hoveddiagnose = hovedDiagnose.Value;
+                medisinskDiagnose.__HoveddiagnoseSpecified = true;
+            }
+
+            // Finn kontainer for MedisinskDiagnose:
+            var infoMedisinskDiagnose = GetNonMandatoryTarget<TidsperiodeDiagnose>();
+            if (infoMedisinskDiagnose != null)
+            {
+                infoMedisinskDiagnose.__MedisinskDiagnose = medisinskDiagnose;
+            }
+            else
+            {
+                // For klassene InfoMedisinskDiagnoseBase og TidsperiodeDiagnoseBase finnes begge MedisinskDiagnose og MedisinskDiagnoseCollection
+                var parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+                if (parent.MedisinskDiagnoseCollection == null)
+                {
+                    parent.MedisinskDiagnoseCollection = new MedisinskDiagnoseCollection();
+                }
+                parent.MedisinskDiagnoseCollection.Add(medisinskDiagnose);
+            }
+        }
         #endregion
 
         #region MedisinskfagligeOpplysninger
@@ -1049,6 +1346,19 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+        /// <summary>
+        /// The result of TargetNext is discarded, so the caller cannot tell when the end has been
+        /// reached.
+        /// </summary>
+        public void TargetNextMedisinskDiagnose()
+        {
+            StepOutIfCurrentTargetTypeOf<MedisinskDiagnose>();
+
+            var parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+            var enumeration = parent.MedisinskDiagnoseEnum;
+
+            TargetNext(parent.MedisinskDiagnoseCollection, ref enumeration);
+        }
 
         #endregion
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoIPLOSrelevantInformasjon / TidsperiodeDiagnose / MedisinskDiagnose
