@@ -916,18 +916,102 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         #region MedisinskfagligeOpplysninger
 
+        /// <summary>
+        /// This pushes the single MedisinskfagligeOpplysninger child of the current parent.
+        /// </summary>
+        public bool TargetMedisinskfagligeOpplysninger()
+        {
+            var medisinskfagligeOpplysninger = GetTarget<IMedisinskfagligeOpplysningerParent>().MedisinskfagligeOpplysninger;
+            return PushTarget(medisinskfagligeOpplysninger);
+        }
 
         #endregion
 
         #region MedisinskfagligeOpplysninger / RegistrertBlodtype
+        /// <summary>
+        /// This assumes a RegistrertBlodtype exists on the current MedisinskfagligeOpplysninger.
+        /// </summary>
+        public void GetRegistrertBlodtype(out string blodtype, out string rhesusgruppe, out string merknad)
+        {
+            var medisinskfagligeOpplysninger = GetTarget<MedisinskfagligeOpplysninger>();
+            var registrertBlodtype = medisinskfagligeOpplysninger.__RegistrertBlodtype;
+            
+            blodtype          = MessageHandlerTargetingBase.GetCSValue(registrertBlodtype.__Blodtype);
+            rhesusgruppe      = MessageHandlerTargetingBase.GetCSValue(registrertBlodtype.__Rhesusgruppe);
+            merknad           = registrertBlodtype.__Merknad;
+        }
 
+        public void AddRegistrertBlodtype(string blodtype, string rhesusgruppe, string merknad)
+        {
+            var medisinskfagligeOpplysninger = GetTarget<MedisinskfagligeOpplysninger>();
+            var registrertBlodtype = new RegistrertBlodtype();
+
+            // Blood type uses list 9160, and rhesus group uses list 9161.
+            registrertBlodtype.__Blodtype = GetCS(MessageCode.KithCode.code_9160_Blodtype, blodtype);
+            registrertBlodtype.__Rhesusgruppe = GetCS(MessageCode.KithCode.code_9161_Rhesusgruppe, rhesusgruppe);
+            registrertBlodtype.__Merknad = merknad;
+
+            medisinskfagligeOpplysninger.__RegistrertBlodtype = registrertBlodtype;
+        }
         #endregion
 
         #region MedisinskfagligeOpplysninger / InfoTidligereSykdommer
         
+        /// <summary>
+        /// The enumerator is prepared through CollectionHelper before TargetNext advances it.
+        /// </summary>
+        public bool TargetNextInfoTidligereSykdommer()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoTidligereSykdommer>();
+            var parent = GetTarget<MedisinskfagligeOpplysninger>();
+            var enumeration = parent.InfoTidligereSykdommerEnum;
+            CollectionHelper.GetEnumerator(parent.__InfoTidligereSykdommerCollection, ref enumeration);
+
+            return TargetNext(parent.__InfoTidligereSykdommerCollection, ref enumeration);
+        }
+        /// <summary>
+        /// InitCollection creates the collection only when it is missing, so earlier items are
+        /// kept.
+        /// </summary>
+        public void AddInfoTidligereSykdommerTarget()
+        {
+            var parent = GetTarget<MedisinskfagligeOpplysninger>();
+            CollectionHelper.InitCollection(ref parent.__InfoTidligereSykdommerCollection);
+            var tidligereSykdom = new InfoTidligereSykdommer();
+            parent.__InfoTidligereSykdommerCollection.Add(tidligereSykdom);
+            PushTarget(tidligereSykdom);
+        }
 
 
+        /// <summary>
+        /// This assumes the current InfoTidligereSykdommer has a fragment.
+        /// funksjonshemmingKroniskSykdom is read without its marker.
+        /// </summary>
+        public void GetTidligereSykdomFragment(out bool funksjonshemmingKroniskSykdom, out string tidligereSykdom, out string diagnoseKode, out string diagnoseKodeverk)
+        {
+            var infoTidligereSykdommer = GetTarget<InfoTidligereSykdommer>();
+            var tidligereSykdomFragment = infoTidligereSykdommer.__TidligereSykdomFragment;
+            
+            diagnoseKode = MessageHandlerTargetingBase.GetCVValue(tidligereSykdomFragment.__Diagnosekode);
+            diagnoseKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(tidligereSykdomFragment.__Diagnosekode);
+            tidligereSykdom = tidligereSykdomFragment.__TidligereSykdom;
+            funksjonshemmingKroniskSykdom = tidligereSykdomFragment.__FunksjonshemmingKroniskSykdom;
+        }
 
+        /// <summary>
+        /// This replaces the single fragment. The chronic-illness flag is always written.
+        /// </summary>
+        public void AddTidligereSykdomFragment(bool funksjonshemmingKroniskSykdom, string tidligereSykdom, string diagnosekode, string diagnosekodeverk)
+        {
+            var infoTidligereSykdommer = GetTarget<InfoTidligereSykdommer>();
+            var tidligereSykdomFragment = new TidligereSykdomFragment();
+            tidligereSykdomFragment.__Diagnosekode = GetCV(diagnosekodeverk, diagnosekode);
+            tidligereSykdomFragment.__TidligereSykdom = tidligereSykdom;
+            tidligereSykdomFragment.__FunksjonshemmingKroniskSykdom = funksjonshemmingKroniskSykdom;
+            tidligereSykdomFragment.__FunksjonshemmingKroniskSykdomSpecified = true;
+
+            infoTidligereSykdommer.__TidligereSykdomFragment = tidligereSykdomFragment;
+        }
         #endregion
         
 

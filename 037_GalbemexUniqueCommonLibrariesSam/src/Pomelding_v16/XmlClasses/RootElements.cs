@@ -35,7 +35,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OverforingMedisinskeOpplysninger : ConvertToTypeBase
+    public partial class OverforingMedisinskeOpplysninger : ConvertToTypeBase
     {
     }
 
