@@ -30,19 +30,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     public abstract partial class poKomponentHandlerBase
     {
         /// <summary>
-        /// This is not an enumeration. It steps out of any current MedisinskfagligeOpplysninger and
-        /// then pushes the single one held by OverforingMedisinskeOpplysninger.
-        /// </summary>
-        public bool TargetNextMedisinskfagligeOpplysninger()
-        {
-            StepOutIfCurrentTargetTypeOf<MedisinskfagligeOpplysninger>();
-            var parent = GetTarget<OverforingMedisinskeOpplysninger>();
-
-            var medisinskfagligeOppysninger = parent.__MedisinskfagligeOpplysninger;
-            return PushTarget(medisinskfagligeOppysninger);
-        }
-
-        /// <summary>
         /// This replaces any existing InfoAndreViktigeOpplysninger and makes the new one the
         /// target.
         /// </summary>
@@ -1659,30 +1646,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         /// <summary>
-        /// This assumes UtskrevetTil exists, since its members are dereferenced directly.
-        /// </summary>
-        public void GetUtskrevetTil(out string uttilstand, out string uttilstandKodeverk, out string utTil, out string utTilKodeverk, out string merknad)
-        {
-            var meldingOmUtskrevetPasient = GetTarget<MeldingOmUtskrevetPasient>();
-            MessageHandlerTargetingBase.GetCV(meldingOmUtskrevetPasient.__UtskrevetTil.__Uttilstand, out uttilstand, out uttilstandKodeverk);
-            MessageHandlerTargetingBase.GetCV(meldingOmUtskrevetPasient.__UtskrevetTil.__UtTil, out utTil, out utTilKodeverk);
-            merknad = meldingOmUtskrevetPasient.__UtskrevetTil.__Merknad;
-        }
-
-        /// <summary>
-        /// Both coded values use caller-supplied code lists. Any existing UtskrevetTil is replaced.
-        /// </summary>
-        public void AddUtskrevetTil(string uttilstand, string uttilstandKodeverk, string utTil, string utTilKodeverk, string merknad)
-        {
-            var meldingOmUtskrevetPasient = GetTarget<MeldingOmUtskrevetPasient>();
-            var utskrevetTil = new UtskrevetTil();
-            utskrevetTil.__Uttilstand = GetCV(uttilstandKodeverk, uttilstand);
-            utskrevetTil.__UtTil = GetCV(utTilKodeverk, utTil);
-            utskrevetTil.__Merknad = merknad;
-            meldingOmUtskrevetPasient.__UtskrevetTil = utskrevetTil;
-        }
-
-        /// <summary>
         /// This walks the OpplysningOpphold items of the current TverrfagligEpikrise.
         /// </summary>
         public bool TargetNextOpplysningOpphold()
@@ -1915,27 +1878,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             parent.TypeInnholdIMelding.__Merknad = merknad;
         }
 
-        /// <summary>
-        /// This pushes the single InfoIPLOSrelevantInformasjon of the current
-        /// OverforingMedisinskeOpplysninger.
-        /// </summary>
-        public bool TargetInfoIPLOSrelevantInformasjon()
-        {
-            var overforingMedisinskeOpplysninger = GetTarget<OverforingMedisinskeOpplysninger>();
-            var infoIPLOSrelevantinformasjon = overforingMedisinskeOpplysninger.__InfoIPLOSrelevantInformasjon;
-            return PushTarget(infoIPLOSrelevantinformasjon);
-        }
-
-        /// <summary>
-        /// This replaces any existing InfoIPLOSrelevantInformasjon and pushes the new one.
-        /// </summary>
-        public void AddInfoIPLOSrelevantInformasjonTarget()
-        {
-            var overforingMedisinskeOpplysninger = GetTarget<OverforingMedisinskeOpplysninger>();
-            overforingMedisinskeOpplysninger.__InfoIPLOSrelevantInformasjon = new InfoIPLOSrelevantInformasjon();
-            PushTarget(overforingMedisinskeOpplysninger.__InfoIPLOSrelevantInformasjon);
-        }
-
         public bool TargetTidsfestetHendelse()
         {
             var tidsfestetHendelse = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
@@ -1950,17 +1892,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var enumeration = infoIPLOSrelevantinformasjon.TidsfestetHendelseEnum;
 
             return TargetNext(infoIPLOSrelevantinformasjon.TidsfestetHendelseCollection, ref enumeration);
-        }
-
-        /// <summary>
-        /// This replaces any existing MedisinskfagligeOpplysninger and pushes the new one.
-        /// </summary>
-        public void AddMedisinskfagligeOpplysningerTarget()
-        {
-            IMedisinskfagligeOpplysningerParent parent = GetTarget<IMedisinskfagligeOpplysningerParent>();
-            MedisinskfagligeOpplysninger medisinskeOpplysninger = new MedisinskfagligeOpplysninger();
-            parent.MedisinskfagligeOpplysninger = medisinskeOpplysninger;
-            PushTarget(medisinskeOpplysninger);
         }
 
         /// <summary>
@@ -1992,52 +1923,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             var reservasjonOnske = GetTarget<ReservasjonOnske>();
             return PushTarget(reservasjonOnske.__TrukketTilbakeAv);
-        }
-
-        /// <summary>
-        /// This walks the diagnosis periods of the current InfoIPLOSrelevantInformasjon.
-        /// </summary>
-        public bool TargetNextTidsperiodeDiagnose()
-        {
-            StepOutIfCurrentTargetTypeOf<TidsperiodeDiagnose>();
-
-            var parent = GetTarget<InfoIPLOSrelevantInformasjon>();
-            var enumeration = parent.TidsperiodeDiagnoseEnum;
-
-            return TargetNext(parent.__TidsperiodeDiagnoseCollection, ref enumeration);
-        }
-
-        /// <summary>
-        /// The start date is always written. The period is appended and pushed, so that
-        /// AddMedisinskDiagnose fills its single diagnosis slot.
-        /// </summary>
-        public void AddTidsperiodeDiagnoseTarget(DateTime startdatoDiagnose, DateTime? sluttdatoDiagnose)
-        {
-            var tidsperiodeDiagnose = new TidsperiodeDiagnose();
-            tidsperiodeDiagnose.__StartdatoDiagnose = startdatoDiagnose;
-            tidsperiodeDiagnose.__StartdatoDiagnoseSpecified = true;
-            // A DateTime value type cannot be null, so the default DateTime fills the field when
-            // no end date is given. The Specified flag set just below decides whether that value
-            // is written at all.
-            tidsperiodeDiagnose.__SluttdatoDiagnose = sluttdatoDiagnose ?? new DateTime();
-            // The Specified flag alone marks the end date as present. GetTidsperiodeDiagnose reads
-            // this flag and returns null when it is false, so the default value never reaches a
-            // caller.
-            tidsperiodeDiagnose.__SluttdatoDiagnoseSpecified = sluttdatoDiagnose != null;
-            var parent = GetTarget<InfoIPLOSrelevantInformasjon>();
-            CollectionHelper.InitCollection(ref parent.__TidsperiodeDiagnoseCollection);
-            parent.__TidsperiodeDiagnoseCollection.Add(tidsperiodeDiagnose);
-            PushTarget(tidsperiodeDiagnose);
-        }
-
-        public void GetTidsperiodeDiagnose(out DateTime startdatoDiagnose, out DateTime? sluttdatoDiagnose)
-        {
-            var tidsperiodeDiagnose = GetTarget<TidsperiodeDiagnose>();
-            startdatoDiagnose = tidsperiodeDiagnose.__StartdatoDiagnose;
-            // A stored end date is returned only when its Specified flag is set. Otherwise the
-            // caller gets null instead of the default DateTime placed there by
-            // AddTidsperiodeDiagnoseTarget.
-            sluttdatoDiagnose = tidsperiodeDiagnose.__SluttdatoDiagnoseSpecified ? tidsperiodeDiagnose.__SluttdatoDiagnose : (DateTime?)null;
         }
 
         /// <summary>

@@ -1,5 +1,5 @@
 // Gap: the PO component 1.6 parts about the patient and the report (additional patient information, next of kin,
-// health-care contact persons, who answers for the report, documents sent) and the parent interfaces that
+// health-care contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
 // poKomponentHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
 // and Cave classes' form (a list keeps its reading position). The message root carries them.
 using System;
@@ -146,6 +146,24 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public CV __TypeMottaker;
         [XmlElement(ElementName = "NavnMottaker", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __NavnMottaker;
+        [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public string __Merknad;
+    }
+
+    public partial class MeldingOmUtskrevetPasient
+    {
+        [XmlElement(Type = typeof(UtskrevetTil), ElementName = "UtskrevetTil", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public UtskrevetTil __UtskrevetTil;
+    }
+
+    /// <summary>Where a discharged patient went: the patient's state, the destination, a note.</summary>
+    [Serializable]
+    public class UtskrevetTil
+    {
+        [XmlElement(Type = typeof(CV), ElementName = "Uttilstand", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CV __Uttilstand;
+        [XmlElement(Type = typeof(CV), ElementName = "UtTil", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CV __UtTil;
         [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Merknad;
     }

@@ -1,7 +1,7 @@
 // Gap: the PO component 1.6 medical information (MedisinskfagligeOpplysninger with the registered blood type and
-// earlier illnesses) and its parent interface, absent from the first commit; written from poKomponentHandlerBase's
-// members in the Legemidler and Cave classes' form. The medical-information message's root carries it, as
-// TargetNextMedisinskfagligeOpplysninger reads it there.
+// earlier illnesses, the IPLOS-relevant information with its diagnosis periods) and its parent interface, absent from the first commit; written from poKomponentHandlerBase's
+// members in the Legemidler and Cave classes' form. The medical-information message's root carries them, as
+// TargetNextMedisinskfagligeOpplysninger and TargetInfoIPLOSrelevantInformasjon read them there.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -19,6 +19,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     public partial class OverforingMedisinskeOpplysninger : IMedisinskfagligeOpplysningerParent
     {
+        [XmlElement(Type = typeof(InfoIPLOSrelevantInformasjon), ElementName = "InfoIPLOSrelevantInformasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InfoIPLOSrelevantInformasjon __InfoIPLOSrelevantInformasjon;
         [XmlElement(Type = typeof(MedisinskfagligeOpplysninger), ElementName = "MedisinskfagligeOpplysninger", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public MedisinskfagligeOpplysninger __MedisinskfagligeOpplysninger;
         [XmlIgnore]
@@ -70,5 +72,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public bool __FunksjonshemmingKroniskSykdom;
         [XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __FunksjonshemmingKroniskSykdomSpecified;
+    }
+
+    /// <summary>Information relevant to IPLOS: the diagnosis periods.</summary>
+    [Serializable]
+    public class InfoIPLOSrelevantInformasjon
+    {
+        [XmlElement(Type = typeof(TidsperiodeDiagnose), ElementName = "TidsperiodeDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public ArrayList __TidsperiodeDiagnoseCollection;
+        private IEnumerator _tidsperiodeDiagnoseEnum;
+        [XmlIgnore]
+        public IEnumerator TidsperiodeDiagnoseEnum => CollectionHelper.GetEnumerator(__TidsperiodeDiagnoseCollection, ref _tidsperiodeDiagnoseEnum);
     }
 }

@@ -1,6 +1,6 @@
 // Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
 // message were not in the first commit; the roots carry no members but Pasientlogistikk's notices and dispatch
-// information, which its handler reads and adds (the notices' content waits with the PO component's classes, README).
+// information, which its handler reads and adds (the rest of the notices' content waits with the PO component's classes, README).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;
@@ -70,7 +70,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingOmUtskrevetPasient
+    public partial class MeldingOmUtskrevetPasient
     {
     }
 
