@@ -1173,22 +1173,138 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon
 
 
+        /// <summary>
+        /// This pushes the existing Sykepleierdokumentasjon child. Check the result before reading
+        /// from it.
+        /// </summary>
+        public bool TargetSykepleierdokumentasjon()
+        {
+            var sykepleierdokumentasjon = GetTarget<ISykepleierdokumentasjonParent>().Sykepleierdokumentasjon;
+            return PushTarget(sykepleierdokumentasjon);
+        }
         
 
 
+        /// <summary>
+        /// This replaces any existing Sykepleierdokumentasjon and makes the new one the current
+        /// target.
+        /// </summary>
+        public void AddSykepleierdokumentasjonTarget()
+        {
+            var parent = GetTarget<ISykepleierdokumentasjonParent>();
+            var sykepleierdokumentasjon = new Sykepleierdokumentasjon();
+            
+            parent.Sykepleierdokumentasjon = sykepleierdokumentasjon;
+            PushTarget(sykepleierdokumentasjon);
+        }
         #endregion
 
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoFraSykepleier
+        /// <summary>
+        /// The current target must be a Sykepleierdokumentasjon. Any existing InfoFraSykepleier is
+        /// replaced.
+        /// </summary>
+        public void AddInfoFraSykepleierTarget()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            var infoFraSykepleier = new InfoFraSykepleier();
+            parent.__InfoFraSykepleier = infoFraSykepleier;
+            PushTarget(infoFraSykepleier);
+        }
 
+        public bool TargetInfoFraSykepleier()
+        {
+            var infoFraSykepleier = GetTarget<Sykepleierdokumentasjon>().__InfoFraSykepleier;
+            return PushTarget(infoFraSykepleier);
+        }
         #endregion
 
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / Tilstandsvurde / InfoAvtaleOmLegemiddeladm
 
+        /// <summary>
+        /// This replaces any existing InfoAvtaleOmLegemiddeladm on the current
+        /// Sykepleierdokumentasjon.
+        /// </summary>
+        public void AddInfoAvtaleOmLegemiddeladmTarget()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            var infoAvtaleOmLegemiddeladm = new InfoAvtaleOmLegemiddeladm();
+            parent.__InfoAvtaleOmLegemiddeladm = infoAvtaleOmLegemiddeladm;
+            PushTarget(infoAvtaleOmLegemiddeladm);
+        }
         #endregion
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoFraSykepleier / OpplysningerRelevantOppfolging
       
 
+        /// <summary>
+        /// This returns false, with every output null, when the current InfoFraSykepleier has no
+        /// follow-up section.
+        /// </summary>
+        public bool GetOpplysningerRelevantOppfolging(out bool? bandasjemateriellEngangsutstyr, out bool? hjelpLegemiddeladm,
+            out string endringFunksjonsnivaa, 
+            out string merknadTilBandasjemateriell,
+            out string merknadTilLegemiddeladministrering)
+        {
+            
+            endringFunksjonsnivaa = null;
+            hjelpLegemiddeladm = null;
+            bandasjemateriellEngangsutstyr = null;
+            merknadTilBandasjemateriell = null;
+            merknadTilLegemiddeladministrering = null;
+            var infoFraSykepleier = GetTarget<InfoFraSykepleier>();
+            if (infoFraSykepleier.__OpplysningerRelevantOppfolging != null)
+            {
+                endringFunksjonsnivaa = infoFraSykepleier.__OpplysningerRelevantOppfolging.__EndringFunksjonsnivaa;
 
+                if (infoFraSykepleier.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladmSpecified)
+                {
+                    hjelpLegemiddeladm = infoFraSykepleier.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladm;
+                }
+
+                if (infoFraSykepleier.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyrSpecified)
+                {
+                    bandasjemateriellEngangsutstyr = infoFraSykepleier.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyr;
+                }
+                merknadTilBandasjemateriell = infoFraSykepleier.__OpplysningerRelevantOppfolging.__MerknadTilBandasjemateriell;
+
+                merknadTilLegemiddeladministrering = infoFraSykepleier.__OpplysningerRelevantOppfolging.__MerknadTilLegemiddeladministrering;
+
+                return true;
+            }
+
+            return false;
+        }
+
+        /// <summary>
+        /// The two flags are written only when they are non-null. The section replaces any existing
+        /// one, and the target is left unchanged.
+        /// </summary>
+        public void AddOpplysningerRelevantOppfolging(bool? bandasjemateriellEngangsutstyr, bool? hjelpLegemiddeladm,
+            string endringFunksjonsnivaa, 
+            string merknadTilBandasjemateriell,
+            string merknadTilLegemiddeladministrering)
+        {
+            var opplysningerRelevantOppfolging = new OpplysningerRelevantOppfolging();
+
+            if (bandasjemateriellEngangsutstyr != null)
+            {
+                opplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyr = bandasjemateriellEngangsutstyr.Value;
+                opplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyrSpecified = true;
+            }
+
+            if (hjelpLegemiddeladm != null)
+            {
+                opplysningerRelevantOppfolging.__HjelpLegemiddeladm = hjelpLegemiddeladm.Value;
+                opplysningerRelevantOppfolging.__HjelpLegemiddeladmSpecified = true;
+            }
+
+            opplysningerRelevantOppfolging.__EndringFunksjonsnivaa = endringFunksjonsnivaa;
+            opplysningerRelevantOppfolging.__MerknadTilBandasjemateriell = merknadTilBandasjemateriell;
+            opplysningerRelevantOppfolging.__MerknadTilLegemiddeladministrering = merknadTilLegemiddeladministrering;
+
+            var infoFraSykepleier = GetTarget<InfoFraSykepleier>();
+            infoFraSykepleier.__OpplysningerRelevantOppfolging = opplysningerRelevantOppfolging;
+        }
 
         #endregion
 
@@ -1274,21 +1390,138 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #endregion
 
 
+        /// <summary>
+        /// This pushes the agreement child of the current parent. It is defined outside the
+        /// matching region but belongs to the same path.
+        /// </summary>
+        public bool TargetInfoAvtaleOmLegemiddeladm()
+        {
+            var infoAvtaleOmLegemiddeladm = GetTarget<IInfoAvtaleOmLegemiddeladmParent>().InfoAvtaleOmLegemiddeladm;
+            return PushTarget(infoAvtaleOmLegemiddeladm);
+        }
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoAvtaleOmLegemiddeladm / AvtaleOmAdmLegemidler
 
+        /// <summary>
+        /// The result of PushTarget is discarded, so a missing agreement is not reported here.
+        /// </summary>
+        public void TargetAvtaleOmAdmLegemidler()
+        {
+            var avtaleOmAdmLegemidler = GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler;
+            PushTarget(avtaleOmAdmLegemidler);
+        }
+        /// <summary>
+        /// Both flags fall back to false when unset. The return value tells whether an agreement
+        /// exists at all.
+        /// </summary>
+        public bool GetAvtaleOmAdmLegemidler(out bool avtaleAdmLegemidler, out bool avtaleAdmMultidose, out string merknad)
+        {
+            avtaleAdmMultidose = false;
+            avtaleAdmLegemidler = false;
+            merknad = null;
+            var avtaleOmAdmLegemidler = GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler;
+            if (avtaleOmAdmLegemidler != null)
+            {
+                if (avtaleOmAdmLegemidler.__AvtaleAdmLegemidlerSpecified)
+                {
+                    avtaleAdmLegemidler = avtaleOmAdmLegemidler.__AvtaleAdmLegemidler;
+                }
+
+                if (avtaleOmAdmLegemidler.__AvtaleAdmMultidoseSpecified)
+                {
+                    avtaleAdmMultidose = avtaleOmAdmLegemidler.__AvtaleAdmMultidose;
+                }
+                merknad = avtaleOmAdmLegemidler.__Merknad;
+            }
+            return (avtaleOmAdmLegemidler != null);
+        }
+        /// <summary>
+        /// This replaces any existing agreement, always writes both flags, and pushes the new
+        /// agreement so that AddAdmInstrukserTarget can follow.
+        /// </summary>
+        public void AddAvtaleOmAdmLegemidlerTarget(bool avtaleAdmLegemidler, bool avtaleAdmMultidose, string merknad)
+        {
+            var avtaleOmAdmLegemidler = new AvtaleOmAdmLegemidler();
+
+            avtaleOmAdmLegemidler.__AvtaleAdmLegemidler = avtaleAdmLegemidler;
+            avtaleOmAdmLegemidler.__AvtaleAdmLegemidlerSpecified = true;
+            avtaleOmAdmLegemidler.__AvtaleAdmMultidose = avtaleAdmMultidose;
+            avtaleOmAdmLegemidler.__AvtaleAdmMultidoseSpecified = true;
+            avtaleOmAdmLegemidler.__Merknad = merknad;
+
+            GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler = avtaleOmAdmLegemidler;
+
+            PushTarget(avtaleOmAdmLegemidler);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoAvtaleOmLegemiddeladm / AvtaleOmAdmLegemidler / Adm-instrukser
 
+        public bool TargetAdmInstrukser()
+        {
+            var admInstrukser = GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser;
+            return PushTarget(admInstrukser);
+        }
 
 
+        /// <summary>
+        /// utleveringsform stays null when no instructions exist.
+        /// </summary>
+        public void GetAdmInstrukser(out string utleveringsform)
+        {
+            utleveringsform = null;
+            var admInstrukser = GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser;
+            if (admInstrukser != null)
+            {
+                utleveringsform = MessageHandlerTargetingBase.GetCSValue(admInstrukser.__Utleveringsform);
+            }
+        }
 
 
+        /// <summary>
+        /// Dispensing form is coded against list 9135. Any existing instructions are replaced.
+        /// </summary>
+        public void AddAdmInstrukserTarget(string utleveringsform)
+        {
+            var admInstrukser = new AdmInstrukser();
+
+            admInstrukser.__Utleveringsform = GetCS(MessageCode.KithCode.code_9135_LegemiddelUtleveringsform, utleveringsform);
+
+            GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser = admInstrukser;
+
+            PushTarget(admInstrukser);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoAvtaleOmLegemiddeladm / AvtaleOmAdmLegemidler / Adm-instrukser / Særskilte_tiltak
 
+        /// <summary>
+        /// The end is detected by the decoded value being null. A coded entry without a value would
+        /// therefore also stop the walk.
+        /// </summary>
+        public bool GetNextSarskilteTiltak(out string sarskilTiltak)
+        {
+            var admInstrukser = GetTarget<AdmInstrukser>();
+            var enumeration = admInstrukser.SarskilteTiltakEnum;
+
+            var cs = GetNext<CS>(admInstrukser.__SarskilteTiltakCollection, ref enumeration);
+            sarskilTiltak = MessageHandlerTargetingBase.GetCSValue(cs);
+            return sarskilTiltak != null;
+        }
+        public void AddNextSarskilteTiltak(string sarskilTiltak)
+        {
+            // Special measures are coded against list 9136 and appended.
+            var cs = GetCS(MessageCode.KithCode.code_9136_SarskilteTiltak, sarskilTiltak);
+
+            var admInstrukser = GetTarget<AdmInstrukser>();
+
+            if (admInstrukser.__SarskilteTiltakCollection == null)
+            {
+                admInstrukser.__SarskilteTiltakCollection = new CSCollection();
+            }
+
+            admInstrukser.__SarskilteTiltakCollection.Add(cs);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AnbefaltVidereTiltak  / Tiltaksbeskrivelse
@@ -1326,6 +1559,29 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / IverksatteTiltak
         
+        /// <summary>
+        /// There is no step-out here, so each call pushes on top of the previous item. A null
+        /// result from GetNext goes to PushTarget, whose result is returned.
+        /// </summary>
+        public bool TargetNextIverksatteTiltak()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            var enumeration = parent.IverksatteTiltakEnum;
+
+            var iverksatteTiltak = GetNext<IverksatteTiltak>(parent.__IverksatteTiltakCollection, ref enumeration);
+            return PushTarget(iverksatteTiltak);
+        }
+        public void AddIverksatteTiltakTarget()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            if (parent.__IverksatteTiltakCollection == null)
+            {
+                parent.__IverksatteTiltakCollection = new IverksatteTiltakCollection();
+            }
+            var iverksatteTiltak = new IverksatteTiltak();
+            parent.__IverksatteTiltakCollection.Add(iverksatteTiltak);
+            PushTarget(iverksatteTiltak);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / OpplysningerAndreFaggrupper
@@ -1333,15 +1589,110 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AnbefaltVidereTiltak
+        /// <summary>
+        /// This steps out of the previous AnbefaltVidereTiltak before advancing.
+        /// </summary>
+        public bool TargetNextAnbefaltVidereTiltak()
+        {
+            StepOutIfCurrentTargetTypeOf<AnbefaltVidereTiltak>();
 
+            var parent = GetTarget<IAnbefaltVidereTiltakCollectionParent>();
+            var enumeration = parent.AnbefaltVidereTiltakEnum;
+
+            return TargetNext(parent.AnbefaltVidereTiltakCollection, ref enumeration);
+        }
+
+        /// <summary>
+        /// This appends to the current Sykepleierdokumentasjon and pushes the new item.
+        /// </summary>
+        public void AddAnbefaltVidereTiltakTarget()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            if (parent.__AnbefaltVidereTiltakCollection == null)
+            {
+                parent.__AnbefaltVidereTiltakCollection = new AnbefaltVidereTiltakCollection();
+            }
+            var anbefaltVidereTiltak = new AnbefaltVidereTiltak();
+            parent.__AnbefaltVidereTiltakCollection.Add(anbefaltVidereTiltak);
+            PushTarget(anbefaltVidereTiltak);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoMaalForventetRes
+        /// <summary>
+        /// This appends a goal record and pushes it, so that AddInnholdMaaldokumentTarget can fill
+        /// it.
+        /// </summary>
+        public void AddInfoMaalForventetResTarget()
+        {
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            if (parent.__InfoMaalForventetResCollection == null)
+            {
+                parent.__InfoMaalForventetResCollection = new InfoMaalForventetResCollection();
+            }
+            var infoMaalForventetRes = new InfoMaalForventetRes();
+            parent.__InfoMaalForventetResCollection.Add(infoMaalForventetRes);
+            PushTarget(infoMaalForventetRes);
+        }
 
+        public bool TargetNextInfoMaalForventetRes()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoMaalForventetRes>();
+            var parent = GetTarget<Sykepleierdokumentasjon>();
+            var enumeration = parent.InfoMaalForventetResEnum;
+            return TargetNext(parent.InfoMaalForventetResCollection, ref enumeration);
+        }
 
         #endregion
         #region InfoMaalForventetRes / InnholdMaaldokument
 
+        /// <summary>
+        /// The dates are read without their Specified markers. Only the code values come back, not
+        /// their code lists.
+        /// </summary>
+        public void GetInnholdMaaldokument(out string maalForventetResultat, out string forventetGradMaaloppnaaelse, out string beskrivelse, out string kategoriHelsepersonell, out DateTime? forventesOppnaadd, out DateTime? fraDato, out DateTime? tilDato)
+        {
+            var innholdMaaldokument = GetTarget<InfoMaalForventetRes>().__InnholdMaaldokument;
+            tilDato = innholdMaaldokument.__TilDato;
+            fraDato = innholdMaaldokument.__FraDato;
+            forventesOppnaadd = innholdMaaldokument.__ForventesOppnaadd;
+            kategoriHelsepersonell = MessageHandlerTargetingBase.GetCSValue(innholdMaaldokument.__KategoriHelsepersonell);
+            beskrivelse = innholdMaaldokument.__Beskrivelse;
+            forventetGradMaaloppnaaelse = MessageHandlerTargetingBase.GetCVValue(innholdMaaldokument.__ForventetGradMaaloppnaaelse);
+            maalForventetResultat = MessageHandlerTargetingBase.GetCVValue(innholdMaaldokument.__MaalForventetResultat);
+        }
+        /// <summary>
+        /// forventesOppnaadd and tilDato are stored as given, while fraDato goes through
+        /// GetDateTime first.
+        /// </summary>
+        public void AddInnholdMaaldokumentTarget(string maalForventetResultat, string maalForventetResultatKodeverk, string forventetGradMaaloppnaaelse, string forventetGradMaaloppnaaelseKodeverk, string beskrivelse, string kategoriHelsepersonell, DateTime? forventesOppnaadd, DateTime? fraDato, DateTime? tilDato)
+        {
+            var innholdMaaldokument = new InnholdMaaldokument();
+            innholdMaaldokument.__MaalForventetResultat = GetCV(maalForventetResultatKodeverk, maalForventetResultat);
+            innholdMaaldokument.__ForventetGradMaaloppnaaelse = GetCV(forventetGradMaaloppnaaelseKodeverk, forventetGradMaaloppnaaelse);
+            innholdMaaldokument.__Beskrivelse = beskrivelse;
+            innholdMaaldokument.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+
+            if (forventesOppnaadd != null)
+            {
+                innholdMaaldokument.__ForventesOppnaadd = forventesOppnaadd.Value;
+                innholdMaaldokument.__ForventesOppnaaddSpecified = true;
+            }
+
+            if (fraDato != null)
+            {
+                innholdMaaldokument.__FraDato = MessageHandlerTargetingBase.GetDateTime(fraDato.Value);
+                innholdMaaldokument.__FraDatoSpecified = true;
+            }
+
+            if (tilDato != null)
+            {
+                innholdMaaldokument.__TilDato = tilDato.Value;
+                innholdMaaldokument.__TilDatoSpecified = true;
+            }
+            GetTarget<InfoMaalForventetRes>().__InnholdMaaldokument = innholdMaaldokument;
+            PushTarget(innholdMaaldokument);
+        }
 
         #endregion
 
