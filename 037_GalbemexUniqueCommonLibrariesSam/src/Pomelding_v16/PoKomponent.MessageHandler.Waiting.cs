@@ -1271,31 +1271,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         /// <summary>
-        /// This walks the OpplysningOpphold items of the current TverrfagligEpikrise.
-        /// </summary>
-        public bool TargetNextOpplysningOpphold()
-        {
-            StepOutIfCurrentTargetTypeOf<OpplysningOpphold>();
-
-            var parent = GetTarget<TverrfagligEpikrise>();
-            var enumeration = parent.OpplysningOppholdEnum;
-
-            return TargetNext(parent.__OpplysningOppholdCollection, ref enumeration);
-        }
-
-        public void AddOpplysningOppholdTarget()
-        {
-            var parent = GetTarget<IOpplysningOppholdCollectionParent>();
-            if (parent.OpplysningOppholdCollection == null)
-            {
-                parent.OpplysningOppholdCollection = new OpplysningOppholdCollection();
-            }
-            var opplysningOpphold = new OpplysningOpphold();
-            parent.OpplysningOppholdCollection.Add(opplysningOpphold);
-            PushTarget(opplysningOpphold);
-        }
-
-        /// <summary>
         /// This returns false, with all outputs null, at the end of the collection. The unit count
         /// comes back formatted by GetDouble.
         /// </summary>
@@ -1352,89 +1327,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             parent.TjenesteBehovCollection.Add(tjenesteBehov);
 
-        }
-
-        /// <summary>
-        /// This steps out of the previous InfoKontrolltime before advancing.
-        /// </summary>
-        public bool TargetNextInfoKontrolltime()
-        {
-            StepOutIfCurrentTargetTypeOf<InfoKontrolltime>();
-
-            var parent = GetTarget<TverrfagligEpikrise>();
-            var enumeration = parent.InfoKontrolltimeEnum;
-
-            return TargetNext(parent.__InfoKontrolltimeCollection, ref enumeration);
-        }
-
-        /// <summary>
-        /// This advances the same enumerator that TargetNextInfoKontrolltime uses, so mixing the
-        /// two calls skips items.
-        /// </summary>
-        public bool GetNextInfoKontrolltime(out bool hasInformasjonOmTime, out bool hasKontrolltimeBestilt)
-        {
-            hasKontrolltimeBestilt = false;
-            hasInformasjonOmTime = false;
-
-            var parent = GetTarget<TverrfagligEpikrise>();
-            var enumeration = parent.InfoKontrolltimeEnum;
-
-            var infoKontrolltime = GetNext<InfoKontrolltime>(parent.__InfoKontrolltimeCollection, ref enumeration);
-            if (infoKontrolltime != null)
-            {
-                hasKontrolltimeBestilt = infoKontrolltime.__KontrolltimeBestill != null;
-                hasInformasjonOmTime = infoKontrolltime.__InformasjonOmTime != null;
-            }
-
-            return infoKontrolltime != null;
-        }
-
-        /// <summary>
-        /// This assumes time information exists. The informed flags stay false when InformertOm is
-        /// missing.
-        /// </summary>
-        public void GetInformasjonOmTime(out bool bestiltKontrolltime, out DateTime? tidspunktTime, out string varighet, out string stedTime, out bool pasientInformert, out bool parorendeInformert)
-        {
-            parorendeInformert = false;
-            pasientInformert = false;
-            var informasjonOmTime = GetTarget<InfoKontrolltime>().__InformasjonOmTime;
-            bestiltKontrolltime = informasjonOmTime.__BestiltKontrolltime;
-            tidspunktTime = informasjonOmTime.__TidspunktTime;
-            varighet = informasjonOmTime.__Varighet;
-            stedTime = informasjonOmTime.__StedTime;
-            var informertOm = informasjonOmTime.__InformertOm;
-            if (informertOm != null)
-            {
-                pasientInformert = informertOm.__PasientInformert;
-                parorendeInformert = informertOm.__ParorendeInformert;
-            }
-        }
-
-        /// <summary>
-        /// The booked flag and both informed flags are always written. The time is written only
-        /// when given. This replaces any existing time information.
-        /// </summary>
-        public void AddInformasjonOmTime(bool bestiltKontrolltime, DateTime? tidspunktTime, string varighet, string stedTime, bool pasientInformert, bool parorendeInformert)
-        {
-            var informasjonOmTime = new InformasjonOmTime();
-            informasjonOmTime.__BestiltKontrolltime = bestiltKontrolltime;
-            informasjonOmTime.__BestiltKontrolltimeSpecified = true;
-
-            if (tidspunktTime != null)
-            {
-                informasjonOmTime.__TidspunktTime = tidspunktTime.Value;
-                informasjonOmTime.__TidspunktTimeSpecified = true;
-            }
-            informasjonOmTime.__Varighet = varighet;
-            informasjonOmTime.__StedTime = stedTime;
-            var informertOm = new InformertOm();
-            informertOm.__ParorendeInformert = parorendeInformert;
-            informertOm.__ParorendeInformertSpecified = true;
-            informertOm.__PasientInformert = pasientInformert;
-            informertOm.__PasientInformertSpecified = true;
-            informasjonOmTime.__InformertOm = informertOm;
-
-            GetTarget<InfoKontrolltime>().__InformasjonOmTime = informasjonOmTime;
         }
 
         /// <summary>
@@ -1548,77 +1440,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             var reservasjonOnske = GetTarget<ReservasjonOnske>();
             return PushTarget(reservasjonOnske.__TrukketTilbakeAv);
-        }
-
-        /// <summary>
-        /// This assumes the current Konsultasjon already has content.
-        /// </summary>
-        public void GetInnholdKonsultasjon(out string typeInnholdKonsultasjon, out string merknad)
-        {
-            var innholdKonsultasjon = GetTarget<Konsultasjon>().__InnholdKonsultasjon;
-            typeInnholdKonsultasjon = MessageHandlerTargetingBase.GetCSValue(innholdKonsultasjon.__TypeInnholdKonsultasjon);
-            merknad = innholdKonsultasjon.__Merknad;
-        }
-
-        /// <summary>
-        /// The consultation content type is coded against list 9137 and replaces any existing
-        /// content.
-        /// </summary>
-        public void AddInnholdKonsultasjon(string typeInnholdKonsultasjon, string merknad)
-        {
-            var konsultasjon = GetTarget<Konsultasjon>();
-            var innholdKonsultasjon = new InnholdKonsultasjon();
-
-            innholdKonsultasjon.__TypeInnholdKonsultasjon = GetCS(MessageCode.KithCode.code_9137_TypeInnholdKonsultasjonsmelding, typeInnholdKonsultasjon);
-            innholdKonsultasjon.__Merknad = merknad;
-
-            konsultasjon.__InnholdKonsultasjon = innholdKonsultasjon;
-        }
-
-        /// <summary>
-        /// The informed flags stay false when InformertOm is missing.
-        /// </summary>
-        public void GetInformasjonOmTentativTime(out string tentativtTidspunktTime, out string stedTime, out string merknad, out bool pasientInformert, out bool parorendeInformert)
-        {
-            parorendeInformert = false;
-            pasientInformert = false;
-
-            var informasjonOmTentativTime = GetTarget<InformasjonOmTentativTime>();
-            tentativtTidspunktTime = informasjonOmTentativTime.__TentativtTidspunktTime;
-            stedTime = informasjonOmTentativTime.__StedTime;
-            merknad = informasjonOmTentativTime.__Merknad;
-            var informertOM = informasjonOmTentativTime.__InformertOm;
-            if (informertOM != null)
-            {
-                pasientInformert = informertOM.__PasientInformert;
-                parorendeInformert = informertOM.__ParorendeInformert;
-            }
-        }
-
-        /// <summary>
-        /// The tentative time is kept as free text. Both informed flags are always written, and the
-        /// new item is pushed.
-        /// </summary>
-        public void AddInformasjonOmTentativTime(string tentativtTidspunktTime, string stedTime, string merknad, bool pasientInformert, bool parorendeInformert)
-        {
-            var parent = GetTarget<InfoKontrolltime>();
-            var informasjonOmTentativTime = new InformasjonOmTentativTime();
-
-            informasjonOmTentativTime.__TentativtTidspunktTime = tentativtTidspunktTime;
-            informasjonOmTentativTime.__StedTime = stedTime;
-            informasjonOmTentativTime.__Merknad = merknad;
-
-            var informertOm = new InformertOm();
-            informertOm.__ParorendeInformert = parorendeInformert;
-            informertOm.__ParorendeInformertSpecified = true;
-            informertOm.__PasientInformert = pasientInformert;
-            informertOm.__PasientInformertSpecified = true;
-
-            informasjonOmTentativTime.__InformertOm = informertOm;
-
-            parent.__InformasjonOmTentativTime = informasjonOmTentativTime;
-
-            PushTarget(informasjonOmTentativTime);
         }
 
     }

@@ -23,7 +23,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Konsultasjon : ConvertToTypeBase
+    public partial class Konsultasjon : ConvertToTypeBase
     {
     }
 
@@ -97,7 +97,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class TverrfagligEpikrise : ConvertToTypeBase
+    public partial class TverrfagligEpikrise : ConvertToTypeBase
     {
     }
 }
