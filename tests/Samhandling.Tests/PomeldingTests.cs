@@ -1,3 +1,4 @@
+using System;
 using System.IO;
 using System.Text;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
@@ -9,14 +10,14 @@ using Xunit;
 namespace Samhandling.Tests
 {
     /// <summary>
-    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin,
-    /// diagnosis and notice;
-    /// an admission report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
+    /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin, diagnosis
+    /// and admission notice with its time; an admission report in the 1.4 namespace is read by the 1.4 fallback, so the
+    /// 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
         [Fact]
-        public void Patient_logistics_message_tells_its_dispatch_next_of_kin_diagnosis_and_notice()
+        public void Patient_logistics_message_tells_its_dispatch_next_of_kin_diagnosis_and_admission()
         {
             var built = new PasientlogistikkHandler();
             built.AddInformasjonOmForsendelsen("N", true, null);
@@ -26,11 +27,16 @@ namespace Samhandling.Tests
             built.AddDiagnosisWithCodeDescription(true, "K21", "Gastroøsofageal refluks", "7170", null);
             built.TargetPasientlogistikk();
             built.AddMeldingInnlagtPasientTarget();
+            built.AddTidsfestetHendelse(null, null, "Innlagt", new DateTime(2024, 3, 1, 8, 30, 0), false, null, null);
             MemoryStream xml = built.SerializeMessage(true);
 
             var logistikk = Assert.IsType<PasientlogistikkHandler>(MessageSerializer.DeserializeMessage("log_innlagt", xml, true));
             logistikk.GetPasientlogistikk(out var dod, out var utskrevet, out var utskrivningsklar, out var avmeldt, out var innlagt);
             Assert.Equal((false, false, false, false, true), (dod, utskrevet, utskrivningsklar, avmeldt, innlagt));
+            logistikk.TargetMeldingInnlagtPasient();
+            logistikk.GetTidsfestetHendelse(out _, out var hendelse, out var tidspunkt, out _, out _, out _);
+            Assert.Equal(("Innlagt", (DateTime?)new DateTime(2024, 3, 1, 8, 30, 0)), (hendelse, tidspunkt));
+            logistikk.TargetPasientlogistikk();
             logistikk.TargetInformasjonOmForsendelsen();
             logistikk.GetInformasjonOmForsendelsen(out var status, out var forbehold, out var svar, out var harForesporsel);
             Assert.Equal(("N", (bool?)true, (bool?)null, false), (status, forbehold, svar, harForesporsel));

@@ -1755,8 +1755,118 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoIPLOSrelevantinformasjon / TidsfestetHendelse
 
 
+        /// <summary>
+        /// All outputs stay at their defaults when the parent has no TidsfestetHendelse. The place
+        /// is read only when its wrapper exists.
+        /// </summary>
+        public void GetTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse, out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+        {
+            stedForHendelse = null;
+            merknad = null;
+            anslag = false;
+            tidspunktForHendelse = null;
+            beskrivelseAvHendelse = null;
+            hendelsekode = null;
+            var tidsfestetHendelse = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
+            if (tidsfestetHendelse != null)
+            {
+                if (tidsfestetHendelse.__StedForHendelse != null)
+                {
+                    stedForHendelse = tidsfestetHendelse.__StedForHendelse.__StedHendelse;
+                }
+                merknad = tidsfestetHendelse.__Merknad;
+                anslag = tidsfestetHendelse.__Anslag;
+                tidspunktForHendelse = MessageHandlerTargetingBase.GetTSValue(tidsfestetHendelse.__TidspunktForHendelse);
+                beskrivelseAvHendelse = tidsfestetHendelse.__BeskrivelseAvHendelse;
+                hendelsekode = MessageHandlerTargetingBase.GetCVValue(tidsfestetHendelse.__Hendelsekode);
+            }
+        }
+
+        /// <summary>
+        /// This returns false, with defaults, once the event collection is exhausted.
+        /// </summary>
+        public bool GetNextTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse, out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+        {
+            stedForHendelse = null;
+            merknad = null;
+            anslag = false;
+            tidspunktForHendelse = null;
+            beskrivelseAvHendelse = null;
+            hendelsekode = null;
+            var parent = GetTarget<ITidsfestetHendelseCollectionParent>();
+            var enumeration = parent.TidsfestetHendelseEnum;
+            var tidsfestetHendelse = GetNext<TidsfestetHendelse>(parent.TidsfestetHendelseCollection, ref enumeration);
+            if (tidsfestetHendelse != null)
+            {
+                if (tidsfestetHendelse.__StedForHendelse != null)
+                {
+                    stedForHendelse = tidsfestetHendelse.__StedForHendelse.__StedHendelse;
+                }
+                merknad = tidsfestetHendelse.__Merknad;
+                anslag = tidsfestetHendelse.__Anslag;
+                tidspunktForHendelse = MessageHandlerTargetingBase.GetTSValue(tidsfestetHendelse.__TidspunktForHendelse);
+                beskrivelseAvHendelse = tidsfestetHendelse.__BeskrivelseAvHendelse;
+                hendelsekode = MessageHandlerTargetingBase.GetCVValue(tidsfestetHendelse.__Hendelsekode);
+            }
+
+            return tidsfestetHendelse != null;
+        }
+
+        public void AddTidsfestetHendelse(string hendelsekode, string hendelseskodeKodeverk, string beskrivelseAvHendelse, DateTime? tidspunktForHendelse,
+            bool anslag, string merknad, string stedForHendelse)
+        {
 
 
+            var tidsfestetHendelse = new TidsfestetHendelse();
+            CV hendelseskodeCV = null;
+
+            // The code list is picked by comparing the given string exactly with "9131" or "9121".
+            // Any other value, including null, leaves the event code unset.
+            if (hendelseskodeKodeverk == "9131")
+            {
+                hendelseskodeCV = GetCV(MessageCode.KithCode.code_9131_TypeHendelse, hendelsekode);
+            }
+            else if (hendelseskodeKodeverk == "9121")
+            {
+                hendelseskodeCV = GetCV(MessageCode.KithCode.code_9121_Hendelseskode, hendelsekode);
+            }
+
+            // If neither code list matched, hendelseskodeCV is still null, so the event is stored
+            // with no code rather than rejected.
+            tidsfestetHendelse.__Hendelsekode = hendelseskodeCV;
+            tidsfestetHendelse.__BeskrivelseAvHendelse = beskrivelseAvHendelse;
+            tidsfestetHendelse.__TidspunktForHendelse = MessageHandlerTargetingBase.GetTS(tidspunktForHendelse);
+            tidsfestetHendelse.__Anslag = anslag;
+            tidsfestetHendelse.__AnslagSpecified = true;
+            tidsfestetHendelse.__Merknad = merknad;
+
+
+            // The new event is hung on whichever parent kind is the current target: a single-event
+            // parent has its slot replaced, and a collection parent gets the event appended.
+            var parent = GetTarget();
+            if (parent is ITidsfestetHendelseParent)
+            {
+                ((ITidsfestetHendelseParent)parent).TidsfestetHendelse = tidsfestetHendelse;
+            }
+            else if (parent is ITidsfestetHendelseCollectionParent)
+            {
+                var collectionParent = (ITidsfestetHendelseCollectionParent)parent;
+                if (collectionParent.TidsfestetHendelseCollection == null)
+                {
+                    collectionParent.TidsfestetHendelseCollection = new TidsfestetHendelseCollection();
+                }
+                collectionParent.TidsfestetHendelseCollection.Add(tidsfestetHendelse);
+            }
+            else
+            {
+                // When the current target can hold neither a single event nor a collection of
+                // events, this exception names the current type and both accepted parent
+                // interfaces.
+                throw new Exceptions.InvalidTargetException(parent.GetType(),
+                    typeof(ITidsfestetHendelseParent),
+                    typeof(ITidsfestetHendelseCollectionParent));
+            }
+        }
         #endregion
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoIPLOSrelevantinformasjon / MeldingOmUtskrevetPasient
 
@@ -1934,7 +2044,21 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             PushTarget(overforingMedisinskeOpplysninger.__InfoIPLOSrelevantInformasjon);
         }
 
+        public bool TargetTidsfestetHendelse()
+        {
+            var tidsfestetHendelse = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
+            return PushTarget(tidsfestetHendelse);
+        }
 
+        public bool TargetNextTidsfestetHendelse()
+        {
+            StepOutIfCurrentTargetTypeOf<TidsfestetHendelse>();
+
+            var infoIPLOSrelevantinformasjon = GetTarget<ITidsfestetHendelseCollectionParent>();
+            var enumeration = infoIPLOSrelevantinformasjon.TidsfestetHendelseEnum;
+
+            return TargetNext(infoIPLOSrelevantinformasjon.TidsfestetHendelseCollection, ref enumeration);
+        }
 
         /// <summary>
         /// The result of TargetNext is discarded, so the caller cannot tell when the end has been

@@ -76,7 +76,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Information relevant to IPLOS: the diagnosis periods.</summary>
     [Serializable]
-    public class InfoIPLOSrelevantInformasjon
+    public partial class InfoIPLOSrelevantInformasjon
     {
         [XmlElement(Type = typeof(TidsperiodeDiagnose), ElementName = "TidsperiodeDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __TidsperiodeDiagnoseCollection;

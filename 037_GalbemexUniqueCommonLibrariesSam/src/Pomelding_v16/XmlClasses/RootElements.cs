@@ -63,7 +63,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class OrienteringOmDod
+    public partial class OrienteringOmDod
     {
     }
 
@@ -77,21 +77,21 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingUtskrivningsklarPasient
+    public partial class MeldingUtskrivningsklarPasient
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class AvmeldingUtskrivningsklarPasient
+    public partial class AvmeldingUtskrivningsklarPasient
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingInnlagtPasient
+    public partial class MeldingInnlagtPasient
     {
     }
 
