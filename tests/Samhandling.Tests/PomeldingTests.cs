@@ -11,8 +11,8 @@ namespace Samhandling.Tests
 {
     /// <summary>
     /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin, diagnosis
-    /// and admission notice with its time; an admission report in the 1.4 namespace is read by the 1.4 fallback, so the
-    /// 1.5 root stays empty.
+    /// and admission notice with its time; an admission report's dispatch (1.5); an admission report in the 1.4 namespace
+    /// is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
@@ -59,6 +59,18 @@ namespace Samhandling.Tests
 
             var rapport = Assert.IsType<InnleggelsesrapportHandler>(MessageSerializer.DeserializeMessage("innleggelsesrapport", xml, true));
             Assert.Throws<MandatoryTagMissingException>(() => rapport.TargetInnleggelsesrapport());
+        }
+
+        [Fact]
+        public void Admission_report_of_version_1_5_tells_its_dispatch()
+        {
+            var built = new InnleggelsesrapportHandler();
+            built.AddInformasjonOmForsendelsen("N", null, true);
+
+            var rapport = Assert.IsType<InnleggelsesrapportHandler>(MessageSerializer.DeserializeMessage("innleggelsesrapport", built.SerializeMessage(true), true));
+            rapport.TargetInformasjonOmForsendelsen();
+            rapport.GetInformasjonOmForsendelsen(out var status, out var forbehold, out var svar, out _);
+            Assert.Equal(("N", (bool?)null, (bool?)true), (status, forbehold, svar));
         }
     }
 }

@@ -171,18 +171,242 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#region Informasjon om forsendelsen
 
+		/// <summary>
+		/// Targeter informasjon om forsendelsen
+		/// </summary>
+		public void TargetInformasjonOmForsendelsen()
+		{
+			IInformasjonOmForsendelsenParent targetParent = GetTarget<IInformasjonOmForsendelsenParent>();
+			PushTarget(targetParent.InformasjonOmForsendelsen);
+		}
 
+		/// <summary>
+		/// Henter informasjon for forsendelsen av meldingen
+		/// </summary>
+		/// <param name="forsendelsesstatus"></param>
+		/// <param name="forbeholdOmVideresending"></param>
+		/// <param name="svarPaaForesporsel"></param>
+		/// <param name="has_Foresporsel"></param>
+		public void GetInformasjonOmForsendelsen(out string forsendelsesstatus, out bool? forbeholdOmVideresending,
+			out bool? svarPaaForesporsel, out bool has_Foresporsel)
+		{
+			InformasjonOmForsendelsen info = GetTarget<InformasjonOmForsendelsen>();
 
+			// An optional XML bool is modelled as a value plus a *Specified flag. Only the flag
+			// tells whether the element was present, so it is mapped to null here instead of
+			// returning the default false.
+			forbeholdOmVideresending = !info.__ForbeholdOmVideresendingSpecified ? (bool?)null : (bool?)info.__ForbeholdOmVideresending;
+			svarPaaForesporsel = !info.__SvarPaaForesporselSpecified ? (bool?)null : (bool?)info.__SvarPaaForesporsel;
+			forsendelsesstatus = GetCSValue(info.__Forsendelsesstatus);
+			has_Foresporsel = (info.__Foresporsel != null);
+		}
+
+		/// <summary>
+		/// Legger inn informasjon om forsendelsen til meldingen 
+		/// Targeter etterpå på forsendelsen
+		/// </summary>
+		/// <param name="forsendelsesstatus"></param>
+		/// <param name="forbeholdOmVideresending"></param>
+		/// <param name="svarPaaForesporsel"></param>
+		public void AddInformasjonOmForsendelsen(string forsendelsesstatus, bool? forbeholdOmVideresending,
+			 bool? svarPaaForesporsel)
+		{
+			IInformasjonOmForsendelsenParent targetParent = GetTarget<IInformasjonOmForsendelsenParent>();
+
+			InformasjonOmForsendelsen info = new InformasjonOmForsendelsen();
+			// GetCS binds the status to the code system given by KithCode, so the caller passes
+			// only the code value.
+			info.__Forsendelsesstatus = GetCS(KithCode.code_7309_tjenestetype, forsendelsesstatus);
+
+			if (forbeholdOmVideresending.HasValue)
+			{
+				info.__ForbeholdOmVideresending = forbeholdOmVideresending.Value;
+				info.__ForbeholdOmVideresendingSpecified = true;
+			}
+
+			if (svarPaaForesporsel.HasValue)
+			{
+				info.__SvarPaaForesporsel = svarPaaForesporsel.Value;
+				info.__SvarPaaForesporselSpecified = true;
+			}
+
+			// Assigning replaces any InformasjonOmForsendelsen the parent already had.
+			targetParent.InformasjonOmForsendelsen = info;
+			// The new element becomes the current target, which AddForesporsel requires because it
+			// reads InformasjonOmForsendelsen from the stack.
+			PushTarget(info);
+		}
 		#endregion
 		#region Forespørsel
 
+		/// <summary>
+		/// Henter forspoersel fragmentet
+		/// </summary>
+		/// <param name="typeForesp"></param>
+		/// <param name="typeForespKodeverk"></param>
+		/// <param name="formaal"></param>
+		/// <param name="formaalKodeverk"></param>
+		/// <param name="hastegrad"></param>
+		/// <param name="typeJournalinfo"></param>
+		/// <param name="typeJournalinfoKodeverk"></param>
+		/// <param name="sporsmal"></param>
+		/// <param name="begrunnelse"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		/// <param name="refDokIdForesp"></param>
+		/// <returns></returns>
+		public bool GetForesporsel(out string typeForesp, out string typeForespKodeverk, out string formaal,
+			out string formaalKodeverk, out string hastegrad, out string typeJournalinfo,
+			out string typeJournalinfoKodeverk, out string sporsmal, out string begrunnelse,
+			out DateTime? fraDato, out DateTime? tilDato, out string refDokIdForesp)
+		{
+			// Requires InformasjonOmForsendelsen to be the current target. Call
+			// TargetInformasjonOmForsendelsen first.
+			Foresporsel foresp = GetTarget<InformasjonOmForsendelsen>().__Foresporsel;
 
+			// Every out parameter must be assigned before returning, so all of them are nulled and
+			// false signals that there is no request.
+			if (foresp == null)
+			{
+				typeForesp = null;
+				typeForespKodeverk = null;
+				formaal = null;
+				formaalKodeverk = null;
+				hastegrad = null;
+				typeJournalinfo = null;
+				typeJournalinfoKodeverk = null;
+				sporsmal = null;
+				begrunnelse = null;
+				fraDato = null;
+				tilDato = null;
+				refDokIdForesp = null;
+
+				return false;
+			}
+
+			GetCV(foresp.__TypeForesp, out typeForesp, out typeForespKodeverk);
+			formaal = GetCVValue(foresp.__Formål);
+			formaalKodeverk = GetCVKodeverk(foresp.__Formål);
+			hastegrad = GetCSValue(foresp.__Hastegrad);
+			GetCV(foresp.__TypeJournalinfo, out typeJournalinfo, out typeJournalinfoKodeverk);
+			sporsmal = foresp.Sporsmal;
+			begrunnelse = foresp.Begrunnelse;
+			fraDato = !foresp.__FraDatoSpecified ? (DateTime?)null : foresp.__FraDato;
+			tilDato = !foresp.__TilDatoSpecified ? (DateTime?)null : foresp.__TilDato;
+			refDokIdForesp = foresp.RefDokIdForesp;
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til forspoersel fragmentet, 
+		/// Returnerer ikke target. Sett selv
+		/// </summary>
+		/// <param name="typeForesp"></param>
+		/// <param name="typeForespKodeverk"></param>
+		/// <param name="formaal"></param>
+		/// <param name="formaalKodeverk"></param>
+		/// <param name="hastegrad"></param>
+		/// <param name="typeJournalinfo"></param>
+		/// <param name="typeJournalinfoKodeverk"></param>
+		/// <param name="sporsmal"></param>
+		/// <param name="begrunnelse"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		/// <param name="refDokIdForesp"></param>
+		public void AddForesporsel(string typeForesp, string typeForespKodeverk, string formaal,
+			string formaalKodeverk, string hastegrad, string typeJournalinfo,
+			string typeJournalinfoKodeverk, string sporsmal, string begrunnelse,
+			DateTime? fraDato, DateTime? tilDato, string refDokIdForesp)
+		{
+			InformasjonOmForsendelsen parent = GetTarget<InformasjonOmForsendelsen>();
+			Foresporsel foresp = new Foresporsel();
+
+			foresp.__TypeForesp = GetCV(typeForespKodeverk, typeForesp);
+
+			// The purpose CV is built by hand from value and code system, without going through
+			// GetCV.
+			CV formaalCV = new CV();
+			formaalCV.__V = formaal;
+			formaalCV.__S = formaalKodeverk;
+
+			foresp.__Formål = formaalCV;
+			foresp.__Hastegrad = GetCS(KithCode.code_9067_HastegradForASvarePaForesporsel, hastegrad);
+			foresp.__TypeJournalinfo = GetCV(typeJournalinfoKodeverk, typeJournalinfo);
+			foresp.Sporsmal = sporsmal;
+			foresp.Begrunnelse = begrunnelse;
+
+			if (fraDato.HasValue)
+			{
+				foresp.__FraDato = fraDato.Value;
+				foresp.__FraDatoSpecified = true;
+			}
+
+			if (tilDato.HasValue)
+			{
+				foresp.__TilDato = tilDato.Value;
+				foresp.__TilDatoSpecified = true;
+			}
+
+			foresp.RefDokIdForesp = refDokIdForesp;
+			// The request is attached but not pushed, so the forsendelse stays the current target.
+			parent.__Foresporsel = foresp;
+		}
 
 
 		#endregion
 		#region TilleggsopplysningPasient
 
+		/// <summary>
+		/// Henter Tilleggsopplysning melding
+		/// </summary>
+		/// <param name="sivilStatus"></param>
+		/// <param name="borAlene"></param>
+		/// <param name="sprak"></param>
+		/// <returns></returns>
+		public bool GetTilleggsopplysningPasient(out string sivilStatus, out bool? borAlene, out string sprak)
+		{
+			// The outs are cleared up front, so the early false return leaves them null.
+			sprak = null;
+			borAlene = null;
+			sivilStatus = null;
 
+			TilleggsopplysningPasient pasient = GetTarget<ITilleggsopplysningPasientParent>().TilleggsopplysningPasient;
+
+			if (pasient == null)
+				return false;
+
+			sivilStatus = GetCSValue(pasient.__SivilStatus);
+			// __BorAlene is read without checking __BorAleneSpecified, so an absent element reads
+			// as false rather than null.
+			borAlene = pasient.__BorAlene;
+			sprak = GetCSValue(pasient.__Sprak);
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til Tilleggsopplysning
+		/// </summary>
+		/// <param name="sivilStatus"></param>
+		/// <param name="borAlene"></param>
+		/// <param name="sprak"></param>
+		public void AddTilleggsopplysningPasient(string sivilStatus, bool? borAlene, string sprak)
+		{
+			ITilleggsopplysningPasientParent parent = GetTarget<ITilleggsopplysningPasientParent>();
+			TilleggsopplysningPasient pasient = new TilleggsopplysningPasient();
+
+			pasient.__SivilStatus = GetCS(KithCode.code_8724_JuridiskSivilstatus, sivilStatus);
+
+			if (borAlene.HasValue)
+			{
+				pasient.__BorAlene = borAlene.Value;
+				pasient.__BorAleneSpecified = true;
+			}
+
+			pasient.__Sprak = GetCS(KithCode.code_3303_Spraak, sprak);
+			parent.TilleggsopplysningPasient = pasient;
+		}
 		#endregion
 		#region ParorendeForesatt
 
@@ -191,48 +415,677 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Kontaktperson helsepersonell
 
+		/// <summary>
+		/// Henter neste KontaktpersonHelsepersonell hvis den finnes
+		/// </summary>
+		/// <returns>false hvis ingen flere</returns>
+		public bool TargetNextKontaktpersonHelsepersonell()
+		{
+			StepOutIfCurrentTargetTypeOf<KontaktpersonHelsepersonell>();
 
+			IKontaktpersonHelsepersonellCollectionParent parent = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+			IEnumerator enumerator = parent.KontaktpersonHelsepersonellCollectionEnum;
 
+			return TargetNext(parent.KontaktpersonHelsepersonellCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter KontaktpersonHelsepersonell
+		/// </summary>
+		/// <param name="merknad"></param>
+		public void GetKontaktpersonHelsepersonell(out string merknad)
+		{
+			KontaktpersonHelsepersonell contact = GetTarget<KontaktpersonHelsepersonell>();
+			merknad = contact.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til KontaktpersonHelsepersonell
+		/// </summary>
+		/// <param name="merknad"></param>
+		public void AddKontaktpersonHelsepersonell(string merknad)
+		{
+			IKontaktpersonHelsepersonellCollectionParent parent = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+			KontaktpersonHelsepersonell contact = new KontaktpersonHelsepersonell();
+
+			contact.__Merknad = merknad;
+
+			if (parent.KontaktpersonHelsepersonellCollection == null)
+				parent.KontaktpersonHelsepersonellCollection = new System.Collections.ArrayList();
+
+			parent.KontaktpersonHelsepersonellCollection.Add(contact);
+			PushTarget(contact);
+		}
 		#endregion
 		#region AnsvarForRapport
 
+		/// <summary>
+		/// Henter neste AnsvarForRapport hvis den finnes
+		/// </summary>
+		/// <returns>false hvis ingen flere</returns>
+		public bool TargetNextAnsvarForRapport()
+		{
+			StepOutIfCurrentTargetTypeOf<AnsvarForRapport>();
 
+			IAnsvarForRapportCollectionParent parent = GetTarget<IAnsvarForRapportCollectionParent>();
+			IEnumerator enumerator = parent.AnsvarForRapportCollectionEnum;
 
+			return TargetNext(parent.AnsvarForRapportCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter AnsvarForRapport
+		/// </summary>
+		/// <param name="godkjentDato"></param>
+		/// <param name="typeRelasjon"></param>
+		/// <param name="merknad"></param>
+		public void GetAnsvarForRapport(out DateTime? godkjentDato, out string typeRelasjon, out string merknad)
+		{
+			AnsvarForRapport ansvar = GetTarget<AnsvarForRapport>();
+
+			// The field is read whether or not __GodkjentDatoSpecified is set, so an unset date
+			// arrives as DateTime's default value and not as null.
+			godkjentDato = ansvar.__GodkjentDato;
+			typeRelasjon = GetCVValue(ansvar.__TypeRelasjon);
+			merknad = ansvar.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til en ny AnsvarForRaport
+		/// </summary>
+		/// <param name="godkjentDato"></param>
+		/// <param name="typeRelasjon"></param>
+		/// <param name="merknad"></param>
+		public void AddAnsvarForRapport(DateTime? godkjentDato, string typeRelasjon, string merknad)
+		{
+			IAnsvarForRapportCollectionParent parent = GetTarget<IAnsvarForRapportCollectionParent>();
+			AnsvarForRapport ansvar = new AnsvarForRapport();
+
+			if (godkjentDato.HasValue)
+			{
+				// GetDateTime is applied before storing the approval date. Reading returns the
+				// stored field unchanged.
+				ansvar.__GodkjentDato = GetDateTime(godkjentDato.Value);
+				ansvar.__GodkjentDatoSpecified = true;
+			}
+
+			ansvar.__TypeRelasjon = GetCV(KithCode.code_8254_TypeRelasjon, typeRelasjon);
+			ansvar.__Merknad = merknad;
+
+			if (parent.AnsvarForRapportCollection == null)
+				parent.AnsvarForRapportCollection = new System.Collections.ArrayList();
+
+			parent.AnsvarForRapportCollection.Add(ansvar);
+			PushTarget(ansvar);
+		}
 		#endregion
 		#region SendtDokument
 
+		/// <summary>
+		/// Henter neste <SendtDokument/>
+		/// </summary>
+		/// <param name="opplysning"></param>
+		/// <param name="jaNei"></param>
+		/// <param name="datoSendt"></param>
+		/// <param name="typeMottager"></param>
+		/// <param name="navnMottager"></param>
+		/// <param name="merknad"></param>
+		/// <returns></returns>
+		public bool GetNextSendtDokument(out string opplysning, out bool jaNei, out DateTime? datoSendt,
+			out string typeMottager, out string navnMottager, out string merknad)
+		{
+			ISendtDokumentCollectionParent parent = GetTarget<ISendtDokumentCollectionParent>();
+			// The field name uses SendDokument without the t. It has to match the parent
+			// interface, not the element name.
+			IEnumerator enumerator = parent.SendDokumentCollectionEnum;
 
+			SendtDokument dok = GetNext<SendtDokument>(parent.SendDokumentCollection, ref enumerator);
+
+			if (dok == null)
+			{
+				merknad = null;
+				navnMottager = null;
+				typeMottager = null;
+				datoSendt = null;
+				jaNei = false;
+				opplysning = null;
+
+				return false;
+			}
+
+			merknad = dok.__Merknad;
+			navnMottager = dok.__NavnMottaker;
+			typeMottager = GetCVValue(dok.__TypeMottaker);
+			datoSendt = !dok.__DatoSendtSpecified ? (DateTime?)null : dok.__DatoSendt;
+			// A missing JaNei element reads as false, the same as an explicit no.
+			jaNei = !dok.__JaNeiSpecified ? false : dok.__JaNei;
+			opplysning = GetCVValue(dok.__Opplysning);
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til <SendtDokument/>
+		/// </summary>
+		/// <param name="opplysning"></param>
+		/// <param name="jaNei"></param>
+		/// <param name="datoSendt"></param>
+		/// <param name="typeMottager"></param>
+		/// <param name="navnMottager"></param>
+		/// <param name="merknad"></param>
+		public void AddSendtDokument(string opplysning, bool jaNei, DateTime? datoSendt,
+			string typeMottager, string navnMottager, string merknad)
+		{
+			ISendtDokumentCollectionParent parent = GetTarget<ISendtDokumentCollectionParent>();
+			SendtDokument dok = new SendtDokument();
+
+			dok.__Opplysning = GetCV(KithCode.code_8329_Dokumenttype, opplysning);
+			dok.__JaNei = jaNei;
+			// JaNei is always marked present on write, so a document added here always carries the
+			// flag, including when it is false.
+			dok.__JaNeiSpecified = true;
+
+			if (datoSendt.HasValue)
+			{
+				dok.__DatoSendt = GetDateTime(datoSendt.Value);
+				dok.__DatoSendtSpecified = true;
+			}
+
+
+			dok.__TypeMottaker = GetCV(KithCode.code_8330_Adressat, typeMottager);
+			dok.__NavnMottaker = navnMottager;
+			dok.__Merknad = merknad;
+
+			if (parent.SendDokumentCollection == null)
+				parent.SendDokumentCollection = new System.Collections.ArrayList();
+
+			// Unlike most Add methods in this class, the document is not pushed. The target stays
+			// on the collection parent, so more documents can be added in a row.
+			parent.SendDokumentCollection.Add(dok);
+		}
 		#endregion
 		#region EksisterendeTjeneste
 
+		/// <summary>
+		/// Henter neste eksisterende tjeneste
+		/// </summary>
+		/// <param name="iPlosTjenestetype"></param>
+		/// <param name="betegnelseTjeneste"></param>
+		/// <param name="privatTjeneste"></param>
+		/// <param name="tjenestenLevertAv"></param>
+		/// <param name="opplysningerOmTjenesten"></param>
+		/// <param name="antallEnheter"></param>
+		/// <param name="enhet"></param>
+		/// <param name="startDato"></param>
+		/// <param name="sluttDato"></param>
+		/// <param name="merknad"></param>
+		/// <returns></returns>
+		public bool GetNextEksisterendeTjeneste(out string iPlosTjenestetype, out string betegnelseTjeneste,
+			out bool privatTjeneste, out string tjenestenLevertAv, out string opplysningerOmTjenesten,
+			out string antallEnheter, out string enhet, out DateTime? startDato, out DateTime? sluttDato, out string merknad)
+		{
+			IEksisterendeTjenesteCollectionParent parent = GetTarget<IEksisterendeTjenesteCollectionParent>();
+			IEnumerator enumerator = parent.EksisterendeTjenesteCollectionEnum;
 
+			EksisterendeTjeneste tj = GetNext<EksisterendeTjeneste>(parent.EksisterendeTjenesteCollection, ref enumerator);
+			if (tj == null)
+			{
+				merknad = null;
+				sluttDato = null;
+				startDato = null;
+				enhet = null;
+				antallEnheter = null;
+				opplysningerOmTjenesten = null;
+				tjenestenLevertAv = null;
+				privatTjeneste = false;
+				betegnelseTjeneste = null;
+				iPlosTjenestetype = null;
+
+				return false;
+			}
+
+			merknad = tj.__Merknad;
+			sluttDato = !tj.__SluttdatoSpecified ? (DateTime?)null : tj.__Sluttdato;
+			startDato = !tj.__StartdatoSpecified ? (DateTime?)null : tj.__Startdato;
+			enhet = tj.__Enhet;
+			// The count is a decimal in the XML and a string in the API. GetDecimal converts it
+			// only when the element was present, otherwise the out value is null.
+			antallEnheter = !tj.__AntallEnheterSpecified ? null : GetDecimal(tj.__AntallEnheter);
+			opplysningerOmTjenesten = tj.__OpplysningerOmTjenesten;
+			tjenestenLevertAv = tj.__TjenestenLevertAv;
+			privatTjeneste = !tj.__PrivatTjenesteSpecified ? false : tj.__PrivatTjeneste;
+			betegnelseTjeneste = tj.__BetegnelseTjeneste;
+			iPlosTjenestetype = GetCVValue(tj.__IPLOStjenestetype);
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til eksisterende tjeneste i meldingen
+		/// </summary>
+		/// <param name="iPlosTjenestetype"></param>
+		/// <param name="betegnelseTjeneste"></param>
+		/// <param name="privatTjeneste"></param>
+		/// <param name="tjenestenLevertAv"></param>
+		/// <param name="opplysningerOmTjenesten"></param>
+		/// <param name="antallEnheter"></param>
+		/// <param name="enhet"></param>
+		/// <param name="startDato"></param>
+		/// <param name="sluttDato"></param>
+		/// <param name="merknad"></param>
+		public void AddEksisterendeTjeneste(string iPlosTjenestetype, string betegnelseTjeneste,
+			bool privatTjeneste, string tjenestenLevertAv, string opplysningerOmTjenesten,
+			string antallEnheter, string enhet, DateTime? startDato, DateTime? sluttDato, string merknad)
+		{
+			// The element is built completely before the parent is looked up, so nothing is
+			// attached if a code or number conversion throws.
+			EksisterendeTjeneste tj = new EksisterendeTjeneste();
+
+			tj.__IPLOStjenestetype = GetCV(KithCode.code_9151_iPLOSTjenestetype, iPlosTjenestetype);
+			tj.__BetegnelseTjeneste = betegnelseTjeneste;
+			tj.__PrivatTjeneste = privatTjeneste;
+			tj.__PrivatTjenesteSpecified = true;
+			tj.__TjenestenLevertAv = tjenestenLevertAv;
+			tj.__OpplysningerOmTjenesten = opplysningerOmTjenesten;
+			// The count is always marked present, whatever string the caller passes. Its
+			// conversion and failure behaviour depend on GetDecimal.
+			tj.__AntallEnheter = GetDecimal(antallEnheter);
+			tj.__AntallEnheterSpecified = true;
+			tj.__Enhet = enhet;
+
+			if (startDato.HasValue)
+			{
+				tj.__Startdato = GetDateTime(startDato.Value);
+				tj.__StartdatoSpecified = true;
+			}
+
+			if (sluttDato.HasValue)
+			{
+				tj.__Sluttdato = GetDateTime(sluttDato.Value);
+				tj.__SluttdatoSpecified = true;
+			}
+
+			tj.__Merknad = merknad;
+
+			IEksisterendeTjenesteCollectionParent parent = GetTarget<IEksisterendeTjenesteCollectionParent>();
+
+			if (parent.EksisterendeTjenesteCollection == null)
+				parent.EksisterendeTjenesteCollection = new ArrayList();
+
+			parent.EksisterendeTjenesteCollection.Add(tj);
+		}
 		#endregion
 		#region OpplysningerTilSoknad
 
+		/// <summary>
+		/// Henter OpplysningerTilSoknad
+		/// </summary>
+		/// <param name="egensoknadSendt"></param>
+		/// <param name="merknad"></param>
+		/// <returns></returns>
+		public bool GetOpplysningerTilSoknad(out bool egensoknadSendt, out string merknad)
+		{
+			IOpplysningerTilSoknadParent parent = GetTarget<IOpplysningerTilSoknadParent>();
 
+			if (parent.OpplysningerTilSoknad == null)
+			{
+				egensoknadSendt = false;
+				merknad = null;
+				return false;
+			}
+
+			OpplysningerTilSoknad opp = parent.OpplysningerTilSoknad;
+
+			// Read without checking __EgensoknadSendtSpecified. Add always sets the flag, so both
+			// paths agree for messages built here.
+			egensoknadSendt = opp.__EgensoknadSendt;
+			merknad = opp.__Merknad;
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til OpplysningerTilSoknad
+		/// </summary>
+		/// <param name="egensoknadSendt"></param>
+		/// <param name="merknad"></param>
+		public void AddOpplysningerTilSoknad(bool egensoknadSendt, string merknad)
+		{
+			IOpplysningerTilSoknadParent parent = GetTarget<IOpplysningerTilSoknadParent>();
+			OpplysningerTilSoknad opp = new OpplysningerTilSoknad();
+
+			opp.__EgensoknadSendt = egensoknadSendt;
+			opp.__EgensoknadSendtSpecified = true;
+			opp.__Merknad = merknad;
+
+			parent.OpplysningerTilSoknad = opp;
+		}
 		#endregion
 		#region InfoMedisinskDiagnose
 
+		/// <summary>
+		/// Sett target til InfoMedisinskDiagnose
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetInfoMedisinskDiagnose()
+		{
+			// PushTarget returns false when the child is missing, so callers can tell absence
+			// apart from success without a null check.
+			InfoMedisinskDiagnose info = GetTarget<IInfoMedisinskDiagnoseParent>().InfoMedisinskDiagnose;
+			return PushTarget(info);
+		}
+
+		/// <summary>
+		/// Henter neste InfoMedisinskDiagnose
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetNextInfoMedisinskDiagnose()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoMedisinskDiagnose>();
+
+			IInfoMedisinskDiagnoseCollectionParent parent = GetTarget<IInfoMedisinskDiagnoseCollectionParent>();
+			IEnumerator enumerator = parent.InfoMedisinskDiagnoseEnum;
+
+			return TargetNext(parent.InfoMedisinskDiagnoseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legger til informasjonsMedisinskDiagnose og targeter denne
+		/// </summary>
+		public void AddInfoMedisinskDiagnoseTarget()
+		{
+			// A diagnosis block can hang under a single-child parent or a collection parent. The
+			// current target decides which one, and any other target type throws
+			// InvalidTargetException that names both accepted interfaces.
+			object target = GetTarget();
+
+			InfoMedisinskDiagnose essens = new InfoMedisinskDiagnose();
+
+			if (target is IInfoMedisinskDiagnoseParent)
+			{
+				((IInfoMedisinskDiagnoseParent)target).InfoMedisinskDiagnose = essens;
+			}
+			else if (target is IInfoMedisinskDiagnoseCollectionParent)
+			{
+				IInfoMedisinskDiagnoseCollectionParent parent =
+						(IInfoMedisinskDiagnoseCollectionParent)target;
+
+				if (parent.InfoMedisinskDiagnoseCollection == null)
+					parent.InfoMedisinskDiagnoseCollection = new System.Collections.ArrayList();
+
+				parent.InfoMedisinskDiagnoseCollection.Add(essens);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(IInfoMedisinskDiagnoseParent),
+					typeof(IInfoMedisinskDiagnoseCollectionParent));
+
+			PushTarget(essens);
+		}
+
+		/// <summary>
+		/// Henter MedisinskDiagnose
+		/// </summary>
+		/// <param name="hovedDiagnose"></param>
+		/// <param name="diagnoseKode"></param>
+		/// <param name="diagnoseKodeverk"></param>
+		/// <param name="diagnoseBeskrivelse"></param>
+		public void GetMedisinskDiagnose(out bool hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk,
+			out string diagnoseBeskrivelse)
+		{
+			// False doubles as the value when the element has no Hoveddiagnose flag, so an absent
+			// flag and an explicit false read the same.
+			hovedDiagnose = false;
+
+			// Reads the diagnosis under the current TidsperiodeDiagnose, which is where
+			// AddMedisinskDiagnose writes when a period is targeted.
+			MedisinskDiagnose diagnose = GetTarget<TidsperiodeDiagnose>().__MedisinskDiagnose;
+
+			diagnoseBeskrivelse = diagnose.__DiagnoseBeskrivelse;
+			diagnoseKode = GetCVValue(diagnose.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(diagnose.__Diagnosekode);
+
+			if (diagnose.__HoveddiagnoseSpecified)
+				hovedDiagnose = diagnose.__Hoveddiagnose;
+		}
+
+		/// <summary>
+		/// Henter MedisinskDiagnose
+		/// </summary>
+		/// <param name="hovedDiagnose"></param>
+		/// <param name="diagnoseKode"></param>
+		/// <param name="diagnoseKodeverk"></param>
+		/// <param name="diagnoseBeskrivelse"></param>
+		public bool GetNextMedisinskDiagnose(out bool hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk,
+			out string diagnoseBeskrivelse)
+		{
+			diagnoseBeskrivelse = null;
+			diagnoseKode = null;
+			hovedDiagnose = false;
+			diagnoseKodeverk = null;
+
+			IMedisinskDiagnoseCollectionParent target = GetTarget<IMedisinskDiagnoseCollectionParent>();
+			IEnumerator enumerator = target.MedisinskDiagnoseEnum;
+
+			MedisinskDiagnose diagnose = GetNext<MedisinskDiagnose>(target.MedisinskDiagnoseCollection, ref enumerator);
+
+			if (diagnose == null)
+				return false;
+
+			diagnoseBeskrivelse = diagnose.__DiagnoseBeskrivelse;
+			diagnoseKode = GetCVValue(diagnose.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(diagnose.__Diagnosekode);
+
+			if (diagnose.__HoveddiagnoseSpecified)
+				hovedDiagnose = diagnose.__Hoveddiagnose;
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til MedisinskDiagnose
+		/// </summary>
+		/// <param name="hovedDiagnose"></param>
+		/// <param name="diagnoseKode"></param>
+		/// <param name="diagnoseKodeverk"></param>
+		/// <param name="diagnoseBeskrivelse"></param>
+		public void AddMedisinskDiagnose(bool hovedDiagnose, string diagnoseKode, string diagnoseKodeverk,
+			string diagnoseBeskrivelse)
+		{
+			MedisinskDiagnose diagnose = new MedisinskDiagnose();
+
+			diagnose.__Hoveddiagnose = hovedDiagnose;
+			diagnose.__HoveddiagnoseSpecified = true;
+			diagnose.__Diagnosekode = GetCV(diagnoseKodeverk, diagnoseKode);
+			diagnose.__DiagnoseBeskrivelse = diagnoseBeskrivelse;
+
+			// With a TidsperiodeDiagnose on the stack, the diagnosis becomes that period's only
+			// MedisinskDiagnose and replaces any earlier one. Without one, a collection parent is
+			// required and the diagnosis is appended to it.
+			TidsperiodeDiagnose tparent = GetNonMandatoryTarget<TidsperiodeDiagnose>();
+
+			if (tparent != null)
+			{
+				tparent.__MedisinskDiagnose = diagnose;
+			}
+			else
+			{
+				IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+
+				if (parent.MedisinskDiagnoseCollection == null)
+					parent.MedisinskDiagnoseCollection = new MedisinskDiagnoseCollection();
+
+				parent.MedisinskDiagnoseCollection.Add(diagnose);
+			}
+		}
 
 
+		/// <summary>
+		/// Legger til MedisinskDiagnose
+		/// </summary>
+		/// <param name="hovedDiagnose"></param>
+		/// <param name="diagnoseKode"></param>
+		/// <param name="diagnoseKodeBeskrivelse"></param>
+		/// <param name="diagnoseKodeverk"></param>
+		/// <param name="diagnoseBeskrivelse"></param>
+		public void AddDiagnosisWithCodeDescription(bool hovedDiagnose, string diagnoseKode, string diagnoseKodeBeskrivelse, string diagnoseKodeverk, string diagnoseBeskrivelse)
+		{
+			CV diagnoseKod = new CV()
+			{
+				__DN = diagnoseKodeBeskrivelse,
+				__V = diagnoseKode,
+				__S = MessageCode.GetFullOID(diagnoseKodeverk)
+			};
 
+			MedisinskDiagnose diagnose = new MedisinskDiagnose()
+			{
+				__Hoveddiagnose = hovedDiagnose,
+				__HoveddiagnoseSpecified = true,
+				__Diagnosekode = diagnoseKod,
+				__DiagnoseBeskrivelse = diagnoseBeskrivelse
+			};
 
+			TidsperiodeDiagnose tparent = GetNonMandatoryTarget<TidsperiodeDiagnose>();
 
+			if (tparent != null)
+			{
+				tparent.__MedisinskDiagnose = diagnose;
+			}
+			else
+			{
+				IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
 
+				if (parent.MedisinskDiagnoseCollection == null)
+					parent.MedisinskDiagnoseCollection = new MedisinskDiagnoseCollection();
 
+				parent.MedisinskDiagnoseCollection.Add(diagnose);
+			}
+		}
 		#endregion
 		#region MedisinskfagligeOpplysninger
 
+		/// <summary>
+		/// Setter target til MedisinskfagligeOpplysninger
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetMedisinskfagligeOpplysninger()
+		{
+			MedisinskfagligeOpplysninger opp = GetTarget<IMedisinskfagligeOpplysningerParent>().MedisinskfagligeOpplysninger;
+			return PushTarget(opp);
+		}
 		#endregion
 		#region RegistrertBlodtype
 
+		/// <summary>
+		/// Henter info om registrert blodtype
+		/// </summary>
+		/// <param name="blodtype"></param>
+		/// <param name="rhesusgruppe"></param>
+		/// <param name="merknad"></param>
+		public void GetRegistrertBlodtype(out string blodtype, out string rhesusgruppe,
+			out string merknad)
+		{
+			// Requires MedisinskfagligeOpplysninger as the current target and a RegistrertBlodtype
+			// below it, because the fields are read without a null check.
+			RegistrertBlodtype info = GetTarget<MedisinskfagligeOpplysninger>().__RegistrertBlodtype;
 
+			blodtype = GetCSValue(info.__Blodtype);
+			rhesusgruppe = GetCSValue(info.__Rhesusgruppe);
+			merknad = info.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til informasjon om registrert blodtype
+		/// </summary>
+		/// <param name="blodtype"></param>
+		/// <param name="rhesusgruppe"></param>
+		/// <param name="merknad"></param>
+		public void AddRegistrertBlodtype(string blodtype, string rhesusgruppe, string merknad)
+		{
+			MedisinskfagligeOpplysninger target = GetTarget<MedisinskfagligeOpplysninger>();
+			RegistrertBlodtype info = new RegistrertBlodtype();
+
+			info.__Blodtype = GetCS(KithCode.code_9160_Blodtype, blodtype);
+			info.__Rhesusgruppe = GetCS(KithCode.code_9161_Rhesusgruppe, rhesusgruppe);
+			info.__Merknad = merknad;
+			target.__RegistrertBlodtype = info;
+		}
 		#endregion
 		#region InfoTidligereSykdommer
 
+		/// <summary>
+		/// Henter neste InfoTidligereSykdommer
+		/// </summary>
+		/// <returns>false hvis finnes ikke flere</returns>
+		public bool TargetNextInfoTidligereSykdommer()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoTidligereSykdommer>();
 
+			MedisinskfagligeOpplysninger parent = GetTarget<MedisinskfagligeOpplysninger>();
+			IEnumerator enumerator = parent.InfoTidligereSykdommerEnum;
 
+			// This collection is the only one whose enumerator goes through
+			// CollectionHelper.GetEnumerator before TargetNext, so the ref enumerator is set up
+			// against this field first.
+			CollectionHelper.GetEnumerator(parent.__InfoTidligereSykdommerCollection, ref enumerator);
 
+			return TargetNext(parent.__InfoTidligereSykdommerCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legger til InfoTidligereSykdommer
+		/// </summary>
+		public void AddInfoTidligereSykdommerTarget()
+		{
+			MedisinskfagligeOpplysninger parent = GetTarget<MedisinskfagligeOpplysninger>();
+			// InitCollection takes the field by ref so that a null collection can be replaced in
+			// place before the Add below.
+			CollectionHelper.InitCollection(ref parent.__InfoTidligereSykdommerCollection);
+
+			InfoTidligereSykdommer info = new InfoTidligereSykdommer();
+			parent.__InfoTidligereSykdommerCollection.Add(info);
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Henter TidingereSykdomFragment
+		/// </summary>
+		/// <param name="funksjonshemmingKroniskSykdom"></param>
+		/// <param name="tidligereSykdom"></param>
+		/// <param name="diagnoseKode"></param>
+		/// <param name="diagnoseKodeverk"></param>
+		public void GetTidligereSykdomFragment(out bool funksjonshemmingKroniskSykdom, out string tidligereSykdom,
+			out string diagnoseKode, out string diagnoseKodeverk)
+		{
+			TidligereSykdomFragment info = GetTarget<InfoTidligereSykdommer>().__TidligereSykdomFragment;
+
+			diagnoseKode = GetCVValue(info.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(info.__Diagnosekode);
+
+			tidligereSykdom = info.__TidligereSykdom;
+			// The flag is returned without checking its Specified partner.
+			funksjonshemmingKroniskSykdom = info.__FunksjonshemmingKroniskSykdom;
+		}
+
+		/// <summary>
+		/// Legger til TidligereSykdomFragment
+		/// </summary>
+		/// <param name="funksjonshemmingKroniskSykdom"></param>
+		/// <param name="tidligereSykdom"></param>
+		/// <param name="diagnosekode"></param>
+		/// <param name="diagnosekodeverk"></param>
+		public void AddTidligereSykdomFragment(bool funksjonshemmingKroniskSykdom, string tidligereSykdom,
+			string diagnosekode, string diagnosekodeverk)
+		{
+			InfoTidligereSykdommer parent = GetTarget<InfoTidligereSykdommer>();
+			TidligereSykdomFragment frag = new TidligereSykdomFragment();
+
+			frag.__Diagnosekode = GetCV(diagnosekodeverk, diagnosekode);
+			frag.__TidligereSykdom = tidligereSykdom;
+			frag.__FunksjonshemmingKroniskSykdom = funksjonshemmingKroniskSykdom;
+			frag.__FunksjonshemmingKroniskSykdomSpecified = true;
+
+			parent.__TidligereSykdomFragment = frag;
+		}
 		#endregion
 		#region InfoEpikrise
 
@@ -466,15 +1319,145 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		/// <summary>
+		/// Sett target til neste MedisinskfagligeOpplysninger
+		/// </summary>
+		/// <returns>false hvis ingen flere</returns>
+		public bool TargetNextMedisinskfagligeOpplysninger()
+		{
+			StepOutIfCurrentTargetTypeOf<MedisinskfagligeOpplysninger>();
+			// Only one MedisinskfagligeOpplysninger exists under OverforingMedisinskeOpplysninger.
+			// After stepping out, this pushes that same element again, so this "next" returns the
+			// single child rather than iterating.
+			MedisinskfagligeOpplysninger info = GetTarget<OverforingMedisinskeOpplysninger>().__MedisinskfagligeOpplysninger;
+			return PushTarget(info);
+		}
 
 
 
+		/// <summary>
+		/// Targeter sykepleierdokumentasjon
+		/// </summary>
+		/// <returns>false om den ikke finnes</returns>
+		public bool TargetSykepleierdokumentasjon()
+		{
+			Sykepleierdokumentasjon sykepleier = GetTarget<ISykepleierdokumentasjonParent>().Sykepleierdokumentasjon;
+			return PushTarget(sykepleier);
+		}
 
+		/// <summary>
+		/// Legger til sykepleierdokumentasjon og setter target til denne
+		/// </summary>
+		public void AddSykepleierdokumentasjonTarget()
+		{
+			ISykepleierdokumentasjonParent parent = GetTarget<ISykepleierdokumentasjonParent>();
+			Sykepleierdokumentasjon sykepleier = new Sykepleierdokumentasjon();
+			parent.Sykepleierdokumentasjon = sykepleier;
 
+			PushTarget(sykepleier);
+		}
 
+		/// <summary>
+		/// Legger til InfoFraSykepleier og setter target til denne
+		/// </summary>
+		public void AddInfoFraSykepleierTarget()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			InfoFraSykepleier sykepleier = new InfoFraSykepleier();
+			parent.__InfoFraSykepleier = sykepleier;
 
+			PushTarget(sykepleier);
+		}
 
+		/// <summary>
+		/// Targeter InfoFraSykepleier, 
+		/// Må være under sykepleier-dok
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetInfoFraSykepleier()
+		{
+			InfoFraSykepleier sykepleier = GetTarget<Sykepleierdokumentasjon>().__InfoFraSykepleier;
+			return PushTarget(sykepleier);
+		}
 
+		/// <summary>
+		/// Legger til InfoAvtaleOmLegemiddeladm og setter target til denne
+		/// </summary>
+		public void AddInfoAvtaleOmLegemiddeladmTarget()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			InfoAvtaleOmLegemiddeladm info = new InfoAvtaleOmLegemiddeladm();
+
+			parent.__InfoAvtaleOmLegemiddeladm = info;
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Henter OpplysningerRelevantOppfolging
+		/// </summary>
+		/// <param name="bandasjemateriellEngangsutstyr"></param>
+		/// <param name="hjelpLegemiddeladm"></param>
+		/// <param name="endringFunksjonsnivaa"></param>
+		/// <returns></returns>
+		public bool GetOpplysningerRelevantOppfolging(
+			out bool? bandasjemateriellEngangsutstyr, out bool? hjelpLegemiddeladm,
+			out string endringFunksjonsnivaa)
+		{
+			endringFunksjonsnivaa = null;
+			hjelpLegemiddeladm = null;
+			bandasjemateriellEngangsutstyr = null;
+
+			// Requires InfoFraSykepleier as the current target. The outs stay null and the result
+			// is false when the follow-up block is absent.
+			InfoFraSykepleier info = GetTarget<InfoFraSykepleier>();			
+
+			if (info.__OpplysningerRelevantOppfolging != null)
+			{
+				endringFunksjonsnivaa = info.__OpplysningerRelevantOppfolging.__EndringFunksjonsnivaa;
+				
+				// The nullable outs stay null when the element was not specified, so callers can
+				// tell "not given" from false.
+				if (info.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladmSpecified)
+					hjelpLegemiddeladm = info.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladm;
+
+				if (info.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyrSpecified)
+					bandasjemateriellEngangsutstyr = info.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyr;
+				return true;
+			}
+
+			return false;
+		}
+
+		/// <summary>
+		/// Legger til OpplysningerRelevantOppfolging
+		/// </summary>
+		/// <param name="bandasjemateriellEngangsutstyr"></param>
+		/// <param name="hjelpLegemiddeladm"></param>
+		/// <param name="endringFunksjonsnivaa"></param>
+		public void AddOpplysningerRelevantOppfolging(
+			bool? bandasjemateriellEngangsutstyr, bool? hjelpLegemiddeladm,
+			string endringFunksjonsnivaa)
+		{
+			OpplysningerRelevantOppfolging opp = new OpplysningerRelevantOppfolging();
+
+			if (bandasjemateriellEngangsutstyr.HasValue)
+			{
+				opp.__BandasjemateriellEngangsutstyr = bandasjemateriellEngangsutstyr.Value;
+				opp.__BandasjemateriellEngangsutstyrSpecified = true;
+			}
+
+			if (hjelpLegemiddeladm.HasValue)
+			{
+				opp.__HjelpLegemiddeladm = hjelpLegemiddeladm.Value;
+				opp.__HjelpLegemiddeladmSpecified = true;
+			}
+
+			opp.__EndringFunksjonsnivaa = endringFunksjonsnivaa;
+
+			// The target is resolved only after the block is built, and any existing follow-up
+			// block is replaced.
+			GetTarget<InfoFraSykepleier>().__OpplysningerRelevantOppfolging = opp;
+		}
 
 		/// <summary>
 		/// Setter target til LegemidlerAdministrertVedOverforing
@@ -620,14 +1603,150 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			EpjLegemiddelHandler.AddNextUtlevertLegemiddel(AntEnkeltdoser);
 		}
 
+		/// <summary>
+		/// Targeter infovedAvtaleOmLegemiddeladm
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetInfoAvtaleOmLegemiddeladm()
+		{
+			InfoAvtaleOmLegemiddeladm info = GetTarget<IInfoAvtaleOmLegemiddeladmParent>().InfoAvtaleOmLegemiddeladm;
+			return PushTarget(info);
+		}
 
+		/// <summary>
+		/// Targeterer AvtaleOmAdmLegemidler, må være under InfoAvtaleOmLegemiddeladm
+		/// </summary>
+		public void TargetAvtaleOmAdmLegemidler()
+		{
+			AvtaleOmAdmLegemidler avtale = GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler;
+			PushTarget(avtale);
+		}
 
+		/// <summary>
+		/// Henter AvtaleOmAdmLegemidler
+		/// </summary>
+		/// <param name="avtaleAdmLegemidler"></param>
+		/// <param name="avtaleAdmMultidose"></param>
+		/// <param name="merknad"></param>
+		/// <returns></returns>
+		public bool GetAvtaleOmAdmLegemidler(out bool avtaleAdmLegemidler, out bool avtaleAdmMultidose, out string merknad)
+		{
+			avtaleAdmMultidose = false;
+			avtaleAdmLegemidler = false;
+			merknad = null;
 
+			AvtaleOmAdmLegemidler avtale = GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler;
 
+			// The bool outs default to false, so with no agreement, or with a flag that is not
+			// specified, the result looks like an explicit "no".
+			if (avtale != null)
+			{
+				if (avtale.__AvtaleAdmLegemidlerSpecified)
+					avtaleAdmLegemidler = avtale.__AvtaleAdmLegemidler;
 
+				if (avtale.__AvtaleAdmMultidoseSpecified)
+					avtaleAdmMultidose = avtale.__AvtaleAdmMultidose;
 
+				merknad = avtale.__Merknad;
+			}
 
+			return (avtale != null);
+		}
 
+		/// <summary>
+		/// Legger til AvtaleOmAdmLegemidler og Targeter denne, må være under InfoAvtaleOmLegemiddeladm
+		/// </summary>
+		/// <param name="avtaleAdmLegemidler"></param>
+		/// <param name="avtaleAdmMultidose"></param>
+		/// <param name="merknad"></param>
+		public void AddAvtaleOmAdmLegemidlerTarget(bool avtaleAdmLegemidler, bool avtaleAdmMultidose, string merknad)
+		{
+			AvtaleOmAdmLegemidler avtale = new AvtaleOmAdmLegemidler();
+			avtale.__AvtaleAdmLegemidler = avtaleAdmLegemidler;
+			avtale.__AvtaleAdmLegemidlerSpecified = true;
+			avtale.__AvtaleAdmMultidose = avtaleAdmMultidose;
+			avtale.__AvtaleAdmMultidoseSpecified = true;
+			avtale.__Merknad = merknad;
+
+			// Requires InfoAvtaleOmLegemiddeladm as the current target. The agreement replaces any
+			// earlier one and becomes the new target, which AddAdmInstrukserTarget needs.
+			GetTarget<InfoAvtaleOmLegemiddeladm>().__AvtaleOmAdmLegemidler = avtale;
+			PushTarget(avtale);
+		}
+
+		/// <summary>
+		/// Targeten til AdmInstrukser
+		/// </summary>
+		/// <returns>false hvis admInstrukser ikke finnes</returns>
+		public bool TargetAdmInstrukser()
+		{
+			AdmInstrukser instruks = GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser;
+			return PushTarget(instruks);
+		}
+
+		/// <summary>
+		/// Henter AdmInstrukser
+		/// </summary>
+		/// <param name="utleveringsform"></param>
+		public void GetAdmInstrukser(out string utleveringsform)
+		{
+			utleveringsform = null;
+			AdmInstrukser instruks = GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser;
+
+			if (instruks != null)
+			{
+				utleveringsform = GetCSValue(instruks.__Utleveringsform);
+			}
+		}
+
+		/// <summary>
+		/// Legger til AdmInstrukser og setter target til denne
+		/// </summary>
+		/// <param name="utleveringsform"></param>
+		public void AddAdmInstrukserTarget(string utleveringsform)
+		{
+			AdmInstrukser admInstruks = new AdmInstrukser();
+			admInstruks.__Utleveringsform = GetCS(KithCode.code_9135_LegemiddelUtleveringsform, utleveringsform);
+
+			GetTarget<AvtaleOmAdmLegemidler>().__AdmInstrukser = admInstruks;
+			PushTarget(admInstruks);
+		}
+
+		/// <summary>
+		/// Henter SarskilteTiltak
+		/// </summary>
+		/// <param name="sarskilTiltak"></param>
+		/// <returns>false om ingen finnes</returns>
+		public bool GetNextSarskilteTiltak(out string sarskilTiltak)
+		{
+			AdmInstrukser instruks = GetTarget<AdmInstrukser>();
+			IEnumerator enumerator = instruks.SarskilteTiltakEnum;
+
+			CS tiltak = GetNext<CS>(instruks.__SarskilteTiltakCollection, ref enumerator);
+			// The value of the CS is what signals the end, not the CS itself, so an entry with a
+			// null value also ends the loop.
+			sarskilTiltak = GetCSValue(tiltak);
+
+			// Iteration stops at the first entry whose value is null.
+			return (sarskilTiltak != null);
+		}
+
+		/// <summary>
+		/// Legger til SarskilteTiltak
+		/// </summary>
+		/// <param name="sarskilTiltak"></param>
+		public void AddNextSarskilteTiltak(string sarskilTiltak)
+		{
+			// The code is built before the target is checked, so a code value the code system
+			// rejects throws before anything is attached.
+			CS tiltak = GetCS(KithCode.code_9136_SarskilteTiltak, sarskilTiltak);
+			AdmInstrukser instruks = GetTarget<AdmInstrukser>();
+
+			if (instruks.__SarskilteTiltakCollection == null)
+				instruks.__SarskilteTiltakCollection = new CSCollection();
+
+			instruks.__SarskilteTiltakCollection.Add(tiltak);
+		}
 
 		#endregion
 		#region Tiltaksbeskrivelse
@@ -659,19 +1778,165 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region IverksatteTiltak
 
+		/// <summary>
+		/// Henter neste IverksatteTiltak og Targeter denne
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetNextIverksatteTiltak()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			IEnumerator enumerator = parent.IverksatteTiltakEnum;
 
+			IverksatteTiltak iverk = GetNext<IverksatteTiltak>(parent.__IverksatteTiltakCollection, ref enumerator);
+
+			// There is no step-out first, unlike the TargetNext* methods. Calling this again while
+			// an IverksatteTiltak is targeted looks for the collection on that child instead.
+			return PushTarget(iverk);
+		}
+
+		/// <summary>
+		/// Legger til IverksattTiltak og Targeter denne
+		/// </summary>
+		public void AddIverksatteTiltakTarget()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			if (parent.__IverksatteTiltakCollection == null)
+				parent.__IverksatteTiltakCollection = new IverksatteTiltakCollection();
+
+			IverksatteTiltak iverksattTiltak = new IverksatteTiltak();
+			parent.__IverksatteTiltakCollection.Add(iverksattTiltak);
+
+			PushTarget(iverksattTiltak);
+		}
 		#endregion
 		#region OpplysningerAndreFaggrupper
 
 		#endregion
 		#region AnbefaltViderTiltak
 
+		/// <summary>
+		/// Henter neste AnbefaltVidereTiltak
+		/// </summary>
+		/// <returns>false hvis ingen flere</returns>
+		public bool TargetNextAnbefaltVidereTiltak()
+		{
+			StepOutIfCurrentTargetTypeOf<AnbefaltVidereTiltak>();
+
+			IAnbefaltVidereTiltakCollectionParent parent = GetTarget<IAnbefaltVidereTiltakCollectionParent>();
+			IEnumerator enumerator = parent.AnbefaltVidereTiltakEnum;
+
+			return TargetNext(parent.AnbefaltVidereTiltakCollection, ref enumerator);
+		}
 		#endregion
 		#region InfoMaalforventetRes
 
+		/// <summary>
+		/// Legger til InfoMaalForventetRes og settter target til denne
+		/// </summary>
+		public void AddInfoMaalForventetResTarget()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
 
+			if (parent.__InfoMaalForventetResCollection == null)
+				parent.__InfoMaalForventetResCollection = new InfoMaalForventetResCollection();
 
+			InfoMaalForventetRes info = new InfoMaalForventetRes();
+			parent.__InfoMaalForventetResCollection.Add(info);
 
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Henter nste InfoMaalForventetRes og targeter denne
+		/// </summary>
+		/// <returns>false hvis finnes ikke</returns>
+		public bool TargetNextInfoMaalForventetRes()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoMaalForventetRes>();
+
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			IEnumerator enumerator = parent.InfoMaalForventetResEnum;
+
+			// The enumerator belongs to the parent, so interleaving this loop with
+			// AddInfoMaalForventetResTarget on the same parent shares that state.
+			return TargetNext(parent.InfoMaalForventetResCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter InnholdMaaldokument som er under InfoMaalForventetRes
+		/// </summary>
+		/// <param name="maalForventetResultat"></param>
+		/// <param name="forventetGradMaaloppnaaelse"></param>
+		/// <param name="beskrivelse"></param>
+		/// <param name="kategoriHelsepersonell"></param>
+		/// <param name="forventesOppnaadd"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		public void GetInnholdMaaldokument(out string maalForventetResultat, out string forventetGradMaaloppnaaelse,
+			out string beskrivelse, out string kategoriHelsepersonell, out DateTime? forventesOppnaadd,
+			out DateTime? fraDato, out DateTime? tilDato)
+		{
+			InnholdMaaldokument maal = GetTarget<InfoMaalForventetRes>().__InnholdMaaldokument;
+
+			// These dates are returned without looking at their Specified flags, so unset dates
+			// come back as default DateTime values and not null.
+			tilDato = maal.__TilDato;
+			fraDato = maal.__FraDato;
+			forventesOppnaadd = maal.__ForventesOppnaadd;
+			kategoriHelsepersonell = GetCSValue(maal.__KategoriHelsepersonell);
+			beskrivelse = maal.__Beskrivelse;
+			forventetGradMaaloppnaaelse = GetCVValue(maal.__ForventetGradMaaloppnaaelse);
+			maalForventetResultat = GetCVValue(maal.__MaalForventetResultat);
+		}
+
+		/// <summary>
+		/// Legger til InnholdMaaldokument under InfoMaalForventetRes og targeter denne
+		/// </summary>
+		/// <param name="maalForventetResultat"></param>
+		/// <param name="maalForventetResultatKodeverk"></param>
+		/// <param name="forventetGradMaaloppnaaelse"></param>
+		/// <param name="forventetGradMaaloppnaaelseKodeverk"></param>
+		/// <param name="beskrivelse"></param>
+		/// <param name="kategoriHelsepersonell"></param>
+		/// <param name="forventesOppnaadd"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		public void AddInnholdMaaldokumentTarget(string maalForventetResultat, string maalForventetResultatKodeverk,
+			string forventetGradMaaloppnaaelse, string forventetGradMaaloppnaaelseKodeverk,
+			string beskrivelse, string kategoriHelsepersonell, DateTime? forventesOppnaadd,
+			DateTime? fraDato, DateTime? tilDato)
+		{
+			InnholdMaaldokument maal = new InnholdMaaldokument();
+
+			maal.__MaalForventetResultat = GetCV(maalForventetResultatKodeverk, maalForventetResultat);
+			maal.__ForventetGradMaaloppnaaelse = GetCV(forventetGradMaaloppnaaelseKodeverk, forventetGradMaaloppnaaelse);
+			maal.__Beskrivelse = beskrivelse;
+			maal.__KategoriHelsepersonell = GetCS(KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+
+			if (forventesOppnaadd.HasValue)
+			{
+				maal.__ForventesOppnaadd = forventesOppnaadd.Value;
+				maal.__ForventesOppnaaddSpecified = true;
+			}
+
+			if (fraDato.HasValue)
+			{
+				// Only FraDato goes through GetDateTime. ForventesOppnaadd and TilDato are stored
+				// as given.
+				maal.__FraDato = GetDateTime(fraDato.Value);
+				maal.__FraDatoSpecified = true;
+			}
+
+			if (tilDato.HasValue)
+			{
+				maal.__TilDato = tilDato.Value;
+				maal.__TilDatoSpecified = true;
+			}
+
+			GetTarget<InfoMaalForventetRes>().__InnholdMaaldokument = maal;
+
+			PushTarget(maal);
+		}
 		#endregion
 		#region Ansvarlig
 
@@ -745,23 +2010,306 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Tidsfestet hendelse
 
+		/// <summary>
+		/// Henter TidsfestetHendelse
+		/// </summary>
+		/// <param name="hendelsekode"></param>
+		/// <param name="beskrivelseAvHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="anslag"></param>
+		/// <param name="stedForHendelse"></param>
+		/// <param name="merknad"></param>
+		public void GetTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse,
+			out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+		{
+			stedForHendelse = null;
+			merknad = null;
+			anslag = false;
+			tidspunktForHendelse = null;
+			beskrivelseAvHendelse = null;
+			hendelsekode = null;
 
+			// Every out is cleared up front, so a missing event gives nulls and false with no
+			// exception.
+			TidsfestetHendelse hendelse = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
 
+			if (hendelse != null)
+			{
+				if (hendelse.__StedForHendelse != null)
+					stedForHendelse = hendelse.__StedForHendelse.__StedHendelse;
+
+				merknad = hendelse.__Merknad;
+				anslag = hendelse.__Anslag;
+				tidspunktForHendelse = GetTSValue(hendelse.__TidspunktForHendelse);
+				beskrivelseAvHendelse = hendelse.__BeskrivelseAvHendelse;
+				hendelsekode = GetCVValue(hendelse.__Hendelsekode);
+			}
+		}
+
+		/// <summary>
+		/// Henter neste TidsfestetHendelse
+		/// </summary>
+		/// <param name="hendelsekode"></param>
+		/// <param name="beskrivelseAvHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="anslag"></param>
+		/// <param name="stedForHendelse"></param>
+		/// <param name="merknad"></param>
+		public bool GetNextTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse,
+			out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+		{
+			stedForHendelse = null;
+			merknad = null;
+			anslag = false;
+			tidspunktForHendelse = null;
+			beskrivelseAvHendelse = null;
+			hendelsekode = null;
+
+			ITidsfestetHendelseCollectionParent parent = GetTarget<ITidsfestetHendelseCollectionParent>();
+			IEnumerator enumerator = parent.TidsfestetHendelseEnum;
+
+			TidsfestetHendelse hendelse = GetNext<TidsfestetHendelse>(parent.TidsfestetHendelseCollection, ref enumerator);
+
+			if (hendelse != null)
+			{
+				if (hendelse.__StedForHendelse != null)
+					stedForHendelse = hendelse.__StedForHendelse.__StedHendelse;
+
+				merknad = hendelse.__Merknad;
+				anslag = hendelse.__Anslag;
+				tidspunktForHendelse = GetTSValue(hendelse.__TidspunktForHendelse);
+				beskrivelseAvHendelse = hendelse.__BeskrivelseAvHendelse;
+				hendelsekode = GetCVValue(hendelse.__Hendelsekode);
+			}
+
+			return (hendelse != null);
+		}
+
+		/// <summary>
+		/// Legger til TidsferstetHendelse
+		/// </summary>
+		/// <param name="hendelsekode"></param>
+		/// <param name="hendelseskodeKodeverk"></param>
+		/// <param name="beskrivelseAvHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="anslag"></param>
+		/// <param name="stedForHendelse"></param>
+		/// <param name="merknad"></param>
+		public void AddTidsfestetHendelse(string hendelsekode, string hendelseskodeKodeverk, string beskrivelseAvHendelse,
+			DateTime? tidspunktForHendelse, bool anslag, string merknad, string stedForHendelse)
+		{
+			TidsfestetHendelse hendelse = new TidsfestetHendelse();
+
+			CV hendelsekod = null;
+
+			// Only the code-system ids "9131" and "9121" select a code system. For any other value
+			// the event code is left null.
+			if (hendelseskodeKodeverk == "9131")
+				hendelsekod = GetCV(KithCode.code_9131_TypeHendelse, hendelsekode);
+			else if (hendelseskodeKodeverk == "9121")
+				hendelsekod = GetCV(KithCode.code_9121_Hendelseskode, hendelsekode);
+
+			hendelse.__Hendelsekode = hendelsekod;
+			hendelse.__BeskrivelseAvHendelse = beskrivelseAvHendelse;
+			hendelse.__TidspunktForHendelse = GetTS(tidspunktForHendelse);
+			hendelse.__Anslag = anslag;
+			hendelse.__AnslagSpecified = true;
+			hendelse.__Merknad = merknad;
+
+			// The event is not pushed, so the parent stays the current target for further events.
+			object target = GetTarget();
+
+			if (target is ITidsfestetHendelseParent)
+				((ITidsfestetHendelseParent)target).TidsfestetHendelse = hendelse;
+			else if (target is ITidsfestetHendelseCollectionParent)
+			{
+				ITidsfestetHendelseCollectionParent parent =
+						(ITidsfestetHendelseCollectionParent)target;
+
+				if (parent.TidsfestetHendelseCollection == null)
+					parent.TidsfestetHendelseCollection = new TidsfestetHendelseCollection();
+
+				parent.TidsfestetHendelseCollection.Add(hendelse);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(ITidsfestetHendelseParent),
+					typeof(ITidsfestetHendelseCollectionParent));
+		}
 		#endregion
 		#region Venter på
 
+		/// <summary>
+		/// Henter UtskrevetTil
+		/// </summary>
+		/// <param name="uttilstand"></param>
+		/// <param name="uttilstandKodeverk"></param>
+		/// <param name="utTil"></param>
+		/// <param name="utTilKodeverk"></param>
+		/// <param name="merknad"></param>
+		public void GetUtskrevetTil(out string uttilstand, out string uttilstandKodeverk,
+			out string utTil, out string utTilKodeverk, out string merknad)
+		{
+			MeldingOmUtskrevetPasient parent = GetTarget<MeldingOmUtskrevetPasient>();
 
+			// Requires MeldingOmUtskrevetPasient as the target and an UtskrevetTil below it,
+			// because it is dereferenced without a null check.
+			GetCV(parent.__UtskrevetTil.__Uttilstand, out uttilstand, out uttilstandKodeverk);
+			GetCV(parent.__UtskrevetTil.__UtTil, out utTil, out utTilKodeverk);
+
+			merknad = parent.__UtskrevetTil.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til UtskrevetTil
+		/// </summary>
+		/// <param name="uttilstand"></param>
+		/// <param name="uttilstandKodeverk"></param>
+		/// <param name="utTil"></param>
+		/// <param name="utTilKodeverk"></param>
+		/// <param name="merknad"></param>
+		public void AddUtskrevetTil(string uttilstand, string uttilstandKodeverk,
+			string utTil, string utTilKodeverk, string merknad)
+		{
+			MeldingOmUtskrevetPasient parent = GetTarget<MeldingOmUtskrevetPasient>();
+			UtskrevetTil utskrevetTil = new UtskrevetTil();
+
+			utskrevetTil.__Uttilstand = GetCV(uttilstandKodeverk, uttilstand);
+			utskrevetTil.__UtTil = GetCV(utTilKodeverk, utTil);
+			utskrevetTil.__Merknad = merknad;
+
+			parent.__UtskrevetTil = utskrevetTil;
+		}
 		#endregion
 		#region Helsefaglige oppgaver
 
+		/// <summary>
+		/// Henter neste OpplysningOpphold
+		/// </summary>
+		/// <returns>false hvis det ikke finnes flere</returns>
+		public bool TargetNextOpplysningOpphold()
+		{
+			StepOutIfCurrentTargetTypeOf<OpplysningOpphold>();
+
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+			IEnumerator enumerator = target.OpplysningOppholdEnum;
+
+			return TargetNext(target.__OpplysningOppholdCollection, ref enumerator);
+		}
 
 
 		#endregion
 		#region Kontrolltime
 
+		/// <summary>
+		/// Henter neste InfoKontrolltime
+		/// </summary>
+		public bool TargetNextInfoKontrolltime()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoKontrolltime>();
 
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+			IEnumerator enumerator = target.InfoKontrolltimeEnum;
 
+			return TargetNext(target.__InfoKontrolltimeCollection, ref enumerator);
+		}
 
+		/// <summary>
+		/// Henter neste InfomasjonKontrolltime
+		/// </summary>
+		/// <param name="hasInformasjonOmTime"></param>
+		/// <param name="hasKontrolltimeBestilt"></param>
+		/// <returns></returns>
+		public bool GetNextInfoKontrolltime(out bool hasInformasjonOmTime, out bool hasKontrolltimeBestilt)
+		{
+			hasKontrolltimeBestilt = false;
+			hasInformasjonOmTime = false;
+
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+			IEnumerator enumerator = target.InfoKontrolltimeEnum;
+
+			InfoKontrolltime kontrolltime = GetNext<InfoKontrolltime>(target.__InfoKontrolltimeCollection, ref enumerator);
+
+			if (kontrolltime != null)
+			{
+				// These only report whether the sub-elements exist. Their content is read with
+				// GetInformasjonOmTime.
+				hasKontrolltimeBestilt = (kontrolltime.__KontrolltimeBestill != null);
+				hasInformasjonOmTime = (kontrolltime.__InformasjonOmTime != null);
+			}
+
+			return (kontrolltime != null);
+		}
+
+		/// <summary>
+		/// Henter InformasjonOmTime
+		/// </summary>
+		/// <param name="bestiltKontrolltime"></param>
+		/// <param name="tidspunktTime"></param>
+		/// <param name="varighet"></param>
+		/// <param name="stedTime"></param>
+		/// <param name="pasientInformert"></param>
+		/// <param name="parorendeInformert"></param>
+		public void GetInformasjonOmTime(out bool bestiltKontrolltime, out DateTime? tidspunktTime,
+			out string varighet, out string stedTime, out bool pasientInformert, out bool parorendeInformert)
+		{
+			parorendeInformert = false;
+			pasientInformert = false;
+
+			InformasjonOmTime info = GetTarget<InfoKontrolltime>().__InformasjonOmTime;
+
+			bestiltKontrolltime = info.__BestiltKontrolltime;
+			// The time is read without its Specified flag.
+			tidspunktTime = info.__TidspunktTime;
+			varighet = info.__Varighet;
+			stedTime = info.__StedTime;
+
+			InformertOm informert = info.__InformertOm;
+
+			if (informert != null)
+			{
+				pasientInformert = informert.__PasientInformert;
+				parorendeInformert = informert.__ParorendeInformert;
+			}
+		}
+
+		/// <summary>
+		/// Legger til InformasjonOmTime
+		/// </summary>
+		/// <param name="bestiltKontrolltime"></param>
+		/// <param name="tidspunktTime"></param>
+		/// <param name="varighet"></param>
+		/// <param name="stedTime"></param>
+		/// <param name="pasientInformert"></param>
+		/// <param name="parorendeInformert"></param>
+		public void AddInformasjonOmTime(bool bestiltKontrolltime, DateTime? tidspunktTime,
+			string varighet, string stedTime, bool pasientInformert, bool parorendeInformert)
+		{
+			InformasjonOmTime info = new InformasjonOmTime();
+
+			info.__BestiltKontrolltime = bestiltKontrolltime;
+			info.__BestiltKontrolltimeSpecified = true;
+
+			if (tidspunktTime.HasValue)
+			{
+				info.__TidspunktTime = tidspunktTime.Value;
+				info.__TidspunktTimeSpecified = true;
+			}
+
+			info.__Varighet = varighet;
+			info.__StedTime = stedTime;
+			// InformertOm is always written with both flags set, so false values are still sent
+			// explicitly.
+			InformertOm informert = new InformertOm();
+			informert.__ParorendeInformert = parorendeInformert;
+			informert.__ParorendeInformertSpecified = true;
+
+			informert.__PasientInformert = pasientInformert;
+			informert.__PasientInformertSpecified = true;
+
+			info.__InformertOm = informert;
+
+			GetTarget<InfoKontrolltime>().__InformasjonOmTime = info;
+		}
 		#endregion
 		#region Tilknyttet enhet
 
@@ -772,11 +2320,91 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		/// <summary>
+		/// Targeter neste InfoIPLOSrelevantInformasjon
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetInfoIPLOSrelevantInformasjon()
+		{
+			InfoIPLOSrelevantInformasjon info = GetTarget<OverforingMedisinskeOpplysninger>().__InfoIPLOSrelevantInformasjon;
+			return PushTarget(info);
+		}
+		/// <summary>
+		/// Legger til InfoIPLOSrelevantInformasjon, og settter target til den
+		/// </summary>
+		public void AddInfoIPLOSrelevantInformasjonTarget()
+		{
+			OverforingMedisinskeOpplysninger parent = GetTarget<OverforingMedisinskeOpplysninger>();
+			parent.__InfoIPLOSrelevantInformasjon = new InfoIPLOSrelevantInformasjon();
 
+			PushTarget(parent.__InfoIPLOSrelevantInformasjon);
+		}
 
+		/// <summary>
+		/// Targeter TidsfestetHendelse
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetTidsfestetHendelse()
+		{
+			TidsfestetHendelse hendelse = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
+			return PushTarget(hendelse);
+		}
 
+		/// <summary>
+		/// Targeter neste TidsfestetHendelse
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextTidsfestetHendelse()
+		{
+			StepOutIfCurrentTargetTypeOf<TidsfestetHendelse>();
 
+			ITidsfestetHendelseCollectionParent parent = GetTarget<ITidsfestetHendelseCollectionParent>();
+			IEnumerator enumerator = parent.TidsfestetHendelseEnum;
 
+			return TargetNext(parent.TidsfestetHendelseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Targeter neste MedisinskDiagnose
+		/// </summary>
+		public void TargetNextMedisinskDiagnose()
+		{
+			StepOutIfCurrentTargetTypeOf<MedisinskDiagnose>();
+
+			IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+			IEnumerator enumerator = parent.MedisinskDiagnoseEnum;
+
+			// The bool result of TargetNext is discarded, so callers cannot see the end of the
+			// collection from this method.
+			TargetNext(parent.MedisinskDiagnoseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legger til AnbefaltViderTiltak i collection og targeter denne
+		/// </summary>
+		public void AddAnbefaltVidereTiltakTarget()
+		{
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
+			if (parent.__AnbefaltVidereTiltakCollection == null)
+				parent.__AnbefaltVidereTiltakCollection = new AnbefaltVidereTiltakCollection();
+
+			AnbefaltVidereTiltak anbefaltVidereTiltak = new AnbefaltVidereTiltak();
+			parent.__AnbefaltVidereTiltakCollection.Add(anbefaltVidereTiltak);
+
+			PushTarget(anbefaltVidereTiltak);
+		}
+
+		/// <summary>
+		/// Legger til Medisinsk faglig opplysning og Targeter denne
+		/// </summary>
+		public void AddMedisinskfagligeOpplysningerTarget()
+		{
+			IMedisinskfagligeOpplysningerParent parent = GetTarget<IMedisinskfagligeOpplysningerParent>();
+			MedisinskfagligeOpplysninger medisinskfaglige = new MedisinskfagligeOpplysninger();
+
+			parent.MedisinskfagligeOpplysninger = medisinskfaglige;
+			PushTarget(medisinskfaglige);
+		}
 
 		#endregion
 
@@ -932,14 +2560,93 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#region IPlos tidsperiode diagnose
 
+		/// <summary>
+		/// Henter nesete TidsperiodeDiagnose sin collection
+		/// </summary>
+		/// <returns>false hvis ikke finnes</returns>
+		public bool TargetNextTidsperiodeDiagnose()
+		{
+			StepOutIfCurrentTargetTypeOf<TidsperiodeDiagnose>();
 
+			InfoIPLOSrelevantInformasjon target = GetTarget<InfoIPLOSrelevantInformasjon>();
 
+			IEnumerator enumerator = target.TidsperiodeDiagnoseEnum;
+			return TargetNext(target.__TidsperiodeDiagnoseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legger til TidsperiodeDiagnose og targeter denne
+		/// </summary>
+		/// <param name="startdatoDiagnose"></param>
+		/// <param name="sluttdatoDiagnose"></param>
+		public void AddTidsperiodeDiagnoseTarget(DateTime startdatoDiagnose, DateTime? sluttdatoDiagnose)
+		{
+			TidsperiodeDiagnose diagnose = new TidsperiodeDiagnose();
+
+			diagnose.__StartdatoDiagnose = startdatoDiagnose;
+			diagnose.__StartdatoDiagnoseSpecified = true;
+
+			// A missing end date stores default(DateTime) with the flag false, so the placeholder
+			// is never serialized and reads back as null.
+			diagnose.__SluttdatoDiagnose = sluttdatoDiagnose ?? default(DateTime);
+			diagnose.__SluttdatoDiagnoseSpecified = sluttdatoDiagnose.HasValue;
+
+			InfoIPLOSrelevantInformasjon info = GetTarget<InfoIPLOSrelevantInformasjon>();
+			CollectionHelper.InitCollection(ref info.__TidsperiodeDiagnoseCollection);
+			info.__TidsperiodeDiagnoseCollection.Add(diagnose);
+			PushTarget(diagnose);
+		}
+
+		/// <summary>
+		/// Henter TidsperiodeDiagnose
+		/// </summary>
+		/// <param name="startdatoDiagnose"></param>
+		/// <param name="sluttdatoDiagnose"></param>
+		public void GetTidsperiodeDiagnose(out DateTime startdatoDiagnose, out DateTime? sluttdatoDiagnose)
+		{
+			TidsperiodeDiagnose diagnose = GetTarget<TidsperiodeDiagnose>();
+
+			startdatoDiagnose = diagnose.__StartdatoDiagnose;
+			// The flag, not the stored value, decides whether an end date exists.
+			sluttdatoDiagnose = diagnose.__SluttdatoDiagnoseSpecified ? diagnose.__SluttdatoDiagnose : (DateTime?)null;
+		}
 
 		#endregion
 
 		#region Konsultasjon
 
+		/// <summary>
+		/// Henter InnholdKonsultasjon
+		/// </summary>
+		/// <param name="typeInnholdKonsultasjon"></param>
+		/// <param name="merknad"></param>
+		public void GetInnholdKonsultasjon(out string typeInnholdKonsultasjon,
+			out string merknad)
+		{
+			// Requires a Konsultasjon target with InnholdKonsultasjon present.
+			InnholdKonsultasjon innholdKons = GetTarget<Konsultasjon>().__InnholdKonsultasjon;
 
+			typeInnholdKonsultasjon = GetCSValue(innholdKons.__TypeInnholdKonsultasjon);
+			merknad = innholdKons.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til InnholdKonsultasjon
+		/// </summary>
+		/// <param name="typeInnholdKonsultasjon"></param>
+		/// <param name="merknad"></param>
+		public void AddInnholdKonsultasjon(string typeInnholdKonsultasjon, string merknad)
+		{
+			Konsultasjon kons = GetTarget<Konsultasjon>();
+			InnholdKonsultasjon innholdKons = new InnholdKonsultasjon();
+
+			innholdKons.__TypeInnholdKonsultasjon = GetCS(KithCode.code_9137_TypeInnholdKonsultasjonsmelding,
+				typeInnholdKonsultasjon);
+
+			innholdKons.__Merknad = merknad;
+
+			kons.__InnholdKonsultasjon = innholdKons;
+		}
 
 		#endregion
 	}

@@ -1,6 +1,6 @@
 // Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
-// message were not in the first commit; the roots carry no members but Pasientlogistikk's notices, which its handler
-// reads and adds (the notices' content waits with the PO component's classes, README).
+// message were not in the first commit; the roots carry no members but Pasientlogistikk's notices and dispatch
+// information, which its handler reads and adds (the rest of the notices' content waits with the PO component's classes, README).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;
@@ -11,44 +11,46 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 {
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class HelseopplysningerVedSoknad : ConvertToTypeBase
+    public partial class HelseopplysningerVedSoknad : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Innleggelsesrapport : ConvertToTypeBase
+    public partial class Innleggelsesrapport : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Konsultasjon : ConvertToTypeBase
+    public partial class Konsultasjon : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class MeldingFravar : ConvertToTypeBase
+    public partial class MeldingFravar : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OrienteringOmTjenestetilbud : ConvertToTypeBase
+    public partial class OrienteringOmTjenestetilbud : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OverforingMedisinskeOpplysninger : ConvertToTypeBase
+    public partial class OverforingMedisinskeOpplysninger : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Pasientlogistikk : ConvertToTypeBase
+    public partial class Pasientlogistikk : ConvertToTypeBase, IInformasjonOmForsendelsenParent
     {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
         [XmlElement(Type = typeof(OrienteringOmDod), ElementName = "OrienteringOmDod", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public OrienteringOmDod __OrienteringOmDod;
         [XmlElement(Type = typeof(MeldingOmUtskrevetPasient), ElementName = "MeldingOmUtskrevetPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -59,46 +61,49 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public AvmeldingUtskrivningsklarPasient __AvmeldingUtskrivningsklarPasient;
         [XmlElement(Type = typeof(MeldingInnlagtPasient), ElementName = "MeldingInnlagtPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
         public MeldingInnlagtPasient __MeldingInnlagtPasient;
+
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class OrienteringOmDod
+    public partial class OrienteringOmDod
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingOmUtskrevetPasient
+    public partial class MeldingOmUtskrevetPasient
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingUtskrivningsklarPasient
+    public partial class MeldingUtskrivningsklarPasient
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class AvmeldingUtskrivningsklarPasient
+    public partial class AvmeldingUtskrivningsklarPasient
     {
     }
 
     /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
     /// PO component's classes).</summary>
     [Serializable]
-    public class MeldingInnlagtPasient
+    public partial class MeldingInnlagtPasient
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class TverrfagligEpikrise : ConvertToTypeBase
+    public partial class TverrfagligEpikrise : ConvertToTypeBase
     {
     }
 }

@@ -1,7 +1,7 @@
 // Gap: the PO component 1.6 dispatch information (InformasjonOmForsendelsen, its request Foresporsel and the parent
 // interface the base's InformasjonOmForsendelsen members target), absent from the first commit; written from those
 // members in the Legemidler classes' form. The elements stand in the po namespace that poKomponentHandlerBase writes;
-// the message root carries the dispatch information.
+// each message root carries the dispatch information.
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;
@@ -70,5 +70,53 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public string Begrunnelse { get { return __Begrunnelse; } set { __Begrunnelse = value; } }
         [XmlIgnore]
         public string RefDokIdForesp { get { return __RefDokIdForesp; } set { __RefDokIdForesp = value; } }
+    }
+
+    public partial class HelseopplysningerVedSoknad : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    public partial class Innleggelsesrapport : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    public partial class Konsultasjon : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    public partial class OrienteringOmTjenestetilbud : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    public partial class OverforingMedisinskeOpplysninger : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    public partial class TverrfagligEpikrise : IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
     }
 }

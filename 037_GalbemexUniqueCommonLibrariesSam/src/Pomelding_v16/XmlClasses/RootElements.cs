@@ -11,13 +11,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 {
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class HelseopplysningerVedSoknad : ConvertToTypeBase
+    public partial class HelseopplysningerVedSoknad : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Innleggelsesrapport : ConvertToTypeBase
+    public partial class Innleggelsesrapport : ConvertToTypeBase
     {
     }
 
@@ -29,7 +29,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OrienteringOmTjenestetilbud : ConvertToTypeBase
+    public partial class OrienteringOmTjenestetilbud : ConvertToTypeBase
     {
     }
 
