@@ -137,52 +137,571 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		// ----------------------------------
+		// InformasjonOmForsendelsen methods
+		// ----------------------------------
+		public void TargetInformasjonOmForsendelsen()
+		{
+			// The parent's child is pushed as found. GetInformasjonOmForsendelsen and
+			// GetForesporsel below expect it on top.
+			IInformasjonOmForsendelsenParent target = GetTarget<IInformasjonOmForsendelsenParent>();
+
+			PushTarget(target.InformasjonOmForsendelsen);
+		}
+
+		/// <summary>
+		/// has_Foresporsel tells the caller whether GetForesporsel can be called; that method
+		/// throws when the child is absent.
+		/// </summary>
+		public void GetInformasjonOmForsendelsen(out string forsendelsesstatus, out bool? forbeholdOmVideresending, out bool? svarPaaForesporsel, out bool has_Foresporsel)
+		{
+			InformasjonOmForsendelsen target = GetTarget<InformasjonOmForsendelsen>();
+
+			// A value-type element counts only when its Specified flag is set. An unset flag reads
+			// as null, not as false.
+			forbeholdOmVideresending = target.__ForbeholdOmVideresendingSpecified ? (bool?)target.__ForbeholdOmVideresending : null;
+			svarPaaForesporsel = target.__SvarPaaForesporselSpecified ? (bool?)target.__SvarPaaForesporsel : null;
+			forsendelsesstatus = GetCSValue(target.__Forsendelsesstatus);
+			has_Foresporsel = target.__Foresporsel != null;
+		}
+
+		/// <summary>
+		/// Replaces any existing InformasjonOmForsendelsen on the parent, then pushes the new node.
+		/// AddForesporsel needs this node on top.
+		/// </summary>
+		public void AddInformasjonOmForsendelsen(string forsendelsesstatus, bool? forbeholdOmVideresending, bool? svarPaaForesporsel)
+		{
+		    IInformasjonOmForsendelsenParent target = GetTarget<IInformasjonOmForsendelsenParent>();
+
+			InformasjonOmForsendelsen addTarget = new InformasjonOmForsendelsen();
+
+			CS forsendelsesstatusCS = GetCS(MessageCode.KithCode.code_7309_tjenestetype, forsendelsesstatus);
+			addTarget.__Forsendelsesstatus = forsendelsesstatusCS;
+			// With XmlSerializer, a bool element is written only when its Specified flag is true.
+			// A null argument therefore leaves the element out of the message.
+			if (forbeholdOmVideresending != null)
+			{
+				addTarget.__ForbeholdOmVideresending = forbeholdOmVideresending.Value;
+				addTarget.__ForbeholdOmVideresendingSpecified = true;
+			}
+			if (svarPaaForesporsel != null)
+			{
+				addTarget.__SvarPaaForesporsel = svarPaaForesporsel.Value;
+				addTarget.__SvarPaaForesporselSpecified = true;
+			}
+
+			target.InformasjonOmForsendelsen = addTarget;
+
+			PushTarget(addTarget);
+		}
+
+
+
+
+
+		// --------------------------------
+		// TilleggsopplysningPasient methods
+		// --------------------------------
+		public bool GetTilleggsopplysningPasient(out string sivilStatus, out bool? borAlene, out string sprak)
+		{
+			ITilleggsopplysningPasientParent tilleggsopplysningPasientParent = GetTarget<ITilleggsopplysningPasientParent>();
+
+			TilleggsopplysningPasient target = tilleggsopplysningPasientParent.TilleggsopplysningPasient;
+			// An absent node is not an error here. All outputs are set to null and false is
+			// returned, so the caller can skip the section.
+			if (target == null) { sprak = null; borAlene = null; sivilStatus = null; return false; }
+
+			sivilStatus = GetCSValue(target.__SivilStatus);
+			// Read without checking the Specified flag, so an omitted element comes back as the
+			// property's default value.
+			borAlene = target.__BorAlene;
+			sprak = GetCSValue(target.__Sprak);
+
+			return true;
+		}
+
+		public void AddTilleggsopplysningPasient(string sivilStatus, bool? borAlene, string sprak)
+		{
+			ITilleggsopplysningPasientParent tilleggsopplysningPasientParent = GetTarget<ITilleggsopplysningPasientParent>();
+
+			TilleggsopplysningPasient addTarget = new TilleggsopplysningPasient();
+
+			addTarget.__SivilStatus = GetCS(MessageCode.KithCode.code_8724_JuridiskSivilstatus, sivilStatus);
+			// borAlene is written only when given. A null keeps the element out of the XML.
+			if (borAlene != null)
+			{
+				addTarget.__BorAlene = borAlene.Value;
+				addTarget.__BorAleneSpecified = true;
+			}
+			addTarget.__Sprak = GetCS(MessageCode.KithCode.code_3303_Spraak, sprak);
+
+			// Overwrites any previous value and does not push. The parent stays the current
+			// target.
+			tilleggsopplysningPasientParent.TilleggsopplysningPasient = addTarget;
+		}
 
 
 
 
 
 
+		// --------------------- 
+		// KontaktpersonHelsepersonell methods
+		// ---------------------
+		public bool TargetNextKontaktpersonHelsepersonell()
+		{
+            // Steps out of the previous contact person so the collection parent is on top before
+            // GetTarget.
+            StepOutIfCurrentTargetTypeOf<KontaktpersonHelsepersonell>();
+			IKontaktpersonHelsepersonellCollectionParent target = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = target.KontaktpersonHelsepersonellCollectionEnum;
+			// Walks the collection through the enumerator stored on the parent. Each true result
+			// leaves the next contact person pushed.
+			return TargetNext(target.KontaktpersonHelsepersonellCollection, ref enumerator);
+		}
+
+		public void GetKontaktpersonHelsepersonell(out string merknad)
+		{
+			KontaktpersonHelsepersonell target = GetTarget<KontaktpersonHelsepersonell>();
+
+			merknad = target.__Merknad;
+		}
+
+		public void AddKontaktpersonHelsepersonell(string merknad)
+		{
+			IKontaktpersonHelsepersonellCollectionParent target = GetTarget<IKontaktpersonHelsepersonellCollectionParent>();
+
+			KontaktpersonHelsepersonell addTarget = new KontaktpersonHelsepersonell();
+
+			addTarget.__Merknad = merknad;
+
+			// The list is created lazily on the first add, so it stays null while nothing has been
+			// added.
+			if (target.KontaktpersonHelsepersonellCollection == null)
+			{
+				target.KontaktpersonHelsepersonellCollection = new System.Collections.ArrayList();
+			}
+			target.KontaktpersonHelsepersonellCollection.Add(addTarget);
+
+			// Pushed so that the caller can fill in the person under it.
+			PushTarget(addTarget);
+		}
+
+
+		// ----------------------
+		// AnsvarForRapport methods
+		// ----------------------
+		public bool TargetNextAnsvarForRapport()
+		{
+            // Steps out of the previous report item before locating the collection parent.
+            StepOutIfCurrentTargetTypeOf<AnsvarForRapport>();
+			IAnsvarForRapportCollectionParent target = GetTarget<IAnsvarForRapportCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = target.AnsvarForRapportCollectionEnum;
+			return TargetNext(target.AnsvarForRapportCollection, ref enumerator);
+		}
+
+		public void GetAnsvarForRapport(out DateTime? godkjentDato, out string typeRelasjon, out string merknad)
+		{
+			AnsvarForRapport target = GetTarget<AnsvarForRapport>();
+
+			// Read directly, with no check of the Specified flag.
+			godkjentDato = target.__GodkjentDato;
+			typeRelasjon = GetCVValue(target.__TypeRelasjon);
+			merknad = target.__Merknad;
+		}
+
+		public void AddAnsvarForRapport(DateTime? godkjentDato, string typeRelasjon, string merknad)
+		{
+			IAnsvarForRapportCollectionParent target = GetTarget<IAnsvarForRapportCollectionParent>();
+
+			AnsvarForRapport addTarget = new AnsvarForRapport();
+
+			// The date is normalised by GetDateTime and flagged as present only when given.
+			if (godkjentDato != null)
+			{
+				addTarget.__GodkjentDato = GetDateTime(godkjentDato.Value);
+				addTarget.__GodkjentDatoSpecified = true;
+			}
+			addTarget.__TypeRelasjon = GetCV(MessageCode.KithCode.code_8254_TypeRelasjon, typeRelasjon);
+			addTarget.__Merknad = merknad;
+
+			if (target.AnsvarForRapportCollection == null)
+			{
+				target.AnsvarForRapportCollection = new System.Collections.ArrayList();
+			}
+			target.AnsvarForRapportCollection.Add(addTarget);
+
+			// The new item becomes the current target for the nested content.
+			PushTarget(addTarget);
+		}
+
+
+		// ----------------------
+		// SendtDokument methods
+		// ----------------------
+		public bool GetNextSendtDokument(out string opplysning, out bool jaNei, out DateTime? datoSendt, out string typeMottager, out string navnMottager, out string merknad)
+		{
+			// Unlike the TargetNext methods, this one reads fields directly and pushes nothing.
+			// The parent stays on top between calls.
+			ISendtDokumentCollectionParent parent = GetTarget<ISendtDokumentCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.SendDokumentCollectionEnum;
+			SendtDokument target = GetNext<SendtDokument>(parent.SendDokumentCollection, ref enumerator);
+			// At the end of the collection every output is reset and false is returned. Loops
+			// should stop on false rather than test the outputs.
+			if (target == null) {merknad = null; navnMottager = null; typeMottager = null; datoSendt = null; jaNei = false; opplysning = null; return false;}
+
+			merknad = target.__Merknad;
+			navnMottager = target.__NavnMottaker;
+			typeMottager = GetCVValue(target.__TypeMottaker);
+			datoSendt = target.__DatoSendtSpecified ? (DateTime?)target.__DatoSendt : null;
+			// An unflagged jaNei reads as false. Absent and false cannot be told apart here.
+			jaNei = target.__JaNeiSpecified ? target.__JaNei : false;
+			opplysning = GetCVValue(target.__Opplysning);
+
+			return true;
+		}
+
+		public void AddSendtDokument(string opplysning, bool jaNei, DateTime? datoSendt, string typeMottager, string navnMottager, string merknad)
+		{
+			ISendtDokumentCollectionParent target = GetTarget<ISendtDokumentCollectionParent>();
+
+			SendtDokument addTarget = new SendtDokument();
+
+			addTarget.__Opplysning = GetCV(MessageCode.KithCode.code_8329_Dokumenttype, opplysning);
+			// jaNei is always written, so a document read back always has a value.
+			addTarget.__JaNei = jaNei;
+			addTarget.__JaNeiSpecified = true;
+			if (datoSendt != null)
+			{
+				addTarget.__DatoSendt = GetDateTime(datoSendt.Value);
+				addTarget.__DatoSendtSpecified = true;
+			}
+			addTarget.__TypeMottaker = GetCV(MessageCode.KithCode.code_8330_Adressat, typeMottager);
+			addTarget.__NavnMottaker = navnMottager;
+			addTarget.__Merknad = merknad;
+
+			// The list is created on first add and the parent stays the current target.
+			if (target.SendDokumentCollection == null)
+			{
+				target.SendDokumentCollection = new System.Collections.ArrayList();
+			}
+			target.SendDokumentCollection.Add(addTarget);
+		}
+
+
+		// ---------------------------
+		// EksisterendeTjeneste methods
+		// ---------------------------
+		public bool GetNextEksisterendeTjeneste(out string iPlosTjenestetype, out string betegnelseTjeneste, out bool privatTjeneste, out string tjenestenLevertAv, out string opplysningerOmTjenesten, out string antallEnheter, out string enhet, out DateTime? startDato, out DateTime? sluttDato, out string merknad)
+		{
+			// Reads the next service item without pushing it.
+			IEksisterendeTjenesteCollectionParent target = GetTarget<IEksisterendeTjenesteCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = target.EksisterendeTjenesteCollectionEnum;
+			EksisterendeTjeneste nextTarget = GetNext<EksisterendeTjeneste>(target.EksisterendeTjenesteCollection, ref enumerator);
+			// End of collection: all outputs are reset and false is returned.
+			if (nextTarget == null) {merknad = null; sluttDato = null; startDato = null; enhet = null; antallEnheter = null; opplysningerOmTjenesten = null; tjenestenLevertAv = null; privatTjeneste = false; betegnelseTjeneste = null; iPlosTjenestetype = null; return false;}
+
+			merknad = nextTarget.__Merknad;
+			sluttDato = nextTarget.__SluttdatoSpecified ? (DateTime?)nextTarget.__Sluttdato : null;
+			startDato = nextTarget.__StartdatoSpecified ? (DateTime?)nextTarget.__Startdato : null;
+			enhet = nextTarget.__Enhet;
+			// The decimal is returned as a string through GetDecimal, and only when flagged.
+			// Otherwise the output is null.
+			antallEnheter = nextTarget.__AntallEnheterSpecified ? GetDecimal(nextTarget.__AntallEnheter) : null;
+			opplysningerOmTjenesten = nextTarget.__OpplysningerOmTjenesten;
+			tjenestenLevertAv = nextTarget.__TjenestenLevertAv;
+			// An unflagged privatTjeneste reads as false.
+			privatTjeneste = nextTarget.__PrivatTjenesteSpecified ? nextTarget.__PrivatTjeneste : false;
+			betegnelseTjeneste = nextTarget.__BetegnelseTjeneste;
+			iPlosTjenestetype = GetCVValue(nextTarget.__IPLOStjenestetype);
+
+			return true;
+		}
+
+		public void AddEksisterendeTjeneste(string iPlosTjenestetype, string betegnelseTjeneste, bool privatTjeneste, string tjenestenLevertAv, string opplysningerOmTjenesten, string antallEnheter, string enhet, DateTime? startDato, DateTime? sluttDato, string merknad)
+		{
+			IEksisterendeTjenesteCollectionParent target = GetTarget<IEksisterendeTjenesteCollectionParent>();
+
+			EksisterendeTjeneste addTarget = new EksisterendeTjeneste();
+
+			addTarget.__IPLOStjenestetype = GetCV(MessageCode.KithCode.code_9151_iPLOSTjenestetype, iPlosTjenestetype);
+			addTarget.__BetegnelseTjeneste = betegnelseTjeneste;
+			// privatTjeneste is a plain bool, so it is always marked as specified.
+			addTarget.__PrivatTjeneste = privatTjeneste;
+			addTarget.__PrivatTjenesteSpecified = true;
+			addTarget.__TjenestenLevertAv = tjenestenLevertAv;
+			addTarget.__OpplysningerOmTjenesten = opplysningerOmTjenesten;
+			// The unit count is always marked as specified, whatever antallEnheter holds, so the
+			// element is always written.
+			addTarget.__AntallEnheter = GetDecimal(antallEnheter);
+			addTarget.__AntallEnheterSpecified = true;
+			addTarget.__Enhet = enhet;
+			if (startDato != null)
+			{
+				addTarget.__Startdato = GetDateTime(startDato.Value);
+				addTarget.__StartdatoSpecified = true;
+			}
+			if (sluttDato != null)
+			{
+				addTarget.__Sluttdato = GetDateTime(sluttDato.Value);
+				addTarget.__SluttdatoSpecified = true;
+			}
+			addTarget.__Merknad = merknad;
+
+			if (target.EksisterendeTjenesteCollection == null)
+			{
+				target.EksisterendeTjenesteCollection = new System.Collections.ArrayList();
+			}
+			target.EksisterendeTjenesteCollection.Add(addTarget);
+		}
 
 
 
 
 
+		// ----------------------------
+		// InfoMedisinskDiagnose methods
+		// ----------------------------
+		public bool TargetInfoMedisinskDiagnose()
+		{
+			// Pushes the single InfoMedisinskDiagnose child of the parent. The bool result of
+			// PushTarget is passed on, so the caller learns whether a node was pushed.
+			IInfoMedisinskDiagnoseParent parent = GetTarget<IInfoMedisinskDiagnoseParent>();
+
+			InfoMedisinskDiagnose target = parent.InfoMedisinskDiagnose;
+
+			return (PushTarget(target));
+		}
+
+		public bool TargetNextInfoMedisinskDiagnose()
+		{
+            // Pops the previous diagnosis block so the collection parent is back on top.
+            StepOutIfCurrentTargetTypeOf<InfoMedisinskDiagnose>();
+			IInfoMedisinskDiagnoseCollectionParent parent = GetTarget<IInfoMedisinskDiagnoseCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.InfoMedisinskDiagnoseEnum;
+			return TargetNext(parent.InfoMedisinskDiagnoseCollection, ref enumerator);
+		}
+
+		public void AddInfoMedisinskDiagnoseTarget()
+		{
+			// The current target may be either a parent holding one InfoMedisinskDiagnose or one
+			// holding a collection. Which kind decides whether the new node replaces or is
+			// appended.
+			object parent = GetTarget();
+
+			InfoMedisinskDiagnose target = new InfoMedisinskDiagnose();
+
+			if (parent is IInfoMedisinskDiagnoseParent)
+			{
+				((IInfoMedisinskDiagnoseParent)parent).InfoMedisinskDiagnose = target;
+			}
+			else if (parent is IInfoMedisinskDiagnoseCollectionParent)
+			{
+				IInfoMedisinskDiagnoseCollectionParent collectionParent = (IInfoMedisinskDiagnoseCollectionParent)parent;
+
+				if (collectionParent.InfoMedisinskDiagnoseCollection == null)
+				{
+					collectionParent.InfoMedisinskDiagnoseCollection = new System.Collections.ArrayList();
+				}
+
+				collectionParent.InfoMedisinskDiagnoseCollection.Add(target);
+			}
+			else
+			{
+				// Any other current target is a usage error. The exception names both accepted
+				// parent types.
+				throw new InvalidTargetException(parent.GetType(), typeof(IInfoMedisinskDiagnoseParent), typeof(IInfoMedisinskDiagnoseCollectionParent));
+			}
+
+			// The new node is pushed in all accepted cases, so the diagnoses can be added under
+			// it.
+			PushTarget(target);
+		}
 
 
+		public void GetMedisinskDiagnose(out bool hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk, out string diagnoseBeskrivelse)
+		{
+			// hovedDiagnose defaults to false when the flag is not set in the message.
+			hovedDiagnose = false;
+
+			// Reads the single diagnosis held by the TidsperiodeDiagnose on top, not one from a
+			// collection.
+			MedisinskDiagnose target = GetTarget<TidsperiodeDiagnose>().__MedisinskDiagnose;
+
+			diagnoseBeskrivelse = target.__DiagnoseBeskrivelse;
+			diagnoseKode = GetCVValue(target.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(target.__Diagnosekode);
+			if (target.__HoveddiagnoseSpecified)
+			{
+				hovedDiagnose = target.__Hoveddiagnose;
+			}
+
+		}
+
+		/// <summary>
+		/// Reads the next diagnosis from the parent's collection without pushing it.
+		/// </summary>
+		public bool GetNextMedisinskDiagnose(out bool hovedDiagnose, out string diagnoseKode, out string diagnoseKodeverk, out string diagnoseBeskrivelse)
+		{
+			IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.MedisinskDiagnoseEnum;
+			MedisinskDiagnose target = GetNext<MedisinskDiagnose>(parent.MedisinskDiagnoseCollection, ref enumerator);
+
+			// At the end of the collection all outputs are reset and false is returned.
+			if (target == null) { diagnoseBeskrivelse = null; diagnoseKode = null; hovedDiagnose = false; diagnoseKodeverk = null; return false; }
+
+			diagnoseBeskrivelse = target.__DiagnoseBeskrivelse;
+			diagnoseKode = GetCVValue(target.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(target.__Diagnosekode);
+
+			hovedDiagnose = false;
+			if (target.__HoveddiagnoseSpecified)
+			{
+				hovedDiagnose = target.__Hoveddiagnose;
+			}
+			return true;
+        }
+
+		/// <summary>
+		/// Not pushed. The current target stays the same, so several diagnoses can be added in a
+		/// row.
+		/// </summary>
+		public void AddMedisinskDiagnose(bool hovedDiagnose, string diagnoseKode, string diagnoseKodeverk, string diagnoseBeskrivelse)
+		{
+			MedisinskDiagnose target = new MedisinskDiagnose();
+
+			target.__Hoveddiagnose = hovedDiagnose;
+			target.__HoveddiagnoseSpecified = true;
+			// The caller supplies both the code and its code system, so any diagnosis code list
+			// can be used.
+			target.__Diagnosekode = GetCV(diagnoseKodeverk, diagnoseKode);
+			target.__DiagnoseBeskrivelse = diagnoseBeskrivelse;
+
+			// If a TidsperiodeDiagnose is current, it takes the diagnosis as its single child.
+			// That replaces any earlier one, and the method returns early.
+			TidsperiodeDiagnose tidsperiodeDiagnose = GetNonMandatoryTarget<TidsperiodeDiagnose>();
+			if (tidsperiodeDiagnose != null)
+			{
+				tidsperiodeDiagnose.__MedisinskDiagnose = target;
+				return;
+			}
+
+			// Otherwise the current target must hold a diagnosis collection, and the diagnosis is
+			// appended to it.
+			IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+			if (parent.MedisinskDiagnoseCollection == null)
+			{
+				parent.MedisinskDiagnoseCollection = new MedisinskDiagnoseCollection();
+			}
+
+			parent.MedisinskDiagnoseCollection.Add(target);
+
+		}
+
+		// ----------------------------
+		// MedisinskfagligeOpplysninger methods
+		// ----------------------------
+		public bool TargetMedisinskfagligeOpplysninger()
+		{
+			// Pushes the parent's single MedisinskfagligeOpplysninger. The result shows whether it
+			// was present.
+			IMedisinskfagligeOpplysningerParent parent = GetTarget<IMedisinskfagligeOpplysningerParent>();
+
+			MedisinskfagligeOpplysninger target = parent.MedisinskfagligeOpplysninger;
+
+			return (PushTarget(target));
+		}
+
+		public void GetRegistrertBlodtype(out string blodtype, out string rhesusgruppe, out string merknad)
+		{
+			// Reads the blood type of the MedisinskfagligeOpplysninger on top. The child is used
+			// without a null check.
+			RegistrertBlodtype target = GetTarget<MedisinskfagligeOpplysninger>().__RegistrertBlodtype;
+
+			blodtype = GetCSValue(target.__Blodtype);
+			rhesusgruppe = GetCSValue(target.__Rhesusgruppe);
+			merknad = target.__Merknad;
+		}
+
+		public void AddRegistrertBlodtype(string blodtype, string rhesusgruppe, string merknad)
+		{
+			MedisinskfagligeOpplysninger info = GetTarget<MedisinskfagligeOpplysninger>();
+
+			RegistrertBlodtype target = new RegistrertBlodtype();
+
+			target.__Blodtype = GetCS(MessageCode.KithCode.code_9160_Blodtype, blodtype);
+			target.__Rhesusgruppe = GetCS(MessageCode.KithCode.code_9161_Rhesusgruppe, rhesusgruppe);
+			target.__Merknad = merknad;
+
+			// Replaces any previous blood type. Nothing is pushed.
+			info.__RegistrertBlodtype = target;
+		}
 
 
+		// --------------------------------
+		// InfoTidligereSykdommer methods
+		// --------------------------------
+		public bool TargetNextInfoTidligereSykdommer()
+		{
+            // Steps out of the previous history item before locating MedisinskfagligeOpplysninger.
+            StepOutIfCurrentTargetTypeOf<InfoTidligereSykdommer>();
+			MedisinskfagligeOpplysninger target = GetTarget<MedisinskfagligeOpplysninger>();
+
+			System.Collections.IEnumerator enumerator = target.InfoTidligereSykdommerEnum;
+			// Prepares the stored enumerator for this collection before TargetNext advances it.
+			CollectionHelper.GetEnumerator(target.__InfoTidligereSykdommerCollection, ref enumerator);
+			return TargetNext(target.__InfoTidligereSykdommerCollection, ref enumerator);
+		}
+
+		public void AddInfoTidligereSykdommerTarget()
+		{
+			MedisinskfagligeOpplysninger info = GetTarget<MedisinskfagligeOpplysninger>();
+
+			// Creates the collection only if it is still null. Existing entries are kept.
+			CollectionHelper.InitCollection(ref info.__InfoTidligereSykdommerCollection);
+
+			InfoTidligereSykdommer target = new InfoTidligereSykdommer();
+
+			info.__InfoTidligereSykdommerCollection.Add(target);
+
+			// Pushed so that AddTidligereSykdomFragment can fill it.
+			PushTarget(target);
+		}
 
 
+		public void GetTidligereSykdomFragment(out bool funksjonshemmingKroniskSykdom, out string tidligereSykdom, out string diagnoseKode, out string diagnoseKodeverk)
+		{
+			// The fragment of the InfoTidligereSykdommer on top is used without a null check.
+			TidligereSykdomFragment target = GetTarget<InfoTidligereSykdommer>().__TidligereSykdomFragment;
 
+			diagnoseKode = GetCVValue(target.__Diagnosekode);
+			diagnoseKodeverk = GetCVKodeverk(target.__Diagnosekode);
+			tidligereSykdom = target.__TidligereSykdom;
+			funksjonshemmingKroniskSykdom = target.__FunksjonshemmingKroniskSykdom;
+		}
 
+		public void AddTidligereSykdomFragment(bool funksjonshemmingKroniskSykdom, string tidligereSykdom, string diagnosekode, string diagnosekodeverk)
+		{
+			InfoTidligereSykdommer infoTidligereSykdommer = GetTarget<InfoTidligereSykdommer>();
 
+			TidligereSykdomFragment target = new TidligereSykdomFragment();
 
+			target.__Diagnosekode = GetCV(diagnosekodeverk, diagnosekode);
+			target.__TidligereSykdom = tidligereSykdom;
+			target.__FunksjonshemmingKroniskSykdom = funksjonshemmingKroniskSykdom;
+			// Mandatory element, set Specified to true
+			target.__FunksjonshemmingKroniskSykdomSpecified = true;
 
+			// Each history item holds one fragment. A second call replaces the first.
+			infoTidligereSykdommer.__TidligereSykdomFragment = target;
 
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
+		}
 
 		/// <summary>
 		/// These members forward to the shared journal note handler. They act on the same target
@@ -302,15 +821,137 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		public bool TargetNextMedisinskfagligeOpplysninger()
+		{
+            // Steps out of the MedisinskfagligeOpplysninger pushed before, then pushes the single
+            // child again. A false result means it is absent.
+            StepOutIfCurrentTargetTypeOf<MedisinskfagligeOpplysninger>();
+			OverforingMedisinskeOpplysninger opplysningParent = GetTarget<OverforingMedisinskeOpplysninger>();
+
+			MedisinskfagligeOpplysninger target = opplysningParent.__MedisinskfagligeOpplysninger;
+
+			return (PushTarget(target));
+		}
 
 
 
+		/// <summary>
+		/// Pushes the parent's nursing documentation. The bool shows whether one was present.
+		/// </summary>
+		public bool TargetSykepleierdokumentasjon()
+		{
+			ISykepleierdokumentasjonParent parent = GetTarget<ISykepleierdokumentasjonParent>();
 
+			Sykepleierdokumentasjon target = parent.Sykepleierdokumentasjon;
 
+			return (PushTarget(target));
+		}
 
+		/// <summary>
+		/// Replaces any existing nursing documentation on the parent and makes the new one current.
+		/// </summary>
+		public void AddSykepleierdokumentasjonTarget()
+		{
+			ISykepleierdokumentasjonParent parent = GetTarget<ISykepleierdokumentasjonParent>();
 
+			Sykepleierdokumentasjon target = new Sykepleierdokumentasjon();
 
+			parent.Sykepleierdokumentasjon = target;
 
+			PushTarget(target);
+		}
+
+		/// <summary>
+		/// Requires Sykepleierdokumentasjon on top. Replaces its InfoFraSykepleier and pushes the
+		/// new node.
+		/// </summary>
+		public void AddInfoFraSykepleierTarget()
+		{
+			Sykepleierdokumentasjon sykepleierdokumentasjon = GetTarget<Sykepleierdokumentasjon>();
+
+			InfoFraSykepleier infoFraSykepleier = new InfoFraSykepleier();
+			sykepleierdokumentasjon.__InfoFraSykepleier = infoFraSykepleier;
+
+			PushTarget(infoFraSykepleier);
+		}
+
+		public bool TargetInfoFraSykepleier()
+		{
+			Sykepleierdokumentasjon sykepleierdokumentasjon = GetTarget<Sykepleierdokumentasjon>();
+
+			InfoFraSykepleier target = sykepleierdokumentasjon.__InfoFraSykepleier;
+
+			return (PushTarget(target));
+		}
+
+		/// <summary>
+		/// Replaces the medication agreement block and pushes it, so the agreement details can be
+		/// added under it.
+		/// </summary>
+		public void AddInfoAvtaleOmLegemiddeladmTarget()
+		{
+			Sykepleierdokumentasjon sykepleierdokumentasjon = GetTarget<Sykepleierdokumentasjon>();
+
+			InfoAvtaleOmLegemiddeladm avtaleLegemiddel = new InfoAvtaleOmLegemiddeladm();
+			sykepleierdokumentasjon.__InfoAvtaleOmLegemiddeladm = avtaleLegemiddel;
+
+			PushTarget(avtaleLegemiddel);
+		}
+
+		/// <summary>
+		/// Returns false with all outputs null when the follow-up details are absent. Inside, each
+		/// bool is null unless its flag is set.
+		/// </summary>
+		public bool GetOpplysningerRelevantOppfolging(out bool? bandasjemateriellEngangsutstyr, out bool? hjelpLegemiddeladm, out string endringFunksjonsnivaa)
+		{
+			InfoFraSykepleier target = GetTarget<InfoFraSykepleier>();
+
+			endringFunksjonsnivaa = null;
+			hjelpLegemiddeladm = null;
+			bandasjemateriellEngangsutstyr = null;
+
+			if (target.__OpplysningerRelevantOppfolging != null)
+			{
+				endringFunksjonsnivaa = target.__OpplysningerRelevantOppfolging.__EndringFunksjonsnivaa;
+				if (target.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladmSpecified)
+				{
+					hjelpLegemiddeladm = target.__OpplysningerRelevantOppfolging.__HjelpLegemiddeladm;
+				}
+				if (target.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyrSpecified)
+				{
+					bandasjemateriellEngangsutstyr = target.__OpplysningerRelevantOppfolging.__BandasjemateriellEngangsutstyr;
+				}
+
+				return true;
+			}
+
+			return false;
+		}
+
+		/// <summary>
+		/// The object is built first and attached to the InfoFraSykepleier on top at the end. Unset
+		/// bools stay out of the XML.
+		/// </summary>
+		public void AddOpplysningerRelevantOppfolging(bool? bandasjemateriellEngangsutstyr, bool? hjelpLegemiddeladm, string endringFunksjonsnivaa)
+		{
+			OpplysningerRelevantOppfolging target = new OpplysningerRelevantOppfolging();
+
+			if (bandasjemateriellEngangsutstyr != null)
+			{
+				target.__BandasjemateriellEngangsutstyr = bandasjemateriellEngangsutstyr.Value;
+				target.__BandasjemateriellEngangsutstyrSpecified = true;
+			}
+			if (hjelpLegemiddeladm != null)
+			{
+				target.__HjelpLegemiddeladm = hjelpLegemiddeladm.Value;
+				target.__HjelpLegemiddeladmSpecified = true;
+			}
+			target.__EndringFunksjonsnivaa = endringFunksjonsnivaa;
+
+			InfoFraSykepleier info = GetTarget<InfoFraSykepleier>();
+			info.__OpplysningerRelevantOppfolging = target;
+
+		}
 
 		/// <summary>
 		/// Medication calls are forwarded to the medication handler, which shares this handler's
@@ -390,23 +1031,144 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 
+		/// <summary>
+		/// Pushes the agreement child of the parent. The bool shows whether it was present.
+		/// </summary>
+		public bool TargetInfoAvtaleOmLegemiddeladm()
+		{
+			IInfoAvtaleOmLegemiddeladmParent parent = GetTarget<IInfoAvtaleOmLegemiddeladmParent>();
+
+			InfoAvtaleOmLegemiddeladm target = parent.InfoAvtaleOmLegemiddeladm;
+
+			return (PushTarget(target));
+		}
+
+		/// <summary>
+		/// Pushes the agreement without reporting whether it was there.
+		/// </summary>
+		public void TargetAvtaleOmAdmLegemidler()
+		{
+			InfoAvtaleOmLegemiddeladm target = GetTarget<InfoAvtaleOmLegemiddeladm>();
+
+			AvtaleOmAdmLegemidler avtalePasient = target.__AvtaleOmAdmLegemidler;
+			PushTarget(avtalePasient);
+		}
+
+		/// <summary>
+		/// All outputs default to false or null. Each bool is copied only when its flag is set, and
+		/// the result says whether the agreement exists.
+		/// </summary>
+		public bool GetAvtaleOmAdmLegemidler(out bool avtaleAdmLegemidler, out bool avtaleAdmMultidose, out string merknad)
+		{
+			avtaleAdmMultidose = false;
+			avtaleAdmLegemidler = false;
+			merknad = null;
+
+			InfoAvtaleOmLegemiddeladm info = GetTarget<InfoAvtaleOmLegemiddeladm>();
+
+			AvtaleOmAdmLegemidler target = info.__AvtaleOmAdmLegemidler;
+
+			if (target != null)
+			{
+				if (target.__AvtaleAdmLegemidlerSpecified)
+				{
+					avtaleAdmLegemidler = target.__AvtaleAdmLegemidler;
+				}
+				if (target.__AvtaleAdmMultidoseSpecified)
+				{
+					avtaleAdmMultidose = target.__AvtaleAdmMultidose;
+				}
+				merknad = target.__Merknad;
+			}
+
+			return target != null;
+		}
 
+		/// <summary>
+		/// Both bools are always flagged as specified. The new agreement replaces any earlier one
+		/// and becomes the current target, so AddAdmInstrukserTarget can follow.
+		/// </summary>
+		public void AddAvtaleOmAdmLegemidlerTarget(bool avtaleAdmLegemidler, bool avtaleAdmMultidose, string merknad)
+		{
+			AvtaleOmAdmLegemidler target = new AvtaleOmAdmLegemidler();
 
+			target.__AvtaleAdmLegemidler = avtaleAdmLegemidler;
+			target.__AvtaleAdmLegemidlerSpecified = true;
+			target.__AvtaleAdmMultidose = avtaleAdmMultidose;
+			target.__AvtaleAdmMultidoseSpecified = true;
+			target.__Merknad = merknad;
 
+			InfoAvtaleOmLegemiddeladm info = GetTarget<InfoAvtaleOmLegemiddeladm>();
+			info.__AvtaleOmAdmLegemidler = target;
 
+			PushTarget(target);
+		}
 
 
+		// ------------------------
+		// AdmInstrukser methods
+		// ------------------------
+		public bool TargetAdmInstrukser()
+		{
+			// Pushes the instructions of the agreement on top. False means none are present.
+			AvtaleOmAdmLegemidler target = GetTarget<AvtaleOmAdmLegemidler>();
 
+			AdmInstrukser admInstrukser = target.__AdmInstrukser;
 
+			return PushTarget(admInstrukser);
+		}
 
+		public void GetAdmInstrukser(out string utleveringsform)
+		{
+			// utleveringsform stays null when no instructions are present.
+			utleveringsform = null;
+			AvtaleOmAdmLegemidler target = GetTarget<AvtaleOmAdmLegemidler>();
+			AdmInstrukser admInstrukser = target.__AdmInstrukser;
+			if (admInstrukser != null)
+			{
+				utleveringsform = GetCSValue(admInstrukser.__Utleveringsform);
+			}
+		}
 
+		/// <summary>
+		/// Replaces the instructions of the agreement on top and pushes them, so
+		/// AddNextSarskilteTiltak can follow.
+		/// </summary>
+		public void AddAdmInstrukserTarget(string utleveringsform)
+		{
+			AdmInstrukser addTarget = new AdmInstrukser();
 
+			addTarget.__Utleveringsform = GetCS(MessageCode.KithCode.code_9135_LegemiddelUtleveringsform, utleveringsform);
 
+			AvtaleOmAdmLegemidler target = GetTarget<AvtaleOmAdmLegemidler>();
+			target.__AdmInstrukser = addTarget;
 
+			PushTarget(addTarget);
+		}
 
+		public bool GetNextSarskilteTiltak(out string sarskilTiltak)
+		{
+			AdmInstrukser target = GetTarget<AdmInstrukser>();
+			System.Collections.IEnumerator enumerator = target.SarskilteTiltakEnum;
+			CS cs = GetNext<CS>(target.__SarskilteTiltakCollection, ref enumerator);
+			sarskilTiltak = GetCSValue(cs);
+			return sarskilTiltak != null;
+		}
 
+		public void AddNextSarskilteTiltak(string sarskilTiltak)
+		{
+			// Each measure is a coded value checked against a fixed list, appended to a list that
+			// is created on first use.
+			CS cs = GetCS(MessageCode.KithCode.code_9136_SarskilteTiltak, sarskilTiltak);
 
+			AdmInstrukser target = GetTarget<AdmInstrukser>();
+			if (target.__SarskilteTiltakCollection == null)
+			{
+				target.__SarskilteTiltakCollection = new CSCollection();
+			}
 
+			target.__SarskilteTiltakCollection.Add(cs);
+		}
 
 
 
@@ -431,41 +1193,159 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		// -----------------------
+		// IverksatteTiltak methods
+		// -----------------------
+		public bool TargetNextIverksatteTiltak()
+		{
+			// There is no step out here. The current target must already be
+			// Sykepleierdokumentasjon, so the previous measure must be popped by the caller before
+			// the next call.
+			Sykepleierdokumentasjon target = GetTarget<Sykepleierdokumentasjon>();
 
+			System.Collections.IEnumerator enumerator = target.IverksatteTiltakEnum;
+			IverksatteTiltak tiltak = GetNext<IverksatteTiltak>(target.__IverksatteTiltakCollection, ref enumerator);
 
+			// Pushes the next measure, or reports false at the end of the list.
+			return PushTarget(tiltak);
+		}
 
+		public void AddIverksatteTiltakTarget()
+		{
+            Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
 
+            if (parent.__IverksatteTiltakCollection == null)
+			{
+				parent.__IverksatteTiltakCollection = new IverksatteTiltakCollection();
+			}
 
+			IverksatteTiltak target = new IverksatteTiltak();
 
+			parent.__IverksatteTiltakCollection.Add(target);
 
+			PushTarget(target);
+		}
 
 
 
 
+		// ----------------------------------
+		// AnbefaltVidereTiltak methods
+		// ----------------------------------
+		public bool TargetNextAnbefaltVidereTiltak()
+		{
+            // Steps out of the previous recommended measure before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<AnbefaltVidereTiltak>();
+			IAnbefaltVidereTiltakCollectionParent parent = GetTarget<IAnbefaltVidereTiltakCollectionParent>();
 
+			System.Collections.IEnumerator enumerator = parent.AnbefaltVidereTiltakEnum;
+			return TargetNext(parent.AnbefaltVidereTiltakCollection, ref enumerator);
+		}
 
+		/// <summary>
+		/// Requires Sykepleierdokumentasjon on top. Appends a new recommendation and pushes it.
+		/// </summary>
+		public void AddAnbefaltVidereTiltakTarget()
+		{
+            Sykepleierdokumentasjon sykepleierdokumentasjon = GetTarget<Sykepleierdokumentasjon>();
 
+			if (sykepleierdokumentasjon.__AnbefaltVidereTiltakCollection == null)
+			{
+				sykepleierdokumentasjon.__AnbefaltVidereTiltakCollection = new AnbefaltVidereTiltakCollection();
+			}
 
+			AnbefaltVidereTiltak target = new AnbefaltVidereTiltak();
 
+			sykepleierdokumentasjon.__AnbefaltVidereTiltakCollection.Add(target);
 
+			PushTarget(target);
+		}
 
+		/// <summary>
+		/// Appends a new goal block under the nursing documentation and pushes it.
+		/// </summary>
+		public void AddInfoMaalForventetResTarget()
+		{
+            Sykepleierdokumentasjon sykepleierdokumentasjon = GetTarget<Sykepleierdokumentasjon>();
 
+			if (sykepleierdokumentasjon.__InfoMaalForventetResCollection == null)
+			{
+				sykepleierdokumentasjon.__InfoMaalForventetResCollection = new InfoMaalForventetResCollection();
+			}
 
+			InfoMaalForventetRes target = new InfoMaalForventetRes();
 
+			sykepleierdokumentasjon.__InfoMaalForventetResCollection.Add(target);
 
+			PushTarget(target);
+		}
 
+		public bool TargetNextInfoMaalForventetRes()
+		{
+            // Steps out of the previous goal block before reading the next one from the nursing
+            // documentation.
+            StepOutIfCurrentTargetTypeOf<InfoMaalForventetRes>();
+			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
 
+			System.Collections.IEnumerator enumerator = parent.InfoMaalForventetResEnum;
+			return TargetNext(parent.InfoMaalForventetResCollection, ref enumerator);
+		}
 
+		public void GetInnholdMaaldokument(out string maalForventetResultat, out string forventetGradMaaloppnaaelse, out string beskrivelse, out string kategoriHelsepersonell, out DateTime? forventesOppnaadd, out DateTime? fraDato, out DateTime? tilDato)
+		{
+			InfoMaalForventetRes infoMaalForventetRes = GetTarget<InfoMaalForventetRes>();
 
+			// The content of the goal block is used without a null check. The dates are read
+			// without their Specified flags.
+			InnholdMaaldokument target = infoMaalForventetRes.__InnholdMaaldokument;
 
+			tilDato = target.__TilDato;
+			fraDato = target.__FraDato;
+			forventesOppnaadd = target.__ForventesOppnaadd;
+			kategoriHelsepersonell = GetCSValue(target.__KategoriHelsepersonell);
+			beskrivelse = target.__Beskrivelse;
+			forventetGradMaaloppnaaelse = GetCVValue(target.__ForventetGradMaaloppnaaelse);
+			maalForventetResultat = GetCVValue(target.__MaalForventetResultat);
+		}
 
+		/// <summary>
+		/// The goal codes take their code system from the caller. Only KategoriHelsepersonell uses
+		/// a fixed list.
+		/// </summary>
+		public void AddInnholdMaaldokumentTarget(string maalForventetResultat, string maalForventetResultatKodeverk, string forventetGradMaaloppnaaelse, string forventetGradMaaloppnaaelseKodeverk, string beskrivelse, string kategoriHelsepersonell, DateTime? forventesOppnaadd, DateTime? fraDato, DateTime? tilDato)
+		{
+			InnholdMaaldokument target = new InnholdMaaldokument();
 
+			target.__MaalForventetResultat = GetCV(maalForventetResultatKodeverk, maalForventetResultat);
+			target.__ForventetGradMaaloppnaaelse = GetCV(forventetGradMaaloppnaaelseKodeverk, forventetGradMaaloppnaaelse);
+			target.__Beskrivelse = beskrivelse;
+			target.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
 
+			if (forventesOppnaadd != null)
+			{
+				target.__ForventesOppnaadd = forventesOppnaadd.Value;
+				target.__ForventesOppnaaddSpecified = true;
+			}
 
+			if (fraDato != null)
+			{
+				target.__FraDato = GetDateTime(fraDato.Value);
+				target.__FraDatoSpecified = true;
+			}
 
+			if (tilDato != null)
+			{
+				target.__TilDato = tilDato.Value;
+				target.__TilDatoSpecified = true;
+			}
 
+			InfoMaalForventetRes infoMaalForventetRes = GetTarget<InfoMaalForventetRes>();
 
+			infoMaalForventetRes.__InnholdMaaldokument = target;
 
+			// The content becomes the current target after it replaces any earlier one.
+			PushTarget(target);
+		}
 
 
 
@@ -501,6 +1381,306 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+		/// <summary>
+		/// All outputs start at null or false, so a parent with no event gives those defaults.
+		/// </summary>
+		public void GetTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse, out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+		{
+			stedForHendelse = null;
+			merknad = null;
+			anslag = false;
+			tidspunktForHendelse = null;
+			beskrivelseAvHendelse = null;
+			hendelsekode = null;
+
+			TidsfestetHendelse target = GetTarget<ITidsfestetHendelseParent>().TidsfestetHendelse;
+
+			if (target != null)
+			{
+				// The place is nested one level down and is read only when that level exists.
+				if (target.__StedForHendelse != null)
+					stedForHendelse = target.__StedForHendelse.__StedHendelse;
+				merknad = target.__Merknad;
+				anslag = target.__Anslag;
+				tidspunktForHendelse = GetTSValue(target.__TidspunktForHendelse);
+				beskrivelseAvHendelse = target.__BeskrivelseAvHendelse;
+				hendelsekode = GetCVValue(target.__Hendelsekode);
+			}
+		}
+
+		public bool GetNextTidsfestetHendelse(out string hendelsekode, out string beskrivelseAvHendelse, out DateTime? tidspunktForHendelse, out bool anslag, out string merknad, out string stedForHendelse)
+		{
+			stedForHendelse = null;
+			merknad = null;
+			anslag = false;
+			tidspunktForHendelse = null;
+			beskrivelseAvHendelse = null;
+			hendelsekode = null;
+
+			ITidsfestetHendelseCollectionParent parent = GetTarget<ITidsfestetHendelseCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.TidsfestetHendelseEnum;
+			TidsfestetHendelse target = GetNext<TidsfestetHendelse>(parent.TidsfestetHendelseCollection, ref enumerator);
+
+			if (target != null)
+			{
+				if (target.__StedForHendelse != null)
+					stedForHendelse = target.__StedForHendelse.__StedHendelse;
+				merknad = target.__Merknad;
+				anslag = target.__Anslag;
+				tidspunktForHendelse = GetTSValue(target.__TidspunktForHendelse);
+				beskrivelseAvHendelse = target.__BeskrivelseAvHendelse;
+				hendelsekode = GetCVValue(target.__Hendelsekode);
+            }
+
+			return target != null;
+		}
+
+		/// <summary>
+		/// The code system argument chooses the fixed list: "9131" or "9121". With any other value
+		/// the event code is left null. Nothing is pushed.
+		/// </summary>
+		public void AddTidsfestetHendelse(string hendelsekode, string hendelseskodeKodeverk, string beskrivelseAvHendelse, DateTime? tidspunktForHendelse, bool anslag, string merknad, string stedForHendelse)
+		{
+			TidsfestetHendelse target = new TidsfestetHendelse();
+
+			CV c = null;
+
+			// Only these two code systems are recognised here.
+			if (hendelseskodeKodeverk == "9131")
+			{
+				c = GetCV(MessageCode.KithCode.code_9131_TypeHendelse, hendelsekode);
+			}
+			else if (hendelseskodeKodeverk == "9121")
+			{
+				c = GetCV(MessageCode.KithCode.code_9121_Hendelseskode, hendelsekode);
+			}
+
+			target.__Hendelsekode = c;
+			target.__BeskrivelseAvHendelse = beskrivelseAvHendelse;
+			target.__TidspunktForHendelse = GetTS(tidspunktForHendelse);
+			target.__Anslag = anslag;
+			// anslag is always flagged, so it is always written.
+			target.__AnslagSpecified = true;
+			target.__Merknad = merknad;
+
+			// The event goes under a single or a collection parent, whichever is current. Other
+			// targets throw.
+			object parent = GetTarget();
+
+			if (parent is ITidsfestetHendelseParent)
+			{
+				((ITidsfestetHendelseParent)parent).TidsfestetHendelse = target;
+			}
+			else if (parent is ITidsfestetHendelseCollectionParent)
+			{
+				ITidsfestetHendelseCollectionParent parentCollection = (ITidsfestetHendelseCollectionParent)parent;
+
+				if (parentCollection.TidsfestetHendelseCollection == null)
+				{
+					parentCollection.TidsfestetHendelseCollection = new TidsfestetHendelseCollection();
+				}
+
+				parentCollection.TidsfestetHendelseCollection.Add(target);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(ITidsfestetHendelseParent), typeof(ITidsfestetHendelseCollectionParent));
+			}
+		}
+
+
+		public bool TargetNextOpplysningOpphold()
+		{
+            // Steps out of the previous stay so the TverrfagligEpikrise is back on top.
+            StepOutIfCurrentTargetTypeOf<OpplysningOpphold>();
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+
+			System.Collections.IEnumerator enumerator = target.OpplysningOppholdEnum;
+			return TargetNext(target.__OpplysningOppholdCollection, ref enumerator);
+		}
+
+
+		public bool TargetNextInfoKontrolltime()
+		{
+            StepOutIfCurrentTargetTypeOf<InfoKontrolltime>();
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+
+			System.Collections.IEnumerator enumerator = target.InfoKontrolltimeEnum;
+			return TargetNext(target.__InfoKontrolltimeCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Uses the same stored enumerator as TargetNextInfoKontrolltime, so mixing the two skips
+		/// items.
+		/// </summary>
+		public bool GetNextInfoKontrolltime(out bool hasInformasjonOmTime, out bool hasKontrolltimeBestilt)
+		{
+			hasKontrolltimeBestilt = false;
+			hasInformasjonOmTime = false;
+
+			TverrfagligEpikrise target = GetTarget<TverrfagligEpikrise>();
+
+			System.Collections.IEnumerator enumerator = target.InfoKontrolltimeEnum;
+			InfoKontrolltime nextTarget = GetNext<InfoKontrolltime>(target.__InfoKontrolltimeCollection, ref enumerator);
+
+			if (nextTarget != null)
+			{
+				// The bools report which sub-parts exist, so the caller knows which Get calls can
+				// follow.
+				hasKontrolltimeBestilt = (nextTarget.__KontrolltimeBestill != null);
+				hasInformasjonOmTime = (nextTarget.__InformasjonOmTime != null);
+			}
+
+			return (nextTarget != null);
+		}
+
+		public void GetInformasjonOmTime(out bool bestiltKontrolltime, out DateTime? tidspunktTime, out string varighet, out string stedTime, out bool pasientInformert, out bool parorendeInformert)
+		{
+			parorendeInformert = false;
+			pasientInformert = false;
+
+			// The appointment details of the InfoKontrolltime on top are read without a null
+			// check.
+			InformasjonOmTime target = GetTarget<InfoKontrolltime>().__InformasjonOmTime;
+
+			bestiltKontrolltime = target.__BestiltKontrolltime;
+			tidspunktTime = target.__TidspunktTime;
+			varighet = target.__Varighet;
+			stedTime = target.__StedTime;
+
+			InformertOm informertOm = target.__InformertOm;
+
+			// The informed flags stay false when the block is absent.
+			if (informertOm != null)
+			{
+				pasientInformert = informertOm.__PasientInformert;
+				parorendeInformert = informertOm.__ParorendeInformert;
+			}
+		}
+
+		public void AddInformasjonOmTime(bool bestiltKontrolltime, DateTime? tidspunktTime, string varighet, string stedTime, bool pasientInformert, bool parorendeInformert)
+		{
+			InformasjonOmTime target = new InformasjonOmTime();
+
+			target.__BestiltKontrolltime = bestiltKontrolltime;
+			target.__BestiltKontrolltimeSpecified = true;
+
+			if (tidspunktTime != null)
+			{
+				target.__TidspunktTime = tidspunktTime.Value;
+				target.__TidspunktTimeSpecified = true;
+			}
+
+			target.__Varighet = varighet;
+			target.__StedTime = stedTime;
+
+			// The informed block is always written, with both bools flagged.
+			InformertOm informertOm = new InformertOm();
+
+			informertOm.__ParorendeInformert = parorendeInformert;
+			informertOm.__ParorendeInformertSpecified = true;
+			informertOm.__PasientInformert = pasientInformert;
+			informertOm.__PasientInformertSpecified = true;
+
+			target.__InformertOm = informertOm;
+
+			InfoKontrolltime infoKontrolltime = GetTarget<InfoKontrolltime>();
+			infoKontrolltime.__InformasjonOmTime = target;
+		}
+
+
+		// ------------------------------------
+		// InfoIPLOSrelevantInformasjon methods
+		// ------------------------------------
+		public bool TargetInfoIPLOSrelevantInformasjon()
+		{
+			// Pushes the IPLOS block of the transfer on top. False means it is absent.
+			OverforingMedisinskeOpplysninger opplysninger = GetTarget<OverforingMedisinskeOpplysninger>();
+
+			InfoIPLOSrelevantInformasjon target = opplysninger.__InfoIPLOSrelevantInformasjon;
+
+			return (PushTarget(target));
+		}
+
+		/// <summary>
+		/// Replaces the IPLOS block and pushes it.
+		/// </summary>
+		public void AddInfoIPLOSrelevantInformasjonTarget()
+		{
+			OverforingMedisinskeOpplysninger target = GetTarget<OverforingMedisinskeOpplysninger>();
+
+			target.__InfoIPLOSrelevantInformasjon = new InfoIPLOSrelevantInformasjon();
+
+			// Add to stacktarget
+			PushTarget(target.__InfoIPLOSrelevantInformasjon);
+		}
+
+
+		// ------------------------
+		// TidsfestetHendelse methods
+		// ------------------------
+		public bool TargetTidsfestetHendelse()
+		{
+			ITidsfestetHendelseParent parent = GetTarget<ITidsfestetHendelseParent>();
+
+			TidsfestetHendelse target = parent.TidsfestetHendelse;
+
+			return PushTarget(target);
+		}
+
+		public bool TargetNextTidsfestetHendelse()
+		{
+            // Steps out of the previous event before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<TidsfestetHendelse>();
+			ITidsfestetHendelseCollectionParent parent = GetTarget<ITidsfestetHendelseCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.TidsfestetHendelseEnum;
+			return TargetNext(parent.TidsfestetHendelseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Unlike the other TargetNext methods this one returns nothing, so the caller cannot tell
+		/// when the list has ended.
+		/// </summary>
+		public void TargetNextMedisinskDiagnose()
+		{
+            StepOutIfCurrentTargetTypeOf<MedisinskDiagnose>();
+			IMedisinskDiagnoseCollectionParent parent = GetTarget<IMedisinskDiagnoseCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.MedisinskDiagnoseEnum;
+			TargetNext(parent.MedisinskDiagnoseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Replaces the parent's MedisinskfagligeOpplysninger and pushes it.
+		/// </summary>
+		public void AddMedisinskfagligeOpplysningerTarget()
+		{
+			IMedisinskfagligeOpplysningerParent parent = GetTarget<IMedisinskfagligeOpplysningerParent>();
+
+			MedisinskfagligeOpplysninger target = new MedisinskfagligeOpplysninger();
+
+			parent.MedisinskfagligeOpplysninger = target;
+
+			PushTarget(target); // to start setting data to medisinsk fagliga opplysninger
+		}
 
 		public string AddCaveTarget()
 		{
@@ -561,9 +1741,69 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 
 
+		public bool TargetNextTidsperiodeDiagnose()
+		{
+			// Steps out of the previous period so the IPLOS block is back on top.
+			StepOutIfCurrentTargetTypeOf<TidsperiodeDiagnose>();
+			InfoIPLOSrelevantInformasjon target = GetTarget<InfoIPLOSrelevantInformasjon>();
 
+			System.Collections.IEnumerator enumerator = target.TidsperiodeDiagnoseEnum;
+			return TargetNext(target.__TidsperiodeDiagnoseCollection, ref enumerator);
+		}
 
+		/// <summary>
+		/// The start date is required and always flagged.
+		/// </summary>
+		public void AddTidsperiodeDiagnoseTarget(DateTime startdatoDiagnose, DateTime? sluttdatoDiagnose)
+		{
+			TidsperiodeDiagnose target = new TidsperiodeDiagnose();
+			target.__StartdatoDiagnose = startdatoDiagnose;
+			target.__StartdatoDiagnoseSpecified = true;
+			// Without an end date the field gets the default value. Its flag stays false, so the
+			// serializer omits it.
+			target.__SluttdatoDiagnose = (sluttdatoDiagnose.HasValue ? sluttdatoDiagnose.Value : default(DateTime));
+			target.__SluttdatoDiagnoseSpecified = (sluttdatoDiagnose.HasValue);
 
+			InfoIPLOSrelevantInformasjon info = GetTarget<InfoIPLOSrelevantInformasjon>();
 
+			// The collection is created only if it is null. Earlier periods are kept.
+			CollectionHelper.InitCollection(ref info.__TidsperiodeDiagnoseCollection);
+
+			info.__TidsperiodeDiagnoseCollection.Add(target);
+
+			// The period becomes current, so AddMedisinskDiagnose then stores its diagnosis here.
+			PushTarget(target); // legg til på stacken
+		}
+
+		public void GetTidsperiodeDiagnose(out DateTime startdatoDiagnose, out DateTime? sluttdatoDiagnose)
+		{
+			TidsperiodeDiagnose target = GetTarget<TidsperiodeDiagnose>();
+			startdatoDiagnose = target.__StartdatoDiagnose;
+			// An unflagged end date reads back as null, never as the default value that was
+			// stored.
+			sluttdatoDiagnose = target.__SluttdatoDiagnoseSpecified ? target.__SluttdatoDiagnose : default(DateTime?);
+		}
+
+		public void GetInnholdKonsultasjon(out string typeInnholdKonsultasjon, out string merknad)
+		{
+			// Reads the content of the Konsultasjon on top without a null check.
+			InnholdKonsultasjon target = GetTarget<Konsultasjon>().__InnholdKonsultasjon;
+
+			typeInnholdKonsultasjon = GetCSValue(target.__TypeInnholdKonsultasjon);
+			merknad = target.__Merknad;
+		}
+
+		public void AddInnholdKonsultasjon(string typeInnholdKonsultasjon, string merknad)
+		{
+			Konsultasjon info = GetTarget<Konsultasjon>();
+
+			InnholdKonsultasjon target = new InnholdKonsultasjon();
+
+			target.__TypeInnholdKonsultasjon = GetCS(MessageCode.KithCode.code_9137_TypeInnholdKonsultasjonsmelding, typeInnholdKonsultasjon);
+			target.__Merknad = merknad;
+
+			// Replaces any earlier content. Nothing is pushed.
+			info.__InnholdKonsultasjon = target;
+		}
 	}
 }

@@ -1,49 +1,103 @@
 // Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
-// message were not in the first commit; its handler stays out of the build (README), so the root carries no members.
+// message were not in the first commit; the roots carry no members but Pasientlogistikk's notices and dispatch
+// information, which its handler reads and adds (the rest of the notices' content waits with the PO component's classes, README).
 using System;
+using System.ComponentModel;
+using System.Xml.Schema;
+using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v14.XmlClasses
 {
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Innleggelsesrapport : ConvertToTypeBase
+    public partial class Innleggelsesrapport : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Konsultasjon : ConvertToTypeBase
+    public partial class Konsultasjon : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class MeldingFravar : ConvertToTypeBase
+    public partial class MeldingFravar : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OrienteringOmTjenestetilbud : ConvertToTypeBase
+    public partial class OrienteringOmTjenestetilbud : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class OverforingMedisinskeOpplysninger : ConvertToTypeBase
+    public partial class OverforingMedisinskeOpplysninger : ConvertToTypeBase
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class Pasientlogistikk : ConvertToTypeBase
+    public partial class Pasientlogistikk : ConvertToTypeBase, IInformasjonOmForsendelsenParent
+    {
+        [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
+        [XmlElement(Type = typeof(OrienteringOmDod), ElementName = "OrienteringOmDod", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public OrienteringOmDod __OrienteringOmDod;
+        [XmlElement(Type = typeof(MeldingOmUtskrevetPasient), ElementName = "MeldingOmUtskrevetPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingOmUtskrevetPasient __MeldingOmUtskrevetPasient;
+        [XmlElement(Type = typeof(MeldingUtskrivningsklarPasient), ElementName = "MeldingUtskrivningsklarPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingUtskrivningsklarPasient __MeldingUtskrivningsklarPasient;
+        [XmlElement(Type = typeof(AvmeldingUtskrivningsklarPasient), ElementName = "AvmeldingUtskrivningsklarPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public AvmeldingUtskrivningsklarPasient __AvmeldingUtskrivningsklarPasient;
+        [XmlElement(Type = typeof(MeldingInnlagtPasient), ElementName = "MeldingInnlagtPasient", IsNullable = false, Form = XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public MeldingInnlagtPasient __MeldingInnlagtPasient;
+
+        [XmlIgnore]
+        public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public partial class OrienteringOmDod
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public partial class MeldingOmUtskrevetPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public partial class MeldingUtskrivningsklarPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public partial class AvmeldingUtskrivningsklarPasient
+    {
+    }
+
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
+    /// PO component's classes).</summary>
+    [Serializable]
+    public partial class MeldingInnlagtPasient
     {
     }
 
     /// <summary>Root element of the message, as the Namespaces registry names it.</summary>
     [Serializable]
-    public class TverrfagligEpikrise : ConvertToTypeBase
+    public partial class TverrfagligEpikrise : ConvertToTypeBase
     {
     }
 }
