@@ -1526,35 +1526,420 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AnbefaltVidereTiltak  / Tiltaksbeskrivelse
 
+        /// <summary>
+        /// This pushes the single Tiltaksbeskrivelse of the current parent.
+        /// </summary>
+        public bool TargetTiltaksbeskrivelse()
+        {
+            var tiltaksbeskivelse = GetTarget<ITiltaksbeskrivelseParent>().Tiltaksbeskrivelse;
+            return PushTarget(tiltaksbeskivelse);
+        }
 
+        public bool TargetNextTiltaksbeskrivelse()
+        {
+            StepOutIfCurrentTargetTypeOf<Tiltaksbeskrivelse>();
+            var parent = GetTarget<ITiltaksbeskrivelseCollectionParent>();
+            var enumeration = parent.TiltaksbeskrivelseEnum;
+            return TargetNext(parent.TiltaksbeskrivelseCollection, ref enumeration);
+        }
 
+        /// <summary>
+        /// The evaluation time is null unless its marker is set.
+        /// </summary>
+        public void GetTiltaksbeskrivelse(out string intervensjonTiltaksbeskrivelse, out string KategoriHelsepersonell, out DateTime? evalueringsTidspunkt, out string merknad)
+        {
+            evalueringsTidspunkt = null;
+            var tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+            merknad = tiltaksbeskrivelse.__Merknad;
+            if (tiltaksbeskrivelse.__EvalueringTidspunktSpecified)
+            {
+                evalueringsTidspunkt = tiltaksbeskrivelse.__EvalueringTidspunkt;
+            }
+            KategoriHelsepersonell = MessageHandlerTargetingBase.GetCSValue(tiltaksbeskrivelse.__KategoriHelsepersonell);
+            intervensjonTiltaksbeskrivelse = tiltaksbeskrivelse.__IntervensjonTiltakBeskrivelse;
+        }
 
+        /// <summary>
+        /// The health-personnel category uses list 9060. The new measure either replaces the single
+        /// slot or is appended to a collection, depending on the current target.
+        /// </summary>
+        public void AddTiltaksbeskrivelseTarget(string intervensjonTiltaksbeskrivelse, string kategoriHelsepersonell, DateTime? evalueringsTidspunk, string merknad)
+        {
+            var tiltaksbeskrivelse = new Tiltaksbeskrivelse();
+            tiltaksbeskrivelse.__IntervensjonTiltakBeskrivelse = intervensjonTiltaksbeskrivelse;
+            tiltaksbeskrivelse.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+            if (evalueringsTidspunk != null)
+            {
+                tiltaksbeskrivelse.__EvalueringTidspunkt = evalueringsTidspunk.Value;
+                tiltaksbeskrivelse.__EvalueringTidspunktSpecified = true;
+            }
+            tiltaksbeskrivelse.__Merknad = merknad;
 
+            var parent = GetTarget();
+            if (parent is ITiltaksbeskrivelseParent)
+            {
+                ((ITiltaksbeskrivelseParent)parent).Tiltaksbeskrivelse = tiltaksbeskrivelse;
+            }
+            else if (parent is ITiltaksbeskrivelseCollectionParent)
+            {
+                var collectionParent = (ITiltaksbeskrivelseCollectionParent)parent;
+                if (collectionParent.TiltaksbeskrivelseCollection == null)
+                {
+                    collectionParent.TiltaksbeskrivelseCollection = new TiltaksbeskrivelseCollection();
+                }
+                collectionParent.TiltaksbeskrivelseCollection.Add(tiltaksbeskrivelse);
 
+            }
+            else
+            {
+                throw new Exceptions.InvalidTargetException(parent.GetType(),
+                    typeof(ITiltaksbeskrivelseParent),
+                    typeof(ITiltaksbeskrivelseCollectionParent));
+            }
+            PushTarget(tiltaksbeskrivelse);
+        }
+
+        /// <summary>
+        /// The codes are read as CS items from the collection, although AddIntervensjonTiltakKode
+        /// stores CV values.
+        /// </summary>
+        public bool GetNextIntervensjonTiltakKode(out string intervensjonTiltakKode)
+        {
+            var parent = GetTarget<Tiltaksbeskrivelse>();
+            var enumeration = parent.IntervensjonTiltakKodeEnum;
+            var cs = GetNext<CS>(parent.__IntervensjonTiltakKodeCollection, ref enumeration);
+            intervensjonTiltakKode = MessageHandlerTargetingBase.GetCSValue(cs);
+            return cs != null;
+        }
+
+        public void AddIntervensjonTiltakKode(string intervensjonTiltakKode)
+        {
+            // The intervention codes are coded against list 9132.
+            var cv = GetCV(MessageCode.KithCode.code_9132_OppgaverVedLegemiddeladministrering, intervensjonTiltakKode);
+            var tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+            if (tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection == null)
+            {
+                tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection = new CVCollection();
+            }
+            tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection.Add(cv);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AnbefaltVidereTiltak  / Tiltaksbeskrivelse / Gjennomforing
 
+        /// <summary>
+        /// The values are null unless their markers are set. This returns false once the collection
+        /// is exhausted.
+        /// </summary>
+        public bool GetNextGjennomforingAvTiltak(out DateTime? utforingsTidspunkt, out bool? tiltakKanTermineres, out string merknad)
+        {
+            tiltakKanTermineres = null;
+            utforingsTidspunkt = null;
+            merknad = null;
 
+            var parent = GetTarget<Tiltaksbeskrivelse>();
+            var enumeration = parent.GjennomforingAvTiltakEnum;
+
+            var gjennomforingAvTiltak = GetNext<GjennomforingAvTiltak>(parent.__GjennomforingAvTiltakCollection, ref enumeration);
+            if (gjennomforingAvTiltak != null)
+            {
+
+                if (gjennomforingAvTiltak.__UtfortTidspunktSpecified)
+                {
+                    utforingsTidspunkt = gjennomforingAvTiltak.__UtfortTidspunkt;
+                }
+
+                if (gjennomforingAvTiltak.__TiltakKanTermineresSpecified)
+                {
+                    tiltakKanTermineres = gjennomforingAvTiltak.__TiltakKanTermineres;
+                }
+                merknad = gjennomforingAvTiltak.__Merknad;
+            }
+            return (gjennomforingAvTiltak != null);
+        }
+
+        /// <summary>
+        /// This appends a performed-measure entry to the current Tiltaksbeskrivelse without pushing
+        /// it.
+        /// </summary>
+        public void AddGjennomforingAvTiltak(DateTime? utfortTidspunkt, bool? tiltakKanTermineres, string merknad)
+        {
+            var gjennomforingAvTiltak = new GjennomforingAvTiltak();
+            if (utfortTidspunkt != null)
+            {
+                gjennomforingAvTiltak.__UtfortTidspunkt = utfortTidspunkt.Value;
+                gjennomforingAvTiltak.__UtfortTidspunktSpecified = true;
+            }
+
+            if (tiltakKanTermineres != null)
+            {
+                gjennomforingAvTiltak.__TiltakKanTermineres = tiltakKanTermineres.Value;
+                gjennomforingAvTiltak.__TiltakKanTermineresSpecified = true;
+            }
+
+            gjennomforingAvTiltak.__Merknad = merknad;
+
+            var parent = GetTarget<Tiltaksbeskrivelse>();
+            if (parent.__GjennomforingAvTiltakCollection == null)
+            {
+                parent.__GjennomforingAvTiltakCollection = new GjennomforingAvTiltakCollection();
+            }
+            parent.__GjennomforingAvTiltakCollection.Add(gjennomforingAvTiltak);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AnbefaltVidereTiltak  / Tiltaksbeskrivelse / PlanlagtGjennomforingTiltak
 
+        public bool TargetPlanlagtGjennomforingTiltak()
+        {
+            var parent = GetTarget<Tiltaksbeskrivelse>();
+            return PushTarget(parent.__PlanlagtGjennomforingTiltak);
+        }
 
+        /// <summary>
+        /// This always returns true and assumes the current target is a
+        /// PlanlagtGjennomforingTiltak. etterBehov is read without its marker.
+        /// </summary>
+        public bool GetPlanlagtGjennomforingTiltak(out DateTime? planlagtStart, out DateTime? planlagtSlutt, out string gjentakelsesIntervall, out string gjentakelsesIntervallEnhet, out bool? etterBehov)
+        {
+            planlagtSlutt = null;
+            planlagtStart = null;
+            var parent = GetTarget<PlanlagtGjennomforingTiltak>();
+            etterBehov = parent.__EtterBehov;
 
+            // The interval value and its unit come from one PQ element.
+            gjentakelsesIntervall = MessageHandlerTargetingBase.GetPQValue(parent.__GjentagelseIntervall, out gjentakelsesIntervallEnhet);
 
+            if (parent.__PlanlagtSluttSpecified)
+            {
+                planlagtSlutt = parent.__PlanlagtSlutt;
+            }
+
+            if (parent.__PlanlagtStartSpecified)
+            {
+                planlagtStart = parent.__PlanlagtStart;
+            }
+
+            return true;
+        }
+
+        /// <summary>
+        /// This replaces any existing plan and pushes it, so that weekdays can be added next.
+        /// </summary>
+        public void AddPlanlagtGjennomforingTiltakTarget(DateTime? planlagtStart, DateTime? planlagtSlutt, string gjentakelsesIntervall, string gjentakelsesIntervallEnhet, bool? etterBehov)
+        {
+            var planlagtGjennomforingTiltak = new PlanlagtGjennomforingTiltak();
+            if (planlagtStart != null)
+            {
+                planlagtGjennomforingTiltak.__PlanlagtStart = planlagtStart.Value;
+                planlagtGjennomforingTiltak.__PlanlagtStartSpecified = true;
+            }
+
+            if (planlagtSlutt != null)
+            {
+                planlagtGjennomforingTiltak.__PlanlagtSlutt = planlagtSlutt.Value;
+                planlagtGjennomforingTiltak.__PlanlagtSluttSpecified = true;
+            }
+
+            // The interval is written only when both value and unit are given. The unit is coded
+            // against list 9081.
+            if (gjentakelsesIntervall != null && gjentakelsesIntervallEnhet != null)
+            {
+                planlagtGjennomforingTiltak.__GjentagelseIntervall = GetPQ(gjentakelsesIntervall, MessageCode.KithCode.code_9081_Tidsenhet, gjentakelsesIntervallEnhet);
+            }
+
+            if (etterBehov != null)
+            {
+                planlagtGjennomforingTiltak.__EtterBehov = etterBehov.Value;
+                planlagtGjennomforingTiltak.__EtterBehovSpecified = true;
+            }
+
+            var parent = GetTarget<Tiltaksbeskrivelse>();
+            parent.__PlanlagtGjennomforingTiltak = planlagtGjennomforingTiltak;
+
+            PushTarget(planlagtGjennomforingTiltak);
+        }
+
+        public bool GetNextFasteUkedager(out string ukedag)
+        {
+            ukedag = null;
+            var parent = GetTarget<PlanlagtGjennomforingTiltak>();
+            var enumeration = parent.FasteUkedagerEnum;
+            var cs = GetNext<CS>(parent.FasteUkedagerCollection, ref enumeration);
+
+            if (cs == null)
+                return false;
+
+            ukedag = MessageHandlerTargetingBase.GetCSValue(cs);
+            return true;
+        }
+        /// <summary>
+        /// Weekdays are coded against list 9082 and appended.
+        /// </summary>
+        public void AddNextFasteUkedager(string ukedag)
+        {
+            var parent = GetTarget<PlanlagtGjennomforingTiltak>();
+            var cs = GetCS(MessageCode.KithCode.code_9082_Ukedag, ukedag);
+
+            if (parent.FasteUkedagerCollection == null)
+            {
+                parent.FasteUkedagerCollection = new CSCollection();
+            }
+
+            parent.FasteUkedagerCollection.Add(cs);
+        }
 
         #endregion
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoVurdering
 
+        /// <summary>
+        /// This appends a new InfoVurderinger and pushes it as the target.
+        /// </summary>
+        public void AddInfoVurderingerTarget()
+        {
+            var parent = GetTarget<IInfoVurderingerCollectionParent>();
+            var infoVurdering = new InfoVurderinger();
+            if (parent.InfoVurderingerCollection == null)
+            {
+                parent.InfoVurderingerCollection = new InfoVurderingerCollection();
+            }
+            parent.InfoVurderingerCollection.Add(infoVurdering);
+            PushTarget(infoVurdering);
+        }
 
+        public bool TargetNextInfoVurderinger()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoVurderinger>();
+            var parent = GetTarget<IInfoVurderingerCollectionParent>();
+            var enumeration = parent.InfoVurderingerEnum;
+            return TargetNext(parent.InfoVurderingerCollection, ref enumeration);
 
+        }
 
+        /// <summary>
+        /// The result of PushTarget is discarded.
+        /// </summary>
+        public void TargetInnholdVurdering()
+        {
+            var parent = GetTarget<InfoVurderinger>();
+            var innholdVurdering = parent.__InnholdVurdering;
+            PushTarget(innholdVurdering);
 
+        }
 
+        public void GetInnholdVurdering(out string vurderingGjelder, out DateTime? fraDato, out DateTime? tilDato, out string kategoriHelsepersonell)
+        {
+            tilDato = null;
+            fraDato = null;
+            var innholdVurdering = GetTarget<InnholdVurdering>();
+            vurderingGjelder = innholdVurdering.__VurderingenGjelder;
 
+            if (innholdVurdering.__FraDatoSpecified)
+            {
+                fraDato = innholdVurdering.__FraDato;
+            }
 
+            if (innholdVurdering.__TilDatoSpecified)
+            {
+                tilDato = innholdVurdering.__TilDato;
+            }
+            kategoriHelsepersonell = MessageHandlerTargetingBase.GetCSValue(innholdVurdering.__KategoriHelsepersonell);
+        }
 
+        /// <summary>
+        /// This replaces the single InnholdVurdering of the current InfoVurderinger and pushes it,
+        /// so that Enkeltvurdering and Stikkord calls can follow.
+        /// </summary>
+        public void AddInnholdVurderingTarget(string vurderingGjelder, DateTime? fraDato, DateTime? tilDato, string kategoriHelsepersonell)
+        {
+            var parent = GetTarget<InfoVurderinger>();
+            var innholdVurdering = new InnholdVurdering();
+
+            innholdVurdering.__VurderingenGjelder = vurderingGjelder;
+            if (fraDato != null)
+            {
+                innholdVurdering.__FraDato = fraDato.Value;
+                innholdVurdering.__FraDatoSpecified = true;
+            }
+
+            if (tilDato != null)
+            {
+                innholdVurdering.__TilDato = tilDato.Value;
+                innholdVurdering.__TilDatoSpecified = true;
+            }
+
+            innholdVurdering.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+            parent.__InnholdVurdering = innholdVurdering;
+
+            PushTarget(innholdVurdering);
+        }
+
+        /// <summary>
+        /// The end is detected by a null string, so a null keyword stored in the list would end the
+        /// walk early.
+        /// </summary>
+        public bool GetNextStikkord(out string stikkord)
+        {
+            var parent = GetTarget<IStikkordCollectionParent>();
+            var enumeration = parent.StikkordEnum;
+
+            stikkord = GetNext<string>(parent.StikkordCollection, ref enumeration);
+
+            return stikkord != null;
+        }
+
+        public void AddStikkord(string stikkord)
+        {
+            var parent = GetTarget<IStikkordCollectionParent>();
+            if (parent.StikkordCollection == null)
+            {
+                parent.StikkordCollection = new StikkordCollection();
+            }
+
+            parent.StikkordCollection.Add(stikkord);
+        }
+
+        public bool GetNextEnkeltvurdering(out string funksjonsomrade, out string funksjonsomradeKodeverk, out string kodetVurdering, out string kodetVurderingKodeverk, out string vurderingTekst)
+        {
+            funksjonsomrade = null;
+            funksjonsomradeKodeverk = null;
+            kodetVurdering = null;
+            kodetVurderingKodeverk = null;
+            vurderingTekst = null;
+
+            var parent = GetTarget<InnholdVurdering>();
+            var enumeration = parent.EnkeltvurderingEnum;
+
+            var enkeltvurdering = GetNext<Enkeltvurdering>(parent.__EnkeltvurderingCollection, ref enumeration);
+            if (enkeltvurdering != null)
+            {
+                funksjonsomrade = MessageHandlerTargetingBase.GetCVValue(enkeltvurdering.__Funksjonsområde);
+                funksjonsomradeKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(enkeltvurdering.__Funksjonsområde);
+                kodetVurdering = MessageHandlerTargetingBase.GetCVValue(enkeltvurdering.__KodetVurdering);
+                kodetVurderingKodeverk = MessageHandlerTargetingBase.GetCVKodeverk(enkeltvurdering.__KodetVurdering);
+                vurderingTekst = enkeltvurdering.__VurderingTekst;
+            }
+            return enkeltvurdering != null;
+        }
+
+        /// <summary>
+        /// Both codes use caller-supplied code lists. The item is appended without changing the
+        /// target.
+        /// </summary>
+        public void AddEnkeltvurdering(string funksjonsomrade, string funksjonsomradeKodeverk, string kodetVurdering, string kodetVurderingKodeverk, string vurderingTekst)
+        {
+            var enkeltvurdering = new Enkeltvurdering();
+            enkeltvurdering.__Funksjonsområde = GetCV(funksjonsomradeKodeverk, funksjonsomrade);
+            enkeltvurdering.__KodetVurdering = GetCV(kodetVurderingKodeverk, kodetVurdering);
+            enkeltvurdering.__VurderingTekst = vurderingTekst;
+
+            var parent = GetTarget<InnholdVurdering>();
+            if (parent.__EnkeltvurderingCollection == null)
+            {
+                parent.__EnkeltvurderingCollection = new EnkeltvurderingCollection();
+            }
+            parent.__EnkeltvurderingCollection.Add(enkeltvurdering);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / IverksatteTiltak
