@@ -241,8 +241,59 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 
+		// ---------------------------
+		// ParorendeForesatt methods
+		// ---------------------------
+		public bool TargetNextParorendeForesatt()
+		{
+			// Pops a sibling left on top by the previous call. This lets GetTarget below find the
+			// collection parent again, and lets the method be called in a loop.
+			StepOutIfCurrentTargetTypeOf<ParorendeForesatt>();
+			IParorendeForesattCollectionParent parent = GetTarget<IParorendeForesattCollectionParent>();
 
+			System.Collections.IEnumerator enumerator = parent.ParorendeForesattCollectionEnum;
+			// The parent keeps an enumerator so successive calls continue where the last one
+			// stopped. The next element is pushed when there is one, and false is returned at the
+			// end.
+			return TargetNext(parent.ParorendeForesattCollection, ref enumerator);
+		}
 
+		/// <summary>
+		/// The current target must be the ParorendeForesatt pushed by TargetNextParorendeForesatt
+		/// or AddParorendeForesatt.
+		/// </summary>
+		public void GetParorendeForesatt(out string slektskap, out string omsorgsfunksjon, out string merknad)
+		{
+			ParorendeForesatt target = GetTarget<ParorendeForesatt>();
+
+			slektskap = GetCSValue(target.__Slektskap);
+			omsorgsfunksjon = GetCSValue(target.__Omsorgsfunksjon);
+			merknad = target.__Merknad;
+		}
+
+		public void AddParorendeForesatt(string slektskap, string omsorgsfunksjon, string merknad)
+		{
+			IParorendeForesattCollectionParent target = GetTarget<IParorendeForesattCollectionParent>();
+
+			ParorendeForesatt addTarget = new ParorendeForesatt();
+
+			addTarget.__Slektskap = GetCS(MessageCode.KithCode.code_9033_Slektskap, slektskap);
+			addTarget.__Omsorgsfunksjon = GetCS(MessageCode.KithCode.code_9050_Omsorgsfunksjon, omsorgsfunksjon);
+			addTarget.__Merknad = merknad;
+
+			// The collection is created on first add. Empty parents carry null rather than an
+			// empty list, so an absent section is not serialized.
+			if (target.ParorendeForesattCollection == null)
+			{
+				target.ParorendeForesattCollection = new System.Collections.ArrayList();
+			}
+
+			target.ParorendeForesattCollection.Add(addTarget);
+
+			// The new element becomes the current target so person details can be added under it.
+			// The caller must step out before adding a sibling from the parent.
+			PushTarget(addTarget);
+		}
 
 
 		// --------------------- 
@@ -1170,25 +1221,380 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			target.__SarskilteTiltakCollection.Add(cs);
 		}
 
+		public bool TargetTiltaksbeskrivelse()
+		{
+			ITiltaksbeskrivelseParent parent = GetTarget<ITiltaksbeskrivelseParent>();
 
+			Tiltaksbeskrivelse target = parent.Tiltaksbeskrivelse;
 
+			return (PushTarget(target));
+		}
 
+		/// <summary>
+		/// Steps out of the previous measure description so the collection parent can be found.
+		/// </summary>
+		public bool TargetNextTiltaksbeskrivelse()
+		{
+            StepOutIfCurrentTargetTypeOf<Tiltaksbeskrivelse>();
+			ITiltaksbeskrivelseCollectionParent parent = GetTarget<ITiltaksbeskrivelseCollectionParent>();
 
+			System.Collections.IEnumerator enumerator = parent.TiltaksbeskrivelseEnum;
+			return TargetNext(parent.TiltaksbeskrivelseCollection, ref enumerator);
+		}
 
+		public void GetTiltaksbeskrivelse(out string intervensjonTiltaksbeskrivelse, out string KategoriHelsepersonell, out DateTime? evalueringsTidspunkt, out string merknad)
+		{
+			// The evaluation time is null unless its flag is set.
+			evalueringsTidspunkt = null;
+			Tiltaksbeskrivelse target = GetTarget<Tiltaksbeskrivelse>();
+			merknad = target.__Merknad;
+			if (target.__EvalueringTidspunktSpecified)
+			{
+				evalueringsTidspunkt = target.__EvalueringTidspunkt;
+			}
+			KategoriHelsepersonell = GetCSValue(target.__KategoriHelsepersonell);
+			intervensjonTiltaksbeskrivelse = target.__IntervensjonTiltakBeskrivelse;
+		}
 
+		/// <summary>
+		/// Accepts either a single-child parent or a collection parent, like the other dual
+		/// Add...Target methods. It throws InvalidTargetException for anything else.
+		/// </summary>
+		public void AddTiltaksbeskrivelseTarget(string intervensjonTiltaksbeskrivelse, string kategoriHelsepersonell, DateTime? evalueringsTidspunk, string merknad)
+		{
+			Tiltaksbeskrivelse addTarget = new Tiltaksbeskrivelse();
+			addTarget.__IntervensjonTiltakBeskrivelse = intervensjonTiltaksbeskrivelse;
+			addTarget.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+			if (evalueringsTidspunk != null)
+			{
+				addTarget.__EvalueringTidspunkt = evalueringsTidspunk.Value;
+				addTarget.__EvalueringTidspunktSpecified = true;
+			}
+			addTarget.__Merknad = merknad;
 
+			object parent = GetTarget();
 
+			if (parent is ITiltaksbeskrivelseParent)
+			{
+				((ITiltaksbeskrivelseParent)parent).Tiltaksbeskrivelse = addTarget;
+			}
+			else if (parent is ITiltaksbeskrivelseCollectionParent)
+			{
+				ITiltaksbeskrivelseCollectionParent parentCollection = (ITiltaksbeskrivelseCollectionParent)parent;
 
+				if (parentCollection.TiltaksbeskrivelseCollection == null)
+				{
+					parentCollection.TiltaksbeskrivelseCollection = new TiltaksbeskrivelseCollection();
+				}
 
+				parentCollection.TiltaksbeskrivelseCollection.Add(addTarget);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(ITiltaksbeskrivelseParent), typeof(ITiltaksbeskrivelseCollectionParent));
+			}
 
+			PushTarget(addTarget);
+		}
 
+		public bool GetNextIntervensjonTiltakKode(out string intervensjonTiltakKode)
+		{
+			Tiltaksbeskrivelse target = GetTarget<Tiltaksbeskrivelse>();
 
+			System.Collections.IEnumerator enumerator = target.IntervensjonTiltakKodeEnum;
+			// The result depends on the element, so a present element with no value still returns
+			// true with a null code.
+			CS cs = GetNext<CS>(target.__IntervensjonTiltakKodeCollection, ref enumerator);
+			intervensjonTiltakKode = GetCSValue(cs);
+			return cs != null;
+		}
 
+		public void AddIntervensjonTiltakKode(string intervensjonTiltakKode)
+		{
+			// The code is built as a CV against a fixed list and appended to the measure
+			// description on top.
+			CV target = GetCV(MessageCode.KithCode.code_9132_OppgaverVedLegemiddeladministrering, intervensjonTiltakKode);
 
+			Tiltaksbeskrivelse parent = GetTarget<Tiltaksbeskrivelse>();
 
+			if (parent.__IntervensjonTiltakKodeCollection == null)
+			{
+				parent.__IntervensjonTiltakKodeCollection = new CVCollection();
+			}
 
+			parent.__IntervensjonTiltakKodeCollection.Add(target);
+		}
 
+		/// <summary>
+		/// All outputs default to null. The flags decide whether the time and the termination bool
+		/// are copied.
+		/// </summary>
+		public bool GetNextGjennomforingAvTiltak(out DateTime? utforingsTidspunkt, out bool? tiltakKanTermineres, out string merknad)
+		{
+			tiltakKanTermineres = null;
+			utforingsTidspunkt = null;
+			merknad = null;
 
+			Tiltaksbeskrivelse target = GetTarget<Tiltaksbeskrivelse>();
+
+			System.Collections.IEnumerator enumerator = target.GjennomforingAvTiltakEnum;
+			GjennomforingAvTiltak nextTarget = GetNext<GjennomforingAvTiltak>(target.__GjennomforingAvTiltakCollection, ref enumerator);
+			if (nextTarget != null)
+			{
+				if (nextTarget.__UtfortTidspunktSpecified)
+				{
+					utforingsTidspunkt = nextTarget.__UtfortTidspunkt;
+				}
+				if (nextTarget.__TiltakKanTermineresSpecified)
+				{
+					tiltakKanTermineres = nextTarget.__TiltakKanTermineres;
+				}
+				merknad = nextTarget.__Merknad;
+			}
+
+			return (nextTarget != null);
+		}
+
+		/// <summary>
+		/// Not pushed. Successive calls append further execution records to the same measure
+		/// description.
+		/// </summary>
+		public void AddGjennomforingAvTiltak(DateTime? utfortTidspunkt, bool? tiltakKanTermineres, string merknad)
+		{
+			GjennomforingAvTiltak target = new GjennomforingAvTiltak();
+
+			if (utfortTidspunkt != null)
+			{
+				target.__UtfortTidspunkt = utfortTidspunkt.Value;
+				target.__UtfortTidspunktSpecified = true;
+			}
+
+			if (tiltakKanTermineres != null)
+			{
+				target.__TiltakKanTermineres = tiltakKanTermineres.Value;
+				target.__TiltakKanTermineresSpecified = true;
+			}
+			target.__Merknad = merknad;
+
+			Tiltaksbeskrivelse parent = GetTarget<Tiltaksbeskrivelse>();
+
+			if (parent.__GjennomforingAvTiltakCollection == null)
+			{
+				parent.__GjennomforingAvTiltakCollection = new GjennomforingAvTiltakCollection();
+			}
+
+			parent.__GjennomforingAvTiltakCollection.Add(target);
+		}
+
+		public bool TargetPlanlagtGjennomforingTiltak()
+		{
+			Tiltaksbeskrivelse target = GetTarget<Tiltaksbeskrivelse>();
+
+			// Pushes the plan of the measure description on top. False means it is absent.
+			return PushTarget(target.__PlanlagtGjennomforingTiltak);
+		}
+
+		/// <summary>
+		/// Always returns true. etterBehov is read without checking its flag.
+		/// </summary>
+		public bool GetPlanlagtGjennomforingTiltak(out DateTime? planlagtStart, out DateTime? planlagtSlutt, out string gjentakelsesIntervall, out string gjentakelsesIntervallEnhet, out bool? etterBehov)
+		{
+			planlagtSlutt = null;
+			planlagtStart = null;
+
+			PlanlagtGjennomforingTiltak target = GetTarget<PlanlagtGjennomforingTiltak>();
+
+			etterBehov = target.__EtterBehov;
+			// The interval's unit comes back through the out argument alongside the value.
+			gjentakelsesIntervall = GetPQValue(target.__GjentagelseIntervall, out gjentakelsesIntervallEnhet);
+			if (target.__PlanlagtSluttSpecified)
+			{
+				planlagtSlutt = target.__PlanlagtSlutt;
+			}
+			if (target.__PlanlagtStartSpecified)
+			{
+				planlagtStart = target.__PlanlagtStart;
+			}
+
+			return true;
+		}
+
+		public void AddPlanlagtGjennomforingTiltakTarget(DateTime? planlagtStart, DateTime? planlagtSlutt, string gjentakelsesIntervall, string gjentakelsesIntervallEnhet, bool? etterBehov)
+		{
+			PlanlagtGjennomforingTiltak target = new PlanlagtGjennomforingTiltak();
+
+			if (planlagtStart != null)
+			{
+				target.__PlanlagtStart = planlagtStart.Value;
+				target.__PlanlagtStartSpecified = true;
+			}
+
+			if (planlagtSlutt != null)
+			{
+				target.__PlanlagtSlutt = planlagtSlutt.Value;
+				target.__PlanlagtSluttSpecified = true;
+			}
+			// The interval is written only when both value and unit are given. A value without a
+			// unit is dropped.
+			if (gjentakelsesIntervall != null && gjentakelsesIntervallEnhet != null)
+			{
+				target.__GjentagelseIntervall = GetPQ(gjentakelsesIntervall, MessageCode.KithCode.code_9081_Tidsenhet, gjentakelsesIntervallEnhet);
+			}
+			if (etterBehov != null)
+			{
+				target.__EtterBehov = etterBehov.Value;
+				target.__EtterBehovSpecified = true;
+			}
+
+			Tiltaksbeskrivelse parent = GetTarget<Tiltaksbeskrivelse>();
+
+			parent.__PlanlagtGjennomforingTiltak = target;
+
+			// The plan replaces any earlier one and becomes current, so fixed weekdays can be
+			// appended to it.
+			PushTarget(target);
+		}
+
+		/// <summary>
+		/// Returns false with a null weekday at the end of the list.
+		/// </summary>
+		public bool GetNextFasteUkedager(out string ukedag)
+		{
+			ukedag = null;
+			PlanlagtGjennomforingTiltak target = GetTarget<PlanlagtGjennomforingTiltak>();
+
+			System.Collections.IEnumerator enumerator = target.FasteUkedagerEnum;
+			CS cs = GetNext<CS>(target.FasteUkedagerCollection, ref enumerator);
+			if (cs == null)
+			{
+				return false;
+			}
+
+			ukedag = GetCSValue(cs);
+
+			return true;
+		}
+
+		public void AddNextFasteUkedager(string ukedag)
+		{
+			PlanlagtGjennomforingTiltak target = GetTarget<PlanlagtGjennomforingTiltak>();
+
+			CS cs = GetCS(MessageCode.KithCode.code_9082_Ukedag, ukedag);
+
+			if (target.FasteUkedagerCollection == null)
+			{
+				target.FasteUkedagerCollection = new CSCollection();
+			}
+
+			target.FasteUkedagerCollection.Add(cs);
+		}
+
+		/// <summary>
+		/// Appends a new assessment, creating the collection on first use, and pushes it.
+		/// </summary>
+		public void AddInfoVurderingerTarget()
+		{
+			IInfoVurderingerCollectionParent parent = GetTarget<IInfoVurderingerCollectionParent>();
+
+			InfoVurderinger target = new InfoVurderinger();
+
+			if (parent.InfoVurderingerCollection == null)
+			{
+				parent.InfoVurderingerCollection = new InfoVurderingerCollection();
+			}
+
+			parent.InfoVurderingerCollection.Add(target);
+
+			PushTarget(target);
+		}
+
+		public bool TargetNextInfoVurderinger()
+		{
+            // Steps out of the previous assessment before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<InfoVurderinger>();
+			IInfoVurderingerCollectionParent parent = GetTarget<IInfoVurderingerCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.InfoVurderingerEnum;
+			return TargetNext(parent.InfoVurderingerCollection, ref enumerator);
+		}
+
+		public void TargetInnholdVurdering()
+		{
+			InfoVurderinger info = GetTarget<InfoVurderinger>();
+
+			// Pushes the content of the assessment on top, present or not.
+			PushTarget(info.__InnholdVurdering);
+		}
+
+		public void GetInnholdVurdering(out string vurderingGjelder, out DateTime? fraDato, out DateTime? tilDato, out string kategoriHelsepersonell)
+		{
+			tilDato = null;
+			fraDato = null;
+
+			InnholdVurdering target = GetTarget<InnholdVurdering>();
+
+			vurderingGjelder = target.__VurderingenGjelder;
+
+			if (target.__FraDatoSpecified)
+			{
+				fraDato = target.__FraDato;
+			}
+			if (target.__TilDatoSpecified)
+			{
+				tilDato = target.__TilDato;
+			}
+			kategoriHelsepersonell = GetCSValue(target.__KategoriHelsepersonell);
+		}
+
+		/// <summary>
+		/// Replaces the content of the assessment on top and pushes it, so single assessments and
+		/// keywords can be added under it.
+		/// </summary>
+		public void AddInnholdVurderingTarget(string vurderingGjelder, DateTime? fraDato, DateTime? tilDato, string kategoriHelsepersonell)
+		{
+			InfoVurderinger info = GetTarget<InfoVurderinger>();
+
+			InnholdVurdering target = new InnholdVurdering();
+
+			target.__VurderingenGjelder = vurderingGjelder;
+			if (fraDato != null)
+			{
+				target.__FraDato = fraDato.Value;
+				target.__FraDatoSpecified = true;
+			}
+			if (tilDato != null)
+			{
+				target.__TilDato = tilDato.Value;
+				target.__TilDatoSpecified = true;
+			}
+			target.__KategoriHelsepersonell = GetCS(MessageCode.KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+
+			info.__InnholdVurdering = target;
+
+			PushTarget(target);
+		}
+
+		public bool GetNextStikkord(out string stikkord)
+		{
+			IStikkordCollectionParent parent = GetTarget<IStikkordCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.StikkordEnum;
+			// Keywords are plain strings, so null marks the end of the list.
+			stikkord = GetNext<string>(parent.StikkordCollection, ref enumerator);
+			return stikkord != null;
+		}
+
+		public void AddStikkord(string stikkord)
+		{
+			IStikkordCollectionParent parent = GetTarget<IStikkordCollectionParent>();
+
+			if (parent.StikkordCollection == null)
+			{
+				parent.StikkordCollection = new StikkordCollection();
+			}
+
+			parent.StikkordCollection.Add(stikkord);
+		}
 
 
 

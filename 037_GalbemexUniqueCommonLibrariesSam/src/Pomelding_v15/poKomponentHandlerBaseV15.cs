@@ -1751,30 +1751,495 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Tiltaksbeskrivelse
 
+		/// <summary>
+		/// Targeter første Tiltaksbeskrivelse
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetTiltaksbeskrivelse()
+		{
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<ITiltaksbeskrivelseParent>().Tiltaksbeskrivelse;
+			return PushTarget(tiltaksbeskrivelse);
+		}
+
+		/// <summary>
+		/// Targeter neste Tiltaksbeskrivelse
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextTiltaksbeskrivelse()
+		{
+			StepOutIfCurrentTargetTypeOf<Tiltaksbeskrivelse>();
+
+			ITiltaksbeskrivelseCollectionParent coll_parent = GetTarget<ITiltaksbeskrivelseCollectionParent>();
+			IEnumerator enumerator = coll_parent.TiltaksbeskrivelseEnum;
+
+			return TargetNext(coll_parent.TiltaksbeskrivelseCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter Tiltaksbeskrivelse
+		/// </summary>
+		/// <param name="intervensjonTiltaksbeskrivelse"></param>
+		/// <param name="KategoriHelsepersonell"></param>
+		/// <param name="evalueringsTidspunkt"></param>
+		/// <param name="merknad"></param>
+		public void GetTiltaksbeskrivelse(out string intervensjonTiltaksbeskrivelse,
+			out string KategoriHelsepersonell, out DateTime? evalueringsTidspunkt, out string merknad)
+		{
+			evalueringsTidspunkt = null;
+
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+			merknad = tiltaksbeskrivelse.__Merknad;
+
+			if (tiltaksbeskrivelse.__EvalueringTidspunktSpecified)
+				evalueringsTidspunkt = tiltaksbeskrivelse.__EvalueringTidspunkt;
+
+			KategoriHelsepersonell = GetCSValue(tiltaksbeskrivelse.__KategoriHelsepersonell);
+			intervensjonTiltaksbeskrivelse = tiltaksbeskrivelse.__IntervensjonTiltakBeskrivelse;
+		}
+
+		/// <summary>
+		/// Legger til Tiltaksbeskrivelse og targeter denne
+		/// </summary>
+		/// <param name="intervensjonTiltaksbeskrivelse"></param>
+		/// <param name="kategoriHelsepersonell"></param>
+		/// <param name="evalueringsTidspunk"></param>
+		/// <param name="merknad"></param>
+		public void AddTiltaksbeskrivelseTarget(string intervensjonTiltaksbeskrivelse,
+			string kategoriHelsepersonell, DateTime? evalueringsTidspunk, string merknad)
+		{
+			Tiltaksbeskrivelse tiltaksbeskrivelse = new Tiltaksbeskrivelse();
+
+			tiltaksbeskrivelse.__IntervensjonTiltakBeskrivelse = intervensjonTiltaksbeskrivelse;
+			tiltaksbeskrivelse.__KategoriHelsepersonell = GetCS(KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+
+			if (evalueringsTidspunk.HasValue)
+			{
+				tiltaksbeskrivelse.__EvalueringTidspunkt = evalueringsTidspunk.Value;
+				tiltaksbeskrivelse.__EvalueringTidspunktSpecified = true;
+			}
+
+			tiltaksbeskrivelse.__Merknad = merknad;
+
+			object target = GetTarget();
+
+			// A measure may be the single child or one of a list. The current target decides
+			// which, and any other type throws.
+			if (target is ITiltaksbeskrivelseParent)
+				((ITiltaksbeskrivelseParent)target).Tiltaksbeskrivelse = tiltaksbeskrivelse;
+			else if (target is ITiltaksbeskrivelseCollectionParent)
+			{
+				ITiltaksbeskrivelseCollectionParent collp = (ITiltaksbeskrivelseCollectionParent)target;
+
+				if (collp.TiltaksbeskrivelseCollection == null)
+					collp.TiltaksbeskrivelseCollection = new TiltaksbeskrivelseCollection();
+
+				collp.TiltaksbeskrivelseCollection.Add(tiltaksbeskrivelse);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(ITiltaksbeskrivelseParent),
+					typeof(ITiltaksbeskrivelseCollectionParent));
+
+			PushTarget(tiltaksbeskrivelse);
+		}
+
+		/// <summary>
+		/// Henter neste IntervensjonTiltakKode
+		/// </summary>
+		/// <param name="intervensjonTiltakKode"></param>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool GetNextIntervensjonTiltakKode(out string intervensjonTiltakKode)
+		{
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+			IEnumerator enumerator = tiltaksbeskrivelse.IntervensjonTiltakKodeEnum;
+
+			CS cs = GetNext<CS>(tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection, ref enumerator);
+			intervensjonTiltakKode = GetCSValue(cs);
+
+			// Here the CS object decides the result, so an entry with a null value still counts as
+			// found.
+			return (cs != null);
+		}
 
 
+		/// <summary>
+		/// Henter neste GjennomforingAvTiltak
+		/// </summary>
+		/// <param name="utforingsTidspunkt"></param>
+		/// <param name="tiltakKanTermineres"></param>
+		/// <param name="merknad"></param>
+		/// <returns>false hvis de ikke finnes flere</returns>
+		public bool GetNextGjennomforingAvTiltak(out DateTime? utforingsTidspunkt,
+			out bool? tiltakKanTermineres, out string merknad)
+		{
+			tiltakKanTermineres = null;
+			utforingsTidspunkt = null;
+			merknad = null;
 
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+			IEnumerator enumerator = tiltaksbeskrivelse.GjennomforingAvTiltakEnum;
 
+			GjennomforingAvTiltak gjennomfort = GetNext<GjennomforingAvTiltak>
+				(tiltaksbeskrivelse.__GjennomforingAvTiltakCollection, ref enumerator);
 
+			if (gjennomfort != null)
+			{
+				if (gjennomfort.__UtfortTidspunktSpecified)
+					utforingsTidspunkt = gjennomfort.__UtfortTidspunkt;
 
+				if (gjennomfort.__TiltakKanTermineresSpecified)
+					tiltakKanTermineres = gjennomfort.__TiltakKanTermineres;
 
+				merknad = gjennomfort.__Merknad;
+			}
 
+			return (gjennomfort != null);
 
+		}
 
+		/// <summary>
+		/// Legger til GjennomforingAvTiltak
+		/// </summary>
+		/// <param name="utfortTidspunkt"></param>
+		/// <param name="tiltakKanTermineres"></param>
+		/// <param name="merknad"></param>
+		public void AddGjennomforingAvTiltak(DateTime? utfortTidspunkt,
+			bool? tiltakKanTermineres, string merknad)
+		{
+			GjennomforingAvTiltak gjennomfort = new GjennomforingAvTiltak();
 
+			if (utfortTidspunkt.HasValue)
+			{
+				gjennomfort.__UtfortTidspunkt = utfortTidspunkt.Value;
+				gjennomfort.__UtfortTidspunktSpecified = true;
+			}
 
+			if (tiltakKanTermineres.HasValue)
+			{
+				gjennomfort.__TiltakKanTermineres = tiltakKanTermineres.Value;
+				gjennomfort.__TiltakKanTermineresSpecified = true;
+			}
+
+			gjennomfort.__Merknad = merknad;
+
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+
+			if (tiltaksbeskrivelse.__GjennomforingAvTiltakCollection == null)
+				tiltaksbeskrivelse.__GjennomforingAvTiltakCollection = new GjennomforingAvTiltakCollection();
+
+			tiltaksbeskrivelse.__GjennomforingAvTiltakCollection.Add(gjennomfort);
+		}
+
+		/// <summary>
+		/// Targeter planlagtTiltaksbeskrivelse
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetPlanlagtGjennomforingTiltak()
+		{
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+			return PushTarget(tiltaksbeskrivelse.__PlanlagtGjennomforingTiltak);
+		}
+
+		/// <summary>
+		/// Henter PlanlagtGjennomforingTiltak
+		/// </summary>
+		/// <param name="planlagtStart"></param>
+		/// <param name="planlagtSlutt"></param>
+		/// <param name="gjentakelsesIntervall"></param>
+		/// <param name="gjentakelsesIntervallEnhet"></param>
+		/// <param name="etterBehov"></param>
+		/// <returns>false hvis ikke finnes</returns>
+		public bool GetPlanlagtGjennomforingTiltak(out DateTime? planlagtStart, out DateTime? planlagtSlutt,
+			out string gjentakelsesIntervall, out string gjentakelsesIntervallEnhet, out bool? etterBehov)
+		{
+			planlagtSlutt = null;
+			planlagtStart = null;
+
+			PlanlagtGjennomforingTiltak gjennomfor = GetTarget<PlanlagtGjennomforingTiltak>();
+
+			// EtterBehov is returned without checking its Specified flag, so an unset value reads
+			// as false and not null.
+			etterBehov = gjennomfor.__EtterBehov;
+
+			// The interval value and unit come back as a pair from a single PQ, and the unit goes
+			// to the out parameter.
+			gjentakelsesIntervall = GetPQValue(gjennomfor.__GjentagelseIntervall, out gjentakelsesIntervallEnhet);
+
+			if (gjennomfor.__PlanlagtSluttSpecified)
+				planlagtSlutt = gjennomfor.__PlanlagtSlutt;
+
+			if (gjennomfor.__PlanlagtStartSpecified)
+				planlagtStart = gjennomfor.__PlanlagtStart;
+
+			// Always true once the target resolves. A missing element surfaces as an exception
+			// from GetTarget, not as false.
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til PlanlagtGjennomforingTiltak og targeter denne
+		/// </summary>
+		/// <param name="planlagtStart"></param>
+		/// <param name="planlagtSlutt"></param>
+		/// <param name="gjentakelsesIntervall"></param>
+		/// <param name="gjentakelsesIntervallEnhet"></param>
+		/// <param name="etterBehov"></param>
+		public void AddPlanlagtGjennomforingTiltakTarget(DateTime? planlagtStart, DateTime? planlagtSlutt,
+			string gjentakelsesIntervall, string gjentakelsesIntervallEnhet, bool? etterBehov)
+		{
+			PlanlagtGjennomforingTiltak gjennomfor = new PlanlagtGjennomforingTiltak();
+
+			if (planlagtStart.HasValue)
+			{
+				gjennomfor.__PlanlagtStart = planlagtStart.Value;
+				gjennomfor.__PlanlagtStartSpecified = true;
+			}
+
+			if (planlagtSlutt.HasValue)
+			{
+				gjennomfor.__PlanlagtSlutt = planlagtSlutt.Value;
+				gjennomfor.__PlanlagtSluttSpecified = true;
+			}
+
+			// The PQ is written only when both value and unit are given. A value without a unit is
+			// dropped silently.
+			if (gjentakelsesIntervall != null && gjentakelsesIntervallEnhet != null)
+				gjennomfor.__GjentagelseIntervall = GetPQ(gjentakelsesIntervall, KithCode.code_9081_Tidsenhet, gjentakelsesIntervallEnhet);
+
+			if (etterBehov.HasValue)
+			{
+				gjennomfor.__EtterBehov = etterBehov.Value;
+				gjennomfor.__EtterBehovSpecified = true;
+			}
+
+			GetTarget<Tiltaksbeskrivelse>().__PlanlagtGjennomforingTiltak = gjennomfor;
+			PushTarget(gjennomfor);
+		}
+
+		/// <summary>
+		/// Henter neste FasteUkedager
+		/// </summary>
+		/// <param name="ukedag"></param>
+		/// <returns>false hvis ikke finnes flere</returns>
+		public bool GetNextFasteUkedager(out string ukedag)
+		{
+			ukedag = null;
+			PlanlagtGjennomforingTiltak gjennomfor = GetTarget<PlanlagtGjennomforingTiltak>();
+			IEnumerator enumerator = gjennomfor.FasteUkedagerEnum;
+
+			CS cs = GetNext<CS>(gjennomfor.FasteUkedagerCollection, ref enumerator);
+
+			if (cs == null)
+				return false;
+
+			ukedag = GetCSValue(cs);
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til FasteUkedager
+		/// </summary>
+		/// <param name="ukedag"></param>
+		public void AddNextFasteUkedager(string ukedag)
+		{
+			PlanlagtGjennomforingTiltak gjennomfor = GetTarget<PlanlagtGjennomforingTiltak>();
+			CS ukedager = GetCS(KithCode.code_9082_Ukedag, ukedag);
+
+			if (gjennomfor.FasteUkedagerCollection == null)
+				gjennomfor.FasteUkedagerCollection = new CSCollection();
+
+			gjennomfor.FasteUkedagerCollection.Add(ukedager);
+		}
 
 		#endregion
 		#region InfoVurderinger
 
+		/// <summary>
+		/// Legger til InfoVurderinger og setter target til denne
+		/// </summary>
+		public void AddInfoVurderingerTarget()
+		{
+			IInfoVurderingerCollectionParent parent = GetTarget<IInfoVurderingerCollectionParent>();
+			InfoVurderinger info = new InfoVurderinger();
+
+			if (parent.InfoVurderingerCollection == null)
+				parent.InfoVurderingerCollection = new InfoVurderingerCollection();
+
+			parent.InfoVurderingerCollection.Add(info);
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Targeter neste InfoVurderinger
+		/// </summary>
+		/// <returns>false hvis ikke finnes</returns>
+		public bool TargetNextInfoVurderinger()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoVurderinger>();
+
+			IInfoVurderingerCollectionParent parent = GetTarget<IInfoVurderingerCollectionParent>();
+			IEnumerator enumerator = parent.InfoVurderingerEnum;
+
+			return TargetNext(parent.InfoVurderingerCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Setter target til InnholdVurdering
+		/// </summary>
+		public void TargetInnholdVurdering()
+		{
+			InfoVurderinger target = GetTarget<InfoVurderinger>();
+			PushTarget(target.__InnholdVurdering);
+		}
+
+		/// <summary>
+		/// Henter InnholdVurdering
+		/// </summary>
+		/// <param name="vurderingGjelder"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		/// <param name="kategoriHelsepersonell"></param>
+		public void GetInnholdVurdering(out string vurderingGjelder, out DateTime? fraDato,
+			out DateTime? tilDato, out string kategoriHelsepersonell)
+		{
+			tilDato = null;
+			fraDato = null;
+
+			InnholdVurdering vurdering = GetTarget<InnholdVurdering>();
+
+			vurderingGjelder = vurdering.__VurderingenGjelder;
+
+			if (vurdering.__FraDatoSpecified)
+				fraDato = vurdering.__FraDato;
+
+			if (vurdering.__TilDatoSpecified)
+				tilDato = vurdering.__TilDato;
+
+			kategoriHelsepersonell = GetCSValue(vurdering.__KategoriHelsepersonell);
+		}
+
+		/// <summary>
+		/// Legger til InnholdVurdering og Targeter denne, må være under InfoVurderinger
+		/// </summary>
+		/// <param name="vurderingGjelder"></param>
+		/// <param name="fraDato"></param>
+		/// <param name="tilDato"></param>
+		/// <param name="kategoriHelsepersonell"></param>
+		public void AddInnholdVurderingTarget(string vurderingGjelder, DateTime? fraDato,
+			DateTime? tilDato, string kategoriHelsepersonell)
+		{
+			InfoVurderinger infoVurderinger = GetTarget<InfoVurderinger>();
+			InnholdVurdering vurdering = new InnholdVurdering();
+
+			vurdering.__VurderingenGjelder = vurderingGjelder;
+
+			if (fraDato.HasValue)
+			{
+				vurdering.__FraDato = fraDato.Value;
+				vurdering.__FraDatoSpecified = true;
+			}
+
+			if (tilDato.HasValue)
+			{
+				vurdering.__TilDato = tilDato.Value;
+				vurdering.__TilDatoSpecified = true;
+			}
 
 
+			vurdering.__KategoriHelsepersonell = GetCS(KithCode.code_9060_KategoriHelsepersonell, kategoriHelsepersonell);
+			infoVurderinger.__InnholdVurdering = vurdering;
 
+			PushTarget(vurdering);
+		}
 
+		/// <summary>
+		/// Henter neste Stikkord
+		/// </summary>
+		/// <param name="stikkord"></param>
+		/// <returns>false hvis finnes ikke flere</returns>
+		public bool GetNextStikkord(out string stikkord)
+		{
+			IStikkordCollectionParent parent = GetTarget<IStikkordCollectionParent>();
+			IEnumerator enumerator = parent.StikkordEnum;
 
+			// The keywords are plain strings, so a null entry ends the iteration the same way as
+			// the end of the collection.
+			stikkord = GetNext<string>(parent.StikkordCollection, ref enumerator);
+			return (stikkord != null);
+		}
 
+		/// <summary>
+		/// Legger til stikkord
+		/// </summary>
+		/// <param name="stikkord"></param>
+		public void AddStikkord(string stikkord)
+		{
+			IStikkordCollectionParent parent = GetTarget<IStikkordCollectionParent>();
 
+			if (parent.StikkordCollection == null)
+				parent.StikkordCollection = new StikkordCollection();
 
+			parent.StikkordCollection.Add(stikkord);
+		}
+
+		/// <summary>
+		/// Henter neste Enkeltvurdering
+		/// </summary>
+		/// <param name="funksjonsomrade"></param>
+		/// <param name="funksjonsomradeKodeverk"></param>
+		/// <param name="kodetVurdering"></param>
+		/// <param name="kodetVurderingKodeverk"></param>
+		/// <param name="vurderingTekst"></param>
+		/// <returns>false hvis ikke finnes flere</returns>
+		public bool GetNextEnkeltvurdering(out string funksjonsomrade, out string funksjonsomradeKodeverk,
+			out string kodetVurdering, out string kodetVurderingKodeverk, out string vurderingTekst)
+		{
+			funksjonsomrade = null;
+			funksjonsomradeKodeverk = null;
+			kodetVurdering = null;
+			kodetVurderingKodeverk = null;
+			vurderingTekst = null;
+
+			InnholdVurdering vurdering = GetTarget<InnholdVurdering>();
+			IEnumerator enumerator = vurdering.EnkeltvurderingEnum;
+
+			Enkeltvurdering enkelt = GetNext<Enkeltvurdering>(vurdering.__EnkeltvurderingCollection, ref enumerator);
+
+			if (enkelt != null)
+			{
+				funksjonsomrade = GetCVValue(enkelt.__Funksjonsområde);
+				funksjonsomradeKodeverk = GetCVKodeverk(enkelt.__Funksjonsområde);
+				kodetVurdering = GetCVValue(enkelt.__KodetVurdering);
+				kodetVurderingKodeverk = GetCVKodeverk(enkelt.__KodetVurdering);
+				vurderingTekst = enkelt.__VurderingTekst;
+			}
+
+			return (enkelt != null);
+		}
+
+		/// <summary>
+		/// Legg til enkeltvurdering
+		/// </summary>
+		/// <param name="funksjonsomrade"></param>
+		/// <param name="funksjonsomradeKodeverk"></param>
+		/// <param name="kodetVurdering"></param>
+		/// <param name="kodetVurderingKodeverk"></param>
+		/// <param name="vurderingTekst"></param>
+		public void AddEnkeltvurdering(string funksjonsomrade, string funksjonsomradeKodeverk,
+			string kodetVurdering, string kodetVurderingKodeverk, string vurderingTekst)
+		{
+			Enkeltvurdering enkelt = new Enkeltvurdering();
+
+			enkelt.__Funksjonsområde = GetCV(funksjonsomradeKodeverk, funksjonsomrade);
+			enkelt.__KodetVurdering = GetCV(kodetVurderingKodeverk, kodetVurdering);
+			enkelt.__VurderingTekst = vurderingTekst;
+
+			InnholdVurdering vurdering = GetTarget<InnholdVurdering>();
+
+			if (vurdering.__EnkeltvurderingCollection == null)
+				vurdering.__EnkeltvurderingCollection = new EnkeltvurderingCollection();
+
+			vurdering.__EnkeltvurderingCollection.Add(enkelt);
+		}
 		#endregion
 		#region IverksatteTiltak
 

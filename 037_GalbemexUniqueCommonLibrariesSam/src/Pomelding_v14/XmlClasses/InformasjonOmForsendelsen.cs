@@ -81,7 +81,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
     }
 
-    public partial class Konsultasjon : IInformasjonOmForsendelsenParent
+    public partial class MeldingFravar : IInformasjonOmForsendelsenParent
     {
         [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InformasjonOmForsendelsen __InformasjonOmForsendelsen;
@@ -89,7 +89,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
     }
 
-    public partial class MeldingFravar : IInformasjonOmForsendelsenParent
+    public partial class Konsultasjon : IInformasjonOmForsendelsenParent
     {
         [XmlElement(Type = typeof(InformasjonOmForsendelsen), ElementName = "InformasjonOmForsendelsen", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InformasjonOmForsendelsen __InformasjonOmForsendelsen;

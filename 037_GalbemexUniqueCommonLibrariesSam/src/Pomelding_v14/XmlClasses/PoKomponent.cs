@@ -1,7 +1,7 @@
-// Gap: the PO component 1.4 parts about the patient and the report (additional patient information, health-care
-// contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent
-// interfaces that PoV14meldingHandlerBase's members target, absent from the first commit; written from those members
-// in the Legemidler and Cave classes' form (a list keeps its reading position). The message root carries them.
+// Gap: the PO component 1.4 parts about the patient and the report (additional patient information, next of kin,
+// health-care contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
+// PoV14meldingHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
+// and Cave classes' form (a list keeps its reading position). The message root carries them.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -17,6 +17,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         TilleggsopplysningPasient TilleggsopplysningPasient { get; set; }
     }
 
+    public interface IParorendeForesattCollectionParent
+    {
+        ArrayList ParorendeForesattCollection { get; set; }
+        IEnumerator ParorendeForesattCollectionEnum { get; }
+    }
 
     public interface IKontaktpersonHelsepersonellCollectionParent
     {
@@ -36,13 +41,20 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         IEnumerator SendDokumentCollectionEnum { get; }
     }
 
-    public partial class Pasientlogistikk : ITilleggsopplysningPasientParent,
+    public partial class Pasientlogistikk : ITilleggsopplysningPasientParent, IParorendeForesattCollectionParent,
         IKontaktpersonHelsepersonellCollectionParent, IAnsvarForRapportCollectionParent, ISendtDokumentCollectionParent
     {
         [XmlElement(Type = typeof(TilleggsopplysningPasient), ElementName = "TilleggsopplysningPasient", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TilleggsopplysningPasient __TilleggsopplysningPasient;
         [XmlIgnore]
         public TilleggsopplysningPasient TilleggsopplysningPasient { get { return __TilleggsopplysningPasient; } set { __TilleggsopplysningPasient = value; } }
+        [XmlElement(Type = typeof(ParorendeForesatt), ElementName = "ParorendeForesatt", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public ArrayList __ParorendeForesattCollection;
+        private IEnumerator _parorendeForesattEnum;
+        [XmlIgnore]
+        public ArrayList ParorendeForesattCollection { get { return __ParorendeForesattCollection; } set { __ParorendeForesattCollection = value; } }
+        [XmlIgnore]
+        public IEnumerator ParorendeForesattCollectionEnum => CollectionHelper.GetEnumerator(__ParorendeForesattCollection, ref _parorendeForesattEnum);
         [XmlElement(Type = typeof(KontaktpersonHelsepersonell), ElementName = "KontaktpersonHelsepersonell", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __KontaktpersonHelsepersonellCollection;
         private IEnumerator _kontaktpersonHelsepersonellEnum;
@@ -80,6 +92,19 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public CS __Sprak;
     }
 
+    /// <summary>A next of kin or guardian: relation, care function, birth year of a minor, note.</summary>
+    [Serializable]
+    public class ParorendeForesatt
+    {
+        [XmlElement(Type = typeof(CS), ElementName = "Slektskap", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CS __Slektskap;
+        [XmlElement(Type = typeof(CS), ElementName = "Omsorgsfunksjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CS __Omsorgsfunksjon;
+        [XmlElement(ElementName = "FodselsarMindrearigParorende", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public string __FodselsarMindrearigParorende;
+        [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public string __Merknad;
+    }
 
     /// <summary>A contact person among health personnel.</summary>
     [Serializable]

@@ -1,8 +1,7 @@
 // Gap: the PO component 1.5 parts about the patient and the report (additional patient information, health-care
-// contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent
-// interfaces that poKomponentHandlerBaseV15's members target, absent from the first commit; written from those members
-// in the Legemidler and Cave classes' form (a list keeps its reading position). The message root carries them. The next
-// of kin is not written here: Henvisning11Handler imports this namespace beside its own ParorendeForesatt.
+// contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
+// poKomponentHandlerBaseV15's members target, absent from the first commit; written from those members in the Legemidler
+// and Cave classes' form (a list keeps its reading position). The message root carries them.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -11,6 +10,7 @@ using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
+// The next of kin is not written here: Henvisning11Handler imports this namespace beside its own ParorendeForesatt.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
 {
     public interface ITilleggsopplysningPasientParent

@@ -38,7 +38,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The nursing documentation.</summary>
     [Serializable]
-    public class Sykepleierdokumentasjon : IInfoAvtaleOmLegemiddeladmParent, IAnbefaltVidereTiltakCollectionParent
+    public partial class Sykepleierdokumentasjon : IInfoAvtaleOmLegemiddeladmParent, IAnbefaltVidereTiltakCollectionParent
     {
         [XmlElement(Type = typeof(InfoFraSykepleier), ElementName = "InfoFraSykepleier", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InfoFraSykepleier __InfoFraSykepleier;
@@ -142,25 +142,25 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A measure taken.</summary>
     [Serializable]
-    public class IverksatteTiltak
+    public partial class IverksatteTiltak
     {
     }
 
     /// <summary>A list of IverksatteTiltak.</summary>
     [Serializable]
-    public class IverksatteTiltakCollection : ArrayList
+    public partial class IverksatteTiltakCollection : ArrayList
     {
     }
 
     /// <summary>A further measure recommended.</summary>
     [Serializable]
-    public class AnbefaltVidereTiltak
+    public partial class AnbefaltVidereTiltak
     {
     }
 
     /// <summary>A list of AnbefaltVidereTiltak.</summary>
     [Serializable]
-    public class AnbefaltVidereTiltakCollection : ArrayList
+    public partial class AnbefaltVidereTiltakCollection : ArrayList
     {
     }
 
