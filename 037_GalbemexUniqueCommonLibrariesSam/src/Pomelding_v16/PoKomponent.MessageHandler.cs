@@ -2082,35 +2082,503 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / Ansvarlig
+        /// <summary>
+        /// This pushes the single Ansvarlig of the current parent.
+        /// </summary>
+        public bool TargetAnsvarlig()
+        {
+            var ansvarlig = GetTarget<IAnsvarligParent>().Ansvarlig;
+            return PushTarget(ansvarlig);
+        }
+        public bool TargetNextAnsvarlig()
+        {
+            StepOutIfCurrentTargetTypeOf<Ansvarlig>();
+            var parent = GetTarget<IAnsvarligCollectionParent>();
+            var enumeration = parent.AnsvarligEnum;
+            return TargetNext(parent.AnsvarligCollection, ref enumeration);
+        }
         #endregion
 
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoKartleggingFunksjonsniva
+        public bool TargetInfoKartleggingFunksjonsniva()
+        {
+            var infoKartlegging = GetTarget<IInfoKartleggingFunksjonsnivaParent>().InfoKartleggingFunksjonsniva;
+            return PushTarget(infoKartlegging);
+        }
+        public void AddInfoKartleggingFunksjonsnivaTarget()
+        {
+            var parent = GetTarget<IInfoKartleggingFunksjonsnivaParent>();
+            parent.InfoKartleggingFunksjonsniva = new InfoKartleggingFunksjonsniva();
+            PushTarget(parent.InfoKartleggingFunksjonsniva);
+        }
+        /// <summary>
+        /// The care-load value is returned as a string only when its marker is set. Otherwise it is
+        /// null.
+        /// </summary>
+        public void GetSamletVurderingFunksjonsniva(out string pleietyngde, out string vurderingPleietyngde, out string merkad)
+        {
+            pleietyngde = null;
+            var samletVurdering = GetTarget<InfoKartleggingFunksjonsniva>().__SamletVurderingFunksjonsniva;
+            merkad = samletVurdering.__Merknad;
+            vurderingPleietyngde = samletVurdering.__VurderingPleietyngde;
 
+            if (samletVurdering.__PleietyngdeSpecified)
+            {
+                pleietyngde = MessageHandlerTargetingBase.GetDecimal(samletVurdering.__Pleietyngde);
+            }
+        }
+        /// <summary>
+        /// The care-load value is parsed with GetDecimal and always marked as specified. Any
+        /// existing summary is replaced.
+        /// </summary>
+        public void AddSamletVurderingFunksjonsniva(string pleietyngde, string vurderingPleietyngde, string merknad)
+        {
+            var samletVurderingFunksjonsniva = new Pomelding_v16.XmlClasses.SamletVurderingFunksjonsniva();
+            samletVurderingFunksjonsniva.__Pleietyngde = MessageHandlerTargetingBase.GetDecimal(pleietyngde);
+            samletVurderingFunksjonsniva.__PleietyngdeSpecified = true;
+            samletVurderingFunksjonsniva.__VurderingPleietyngde = vurderingPleietyngde;
+            samletVurderingFunksjonsniva.__Merknad = merknad;
+            GetTarget<Pomelding_v16.XmlClasses.InfoKartleggingFunksjonsniva>().__SamletVurderingFunksjonsniva = samletVurderingFunksjonsniva;
+        }
+
+        /// <summary>
+        /// The assessed functions are walked one per call. Only the code value is returned.
+        /// </summary>
+        public bool GetNextKartlagtFunksjon(out string funksjonsvariabel, out string vurdering, out string merknad)
+        {
+
+            var parent = GetTarget<Pomelding_v16.XmlClasses.InfoKartleggingFunksjonsniva>();
+            var enumeration = parent.KartlagtFunksjonEnum;
+            var kartlagtFunksjon = GetNext<Pomelding_v16.XmlClasses.KartlagtFunksjon>(parent.__KartlagtFunksjonCollection, ref enumeration);
+            merknad = null;
+            vurdering = null;
+            funksjonsvariabel = null;
+            if (kartlagtFunksjon != null)
+            {
+                merknad = kartlagtFunksjon.__Merknad;
+                vurdering = kartlagtFunksjon.__Vurdering;
+                funksjonsvariabel = MessageHandlerTargetingBase.GetCVValue(kartlagtFunksjon.__Funksjonsvariabel);
+            }
+
+            return kartlagtFunksjon != null;
+        }
+        public void AddKartlagtFunksjon(string funksjonsvariabel, string vurdering, string merknad)
+        {
+            var kartlagtFunksjon = new Pomelding_v16.XmlClasses.KartlagtFunksjon();
+
+            kartlagtFunksjon.__Vurdering = vurdering;
+            kartlagtFunksjon.__Merknad = merknad;
+            // The function variable is coded against list 9111.
+            kartlagtFunksjon.__Funksjonsvariabel = GetCV(MessageCode.KithCode.code_9111_iPLOSFunksjonsvariabel, funksjonsvariabel);
+
+            var parent = GetTarget<Pomelding_v16.XmlClasses.InfoKartleggingFunksjonsniva>();
+            if (parent.__KartlagtFunksjonCollection == null)
+            {
+                parent.__KartlagtFunksjonCollection = new KartlagtFunksjonCollection();
+            }
+            parent.__KartlagtFunksjonCollection.Add(kartlagtFunksjon);
+        }
         #endregion
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / Ansvarlig
+        /// <summary>
+        /// This reads the single Ansvarlig of the parent. Unset flags and times fall back to false
+        /// or null.
+        /// </summary>
+        public void GetAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse, out bool ekstern, out string merknad)
+        {
+            tidspunktForHendelse = null;
+            ekstern = false;
+            var ansvarlig = GetTarget<IAnsvarligParent>().Ansvarlig;
+
+            if (ansvarlig.__TidspunktForHendelseSpecified)
+            {
+                tidspunktForHendelse = ansvarlig.__TidspunktForHendelse;
+            }
+            typeHendelse = MessageHandlerTargetingBase.GetCVValue(ansvarlig.__TypeHendelse);
+            merknad = ansvarlig.__Merknad;
+
+            if (ansvarlig.__EksternSpecified)
+            {
+                ekstern = ansvarlig.__Ekstern;
+            }
+        }
+        /// <summary>
+        /// The next Ansvarlig from the collection is read directly, with no check for the end of
+        /// the collection.
+        /// </summary>
+        public void GetNextAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse, out bool ekstern, out string merknad)
+        {
+            tidspunktForHendelse = null;
+            ekstern = false;
+            var parent = GetTarget<IAnsvarligCollectionParent>();
+            var enumeration = parent.AnsvarligEnum;
+            var ansvarlig = GetNext<Ansvarlig>(parent.AnsvarligCollection, ref enumeration);
+
+            if (ansvarlig.__TidspunktForHendelseSpecified)
+            {
+                tidspunktForHendelse = ansvarlig.__TidspunktForHendelse;
+
+            }
+            typeHendelse = MessageHandlerTargetingBase.GetCVValue(ansvarlig.__TypeHendelse);
+            merknad = ansvarlig.__Merknad;
+
+            if (ansvarlig.__EksternSpecified)
+            {
+                ekstern = ansvarlig.__Ekstern;
+            }
+        }
+        /// <summary>
+        /// The event type uses list 9131. Ekstern is always written. The item fills a single slot
+        /// or is appended, depending on the current target.
+        /// </summary>
+        public void AddAnsvarligTarget(string typeHendelse, DateTime? tidspunktForHendelse, bool ekstern, string merknad)
+        {
+            var ansvarlig = new Ansvarlig();
+
+            ansvarlig.__TypeHendelse = GetCV(MessageCode.KithCode.code_9131_TypeHendelse, typeHendelse);
+
+            if (tidspunktForHendelse != null)
+            {
+                ansvarlig.__TidspunktForHendelse = MessageHandlerTargetingBase.GetDateTime(tidspunktForHendelse.Value);
+                ansvarlig.__TidspunktForHendelseSpecified = true;
+            }
+            ansvarlig.__Ekstern = ekstern;
+            ansvarlig.__EksternSpecified = true;
+            ansvarlig.__Merknad = merknad;
+
+            var parent = GetTarget();
+            if (parent is IAnsvarligParent)
+            {
+                ((IAnsvarligParent)parent).Ansvarlig = ansvarlig;
+            }
+            else if (parent is IAnsvarligCollectionParent)
+            {
+                var collectionParent = (IAnsvarligCollectionParent)parent;
+                if (collectionParent.AnsvarligCollection == null)
+                {
+                    collectionParent.AnsvarligCollection = new AnsvarligCollection();
+                }
+                collectionParent.AnsvarligCollection.Add(ansvarlig);
+
+            }
+            else
+            {
+                throw new Exceptions.InvalidTargetException(parent.GetType(),
+                    typeof(IAnsvarligParent),
+                    typeof(IAnsvarligCollectionParent));
+            }
+
+            PushTarget(ansvarlig);
+        }
         #endregion
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InformasjonGitt
 
 
+        public bool TargetInfoInformasjonGitt()
+        {
+            var parent = GetTarget<IInfoInformasjonGittParent>();
+            return PushTarget(parent.InformasjonGitt);
+        }
 
+        /// <summary>
+        /// This creates an empty InfoInformasjonGitt and pushes it, so that InformasjonGitt entries
+        /// can be added beneath it.
+        /// </summary>
+        public void AddInfoInformasjonGittTarget()
+        {
+            var infoInformasjonGitt = new InfoInformasjonGitt();
+            
+            var parent = GetTarget();
 
+            // Denne klassen kan ha foreldre som er enten *Parent- eller CollectionParent-klassene
+            if (parent is IInfoInformasjonGittParent)
+            {
+                ((IInfoInformasjonGittParent)parent).InformasjonGitt = infoInformasjonGitt;
+            }
+            else if (parent is IInfoInformasjonGittCollectionParent)
+            {
+                var collectionParent = (IInfoInformasjonGittCollectionParent)parent;
+                if (collectionParent.InfoInformasjonGittCollection == null) {
+                    collectionParent.InfoInformasjonGittCollection = new System.Collections.ArrayList();
+                }
+                collectionParent.InfoInformasjonGittCollection.Add(infoInformasjonGitt);
+            }
+            else
+            {
+                throw new Exceptions.InvalidTargetException(parent.GetType()
+                    , typeof(IInfoInformasjonGittParent)
+                    , typeof(IInfoInformasjonGittCollectionParent));
+            }
 
+            PushTarget(infoInformasjonGitt);
+        }
 
+      [Obsolete]
+        public bool TargetNextInfoInformasjonGitt()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoInformasjonGitt>();
+
+            var parent = GetTarget<IInfoInformasjonGittCollectionParent>();
+            var enumeration = parent.InfoInformasjonGittEnum;
+
+            return TargetNext(parent.InfoInformasjonGittCollection, ref enumeration);
+        }
+
+        /// <summary>
+        /// This steps out of the previous InformasjonGitt and walks the collection of the current
+        /// InfoInformasjonGitt.
+        /// </summary>
+        public bool TargetNextInformasjonGitt()
+        {
+            StepOutIfCurrentTargetTypeOf<InformasjonGitt>();
+            var infoAvtaleOmLegemiddeladm = GetTarget<InfoInformasjonGitt>();
+            var enumeration = infoAvtaleOmLegemiddeladm.InformasjonGittEnum;
+            return TargetNext(infoAvtaleOmLegemiddeladm.InformasjonGittCollection, ref enumeration);
+        }
+        /// <summary>
+        /// The date and the spoken flag are read without their Specified markers.
+        /// </summary>
+        public void GetInformasjonGitt(out string typeInformasjon, out string beskrivelseInformasjon, out bool muntligInformasjon, out DateTime? informasjonGittDato)
+        {
+            var informasjonGitt = GetTarget<InformasjonGitt>();
+            informasjonGittDato = informasjonGitt.__InformasjonGittDato;
+            muntligInformasjon = informasjonGitt.__MuntligInformasjon;
+            beskrivelseInformasjon = informasjonGitt.__BeskrivelseInformasjon;
+            typeInformasjon = MessageHandlerTargetingBase.GetCVValue(informasjonGitt.__TypeInformasjon);
+        }
+
+        /// <summary>
+        /// The information type uses list 9502. The entry is appended and pushed.
+        /// </summary>
+        public void AddInformasjonGittTarget(string typeInformasjon, string beskrivelseInformasjon, bool muntligInformasjon, DateTime? informasjonGittDato)
+        {
+            var informasjonGitt = new InformasjonGitt();
+            informasjonGitt.__TypeInformasjon = GetCV(MessageCode.KithCode.code_9502_TypeInformasjon, typeInformasjon);
+            informasjonGitt.__BeskrivelseInformasjon = beskrivelseInformasjon;
+            informasjonGitt.__MuntligInformasjon = muntligInformasjon;
+            informasjonGitt.__MuntligInformasjonSpecified = true;
+            if (informasjonGittDato != null)
+            {
+                informasjonGitt.__InformasjonGittDato = MessageHandlerTargetingBase.GetDateTime(informasjonGittDato.Value);
+                informasjonGitt.__InformasjonGittDatoSpecified = true;
+            }
+
+            var infoInformasjonGitt = GetTarget<InfoInformasjonGitt>();
+            if (infoInformasjonGitt.__InformasjonGittCollection == null)
+            {
+                infoInformasjonGitt.__InformasjonGittCollection = new InformasjonGittCollection();
+
+            }
+            infoInformasjonGitt.__InformasjonGittCollection.Add(informasjonGitt);
+            PushTarget(informasjonGitt);
+
+        }
         #endregion
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / AssistertKommunikasjon
+        /// <summary>
+        /// This steps out of the previous InfoAssistertKommunikasjon before advancing.
+        /// </summary>
+        public bool TargetNextInfoAssistertKommunikasjon()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoAssistertKommunikasjon>();
 
+            var parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+            var enumeration = parent.InfoAssistertKommunikasjonCollectionEnum;
 
+            return TargetNext(parent.InfoAssistertKommunikasjonCollection, ref enumeration);
+        }
 
+        public void AddInfoAssistertKommunikasjonTarget()
+        {
+            var parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+            var infoAssistertKommunikasjon = new InfoAssistertKommunikasjon();
 
+            if (parent.InfoAssistertKommunikasjonCollection == null) {
+                parent.InfoAssistertKommunikasjonCollection = new System.Collections.ArrayList();
+            }
 
+            parent.InfoAssistertKommunikasjonCollection.Add(infoAssistertKommunikasjon);
+            PushTarget(infoAssistertKommunikasjon);
+        }
+
+        public void TargetAssistertKommunikasjon()
+        {
+            var assistertKommunikasjon = GetTarget<IAssistertKommunikasjonSingleParent>().AssistertKommunikasjon;
+            PushTarget(assistertKommunikasjon);
+        }
+
+        /// <summary>
+        /// There is no step-out here, unlike the InfoAssistertKommunikasjon walk above.
+        /// </summary>
+        public bool TargetNextAssistertKommunikasjon()
+        {
+            var parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
+            var enumeration = parent.AssistertKommunikasjonCollectionEnum;
+
+            return TargetNext(parent.AssistertKommunikasjonCollection, ref enumeration);
+        }
+
+        public void GetAssistertKommunikasjon(out bool? horselsvikt, out bool? synsvikt, out string behovTolkSprak, out DateTime? behovOpphortDato, out string merknad)
+        {
+            AssistertKommunikasjon assistertKommunikasjon = null;
+            
+            // This first looks for a parent that holds one AssistertKommunikasjon. The lookup does
+            // not demand that target, so it returns null when the current target is something
+            // else.
+            IAssistertKommunikasjonSingleParent parent = GetNonMandatoryTarget<IAssistertKommunikasjonSingleParent>();
+            if (parent != null)
+            {
+                assistertKommunikasjon = parent.AssistertKommunikasjon;
+            }
+
+            // When no single-parent holder was found, or it held nothing, the current target
+            // itself must be an AssistertKommunikasjon.
+            if (assistertKommunikasjon == null)
+            {
+                assistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
+            }
+
+            // An unspecified flag is reported as false, not null. A caller therefore cannot tell
+            // "not given" apart from "no" for hearing or vision loss.
+            horselsvikt = assistertKommunikasjon.__HorselsviktSpecified ? assistertKommunikasjon.__Horselsvikt : false;
+            synsvikt = assistertKommunikasjon.__SynsviktSpecified ? assistertKommunikasjon.__Synsvikt : false;
+
+            behovTolkSprak = MessageHandlerTargetingBase.GetCSValue(assistertKommunikasjon.__BehovTolkSprak);
+            behovOpphortDato = MessageHandlerTargetingBase.GetTSValue(assistertKommunikasjon.__BehovOpphortDato);            
+            merknad = assistertKommunikasjon.__Merknad;
+        }
+
+        public void AddAssistertKommunikasjonTarget(bool? horselsvikt, bool? synsvikt, string behovTolkSprak, DateTime? behovOpphortDato, string merknad)
+        {
+            var assistertKommunikasjon = new AssistertKommunikasjon();
+            assistertKommunikasjon.__Merknad = merknad;
+            assistertKommunikasjon.__BehovOpphortDato = MessageHandlerTargetingBase.GetTS(behovOpphortDato);
+            // The interpreter language is coded against list 3303, the same list used for the
+            // patient's language.
+            assistertKommunikasjon.__BehovTolkSprak = GetCS(MessageCode.KithCode.code_3303_Spraak, behovTolkSprak);
+
+            if (synsvikt != null)
+            {
+                assistertKommunikasjon.__Synsvikt = synsvikt.Value;
+                assistertKommunikasjon.__SynsviktSpecified = true;
+            }
+
+            if (horselsvikt != null)
+            {
+                assistertKommunikasjon.__Horselsvikt = horselsvikt.Value;
+                assistertKommunikasjon.__HorselsviktSpecified = true;
+            }
+            
+            var parent = GetTarget();
+
+            // The same AssistertKommunikasjon type is hung either on a single-item parent or
+            // appended to a collection parent, depending on what the current target is.
+            if (parent is IAssistertKommunikasjonSingleParent)
+            {
+                ((IAssistertKommunikasjonSingleParent)parent).AssistertKommunikasjon = assistertKommunikasjon;
+            }
+            else if (parent is IAssistertKommunikasjonCollectionParent )
+            {
+                var collectionParent = (IAssistertKommunikasjonCollectionParent)parent;
+                if (collectionParent.AssistertKommunikasjonCollection == null)
+                {
+                    collectionParent.AssistertKommunikasjonCollection = new System.Collections.ArrayList();
+                }
+                collectionParent.AssistertKommunikasjonCollection.Add(assistertKommunikasjon);
+            }
+            else
+            {
+                // This exception lists both accepted parent interfaces, so the caller can see
+                // which target was expected.
+                throw new Exceptions.InvalidTargetException(parent.GetType()
+                    , typeof(IAssistertKommunikasjonSingleParent)
+                    , typeof(IAssistertKommunikasjonCollectionParent));
+            }
+
+            PushTarget(assistertKommunikasjon);
+        }
         #endregion
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / infoReservasjon
 
+        /// <summary>
+        /// This steps out of the previous InfoReservasjon and walks the parent's reservation
+        /// collection.
+        /// </summary>
+        public bool TargetNextInfoReservasjon()
+        {
+            StepOutIfCurrentTargetTypeOf<InfoReservasjon>();
 
+            var parent = GetTarget<IInfoReservasjonCollectionParent>();
+            var enumeration = parent.InfoReservasjonEnum;
+
+            return TargetNext(parent.InfoReservasjon, ref enumeration);
+        }
+
+        public void AddInfoReservasjonTarget()
+        {
+            var parent = GetTarget<IInfoReservasjonCollectionParent>();
+            var infoReservasjon = new InfoReservasjon();
+
+            if (parent.InfoReservasjon == null) {
+                parent.InfoReservasjon = new InfoReservasjonCollection();
+            }
+
+            parent.InfoReservasjon.Add(infoReservasjon);
+            PushTarget(infoReservasjon);
+        }        
         #endregion
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / infoReservasjon / ReservasjonOnske
         
+        public bool TargetNextReservasjonOnske()
+        {
+            StepOutIfCurrentTargetTypeOf<ReservasjonOnske>();
 
+            var parent = GetTarget<InfoReservasjon>();
+            var enumeration = parent.ReservasjonOnskeEnum;
+
+            return TargetNext(parent.__ReservasjonOnskeCollection, ref enumeration);
+        }
+        /// <summary>
+        /// The dates are read without their Specified markers.
+        /// </summary>
+        public void GetReservasjonOnske(out string gjelder, out DateTime? framsattDato, out DateTime? trukketTilbakeDato, out string merknad)
+        {
+            var parent = GetTarget<ReservasjonOnske>();
+            merknad = parent.__Merknad;
+            trukketTilbakeDato = parent.__TrukketTilbakeDato;
+            framsattDato = parent.__FramsattDato;
+            gjelder = parent.__Gjelder;
+        }
+
+        /// <summary>
+        /// framsattDato goes through GetDateTime, while trukketTilbakeDato is stored unchanged.
+        /// Each is flagged only when given.
+        /// </summary>
+        public void AddReservasjonOnskeTarget(string gjelder, DateTime? framsattDato, DateTime? trukketTilbakeDato, string merknad)
+        {
+            var reservasjonOnske = new ReservasjonOnske();
+            reservasjonOnske.__Gjelder = gjelder;
+            
+            if(framsattDato.HasValue) {
+                reservasjonOnske.__FramsattDato = MessageHandlerTargetingBase.GetDateTime(framsattDato.Value);
+                reservasjonOnske.__FramsattDatoSpecified = true;
+            }
+            
+            if (trukketTilbakeDato.HasValue) {
+                reservasjonOnske.__TrukketTilbakeDato = trukketTilbakeDato.Value;
+                reservasjonOnske.__TrukketTilbakeDatoSpecified = true;
+            }
+
+            reservasjonOnske.__Merknad = merknad;
+
+            var parent = GetTarget<InfoReservasjon>();
+            if (parent.__ReservasjonOnskeCollection == null) {
+                parent.__ReservasjonOnskeCollection = new ReservasjonOnskeCollection();
+            }
+
+            parent.__ReservasjonOnskeCollection.Add(reservasjonOnske);
+            PushTarget(reservasjonOnske);
+        }
         #endregion
 
         #region Overline Valg OpplysningerAndreFaggrupper
