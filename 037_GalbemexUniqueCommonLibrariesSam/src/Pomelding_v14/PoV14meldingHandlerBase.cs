@@ -1754,34 +1754,502 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 
+		// ------------------------
+		// Ansvarlig
+		// ------------------------
+		public bool TargetAnsvarlig()
+		{
+			IAnsvarligParent parent = GetTarget<IAnsvarligParent>();
+
+			Ansvarlig target = parent.Ansvarlig;
+
+			return (PushTarget(target));
+		}
+
+		/// <summary>
+		/// Steps out of the previous responsible entry before finding the collection parent.
+		/// </summary>
+		public bool TargetNextAnsvarlig()
+		{
+            StepOutIfCurrentTargetTypeOf<Ansvarlig>();
+			IAnsvarligCollectionParent parent = GetTarget<IAnsvarligCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.AnsvarligEnum;
+			return TargetNext(parent.AnsvarligCollection, ref enumerator);
+		}
+
+		public bool TargetInfoKartleggingFunksjonsniva()
+		{
+			IInfoKartleggingFunksjonsnivaParent parent = GetTarget<IInfoKartleggingFunksjonsnivaParent>();
+
+			InfoKartleggingFunksjonsniva target = parent.InfoKartleggingFunksjonsniva;
+
+			return (PushTarget(target));
+		}
+
+		/// <summary>
+		/// Replaces any existing mapping block on the parent and pushes the new one.
+		/// </summary>
+		public void AddInfoKartleggingFunksjonsnivaTarget()
+		{
+			IInfoKartleggingFunksjonsnivaParent parent = GetTarget<IInfoKartleggingFunksjonsnivaParent>();
+
+			parent.InfoKartleggingFunksjonsniva = new InfoKartleggingFunksjonsniva();
+
+			PushTarget(parent.InfoKartleggingFunksjonsniva);
+		}
+
+		public void GetSamletVurderingFunksjonsniva(out string pleietyngde, out string vurderingPleietyngde, out string merkad)
+		{
+			pleietyngde = null;
+
+			InfoKartleggingFunksjonsniva infoKartleggingFuksjonsniva = GetTarget<InfoKartleggingFunksjonsniva>();
+
+			SamletVurderingFunksjonsniva target = infoKartleggingFuksjonsniva.__SamletVurderingFunksjonsniva;
+
+			merkad = target.__Merknad;
+			vurderingPleietyngde = target.__VurderingPleietyngde;
+
+			// pleietyngde stays null unless flagged. The decimal is returned as a string.
+			if (target.__PleietyngdeSpecified)
+			{
+				pleietyngde = GetDecimal(target.__Pleietyngde);
+			}
+		}
+
+		public void AddSamletVurderingFunksjonsniva(string pleietyngde, string vurderingPleietyngde, string merknad)
+		{
+			SamletVurderingFunksjonsniva target = new SamletVurderingFunksjonsniva();
+
+			// The care load is always marked as specified, whatever string was given.
+			target.__Pleietyngde = GetDecimal(pleietyngde);
+			target.__PleietyngdeSpecified = true;
+			target.__VurderingPleietyngde = vurderingPleietyngde;
+			target.__Merknad = merknad;
+
+			InfoKartleggingFunksjonsniva infoKartleggingFuksjonsniva = GetTarget<InfoKartleggingFunksjonsniva>();
+			infoKartleggingFuksjonsniva.__SamletVurderingFunksjonsniva = target;
+		}
+
+		/// <summary>
+		/// Reads the next mapped function without pushing it. All outputs stay null at the end of
+		/// the list.
+		/// </summary>
+		public bool GetNextKartlagtFunksjon(out string funksjonsvariabel, out string vurdering, out string merknad)
+		{
+			InfoKartleggingFunksjonsniva parent = GetTarget<InfoKartleggingFunksjonsniva>();
+
+			System.Collections.IEnumerator enumerator = parent.KartlagtFunksjonEnum;
+			KartlagtFunksjon target = GetNext<KartlagtFunksjon>(parent.__KartlagtFunksjonCollection, ref enumerator);
+			merknad = null;
+			vurdering = null;
+			funksjonsvariabel = null;
+			if (target != null)
+			{
+				merknad = target.__Merknad;
+				vurdering = target.__Vurdering;
+				funksjonsvariabel = GetCVValue(target.__Funksjonsvariabel);
+			}
+
+			return target != null;
+		}
+
+		public void AddKartlagtFunksjon(string funksjonsvariabel, string vurdering, string merknad)
+		{
+			KartlagtFunksjon target = new KartlagtFunksjon();
+
+			target.__Vurdering = vurdering;
+			target.__Merknad = merknad;
+			target.__Funksjonsvariabel = GetCV(MessageCode.KithCode.code_9111_iPLOSFunksjonsvariabel, funksjonsvariabel);
+
+			InfoKartleggingFunksjonsniva parent = GetTarget<InfoKartleggingFunksjonsniva>();
+
+			if (parent.__KartlagtFunksjonCollection == null)
+			{
+				parent.__KartlagtFunksjonCollection = new KartlagtFunksjonCollection();
+			}
+
+			parent.__KartlagtFunksjonCollection.Add(target);
+		}
+
+		/// <summary>
+		/// Reads the single Ansvarlig of the parent on top, not the current target itself. ekstern
+		/// is false unless flagged.
+		/// </summary>
+		public void GetAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse, out bool ekstern, out string merknad)
+		{
+			tidspunktForHendelse = null;
+			ekstern = false;
+
+			Ansvarlig target = GetTarget<IAnsvarligParent>().Ansvarlig;
+
+			if (target.__TidspunktForHendelseSpecified)
+			{
+				tidspunktForHendelse = target.__TidspunktForHendelse;
+			}
+			typeHendelse = GetCVValue(target.__TypeHendelse);
+			merknad = target.__Merknad;
+			if (target.__EksternSpecified)
+			{
+				ekstern = target.__Ekstern;
+			}
+		}
+
+		/// <summary>
+		/// Advances the parent's stored enumerator and reads the element it returns.
+		/// </summary>
+		public void GetNextAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse, out bool ekstern, out string merknad)
+		{
+			tidspunktForHendelse = null;
+			ekstern = false;
+
+			IAnsvarligCollectionParent parent = GetTarget<IAnsvarligCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.AnsvarligEnum;
+			Ansvarlig target = GetNext<Ansvarlig>(parent.AnsvarligCollection, ref enumerator);
+
+			if (target.__TidspunktForHendelseSpecified)
+			{
+				tidspunktForHendelse = target.__TidspunktForHendelse;
+			}
+			typeHendelse = GetCVValue(target.__TypeHendelse);
+			merknad = target.__Merknad;
+			if (target.__EksternSpecified)
+			{
+				ekstern = target.__Ekstern;
+			}
+		}
+
+		/// <summary>
+		/// ekstern is always flagged. The entry goes to a single or a collection parent, whichever
+		/// is current, and is then pushed.
+		/// </summary>
+		public void AddAnsvarligTarget(string typeHendelse, DateTime? tidspunktForHendelse, bool ekstern, string merknad)
+		{
+			Ansvarlig target = new Ansvarlig();
+
+			target.__TypeHendelse = GetCV(MessageCode.KithCode.code_9131_TypeHendelse, typeHendelse);
+			if (tidspunktForHendelse != null)
+			{
+				target.__TidspunktForHendelse = GetDateTime(tidspunktForHendelse.Value);
+				target.__TidspunktForHendelseSpecified = true;
+			}
+			target.__Ekstern = ekstern;
+			target.__EksternSpecified = true;
+			target.__Merknad = merknad;
+
+			object parent = GetTarget();
+
+			if (parent is IAnsvarligParent)
+			{
+				((IAnsvarligParent)parent).Ansvarlig = target;
+			}
+			else if (parent is IAnsvarligCollectionParent)
+			{
+				IAnsvarligCollectionParent parentCollection = (IAnsvarligCollectionParent)parent;
+
+				if (parentCollection.AnsvarligCollection == null)
+				{
+					parentCollection.AnsvarligCollection = new AnsvarligCollection();
+				}
+
+				parentCollection.AnsvarligCollection.Add(target);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(IAnsvarligParent), typeof(IAnsvarligCollectionParent));
+			}
+
+			PushTarget(target);
+		}
+
+		public bool TargetInfoInformasjonGitt()
+		{
+			IInfoInformasjonGittParent parent = GetTarget<IInfoInformasjonGittParent>();
+
+			// The single child is reached through the InformasjonGitt property of the parent.
+			return PushTarget(parent.InformasjonGitt);
+		}
+
+		/// <summary>
+		/// Same dual-parent rule as the other Add...Target methods: replace under a single parent,
+		/// append under a collection parent, throw otherwise.
+		/// </summary>
+		public void AddInfoInformasjonGittTarget()
+		{
+			InfoInformasjonGitt target = new InfoInformasjonGitt();
+
+			object parent = GetTarget();
+
+			if (parent is IInfoInformasjonGittParent)
+			{
+				((IInfoInformasjonGittParent)parent).InformasjonGitt = target;
+			}
+			else if (parent is IInfoInformasjonGittCollectionParent)
+			{
+				IInfoInformasjonGittCollectionParent collectionParent = (IInfoInformasjonGittCollectionParent)parent;
+
+				if (collectionParent.InfoInformasjonGittCollection == null)
+				{
+					collectionParent.InfoInformasjonGittCollection = new System.Collections.ArrayList();
+				}
+
+				collectionParent.InfoInformasjonGittCollection.Add(target);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(IInfoInformasjonGittParent), typeof(IInfoInformasjonGittCollectionParent));
+			}
+
+			PushTarget(target);
+		}
+
+		public bool TargetNextInfoInformasjonGitt()
+		{
+            StepOutIfCurrentTargetTypeOf<InfoInformasjonGitt>();
+			IInfoInformasjonGittCollectionParent parent = GetTarget<IInfoInformasjonGittCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.InfoInformasjonGittEnum;
+			return TargetNext(parent.InfoInformasjonGittCollection, ref enumerator);
+		}
+
+		public bool TargetNextInformasjonGitt()
+		{
+            // Steps out of the previous InformasjonGitt so the enclosing InfoInformasjonGitt is
+            // back on top.
+            StepOutIfCurrentTargetTypeOf<InformasjonGitt>();
+			InfoInformasjonGitt target = GetTarget<InfoInformasjonGitt>();
+
+			System.Collections.IEnumerator enumerator = target.InformasjonGittEnum;
+			return TargetNext(target.InformasjonGittCollection, ref enumerator);
+		}
+
+		public void GetInformasjonGitt(out string typeInformasjon, out string beskrivelseInformasjon, out bool muntligInformasjon, out DateTime? informasjonGittDato)
+		{
+			InformasjonGitt target = GetTarget<InformasjonGitt>();
+
+			// The date and the bool are read without their Specified flags.
+			informasjonGittDato = target.__InformasjonGittDato;
+			muntligInformasjon = target.__MuntligInformasjon;
+			beskrivelseInformasjon = target.__BeskrivelseInformasjon;
+			typeInformasjon = GetCVValue(target.__TypeInformasjon);
+
+		}
+
+		/// <summary>
+		/// The item is appended under the InfoInformasjonGitt on top and then pushed.
+		/// </summary>
+		public void AddInformasjonGittTarget(string typeInformasjon, string beskrivelseInformasjon, bool muntligInformasjon, DateTime? informasjonGittDato)
+		{
+			InformasjonGitt target = new InformasjonGitt();
+
+			target.__TypeInformasjon = GetCV(MessageCode.KithCode.code_9502_TypeInformasjon, typeInformasjon);
+			target.__BeskrivelseInformasjon = beskrivelseInformasjon;
+			target.__MuntligInformasjon = muntligInformasjon;
+			target.__MuntligInformasjonSpecified = true;
+
+			if (informasjonGittDato != null)
+			{
+				target.__InformasjonGittDato = GetDateTime(informasjonGittDato.Value);
+				target.__InformasjonGittDatoSpecified = true;
+			}
 
 
+			InfoInformasjonGitt parent = GetTarget<InfoInformasjonGitt>();
+
+			if (parent.__InformasjonGittCollection == null)
+			{
+				parent.__InformasjonGittCollection = new InformasjonGittCollection();
+			}
+
+			parent.__InformasjonGittCollection.Add(target);
+
+			PushTarget(target);
+		}
 
 
+		public bool TargetNextInfoAssistertKommunikasjon()
+		{
+            // Steps out of the previous block before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<InfoAssistertKommunikasjon>();
+			IInfoAssistertKommunikasjonCollectionParent parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.InfoAssistertKommunikasjonCollectionEnum;
+			return TargetNext(parent.InfoAssistertKommunikasjonCollection, ref enumerator);
+		}
+
+		public void AddInfoAssistertKommunikasjonTarget()
+		{
+			IInfoAssistertKommunikasjonCollectionParent parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+
+			InfoAssistertKommunikasjon target = new InfoAssistertKommunikasjon();
+
+			if (parent.InfoAssistertKommunikasjonCollection == null)
+			{
+				parent.InfoAssistertKommunikasjonCollection = new System.Collections.ArrayList();
+			}
+
+			parent.InfoAssistertKommunikasjonCollection.Add(target);
+
+			PushTarget(target);
+		}
+
+		public void TargetAssistertKommunikasjon()
+		{
+			IAssistertKommunikasjonSingleParent parent = GetTarget<IAssistertKommunikasjonSingleParent>();
+			AssistertKommunikasjon target = parent.AssistertKommunikasjon;
+
+			PushTarget(target);
+		}
+
+		public bool TargetNextAssistertKommunikasjon()
+		{
+			IAssistertKommunikasjonCollectionParent parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.AssistertKommunikasjonCollectionEnum;
+			return TargetNext(parent.AssistertKommunikasjonCollection, ref enumerator);
+		}
+
+		public void GetAssistertKommunikasjon(out bool? horselsvikt, out bool? synsvikt, out string behovTolkSprak, out DateTime? behovOpphortDato, out string merknad)
+		{
+			AssistertKommunikasjon target = null;
+
+			// Prefers the child of a single-child parent if one is on the stack. Otherwise the
+			// current target itself must be an AssistertKommunikasjon.
+			IAssistertKommunikasjonSingleParent parent = GetNonMandatoryTarget<IAssistertKommunikasjonSingleParent>();
+
+			if (parent != null)
+			{
+				target = parent.AssistertKommunikasjon;
+			}
+
+			if (target == null)
+			{
+				target = GetTarget<AssistertKommunikasjon>();
+			}
+
+			// Unflagged impairments read as false, not null, although the outputs are nullable.
+			horselsvikt = target.__HorselsviktSpecified ? target.__Horselsvikt : false;
+			synsvikt = target.__SynsviktSpecified ? target.__Synsvikt : false;
+			behovTolkSprak = GetCSValue(target.__BehovTolkSprak);
+			behovOpphortDato = GetTSValue(target.__BehovOpphortDato);
+			merknad = target.__Merknad;
+		}
+
+		/// <summary>
+		/// The bools are flagged only when given. The node goes under a single or a collection
+		/// parent, whichever is current, and is then pushed.
+		/// </summary>
+		public void AddAssistertKommunikasjonTarget(bool? horselsvikt, bool? synsvikt, string behovTolkSprak, DateTime? behovOpphortDato, string merknad)
+		{
+			AssistertKommunikasjon target = new AssistertKommunikasjon();
+
+			target.__Merknad = merknad;
+			target.__BehovOpphortDato = GetTS(behovOpphortDato);
+			target.__BehovTolkSprak = GetCS(MessageCode.KithCode.code_3303_Spraak, behovTolkSprak);
+			if (synsvikt != null)
+			{
+				target.__Synsvikt = synsvikt.Value;
+				target.__SynsviktSpecified = true;
+			}
+
+			if (horselsvikt != null)
+			{
+				target.__Horselsvikt = horselsvikt.Value;
+				target.__HorselsviktSpecified = true;
+			}
+
+			object parent = GetTarget();
+
+			if (parent is IAssistertKommunikasjonSingleParent)
+			{
+				((IAssistertKommunikasjonSingleParent)parent).AssistertKommunikasjon = target;
+			}
+			else if (parent is IAssistertKommunikasjonCollectionParent)
+			{
+				IAssistertKommunikasjonCollectionParent parentCollection = (IAssistertKommunikasjonCollectionParent)parent;
+
+				if (parentCollection.AssistertKommunikasjonCollection == null)
+				{
+					parentCollection.AssistertKommunikasjonCollection = new System.Collections.ArrayList();
+				}
+
+				parentCollection.AssistertKommunikasjonCollection.Add(target);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(IAssistertKommunikasjonSingleParent), typeof(IAssistertKommunikasjonCollectionParent));
+			}
+
+			PushTarget(target);
+		}
+
+		public bool TargetNextInfoReservasjon()
+		{
+            // Steps out of the previous reservation before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<InfoReservasjon>();
+			IInfoReservasjonCollectionParent parent = GetTarget<IInfoReservasjonCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.InfoReservasjonEnum;
+			// On this parent the collection itself is named InfoReservasjon.
+			return TargetNext(parent.InfoReservasjon, ref enumerator);
+		}
 
 
+		public bool TargetNextReservasjonOnske()
+		{
+            // Steps out of the previous wish so the InfoReservasjon is back on top.
+            StepOutIfCurrentTargetTypeOf<ReservasjonOnske>();
+			InfoReservasjon target = GetTarget<InfoReservasjon>();
 
+			System.Collections.IEnumerator enumerator = target.ReservasjonOnskeEnum;
+			return TargetNext(target.__ReservasjonOnskeCollection, ref enumerator);
+		}
 
+		public void GetReservasjonOnske(out string gjelder, out DateTime? framsattDato, out DateTime? trukketTilbakeDato, out string merknad)
+		{
+			ReservasjonOnske target = GetTarget<ReservasjonOnske>();
 
+			merknad = target.__Merknad;
+			// The dates are read without their Specified flags.
+			trukketTilbakeDato = target.__TrukketTilbakeDato;
+			framsattDato = target.__FramsattDato;
+			gjelder = target.__Gjelder;
+		}
 
+		/// <summary>
+		/// The wish is appended under the InfoReservasjon on top and pushed. TargetFramsattAv and
+		/// TargetTrukketTilbakeAv then act on it.
+		/// </summary>
+		public void AddReservasjonOnskeTarget(string gjelder, DateTime? framsattDato, DateTime? trukketTilbakeDato, string merknad)
+		{
+			ReservasjonOnske target = new ReservasjonOnske();
 
+			target.__Gjelder = gjelder;
+			if (framsattDato != null)
+			{
+				target.__FramsattDato = GetDateTime(framsattDato.Value);
+				target.__FramsattDatoSpecified = true;
+			}
+			if (trukketTilbakeDato != null)
+			{
+				target.__TrukketTilbakeDato = trukketTilbakeDato.Value;
+				target.__TrukketTilbakeDatoSpecified = true;
+			}
 
+			target.__Merknad = merknad;
 
+			InfoReservasjon info = GetTarget<InfoReservasjon>();
 
+			if (info.__ReservasjonOnskeCollection == null)
+			{
+				info.__ReservasjonOnskeCollection = new ReservasjonOnskeCollection();
+			}
 
+			info.__ReservasjonOnskeCollection.Add(target);
 
-
-
-
-
-
-
-
-
-
-
-
-
+			PushTarget(target);
+		}
 
 
 

@@ -2405,31 +2405,370 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Ansvarlig
 
+		/// <summary>
+		/// Targeter første Ansvarlig
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetAnsvarlig()
+		{
+			Ansvarlig ansvarlig = GetTarget<IAnsvarligParent>().Ansvarlig;
+			return PushTarget(ansvarlig);
+		}
 
+		/// <summary>
+		/// Targeter neste Ansvarlig
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextAnsvarlig()
+		{
+			StepOutIfCurrentTargetTypeOf<Ansvarlig>();
+
+			IAnsvarligCollectionParent coll_parent = GetTarget<IAnsvarligCollectionParent>();
+			IEnumerator enumerator = coll_parent.AnsvarligEnum;
+
+			return TargetNext(coll_parent.AnsvarligCollection, ref enumerator);
+		}
 		#endregion
 		#region InfoKartleggingFunksjonsniva
 
+		/// <summary>
+		/// Targeter InfoKartleggingFunksjonsniava
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetInfoKartleggingFunksjonsniva()
+		{
+			InfoKartleggingFunksjonsniva info = GetTarget<IInfoKartleggingFunksjonsnivaParent>().InfoKartleggingFunksjonsniva;
+			return PushTarget(info);
+		}
+
+		/// <summary>
+		/// Legger til InfoKartleggingFunksjonsnivaa og targeter denne
+		/// </summary>
+		public void AddInfoKartleggingFunksjonsnivaTarget()
+		{
+			IInfoKartleggingFunksjonsnivaParent parent = GetTarget<IInfoKartleggingFunksjonsnivaParent>();
+			parent.InfoKartleggingFunksjonsniva = new InfoKartleggingFunksjonsniva();
+
+			PushTarget(parent.InfoKartleggingFunksjonsniva);
+		}
+
+		/// <summary>
+		/// Henter SamletVurderingFunksjonsniva
+		/// </summary>
+		/// <param name="pleietyngde"></param>
+		/// <param name="vurderingPleietyngde"></param>
+		/// <param name="merkad"></param>
+		public void GetSamletVurderingFunksjonsniva(out string pleietyngde, out string vurderingPleietyngde, out string merkad)
+		{
+			pleietyngde = null;
+
+			SamletVurderingFunksjonsniva samlet = GetTarget<InfoKartleggingFunksjonsniva>().__SamletVurderingFunksjonsniva;
+
+			merkad = samlet.__Merknad;
+			vurderingPleietyngde = samlet.__VurderingPleietyngde;
+
+			// Pleietyngde is converted back to a string only when the element is present.
+			// Otherwise the out value stays null.
+			if (samlet.__PleietyngdeSpecified)
+				pleietyngde = GetDecimal(samlet.__Pleietyngde);
+		}
 
 
 
+		/// <summary>
+		/// Legger til SamletVurderingFunksjonsniva
+		/// </summary>
+		/// <param name="pleietyngde"></param>
+		/// <param name="vurderingPleietyngde"></param>
+		/// <param name="merknad"></param>
+		public void AddSamletVurderingFunksjonsniva(string pleietyngde, string vurderingPleietyngde, string merknad)
+		{
+			SamletVurderingFunksjonsniva vurdering = new SamletVurderingFunksjonsniva();
 
+			// The load is always marked present, whatever string is passed.
+			vurdering.__Pleietyngde = GetDecimal(pleietyngde);
+			vurdering.__PleietyngdeSpecified = true;
+			vurdering.__VurderingPleietyngde = vurderingPleietyngde;
+			vurdering.__Merknad = merknad;
 
+			GetTarget<InfoKartleggingFunksjonsniva>().__SamletVurderingFunksjonsniva = vurdering;
+		}
 
+		/// <summary>
+		/// Henter neste KartlagtFunksjon
+		/// </summary>
+		/// <param name="funksjonsvariabel"></param>
+		/// <param name="vurdering"></param>
+		/// <param name="merknad"></param>
+		/// <returns>false hvis de ikke finnes flere</returns>
+		public bool GetNextKartlagtFunksjon(out string funksjonsvariabel, out string vurdering, out string merknad)
+		{
+			InfoKartleggingFunksjonsniva niva = GetTarget<InfoKartleggingFunksjonsniva>();
+			IEnumerator enumerator = niva.KartlagtFunksjonEnum;
 
+			KartlagtFunksjon funksjon = GetNext<KartlagtFunksjon>(niva.__KartlagtFunksjonCollection, ref enumerator);
+
+			merknad = null;
+			vurdering = null;
+			funksjonsvariabel = null;
+
+			if (funksjon != null)
+			{
+				merknad = funksjon.__Merknad;
+				vurdering = funksjon.__Vurdering;
+				funksjonsvariabel = GetCVValue(funksjon.__Funksjonsvariabel);
+			}
+
+			return (funksjon != null);
+		}
+
+		/// <summary>
+		/// Legger til KartlagtFunkson
+		/// </summary>
+		/// <param name="funksjonsvariabel"></param>
+		/// <param name="vurdering"></param>
+		/// <param name="merknad"></param>
+		public void AddKartlagtFunksjon(string funksjonsvariabel, string vurdering, string merknad)
+		{
+			KartlagtFunksjon funk = new KartlagtFunksjon();
+
+			funk.__Vurdering = vurdering;
+			funk.__Merknad = merknad;
+			funk.__Funksjonsvariabel = GetCV(KithCode.code_9111_iPLOSFunksjonsvariabel, funksjonsvariabel);
+
+			InfoKartleggingFunksjonsniva niva = GetTarget<InfoKartleggingFunksjonsniva>();
+
+			if (niva.__KartlagtFunksjonCollection == null)
+				niva.__KartlagtFunksjonCollection = new KartlagtFunksjonCollection();
+
+			niva.__KartlagtFunksjonCollection.Add(funk);
+		}
 
 		#endregion
 		#region Ansvarlig
 
+		/// <summary>
+		/// Henter Ansvarlig
+		/// </summary>
+		/// <param name="typeHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="ekstern"></param>
+		/// <param name="merknad"></param>
+		public void GetAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse,
+			out bool ekstern, out string merknad)
+		{
+			tidspunktForHendelse = null;
+			ekstern = false;
 
+			// Reads through the single-child parent interface, so this does not work when
+			// Ansvarlig sits in a collection.
+			Ansvarlig ansvarlig = GetTarget<IAnsvarligParent>().Ansvarlig;
 
+			if (ansvarlig.__TidspunktForHendelseSpecified)
+				tidspunktForHendelse = ansvarlig.__TidspunktForHendelse;
+
+			typeHendelse = GetCVValue(ansvarlig.__TypeHendelse);
+			merknad = ansvarlig.__Merknad;
+
+			if (ansvarlig.__EksternSpecified)
+				ekstern = ansvarlig.__Ekstern;
+		}
+
+		/// <summary>
+		/// Henter neste Ansvarlig
+		/// </summary>
+		/// <param name="typeHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="ekstern"></param>
+		/// <param name="merknad"></param>
+		public void GetNextAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse,
+			out bool ekstern, out string merknad)
+		{
+			tidspunktForHendelse = null;
+			ekstern = false;
+
+			IAnsvarligCollectionParent node = GetTarget<IAnsvarligCollectionParent>();
+			IEnumerator enumerator = node.AnsvarligEnum;
+
+			// This method has no bool result to signal the end of the collection.
+			Ansvarlig ansvarlig = GetNext<Ansvarlig>(node.AnsvarligCollection, ref enumerator);
+
+			if (ansvarlig.__TidspunktForHendelseSpecified)
+				tidspunktForHendelse = ansvarlig.__TidspunktForHendelse;
+
+			typeHendelse = GetCVValue(ansvarlig.__TypeHendelse);
+			merknad = ansvarlig.__Merknad;
+
+			if (ansvarlig.__EksternSpecified)
+				ekstern = ansvarlig.__Ekstern;
+		}
+
+		/// <summary>
+		/// Legger til Ansvarlig og targeter denne
+		/// </summary>
+		/// <param name="typeHendelse"></param>
+		/// <param name="tidspunktForHendelse"></param>
+		/// <param name="ekstern"></param>
+		/// <param name="merknad"></param>
+		public void AddAnsvarligTarget(string typeHendelse, DateTime? tidspunktForHendelse,
+			bool ekstern, string merknad)
+		{
+			Ansvarlig ansvarlig = new Ansvarlig();
+
+			ansvarlig.__TypeHendelse = GetCV(KithCode.code_9131_TypeHendelse, typeHendelse);
+
+			if (tidspunktForHendelse.HasValue)
+			{
+				ansvarlig.__TidspunktForHendelse = GetDateTime(tidspunktForHendelse.Value);
+				ansvarlig.__TidspunktForHendelseSpecified = true;
+			}
+
+			ansvarlig.__Ekstern = ekstern;
+			ansvarlig.__EksternSpecified = true;
+			ansvarlig.__Merknad = merknad;
+
+			object target = GetTarget();
+
+			// Ansvarlig may be a single child or a collection item, decided by the current
+			// target's type.
+			if (target is IAnsvarligParent)
+				((IAnsvarligParent)target).Ansvarlig = ansvarlig;
+			else if (target is IAnsvarligCollectionParent)
+			{
+				IAnsvarligCollectionParent ansvarligCollectionParent = (IAnsvarligCollectionParent)target;
+
+				if (ansvarligCollectionParent.AnsvarligCollection == null)
+					ansvarligCollectionParent.AnsvarligCollection = new AnsvarligCollection();
+
+				((IAnsvarligCollectionParent)target).AnsvarligCollection.Add(ansvarlig);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(IAnsvarligParent),
+					typeof(IAnsvarligCollectionParent));
+
+			PushTarget(ansvarlig);
+		}
 		#endregion
 		#region informasjonGittInformasjonGitt
 
+		/// <summary>
+		/// Targeter InformasjonGittInformasjonGitt
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetInfoInformasjonGitt()
+		{
+			IInfoInformasjonGittParent parent = GetTarget<IInfoInformasjonGittParent>();
+			// The single child is exposed as InformasjonGitt on this interface, while the element
+			// type is InfoInformasjonGitt.
+			return PushTarget(parent.InformasjonGitt);
+		}
 
+		/// <summary>
+		/// Legger til InfoInformasjonGitt og targeter denne
+		/// </summary>
+		public void AddInfoInformasjonGittTarget()
+		{
+			InfoInformasjonGitt info = new InfoInformasjonGitt();
 
+			object target = GetTarget();
 
+			if (target is IInfoInformasjonGittParent)
+				((IInfoInformasjonGittParent)target).InformasjonGitt = info;
+			else if (target is IInfoInformasjonGittCollectionParent)
+			{
+				IInfoInformasjonGittCollectionParent cParent = (IInfoInformasjonGittCollectionParent)target;
+				if (cParent.InfoInformasjonGittCollection == null)
+					cParent.InfoInformasjonGittCollection = new ArrayList();
 
+				cParent.InfoInformasjonGittCollection.Add(info);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(),
+					typeof(IInfoInformasjonGittParent), typeof(IInfoInformasjonGittCollectionParent));
 
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Henter neste InfoInformasjonGitt sin collection
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextInfoInformasjonGitt()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoInformasjonGitt>();
+
+			IInfoInformasjonGittCollectionParent cParent = GetTarget<IInfoInformasjonGittCollectionParent>();
+			IEnumerator enumerator = cParent.InfoInformasjonGittEnum;
+
+			return TargetNext(cParent.InfoInformasjonGittCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Targeter neste InfomasjonGitt
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextInformasjonGitt()
+		{
+			// This iterates InformasjonGitt entries inside the current InfoInformasjonGitt and is
+			// separate from TargetNextInfoInformasjonGitt, which walks the outer collection.
+			StepOutIfCurrentTargetTypeOf<InformasjonGitt>();
+
+			InfoInformasjonGitt infoParent = GetTarget<InfoInformasjonGitt>();
+			IEnumerator enumerator = infoParent.InformasjonGittEnum;
+
+			return TargetNext(infoParent.InformasjonGittCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter InformasjonGitt
+		/// </summary>
+		/// <param name="typeInformasjon"></param>
+		/// <param name="beskrivelseInformasjon"></param>
+		/// <param name="muntligInformasjon"></param>
+		/// <param name="informasjonGittDato"></param>
+		public void GetInformasjonGitt(out string typeInformasjon, out string beskrivelseInformasjon,
+			out bool muntligInformasjon, out DateTime? informasjonGittDato)
+		{
+			InformasjonGitt info = GetTarget<InformasjonGitt>();
+
+			// The date is returned without checking its Specified flag.
+			informasjonGittDato = info.__InformasjonGittDato;
+			muntligInformasjon = info.__MuntligInformasjon;
+			beskrivelseInformasjon = info.__BeskrivelseInformasjon;
+			typeInformasjon = GetCVValue(info.__TypeInformasjon);
+		}
+
+		/// <summary>
+		/// Legger til InformasjonGitt og targeter denne
+		/// </summary>
+		/// <param name="typeInformasjon"></param>
+		/// <param name="beskrivelseInformasjon"></param>
+		/// <param name="muntligInformasjon"></param>
+		/// <param name="informasjonGittDato"></param>
+		public void AddInformasjonGittTarget(string typeInformasjon, string beskrivelseInformasjon,
+			bool muntligInformasjon, DateTime? informasjonGittDato)
+		{
+			InformasjonGitt inform = new InformasjonGitt();
+
+			inform.__TypeInformasjon = GetCV(KithCode.code_9502_TypeInformasjon, typeInformasjon);
+			inform.__BeskrivelseInformasjon = beskrivelseInformasjon;
+			inform.__MuntligInformasjon = muntligInformasjon;
+			inform.__MuntligInformasjonSpecified = true;
+
+			if (informasjonGittDato.HasValue)
+			{
+				inform.__InformasjonGittDato = GetDateTime(informasjonGittDato.Value);
+				inform.__InformasjonGittDatoSpecified = true;
+			}
+
+			InfoInformasjonGitt info = GetTarget<InfoInformasjonGitt>();
+
+			if (info.__InformasjonGittCollection == null)
+				info.__InformasjonGittCollection = new InformasjonGittCollection();
+
+			info.__InformasjonGittCollection.Add(inform);
+			PushTarget(inform);
+		}
 		#endregion
 		#region InfoAssistertKommunikasjon
 
@@ -2440,12 +2779,109 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#endregion
 		#region infoReservasjon
+		/// <summary>
+		/// Targeter neste InfoReservasjon
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextInfoReservasjon()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoReservasjon>();
 
+			IInfoReservasjonCollectionParent parent = GetTarget<IInfoReservasjonCollectionParent>();
+			IEnumerator enumerator = parent.InfoReservasjonEnum;
+
+			// On this interface the collection property itself is named InfoReservasjon.
+			return TargetNext(parent.InfoReservasjon, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legger til InfoReservasjon og targeter denne
+		/// Om du vil ha flere må du gjøre det med TargetNextInfoReservasjon
+		/// </summary>
+		public void AddInfoReservasjonTarget()
+		{
+			IInfoReservasjonCollectionParent parent = GetTarget<IInfoReservasjonCollectionParent>();
+			InfoReservasjon info = new InfoReservasjon();
+
+			if (parent.InfoReservasjon == null)
+				parent.InfoReservasjon = new InfoReservasjonCollection();
+
+			parent.InfoReservasjon.Add(info);
+			PushTarget(info);
+		}
 		#endregion
 		#region ReservasjonOnske
 
+		/// <summary>
+		/// Targeter neste ReservasjonOnske
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetNextReservasjonOnske()
+		{
+			StepOutIfCurrentTargetTypeOf<ReservasjonOnske>();
+			InfoReservasjon parent = GetTarget<InfoReservasjon>();
 
+			IEnumerator enumerator = parent.ReservasjonOnskeEnum;
 
+			return TargetNext(parent.__ReservasjonOnskeCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter ReservasjonOnske
+		/// </summary>
+		/// <param name="gjelder"></param>
+		/// <param name="framsattDato"></param>
+		/// <param name="trukketTilbakeDato"></param>
+		/// <param name="merknad"></param>
+		public void GetReservasjonOnske(out string gjelder, out DateTime? framsattDato,
+			out DateTime? trukketTilbakeDato, out string merknad)
+		{
+			ReservasjonOnske onske = GetTarget<ReservasjonOnske>();
+			merknad = onske.__Merknad;
+			// The dates are read without their Specified flags.
+			trukketTilbakeDato = onske.__TrukketTilbakeDato;
+			framsattDato = onske.__FramsattDato;
+			gjelder = onske.__Gjelder;
+		}
+
+		/// <summary>
+		/// Legger til ReservasjonOnske og targeter denne
+		/// </summary>
+		/// <param name="gjelder"></param>
+		/// <param name="framsattDato"></param>
+		/// <param name="trukketTilbakeDato"></param>
+		/// <param name="merknad"></param>
+		public void AddReservasjonOnskeTarget(string gjelder, DateTime? framsattDato,
+			DateTime? trukketTilbakeDato, string merknad)
+		{
+			ReservasjonOnske onske = new ReservasjonOnske();
+
+			onske.__Gjelder = gjelder;
+
+			if (framsattDato.HasValue)
+			{
+				onske.__FramsattDato = GetDateTime(framsattDato.Value);
+				onske.__FramsattDatoSpecified = true;
+			}
+
+			if (trukketTilbakeDato.HasValue)
+			{
+				// Only the submitted date goes through GetDateTime. The withdrawn date is stored
+				// as given.
+				onske.__TrukketTilbakeDato = trukketTilbakeDato.Value;
+				onske.__TrukketTilbakeDatoSpecified = true;
+			}
+
+			onske.__Merknad = merknad;
+
+			InfoReservasjon parent = GetTarget<InfoReservasjon>();
+
+			if (parent.__ReservasjonOnskeCollection == null)
+				parent.__ReservasjonOnskeCollection = new ReservasjonOnskeCollection();
+
+			parent.__ReservasjonOnskeCollection.Add(onske);
+			PushTarget(onske);
+		}
 		#endregion
 		#region OpplysningerAndreFaggrupper
 

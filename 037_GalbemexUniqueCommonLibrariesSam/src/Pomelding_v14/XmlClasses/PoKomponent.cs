@@ -80,7 +80,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The patient's civil status, whether the patient lives alone, and language.</summary>
     [Serializable]
-    public class TilleggsopplysningPasient
+    public partial class TilleggsopplysningPasient
     {
         [XmlElement(Type = typeof(CS), ElementName = "SivilStatus", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __SivilStatus;

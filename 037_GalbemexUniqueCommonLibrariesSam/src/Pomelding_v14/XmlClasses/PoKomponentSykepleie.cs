@@ -166,7 +166,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A goal and its expected result.</summary>
     [Serializable]
-    public class InfoMaalForventetRes
+    public partial class InfoMaalForventetRes
     {
         [XmlElement(Type = typeof(InnholdMaaldokument), ElementName = "InnholdMaaldokument", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InnholdMaaldokument __InnholdMaaldokument;

@@ -70,7 +70,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A measure: its description, category of personnel, time of evaluation, codes, carrying out and plan.</summary>
     [Serializable]
-    public class Tiltaksbeskrivelse
+    public partial class Tiltaksbeskrivelse
     {
         [XmlElement(ElementName = "IntervensjonTiltakBeskrivelse", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __IntervensjonTiltakBeskrivelse;
