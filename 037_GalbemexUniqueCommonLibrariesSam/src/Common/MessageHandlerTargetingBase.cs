@@ -75,6 +75,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return XmlConvert.ToDecimal(value);
         }
 
+        /// <summary>A double as XML writes it (invariant culture); PO's TjenesteBehov.</summary>
+        public static string GetDouble(double value)
+        {
+            return XmlConvert.ToString(value);
+        }
+
+        /// <summary>The caller's number text as a double, read as XML writes it.</summary>
+        public static double ParseDouble(string value)
+        {
+            return XmlConvert.ToDouble(value);
+        }
+
         public static decimal? GetMOValue(MO mo)
         {
             return mo == null || !mo.__VSpecified ? (decimal?)null : mo.__V;
