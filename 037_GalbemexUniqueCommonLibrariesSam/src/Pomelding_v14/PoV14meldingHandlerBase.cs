@@ -884,7 +884,28 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			return (PushTarget(target));
 		}
 
+		/// <summary>
+		/// Replaces any existing InfoAndreViktigeOpplysninger and pushes the new one.
+		/// </summary>
+		public void AddInfoAndreViktigeOpplysningerTarget()
+		{
+			IInfoAndreViktigeOpplysningerParent parent = GetTarget<IInfoAndreViktigeOpplysningerParent>();
 
+			InfoAndreViktigeOpplysninger target = new InfoAndreViktigeOpplysninger();
+
+			parent.InfoAndreViktigeOpplysninger = target;
+
+			PushTarget(target);
+		}
+
+		public bool TargetInfoAndreViktigeOpplysninger()
+		{
+			IInfoAndreViktigeOpplysningerParent parent = GetTarget<IInfoAndreViktigeOpplysningerParent>();
+
+			InfoAndreViktigeOpplysninger target = parent.InfoAndreViktigeOpplysninger;
+
+			return (PushTarget(target));
+		}
 
 		/// <summary>
 		/// Pushes the parent's nursing documentation. The bool shows whether one was present.
@@ -1633,6 +1654,39 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 
+		// ------------------------------------
+		// OpplysningerAndreFaggrupper methods
+		// ------------------------------------
+		public void AddOpplysningerAndreFaggrupperTarget()
+		{
+			// Added under whichever kind of parent is current: a single child replaces, a
+			// collection appends. Other targets throw.
+			OpplysningerAndreFaggrupper target = new OpplysningerAndreFaggrupper();
+
+			object parent = GetTarget();
+
+			if (parent is IOpplysningerAndreFaggrupperParent)
+			{
+				((IOpplysningerAndreFaggrupperParent)parent).OpplysningerAndreFaggrupper = target;
+			}
+			else if (parent is IOpplysningerAndreFaggrupperCollectionParent)
+			{
+				IOpplysningerAndreFaggrupperCollectionParent collectionParent = (IOpplysningerAndreFaggrupperCollectionParent)parent;
+
+				if (collectionParent.OpplysningerAndreFaggrupperCollection == null)
+				{
+					collectionParent.OpplysningerAndreFaggrupperCollection = new OpplysningerAndreFaggrupperCollection();
+				}
+
+				collectionParent.OpplysningerAndreFaggrupperCollection.Add(target);
+			}
+			else
+			{
+				throw new InvalidTargetException(parent.GetType(), typeof(IOpplysningerAndreFaggrupperParent), typeof(IOpplysningerAndreFaggrupperCollectionParent));
+			}
+
+			PushTarget(target);
+		}
 
 
 		// ----------------------------------
@@ -2252,22 +2306,212 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 
+		// ------------------------------------
+		// OpplysningerAndreFaggrupper methods
+		// ------------------------------------
+		public bool TargetOpplysningerAndreFaggrupper()
+		{
+			IOpplysningerAndreFaggrupperParent parent = GetTarget<IOpplysningerAndreFaggrupperParent>();
+
+			OpplysningerAndreFaggrupper target = parent.OpplysningerAndreFaggrupper;
+
+			return (PushTarget(target));
+		}
+
+		public bool TargetNextOpplysningerAndreFaggrupper()
+		{
+            // Steps out of the previous block before finding the collection parent.
+            StepOutIfCurrentTargetTypeOf<OpplysningerAndreFaggrupper>();
+			IOpplysningerAndreFaggrupperCollectionParent parent = GetTarget<IOpplysningerAndreFaggrupperCollectionParent>();
+
+			System.Collections.IEnumerator enumerator = parent.OpplysningerAndreFaggrupperEnum;
+			return TargetNext(parent.OpplysningerAndreFaggrupperCollection, ref enumerator);
+		}
 
 
+		// ---------------------------
+		// AndreFagrapporter methods
+		// ---------------------------
+		public bool TargetAndreFagrapporter()
+		{
+			IAndreFagrapporterParent parent = GetTarget<IAndreFagrapporterParent>();
+
+			AndreFagrapporter target = parent.AndreFagrapporter;
+
+			return (PushTarget(target));
+		}
+
+		public void GetAndreFagrapporter(out DateTime? behandlingStart, out string statusInnleggelse, out string statusBehandlingsstart, out string forventetStatusUtskrivning)
+		{
+			AndreFagrapporter target = GetTarget<AndreFagrapporter>();
+
+			forventetStatusUtskrivning = target.__ForventetStatusUtskriving;
+			statusBehandlingsstart = target.__StatusBehandlingsstart;
+			statusInnleggelse = target.__StatusInnleggelse;
+			behandlingStart = target.__BehandlingStart;
+		}
+
+		/// <summary>
+		/// Sets the public properties rather than the double-underscore fields used elsewhere. The
+		/// start time is set only when given.
+		/// </summary>
+		public void AddAndreFagrapporterTarget(DateTime? behandlingStart, string statusInnleggelse, string statusBehandlingsstart, string forventetStatusUtskrivning)
+		{
+			IAndreFagrapporterParent parent = GetTarget<IAndreFagrapporterParent>();
+
+			AndreFagrapporter target = new AndreFagrapporter();
+
+			if (behandlingStart != null)
+			{
+				target.BehandlingStart = behandlingStart.Value;
+			}
+			target.StatusInnleggelse = statusInnleggelse;
+			target.StatusBehandlingsstart = statusBehandlingsstart;
+			target.ForventetStatusUtskriving = forventetStatusUtskrivning;
+
+			parent.AndreFagrapporter = target;
+
+			PushTarget(target);
+		}
 
 
+		// ---------------------------
+		// OpplysningerOmHjelpemidler methods
+		// ---------------------------
+		public bool TargetOpplysningerOmHjelpemidler()
+		{
+			IOpplysningerOmHjelpemidlerParent parent = GetTarget<IOpplysningerOmHjelpemidlerParent>();
+
+			OpplysningerOmHjelpemidler target = parent.OpplysningerOmHjelpemidler;
+
+			return PushTarget(target);
+		}
+
+		/// <summary>
+		/// Replaces any aids block on the parent and pushes the new one.
+		/// </summary>
+		public void AddOpplysningerOmHjelpemidlerTarget()
+		{
+			IOpplysningerOmHjelpemidlerParent parent = GetTarget<IOpplysningerOmHjelpemidlerParent>();
+
+			OpplysningerOmHjelpemidler target = new OpplysningerOmHjelpemidler();
+
+			parent.OpplysningerOmHjelpemidler = target;
+
+			PushTarget(target);
+		}
+
+		/// <summary>
+		/// All outputs default to null. At the end of the list false is returned with those nulls.
+		/// </summary>
+		public bool GetNextFasteHjelpemidler(out string briller, out string hjelpemiddelHorsel, out bool? paceMaker, out string merknad)
+		{
+			merknad = null;
+			paceMaker = null;
+			hjelpemiddelHorsel = null;
+			briller = null;
 
 
+			OpplysningerOmHjelpemidler info = GetTarget<OpplysningerOmHjelpemidler>();
+
+			System.Collections.IEnumerator enumerator = info.FasteHjelpemidlerEnum;
+			FasteHjelpemidler target = GetNext<FasteHjelpemidler>(info.__FasteHjelpemidlerCollection, ref enumerator);
+
+			if (target != null)
+			{
+				merknad = target.__Merknad;
+				paceMaker = target.__Pacemaker;
+				hjelpemiddelHorsel = GetCSValue(target.__HjelpemiddelHorsel);
+				briller = GetCSValue(target.__Briller);
+			}
+
+			return (target != null);
+		}
+
+		public void AddFasteHjelpemidler(string briller, string hjelpemiddelHorsel, bool? paceMaker, string merknad)
+		{
+			FasteHjelpemidler target = new FasteHjelpemidler();
+
+			// Glasses and hearing aid are both coded against the same aids list.
+			target.__Briller = GetCS(MessageCode.KithCode.code_8151_Hjelpemidler, briller);
+			target.__HjelpemiddelHorsel = GetCS(MessageCode.KithCode.code_8151_Hjelpemidler, hjelpemiddelHorsel);
+			if (paceMaker != null)
+			{
+				target.__Pacemaker = paceMaker.Value;
+				target.__PacemakerSpecified = true;
+			}
+
+			target.__Merknad = merknad;
+
+			OpplysningerOmHjelpemidler parent = GetTarget<OpplysningerOmHjelpemidler>();
+
+			if (parent.__FasteHjelpemidlerCollection == null)
+			{
+				parent.__FasteHjelpemidlerCollection = new FasteHjelpemidlerCollection();
+			}
+
+			parent.__FasteHjelpemidlerCollection.Add(target);
+
+		}
 
 
+		public bool TargetNextStatusHjelpemiddel()
+		{
+			OpplysningerOmHjelpemidler target = GetTarget<OpplysningerOmHjelpemidler>();
 
+			System.Collections.IEnumerator enumerator = target.StatusHjelpemiddelEnum;
+			StatusHjelpemiddel statusHjelpemiddel = GetNext<StatusHjelpemiddel>(target.__StatusHjelpemiddelCollection, ref enumerator);
 
+			// No step out here: the caller must pop the previous status before calling again, so
+			// that OpplysningerOmHjelpemidler is on top.
+			return PushTarget(statusHjelpemiddel);
+		}
 
+		public void GetStatusHjelpemiddel(out string status)
+		{
+			StatusHjelpemiddel target = GetTarget<StatusHjelpemiddel>();
 
+			status = GetCSValue(target.__Status);
+		}
 
+		public void AddStatusHjelpemiddelTarget(string status)
+		{
+			OpplysningerOmHjelpemidler parent = GetTarget<OpplysningerOmHjelpemidler>();
+			// The collection is created only if it is null, so earlier statuses are kept.
+			CollectionHelper.InitCollection(ref parent.__StatusHjelpemiddelCollection);
 
+			StatusHjelpemiddel target = new StatusHjelpemiddel();
 
+			target.__Status = GetCS(MessageCode.KithCode.code_8230_StatusTilAktivitetEllerTjeneste, status);
 
+			parent.__StatusHjelpemiddelCollection.Add(target);
+
+			PushTarget(target);
+		}
+
+		public void GetHjelpemiddelbeskrivelse(out string sekvensnummer, out string hjelpemiddelkodeRTV, out string betegnelseHjelpemiddel)
+		{
+			Hjelpemiddelbeskrivelse target = GetTarget<StatusHjelpemiddel>().__Hjelpemiddelbeskrivelse;
+
+			betegnelseHjelpemiddel = target.__BetegnelseHjelpemiddel;
+			hjelpemiddelkodeRTV = GetCVValue(target.__HjelpemiddelkodeRTV);
+			sekvensnummer = target.__Sekvensnummer;
+		}
+
+		/// <summary>
+		/// The description replaces any earlier one on the status on top. Nothing is pushed.
+		/// </summary>
+		public void AddHjelpemiddelbeskrivelse(string sekvensnummer, string hjelpemiddelkodeRTV, string betegnelseHjelpemiddel)
+		{
+			StatusHjelpemiddel parent = GetTarget<StatusHjelpemiddel>();
+
+			Hjelpemiddelbeskrivelse target = new Hjelpemiddelbeskrivelse();
+
+			target.__Sekvensnummer = sekvensnummer;
+			target.__BetegnelseHjelpemiddel = betegnelseHjelpemiddel;
+
+			parent.__Hjelpemiddelbeskrivelse = target;
+		}
 
 
 
@@ -2611,9 +2855,36 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			EpjLegemiddelHandler.AddForskrivningsinfo(bruksomradeTekst, dosVeiledEnkel, nr, navn, generiskNavn, atcKode, atcDN, legemiddelform, styrkeValue, styrkeUnit, bruk, doseringStarttidspunkt, doseringSluttidspunkt, skalIkkeTasSammenMedAnnetLegemiddel);
 		}
 
+		public bool TargetPersonTolkebehov()
+		{
+			AssistertKommunikasjon parent = GetTarget<AssistertKommunikasjon>();
 
+			// Pushes the person needing an interpreter for the AssistertKommunikasjon on top.
+			// False means absent.
+			return PushTarget(parent.__PersonTolkebehov);
+		}
 
+		public bool TargetPreferertTolk()
+		{
+			AssistertKommunikasjon parent = GetTarget<AssistertKommunikasjon>();
 
+			return PushTarget(parent.__PreferertTolk);
+		}
+
+		public bool TargetFramsattAv()
+		{
+			ReservasjonOnske parent = GetTarget<ReservasjonOnske>();
+
+			// Pushes the person who made the reservation wish on top. False means absent.
+			return PushTarget(parent.__FramsattAv);
+		}
+
+		public bool TargetTrukketTilbakeAv()
+		{
+			ReservasjonOnske parent = GetTarget<ReservasjonOnske>();
+
+			return PushTarget(parent.__TrukketTilbakeAv);
+		}
 
 		public bool TargetNextTidsperiodeDiagnose()
 		{

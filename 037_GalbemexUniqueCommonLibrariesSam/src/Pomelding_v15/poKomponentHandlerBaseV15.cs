@@ -1333,7 +1333,27 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			return PushTarget(info);
 		}
 
+		/// <summary>
+		/// Legger til InfoAndreViktigeOpplysninger og setter target til denne
+		/// </summary>
+		public void AddInfoAndreViktigeOpplysningerTarget()
+		{
+			IInfoAndreViktigeOpplysningerParent parent = GetTarget<IInfoAndreViktigeOpplysningerParent>();
+			InfoAndreViktigeOpplysninger info = new InfoAndreViktigeOpplysninger();
 
+			parent.InfoAndreViktigeOpplysninger = info;
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Targeter InfoAndreViktigeOpplysninger
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetInfoAndreViktigeOpplysninger()
+		{
+			InfoAndreViktigeOpplysninger viktig = GetTarget<IInfoAndreViktigeOpplysningerParent>().InfoAndreViktigeOpplysninger;
+			return PushTarget(viktig);
+		}
 
 		/// <summary>
 		/// Targeter sykepleierdokumentasjon
@@ -2276,6 +2296,35 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region OpplysningerAndreFaggrupper
 
+		/// <summary>
+		/// Legger til OpplysningerAndreFaggrupper og targeter denne
+		/// </summary>
+		public void AddOpplysningerAndreFaggrupperTarget()
+		{
+			OpplysningerAndreFaggrupper opp = new OpplysningerAndreFaggrupper();
+
+			object target = GetTarget();
+
+			if (target is IOpplysningerAndreFaggrupperParent)
+			{
+				((IOpplysningerAndreFaggrupperParent)target).OpplysningerAndreFaggrupper = opp;
+			}
+			else if (target is IOpplysningerAndreFaggrupperCollectionParent)
+			{
+				IOpplysningerAndreFaggrupperCollectionParent parent =
+						(IOpplysningerAndreFaggrupperCollectionParent)target;
+
+				if (parent.OpplysningerAndreFaggrupperCollection == null)
+					parent.OpplysningerAndreFaggrupperCollection = new OpplysningerAndreFaggrupperCollection();
+
+				parent.OpplysningerAndreFaggrupperCollection.Add(opp);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(IOpplysningerAndreFaggrupperParent),
+					typeof(IOpplysningerAndreFaggrupperCollectionParent));
+
+			PushTarget(opp);
+		}
 		#endregion
 		#region AnbefaltViderTiltak
 
@@ -2885,23 +2934,251 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region OpplysningerAndreFaggrupper
 
+		/// <summary>
+		/// Targeter OpplysningerAndreFaggrupper
+		/// </summary>
+		/// <returns>false hvis finnes ikke</returns>
+		public bool TargetOpplysningerAndreFaggrupper()
+		{
+			OpplysningerAndreFaggrupper opp = GetTarget<IOpplysningerAndreFaggrupperParent>().OpplysningerAndreFaggrupper;
+			return PushTarget(opp);
+		}
 
+		/// <summary>
+		/// Targeter neste OpplysningerAndreFaggrupper
+		/// </summary>
+		/// <returns>false hvis finnes ikke</returns>
+		public bool TargetNextOpplysningerAndreFaggrupper()
+		{
+			StepOutIfCurrentTargetTypeOf<OpplysningerAndreFaggrupper>();
+
+			IOpplysningerAndreFaggrupperCollectionParent parent =
+				GetTarget<IOpplysningerAndreFaggrupperCollectionParent>();
+
+			IEnumerator enumerator = parent.OpplysningerAndreFaggrupperEnum;
+
+			return TargetNext(parent.OpplysningerAndreFaggrupperCollection, ref enumerator);
+		}
 		#endregion
 		#region AndreFagrapporter
 
+		/// <summary>
+		/// Targeter AndreFagrapporter
+		/// </summary>
+		/// <returns>false hvis finnes ikke</returns>
+		public bool TargetAndreFagrapporter()
+		{
+			AndreFagrapporter fag = GetTarget<IAndreFagrapporterParent>().AndreFagrapporter;
+			return PushTarget(fag);
+		}
 
+		/// <summary>
+		/// Henter AndreFagrapporter
+		/// </summary>
+		/// <param name="behandlingStart"></param>
+		/// <param name="statusInnleggelse"></param>
+		/// <param name="statusBehandlingsstart"></param>
+		/// <param name="forventetStatusUtskrivning"></param>
+		public void GetAndreFagrapporter(out DateTime? behandlingStart, out string statusInnleggelse,
+			out string statusBehandlingsstart, out string forventetStatusUtskrivning)
+		{
+			AndreFagrapporter fag = GetTarget<AndreFagrapporter>();
 
+			forventetStatusUtskrivning = fag.__ForventetStatusUtskriving;
+			statusBehandlingsstart = fag.__StatusBehandlingsstart;
+			statusInnleggelse = fag.__StatusInnleggelse;
+			behandlingStart = fag.__BehandlingStart;
+		}
+
+		/// <summary>
+		/// Legger til AndreFagrapporter og Targeter denne
+		/// </summary>
+		/// <param name="behandlingStart"></param>
+		/// <param name="statusInnleggelse"></param>
+		/// <param name="statusBehandlingsstart"></param>
+		/// <param name="forventetStatusUtskrivning"></param>
+		public void AddAndreFagrapporterTarget(DateTime? behandlingStart, string statusInnleggelse,
+			string statusBehandlingsstart, string forventetStatusUtskrivning)
+		{
+			IAndreFagrapporterParent parent = GetTarget<IAndreFagrapporterParent>();
+			AndreFagrapporter fag = new AndreFagrapporter();
+
+			// This method uses the property-style members (BehandlingStart and the others), not
+			// the __ fields. Any specified-flag handling is left to those properties.
+			if (behandlingStart.HasValue)
+				fag.BehandlingStart = behandlingStart.Value;
+
+			fag.StatusInnleggelse = statusInnleggelse;
+			fag.StatusBehandlingsstart = statusBehandlingsstart;
+			fag.ForventetStatusUtskriving = forventetStatusUtskrivning;
+
+			parent.AndreFagrapporter = fag;
+			PushTarget(fag);
+		}
 		#endregion
 		#region Opplysninger om hjelpemidler
 
+		/// <summary>
+		/// Targeter OpplysningerOmHjelpemidler
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetOpplysningerOmHjelpemidler()
+		{
+			OpplysningerOmHjelpemidler opp = GetTarget<IOpplysningerOmHjelpemidlerParent>().OpplysningerOmHjelpemidler;
+			return PushTarget(opp);
+		}
 
+		/// <summary>
+		/// Legger til OpplysningerOmHjelpemidler og targeter denne
+		/// </summary>
+		public void AddOpplysningerOmHjelpemidlerTarget()
+		{
+			IOpplysningerOmHjelpemidlerParent parent = GetTarget<IOpplysningerOmHjelpemidlerParent>();
+			OpplysningerOmHjelpemidler opp = new OpplysningerOmHjelpemidler();
 
+			parent.OpplysningerOmHjelpemidler = opp;
+			PushTarget(opp);
+		}
 
+		/// <summary>
+		/// Henter neste FasteHjelpemidler
+		/// </summary>
+		/// <param name="briller"></param>
+		/// <param name="hjelpemiddelHorsel"></param>
+		/// <param name="paceMaker"></param>
+		/// <param name="merknad"></param>
+		/// <returns>false hvis den ikke finnes flere</returns>
+		public bool GetNextFasteHjelpemidler(out string briller, out string hjelpemiddelHorsel,
+			out bool? paceMaker, out string merknad)
+		{
+			merknad = null;
+			paceMaker = null;
+			hjelpemiddelHorsel = null;
+			briller = null;
 
+			OpplysningerOmHjelpemidler opp = GetTarget<OpplysningerOmHjelpemidler>();
 
+			IEnumerator enumerator = opp.FasteHjelpemidlerEnum;
 
+			FasteHjelpemidler fasteHjelpemidler = GetNext<FasteHjelpemidler>(opp.__FasteHjelpemidlerCollection, ref enumerator);
 
+			if (fasteHjelpemidler != null)
+			{
+				merknad = fasteHjelpemidler.__Merknad;
+				// Pacemaker is returned without checking __PacemakerSpecified.
+				paceMaker = fasteHjelpemidler.__Pacemaker;
 
+				hjelpemiddelHorsel = GetCSValue(fasteHjelpemidler.__HjelpemiddelHorsel);
+				briller = GetCSValue(fasteHjelpemidler.__Briller);
+			}
+
+			return (fasteHjelpemidler != null);
+		}
+
+		/// <summary>
+		/// Legger til FasteHjelpemidler
+		/// </summary>
+		/// <param name="briller"></param>
+		/// <param name="hjelpemiddelHorsel"></param>
+		/// <param name="paceMaker"></param>
+		/// <param name="merknad"></param>
+		public void AddFasteHjelpemidler(string briller, string hjelpemiddelHorsel,
+			bool? paceMaker, string merknad)
+		{
+			FasteHjelpemidler hjelpemiddel = new FasteHjelpemidler();
+
+			// Glasses and hearing aid both use the same assistive-device code system.
+			hjelpemiddel.__Briller = GetCS(KithCode.code_8151_Hjelpemidler, briller);
+			hjelpemiddel.__HjelpemiddelHorsel = GetCS(KithCode.code_8151_Hjelpemidler, hjelpemiddelHorsel);
+
+			if (paceMaker.HasValue)
+			{
+				hjelpemiddel.__Pacemaker = paceMaker.Value;
+				hjelpemiddel.__PacemakerSpecified = true;
+			}
+
+			hjelpemiddel.__Merknad = merknad;
+
+			OpplysningerOmHjelpemidler opp = GetTarget<OpplysningerOmHjelpemidler>();
+
+			if (opp.__FasteHjelpemidlerCollection == null)
+				opp.__FasteHjelpemidlerCollection = new FasteHjelpemidlerCollection();
+
+			opp.__FasteHjelpemidlerCollection.Add(hjelpemiddel);
+		}
+
+		/// <summary>
+		/// Henter neste StatusHjelpemiddel og targeter den
+		/// </summary>
+		/// <returns></returns>
+		public bool TargetNextStatusHjelpemiddel()
+		{
+			OpplysningerOmHjelpemidler opp = GetTarget<OpplysningerOmHjelpemidler>();
+			IEnumerator enumerator = opp.StatusHjelpemiddelEnum;
+
+			StatusHjelpemiddel status =
+				GetNext<StatusHjelpemiddel>(opp.__StatusHjelpemiddelCollection, ref enumerator);
+
+			// No step-out here, so this expects OpplysningerOmHjelpemidler as the current target
+			// on each call.
+			return PushTarget(status);
+		}
+
+		/// <summary>
+		/// Henter StatusHjelpemiddel
+		/// </summary>
+		/// <param name="status"></param>
+		public void GetStatusHjelpemiddel(out string status)
+		{
+			StatusHjelpemiddel hjelp = GetTarget<StatusHjelpemiddel>();
+			status = GetCSValue(hjelp.__Status);
+		}
+
+		/// <summary>
+		/// Legger til StatusHjelpemiddel og targeter denne
+		/// </summary>
+		public void AddStatusHjelpemiddelTarget(string status)
+		{
+			OpplysningerOmHjelpemidler opp = GetTarget<OpplysningerOmHjelpemidler>();
+			CollectionHelper.InitCollection(ref opp.__StatusHjelpemiddelCollection);
+
+			StatusHjelpemiddel hjelp = new StatusHjelpemiddel();
+			hjelp.__Status = GetCS(KithCode.code_8230_StatusTilAktivitetEllerTjeneste, status);
+
+			opp.__StatusHjelpemiddelCollection.Add(hjelp);
+			PushTarget(hjelp);
+		}
+
+		/// <summary>
+		/// Henter Hjelpemiddelbeskrivelse
+		/// </summary>
+		/// <param name="sekvensnummer"></param>
+		/// <param name="hjelpemiddelkodeRTV"></param>
+		/// <param name="betegnelseHjelpemiddel"></param>
+		public void GetHjelpemiddelbeskrivelse(out string sekvensnummer, out string hjelpemiddelkodeRTV, out string betegnelseHjelpemiddel)
+		{
+			Hjelpemiddelbeskrivelse hjelp = GetTarget<StatusHjelpemiddel>().__Hjelpemiddelbeskrivelse;
+
+			betegnelseHjelpemiddel = hjelp.__BetegnelseHjelpemiddel;
+			hjelpemiddelkodeRTV = GetCVValue(hjelp.__HjelpemiddelkodeRTV);
+			sekvensnummer = hjelp.__Sekvensnummer;
+		}
+
+		/// <summary>
+		/// Legger til Hjelpemiddelbeskrivelse
+		/// </summary>
+		/// <param name="sekvensnummer"></param>
+		/// <param name="hjelpemiddelkodeRTV"></param>
+		/// <param name="betegnelseHjelpemiddel"></param>
+		public void AddHjelpemiddelbeskrivelse(string sekvensnummer, string hjelpemiddelkodeRTV, string betegnelseHjelpemiddel)
+		{
+			StatusHjelpemiddel status = GetTarget<StatusHjelpemiddel>();
+			Hjelpemiddelbeskrivelse hjelp = new Hjelpemiddelbeskrivelse();
+			hjelp.__Sekvensnummer = sekvensnummer;
+			hjelp.__BetegnelseHjelpemiddel = betegnelseHjelpemiddel;
+
+			status.__Hjelpemiddelbeskrivelse = hjelp;
+		}
 		#endregion
 		#region Fraver
 
@@ -3097,7 +3374,88 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			return TargetNext(target.__OpplysningOppholdCollection, ref enumerator);
 		}
 
+		/// <summary>
+		/// Henter neste TjenesteBehov
+		/// </summary>
+		/// <param name="iPlosTjenestetype"></param>
+		/// <param name="iPlosTjenestetypeKodeverk"></param>
+		/// <param name="betegnelseTjeneste"></param>
+		/// <param name="vedInstitusjon"></param>
+		/// <param name="beskrivelseAvTjeneste"></param>
+		/// <param name="antallEnheterOnsket"></param>
+		/// <param name="enhet"></param>
+		/// <returns></returns>
+		public bool GetNextTjenesteBehov(out string iPlosTjenestetype, out string iPlosTjenestetypeKodeverk,
+			out string betegnelseTjeneste, out string vedInstitusjon, out string beskrivelseAvTjeneste,
+			out string antallEnheterOnsket, out string enhet)
+		{
+			ITjenesteBehovCollectionParent parent = GetTarget<ITjenesteBehovCollectionParent>();
+			IEnumerator enumerator = parent.TjenesteBehovEnum;
 
+			TjenesteBehov tj = GetNext<TjenesteBehov>(parent.TjenesteBehovCollection, ref enumerator);
+
+			if (tj == null)
+			{
+				enhet = null;
+				antallEnheterOnsket = null;
+				beskrivelseAvTjeneste = null;
+				vedInstitusjon = null;
+				betegnelseTjeneste = null;
+				iPlosTjenestetype = null;
+				iPlosTjenestetypeKodeverk = null;
+
+				return false;
+			}
+
+			enhet = tj.__Enhet;
+			// The wanted count is a double in the XML and is returned as a string through
+			// GetDouble.
+			antallEnheterOnsket = GetDouble(tj.__AntallEnheterOnsket);
+			beskrivelseAvTjeneste = tj.__BeskrivelseAvTjeneste;
+			vedInstitusjon = tj.__VedInstitusjon;
+			betegnelseTjeneste = tj.__BetegnelseTjeneste;
+			GetCV(tj.__IPLOStjenestetype, out iPlosTjenestetype, out iPlosTjenestetypeKodeverk);
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til TjenesteBehov
+		/// </summary>
+		/// <param name="iPlosTjenestetype"></param>
+		/// <param name="iPlosTjenestetypeKodeverk"></param>
+		/// <param name="betegnelseTjeneste"></param>
+		/// <param name="vedInstitusjon"></param>
+		/// <param name="beskrivelseAvTjeneste"></param>
+		/// <param name="antallEnheterOnsket"></param>
+		/// <param name="enhet"></param>
+		public void AddTjenesteBehov(string iPlosTjenestetype, string iPlosTjenestetypeKodeverk,
+			string betegnelseTjeneste, string vedInstitusjon, string beskrivelseAvTjeneste,
+			string antallEnheterOnsket, string enhet)
+		{
+			ITjenesteBehovCollectionParent parent = GetTarget<ITjenesteBehovCollectionParent>();
+
+			if (parent.TjenesteBehovCollection == null)
+				parent.TjenesteBehovCollection = new TjenesteBehovCollection();
+
+			TjenesteBehov tj = new TjenesteBehov();
+
+			tj.__IPLOStjenestetype = GetCV(iPlosTjenestetypeKodeverk, iPlosTjenestetype);
+			tj.__BetegnelseTjeneste = betegnelseTjeneste;
+			tj.__VedInstitusjon = vedInstitusjon;
+			tj.__BeskrivelseAvTjeneste = beskrivelseAvTjeneste;
+
+			// A null count leaves the element unset. Other strings go through ParseDouble.
+			if (antallEnheterOnsket != null)
+			{
+				tj.__AntallEnheterOnsket = ParseDouble(antallEnheterOnsket);
+				tj.__AntallEnheterOnsketSpecified = true;
+			}
+
+			tj.__Enhet = enhet;
+
+			parent.TjenesteBehovCollection.Add(tj);
+		}
 		#endregion
 		#region Kontrolltime
 
@@ -3214,8 +3572,46 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Tilknyttet enhet
 
+		/// <summary>
+		/// Henter neste TilknyttetEnhet
+		/// </summary>
+		/// <returns>false hvis finnes ikke</returns>
+		public bool TargetNextTilknyttetEnhet()
+		{
+			StepOutIfCurrentTargetTypeOf<TilknyttetEnhet>();
+			ITilknyttetEnhetCollectionParent parent = GetTarget<ITilknyttetEnhetCollectionParent>();
+			IEnumerator enumerator = parent.TilknyttetEnhetEnum;
 
+			return TargetNext(parent.TilknyttetEnhetCollection, ref enumerator);
+		}
 
+		/// <summary>
+		/// Henter TilknyttetEnhet
+		/// </summary>
+		/// <param name="merknad"></param>
+		public void GetTilknyttetEnhet(out string merknad)
+		{
+			TilknyttetEnhet enhet = GetTarget<TilknyttetEnhet>();
+			merknad = enhet.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til TilknyttetEnhet og targeter denne
+		/// </summary>
+		/// <param name="merknad"></param>
+		public void AddTilknyttetEnhetTarget(string merknad)
+		{
+			ITilknyttetEnhetCollectionParent parent = GetTarget<ITilknyttetEnhetCollectionParent>();
+			TilknyttetEnhet enhet = new TilknyttetEnhet();
+
+			enhet.__Merknad = merknad;
+
+			if (parent.TilknyttetEnhetCollection == null)
+				parent.TilknyttetEnhetCollection = new TilknyttetEnhetCollection();
+
+			parent.TilknyttetEnhetCollection.Add(enhet);
+			PushTarget(enhet);
+		}
 		#endregion
 		#region Andre medisinskfaglige opplysninger
 
@@ -3455,7 +3851,23 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#region Reservasjon
 
+		/// <summary>
+		/// Targeter FramsattAv
+		/// </summary>
+		public bool TargetFramsattAv()
+		{
+			ReservasjonOnske onske = GetTarget<ReservasjonOnske>();
+			return PushTarget(onske.__FramsattAv);
+		}
 
+		/// <summary>
+		/// Targeter TrukketTilbakeAv
+		/// </summary>
+		public bool TargetTrukketTilbakeAv()
+		{
+			ReservasjonOnske onske = GetTarget<ReservasjonOnske>();
+			return PushTarget(onske.__TrukketTilbakeAv);
+		}
 
 		#endregion
 

@@ -30,7 +30,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// Denne klassen er abstrakt og brukes som base for andre klasser og skal ikke instansieres
     /// direkte i kode som bruker Plo.dll
     /// </summary>
-    public abstract partial class poKomponentHandlerBase : MessageHandler, IPomeldingHandlerBase, IEPJLegemiddelMessage,
+    public abstract class poKomponentHandlerBase : MessageHandler, IPomeldingHandlerBase, IEPJLegemiddelMessage,
         IEPJJournalnotatMessage
     {
         protected PoV14meldingHandlerBase _compability_v14 = null;
@@ -3131,12 +3131,73 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoIPLOSrelevantinformasjon / TverrfaglingEpikrise / InfoIPLOSrelevantInformasjon / InfoKontrolltime / TilknyttetEnhet
+        /// <summary>
+        /// This steps out of the previous TilknyttetEnhet before advancing.
+        /// </summary>
+        public bool TargetNextTilknyttetEnhet()
+        {
+            StepOutIfCurrentTargetTypeOf<TilknyttetEnhet>();
 
+            var parent = GetTarget<ITilknyttetEnhetCollectionParent>();
+            var enumeration = parent.TilknyttetEnhetEnum;
 
+            return TargetNext(parent.TilknyttetEnhetCollection, ref enumeration);
+        }
+
+        public void GetTilknyttetEnhet(out string merknad)
+        {
+            var tilknyttetEnhet = GetTarget<TilknyttetEnhet>();
+            merknad = tilknyttetEnhet.__Merknad;
+        }
+
+        public void AddTilknyttetEnhetTarget(string merknad)
+        {
+            var parent = GetTarget<ITilknyttetEnhetCollectionParent>();
+            var tilknyttetEnhet = new TilknyttetEnhet();
+            tilknyttetEnhet.__Merknad = merknad;
+            
+            if (parent.TilknyttetEnhetCollection == null)
+            {
+              parent.TilknyttetEnhetCollection = new TilknyttetEnhetCollection();
+            }
+
+            parent.TilknyttetEnhetCollection.Add(tilknyttetEnhet);
+
+            PushTarget(tilknyttetEnhet);
+        }
         #endregion
         #endregion
         #region Overføring / OverføringIPLOS / OverføringIPLOS / OverføringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / InfoIPLOSrelevantinformasjon / TverrfaglingEpikrise / OpplysningOpphold / TypeInnholdIMelding
+        /// <summary>
+        /// This returns false, with nulls, when the parent has no TypeInnholdIMelding.
+        /// </summary>
+        public bool GetTypeInnholdIMelding(out string typeInnhold, out string typeInnholdKodeverk, out string merknad)
+        {
+            var parent = GetTarget<ITypeInnholdIMeldingParent>();
+            if (parent.TypeInnholdIMelding == null)
+            {
+                typeInnhold = null;
+                typeInnholdKodeverk = null;
+                merknad = null;
+                return false;
+            }
 
+            MessageHandlerTargetingBase.GetCV(parent.TypeInnholdIMelding.__TypeInnhold, out typeInnhold, out typeInnholdKodeverk);
+            merknad = parent.TypeInnholdIMelding.__Merknad;
+
+            return true;
+        }
+
+        /// <summary>
+        /// This replaces any existing content type. The code list is supplied by the caller.
+        /// </summary>
+        public void AddTypeInnholdIMelding(string typeInnhold, string typeInnholdKodeverk, string merknad)
+        {
+            var parent = GetTarget<ITypeInnholdIMeldingParent>();
+            parent.TypeInnholdIMelding = new TypeInnholdIMelding();
+            parent.TypeInnholdIMelding.__TypeInnhold = GetCV(typeInnholdKodeverk, typeInnhold);
+            parent.TypeInnholdIMelding.__Merknad = merknad;
+        }
 
         
         #endregion
@@ -3259,9 +3320,36 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         styrkeValue, styrkeUnit, bruk, doseringStarttidspunkt, doseringSluttidspunkt, skalIkkeTasSammenMedAnnetLegemiddel);
     }
 
+        /// <summary>
+        /// This pushes the interpreter-need person of the current AssistertKommunikasjon.
+        /// </summary>
+        public bool TargetPersonTolkebehov()
+        {
+            var infoAssistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
+            return PushTarget(infoAssistertKommunikasjon.__PersonTolkebehov);
+        }
 
+        public bool TargetPreferertTolk()
+        {
+            var infoAssistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
+            return PushTarget(infoAssistertKommunikasjon.__PreferertTolk);
+        }
 
+        public bool TargetFramsattAv()
+        {
+            var reservasjonOnske = GetTarget<ReservasjonOnske>();
+            return PushTarget(reservasjonOnske.__FramsattAv);
+        }
 
+        /// <summary>
+        /// For ReservasjonOnsket som er trukket tilbake i sin helhet vil det her kunne settes feltet til hvem
+        /// (fødselsnummer) som trakk onsket tilbake.
+        /// </summary>
+        public bool TargetTrukketTilbakeAv()
+        {
+            var reservasjonOnske = GetTarget<ReservasjonOnske>();
+            return PushTarget(reservasjonOnske.__TrukketTilbakeAv);
+        }
 
         /// <summary>
         /// This walks the diagnosis periods of the current InfoIPLOSrelevantInformasjon.

@@ -235,7 +235,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Assisted communication: hearing or sight impairment, interpreter language, end date, note.</summary>
     [Serializable]
-    public class AssistertKommunikasjon
+    public partial class AssistertKommunikasjon
     {
         [XmlElement(ElementName = "Horselsvikt", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __Horselsvikt;
@@ -272,7 +272,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A wish to reserve: what it concerns, when made and withdrawn, a note.</summary>
     [Serializable]
-    public class ReservasjonOnske
+    public partial class ReservasjonOnske
     {
         [XmlElement(ElementName = "Gjelder", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Gjelder;

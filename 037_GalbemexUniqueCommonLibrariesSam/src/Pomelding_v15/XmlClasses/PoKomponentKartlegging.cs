@@ -224,7 +224,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A wish to reserve: what it concerns, when made and withdrawn, a note.</summary>
     [Serializable]
-    public class ReservasjonOnske
+    public partial class ReservasjonOnske
     {
         [XmlElement(ElementName = "Gjelder", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Gjelder;

@@ -29,7 +29,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Medical information: the registered blood type and earlier illnesses.</summary>
     [Serializable]
-    public class MedisinskfagligeOpplysninger
+    public partial class MedisinskfagligeOpplysninger
     {
         [XmlElement(Type = typeof(RegistrertBlodtype), ElementName = "RegistrertBlodtype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public RegistrertBlodtype __RegistrertBlodtype;

@@ -17,7 +17,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>How the message is sent: its status, the reservation against forwarding, whether it answers a request.</summary>
     [Serializable]
-    public class InformasjonOmForsendelsen
+    public partial class InformasjonOmForsendelsen
     {
         internal const string Po = "http://www.kith.no/xmlstds/po/poKomponent/2009-06-30";
 

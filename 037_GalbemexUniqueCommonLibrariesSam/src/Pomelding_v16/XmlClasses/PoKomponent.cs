@@ -108,7 +108,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A contact person among health personnel.</summary>
     [Serializable]
-    public class KontaktpersonHelsepersonell
+    public partial class KontaktpersonHelsepersonell
     {
         [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Merknad;

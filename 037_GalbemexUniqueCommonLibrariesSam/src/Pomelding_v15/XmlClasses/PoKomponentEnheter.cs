@@ -1,0 +1,102 @@
+// Gap: the PO component 1.5 associated units, the type of content in the message, and the persons an assisted
+// communication or a reservation names (person needing an interpreter, preferred interpreter, who made and who withdrew
+// a reservation), with the parent interfaces that poKomponentHandlerBaseV15's members target, absent from the first commit;
+// written from those members in the Legemidler and Cave classes' form. No member says which part holds the units and
+// the content type: the part whose name fits does (a contact person's units, the dispatch information's content type).
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Xml.Schema;
+using System.Xml.Serialization;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
+
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
+{
+    public interface ITypeInnholdIMeldingParent
+    {
+        TypeInnholdIMelding TypeInnholdIMelding { get; set; }
+    }
+
+    public interface ITilknyttetEnhetCollectionParent
+    {
+        TilknyttetEnhetCollection TilknyttetEnhetCollection { get; set; }
+        IEnumerator TilknyttetEnhetEnum { get; }
+    }
+
+    public partial class KontaktpersonHelsepersonell : ITilknyttetEnhetCollectionParent
+    {
+        [XmlElement(Type = typeof(TilknyttetEnhet), ElementName = "TilknyttetEnhet", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public TilknyttetEnhetCollection __TilknyttetEnhetCollection;
+        private IEnumerator _tilknyttetEnhetEnum;
+        [XmlIgnore]
+        public TilknyttetEnhetCollection TilknyttetEnhetCollection { get { return __TilknyttetEnhetCollection; } set { __TilknyttetEnhetCollection = value; } }
+        [XmlIgnore]
+        public IEnumerator TilknyttetEnhetEnum => CollectionHelper.GetEnumerator(__TilknyttetEnhetCollection, ref _tilknyttetEnhetEnum);
+    }
+
+    public partial class InformasjonOmForsendelsen : ITypeInnholdIMeldingParent
+    {
+        [XmlElement(Type = typeof(TypeInnholdIMelding), ElementName = "TypeInnholdIMelding", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public TypeInnholdIMelding __TypeInnholdIMelding;
+        [XmlIgnore]
+        public TypeInnholdIMelding TypeInnholdIMelding { get { return __TypeInnholdIMelding; } set { __TypeInnholdIMelding = value; } }
+    }
+
+
+    public partial class ReservasjonOnske
+    {
+        [XmlElement(Type = typeof(FramsattAv), ElementName = "FramsattAv", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public FramsattAv __FramsattAv;
+        [XmlElement(Type = typeof(TrukketTilbakeAv), ElementName = "TrukketTilbakeAv", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public TrukketTilbakeAv __TrukketTilbakeAv;
+    }
+
+    /// <summary>A unit the contact person belongs to, with a note.</summary>
+    [Serializable]
+    public class TilknyttetEnhet
+    {
+        [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public string __Merknad;
+    }
+
+    /// <summary>A list of TilknyttetEnhet.</summary>
+    [Serializable]
+    public class TilknyttetEnhetCollection : ArrayList
+    {
+    }
+
+    /// <summary>The type of the message's content, with a note.</summary>
+    [Serializable]
+    public class TypeInnholdIMelding
+    {
+        [XmlElement(Type = typeof(CV), ElementName = "TypeInnhold", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CV __TypeInnhold;
+        [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public string __Merknad;
+    }
+
+    /// <summary>The person who needs an interpreter.</summary>
+    [Serializable]
+    public class PersonTolkebehov
+    {
+    }
+
+    /// <summary>The preferred interpreter.</summary>
+    [Serializable]
+    public class PreferertTolk
+    {
+    }
+
+    /// <summary>Who made the reservation.</summary>
+    [Serializable]
+    public class FramsattAv
+    {
+    }
+
+    /// <summary>Who withdrew the reservation.</summary>
+    [Serializable]
+    public class TrukketTilbakeAv
+    {
+    }
+}
