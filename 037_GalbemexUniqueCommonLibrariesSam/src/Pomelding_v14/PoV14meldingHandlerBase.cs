@@ -2512,8 +2512,64 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 			parent.__Hjelpemiddelbeskrivelse = target;
 		}
+		// -------------------------
+		// Fraversassistent methods
+		// -------------------------
+		public void TargetFraversassistent()
+		{
+			// Reads the child of MeldingFravar on top and pushes it, even when absent.
+			Fraversassistent target = GetTarget<MeldingFravar>().__Fraversassistent;
 
+			PushTarget(target);
+		}
 
+		/// <summary>
+		/// The dates and the forwarded flag are read without checking their Specified flags.
+		/// </summary>
+		public void GetFraversassistent(out bool mottakerFravarende, out bool? meldingVideresendt, out DateTime? fravarendeFraDato, out DateTime? fravarendeTilDato, out string merknad)
+		{
+			Fraversassistent target = GetTarget<Fraversassistent>();
+
+			merknad = target.__Merknad;
+			fravarendeTilDato = target.__FravarendeTilDato;
+			fravarendeFraDato = target.__FravarendeFraDato;
+			meldingVideresendt = target.__MeldingVideresendt;
+			mottakerFravarende = target.__MottakerFravarende;
+		}
+
+		/// <summary>
+		/// mottakerFravarende is always flagged as specified. The optional values are flagged only
+		/// when given.
+		/// </summary>
+		public void AddFraversassistentTarget(bool mottakerFravarende, bool? meldingVideresendt, DateTime? fravarendeFraDato, DateTime? fravarendeTilDato, string merknad)
+		{
+			Fraversassistent target = new Fraversassistent();
+
+			target.__MottakerFravarende = mottakerFravarende;
+			target.__MottakerFravarendeSpecified = true;
+			if (meldingVideresendt != null)
+			{
+				target.__MeldingVideresendt = meldingVideresendt.Value;
+				target.__MeldingVideresendtSpecified = true;
+			}
+			if (fravarendeFraDato != null)
+			{
+				target.__FravarendeFraDato = fravarendeFraDato.Value;
+				target.__FravarendeFraDatoSpecified = true;
+			}
+			if (fravarendeTilDato != null)
+			{
+				target.__FravarendeTilDato = fravarendeTilDato.Value;
+				target.__FravarendeTilDatoSpecified = true;
+			}
+			target.__Merknad = merknad;
+
+			MeldingFravar parent = GetTarget<MeldingFravar>();
+
+			parent.__Fraversassistent = target;
+
+			PushTarget(target);
+		}
 
 		/// <summary>
 		/// All outputs start at null or false, so a parent with no event gives those defaults.

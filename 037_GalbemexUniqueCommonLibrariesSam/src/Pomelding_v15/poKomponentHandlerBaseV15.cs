@@ -3182,8 +3182,69 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Fraver
 
+		/// <summary>
+		/// Targeter Fraversassistent, må være under MeldingFravar
+		/// </summary>
+		public void TargetFraversassistent()
+		{
+			Fraversassistent fra = GetTarget<MeldingFravar>().__Fraversassistent;
+			PushTarget(fra);
+		}
 
+		/// <summary>
+		/// Henter Fraversassistent
+		/// </summary>
+		/// <param name="mottakerFravarende"></param>
+		/// <param name="meldingVideresendt"></param>
+		/// <param name="fravarendeFraDato"></param>
+		/// <param name="fravarendeTilDato"></param>
+		/// <param name="merknad"></param>
+		public void GetFraversassistent(out bool mottakerFravarende, out bool? meldingVideresendt,
+			out DateTime? fravarendeFraDato, out DateTime? fravarendeTilDato, out string merknad)
+		{
+			Fraversassistent fra = GetTarget<Fraversassistent>();
 
+			merknad = fra.__Merknad;
+			fravarendeTilDato = fra.__FravarendeTilDato;
+			fravarendeFraDato = fra.__FravarendeFraDato;
+			// The values are read without their Specified flags.
+			meldingVideresendt = fra.__MeldingVideresendt;
+			mottakerFravarende = fra.__MottakerFravarende;
+		}
+
+		/// <summary>
+		/// Legger til Fraversassistent og targeter denne
+		/// </summary>
+		public void AddFraversassistentTarget(bool mottakerFravarende, bool? meldingVideresendt,
+			DateTime? fravarendeFraDato, DateTime? fravarendeTilDato, string merknad)
+		{
+			Fraversassistent fra = new Fraversassistent();
+			fra.__MottakerFravarende = mottakerFravarende;
+			fra.__MottakerFravarendeSpecified = true;
+
+			if (meldingVideresendt.HasValue)
+			{
+				fra.__MeldingVideresendt = meldingVideresendt.Value;
+				fra.__MeldingVideresendtSpecified = true;
+			}
+
+			if (fravarendeFraDato.HasValue)
+			{
+				fra.__FravarendeFraDato = fravarendeFraDato.Value;
+				fra.__FravarendeFraDatoSpecified = true;
+			}
+
+			if (fravarendeTilDato.HasValue)
+			{
+				fra.__FravarendeTilDato = fravarendeTilDato.Value;
+				fra.__FravarendeTilDatoSpecified = true;
+			}
+
+			fra.__Merknad = merknad;
+			GetTarget<MeldingFravar>().__Fraversassistent = fra;
+
+			PushTarget(fra);
+		}
 
 		#endregion
 		#region Tidsfestet hendelse
@@ -3615,7 +3676,44 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region Andre medisinskfaglige opplysninger
 
+		/// <summary>
+		/// Henter TypeInnholdIMelding
+		/// </summary>
+		/// <returns></returns>
+		public bool GetTypeInnholdIMelding(out string typeInnhold, out string typeInnholdKodeverk, out string merknad)
+		{
+			OverforingMedisinskeOpplysninger parent = GetTarget<OverforingMedisinskeOpplysninger>();
 
+			if (parent.__TypeInnholdIMelding == null)
+			{
+				typeInnhold = null;
+				typeInnholdKodeverk = null;
+				merknad = null;
+
+				return false;
+			}
+
+			GetCV(parent.__TypeInnholdIMelding.__TypeInnhold, out typeInnhold, out typeInnholdKodeverk);
+			merknad = parent.__TypeInnholdIMelding.__Merknad;
+
+			return true;
+		}
+
+		/// <summary>
+		/// Legger til TypeInnholdIMelding
+		/// </summary>
+		/// <param name="typeInnhold"></param>
+		/// <param name="typeInnholdKodeverk"></param>
+		/// <param name="merknad"></param>
+		public void AddTypeInnholdIMelding(string typeInnhold, string typeInnholdKodeverk, string merknad)
+		{
+			ITypeInnholdIMeldingParent parent = GetTarget<ITypeInnholdIMeldingParent>();
+
+			parent.TypeInnholdIMelding = new TypeInnholdIMelding();
+			// The code goes through the TypeInnhold property, not the __ field.
+			parent.TypeInnholdIMelding.TypeInnhold = GetCV(typeInnholdKodeverk, typeInnhold);
+			parent.TypeInnholdIMelding.__Merknad = merknad;
+		}
 
 		/// <summary>
 		/// Targeter neste InfoIPLOSrelevantInformasjon

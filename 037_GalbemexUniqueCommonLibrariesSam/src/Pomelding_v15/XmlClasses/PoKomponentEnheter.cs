@@ -1,8 +1,9 @@
 // Gap: the PO component 1.5 associated units, the type of content in the message, and the persons an assisted
 // communication or a reservation names (person needing an interpreter, preferred interpreter, who made and who withdrew
 // a reservation), with the parent interfaces that poKomponentHandlerBaseV15's members target, absent from the first commit;
-// written from those members in the Legemidler and Cave classes' form. No member says which part holds the units and
-// the content type: the part whose name fits does (a contact person's units, the dispatch information's content type).
+// written from those members in the Legemidler and Cave classes' form. The medical-information root holds the content
+// type (as poKomponentHandlerBaseV15.GetTypeInnholdIMelding reads it there); no member says which part holds the units:
+// the part whose name fits does (a contact person's units).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -35,7 +36,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public IEnumerator TilknyttetEnhetEnum => CollectionHelper.GetEnumerator(__TilknyttetEnhetCollection, ref _tilknyttetEnhetEnum);
     }
 
-    public partial class InformasjonOmForsendelsen : ITypeInnholdIMeldingParent
+    public partial class OverforingMedisinskeOpplysninger : ITypeInnholdIMeldingParent
     {
         [XmlElement(Type = typeof(TypeInnholdIMelding), ElementName = "TypeInnholdIMelding", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TypeInnholdIMelding __TypeInnholdIMelding;
@@ -74,6 +75,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public CV __TypeInnhold;
         [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Merknad;
+        [XmlIgnore]
+        public CV TypeInnhold { get { return __TypeInnhold; } set { __TypeInnhold = value; } }
     }
 
     /// <summary>The person who needs an interpreter.</summary>
