@@ -37,14 +37,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A request: its kind, purpose, urgency, the journal information asked for, the question and the period.</summary>
     [Serializable]
-    public class Foresporsel
+    public partial class Foresporsel
     {
         private const string Po = InformasjonOmForsendelsen.Po;
 
         [XmlElement(Type = typeof(CV), ElementName = "TypeForesp", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __TypeForesp;
-        [XmlElement(Type = typeof(CV), ElementName = "Formål", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CV __Formål;
+        [XmlElement(Type = typeof(CV), ElementName = "Formaal", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CV __Formaal;
         [XmlElement(Type = typeof(CS), ElementName = "Hastegrad", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Hastegrad;
         [XmlElement(Type = typeof(CV), ElementName = "TypeJournalinfo", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = Po), EditorBrowsable(EditorBrowsableState.Advanced)]

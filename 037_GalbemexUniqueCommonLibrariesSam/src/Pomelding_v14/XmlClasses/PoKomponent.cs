@@ -94,7 +94,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A next of kin or guardian: relation, care function, birth year of a minor, note.</summary>
     [Serializable]
-    public class ParorendeForesatt
+    public partial class ParorendeForesatt
     {
         [XmlElement(Type = typeof(CS), ElementName = "Slektskap", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Slektskap;
@@ -116,7 +116,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Who answers for the report: date approved, relation, note.</summary>
     [Serializable]
-    public class AnsvarForRapport
+    public partial class AnsvarForRapport
     {
         [XmlElement(ElementName = "GodkjentDato", Form = XmlSchemaForm.Qualified, DataType = "dateTime", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public DateTime __GodkjentDato;
@@ -130,7 +130,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A document sent: which, whether, when, to whom.</summary>
     [Serializable]
-    public class SendtDokument
+    public partial class SendtDokument
     {
         [XmlElement(Type = typeof(CV), ElementName = "Opplysning", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __Opplysning;
@@ -158,7 +158,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Where a discharged patient went: the patient's state, the destination, a note.</summary>
     [Serializable]
-    public class UtskrevetTil
+    public partial class UtskrevetTil
     {
         [XmlElement(Type = typeof(CV), ElementName = "Uttilstand", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __Uttilstand;

@@ -1,7 +1,8 @@
 // Gap: the PO component 1.4 services and diagnoses (existing services, information for an application, medical
 // diagnosis information with its diagnoses, a diagnosis period) and the parent interfaces that PoV14meldingHandlerBase's
 // members target, absent from the first commit; written from those members in the Legemidler and Cave classes' form.
-// The message root carries the services, the application information and a list of diagnosis information.
+// The message root carries the services and a list of diagnosis information; the medical-information root the
+// application information (as the 1.4 base reads it there).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -42,12 +43,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of medical diagnoses.</summary>
     [Serializable]
-    public class MedisinskDiagnoseCollection : ArrayList
+    public partial class MedisinskDiagnoseCollection : ArrayList
     {
     }
 
-    public partial class Pasientlogistikk : IEksisterendeTjenesteCollectionParent, IOpplysningerTilSoknadParent,
-        IInfoMedisinskDiagnoseCollectionParent
+    public partial class Pasientlogistikk : IEksisterendeTjenesteCollectionParent, IInfoMedisinskDiagnoseCollectionParent
     {
         [XmlElement(Type = typeof(EksisterendeTjeneste), ElementName = "EksisterendeTjeneste", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __EksisterendeTjenesteCollection;
@@ -56,10 +56,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public ArrayList EksisterendeTjenesteCollection { get { return __EksisterendeTjenesteCollection; } set { __EksisterendeTjenesteCollection = value; } }
         [XmlIgnore]
         public IEnumerator EksisterendeTjenesteCollectionEnum => CollectionHelper.GetEnumerator(__EksisterendeTjenesteCollection, ref _eksisterendeTjenesteEnum);
-        [XmlElement(Type = typeof(OpplysningerTilSoknad), ElementName = "OpplysningerTilSoknad", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public OpplysningerTilSoknad __OpplysningerTilSoknad;
-        [XmlIgnore]
-        public OpplysningerTilSoknad OpplysningerTilSoknad { get { return __OpplysningerTilSoknad; } set { __OpplysningerTilSoknad = value; } }
         [XmlElement(Type = typeof(InfoMedisinskDiagnose), ElementName = "InfoMedisinskDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __InfoMedisinskDiagnoseCollection;
         private IEnumerator _infoMedisinskDiagnoseEnum;
@@ -71,7 +67,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A service the patient has: IPLOS type, name, private or not, provider, amount, period.</summary>
     [Serializable]
-    public class EksisterendeTjeneste
+    public partial class EksisterendeTjeneste
     {
         [XmlElement(Type = typeof(CV), ElementName = "IPLOStjenestetype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __IPLOStjenestetype;
@@ -103,9 +99,17 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public string __Merknad;
     }
 
+    public partial class OverforingMedisinskeOpplysninger : IOpplysningerTilSoknadParent
+    {
+        [XmlElement(Type = typeof(OpplysningerTilSoknad), ElementName = "OpplysningerTilSoknad", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public OpplysningerTilSoknad __OpplysningerTilSoknad;
+        [XmlIgnore]
+        public OpplysningerTilSoknad OpplysningerTilSoknad { get { return __OpplysningerTilSoknad; } set { __OpplysningerTilSoknad = value; } }
+    }
+
     /// <summary>Information for an application: whether the patient applied, note.</summary>
     [Serializable]
-    public class OpplysningerTilSoknad
+    public partial class OpplysningerTilSoknad
     {
         [XmlElement(ElementName = "EgensoknadSendt", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __EgensoknadSendt;
@@ -117,7 +121,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Medical diagnosis information: its diagnoses.</summary>
     [Serializable]
-    public class InfoMedisinskDiagnose : IMedisinskDiagnoseCollectionParent
+    public partial class InfoMedisinskDiagnose : IMedisinskDiagnoseCollectionParent
     {
         [XmlElement(Type = typeof(MedisinskDiagnose), ElementName = "MedisinskDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public MedisinskDiagnoseCollection __MedisinskDiagnoseCollection;
@@ -130,7 +134,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A medical diagnosis: main diagnosis or not, code, description.</summary>
     [Serializable]
-    public class MedisinskDiagnose
+    public partial class MedisinskDiagnose
     {
         [XmlElement(ElementName = "Hoveddiagnose", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __Hoveddiagnose;
@@ -144,7 +148,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The period of a diagnosis and the diagnosis.</summary>
     [Serializable]
-    public class TidsperiodeDiagnose
+    public partial class TidsperiodeDiagnose
     {
         [XmlElement(ElementName = "StartdatoDiagnose", Form = XmlSchemaForm.Qualified, DataType = "dateTime", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public DateTime __StartdatoDiagnose;

@@ -62,7 +62,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A unit the contact person belongs to, with a note.</summary>
     [Serializable]
-    public class TilknyttetEnhet
+    public partial class TilknyttetEnhet
     {
         [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Merknad;
@@ -70,13 +70,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of TilknyttetEnhet.</summary>
     [Serializable]
-    public class TilknyttetEnhetCollection : ArrayList
+    public partial class TilknyttetEnhetCollection : ArrayList
     {
     }
 
     /// <summary>The type of the message's content, with a note.</summary>
     [Serializable]
-    public class TypeInnholdIMelding
+    public partial class TypeInnholdIMelding
     {
         [XmlElement(Type = typeof(CV), ElementName = "TypeInnhold", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __TypeInnhold;
@@ -88,25 +88,25 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The person who needs an interpreter.</summary>
     [Serializable]
-    public class PersonTolkebehov
+    public partial class PersonTolkebehov
     {
     }
 
     /// <summary>The preferred interpreter.</summary>
     [Serializable]
-    public class PreferertTolk
+    public partial class PreferertTolk
     {
     }
 
     /// <summary>Who made the reservation.</summary>
     [Serializable]
-    public class FramsattAv
+    public partial class FramsattAv
     {
     }
 
     /// <summary>Who withdrew the reservation.</summary>
     [Serializable]
-    public class TrukketTilbakeAv
+    public partial class TrukketTilbakeAv
     {
     }
 }

@@ -42,19 +42,19 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Information on a stay.</summary>
     [Serializable]
-    public class OpplysningOpphold
+    public partial class OpplysningOpphold
     {
     }
 
     /// <summary>A list of OpplysningOpphold.</summary>
     [Serializable]
-    public class OpplysningOppholdCollection : ArrayList
+    public partial class OpplysningOppholdCollection : ArrayList
     {
     }
 
     /// <summary>A follow-up appointment: booked, its time, or its tentative time.</summary>
     [Serializable]
-    public class InfoKontrolltime
+    public partial class InfoKontrolltime
     {
         [XmlElement(Type = typeof(KontrolltimeBestill), ElementName = "KontrolltimeBestill", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public KontrolltimeBestill __KontrolltimeBestill;
@@ -66,13 +66,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>That a follow-up appointment is to be booked.</summary>
     [Serializable]
-    public class KontrolltimeBestill
+    public partial class KontrolltimeBestill
     {
     }
 
     /// <summary>The appointment: booked or not, time, duration, place, whom it was told to.</summary>
     [Serializable]
-    public class InformasjonOmTime
+    public partial class InformasjonOmTime
     {
         [XmlElement(ElementName = "BestiltKontrolltime", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __BestiltKontrolltime;
@@ -92,7 +92,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A tentative appointment: time, place, note, whom it was told to.</summary>
     [Serializable]
-    public class InformasjonOmTentativTime
+    public partial class InformasjonOmTentativTime
     {
         [XmlElement(ElementName = "TentativtTidspunktTime", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __TentativtTidspunktTime;
@@ -106,7 +106,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Whether the patient and the next of kin were told.</summary>
     [Serializable]
-    public class InformertOm
+    public partial class InformertOm
     {
         [XmlElement(ElementName = "PasientInformert", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __PasientInformert;
@@ -120,7 +120,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The consultation's content: its type and a note.</summary>
     [Serializable]
-    public class InnholdKonsultasjon
+    public partial class InnholdKonsultasjon
     {
         [XmlElement(Type = typeof(CS), ElementName = "TypeInnholdKonsultasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __TypeInnholdKonsultasjon;

@@ -76,7 +76,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A timed event: its code, description, time (estimated or not), place and a note.</summary>
     [Serializable]
-    public class TidsfestetHendelse
+    public partial class TidsfestetHendelse
     {
         [XmlElement(Type = typeof(CV), ElementName = "Hendelsekode", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __Hendelsekode;
@@ -96,13 +96,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of TidsfestetHendelse.</summary>
     [Serializable]
-    public class TidsfestetHendelseCollection : ArrayList
+    public partial class TidsfestetHendelseCollection : ArrayList
     {
     }
 
     /// <summary>Where the event took place.</summary>
     [Serializable]
-    public class StedForHendelse
+    public partial class StedForHendelse
     {
         [XmlElement(ElementName = "StedHendelse", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __StedHendelse;

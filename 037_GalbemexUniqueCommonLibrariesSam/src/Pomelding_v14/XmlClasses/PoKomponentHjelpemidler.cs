@@ -4,7 +4,7 @@
 // and Cave classes' form (a list keeps its reading position). No member says which part holds them: the part whose name
 // fits does (the medical information its other important information, the medical-information root the information
 // from other professions, the cross-disciplinary discharge summary a list of it, the nursing documentation the aids,
-// the application root the service needs).
+// the discharge summary the service needs, as the 1.4 base reads them there).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -82,7 +82,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public OpplysningerOmHjelpemidler OpplysningerOmHjelpemidler { get { return __OpplysningerOmHjelpemidler; } set { __OpplysningerOmHjelpemidler = value; } }
     }
 
-    public partial class HelseopplysningerVedSoknad : ITjenesteBehovCollectionParent
+    public partial class TverrfagligEpikrise : ITjenesteBehovCollectionParent
     {
         [XmlElement(Type = typeof(TjenesteBehov), ElementName = "TjenesteBehov", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TjenesteBehovCollection __TjenesteBehovCollection;
@@ -95,13 +95,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Other important information.</summary>
     [Serializable]
-    public class InfoAndreViktigeOpplysninger
+    public partial class InfoAndreViktigeOpplysninger
     {
     }
 
     /// <summary>Information from other professions: their reports.</summary>
     [Serializable]
-    public class OpplysningerAndreFaggrupper : IAndreFagrapporterParent
+    public partial class OpplysningerAndreFaggrupper : IAndreFagrapporterParent
     {
         [XmlElement(Type = typeof(AndreFagrapporter), ElementName = "AndreFagrapporter", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public AndreFagrapporter __AndreFagrapporter;
@@ -111,13 +111,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of OpplysningerAndreFaggrupper.</summary>
     [Serializable]
-    public class OpplysningerAndreFaggrupperCollection : ArrayList
+    public partial class OpplysningerAndreFaggrupperCollection : ArrayList
     {
     }
 
     /// <summary>Another profession's report: start of treatment, status at admission and at its start, expected status at discharge.</summary>
     [Serializable]
-    public class AndreFagrapporter
+    public partial class AndreFagrapporter
     {
         [XmlElement(ElementName = "BehandlingStart", Form = XmlSchemaForm.Qualified, DataType = "dateTime", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public DateTime __BehandlingStart;
@@ -141,7 +141,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Information on aids: the fixed aids and the status of each aid.</summary>
     [Serializable]
-    public class OpplysningerOmHjelpemidler
+    public partial class OpplysningerOmHjelpemidler
     {
         [XmlElement(Type = typeof(FasteHjelpemidler), ElementName = "FasteHjelpemidler", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public FasteHjelpemidlerCollection __FasteHjelpemidlerCollection;
@@ -157,7 +157,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Fixed aids: glasses, hearing aid, pacemaker, a note.</summary>
     [Serializable]
-    public class FasteHjelpemidler
+    public partial class FasteHjelpemidler
     {
         [XmlElement(Type = typeof(CS), ElementName = "Briller", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Briller;
@@ -173,13 +173,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of FasteHjelpemidler.</summary>
     [Serializable]
-    public class FasteHjelpemidlerCollection : ArrayList
+    public partial class FasteHjelpemidlerCollection : ArrayList
     {
     }
 
     /// <summary>An aid's status and its description.</summary>
     [Serializable]
-    public class StatusHjelpemiddel
+    public partial class StatusHjelpemiddel
     {
         [XmlElement(Type = typeof(CS), ElementName = "Status", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Status;
@@ -189,7 +189,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>An aid: sequence number, aid code, name.</summary>
     [Serializable]
-    public class Hjelpemiddelbeskrivelse
+    public partial class Hjelpemiddelbeskrivelse
     {
         [XmlElement(ElementName = "Sekvensnummer", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __Sekvensnummer;
@@ -201,7 +201,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A service needed: IPLOS type, name, at an institution, description, units wished, unit.</summary>
     [Serializable]
-    public class TjenesteBehov
+    public partial class TjenesteBehov
     {
         [XmlElement(Type = typeof(CV), ElementName = "IPLOStjenestetype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __IPLOStjenestetype;

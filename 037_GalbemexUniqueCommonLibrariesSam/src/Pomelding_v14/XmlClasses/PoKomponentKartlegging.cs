@@ -61,7 +61,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>On this interface the list itself is named InfoReservasjon.</summary>
     public interface IInfoReservasjonCollectionParent
     {
-        InfoReservasjonCollection InfoReservasjon { get; set; }
+        ArrayList InfoReservasjon { get; set; }
         IEnumerator InfoReservasjonEnum { get; }
     }
 
@@ -90,10 +90,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlIgnore]
         public IEnumerator InfoAssistertKommunikasjonCollectionEnum => CollectionHelper.GetEnumerator(__InfoAssistertKommunikasjonCollection, ref _infoAssistertKommunikasjonEnum);
         [XmlElement(Type = typeof(InfoReservasjon), ElementName = "InfoReservasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public InfoReservasjonCollection __InfoReservasjonCollection;
+        public ArrayList __InfoReservasjonCollection;
         private IEnumerator _infoReservasjonEnum;
         [XmlIgnore]
-        public InfoReservasjonCollection InfoReservasjon { get { return __InfoReservasjonCollection; } set { __InfoReservasjonCollection = value; } }
+        public ArrayList InfoReservasjon { get { return __InfoReservasjonCollection; } set { __InfoReservasjonCollection = value; } }
         [XmlIgnore]
         public IEnumerator InfoReservasjonEnum => CollectionHelper.GetEnumerator(__InfoReservasjonCollection, ref _infoReservasjonEnum);
     }
@@ -119,7 +119,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The mapping of function level: the overall assessment and the functions mapped.</summary>
     [Serializable]
-    public class InfoKartleggingFunksjonsniva
+    public partial class InfoKartleggingFunksjonsniva
     {
         [XmlElement(Type = typeof(SamletVurderingFunksjonsniva), ElementName = "SamletVurderingFunksjonsniva", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public SamletVurderingFunksjonsniva __SamletVurderingFunksjonsniva;
@@ -132,7 +132,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The overall assessment: need of care, its assessment, a note.</summary>
     [Serializable]
-    public class SamletVurderingFunksjonsniva
+    public partial class SamletVurderingFunksjonsniva
     {
         [XmlElement(ElementName = "Pleietyngde", Form = XmlSchemaForm.Qualified, DataType = "decimal", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public decimal __Pleietyngde;
@@ -146,7 +146,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A function mapped: the variable, its assessment, a note.</summary>
     [Serializable]
-    public class KartlagtFunksjon
+    public partial class KartlagtFunksjon
     {
         [XmlElement(Type = typeof(CV), ElementName = "Funksjonsvariabel", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __Funksjonsvariabel;
@@ -158,13 +158,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of KartlagtFunksjon.</summary>
     [Serializable]
-    public class KartlagtFunksjonCollection : ArrayList
+    public partial class KartlagtFunksjonCollection : ArrayList
     {
     }
 
     /// <summary>Who is responsible: the kind of event, its time, external or not, a note.</summary>
     [Serializable]
-    public class Ansvarlig
+    public partial class Ansvarlig
     {
         [XmlElement(Type = typeof(CV), ElementName = "TypeHendelse", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __TypeHendelse;
@@ -182,13 +182,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of Ansvarlig.</summary>
     [Serializable]
-    public class AnsvarligCollection : ArrayList
+    public partial class AnsvarligCollection : ArrayList
     {
     }
 
     /// <summary>Information given.</summary>
     [Serializable]
-    public class InfoInformasjonGitt
+    public partial class InfoInformasjonGitt
     {
         [XmlElement(Type = typeof(InformasjonGitt), ElementName = "InformasjonGitt", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InformasjonGittCollection __InformasjonGittCollection;
@@ -201,7 +201,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A piece of information given: its kind, description, orally or not, date.</summary>
     [Serializable]
-    public class InformasjonGitt
+    public partial class InformasjonGitt
     {
         [XmlElement(Type = typeof(CV), ElementName = "TypeInformasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __TypeInformasjon;
@@ -219,13 +219,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of InformasjonGitt.</summary>
     [Serializable]
-    public class InformasjonGittCollection : ArrayList
+    public partial class InformasjonGittCollection : ArrayList
     {
     }
 
     /// <summary>Information on assisted communication.</summary>
     [Serializable]
-    public class InfoAssistertKommunikasjon : IAssistertKommunikasjonSingleParent
+    public partial class InfoAssistertKommunikasjon : IAssistertKommunikasjonSingleParent
     {
         [XmlElement(Type = typeof(AssistertKommunikasjon), ElementName = "AssistertKommunikasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public AssistertKommunikasjon __AssistertKommunikasjon;
@@ -255,7 +255,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A reservation and its wishes.</summary>
     [Serializable]
-    public class InfoReservasjon
+    public partial class InfoReservasjon
     {
         [XmlElement(Type = typeof(ReservasjonOnske), ElementName = "ReservasjonOnske", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ReservasjonOnskeCollection __ReservasjonOnskeCollection;
@@ -266,7 +266,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of InfoReservasjon.</summary>
     [Serializable]
-    public class InfoReservasjonCollection : ArrayList
+    public partial class InfoReservasjonCollection : ArrayList
     {
     }
 
@@ -290,7 +290,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of ReservasjonOnske.</summary>
     [Serializable]
-    public class ReservasjonOnskeCollection : ArrayList
+    public partial class ReservasjonOnskeCollection : ArrayList
     {
     }
 }

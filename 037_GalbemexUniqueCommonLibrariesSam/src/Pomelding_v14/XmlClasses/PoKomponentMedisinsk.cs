@@ -42,7 +42,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The blood type and rhesus group, with a note.</summary>
     [Serializable]
-    public class RegistrertBlodtype
+    public partial class RegistrertBlodtype
     {
         [XmlElement(Type = typeof(CS), ElementName = "Blodtype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Blodtype;
@@ -54,7 +54,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>An earlier illness.</summary>
     [Serializable]
-    public class InfoTidligereSykdommer
+    public partial class InfoTidligereSykdommer
     {
         [XmlElement(Type = typeof(TidligereSykdomFragment), ElementName = "TidligereSykdomFragment", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TidligereSykdomFragment __TidligereSykdomFragment;
@@ -62,7 +62,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>An earlier illness: diagnosis code, text, whether a disability or chronic illness.</summary>
     [Serializable]
-    public class TidligereSykdomFragment
+    public partial class TidligereSykdomFragment
     {
         [XmlElement(Type = typeof(CV), ElementName = "Diagnosekode", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __Diagnosekode;

@@ -69,7 +69,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Information from the nurse.</summary>
     [Serializable]
-    public class InfoFraSykepleier
+    public partial class InfoFraSykepleier
     {
         [XmlElement(Type = typeof(OpplysningerRelevantOppfolging), ElementName = "OpplysningerRelevantOppfolging", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public OpplysningerRelevantOppfolging __OpplysningerRelevantOppfolging;
@@ -77,7 +77,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>What matters for the follow-up: dressings, help with medicines, changed function.</summary>
     [Serializable]
-    public class OpplysningerRelevantOppfolging
+    public partial class OpplysningerRelevantOppfolging
     {
         [XmlElement(ElementName = "BandasjemateriellEngangsutstyr", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __BandasjemateriellEngangsutstyr;
@@ -97,7 +97,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Information on the agreement about giving medicines.</summary>
     [Serializable]
-    public class InfoAvtaleOmLegemiddeladm
+    public partial class InfoAvtaleOmLegemiddeladm
     {
         [XmlElement(Type = typeof(AvtaleOmAdmLegemidler), ElementName = "AvtaleOmAdmLegemidler", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public AvtaleOmAdmLegemidler __AvtaleOmAdmLegemidler;
@@ -105,7 +105,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>The agreement about giving medicines (also multi-dose) and its instructions.</summary>
     [Serializable]
-    public class AvtaleOmAdmLegemidler
+    public partial class AvtaleOmAdmLegemidler
     {
         [XmlElement(ElementName = "AvtaleAdmLegemidler", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __AvtaleAdmLegemidler;
@@ -123,7 +123,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>Instructions for giving medicines: the dispensing form and special measures.</summary>
     [Serializable]
-    public class AdmInstrukser
+    public partial class AdmInstrukser
     {
         [XmlElement(Type = typeof(CS), ElementName = "Utleveringsform", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __Utleveringsform;
@@ -136,7 +136,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of coded values (CS).</summary>
     [Serializable]
-    public class CSCollection : ArrayList
+    public partial class CSCollection : ArrayList
     {
     }
 
@@ -174,13 +174,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of InfoMaalForventetRes.</summary>
     [Serializable]
-    public class InfoMaalForventetResCollection : ArrayList
+    public partial class InfoMaalForventetResCollection : ArrayList
     {
     }
 
     /// <summary>The goal: expected result, expected degree, description, category of personnel, dates.</summary>
     [Serializable]
-    public class InnholdMaaldokument
+    public partial class InnholdMaaldokument
     {
         [XmlElement(Type = typeof(CV), ElementName = "MaalForventetResultat", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __MaalForventetResultat;

@@ -97,19 +97,19 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of Tiltaksbeskrivelse.</summary>
     [Serializable]
-    public class TiltaksbeskrivelseCollection : ArrayList
+    public partial class TiltaksbeskrivelseCollection : ArrayList
     {
     }
 
     /// <summary>A list of coded values (CV).</summary>
     [Serializable]
-    public class CVCollection : ArrayList
+    public partial class CVCollection : ArrayList
     {
     }
 
     /// <summary>A carrying out of the measure: when, whether it can end, a note.</summary>
     [Serializable]
-    public class GjennomforingAvTiltak
+    public partial class GjennomforingAvTiltak
     {
         [XmlElement(ElementName = "UtfortTidspunkt", Form = XmlSchemaForm.Qualified, DataType = "dateTime", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public DateTime __UtfortTidspunkt;
@@ -125,13 +125,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of GjennomforingAvTiltak.</summary>
     [Serializable]
-    public class GjennomforingAvTiltakCollection : ArrayList
+    public partial class GjennomforingAvTiltakCollection : ArrayList
     {
     }
 
     /// <summary>The plan for the measure: start, end, repetition, as needed, fixed weekdays.</summary>
     [Serializable]
-    public class PlanlagtGjennomforingTiltak
+    public partial class PlanlagtGjennomforingTiltak
     {
         [XmlElement(ElementName = "PlanlagtStart", Form = XmlSchemaForm.Qualified, DataType = "dateTime", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public DateTime __PlanlagtStart;
@@ -158,7 +158,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>An assessment.</summary>
     [Serializable]
-    public class InfoVurderinger
+    public partial class InfoVurderinger
     {
         [XmlElement(Type = typeof(InnholdVurdering), ElementName = "InnholdVurdering", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public InnholdVurdering __InnholdVurdering;
@@ -166,13 +166,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of InfoVurderinger.</summary>
     [Serializable]
-    public class InfoVurderingerCollection : ArrayList
+    public partial class InfoVurderingerCollection : ArrayList
     {
     }
 
     /// <summary>The assessment's content: what it concerns, period, category of personnel, keywords, single assessments.</summary>
     [Serializable]
-    public class InnholdVurdering : IStikkordCollectionParent
+    public partial class InnholdVurdering : IStikkordCollectionParent
     {
         [XmlElement(ElementName = "VurderingenGjelder", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public string __VurderingenGjelder;
@@ -202,16 +202,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of keywords.</summary>
     [Serializable]
-    public class StikkordCollection : ArrayList
+    public partial class StikkordCollection : ArrayList
     {
     }
 
     /// <summary>A single assessment: function area, coded assessment, text.</summary>
     [Serializable]
-    public class Enkeltvurdering
+    public partial class Enkeltvurdering
     {
-        [XmlElement(Type = typeof(CV), ElementName = "Funksjonsområde", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CV __Funksjonsområde;
+        [XmlElement(Type = typeof(CV), ElementName = "Funksjonsomraade", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public CV __Funksjonsomraade;
         [XmlElement(Type = typeof(CV), ElementName = "KodetVurdering", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CV __KodetVurdering;
         [XmlElement(ElementName = "VurderingTekst", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -220,7 +220,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
     /// <summary>A list of Enkeltvurdering.</summary>
     [Serializable]
-    public class EnkeltvurderingCollection : ArrayList
+    public partial class EnkeltvurderingCollection : ArrayList
     {
     }
 }

@@ -1,7 +1,8 @@
 // Gap: the PO component 1.6 services and diagnoses (existing services, information for an application, medical
 // diagnosis information with its diagnoses, a diagnosis period) and the parent interfaces that poKomponentHandlerBase's
 // members target, absent from the first commit; written from those members in the Legemidler and Cave classes' form.
-// The message root carries the services, the application information and a list of diagnosis information.
+// The message root carries the services and a list of diagnosis information; the medical-information root the
+// application information (as the 1.4 base reads it there).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -46,8 +47,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     {
     }
 
-    public partial class Pasientlogistikk : IEksisterendeTjenesteCollectionParent, IOpplysningerTilSoknadParent,
-        IInfoMedisinskDiagnoseCollectionParent
+    public partial class Pasientlogistikk : IEksisterendeTjenesteCollectionParent, IInfoMedisinskDiagnoseCollectionParent
     {
         [XmlElement(Type = typeof(EksisterendeTjeneste), ElementName = "EksisterendeTjeneste", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __EksisterendeTjenesteCollection;
@@ -56,10 +56,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public ArrayList EksisterendeTjenesteCollection { get { return __EksisterendeTjenesteCollection; } set { __EksisterendeTjenesteCollection = value; } }
         [XmlIgnore]
         public IEnumerator EksisterendeTjenesteCollectionEnum => CollectionHelper.GetEnumerator(__EksisterendeTjenesteCollection, ref _eksisterendeTjenesteEnum);
-        [XmlElement(Type = typeof(OpplysningerTilSoknad), ElementName = "OpplysningerTilSoknad", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public OpplysningerTilSoknad __OpplysningerTilSoknad;
-        [XmlIgnore]
-        public OpplysningerTilSoknad OpplysningerTilSoknad { get { return __OpplysningerTilSoknad; } set { __OpplysningerTilSoknad = value; } }
         [XmlElement(Type = typeof(InfoMedisinskDiagnose), ElementName = "InfoMedisinskDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __InfoMedisinskDiagnoseCollection;
         private IEnumerator _infoMedisinskDiagnoseEnum;
@@ -103,9 +99,17 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public string __Merknad;
     }
 
+    public partial class OverforingMedisinskeOpplysninger : IOpplysningerTilSoknadParent
+    {
+        [XmlElement(Type = typeof(OpplysningerTilSoknad), ElementName = "OpplysningerTilSoknad", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public OpplysningerTilSoknad __OpplysningerTilSoknad;
+        [XmlIgnore]
+        public OpplysningerTilSoknad OpplysningerTilSoknad { get { return __OpplysningerTilSoknad; } set { __OpplysningerTilSoknad = value; } }
+    }
+
     /// <summary>Information for an application: whether the patient applied, note.</summary>
     [Serializable]
-    public class OpplysningerTilSoknad
+    public partial class OpplysningerTilSoknad
     {
         [XmlElement(ElementName = "EgensoknadSendt", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public bool __EgensoknadSendt;

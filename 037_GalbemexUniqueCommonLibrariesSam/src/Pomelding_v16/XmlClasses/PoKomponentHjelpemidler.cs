@@ -4,7 +4,7 @@
 // and Cave classes' form (a list keeps its reading position). No member says which part holds them: the part whose name
 // fits does (the medical information its other important information, the medical-information root the information
 // from other professions, the cross-disciplinary discharge summary a list of it, the nursing documentation the aids,
-// the application root the service needs).
+// the discharge summary the service needs, as the 1.4 base reads them there).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -82,7 +82,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public OpplysningerOmHjelpemidler OpplysningerOmHjelpemidler { get { return __OpplysningerOmHjelpemidler; } set { __OpplysningerOmHjelpemidler = value; } }
     }
 
-    public partial class HelseopplysningerVedSoknad : ITjenesteBehovCollectionParent
+    public partial class TverrfagligEpikrise : ITjenesteBehovCollectionParent
     {
         [XmlElement(Type = typeof(TjenesteBehov), ElementName = "TjenesteBehov", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TjenesteBehovCollection __TjenesteBehovCollection;

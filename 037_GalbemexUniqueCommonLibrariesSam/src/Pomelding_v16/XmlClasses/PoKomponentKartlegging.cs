@@ -61,7 +61,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     /// <summary>On this interface the list itself is named InfoReservasjon.</summary>
     public interface IInfoReservasjonCollectionParent
     {
-        InfoReservasjonCollection InfoReservasjon { get; set; }
+        ArrayList InfoReservasjon { get; set; }
         IEnumerator InfoReservasjonEnum { get; }
     }
 
@@ -90,10 +90,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlIgnore]
         public IEnumerator InfoAssistertKommunikasjonCollectionEnum => CollectionHelper.GetEnumerator(__InfoAssistertKommunikasjonCollection, ref _infoAssistertKommunikasjonEnum);
         [XmlElement(Type = typeof(InfoReservasjon), ElementName = "InfoReservasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public InfoReservasjonCollection __InfoReservasjonCollection;
+        public ArrayList __InfoReservasjonCollection;
         private IEnumerator _infoReservasjonEnum;
         [XmlIgnore]
-        public InfoReservasjonCollection InfoReservasjon { get { return __InfoReservasjonCollection; } set { __InfoReservasjonCollection = value; } }
+        public ArrayList InfoReservasjon { get { return __InfoReservasjonCollection; } set { __InfoReservasjonCollection = value; } }
         [XmlIgnore]
         public IEnumerator InfoReservasjonEnum => CollectionHelper.GetEnumerator(__InfoReservasjonCollection, ref _infoReservasjonEnum);
     }
