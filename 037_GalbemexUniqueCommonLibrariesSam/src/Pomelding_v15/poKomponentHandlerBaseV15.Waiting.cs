@@ -1,6 +1,6 @@
-// Waiting piece of poKomponentHandlerBaseV15: its members that read and write the PO component's content classes (absent from the
-// first commit; only the roots and Pasientlogistikk's notices are written). Moved unchanged; left out (README).
-// waits for: The type or namespace name 'IInformasjonOmForsendelsenParent' could not be found (and about 130 more content classes and parent interfaces of the PO component)
+// Waiting piece of poKomponentHandlerBaseV15: its members over the next of kin, the assisted communication and the intervention
+// codes (see below). Moved unchanged; left out (README).
+// waits for: ParorendeForesatt, AssistertKommunikasjon and CVCollection of Pomelding_v15.XmlClasses: the first commit's Henvisning11Handler imports that namespace for them, and an earlier round wrote them into Henvisning11.XmlClasses instead; written here too they make Henvisning11Handler's references ambiguous, so the two must be joined first
 using System;
 using System.Collections;
 using System.Collections.Generic;

@@ -1,6 +1,5 @@
-// Gap: root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this
-// message were not in the first commit; the roots carry no members but Pasientlogistikk's notices and dispatch
-// information, which its handler reads and adds (the rest of the notices' content waits with the PO component's classes, README).
+// Gap: root element classes that the Namespaces registry derives its RootTag from, and Pasientlogistikk's notices, absent
+// from the first commit; what they carry is written in the files beside them (InformasjonOmForsendelsen.cs, PoKomponent*.cs).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;
