@@ -31,7 +31,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	/// <summary>
 	/// Den abstrakte basen for meldingene basert på PO-komponent versjon 1.5
 	/// </summary>
-	public abstract partial class poKomponentHandlerBaseV15 : MessageHandler, IPomeldingHandlerBase, IEPJLegemiddelMessage, IEPJJournalnotatMessage
+	public abstract class poKomponentHandlerBaseV15 : MessageHandler, IPomeldingHandlerBase, IEPJLegemiddelMessage, IEPJJournalnotatMessage
 	{
 		//For støtte for PO-komponent versjon 1.4
 		protected PoV14meldingHandlerBase _compability_v14;
@@ -410,8 +410,67 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region ParorendeForesatt
 
+		/// <summary>
+		/// Henter neste ParorendeForesatt hvis den finnes
+		/// </summary>
+		/// <returns>false hvis ingen flere</returns>
+		public bool TargetNextParorendeForesatt()
+		{
+			// Stepping out first lets repeated calls walk siblings. When the current target is the
+			// ParorendeForesatt pushed by the last call, it is popped so the collection parent
+			// becomes the target again and GetTarget below resolves.
+			StepOutIfCurrentTargetTypeOf<ParorendeForesatt>();
 
+			IParorendeForesattCollectionParent parent = GetTarget<IParorendeForesattCollectionParent>();
+			// The enumerator is fetched from the parent and passed by ref, so TargetNext can move
+			// or create it. Reading position therefore depends on state the parent keeps between
+			// calls.
+			IEnumerator enumerator = parent.ParorendeForesattCollectionEnum;
 
+			return TargetNext(parent.ParorendeForesattCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter ParorendeForesatt
+		/// </summary>
+		/// <param name="slektskap"></param>
+		/// <param name="omsorgsfunksjon"></param>
+		/// <param name="merknad"></param>
+		/// <returns></returns>
+		public void GetParorendeForesatt(out string slektskap, out string omsorgsfunksjon, out string merknad)
+		{
+			ParorendeForesatt parorende = GetTarget<ParorendeForesatt>();
+
+			slektskap = GetCSValue(parorende.__Slektskap);
+			omsorgsfunksjon = GetCSValue(parorende.__Omsorgsfunksjon);
+			merknad = parorende.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til ParorendeForesatt
+		/// </summary>
+		/// <param name="slektskap"></param>
+		/// <param name="omsorgsfunksjon"></param>
+		/// <param name="merknad"></param>
+		public void AddParorendeForesatt(string slektskap, string omsorgsfunksjon, string merknad)
+		{
+			IParorendeForesattCollectionParent parent = GetTarget<IParorendeForesattCollectionParent>();
+			ParorendeForesatt parorende = new ParorendeForesatt();
+
+			parorende.__Slektskap = GetCS(KithCode.code_9033_Slektskap, slektskap);
+			parorende.__Omsorgsfunksjon = GetCS(KithCode.code_9050_Omsorgsfunksjon, omsorgsfunksjon);
+			parorende.__Merknad = merknad;
+
+			// The collection is created on first add, so an element with no relatives keeps a null
+			// collection and no empty list.
+			if (parent.ParorendeForesattCollection == null)
+				parent.ParorendeForesattCollection = new System.Collections.ArrayList();
+
+			parent.ParorendeForesattCollection.Add(parorende);
+			// The new relative is pushed, and a following TargetNextParorendeForesatt steps out of
+			// it first.
+			PushTarget(parorende);
+		}
 		#endregion
 		#region Kontaktperson helsepersonell
 
@@ -1880,6 +1939,23 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			return (cs != null);
 		}
 
+		/// <summary>
+		/// Legger til InterveksjonTiltakKode
+		/// </summary>
+		/// <param name="intervensjonTiltakKode"></param>
+		public void AddIntervensjonTiltakKode(string intervensjonTiltakKode)
+		{
+			// The codes are stored as CV in a CVCollection, while GetNextIntervensjonTiltakKode
+			// reads them back with GetNext<CS>. Whatever that generic read does with a CV item
+			// decides what comes back.
+			CV intervensjon = GetCV(KithCode.code_9132_OppgaverVedLegemiddeladministrering, intervensjonTiltakKode);
+			Tiltaksbeskrivelse tiltaksbeskrivelse = GetTarget<Tiltaksbeskrivelse>();
+
+			if (tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection == null)
+				tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection = new CVCollection();
+
+			tiltaksbeskrivelse.__IntervensjonTiltakKodeCollection.Add(intervensjon);
+		}
 
 		/// <summary>
 		/// Henter neste GjennomforingAvTiltak
@@ -2821,11 +2897,142 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		#endregion
 		#region InfoAssistertKommunikasjon
 
+		/// <summary>
+		/// Targeter neste InfoAssistertKommunikasjon, obs: brukes kun for xml-historikk
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextInfoAssistertKommunikasjon()
+		{
+			StepOutIfCurrentTargetTypeOf<InfoAssistertKommunikasjon>();
+
+			IInfoAssistertKommunikasjonCollectionParent parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+			IEnumerator enumerator = parent.InfoAssistertKommunikasjonCollectionEnum;
+
+			return TargetNext(parent.InfoAssistertKommunikasjonCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Legge til InfoAssistertKommunikasjon, obs: brukes kun for xml-historikk
+		/// </summary>
+		public void AddInfoAssistertKommunikasjonTarget()
+		{
+			IInfoAssistertKommunikasjonCollectionParent parent = GetTarget<IInfoAssistertKommunikasjonCollectionParent>();
+			InfoAssistertKommunikasjon info = new InfoAssistertKommunikasjon();
+
+			if (parent.InfoAssistertKommunikasjonCollection == null)
+				parent.InfoAssistertKommunikasjonCollection = new ArrayList();
+
+			parent.InfoAssistertKommunikasjonCollection.Add(info);
+			PushTarget(info);
+		}
+
+		/// <summary>
+		/// Targeter AssistertKommunikasjon
+		/// </summary>
+		public void TargetAssistertKommunikasjon()
+		{
+			AssistertKommunikasjon assistert = GetTarget<IAssistertKommunikasjonSingleParent>().AssistertKommunikasjon;
+			PushTarget(assistert);
+		}
+
+		/// <summary>
+		/// Henter neste AssistertKommunikasjon 
+		/// </summary>
+		/// <returns>false hvis den ikke finnes</returns>
+		public bool TargetNextAssistertKommunikasjon()
+		{
+			IAssistertKommunikasjonCollectionParent parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
+			IEnumerator enumerator = parent.AssistertKommunikasjonCollectionEnum;
+
+			return TargetNext(parent.AssistertKommunikasjonCollection, ref enumerator);
+		}
+
+		/// <summary>
+		/// Henter AssistertKommunikasjon
+		/// </summary>
+		/// <param name="horselsvikt"></param>
+		/// <param name="synsvikt"></param>
+		/// <param name="behovTolkSprak"></param>
+		/// <param name="behovOpphortDato"></param>
+		/// <param name="merknad"></param>
+		public void GetAssistertKommunikasjon(out bool? horselsvikt, out bool? synsvikt,
+			out string behovTolkSprak, out DateTime? behovOpphortDato, out string merknad)
+		{
+			AssistertKommunikasjon assitert = null;
+
+			// The single-child parent is tried first, and then the current target as the element
+			// itself. This lets the method work both with the parent targeted and after
+			// TargetAssistertKommunikasjon.
+			IAssistertKommunikasjonSingleParent single_parent = GetNonMandatoryTarget<IAssistertKommunikasjonSingleParent>();
+			if (single_parent != null) 
+				assitert = single_parent.AssistertKommunikasjon;
+
+			if (assitert == null)
+				assitert = GetTarget<AssistertKommunikasjon>();
+			
+			// An unspecified impairment flag is reported as false, not null, even though the out
+			// type is nullable.
+			horselsvikt = (assitert.__HorselsviktSpecified ? assitert.__Horselsvikt : false);
+			synsvikt = (assitert.__SynsviktSpecified ? assitert.__Synsvikt : false);
+			behovTolkSprak = GetCSValue(assitert.__BehovTolkSprak);
+			// The date is stored as a TS value, so reading and writing go through GetTSValue and
+			// GetTS and not through a raw DateTime.
+			behovOpphortDato = GetTSValue(assitert.__BehovOpphortDato);
+			merknad = assitert.__Merknad;
+		}
+
+		/// <summary>
+		/// Legger til AssistertKommunikasjon og targeter denne
+		/// </summary>
+		/// <param name="horselsvikt"></param>
+		/// <param name="synsvikt"></param>
+		/// <param name="behovTolkSprak"></param>
+		/// <param name="behovOpphortDato"></param>
+		/// <param name="merknad"></param>
+		public void AddAssistertKommunikasjonTarget(
+				bool? horselsvikt, bool? synsvikt, string behovTolkSprak,
+				DateTime? behovOpphortDato, string merknad
+			)
+		{
+			AssistertKommunikasjon assistert = new AssistertKommunikasjon();
+
+			assistert.__Merknad = merknad;
+			assistert.__BehovOpphortDato = GetTS(behovOpphortDato);
+			assistert.__BehovTolkSprak = GetCS(KithCode.code_3303_Spraak, behovTolkSprak);
+
+			if (synsvikt.HasValue)
+			{
+				assistert.__Synsvikt = synsvikt.Value;
+				assistert.__SynsviktSpecified = true;
+			}
+
+			if (horselsvikt.HasValue)
+			{
+				assistert.__Horselsvikt = horselsvikt.Value;
+				assistert.__HorselsviktSpecified = true;
+			}
 
 
+			object target = GetTarget();
 
+			if (target is IAssistertKommunikasjonSingleParent)
+				((IAssistertKommunikasjonSingleParent)target).AssistertKommunikasjon = assistert;
+			else if (target is IAssistertKommunikasjonCollectionParent)
+			{
+				IAssistertKommunikasjonCollectionParent parent =
+						(IAssistertKommunikasjonCollectionParent)target;
 
+				if (parent.AssistertKommunikasjonCollection == null)
+					parent.AssistertKommunikasjonCollection = new ArrayList();
 
+				parent.AssistertKommunikasjonCollection.Add(assistert);
+			}
+			else
+				throw new InvalidTargetException(target.GetType(), typeof(IAssistertKommunikasjonSingleParent),
+					typeof(IAssistertKommunikasjonCollectionParent));
+
+			PushTarget(assistert);
+		}
 		#endregion
 		#region infoReservasjon
 		/// <summary>
@@ -3943,7 +4150,23 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#region IPLOS person språk
 
+		/// <summary>
+		/// Targeter tolkebehov
+		/// </summary>
+		public bool TargetPersonTolkebehov()
+		{
+			AssistertKommunikasjon assistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
+			return PushTarget(assistertKommunikasjon.__PersonTolkebehov);
+		}
 
+		/// <summary>
+		/// Targeter foretrukket tolk
+		/// </summary>
+		public bool TargetPreferertTolk()
+		{
+			AssistertKommunikasjon assistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
+			return PushTarget(assistertKommunikasjon.__PreferertTolk);
+		}
 
 		#endregion
 

@@ -8,6 +8,9 @@ using System.Xml.Schema;
 using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
+// ParorendeForesatt, AssistertKommunikasjon, CVCollection and their parent interfaces stand in Pomelding_v15.XmlClasses,
+// where the first commit's Henvisning11Handler takes them from (PoKomponentHenvisning.cs).
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11.XmlClasses
 {
@@ -53,26 +56,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public IEnumerator TeleAddressEnumerator { get { if (__TeleAddressCollection == null) return null; return _TeleAddressEnumerator ?? (_TeleAddressEnumerator = __TeleAddressCollection.GetEnumerator()); } }
     }
 
-    [Serializable]
-    public class AssistertKommunikasjon
-    {
-        [XmlElement(ElementName="Merknad", IsNullable=false, Form=XmlSchemaForm.Qualified, DataType="string"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __Merknad;
-        [XmlElement(Type=typeof(TS), ElementName="BehovOpphortDato", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public TS __BehovOpphortDato;
-        [XmlElement(Type=typeof(CS), ElementName="BehovTolkSprak", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CS __BehovTolkSprak;
-        [XmlElement(ElementName="Synsvikt", Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool? __Synsvikt;
-        public bool ShouldSerialize__Synsvikt() { return __Synsvikt.HasValue; }
-        [XmlIgnore]
-        public bool __SynsviktSpecified;
-        [XmlElement(ElementName="Horselsvikt", Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool? __Horselsvikt;
-        public bool ShouldSerialize__Horselsvikt() { return __Horselsvikt.HasValue; }
-        [XmlIgnore]
-        public bool __HorselsviktSpecified;
-    }
 
     [Serializable, EditorBrowsable(EditorBrowsableState.Advanced)]
     public class AssistertKommunikasjonCollection : ArrayList
@@ -81,12 +64,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public new AssistertKommunikasjon this[int index] { get { return (AssistertKommunikasjon)base[index]; } set { base[index] = value; } }
     }
 
-    [Serializable, EditorBrowsable(EditorBrowsableState.Advanced)]
-    public class CVCollection : ArrayList
-    {
-        public CV Add(CV obj) { base.Add(obj); return obj; }
-        public new CV this[int index] { get { return (CV)base[index]; } set { base[index] = value; } }
-    }
 
     [Serializable]
     public class ClinInv
@@ -295,17 +272,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public CS __TypeId;
     }
 
-    internal interface IAssistertKommunikasjonCollectionParent
-    {
-        ArrayList AssistertKommunikasjonCollection { get; set; }
-        IEnumerator AssistertKommunikasjonCollectionEnum { get; }
-    }
 
-    internal interface IParorendeForesattCollectionParent
-    {
-        IEnumerator ParorendeForesattCollectionEnum { get; }
-        ArrayList ParorendeForesattCollection { get; set; }
-    }
 
     [Serializable]
     public class InfItem
@@ -431,16 +398,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public string __Comment;
     }
 
-    [Serializable]
-    public class ParorendeForesatt
-    {
-        [XmlElement(Type=typeof(CS), ElementName="Slektskap", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CS __Slektskap;
-        [XmlElement(Type=typeof(CS), ElementName="Omsorgsfunksjon", IsNullable=false, Form=XmlSchemaForm.Qualified), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CS __Omsorgsfunksjon;
-        [XmlElement(ElementName="Merknad", IsNullable=false, Form=XmlSchemaForm.Qualified, DataType="string"), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __Merknad;
-    }
 
     [Serializable, EditorBrowsable(EditorBrowsableState.Advanced)]
     public class ParorendeForesattCollection : ArrayList

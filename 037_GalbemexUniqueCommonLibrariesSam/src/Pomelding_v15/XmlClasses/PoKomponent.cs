@@ -1,5 +1,5 @@
-// Gap: the PO component 1.5 parts about the patient and the report (additional patient information, health-care
-// contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
+// Gap: the PO component 1.5 parts about the patient and the report (additional patient information, next of kin,
+// health-care contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
 // poKomponentHandlerBaseV15's members target, absent from the first commit; written from those members in the Legemidler
 // and Cave classes' form (a list keeps its reading position). The message root carries them.
 using System;
@@ -10,7 +10,7 @@ using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
-// The next of kin is not written here: Henvisning11Handler imports this namespace beside its own ParorendeForesatt.
+// The next of kin stands in PoKomponentHenvisning.cs.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
 {
     public interface ITilleggsopplysningPasientParent
@@ -37,13 +37,20 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         IEnumerator SendDokumentCollectionEnum { get; }
     }
 
-    public partial class Pasientlogistikk : ITilleggsopplysningPasientParent,
+    public partial class Pasientlogistikk : ITilleggsopplysningPasientParent, IParorendeForesattCollectionParent,
         IKontaktpersonHelsepersonellCollectionParent, IAnsvarForRapportCollectionParent, ISendtDokumentCollectionParent
     {
         [XmlElement(Type = typeof(TilleggsopplysningPasient), ElementName = "TilleggsopplysningPasient", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public TilleggsopplysningPasient __TilleggsopplysningPasient;
         [XmlIgnore]
         public TilleggsopplysningPasient TilleggsopplysningPasient { get { return __TilleggsopplysningPasient; } set { __TilleggsopplysningPasient = value; } }
+        [XmlElement(Type = typeof(ParorendeForesatt), ElementName = "ParorendeForesatt", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public ArrayList __ParorendeForesattCollection;
+        private IEnumerator _parorendeForesattEnum;
+        [XmlIgnore]
+        public ArrayList ParorendeForesattCollection { get { return __ParorendeForesattCollection; } set { __ParorendeForesattCollection = value; } }
+        [XmlIgnore]
+        public IEnumerator ParorendeForesattCollectionEnum => CollectionHelper.GetEnumerator(__ParorendeForesattCollection, ref _parorendeForesattEnum);
         [XmlElement(Type = typeof(KontaktpersonHelsepersonell), ElementName = "KontaktpersonHelsepersonell", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __KontaktpersonHelsepersonellCollection;
         private IEnumerator _kontaktpersonHelsepersonellEnum;

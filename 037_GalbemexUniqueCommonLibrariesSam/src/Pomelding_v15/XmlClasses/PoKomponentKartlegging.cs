@@ -12,7 +12,7 @@ using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
-// The assisted communication is not written here: Henvisning11Handler imports this namespace beside its own.
+// The assisted communication stands in PoKomponentHenvisning.cs.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
 {
     public interface IInfoKartleggingFunksjonsnivaParent
@@ -42,7 +42,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         IEnumerator InfoInformasjonGittEnum { get; }
     }
 
+    public interface IInfoAssistertKommunikasjonCollectionParent
+    {
+        ArrayList InfoAssistertKommunikasjonCollection { get; set; }
+        IEnumerator InfoAssistertKommunikasjonCollectionEnum { get; }
+    }
 
+    public interface IAssistertKommunikasjonSingleParent
+    {
+        AssistertKommunikasjon AssistertKommunikasjon { get; set; }
+    }
 
 
     /// <summary>On this interface the list itself is named InfoReservasjon.</summary>
@@ -67,8 +76,15 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public IEnumerator InfoInformasjonGittEnum => CollectionHelper.GetEnumerator(__InfoInformasjonGittCollection, ref _infoInformasjonGittEnum);
     }
 
-    public partial class TilleggsopplysningPasient : IInfoReservasjonCollectionParent
+    public partial class TilleggsopplysningPasient : IInfoAssistertKommunikasjonCollectionParent, IInfoReservasjonCollectionParent
     {
+        [XmlElement(Type = typeof(InfoAssistertKommunikasjon), ElementName = "InfoAssistertKommunikasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public ArrayList __InfoAssistertKommunikasjonCollection;
+        private IEnumerator _infoAssistertKommunikasjonEnum;
+        [XmlIgnore]
+        public ArrayList InfoAssistertKommunikasjonCollection { get { return __InfoAssistertKommunikasjonCollection; } set { __InfoAssistertKommunikasjonCollection = value; } }
+        [XmlIgnore]
+        public IEnumerator InfoAssistertKommunikasjonCollectionEnum => CollectionHelper.GetEnumerator(__InfoAssistertKommunikasjonCollection, ref _infoAssistertKommunikasjonEnum);
         [XmlElement(Type = typeof(InfoReservasjon), ElementName = "InfoReservasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public ArrayList __InfoReservasjonCollection;
         private IEnumerator _infoReservasjonEnum;
@@ -203,6 +219,15 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     {
     }
 
+    /// <summary>Information on assisted communication.</summary>
+    [Serializable]
+    public class InfoAssistertKommunikasjon : IAssistertKommunikasjonSingleParent
+    {
+        [XmlElement(Type = typeof(AssistertKommunikasjon), ElementName = "AssistertKommunikasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        public AssistertKommunikasjon __AssistertKommunikasjon;
+        [XmlIgnore]
+        public AssistertKommunikasjon AssistertKommunikasjon { get { return __AssistertKommunikasjon; } set { __AssistertKommunikasjon = value; } }
+    }
 
 
     /// <summary>A reservation and its wishes.</summary>

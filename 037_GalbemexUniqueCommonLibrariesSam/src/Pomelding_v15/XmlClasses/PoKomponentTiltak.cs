@@ -12,7 +12,7 @@ using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
-// CVCollection is not written here (a plain list holds the codes): Henvisning11Handler imports this namespace beside its own.
+// CVCollection stands in PoKomponentHenvisning.cs.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses
 {
     public interface ITiltaksbeskrivelseParent
@@ -85,7 +85,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlElement(Type = typeof(PlanlagtGjennomforingTiltak), ElementName = "PlanlagtGjennomforingTiltak", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public PlanlagtGjennomforingTiltak __PlanlagtGjennomforingTiltak;
         [XmlElement(Type = typeof(CV), ElementName = "IntervensjonTiltakKode", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public ArrayList __IntervensjonTiltakKodeCollection;
+        public CVCollection __IntervensjonTiltakKodeCollection;
         private IEnumerator _intervensjonTiltakKodeEnum;
         [XmlIgnore]
         public IEnumerator IntervensjonTiltakKodeEnum => CollectionHelper.GetEnumerator(__IntervensjonTiltakKodeCollection, ref _intervensjonTiltakKodeEnum);
