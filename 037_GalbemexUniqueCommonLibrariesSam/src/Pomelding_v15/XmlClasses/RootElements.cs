@@ -65,36 +65,31 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public InformasjonOmForsendelsen InformasjonOmForsendelsen { get { return __InformasjonOmForsendelsen; } set { __InformasjonOmForsendelsen = value; } }
     }
 
-    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
-    /// PO component's classes).</summary>
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries.</summary>
     [Serializable]
     public partial class OrienteringOmDod
     {
     }
 
-    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
-    /// PO component's classes).</summary>
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries.</summary>
     [Serializable]
     public partial class MeldingOmUtskrevetPasient
     {
     }
 
-    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
-    /// PO component's classes).</summary>
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries.</summary>
     [Serializable]
     public partial class MeldingUtskrivningsklarPasient
     {
     }
 
-    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
-    /// PO component's classes).</summary>
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries.</summary>
     [Serializable]
     public partial class AvmeldingUtskrivningsklarPasient
     {
     }
 
-    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries (its content waits with the
-    /// PO component's classes).</summary>
+    /// <summary>One of the patient-logistics notices a Pasientlogistikk message carries.</summary>
     [Serializable]
     public partial class MeldingInnlagtPasient
     {
