@@ -11,8 +11,8 @@ namespace Samhandling.Tests
 {
     /// <summary>
     /// PO messages read through MessageSerializer: a patient-logistics 1.6 message's dispatch, next of kin, diagnosis
-    /// and admission notice with its time; an admission report's dispatch (1.5); an admission report in the 1.4 namespace
-    /// is read by the 1.4 fallback, so the 1.5 root stays empty.
+    /// and admission notice with its time; an admission report's dispatch and a medical-information message's nursing
+    /// assessment (1.5); an admission report in the 1.4 namespace is read by the 1.4 fallback, so the 1.5 root stays empty.
     /// </summary>
     public class PomeldingTests
     {
@@ -71,6 +71,24 @@ namespace Samhandling.Tests
             rapport.TargetInformasjonOmForsendelsen();
             rapport.GetInformasjonOmForsendelsen(out var status, out var forbehold, out var svar, out _);
             Assert.Equal(("N", (bool?)null, (bool?)true), (status, forbehold, svar));
+        }
+
+        [Fact]
+        public void Medical_information_of_version_1_5_tells_its_nursing_assessment()
+        {
+            var built = new MedisinskeOpplysningerHandler();
+            built.AddSykepleierdokumentasjonTarget();
+            built.AddInfoVurderingerTarget();
+            built.AddInnholdVurderingTarget("Ernæring", null, null, null);
+            built.AddStikkord("Vekt");
+
+            var read = Assert.IsType<MedisinskeOpplysningerHandler>(MessageSerializer.DeserializeMessage("medisinske_opplysninger", built.SerializeMessage(true), true));
+            Assert.True(read.TargetSykepleierdokumentasjon());
+            Assert.True(read.TargetNextInfoVurderinger());
+            read.TargetInnholdVurdering();
+            read.GetInnholdVurdering(out var gjelder, out _, out _, out _);
+            Assert.True(read.GetNextStikkord(out var stikkord));
+            Assert.Equal(("Ernæring", "Vekt"), (gjelder, stikkord));
         }
     }
 }

@@ -182,7 +182,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public bool __TilDatoSpecified;
         [XmlElement(Type = typeof(CS), ElementName = "KategoriHelsepersonell", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public CS __KategoriHelsepersonell;
-        [XmlElement(ElementName = "Stikkord", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
+        [XmlElement(Type = typeof(string), ElementName = "Stikkord", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
         public StikkordCollection __StikkordCollection;
         private IEnumerator _stikkordEnum;
         [XmlIgnore]
