@@ -1151,16 +1151,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// <summary>
 		/// Legger til journalnotat og overskrift i meldingen. 
 		/// </summary>
-		/// <param name="overskriftskodeverk">KodeverkOID (OID-verdi)</param>
 		/// <param name="overskriftskode">OverskriftKode (jf. kodeverk)</param>
+		/// <param name="overskriftskodeKodeverk">KodeverkOID (OID-verdi)</param>
 		/// <param name="notat">Notat fra avsender</param>
 		/// <param name="merknad">Merknad</param>
-		public void AddJournaltekst(string overskriftskodeverk, string overskriftskode,
+		public void AddJournaltekst(string overskriftskode, string overskriftskodeKodeverk,
 			string notat, string merknad)
 		{
 			// Journal text is delegated to the EPJ journal-note handler, which works on the shared
 			// target stack.
-			EpjJournalnotatHandler.AddJournaltekst(overskriftskodeverk, overskriftskode,
+			EpjJournalnotatHandler.AddJournaltekst(overskriftskode, overskriftskodeKodeverk,
 				notat, merknad);
 		}
 

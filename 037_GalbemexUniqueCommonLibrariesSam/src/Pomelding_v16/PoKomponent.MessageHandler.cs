@@ -1020,9 +1020,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// <summary>
         /// This forwards to the journal-note handler, which works on the shared target stack.
         /// </summary>
-        public void AddJournaltekst(string overskriftskodeverk, string overskriftskode, string notat, string merknad)
+        public void AddJournaltekst(string overskriftskode, string overskriftskodeKodeverk, string notat, string merknad)
         {
-            EpjJournalnotatHandler.AddJournaltekst(overskriftskodeverk, overskriftskode, notat, merknad);
+            EpjJournalnotatHandler.AddJournaltekst(overskriftskode, overskriftskodeKodeverk, notat, merknad);
         }
 
         public void GtalsaNixtekst(out string overskriftskode, out string overskriftskodeKodeverk, out string notat, out string merknad)

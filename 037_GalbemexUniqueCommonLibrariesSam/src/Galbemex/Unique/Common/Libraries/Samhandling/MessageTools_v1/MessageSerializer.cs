@@ -39,7 +39,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
     /// <summary>
     /// Serializes and deserializes Samhandling messages
     /// </summary>
-    public static partial class MessageSerializer
+    public static class MessageSerializer
     {
 
         #region  Deserialize
@@ -117,6 +117,26 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return AppRecCommon.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.DIALOGMELDING:
                     return DialogmeldingHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.INNLEGGELSESRAPPORT:
+                    return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
+                // KONSULTASJON and HelseopplysningerTilLege share one handler, just as
+                // HelseopplysningerVedSoknad and HELSEOPPLYSNINGER do below.
+                case MessageType.KONSULTASJON:
+                case MessageType.HelseopplysningerTilLege:
+                    return new HelseopplysningerTilLegeHandler(xmlMessage, verifySchema);
+                case MessageType.HelseopplysningerVedSoknad:
+                case MessageType.HELSEOPPLYSNINGER:
+                    return new HelseopplysningerVedSoknadHandler(xmlMessage, verifySchema);
+                case MessageType.FRAVARSMELDING:
+                    return new MeldingFravarHandler(xmlMessage, verifySchema);
+                case MessageType.ORIENTERING_TJENESTETILBUD:
+                    return new OrienteringOmTjenestetilbudHandler(xmlMessage, verifySchema);
+                case MessageType.PASIENTLOGISTIKK:
+                    return new PasientlogistikkHandler(xmlMessage, verifySchema);
+                case MessageType.TVERRFAGLIG_EPIKRISE:
+                    return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
+                case MessageType.MEDISINSKE_OPPLYSNINGER:
+                    return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
                 case MessageType.BEHANDLERKRAV:
                     return new BehandlerKravHandler(xmlMessage, verifySchema);
                 case MessageType.HODEMELDING:
@@ -141,6 +161,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                     return LabsvarHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.EPJLEGEMIDDEL:
                     return new EPJLegemiddelHandler(xmlMessage, verifySchema);
+                case MessageType.SMSLINK:
+                    // This handler takes no verifySchema argument, so schema checking is never
+                    // applied on this branch.
+                    return new SMSLinkHandler(xmlMessage);
+                case MessageType.EPJCAVE:
+                    return new EPJCaveHandler(xmlMessage, verifySchema);
+                case MessageType.EPJJOURNALNOTAT:
+                    return new EPJJournalnotatHandler(xmlMessage, verifySchema);
                 case MessageType.EPJEKSTRAKT:
                     return new EPJEkstraktHandler(xmlMessage, verifySchema);
                 case MessageType.EPJMSGHEAD:
@@ -148,6 +176,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 
                 case MessageType.SYSVAKHENDELSEREQUEST:
                     return new SysvakHendelseRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKHENDELSERESPONSE:
+                    return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKREQUEST:
+                    return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKRESPONSE:
+                    return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKREQUEST:
+                    return new SysvakSokRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKRESPONSE:
+                    return new SysvakSokResponseHandler(xmlMessage, verifySchema);
                 case MessageType.VEDERLAGSTREKK:
                    return new VederlagstrekkHandler(xmlMessage, verifySchema);
                 case MessageType.INCOMEREQUEST:
@@ -162,18 +200,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                    return DeserializeMessageAutoDetect(xmlMessage, verifySchema);
                 default:
                     // Types without a case return null rather than throwing, and callers turn null
-                    // into UnknownMessageTypeException. The cases whose handlers wait stand in
-                    // MessageSerializer.Waiting.cs; while it is left out, the call below is removed.
-                    IMessage waiting = null;
-                    DeserializeWaitingMessage(mt, xmlMessage, verifySchema, ref waiting);
-                    return waiting;
+                    // into UnknownMessageTypeException.
+                    return null;
             }
         }
-
-        /// <summary>
-        /// The switch cases of DeserializeMessage whose handlers wait (MessageSerializer.Waiting.cs).
-        /// </summary>
-        static partial void DeserializeWaitingMessage(MessageType mt, Stream xmlMessage, bool verifySchema, ref IMessage result);
 
         #endregion
 
