@@ -118,23 +118,24 @@ namespace Rallavik.UI.Wpf.Windows
         {
             // Dispatch on the configured service version; a version not listed sends nothing and
             // shows no message.
-            if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V4)
+            // Each version saves through the web method of its own number (2b_1 -> _V4 ... 2b_8 -> _V8).
+            if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_1)
             {
                 SendPreAssessmentSTB_V4(cause,opusGlobal);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V5)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_2)
             {
                 SendPreAssessmentSTB_V5(cause, opusGlobal);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V6)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_3)
             {
                 SendPreAssessmentSTB_V6(cause, opusGlobal);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V7)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_5)
             {
                 SendPreAssessmentSTB_V7(cause, opusGlobal);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V8)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
             {
                 SendPreAssessmentSTB_V8(cause, opusGlobal);
             }
@@ -146,10 +147,10 @@ namespace Rallavik.UI.Wpf.Windows
 
                 // The returned value replaces dsTVR, so the claim holds the service's result after
                 // this call.
-                _claim.dsTVR = opusGlobal.DentalWebService.SaveClaimRequest_V4(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
+                _claim.dsTVR = opusGlobal.DentalWebService.TandenSaveClaimRequest_V4(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
                 MessageBox.Show("Förhandsprövning STB är sparad", "", MessageBoxButton.OK, MessageBoxImage.Information);
 
-                string output = _claim.dsTVR;
+                DataSet output = _claim.dsTVR;
                 PatientHandler ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
 
                 MessageBox.Show("Förhandsprövning STB är skickad till Försäkringskassan", "", MessageBoxButton.OK, MessageBoxImage.Information);
@@ -166,10 +167,10 @@ namespace Rallavik.UI.Wpf.Windows
             try
             {
 
-                _claim.dsTVR = opusGlobal.DentalWebService.SaveClaimRequest_V5(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
+                _claim.dsTVR = opusGlobal.DentalWebService.TandenSaveClaimRequest_V5(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
                 MessageBox.Show("Förhandsprövning STB är sparad", "", MessageBoxButton.OK, MessageBoxImage.Information);
 
-                string output = _claim.dsTVR;
+                DataSet output = _claim.dsTVR;
                 PatientHandler ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
 
                 MessageBox.Show("Förhandsprövning STB är skickad till Försäkringskassan", "", MessageBoxButton.OK, MessageBoxImage.Information);
@@ -185,10 +186,10 @@ namespace Rallavik.UI.Wpf.Windows
             try
             {
 
-                _claim.dsTVR = opusGlobal.DentalWebService.SaveClaimRequest_V6(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV6.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
+                _claim.dsTVR = opusGlobal.DentalWebService.TandenSaveClaimRequest_V6(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV6.ValidateClaimResponse4Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0);
                 MessageBox.Show("Förhandsprövning STB är sparad", "", MessageBoxButton.OK, MessageBoxImage.Information);
 
-                string output = _claim.dsTVR;
+                DataSet output = _claim.dsTVR;
                 PatientHandler ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
 
                 MessageBox.Show("Förhandsprövning STB är skickad till Försäkringskassan", "", MessageBoxButton.OK, MessageBoxImage.Information);
@@ -205,10 +206,10 @@ namespace Rallavik.UI.Wpf.Windows
 
                 // V7 and V8 take one more trailing argument than V4 to V6 and use newer response
                 // types.
-                _claim.dsTVR = opusGlobal.DentalWebService.SaveClaimRequest_V7(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0, 0);
+                _claim.dsTVR = opusGlobal.DentalWebService.TandenSaveClaimRequest_V7(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0, 0);
                 MessageBox.Show("Förhandsprövning STB är sparad", "", MessageBoxButton.OK, MessageBoxImage.Information);
 
-                string output = _claim.dsTVR;
+                DataSet output = _claim.dsTVR;
                 PatientHandler ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
 
                 MessageBox.Show("Förhandsprövning STB är skickad till Försäkringskassan", "", MessageBoxButton.OK, MessageBoxImage.Information);
@@ -223,10 +224,10 @@ namespace Rallavik.UI.Wpf.Windows
             try
             {
 
-                _claim.dsTVR = opusGlobal.DentalWebService.SaveClaimRequest_V8(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0, 0);
+                _claim.dsTVR = opusGlobal.DentalWebService.TandenSaveClaimRequest_V8(_claim.dsTVR, new OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type(), opusGlobal.ActiveEmployee.ELID, opusGlobal.ActiveBusiness.BLID, opusGlobal.ActiveCustomer.ActorID, 0, "Förhandsprövning STB", cause, opusGlobal.ActiveUser.UserID, 0, 0, true, 0, 0);
                 MessageBox.Show("Förhandsprövning STB är sparad", "", MessageBoxButton.OK, MessageBoxImage.Information);
 
-                string output = _claim.dsTVR;
+                DataSet output = _claim.dsTVR;
                 PatientHandler ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
 
                 MessageBox.Show("Förhandsprövning STB är skickad till Försäkringskassan", "", MessageBoxButton.OK, MessageBoxImage.Information);

@@ -242,7 +242,9 @@ namespace OPUS.Main
         Connected = SavedAsTVR,
         Cancelled = SavedAsTVR,
         // new: a denied pre-assessment, whose row frmTVR2008.SaveClaim_V8 reuses
-        Denied = 4
+        Denied = 4,
+        // 006's frmPreAssessmentSTB: the STB pre-assessment request it saves, marked as frmTVR2008 marks its own (Sent)
+        Request = Submitted
     }
 
     public enum ReportAlternateType

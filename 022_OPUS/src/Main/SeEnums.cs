@@ -28,7 +28,9 @@ namespace OPUS.Main
         ClaimSTB = 6,
         // 018's frmTVR2008List: the correction case, and the STB pre-assessment (its grid shows ClaimType 6 as "STB")
         CorrectionTreatment = CorrectionCase,
-        PreAssessmentClaimSTB = ClaimSTB
+        PreAssessmentClaimSTB = ClaimSTB,
+        // 006's frmPreAssessmentSTB builds its STB pre-assessment under this name; frmTVR2008List opens ClaimType 6 in it
+        PreAssessment = ClaimSTB
     }
 
     /// <summary>
