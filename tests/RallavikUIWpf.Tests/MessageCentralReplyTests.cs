@@ -31,6 +31,18 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Equal(new[] { RemittanceResponseType.supplement }, after);
         }
 
+        // The response window saves a draft as CreatedStu, sends a new response as Created and a cancelled one ends as
+        // CancellationSent: only the sent final response closes the referral to a supplement.
+        [Fact]
+        public void The_response_windows_drafts_and_cancelled_responses_do_not_count_as_sent()
+        {
+            var drafts = RemittanceResponseController.AllowedRemittanceResponseTypes(new[] {
+                Sent("F", RemittanceResponseStatusEnum.CreatedStu), Sent("F", RemittanceResponseStatusEnum.CancellationSent) });
+            Assert.Equal(new[] { RemittanceResponseType.complete, RemittanceResponseType.preliminary }, drafts);
+            Assert.Equal(new[] { RemittanceResponseType.supplement },
+                RemittanceResponseController.AllowedRemittanceResponseTypes(new[] { Sent("F", RemittanceResponseStatusEnum.Created) }));
+        }
+
         // The message centre's "booked"/"rejected" on a web booking: the receipt answers the reservation's id for its user,
         // resource and time.
         [Fact]

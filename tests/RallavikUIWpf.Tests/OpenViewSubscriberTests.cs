@@ -64,6 +64,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDynamicPrintoutEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDynamicPrintouts" } },
                 { typeof(OpenTreatmentRequestEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmTreatmentRequest" } },
                 { typeof(OpenRemittanceEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmRemittance" } },
+                { typeof(OpenRemittanceResponseEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmRemittanceResponse" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },

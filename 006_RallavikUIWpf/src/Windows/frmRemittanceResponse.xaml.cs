@@ -1,3 +1,4 @@
+using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Entities;
@@ -178,7 +179,7 @@ namespace Rallavik.UI.Wpf.Windows
         }
 
         var isSenderStudent = (tjStatus.ToUpper() == "STU");
-        var hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.USERACCESSRIGHTS_31, OPUS.Main.Permission.CanEdit);
+        var hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.Journal_SignStudentDentalrecords, OPUS.Main.Permission.Yes);
         // Sending is blocked only for a student sender without the approval right.
         ctrlMessageHeader.SendAllowed = !isSenderStudent || hasPermissionToSendStuffFromStudents;
       }
@@ -213,7 +214,7 @@ namespace Rallavik.UI.Wpf.Windows
         {
           // Here the active user, not a journal row, decides whether the sender is a student.
           bool isSenderStudent = (((EmployeeBase)opusGlobal.ActiveEmployee).EmployeeType == EmployeeType.STUDENT);
-          bool hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.USERACCESSRIGHTS_31, OPUS.Main.Permission.CanEdit);
+          bool hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.Journal_SignStudentDentalrecords, OPUS.Main.Permission.Yes);
           ctrlMessageHeader.SendAllowed = !isSenderStudent || hasPermissionToSendStuffFromStudents;
         }
 
@@ -251,7 +252,7 @@ namespace Rallavik.UI.Wpf.Windows
         var statusInJournal = OPUS.BusinessLogic.Facade.Journal.GetStatusFromJournalRow(this.remittanceResponse.Record_ID);
 
         bool isSenderStudent = (statusInJournal.ToUpper() == "STU");
-        bool hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.USERACCESSRIGHTS_31, OPUS.Main.Permission.CanEdit);
+        bool hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.Journal_SignStudentDentalrecords, OPUS.Main.Permission.Yes);
         ctrlMessageHeader.SendAllowed = !isSenderStudent || hasPermissionToSendStuffFromStudents;
       }
 
@@ -285,7 +286,7 @@ namespace Rallavik.UI.Wpf.Windows
     {
       OPUS.Global.OpusGlobal global = OpusGlobal.Instance();
 
-      btnPrint.IsEnabled = global.Permission.HasAccess(OPUS.Main.Entity.REPORTING_25, OPUS.Main.Permission.CanEdit);
+      btnPrint.IsEnabled = global.Permission.HasAccess(OPUS.Main.Entity.Message_ElectronicRemittanceResponse_Prints, OPUS.Main.Permission.Yes);
     }
 
     /// <summary>
@@ -679,7 +680,7 @@ namespace Rallavik.UI.Wpf.Windows
 
       switch (remittanceResponse.MessageStatus)
       {
-        case MessageStatusEnum.Sent:
+        case MessageStatusEnum.SENT:
           // In Sent state, the ready statuses (set by SetRemittanceResponseStatus for Cancel and
           // Answer) finish through Cancel(). They do not write a new journal row.
           if (this.remittanceResponse.Status == RemittanceResponseStatusEnum.CancellationReady
@@ -736,7 +737,7 @@ namespace Rallavik.UI.Wpf.Windows
           // Yes is the default button. Only a Yes marks the parent remittance as ResponseSent.
           if (MessageBox.Show(Properties.Resources.frmRemittanceResponse_Question_SetTreatmentComplete, "", MessageBoxButton.YesNo, MessageBoxImage.Question, MessageBoxResult.Yes) == MessageBoxResult.Yes)
           {
-            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(RemittanceStatusEnum.ResponseSent, remittanceResponse.RefToParentGUID.Value);
+            OPUS.BusinessLogic.Facade.Remittance.SetRemittanceStatus(RemittanceStatusEnum.TREATMENT_COMPLETE, remittanceResponse.RefToParentGUID.Value);
           }
 
           this.AuditRemittanceResponseSend();
@@ -744,7 +745,7 @@ namespace Rallavik.UI.Wpf.Windows
           break;
         // A failed send is still stored, so its state and error survive, and the window stays open
         // for another try.
-        case MessageStatusEnum.Failed:
+        case MessageStatusEnum.SEND_FAILURE:
           r_Controller.UpdateRemittanceResponse(this.remittanceResponse);
           MessageBox.Show(Properties.Resources.frmRemittanceResponse_Error_RemittanceResponseNotSent + remittanceResponse.ErrorMessage, "", MessageBoxButton.OK);
           break;
@@ -777,7 +778,7 @@ namespace Rallavik.UI.Wpf.Windows
     private void CancelRemittanceResponse(RemittanceResponseController controller, RemittanceResponse remittanceResponse)
     {
       OpusGlobal.Instance().DoRefreshAllForms(this);
-      List<RemittanceResponse> responses = controller.GetRemittanceResponsesByConversationId(remittanceResponse.RefToConversationGUID.Value);
+      List<RemittanceResponse> responses = controller.GetRemittanceResponsesByConversationId(remittanceResponse.RefToConversationGUID.Value).ToList();
 
       if (IsSwedishRemittance())
       {
@@ -813,7 +814,7 @@ namespace Rallavik.UI.Wpf.Windows
       {
         var cursenderNotTeacher = OPUS.BusinessLogic.Facade.Journal.GetStatusFromJournalRow(remittanceResponse.Record_ID).ToUpper() == "STU";
         var userHasPermissionToApprove =
-            opusGlobal.Permission.HasAccess(OPUS.Main.Entity.USERACCESSRIGHTS_31, OPUS.Main.Permission.CanEdit);
+            opusGlobal.Permission.HasAccess(OPUS.Main.Entity.Journal_SignStudentDentalrecords, OPUS.Main.Permission.Yes);
 
         if (cursenderNotTeacher && userHasPermissionToApprove)
         {
@@ -822,7 +823,7 @@ namespace Rallavik.UI.Wpf.Windows
             return false;
           }
 
-          if (new UIMain().CheckPassword(OpusPWType.Signing, -1, "-1", -1, "-1") == false)
+          if (new UIMain().CheckPassword(OpusPWType.Employee, -1, "-1", -1, "-1") == false)
           {
             return false;
           }
@@ -948,12 +949,12 @@ namespace Rallavik.UI.Wpf.Windows
 
     private bool IsKiRemittanceResponse()
     {
-      return remittanceResponse.MessageType == ExternalMessageTypesEnum.KiRemittanceResponse;
+      return remittanceResponse.MessageType == ExternalMessageTypesEnum.RemittanceResponse_KI;
     }
 
     private bool IsKiRemittance()
     {
-      return remittanceResponse.MessageType == ExternalMessageTypesEnum.KiRemittance;
+      return remittanceResponse.MessageType == ExternalMessageTypesEnum.Remittance_KI;
     }
 
     /// <summary>
@@ -1534,7 +1535,7 @@ namespace Rallavik.UI.Wpf.Windows
 
           if (IsSwedishRemittance() == false)
           {
-            this.remittanceResponse.MessageType = ExternalMessageTypesEnum.KITHRemittanceResponse;
+            this.remittanceResponse.MessageType = ExternalMessageTypesEnum.REMITTANCE_RESPONSE;
             this.remittanceResponse.ReceiverName = msgHeaderInfo.ReceiverTreaterName;
             this.remittanceResponse.ReceiverTopOrganization = msgHeaderInfo.ReceiverOrganisationName;
             this.remittanceResponse.SenderName = msgHeaderInfo.SenderTreaterName;
@@ -1546,7 +1547,7 @@ namespace Rallavik.UI.Wpf.Windows
           }
           else
           {
-            this.remittanceResponse.MessageType = ExternalMessageTypesEnum.KiRemittanceResponse;
+            this.remittanceResponse.MessageType = ExternalMessageTypesEnum.RemittanceResponse_KI;
             this.remittanceResponse.ReceiverName = msgHeaderInfo.ReceiverTreaterName;
             this.remittanceResponse.ReceiverTopOrganization = msgHeaderInfo.ReceiverOrganisationName;
             this.remittanceResponse.SenderName = msgHeaderInfo.SenderTreaterName;
@@ -1561,10 +1562,10 @@ namespace Rallavik.UI.Wpf.Windows
           }
 
 
-          remittanceResponse.MessageDirection = MessageDirectionEnum.Sent;
-          // A saved draft is stored as a sent message with status Link_Failed and CreatedStu. Send
+          remittanceResponse.MessageDirection = MessageDirectionEnum.O;
+          // A saved draft is stored as an outgoing message not sent, with status CreatedStu. Send
           // later checks CreatedStu to require approval.
-          remittanceResponse.MessageStatus = MessageStatusEnum.Link_Failed;
+          remittanceResponse.MessageStatus = MessageStatusEnum.NOT_SENT;
           remittanceResponse.Status = RemittanceResponseStatusEnum.CreatedStu;
 
 

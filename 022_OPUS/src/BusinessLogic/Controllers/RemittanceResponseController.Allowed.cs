@@ -24,8 +24,10 @@ namespace OPUS.BusinessLogic.Controllers
         {
             foreach (RemittanceResponse response in sentResponses)
             {
+                // The response window stores its drafts as CreatedStu and its cancelled responses as CancellationSent.
                 if (response.Status == RemittanceResponseStatusEnum.CANCELLED || response.Status == RemittanceResponseStatusEnum.DeletedByPatient
-                    || response.Status == RemittanceResponseStatusEnum.CREATED_NOT_SEND)
+                    || response.Status == RemittanceResponseStatusEnum.CREATED_NOT_SEND || response.Status == RemittanceResponseStatusEnum.CreatedStu
+                    || response.Status == RemittanceResponseStatusEnum.CancellationSent)
                     continue;
                 if (response.RemittanceInfo != null && response.RemittanceInfo.ServRprt_Status == "F")
                     return new List<RemittanceResponseType> { RemittanceResponseType.supplement };

@@ -116,15 +116,18 @@ namespace OPUS.BusinessLogic.Controllers
         }
 
         // 006's message centre (s9): a response opened from the list is linked to the patient found for it, so that it is
-        // opened by its Customer_ID the next time.
+        // opened by its Customer_ID the next time; 006's response window stores a draft saved again, and a sent response's
+        // journal row, through it: the message's columns are written, not its response status (it has setters of its own, and
+        // a response built from a message starts UNREAD) nor the sender's ids (written when it is created).
         public void UpdateRemittanceResponse(Entities.RemittanceResponse response)
         {
-            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter>
-            {
-                new System.Data.SqlClient.SqlParameter("@Customer_ID", response.Customer_ID),
-                new System.Data.SqlClient.SqlParameter("@MessageGUID", response.MessageGUID)
-            };
-            OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("UPDATE MessageCentral SET Customer_ID = @Customer_ID WHERE MessageGUID = @MessageGUID", null, parameters);
+            OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery(
+                "UPDATE MessageCentral SET RefToParentGUID = @RefToParentGUID, RefToConversationGUID = @RefToConversationGUID, XmlMessage = @XmlMessage, " +
+                "MessageBase64 = @MessageBase64, MessageDate = @MessageDate, MessageType = @MessageType, MessageStatus = @MessageStatus, " +
+                "MessageDirection = @MessageDirection, ReceiverName = @ReceiverName, SenderName = @SenderName, ReceiverTopOrganization = @ReceiverTopOrganization, " +
+                "SenderTopOrganization = @SenderTopOrganization, Record_ID = @Record_ID, Customer_ID = @Customer_ID, " +
+                "MessageRoutingType = @MessageRoutingType WHERE MessageGUID = @guid",
+                null, ResponseParameters(response));
         }
 
         private static int ToInt(object value)

@@ -10,6 +10,10 @@ namespace OPUS.BusinessLogic
         // 007's Journal (s8): a referral between the patient and the dentist; no SQL gives it a value: the next free one.
         Patient_Dentist = 4,
         // 007's Service audits the print of a Norwegian message routed by e2e SMTP; no SQL gives it a value: the next free one (s9).
-        E2eSmtp = 5
+        E2eSmtp = 5,
+        // 006's response window answers referrals that came by these transports (local TCP ids, the extranet API); stored by
+        // name, no SQL gives them a value: the next free ones (s10)
+        OslTcp = 6,
+        ApiSend = 7
     }
 }

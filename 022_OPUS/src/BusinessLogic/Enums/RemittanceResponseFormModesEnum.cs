@@ -5,6 +5,12 @@ namespace OPUS.BusinessLogic.Enums
     {
         // 007's Journal (s8): the reply to several referrals, the cancel.
         MultipleRemittancesResponse = 1,
-        Cancel = 2
+        Cancel = 2,
+        // 006's response window: a new response from the journal, the answer to a received one, a saved draft opened again,
+        // a sent one shown read-only; the next free values
+        Create = 3,
+        Answer = 4,
+        Saved = 5,
+        Show = 6
     }
 }

@@ -14,6 +14,16 @@ namespace OPUS.BusinessLogic.Enums
         CREATED_NOT_SEND = 9,
         // 007's Journal (s8): Canceled is CANCELLED; a reply the patient deleted has no value: the next free one.
         Canceled = CANCELLED,
-        DeletedByPatient = 10
+        DeletedByPatient = 10,
+        // 006's response window (stored by name, so members of their own): a response created and sent, a student's saved
+        // draft, an answer or cancellation about to be sent and the referral's status once it is sent, the referral's
+        // status after another kind of reply; no SQL gives them a value: the next free ones (s10)
+        Created = 11,
+        CreatedStu = 12,
+        AnswerReady = 13,
+        Answered = 14,
+        CancellationReady = 15,
+        CancellationSent = 16,
+        Received = 17
     }
 }

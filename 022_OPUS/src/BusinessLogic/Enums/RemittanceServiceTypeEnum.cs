@@ -14,6 +14,8 @@ namespace OPUS.BusinessLogic.Enums
         // CANCELLATION, code C); the next free values
         SendSavedRemittance = 5,
         NextMessage = 6,
-        TreatmentPlanned = 7
+        TreatmentPlanned = 7,
+        // 006's response window: the journal row of the referral answered (or cancelled) by a response; the next free value
+        Response = 8
     }
 }
