@@ -367,10 +367,12 @@ namespace OPUS.BusinessLogic.Entities
                             // A read response is shown with the fixed text "Sendt", not a resource
                             // string. MODIFICATION and ANSWERD below are fixed text too.
                             case RemittanceResponseStatusEnum.READ:
+                            case RemittanceResponseStatusEnum.Created: // sent by the response window
                                 return "Sendt";
                             case RemittanceResponseStatusEnum.UNREAD:
                                 return Resources.RemittanceResponseStatusEnum_UNREAD;
                             case RemittanceResponseStatusEnum.CANCELLED:
+                            case RemittanceResponseStatusEnum.CancellationSent: // cancelled by the response window
                                 // Cancellation-related response states reuse the referral status
                                 // resources, so both kinds of row show the same words.
                                 return Resources.RemittanceStatusEnum_CANCELLED;
@@ -387,6 +389,7 @@ namespace OPUS.BusinessLogic.Entities
                             // CREATED_NOT_SEND uses the response READ text, matching the referral
                             // mapping above.
                             case RemittanceResponseStatusEnum.CREATED_NOT_SEND:
+                            case RemittanceResponseStatusEnum.CreatedStu: // the response window's saved draft
                                 return Resources.RemittanceResponseStatusEnum_READ;
                             default:
                                 return "";
