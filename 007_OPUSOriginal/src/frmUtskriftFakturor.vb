@@ -186,7 +186,7 @@ err_Renamed:
             Dim svea As Object = New SveaFinansController()
 
             If svea.IsSveaFinansExportEnabled Then
-                Dim providerName As String = GetExportProviderName(BusinessLogic.Enums.ExportFormatEnum.SveaExport)
+                Dim providerName As String = GetExportProviderName(BusinessLogic.Enums.ExportFormatEnum.SveaFinans)
 
                 ' The button is shown whenever Svea export is enabled. Only its caption and the
                 ' form title depend on a provider name being known.
@@ -787,13 +787,13 @@ err_Renamed:
         Dim providerName As String
 
         Select Case format
-            Case BusinessLogic.Enums.ExportFormatEnum.SveaExport
+            Case BusinessLogic.Enums.ExportFormatEnum.SveaFinans
                 providerName = "Svea"
-            Case BusinessLogic.Enums.ExportFormatEnum.CredicareExport
+            Case BusinessLogic.Enums.ExportFormatEnum.CREDICARE
                 providerName = "Credicare"
-            Case ExportFormatEnum.PayzmartExport
+            Case ExportFormatEnum.Payzmart
                 providerName = "Payzmart"
-            Case ExportFormatEnum.PayexExport
+            Case ExportFormatEnum.PayEx
                 providerName = "PayEx"
             Case ExportFormatEnum.Rivr
                 providerName = "Rivr"
@@ -1110,7 +1110,7 @@ err_Renamed:
             Else
                 Dim errorMessage As String = ""
                 ' Each invoice is exported on its own, so one failure does not stop the rest.
-                Dim exportGuid As Guid = InvoiceExport.ExportInvoices(ExportFormatEnum.SveaExport, "", _opusGlobal.ActiveUser.UserID, CType(invoice.Status, InvoiceStatusEnum), New List(Of Integer) From {invoice.InvoiceId}, errorMessage)
+                Dim exportGuid As Guid = InvoiceExport.ExportInvoices(ExportFormatEnum.SveaFinans, "", _opusGlobal.ActiveUser.UserID, CType(invoice.Status, InvoiceStatusEnum), New List(Of Integer) From {invoice.InvoiceId}, errorMessage)
 
                 ' An empty Guid means the export failed, and errorMessage goes to the notes column
                 ' of that row.
@@ -1124,7 +1124,7 @@ err_Renamed:
 
                     ' Send notification
                     Dim notificator As New PaymentLinkNotitication()
-                    notificator.SMSNotification(ExportFormatEnum.SveaExport, exportGuid, _opusGlobal.ActiveEmployee.ActorID, invoice.BusinessActorId)
+                    notificator.SMSNotification(ExportFormatEnum.SveaFinans, exportGuid, _opusGlobal.ActiveEmployee.ActorID, invoice.BusinessActorId)
 
                     exported += 1
                 End If
@@ -1132,7 +1132,7 @@ err_Renamed:
         Next
 
         If exported > 0 Then
-            UserMessage.ShowInformation(String.Format(ProjectResources.frmUtskriftFakturor_NumberExportedInvoices, exported, GetExportProviderName(ExportFormatEnum.SveaExport)))
+            UserMessage.ShowInformation(String.Format(ProjectResources.frmUtskriftFakturor_NumberExportedInvoices, exported, GetExportProviderName(ExportFormatEnum.SveaFinans)))
         Else
             UserMessage.ShowWarning(ProjectResources.frmUtskriftFakturor_NoInvoicesExported)
         End If
@@ -1156,7 +1156,7 @@ err_Renamed:
     Private Function ValidateInvoiceData(ByVal invoice As Rome.Service.InvoiceExportItem) As String
 
         Dim validationMessage As String = ""
-        modFaktura.ValidateInvoiceData(invoice.ActorId, ExportFormatEnum.SveaExport, invoice.BusinessActorId, validationMessage)
+        modFaktura.ValidateInvoiceData(invoice.ActorId, ExportFormatEnum.SveaFinans, invoice.BusinessActorId, validationMessage)
         Return validationMessage
 
     End Function

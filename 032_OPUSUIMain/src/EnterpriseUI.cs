@@ -434,7 +434,7 @@ namespace OPUS.UI.Main
 
             // Before a format is selected SelectedValue may be null, so GALBEMEX decides the first
             // status list; PopulateInvoiceExportStatus replaces it once the saved type is set.
-            ExportFormatEnum selectedformat = (ExportFormatEnum)(frmEnterprise.cboExportFileType.SelectedValue ?? ExportFormatEnum.GALBEMEX);
+            ExportFormatEnum selectedformat = (ExportFormatEnum)(frmEnterprise.cboExportFileType.SelectedValue ?? ExportFormatEnum.OPUS_DEFAULT);
             frmEnterprise.cboExportStatus.DataSource = Facade.Economy.InvoiceExport.GetAllStatusFormats(selectedformat);
             frmEnterprise.cboExportStatus.ValueMember = "ID";
             frmEnterprise.cboExportStatus.DisplayMember = "DisplayName";

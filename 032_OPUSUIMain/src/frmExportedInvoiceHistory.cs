@@ -216,8 +216,8 @@ namespace OPUS.UI.Main
                
                     // The file format is compared without regard to case. Undo is disabled for all
                     // five service formats, Credicare included.
-                    if (Batch._FileFormat.ToLower() == ExportFormatEnum.Credicare.ToString().ToLower()
-                           || Batch._FileFormat.ToLower() == ExportFormatEnum.Svea.ToString().ToLower() 
+                    if (Batch._FileFormat.ToLower() == ExportFormatEnum.CREDICARE.ToString().ToLower()
+                           || Batch._FileFormat.ToLower() == ExportFormatEnum.SveaFinans.ToString().ToLower() 
                            || Batch._FileFormat.ToLower() == ExportFormatEnum.Payzmart.ToString().ToLower()
                            || Batch._FileFormat.ToLower() == ExportFormatEnum.PayEx.ToString().ToLower()
                            || Batch._FileFormat.ToLower() == ExportFormatEnum.Rivr.ToString().ToLower()
@@ -232,7 +232,7 @@ namespace OPUS.UI.Main
 
                     // Credicare is left out of this list, so export stays enabled for it. The
                     // other service formats disable export and force re-export on.
-                    if (Batch._FileFormat.ToLower() == ExportFormatEnum.Svea.ToString().ToLower()
+                    if (Batch._FileFormat.ToLower() == ExportFormatEnum.SveaFinans.ToString().ToLower()
                         || Batch._FileFormat.ToLower() == ExportFormatEnum.Payzmart.ToString().ToLower()
                         || Batch._FileFormat.ToLower() == ExportFormatEnum.PayEx.ToString().ToLower()
                         || Batch._FileFormat.ToLower() == ExportFormatEnum.Rivr.ToString().ToLower()
@@ -650,7 +650,7 @@ namespace OPUS.UI.Main
             #region Single invoice formats
             // These service formats accept exactly one invoice per export. Zero or several rows
             // stop before the confirmation.
-            if (exportFormat == ExportFormatEnum.Svea || exportFormat == ExportFormatEnum.Payzmart
+            if (exportFormat == ExportFormatEnum.SveaFinans || exportFormat == ExportFormatEnum.Payzmart
                 || exportFormat == ExportFormatEnum.PayEx || exportFormat == ExportFormatEnum.Rivr)
             {
                 if (Table.Rows.Count != 1)
@@ -696,7 +696,7 @@ namespace OPUS.UI.Main
             if (Result == DialogResult.Yes)
             {
                 // Service formats send to a remote service and need no export folder.
-                if (exportFormat == ExportFormatEnum.Credicare || exportFormat == ExportFormatEnum.Svea ||
+                if (exportFormat == ExportFormatEnum.CREDICARE || exportFormat == ExportFormatEnum.SveaFinans ||
                     exportFormat == ExportFormatEnum.Payzmart || exportFormat == ExportFormatEnum.PayEx || 
                     exportFormat == ExportFormatEnum.Rivr)
                 {
@@ -732,7 +732,7 @@ namespace OPUS.UI.Main
                 try
                 {
                     // This default is only a placeholder; both branches below overwrite it.
-                    ExportFormatEnum exFormat = ExportFormatEnum.EasyPrivateUnion;
+                    ExportFormatEnum exFormat = ExportFormatEnum.OPUS_DEFAULT;
 
                     // In export mode the format chosen in the combo box is used. Otherwise the
                     // format and folder come from the active business's settings and replace the
@@ -795,7 +795,7 @@ namespace OPUS.UI.Main
 
                 // This default is never used as it stands, because an undefined format returns
                 // before the default is read.
-                ExportFormatEnum exportFormat = ExportFormatEnum.EasyPrivateUnion;  
+                ExportFormatEnum exportFormat = ExportFormatEnum.OPUS_DEFAULT;  
                 
                 // Enum.IsDefined is case-sensitive while the Parse below ignores case, so
                 // txtFileFormat must hold the exact enum name. Any other text ends the re-export
@@ -811,7 +811,7 @@ namespace OPUS.UI.Main
 
                 // Each service format re-uploads the current batch through its own controller.
                 // Only Svea also sends the SMS notification, and only after a successful upload.
-                if (exportFormat.Equals(ExportFormatEnum.Credicare))
+                if (exportFormat.Equals(ExportFormatEnum.CREDICARE))
                 {
                     try
                     {
@@ -824,7 +824,7 @@ namespace OPUS.UI.Main
                         UserMessage.ShowError(ex.Message);
                     }
                 }
-                else if (exportFormat.Equals(ExportFormatEnum.Svea))
+                else if (exportFormat.Equals(ExportFormatEnum.SveaFinans))
                 {
                     try
                     {
@@ -834,7 +834,7 @@ namespace OPUS.UI.Main
                         if (uploadResult == true)
                         {
                             PaymentLinkNotitication notification = new PaymentLinkNotitication();
-                            notification.SMSNotification(ExportFormatEnum.Svea,
+                            notification.SMSNotification(ExportFormatEnum.SveaFinans,
                                       currentBatch._ExportedInvoiceBatchGUID,
                                       _opusGlb.ActiveEmployee.ActorID,
                                       _opusGlb.ActiveBusiness.ActorID);
@@ -1087,7 +1087,7 @@ namespace OPUS.UI.Main
                     // For Credicare and Svea the path cannot be edited because no file is written.
                     // The catch covers a SelectedValue that is not yet an enum while the combo box
                     // binds.
-                    if (exportFormat == ExportFormatEnum.Credicare || exportFormat == ExportFormatEnum.Svea)
+                    if (exportFormat == ExportFormatEnum.CREDICARE || exportFormat == ExportFormatEnum.SveaFinans)
                     {
                         this.txtExportFilePath.Enabled = false;
                         this.btnOpenDialog.Enabled = false;

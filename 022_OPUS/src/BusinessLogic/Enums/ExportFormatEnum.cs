@@ -15,20 +15,10 @@ namespace OPUS.BusinessLogic.Enums
         PayEx = 7,
         Rivr = 8,
         NEW_FORMAT = 9,
-        // 007's frmUtskriftFakturor names the providers under these names (GetExportProviderName).
-        SveaExport = SveaFinans,
-        CredicareExport = CREDICARE,
-        PayzmartExport = Payzmart,
-        PayexExport = PayEx,
         // 032's BusinessUI: no format chosen; the column's unset value (ISNULL(ExportFileType, 0) in CredicareController,
         // BusinessBase's default 0).
-        Blank = 0,
-        // 032's EnterpriseUI: the program's own default format, under its maker's name.
-        GALBEMEX = OPUS_DEFAULT,
-        // 032's frmExportedInvoiceHistory: the service formats under their short names, and its placeholder format (both
-        // branches overwrite it) the program's own default.
-        Svea = SveaFinans,
-        Credicare = CREDICARE,
-        EasyPrivateUnion = OPUS_DEFAULT
+        Blank = 0
+        // No other names for these values: the export stores the format by name (InvoiceExportController's
+        // _FileFormat = format.ToString()) and SveaFinansController/032's frmExportedInvoiceHistory compare that text.
     }
 }
