@@ -56,7 +56,7 @@ Partial Friend Class frmIsTrygdRegning
         ' This uses the same GLBLong save-and-restore pattern as the previous-dentist search, here
         ' for an insurance office.
         SelID = MainOpus.GLBLong
-        OpenSearchWindow(eventSender, OPUS.Data.Main.ActorType.Trygdekontor, False, False, OPUS.Global.SearchType.Normal)
+        OpenSearchWindow(eventSender, OPUS.Data.Main.ActorType.SocialInsuranceOffice, False, False, OPUS.Global.SearchType.Normal)
         If SelID <> MainOpus.GLBLong Then
             Call HentTK(MainOpus.GLBLong)
         End If

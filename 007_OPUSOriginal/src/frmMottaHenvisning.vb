@@ -173,7 +173,7 @@ Friend Class frmMottaHenvisning
         If ret Then
             ' Hygienists and health centers are read from Customer by ActorID. All other types are
             ' read from Pasient by ID.
-            If actorType = Data.Main.ActorType.Hygieniker Or actorType = Data.Main.ActorType.HealthCenter Then
+            If actorType = Data.Main.ActorType.DentalHygienistCustomer Or actorType = Data.Main.ActorType.HealthCenter Then
                 HentHenvTilHyg()
             Else
                 HentHenvTil(actorType)
@@ -199,7 +199,7 @@ Friend Class frmMottaHenvisning
                 Case 1 'Dentist
                     type = Data.Main.ActorType.Dentist
                 Case 2 'Dental hygienist
-                    type = Data.Main.ActorType.Hygieniker
+                    type = Data.Main.ActorType.DentalHygienistCustomer
                 Case Else 'Health Center
                     type = Data.Main.ActorType.HealthCenter
 
@@ -212,7 +212,7 @@ Friend Class frmMottaHenvisning
     End Sub
 
     Private Sub pbHyg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbHyg.Click
-        ReferralSearch(Data.Main.ActorType.Hygieniker)
+        ReferralSearch(Data.Main.ActorType.DentalHygienistCustomer)
     End Sub
 
     Private Sub HentHenvTil(ByVal actorType As Data.Main.ActorType)

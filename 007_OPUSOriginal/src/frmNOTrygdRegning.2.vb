@@ -133,7 +133,7 @@ Partial Friend Class frmNOTrygdRegning
 
         ' Same save-and-restore of GLBLong as the dentist search, here for the company health
         ' insurance fund that pays the patient's share.
-        Call OpenSearchWindow(eventSender, OPUS.Data.Main.ActorType.Firmakasse, False, False, Nothing)
+        Call OpenSearchWindow(eventSender, OPUS.Data.Main.ActorType.SocialInsuranceOffice, False, False, Nothing)
 		If saveGLBLong <> GLBLong Then
 			HentTK(GLBLong)
 		End If

@@ -453,7 +453,7 @@ ByVal e As System.EventArgs) Handles lstDekningsgrad08.SelectedIndexChanged
     ByVal e As System.EventArgs) Handles btnGetDentalHygenistHpr.Click
         Dim tmp As Integer = MainOpus.GLBLong
 
-        Call OpenSearchWindow(sender, OPUS.Data.Main.ActorType.DentalHygienist, False, False, Nothing)
+        Call OpenSearchWindow(sender, OPUS.Data.Main.ActorType.DentalHygienistCustomer, False, False, Nothing)
         If tmp <> MainOpus.GLBLong Then Call GetHpr(MainOpus.GLBLong)
         MainOpus.GLBLong = tmp
     End Sub

@@ -390,7 +390,7 @@ namespace OPUS.Main
                 cboActor.Items.Add(new CboItemOpus((int)EnumActorType.Dentist, GetString("ResText_DentistDoctor", "Dentist/Doctor")));
             else
                 cboActor.Items.Add(new CboItemOpus((int)EnumActorType.Dentist, GetString("ResText_Dentist", "Dentist")));
-            cboActor.Items.Add(new CboItemOpus((int)EnumActorType.DentalHygienist, OPUS.UI.General.Properties.Resources.ResText_DentalHygienistCustomer));
+            cboActor.Items.Add(new CboItemOpus((int)EnumActorType.DentalHygienistCustomer, OPUS.UI.General.Properties.Resources.ResText_DentalHygienistCustomer));
             cboActor.Items.Add(new CboItemOpus((int)EnumActorType.SocialInsuranceOffice, GetString("ResText_SocialInsuranceOffice", "Socialinsuranceoffice")));
             cboActor.Items.Add(new CboItemOpus((int)EnumActorType.SocialService, GetString("ResText_SocialService", "Socialservice")));
             cboActor.Items.Add(new CboItemOpus((int)EnumActorType.Technician, GetString("ResText_Technician", "Technician")));

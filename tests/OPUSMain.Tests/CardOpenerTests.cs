@@ -15,6 +15,8 @@ namespace OPUSMain.Tests
         [InlineData(ActorType.DentistCustomer, CustomerUI.efrmCustomerType.DentistCustomer)]
         [InlineData(ActorType.County, CustomerUI.efrmCustomerType.County)]
         [InlineData(ActorType.CommunicationParty, CustomerUI.efrmCustomerType.CommunicationParty)]
+        [InlineData(ActorType.SocialInsuranceOffice, CustomerUI.efrmCustomerType.SocialInsuranceOffice)]
+        [InlineData(ActorType.DentalHygienistCustomer, CustomerUI.efrmCustomerType.DentalHygienistCustomer)]
         [InlineData(ActorType.Customer65Plus, CustomerUI.efrmCustomerType.SocialInsurance)]
         [InlineData(ActorType.FK65ActorID, CustomerUI.efrmCustomerType.SocialInsurance)]
         public void ACustomerOpensTheCardTypeOfItsActorType(ActorType actorType, CustomerUI.efrmCustomerType card)

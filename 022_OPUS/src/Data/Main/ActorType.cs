@@ -71,14 +71,12 @@ namespace OPUS.Data.Main
         FK65ActorID = 60,
         // The name 007's Service/Journal pass to CheckIfActorIsSelected for the active customer, a patient (new member).
         cust = Patient,
-        // 007's frmMottaHenvisning searches a referring hygienist (read from Customer as the hygienist customers are).
-        Hygieniker = DentalHygienistCustomer,
-        // 007's frmIsTrygdRegning searches the previous dentist and the insurance office under their Norwegian names (new).
+        // 007's frmIsTrygdRegning searches the previous dentist under its Norwegian name (new).
         Tannlege = Dentist,
-        Trygdekontor = SocialInsuranceOffice,
-        // 056's archive list offers the specialist and hygienist customers under these names (EnumActorType).
+        // 056's archive list offers the specialist customers under this name (EnumActorType).
         Speciality = SpecialistCustomer,
-        DentalHygienist = DentalHygienistCustomer,
+        // The insurance office and the hygienist customers have no other names: 056's CustomerCardType opens the customer
+        // card of the actor type's name (Enum.Parse of ToString), and an alias made them come out as Firmakasse/DentalHygienist.
         // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
         MainActor = Patient,
         // 007's HenvNy (s8) searches a referral's receiver among doctors, clinical departments and other professionals;
@@ -88,9 +86,7 @@ namespace OPUS.Data.Main
         Fagperson = 63,
         // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
         PatientPatientAndSupplier = Any,
-        // 007's frmNOTrygdRegning searches the NAV office of the patient's exemption card (txtEgenandelTK, read as the office
-        // customer) and the orthodontic specialist (btGetSpecialistHpr) under these names (s8-norsk).
-        Firmakasse = SocialInsuranceOffice,
+        // 007's frmNOTrygdRegning searches the orthodontic specialist (btGetSpecialistHpr) under this name (s8-norsk).
         Orthodontist = SpecialistCustomer,
         // 007's frmNOTrygdSoknad searches the previous dentist (cmdForrigeTannlege) under this name, as frmNOTrygdRegning
         // does under Tannlege.
