@@ -308,8 +308,6 @@ Partial Public Module Norsk
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
-        ' frmdeftrygd's price lists of the 2022 system (SAM): the same year*100+1 value under its other name.
-        System_SAM_2022_01 = IS2022
         ' frmJrLinje and frmJrBehTid: IS200801 is IS2008 under its other name. System200807 is the value frmJrLinje compares
         ' _insuranceSystem with (= 200807 in ShowJaw and SetTVR2008: the dental care support of July 2008): new.
         IS200801 = IS2008
@@ -321,16 +319,8 @@ Partial Public Module Norsk
         ' s9-norsk: frmNoEndreRefusjon's coverage change shows the working-time box for HTYPE beside IS2007, as its OK saves
         ' None with IS2007: the unset system.
         HTYPE = NoDefined
-        ' s8-norsk: 056's collective claim menu items (mnuSamleregningTrygdekontor13-22) name the systems P2013 ... P2021.
-        P2013 = IS2013
-        P2014 = IS2014
-        P2015 = IS2015
-        P2016 = IS2016
-        P2017 = IS2017
-        P2018 = IS2018
-        P2019 = IS2019
-        P2020 = IS2020
-        P2021 = IS2021
+        ' The systems IS2007 ... IS2026 have no other names: frmNOTrygdRegning reads the year out of the name
+        ' (InsuranceSystem.ToString.Substring(2, 4)), and an alias made IS2013 come out as P2013, IS2022 as System_SAM_2022_01.
     End Enum
 
     Public Enum OpusNRefType25

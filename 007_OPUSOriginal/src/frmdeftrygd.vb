@@ -194,7 +194,7 @@ Friend Class frmDefTrygd
                 End If
                 ' TilDato exists only for price lists on System_SAM_2022_01 or later. The query,
                 ' list and edit fields follow the same test.
-                If InsuranceSystem >= OpusNInsuranceSystem.System_SAM_2022_01 Then
+                If InsuranceSystem >= OpusNInsuranceSystem.IS2022 Then
                     If IsDate(txtTilDato.Value) AndAlso rs.Fields("TilDato").Value <> txtTilDato.Value Then
                         rs.Fields("TilDato").Value = txtTilDato.Value
                     End If
@@ -302,7 +302,7 @@ Friend Class frmDefTrygd
                     ' InsuranceSystem is read for the selected price list. It decides whether
                     ' TilDato is selected, shown and saved until the next list is chosen.
                     InsuranceSystem = GetNInsuranceListInsuranceSystem(Guid.Parse(CType(List2.SelectedItem, OpusListItem).ItemData))
-                    If InsuranceSystem >= OpusNInsuranceSystem.System_SAM_2022_01 Then
+                    If InsuranceSystem >= OpusNInsuranceSystem.IS2022 Then
                         lblTilDato.Visible = True
                         txtTilDato.Visible = True
                         sQuery = "SELECT Name,PriceListGUID,InsuranceRatesNoGUID,Insurance_GUID,InsuranceCode,InsuranceName,RateLow,Rate,RateHigh,RateHour,Amount,InsuranceType, SortIndex, FraDato, TilDato "
@@ -388,7 +388,7 @@ Friend Class frmDefTrygd
                                 Deltxt = Deltxt & New String(" "c, 14 - Len(Deltxt))
                                 Komb = Komb & Deltxt
 
-                                If InsuranceSystem >= OpusNInsuranceSystem.System_SAM_2022_01 Then
+                                If InsuranceSystem >= OpusNInsuranceSystem.IS2022 Then
                                     Deltxt = CType(IkkeNull(rs.Fields("TilDato").Value), String)
                                     Komb = Komb & Deltxt
                                 End If
@@ -495,7 +495,7 @@ Friend Class frmDefTrygd
             Else
                 txtFraDato.Text = ""
             End If
-            If InsuranceSystem >= OpusNInsuranceSystem.System_SAM_2022_01 Then
+            If InsuranceSystem >= OpusNInsuranceSystem.IS2022 Then
                 If IsDate(rs.Fields("TilDato").Value) Then
                     txtTilDato.Value = rs.Fields("TilDato").Value
                 Else

@@ -459,7 +459,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning13(0, true, Original.Norsk.OpusNInsuranceSystem.P2013);
+                Original.Norsk.SkrivNoSamleregning13(0, true, Original.Norsk.OpusNInsuranceSystem.IS2013);
             }
             catch (Exception ex)
             {
@@ -471,7 +471,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning14(0, true, Original.Norsk.OpusNInsuranceSystem.P2014);
+                Original.Norsk.SkrivNoSamleregning14(0, true, Original.Norsk.OpusNInsuranceSystem.IS2014);
             }
             catch (Exception ex)
             {
@@ -483,7 +483,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning15(0, true, Original.Norsk.OpusNInsuranceSystem.P2015);
+                Original.Norsk.SkrivNoSamleregning15(0, true, Original.Norsk.OpusNInsuranceSystem.IS2015);
             }
             catch (Exception ex)
             {
@@ -495,7 +495,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning16(0, true, Original.Norsk.OpusNInsuranceSystem.P2016);
+                Original.Norsk.SkrivNoSamleregning16(0, true, Original.Norsk.OpusNInsuranceSystem.IS2016);
             }
             catch (Exception ex)
             {
@@ -507,7 +507,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning17(0, true, Original.Norsk.OpusNInsuranceSystem.P2017);
+                Original.Norsk.SkrivNoSamleregning17(0, true, Original.Norsk.OpusNInsuranceSystem.IS2017);
             }
             catch (Exception ex)
             {
@@ -519,7 +519,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning18(0, true, Original.Norsk.OpusNInsuranceSystem.P2018);
+                Original.Norsk.SkrivNoSamleregning18(0, true, Original.Norsk.OpusNInsuranceSystem.IS2018);
             }
             catch (Exception ex)
             {
@@ -534,7 +534,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning19(0, true, Original.Norsk.OpusNInsuranceSystem.P2019);
+                Original.Norsk.SkrivNoSamleregning19(0, true, Original.Norsk.OpusNInsuranceSystem.IS2019);
             }
             catch (Exception ex)
             {
@@ -549,7 +549,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning20(0, true, Original.Norsk.OpusNInsuranceSystem.P2020);
+                Original.Norsk.SkrivNoSamleregning20(0, true, Original.Norsk.OpusNInsuranceSystem.IS2020);
             }
             catch (Exception ex)
             {
@@ -564,7 +564,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning21(0, true, Original.Norsk.OpusNInsuranceSystem.P2021);
+                Original.Norsk.SkrivNoSamleregning21(0, true, Original.Norsk.OpusNInsuranceSystem.IS2021);
             }
             catch (Exception ex)
             {
@@ -579,7 +579,7 @@ namespace OPUS.Main
         {
             try
             {
-                Original.Norsk.SkrivNoSamleregning22(0, true, Original.Norsk.OpusNInsuranceSystem.P2021);
+                Original.Norsk.SkrivNoSamleregning22(0, true, Original.Norsk.OpusNInsuranceSystem.IS2021);
             }
             catch (Exception ex)
             {
