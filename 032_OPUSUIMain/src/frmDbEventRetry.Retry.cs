@@ -1,8 +1,4 @@
-// Left out (see OPUS.UI.Main.csproj): Retry waits for 070's DBEventType FUNCT_CONVERT_PRODUCT_FORMAT /
-// FUNCT_CREATE_NARCO_FILTER_CHITTI and DBManager.UpdatePredefine(nameFilter, days), which stand nowhere
-// (its DBEventStatus.RETRY is 070's Retried).
-// Moved unchanged out of frmDbEventRetry.cs; cmdRetry_Click calls the partial declaration there (when this piece
-// comes in, its Retry() becomes 'partial void').
+// Retry, moved out of frmDbEventRetry.cs: cmdRetry_Click calls its partial declaration there.
 using System;
 using System.Data;
 using System.Data.SqlClient;
@@ -22,7 +18,7 @@ namespace OPUS.UI.Main
         /// <summary>
         /// Retry
         /// </summary>
-        private void Retry()
+        partial void Retry()
         {
             try
             {

@@ -256,8 +256,7 @@ namespace OPUS.UI.Main
         }
 
         /// <summary>
-        /// Retry; its body (frmDbEventRetry.Retry.cs) waits for 070's DBEventType FUNCT_* names and
-        /// DBManager.UpdatePredefine. Until it comes in, the call does nothing.
+        /// Retry (frmDbEventRetry.Retry.cs).
         /// </summary>
         partial void Retry();
 

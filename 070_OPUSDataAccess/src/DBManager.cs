@@ -362,6 +362,16 @@ namespace OPUS.DataAccess
 			dm.RunConvert(convertNo);
 		}
 
+		/// <summary>
+		/// Writes this version's predefined rows again into the tables whose name is like nameFilter (SQL LIKE) and
+		/// that were changed in the last days days (032's frmDbEventRetry retries such an event).
+		/// </summary>
+		public void UpdatePredefine(string nameFilter, int days)
+		{
+			DataDBVersion version = GetDataDBVersion(Fetcher().GetCurrentDBVer());
+			CreateDM(version).UpdatePredefine(nameFilter, days);
+		}
+
 		#endregion
 
 		#region Version and server information

@@ -146,12 +146,17 @@ namespace OPUS.DataAccess
         UpdatePredefine = 2400,
         UpdatePredefines = 2425,
         DeletePredefine = 2450,
+        // 032's frmDbEventRetry retries an event of this type with DBManager.UpdatePredefine(nameFilter, days), its
+        // information being "nameFilter;days". No file gives its value: the next free one in the predefine hundred.
+        FUNCT_CREATE_NARCO_FILTER_CHITTI = 2475,
 
         /// <summary>
         /// Conversions and system updates stand outside the per-object hundreds.
         /// </summary>
         Convert = 3000,
         ConvertRun = Convert,
+        // 032's frmDbEventRetry: a conversion run's event, whose information is the number RunConvert takes.
+        FUNCT_CONVERT_PRODUCT_FORMAT = ConvertRun,
 
         SystemUpdate = 9000
     }
@@ -244,7 +249,9 @@ namespace OPUS.DataAccess
         Solved = 32,
         // Names 032's frmDbEventsViewer uses: an event with no status yet is New; EventSolved is Solved.
         New = None,
-        EventSolved = Solved
+        EventSolved = Solved,
+        // 032's frmDbEventRetry marks a retried event RETRY.
+        RETRY = Retried
     }
 
     /// <summary>
