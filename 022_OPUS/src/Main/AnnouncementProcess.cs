@@ -8,7 +8,9 @@ namespace OPUS.Main
     {
         ProcessTypeNotSet = 0,
         Auto = 1,
-        Manual = 2
+        Manual = 2,
+        // frmKIR's name of Auto.
+        Automatic = Auto
     }
 
     public enum AnnouncementProcessResult

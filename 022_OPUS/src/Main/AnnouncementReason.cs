@@ -17,6 +17,19 @@ namespace OPUS.Main
         Search = 128,
         GuardianChanged = 256,
         ReactivateMoved = 512,
-        ReactivateQuitted = 1024
+        ReactivateQuitted = 1024,
+        // frmKIR's names (its grid shows 4 as the address, 2 as the name, 16 as moved in): a changed address is Address,
+        // a changed name Name, a child new in the register (NewBorn, cast to byte) MovedIn.
+        Moved = Address,
+        Namechange = Name,
+        NewBorn = MovedIn,
+        // Master's names (another version's announcement file): a death is Deceased, a changed name Name; the others
+        // no file gives a value: the next free bits.
+        Death = Deceased,
+        NameChange = Name,
+        ChangingCity = 2048,
+        Close = 4096,
+        AdressChangeOutsideM = 8192,
+        AddressEndedInOrganisation = 16384
     }
 }
