@@ -43,7 +43,12 @@ namespace OPUS.Global
         // 007's HenvNy (s8) opens the patient and department searches picking on a double click, and the doctor search
         // by name; no value in the first commit: new.
         DblClick = 4,
-        Navn = 5
+        Navn = 5,
+        // 032's Master compares an announcement area's AreaType with these names: 022's AnnouncementController reads
+        // 1 as the county (län, kommun, församling), 2 the postal code, 3 the clinic code.
+        County = 1,
+        ZipCode = 2,
+        KeyCode = 3
     }
 
     public enum enumCustomerChangedType

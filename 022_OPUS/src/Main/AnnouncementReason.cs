@@ -18,18 +18,19 @@ namespace OPUS.Main
         GuardianChanged = 256,
         ReactivateMoved = 512,
         ReactivateQuitted = 1024,
-        // frmKIR's names (its grid shows 4 as the address, 2 as the name, 16 as moved in): a changed address is Address,
-        // a changed name Name, a child new in the register (NewBorn, cast to byte) MovedIn.
+        // frmKIR's names (its grid shows 4 as the address, 2 as the name): a changed address is Address, a changed name
+        // Name; a child new in the register is MovedIn (16), as 022's AnnouncementController makes it.
         Moved = Address,
         Namechange = Name,
         NewBorn = MovedIn,
-        // Master's names (another version's announcement file): a death is Deceased, a changed name Name; the others
-        // no file gives a value: the next free bits.
-        Death = Deceased,
-        NameChange = Name,
-        ChangingCity = 2048,
-        Close = 4096,
-        AdressChangeOutsideM = 8192,
-        AddressEndedInOrganisation = 16384
+        // Master's names (another version's reading of the register file's announcement types): 022's
+        // AnnouncementController reads the same types into these numbers (1H 1; 21H/25H/29H 2; 6H/41H/75H 4; 66H 8, the
+        // one an "AV" unregistration keeps; an address change of a child outside the area becomes 32).
+        ChangingCity = PersonalNo,
+        Death = Name,
+        NameChange = Address,
+        AdressChangeOutsideM = Address,
+        Close = Deceased,
+        AddressEndedInOrganisation = MovedOut
     }
 }

@@ -66,6 +66,9 @@ namespace OPUS.Main
         AppLoggedOnUser = User,
         // 056's main window opens the active provider's services under this name.
         Actor = Employee,
+        // 032's LANVIVIO frmReportPatients reads the patient report service under this scope: the LANVIVIO service that
+        // carries the patient report button is stored with ValidFor 0 (022's ExternalServiceModifier).
+        Patient = Database,
     }
 
     /// <summary>

@@ -55,6 +55,8 @@ namespace OPUS.DataAccess.Main.ExternalService
             // it sends the deflection to, cast to the LANVIVIO service: that service under another name.
             SolvonoReportDeflection,
             PatientTransaksjonsJournal = LANVIVIO,
+            // 032's LANVIVIO frmReportPatients: the LANVIVIO service under another version's name.
+            LANVIVIO4 = LANVIVIO,
             // 007's Journal (s8): the e-prescription service under another name.
             EPrecription = eRecept,
             // 032's frmExternalService/ctrlWebServiceTab (s9) name services of another version. The same service under

@@ -59,7 +59,9 @@ namespace OPUS.DataAccess.Main.LANVIVIO
         public int PatientId { get; set; }
         public string PostalCode { get; set; }
         public string SSN { get; set; }
-        public byte Sex { get; set; }
+        // Text: the patient report's SQL (GetPatientsForExternalService) gives MALE/FEMALE/UNKNOWN, which 032's
+        // frmReportPatients sends.
+        public string Sex { get; set; }
         public DateTime BirthDate { get; set; }
         public string RespBusiness { get; set; }
         public string RespEmployee { get; set; }
