@@ -101,7 +101,7 @@ namespace OPUS.UI.Main
                         if (_skipStatus == false)
                         {
                             DBEventStatus status = (DBEventStatus)0;
-                            status = (DBEventStatus)((int)_dataRow["Status"] | (int)DBEventStatus.RETRY);
+                            status = (DBEventStatus)(Convert.ToInt32(_dataRow["Status"]) | (int)DBEventStatus.RETRY);
                             _dataRow["Status"] = status;
                         }
                         if (_skipRetries == false)

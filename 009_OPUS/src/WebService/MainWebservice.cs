@@ -620,7 +620,7 @@ namespace OPUS.WebService
             return mainFacade.GetEmployeePermissionList(employeeId);
         }
 
-        public OPUS.Data.Main.PermissionByOwnerDS GetBusinessPermissionList(int businessId)
+        public virtual OPUS.Data.Main.PermissionByOwnerDS GetBusinessPermissionList(int businessId)
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
