@@ -871,7 +871,7 @@ namespace OPUS.WebService
             return mainFacade.GetPatients(employeeID, businessID, onlyActive, onlyNonDeceased);
         }
 
-        public System.Data.DataSet GetPatientsForExternalService()
+        public virtual System.Data.DataSet GetPatientsForExternalService()
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
