@@ -69,6 +69,9 @@ namespace OPUS.Main
         // 007's frmTannlanradex (s10) reads the risk-analysis service of the tooth-health data under this scope; the first
         // commit gives it no number: new, the next unused number.
         TannlanradexRiskEntry = 10,
+        // 032's LANVIVIO frmReportPatients reads the patient report service under this scope: the LANVIVIO service that
+        // carries the patient report button is stored with ValidFor 0 (022's ExternalServiceModifier).
+        Patient = Database,
     }
 
     /// <summary>
