@@ -8,12 +8,13 @@ namespace Rallavik.Privilix.Helpers
 {
     public static class RegistrationStatus
     {
-        // No file gives the register status codes: numbered in order, 0 (none read) counting as active.
+        // Deceased is 5, as 032's PRIVILIXImportUI and PatientUIBase read the register status; no file gives the
+        // others: 0 (none read) counts as active, inactive the next free number.
         public enum Status
         {
             Active = 0,
             Inactive = 1,
-            Deceased = 2
+            Deceased = 5
         }
     }
 
