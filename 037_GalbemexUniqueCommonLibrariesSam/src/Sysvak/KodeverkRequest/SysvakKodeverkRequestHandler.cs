@@ -42,17 +42,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             TargetStack.Push(_kodeverkrequest);
         }
 
-        /// <summary>The code list's OID.</summary>
-        public void GetKodeverk(out string kodeverk)
-        {
-            kodeverk = _kodeverkrequest.__Kodeverk;
-        }
-
-        public void AddKodeverk(string kodeverk)
-        {
-            _kodeverkrequest.__Kodeverk = kodeverk;
-        }
-
         protected override object RootNode => _kodeverkrequest;
 
         protected override string SerializeToNamespace => Namespaces.SysvakKodeverkRequest_v10_2008_01_01.Namespace;
