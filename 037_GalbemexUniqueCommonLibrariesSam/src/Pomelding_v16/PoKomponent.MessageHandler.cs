@@ -17,6 +17,26 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pome
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.XmlClasses;
+// the services, diagnoses, stays, appointments and consultation content of PO 1.6 are 1.5's classes (the same po namespace)
+using EksisterendeTjeneste = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.EksisterendeTjeneste;
+using IEksisterendeTjenesteCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IEksisterendeTjenesteCollectionParent;
+using IInfoMedisinskDiagnoseCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoMedisinskDiagnoseCollectionParent;
+using IInfoMedisinskDiagnoseParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoMedisinskDiagnoseParent;
+using IMedisinskDiagnoseCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IMedisinskDiagnoseCollectionParent;
+using IOpplysningerTilSoknadParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IOpplysningerTilSoknadParent;
+using InfoMedisinskDiagnose = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoMedisinskDiagnose;
+using MedisinskDiagnose = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.MedisinskDiagnose;
+using MedisinskDiagnoseCollection = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.MedisinskDiagnoseCollection;
+using OpplysningerTilSoknad = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.OpplysningerTilSoknad;
+using TidsperiodeDiagnose = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.TidsperiodeDiagnose;
+using IOpplysningOppholdCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IOpplysningOppholdCollectionParent;
+using InfoKontrolltime = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoKontrolltime;
+using InformasjonOmTentativTime = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InformasjonOmTentativTime;
+using InformasjonOmTime = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InformasjonOmTime;
+using InformertOm = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InformertOm;
+using InnholdKonsultasjon = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InnholdKonsultasjon;
+using OpplysningOpphold = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.OpplysningOpphold;
+using OpplysningOppholdCollection = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.OpplysningOppholdCollection;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Validation;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using System.Collections.Generic;
