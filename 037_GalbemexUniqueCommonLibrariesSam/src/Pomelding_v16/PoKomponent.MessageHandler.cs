@@ -17,7 +17,8 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pome
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.XmlClasses;
-// the services, diagnoses, stays, appointments and consultation content of PO 1.6 are 1.5's classes (the same po namespace)
+// the services, diagnoses, stays, appointments, consultation content, timed events and medical information of PO 1.6
+// are 1.5's classes (the same po namespace)
 using EksisterendeTjeneste = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.EksisterendeTjeneste;
 using IEksisterendeTjenesteCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IEksisterendeTjenesteCollectionParent;
 using IInfoMedisinskDiagnoseCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoMedisinskDiagnoseCollectionParent;
@@ -37,6 +38,18 @@ using InformertOm = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 using InnholdKonsultasjon = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InnholdKonsultasjon;
 using OpplysningOpphold = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.OpplysningOpphold;
 using OpplysningOppholdCollection = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.OpplysningOppholdCollection;
+using ITidsfestetHendelseParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.ITidsfestetHendelseParent;
+using ITidsfestetHendelseCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.ITidsfestetHendelseCollectionParent;
+using InfoIPLOSrelevantInformasjon = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoIPLOSrelevantInformasjon;
+using TidsfestetHendelse = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.TidsfestetHendelse;
+using TidsfestetHendelseCollection = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.TidsfestetHendelseCollection;
+using IMedisinskfagligeOpplysningerParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IMedisinskfagligeOpplysningerParent;
+using MedisinskfagligeOpplysninger = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.MedisinskfagligeOpplysninger;
+using RegistrertBlodtype = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.RegistrertBlodtype;
+using InfoTidligereSykdommer = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoTidligereSykdommer;
+using TidligereSykdomFragment = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.TidligereSykdomFragment;
+using IInfoAndreViktigeOpplysningerParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoAndreViktigeOpplysningerParent;
+using InfoAndreViktigeOpplysninger = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoAndreViktigeOpplysninger;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Validation;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using System.Collections.Generic;

@@ -1,8 +1,8 @@
-// Gap: the PO component 1.6 other important information, information from other professions with their reports,
+// Gap: the PO component 1.6 information from other professions with their reports,
 // aids (fixed aids, aid status and description) and service needs, with the parent interfaces that
 // poKomponentHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
 // and Cave classes' form (a list keeps its reading position). No member says which part holds them: the part whose name
-// fits does (the medical information its other important information, the medical-information root the information
+// fits does (the medical-information root the information
 // from other professions, the cross-disciplinary discharge summary a list of it, the nursing documentation the aids,
 // the discharge summary the service needs, as the 1.4 base reads them there).
 using System;
@@ -15,11 +15,6 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.XmlClasses
 {
-    public interface IInfoAndreViktigeOpplysningerParent
-    {
-        InfoAndreViktigeOpplysninger InfoAndreViktigeOpplysninger { get; set; }
-    }
-
     public interface IOpplysningerAndreFaggrupperParent
     {
         OpplysningerAndreFaggrupper OpplysningerAndreFaggrupper { get; set; }
@@ -45,14 +40,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     {
         TjenesteBehovCollection TjenesteBehovCollection { get; set; }
         IEnumerator TjenesteBehovEnum { get; }
-    }
-
-    public partial class MedisinskfagligeOpplysninger : IInfoAndreViktigeOpplysningerParent
-    {
-        [XmlElement(Type = typeof(InfoAndreViktigeOpplysninger), ElementName = "InfoAndreViktigeOpplysninger", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public InfoAndreViktigeOpplysninger __InfoAndreViktigeOpplysninger;
-        [XmlIgnore]
-        public InfoAndreViktigeOpplysninger InfoAndreViktigeOpplysninger { get { return __InfoAndreViktigeOpplysninger; } set { __InfoAndreViktigeOpplysninger = value; } }
     }
 
     public partial class OverforingMedisinskeOpplysninger : IOpplysningerAndreFaggrupperParent
@@ -91,12 +78,6 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public TjenesteBehovCollection TjenesteBehovCollection { get { return __TjenesteBehovCollection; } set { __TjenesteBehovCollection = value; } }
         [XmlIgnore]
         public IEnumerator TjenesteBehovEnum => CollectionHelper.GetEnumerator(__TjenesteBehovCollection, ref _tjenesteBehovEnum);
-    }
-
-    /// <summary>Other important information.</summary>
-    [Serializable]
-    public class InfoAndreViktigeOpplysninger
-    {
     }
 
     /// <summary>Information from other professions: their reports.</summary>

@@ -1,7 +1,5 @@
-// Gap: the PO component 1.6 medical information (MedisinskfagligeOpplysninger with the registered blood type and
-// earlier illnesses, the IPLOS-relevant information with its diagnosis periods) and its parent interface, absent from the first commit; written from poKomponentHandlerBase's
-// members in the Legemidler and Cave classes' form. The medical-information message's root carries them, as
-// TargetNextMedisinskfagligeOpplysninger and TargetInfoIPLOSrelevantInformasjon read them there.
+// The PO component 1.6 medical information and IPLOS-relevant information are 1.5's (Pomelding_v15.XmlClasses: the
+// same classes in the same po namespace, 2009-06-30); here the medical-information root that carries them.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -13,11 +11,6 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pome
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.XmlClasses
 {
-    public interface IMedisinskfagligeOpplysningerParent
-    {
-        MedisinskfagligeOpplysninger MedisinskfagligeOpplysninger { get; set; }
-    }
-
     public partial class OverforingMedisinskeOpplysninger : IMedisinskfagligeOpplysningerParent
     {
         [XmlElement(Type = typeof(InfoIPLOSrelevantInformasjon), ElementName = "InfoIPLOSrelevantInformasjon", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
@@ -26,63 +19,5 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public MedisinskfagligeOpplysninger __MedisinskfagligeOpplysninger;
         [XmlIgnore]
         public MedisinskfagligeOpplysninger MedisinskfagligeOpplysninger { get { return __MedisinskfagligeOpplysninger; } set { __MedisinskfagligeOpplysninger = value; } }
-    }
-
-    /// <summary>Medical information: the registered blood type and earlier illnesses.</summary>
-    [Serializable]
-    public partial class MedisinskfagligeOpplysninger
-    {
-        [XmlElement(Type = typeof(RegistrertBlodtype), ElementName = "RegistrertBlodtype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public RegistrertBlodtype __RegistrertBlodtype;
-        [XmlElement(Type = typeof(InfoTidligereSykdommer), ElementName = "InfoTidligereSykdommer", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public ArrayList __InfoTidligereSykdommerCollection;
-        private IEnumerator _infoTidligereSykdommerEnum;
-        [XmlIgnore]
-        public IEnumerator InfoTidligereSykdommerEnum => CollectionHelper.GetEnumerator(__InfoTidligereSykdommerCollection, ref _infoTidligereSykdommerEnum);
-    }
-
-    /// <summary>The blood type and rhesus group, with a note.</summary>
-    [Serializable]
-    public class RegistrertBlodtype
-    {
-        [XmlElement(Type = typeof(CS), ElementName = "Blodtype", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CS __Blodtype;
-        [XmlElement(Type = typeof(CS), ElementName = "Rhesusgruppe", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CS __Rhesusgruppe;
-        [XmlElement(ElementName = "Merknad", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __Merknad;
-    }
-
-    /// <summary>An earlier illness.</summary>
-    [Serializable]
-    public class InfoTidligereSykdommer
-    {
-        [XmlElement(Type = typeof(TidligereSykdomFragment), ElementName = "TidligereSykdomFragment", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public TidligereSykdomFragment __TidligereSykdomFragment;
-    }
-
-    /// <summary>An earlier illness: diagnosis code, text, whether a disability or chronic illness.</summary>
-    [Serializable]
-    public class TidligereSykdomFragment
-    {
-        [XmlElement(Type = typeof(CV), ElementName = "Diagnosekode", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public CV __Diagnosekode;
-        [XmlElement(ElementName = "TidligereSykdom", IsNullable = false, Form = XmlSchemaForm.Qualified, DataType = "string", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public string __TidligereSykdom;
-        [XmlElement(ElementName = "FunksjonshemmingKroniskSykdom", Form = XmlSchemaForm.Qualified, DataType = "boolean", Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool __FunksjonshemmingKroniskSykdom;
-        [XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
-        public bool __FunksjonshemmingKroniskSykdomSpecified;
-    }
-
-    /// <summary>Information relevant to IPLOS: the diagnosis periods.</summary>
-    [Serializable]
-    public partial class InfoIPLOSrelevantInformasjon
-    {
-        [XmlElement(Type = typeof(TidsperiodeDiagnose), ElementName = "TidsperiodeDiagnose", IsNullable = false, Form = XmlSchemaForm.Qualified, Namespace = InformasjonOmForsendelsen.Po), EditorBrowsable(EditorBrowsableState.Advanced)]
-        public ArrayList __TidsperiodeDiagnoseCollection;
-        private IEnumerator _tidsperiodeDiagnoseEnum;
-        [XmlIgnore]
-        public IEnumerator TidsperiodeDiagnoseEnum => CollectionHelper.GetEnumerator(__TidsperiodeDiagnoseCollection, ref _tidsperiodeDiagnoseEnum);
     }
 }
