@@ -17,8 +17,8 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pome
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.Interfaces;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.XmlClasses;
-// the services, diagnoses, stays, appointments, consultation content, timed events and medical information of PO 1.6
-// are 1.5's classes (the same po namespace)
+// the dispatch information, services, diagnoses, stays, appointments, consultation content, timed events and medical
+// information of PO 1.6 are 1.5's classes (the same po namespace)
 using EksisterendeTjeneste = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.EksisterendeTjeneste;
 using IEksisterendeTjenesteCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IEksisterendeTjenesteCollectionParent;
 using IInfoMedisinskDiagnoseCollectionParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoMedisinskDiagnoseCollectionParent;
@@ -50,6 +50,9 @@ using InfoTidligereSykdommer = Galbemex.Unique.Common.Libraries.Samhandling.Mess
 using TidligereSykdomFragment = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.TidligereSykdomFragment;
 using IInfoAndreViktigeOpplysningerParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInfoAndreViktigeOpplysningerParent;
 using InfoAndreViktigeOpplysninger = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InfoAndreViktigeOpplysninger;
+using InformasjonOmForsendelsen = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.InformasjonOmForsendelsen;
+using Foresporsel = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.Foresporsel;
+using IInformasjonOmForsendelsenParent = Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses.IInformasjonOmForsendelsenParent;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Validation;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 using System.Collections.Generic;
