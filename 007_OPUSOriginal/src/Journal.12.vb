@@ -520,7 +520,7 @@ Partial Public Class Journal
                 remittances = ctrl.GetRemittancesByConversationId(currentRemittance.RefToConversationGUID.Value)
 
                 For Each itm As Remittance In remittances
-                    If itm.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.Canceled AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.DeletedByPatient Then
+                    If itm.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.CANCELLED AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.DeletedByPatient Then
                         UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
                         Return
                     End If
@@ -546,7 +546,7 @@ Partial Public Class Journal
                 Dim ctrl = New BusinessLogic.Controllers.RemittanceResponseController(False)
                 Dim respons As IEnumerable(Of RemittanceResponse) = ctrl.GetRemittanceResponsesByConversationId(currentRemittanceResponse.RefToConversationGUID.Value)
                 For Each rr As RemittanceResponse In respons
-                    If rr.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.Canceled AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.DeletedByPatient Then
+                    If rr.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.CANCELLED AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.DeletedByPatient Then
                         UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
                         Return
                     End If
