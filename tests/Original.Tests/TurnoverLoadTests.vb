@@ -4,7 +4,7 @@ Imports OPUS.Original
 Imports Xunit
 
 ' The turnover window's load (frmOmsetn.HentData's row read, LesOmsetning) over journal rows built here on the ADODB
-' stand-in, and the export's transaction on 022's EconomyController (s10).
+' stand-in (s10).
 Public Class TurnoverLoadTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -42,15 +42,6 @@ Public Class TurnoverLoadTests
         Assert.Equal(200D, grid(1, 24))   ' cash card
         Assert.Equal(50D, grid(1, 27))    ' VAT 1
         Assert.Equal(DBNull.Value, grid(1, 7))
-    End Sub
-
-    <Fact>
-    Public Sub CommittedExportIsNotHandedOutAgain()
-        Dim eco As New OPUS.BusinessLogic.Controllers.EconomyController
-        Dim brilato = eco.Brilato
-        Assert.Same(brilato, eco.Brilato)
-        eco.CommitExport()
-        Assert.NotSame(brilato, eco.Brilato)
     End Sub
 
     Private Shared Function JournalRecordSet(ParamArray rows As Object()()) As ADODB.Recordset

@@ -72,15 +72,11 @@ namespace OPUS.BusinessLogic.Controllers
             return FillExportEconomyAccounts(ecoExportID, DateTime.Now, false, exportNumber);
         }
 
-        /// <summary>Stores the answer of the receiving system for a sent file (FileEcoExport.ResponseMessage).</summary>
+        /// <summary>Stores the answer of the receiving system for a sent file (FileEcoExport.ResponseMessage), as the
+        /// export's data layer does for its own files.</summary>
         public void UpdateFileEcoExportStatus(int fileEcoExportID, string responseMessage)
         {
-            var parameters = new List<SqlParameter>
-            {
-                new SqlParameter("@ResponseMessage", responseMessage ?? ""),
-                new SqlParameter("@FileEcoExportID", fileEcoExportID)
-            };
-            DatabaseFactory.ExecuteNonQuery("UPDATE FileEcoExport SET ResponseMessage = @ResponseMessage WHERE FileEcoExportID = @FileEcoExportID", null, parameters);
+            new OPUS.DataAccess.Main.dsOpusEcoExport().UpdateFileEcoExportStatus(Facade.Connection.LoginInfo.ConnectionString, fileEcoExportID, responseMessage);
         }
 
         /// <summary>Commits the open export, if any.</summary>
