@@ -20,27 +20,16 @@ namespace Rallavik.UI.Wpf.Tests
         }
 
         // The response window's status list: complete or preliminary until a final response went out, then a supplement only;
-        // a cancelled or unsent final response does not count.
+        // a cancelled, unsent or draft final response (the window's CreatedStu and CancellationSent among them) does not count.
         [Fact]
         public void A_patient_with_a_sent_final_response_may_only_get_a_supplement()
         {
             var before = RemittanceResponseController.AllowedRemittanceResponseTypes(new[] {
-                Sent("P", RemittanceResponseStatusEnum.READ), Sent("F", RemittanceResponseStatusEnum.CANCELLED), Sent("F", RemittanceResponseStatusEnum.CREATED_NOT_SEND) });
-            Assert.Equal(new[] { RemittanceResponseType.complete, RemittanceResponseType.preliminary }, before);
-            var after = RemittanceResponseController.AllowedRemittanceResponseTypes(new[] { Sent("P", RemittanceResponseStatusEnum.READ), Sent("F", RemittanceResponseStatusEnum.READ) });
-            Assert.Equal(new[] { RemittanceResponseType.supplement }, after);
-        }
-
-        // The response window saves a draft as CreatedStu, sends a new response as Created and a cancelled one ends as
-        // CancellationSent: only the sent final response closes the referral to a supplement.
-        [Fact]
-        public void The_response_windows_drafts_and_cancelled_responses_do_not_count_as_sent()
-        {
-            var drafts = RemittanceResponseController.AllowedRemittanceResponseTypes(new[] {
+                Sent("P", RemittanceResponseStatusEnum.READ), Sent("F", RemittanceResponseStatusEnum.CANCELLED), Sent("F", RemittanceResponseStatusEnum.CREATED_NOT_SEND),
                 Sent("F", RemittanceResponseStatusEnum.CreatedStu), Sent("F", RemittanceResponseStatusEnum.CancellationSent) });
-            Assert.Equal(new[] { RemittanceResponseType.complete, RemittanceResponseType.preliminary }, drafts);
-            Assert.Equal(new[] { RemittanceResponseType.supplement },
-                RemittanceResponseController.AllowedRemittanceResponseTypes(new[] { Sent("F", RemittanceResponseStatusEnum.Created) }));
+            Assert.Equal(new[] { RemittanceResponseType.complete, RemittanceResponseType.preliminary }, before);
+            var after = RemittanceResponseController.AllowedRemittanceResponseTypes(new[] { Sent("P", RemittanceResponseStatusEnum.READ), Sent("F", RemittanceResponseStatusEnum.Created) });
+            Assert.Equal(new[] { RemittanceResponseType.supplement }, after);
         }
 
         // The message centre's "booked"/"rejected" on a web booking: the receipt answers the reservation's id for its user,
