@@ -407,15 +407,15 @@ namespace OPUS.Main
         private void InsertHealthDeclarationAuditRecord(object sender, HealthDeclarationAuditRecordEventArgs e)
         {
             AuditEvent auditEventName;
-            // A new declaration logs InsertHealth, an existing one UpdateHealth. The record id is
+            // A new declaration logs InsertHealthData, an existing one UpdateHealthData. The record id is
             // HealthId and the severity is Warning.
             if (e.IsNewDeclaration)
             {
-                auditEventName = AuditEvent.InsertHealth;
+                auditEventName = AuditEvent.InsertHealthData;
             }
             else
             {
-                auditEventName = AuditEvent.UpdateHealth;
+                auditEventName = AuditEvent.UpdateHealthData;
             }
 
             _objGlobal.AuditAddRecord(null, new OpusAuditEventArgs(_objGlobal.ActiveEmployee.ActorID,

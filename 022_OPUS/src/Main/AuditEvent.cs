@@ -106,8 +106,6 @@ namespace OPUS.Main
         PrintList = 118, ExportedPatientList = 119,
         // new: 056's archive list audits a search for patients with address protection (code 6/7).
         AddressProtected = 120,
-        // 056's main window audits a health declaration saved (new or changed) under these names: the health data events.
-        InsertHealth = InsertHealthData, UpdateHealth = UpdateHealthData,
         // new: 056's main window audits an attempt to open a patient with address protection (code 6/7) without the right.
         AttemptWrongAdrProtLvl6Or7Pat = 121,
         // new: 007 Journal's file deletions and the auto-reader status change name these (the next free numbers).
