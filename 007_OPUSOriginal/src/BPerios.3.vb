@@ -510,7 +510,7 @@ PROC_ERR:
 
             ' For Denmark only, AddFMInformation receives the comment and medical treatment fields
             ' before the examination is added.
-            If OpusGlobal.Instance.App.Country = OpusCountry.opCOUNTRY_DK Then
+            If OpusGlobal.Instance.App.Country = OpusCountry.Denmark Then
                 AddFMInformation(objPerio.Comments, objPerio.MedTreat)
             End If
 

@@ -90,7 +90,7 @@ Partial Friend Class HenvNy
 
             ' FM information is added only to new referrals and only when the country is Norway.
             If _ID = 0 Then
-                If OpusGlobal.Instance.App.Country = OPUS.Main.OpusCountry.NO Then
+                If OpusGlobal.Instance.App.Country = OPUS.Main.OpusCountry.Norway Then
                     'Add FM information
                     _sfmHelper = New SfmEpicrisisHelper()
                     ' When CheckLib fails, isDirty is cleared first so the FormClosing handler

@@ -315,7 +315,7 @@ ErrorHandler:
 
         ' Sweden takes the search caption from the project resources instead of the resource
         ' string table.
-        If _opusGlobal.App.Country = OPUS.Main.OpusCountry.SE Then
+        If _opusGlobal.App.Country = OPUS.Main.OpusCountry.Sweden Then
             cmdSearch0.Text = ProjectResources.FAKTBET_SearchKID
         Else
             cmdSearch0.Text = LoadResString(4459)

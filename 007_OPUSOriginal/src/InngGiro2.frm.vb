@@ -36,7 +36,7 @@ Partial Friend Class InngGiro2
 
             ' Norway asks for the KID number; the other countries use their own payment-reference
             ' prompt. The entry is then padded and grouped to match the reference column.
-            If _opusGlobal.App.Country = OPUS.Main.OpusCountry.NO_Norway Then
+            If _opusGlobal.App.Country = OPUS.Main.OpusCountry.Norway Then
                 sSearch = InputBox(ProjectResources.FAKTBET_EnterKidNumber & ":")
             Else
                 sSearch = InputBox(LoadResString(4456) & ":")

@@ -39,7 +39,7 @@ Partial Module JOURNAL1
 
         Dim ff As String = ""
         Dim sToothSurface As String = ""
-        If OpusLang = OpusCountry.ISO3950 Then
+        If OpusLang = OpusCountry.Iceland Then
             Return FlaterISO3950(tNr, F1, F2, F3, F4, F5, newSurfaceIndex)
         Else
             'Kontroller om ny løsning for flater skal benyttes
@@ -327,7 +327,7 @@ Partial Module JOURNAL1
             Kode = 22801 Or Kode = 25200 Or Kode = 22800 Or Kode = 30102 Or Kode = 22850 Or Kode = 22200 Then
             Tannivå = 0
 
-        ElseIf OpusGlobal.Instance().App.Country = OpusCountry.Sverige Then 'Sverige
+        ElseIf OpusGlobal.Instance().App.Country = OpusCountry.Sweden Then 'Sverige
             If Kode = 28100 OrElse Kode = 26200 OrElse Kode = 28200 Then ' sverige 
                 Tannivå = 2
             Else

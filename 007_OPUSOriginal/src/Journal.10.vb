@@ -154,7 +154,7 @@ Partial Public Class Journal
                 ' true and the personal number is non-empty and numeric.
                 _checkStartTreatmentTVR2008 = False
 
-                If _opusGlobal.App.Country = OpusCountry.NO Then
+                If _opusGlobal.App.Country = OpusCountry.Norway Then
                     Dim dnpValid = False
 
                     'verify dnp validity

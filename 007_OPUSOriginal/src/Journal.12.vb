@@ -348,7 +348,7 @@ Partial Public Class Journal
         ' The e-prescription check and the cave and prescription texts apply only in Norway. The
         ' texts are fetched even when UseFM is off, through the SFM helper. Dialogues are checked
         ' with the Remittance draft type.
-        If OpusGlobal.Instance().App.Country = OPUS.Main.OpusCountry.Norge Then
+        If OpusGlobal.Instance().App.Country = OPUS.Main.OpusCountry.Norway Then
             If BusinessLogic.Const.General.UseFM Then
                 Dim prescriptions = GetEPrescriptions()
 

@@ -15,7 +15,7 @@ Partial Friend Class Reseptutskrift
             Dim GlobalX As OPUS.Global.OpusGlobal
 
             Select Case _opusDbCountry
-                Case OPUS.Main.OpusCountry.SE
+                Case OPUS.Main.OpusCountry.Sweden
                     ' uppdatera journal
                     If Trim(_prescr1.Name_Renamed) <> "" Then ' frågar om something in first prescr
                         If Trim(_prescr2.Name_Renamed) <> "" Then 'frågar om something in second also

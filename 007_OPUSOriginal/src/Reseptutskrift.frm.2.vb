@@ -9,7 +9,7 @@ Partial Friend Class Reseptutskrift
         _updatingData = True
 
         Select Case _opusDbCountry
-            Case OPUS.Main.OpusCountry.Sverige
+            Case OPUS.Main.OpusCountry.Sweden
 
                 ' The scroll value picks which of the two prescriptions is shown in the shared
                 ' fields. Any value other than 1 or 2 leaves the fields untouched.
@@ -149,7 +149,7 @@ Partial Friend Class Reseptutskrift
                 txtInstructions2.Text = _prescr2.Description
 
 
-            Case OPUS.Main.OpusCountry.England
+            Case OPUS.Main.OpusCountry.UnitedKingdom
                 If _receiptDS.State = ADODB.ObjectStateEnum.adStateOpen Then
                     If Not _receiptDS.EOF Then
                         _txtDefault_6.Text = IkkeNull(_receiptDS.Fields("SavedName").Value)
@@ -374,7 +374,7 @@ Partial Friend Class Reseptutskrift
 
             Select Case _opusDbCountry
                 ' Sweden and Finland delete through the combo box and the prescription slots.
-                Case OPUS.Main.OpusCountry.Sverige, OPUS.Main.OpusCountry.Finland
+                Case OPUS.Main.OpusCountry.Sweden, OPUS.Main.OpusCountry.Finland
                     cbIndex = cboReceipt.SelectedIndex
 
                     If Not cbIndex = -1 Then
@@ -550,7 +550,7 @@ Partial Friend Class Reseptutskrift
                         ElseIf TlfReseptOpt.Checked = True Then
                             LagResept("PHONE")
                         End If
-                    ElseIf _opusDbCountry = OPUS.Main.OpusCountry.England Then
+                    ElseIf _opusDbCountry = OPUS.Main.OpusCountry.UnitedKingdom Then
                         If VanligReseptOpt.Checked = True Then
                             LagResept("Prescription")
                         ElseIf FaxReseptOpt.Checked = True Then

@@ -994,7 +994,7 @@ Error_Renamed:
                         kundeHvorSkalIkkeVæreNavn = True
                     End If
                     If Not kundeHvorSkalIkkeVæreNavn Then _arrGrid(row, GridCons.cTil) = IkkeNull(rs.Fields("tilNavn").Value) & " " & IkkeNull(rs.Fields("tilFornavn").Value)
-                    If _opusCountry = OpusCountry.Spain AndAlso optOption.Item(7).Checked Then
+                    If _opusCountry = OpusCountry.Spanish AndAlso optOption.Item(7).Checked Then
                         _arrGrid(row, GridCons.cFra) = IkkeNull(rs.Fields("FraNavn").Value) & " " & IkkeNull(rs.Fields("FraFornavn").Value)
                     End If
                 End If

@@ -36,7 +36,7 @@ Partial Public Class frmJrLinje
         ' Validation runs only after loading, only for Swedish databases, only in compensation 67
         ' mode, and never while rows are being saved.
         If Not bLoaded Then Exit Sub
-        If OPUS.Global.OpusGlobal.Instance.App.Country <> OPUS.Main.OpusCountry.Sverige Then Exit Sub
+        If OPUS.Global.OpusGlobal.Instance.App.Country <> OPUS.Main.OpusCountry.Sweden Then Exit Sub
         If Not _isCompensation67 Then Exit Sub
         If _savingRows Then Exit Sub
 

@@ -5068,7 +5068,7 @@ Exit_Sub:
 
         ' The discount permission is read only in Norway. Elsewhere _canChangeDiscount stays False
         ' and txtDiscount is left as it is.
-        If OpusGlobal.Instance.App.Country = OpusCountry.NO Then
+        If OpusGlobal.Instance.App.Country = OpusCountry.Norway Then
             _canChangeDiscount = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Global.OPUS.Main.Entity.Take_Write_Discount, Global.OPUS.Main.Permission.Create)
             If (_canChangeDiscount = False) Then txtDiscount.ShortcutsEnabled = False
         End If

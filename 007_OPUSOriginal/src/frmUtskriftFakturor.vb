@@ -182,7 +182,7 @@ err_Renamed:
         End If
 
         'fix sveafinans
-        If _opusGlobal.App.Country = OpusCountry.SE Then
+        If _opusGlobal.App.Country = OpusCountry.Sweden Then
             Dim svea As Object = New SveaFinansController()
 
             If svea.IsSveaFinansExportEnabled Then

@@ -383,7 +383,7 @@ namespace OPUS.UI.Main
             Binding bindAlternativeID = new Binding("Text", _dsActor, tableName + ".AlternativeID");
             // For Norway the number is shown zero-padded to six digits, e.g. 1234 is displayed as
             // "001234", and input is limited to six characters.
-            if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.NO)
+            if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.Norway)
             {
                 bindAlternativeID.FormatString = "000000";
                 bindAlternativeID.FormattingEnabled = true;
@@ -407,7 +407,7 @@ namespace OPUS.UI.Main
                 setOptPeriodStart();
                 setInvoiceExportType();
                 setChkDemandSpecialCondition();
-                if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.SE)
+                if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
                 {
                     // For Sweden, a null value displays as unchecked (null value 0) and is only
                     // written back on validation.
@@ -600,7 +600,7 @@ namespace OPUS.UI.Main
                 // is used below to initialise the communication party with the ID the save
                 // returns.
                 int actorID = (int)((DataRowView)bmActor.Current)["ActorID"];
-                if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.SE)
+                if (OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
                 {
                     // For Sweden, nulls in these two flags are filled from the checkboxes so the
                     // saved row never holds null for them.

@@ -177,7 +177,7 @@ namespace OPUS.UI.Main
         private bool IsFunctionBlockedByCountry(string function)
         {
             OpusCountry country = OpusGlobal.Instance().App.Country;
-            if (country == OpusCountry.SE)
+            if (country == OpusCountry.Sweden)
             {
                 if (FunctionExistsInList(_onlyNorwegianFunction, function))
                 {

@@ -268,7 +268,7 @@ namespace OPUS.UI.Main
         private bool ValidateData()
         {
             // The non-negative hygiene amount rule is skipped for Finland.
-            if (OpusGlobal.Instance().App.Country != OpusCountry.FI)
+            if (OpusGlobal.Instance().App.Country != OpusCountry.Finland)
             {
                 double autoGenAmount;
                 // A failed parse leaves 0, which passes; only text that parses to a negative

@@ -566,7 +566,7 @@ namespace OPUS.UI.Main
                 string reason = "";
 
                 bool changeSSN = false;
-                if (global.App.Country == OpusCountry.NO)
+                if (global.App.Country == OpusCountry.Norway)
                 {
                     changeSSN = global.Permission.HasAccess(Entity.SSNSE, Permission.Change);
                 }
@@ -717,7 +717,7 @@ namespace OPUS.UI.Main
         private bool CanSendSectraMessage()
         {
             OpusGlobal global = OpusGlobal.Instance();
-            if (global.App.Country == OpusCountry.NO && global.App.MinorType == MinorApplicationType.DentalCare)
+            if (global.App.Country == OpusCountry.Norway && global.App.MinorType == MinorApplicationType.DentalCare)
             {
                 Helper.RadiographicRequest request = new Helper.RadiographicRequest();
 

@@ -39,7 +39,7 @@ namespace OPUS.UI.Main
                     txtCity.Text = OPUS.General.Functions.NotDBNullString(dr["City"]);
                     // Parental responsibility is only shown for Norway; elsewhere the box keeps
                     // whatever it held before.
-                    if (_opusGlb.App.Country == OpusCountry.NO)
+                    if (_opusGlb.App.Country == OpusCountry.Norway)
                     {
                         var parentalResponsibility = OPUS.General.Functions.NotDBNullInt(dr["ParentalResponsibilityType"]);
                         txtParentalResponsibility.Text = PatientUIBase.GetStringParentalResponsibilityType(parentalResponsibility);
@@ -171,7 +171,7 @@ namespace OPUS.UI.Main
                     txtG1Home.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian1PhoneHome"]);
                     txtG1Mobile.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian1PhoneMobile"]);
                     txtG1Email.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian1Email"]);
-                    if (_opusGlb.App.Country == OpusCountry.NO)
+                    if (_opusGlb.App.Country == OpusCountry.Norway)
                     {
                         // For Norway the group title shows the guardian's parent role when both
                         // role and responsibility are stored, otherwise the default caption.
@@ -200,7 +200,7 @@ namespace OPUS.UI.Main
                     txtG2Home.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian2PhoneHome"]);
                     txtG2Mobile.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian2PhoneMobile"]);
                     txtG2Email.Text = OPUS.General.Functions.NotDBNullString(dr["Guardian2Email"]);
-                    if (_opusGlb.App.Country == OpusCountry.NO)
+                    if (_opusGlb.App.Country == OpusCountry.Norway)
                     {
                         grpGuardian2.Text = GetGuardianCaption(Resources.frmPatientBase_opusLabel6_Text,
                                                                dr["Guardian2ParentRole"],

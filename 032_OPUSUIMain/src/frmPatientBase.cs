@@ -485,7 +485,7 @@ namespace OPUS.UI.Main
                 lblCompanyName.Text = OPUS.UI.Main.Properties.Resources.frmPatientBase_lblOccupation_Text + ":";
                 // For a Swedish installation running a Swedish UI, the label text is fixed here
                 // and replaces the resource text.
-                if (OpusGlobal.Instance().App.Country == OpusCountry.SE && CultureInfo.CurrentUICulture.TwoLetterISOLanguageName.ToLower().Equals("sv"))
+                if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden && CultureInfo.CurrentUICulture.TwoLetterISOLanguageName.ToLower().Equals("sv"))
                     lblCompanyName.Text = "Yrke:";
 
                 // Foreign identity

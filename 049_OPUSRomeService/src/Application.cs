@@ -211,7 +211,7 @@ namespace OPUS.Rome.Service
                 // An internal install gives 4 regardless of country or major type.
                 if (this.App.Internal )
                     vUtg1 = 4;
-                else if (this.App.Country == OpusCountry.NO)
+                else if (this.App.Country == OpusCountry.Norway)
                 {
                     // For NO and UK a major type other than V1 or V2 leaves the code at 0. Every
                     // country not listed falls through to 10.
@@ -220,14 +220,14 @@ namespace OPUS.Rome.Service
                     else if (this.App.MajorType == MajorApplicationType.V2)
                         vUtg1 = 2;
                 }
-                else if (App.Country == OpusCountry.UK)
+                else if (App.Country == OpusCountry.UnitedKingdom)
                 {
                     if (this.App.MajorType == MajorApplicationType.V1)
                         vUtg1 = 5;
                     else if (this.App.MajorType == MajorApplicationType.V2)
                         vUtg1 = 6;
                 }
-                else if (this.App.Country == OpusCountry.FI)
+                else if (this.App.Country == OpusCountry.Finland)
                     vUtg1 = 7;
                 else if (this.App.Country == OpusCountry.IN)
                     vUtg1 = 8;

@@ -854,7 +854,7 @@ namespace OPUS.UI.Scheduler
             // read type 101, using the business ID only when company-specific texts are enabled
             // and 0 otherwise.
             if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.Opus && 
-                OpusGlobal.Instance().App.Country == OpusCountry.dk)
+                OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
             {
                 dst = OpusGlobal.Instance().MainWebService.GetReportTexts(OpusGlobal.Instance().ActiveBusiness.BLID, 100);
             }

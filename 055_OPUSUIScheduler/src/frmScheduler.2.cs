@@ -721,7 +721,7 @@ namespace OPUS.UI.Scheduler
 			// load texts for their own business license. Everyone else loads the shared set stored
 			// under license 0.
 			if (OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts || (((OpusGlobal.Instance().App.MinorType == MinorApplicationType.Dalnovik) &&
-																											((OpusGlobal.Instance().App.Country == OpusCountry.DK)))))
+																											((OpusGlobal.Instance().App.Country == OpusCountry.Denmark)))))
 			{
 				dsCompanyDS = OpusGlobal.Instance().MainWebService.GetReportTexts((int)bussinesDS.Tables[0].Rows[0]["BusinessLicenseID"], 101);
 			}

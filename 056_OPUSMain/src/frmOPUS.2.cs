@@ -541,7 +541,7 @@ namespace OPUS.Main
 
             // The country dependent menu control list (printout texts)
             if (OPUS.Global.OpusGlobal.Instance().App.MinorType == MinorApplicationType.FullOPUS 
-                && OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.NO)
+                && OPUS.Global.OpusGlobal.Instance().App.Country == OpusCountry.Norway)
             {
                 // In the full edition for Norway, the printout texts menu is enabled outright,
                 // with no rights area or level attached here. Any user of that installation can

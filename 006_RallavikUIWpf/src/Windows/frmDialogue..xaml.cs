@@ -71,7 +71,7 @@ namespace Rallavik.UI.Wpf.Windows
 
             // Prescription merging runs only for Norwegian installations and only after the base
             // bind has loaded _dc.Dialogue, which both merge paths read.
-            if (OpusGlobal.Instance().App.Country == OpusCountry.NO)
+            if (OpusGlobal.Instance().App.Country == OpusCountry.Norway)
             {
                 // Update mode opened from the journal with FM enabled uses the FM texts already on
                 // e. Other New or Update openings fetch fresh texts from the SFM library into e

@@ -23,8 +23,8 @@ namespace OPUS.Global
 		private OPUS.Main.OpusModulesKASTAS _appModules;
 		private OPUS.Main.OpusBuild _dbBuild = OPUS.Main.OpusBuild.BasicBuild;
 		private OPUS.Main.OpusBuild _appBuild = OPUS.Main.OpusBuild.BasicBuild;
-		private OPUS.Main.OpusCountry _appCountry = OPUS.Main.OpusCountry.SE;
-		private OPUS.Main.OpusCountry _appLanguage = OPUS.Main.OpusCountry.SE;
+		private OPUS.Main.OpusCountry _appCountry = OPUS.Main.OpusCountry.Sweden;
+		private OPUS.Main.OpusCountry _appLanguage = OPUS.Main.OpusCountry.Sweden;
 		private string _licenseUICulture = "";
 		private string _licenseCulture = "";
 
@@ -335,11 +335,11 @@ namespace OPUS.Global
 			// back to SE.
 			_appCountry			= (OPUS.Main.OpusCountry)groupSetting[1].ValueToInt16();
 			if( _appCountry == (OPUS.Main.OpusCountry)Int16.MaxValue)
-				_appCountry			= OPUS.Main.OpusCountry.SE;
+				_appCountry			= OPUS.Main.OpusCountry.Sweden;
 			// Setting 7 is the language; 0 means unset and falls back to SE.
 			_appLanguage	= (OPUS.Main.OpusCountry)groupSetting[7].ValueToInt16();
 			if (_appLanguage == 0)
-				_appLanguage = OPUS.Main.OpusCountry.SE;
+				_appLanguage = OPUS.Main.OpusCountry.Sweden;
 			_appInternal		= Convert.ToBoolean(groupSetting[2].ValueToInt16());
 			// The build is derived from the country, so the country must be read first. Internal
 			// installations also get the BrightPensionBuild flag.

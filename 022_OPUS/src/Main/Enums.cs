@@ -186,7 +186,6 @@ namespace OPUS.Main
         Finland = 0x0020,
         Iceland = 0x0040,
         General = 0x7FFF,
-        SE = Sweden,
         UnitedKingdom = 0x0080,
         // Names that 068's frmDatabaseManager leaves out of its country list: no country and all countries.
         Undefined = None,
@@ -194,31 +193,14 @@ namespace OPUS.Main
         // The country 053's DB tool sets for itself; the first commit gives it no value: a new bit that no OpusBuild
         // member holds (GetBuild gives Default).
         US = 0x400000,
-        // Short names that 049's Application (and 006, 032, 055) read: the same countries.
-        NO = Norway,
-        UK = UnitedKingdom,
-        FI = Finland,
-        // 055's appointment card reads Denmark by its short name.
-        DK = Denmark,
         // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
         // that no OpusBuild flag uses.
         IN = 0x800000,
         RU = 0x1000000,
-        // Names that 007's UpgradeSupport and BPerios use: Sverige and opCOUNTRY_DK are Sweden and Denmark; Holland
-        // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
-        Sverige = Sweden,
-        opCOUNTRY_DK = Denmark,
+        // Holland (language code 4 in 007's UpgradeSupport.OpusLang) has no value in the first commit: new bit.
         Holland = 0x2000000,
-        // 007's InngGiro2 reads Norway under this name.
-        NO_Norway = Norway,
-        // 007's JOURNAL1.Flater writes tooth surfaces after ISO 3950 in this country (as Iceland's Sjukra claims and
-        // rptIsFaktura do); it compares UpgradeSupport.OpusLang with it, which gives Iceland no index of its own in this
-        // version, so the other branch runs.
-        ISO3950 = Iceland,
-        // Read by 007's Reseptutskrift (the prescription layouts per country): England and NotDefined are the United
-        // Kingdom and no country; Estonia, Germany, Bosnia and Herzegovina and Wuestenrot have no value in the first
-        // commit: new bits that no OpusBuild flag uses.
-        England = UnitedKingdom,
+        // Read by 007's Reseptutskrift (the prescription layouts per country): NotDefined is no country; Estonia, Germany,
+        // Bosnia and Herzegovina and Wuestenrot have no value in the first commit: new bits that no OpusBuild flag uses.
         NotDefined = None,
         Estonia = 0x4000000,
         Germany = 0x8000000,
@@ -236,21 +218,15 @@ namespace OPUS.Main
         // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
         // value in the first commit: new bit that no OpusBuild flag uses.
         Azerbadjan = 0x20000,
-        // 055's frmBooking.
-        dk = Denmark,
         // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no value in the first commit: new,
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
-        // 007's frmHenvList: the Spanish installations (Spanish above).
-        Spain = Spanish,
         // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no value in the first
         // commit: a new bit, free among the countries.
         Qatar = 0x80000,
         // 056's main window shows the e-prescription menus of this country; no value in the first commit: new bit that no
         // OpusBuild flag uses.
         Italy = 0x40000,
-        // 007's Journal (s8) reads Norway by its Norwegian name.
-        Norge = Norway,
         // 032's RecordTextData (another version) orders the tooth events otherwise in Portugal; no value in the first
         // commit: a new bit that no other country or OpusBuild flag uses.
         Portugal = 0x100000

@@ -240,7 +240,7 @@ namespace OpusArrivalRegister {
             // /
             // / Set Swedish representation of number and date etc.
             // /
-            cultureSE = OPUS.General.Functions.GetCultureInfo(OPUS.Main.OpusCountry.SE);
+            cultureSE = OPUS.General.Functions.GetCultureInfo(OPUS.Main.OpusCountry.Sweden);
             // Both UI and formatting cultures are set so that resource lookup and number and date
             // parsing all follow Swedish conventions on this thread.
             System.Threading.Thread.CurrentThread.CurrentUICulture = cultureSE;

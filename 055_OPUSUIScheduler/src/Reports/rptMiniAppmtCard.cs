@@ -175,9 +175,9 @@ namespace OPUS.UI.Scheduler.Reports
 
             // Denmark and Norway also print the year, and Norway puts a period after the day
             // number; everyone else gets only day name, day and month.
-            if (OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.DK)
+            if (OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.Denmark)
                 formatD = " MMMM yyyy";
-            else if (OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.NO)
+            else if (OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.Norway)
                 formatD = ". MMMM yyyy";
 
             _appointmentDate = start.ToString("dddd d" + formatD) + " "

@@ -169,7 +169,7 @@ namespace OPUS.UI.Scheduler.Reports
             // business's own header and message. The text row whose RID matches the business
             // license id is preferred, and the first row is used when there is no match. This runs
             // last so it overrides orgHeader and orgMessage set above.
-            if ((OpusGlobal.Instance().App.MinorType == MinorApplicationType.DentalPro) && (OpusGlobal.Instance().App.Country == OpusCountry.NO) && (actorID != OpusGlobal.Instance().ActiveBusiness.ActorID))
+            if ((OpusGlobal.Instance().App.MinorType == MinorApplicationType.DentalPro) && (OpusGlobal.Instance().App.Country == OpusCountry.Norway) && (actorID != OpusGlobal.Instance().ActiveBusiness.ActorID))
             {
                 DataSet other = OpusGlobal.Instance().MainWebService.GetBusinessByID(actorID);
                 DataSet reportTexts = OpusGlobal.Instance().MainWebService.GetReportTexts((int)other.Tables[0].Rows[0]["BusinessLicenseID"], 100);
@@ -728,11 +728,11 @@ namespace OPUS.UI.Scheduler.Reports
                 // The default pattern is "dddd d MMMM". Denmark adds the year, and Norway uses
                 // "dddd d. MMMM yyyy". The time is appended in the culture's short time format.
                 string restOfDateString = " MMMM";
-                if (OpusGlobal.Instance().App.Country == OpusCountry.DK)
+                if (OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
                 {
                     restOfDateString = " MMMM yyyy";
                 }
-                else if (OpusGlobal.Instance().App.Country == OpusCountry.NO)
+                else if (OpusGlobal.Instance().App.Country == OpusCountry.Norway)
                 {
                     restOfDateString = ". MMMM yyyy";
                 }

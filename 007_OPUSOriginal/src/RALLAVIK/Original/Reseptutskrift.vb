@@ -66,7 +66,7 @@ Partial Friend Class Reseptutskrift
             Dim objNORRpt As New rptResept
             Dim objNORRpt2 As New rptResept2
             Select Case _opusDbCountry
-                Case OPUS.Main.OpusCountry.Sverige
+                Case OPUS.Main.OpusCountry.Sweden
                     'Svensk Resept
                     With objRpt
                         SetupPrescription(objRpt, 0)
