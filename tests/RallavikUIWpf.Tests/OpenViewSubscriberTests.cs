@@ -70,6 +70,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
                 { typeof(OpenDistrictEventArgs), new[] { "Rallavik.UI.Wpf.View.DistrictView", "Rallavik.UI.Wpf.ViewModel.DistrictViewModel" } },
+                { typeof(OpenBusinessDimensionsEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessDimensionsView", "Rallavik.UI.Wpf.ViewModel.BusinessDimensionsViewModel" } },
                 { typeof(OpenBusinessResourceEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessResourceView", "Rallavik.UI.Wpf.ViewModel.BusinessResourceViewModel" } },
                 { typeof(OpenEprescriptionNorwayEventArgs), new[] { "Rallavik.UI.Wpf.View.EprescriptionNorwayView", "Rallavik.UI.Wpf.ViewModel.EprescriptionNorwayViewModel" } },
                 { typeof(OpenDeviationEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationView", "Rallavik.UI.Wpf.ViewModel.DeviationViewModel" } },

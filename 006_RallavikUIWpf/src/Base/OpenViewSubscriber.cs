@@ -26,6 +26,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenActivityAuditEventArgs), new[] { "Windows.frmActivityAudit" } },
             // The view model creates, shows and closes its own view (BookingModelAndPreblockListView).
             { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "ViewModel.BookingModelAndPreblockListViewModel" } },
+            // 056's Options menu: the active business's dimensions.
+            { typeof(OpenBusinessDimensionsEventArgs), new[] { "View.BusinessDimensionsView", "ViewModel.BusinessDimensionsViewModel" } },
             { typeof(OpenBusinessResourceEventArgs), new[] { "View.BusinessResourceView", "ViewModel.BusinessResourceViewModel" } },
             { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
             { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
