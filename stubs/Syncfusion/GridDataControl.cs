@@ -289,4 +289,10 @@ namespace Syncfusion.Windows.Data
         string Name { get; set; }
         string MappingName { get; set; }
     }
+
+    /// <summary>A custom summary: the function that fills the summary's property named by the descriptor from the items (006's CustomAggregate).</summary>
+    public interface ISummaryAggregate
+    {
+        System.Action<System.Collections.IEnumerable, string, System.ComponentModel.PropertyDescriptor> CalculateAggregateFunc();
+    }
 }
