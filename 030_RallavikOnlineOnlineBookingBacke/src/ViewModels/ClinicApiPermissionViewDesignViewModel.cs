@@ -29,7 +29,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
                 new List<ClinicSetting>()
                 {
                     new ClinicSetting(477, SettingType.Optin) ,
-                    new ClinicSetting(477, SettingType.OptinStartupDate),                 
+                    new ClinicSetting(477, SettingType.OptinStartUpDate),                 
                 })
             {
 
@@ -46,7 +46,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
                 new List<ClinicSetting>()
                 {
                     new ClinicSetting(478, SettingType.Optin) ,
-                    new ClinicSetting(478, SettingType.OptinStartupDate), 
+                    new ClinicSetting(478, SettingType.OptinStartUpDate), 
                 })
             {
 
@@ -63,7 +63,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
                 new List<ClinicSetting>()
                 {
                     new ClinicSetting(479, SettingType.Optin) ,
-                     new ClinicSetting(479, SettingType.OptinStartupDate), 
+                     new ClinicSetting(479, SettingType.OptinStartUpDate), 
                 }),
 
         };       

@@ -20,13 +20,6 @@ namespace Rallavik.Online.OnlineBooking.Enums
         RegisterSettlements,
         BookingsApi,
         OptinApi,
-        OnlineBooking,
-        /// <summary>
-        /// Token permissions the permission view's designer sample data (030) shows; no file gives their
-        /// numbers: the next free values, stored by name like the others.
-        /// </summary>
-        DoctorToken,
-        CertificateToken,
-        LinktousToken
+        OnlineBooking
     }
 }

@@ -6,10 +6,6 @@ namespace Rallavik.Online.OnlineBooking.Enums
         /// Numbering starts at 1, so 0 is not a valid member.
         /// </summary>
         ProfilePicture = 1,
-        Title = 2,
-        /// <summary>
-        /// No consent given (the consent view's designer sample data, 030); no file gives its number: the next free value.
-        /// </summary>
-        NoConsent = 3
+        Title = 2
     }
 }

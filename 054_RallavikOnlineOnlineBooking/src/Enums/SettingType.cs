@@ -14,10 +14,6 @@ namespace Rallavik.Online.OnlineBooking.Enums
 		/// Opt-in display settings the clinic permission repository defaults; their ids are not in the first commit.
 		/// </summary>
 		ShowWaitingList = 419,
-		ShowOnlyIntakeForm = 420,
-		/// <summary>
-		/// The opt-in setting the permission view's designer sample data (030) shows; no file gives its id: the next free value.
-		/// </summary>
-		Optin = 421
+		ShowOnlyIntakeForm = 420
 	}
 }

@@ -1,7 +1,5 @@
 using System;
-using System.Collections.Generic;
 using System.Runtime.Serialization;
-using Rallavik.Online.OnlineBooking.Enums;
 
 namespace Rallavik.Online.OnlineBooking.Model
 {
@@ -35,8 +33,6 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 8)] public int MaxConcurrentWebBookingsPerResource { get; set; } = 1;
         [DataMember(Order = 9)] public int MaxConcurrentWebBookingsPerTimePeriod { get; set; } = 1;
         [DataMember(Order = 10)] public bool? Active { get; set; } = true;
-        /// <summary>The personal data (picture, title) the clinician consents to show.</summary>
-        [DataMember(Order = 11)] public List<ClinicianPersonalDataType> ClinicianPersonalDataConsents { get; set; }
 
         /// <summary>First and last name.</summary>
         public string Name => $"{FirstName} {LastName}".Trim();
