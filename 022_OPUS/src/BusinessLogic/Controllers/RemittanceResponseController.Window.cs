@@ -165,32 +165,35 @@ namespace OPUS.BusinessLogic.Controllers
         }
 
         /// <summary>
-        /// The patient's diagnoses (codes 2000-2300) in the journal since the referral, by date.
+        /// The patient's diagnoses in the journal since the referral, by date: rows whose treatment code is of the diagnosis
+        /// kind (TreatmentCode.Type, as 070's predefined codes set it).
         /// </summary>
         public DataSet GetDiagnosisFromRecordsByActorID(int recordID, int patientActorID, string fromDate)
         {
-            return RecordsSince("Kode BETWEEN 2000 AND 2300", recordID, patientActorID, fromDate);
+            return RecordsSince(OPUS.Main.eTreatmentCodeType.DiagnosisTreatment, recordID, patientActorID, fromDate);
         }
 
         /// <summary>
-        /// The patient's treatments (codes 10000-30000 but the messages' 22000-22999) in the journal since the referral.
+        /// The patient's treatments in the journal since the referral: rows whose treatment code is of the completed-treatment
+        /// kind.
         /// </summary>
         public DataSet GetTreatmentsFromRecordsByActorID(int recordID, int patientActorID, string fromDate)
         {
-            return RecordsSince("Kode BETWEEN 10000 AND 30000 AND NOT Kode BETWEEN 22000 AND 22999", recordID, patientActorID, fromDate);
+            return RecordsSince(OPUS.Main.eTreatmentCodeType.CompletedTreatment, recordID, patientActorID, fromDate);
         }
 
-        private static DataSet RecordsSince(string codes, int recordID, int patientActorID, string fromDate)
+        private static DataSet RecordsSince(OPUS.Main.eTreatmentCodeType codeType, int recordID, int patientActorID, string fromDate)
         {
             var parameters = new List<SqlParameter>
             {
                 new SqlParameter("@PID", patientActorID),
                 new SqlParameter("@ID", recordID),
-                new SqlParameter("@FromDate", DateTime.Parse(fromDate, System.Globalization.CultureInfo.InvariantCulture))
+                new SqlParameter("@FromDate", DateTime.Parse(fromDate, System.Globalization.CultureInfo.InvariantCulture)),
+                new SqlParameter("@Type", (int)codeType)
             };
             return DatabaseFactory.ExecuteDataSet(
                 "SELECT Dato, Kode, Tekst, Tann, FL1, FL2, FL3, FL4, FL5 FROM Journal WHERE PID = @PID AND ID <> @ID AND Skjult = 0 AND Dato >= @FromDate AND " +
-                codes + " ORDER BY Dato, Kode", null, parameters);
+                "Kode IN (SELECT TreatmentCodeID FROM TreatmentCode WHERE [Type] = @Type) ORDER BY Dato, Kode", null, parameters);
         }
     }
 }
