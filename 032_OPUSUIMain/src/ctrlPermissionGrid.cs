@@ -326,7 +326,7 @@ namespace OPUS.UI.Main
 
 				// Default Permission
 				bool defPerm = false;
-				if ((short)prvRow["DefaultPermission"] == (int)PermissionType.Ok)
+				if ((short)prvRow["DefaultPermission"] == (int)Permission.Yes)
 				{
 					defPerm = true;
 				}
@@ -365,7 +365,7 @@ namespace OPUS.UI.Main
 						{
 							// Permission is read as a short, so the cell must hold an Int16;
 							// anything other than Ok shows as unticked.
-							if ((short)dr["Permission"] == (int)PermissionType.Ok)
+							if ((short)dr["Permission"] == (int)Permission.Yes)
 							{
 								drv[dr["PermissionEntity_ID"].ToString()] = true;
 							}
@@ -449,7 +449,7 @@ namespace OPUS.UI.Main
 
 				// Default Permission
 				bool defPerm = false;
-				if ((short)prvRow["DefaultPermission"] == (int)PermissionType.Ok)
+				if ((short)prvRow["DefaultPermission"] == (int)Permission.Yes)
 				{
 					defPerm = true;
 				}
@@ -493,21 +493,21 @@ namespace OPUS.UI.Main
 						DataRowView drv = dv[foundIndex];
 						try
 						{
-							if ((short)dr["Permission"] == (int)PermissionType.Ok)
+							if ((short)dr["Permission"] == (int)Permission.Yes)
 							{
 								drv[dr["PermissionEntity_ID"].ToString()] = true;
 								// Only granted rows count, so each counter is the number of
 								// employees holding that write right; with three ticks for
 								// OrthodontistWrite the box shows 3.
-								if ((int)dr["PermissionEntity_ID"] == (int)PermissionEntity.CertificateDentalSurgeonWrite)
+								if ((int)dr["PermissionEntity_ID"] == (int)Entity.Certificate)
 								{
 									certificate++;
 								}
-								else if ((int)dr["PermissionEntity_ID"] == (int)PermissionEntity.DentalSurgeonWrite)
+								else if ((int)dr["PermissionEntity_ID"] == (int)Entity.OTandlaege)
 								{
 									dentalSurgeon++;
 								}
-								else if ((int)dr["PermissionEntity_ID"] == (int)PermissionEntity.OrthodontistWrite)
+								else if ((int)dr["PermissionEntity_ID"] == (int)Entity.OOrtho)
 								{
 									orthodontist++;
 								}
@@ -609,7 +609,7 @@ namespace OPUS.UI.Main
 
 				// Default Permission
 				bool defPerm = false;
-				if ((short)prvRow["DefaultPermission"] == (int)PermissionType.Ok)
+				if ((short)prvRow["DefaultPermission"] == (int)Permission.Yes)
 				{
 					defPerm = true;
 				}
@@ -636,7 +636,7 @@ namespace OPUS.UI.Main
 						DataRowView drv = dv[foundIndex];
 						try
 						{
-							if ((short)dr["Permission"] == (int)PermissionType.Ok)
+							if ((short)dr["Permission"] == (int)Permission.Yes)
 							{
 								drv[dr["PermissionEntity_ID"].ToString()] = true;
 							}
@@ -703,7 +703,7 @@ namespace OPUS.UI.Main
 									dr["Application_ID"] = licenseId;
 									if (newValue)
 									{
-										dr["Permission"] = (short)PermissionType.Ok;
+										dr["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -725,7 +725,7 @@ namespace OPUS.UI.Main
 									newRow["Application_ID"] = licenseId;
 									if (newValue)
 									{
-										newRow["Permission"] = (short)PermissionType.Ok;
+										newRow["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -760,7 +760,7 @@ namespace OPUS.UI.Main
 									dr["Business_ID"] = businessIntID;
 									if (newValue)
 									{
-										dr["Permission"] = (short)PermissionType.Ok;
+										dr["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -775,7 +775,7 @@ namespace OPUS.UI.Main
 									newRow["Business_ID"] = businessIntID;
 									if (newValue)
 									{
-										newRow["Permission"] = (short)PermissionType.Ok;
+										newRow["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -806,7 +806,7 @@ namespace OPUS.UI.Main
 									dr["Employee_ID"] = employeeIntID;
 									if (newValue)
 									{
-										dr["Permission"] = (short)PermissionType.Ok;
+										dr["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -821,7 +821,7 @@ namespace OPUS.UI.Main
 									newRow["Employee_ID"] = employeeIntID;
 									if (newValue)
 									{
-										newRow["Permission"] = (short)PermissionType.Ok;
+										newRow["Permission"] = (short)Permission.Yes;
 									}
 									else
 									{
@@ -842,19 +842,19 @@ namespace OPUS.UI.Main
 									zaehler = -1;
 								}
 							
-								if (intID == (int)PermissionEntity.CertificateDentalSurgeonWrite)
+								if (intID == (int)Entity.Certificate)
 								{
 									// When the text is not a number TryParse leaves current at 0,
 									// so the box restarts from plus or minus one.
 									int.TryParse(txtCertificate.Text, out current);
 									txtCertificate.Text = (current + zaehler).ToString();						
 								}
-								else if (intID == (int)PermissionEntity.DentalSurgeonWrite)
+								else if (intID == (int)Entity.OTandlaege)
 								{
 									int.TryParse(txtDentalSurgeon.Text, out current);
 									txtDentalSurgeon.Text = (current + zaehler).ToString();						
 								}
-								else if (intID == (int)PermissionEntity.OrthodontistWrite)
+								else if (intID == (int)Entity.OOrtho)
 								{
 									int.TryParse(txtOrthodontist.Text, out current);
 									txtOrthodontist.Text = (current + zaehler).ToString();						

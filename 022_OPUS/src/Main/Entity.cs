@@ -901,6 +901,9 @@ namespace OPUS.Main
         BusinessLicense = 1568,
         // 032's frmExternalService (s9) licenses the dental-care web service's tab by this right; no seed registers it: new,
         // the next free number.
-        DentalpleieWeb = 1540
+        DentalpleieWeb = 1540,
+        // 032's licence profile window (frmLicenseProfile) ties its save, create-licence and import buttons to this
+        // entity; no seed or upgrade step registers it: new, the next free number.
+        LicenseProfile = 1541
     }
 }

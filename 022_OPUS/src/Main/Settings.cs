@@ -446,7 +446,10 @@ namespace OPUS.Main
         // the letter template) in this group: 070's OpusDBPredef seeds them as group 13000, codes 0-8.
         PrintRecallCard = 13000,
         // 007's payment survey (frmPaymentView) reads what is checked from this group: 070 seeds its setting as group 9000.
-        AccountFrmSettings = 9000
+        AccountFrmSettings = 9000,
+        // 032's licence profile window reads the licence settings (country, internal, major, minor, economy, demo ...,
+        // its codes 1-9) from this group: 070's OpusDBPredef seeds them as group 1000.
+        LicenseSettings = 1000
     }
 
     [Serializable]
