@@ -281,6 +281,7 @@ namespace OPUS.Main
             SetUp(this.menuInternal, "menuInternal", "Internal");
             this.menuInternal.Visible = false;
             SetUp(this.LicenseProfile, "LicenseProfile", "License profile");
+            this.LicenseProfile.Click += new EventHandler(this.LicenseProfile_Click);
 
             // menuHelp
             this.menuHelp.DropDownItems.AddRange(new ToolStripItem[] {

@@ -1310,7 +1310,7 @@ namespace OPUS.WebService
             return mainFacade.checkActorPassword(actorID, pwd);
         }
 
-        public System.Data.DataSet GetSettingDynamicBySettingGroup(int settingGroup)
+        public virtual System.Data.DataSet GetSettingDynamicBySettingGroup(int settingGroup)
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
