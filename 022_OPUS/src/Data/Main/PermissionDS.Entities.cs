@@ -128,7 +128,7 @@ namespace OPUS.Data.Main
                 Columns.Add("PermissionOwnerType", typeof(int));
                 Columns.Add("PermissionCode", typeof(int));
                 Columns.Add("SortOrder", typeof(int));
-                Columns.Add("DefaultPermission", typeof(int));
+                Columns.Add("DefaultPermission", typeof(short));   // ctrlPermissionGrid reads it as a short (smallint)
             }
 
             protected override DataTable CreateInstance() { return new PermissionViewDataTable(); }
