@@ -97,7 +97,7 @@ Public Class rptFFaktura
         If opEnumInvoiceType = modFaktura.EnumInvoiceType.opEnumReminder Then
             cmd.CommandText = "SELECT Dato, NULL AS Tann, NULL AS Surface, NULL AS TakstID, NULL AS BehTid, '' AS Tekst, RestBel AS Hon FROM Betaling WHERE ID = ?"
         Else
-            cmd.CommandText = "SELECT Dato, Tann, Surface, TakstID, BehTid, Tekst, Hon FROM Journal WHERE Kode <> 22000 AND FaktID = ? ORDER BY Dato"
+            cmd.CommandText = "SELECT Dato, Tann, Surface, TakstID, TidsDebTid AS BehTid, Tekst, Hon FROM Journal WHERE Kode <> 22000 AND FaktID = ? ORDER BY Dato"
         End If
         cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, lngInvoiceID))
         _rs = cmd.Execute()
