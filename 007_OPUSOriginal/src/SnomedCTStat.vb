@@ -25,7 +25,7 @@ Public Class SnomedCTStat
         If Not settings.ContainsKey(0) OrElse Not settings(0).ValueToBool() Then Exit Sub
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = _connection
-        cmd.CommandText = "SELECT ID, PID, Kode, Tann, Flate, Status, Dato FROM Journal WHERE ID = ?"
+        cmd.CommandText = "SELECT ID, PID, Kode, Tann, Surface AS Flate, Status, Dato FROM Journal WHERE ID = ?"
         cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , journalID))
         Dim rs As ADODB.Recordset = cmd.Execute()
         If rs.EOF Then
