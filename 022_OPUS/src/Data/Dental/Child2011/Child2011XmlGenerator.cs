@@ -57,7 +57,7 @@ namespace OPUS.Data.Dental.Child2011
             try
             {
                 List<SqlParameter> parameters = new List<SqlParameter> { new SqlParameter("@ServiceID", (int)ExternalServiceImplemenatation.ExternalServiceTypeID.Child2011) };
-                DataSet settings = DatabaseFactory.ExecuteDataSet("SELECT URL, Password FROM ExternalService WHERE ServiceID = @ServiceID", null, parameters);
+                DataSet settings = DatabaseFactory.ExecuteDataSet("SELECT URL, Password FROM ExternalService INNER JOIN RegExternalService ON ExternalService.ExternalServiceGUID = RegExternalService.ExternalService_GUID WHERE ServiceID = @ServiceID", null, parameters);
                 if (settings.Tables.Count == 0 || settings.Tables[0].Rows.Count == 0) return false;
                 DataRow row = settings.Tables[0].Rows[0];
                 ChannelFactory<OPUS.BusinessLogic.ServiceChild2011.IService> factory = new ChannelFactory<OPUS.BusinessLogic.ServiceChild2011.IService>(new BasicHttpBinding(), new EndpointAddress(Convert.ToString(row["URL"])));
