@@ -23,7 +23,7 @@ namespace OPUS.BusinessLogic.Controllers
             if (conditions.ContainsKey("BID"))
                 parameters.Add(new SqlParameter("@BID", OpusInformation.ActiveEmployee_LicenceID));
             string sql = "SELECT CAST(b.Bel AS float) AS Amount, CAST(b.Bel - b.RestBel AS float) AS PaidAmount, " +
-                         "CAST(c.CustomerNumber AS int) AS CustomerNumber, b.Dato AS RegisteredDate, " +
+                         "CAST(c.CustomerNo AS int) AS CustomerNumber, b.Dato AS RegisteredDate, " +
                          "ISNULL(ma.FirstName + ' ', '') + ISNULL(ma.LastName, '') AS CustomerName " +
                          "FROM Betaling b INNER JOIN Customer c ON b.PID = c.ActorID INNER JOIN MainActor ma ON b.PID = ma.ActorID " +
                          "WHERE b.Slettet = 0 AND b.NoX = 1 AND b.RestBel <> 0 AND b.Dato < @ToDate " +
