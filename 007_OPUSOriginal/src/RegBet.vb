@@ -128,14 +128,14 @@ Public Class RegBet
 
         If motFaktura > 0 Then
             Dim jrID As Integer = NyBetalingslinje(tekst, kode, motFaktura, ID, kvittNr, False)
-            If catID > 0 Then sqlExecute("UPDATE CAT SET RefID=" & jrID & " WHERE ID=" & catID, 0, True)
+            If catID > 0 Then Kjor(AdoCon, "UPDATE CAT SET RefID = ? WHERE ID = ?", jrID, catID)
             DivideOpusPayment(GetAutoReadSettings(), jrID, -motFaktura, kode, jrID, ID, 0, 0, sType = "Regress")
             Kjor(AdoCon, "UPDATE Betaling SET RestBel = ?, Betalt = ? WHERE ID = ?", nyRestBel, If(nyRestBel <= 0, -1, 0), ID)
         End If
         If aKonto > 0 Then
             Dim aKontoTekst As String = LoadResString(4414) & ", " & VB6.Format(dtpDato.Value, "Short Date")
             Dim jrID As Integer = NyBetalingslinje(aKontoTekst, kode, aKonto, DBNull.Value, kvittNr, True)
-            If catID > 0 And motFaktura = 0 Then sqlExecute("UPDATE CAT SET RefID=" & jrID & " WHERE ID=" & catID, 0, True)
+            If catID > 0 And motFaktura = 0 Then Kjor(AdoCon, "UPDATE CAT SET RefID = ? WHERE ID = ?", jrID, catID)
             DivideOpusPayment(GetAutoReadSettings(), jrID, -aKonto, kode, jrID, 0, 0, 0, False)
         End If
         Return True

@@ -40,7 +40,9 @@ Partial Public Module modFaktura
                     .P4.Text = objPasRS.PasPostNr & Chr(32) & objPasRS.PasPostSted
                 End If
                 If IkkeNullTall(objJr.rs.Fields("Kode").Value) = 2100 Then
-                    Dim cat As ADODB.Recordset = AdoCon.Execute("SELECT CustomerReceipt FROM CAT WHERE RefID = " & CInt(objJr.rs.Fields("ID").Value))
+                    Dim catCmd As New ADODB.Command With {.ActiveConnection = AdoCon, .CommandText = "SELECT CustomerReceipt FROM CAT WHERE RefID = ?"}
+                    catCmd.Parameters.Append(catCmd.CreateParameter("RefID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , CInt(objJr.rs.Fields("ID").Value)))
+                    Dim cat As ADODB.Recordset = catCmd.Execute()
                     If Not cat.EOF Then .txtTerminalReceipt.Text = IkkeNull(cat.Fields("CustomerReceipt").Value)
                     cat.Close()
                 End If
