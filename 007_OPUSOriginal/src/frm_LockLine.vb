@@ -48,7 +48,7 @@ Friend Class frm_LockLine
         Try
             If _lock <> LockType.Unlock Then
                 Command("INSERT INTO JrLocked (User_ID, DentalRecord_ID, LockedDate, Takst, Kode, TakstID, InternalCode, PriceCode, Tekst, Tann, FL1, FL2, FL3, FL4, FL5, Surface, RootSurface, RootCanal, Fordeling, Debitering) " &
-                        "SELECT " & OpusGlobal.Instance().ActiveUser.UserID & ", ID, GETDATE(), Takst, Kode, TakstID, InternalCode, PriceCode, Tekst, Tann, FL1, FL2, FL3, FL4, FL5, Surface, RootSurface, RootCanal, Fordeling, Debitering FROM Journal WHERE ID = ? AND PID = ?").Execute()
+                        "SELECT ?, ID, GETDATE(), Takst, Kode, TakstID, InternalCode, PriceCode, Tekst, Tann, FL1, FL2, FL3, FL4, FL5, Surface, RootSurface, RootCanal, Fordeling, Debitering FROM Journal WHERE ID = ? AND PID = ?", OpusGlobal.Instance().ActiveUser.UserID).Execute()
                 Command("UPDATE Journal SET LockedByPatient = 1 WHERE ID = ? AND PID = ?").Execute()
             End If
             Select Case _lock
@@ -77,10 +77,13 @@ Friend Class frm_LockLine
     End Sub
 
     ' A command over the row and the patient (its two "?").
-    Private Function Command(ByVal sql As String) As ADODB.Command
+    Private Function Command(ByVal sql As String, ByVal ParamArray leading() As Object) As ADODB.Command
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = AdoCon
         cmd.CommandText = sql
+        For Each v As Object In leading
+            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , v))
+        Next
         cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , _journalID))
         cmd.Parameters.Append(cmd.CreateParameter("PID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , _pid))
         Return cmd
