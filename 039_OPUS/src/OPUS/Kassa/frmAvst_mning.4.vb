@@ -34,11 +34,9 @@ Partial Friend Class frmAvstämning
     ''' keep in the business's Saldo row; 0 when it has none.
     ''' </summary>
     Private Function GetChangeAmount() As Double
-        Dim rs As New ADODB.Recordset
-        Dim sSQL As String
-
-        sSQL = "SELECT Kontant FROM Saldo WHERE Business_ID = " & CStr(Evlevan.gsBusiness_ID)
-        rs.Open(sSQL, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Dim cmd As New ADODB.Command With {.ActiveConnection = Evlevan.ConnOpus, .CommandText = "SELECT Kontant FROM Saldo WHERE Business_ID = ?"}
+        cmd.Parameters.Append(cmd.CreateParameter("Business_ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , Evlevan.gsBusiness_ID))
+        Dim rs As ADODB.Recordset = cmd.Execute()
         If rs.EOF Then
             GetChangeAmount = 0
         Else
