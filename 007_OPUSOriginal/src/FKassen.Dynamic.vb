@@ -15,7 +15,7 @@ Partial Friend Class FKassen
 
     ''' <summary>The division's lines (the selection TVRUpdateJournalRecords links), as it reads them.</summary>
     Private Function DivisionLinesSql(ByVal division As Integer) As String
-        Dim sql As String = "Select * From Journal where PID=" & GLBPID & " And RID=" & pubCID & " And ID>=" & GlbPasBehStartLinjeId & " And TVRID Is Null And Skjult=0 And not SBID is Null And TVR99 <> 0"
+        Dim sql As String = "Select * From Journal where PID=? And RID=? And ID>=? And TVRID Is Null And Skjult=0 And not SBID is Null And TVR99 <> 0"
         Dim cond As String
         Select Case division
             Case 1 : cond = " And Fordeling='N' And ForhojdErs=0"
@@ -27,6 +27,15 @@ Partial Friend Class FKassen
             Case Else : cond = " And 1=0"
         End Select
         Return sql & cond & " And Kode Between 24000 And 29999 And (Not(TakstID = 97 OR TakstID = 98)) Order by Dato, ID"
+    End Function
+
+    ''' <summary>The patient's (PID), the clinic's (RID) lines from the treatment's first line (ID) on: the three values of sql's placeholders.</summary>
+    Private Function LinesCommand(ByVal sql As String) As ADODB.Command
+        Dim cmd As New ADODB.Command With {.ActiveConnection = AdoCon, .CommandText = sql}
+        For Each v As Integer In New Integer() {GLBPID, pubCID, GlbPasBehStartLinjeId}
+            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , v))
+        Next
+        Return cmd
     End Function
 
     ''' <summary>A line's basic and prosthetic compensation, split as TVRSkrivDatabaseDebitering99 stores them (dFK1, dFK2).</summary>
@@ -52,7 +61,7 @@ Partial Friend Class FKassen
 
         If d_rs.State Then d_rs.Close()
         d_rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        d_rs.Open(DivisionLinesSql(division), AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        d_rs.Open(LinesCommand(DivisionLinesSql(division)), , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
         dLinjer = 0
         bProtetik65 = False
         bTimeDebit81 = False
@@ -77,7 +86,7 @@ Partial Friend Class FKassen
         ' The payments of the period, which the claim links for divisions 1, 5 and 6.
         If g_rs.State Then g_rs.Close()
         g_rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        g_rs.Open("Select ID, Dato, Tekst, Hon From Journal Where PID=" & GLBPID & " And RID=" & pubCID & " And Id>=" & GlbPasBehStartLinjeId & " And TVRID Is Null And Kode Between 2000 And 2300 And Skjult=0 Order by Dato, ID", AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        g_rs.Open(LinesCommand("Select ID, Dato, Tekst, Hon From Journal Where PID=? And RID=? And Id>=? And TVRID Is Null And Kode Between 2000 And 2300 And Skjult=0 Order by Dato, ID"), , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
         gLinjer = 0
         newDBGrid99.Rows.Clear()
         Do While Not g_rs.EOF
