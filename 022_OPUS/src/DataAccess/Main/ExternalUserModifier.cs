@@ -75,8 +75,8 @@ namespace OPUS.DataAccess.Main
         public virtual void UpdateActiveUsersPasswordExpiryToSource(int expiryInMonths, int userID)
         {
             SqlCommand command = new SqlCommand(
-                "UPDATE [User] SET ExpiryDate = DATEADD(month, @ExpiryInMonths, GETDATE()) " +
-                "WHERE Active = 1 AND (@ExternalUser_ID = -1 OR ExternalUser_ID = @ExternalUser_ID)");
+                "UPDATE ExternalUser SET PasswordExpires = DATEADD(month, @ExpiryInMonths, GETDATE()) " +
+                "WHERE ExternalUserID IN (SELECT ExternalUser_ID FROM [User] WHERE Active = 1) AND (@ExternalUser_ID = -1 OR ExternalUserID = @ExternalUser_ID)");
             command.Parameters.Add(new SqlParameter("@ExpiryInMonths", SqlDbType.Int) { Value = expiryInMonths });
             command.Parameters.Add(new SqlParameter("@ExternalUser_ID", SqlDbType.Int) { Value = userID });
             ExecuteNonQuery(ref command);
