@@ -7,11 +7,11 @@ using OPUS.Main;
 // Internal: they serve the upgrade steps alone.
 namespace OPUS.Main
 {
-	// Table Setting: the seed's last row is 442.
+	// Table Setting: the seed's last row is 444 (022's SettingType takes 545-551; the first two here follow them).
 	internal enum Setting
 	{
-		AppointmentBackgroundDays = 443,
-		AppointmentCancelComment = 444,
+		AppointmentBackgroundDays = 552,
+		AppointmentCancelComment = 553,
 		AppointmentCancelDaySave = 445,
 		AppointmentCancelLabel = 446,
 		AppointmentCancelList = 447,

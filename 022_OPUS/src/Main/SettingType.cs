@@ -41,14 +41,14 @@ namespace OPUS.Main
         Office = 23,
         UserComputer = 25,
         // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name;
-        // the first commit gives them no value (no seed row names them): theirs are new, after the highest seeded Setting ID (439).
-        SpinningPic = 440,
-        TimeLogType = 441,
-        UseCheckConnectionThread = 442,
-        PrintIDLabelAfterSave = 443,
-        InvoiceComponentCheck = 444,
-        UsePEMessage = 445,
-        OPUS7rpt1401TextDays = 446,
+        // the first commit gives them no value (no seed row names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
+        SpinningPic = 545,
+        TimeLogType = 546,
+        UseCheckConnectionThread = 547,
+        PrintIDLabelAfterSave = 548,
+        InvoiceComponentCheck = 549,
+        UsePEMessage = 550,
+        OPUS7rpt1401TextDays = 551,
         // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
         // The first commit gives it no value: new, the next unused number.
         PartnerNonLocalPrinters = 26,
