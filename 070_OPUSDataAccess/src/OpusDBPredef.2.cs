@@ -366,6 +366,11 @@ namespace OPUS.DataAccess
             // (modPrintOuts) and the diagnosis line's own window (Journal.InitNyJrLn, RecordSettings.ShowDocLineSepWin).
             SettingDataTabel.AddSettingRow(      443,      443,     5000,       79,        5, "Boolean", "false", "Print general epicrisis automatically", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      444,      444,     5000,       80,        5, "Boolean", "false", "ShowDocLineSepWin", 71, CCountryNo, 32767, 0, 0);
+            // The journal's print checks of FKassen and frmKelaRpt and the trauma form's HPR question (RecordSettings.rsFKUtskrift,
+            // kelaPrintReport, TraumeUsesLHPR): the next free codes of group 5000 and IDs after SettingNumbers' and SettingType's.
+            SettingDataTabel.AddSettingRow(      554,      554,     5000,       81,        5, "Boolean", "false", "rsFKUtskrift", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      555,      555,     5000,       82,        5, "Boolean", "false", "kelaPrintReport", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      556,      556,     5000,       83,        5, "Boolean", "false", "TraumeUsesLHPR", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      311,      311,    10000,        2,       21, "Boolean", "true", "Gradient theme", 71, CCountryNo, 32767, 0, 0);
 

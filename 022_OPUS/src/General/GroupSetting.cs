@@ -424,6 +424,7 @@ namespace OPUS.General
         case RecordSettings.AutoHygiene:
         case RecordSettings.WarningHealthMissing:
         case RecordSettings.EasyTraumeType:
+        case RecordSettings.TraumeUsesLHPR:
         case RecordSettings.WarningRevisionNotUpdated:
         case RecordSettings.WarningActivePatientProvider:
         case RecordSettings.CreateToothAutomatically:

@@ -568,8 +568,9 @@ namespace OPUS.Main
         ActivateInsurancePayeeWithSchool = 76,
         DefaultPdf = 77,
         ShowNoRecallAlert = 78,
-        // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new.
-        rsFKUtskrift = 901,
+        // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new,
+        // the next free code of group 5000 after ShowDocLineSepWin (a code is a byte), seeded in 070's OpusDBPredef.
+        rsFKUtskrift = 81,
         // 007's journal options window (frmOpJour) reads and writes these record settings under longer names: the same
         // settings of group 5000 (its check boxes chkAuto0..3, chkSpesialist ... are named after them). Its 8-surface
         // molar box (ExtraSurfaces) is taken to be the group's only molar-surface setting, SimpleMolars (code 21).
@@ -605,8 +606,8 @@ namespace OPUS.Main
         // settings (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
         ShowDocLineSepWin = 80,
         // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
-        // gives it no value: an unused number.
-        kelaPrintReport = 903,
+        // gives it no value: the next free code of group 5000, seeded in 070's OpusDBPredef.
+        kelaPrintReport = 82,
         // 007's frmJrLinje (s8) shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.
         TTE_TimeTakstEnabledSierra = ICD10Diag,
@@ -616,16 +617,16 @@ namespace OPUS.Main
         // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
         // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
         // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
-        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: unused numbers.
+        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: the next free codes of group 5000 (the first seeded).
         SpecialistMode = SpesialistModus,
         ExtendedTooth = SimpleMolars,
         UseCaseCariesJournal = GradertKariesModus,
         Soskenmoderarsjon = SoskenModerasjon,
-        TraumeUsesLHPR = 904,
-        ISOrthoRefundRateORTO11 = 905,
-        ISOrthoRefundRateORTO101 = 906,
-        ISOrthoRefundRateORTO102 = 907,
-        ISOrthoRefundRateORTO103 = 908
+        TraumeUsesLHPR = 83,
+        ISOrthoRefundRateORTO11 = 84,
+        ISOrthoRefundRateORTO101 = 85,
+        ISOrthoRefundRateORTO102 = 86,
+        ISOrthoRefundRateORTO103 = 87
     }
 
     /// <summary>
