@@ -1,13 +1,13 @@
 // The setting frmKIR saves after a register import (the time of the last child/adult import), under the names it uses,
-// written from its call SaveSetting(group, code, value): no file gives them, so the group is the next free group of
-// 070's seed (16000; 15000 is the last taken) and the code the first of a group (1).
+// written from its call SaveSetting(group, code, value): 070's OpusDBPredef seeds it as group 1501, code 1 ("Time for
+// last import from KIR", Int64, as frmKIR saves the ticks).
 namespace OPUS.UI.Main
 {
     internal static class OpusSettings
     {
         internal enum Setting
         {
-            SE_LASTKIRIMPORT_BRILATO = 16000
+            SE_LASTKIRIMPORT_BRILATO = 1501
         }
     }
 
