@@ -617,7 +617,7 @@ namespace OPUS.Main
         // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
         // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
         // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
-        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: the next free codes of group 5000 (the first seeded).
+        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: the next free codes of group 5000 (TraumeUsesLHPR seeded).
         SpecialistMode = SpesialistModus,
         ExtendedTooth = SimpleMolars,
         UseCaseCariesJournal = GradertKariesModus,
