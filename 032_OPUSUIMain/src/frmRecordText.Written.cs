@@ -120,7 +120,7 @@ namespace OPUS.UI.Main
         public string COL_Description { get { return Properties.Resources.frmRecordTexts_Col_Header; } }
         public string COL_Material { get { return Properties.Resources.frmRecordTexts_Col_Material; } }
         public string COL_Liner { get { return Properties.Resources.frmRecordTexts_Col_Liner; } }
-        public string COL_Cement { get { return Properties.Resources.frmRecordTexts_Col_Cement; } }
+        public string COL_Cement { get { return Properties.Resources.frmrecordtexts_Col_Cement; } }
         public string COL_System { get { return Properties.Resources.frmRecordTexts_Col_System; } }
         public string COL_Irrigation { get { return Properties.Resources.frmRecordTexts_Col_Irrigation; } }
         public string COL_TopFilling { get { return Properties.Resources.frmRecordTexts_Col_TopFilling; } }

@@ -751,12 +751,6 @@ namespace OPUS.UI.Main.Properties {
             }
         }
         
-        public static string frmRecordTexts_Col_Cement {
-            get {
-                return ResourceManager.GetString("frmRecordTexts_Col_Cement", resourceCulture);
-            }
-        }
-        
         public static string frmRecordTexts_Col_Color {
             get {
                 return ResourceManager.GetString("frmRecordTexts_Col_Color", resourceCulture);
