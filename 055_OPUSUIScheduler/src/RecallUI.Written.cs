@@ -28,7 +28,7 @@ namespace OPUS.UI.Scheduler
             _recalls = OpusGlobal.Instance().SchedulerWebService.GetRecallByPatientID(patientID).Tables["Recall"];
 
             frmBase f = new frmBase();
-            f.Text = GetString("ResText_Recall", "Recall");
+            f.Text = GetString("ResText_Recall", "Recall", false);
             f.Bounds = area;
             _grid = new DataGridView();
             _grid.Dock = DockStyle.Fill;
@@ -44,10 +44,10 @@ namespace OPUS.UI.Scheduler
             _buttons.Height = 34;
             _buttons.Visible = false;
             OpusButton cmdCancel = new OpusButton();
-            cmdCancel.Text = GetString("cmdCancel_Text", "Cancel");
+            cmdCancel.Text = GetString("cmdCancel_Text", "Cancel", false);
             cmdCancel.DialogResult = DialogResult.Cancel;
             OpusButton cmdOK = new OpusButton();
-            cmdOK.Text = GetString("cmdOK_Text", "OK");
+            cmdOK.Text = GetString("cmdOK_Text", "OK", false);
             cmdOK.Click += cmdOK_Click;
             _buttons.Controls.AddRange(new Control[] { cmdCancel, cmdOK });
             f.Controls.Add(_grid);
