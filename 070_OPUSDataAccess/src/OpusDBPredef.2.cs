@@ -371,6 +371,8 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      554,      554,     5000,       81,        5, "Boolean", "false", "rsFKUtskrift", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      555,      555,     5000,       82,        5, "Boolean", "false", "kelaPrintReport", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      556,      556,     5000,       83,        5, "Boolean", "false", "TraumeUsesLHPR", 71, CCountryNo, 32767, 0, 0);
+            // s11: the record setting OpusGlobal reads that no row gave (RecordSettings.ShowNoRecallAlert): the next free ID, its code of group 5000.
+            SettingDataTabel.AddSettingRow(      580,      580,     5000,       78,        5, "Boolean", "false", "ShowNoRecallAlert", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      311,      311,    10000,        2,       21, "Boolean", "true", "Gradient theme", 71, CCountryNo, 32767, 0, 0);
 
@@ -450,6 +452,16 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      372,      372,    11000,       24,        5, "String", "", "SETVRTransferFile", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      373,      373,    12000,       38,        5, "String", "", "ParodSettings.ParodPreDefShow", 71, CCountryNo, 32767, 0, 0);
+            // s11: the periodontal chart's settings the program reads that no row gave (ParodSettings 65-73): the next free IDs, their codes of group 12000.
+            SettingDataTabel.AddSettingRow(      571,      571,    12000,       65,        5, "Int32", "4", "opParodType", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      572,      572,    12000,       66,        5, "Boolean", "false", "DoInv", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      573,      573,    12000,       67,        5, "Boolean", "false", "KeyboardFilter", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      574,      574,    12000,       68,        5, "Boolean", "false", "ShowSpeech", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      575,      575,    12000,       69,        5, "Boolean", "false", "opShowTextOptions", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      576,      576,    12000,       70,        5, "Boolean", "false", "opParodLikePlot", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      577,      577,    12000,       71,        5, "Boolean", "false", "opBleedingLetter", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      578,      578,    12000,       72,        5, "Boolean", "false", "opAcceptBleedingOnFourthAction", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      579,      579,    12000,       73,        5, "String", "", "eToothNumberingSystem", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      374,      374,     9005,        4,        1, "String", "", "GalbemexLinkSettings.Window", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      375,      375,     8003,        1,       10, "String", "0", "Bookingmodellist", 60, CCountryNo, 32767, 0, 0);
@@ -571,6 +583,21 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      440,      440,     3000,       63,        5, "Boolean", "false", "Automatically assign the employee of a resource to a new booking", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      441,      441,     3000,       64,        5, "Boolean", "false", "Book a waiting-list entry on its own employee and clinic", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      442,      442,     3000,       65,        5, "Boolean", "false", "Activate the provider with the patient activated from a booking", 71, CCountryNo, 32767, 0, 0);
+            // s11: the planner settings the program reads that no row gave (PlannerSettings 49-62): the next free IDs, their codes of group 3000.
+            SettingDataTabel.AddSettingRow(      557,      557,     3000,       49,        5, "Boolean", "false", "Book by provider only (booking search)", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      558,      558,     3000,       50,        5, "Boolean", "false", "Do not shade other clinics' working hours in the planner", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      559,      559,     3000,       51,        5, "Boolean", "false", "The planner is a group planner", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      560,      560,     3000,       52,        5, "Boolean", "false", "Booking category by the working hours' responsible", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      561,      561,     3000,       53,        5, "Boolean", "false", "Check the working period when booking", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      562,      562,     3000,       54,        5, "Int32", "0", "Other dentist's free time in the booking search", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      563,      563,     3000,       55,        5, "Int32", "0", "Start of the day window searched when moving a booking (minutes)", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      564,      564,     3000,       56,        5, "Int32", "1440", "End of the day window searched when moving a booking (minutes)", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      565,      565,     3000,       57,        5, "Boolean", "false", "Use the working hours' clinic for bookings and preblocks", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      566,      566,     3000,       58,        5, "Boolean", "false", "Booking form shows its left panel", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      567,      567,     3000,       59,        5, "Boolean", "false", "Booking form brings the treatments to the front", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      568,      568,     3000,       60,        5, "Boolean", "false", "Free-time search selects the planner's resources' employees", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      569,      569,     3000,       61,        5, "Boolean", "false", "Preset the booking's employee from the working hours", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      570,      570,     3000,       62,        5, "Boolean", "false", "Delete other employees' bookings without a warning", 71, CCountryNo, 32767, 0, 0);
 
             // The table is handed back unsaved, so the caller decides how and when these defaults
             // are stored.

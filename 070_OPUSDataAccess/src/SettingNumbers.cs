@@ -7,7 +7,7 @@ using OPUS.Main;
 // Internal: they serve the upgrade steps alone.
 namespace OPUS.Main
 {
-	// Table Setting: the seed's rows run to 444 (and 554-556); 022's SettingType takes 545-551, the first two here follow them.
+	// Table Setting: the seed's rows run to 444 (and 554-580); 022's SettingType takes 545-551, the first two here follow them.
 	internal enum Setting
 	{
 		AppointmentBackgroundDays = 552,

@@ -209,6 +209,15 @@ namespace OPUS.General
         case ParodSettings.WriteProcedureCodeOnEHealthStatement:
         case ParodSettings.Name:
         case ParodSettings.EHealthUrlAppointments:
+        case ParodSettings.opParodType:
+        case ParodSettings.DoInv:
+        case ParodSettings.KeyboardFilter:
+        case ParodSettings.ShowSpeech:
+        case ParodSettings.opShowTextOptions:
+        case ParodSettings.opParodLikePlot:
+        case ParodSettings.opBleedingLetter:
+        case ParodSettings.opAcceptBleedingOnFourthAction:
+        case ParodSettings.eToothNumberingSystem:
           isValid = true;
           break;
         default :
@@ -349,6 +358,20 @@ namespace OPUS.General
         case PlannerSettings.AutomaticAssignEmployeeResource:
         case PlannerSettings.CreateBookingOnEmployeeWithNextPartsId:
         case PlannerSettings.PlannerDoubleClickAppointment_JournalFields11:
+        case PlannerSettings.BookingModeProvider:
+        case PlannerSettings.DoNotShadeOthersWorkingHours:
+        case PlannerSettings.PlannerIsGroupPlanner:
+        case PlannerSettings.RespByWorkingHours:
+        case PlannerSettings.CheckWorkingPeriod:
+        case PlannerSettings.OtherDentistFreeTime:
+        case PlannerSettings.MaxStart:
+        case PlannerSettings.MinEnd:
+        case PlannerSettings.PlannerSettUseBusiness:
+        case PlannerSettings.boolSchedulerChangeView:
+        case PlannerSettings.boolInitiateSchedulerBookingTextField:
+        case PlannerSettings.StandardBusinessIsSelectedResource:
+        case PlannerSettings.boolPreSetEmployeeFromCalcWorkHours:
+        case PlannerSettings.DELETE_BOOKING_CROSS_EMPLOYEES:
           isValid = true;
           break;
         default:
@@ -438,6 +461,7 @@ namespace OPUS.General
         case RecordSettings.XrayWarning:
         case RecordSettings.XrayWeeks:
         case RecordSettings.DefaultPdf:
+        case RecordSettings.ShowNoRecallAlert:
           isValid = true;
           break;
         default:
