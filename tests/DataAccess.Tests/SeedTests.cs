@@ -1,5 +1,6 @@
 using System.Data;
 using OPUS.DataAccess;
+using OPUS.General;
 using OPUS.Main;
 using Xunit;
 
@@ -32,6 +33,31 @@ namespace DataAccess.Tests
             // The cleaning/sterilizing code is a technician's code, as upgrade step 1652 sets it.
             DataTable codes = new OpusDBPredef(new DB(OpusAppVer.Opus71, 3000, OpusBuild.Norway) { DBCulture = "nb-NO" }).AddDataTable("TreatmentCode");
             Assert.Equal((int)eTreatmentCodeType.Technician, codes.Rows.Find(32100)["Type"]);
+        }
+
+        [Fact]
+        public void NewDatabase_SettingsTheProgramReads_ReadThroughTheirGroups()
+        {
+            // 022's GroupSetting refuses a member its check does not list and throws for a code with no row: each of
+            // these reads (055's booking and planner, 006's free-time search, 007's periodontal chart, 009's recall)
+            // threw on a new database.
+            DataTable rows = new OpusDBPredef(new DB(OpusAppVer.Opus71, 3000, OpusBuild.Norway) { DBCulture = "nb-NO" }).AddDataTable("Setting");
+            GroupSetting planner = Group(rows, 3000), parod = Group(rows, 12000), record = Group(rows, 5000);
+            for (PlannerSettings s = PlannerSettings.BookingModeProvider; s <= PlannerSettings.DELETE_BOOKING_CROSS_EMPLOYEES; s++)
+                Assert.NotNull(planner[s].Value);
+            for (ParodSettings s = ParodSettings.opParodType; s <= ParodSettings.eToothNumberingSystem; s++)
+                Assert.NotNull(parod[s].Value);
+            Assert.False(record[RecordSettings.ShowNoRecallAlert].ValueToBool());
+            // frmBooking.4 searches a moved booking's day from MaxStart to MinEnd (minutes): the whole day, not an empty window.
+            Assert.True(planner[PlannerSettings.MaxStart].ValueToInt32() < planner[PlannerSettings.MinEnd].ValueToInt32());
+        }
+
+        private static GroupSetting Group(DataTable rows, int groupCode)
+        {
+            GroupSetting group = new GroupSetting { GroupCode = groupCode };
+            foreach (DataRow row in rows.Select("SettingGroupCode = " + groupCode))
+                group[(int)row["SettingCode"]] = new OPUS.General.Setting(row);
+            return group;
         }
     }
 }
