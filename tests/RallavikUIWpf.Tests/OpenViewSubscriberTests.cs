@@ -31,22 +31,7 @@ namespace Rallavik.UI.Wpf.Tests
         }
 
         [Fact]
-        public void Each_open_view_message_names_its_screen_and_other_messages_pass_through()
-        {
-            Assert.Equal(new[] { "Rallavik.UI.Wpf.Windows.frmPatientCategory" }, OpenViewSubscriber.ViewFor(typeof(OpenPatientCategoryEventArgs)));
-            Assert.Equal(new[] { "Rallavik.UI.Wpf.Windows.frmSelectHomeAndSection" }, OpenViewSubscriber.ViewFor(typeof(OpenSelectHomeAndSectionEventArgs)));
-            Assert.Equal(new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" }, OpenViewSubscriber.ViewFor(typeof(OpenIcelandSjukraEventArgs)));
-            // A view bound to a view model gets both names.
-            Assert.Equal(new[] { "Rallavik.UI.Wpf.View.PerioStatisticsView", "Rallavik.UI.Wpf.ViewModel.PerioStatisticsViewModel" },
-                OpenViewSubscriber.ViewFor(typeof(OpenPerioStatisticsEventArgs)));
-            // Messages that open no WPF screen (the journal is a WinForms screen) are not taken.
-            Assert.Null(OpenViewSubscriber.ViewFor(typeof(OpenJournalEventArgs)));
-            Assert.Null(OpenViewSubscriber.ViewFor(typeof(EventArgs)));
-            new OpenViewSubscriber().OnMessagePosted(this, EventArgs.Empty);
-        }
-
-        [Fact]
-        public void Each_message_that_opens_a_screen_now_names_screens_the_assembly_builds()
+        public void Each_message_that_opens_a_screen_names_screens_the_assembly_builds_and_other_messages_pass_through()
         {
             var opens = new Dictionary<Type, string[]>
             {
@@ -95,6 +80,10 @@ namespace Rallavik.UI.Wpf.Tests
                 foreach (string name in message.Value)
                     Assert.True(built.Contains(name), message.Key.Name + " -> " + name + " is not built");
             }
+            // Messages that open no WPF screen (the journal is a WinForms screen) are not taken.
+            Assert.Null(OpenViewSubscriber.ViewFor(typeof(OpenJournalEventArgs)));
+            Assert.Null(OpenViewSubscriber.ViewFor(typeof(EventArgs)));
+            new OpenViewSubscriber().OnMessagePosted(this, EventArgs.Empty);
         }
     }
 }
