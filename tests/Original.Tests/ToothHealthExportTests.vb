@@ -84,6 +84,8 @@ Public Class ToothHealthExportTests
             Dim save As MethodInfo = GetType(frmTannlanradex).GetMethod("SaveCPIindex", BindingFlags.Instance Or BindingFlags.NonPublic)
             save.Invoke(f, Nothing)
             save.Invoke(f, Nothing)
+            ' Closed as its opener closes it: the window lets go of the active-patient change it follows.
+            GetType(Windows.Forms.Form).GetMethod("OnFormClosed", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {New Windows.Forms.FormClosedEventArgs(Windows.Forms.CloseReason.UserClosing)})
         End Using
     End Sub
 
