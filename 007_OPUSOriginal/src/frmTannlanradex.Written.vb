@@ -1,6 +1,6 @@
 ' frmTannlanradex had no constructor: written as the project's other forms (Notatblokk) have it, so that New (Service.GetTHDataForm)
 ' builds the designer's controls (InitializeComponent, frmTannlanradex.4.vb) and their texts (Translate, frmTannlanradex.frm.2.vb).
-' Its ActorChanged had no hook: joined to OpusGlobal's ActiveCustomerChanged while the form is open.
+' Its ActorChanged had no hook: joined to OpusGlobal's ActiveCustomerChanged until the form is closed or disposed.
 ' The subscription risk that UpdateAbonnemangRisk shows (htAbRisk, GetAbValueForRisks) and the CPI index's save stood nowhere:
 ' written from their callers below.
 Partial Friend Class frmTannlanradex
@@ -12,6 +12,7 @@ Partial Friend Class frmTannlanradex
         ' ActorChanged (frmTannlanradex.2.2.vb) reloads the data for the newly chosen patient, as Journal hooks its own.
         AddHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
         AddHandler Me.FormClosed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
+        AddHandler Me.Disposed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
     End Sub
 
     ' The subscription risk of a sum of the four risks, as 070's update (OpusUpdate.7) sets Patient.LastSubscriptionRisk
