@@ -1,7 +1,8 @@
 ' InngGiro2's designer part stood nowhere: written in the plainest form from its control fields (InngGiro2.*.vb) and from
 ' what its code does with them (Translate, InitializeTabPages, IniDV's 27 grid columns, InngGiro2_Load's layout); its
 ' handlers, which carry no Handles clause, are attached here; the RefreshDentalForms handler that Closing/FormClosed remove
-' is attached in the constructor; _opusGlobal (read by Translate and IniDV, set nowhere) is set as frm_NAV0807_2019 sets it.
+' is attached in the constructor (and removed on Disposed too, for a form disposed unshown); _opusGlobal (read by
+' Translate and IniDV, set nowhere) is set as frm_NAV0807_2019 sets it.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class InngGiro2
 #Region "Windows Form Designer generated code "
@@ -10,6 +11,7 @@ Partial Class InngGiro2
         _opusGlobal = OPUS.[Global].OpusGlobal.Instance()
         InitializeComponent()
         AddHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
+        AddHandler Me.Disposed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
     End Sub
 
     Friend WithEvents pnlProvider As System.Windows.Forms.Panel
