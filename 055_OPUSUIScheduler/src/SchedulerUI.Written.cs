@@ -203,13 +203,16 @@ namespace OPUS.UI.Scheduler
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
-            frmScheduler.Closed += delegate
+            // Let go when the book is closed, or disposed unshown (as frmScheduler's Dispose lets go of its own hook).
+            EventHandler unhook = delegate
             {
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
                 _objUI.FindBooking -= FindBooking;
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
             };
+            frmScheduler.Closed += unhook;
+            frmScheduler.Disposed += unhook;
         }
 
         /// <summary>The user's rights that the menus read: preblock models of type 7 need the right to change preblocks.</summary>
