@@ -242,7 +242,7 @@ FROM BusinessAPIPermission");
             // "5.2.140".
             DataSet dataSet = base.ExecuteQuery(@"
 SELECT TOP 1 DB_NAME() AS Name
-           , DatabaseId as RallavikDatabaseID
+           , DatabaseId as OpusDatabaseID
            , DbCulture as Culture
            , (SELECT TOP 1 CAST(Major AS VARCHAR(3)) 
                            + '.'
