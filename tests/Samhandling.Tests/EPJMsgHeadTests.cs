@@ -1,4 +1,6 @@
 using System.IO;
+using System.Linq;
+using System.Xml.Linq;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJEkstrakt;
@@ -29,6 +31,21 @@ namespace Samhandling.Tests
             var node = extract.Find(id);
             Assert.Equal((tilleggsinfo.KomponentId, "2.16.578.1.12.4.1.6.14.50302.0"), (node.__komponentID, node.__komponenttype));
             Assert.Same(node, Assert.Single(extract.Node.__NodeCollection));
+        }
+
+        [Fact]
+        public void Organisation_keeps_each_ident_added_to_it()
+        {
+            // As cls_HELFO and KITHXmlHelper build the sender: the organisation number, then another ident.
+            var msg = new MsgHeadHandler();
+            msg.AddMsgInfoTarget("HENVISNING", null, null, null, null, null);
+            msg.TargetSender();
+            msg.AddOrganisationTarget("Clinic");
+            msg.AddOrgIdent("974600951", "ENH");
+            msg.AddOrgIdent("81000", "HER");
+
+            var organisation = XDocument.Load(msg.SerializeMessage(false)).Descendants().First(e => e.Name.LocalName == "Organisation");
+            Assert.Equal(new[] { "974600951", "81000" }, organisation.Elements().Where(e => e.Name.LocalName == "Ident").Select(e => e.Elements().First().Value));
         }
     }
 }

@@ -344,7 +344,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var ident = parent.CreateIdent();
             ident.Id = id;
             ident.TypeId = typeId;
-            var collection = parent.IdentCollection ?? new ArrayList();
+            // A copy: the parents' setters clear their list before copying the given one into it.
+            var collection = new ArrayList(parent.IdentCollection ?? new ArrayList());
             collection.Add(ident);
             parent.IdentCollection = collection;
         }
@@ -413,7 +414,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var url = teleCom.CreateUrl();
             url.V = (urlPrefix ?? "") + teleAddress;
             teleCom.TeleAddress = url;
-            var collection = parent.TeleComCollection ?? new ArrayList();
+            var collection = new ArrayList(parent.TeleComCollection ?? new ArrayList());
             collection.Add(teleCom);
             parent.TeleComCollection = collection;
         }
