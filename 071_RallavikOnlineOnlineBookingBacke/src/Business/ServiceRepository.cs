@@ -29,9 +29,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             // not picked up.
             handler.LoadConfiguration();
             Guid accId = handler.ServiceConfiguration.AccountNumber;
-            // The service is located by name, formed as "OpusOnline " followed by the account
-            // GUID.
-            string serviceName = "OpusOnline " + accId.ToString();
+            // The service is located by name, formed as "RallavikOnline " followed by the account
+            // GUID (the name the service's ProjectInstaller installs it under).
+            string serviceName = "RallavikOnline " + accId.ToString();
             _ServiceEntities = new ObservableCollection<ServiceEntity>();
             _service = new ServiceEntity(BackendServiceSupport.GetServiceHelper(serviceName));
             _ServiceEntities.Add(_service);
