@@ -22,7 +22,7 @@ namespace Rallavik.Privilix
         private readonly string _kid;
         private readonly string _rsaPrivateKey;
         private readonly string _scopes;
-        private ApiAccessType _apiAccessType;
+        private static ApiAccessType _apiAccessType;
 
         // The parts the person mapping reads: 060's list and the guardianships (PSPersonV3.ParseGuardianship).
         private static readonly string[] InformationParts = { "Birth", "Death", "FamilyRelation", "Name",
