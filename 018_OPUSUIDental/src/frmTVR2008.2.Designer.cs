@@ -310,6 +310,7 @@ namespace OPUS.UI.Dental {
             this.txtNotes.ScrollBars = System.Windows.Forms.ScrollBars.Vertical;
             this.txtNotes.Size = new System.Drawing.Size(207, 76);
             this.txtNotes.TabIndex = 16;
+            this.txtNotes.TextChanged += new System.EventHandler(this.txtNotes_TextChanged);
             // 
             // lblNotes
             // 
@@ -335,6 +336,7 @@ namespace OPUS.UI.Dental {
             this.txtLateSendingReason.Size = new System.Drawing.Size(271, 75);
             this.txtLateSendingReason.TabIndex = 16;
             this.txtLateSendingReason.Visible = false;
+            this.txtLateSendingReason.TextChanged += new System.EventHandler(this.txtLateReason_TextChanged);
             // 
             // lblLateSendingReason
             // 

@@ -73,6 +73,26 @@ namespace UIDental.Tests
             Assert.Equal(300m, args[6]);
         }
 
+        // The claim form's notes box (typed in, or filled by the notes dialog) is what the claim saves as its notes.
+        [Fact]
+        public void NotesEnteredInTheClaimFormReachTheClaim()
+        {
+            ConstructorInfo ctor = typeof(frmTVR2008).GetConstructor(BindingFlags.NonPublic | BindingFlags.Instance, null,
+                new[] { typeof(OPUS.Global.PatientHandler), typeof(OPUS.Main.FKClaimMode) }, null);
+            object form = ctor.Invoke(new object[] { null, OPUS.Main.FKClaimMode.View });
+            DataSet ds = new DataSet();
+            ds.Tables.Add("SeClaimMessage").Columns.Add("Notes", typeof(string));
+            ds.Tables["SeClaimMessage"].Rows.Add("");
+            var claim = new OPUS.BusinessLogic.Migrated.OPUS.Data.Dental.SeClaimMessage(ds);
+            typeof(frmTVR2008).GetField("_claim", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, claim);
+
+            ((System.Windows.Forms.TextBox)typeof(frmTVR2008).GetField("txtNotes", BindingFlags.NonPublic | BindingFlags.Instance)
+                .GetValue(form)).Text = "Kontroll om 6 mån ";
+            ((IDisposable)form).Dispose();
+
+            Assert.Equal("Kontroll om 6 mån", claim.Notes);
+        }
+
         private static object Row(Type rowType, string code, int subsidyType, decimal price, decimal referencePrice)
         {
             object row = Activator.CreateInstance(rowType, true);
