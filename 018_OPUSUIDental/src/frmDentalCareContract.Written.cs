@@ -3,6 +3,9 @@
 // ATB2, StartDate, Diagnosis, STB and STBCause), which 007's frmJrLinje opens through OpusGlobal when a subscription's
 // control group is chosen. The business's predefined contracts (009 GetSePreDefDentalContractByBusinessID, as
 // frmSePreDefDentalContract reads them) are offered; Diagnosis is the chosen contract's condition codes. Plainest layout.
+// frmJrLinje takes ATB1/ATB2 and STB as the contract's amounts (CDec: ATBDemandAmount, STBAmount) and Diagnosis as a
+// List(Of String): a ticked ATB is the patient's ATB amount of that number and STB the patient's available STB amount
+// (SeFKPatientActor, as frmTVR2008 reads the ATB amounts).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -25,6 +28,7 @@ namespace OPUS.UI.Dental
         private OpusButton btnOK;
         private OpusButton btnCancel;
         private readonly DataSet _dsContract;
+        private readonly OPUS.Data.Dental.SeFKPatient _fkPatient;
 
         public frmDentalCareContract(int businessID, int patientID)
         {
@@ -33,6 +37,7 @@ namespace OPUS.UI.Dental
             cboContract.DisplayMember = "Name";
             cboContract.ValueMember = "SePreDefDentalContractID";
             cboContract.DataSource = _dsContract.Tables["SePreDefDentalContract"];
+            _fkPatient = new OPUS.Data.Dental.SeFKPatient(OpusGlobal.Instance().DentalWebService.GetSeFKPatientByActorID(patientID));
         }
 
         public int SePreDefDentalCareContractID
@@ -40,25 +45,25 @@ namespace OPUS.UI.Dental
             get { return cboContract.SelectedValue == null ? -1 : Functions.NotDBNullInt(cboContract.SelectedValue); }
         }
 
-        public bool ATB1 { get { return chkATB1.Checked; } }
+        public decimal ATB1 { get { return chkATB1.Checked ? _fkPatient.Amount1 : 0; } }
 
-        public bool ATB2 { get { return chkATB2.Checked; } }
+        public decimal ATB2 { get { return chkATB2.Checked ? _fkPatient.Amount2 : 0; } }
 
         public DateTime StartDate { get { return dtpStartDate.Value.Date; } }
 
-        public List<int> Diagnosis
+        public List<string> Diagnosis
         {
             get
             {
-                List<int> codes = new List<int>();
+                List<string> codes = new List<string>();
                 if (_dsContract.Tables.Contains("SePreDefDentalContractDiagnosis"))
                     foreach (DataRow row in _dsContract.Tables["SePreDefDentalContractDiagnosis"].Select("SePreDefDentalContract_ID = " + SePreDefDentalCareContractID))
-                        codes.Add(Functions.NotDBNullInt(row["DiagnosisCode"]));
+                        codes.Add(Functions.NotDBNullString(row["DiagnosisCode"]));
                 return codes;
             }
         }
 
-        public bool STB { get { return chkSTB.Checked; } }
+        public decimal STB { get { return chkSTB.Checked ? _fkPatient.StbAmountAvailable : 0; } }
 
         public int STBCause { get { return chkSTB.Checked ? (int)numSTBCause.Value : 0; } }
 

@@ -1,4 +1,8 @@
+using System.Collections.Generic;
 using System.Data;
+using System.Reflection;
+using System.Runtime.Serialization;
+using System.Windows.Forms;
 using OPUS.UI.Dental;
 using Xunit;
 
@@ -46,6 +50,53 @@ namespace UIDental.Tests
                 Assert.Equal("1301", result.Rows[1]["DiagnosisCode"]);
                 Assert.Equal(7, result.Rows[1]["SePreDefDentalContract_ID"]);
             }
+        }
+
+        // The care-contract dialog hands 007's frmJrLinje the contract's ATB and STB amounts (the patient's, for the boxes
+        // ticked) and the chosen contract's condition codes as the List(Of String) it casts them to.
+        [Fact]
+        public void TheCareContractDialogGivesThePatientsAmountsAndTheCodesAsStrings()
+        {
+            DataSet fk = new DataSet();
+            DataTable actor = fk.Tables.Add("SeFKPatientActor");
+            actor.Columns.Add("Amount1", typeof(decimal));
+            actor.Columns.Add("Amount2", typeof(decimal));
+            actor.Columns.Add("StbAmountAvailable", typeof(decimal));
+            actor.Rows.Add(300m, 600m, 2500m);
+            DataSet contracts = new DataSet();
+            DataTable contract = contracts.Tables.Add("SePreDefDentalContract");
+            contract.Columns.Add("SePreDefDentalContractID", typeof(int));
+            contract.Columns.Add("Name", typeof(string));
+            contract.Rows.Add(7, "Parod");
+            DataTable codes = contracts.Tables.Add("SePreDefDentalContractDiagnosis");
+            codes.Columns.Add("SePreDefDentalContract_ID", typeof(int));
+            codes.Columns.Add("DiagnosisCode", typeof(string));
+            codes.Rows.Add(7, "1301");
+
+            object form = FormatterServices.GetUninitializedObject(typeof(frmDentalCareContract));
+            ComboBox cbo = new ComboBox { BindingContext = new BindingContext(), ValueMember = "SePreDefDentalContractID", DataSource = contract };
+            Set(form, "cboContract", cbo);
+            Set(form, "chkATB1", new CheckBox { Checked = true });
+            Set(form, "chkATB2", new CheckBox());
+            Set(form, "chkSTB", new CheckBox { Checked = true });
+            Set(form, "_dsContract", contracts);
+            Set(form, "_fkPatient", new OPUS.Data.Dental.SeFKPatient(fk));
+
+            Assert.Equal(300m, Get(form, "ATB1"));
+            Assert.Equal(0m, Get(form, "ATB2"));
+            Assert.Equal(2500m, Get(form, "STB"));
+            Assert.Equal(new List<string> { "1301" }, (List<string>)Get(form, "Diagnosis"));
+            cbo.Dispose();
+        }
+
+        private static void Set(object form, string field, object value)
+        {
+            typeof(frmDentalCareContract).GetField(field, BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, value);
+        }
+
+        private static object Get(object form, string property)
+        {
+            return typeof(frmDentalCareContract).GetProperty(property).GetValue(form);
         }
     }
 }

@@ -35,6 +35,7 @@ namespace OPUS.Data.Dental
         public decimal Amount2 { get { return Amount("Amount2"); } }
         public bool Used1 { get { return Value("Used1") != null && Convert.ToBoolean(Value("Used1")); } }
         public bool Used2 { get { return Value("Used2") != null && Convert.ToBoolean(Value("Used2")); } }
+        public decimal StbAmountAvailable { get { return Amount("StbAmountAvailable"); } }
 
         private object Value(string column)
         {
