@@ -192,10 +192,11 @@ Public Class frmFaktKont
             params.Add(New SqlParameter("@BID", pubWID))
             params.Add(New SqlParameter("@RID", pubCID))
             params.Add(New SqlParameter("@UserID", OpusGlobal.Instance.ActiveUser.UserID))
-            params.Add(New SqlParameter("@Bel", curSum))
+            ' A payment line as its readers take it (BetAvt, the turnover, the payment split): a negative Hon, the invoice in FaktID.
+            params.Add(New SqlParameter("@Hon", -curSum))
             params.Add(New SqlParameter("@Kode", If(Optbet(2).Checked, 2100, 2000)))
-            params.Add(New SqlParameter("@BetID", refID))
-            DatabaseFactory.ExecuteNonQuery("INSERT INTO Journal (PID,Tekst,BID,RID,User_ID,FaktHon,Dato,KODE,Status,Fakturert,BetID) VALUES (@PID,@Tekst,@BID,@RID,@UserID,@Bel,GETDATE(),@Kode,'U',1,@BetID); UPDATE Betaling SET RestBel = 0 WHERE ID = @BetID", Nothing, params)
+            params.Add(New SqlParameter("@FaktID", refID))
+            DatabaseFactory.ExecuteNonQuery("INSERT INTO Journal (PID,Tekst,BID,RID,User_ID,Hon,Dato,KODE,Status,Fakturert,FaktID) VALUES (@PID,@Tekst,@BID,@RID,@UserID,@Hon,GETDATE(),@Kode,'U',1,@FaktID); UPDATE Betaling SET RestBel = 0 WHERE ID = @FaktID", Nothing, params)
             Me.DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As Exception
