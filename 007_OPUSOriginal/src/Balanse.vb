@@ -43,6 +43,12 @@ Friend Class Balanse
         VisFelt()
     End Sub
 
+    ' Its callers show Balanse.DefInstance again for the next invoice, and a dialog closed is only hidden (Load does not come
+    ' again): each showing starts from the caller's date and load type.
+    Private Sub Balanse_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.VisibleChanged
+        If Visible Then Balanse_Load(eventSender, eventArgs)
+    End Sub
+
     Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
         ' An initial balance is saved (its amount given where it has one); the due date is handed back.
         If LoadType <> 5 Then

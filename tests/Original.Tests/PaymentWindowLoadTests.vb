@@ -39,4 +39,17 @@ Public Class PaymentWindowLoadTests
         Assert.Equal(New Date(2026, 4, 15), window.dtmForFall)
     End Sub
 
+    <Fact>
+    Public Sub DueDateDialogShownAgainStartsFromTheNextInvoicesDate()
+        ' InngGiro2 and frmUtskriftFakturor show Balanse.DefInstance once per invoice; a closed dialog is only hidden.
+        Using dialog As New Balanse With {.LoadType = 5, .dtmDate = New Date(2026, 3, 1)}
+            dialog.Show()
+            dialog.dtpDate.Value = New Date(2026, 5, 1)
+            dialog.Hide()
+            dialog.dtmDate = New Date(2026, 6, 10)
+            dialog.Show()
+            Assert.Equal(New Date(2026, 6, 10), dialog.dtpDate.Value.Date)
+        End Using
+    End Sub
+
 End Class
