@@ -62,7 +62,7 @@ Partial Public Class frmOmsetn
             Dim sDato As String = If(chkEjRefDato.Checked, "Journal.Dato", "ISNULL(Journal.RefDato, Journal.Dato)")
             Dim cmd As New ADODB.Command
             cmd.ActiveConnection = AdoCon
-            Dim sSQL As String = "SELECT Journal.ID, Journal.PID, Journal.Kode, Journal.Hon, Journal.CodeX, Journal.CodeY, Journal.TechnicanAmount, Journal.MvaSats, " &
+            Dim sSQL As String = "SELECT Journal.ID, Journal.PID, Journal.Kode, Journal.Hon, Journal.FaktHon, Journal.CodeX, Journal.CodeY, Journal.TechnicanAmount, Journal.MvaSats, " &
                 "Journal.EcoExport_ID, " & sDato & " AS jrDato, Pasient.Code1, Pasient.Navn, Pasient.Fornavn, Pasient.AddressProtection " &
                 "FROM Journal INNER JOIN Pasient ON Pasient.ID = Journal.PID WHERE Journal.Status = 'U' AND (Journal.Hon <> 0 OR Journal.KODE = 22000 OR Journal.TechnicanAmount <> 0)"
             If bHistorikk Then
@@ -129,6 +129,8 @@ Partial Public Class frmOmsetn
         Do While Not rs.EOF
             Dim kode As Long = CLng(IkkeNullTall(rs.Fields("Kode").Value))
             Dim hon As Double = IkkeNullTall(rs.Fields("Hon").Value)
+            ' An invoice's 22000 line holds its amount in FaktHon (as the SIE export's GetSFUAmount and the reminders read it).
+            Dim faktHon As Double = IkkeNullTall(rs.Fields("FaktHon").Value)
             Dim kunde As Long = CLng(Val(IkkeNull(rs.Fields("Code1").Value)))
             Dim dato As Date = CDate(rs.Fields("jrDato").Value).Date
             Dim beløp As New Dictionary(Of GridCons, Double)
@@ -137,7 +139,7 @@ Partial Public Class frmOmsetn
             beløp(GridCons.cSalg) = GetSalesAmount(kode, hon, IkkeNullTall(rs.Fields("MvaSats").Value), IkkeNullTall(rs.Fields("MvaSats").Value))
             beløp(GridCons.cMVA1) = GetVatAmount(kode, hon, 7500)
             beløp(GridCons.cMVA2) = GetVatAmount(kode, hon, 7501)
-            beløp(GridCons.cFKHon) = GetSFUAmount(kunde, kode, hon, hon)
+            beløp(GridCons.cFKHon) = GetSFUAmount(kunde, kode, hon, faktHon)
             ' Payments carry a negative Hon: 2000 cash, 2100 card (CodeX 1 the cash card), 2200 bank giro, 2300 postal giro
             ' (the receipts' rule, MainOpus.PrintSKvitto).
             Select Case kode
@@ -145,7 +147,7 @@ Partial Public Class frmOmsetn
                 Case 2100 : beløp(If(IkkeNullTall(rs.Fields("CodeX").Value) = 1, GridCons.cCashKort, GridCons.cKort)) = -hon
                 Case 2200 : beløp(GridCons.cBank) = -hon
                 Case 2300 : beløp(GridCons.cPost) = -hon
-                Case 22000 : beløp(GridCons.cFakturert) = hon
+                Case 22000 : beløp(GridCons.cFakturert) = faktHon
             End Select
             If IsFee(rs) Or IsKelaFee(rs) Then beløp(GridCons.cFinInnt) = hon
             If IsAdminFee(rs) Then beløp(GridCons.cAdmBid) = hon

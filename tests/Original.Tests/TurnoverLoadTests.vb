@@ -44,9 +44,23 @@ Public Class TurnoverLoadTests
         Assert.Equal(DBNull.Value, grid(1, 7))
     End Sub
 
+    <Fact>
+    Public Sub InvoiceLineCountsItsAmountAsInvoiced()
+        ' An invoice's 22000 line (frmFaktKont.FakturaReg, BetAvt) holds its amount in FaktHon, its Hon empty.
+        Dim form = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmOmsetn))
+        Dim grid As New OPUS.Rome.Service.OPUSXarrayDB
+        For i As Integer = 0 To 37
+            grid.AppendColumn("c" & i, If(i = 2, GetType(Date), GetType(Object)), 0)
+        Next
+        GetType(frmOmsetn).GetField("arrGrid", Flags).SetValue(form, grid)
+        Dim rs = JournalRecordSet(New Object() {21, 22000, DBNull.Value, 0, 0.0, New Date(2026, 3, 2), 800.0})
+        GetType(frmOmsetn).GetMethod("LesOmsetning", Flags).Invoke(form, New Object() {rs, True, False, Nothing})
+        Assert.Equal(800.0, CDbl(grid(0, 25)))   ' invoiced
+    End Sub
+
     Private Shared Function JournalRecordSet(ParamArray rows As Object()()) As ADODB.Recordset
         Dim t As New DataTable("Journal")
-        For Each name As String In {"ID", "Kode", "Hon", "CodeX", "TechnicanAmount", "jrDato", "PID", "CodeY", "MvaSats", "EcoExport_ID",
+        For Each name As String In {"ID", "Kode", "Hon", "CodeX", "TechnicanAmount", "jrDato", "FaktHon", "PID", "CodeY", "MvaSats", "EcoExport_ID",
                                     "Code1", "Navn", "Fornavn", "AddressProtection"}
             t.Columns.Add(name, GetType(Object))
         Next
