@@ -3,7 +3,7 @@
 ' print) name a reminder item's status, the invoice's reminder level (Betaling.PurreStatus) that InngGiro2.PrintReminders
 ' raises: 1 the first reminder, 2 the second (the collection notice), 3 the third; each reads the report texts of that type
 ' (rptTekster.Type 1-3) as the other reminder prints (modFakturaFaks.PrintPurring) do.
-' PrintPatientDetails (modFaktura.4.2/.5's Swedish part invoices): the patient's own name and address on the report, from
+' PrintPatientDetails (modFaktura.4.2/.5's Swedish part invoices, and PrintSFaktura's invoice): the patient's own name and address on the report, from
 ' the address history as of the invoice's date, before the invoice's recipient is set (as modFaktura.3's PrintFaktura does).
 Partial Public Module modFaktura
     Public Const pPurring As Short = 1
@@ -17,6 +17,15 @@ Partial Public Module modFaktura
     End Enum
 
     Private Sub PrintPatientDetails(ByVal rpt As rptSDelfaktura, ByVal history As AddressHistory)
+        rpt.PNavn.Text = history.PatientName
+        rpt.PAdr1.Text = history.PatientAddress1
+        rpt.PAdr2.Text = history.PatientAddress2
+        rpt.PPost.Text = history.PatientPostalCode
+        rpt.PSted.Text = history.PatientCity
+    End Sub
+
+    ' The same for the Swedish invoice (PrintSFaktura, modFaktura.SFaktura.vb).
+    Private Sub PrintPatientDetails(ByVal rpt As rptSFaktura, ByVal history As AddressHistory)
         rpt.PNavn.Text = history.PatientName
         rpt.PAdr1.Text = history.PatientAddress1
         rpt.PAdr2.Text = history.PatientAddress2

@@ -254,6 +254,8 @@ namespace OPUS.UI.General
 		ReminderCard = RecallCard,
 		// 007's modFaktura.PrintFakturaIs prints the Icelandic invoice (rptIsFaktura) with it: the Invoice profile.
 		IsInvoice = Invoice,
+		// 007's modFaktura.PrintSFaktura prints the Swedish invoice (rptSFaktura) with it: the Invoice profile.
+		SFaktura = Invoice,
 		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
 		Print = AppmtCard,
 		// 007's frmRptTHD previews its statistics grids with PreviewLocal (the PrintPreview type) and prints the summary grid

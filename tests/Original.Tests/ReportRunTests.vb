@@ -40,4 +40,25 @@ Public Class ReportRunTests
         Assert.All(shown, Sub(m) Assert.Contains("Norsk.SkrivNoSamleregning20", m))
     End Sub
 
+    <Fact>
+    Public Sub SwedishInvoicePrintWithoutAnInvoiceSaysItCannotPrint()
+        ' modFaktura.5's PrintSFaktura(FaktID, ...) (Svensk.SEPrintAll, the county invoice) hands on to the print of prnFaktId,
+        ' as BetAvt and frmUtskriftFakturor call it; it had bound to itself (a stack overflow).
+        Dim shown As New System.Collections.Generic.List(Of String)
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            If text IsNot Nothing Then
+                                                shown.Add(CStr(text.GetValue(f)))
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            closer.Start()
+            modFaktura.PrintSFaktura(0, True, False, False, True)
+        End Using
+        Assert.Equal({LoadResString(4008)}, shown.ToArray())
+    End Sub
+
 End Class

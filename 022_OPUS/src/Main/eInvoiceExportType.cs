@@ -19,6 +19,9 @@ namespace OPUS.Main
 		// type exports (code 1 the internal code, 2 the price code, 3 the insurance code TakstId): the same types.
 		USE_CODE1 = ProductID,
 		USE_CODE2 = PriceCode,
-		USE_CODE3 = Taxa
+		USE_CODE3 = Taxa,
+		// 007's modFaktura.PrintSFaktura sets it for a patient no county's type is for; the first commit gives it no value:
+		// new, the next free one (rptSFaktura prints the TakstID column for it, as for every type but Internal and PriceCode).
+		GALBEMEX_EKONOMI = 6
 	};
 }
