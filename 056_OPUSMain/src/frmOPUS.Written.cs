@@ -52,6 +52,16 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
+            _objGlobal.UserMessage_ShowQuestion = OpusGlobal_UserMessage_ShowQuestion;
+            _objGlobal.UserMessage_ShowQuestionCancel = OpusGlobal_UserMessage_ShowQuestionCancel;
+            _objGlobal.UserMessage_ShowWarningQuestion = OpusGlobal_UserMessage_ShowWarningQuestion;
+            _objGlobal.UserMessage_ShowWarningQuestionCancel = OpusGlobal_UserMessage_ShowWarningQuestionCancel;
+            _objGlobal.EmergencyLogin = OpusGlobal_EmergencyLogin;
+            _objGlobal.EmergencyLoginReason = OpusGlobal_EmergencyLoginReason;
+            _objGlobal.UpdatePatientExaminationDate = OpusGlobal_UpdatePatientExaminationDate;
+            _objGlobal.UpdatePatientBWDate = OpusGlobal_UpdatePatientBWDate;
+            _objGlobal.UpdatePatientOPGDate = OpusGlobal_UpdatePatientOPGDate;
+            _objGlobal.UpdatePatientXRayDate = OpusGlobal_UpdatePatientXRayDate;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;

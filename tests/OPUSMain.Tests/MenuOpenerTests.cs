@@ -74,6 +74,7 @@ namespace OPUSMain.Tests
         [InlineData("RecordTexts", "You are not logged in.")] // the record-text dialog that 007's record line asks for
         [InlineData("frmFileManagement", "frmFileManagement ")] // a message's attachment (006's message header): 018's file viewer
         [InlineData("frmTreatmentPlan", "OpenTreatmentPlan")]  // the record's execute order: 055's treatment plan at its fetch
+        [InlineData("BWDate", "OpusGlobal_UpdatePatientBWDate")] // 007's frmUSBW stores a bitewing date: the main window's web service call
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -90,6 +91,7 @@ namespace OPUSMain.Tests
                     if (screen == "RecordTexts") g.OpenPredefinedRecordTextsShowDialog(main, EventArgs.Empty);
                     if (screen == "frmFileManagement") g.OpenFileManagement(new OPUS.BusinessLogic.Entities.FileData { FileTitle = "a", FileType = "txt" });
                     if (screen == "frmTreatmentPlan") g.OpenTreatmentPlanWindow(new System.Collections.Generic.List<int> { 1 });
+                    if (screen == "BWDate") g.DoUpdatePatientBWDate(1, DateTime.Today, false);
                 }));
             }
         }
