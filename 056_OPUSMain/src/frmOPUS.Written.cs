@@ -76,6 +76,8 @@ namespace OPUS.Main
             _objGlobal.DelCreateBooking = OpusGlobal_CreateBooking;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
+            _objGlobal.ActiveEmployeeLinkedToManyBusinesses += OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses;
+            _objGlobal.ActiveEmployeeLinkedToManyTeams += OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
             _objGlobal.CheckActiveUserPassword = OpusGlobal_CheckActiveUserPassword;
