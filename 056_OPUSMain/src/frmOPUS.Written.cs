@@ -100,6 +100,9 @@ namespace OPUS.Main
             _objGlobal.DelOpenFileManagementAttachment = OpusGlobal_OpenFileManagementSpecificFile;
             _objGlobal.DelAddFileManagement = OpusGlobal_AddFileManagement;
             _objGlobal.DelOpenTreatmentPlan = OpusGlobal_OpenTreatmentPlan;
+            _objGlobal.DelInsertDentalRecord = InsertDentalRecord;
+            _objGlobal.DelInsertDentalRecords = InsertDentalRecords;
+            _objGlobal.DelElderixMinimizeToTaskBar = ElderixMinimizeToTaskBar;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;

@@ -76,6 +76,7 @@ namespace OPUSMain.Tests
         [InlineData("frmTreatmentPlan", "OpenTreatmentPlan")]  // the record's execute order: 055's treatment plan at its fetch
         [InlineData("BWDate", "OpusGlobal_UpdatePatientBWDate")] // 007's frmUSBW stores a bitewing date: the main window's web service call
         [InlineData("ManyBusinesses", "OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses")] // 032's provider archive: a provider in several businesses gets the choice
+        [InlineData("InsertRecords", "frmOPUS.InsertDentalRecords")] // 055's book writes record lines: 018's UIDental through the main window
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -93,6 +94,7 @@ namespace OPUSMain.Tests
                     if (screen == "frmFileManagement") g.OpenFileManagement(new OPUS.BusinessLogic.Entities.FileData { FileTitle = "a", FileType = "txt" });
                     if (screen == "frmTreatmentPlan") g.OpenTreatmentPlanWindow(new System.Collections.Generic.List<int> { 1 });
                     if (screen == "BWDate") g.DoUpdatePatientBWDate(1, DateTime.Today, false);
+                    if (screen == "InsertRecords") g.InsertRecords(main, new System.Collections.ArrayList());
                     if (screen == "ManyBusinesses") g.DoActiveEmployeeLinkedToManyBusinesses(main, new OPUS.Global.OpusEmployeeBusinessTeamEventArgs(1));
                 }));
             }
