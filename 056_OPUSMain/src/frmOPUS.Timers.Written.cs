@@ -77,7 +77,6 @@ namespace OPUS.Main
         private System.Timers.Timer StartTimer(int interval, EventHandler handler)
         {
             System.Timers.Timer timer = new System.Timers.Timer(interval);
-            timer.AutoReset = false;
             timer.Elapsed += (sender, e) => handler(sender, e);
             timer.Start();
             return timer;
