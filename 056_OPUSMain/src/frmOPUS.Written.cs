@@ -103,6 +103,7 @@ namespace OPUS.Main
             _objGlobal.DelInsertDentalRecord = InsertDentalRecord;
             _objGlobal.DelInsertDentalRecords = InsertDentalRecords;
             _objGlobal.DelElderixMinimizeToTaskBar = ElderixMinimizeToTaskBar;
+            _objGlobal.DelDeSelectPatient = DeselectPatient;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;

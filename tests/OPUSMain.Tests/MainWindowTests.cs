@@ -18,6 +18,20 @@ namespace OPUSMain.Tests
             }
         }
 
+        // OpusGlobal drops the patient that a newly active user may not see (and a failed emergency login's patient) through
+        // the main window, which clears its patient label.
+        [Fact]
+        public void OpusGlobalDeselectsThePatientInTheMainWindow()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var label = (System.Windows.Forms.Label)typeof(frmOPUS).GetField("lblPatient", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(main);
+                label.Text = "A patient";
+                OpusGlobal.Instance().DeSelectPatient();
+                Assert.NotEqual("A patient", label.Text);
+            }
+        }
+
         // The claim list asks the main window whether a payment specification is open before it opens one: none is.
         [Fact]
         public void NoPaymentSpecificationWindowIsOpen()
