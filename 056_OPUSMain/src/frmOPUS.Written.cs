@@ -52,6 +52,16 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
+            _objGlobal.UserMessage_ShowQuestion = OpusGlobal_UserMessage_ShowQuestion;
+            _objGlobal.UserMessage_ShowQuestionCancel = OpusGlobal_UserMessage_ShowQuestionCancel;
+            _objGlobal.UserMessage_ShowWarningQuestion = OpusGlobal_UserMessage_ShowWarningQuestion;
+            _objGlobal.UserMessage_ShowWarningQuestionCancel = OpusGlobal_UserMessage_ShowWarningQuestionCancel;
+            _objGlobal.EmergencyLogin = OpusGlobal_EmergencyLogin;
+            _objGlobal.EmergencyLoginReason = OpusGlobal_EmergencyLoginReason;
+            _objGlobal.UpdatePatientExaminationDate = OpusGlobal_UpdatePatientExaminationDate;
+            _objGlobal.UpdatePatientBWDate = OpusGlobal_UpdatePatientBWDate;
+            _objGlobal.UpdatePatientOPGDate = OpusGlobal_UpdatePatientOPGDate;
+            _objGlobal.UpdatePatientXRayDate = OpusGlobal_UpdatePatientXRayDate;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenNatRegSearch = OpusGlobal_OpenNatRegSearch;
@@ -66,6 +76,8 @@ namespace OPUS.Main
             _objGlobal.DelCreateBooking = OpusGlobal_CreateBooking;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
+            _objGlobal.ActiveEmployeeLinkedToManyBusinesses += OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses;
+            _objGlobal.ActiveEmployeeLinkedToManyTeams += OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
             _objGlobal.CheckActiveUserPassword = OpusGlobal_CheckActiveUserPassword;
@@ -88,6 +100,10 @@ namespace OPUS.Main
             _objGlobal.DelOpenFileManagementAttachment = OpusGlobal_OpenFileManagementSpecificFile;
             _objGlobal.DelAddFileManagement = OpusGlobal_AddFileManagement;
             _objGlobal.DelOpenTreatmentPlan = OpusGlobal_OpenTreatmentPlan;
+            _objGlobal.DelInsertDentalRecord = InsertDentalRecord;
+            _objGlobal.DelInsertDentalRecords = InsertDentalRecords;
+            _objGlobal.DelElderixMinimizeToTaskBar = ElderixMinimizeToTaskBar;
+            _objGlobal.DelDeSelectPatient = DeselectPatient;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
