@@ -11,7 +11,8 @@ namespace OPUSMain.Tests
 {
     public class ArchiveListTests
     {
-        // The archive list's column boxes (phone, occupation, personal number) choose the columns its query reads:
+        // The archive list's column boxes (phone, occupation, personal number, a patient's last examination/BW) choose the
+        // columns its query reads:
         // frmArchiveList.GetSelectedColumns hands GetArchiveList the selection, and the fetcher turns it into columns.
         [Fact]
         public void TickedColumnsReachTheArchiveQuery()
@@ -28,7 +29,7 @@ namespace OPUSMain.Tests
             var columns = (string)typeof(MainFetcher).GetMethod("GetSQLSelectedColumns", BindingFlags.NonPublic | BindingFlags.Instance)
                 .Invoke(fetcher, new object[] { selection });
 
-            Assert.Equal(", P.Home, P.[Work], P.Profession", columns);
+            Assert.Equal(", P.Home, P.[Work], P.Profession, P.ExaminationDate, P.BWDate", columns);
         }
 
         private static void Tick(frmArchiveList form, string box, bool ticked)

@@ -33,7 +33,9 @@ namespace OPUS.Data.Main
         HealthCenter = 22,
         CompanyDepartment = 23,
         Customer = 24,
-        Person = 25,
+        // The patient under the name 056's main window and archive list, 006's message centre, 007's Journal and 032's wizard
+        // give it (each compares it with a patient's stored type or opens a patient by it).
+        Person = Patient,
         Klient = 26,
         COMM = 27,
         LabManufacturer = 28,
