@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Linq;
 using OPUS.Data.Main;
 using OPUS.Main;
 using Rallavik.UI.Wpf.ViewModel;
@@ -40,6 +41,32 @@ namespace Rallavik.UI.Wpf.Tests
                 new[] { table.Rows[0][Res.PermissionGrid_CategoryName], table.Rows[0][Res.PermissionGrid_PermissionName], table.Rows[0]["PermissionInt"], table.Rows[0]["Nurses"], table.Rows[0]["Dentists"] });
             Assert.Equal(new object[] { "", "", (short)Permission.Modify, false, true },
                 new[] { table.Rows[1][Res.PermissionGrid_CategoryName], table.Rows[1][Res.PermissionGrid_PermissionName], table.Rows[1]["PermissionInt"], table.Rows[1]["Nurses"], table.Rows[1]["Dentists"] });
+        }
+
+        // Ticking a right a group holds no row for adds the group's row (saved through MainWebService.UpdatePermission, here
+        // at the missing server): it belongs to the group alone, with no business, employee or application, else the
+        // application's and an employee's permission lists would read it as theirs.
+        [Fact]
+        public void A_new_right_of_a_group_is_saved_in_a_row_of_the_group_alone()
+        {
+            var ds = new PermissionDS();
+            ds.PermissionEntityGroup.Rows.Add(5, "Journal", 0, 1);
+            ds.PermissionType.Rows.Add(3, (int)(Permission.Read | Permission.Modify), 1);
+            ds.PermissionEntity.Rows.Add(40, 3, 5, "Records", "The patient's records", 0, 1);
+            var groups = new UserGroupDS();
+            Guid nurses = groups.UserGroup.AddUserGroupRow("Nurses").UserGroupGUID;
+            var list = (PermissionDS)ds.Copy();
+            ds.Tables.Add(groups.UserGroup.Copy());
+            var grid = new PermissionGrid(ds);
+            var lists = (System.Collections.Generic.Dictionary<Guid, PermissionDS>)typeof(PermissionGrid)
+                .GetField("_groupLists", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).GetValue(grid);
+            lists.Add(nurses, list);
+
+            Assert.ThrowsAny<Exception>(() => grid.Save(new[] { new PermissionChange(nurses, true, 40, Permission.Read) }));
+            PermissionDS.PermissionRow row = Assert.Single(list.Permission.Rows.Cast<PermissionDS.PermissionRow>());
+            Assert.Equal(nurses, row.UserGroup_GUID);
+            Assert.Equal((short)Permission.Read, row.Permission);
+            Assert.True(row.IsBusiness_IDNull() && row.IsEmployee_IDNull() && row.IsApplication_IDNull());
         }
     }
 }

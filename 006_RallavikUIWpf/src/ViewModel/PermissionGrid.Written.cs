@@ -65,6 +65,8 @@ namespace Rallavik.UI.Wpf.ViewModel
                 {
                     PermissionDS.PermissionEntityRow entity = (PermissionDS.PermissionEntityRow)list.PermissionEntity.Select("PermissionEntityID = " + change.PermissionID)[0];
                     row = list.Permission.AddPermissionRow(entity, change.PermissionGUID, 0, 0, 0, 0);
+                    // A group's row holds no business, employee or application (as 032's ctrlPermissionRow leaves them).
+                    row["Business_ID"] = row["Employee_ID"] = row["Application_ID"] = DBNull.Value;
                 }
                 short rights = (short)row["Permission"];
                 row["Permission"] = change.PermissionValue ? (short)(rights | (short)change.newPermission) : (short)(rights & ~(short)change.newPermission);
