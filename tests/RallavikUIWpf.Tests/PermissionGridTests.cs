@@ -68,5 +68,27 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Equal((short)Permission.Read, row.Permission);
             Assert.True(row.IsBusiness_IDNull() && row.IsEmployee_IDNull() && row.IsApplication_IDNull());
         }
+
+        // A group with no row of an entity holds the entity's default right (the program's permission check and 032's
+        // ctrlPermissionRow read it so): the grid ticks it, and ticking another right keeps it in the row saved.
+        [Fact]
+        public void A_group_without_a_row_holds_the_entitys_default_right()
+        {
+            var ds = new PermissionDS();
+            ds.PermissionEntityGroup.Rows.Add(5, "Journal", 0, 1);
+            ds.PermissionType.Rows.Add(3, (int)(Permission.Read | Permission.Modify), 1);
+            ds.PermissionEntity.Rows.Add(40, 3, 5, "Records", "The patient's records", (int)Permission.Read, 1);
+            var groups = new UserGroupDS();
+            Guid nurses = groups.UserGroup.AddUserGroupRow("Nurses").UserGroupGUID;
+            var list = (PermissionDS)ds.Copy();
+            ds.Tables.Add(groups.UserGroup.Copy());
+            var grid = new PermissionGrid(ds);
+            Assert.Equal(new object[] { true, false }, new[] { grid.PermissionGridDS.Rows[0]["Nurses"], grid.PermissionGridDS.Rows[1]["Nurses"] });
+
+            ((System.Collections.Generic.Dictionary<Guid, PermissionDS>)typeof(PermissionGrid)
+                .GetField("_groupLists", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).GetValue(grid)).Add(nurses, list);
+            Assert.ThrowsAny<Exception>(() => grid.Save(new[] { new PermissionChange(nurses, true, 40, Permission.Modify) }));
+            Assert.Equal((short)(Permission.Read | Permission.Modify), Assert.Single(list.Permission.Rows.Cast<PermissionDS.PermissionRow>()).Permission);
+        }
     }
 }

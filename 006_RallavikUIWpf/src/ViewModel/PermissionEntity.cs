@@ -71,7 +71,9 @@ namespace Rallavik.UI.Wpf.ViewModel
         private int GroupRights(int entityId, Guid group)
         {
             DataRow[] rows = _ds.Tables["Permission"].Select("PermissionEntity_ID = " + entityId + " AND UserGroup_GUID = '" + group + "'");
-            return rows.Length > 0 ? (short)rows[0]["Permission"] : 0;
+            // A group without a row of the entity holds the entity's default (as the program's permission check and 032's
+            // ctrlPermissionRow read it).
+            return rows.Length > 0 ? (short)rows[0]["Permission"] : Convert.ToInt32(_row["DefaultPermission"]);
         }
     }
 }

@@ -64,7 +64,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                 else
                 {
                     PermissionDS.PermissionEntityRow entity = (PermissionDS.PermissionEntityRow)list.PermissionEntity.Select("PermissionEntityID = " + change.PermissionID)[0];
-                    row = list.Permission.AddPermissionRow(entity, change.PermissionGUID, 0, 0, 0, 0);
+                    row = list.Permission.AddPermissionRow(entity, change.PermissionGUID, 0, 0, 0, (short)entity.DefaultPermission);
                     // A group's row holds no business, employee or application (as 032's ctrlPermissionRow leaves them).
                     row["Business_ID"] = row["Employee_ID"] = row["Application_ID"] = DBNull.Value;
                 }
