@@ -85,5 +85,16 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Null(OpenViewSubscriber.ViewFor(typeof(EventArgs)));
             new OpenViewSubscriber().OnMessagePosted(this, EventArgs.Empty);
         }
+
+        // The referral and dialogue windows post "go to the link settings" when the Galbemex settings are missing: the
+        // link settings window (007's Service.GetGalbemexLinkSettings) opens and reads its settings, here up to the
+        // missing database.
+        [Fact]
+        public void The_link_settings_message_opens_the_link_settings_window()
+        {
+            Exception e = Record.Exception(() => new OpenViewSubscriber().OnMessagePosted(this, new OpenLinkSettingsEventArgs()));
+            Assert.NotNull(e);
+            Assert.Contains("frm_LinkSettings", e.ToString());
+        }
     }
 }

@@ -78,6 +78,11 @@ namespace Rallavik.UI.Wpf.Base
 
         public void OnMessagePosted(object sender, EventArgs e)
         {
+            if (e is OpenLinkSettingsEventArgs)
+            {
+                ShowLinkSettings();
+                return;
+            }
             string[] names = ViewFor(e == null ? null : e.GetType());
             if (names == null)
                 return;
@@ -120,6 +125,16 @@ namespace Rallavik.UI.Wpf.Base
             Page page = view as Page;
             if (page != null)
                 HostPage(page);
+        }
+
+        /// <summary>
+        /// The referral and dialogue windows' "go to the link settings" (the Galbemex settings 9005 missing): 007's settings window.
+        /// </summary>
+        private static void ShowLinkSettings()
+        {
+            System.Windows.Forms.Form settings = new OPUS.Original.Service().GetGalbemexLinkSettings();
+            if (settings != null)
+                settings.ShowDialog();
         }
 
         /// <summary>
