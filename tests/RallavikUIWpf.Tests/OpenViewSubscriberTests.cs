@@ -96,5 +96,25 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.NotNull(e);
             Assert.Contains("frm_LinkSettings", e.ToString());
         }
+
+        // The receiver list's "open the card" of a receiver that lacks its address: the main window opens the card through
+        // OpusGlobal's OpenActor, for that actor and type, with the list's edit and customer-number choices.
+        [Fact]
+        public void The_receivers_card_message_opens_the_card_through_OpusGlobal()
+        {
+            OPUS.Data.Main.OpusActorEventArgs opened = null;
+            OPUS.Global.OpusGlobal.OpusPatientEventHandler open = (sender, e) => opened = e;
+            OPUS.Global.OpusGlobal.Instance().OpenActor += open;
+            try
+            {
+                new OpenViewSubscriber().OnMessagePosted(this, new OpenCustomerUIEventArgs(7, OPUS.Data.Main.ActorType.CommunicationParty, true, false));
+            }
+            finally
+            {
+                OPUS.Global.OpusGlobal.Instance().OpenActor -= open;
+            }
+            Assert.Equal(new object[] { 7, OPUS.Data.Main.ActorType.CommunicationParty, true, false },
+                new object[] { opened.ActorID, opened.TypeOfActor, opened.ActivationMode, opened.SetCustomerNo });
+        }
     }
 }

@@ -83,6 +83,14 @@ namespace Rallavik.UI.Wpf.Base
                 ShowLinkSettings();
                 return;
             }
+            // The receiver list's "open the card" of a receiver that lacks its address (frmAddRecievers): the main window's card
+            // through OpusGlobal's OpenActor, as the WinForms screens open an actor's card.
+            OpenCustomerUIEventArgs card = e as OpenCustomerUIEventArgs;
+            if (card != null)
+            {
+                OPUS.Global.OpusGlobal.Instance().OpenPatientByID(sender, new OPUS.Data.Main.OpusActorEventArgs(card.actorID, card.actorType, card.setCustomerNo, card.activateMode));
+                return;
+            }
             string[] names = ViewFor(e == null ? null : e.GetType());
             if (names == null)
                 return;
