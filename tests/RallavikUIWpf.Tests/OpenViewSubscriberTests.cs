@@ -116,5 +116,15 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Equal(new object[] { 7, OPUS.Data.Main.ActorType.CommunicationParty, true, false },
                 new object[] { opened.ActorID, opened.TypeOfActor, opened.ActivationMode, opened.SetCustomerNo });
         }
+
+        // The business dimensions' "..." of a cost-centre dimension: the business's card (032 BusinessUI) is made for that
+        // business; here it stops in frmBusiness's Translate (its placeholder text has no link address).
+        [Fact]
+        public void The_business_message_of_the_dimensions_opens_the_business_card()
+        {
+            Exception e = Record.Exception(() => new OpenViewSubscriber().OnMessagePosted(this, new OpenBusinessActorEventArgs(5)));
+            Assert.NotNull(e);
+            Assert.Contains("OPUS.UI.Main.BusinessUI..ctor", e.ToString());
+        }
     }
 }

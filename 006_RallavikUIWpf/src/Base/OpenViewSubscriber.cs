@@ -83,6 +83,13 @@ namespace Rallavik.UI.Wpf.Base
                 ShowLinkSettings();
                 return;
             }
+            // The business dimensions' "..." of a cost-centre dimension: the business's card (032), where its cost centre is chosen.
+            OpenBusinessActorEventArgs business = e as OpenBusinessActorEventArgs;
+            if (business != null)
+            {
+                ShowBusiness(business.BusinessID);
+                return;
+            }
             // The receiver list's "open the card" of a receiver that lacks its address (frmAddRecievers): the main window's card
             // through OpusGlobal's OpenActor, as the WinForms screens open an actor's card.
             OpenCustomerUIEventArgs card = e as OpenCustomerUIEventArgs;
@@ -143,6 +150,14 @@ namespace Rallavik.UI.Wpf.Base
             System.Windows.Forms.Form settings = new OPUS.Original.Service().GetGalbemexLinkSettings();
             if (settings != null)
                 settings.ShowDialog();
+        }
+
+        private static void ShowBusiness(int businessID)
+        {
+            using (System.Windows.Forms.Form card = new OPUS.UI.Main.BusinessUI(businessID, false).frm)
+            {
+                card.ShowDialog();
+            }
         }
 
         /// <summary>
