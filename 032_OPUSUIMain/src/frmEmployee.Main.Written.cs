@@ -446,32 +446,28 @@ namespace OPUS.UI.Main
 
         /// <summary>
         /// Shows the employee's own lists (its settings under the list group codes); without one the business's
-        /// list box is checked. The settings are read for the active employee, whose settings OpusSetting reads.
+        /// list box is checked. The settings are read for the card's employee, under whom SaveLists writes them.
         /// </summary>
         private void ShowLists()
         {
-            bool own = OpusGlobal.Instance().ActiveEmployee.ActorID == _employeeID;
             OpusSetting opusSetting = new OpusSetting(false);
-            ShowList(opusSetting, own, TREATMENTLIST_GROUPCODE, chkTreatmentlist, cboTreatmentlist);
-            ShowList(opusSetting, own, PRICELIST_GROUPCODE, chkPricelist, cboPricelist);
-            ShowList(opusSetting, own, BOOKINGMODELLIST_GROUPCODE, chkBookingmodellist, cboBookingModellist);
-            ShowList(opusSetting, own, BOOKINGMODELLISTINTERNET_GROUPCODE, chkBookingmodellistInternet, cboBookingmodellistInternet);
-            ShowList(opusSetting, own, PREBLOCKMODELLIST_GROUPCODE, chkPreblockmodellist, cboPreblockmodellist);
+            ShowList(opusSetting, _employeeID, TREATMENTLIST_GROUPCODE, chkTreatmentlist, cboTreatmentlist);
+            ShowList(opusSetting, _employeeID, PRICELIST_GROUPCODE, chkPricelist, cboPricelist);
+            ShowList(opusSetting, _employeeID, BOOKINGMODELLIST_GROUPCODE, chkBookingmodellist, cboBookingModellist);
+            ShowList(opusSetting, _employeeID, BOOKINGMODELLISTINTERNET_GROUPCODE, chkBookingmodellistInternet, cboBookingmodellistInternet);
+            ShowList(opusSetting, _employeeID, PREBLOCKMODELLIST_GROUPCODE, chkPreblockmodellist, cboPreblockmodellist);
         }
 
-        private static void ShowList(OpusSetting opusSetting, bool own, int groupCode, CheckBox useBusinessList, ComboBox list)
+        private static void ShowList(OpusSetting opusSetting, int employeeID, int groupCode, CheckBox useBusinessList, ComboBox list)
         {
             object value = null;
-            if (own)
+            try
             {
-                try
-                {
-                    value = opusSetting.GetSetting(groupCode, 1, SettingType.Employee);
-                }
-                catch (OpusException)
-                {
-                    value = null;
-                }
+                value = opusSetting.GetSettingGroup(groupCode, employeeID, SettingType.Employee)[1].Value;
+            }
+            catch (OpusException)
+            {
+                value = null;
             }
             list.SelectedIndex = -1;
             if (value != null && value != DBNull.Value && list.ValueMember.Length != 0)
