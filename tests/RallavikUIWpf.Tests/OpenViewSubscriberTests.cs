@@ -85,5 +85,46 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Null(OpenViewSubscriber.ViewFor(typeof(EventArgs)));
             new OpenViewSubscriber().OnMessagePosted(this, EventArgs.Empty);
         }
+
+        // The referral and dialogue windows post "go to the link settings" when the Galbemex settings are missing: the
+        // link settings window (007's Service.GetGalbemexLinkSettings) opens and reads its settings, here up to the
+        // missing database.
+        [Fact]
+        public void The_link_settings_message_opens_the_link_settings_window()
+        {
+            Exception e = Record.Exception(() => new OpenViewSubscriber().OnMessagePosted(this, new OpenLinkSettingsEventArgs()));
+            Assert.NotNull(e);
+            Assert.Contains("frm_LinkSettings", e.ToString());
+        }
+
+        // The receiver list's "open the card" of a receiver that lacks its address: the main window opens the card through
+        // OpusGlobal's OpenActor, for that actor and type, with the list's edit and customer-number choices.
+        [Fact]
+        public void The_receivers_card_message_opens_the_card_through_OpusGlobal()
+        {
+            OPUS.Data.Main.OpusActorEventArgs opened = null;
+            OPUS.Global.OpusGlobal.OpusPatientEventHandler open = (sender, e) => opened = e;
+            OPUS.Global.OpusGlobal.Instance().OpenActor += open;
+            try
+            {
+                new OpenViewSubscriber().OnMessagePosted(this, new OpenCustomerUIEventArgs(7, OPUS.Data.Main.ActorType.CommunicationParty, true, false));
+            }
+            finally
+            {
+                OPUS.Global.OpusGlobal.Instance().OpenActor -= open;
+            }
+            Assert.Equal(new object[] { 7, OPUS.Data.Main.ActorType.CommunicationParty, true, false },
+                new object[] { opened.ActorID, opened.TypeOfActor, opened.ActivationMode, opened.SetCustomerNo });
+        }
+
+        // The business dimensions' "..." of a cost-centre dimension: the business's card (032 BusinessUI) is made for that
+        // business; here it stops in frmBusiness's Translate (its placeholder text has no link address).
+        [Fact]
+        public void The_business_message_of_the_dimensions_opens_the_business_card()
+        {
+            Exception e = Record.Exception(() => new OpenViewSubscriber().OnMessagePosted(this, new OpenBusinessActorEventArgs(5)));
+            Assert.NotNull(e);
+            Assert.Contains("OPUS.UI.Main.BusinessUI..ctor", e.ToString());
+        }
     }
 }

@@ -78,6 +78,26 @@ namespace Rallavik.UI.Wpf.Base
 
         public void OnMessagePosted(object sender, EventArgs e)
         {
+            if (e is OpenLinkSettingsEventArgs)
+            {
+                ShowLinkSettings();
+                return;
+            }
+            // The business dimensions' "..." of a cost-centre dimension: the business's card (032), where its cost centre is chosen.
+            OpenBusinessActorEventArgs business = e as OpenBusinessActorEventArgs;
+            if (business != null)
+            {
+                ShowBusiness(business.BusinessID);
+                return;
+            }
+            // The receiver list's "open the card" of a receiver that lacks its address (frmAddRecievers): the main window's card
+            // through OpusGlobal's OpenActor, as the WinForms screens open an actor's card.
+            OpenCustomerUIEventArgs card = e as OpenCustomerUIEventArgs;
+            if (card != null)
+            {
+                OPUS.Global.OpusGlobal.Instance().OpenPatientByID(sender, new OPUS.Data.Main.OpusActorEventArgs(card.actorID, card.actorType, card.setCustomerNo, card.activateMode));
+                return;
+            }
             string[] names = ViewFor(e == null ? null : e.GetType());
             if (names == null)
                 return;
@@ -120,6 +140,24 @@ namespace Rallavik.UI.Wpf.Base
             Page page = view as Page;
             if (page != null)
                 HostPage(page);
+        }
+
+        /// <summary>
+        /// The referral and dialogue windows' "go to the link settings" (the Galbemex settings 9005 missing): 007's settings window.
+        /// </summary>
+        private static void ShowLinkSettings()
+        {
+            System.Windows.Forms.Form settings = new OPUS.Original.Service().GetGalbemexLinkSettings();
+            if (settings != null)
+                settings.ShowDialog();
+        }
+
+        private static void ShowBusiness(int businessID)
+        {
+            using (System.Windows.Forms.Form card = new OPUS.UI.Main.BusinessUI(businessID, false).frm)
+            {
+                card.ShowDialog();
+            }
         }
 
         /// <summary>
