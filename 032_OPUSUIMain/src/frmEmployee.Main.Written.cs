@@ -463,7 +463,10 @@ namespace OPUS.UI.Main
             object value = null;
             try
             {
-                value = opusSetting.GetSettingGroup(groupCode, employeeID, SettingType.Employee)[1].Value;
+                // An employee without a list of its own has no row under the group (the group's indexer throws on it).
+                GroupSetting lists = opusSetting.GetSettingGroup(groupCode, employeeID, SettingType.Employee);
+                if (lists.ContainsKey(1))
+                    value = lists[1].Value;
             }
             catch (OpusException)
             {
