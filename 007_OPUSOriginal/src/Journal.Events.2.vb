@@ -61,10 +61,11 @@ Partial Public Class Journal
         mBetOpp_Click(eventSender, eventArgs)
     End Sub
 
-    ' The row's endodontic registration and its adjustment: the endo epicrisis of the row (PrintEndo, as mEpiEndo).
+    ' The row's endodontic registration and its adjustment: the endo epicrisis of the row (PrintEndo of its rptEndo ID,
+    ' the row's RefTBID, as mHentEpikrise).
     Friend Sub mEndoReg_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mEndoReg.Click, mJrEndoJuster.Click
         If objJr.rs.EOF Then Exit Sub
-        Dim id As Integer = CInt(objJr.rs.Fields("ID").Value)
+        Dim id As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
         PrintEndo(id, 0, False)
     End Sub
     Friend Sub mEndoReg_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mEndoReg.Popup, mJrEndoJuster.Popup
