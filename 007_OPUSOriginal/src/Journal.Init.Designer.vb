@@ -2,8 +2,9 @@ Option Strict Off
 Option Explicit On
 ' Journal's constructor and designer part, which are not in the first commit: written from the WithEvents fields, the
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
-' declared before it (else the grid menu mJrGrid), tool strip buttons into ToolStrip1, grid columns into DV, and each
-' control into the panel its name and the Dispose code place it in. Captions are the controls' own names.
+' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
+' mJrGrid), tool strip buttons into ToolStrip1, grid columns into DV, and each control into the panel its name and the
+' Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -1610,17 +1611,17 @@ Partial Public Class Journal
         Me.mnuDentool.MenuItems.Add(Me.mnuImplant)
         Me.mnuReport.MenuItems.Add(Me.mnuAdverseReport)
         Me.ctxMacro.MenuItems.Add(Me.mVivJrTxt)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSepAterforJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mnuAterforJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mSlett)
-        Me.ctxMacro.MenuItems.Add(Me.mSepSlett)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSepSignJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSignJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreBehTid)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreBel)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSepAterforJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mnuAterforJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mSlett)
+        Me.mJrGrid.MenuItems.Add(Me.mSepSlett)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSepSignJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSignJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreBehTid)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreBel)
         Me.ctxMacro.MenuItems.Add(Me.mChangeTreatmentDate)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndre)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreFlater)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndre)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreFlater)
         Me.ctxMacro.MenuItems.Add(Me.mHentDok)
         Me.ctxMacro.MenuItems.Add(Me.mPrintDok)
         Me.ctxMacro.MenuItems.Add(Me.menuitemGetRemittance)
@@ -1732,7 +1733,7 @@ Partial Public Class Journal
         Me.EndreM.MenuItems.Add(Me.SlettM)
         Me.EndreM.MenuItems.Add(Me.EndreLinjeM)
         Me.EndreM.MenuItems.Add(Me.UtfM)
-        Me.EndreM.MenuItems.Add(Me.mAEndreTekst)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreTekst)
         Me.EndreM.MenuItems.Add(Me.mnuExSuperfluousTooth)
         Me.EndreM.MenuItems.Add(Me.mAEndreMateriale)
         Me.EndreM.MenuItems.Add(Me.mnuExaminationForm)
