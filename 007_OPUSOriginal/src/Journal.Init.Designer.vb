@@ -3,8 +3,9 @@ Option Explicit On
 ' Journal's constructor and designer part, which are not in the first commit: written from the WithEvents fields, the
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
-' mJrGrid), tool strip buttons into ToolStrip1, grid columns into DV, and each control into the panel its name and the
-' Dispose code place it in. Captions are the controls' own names.
+' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden), tool strip buttons into ToolStrip1, grid
+' columns into DV, and each control into the panel its name and the Dispose code place it in. Captions are the controls'
+' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -1737,8 +1738,8 @@ Partial Public Class Journal
         Me.EndreM.MenuItems.Add(Me.mnuExSuperfluousTooth)
         Me.EndreM.MenuItems.Add(Me.mAEndreMateriale)
         Me.EndreM.MenuItems.Add(Me.mnuExaminationForm)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeRefHon)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeSTB)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeRefHon)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeSTB)
         Me.EndreM.MenuItems.Add(Me.mnuValidateTVR20082)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFile)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileGalbera)
@@ -1746,11 +1747,11 @@ Partial Public Class Journal
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoniOsterbrilato)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoniVastmanland)
         Me.EndreM.MenuItems.Add(Me.mEndreTK)
-        Me.EndreM.MenuItems.Add(Me.mnuUpdateFKHon)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuUpdateFKHon)
         Me.EndreM.MenuItems.Add(Me.mnuUpdateFKHon2)
         Me.EndreM.MenuItems.Add(Me.mnuChangeToNormalHon)
         Me.mnuSchick.Items.Add(Me.mnuZoom)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeBehDato)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeBehDato)
         Me.EndreM.MenuItems.Add(Me.mnuNav0807)
         Me.mnuSchick.Items.Add(Me.mnuHide)
         Me.mnuSchick.Items.Add(Me.mnuShow)
@@ -1810,10 +1811,10 @@ Partial Public Class Journal
         Me.DV.Columns.Add(Me.Column29)
         Me.DV.Columns.Add(Me.Column30)
         Me.DV.Columns.Add(Me.Column31)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLockLine)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mUnLockLine)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLineDelete)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLineDeletePerm)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLockLine)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mUnLockLine)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLineDelete)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLineDeletePerm)
         Me.mnuEreceptHandler.MenuItems.Add(Me.mnuHelfoApprec)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorRed)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorGreen)

@@ -36,6 +36,10 @@ Partial Public Class Journal
             AddHandler mnuNewDeviation.Click, AddressOf mnuNewDeviation_Click
             AddHandler mnuGetReport.Click, AddressOf GetReport_Click
             AddHandler mnuRecall.Click, AddressOf mnuRecall_Click
+            AddHandler mLockLine.Click, AddressOf mLockLine_Click
+            AddHandler mUnLockLine.Click, AddressOf mUnLockLine_Click
+            AddHandler mLineDelete.Click, AddressOf mLineDelete_Click
+            AddHandler mLineDeletePerm.Click, AddressOf mLineDeletePerm_Click
             For Each panel As Panel In New Panel() {PanelDiag, PanelUtf}
                 For Each c As Control In panel.Controls
                     If TypeOf c Is Button AndAlso c.Name.StartsWith("cmdDiag") Then

@@ -156,6 +156,36 @@ Public Class JournalMenuTests
         Assert.True(locked)
     End Sub
 
+    ' The hidden row menu (Ctrl + right click) unlocks a locked row: it asks first, and Yes opens the lock window for it
+    ' (whose load reaches the connection here).
+    <Fact>
+    Public Sub HiddenMenuUnlockAsksToUnlockTheRow()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim asked As New List(Of String)
+        DrainStrayTimers()
+        Using j As New Journal(New Size(800, 600))
+            j.InitializeNoShow()
+            Dim t As New DataTable("Journal")
+            t.Columns.Add("ID", GetType(Object))
+            t.Rows.Add(5)
+            Dim rs As New ADODB.Recordset
+            GetType(ADODB.Recordset).GetMethod("OpenFromTable", flags).Invoke(rs, New Object() {t, Nothing, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic, t.TableName})
+            MainOpus.objJr.rs = rs
+            Using closer As New Timer With {.Interval = 200}
+                AddHandler closer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                                If f Is j Then Continue For
+                                                asked.Add(CStr(f.GetType().GetField("msgbox_text", flags)?.GetValue(f)))
+                                                f.DialogResult = DialogResult.Yes
+                                            Next
+                                        End Sub
+                closer.Start()
+                DirectCast(GetType(Journal).GetProperty("mUnLockLine", flags).GetValue(j), MenuItem).PerformClick()
+            End Using
+        End Using
+        Assert.Equal("UnlockJournalRowConfirmation", asked.FirstOrDefault())
+    End Sub
+
     ' Forms other tests built may leave a running Timer behind (frm_Tekniker has no Dispose override, so its Timer1,
     ' enabled at 1 s, outlives the form and ticks once in the next message loop). The print window's modal loop would
     ' run that tick; let it tick here first so it is not counted against this test.
