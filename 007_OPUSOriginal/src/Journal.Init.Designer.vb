@@ -3,9 +3,9 @@ Option Explicit On
 ' Journal's constructor and designer part, which are not in the first commit: written from the WithEvents fields, the
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
-' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden), tool strip buttons into ToolStrip1, grid
-' columns into DV, and each control into the panel its name and the Dispose code place it in. Captions are the controls'
-' own names.
+' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
+' rows' print menu into mUtførtUtskr), tool strip buttons into ToolStrip1, grid columns into DV, and each control into the
+' panel its name and the Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -1737,10 +1737,10 @@ Partial Public Class Journal
         Me.mJrGrid.MenuItems.Add(Me.mAEndreTekst)
         Me.EndreM.MenuItems.Add(Me.mnuExSuperfluousTooth)
         Me.EndreM.MenuItems.Add(Me.mAEndreMateriale)
-        Me.EndreM.MenuItems.Add(Me.mnuExaminationForm)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuExaminationForm)
         Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeRefHon)
         Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeSTB)
-        Me.EndreM.MenuItems.Add(Me.mnuValidateTVR20082)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuValidateTVR20082)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFile)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileGalbera)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoni)
@@ -1752,7 +1752,7 @@ Partial Public Class Journal
         Me.EndreM.MenuItems.Add(Me.mnuChangeToNormalHon)
         Me.mnuSchick.Items.Add(Me.mnuZoom)
         Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeBehDato)
-        Me.EndreM.MenuItems.Add(Me.mnuNav0807)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuNav0807)
         Me.mnuSchick.Items.Add(Me.mnuHide)
         Me.mnuSchick.Items.Add(Me.mnuShow)
         Me.mnuSchick.Items.Add(Me.mnuZoom5)
@@ -1821,11 +1821,11 @@ Partial Public Class Journal
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorBlue)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorNone)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecOrthoTreatContInRet)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuReports)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuReports)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuGetReport)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRemoveReport)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuShowTreatmentRequest)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuTreatmentRequest)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuTreatmentRequest)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecall)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuJournalPrintAnonymous)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuEQulanOpen)
