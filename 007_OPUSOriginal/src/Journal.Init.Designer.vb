@@ -4,8 +4,8 @@ Option Explicit On
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
 ' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
-' rows' print menu into mUtførtUtskr), tool strip buttons into ToolStrip1, grid columns into DV, and each control into the
-' panel its name and the Dispose code place it in. Captions are the controls' own names.
+' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr), tool strip buttons into ToolStrip1, grid columns
+' into DV, and each control into the panel its name and the Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -1537,7 +1537,7 @@ Partial Public Class Journal
         Me.mJrGrid.MenuItems.Add(Me.mnuRemittanceCancel)
         Me.mJrGrid.MenuItems.Add(Me.mnuShowDialogue)
         Me.mJrGrid.MenuItems.Add(Me.mnuPrintDialogue)
-        Me.mJrGrid.MenuItems.Add(Me.mnuValidateTVR2008)
+        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuValidateTVR2008)
         Me.mnuJourKjOrtBilde.MenuItems.Add(Me.mnuJourBildeSeEndre)
         Me.mnuJourKjOrtBilde.MenuItems.Add(Me.mnuJourBildeListe)
         Me.mnuChangeDivision.MenuItems.Add(Me.mnuChangeDiv)
@@ -1718,8 +1718,8 @@ Partial Public Class Journal
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuPreRequestTVR2008)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuPreRequestSTBTVR2008)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuExecuteOrder)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuRemittanceHalsonet)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuRemittanceResponse)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuRemittanceHalsonet)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuRemittanceResponse)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mEpicriseBarChart)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mEpicriseVisualTeeth)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mGenEpi)
