@@ -4,8 +4,9 @@ Option Explicit On
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
 ' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
-' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr), tool strip buttons into ToolStrip1, grid columns
-' into DV, and each control into the panel its name and the Dispose code place it in. Captions are the controls' own names.
+' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr), tool strip buttons into ToolStrip1 (the display
+' modes' check on click, as ToolStripButton1To4_Clicked reads them), grid columns into DV, and each control into the
+' panel its name and the Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -30,14 +31,18 @@ Partial Public Class Journal
         Me.StudentButton.Text = "StudentButton"
         Me.btnPsychologistDiagnose = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistDiagnose.Text = "btnPsychologistDiagnose"
+        Me.btnPsychologistDiagnose.CheckOnClick = True
         Me.btnPsychologistPlanned = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistPlanned.Text = "btnPsychologistPlanned"
+        Me.btnPsychologistPlanned.CheckOnClick = True
         Me.btnPsychologistCompleted = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistCompleted.Text = "btnPsychologistCompleted"
+        Me.btnPsychologistCompleted.CheckOnClick = True
         Me.mtFilterButton = New System.Windows.Forms.ToolStripButton()
         Me.mtFilterButton.Text = "mtFilterButton"
         Me.PlannedButton = New System.Windows.Forms.ToolStripButton()
         Me.PlannedButton.Text = "PlannedButton"
+        Me.PlannedButton.CheckOnClick = True
         Me.mUtskrift = New System.Windows.Forms.MenuItem()
         Me.mUtskrift.Text = "mUtskrift"
         Me.mUtskriftSpes = New System.Windows.Forms.MenuItem()
@@ -905,16 +910,21 @@ Partial Public Class Journal
         Me.mEndreTeknSeddel.Text = "mEndreTeknSeddel"
         Me.StatusButton = New System.Windows.Forms.ToolStripButton()
         Me.StatusButton.Text = "StatusButton"
+        Me.StatusButton.CheckOnClick = True
         Me.DentalSurgeonButton = New System.Windows.Forms.ToolStripButton()
         Me.DentalSurgeonButton.Text = "DentalSurgeonButton"
         Me.FindingsButton = New System.Windows.Forms.ToolStripButton()
         Me.FindingsButton.Text = "FindingsButton"
+        Me.FindingsButton.CheckOnClick = True
         Me.DiagnosisButton = New System.Windows.Forms.ToolStripButton()
         Me.DiagnosisButton.Text = "DiagnosisButton"
+        Me.DiagnosisButton.CheckOnClick = True
         Me.TherapyButton = New System.Windows.Forms.ToolStripButton()
         Me.TherapyButton.Text = "TherapyButton"
+        Me.TherapyButton.CheckOnClick = True
         Me.CompletedButton = New System.Windows.Forms.ToolStripButton()
         Me.CompletedButton.Text = "CompletedButton"
+        Me.CompletedButton.CheckOnClick = True
         Me.AdminButton = New System.Windows.Forms.ToolStripButton()
         Me.AdminButton.Text = "AdminButton"
         Me.colsButton = New System.Windows.Forms.ToolStripButton()

@@ -39,6 +39,22 @@ Public Class JournalTests
         End Using
     End Sub
 
+    ' The display-mode buttons: a click on Planned shows the planned rows (jrVisning P, which the grid fill reads), a second
+    ' click shows everything again.
+    <Fact>
+    Public Sub PlannedButtonTogglesThePlannedView()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Using j As New Journal(New Size(800, 600))
+            j.InitializeNoShow()
+            Dim planned = DirectCast(GetType(Journal).GetProperty("PlannedButton", flags).GetValue(j), ToolStripButton)
+            Dim view = Function() CStr(GetType(Journal).GetField("jrVisning", flags).GetValue(j))
+            planned.PerformClick()
+            Assert.Equal("P", view())
+            planned.PerformClick()
+            Assert.Equal("", view())
+        End Using
+    End Sub
+
     Private Shared Sub AddRow(dv As DataGridView, status As String, fee As Double, refund As Double, tvr As Double)
         Dim r As DataGridViewRow = dv.Rows(dv.Rows.Add())
         r.Cells(JOURNAL1.SSCol.Status).Value = status
