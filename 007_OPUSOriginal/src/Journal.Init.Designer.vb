@@ -2,8 +2,11 @@ Option Strict Off
 Option Explicit On
 ' Journal's constructor and designer part, which are not in the first commit: written from the WithEvents fields, the
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
-' declared before it (else the grid menu mJrGrid), tool strip buttons into ToolStrip1, grid columns into DV, and each
-' control into the panel its name and the Dispose code place it in. Captions are the controls' own names.
+' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
+' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
+' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr), tool strip buttons into ToolStrip1 (the display
+' modes' check on click, as ToolStripButton1To4_Clicked reads them), grid columns into DV, and each control into the
+' panel its name and the Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
 
     Public Sub New()
@@ -28,14 +31,18 @@ Partial Public Class Journal
         Me.StudentButton.Text = "StudentButton"
         Me.btnPsychologistDiagnose = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistDiagnose.Text = "btnPsychologistDiagnose"
+        Me.btnPsychologistDiagnose.CheckOnClick = True
         Me.btnPsychologistPlanned = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistPlanned.Text = "btnPsychologistPlanned"
+        Me.btnPsychologistPlanned.CheckOnClick = True
         Me.btnPsychologistCompleted = New System.Windows.Forms.ToolStripButton()
         Me.btnPsychologistCompleted.Text = "btnPsychologistCompleted"
+        Me.btnPsychologistCompleted.CheckOnClick = True
         Me.mtFilterButton = New System.Windows.Forms.ToolStripButton()
         Me.mtFilterButton.Text = "mtFilterButton"
         Me.PlannedButton = New System.Windows.Forms.ToolStripButton()
         Me.PlannedButton.Text = "PlannedButton"
+        Me.PlannedButton.CheckOnClick = True
         Me.mUtskrift = New System.Windows.Forms.MenuItem()
         Me.mUtskrift.Text = "mUtskrift"
         Me.mUtskriftSpes = New System.Windows.Forms.MenuItem()
@@ -903,16 +910,21 @@ Partial Public Class Journal
         Me.mEndreTeknSeddel.Text = "mEndreTeknSeddel"
         Me.StatusButton = New System.Windows.Forms.ToolStripButton()
         Me.StatusButton.Text = "StatusButton"
+        Me.StatusButton.CheckOnClick = True
         Me.DentalSurgeonButton = New System.Windows.Forms.ToolStripButton()
         Me.DentalSurgeonButton.Text = "DentalSurgeonButton"
         Me.FindingsButton = New System.Windows.Forms.ToolStripButton()
         Me.FindingsButton.Text = "FindingsButton"
+        Me.FindingsButton.CheckOnClick = True
         Me.DiagnosisButton = New System.Windows.Forms.ToolStripButton()
         Me.DiagnosisButton.Text = "DiagnosisButton"
+        Me.DiagnosisButton.CheckOnClick = True
         Me.TherapyButton = New System.Windows.Forms.ToolStripButton()
         Me.TherapyButton.Text = "TherapyButton"
+        Me.TherapyButton.CheckOnClick = True
         Me.CompletedButton = New System.Windows.Forms.ToolStripButton()
         Me.CompletedButton.Text = "CompletedButton"
+        Me.CompletedButton.CheckOnClick = True
         Me.AdminButton = New System.Windows.Forms.ToolStripButton()
         Me.AdminButton.Text = "AdminButton"
         Me.colsButton = New System.Windows.Forms.ToolStripButton()
@@ -1535,7 +1547,7 @@ Partial Public Class Journal
         Me.mJrGrid.MenuItems.Add(Me.mnuRemittanceCancel)
         Me.mJrGrid.MenuItems.Add(Me.mnuShowDialogue)
         Me.mJrGrid.MenuItems.Add(Me.mnuPrintDialogue)
-        Me.mJrGrid.MenuItems.Add(Me.mnuValidateTVR2008)
+        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuValidateTVR2008)
         Me.mnuJourKjOrtBilde.MenuItems.Add(Me.mnuJourBildeSeEndre)
         Me.mnuJourKjOrtBilde.MenuItems.Add(Me.mnuJourBildeListe)
         Me.mnuChangeDivision.MenuItems.Add(Me.mnuChangeDiv)
@@ -1610,17 +1622,17 @@ Partial Public Class Journal
         Me.mnuDentool.MenuItems.Add(Me.mnuImplant)
         Me.mnuReport.MenuItems.Add(Me.mnuAdverseReport)
         Me.ctxMacro.MenuItems.Add(Me.mVivJrTxt)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSepAterforJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mnuAterforJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mSlett)
-        Me.ctxMacro.MenuItems.Add(Me.mSepSlett)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSepSignJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mnuSignJournal)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreBehTid)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreBel)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSepAterforJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mnuAterforJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mSlett)
+        Me.mJrGrid.MenuItems.Add(Me.mSepSlett)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSepSignJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mnuSignJournal)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreBehTid)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreBel)
         Me.ctxMacro.MenuItems.Add(Me.mChangeTreatmentDate)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndre)
-        Me.ctxMacro.MenuItems.Add(Me.mAEndreFlater)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndre)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreFlater)
         Me.ctxMacro.MenuItems.Add(Me.mHentDok)
         Me.ctxMacro.MenuItems.Add(Me.mPrintDok)
         Me.ctxMacro.MenuItems.Add(Me.menuitemGetRemittance)
@@ -1716,8 +1728,8 @@ Partial Public Class Journal
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuPreRequestTVR2008)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuPreRequestSTBTVR2008)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuExecuteOrder)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuRemittanceHalsonet)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuRemittanceResponse)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuRemittanceHalsonet)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuRemittanceResponse)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mEpicriseBarChart)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mEpicriseVisualTeeth)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mGenEpi)
@@ -1732,25 +1744,25 @@ Partial Public Class Journal
         Me.EndreM.MenuItems.Add(Me.SlettM)
         Me.EndreM.MenuItems.Add(Me.EndreLinjeM)
         Me.EndreM.MenuItems.Add(Me.UtfM)
-        Me.EndreM.MenuItems.Add(Me.mAEndreTekst)
+        Me.mJrGrid.MenuItems.Add(Me.mAEndreTekst)
         Me.EndreM.MenuItems.Add(Me.mnuExSuperfluousTooth)
         Me.EndreM.MenuItems.Add(Me.mAEndreMateriale)
-        Me.EndreM.MenuItems.Add(Me.mnuExaminationForm)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeRefHon)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeSTB)
-        Me.EndreM.MenuItems.Add(Me.mnuValidateTVR20082)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuExaminationForm)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeRefHon)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeSTB)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuValidateTVR20082)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFile)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileGalbera)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoni)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoniOsterbrilato)
         Me.EndreM.MenuItems.Add(Me.mnuExportToFileSymfoniVastmanland)
         Me.EndreM.MenuItems.Add(Me.mEndreTK)
-        Me.EndreM.MenuItems.Add(Me.mnuUpdateFKHon)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuUpdateFKHon)
         Me.EndreM.MenuItems.Add(Me.mnuUpdateFKHon2)
         Me.EndreM.MenuItems.Add(Me.mnuChangeToNormalHon)
         Me.mnuSchick.Items.Add(Me.mnuZoom)
-        Me.EndreM.MenuItems.Add(Me.mnuChangeBehDato)
-        Me.EndreM.MenuItems.Add(Me.mnuNav0807)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mnuChangeBehDato)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuNav0807)
         Me.mnuSchick.Items.Add(Me.mnuHide)
         Me.mnuSchick.Items.Add(Me.mnuShow)
         Me.mnuSchick.Items.Add(Me.mnuZoom5)
@@ -1809,21 +1821,21 @@ Partial Public Class Journal
         Me.DV.Columns.Add(Me.Column29)
         Me.DV.Columns.Add(Me.Column30)
         Me.DV.Columns.Add(Me.Column31)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLockLine)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mUnLockLine)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLineDelete)
-        Me.mnuEreceptHandler.MenuItems.Add(Me.mLineDeletePerm)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLockLine)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mUnLockLine)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLineDelete)
+        Me.mnuJournalHidden.MenuItems.Add(Me.mLineDeletePerm)
         Me.mnuEreceptHandler.MenuItems.Add(Me.mnuHelfoApprec)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorRed)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorGreen)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorBlue)
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorNone)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecOrthoTreatContInRet)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuReports)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuReports)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuGetReport)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRemoveReport)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuShowTreatmentRequest)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuTreatmentRequest)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mnuTreatmentRequest)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecall)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuJournalPrintAnonymous)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuEQulanOpen)
