@@ -74,5 +74,18 @@ namespace OPUS.Core.Tests
             Assert.Equal("Penicillin", (string)rprt.Element(ns + "Event").Element(ns + "InfItem").Element(ns + "Observation").Element(ns + "Description"));
             Assert.Equal("Ola Lege", (string)rprt.Element(ns + "Requester").Descendants(ns + "HCPerson").Single().Element(ns + "Name"));
         }
+        [Fact]
+        public void External_dialogue_note_with_attachment_builds_its_envelope()
+        {
+            var d = new Dialogue { MessageType = ExternalMessageTypesEnum.DIALOGUE_NOTE, MessageRoutingType = OPUS.BusinessLogic.MessageRoutingTypeEnum.EXTERNAL, Header = "Notat", MainContent = "Kontroll om 3 uker", PatientFirstName = "Kari", PatientLastName = "Nordmann", PatientIdent = "17058012345" };
+            d.Sender = new MessageRecipients { InstName = "Tannklinikk", InstOrgNo = "974600951", PersonName = "Per Tannlege", PersonHerId = "4711" };
+            d.MessageOriginalRecipients.Add(new MessageRecipients { InstName = "Legekontor", InstOrgNo = "974600952", PersonName = "Ola Lege", PersonHerId = "4712" });
+            var header = new MessageHeaderInfo { ListOfAttachements = new ObservableCollection<Attachements> { new Attachements { MsgType = "A", MimeType = "application/pdf", FileName = "bilde.pdf", Base64Container = "JVBERi0=" } } };
+
+            var xml = System.Xml.Linq.XDocument.Parse(d.ToKITHXml(header, DialogueFormModesEnum.NEW));
+            var ns = xml.Root.Name.Namespace;
+            Assert.Equal("DIALOG_NOTAT", (string)xml.Root.Element(ns + "MsgInfo").Element(ns + "Type").Attribute("V"));
+            Assert.Equal(new[] { "XML", "A" }, xml.Root.Elements(ns + "Document").Select(e => (string)e.Element(ns + "RefDoc").Element(ns + "MsgType").Attribute("V")));
+        }
     }
 }
