@@ -1,4 +1,10 @@
+using System.Data;
+using System.Data.SqlClient;
+using System.Linq;
+using System.Text.RegularExpressions;
+using OPUS.Data.Main;
 using OPUS.DataAccess;
+using OPUS.DataAccess.Main;
 using OPUS.Main;
 using Xunit;
 
@@ -28,6 +34,41 @@ namespace DataAccess.Tests
             Assert.Contains("CREATE PROCEDURE", update70.CommandLine);
             Assert.Equal((short)1913, recall.ExpDBVer);
             Assert.Contains("CREATE PROCEDURE dbo.InsertRecall", recall.CommandLine);
+        }
+
+        // A user's login (032 frmUser's save, frmLogin's new expiry date: 009 UpdatePermissionUser) goes to these
+        // procedures with every column they declare: user name, display name, directory SID, password expiry (and
+        // so the password history); it went as a password alone.
+        [Fact]
+        public void ExternalUserSave_SendsEveryParameterTheProceduresDeclare()
+        {
+            ExternalUserSave save = new ExternalUserSave();
+            save.UpdateExternalUserToSource(new UserDS());
+            Assert.Equal(CommandType.StoredProcedure, save.Type);
+            Assert.Equal(Declared("InsertExternalUser"), save.Insert.Select(p => p.ParameterName));
+            Assert.Equal(Declared("UpdateExternalUser"), save.Update.Select(p => p.ParameterName));
+            Assert.All(save.Insert.Concat(save.Update), p => Assert.True(new UserDS().ExternalUser.Columns.Contains(p.SourceColumn)));
+        }
+
+        private static string[] Declared(string name)
+        {
+            string text = Procedure(name, OpusAppVer.Opus71, 3000).CommandLine;
+            Assert.Contains("[" + name + "]", text);
+            return Regex.Matches(text.Substring(0, text.IndexOf("\nAS")), @"@\w+").Cast<Match>().Select(m => m.Value).ToArray();
+        }
+
+        private class ExternalUserSave : ExternalUserModifier
+        {
+            public SqlParameter[] Insert, Update;
+            public CommandType Type;
+
+            protected override int SaveData(DataSet updatedDataSet, UpdateRowSource insertSource, UpdateRowSource updateSource, UpdateRowSource deleteSource)
+            {
+                Insert = insertParams;
+                Update = updateParams;
+                Type = CmdType;
+                return 0;
+            }
         }
     }
 }

@@ -15,19 +15,34 @@ namespace OPUS.DataAccess.Main
         {
             if (updatedDataSet != null && updatedDataSet.Tables.Contains("ExternalUser"))
             {
-                insertParams = new SqlParameter[1];
-                insertParams[0] = new SqlParameter("@Password", SqlDbType.NVarChar, 200, "Password");
-                InsertString = "INSERT INTO ExternalUser (Password) VALUES (@Password); " +
-                               "SELECT ExternalUserID FROM ExternalUser WHERE ExternalUserID = SCOPE_IDENTITY()";
-                updateParams = new SqlParameter[2];
-                updateParams[0] = new SqlParameter("@Password", SqlDbType.NVarChar, 200, "Password");
-                updateParams[1] = new SqlParameter("@ExternalUserID", SqlDbType.Int, 4, "ExternalUserID");
-                UpdateString = "UPDATE ExternalUser SET Password = @Password WHERE ExternalUserID = @ExternalUserID";
+                // 070's InsertExternalUser/UpdateExternalUser write the whole login (name, display name, directory SID,
+                // ASP user, password expiry) and keep the password history; both return the row (SelectExternalUserById).
+                insertParams = new SqlParameter[]
+                {
+                    new SqlParameter("@Username", SqlDbType.VarChar, 50, "Username"),
+                    new SqlParameter("@DisplayName", SqlDbType.VarChar, 50, "DisplayName"),
+                    new SqlParameter("@Password", SqlDbType.VarChar, 300, "Password"),
+                    new SqlParameter("@ADUser_ID", SqlDbType.VarChar, 50, "ADUser_ID"),
+                    new SqlParameter("@ASPUser_ID", SqlDbType.UniqueIdentifier, 16, "ASPUser_ID"),
+                    new SqlParameter("@PasswordExpires", SqlDbType.DateTime, 8, "PasswordExpires")
+                };
+                InsertString = "InsertExternalUser";
+                updateParams = new SqlParameter[]
+                {
+                    new SqlParameter("@ExternalUserID", SqlDbType.Int, 4, "ExternalUserID"),
+                    new SqlParameter("@Username", SqlDbType.VarChar, 50, "Username"),
+                    new SqlParameter("@DisplayName", SqlDbType.VarChar, 50, "DisplayName"),
+                    new SqlParameter("@Password", SqlDbType.VarChar, 300, "Password"),
+                    new SqlParameter("@ADUser_ID", SqlDbType.VarChar, 50, "ADUser_ID"),
+                    new SqlParameter("@ASPUser_ID", SqlDbType.UniqueIdentifier, 16, "ASPUser_ID"),
+                    new SqlParameter("@PasswordExpires", SqlDbType.DateTime, 8, "PasswordExpires")
+                };
+                UpdateString = "UpdateExternalUser";
                 deleteParams = null;
                 DeleteString = "";
                 SourceTable = "ExternalUser";
-                CmdType = CommandType.Text;
-                SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None, UpdateRowSource.None);
+                CmdType = CommandType.StoredProcedure;
+                SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
             }
             return updatedDataSet;
         }
