@@ -2422,8 +2422,7 @@ namespace OPUS.UI.Main
                                     {
                                         // When this is the only user on the account, the
                                         // ExternalUser row is deleted instead. The user row goes
-                                        // with it only if the data set's relation cascades
-                                        // deletes.
+                                        // with it (the data set's relation cascades deletes).
                                         if (rows.Length == 1)
                                         {
                                             OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(

@@ -50,6 +50,21 @@ namespace DataAccess.Tests
             Assert.All(save.Insert.Concat(save.Update), p => Assert.True(new UserDS().ExternalUser.Columns.Contains(p.SourceColumn)));
         }
 
+        // A user made in 032 frmUser (New, CreateExternalUser's login row, the ticked groups) takes the keys that
+        // InsertExternalUser and the user's insert give, before its user row and links are saved (Facade.UpdatePermissionUser).
+        [Fact]
+        public void NewUser_ItsUserRowAndLinksFollowTheSavedKeys()
+        {
+            UserDS ds = new UserDS();
+            UserDS.UserRow user = ds.User.AddUserRow("ann");
+            user.ExternalUserRow = ds.ExternalUser.AddExternalUserRow("ann", "Ann", "x", null, null);
+            DataRow link = ds.lnkUserUserGroup.Rows.Add(user.UserID, System.Guid.NewGuid());
+            user.ExternalUserRow.ExternalUserID = 42;
+            user.UserID = 7;
+            Assert.Equal(42, user.ExternalUser_ID);
+            Assert.Equal(7, link["User_ID"]);
+        }
+
         private static string[] Declared(string name)
         {
             string text = Procedure(name, OpusAppVer.Opus71, 3000).CommandLine;

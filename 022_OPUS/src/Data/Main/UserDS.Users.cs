@@ -19,15 +19,19 @@ namespace OPUS.Data.Main
         }
 
         /// <summary>
-        /// The link tables and the relations (without constraints: the tables are filled one by one).
+        /// The link tables and the relations. Their constraints cascade (not enforced: the tables are filled one by one):
+        /// the keys a saved new login and user get (-1 ... until then) reach their user and link rows before those are
+        /// saved (022 Facade.UpdatePermissionUser), and a deleted login takes its user with it (032 frmUser's Delete).
         /// </summary>
         private void AddUserTables()
         {
             Tables.Add(new lnkPermissionUserBusinessDataTable());
             Tables.Add(new lnkPermissionUserEmployeeDataTable());
-            Relations.Add("FK_ExternalUser_User", ExternalUser.Columns["ExternalUserID"], User.Columns["ExternalUser_ID"], false);
-            Relations.Add("FK_User_lnkPermissionUserBusiness", User.Columns["UserID"], lnkPermissionUserBusiness.Columns["User_ID"], false);
-            Relations.Add("FK_User_lnkPermissionUserEmployee", User.Columns["UserID"], lnkPermissionUserEmployee.Columns["User_ID"], false);
+            EnforceConstraints = false;
+            Relations.Add("FK_ExternalUser_User", ExternalUser.Columns["ExternalUserID"], User.Columns["ExternalUser_ID"], true);
+            Relations.Add("FK_User_lnkPermissionUserBusiness", User.Columns["UserID"], lnkPermissionUserBusiness.Columns["User_ID"], true);
+            Relations.Add("FK_User_lnkPermissionUserEmployee", User.Columns["UserID"], lnkPermissionUserEmployee.Columns["User_ID"], true);
+            Relations.Add("FK_User_lnkUserUserGroup", User.Columns["UserID"], lnkUserUserGroup.Columns["User_ID"], true);
         }
 
         public partial class UserDataTable

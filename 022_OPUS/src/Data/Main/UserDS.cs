@@ -38,7 +38,10 @@ namespace OPUS.Data.Main
             public UserDataTable()
             {
                 TableName = "User";
-                Columns.Add("UserID", typeof(int));
+                // A new user's key is -1, -2 ... until it is saved (032 frmUser.New reads it).
+                DataColumn key = Columns.Add("UserID", typeof(int));
+                key.AutoIncrement = true;
+                key.AutoIncrementSeed = key.AutoIncrementStep = -1;
                 Columns.Add("Username", typeof(string));
                 Columns.Add("FullName", typeof(string));
                 Columns.Add("ShortName", typeof(string));
@@ -267,7 +270,9 @@ namespace OPUS.Data.Main
             public ExternalUserDataTable()
             {
                 TableName = "ExternalUser";
-                Columns.Add("ExternalUserID", typeof(int));
+                DataColumn key = Columns.Add("ExternalUserID", typeof(int));
+                key.AutoIncrement = true;
+                key.AutoIncrementSeed = key.AutoIncrementStep = -1;
                 Columns.Add("Password", typeof(string));
                 // 070's table ExternalUser: the login name, the displayed name, a directory user's SID, an ASP user id (032 frmUser).
                 Columns.Add("Username", typeof(string));
