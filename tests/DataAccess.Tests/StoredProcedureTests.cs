@@ -65,11 +65,37 @@ namespace DataAccess.Tests
             Assert.Equal(7, link["User_ID"]);
         }
 
+        // The login (019 LoginServices.Login) finds the login by its own name, the one frmUser stores (the part
+        // before a ':'), not by the user's name.
+        [Fact]
+        public void LoginLookup_ReadsTheLoginByItsOwnName()
+        {
+            ExternalUserRead read = new ExternalUserRead();
+            read.GetExternalUserByUserName("ann", new UserDS());
+            Assert.Equal(CommandType.StoredProcedure, read.Type);
+            Assert.Equal(Declared(read.Name), read.Parameters);
+        }
+
         private static string[] Declared(string name)
         {
             string text = Procedure(name, OpusAppVer.Opus71, 3000).CommandLine;
             Assert.Contains("[" + name + "]", text);
             return Regex.Matches(text.Substring(0, text.IndexOf("\nAS")), @"@\w+").Cast<Match>().Select(m => m.Value).ToArray();
+        }
+
+        private class ExternalUserRead : ExternalUserFetcher
+        {
+            public string Name;
+            public string[] Parameters;
+            public CommandType Type;
+
+            protected override int GetData()
+            {
+                Name = SelectString;
+                Parameters = selectParamsArrList.Cast<SqlParameter>().Select(p => p.ParameterName).ToArray();
+                Type = CmdType;
+                return 0;
+            }
         }
 
         private class ExternalUserSave : ExternalUserModifier

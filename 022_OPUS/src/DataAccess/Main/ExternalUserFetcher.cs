@@ -17,15 +17,15 @@ namespace OPUS.DataAccess.Main
         public virtual DataSet GetExternalUserByUserName(string userName, DataSet dataSet)
         {
             DataSetToUse = dataSet;
-            SelectString = "SELECT ExternalUser.* FROM ExternalUser " +
-                           "INNER JOIN [User] ON [User].ExternalUser_ID = ExternalUser.ExternalUserID " +
-                           "WHERE [User].Username = @UserName";
+            // 070's SelectExternalUserByUserName: the login's own name (ExternalUser.Username, as frmUser stores it:
+            // the part before a ':'), which 019's LoginServices.Login passes apart from the user's name.
+            SelectString = "SelectExternalUserByUserName";
             selectParamsArrList = new ArrayList();
             selectParamsArrList.Add(new SqlParameter("@UserName", userName));
             tableMapArray = new ArrayList();
             tableMapArray.Add(new system.DataTableMapping("Table", "ExternalUser"));
             UpdRowSource = UpdateRowSource.Both;
-            CmdType = CommandType.Text;
+            CmdType = CommandType.StoredProcedure;
             GetData();
             return DataSetToUse;
         }
