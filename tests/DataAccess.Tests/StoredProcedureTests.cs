@@ -1,4 +1,10 @@
+using System.Data;
+using System.Data.SqlClient;
+using System.Linq;
+using System.Text.RegularExpressions;
+using OPUS.Data.Main;
 using OPUS.DataAccess;
+using OPUS.DataAccess.Main;
 using OPUS.Main;
 using Xunit;
 
@@ -28,6 +34,82 @@ namespace DataAccess.Tests
             Assert.Contains("CREATE PROCEDURE", update70.CommandLine);
             Assert.Equal((short)1913, recall.ExpDBVer);
             Assert.Contains("CREATE PROCEDURE dbo.InsertRecall", recall.CommandLine);
+        }
+
+        // A user's login (032 frmUser's save, frmLogin's new expiry date: 009 UpdatePermissionUser) goes to these
+        // procedures with every column they declare: user name, display name, directory SID, password expiry (and
+        // so the password history); it went as a password alone.
+        [Fact]
+        public void ExternalUserSave_SendsEveryParameterTheProceduresDeclare()
+        {
+            ExternalUserSave save = new ExternalUserSave();
+            save.UpdateExternalUserToSource(new UserDS());
+            Assert.Equal(CommandType.StoredProcedure, save.Type);
+            Assert.Equal(Declared("InsertExternalUser"), save.Insert.Select(p => p.ParameterName));
+            Assert.Equal(Declared("UpdateExternalUser"), save.Update.Select(p => p.ParameterName));
+            Assert.All(save.Insert.Concat(save.Update), p => Assert.True(new UserDS().ExternalUser.Columns.Contains(p.SourceColumn)));
+        }
+
+        // A user made in 032 frmUser (New, CreateExternalUser's login row, the ticked groups) takes the keys that
+        // InsertExternalUser and the user's insert give, before its user row and links are saved (Facade.UpdatePermissionUser).
+        [Fact]
+        public void NewUser_ItsUserRowAndLinksFollowTheSavedKeys()
+        {
+            UserDS ds = new UserDS();
+            UserDS.UserRow user = ds.User.AddUserRow("ann");
+            user.ExternalUserRow = ds.ExternalUser.AddExternalUserRow("ann", "Ann", "x", null, null);
+            DataRow link = ds.lnkUserUserGroup.Rows.Add(user.UserID, System.Guid.NewGuid());
+            user.ExternalUserRow.ExternalUserID = 42;
+            user.UserID = 7;
+            Assert.Equal(42, user.ExternalUser_ID);
+            Assert.Equal(7, link["User_ID"]);
+        }
+
+        // The login (019 LoginServices.Login) finds the login by its own name, the one frmUser stores (the part
+        // before a ':'), not by the user's name.
+        [Fact]
+        public void LoginLookup_ReadsTheLoginByItsOwnName()
+        {
+            ExternalUserRead read = new ExternalUserRead();
+            read.GetExternalUserByUserName("ann", new UserDS());
+            Assert.Equal(CommandType.StoredProcedure, read.Type);
+            Assert.Equal(Declared(read.Name), read.Parameters);
+        }
+
+        private static string[] Declared(string name)
+        {
+            string text = Procedure(name, OpusAppVer.Opus71, 3000).CommandLine;
+            Assert.Contains("[" + name + "]", text);
+            return Regex.Matches(text.Substring(0, text.IndexOf("\nAS")), @"@\w+").Cast<Match>().Select(m => m.Value).ToArray();
+        }
+
+        private class ExternalUserRead : ExternalUserFetcher
+        {
+            public string Name;
+            public string[] Parameters;
+            public CommandType Type;
+
+            protected override int GetData()
+            {
+                Name = SelectString;
+                Parameters = selectParamsArrList.Cast<SqlParameter>().Select(p => p.ParameterName).ToArray();
+                Type = CmdType;
+                return 0;
+            }
+        }
+
+        private class ExternalUserSave : ExternalUserModifier
+        {
+            public SqlParameter[] Insert, Update;
+            public CommandType Type;
+
+            protected override int SaveData(DataSet updatedDataSet, UpdateRowSource insertSource, UpdateRowSource updateSource, UpdateRowSource deleteSource)
+            {
+                Insert = insertParams;
+                Update = updateParams;
+                Type = CmdType;
+                return 0;
+            }
         }
     }
 }
