@@ -3,6 +3,8 @@
 // registration cards), OpusGlobal's OpenActor event (OpusGlobal.OpenPatientByID, OpusGlobal_OpenCustomerFormByID) and
 // 032's search (its OpenActorFormByID delegate: New/Edit) call; OpenPatient is the Registration card menu's. They
 // open 032's cards: a patient's PatientUIBase (frmPatient), every other actor's CustomerUI (frmCustomer), as MDI children.
+// OpusGlobal_OpenCustomerRegCard (OpusGlobal.OpenCustomerRegCardWindow: 032's patient wizard read-only, 007's record line
+// for the EEA personal data) shows a patient's card over its modal caller, which reads the patient again after it.
 using System;
 using System.Windows.Forms;
 using OPUS.Data.Main;
@@ -39,6 +41,27 @@ namespace OPUS.Main
             finally
             {
                 Cursor.Current = Cursors.Default;
+            }
+        }
+
+        private void OpusGlobal_OpenCustomerRegCard(object sender, int actorID, ActorType actorType, bool readOnly)
+        {
+            try
+            {
+                this.Refresh();
+                if (actorType != ActorType.Patient)
+                {
+                    OpenCustomerFormByID(actorID, actorType, true, true);
+                    return;
+                }
+                PatientUIBase card = new PatientUIBase(actorID, true, true);
+                if (readOnly)
+                    card.SetReadOnlyMode();
+                card.DisplayDialog(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
             }
         }
 

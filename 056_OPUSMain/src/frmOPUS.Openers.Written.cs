@@ -325,6 +325,27 @@ namespace OPUS.Main
             }
         }
 
+        /// <summary>
+        /// OpusGlobal.OpenTabsEmployeeWindow (032's provider archive, Registration card; it reloads its list after): the
+        /// provider's card (032's frmEmployee), as Provider info opens the active one's. The tabbed provider window that the
+        /// name and the resources frmOpusTabsEmployee_* tell of (the card beside its planner) stands nowhere.
+        /// </summary>
+        private void OpusGlobal_OpenTabsEmployee(object sender, int employeeID)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmEmployee(employeeID))
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
         /// <summary>Options - All providers > Import license: 032's licence import (a licence file into the database, for the licence check to read).</summary>
         private void mnuLicense_Click(object sender, EventArgs e)
         {

@@ -6,7 +6,10 @@
 // frmActivateSFM reads them, and hands the viewer's answer to the controller as its token. The SFM menu's portals
 // (enterprise, health care) open in the viewer after the login; Sync sends the clinic's users, organisations and
 // practitioners to SFM; Reset PIN asks SFM to reset the active provider's PIN. SFMAuditAddRecord audits a patient's SFM
-// data viewed, as OpusGlobal audits the prescriptions it registers.
+// data viewed, as OpusGlobal audits the prescriptions it registers. OpusGlobal's LoginSFM (032's SFM sync and
+// notifications) is SFMLogin; its OpenSFM (018's health declaration, 007's record, 032's notifications, a patient change
+// with unresolved tasks) is OpusGlobal_StartSFM: the active patient's SFM data in the viewer, after a login when none is
+// active, as the SFM menu's portals open.
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -27,6 +30,21 @@ namespace OPUS.Main
                 _sfmViewerController = new SfmViewerController(_sfmController);
             }
             return _sfmController;
+        }
+
+        private void OpusGlobal_StartSFM(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                if (!OpusGlobal_GetSfmController(this, EventArgs.Empty).IsActive())
+                    SFMLogin();
+                SFMActivatePatient(false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
         }
 
         private void SFMLogin()

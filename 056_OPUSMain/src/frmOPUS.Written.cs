@@ -124,6 +124,15 @@ namespace OPUS.Main
             _objGlobal.DelGetSfmController = OpusGlobal_GetSfmController;
             _objGlobal.DelSFMActivate = SFMActivate;
             _objGlobal.DelSFMActivatePatient = SFMActivatePatient;
+            _objGlobal.DelStartSFM = OpusGlobal_StartSFM;
+            _objGlobal.DelLoginSFM = (sender, e) => SFMLogin();
+            _objGlobal.DelCloseFM = CloseFM;
+            _objGlobal.DelStartEPrescriptionNorway = (sender, e) => StartEPrescriptionNorway();
+            _objGlobal.DelStartFKInfoWaitAnimation = StartFKInfoWaitAnimation;
+            _objGlobal.DelOpenCustomerRegCard = OpusGlobal_OpenCustomerRegCard;
+            _objGlobal.DelOpenTabsEmployee = OpusGlobal_OpenTabsEmployee;
+            _objGlobal.DelCommunicationDocument = (sender, e) =>
+                OPUS.UI.Main.Communication.UICommunication.PrintCommunicationDocument(e.TemplateFormat, e.TemplateType, e.TemplateSettings, e.Content);
 
             WireToolBar();
             WireHandlers();

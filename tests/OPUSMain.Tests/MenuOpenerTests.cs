@@ -77,6 +77,12 @@ namespace OPUSMain.Tests
         [InlineData("BWDate", "OpusGlobal_UpdatePatientBWDate")] // 007's frmUSBW stores a bitewing date: the main window's web service call
         [InlineData("ManyBusinesses", "OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses")] // 032's provider archive: a provider in several businesses gets the choice
         [InlineData("InsertRecords", "frmOPUS.InsertDentalRecords")] // 055's book writes record lines: 018's UIDental through the main window
+        [InlineData("StartSFM", "frmOPUS.OpusGlobal_StartSFM")] // 018's health declaration, 007's record: the patient's SFM data after the SFM login
+        [InlineData("LoginSFM", "frmOPUS.SFMLogin")]           // 032's SFM sync and notifications: the SFM login
+        [InlineData("RegCard", "frmOPUS.OpusGlobal_OpenCustomerRegCard")] // 032's patient wizard, 007's record line: the patient's card
+        [InlineData("TabsEmployee", "frmOPUS.OpusGlobal_OpenTabsEmployee")] // 032's provider archive, Registration card: the provider's card
+        [InlineData("CommunicationDocument", "UICommunication.PrintCommunicationDocument")] // 008's communication editor prints its letters
+        [InlineData("FKInfoWait", "Uppdatering mot FK")]       // 007's record after an FK claim reversal: the FK button tells of the update
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -96,6 +102,24 @@ namespace OPUSMain.Tests
                     if (screen == "BWDate") g.DoUpdatePatientBWDate(1, DateTime.Today, false);
                     if (screen == "InsertRecords") g.InsertRecords(main, new System.Collections.ArrayList());
                     if (screen == "ManyBusinesses") g.DoActiveEmployeeLinkedToManyBusinesses(main, new OPUS.Global.OpusEmployeeBusinessTeamEventArgs(1));
+                    if (screen == "StartSFM") g.OpenSFM(main, EventArgs.Empty);
+                    if (screen == "LoginSFM") g.LoginSFM(main, EventArgs.Empty);
+                    if (screen == "RegCard") g.OpenCustomerRegCardWindow(main, 1, OPUS.Data.Main.ActorType.Person, true);
+                    if (screen == "TabsEmployee") g.OpenTabsEmployeeWindow(main, 1);
+                    if (screen == "CommunicationDocument")
+                    {
+                        var letters = new System.Data.DataSet();
+                        letters.Tables.Add("Content");
+                        g.PrintCommunicationDocument(main, OPUS.Main.CommunicationTemplateFormat.ST, OPUS.Main.CommunicationTemplateType.BookingTemplate,
+                            OPUS.Main.CommunicationTemplateSettings.PrintTemplate, letters);
+                    }
+                    if (screen == "FKInfoWait")
+                    {
+                        g.StartFKInfoWaitAnimation(main, EventArgs.Empty);
+                        // nothing opens: the FK button's tool tip is handed out as the error the row reads
+                        var tips = (ToolTip)typeof(OPUS.UI.General.frmBase).GetField("toolTip", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+                        throw new Exception(tips.GetToolTip((Control)typeof(frmOPUS).GetField("cmdFKPatientInfo", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main)));
+                    }
                 }));
             }
         }
