@@ -83,6 +83,7 @@ namespace OPUSMain.Tests
         [InlineData("TabsEmployee", "frmOPUS.OpusGlobal_OpenTabsEmployee")] // 032's provider archive, Registration card: the provider's card
         [InlineData("CommunicationDocument", "UICommunication.PrintCommunicationDocument")] // 008's communication editor prints its letters
         [InlineData("FKInfoWait", "Uppdatering mot FK")]       // 007's record after an FK claim reversal: the FK button tells of the update
+        [InlineData("Journal", "OpenViewSubscriber.ShowJournal")] // the posted OpenJournalEventArgs (006's message centre, 032's wizard): the record
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
             var g = OPUS.Global.OpusGlobal.Instance();
@@ -120,6 +121,7 @@ namespace OPUSMain.Tests
                         var tips = (ToolTip)typeof(OPUS.UI.General.frmBase).GetField("toolTip", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
                         throw new Exception(tips.GetToolTip((Control)typeof(frmOPUS).GetField("cmdFKPatientInfo", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main)));
                     }
+                    if (screen == "Journal") new Rallavik.UI.Wpf.Base.OpenViewSubscriber().OnMessagePosted(main, new OPUS.BusinessLogic.EventArg.OpenView.OpenJournalEventArgs());
                 }));
             }
         }

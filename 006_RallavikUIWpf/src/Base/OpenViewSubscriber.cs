@@ -83,6 +83,13 @@ namespace Rallavik.UI.Wpf.Base
                 ShowLinkSettings();
                 return;
             }
+            // The journal after a record line is written from a message or request, a referral is cancelled, or a patient
+            // is chosen (006's message centre and treatment request, 007's card payment, 032's wizard): the active patient's.
+            if (e is OpenJournalEventArgs)
+            {
+                ShowJournal();
+                return;
+            }
             // The business dimensions' "..." of a cost-centre dimension: the business's card (032), where its cost centre is chosen.
             OpenBusinessActorEventArgs business = e as OpenBusinessActorEventArgs;
             if (business != null)
@@ -150,6 +157,21 @@ namespace Rallavik.UI.Wpf.Base
             System.Windows.Forms.Form settings = new OPUS.Original.Service().GetGalbemexLinkSettings();
             if (settings != null)
                 settings.ShowDialog();
+        }
+
+        /// <summary>
+        /// The active patient's journal (007's Service.OpenDentalRecord, sized to the main window) in the main window, as its
+        /// Dental record menu opens it; the open one is brought to the front (Service hands back the one Journal).
+        /// </summary>
+        private static void ShowJournal()
+        {
+            System.Windows.Forms.Form main = OPUS.Global.OpusGlobal.Instance().App.MainForm;
+            System.Windows.Forms.Form journal = new OPUS.Original.Service().OpenDentalRecord(main.ClientSize);
+            if (journal == null)
+                return;
+            journal.MdiParent = main;
+            journal.Show();
+            journal.BringToFront();
         }
 
         private static void ShowBusiness(int businessID)
