@@ -133,6 +133,10 @@ namespace OPUS.Main
             _objGlobal.DelOpenTabsEmployee = OpusGlobal_OpenTabsEmployee;
             _objGlobal.DelCommunicationDocument = (sender, e) =>
                 OPUS.UI.Main.Communication.UICommunication.PrintCommunicationDocument(e.TemplateFormat, e.TemplateType, e.TemplateSettings, e.Content);
+            _objGlobal.DelRegPatWithSsn = (ssn, ssnNo, hasDNumber, hasTestNumber) =>
+                new OPUS.UI.Main.PatientUIBase(0, true, true, ssn, ssnNo, hasDNumber, hasTestNumber).Display(this);
+            _objGlobal.DelUpdatePatientFromKITHXmal = (actorID, ssn, ssnNo, remInfo) =>
+                new OPUS.UI.Main.PatientUIBase(actorID, true, true, ssn, ssnNo, remInfo).Display(this);
 
             WireToolBar();
             WireHandlers();

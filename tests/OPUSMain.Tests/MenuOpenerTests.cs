@@ -83,6 +83,8 @@ namespace OPUSMain.Tests
         [InlineData("TabsEmployee", "frmOPUS.OpusGlobal_OpenTabsEmployee")] // 032's provider archive, Registration card: the provider's card
         [InlineData("CommunicationDocument", "UICommunication.PrintCommunicationDocument")] // 008's communication editor prints its letters
         [InlineData("FKInfoWait", "Uppdatering mot FK")]       // 007's record after an FK claim reversal: the FK button tells of the update
+        [InlineData("RegPatWithSsn", "PatientUIBase..ctor")]    // 032's search, a new patient of the number searched: the new card with it
+        [InlineData("UpdatePatientFromKITH", "PatientUIBase..ctor")] // 006's message centre, a referral answer's new number: the patient's card
         [InlineData("Journal", "OpenViewSubscriber.ShowJournal")] // the posted OpenJournalEventArgs (006's message centre, 032's wizard): the record
         public void FKScreenOpensThroughOpusGlobal(string screen, string reached)
         {
@@ -121,6 +123,8 @@ namespace OPUSMain.Tests
                         var tips = (ToolTip)typeof(OPUS.UI.General.frmBase).GetField("toolTip", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
                         throw new Exception(tips.GetToolTip((Control)typeof(frmOPUS).GetField("cmdFKPatientInfo", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main)));
                     }
+                    if (screen == "RegPatWithSsn") g.DelRegPatWithSsn(new DateTime(1980, 1, 2), "12345", false, false);
+                    if (screen == "UpdatePatientFromKITH") g.DelUpdatePatientFromKITHXmal(1, new DateTime(1980, 1, 2), "12345", null);
                     if (screen == "Journal") new Rallavik.UI.Wpf.Base.OpenViewSubscriber().OnMessagePosted(main, new OPUS.BusinessLogic.EventArg.OpenView.OpenJournalEventArgs());
                 }));
             }
