@@ -87,5 +87,41 @@ namespace OPUS.Core.Tests
             Assert.Equal("DIALOG_NOTAT", (string)xml.Root.Element(ns + "MsgInfo").Element(ns + "Type").Attribute("V"));
             Assert.Equal(new[] { "XML", "A" }, xml.Root.Elements(ns + "Document").Select(e => (string)e.Element(ns + "RefDoc").Element(ns + "MsgType").Attribute("V")));
         }
+
+        // The dialogue window's request-type, purpose and note-type lists reach the message as KITHXmlHelper writes them: a
+        // question's request type (1-4 under 9065, free text 5 under 8331 with its purpose under 9068), a note's topic (7321),
+        // a reply's (9069).
+        [Fact]
+        public void External_dialogue_question_note_and_reply_carry_the_codes_the_window_offers()
+        {
+            var lists = new DialogueController();
+            foreach (var request in lists.GetDialogueRequestTypes())
+                foreach (var purpose in lists.GetDialoguePurposeTypes())
+                {
+                    var q = Foresporsel(Build(ExternalMessageTypesEnum.DIALOGUE_QUESTION, d => { d.TypeForesp = request.Code; d.Formal = purpose.Code; }));
+                    Assert.Equal(request.Code, (string)q.Element(q.Name.Namespace + "TypeForesp").Attribute("V"));
+                    Assert.Equal(request.Code == "5" ? purpose.Code : null, (string)q.Element(q.Name.Namespace + "Formål")?.Attribute("V"));
+                }
+            foreach (var topic in lists.GetNoteTypesForNote().Select(t => Tuple.Create(ExternalMessageTypesEnum.DIALOGUE_NOTE, t.Code))
+                .Concat(lists.GetNoteTypesForResponse().Select(t => Tuple.Create(ExternalMessageTypesEnum.DIALOGUE_RESPONSE, t.Code))))
+            {
+                var xml = Build(topic.Item1, d => { d.TemaKodet = topic.Item2; d.TypeForesp = "1"; });
+                Assert.Equal(topic.Item2, (string)xml.Descendants().Single(e => e.Name.LocalName == "TemaKodet").Attribute("V"));
+            }
+        }
+
+        private static System.Xml.Linq.XDocument Build(ExternalMessageTypesEnum type, Action<Dialogue> choose)
+        {
+            var d = new Dialogue { MessageType = type, MessageRoutingType = OPUS.BusinessLogic.MessageRoutingTypeEnum.EXTERNAL, Header = "Sp", MainContent = "Journal", PatientFirstName = "Kari", PatientLastName = "Nordmann", PatientIdent = "17058012345" };
+            d.Sender = new MessageRecipients { InstName = "Tannklinikk", InstOrgNo = "974600951", PersonName = "Per Tannlege", PersonHerId = "4711" };
+            d.MessageOriginalRecipients.Add(new MessageRecipients { InstName = "Legekontor", InstOrgNo = "974600952", PersonName = "Ola Lege", PersonHerId = "4712" });
+            choose(d);
+            return System.Xml.Linq.XDocument.Parse(d.ToKITHXml(new MessageHeaderInfo(), DialogueFormModesEnum.NEW));
+        }
+
+        private static System.Xml.Linq.XElement Foresporsel(System.Xml.Linq.XDocument xml)
+        {
+            return xml.Descendants().Single(e => e.Name.LocalName == "Foresporsel");
+        }
     }
 }
