@@ -110,6 +110,17 @@ namespace OPUS.Core.Tests
             }
         }
 
+        // A received question gives its reply the request type's code, not its text: the reply's KITHXmlHelper parses it.
+        [Fact]
+        public void A_received_dialogue_question_is_read_with_its_request_type_code()
+        {
+            var xml = Build(ExternalMessageTypesEnum.DIALOGUE_QUESTION, d => { d.TypeForesp = "5"; d.Formal = "9"; });
+            Foresporsel(xml).Element(Foresporsel(xml).Name.Namespace + "TypeForesp").SetAttributeValue("DN", "Fritekst");
+            var received = new Dialogue { MessageBase64 = Convert.ToBase64String(Encoding.UTF8.GetBytes(xml.ToString())) };
+            received.FromXmlToString(received);
+            Assert.Equal(new[] { "5", "Fritekst" }, new[] { received.TypeForesp, received.TypeForespDN });
+        }
+
         private static System.Xml.Linq.XDocument Build(ExternalMessageTypesEnum type, Action<Dialogue> choose)
         {
             var d = new Dialogue { MessageType = type, MessageRoutingType = OPUS.BusinessLogic.MessageRoutingTypeEnum.EXTERNAL, Header = "Sp", MainContent = "Journal", PatientFirstName = "Kari", PatientLastName = "Nordmann", PatientIdent = "17058012345" };

@@ -405,12 +405,12 @@ namespace OPUS.BusinessLogic.Entities
                                      select (string)c.Element("ContentDescription") ?? "";
                 dialogue.Header = documentHeader.FirstOrDefault();
 
-                // A Foresporsel without TypeForesp throws a NullReferenceException. TypeForespDN
-                // gets the V code and TypeForesp gets the DN text, the reverse of what the names
-                // suggest.
+                // A Foresporsel without TypeForesp throws a NullReferenceException. TypeForesp gets
+                // the V code (a reply's request type, as KITHXmlHelper parses it) and TypeForespDN the
+                // DN text.
                 var reference = from m in xml.Descendants("Foresporsel")
-                                select new { TypeForespText = (string)m.Element("TypeForesp").Attribute("V") ?? "", 
-                                    TypeForesp = (string)m.Element("TypeForesp").Attribute("DN") ?? "", 
+                                select new { TypeForespText = (string)m.Element("TypeForesp").Attribute("DN") ?? "", 
+                                    TypeForesp = (string)m.Element("TypeForesp").Attribute("V") ?? "", 
                                     Sporsmal = (string)m.Element("Sporsmal") ?? "" };
                 foreach (var r in reference)
                 {
