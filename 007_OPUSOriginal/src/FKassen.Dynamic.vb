@@ -70,7 +70,7 @@ Partial Friend Class FKassen
             Dim fordeling As String = IkkeNull(d_rs.Fields("Fordeling").Value)
             Dim f1 As Object = If(fordeling = "F", d_rs.Fields("Hon").Value, d_rs.Fields("FKHon").Value)
             Dim f2 As Object = If(fordeling = "F", d_rs.Fields("Hon").Value, d_rs.Fields("FKHon2").Value)
-            Svensk.TVRBasProtProt65(objPas.PasFDato, d_rs.Fields("Hon").Value, f1, f2, IkkeNullBool(d_rs.Fields("ForhojdErs").Value), d_rs.Fields("TakstID").Value, False, ff, tilskudd, fj, d_rs.Fields("Dato").Value, fordeling, IkkeNullTall(d_rs.Fields("Kode").Value), IkkeNullTall(d_rs.Fields("CodeX").Value), IkkeNullTall(d_rs.Fields("OrgKode").Value), protetik)
+            Svensk.TVRBasProtProt65(objPas.PasFDato, d_rs.Fields("Hon").Value, f1, f2, IkkeNullBool(d_rs.Fields("ForhojdErs").Value), d_rs.Fields("TakstID").Value, True, ff, tilskudd, fj, d_rs.Fields("Dato").Value, fordeling, IkkeNullTall(d_rs.Fields("Kode").Value), IkkeNullTall(d_rs.Fields("CodeX").Value), IkkeNullTall(d_rs.Fields("OrgKode").Value), protetik)
             DelaErsattning(CInt(IkkeNullTall(d_rs.Fields("TakstID").Value)), d_rs.Fields("Dato").Value, fordeling, ff, tilskudd, fj, bas, prot)
             If protetik AndAlso Svensk.SendToFK65(Now, objPas.PasFDato) Then bProtetik65 = True
             If IkkeNullTall(d_rs.Fields("TakstID").Value) = 81 Then bTimeDebit81 = True
