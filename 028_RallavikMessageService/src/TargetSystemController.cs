@@ -182,7 +182,7 @@ namespace Rallavik.MessageService
 
         private void HandleDuplicateValidRecipientIDs(string recipientID, string cs, string otherDB)
         {
-            Recipients.SetRecipientIdError(recipientID, cs, otherDB);
+            Recipients.SetDuplicatedRecipientError(recipientID, cs, otherDB);
         }
 
 
