@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.Reflection;
 using System.Text;
+using System.Xml.Linq;
+using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.DataContracts;
 using OPUS.BusinessLogic.EventArg;
@@ -74,6 +76,21 @@ namespace MessageService.Tests
             {
                 MessageBroker.Instance().RemoveSubscriber(watcher);
             }
+        }
+
+        [Fact]
+        public void ARemittanceResponseIsRoutedByItsRequesterNotItsSender()
+        {
+            // a response goes from the service provider (4712) back to the requester (4711)
+            var xml = XDocument.Parse("<Message><ServRprt>" +
+                "<ServProvider><HCP><Inst><Id>974600951</Id><Dept><Id>4712</Id><TypeId V=\"HER\" /></Dept></Inst></HCP></ServProvider>" +
+                "<Requester><HCP><Inst><Id>883700952</Id><Dept><Id>4711</Id><TypeId V=\"HER\" /></Dept></Inst></HCP></Requester>" +
+                "</ServRprt></Message>");
+
+            var controller = new RemittanceResponseController(false);
+
+            Assert.Equal(new[] { "4711", "HER" }, controller.GetDepartmentNumberFromXml(xml));
+            Assert.Equal("883700952", controller.GetOrganisationNumberFromXml(xml));
         }
     }
 }

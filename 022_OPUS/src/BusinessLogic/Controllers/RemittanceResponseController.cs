@@ -31,27 +31,27 @@ namespace OPUS.BusinessLogic.Controllers
         }
 
         /// <summary>
-        /// The organisation number of the service provider of a response (the receiver it names), as for a remittance.
+        /// The organisation number of the requester of a response (its receiver; the service provider sends it).
         /// </summary>
         public string GetOrganisationNumberFromXml(XDocument xml)
         {
-            return new KITHDataMappingHelper().GetOrganisationNumberFromXml(xml, ServType.ServProvider);
+            return new KITHDataMappingHelper().GetOrganisationNumberFromXml(xml, ServType.Requester);
         }
 
         /// <summary>
-        /// The department of the service provider of a response: 0 - department number, 1 - department typeid.
+        /// The department of the requester of a response: 0 - department number, 1 - department typeid.
         /// </summary>
         public string[] GetDepartmentNumberFromXml(XDocument xml)
         {
-            return new KITHDataMappingHelper().GetDepartmentNumberFromXml(xml, ServType.ServProvider);
+            return new KITHDataMappingHelper().GetDepartmentNumberFromXml(xml, ServType.Requester);
         }
 
         /// <summary>
-        /// The employee of the service provider of a response: 0 - employee id, 1 - employee typeid.
+        /// The employee of the requester of a response: 0 - employee id, 1 - employee typeid.
         /// </summary>
         public string[] GetEmployeeIDFromXml(XDocument xml)
         {
-            return new KITHDataMappingHelper().GetEmployeeIDFromXml(xml, ServType.ServProvider);
+            return new KITHDataMappingHelper().GetEmployeeIDFromXml(xml, ServType.Requester);
         }
 
         /// <summary>
