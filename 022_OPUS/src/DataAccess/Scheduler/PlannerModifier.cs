@@ -61,7 +61,7 @@ namespace OPUS.DataAccess.Scheduler
             {
                 parameters.Add(new SqlParameter("@PlannerID", SqlDbType.Int, 4, "PlannerID"));
                 parameters.Add(new SqlParameter("@TS_Planner", SqlDbType.Timestamp, 8, "TS_Planner"));
-                parameters.Add(new SqlParameter("@Office_ID", SqlDbType.Int, 4, "Office_ID"));
+                parameters.Add(new SqlParameter("@Business_ID", SqlDbType.Int, 4, "Business_ID"));
             }
             else
             {
