@@ -117,6 +117,9 @@ namespace OPUS.UI.Scheduler
             // columns through PopulateGrid, which fills in the working hours, bookings, preblocks and notes.
             IniMenu();
             IniPlanners();
+            // The book reloads itself on the interval of setting 41 where setting 40 ("If scheduler automatically should be updated") is on.
+            if (_objUI.groupSettings[PlannerSettings.AutomaticallyUpdateScheduler].ValueToBool())
+                RefreshFormTimer();
         }
 
         /// <summary>The facade, under the name most pieces use.</summary>
