@@ -50,6 +50,37 @@ namespace DataAccess.Tests
             Assert.All(save.Insert.Concat(save.Update), p => Assert.True(new UserDS().ExternalUser.Columns.Contains(p.SourceColumn)));
         }
 
+        // A planner saved from 055's planner window goes to InsertPlanner/UpdatePlanner with every parameter they declare
+        // (its start and end time too), each read from a column the planner selects give (ShowEmpHour, not ShowEmpHours).
+        [Fact]
+        public void PlannerSave_SendsEveryParameterTheProceduresDeclare()
+        {
+            PlannerSave save = new PlannerSave();
+            save.UpdatePlannerToSource(new OPUS.Data.Scheduler.PlannerDS());
+            Assert.Equal(Parameters("InsertPlanner"), save.Insert.Select(p => p.ParameterName));
+            Assert.Equal(Parameters("UpdatePlanner"), save.Update.Select(p => p.ParameterName));
+            string select = Procedure("SelectPlannerByID", OpusAppVer.Opus71, 3000).CommandLine;
+            Assert.All(save.Insert.Concat(save.Update), p => Assert.Matches(new Regex(@"\b" + p.SourceColumn + @"\b", RegexOptions.IgnoreCase), select));
+        }
+
+        private static string[] Parameters(string name)
+        {
+            string text = Procedure(name, OpusAppVer.Opus71, 3000).CommandLine;
+            return Regex.Matches(text.Substring(0, text.IndexOf("\nAS")), @"@\w+").Cast<Match>().Select(m => m.Value).ToArray();
+        }
+
+        private class PlannerSave : OPUS.DataAccess.Scheduler.PlannerModifier
+        {
+            public SqlParameter[] Insert, Update;
+
+            protected override int SaveData(DataSet updatedDataSet, UpdateRowSource insertSource, UpdateRowSource updateSource, UpdateRowSource deleteSource)
+            {
+                Insert = insertParams;
+                Update = updateParams;
+                return 0;
+            }
+        }
+
         // A user made in 032 frmUser (New, CreateExternalUser's login row, the ticked groups) takes the keys that
         // InsertExternalUser and the user's insert give, before its user row and links are saved (Facade.UpdatePermissionUser).
         [Fact]

@@ -60,7 +60,8 @@ namespace OPUS.Data.Scheduler
                 // Minutes after midnight, as 070 stores them (@StartTime int; the planner settings seed 420/1020).
                 Columns.Add("StartTime", typeof(int));
                 Columns.Add("EndTime", typeof(int));
-                Columns.Add("ShowEmpHours", typeof(bool));
+                // The column as 070's planner selects return it (ShowEmpHour); its procedures take it as @ShowEmpHours.
+                Columns.Add("ShowEmpHour", typeof(bool));
                 Columns.Add("ShowWhenEmpWorks", typeof(bool));
                 Columns.Add("ShowEmployeeResource", typeof(byte));
                 Columns.Add("ShowWeekDay", typeof(short));
@@ -183,8 +184,8 @@ namespace OPUS.Data.Scheduler
 
             public bool ShowEmpHours
             {
-                get { return (bool)this["ShowEmpHours"]; }
-                set { this["ShowEmpHours"] = value; }
+                get { return (bool)this["ShowEmpHour"]; }
+                set { this["ShowEmpHour"] = value; }
             }
 
             public bool ShowWhenEmpWorks

@@ -71,7 +71,7 @@ namespace OPUS.DataAccess.Scheduler
             parameters.Add(new SqlParameter("@PlannerName", SqlDbType.VarChar, 50, "PlannerName"));
             parameters.Add(new SqlParameter("@TimePeriod", SqlDbType.TinyInt, 1, "TimePeriod"));
             parameters.Add(new SqlParameter("@RowHeight", SqlDbType.TinyInt, 1, "RowHeight"));
-            parameters.Add(new SqlParameter("@ShowEmpHours", SqlDbType.Bit, 1, "ShowEmpHours"));
+            parameters.Add(new SqlParameter("@ShowEmpHours", SqlDbType.Bit, 1, "ShowEmpHour"));
             parameters.Add(new SqlParameter("@ShowWhenEmpWorks", SqlDbType.Bit, 1, "ShowWhenEmpWorks"));
             parameters.Add(new SqlParameter("@ShowEmployeeResource", SqlDbType.TinyInt, 1, "ShowEmployeeResource"));
             parameters.Add(new SqlParameter("@ShowWeekDay", SqlDbType.SmallInt, 2, "ShowWeekDay"));
@@ -83,6 +83,8 @@ namespace OPUS.DataAccess.Scheduler
             parameters.Add(new SqlParameter("@FontSize", SqlDbType.SmallInt, 2, "FontSize"));
             parameters.Add(new SqlParameter("@FontBold", SqlDbType.Bit, 1, "FontBold"));
             parameters.Add(new SqlParameter("@FontItalic", SqlDbType.Bit, 1, "FontItalic"));
+            parameters.Add(new SqlParameter("@StartTime", SqlDbType.Int, 4, "StartTime"));
+            parameters.Add(new SqlParameter("@EndTime", SqlDbType.Int, 4, "EndTime"));
             return parameters.ToArray();
         }
     }
