@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
@@ -77,6 +78,38 @@ namespace DataAccess.Tests
             {
                 Insert = insertParams;
                 Update = updateParams;
+                return 0;
+            }
+        }
+
+        // A modifier's procedures (each row one modifier, its ...ToSource methods run on an empty set) get the parameters
+        // they declare: a booking's periods moved or removed in 055's book go to UpdatePeriod/DeletePeriod with the
+        // booking's key, not its timestamp.
+        [Theory]
+        [InlineData(typeof(PeriodSave))]
+        public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier)
+        {
+            ISaveCapture save = (ISaveCapture)System.Activator.CreateInstance(modifier);
+            foreach (System.Reflection.MethodInfo method in modifier.GetMethods().Where(m => m.Name.EndsWith("ToSource")))
+                method.Invoke(save, new object[] { new DataSet() });
+            Assert.NotEmpty(save.Sent);
+            Assert.All(save.Sent, sent => Assert.Equal(Parameters(sent.Key), sent.Value.Select(p => p.ParameterName)));
+        }
+
+        private interface ISaveCapture
+        {
+            List<KeyValuePair<string, SqlParameter[]>> Sent { get; }
+        }
+
+        private class PeriodSave : OPUS.DataAccess.Scheduler.PeriodModifier, ISaveCapture
+        {
+            public List<KeyValuePair<string, SqlParameter[]>> Sent { get; } = new List<KeyValuePair<string, SqlParameter[]>>();
+
+            protected override int SaveData(DataSet updatedDataSet, UpdateRowSource insertSource, UpdateRowSource updateSource, UpdateRowSource deleteSource)
+            {
+                foreach (var sent in new[] { new KeyValuePair<string, SqlParameter[]>(InsertString, insertParams), new KeyValuePair<string, SqlParameter[]>(UpdateString, updateParams), new KeyValuePair<string, SqlParameter[]>(DeleteString, deleteParams) })
+                    if (sent.Key.Length > 0)
+                        Sent.Add(sent);
                 return 0;
             }
         }

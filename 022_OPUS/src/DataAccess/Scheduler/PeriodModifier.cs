@@ -18,7 +18,7 @@ namespace OPUS.DataAccess.Scheduler
             this.InsertString = "";
             this.updateParams = new SqlParameter[] {
                 new SqlParameter("@PeriodID", SqlDbType.Int, 4, "PeriodID"),
-                new SqlParameter("@TS_Booking", SqlDbType.Timestamp, 8, "TS_Booking"),
+                new SqlParameter("@Booking_ID", SqlDbType.Int, 4, "Booking_ID"),
                 new SqlParameter("@PeriodStart", SqlDbType.SmallDateTime, 4, "PeriodStart"),
                 new SqlParameter("@PeriodEnd", SqlDbType.SmallDateTime, 4, "PeriodEnd"),
                 new SqlParameter("@PeriodDuration", SqlDbType.Int, 4, "PeriodDuration"),
@@ -41,7 +41,7 @@ namespace OPUS.DataAccess.Scheduler
             this.UpdateString = "";
             this.deleteParams = new SqlParameter[] {
                 new SqlParameter("@PeriodID", SqlDbType.Int, 4, "PeriodID"),
-                new SqlParameter("@TS_Booking", SqlDbType.Timestamp, 8, "TS_Booking")
+                new SqlParameter("@Booking_ID", SqlDbType.Int, 4, "Booking_ID")
             };
             this.DeleteString = "DeletePeriod";
             this.SourceTable = "Period";
