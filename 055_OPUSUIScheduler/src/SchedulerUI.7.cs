@@ -36,12 +36,14 @@ public partial class SchedulerUI : BaseUI
 	}
 
 	/// <summary>
-	/// Resets all four moving flags so the next move starts without leftover state from this one.
+	/// Resets all four moving flags and the waiting-list entry being booked so the next move starts without
+	/// leftover state from this one.
 	/// </summary>
 	private void CancelMovement()
 	{
 		HideMoveAllOverlay();
 		frmScheduler.opusAppGrid.CancelDragFromOutside();
+		_ghostBookingID = 0;
 		_moveAll = false;
 		_movingPatient = false;
 		_movingClinic = false;

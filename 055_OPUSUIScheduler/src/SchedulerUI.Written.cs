@@ -295,6 +295,22 @@ namespace OPUS.UI.Scheduler
                         UpdateMovedBookingsBatchHistory(original, Convert.ToInt64(row["NewBooking_ID"]), original.DeliveryMessageType);
             }
 
+            // A booking made from a waiting-list entry (its New booking, SchedulerUI.8): the new booking (the highest id
+            // of the saved set, as the database numbers them) takes over the entry's call flags and SMS and the ghosts
+            // of its original booking; the entry leaves the list as the waiting-list window removes one.
+            if (_ghostBookingID != 0)
+            {
+                long newBookingID = Convert.ToInt64(dsBooking.Tables["Booking"].Compute("MAX(BookingID)", ""));
+                UpdateQuickCallSystemBooking(_ghostBookingID, newBookingID);
+                UpdateQuickCallSystemBookingSMS(_ghostBookingID);
+                UpdateGhostBookingWithNewOriginalBookingId(dropped.OriginalBookingID ?? 0, newBookingID);
+                DataRow[] entry = _dsWaitingList.Tables["GhostBooking"].Select("GhostBookingID = " + _ghostBookingID);
+                if (entry.Length == 1 && Convert.ToByte(entry[0]["GhostType"]) == (byte)eWatchList.Absentee)
+                    OpusGlobal.Instance().SchedulerWebService.UpdateWaitingListHidden(_ghostBookingID, 1);
+                else
+                    OpusGlobal.Instance().SchedulerWebService.DeleteFromWaitingList(_ghostBookingID, false);
+            }
+
             PopulateBookings(true, true, false);
         }
 

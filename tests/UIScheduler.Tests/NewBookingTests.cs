@@ -31,7 +31,7 @@ namespace UIScheduler.Tests
         }
 
         // The book's Booking table as the save writes a new booking into it (the columns ConvertBookingToDataSet sets).
-        static DataSet NewBookingData()
+        internal static DataSet NewBookingData()
         {
             DataSet ds = new DataSet();
             DataTable b = ds.Tables.Add("Booking");
@@ -72,7 +72,7 @@ namespace UIScheduler.Tests
             return shown;
         }
 
-        static Booking NewBooking(long id, DateTime start, int duration)
+        internal static Booking NewBooking(long id, DateTime start, int duration)
         {
             DataTable actor = new DataTable("Patient");
             actor.Columns.Add("ActorID", typeof(int));

@@ -3,6 +3,7 @@ using System.Data;
 using System.Reflection;
 using System.Runtime.Serialization;
 using OPUS.Main;
+using OPUS.UI.Scheduler;
 using Xunit;
 
 namespace UIScheduler.Tests
@@ -50,6 +51,44 @@ namespace UIScheduler.Tests
             e = e is TargetInvocationException ? e.InnerException : e;
             Assert.True(e is System.Security.VerificationException, e.ToString());
             Assert.Equal("You are not logged in.", e.Message);
+        }
+
+        // "New booking" on an entry of the book's waiting list (SchedulerUI.8 keeps its id), here a quick-call entry of
+        // booking 12, dropped in the book: once the booking is saved (the server's answer stands in the book's Booking
+        // table: the new booking is 4711), the entry's call flags go to the new booking, fetching the entry's booking 12
+        // from the server first, which without a login answers with its error.
+        [Fact]
+        public void ABookingMadeFromAnEntryTakesOverTheEntryOnceSaved()
+        {
+            const BindingFlags Any = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
+            var book = (SchedulerUI)FormatterServices.GetUninitializedObject(typeof(SchedulerUI));
+            var ui = (OPUS.UI.Scheduler.UIScheduler)FormatterServices.GetUninitializedObject(typeof(OPUS.UI.Scheduler.UIScheduler));
+            DataSet bookings = NewBookingTests.NewBookingData();
+            bookings.Tables["Booking"].RowChanged += (s, a) =>
+            {
+                if (a.Action != DataRowAction.Add) return;
+                a.Row["BookingID"] = 4711;
+                bookings.AcceptChanges();
+            };
+            typeof(OPUS.UI.Scheduler.UIScheduler).GetField("_dsSchedulerBooking", Any).SetValue(ui, bookings);
+            typeof(OPUS.UI.Scheduler.UIScheduler).GetField("_fetchedBookings", Any).SetValue(ui, new TimeSlots());
+            typeof(SchedulerUI).GetField("_objUI", Any).SetValue(book, ui);
+            var list = new DataSet();
+            DataTable ghosts = list.Tables.Add("GhostBooking");
+            ghosts.Columns.Add("GhostBookingID", typeof(int));
+            ghosts.Columns.Add("GhostType", typeof(byte));
+            ghosts.Columns.Add("OriginalBooking_ID", typeof(int));
+            ghosts.Rows.Add(3, (byte)eWatchList.QuickCallSystem, 12);
+            typeof(SchedulerUI).GetField("_dsWaitingList", Any).SetValue(book, list);
+            typeof(SchedulerUI).GetField("_ghostBookingID", Any).SetValue(book, 3);
+
+            Booking entry = NewBookingTests.NewBooking(-1, new DateTime(2026, 3, 4, 10, 0, 0), 30);
+            Booking dropped = (Booking)entry.Clone();
+            MethodInfo complete = typeof(SchedulerUI).GetMethod("CompleteMovement", Any);
+            Exception e = Record.Exception(() => complete.Invoke(book, new object[] { null, new OpusAppDropEventArgs(DragType.dtOutsideBooking, entry, dropped, new Cell()) }));
+            e = e is TargetInvocationException ? e.InnerException : e;
+            Assert.True(e is System.Security.VerificationException, e.ToString());
+            Assert.Matches(@"SchedulerUI\.UpdateQuickCallSystemBooking ?\(", e.StackTrace);
         }
     }
 }
