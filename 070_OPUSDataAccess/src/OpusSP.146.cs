@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		/// The name, version and build in this attribute are repeated in the SP constructor below.
 		/// Change them together, or the two descriptions of the procedure will disagree.
 		/// </summary>
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 3061, OpusBuild.None)]
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 3061, OpusBuild.General)]
 		public SP UpdatePatient()
 		{
 			// Only touches the tables when the MainActor row still carries the caller's timestamp.
@@ -24,7 +24,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateDentalPatient", 680, OpusAppVer.Opus60, 0, OpusBuild.None)]
+		[OpusDB("UpdateDentalPatient", 680, OpusAppVer.Opus60, 0, OpusBuild.General)]
 		public SP UpdateDentalPatient()
 		{
 			// The text is built line by line and ends in LF only. That makes no difference to the

@@ -2,10 +2,13 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
+using System.Reflection;
 using System.Text.RegularExpressions;
 using OPUS.Data.Main;
 using OPUS.DataAccess;
+using OPUS.DataAccess.General;
 using OPUS.DataAccess.Main;
+using OPUS.General;
 using OPUS.Main;
 using Xunit;
 
@@ -82,35 +85,117 @@ namespace DataAccess.Tests
             }
         }
 
-        // A modifier's procedures (each row one modifier, its ...ToSource methods run on an empty set) get the parameters
-        // they declare: a booking's periods moved or removed in 055's book go to UpdatePeriod/DeletePeriod with the
-        // booking's key, not its timestamp.
+        // A modifier's saves (each row a modifier and its saves, run on an empty set, whose missing table ends them after
+        // their commands are built) send each procedure's newest text only parameters it declares, and every one it
+        // declares without a default (names without case, as SQL Server and the texts themselves take them): a booking's
+        // periods, an address, a team's removal, a recall's setting, import and time desires, a patient (the newest
+        // UpdatePatient and UpdateDentalPatient were marked for no build).
         [Theory]
-        [InlineData(typeof(PeriodSave))]
-        public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier)
+        [InlineData(typeof(OPUS.DataAccess.Scheduler.PeriodModifier), "UpdatePeriodToSource DeletePeriodToSource")]
+        [InlineData(typeof(AddressModifier), "UpdateAddressToSource DeleteAddressToSource")]
+        [InlineData(typeof(TeamModifier), "UpdateTeamToSource DeleteTeamToSource")]
+        [InlineData(typeof(OPUS.DataAccess.Scheduler.RecallModifier), "UpdateRecallSettingToSource UpdateRecallImportToSource UpdateRecallTimeDesiresToSource")]
+        [InlineData(typeof(PatientModifier), "UpdatePatientToSource UpdateDentalPatientToSource")]
+        public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier, string saves)
         {
-            ISaveCapture save = (ISaveCapture)System.Activator.CreateInstance(modifier);
-            foreach (System.Reflection.MethodInfo method in modifier.GetMethods().Where(m => m.Name.EndsWith("ToSource")))
-                method.Invoke(save, new object[] { new DataSet() });
-            Assert.NotEmpty(save.Sent);
-            Assert.All(save.Sent, sent => Assert.Equal(Parameters(sent.Key), sent.Value.Select(p => p.ParameterName)));
-        }
-
-        private interface ISaveCapture
-        {
-            List<KeyValuePair<string, SqlParameter[]>> Sent { get; }
-        }
-
-        private class PeriodSave : OPUS.DataAccess.Scheduler.PeriodModifier, ISaveCapture
-        {
-            public List<KeyValuePair<string, SqlParameter[]>> Sent { get; } = new List<KeyValuePair<string, SqlParameter[]>>();
-
-            protected override int SaveData(DataSet updatedDataSet, UpdateRowSource insertSource, UpdateRowSource updateSource, UpdateRowSource deleteSource)
+            List<KeyValuePair<string, SqlParameter[]>> sent = new List<KeyValuePair<string, SqlParameter[]>>();
+            foreach (MethodInfo method in modifier.GetMethods().Where(m => saves.Split(' ').Contains(m.Name)))
             {
-                foreach (var sent in new[] { new KeyValuePair<string, SqlParameter[]>(InsertString, insertParams), new KeyValuePair<string, SqlParameter[]>(UpdateString, updateParams), new KeyValuePair<string, SqlParameter[]>(DeleteString, deleteParams) })
-                    if (sent.Key.Length > 0)
-                        Sent.Add(sent);
+                OPUSModifier save = (OPUSModifier)System.Activator.CreateInstance(modifier);
+                save.LoginInfo = new LoginInfo();
+                try { method.Invoke(save, method.GetParameters().Select(p => p.ParameterType == typeof(DataSet) ? new DataSet() : System.Activator.CreateInstance(p.ParameterType)).ToArray()); }
+                catch (TargetInvocationException e) when (e.InnerException is System.InvalidOperationException) { }
+                sent.AddRange(Commands(save));
+            }
+            Assert.NotEmpty(sent);
+            Assert.All(sent, s => AssertSends(s.Key, s.Value, OpusBuild.Norway));
+        }
+
+        // The procedures a modifier's commands name, with their parameters (its text commands aside).
+        private static IEnumerable<KeyValuePair<string, SqlParameter[]>> Commands(OPUSModifier save)
+        {
+            const BindingFlags hidden = BindingFlags.NonPublic | BindingFlags.Instance;
+            if ((CommandType)typeof(OPUSDataAccessor).GetProperty("CmdType", hidden).GetValue(save) != CommandType.StoredProcedure)
+                yield break;
+            foreach (string kind in new[] { "Insert", "Update", "Delete" })
+            {
+                string name = (string)typeof(OPUSModifier).GetProperty(kind + "String", hidden).GetValue(save);
+                if (name.Length > 0)
+                    yield return new KeyValuePair<string, SqlParameter[]>(name.Trim('[', ']'), (SqlParameter[])typeof(OPUSModifier).GetField(kind.ToLower() + "Params", hidden).GetValue(save) ?? new SqlParameter[0]);
+            }
+        }
+
+        // Calls built from values: a user's groups (019 PermissionUserServices.GetUser) come from the procedure that returns
+        // the links, keeping the user's own (no procedure selects them by user); a patient's health (GetHealthByCID) and
+        // a user made by the logins' conversion (070 Convert6044, InsertUser) send every parameter their procedures need.
+        [Fact]
+        public void ValueCalls_SendTheParametersTheirProceduresDeclare()
+        {
+            GroupsRead groups = new GroupsRead();
+            UserDS user = (UserDS)groups.GetByUser(7, new UserDS());
+            Assert.Equal(new object[] { 7 }, user.lnkUserUserGroup.Rows.Cast<DataRow>().Select(r => r["User_ID"]));
+            HealthRead health = new HealthRead();
+            health.GetHealthByCID(7, false);
+            UserInsert insert = new UserInsert();
+            insert.InsertUser(1, 2, "Ann", "AN", "ann", null, null, true, null);
+            AssertSends(groups.Name, groups.Parameters, OpusBuild.Norway);
+            AssertSends(health.Name, health.Parameters, OpusBuild.Norway);
+            AssertSends(insert.Name, insert.Parameters, OpusBuild.Norway);
+        }
+
+        private static void AssertSends(string procedure, IEnumerable<SqlParameter> parameters, OpusBuild build)
+        {
+            string text = new OpusSP(new DB(OpusAppVer.Opus71, short.MaxValue, build)).AddSP(procedure).CommandLine ?? "";
+            Assert.True(text.Length > 0, procedure + " has no text for " + build);
+            string head = Regex.Replace(text, @"/\*.*?\*/|--[^\n]*", "", RegexOptions.Singleline);
+            head = head.Substring(0, Regex.Match(head, @"\bAS\b", RegexOptions.IgnoreCase).Index);
+            Dictionary<string, bool> declared = Regex.Matches(head, @"(@\w+)([^@]*)").Cast<Match>()
+                .ToDictionary(m => m.Groups[1].Value, m => m.Groups[2].Value.Contains("="), System.StringComparer.OrdinalIgnoreCase);
+            string[] sent = parameters.Where(p => p.Direction != ParameterDirection.ReturnValue).Select(p => p.ParameterName).ToArray();
+            Assert.Equal(new string[0], sent.Where(n => !declared.ContainsKey(n)).Select(n => procedure + " lacks " + n));
+            Assert.Equal(new string[0], declared.Where(d => !d.Value && !sent.Contains(d.Key, System.StringComparer.OrdinalIgnoreCase)).Select(d => procedure + " needs " + d.Key));
+        }
+
+        private class GroupsRead : UserUserGroupFetcher
+        {
+            public string Name;
+            public SqlParameter[] Parameters;
+
+            protected override int GetData()
+            {
+                Name = SelectString;
+                Parameters = selectParamsArrList.Cast<SqlParameter>().ToArray();
+                DataSetToUse.Tables["lnkUserUserGroup"].Rows.Add(7, System.Guid.NewGuid());
+                DataSetToUse.Tables["lnkUserUserGroup"].Rows.Add(8, System.Guid.NewGuid());
+                return 2;
+            }
+        }
+
+        private class HealthRead : OPUS.DataAccess.Dental.Health.HealthFetcher
+        {
+            public string Name;
+            public SqlParameter[] Parameters;
+
+            protected override int GetData()
+            {
+                Name = SelectString;
+                Parameters = selectParamsArrList.Cast<SqlParameter>().ToArray();
                 return 0;
+            }
+
+            protected override void SetDataSetRelations() { }
+        }
+
+        private class UserInsert : UserModifier
+        {
+            public string Name;
+            public SqlParameter[] Parameters;
+
+            protected override object SaveDataScalar()
+            {
+                Name = InsertString;
+                Parameters = insertParams;
+                return 1;
             }
         }
 

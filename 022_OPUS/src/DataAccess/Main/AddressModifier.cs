@@ -14,7 +14,7 @@ namespace OPUS.DataAccess.Main
       this.insertParams = new SqlParameter[11];
       this.updateParams = new SqlParameter[12];
       this.insertParams[0] = new SqlParameter("@AddressID", SqlDbType.Int, 4, ParameterDirection.ReturnValue, false, ((System.Byte)(10)), ((System.Byte)(0)), "", DataRowVersion.Current, "");
-      this.insertParams[1] = new SqlParameter("@Actor_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Actor_ID", DataRowVersion.Current, "");
+      this.insertParams[1] = new SqlParameter("@MainActor_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Actor_ID", DataRowVersion.Current, "");
       this.insertParams[2] = new SqlParameter("@Country_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Country_ID", DataRowVersion.Current, "");
       this.insertParams[3] = new SqlParameter("@Priority", SqlDbType.TinyInt, 2, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Priority", DataRowVersion.Current, "");
       this.insertParams[4] = new SqlParameter("@Name", SqlDbType.VarChar, 20, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Name", DataRowVersion.Current, "");
@@ -26,7 +26,7 @@ namespace OPUS.DataAccess.Main
       this.insertParams[10] = new SqlParameter("@AddressDiffer", SqlDbType.Bit, 1, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "AddressDiffer", DataRowVersion.Current, "");
       this.updateParams[0] = new SqlParameter("@AddressID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "AddressID", DataRowVersion.Current, "");
       this.updateParams[1] = new SqlParameter("@TS_Address", SqlDbType.VarBinary, 8, "TS_Address");
-      this.updateParams[2] = new SqlParameter("@Actor_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Actor_ID", DataRowVersion.Current, "");
+      this.updateParams[2] = new SqlParameter("@MainActor_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Actor_ID", DataRowVersion.Current, "");
       this.updateParams[3] = new SqlParameter("@Country_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, ((System.Byte)(10)), ((System.Byte)(0)), "Country_ID", DataRowVersion.Current, "");
       this.updateParams[4] = new SqlParameter("@Priority", SqlDbType.TinyInt, 2, "Priority");
       this.updateParams[5] = new SqlParameter("@Name", SqlDbType.VarChar, 20, "Name");

@@ -26,9 +26,9 @@ namespace OPUS.DataAccess.Main
 
 			// Set the parameters to be used for deletion of the team data in the source table.
 			deleteParams = new SqlParameter[2];
-			// Team_ID and TS_Team are read from the Current row version, and both are passed so
+			// TeamID and TS_Team are read from the Current row version, and both are passed so
 			// the procedure can match the row it is asked to delete.
-			deleteParams[0] = new SqlParameter("@Team_ID",	SqlDbType.Int,			4,	ParameterDirection.Input,	false,	10, 0,	"Team_ID",DataRowVersion.Current,"");
+			deleteParams[0] = new SqlParameter("@TeamID",	SqlDbType.Int,			4,	ParameterDirection.Input,	false,	10, 0,	"TeamID",DataRowVersion.Current,"");
 			deleteParams[1] = new SqlParameter("@TS_Team",	SqlDbType.Int,			4,	ParameterDirection.Input,	false,	10, 0,	"TS_Team",DataRowVersion.Current,"");
 
 			// Only DeleteString is set, so SaveData has nothing to send for inserted or modified

@@ -62,7 +62,7 @@ namespace OPUS.DataAccess.Main
 		/// </summary>
 		public virtual int InsertUser(object externalUser_ID, object employee_ID, object fullName, object shortName, object username, object description, object regDeletedDate, object active, object personalIdentityNumber)
 		{
-			insertParams = new SqlParameter[9];
+			insertParams = new SqlParameter[15];
 			insertParams[0] = new SqlParameter("@ExternalUser_ID",externalUser_ID);
 			insertParams[1] = new SqlParameter("@Employee_ID",employee_ID);
 			insertParams[2] = new SqlParameter("@FullName", fullName);
@@ -72,6 +72,13 @@ namespace OPUS.DataAccess.Main
 			insertParams[6] = new SqlParameter("@RegDeletedDate", regDeletedDate);
 			insertParams[7] = new SqlParameter("@Active", active);
 			insertParams[8] = new SqlParameter("@PersonalIdentityNumber", personalIdentityNumber);
+			// The columns InsertUser needs beyond these take the User table's defaults.
+			insertParams[9] = new SqlParameter("@ForceUpdatePassword", false);
+			insertParams[10] = new SqlParameter("@Expires", false);
+			insertParams[11] = new SqlParameter("@ExpiryDate", DBNull.Value);
+			insertParams[12] = new SqlParameter("@EprescriptionAssistant", false);
+			insertParams[13] = new SqlParameter("@EprescriptionPrescriber", false);
+			insertParams[14] = new SqlParameter("@AnonymizedTimebook", false);
 
 			InsertString = "InsertUser";
 			CmdType=CommandType.StoredProcedure;

@@ -67,8 +67,8 @@ namespace OPUS.DataAccess.Main
 		{
 			DataSetToUse = dataSet;
 
-			// SelectUserUserGroup filters by group here; GetByUser calls the same procedure with
-			// @UserID instead.
+			// SelectUserUserGroup filters by group; no procedure filters by user, so GetByUser reads
+			// the list and keeps the user's rows.
 			SelectString = "SelectUserUserGroup";
 			// A new list ensures that only the group filter is sent.
 			selectParamsArrList = new ArrayList();
@@ -85,17 +85,16 @@ namespace OPUS.DataAccess.Main
 		{
 			DataSetToUse = dataSet;
 
-			SelectString = "SelectUserUserGroup";
-			// Only @UserID is sent, so the procedure has to treat the missing group parameter as
-			// no filter.
+			SelectString = "SelectUserUserGroupList";
 			selectParamsArrList = new ArrayList();
-			selectParamsArrList.Add(new SqlParameter("@UserID",userID));
 			SetTableMapArray();
 			
 			UpdRowSource = UpdateRowSource.Both;
 			CmdType=CommandType.StoredProcedure;
 
 			GetData();
+			foreach (DataRow row in DataSetToUse.Tables["lnkUserUserGroup"].Select("User_ID <> " + userID))
+				DataSetToUse.Tables["lnkUserUserGroup"].Rows.Remove(row);
 			return DataSetToUse;
 		}
 	}

@@ -166,7 +166,7 @@ namespace OPUS.DataAccess.Scheduler {
 			this.insertParams[8] = new SqlParameter("@SchedulerText", SqlDbType.NVarChar, 150, "SchedulerText");
 			this.insertParams[9] = new SqlParameter("@Notes", SqlDbType.VarChar, 500, "Notes");
 
-			this.updateParams = new SqlParameter[12];
+			this.updateParams = new SqlParameter[16];
 			this.updateParams[0] = new SqlParameter("@RecallGUID", SqlDbType.UniqueIdentifier, 4, "RecallGUID");
 			this.updateParams[1] = new SqlParameter("@TS_Recall", SqlDbType.Timestamp, 0, "TS_Recall");
 			this.updateParams[2] = new SqlParameter("@Patient_ID", SqlDbType.Int, 4, "Patient_ID");
@@ -179,6 +179,11 @@ namespace OPUS.DataAccess.Scheduler {
 			this.updateParams[9] = new SqlParameter("@BookingDuration", SqlDbType.TinyInt, 1, "BookingDuration");
 			this.updateParams[10] = new SqlParameter("@SchedulerText", SqlDbType.NVarChar, 150, "SchedulerText");
 			this.updateParams[11] = new SqlParameter("@Notes", SqlDbType.VarChar, 500, "Notes");
+			// An imported recall has no tag, level, queue category or event (RecallImport has no such columns).
+			this.updateParams[12] = new SqlParameter("@RecallTag", DBNull.Value);
+			this.updateParams[13] = new SqlParameter("@Level", DBNull.Value);
+			this.updateParams[14] = new SqlParameter("@QueueCategory_GUID", DBNull.Value);
+			this.updateParams[15] = new SqlParameter("@EventValue", DBNull.Value);
 
 			this.InsertString = "InsertRecallImport";
 			this.UpdateString = "UpdateRecall";
@@ -242,8 +247,8 @@ namespace OPUS.DataAccess.Scheduler {
 
 
 		/// <summary>
-		/// The insert and update parameter lists are identical. RecallSetting_GUID ties each row to
-		/// its setting, so the parent setting has to be saved first.
+		/// RecallSetting_GUID ties each new row to its setting, so the parent setting has to be saved
+		/// first; an update (UpdateRecallTimeDesires) keeps the row's setting.
 		/// </summary>
 		public virtual DataSet UpdateRecallTimeDesiresToSource(DataSet dsToUpdate){
 
@@ -254,12 +259,11 @@ namespace OPUS.DataAccess.Scheduler {
 			this.insertParams[3] = new SqlParameter("@StartTime", SqlDbType.SmallDateTime, 4, "StartTime");
 			this.insertParams[4] = new SqlParameter("@EndTime", SqlDbType.SmallDateTime, 4, "EndTime");
 
-			this.updateParams = new SqlParameter[5];
+			this.updateParams = new SqlParameter[4];
 			this.updateParams[0] = new SqlParameter("@RecallTimeDesiresGUID", SqlDbType.UniqueIdentifier, 4, "RecallTimeDesiresGUID");
-			this.updateParams[1] = new SqlParameter("@RecallSetting_GUID", SqlDbType.UniqueIdentifier, 4, "RecallSetting_GUID");
-			this.updateParams[2] = new SqlParameter("@DayIndex", SqlDbType.TinyInt, 1, "DayIndex");
-			this.updateParams[3] = new SqlParameter("@StartTime", SqlDbType.SmallDateTime, 4, "StartTime");
-			this.updateParams[4] = new SqlParameter("@EndTime", SqlDbType.SmallDateTime, 4, "EndTime");
+			this.updateParams[1] = new SqlParameter("@DayIndex", SqlDbType.TinyInt, 1, "DayIndex");
+			this.updateParams[2] = new SqlParameter("@StartTime", SqlDbType.SmallDateTime, 4, "StartTime");
+			this.updateParams[3] = new SqlParameter("@EndTime", SqlDbType.SmallDateTime, 4, "EndTime");
 
 			this.InsertString = "InsertRecallTimeDesires";
 			this.UpdateString = "UpdateRecallTimeDesires";

@@ -36,9 +36,11 @@ namespace OPUS.DataAccess.Dental.Health
             DataSetToUse = new DataSet();
             SelectString = "SelectHealthFullByPatientID";
             this.SetSelectParams(patientID, ParameterType.PatientID);
-            // The procedure receives @GetDeleted in addition to the @PatientID set just above.
+            // The procedure receives @GetDeleted and @GetLocked (the stored registrations, as the
+            // health card reads them) in addition to the @PatientID set just above.
             // SetSelectParams replaces the whole parameter list, so it must be called first.
             selectParamsArrList.Add(new SqlParameter("@GetDeleted", getDeleted));
+            selectParamsArrList.Add(new SqlParameter("@GetLocked", true));
             SetTableMapArray(TableType.All);
             UpdRowSource = System.Data.UpdateRowSource.FirstReturnedRecord;
             CmdType = CommandType.StoredProcedure;
