@@ -95,7 +95,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 3085, OpusBuild.None)]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 3085, OpusBuild.General)]
 		public SP UpdateEmployee()
 		{
 			// These strings are assembled into one CREATE PROCEDURE text with CRLF line ends. Only
@@ -221,7 +221,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateHealth", 710, OpusAppVer.Opus71, 2426, OpusBuild.None)]
+		[OpusDB("UpdateHealth", 710, OpusAppVer.Opus71, 2426, OpusBuild.General)]
 		public SP UpdateHealth()
 		{
 			_commandLine = "";
@@ -283,7 +283,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateHealthField", 720, OpusAppVer.Opus71, 2783, OpusBuild.None)]
+		[OpusDB("UpdateHealthField", 720, OpusAppVer.Opus71, 2783, OpusBuild.General)]
 		public SP UpdateHealthField()
 		{
 			_commandLine = "";
@@ -324,7 +324,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus71, 2664, OpusBuild.None)]
+		[OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus71, 2664, OpusBuild.General)]
 		public SP UpdateHealthProp()
 		{
 			_commandLine = "";
@@ -360,7 +360,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateMedicament", 733, OpusAppVer.Opus60, 0, OpusBuild.None)]
+		[OpusDB("UpdateMedicament", 733, OpusAppVer.Opus60, 0, OpusBuild.General)]
 		public SP UpdateMedicament()
 		{
 			_commandLine = "";
@@ -385,7 +385,7 @@ namespace OPUS.DataAccess
 
 		}
 
-		[OpusDB("UpdateUseOfMedicament", 734, OpusAppVer.Opus60, 1239, OpusBuild.None)]
+		[OpusDB("UpdateUseOfMedicament", 734, OpusAppVer.Opus60, 1239, OpusBuild.General)]
 		public SP UpdateUseOfMedicament()
 		{
 			_commandLine = "";
@@ -459,7 +459,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("DeleteComputer", 750, OpusAppVer.Opus60, 0, OpusBuild.None)]
+		[OpusDB("DeleteComputer", 750, OpusAppVer.Opus60, 0, OpusBuild.General)]
 		public SP DeleteComputer()
 		{
 			_commandLine = "";
@@ -480,7 +480,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("DeleteOffice", 760, OpusAppVer.Opus60, 0, OpusBuild.None)]
+		[OpusDB("DeleteOffice", 760, OpusAppVer.Opus60, 0, OpusBuild.General)]
 		public SP DeleteOffice()
 		{
 			_commandLine = "";
@@ -501,7 +501,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("DeleteBusiness", 770, OpusAppVer.Opus60, 0, OpusBuild.None)]
+		[OpusDB("DeleteBusiness", 770, OpusAppVer.Opus60, 0, OpusBuild.General)]
 		public SP DeleteBusiness()
 		{
 			_commandLine = "";
@@ -522,7 +522,7 @@ namespace OPUS.DataAccess
 
 		}
 
-		[OpusDB("DeleteEnterprise", 1550, OpusAppVer.Opus62, 1500, OpusBuild.None)]
+		[OpusDB("DeleteEnterprise", 1550, OpusAppVer.Opus62, 1500, OpusBuild.General)]
 		public SP DeleteEnterprise()
 		{
 			_commandLine = "";

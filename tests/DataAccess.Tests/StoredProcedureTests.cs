@@ -88,14 +88,22 @@ namespace DataAccess.Tests
         // A modifier's saves (each row a modifier and its saves, run on an empty set, whose missing table ends them after
         // their commands are built) send each procedure's newest text only parameters it declares, and every one it
         // declares without a default (names without case, as SQL Server and the texts themselves take them): a booking's
-        // periods, an address, a team's removal, a recall's setting, import and time desires, a patient (the newest
-        // UpdatePatient and UpdateDentalPatient were marked for no build).
+        // periods, an address, a team's removal, a recall's setting, import and time desires, a price's treatment-code
+        // link, a patient (the newest UpdatePatient and UpdateDentalPatient were marked for no build), and the employee,
+        // computer, office, enterprise, business and health saves whose newest texts were marked so too.
         [Theory]
         [InlineData(typeof(OPUS.DataAccess.Scheduler.PeriodModifier), "UpdatePeriodToSource DeletePeriodToSource")]
         [InlineData(typeof(AddressModifier), "UpdateAddressToSource DeleteAddressToSource")]
         [InlineData(typeof(TeamModifier), "UpdateTeamToSource DeleteTeamToSource")]
         [InlineData(typeof(OPUS.DataAccess.Scheduler.RecallModifier), "UpdateRecallSettingToSource UpdateRecallImportToSource UpdateRecallTimeDesiresToSource")]
+        [InlineData(typeof(PriceModifier), "UpdatelnkPriceTreatmentCodeToSource")]
         [InlineData(typeof(PatientModifier), "UpdatePatientToSource UpdateDentalPatientToSource")]
+        [InlineData(typeof(EmployeeModifier), "UpdateEmployeeToSource")]
+        [InlineData(typeof(ComputerModifier), "DeleteComputerToSource")]
+        [InlineData(typeof(OfficeModifier), "DeleteOfficeToSource")]
+        [InlineData(typeof(EnterpriseModifier), "DeleteEnterpriseToSource")]
+        [InlineData(typeof(BusinessModifier), "DeleteBusinessToSource")]
+        [InlineData(typeof(OPUS.DataAccess.Dental.Health.HealthModifier), "Update UpdateHealthField UpdateHealthProp UpdateMedicament UpdateMedicamentList")]
         public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier, string saves)
         {
             List<KeyValuePair<string, SqlParameter[]>> sent = new List<KeyValuePair<string, SqlParameter[]>>();

@@ -74,8 +74,8 @@ namespace OPUS.DataAccess.Main
 
         #region UpdatelnkPriceTreatmentCodeToSource
         /// <summary>
-        /// The insert and update calls both send the full key pair. No delete command is set here,
-        /// so removals go through DeletelnkPriceTreatmentCode.
+        /// The insert and update calls both send the full key pair (the update also the pair it
+        /// replaces). No delete command is set here, so removals go through DeletelnkPriceTreatmentCode.
         /// </summary>
         public virtual DataSet UpdatelnkPriceTreatmentCodeToSource(DataSet updatedDataSet)
         {
@@ -83,9 +83,11 @@ namespace OPUS.DataAccess.Main
             insertParams[0] = new SqlParameter("@Price_GUID", SqlDbType.UniqueIdentifier, 4, "Price_GUID");
             insertParams[1] = new SqlParameter("@TreatmentCode_ID", SqlDbType.Int, 4, "TreatmentCode_ID");
 
-            updateParams = new SqlParameter[2];
+            updateParams = new SqlParameter[4];
             updateParams[0] = new SqlParameter("@Price_GUID", SqlDbType.UniqueIdentifier, 4, "Price_GUID");
             updateParams[1] = new SqlParameter("@TreatmentCode_ID", SqlDbType.Int, 4, "TreatmentCode_ID");
+            updateParams[2] = new SqlParameter("@Original_Price_GUID", SqlDbType.UniqueIdentifier, 4, ParameterDirection.Input, false, 0, 0, "Price_GUID", DataRowVersion.Original, "");
+            updateParams[3] = new SqlParameter("@Original_TreatmentCode_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, 0, 0, "TreatmentCode_ID", DataRowVersion.Original, "");
 
             InsertString = "[InsertlnkPriceTreatmentCode]";
             UpdateString = "[UpdatelnkPriceTreatmentCode]";

@@ -24,7 +24,7 @@ namespace OPUS.DataAccess.Main
         {
             this.deleteParams = new SqlParameter[]
             {
-                new SqlParameter("@Business_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "ActorID", DataRowVersion.Current, ""),
+                new SqlParameter("@BusinessID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "ActorID", DataRowVersion.Current, ""),
                 new SqlParameter("@TS_Business", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "TS_MainActor", DataRowVersion.Current, "")
             };
 
