@@ -341,13 +341,13 @@ namespace OPUS.Main
             SetUp(this.menuSFM, "menuSFM", "SFM");
             this.menuSFM.Visible = false;
 
-            // the note buttons of the patient bar, the business button and the provider selector
+            // the note buttons of the patient bar (with the FK, pediatric and HELFO buttons), the business button and the provider selector
             Button[] noteButtons = { this.cmdNBHealth, this.cmdNBRecall, this.cmdNBExamination, this.cmdNBBW, this.cmdNBOPG, this.cmdNBXRay,
                 this.cmdNBDeceased, this.cmdNBStatus, this.cmdNBCust, this.cmdNBNote, this.cmdNBTextRecord, this.cmdNBAnaesthesiaWanted,
-                this.cmdNoToOfferedCare, this.cmdTHInsurance };
+                this.cmdFKPatientInfo, this.cmdPediatric, this.cmdNoToOfferedCare, this.cmdTHInsurance, this.cmdHelfoInfo };
             string[] noteNames = { "cmdNBHealth", "cmdNBRecall", "cmdNBExamination", "cmdNBBW", "cmdNBOPG", "cmdNBXRay",
                 "cmdNBDeceased", "cmdNBStatus", "cmdNBCust", "cmdNBNote", "cmdNBTextRecord", "cmdNBAnaesthesiaWanted",
-                "cmdNoToOfferedCare", "cmdTHInsurance" };
+                "cmdFKPatientInfo", "cmdPediatric", "cmdNoToOfferedCare", "cmdTHInsurance", "cmdHelfoInfo" };
             for (int i = 0; i < noteButtons.Length; i++)
             {
                 noteButtons[i].Name = noteNames[i];

@@ -1,3 +1,5 @@
+using System.Reflection;
+using System.Windows.Forms;
 using OPUS.Global;
 using OPUS.Main;
 using Xunit;
@@ -41,6 +43,23 @@ namespace OPUSMain.Tests
                 var e = new OPUS.General.OpusWindowEventArgs(System.Guid.Empty, 0, OpusWindowType.PaymentSpecification);
                 Assert.False(OpusGlobal.Instance().CheckOpenMDIWindow(null, e));
             }
+        }
+
+        // The patient bar holds the FK patient-info, pediatric and HELFO exemption-card buttons with the note buttons.
+        [Fact]
+        public void PatientBarHoldsTheFKPediatricAndHelfoButtons()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var bar = (Control)Field(main, "flowLayoutPanel1");
+                foreach (string name in new[] { "cmdFKPatientInfo", "cmdPediatric", "cmdHelfoInfo" })
+                    Assert.Same(bar, ((Control)Field(main, name)).Parent);
+            }
+        }
+
+        private static object Field(frmOPUS main, string name)
+        {
+            return typeof(frmOPUS).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
         }
 }
 }
