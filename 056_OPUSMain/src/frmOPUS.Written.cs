@@ -18,8 +18,9 @@ namespace OPUS.Main
         private string _resNSBInformation;
 
         /// <summary>
-        /// The main window: builds the menus, registers itself as the application's main form, attaches its handlers to
-        /// the OpusGlobal events and delegates they are named for, and sets permissions and texts.
+        /// The main window: builds the menus, registers itself as the application's main form, creates the Norwegian
+        /// e-prescription controller, attaches its handlers to the OpusGlobal events and delegates they are named for, and
+        /// sets permissions and texts.
         /// </summary>
         /// <param name="args">The program's command line (see ReadCommandLine).</param>
         public frmOPUS(string[] args)
@@ -28,6 +29,7 @@ namespace OPUS.Main
 
             _objGlobal = OpusGlobal.Instance();
             _objGlobal.App.MainForm = this;
+            _ePrescriptionController = new OPUS.BusinessLogic.Controllers.EprescriptionController(new Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter());
 
             ReadCommandLine(args);
 

@@ -45,6 +45,28 @@ namespace OPUSMain.Tests
             }
         }
 
+        // An FM user's e-prescription check reaches the prescription module's API check through the main window's controller
+        // (where Mono stops: it looks the module up by ProgID, which needs unmanaged activation).
+        [Fact]
+        public void FMUsersCheckReachesThePrescriptionModule()
+        {
+            var user = OpusGlobal.Instance().ActiveUser;
+            user.EprescriptionPrescriber = true;
+            try
+            {
+                using (var main = new frmOPUS(new string[0]))
+                {
+                    var check = typeof(frmOPUS).GetMethod("EprescriptionOKToUse", BindingFlags.NonPublic | BindingFlags.Instance);
+                    var ex = Assert.Throws<TargetInvocationException>(() => check.Invoke(main, new object[] { true }));
+                    Assert.Contains("ProxyForskrivningsModul.IsFMApiAvailable", ex.InnerException.StackTrace);
+                }
+            }
+            finally
+            {
+                user.EprescriptionPrescriber = false;
+            }
+        }
+
         // The patient bar holds the FK patient-info, pediatric and HELFO exemption-card buttons with the note buttons.
         [Fact]
         public void PatientBarHoldsTheFKPediatricAndHelfoButtons()
