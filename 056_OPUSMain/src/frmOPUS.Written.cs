@@ -18,9 +18,10 @@ namespace OPUS.Main
         private string _resNSBInformation;
 
         /// <summary>
-        /// The main window: builds the menus, registers itself as the application's main form, creates the Norwegian
-        /// e-prescription controller, attaches its handlers to the OpusGlobal events and delegates they are named for, and
-        /// sets permissions and texts.
+        /// The main window: builds the menus, registers itself as the application's main form, sets the session's FK service
+        /// version (the newest, whose _V8 web methods every FK switch carries), creates the Norwegian e-prescription
+        /// controller, attaches its handlers to the OpusGlobal events and delegates they are named for, and sets permissions
+        /// and texts.
         /// </summary>
         /// <param name="args">The program's command line (see ReadCommandLine).</param>
         public frmOPUS(string[] args)
@@ -29,6 +30,7 @@ namespace OPUS.Main
 
             _objGlobal = OpusGlobal.Instance();
             _objGlobal.App.MainForm = this;
+            _objGlobal.SetFKServiceVersion(OPUS.BusinessLogic.Enums.FKServiceVersion.VersionFKInterface2b_8);
             _ePrescriptionController = new OPUS.BusinessLogic.Controllers.EprescriptionController(new Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter());
 
             ReadCommandLine(args);

@@ -1,5 +1,6 @@
 using System.Reflection;
 using System.Windows.Forms;
+using OPUS.BusinessLogic.Enums;
 using OPUS.Global;
 using OPUS.Main;
 using Xunit;
@@ -76,6 +77,17 @@ namespace OPUSMain.Tests
                 var bar = (Control)Field(main, "flowLayoutPanel1");
                 foreach (string name in new[] { "cmdFKPatientInfo", "cmdPediatric", "cmdHelfoInfo" })
                     Assert.Same(bar, ((Control)Field(main, name)).Parent);
+            }
+        }
+
+        // After the login the session's FK claim paths use the newest FK service version (the _V8 web methods).
+        [Fact]
+        public void SessionUsesTheNewestFKServiceVersion()
+        {
+            OpusGlobal.Instance().App.FKServiceVersion = 0;
+            using (new frmOPUS(new string[0]))
+            {
+                Assert.Equal(FKServiceVersion.VersionFKInterface2b_8, OpusGlobal.Instance().App.FKServiceVersion);
             }
         }
 
