@@ -16,13 +16,17 @@ namespace OPUS.Main
     {
 		private Service												_classicServiceObject;
 
-		// Written from its callers (the menu handlers that open the classic screens): made on first use.
+		// Written from its callers (the menu handlers that open the classic screens): made on first use (after the login),
+		// when it also starts 007's audit on its connection (IClassicService.IniAudit), so that clsAudit writes.
 		private Service ClassicServiceObject
 		{
 			get
 			{
 				if (_classicServiceObject == null)
+				{
 					_classicServiceObject = new Service();
+					_classicServiceObject.IniAudit();
+				}
 				return _classicServiceObject;
 			}
 		}

@@ -91,6 +91,19 @@ namespace OPUSMain.Tests
             }
         }
 
+        // The classic service, made on first use, starts 007's audit on its connection (IniAudit), which here ends at the
+        // connection (no SQL Server).
+        [Fact]
+        public void ClassicServiceStartsTheAudit()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var service = typeof(frmOPUS).GetProperty("ClassicServiceObject", BindingFlags.NonPublic | BindingFlags.Instance);
+                var ex = Assert.Throws<TargetInvocationException>(() => service.GetValue(main));
+                Assert.Contains("IniAudit", ex.InnerException.StackTrace);
+            }
+        }
+
         private static object Field(frmOPUS main, string name)
         {
             return typeof(frmOPUS).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);

@@ -54,7 +54,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuInfoChannel", "frmInfoChannel")]                // Help > Info channel
         [InlineData("mnuTreatmentPeriod", "OpenInitialBalance")]        // Accounting > Treatment period start date
         [InlineData("mnuNSBClaim", "OpenDentalRecord")]                 // Print > NSB claim: the record opened for printing
-        [InlineData("mnuSamleregningTrygdekontor", "You are not logged in.")] // Print > collective claim IA 05-06.18: the preview, then the login check
+        [InlineData("mnuSamleregningTrygdekontor", "Service.IniAudit")] // Print > collective claim IA 05-06.18: the classic service's audit start, at its connection
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
