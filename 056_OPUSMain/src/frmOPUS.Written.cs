@@ -18,8 +18,10 @@ namespace OPUS.Main
         private string _resNSBInformation;
 
         /// <summary>
-        /// The main window: builds the menus, registers itself as the application's main form, attaches its handlers to
-        /// the OpusGlobal events and delegates they are named for, and sets permissions and texts.
+        /// The main window: builds the menus, registers itself as the application's main form, sets the session's FK service
+        /// version (the newest, whose _V8 web methods every FK switch carries), creates the Norwegian e-prescription
+        /// controller, attaches its handlers to the OpusGlobal events and delegates they are named for, and sets permissions
+        /// and texts.
         /// </summary>
         /// <param name="args">The program's command line (see ReadCommandLine).</param>
         public frmOPUS(string[] args)
@@ -28,6 +30,8 @@ namespace OPUS.Main
 
             _objGlobal = OpusGlobal.Instance();
             _objGlobal.App.MainForm = this;
+            _objGlobal.SetFKServiceVersion(OPUS.BusinessLogic.Enums.FKServiceVersion.VersionFKInterface2b_8);
+            _ePrescriptionController = new OPUS.BusinessLogic.Controllers.EprescriptionController(new Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter());
 
             ReadCommandLine(args);
 
@@ -341,13 +345,13 @@ namespace OPUS.Main
             SetUp(this.menuSFM, "menuSFM", "SFM");
             this.menuSFM.Visible = false;
 
-            // the note buttons of the patient bar, the business button and the provider selector
+            // the note buttons of the patient bar (with the FK, pediatric and HELFO buttons), the business button and the provider selector
             Button[] noteButtons = { this.cmdNBHealth, this.cmdNBRecall, this.cmdNBExamination, this.cmdNBBW, this.cmdNBOPG, this.cmdNBXRay,
                 this.cmdNBDeceased, this.cmdNBStatus, this.cmdNBCust, this.cmdNBNote, this.cmdNBTextRecord, this.cmdNBAnaesthesiaWanted,
-                this.cmdNoToOfferedCare, this.cmdTHInsurance };
+                this.cmdFKPatientInfo, this.cmdPediatric, this.cmdNoToOfferedCare, this.cmdTHInsurance, this.cmdHelfoInfo };
             string[] noteNames = { "cmdNBHealth", "cmdNBRecall", "cmdNBExamination", "cmdNBBW", "cmdNBOPG", "cmdNBXRay",
                 "cmdNBDeceased", "cmdNBStatus", "cmdNBCust", "cmdNBNote", "cmdNBTextRecord", "cmdNBAnaesthesiaWanted",
-                "cmdNoToOfferedCare", "cmdTHInsurance" };
+                "cmdFKPatientInfo", "cmdPediatric", "cmdNoToOfferedCare", "cmdTHInsurance", "cmdHelfoInfo" };
             for (int i = 0; i < noteButtons.Length; i++)
             {
                 noteButtons[i].Name = noteNames[i];

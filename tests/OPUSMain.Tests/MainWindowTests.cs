@@ -1,3 +1,6 @@
+using System.Reflection;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Enums;
 using OPUS.Global;
 using OPUS.Main;
 using Xunit;
@@ -41,6 +44,69 @@ namespace OPUSMain.Tests
                 var e = new OPUS.General.OpusWindowEventArgs(System.Guid.Empty, 0, OpusWindowType.PaymentSpecification);
                 Assert.False(OpusGlobal.Instance().CheckOpenMDIWindow(null, e));
             }
+        }
+
+        // An FM user's e-prescription check reaches the prescription module's API check through the main window's controller
+        // (where Mono stops: it looks the module up by ProgID, which needs unmanaged activation).
+        [Fact]
+        public void FMUsersCheckReachesThePrescriptionModule()
+        {
+            var user = OpusGlobal.Instance().ActiveUser;
+            user.EprescriptionPrescriber = true;
+            try
+            {
+                using (var main = new frmOPUS(new string[0]))
+                {
+                    var check = typeof(frmOPUS).GetMethod("EprescriptionOKToUse", BindingFlags.NonPublic | BindingFlags.Instance);
+                    var ex = Assert.Throws<TargetInvocationException>(() => check.Invoke(main, new object[] { true }));
+                    Assert.Contains("ProxyForskrivningsModul.IsFMApiAvailable", ex.InnerException.StackTrace);
+                }
+            }
+            finally
+            {
+                user.EprescriptionPrescriber = false;
+            }
+        }
+
+        // The patient bar holds the FK patient-info, pediatric and HELFO exemption-card buttons with the note buttons.
+        [Fact]
+        public void PatientBarHoldsTheFKPediatricAndHelfoButtons()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var bar = (Control)Field(main, "flowLayoutPanel1");
+                foreach (string name in new[] { "cmdFKPatientInfo", "cmdPediatric", "cmdHelfoInfo" })
+                    Assert.Same(bar, ((Control)Field(main, name)).Parent);
+            }
+        }
+
+        // After the login the session's FK claim paths use the newest FK service version (the _V8 web methods).
+        [Fact]
+        public void SessionUsesTheNewestFKServiceVersion()
+        {
+            OpusGlobal.Instance().App.FKServiceVersion = 0;
+            using (new frmOPUS(new string[0]))
+            {
+                Assert.Equal(FKServiceVersion.VersionFKInterface2b_8, OpusGlobal.Instance().App.FKServiceVersion);
+            }
+        }
+
+        // The classic service, made on first use, starts 007's audit on its connection (IniAudit), which here ends at the
+        // connection (no SQL Server).
+        [Fact]
+        public void ClassicServiceStartsTheAudit()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var service = typeof(frmOPUS).GetProperty("ClassicServiceObject", BindingFlags.NonPublic | BindingFlags.Instance);
+                var ex = Assert.Throws<TargetInvocationException>(() => service.GetValue(main));
+                Assert.Contains("IniAudit", ex.InnerException.StackTrace);
+            }
+        }
+
+        private static object Field(frmOPUS main, string name)
+        {
+            return typeof(frmOPUS).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
         }
 }
 }
