@@ -87,16 +87,17 @@ namespace DataAccess.Tests
 
         // A modifier's saves (each row a modifier and its saves, run on an empty set, whose missing table ends them after
         // their commands are built) send each procedure's newest text only parameters it declares, and every one it
-        // declares without a default (names without case, as SQL Server and the texts themselves take them): a booking's
-        // periods, an address, a team's removal, a recall's setting, import and time desires, a price's treatment-code
-        // link, a patient (the newest UpdatePatient and UpdateDentalPatient were marked for no build), and the employee,
-        // computer, office, enterprise, business and health saves whose newest texts were marked so too.
+        // declares without a default (names without case, a bare name with the @ SqlClient puts before it, as SQL Server
+        // and the texts themselves take them): a booking's periods, an address, a team's removal, a recall's setting,
+        // import and time desires, a price's treatment-code link and a new price list (CreateNewPriceList), a patient (the
+        // newest UpdatePatient and UpdateDentalPatient were marked for no build), and the employee, computer, office,
+        // enterprise, business and health saves whose newest texts were marked so too.
         [Theory]
         [InlineData(typeof(OPUS.DataAccess.Scheduler.PeriodModifier), "UpdatePeriodToSource DeletePeriodToSource")]
         [InlineData(typeof(AddressModifier), "UpdateAddressToSource DeleteAddressToSource")]
         [InlineData(typeof(TeamModifier), "UpdateTeamToSource DeleteTeamToSource")]
         [InlineData(typeof(OPUS.DataAccess.Scheduler.RecallModifier), "UpdateRecallSettingToSource UpdateRecallImportToSource UpdateRecallTimeDesiresToSource")]
-        [InlineData(typeof(PriceModifier), "UpdatelnkPriceTreatmentCodeToSource")]
+        [InlineData(typeof(PriceModifier), "UpdatelnkPriceTreatmentCodeToSource CreateNewPricelist")]
         [InlineData(typeof(PatientModifier), "UpdatePatientToSource UpdateDentalPatientToSource")]
         [InlineData(typeof(EmployeeModifier), "UpdateEmployeeToSource")]
         [InlineData(typeof(ComputerModifier), "DeleteComputerToSource")]
@@ -134,8 +135,9 @@ namespace DataAccess.Tests
         }
 
         // Calls built from values: a user's groups (019 PermissionUserServices.GetUser) come from the procedure that returns
-        // the links, keeping the user's own (no procedure selects them by user); a patient's health (GetHealthByCID) and
-        // a user made by the logins' conversion (070 Convert6044, InsertUser) send every parameter their procedures need.
+        // the links, keeping the user's own (no procedure selects them by user); a patient's health (GetHealthByCID),
+        // a user made by the logins' conversion (070 Convert6044, InsertUser) and a group read by its key (032 frmUser,
+        // frmLogin: SelectUserGroupById) send every parameter their procedures need.
         [Fact]
         public void ValueCalls_SendTheParametersTheirProceduresDeclare()
         {
@@ -149,6 +151,9 @@ namespace DataAccess.Tests
             AssertSends(groups.Name, groups.Parameters, OpusBuild.Norway);
             AssertSends(health.Name, health.Parameters, OpusBuild.Norway);
             AssertSends(insert.Name, insert.Parameters, OpusBuild.Norway);
+            GroupRead group = new GroupRead();
+            group.GetUserGroupByID(System.Guid.NewGuid(), new UserGroupDS());
+            AssertSends(group.Name, group.Parameters, OpusBuild.Norway);
         }
 
         private static void AssertSends(string procedure, IEnumerable<SqlParameter> parameters, OpusBuild build)
@@ -159,7 +164,7 @@ namespace DataAccess.Tests
             head = head.Substring(0, Regex.Match(head, @"\bAS\b", RegexOptions.IgnoreCase).Index);
             Dictionary<string, bool> declared = Regex.Matches(head, @"(@\w+)([^@]*)").Cast<Match>()
                 .ToDictionary(m => m.Groups[1].Value, m => m.Groups[2].Value.Contains("="), System.StringComparer.OrdinalIgnoreCase);
-            string[] sent = parameters.Where(p => p.Direction != ParameterDirection.ReturnValue).Select(p => p.ParameterName).ToArray();
+            string[] sent = parameters.Where(p => p.Direction != ParameterDirection.ReturnValue).Select(p => "@" + p.ParameterName.TrimStart('@')).ToArray();
             Assert.Equal(new string[0], sent.Where(n => !declared.ContainsKey(n)).Select(n => procedure + " lacks " + n));
             Assert.Equal(new string[0], declared.Where(d => !d.Value && !sent.Contains(d.Key, System.StringComparer.OrdinalIgnoreCase)).Select(d => procedure + " needs " + d.Key));
         }
@@ -192,6 +197,19 @@ namespace DataAccess.Tests
             }
 
             protected override void SetDataSetRelations() { }
+        }
+
+        private class GroupRead : UserGroupFetcher
+        {
+            public string Name;
+            public SqlParameter[] Parameters;
+
+            protected override int GetData()
+            {
+                Name = SelectString;
+                Parameters = selectParamsArrList.Cast<SqlParameter>().ToArray();
+                return 0;
+            }
         }
 
         private class UserInsert : UserModifier

@@ -656,7 +656,7 @@ namespace OPUS.DataAccess.Main
 
             // Insert is the only command text set, so Modified or Deleted PriceList rows in the
             // set have no command text to run.
-            InsertString = "CreateNewPricelist";
+            InsertString = "CreateNewPriceList";
             UpdateString = "";
             DeleteString = "";
             SourceTable = "PriceList";

@@ -70,7 +70,7 @@ namespace OPUS.DataAccess.Main
 		{
 			DataSetToUse = dataSet;
 
-			SelectString = "SelectUserGroupByID";
+			SelectString = "SelectUserGroupById";
 
 			SetSelectParams(userGroupGUID);
 			SetTableMapArray();
