@@ -48,6 +48,10 @@ namespace OPUS.UI.Dental
         {
             _recordIDs = recordIDs;
             fillFormData(new SeClaimMessage(_opusGlb.DentalWebService.GetNewClaimMessageByRecordID_V8(recordIDs)));
+            // a new claim offers STB when a row's code allows it (a saved one shows its STB in SetUsedSTB), with the
+            // patient groups to choose from (no group is kept for the patient: SavePatientGroup stores none)
+            ShowHideSTB(_claim.ClaimMessageTreatmentsTable);
+            SetSTBPatientGroup(0);
         }
 
         private frmTVR2008(PatientHandler patientHandler, FKClaimMode claimMode)
