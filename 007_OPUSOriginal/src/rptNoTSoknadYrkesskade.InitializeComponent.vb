@@ -1,6 +1,7 @@
 ' Written for the report: the first commit holds no InitializeComponent of rptNoTSoknadYrkesskade (its designer layout is not
 ' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name in its section, in declaration order; sizes and places are the stand-in's defaults.
+' own name in its section, in declaration order. The first commit's parts 3 to 10 then place the controls from Line168 on,
+' set the page and add the section (part 2 is not there: the controls before Line168 keep the stand-in's defaults).
 Partial Public Class rptNoTSoknadYrkesskade
 
     Private Sub InitializeComponent()
@@ -636,7 +637,13 @@ Partial Public Class rptNoTSoknadYrkesskade
         Me.Label114.Name = "Label114"
         Me.lblID3.Name = "lblID3"
         Me.Label22.Name = "Label22"
-        Me.Sections.Add(Me.Detail)
-        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+        InitializeComponentPart3()
+        InitializeComponentPart4()
+        InitializeComponentPart5()
+        InitializeComponentPart6()
+        InitializeComponentPart7()
+        InitializeComponentPart8()
+        InitializeComponentPart9()
+        InitializeComponentPart10()
     End Sub
 End Class

@@ -78,4 +78,17 @@ Public Class ReportFamilyTests
         End Using
     End Sub
 
+    ' Norway: the blank work-injury claim NAV 13-00.08 (Service.PrintIA130008) is laid out by its designer parts: the
+    ' form's texts print at their places and its yes/no ticks stay hidden until the claim's answers show one.
+    <Fact>
+    Public Sub HelfoWorkInjuryClaimIsLaidOutByItsDesignerParts()
+        Dim rpt As New rptNoTSoknadYrkesskade()
+        Assert.False(rpt.imgDefFraForJa.Visible Or rpt.imgDefFraForNei.Visible Or rpt.imgTreatmentFinishedYes.Visible)
+        rpt.Run()
+        Dim sum = rpt.Document.Pages.Cast(Of Document.Page)().SelectMany(Function(p) p.Texts).Single(Function(t) t.Text = "Sum total")
+        Assert.Equal(0.3472222 + 3.445369, sum.Left, 4)
+        Assert.Contains("NAV 13-00.08 Bokmål Fastsatt 11.2003 Endret 09.2007", PageTexts(rpt))
+        Assert.Equal(1, rpt.Sections.Count)
+    End Sub
+
 End Class
