@@ -1,5 +1,10 @@
 Partial Class frmPasientStat
 #Region "Windows Form Designer generated code "
+	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
+		MyBase.New()
+		'This call is required by the Windows Form Designer.
+		InitializeComponent()
+	End Sub
 	Public WithEvents _chkBox_8 As OPUS.UI.General.OpusCheckBox
 	Public WithEvents txtDagar As OPUS.UI.General.OpusTextBox
 	Public WithEvents _chkBox_0 As OPUS.UI.General.OpusCheckBox
