@@ -38,11 +38,11 @@ Friend Class clsCTakt
 	''' <summary>
 	''' Refreshes the open dental forms through OpusGlobal.
 	''' </summary>
-	Public Sub oCTakt_UpdateJournal()
+	Public Sub oCTakt_UpdateJournal() Handles oCTakt.UpdateJournal
 		OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
 	End Sub
 	
-	Private Sub oCTakt_CloseCtakt()
+	Private Sub oCTakt_CloseCtakt() Handles oCTakt.CloseCtakt
 		oCTakt = Nothing
 	End Sub
 	
