@@ -1245,6 +1245,8 @@ namespace OPUS.UI.Main
             this.Load += new System.EventHandler(this.frmPatient_Load);
             this.Shown += new System.EventHandler(this.frmPatientBase_Shown);
             this.KeyDown += new System.Windows.Forms.KeyEventHandler(this.frmPatientBase_KeyDown);
+            this.Employee_SelectedIndexChanged += new System.EventHandler(this.cboEmployee_SelectedIndexChanged);
+            this.Protected_Click += new System.EventHandler(this.chkProtected_Click);
             this.Controls.SetChildIndex(this.grbHeader, 0);
             this.Controls.SetChildIndex(this.panelOther, 0);
             this.Controls.SetChildIndex(this.panel1, 0);
