@@ -191,6 +191,8 @@ namespace OPUS.UI.Main
                 RecordTextTabControl.TabPages.Add(new TabPage());
             RecordTextGrid.Dock = DockStyle.Fill;
             RecordTextTabControl.TabPages[0].Controls.Add(RecordTextGrid);
+            // A page chosen: TabControlHandler moves the grid there and shows that page's columns.
+            RecordTextTabControl.SelectedIndexChanged += (s, e) => _recTextUI.TabHandler.HandleTabPageSelectedIndexChanged(_recTextUI.Category);
 
             // The macro panel: the treatments of the macro being edited and their count.
             grpMacro.Dock = DockStyle.Right;

@@ -2,6 +2,7 @@ using System.Data;
 using System.Linq;
 using System.Reflection;
 using System.Runtime.Serialization;
+using System.Windows.Forms;
 using OPUS.Main;
 using OPUS.UI.Main;
 using Xunit;
@@ -38,6 +39,33 @@ namespace UIMain.Tests
                 Assert.Equal("Root canal", string.Join(",", picker.NonSurfaceRelatedListBox.Items.Cast<TreatmentCodeItem>().Select(i => i.itemName)));
                 Assert.Equal(ortho, string.Join(",", picker.OrthoCategoryListBox.Items.Cast<TreatmentCodeItem>().Select(i => i.itemName)));
                 Assert.Equal(other, string.Join(",", picker.OtherCategoryListBox.Items.Cast<TreatmentCodeItem>().Select(i => i.itemName)));
+            }
+        }
+
+        // Choosing a tab of the record-text screen moves the one grid onto that page (the scheduling page here) with
+        // the page's columns.
+        [Fact]
+        public void AChosenTabGetsTheGrid()
+        {
+            const BindingFlags Members = BindingFlags.Instance | BindingFlags.NonPublic;
+            RecordTextUI ui = (RecordTextUI)FormatterServices.GetUninitializedObject(typeof(RecordTextUI));
+            using (frmRecordText form = new frmRecordText(ui))
+            {
+                GridHandler grid = (GridHandler)FormatterServices.GetUninitializedObject(typeof(GridHandler));
+                typeof(GridHandler).GetField("_recTextForm", Members).SetValue(grid, form);
+                typeof(RecordTextUI).GetField("_myTabControl", Members).SetValue(ui, new TabControlHandler(grid, form.RecordTextTabControl));
+                DataTable rows = new DataTable();
+                foreach (string column in new[] { "TreatmentCode_ID", "Text", "InternalCode", "ValidSurfacesView", "PrintOutText",
+                    "ListName", "EventsView", "UseInSchedular", "Name", "Duration", "Amount" })
+                    rows.Columns.Add(column);
+                form.RecordTextGrid.UltraGrid.DataSource = rows;
+                form.Show();
+
+                form.RecordTextTabControl.SelectedIndex = 3;
+
+                Assert.Same(form.RecordTextTabControl.TabPages[3], form.RecordTextGrid.Parent);
+                Assert.False(form.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["EventsView"].Hidden);
+                Assert.True(form.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["Amount"].Hidden);
             }
         }
     }
