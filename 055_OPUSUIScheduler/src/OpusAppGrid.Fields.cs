@@ -487,13 +487,16 @@ namespace OPUS.UI.Scheduler
         }
 
         // OnMouseMove restarts the timer on each move; when the pointer has rested for the hover time, the hover
-        // area is kept (OnMouseMove ends the hover when the pointer leaves it). Showing the tip for that point
-        // (ShowToolTip(GetToolTipText(...))) waits with GetToolTipText in OpusAppGrid.5.Waiting.cs.
+        // area is kept (OnMouseMove ends the hover and takes the tip away when the pointer leaves it) and the tip for
+        // that point is shown.
         private void timerHover_Tick(object sender, EventArgs e)
         {
             timerHover.Stop();
             _hoverRect = _mouseHoverRect;
             onHooverActivated = true;
+            string tip = toolTipActivated ? "" : GetToolTipText(PointToClient(Control.MousePosition));
+            if (tip != "")
+                ShowToolTip(tip);
         }
 
         // Every 30 seconds the grid is painted anew (the time line moves).
