@@ -1,8 +1,10 @@
 // Written from its callers: ValidateBookings (SaveBooking with validateBooking, OpenNewBooking before it opens the
 // booking form or saves) and SetEmptyBookingPeriodsToDentist (SaveBooking's first step), which stood nowhere.
-// ValidateBookings refuses a booking without length and, where the double booking is checked, a booking over another
-// open booking of the same resource (HasOverlappingBooking, the rule frmBooking's warning strip shows); where booking
-// over part of an appointment is allowed, the user may accept it (the resources frmScheduler_msgDoubleBooking/2).
+// ValidateBookings refuses a booking without length, one that a preblock of the book holds back (the first commit's
+// CheckPreblock, its price and treatment rules where the booking is saved) and, where the double booking is checked, a
+// booking over another open booking of the same resource (HasOverlappingBooking, the rule frmBooking's warning strip
+// shows); where booking over part of an appointment is allowed, the user may accept it (the resources
+// frmScheduler_msgDoubleBooking/2).
 using System.Collections;
 using System.Windows.Forms;
 using OPUS.Data.Scheduler;
@@ -15,7 +17,8 @@ namespace OPUS.UI.Scheduler
         /// <summary>
         /// True when the bookings may be saved. okToBookPartOfAppmt lets a booking lie over part of another
         /// appointment, after a question when showWarningPartOfAppmt and showMessages are set; checkDoubleBooking
-        /// is set where the bookings are saved. recall bookings are checked as the others.
+        /// is set where the bookings are saved. A preblock of the book over a booking holds it back (recall preblocks
+        /// let recall bookings through).
         /// </summary>
         internal bool ValidateBookings(Form parentForm, ArrayList arrBookings, bool okToBookPartOfAppmt, bool showWarningPartOfAppmt, bool checkDoubleBooking, bool recall, bool showMessages)
         {
@@ -29,6 +32,9 @@ namespace OPUS.UI.Scheduler
                     continue;
 
                 if (booking.Duration <= 0)
+                    return false;
+
+                if (!CheckPreblock(booking.Date, booking.Duration, _fetchedPreblocks, booking, recall, false, checkDoubleBooking, showMessages))
                     return false;
 
                 // A saved booking is not compared with itself; new bookings pass 0.

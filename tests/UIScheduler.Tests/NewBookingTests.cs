@@ -54,22 +54,28 @@ namespace UIScheduler.Tests
             return ds;
         }
 
-        // Closes the message boxes the book shows and counts them.
+        // Closes the message boxes the book shows and counts them for the test that asked last (one timer for all).
+        static int[] shownMessages;
+        static Timer messageTimer;
+
         static int[] AnswerMessages()
         {
-            var shown = new int[1];
-            var timer = new Timer { Interval = 100 };
-            timer.Tick += delegate
+            shownMessages = new int[1];
+            if (messageTimer == null)
             {
-                foreach (Form f in Application.OpenForms)
+                messageTimer = new Timer { Interval = 100 };
+                messageTimer.Tick += delegate
                 {
-                    shown[0]++;
-                    f.Close();
-                    return;
-                }
-            };
-            timer.Start();
-            return shown;
+                    foreach (Form f in Application.OpenForms)
+                    {
+                        shownMessages[0]++;
+                        f.Close();
+                        return;
+                    }
+                };
+                messageTimer.Start();
+            }
+            return shownMessages;
         }
 
         internal static Booking NewBooking(long id, DateTime start, int duration)
@@ -117,6 +123,32 @@ namespace UIScheduler.Tests
             Assert.Equal(3, Convert.ToInt32(saved["Resource_ID"]));
             Assert.Equal(5, Convert.ToInt32(saved["RespEmployee_ID"]));
             Assert.Equal(41, Convert.ToInt32(saved["Actor_ID"]));
+        }
+
+        // A new booking from the book's selection over a blocking preblock of its chair (a standard preblock holds its
+        // time free of every booking) is refused with the preblock's warning, and nothing is saved.
+        [Fact]
+        public void ANewBookingOverABlockingPreblockIsRefused()
+        {
+            var ui = (OPUS.UI.Scheduler.UIScheduler)FormatterServices.GetUninitializedObject(typeof(OPUS.UI.Scheduler.UIScheduler));
+            ui.groupSettings = PlannerSettingsOf((PlannerSettings.InheritEmpBooking, "false"));
+            DataSet ds = NewBookingData();
+            typeof(OPUS.UI.Scheduler.UIScheduler).GetField("_dsSchedulerBooking", Any).SetValue(ui, ds);
+            typeof(OPUS.UI.Scheduler.UIScheduler).GetField("_fetchedBookings", Any).SetValue(ui, new TimeSlots());
+            DateTime start = new DateTime(2026, 3, 4, 10, 0, 0);
+            PreBlock preblock = new PreBlock(ePreblockType.Standard, true, -1, DateTime.MinValue, start, 60, Color.Gray, "Emergencies", "", 0,
+                (short)ePreblockValidFor.OnlyResources, false, false);
+            preblock.Date = start;
+            preblock.Resource = new Resource(3, "Chair", "", "", "");
+            TimeSlots preblocks = new TimeSlots();
+            preblocks.Add(preblock);
+            typeof(OPUS.UI.Scheduler.UIScheduler).GetField("_fetchedPreblocks", Any).SetValue(ui, preblocks);
+            MethodInfo open = typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("OpenNewBooking", Any);
+
+            var messages = AnswerMessages();
+            Assert.Equal(DialogResult.Cancel, open.Invoke(ui, new object[] { false, null, new ArrayList { NewBooking(-1, start.AddMinutes(15), 30) }, "", new TimeSlots(), false }));
+            Assert.Equal(1, messages[0]); // the preblock's warning
+            Assert.Equal(0, ds.Tables["Booking"].Rows.Count);
         }
     }
 }
