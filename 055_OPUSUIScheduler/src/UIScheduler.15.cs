@@ -764,24 +764,14 @@ namespace OPUS.UI.Scheduler
                         else
                         {
                             //finding booking
-                            foreach (DataRow row in dsSchedulerBooking.Tables["Booking"].Rows)
-                            {
-                                // After a save, a new row still keeps its pre-save BookingID as
-                                // the Original version, so a row whose current and original IDs
-                                // differ is the one that just got its ID. This only works before
-                                // AcceptChanges below, which resets Original to Current.
-                                if ((int)row["BookingID"] != (int)row["BookingID", DataRowVersion.Original])
-                                {
-                                    bookingId = (int)row["BookingID"];
-                                }
-                            }
+                            // The save leaves the new booking in the book's Booking table under the ID the
+                            // database gave it, the highest there (as SaveBooking finds the booking it invoices).
+                            bookingId = Convert.ToInt64(dsSchedulerBooking.Tables["Booking"].Compute("MAX(BookingID)", ""));
                         }
 
 
                         frmBooking f = new frmBooking(this, arrBookings, bookingId, workinghours);
 
-                        // This must run after the ID lookup above, because it makes every row's
-                        // Original equal its Current value.
                         this.dsSchedulerBooking.AcceptChanges();
 
                         return DialogResult.Yes;

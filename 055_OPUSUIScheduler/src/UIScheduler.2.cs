@@ -603,14 +603,12 @@ namespace OPUS.UI.Scheduler
                                 if (tempSMSHandle.TestSMS() == SMS_State.SaveDestination)                                    
                                 {
                                     DataRow dsSMSRow = null;
-                                    // This scan must run before AcceptChanges below. Only rows
-                                    // whose current BookingID differs from the Original version
-                                    // got a new ID in this save, and AcceptChanges makes the two
-                                    // versions equal.
+                                    // The booking this save made is the one under the highest ID
+                                    // of the Booking table, the ID the database gave it.
                                     for (int i = 0; i < this.dsSchedulerBooking.Tables["Booking"].Rows.Count; i++)
                                     {
                                         dsSMSRow = this.dsSchedulerBooking.Tables["Booking"].Rows[i];
-                                        if ((int)dsSMSRow["BookingID"] != (int)dsSMSRow["BookingID", DataRowVersion.Original])
+                                        if ((int)dsSMSRow["BookingID"] == Convert.ToInt32(this.dsSchedulerBooking.Tables["Booking"].Compute("MAX(BookingID)", "")))
                                         {
                                             string AdressToSMS = GetPatientOrGuardiansMobile(booking, sendToUnverifiedGuardians);
 

@@ -47,18 +47,11 @@ namespace OPUS.UI.Scheduler
                 if (!objUI.SaveBooking(this, _bookings, history, true, true, true, _dsBooking, false, true, false))
                     return false;
 
-                // A new booking's row got its ID from the server: its current ID differs from its original one
-                // until the changes are accepted (as OpenNewBooking finds it).
+                // A new booking's row holds the ID the server gave it, the highest of the Booking table (as
+                // OpenNewBooking finds it).
                 long bookingID = _booking.BookingID;
                 if (bookingID <= 0)
-                {
-                    foreach (DataRow row in _dsBooking.Tables["Booking"].Rows)
-                    {
-                        if (row.HasVersion(DataRowVersion.Original)
-                            && Convert.ToInt64(row["BookingID"]) != Convert.ToInt64(row["BookingID", DataRowVersion.Original]))
-                            bookingID = Convert.ToInt64(row["BookingID"]);
-                    }
-                }
+                    bookingID = Convert.ToInt64(_dsBooking.Tables["Booking"].Compute("MAX(BookingID)", ""));
                 _dsBooking.AcceptChanges();
 
                 // The quick-call entry follows the saved booking: made again while the box stays ticked, made when
