@@ -202,6 +202,7 @@ namespace OPUS.UI.Scheduler
             f.PrintAbsentee += PrintAbsentee;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.EditPreDef += EditPreDef_Click;
+            f.NavigateOutsideOfCurrentSelection += NavigateOutsideOfCurrentSelection;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
@@ -222,6 +223,29 @@ namespace OPUS.UI.Scheduler
         private void SetPermissions(OpusGlobal opusGlobal)
         {
             hasPermissionToEditPreblock = opusGlobal.Permission.HasAccess(Entity.PreblockModel, Permission.Update);
+        }
+
+        /// <summary>
+        /// The grid's keys past the shown days (an arrow past the first or last column, Ctrl+Left/Right): the book shows the
+        /// day or the view before or after, as the tool bar's buttons of those names do.
+        /// </summary>
+        private void NavigateOutsideOfCurrentSelection(object sender, OpusAppNavigateEventArgs e)
+        {
+            switch (e.Navigate)
+            {
+                case OpusAppNavigateEventArgs.enumOpusAppNavigate.NavOneDay_Left:
+                    ChangeDate(frmScheduler.toolStripButtonPrevDay);
+                    break;
+                case OpusAppNavigateEventArgs.enumOpusAppNavigate.NavOneDay_Right:
+                    ChangeDate(frmScheduler.toolStripButtonNextDay);
+                    break;
+                case OpusAppNavigateEventArgs.enumOpusAppNavigate.NavFullScreen_Left:
+                    ChangeDate(frmScheduler.toolStripButtonPrevView);
+                    break;
+                default:
+                    ChangeDate(frmScheduler.toolStripButtonNextView);
+                    break;
+            }
         }
 
         /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move).</summary>

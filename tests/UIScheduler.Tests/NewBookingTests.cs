@@ -58,7 +58,7 @@ namespace UIScheduler.Tests
         static int[] shownMessages;
         static Timer messageTimer;
 
-        static int[] AnswerMessages()
+        internal static int[] AnswerMessages()
         {
             shownMessages = new int[1];
             if (messageTimer == null)
