@@ -690,6 +690,7 @@ namespace OPUS.Main
                     this.BlinkingCaption = true;
                 }
 
+                StartElderixCommandWatcher();
                 LoadSettings();
                 SetWindowState();
                 EnableMdiMenuItems(true);

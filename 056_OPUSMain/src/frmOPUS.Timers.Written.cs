@@ -8,7 +8,9 @@
 // notifications button (FMInboxUpdateTimerEventProcessor); and the economic export (EconomicTimerEventProcessor: the
 // Credicare export of the businesses whose invoice export is scheduled, which CredicareAutoExport reads itself, every
 // two hours). The first ticks come after a minute, as the
-// handlers' own periods take over from there. The setting groups the handlers read: Categories.
+// handlers' own periods take over from there. The setting groups the handlers read: Categories. With the switch
+// ElderixCommnandFromV8Allowed on, the window also watches the command file of the V8 program (Elderix) for its server
+// and database (StartElderixCommandWatcher, when the window loads).
 using System;
 using OPUS.Global;
 
@@ -51,6 +53,7 @@ namespace OPUS.Main
         private System.Timers.Timer _lockCheckTimer;
         private System.Timers.Timer _fmInboxUpdateTimer;
         private System.Timers.Timer _economicExportImportTimer;
+        private System.IO.FileSystemWatcher _elderixCommandWatcher;
 
         private void StartTimers()
         {
@@ -82,6 +85,30 @@ namespace OPUS.Main
             return timer;
         }
 
+        /// <summary>
+        /// Watches the command file that the V8 program writes for this session's server and database (032's
+        /// ElderixBridge: named by GetCommandFilename, written by SaveCommandFile): when it is written, ReadCommandFile
+        /// reads and removes it and its command goes to ElderixExecuteCommand, on the window's thread.
+        /// </summary>
+        private void StartElderixCommandWatcher()
+        {
+            if (!ElderixCommnandFromV8Allowed)
+                return;
+            string tempFolder, fullPath;
+            _elderixFilename = new OPUS.UI.Main.ElderixBridge().GetCommandFilename(_objGlobal.LoginInfo.ServerInstanceName, _objGlobal.LoginInfo.DatabaseName, out tempFolder, out fullPath);
+            _elderixCommandWatcher = new System.IO.FileSystemWatcher(tempFolder, _elderixFilename) { SynchronizingObject = this };
+            _elderixCommandWatcher.Created += ElderixCommandFileWritten;
+            _elderixCommandWatcher.Changed += ElderixCommandFileWritten;
+            _elderixCommandWatcher.EnableRaisingEvents = true;
+        }
+
+        private void ElderixCommandFileWritten(object sender, System.IO.FileSystemEventArgs e)
+        {
+            // One save raises both events: the first takes the command in and removes the file.
+            if (System.IO.File.Exists(e.FullPath))
+                ElderixExecuteCommand(new OPUS.UI.Main.ElderixBridge().ReadCommandFile(e.FullPath));
+        }
+
         /// <summary>Stops the timers when the window closes (called from its FormClosed).</summary>
         private void StopTimers(object sender, EventArgs e)
         {
@@ -90,6 +117,8 @@ namespace OPUS.Main
                 if (timer != null)
                     timer.Dispose();
             }
+            if (_elderixCommandWatcher != null)
+                _elderixCommandWatcher.Dispose();
         }
     }
 }

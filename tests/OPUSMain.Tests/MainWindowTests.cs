@@ -1,3 +1,6 @@
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
 using OPUS.Global;
 using OPUS.Main;
 using Xunit;
@@ -15,6 +18,43 @@ namespace OPUSMain.Tests
             {
                 Assert.True(main.IsSieExportScheduled);
                 Assert.False(main.ElderixCommnandFromV8Allowed);
+            }
+        }
+
+        // With the V8 switch on, the command that the V8 program saves for the session's server and database (032's
+        // ElderixBridge.SaveCommandFile) is taken in by the main window and run: Elderix's logout ends the session (its
+        // refresh of the user's data stops at the connection: those error boxes are closed); the file is removed.
+        [Fact]
+        public void V8CommandFileReachesTheMainWindow()
+        {
+            OpusGlobal g = OpusGlobal.Instance();
+            OPUS.General.LoginInfo login = g.LoginInfo;
+            string folder, file;
+            new OPUS.UI.Main.ElderixBridge().GetCommandFilename(".", "OpusTest", out folder, out file);
+            try
+            {
+                using (var main = new frmOPUS(new[] { "/ElderixCommandFromV8Allowed" }))
+                using (var closer = new Timer { Interval = 100 })
+                {
+                    closer.Tick += (s, e) => { foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList()) f.Close(); };
+                    closer.Start();
+                    // the login's session (server "."), after the constructor: its selectors would reach the connection
+                    g.LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OpusTest" };
+                    main.Show();
+                    new OPUS.UI.Main.ElderixBridge().SaveCommandFile("opus:function=Logout&server=.&database=OpusTest");
+                    for (int i = 0; i < 600 && g.LoginInfo != null; i++)
+                    {
+                        Application.DoEvents();
+                        System.Threading.Thread.Sleep(50);
+                    }
+                    Assert.Null(g.LoginInfo);
+                    Assert.False(File.Exists(file));
+                }
+            }
+            finally
+            {
+                File.Delete(file);
+                g.LoginInfo = login;
             }
         }
 
