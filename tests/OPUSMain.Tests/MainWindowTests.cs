@@ -24,13 +24,16 @@ namespace OPUSMain.Tests
         }
 
         // With the V8 switch on, the command that the V8 program saves for the session's server and database (032's
-        // ElderixBridge.SaveCommandFile) is taken in by the main window and run: Elderix's logout ends the session (its
-        // refresh of the user's data stops at the connection: those error boxes are closed); the file is removed.
+        // ElderixBridge.SaveCommandFile) is taken in by the main window and run (V8RunCommand: a function it does not know
+        // is answered with a message, closed here); the file is removed.
         [Fact]
         public void V8CommandFileReachesTheMainWindow()
         {
             OpusGlobal g = OpusGlobal.Instance();
             OPUS.General.LoginInfo login = g.LoginInfo;
+            // the web services made during the session keep it: they are dropped with it afterwards
+            FieldInfo[] services = typeof(OpusGlobal).GetFields(BindingFlags.NonPublic | BindingFlags.Instance).Where(f => f.FieldType.Name.EndsWith("WebService")).ToArray();
+            object[] made = services.Select(f => f.GetValue(g)).ToArray();
             string folder, file;
             new OPUS.UI.Main.ElderixBridge().GetCommandFilename(".", "OpusTest", out folder, out file);
             try
@@ -38,25 +41,28 @@ namespace OPUSMain.Tests
                 using (var main = new frmOPUS(new[] { "/ElderixCommandFromV8Allowed" }))
                 using (var closer = new Timer { Interval = 100 })
                 {
-                    closer.Tick += (s, e) => { foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList()) f.Close(); };
+                    var seen = new System.Text.StringBuilder();
+                    closer.Tick += (s, e) => { foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList()) { seen.Append(System.Environment.StackTrace); f.Close(); } };
                     closer.Start();
                     // the login's session (server "."), after the constructor: its selectors would reach the connection
                     g.LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OpusTest" };
                     main.Show();
-                    new OPUS.UI.Main.ElderixBridge().SaveCommandFile("opus:function=Logout&server=.&database=OpusTest");
-                    for (int i = 0; i < 600 && g.LoginInfo != null; i++)
+                    new OPUS.UI.Main.ElderixBridge().SaveCommandFile("opus:function=NoSuchFunction&server=.&database=OpusTest");
+                    for (int i = 0; i < 600 && seen.Length == 0; i++)
                     {
                         Application.DoEvents();
                         System.Threading.Thread.Sleep(50);
                     }
-                    Assert.Null(g.LoginInfo);
                     Assert.False(File.Exists(file));
+                    Assert.Contains("frmOPUS.V8RunCommand", seen.ToString());
                 }
             }
             finally
             {
                 File.Delete(file);
                 g.LoginInfo = login;
+                for (int i = 0; i < services.Length; i++)
+                    services[i].SetValue(g, made[i]);
             }
         }
 
