@@ -264,7 +264,7 @@ namespace OPUS.Main
                 {
                     UserMessage.ShowInformation(this, Properties.Resources.OPUS_msgConnectEmployeeBusiness_Text);
 
-                    frmEmployee dialog = new frmEmployee(employeeId);
+                    frmEmployee dialog = JoinEPrescriptionNorway(new frmEmployee(employeeId));
                     dialog.SetBusinessOnly = true;
                     DialogResult result = dialog.ShowDialog(this);
                     List<int> businessIDs = dialog.GetBusinessIDs();

@@ -31,7 +31,7 @@ namespace OPUS.Main
             {
                 if (actorType == ActorType.Patient)
                 {
-                    new PatientUIBase(actorID, activateMode, setCustomerNo, businessID, employeeID).Display(this);
+                    DisplayPatientCard(new PatientUIBase(actorID, activateMode, setCustomerNo, businessID, employeeID));
                 }
                 else
                 {
@@ -55,6 +55,7 @@ namespace OPUS.Main
                     return;
                 }
                 PatientUIBase card = new PatientUIBase(actorID, true, true);
+                JoinEPrescriptionNorway(card.frm);
                 if (readOnly)
                     card.SetReadOnlyMode();
                 card.DisplayDialog(this);
@@ -63,6 +64,15 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
+        }
+
+        /// <summary>
+        /// Shows a patient card the main window opens as its MDI child, joined to its e-prescription handlers.
+        /// </summary>
+        private void DisplayPatientCard(PatientUIBase card)
+        {
+            JoinEPrescriptionNorway(card.frm);
+            card.Display(this);
         }
 
         /// <summary>

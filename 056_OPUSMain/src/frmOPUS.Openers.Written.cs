@@ -281,7 +281,7 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                using (var frm = new OPUS.UI.Main.frmUser())
+                using (var frm = JoinEPrescriptionNorway(new OPUS.UI.Main.frmUser()))
                 {
                     frm.ShowDialog(this);
                 }
@@ -314,7 +314,7 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                using (var frm = new OPUS.UI.Main.frmEmployee(_objGlobal.ActiveEmployee.ActorID))
+                using (var frm = JoinEPrescriptionNorway(new OPUS.UI.Main.frmEmployee(_objGlobal.ActiveEmployee.ActorID)))
                 {
                     frm.ShowDialog(this);
                 }
@@ -335,7 +335,7 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                using (var frm = new OPUS.UI.Main.frmEmployee(employeeID))
+                using (var frm = JoinEPrescriptionNorway(new OPUS.UI.Main.frmEmployee(employeeID)))
                 {
                     frm.ShowDialog(this);
                 }

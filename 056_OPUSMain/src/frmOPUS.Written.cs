@@ -20,8 +20,8 @@ namespace OPUS.Main
         /// <summary>
         /// The main window: builds the menus, registers itself as the application's main form, sets the session's FK service
         /// version (the newest, whose _V8 web methods every FK switch carries), creates the Norwegian e-prescription
-        /// controller, attaches its handlers to the OpusGlobal events and delegates they are named for, and sets permissions
-        /// and texts.
+        /// controller, attaches its handlers to the OpusGlobal events and delegates they are named for and to its own
+        /// e-prescription events, and sets permissions and texts.
         /// </summary>
         /// <param name="args">The program's command line (see ReadCommandLine).</param>
         public frmOPUS(string[] args)
@@ -138,9 +138,10 @@ namespace OPUS.Main
             _objGlobal.DelCommunicationDocument = (sender, e) =>
                 OPUS.UI.Main.Communication.UICommunication.PrintCommunicationDocument(e.TemplateFormat, e.TemplateType, e.TemplateSettings, e.Content);
             _objGlobal.DelRegPatWithSsn = (ssn, ssnNo, hasDNumber, hasTestNumber) =>
-                new OPUS.UI.Main.PatientUIBase(0, true, true, ssn, ssnNo, hasDNumber, hasTestNumber).Display(this);
+                DisplayPatientCard(new OPUS.UI.Main.PatientUIBase(0, true, true, ssn, ssnNo, hasDNumber, hasTestNumber));
             _objGlobal.DelUpdatePatientFromKITHXmal = (actorID, ssn, ssnNo, remInfo) =>
-                new OPUS.UI.Main.PatientUIBase(actorID, true, true, ssn, ssnNo, remInfo).Display(this);
+                DisplayPatientCard(new OPUS.UI.Main.PatientUIBase(actorID, true, true, ssn, ssnNo, remInfo));
+            JoinEPrescriptionNorway(this);
 
             WireToolBar();
             WireHandlers();
@@ -166,6 +167,19 @@ namespace OPUS.Main
                 else if (string.Equals(name, "ElderixCommandFromV8Allowed", StringComparison.OrdinalIgnoreCase))
                     ElderixCommnandFromV8Allowed = true;
             }
+        }
+
+        /// <summary>
+        /// Joins the main window's Norwegian e-prescription handlers to a window's frmBase events: a changed user's info
+        /// (032's user and provider cards on save, the main window's own) is written to the prescription module, and a
+        /// changed active user, provider or patient (032's user and patient cards, the main window's own) restarts the
+        /// FM polling.
+        /// </summary>
+        private T JoinEPrescriptionNorway<T>(T screen) where T : OPUS.UI.General.frmBase
+        {
+            screen.EprescriptionNorwayUserInfoChanged += EprescriptionNorwayUpdateUserInfo;
+            screen.EprescriptionNorwayPollingInfoChanged += EprescriptionNorwayStartPollingNotOpenFM;
+            return screen;
         }
 
         /// <summary>

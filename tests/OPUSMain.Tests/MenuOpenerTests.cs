@@ -131,6 +131,25 @@ namespace OPUSMain.Tests
             }
         }
 
+        // A user's saved e-prescription info (032's user and provider cards that the main window opens, the main window's
+        // own change) reaches the main window, which writes it to the prescription module: Mono stops at the module's API check.
+        [Theory]
+        [InlineData("Main")]         // the main window's own change
+        [InlineData("Users")]        // Options - all providers > Users: 032's frmUser, on a user's save
+        [InlineData("ProviderCard")] // 032's provider archive (OpusGlobal.OpenTabsEmployeeWindow): 032's frmEmployee, on its save
+        public void SavedUserInfoReachesThePrescriptionModule(string screen)
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                main.Show();
+                Action<Form> save = f => ((OPUS.UI.General.frmBase)f).RaiseEprescriptionNorwayUserInfoChanged(1, 2);
+                string seen = screen == "Main" ? Dialogs(main, () => save(main))
+                    : screen == "Users" ? Click(main, "mnuUserManager", save)
+                    : Dialogs(main, () => OPUS.Global.OpusGlobal.Instance().OpenTabsEmployeeWindow(main, 1), save);
+                Assert.Contains("frmOPUS.EprescriptionNorwayUpdateUserInfo", seen);
+            }
+        }
+
         private static ToolStripItem Find(ToolStripItemCollection items, string name)
         {
             foreach (ToolStripItem item in items)
@@ -143,15 +162,16 @@ namespace OPUSMain.Tests
         }
 
         /// <summary>Clicks the item; each dialog that opens is closed and noted with its text and the calls that led to it.</summary>
-        private static string Click(frmOPUS main, string name)
+        private static string Click(frmOPUS main, string name, Action<Form> onScreen = null)
         {
             MenuStrip strip = main.MainMenuStrip ?? main.Controls.OfType<MenuStrip>().First();
             ToolStripItem item = Find(strip.Items, name);
             item.Visible = true; // items that the country settings show
-            return Dialogs(main, item.PerformClick);
+            return Dialogs(main, item.PerformClick, onScreen);
         }
 
-        private static string Dialogs(frmOPUS main, Action act)
+        /// <summary>Runs act; onScreen is handed the first screen (a frmBase) that opens modally, before it is closed.</summary>
+        private static string Dialogs(frmOPUS main, Action act, Action<Form> onScreen = null)
         {
             var seen = new StringBuilder();
             var closed = new System.Collections.Generic.List<Form>();
@@ -161,6 +181,12 @@ namespace OPUSMain.Tests
                 {
                     foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main && f.Modal).ToList())
                     {
+                        if (onScreen != null && f is OPUS.UI.General.frmBase)
+                        {
+                            f.BeginInvoke(onScreen, f); // in the screen's own loop, where its dialogs are closed as others; it closes on the next tick
+                            onScreen = null;
+                            continue;
+                        }
                         FieldInfo text = f.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance)
                             .FirstOrDefault(x => x.FieldType == typeof(string) && x.Name.Contains("text"));
                         seen.Append(f.GetType().Name).Append(' ').Append(text?.GetValue(f)).Append(' ').AppendLine(Environment.StackTrace);
