@@ -91,7 +91,8 @@ namespace DataAccess.Tests
         // and the texts themselves take them): a booking's periods, an address, a team's removal, a recall's setting,
         // import and time desires, a price's treatment-code link and a new price list (CreateNewPriceList), a patient (the
         // newest UpdatePatient and UpdateDentalPatient were marked for no build), and the employee, computer, office,
-        // enterprise, business and health saves whose newest texts were marked so too.
+        // enterprise, business and health saves whose newest texts were marked so too; a Swedish FK patient of every
+        // generation (its comment too).
         [Theory]
         [InlineData(typeof(OPUS.DataAccess.Scheduler.PeriodModifier), "UpdatePeriodToSource DeletePeriodToSource")]
         [InlineData(typeof(AddressModifier), "UpdateAddressToSource DeleteAddressToSource")]
@@ -105,7 +106,8 @@ namespace DataAccess.Tests
         [InlineData(typeof(EnterpriseModifier), "DeleteEnterpriseToSource")]
         [InlineData(typeof(BusinessModifier), "DeleteBusinessToSource")]
         [InlineData(typeof(OPUS.DataAccess.Dental.Health.HealthModifier), "Update UpdateHealthField UpdateHealthProp UpdateMedicament UpdateMedicamentList")]
-        public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier, string saves)
+        [InlineData(typeof(OPUS.DataAccess.Dental.TandenModifier), "UpdateSeFkPatientActor UpdateSeFkPatientActor_V2 UpdateSeFkPatientActor_V3", OpusBuild.Sweden)]
+        public void Save_SendsTheParametersItsProceduresDeclare(System.Type modifier, string saves, OpusBuild build = OpusBuild.Norway)
         {
             List<KeyValuePair<string, SqlParameter[]>> sent = new List<KeyValuePair<string, SqlParameter[]>>();
             foreach (MethodInfo method in modifier.GetMethods().Where(m => saves.Split(' ').Contains(m.Name)))
@@ -117,7 +119,7 @@ namespace DataAccess.Tests
                 sent.AddRange(Commands(save));
             }
             Assert.NotEmpty(sent);
-            Assert.All(sent, s => AssertSends(s.Key, s.Value, OpusBuild.Norway));
+            Assert.All(sent, s => AssertSends(s.Key, s.Value, build));
         }
 
         // The procedures a modifier's commands name, with their parameters (its text commands aside).

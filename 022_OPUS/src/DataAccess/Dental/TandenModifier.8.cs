@@ -213,7 +213,7 @@ namespace OPUS.DataAccess.Dental
         {
             // Each parameter is bound by source column name, so the DataSet table must have
             // columns with exactly these names. The insert and update sets are identical.
-            insertParams = new SqlParameter[22];
+            insertParams = new SqlParameter[23];
             insertParams[0] = new SqlParameter("@PatientActorID", SqlDbType.Int, 4, "PatientActorID");
             insertParams[1] = new SqlParameter("@LastCheckedDate", SqlDbType.DateTime, 8, "LastCheckedDate");
             insertParams[2] = new SqlParameter("@EligibilityStatus", SqlDbType.Bit, 1, "EligibilityStatus");
@@ -236,9 +236,10 @@ namespace OPUS.DataAccess.Dental
             insertParams[19] = new SqlParameter("@StbValidFrom", SqlDbType.SmallDateTime, 4, "StbValidFrom");
             insertParams[20] = new SqlParameter("@StbValidTo", SqlDbType.DateTime, 4, "StbValidTo");
             insertParams[21] = new SqlParameter("@PatientStbId", SqlDbType.VarChar, 10, "PatientStbId");
+            insertParams[22] = new SqlParameter("@FKCommentary", SqlDbType.VarChar, 500, "FKCommentary");
 
 
-            updateParams = new SqlParameter[22];
+            updateParams = new SqlParameter[23];
             updateParams[0] = new SqlParameter("@PatientActorID", SqlDbType.Int, 4, "PatientActorID");
             updateParams[1] = new SqlParameter("@LastCheckedDate", SqlDbType.DateTime, 8, "LastCheckedDate");
             updateParams[2] = new SqlParameter("@EligibilityStatus", SqlDbType.Bit, 1, "EligibilityStatus");
@@ -261,6 +262,7 @@ namespace OPUS.DataAccess.Dental
             updateParams[19] = new SqlParameter("@StbValidFrom", SqlDbType.SmallDateTime, 4, "StbValidFrom");
             updateParams[20] = new SqlParameter("@StbValidTo", SqlDbType.DateTime, 4, "StbValidTo");
             updateParams[21] = new SqlParameter("@PatientStbId", SqlDbType.VarChar, 10, "PatientStbId");
+            updateParams[22] = new SqlParameter("@FKCommentary", SqlDbType.VarChar, 500, "FKCommentary");
 
 
             InsertString = "InsertSeFKPatient";
