@@ -204,6 +204,7 @@ namespace OPUS.UI.Scheduler
             f.EditPreDef += EditPreDef_Click;
             f.NavigateOutsideOfCurrentSelection += NavigateOutsideOfCurrentSelection;
             _objUI.FindBooking += FindBooking;
+            _objUI.FreeAppmtBlockSearched += FreeAppmtBlockSearched;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
@@ -212,6 +213,7 @@ namespace OPUS.UI.Scheduler
             {
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
                 _objUI.FindBooking -= FindBooking;
+                _objUI.FreeAppmtBlockSearched -= FreeAppmtBlockSearched;
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
             };

@@ -15,7 +15,7 @@ namespace UIScheduler.Tests
         const int Employee = 5, Resource = 1, Business = 7;
         static readonly DateTime Day = new DateTime(2026, 3, 4);
 
-        static DataSet SearchData()
+        internal static DataSet SearchData()
         {
             DataSet ds = new DataSet();
             DataTable work = ds.Tables.Add("WorkPeriod");
