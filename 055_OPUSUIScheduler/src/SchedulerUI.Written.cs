@@ -205,6 +205,7 @@ namespace OPUS.UI.Scheduler
             f.NavigateOutsideOfCurrentSelection += NavigateOutsideOfCurrentSelection;
             _objUI.FindBooking += FindBooking;
             _objUI.FreeAppmtBlockSearched += FreeAppmtBlockSearched;
+            _objUI.AppointmentsRefreshed += RefreshForm;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
@@ -214,6 +215,7 @@ namespace OPUS.UI.Scheduler
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
                 _objUI.FindBooking -= FindBooking;
                 _objUI.FreeAppmtBlockSearched -= FreeAppmtBlockSearched;
+                _objUI.AppointmentsRefreshed -= RefreshForm;
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
             };
@@ -250,7 +252,7 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move).</summary>
+        /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move, the facade's AppointmentsRefreshed after a save).</summary>
         private void RefreshForm(object sender, EventArgs e)
         {
             PopulateGrid(true, true, false);
