@@ -56,18 +56,19 @@ Public Class AccountSetupTests
     <Fact>
     Public Sub PaymentListMarksTheRowsADragCoversAndSkipsOnesWithoutAnInvoice()
         Dim terminal As OPUS.BusinessLogic.Entities.PayTerminal = Nothing
-        Dim form = CType(New Service().GetPaymentForm(terminal, "", Nothing, ""), InngGiro2)
-        form.GetType().GetField("DataLoaded", Flags).SetValue(form, True)
-        Dim grid = form.DV
-        For Each invoice In {"10", "", "12"}
-            grid.Rows(grid.Rows.Add()).Cells(2).Value = invoice
-        Next
-        grid.Rows(0).Cells(5).Selected = True
-        grid.Rows(2).Cells(5).Selected = True
-        ' A left button let go over the grid, as the designer joins the grid's MouseUp.
-        GetType(Control).GetMethod("OnMouseUp", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
-        Assert.Equal({Drawing.Color.Gray, Drawing.Color.Empty, Drawing.Color.Gray}, Enumerable.Range(0, 3).Select(Function(i) grid.Rows(i).DefaultCellStyle.BackColor).ToArray())
-        Assert.Equal(0, grid.SelectedCells.Count)
+        Using form = CType(New Service().GetPaymentForm(terminal, "", Nothing, ""), InngGiro2)
+            form.GetType().GetField("DataLoaded", Flags).SetValue(form, True)
+            Dim grid = form.DV
+            For Each invoice In {"10", "", "12"}
+                grid.Rows(grid.Rows.Add()).Cells(2).Value = invoice
+            Next
+            grid.Rows(0).Cells(5).Selected = True
+            grid.Rows(2).Cells(5).Selected = True
+            ' A left button let go over the grid, as the designer joins the grid's MouseUp.
+            GetType(Control).GetMethod("OnMouseUp", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+            Assert.Equal({Drawing.Color.Gray, Drawing.Color.Empty, Drawing.Color.Gray}, Enumerable.Range(0, 3).Select(Function(i) grid.Rows(i).DefaultCellStyle.BackColor).ToArray())
+            Assert.Equal(0, grid.SelectedCells.Count)
+        End Using
     End Sub
 
 End Class

@@ -14,15 +14,16 @@ Public Class PaymentWindowLoadTests
     <Fact>
     Public Sub PaymentWindowLoadsItsListAndNamesItsTabsUpToTheLogin()
         Dim terminal As OPUS.BusinessLogic.Entities.PayTerminal = Nothing
-        Dim form As Form = New Service().GetPaymentForm(terminal, "", Nothing, "")
-        Assert.IsType(Of InngGiro2)(form)
-        Assert.Equal(27, CType(Field(form, "_DV"), DataGridView).Columns.Count)
-        ' Without a login the load ends at the licence/permission check, after Translate and the status tabs' names.
-        Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() GetType(InngGiro2).GetMethod("InngGiro2_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty}))
-        Assert.Equal("You are not logged in.", ex.InnerException.Message)
-        Dim tabs = CType(Field(form, "_tabPaymentStatus"), TabControl)
-        Assert.Equal("FAKTBET_tabPaymentStatus_S0", tabs.TabPages(0).Text)
-        Assert.Equal("str28", tabs.TabPages(1).Text)
+        Using form As Form = New Service().GetPaymentForm(terminal, "", Nothing, "")
+            Assert.IsType(Of InngGiro2)(form)
+            Assert.Equal(27, CType(Field(form, "_DV"), DataGridView).Columns.Count)
+            ' Without a login the load ends at the licence/permission check, after Translate and the status tabs' names.
+            Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() GetType(InngGiro2).GetMethod("InngGiro2_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty}))
+            Assert.Equal("You are not logged in.", ex.InnerException.Message)
+            Dim tabs = CType(Field(form, "_tabPaymentStatus"), TabControl)
+            Assert.Equal("FAKTBET_tabPaymentStatus_S0", tabs.TabPages(0).Text)
+            Assert.Equal("str28", tabs.TabPages(1).Text)
+        End Using
     End Sub
 
     <Fact>
