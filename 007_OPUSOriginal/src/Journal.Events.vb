@@ -815,6 +815,13 @@ Partial Public Class Journal
         RefreshAfterNewLine()
     End Sub
 
+    ' The record graphics' finance menu (economy mode): {oKodeGebyr (2500), 3 fee or 1 interest}; the sub-value goes in
+    ' CodeX (InitNyJrLn's second argument), as BetAvt and JOURNAL1 keep it.
+    Private Sub JournalStatus1_FinanceSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.FinanceSelected
+        InitNyJrLn(CShort(e(0)), CShort(e(1)), False, 0, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
     ' Change the referring dentist (mStatus): a journal line of code oKodeChangedReferencingDentist (22151), as the menu's
     ' other choices add theirs through InitNyJrLn.
     Friend Sub mChangeRefDentist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Click

@@ -6,14 +6,46 @@ Imports OPUS.Original
 Imports Xunit
 
 ' A new journal line (InitNyJrLn) as the record's menu starts it (mnuExSuperfluousTooth: code 29860, a tooth-level code):
-' the marked tooth becomes the line editor's tooth choice, the editor opens for the code, and the marks are cleared after.
+' the marked tooth becomes the line editor's tooth choice, the editor opens for the code, and the marks are cleared after;
+' and as the status panel's finance menu starts it.
 Public Class JournalNewLineTests
 
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
     <Fact>
     Public Sub MenuItemOpensTheLineEditorForTheMarkedTooth()
-        ' behind the login: settings, employee, clinic and combo lists (none), as the line editor's tests set them
+        Dim code As Short, teeth As String() = Nothing
+        WithRecord(Sub(j)
+                       JOURNAL1.TArr(18, 1) = True
+                       OnLineEditor(Sub(l)
+                                        code = l.GrpCode
+                                        teeth = l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
+                                    End Sub, Sub() j.mnuExSuperfluousTooth.PerformClick())
+                       Assert.False(JOURNAL1.TArr(18, 1), "the marks are cleared once the line is done")
+                   End Sub)
+        Assert.Equal(29860S, code)
+        Assert.Single(teeth)
+        Assert.StartsWith("18", teeth(0))
+        Assert.EndsWith("/20000", teeth(0)) ' surface 1 of 5 marked
+    End Sub
+
+    ' The status panel's finance menu (economy mode), its fee entry: a line of code 2500 (oKodeGebyr) with 3 in CodeX.
+    <Fact>
+    Public Sub PanelFeeEntryOpensTheLineEditorForAFee()
+        Dim code As Short, codeX As Short
+        WithRecord(Sub(j)
+                       Dim fee = DirectCast(GetType(OPUS.UI.Components.RecordGraphicsPanel).GetField("toolStripMenuItemGebyr", Flags).GetValue(j.JournalStatus1), ToolStripMenuItem)
+                       OnLineEditor(Sub(l)
+                                        code = l.GrpCode
+                                        codeX = l.GrpCodeX
+                                    End Sub, Sub() fee.PerformClick())
+                   End Sub)
+        Assert.Equal(2500S, code)
+        Assert.Equal(3S, codeX)
+    End Sub
+
+    ' The record behind the login: settings, employee, clinic and combo lists (none), as the line editor's tests set them.
+    Private Shared Sub WithRecord(ByVal body As Action(Of Journal))
         Dim settings As New DataSet()
         settings.Tables.Add("Setting")
         GetType(OPUS.Global.OpusSetting).GetField("_dsSetting", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, settings)
@@ -25,31 +57,13 @@ Public Class JournalNewLineTests
         business.Data = New OPUS.Data.Main.Business()
         og.ActiveBusinessHandler = business
         GetType(OPUS.Global.OpusGlobal).GetField("_dsControlFiller", Flags).SetValue(og, New OPUS.Data.Main.DSControlFiller())
-        Dim code As Short, teeth As String() = Nothing, editor As Form = Nothing
         Try
             Using j As New Journal(New Size(800, 600))
                 Journal.DefInstance = j
                 j.InitializeNoShow()
                 GetType(Journal).GetField("_recordSettings", Flags).SetValue(j, RecordSettingsOff()) ' what the main window's load reads
                 JOURNAL1.InitierJournalReg()
-                JOURNAL1.TArr(18, 1) = True
-                Using t As New Timer With {.Interval = 100}
-                    AddHandler t.Tick, Sub()
-                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                               If f.Modal AndAlso TypeOf f Is frmJrLinje Then
-                                                   Dim l = DirectCast(f, frmJrLinje)
-                                                   editor = l
-                                                   code = l.GrpCode
-                                                   teeth = l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
-                                               End If
-                                               If f.Modal Then f.Close() ' the editor, and the load's server errors
-                                           Next
-                                       End Sub
-                    t.Start()
-                    j.mnuExSuperfluousTooth.PerformClick()
-                End Using
-                editor?.Dispose() ' a closed dialog stays undisposed
-                Assert.False(JOURNAL1.TArr(18, 1), "the marks are cleared once the line is done")
+                body(j)
                 Journal.DefInstance = Nothing
             End Using
         Finally
@@ -58,10 +72,25 @@ Public Class JournalNewLineTests
             GetType(OPUS.Global.OpusGlobal).GetField("_dsControlFiller", Flags).SetValue(og, Nothing)
             OPUS.Global.OpusSetting.Reset()
         End Try
-        Assert.Equal(29860S, code)
-        Assert.Single(teeth)
-        Assert.StartsWith("18", teeth(0))
-        Assert.EndsWith("/20000", teeth(0)) ' surface 1 of 5 marked
+    End Sub
+
+    ' Starts a new line and reads the line editor it opens (modal), then closes it and the load's server errors.
+    Private Shared Sub OnLineEditor(ByVal read As Action(Of frmJrLinje), ByVal start As Action)
+        Dim editor As Form = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If f.Modal AndAlso TypeOf f Is frmJrLinje Then
+                                           editor = f
+                                           read(DirectCast(f, frmJrLinje))
+                                       End If
+                                       If f.Modal Then f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            start()
+        End Using
+        editor?.Dispose() ' a closed dialog stays undisposed
     End Sub
 
     ' The record settings (group 5000) the new line reads, both off: no documentation alert, no separate diagnosis window.
