@@ -3,7 +3,7 @@
 // the unlock of a locked patient record, which asks another user to log in over the open windows (false, true, false),
 // and Elderix's logout request (PerformLogout). Logging out ends the session in OpusGlobal (Logout: no active user, no
 // login info); then the login (032's frmLogin, as the start shows it) is shown again where asked, and the program closes
-// when it is not completed.
+// when it is not completed; a completed login moves the V8 command watcher to the new session's server and database.
 using System;
 using System.Windows.Forms;
 
@@ -42,6 +42,8 @@ namespace OPUS.Main
                 {
                     result = login.ShowDialog(this);
                 }
+                if (result == DialogResult.OK)
+                    StartElderixCommandWatcher();
                 if (result != DialogResult.OK && !_objGlobal.IsOpusClosing)
                 {
                     _objGlobal.IsOpusClosing = true;

@@ -10,7 +10,7 @@
 // two hours). The first ticks come after a minute, as the
 // handlers' own periods take over from there. The setting groups the handlers read: Categories. With the switch
 // ElderixCommnandFromV8Allowed on, the window also watches the command file of the V8 program (Elderix) for its server
-// and database (StartElderixCommandWatcher, when the window loads).
+// and database (StartElderixCommandWatcher, when the window loads and after a new login).
 using System;
 using OPUS.Global;
 
@@ -88,12 +88,15 @@ namespace OPUS.Main
         /// <summary>
         /// Watches the command file that the V8 program writes for this session's server and database (032's
         /// ElderixBridge: named by GetCommandFilename, written by SaveCommandFile): when it is written, ReadCommandFile
-        /// reads and removes it and its command goes to ElderixExecuteCommand, on the window's thread.
+        /// reads and removes it and its command goes to ElderixExecuteCommand, on the window's thread. Started again
+        /// after a new login (Logout), it follows the new session's file; the old watcher is disposed.
         /// </summary>
         private void StartElderixCommandWatcher()
         {
             if (!ElderixCommnandFromV8Allowed)
                 return;
+            if (_elderixCommandWatcher != null)
+                _elderixCommandWatcher.Dispose();
             string tempFolder, fullPath;
             _elderixFilename = new OPUS.UI.Main.ElderixBridge().GetCommandFilename(_objGlobal.LoginInfo.ServerInstanceName, _objGlobal.LoginInfo.DatabaseName, out tempFolder, out fullPath);
             _elderixCommandWatcher = new System.IO.FileSystemWatcher(tempFolder, _elderixFilename) { SynchronizingObject = this };

@@ -66,6 +66,67 @@ namespace OPUSMain.Tests
             }
         }
 
+        // After File > Log out and a login to another database, the command that the V8 program saves for that database is
+        // taken in (the login's end, at the connection here, is its session for "OpusOther" and its OK).
+        [Fact]
+        public void V8CommandFileFollowsANewLogin()
+        {
+            OpusGlobal g = OpusGlobal.Instance();
+            OPUS.General.LoginInfo login = g.LoginInfo;
+            FieldInfo[] services = typeof(OpusGlobal).GetFields(BindingFlags.NonPublic | BindingFlags.Instance).Where(f => f.FieldType.Name.EndsWith("WebService")).ToArray();
+            object[] made = services.Select(f => f.GetValue(g)).ToArray();
+            string folder, file;
+            new OPUS.UI.Main.ElderixBridge().GetCommandFilename(".", "OpusOther", out folder, out file);
+            var country = g.App.Country; // the login form sets the country and build of its session
+            var build = g.App.Build;
+            try
+            {
+                using (var main = new frmOPUS(new[] { "/ElderixCommandFromV8Allowed" }))
+                using (var closer = new Timer { Interval = 100 })
+                {
+                    var seen = new System.Text.StringBuilder();
+                    closer.Tick += (s, e) =>
+                    {
+                        foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
+                        {
+                            if (f is OPUS.UI.Main.frmLogin)
+                            {
+                                g.LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OpusOther" };
+                                f.DialogResult = DialogResult.OK;
+                            }
+                            else
+                            {
+                                seen.Append(System.Environment.StackTrace);
+                                f.Close();
+                            }
+                        }
+                    };
+                    closer.Start();
+                    g.LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OpusTest" };
+                    main.Show();
+                    ((ToolStripMenuItem)typeof(frmOPUS).GetField("mnuLogOut", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main)).PerformClick();
+                    seen.Clear();
+                    new OPUS.UI.Main.ElderixBridge().SaveCommandFile("opus:function=NoSuchFunction&server=.&database=OpusOther");
+                    for (int i = 0; i < 600 && seen.Length == 0; i++)
+                    {
+                        Application.DoEvents();
+                        System.Threading.Thread.Sleep(50);
+                    }
+                    Assert.False(File.Exists(file));
+                    Assert.Contains("frmOPUS.V8RunCommand", seen.ToString());
+                }
+            }
+            finally
+            {
+                File.Delete(file);
+                g.LoginInfo = login;
+                for (int i = 0; i < services.Length; i++)
+                    services[i].SetValue(g, made[i]);
+                g.App.Country = country;
+                g.App.Build = build;
+            }
+        }
+
         // OpusGlobal drops the patient that a newly active user may not see (and a failed emergency login's patient) through
         // the main window, which clears its patient label.
         [Fact]
