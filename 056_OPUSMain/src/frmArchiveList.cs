@@ -248,6 +248,10 @@ namespace OPUS.Main
 
             _rectangleClient = rectangleClient;
             _autoRecall = autoRecall;
+            // A double click on a chosen category, municipality or school takes it out, as its "-" button does.
+            DeSelectCat += cmdDeleteCat_Click;
+            DeSelectMunicipality += cmdDeleteMunicipality_Click;
+            DeSelectSchool += cmdDeleteSchool_Click;
 
             // The schools are loaded before InitializeComponent, so _dsSchool already exists when
             // the controls and Initialize run.

@@ -1,5 +1,8 @@
+using System;
+using System.Drawing;
 using System.Reflection;
 using System.Runtime.Serialization;
+using System.Windows.Forms;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Data.Main;
 using OPUS.DataAccess.Main;
@@ -30,6 +33,26 @@ namespace OPUSMain.Tests
                 .Invoke(fetcher, new object[] { selection });
 
             Assert.Equal(", P.Home, P.[Work], P.Profession, P.ExaminationDate, P.BWDate", columns);
+        }
+
+        // A double click on a chosen category, municipality or school takes it out of the archive list's selection, as its
+        // "-" button does, with no error box. The form is made as its opener makes it, up to the session it stops at here
+        // (the schools' fetch), then laid out.
+        [Theory]
+        [InlineData("lstPatientCat")]
+        [InlineData("lstMunicipality")]
+        [InlineData("lstSchool")]
+        public void DoubleClickTakesTheChoiceOut(string list)
+        {
+            var form = (frmArchiveList)FormatterServices.GetUninitializedObject(typeof(frmArchiveList));
+            Assert.Throws<TargetInvocationException>(() => typeof(frmArchiveList).GetConstructor(new[] { typeof(bool), typeof(Rectangle) }).Invoke(form, new object[] { false, Rectangle.Empty }));
+            typeof(frmArchiveList).GetMethod("InitializeComponent", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, null);
+            var box = (OpusListBox)typeof(frmArchiveList).GetField(list, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
+            box.Items.Add("A choice");
+            box.SelectedIndex = 0;
+            Assert.Equal("", MenuOpenerTests.Dialogs(null, () => typeof(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(box, new object[] { EventArgs.Empty })));
+            Assert.Empty(box.Items);
+            form.Dispose();
         }
 
         private static void Tick(frmArchiveList form, string box, bool ticked)

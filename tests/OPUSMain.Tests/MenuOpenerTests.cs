@@ -171,7 +171,7 @@ namespace OPUSMain.Tests
         }
 
         /// <summary>Runs act; onScreen is handed the first screen (a frmBase) that opens modally, before it is closed.</summary>
-        private static string Dialogs(frmOPUS main, Action act, Action<Form> onScreen = null)
+        internal static string Dialogs(frmOPUS main, Action act, Action<Form> onScreen = null)
         {
             var seen = new StringBuilder();
             var closed = new System.Collections.Generic.List<Form>();
