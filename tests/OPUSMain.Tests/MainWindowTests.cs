@@ -149,6 +149,21 @@ namespace OPUSMain.Tests
             }
         }
 
+        // The main window's closing check (OkToCloseEPrescription) has OpusGlobal look for SFM tasks: with no patient and no
+        // SFM session there are none, and the SFM task button turns black.
+        [Fact]
+        public void ClosingCheckShowsNoSFMTaskOnTheButton()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var button = (Control)Field(main, "_cmdSFMNotifications");
+                button.ForeColor = System.Drawing.Color.Blue;
+                var check = typeof(frmOPUS).GetMethod("OkToCloseEPrescription", BindingFlags.NonPublic | BindingFlags.Instance);
+                Assert.True((bool)check.Invoke(main, null));
+                Assert.Equal(System.Drawing.Color.Black, button.ForeColor);
+            }
+        }
+
         private static object Field(frmOPUS main, string name)
         {
             return typeof(frmOPUS).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
