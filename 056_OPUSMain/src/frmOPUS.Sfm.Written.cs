@@ -9,7 +9,8 @@
 // data viewed, as OpusGlobal audits the prescriptions it registers. OpusGlobal's LoginSFM (032's SFM sync and
 // notifications) is SFMLogin; its OpenSFM (018's health declaration, 007's record, 032's notifications, a patient change
 // with unresolved tasks) is OpusGlobal_StartSFM: the active patient's SFM data in the viewer, after a login when none is
-// active, as the SFM menu's portals open.
+// active, as the SFM menu's portals open. Its SFMRegisterCave (the patient refresh, with the patient's SFM ticket) is
+// OpusGlobal_SFMRegisterCave: the patient's allergies from SFM into the health declaration (SfmHelper).
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -127,6 +128,25 @@ namespace OPUS.Main
             catch (Exception ex)
             {
                 HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Reads the patient's allergies and intolerances (cave) from SFM, as RegisterNewPrescriptions reads the
+        /// prescriptions; when their text differs from the external cave of the patient's latest health declaration,
+        /// SfmHelper writes it into the declaration and the update is told (SFMExternalCaveUpdated).
+        /// </summary>
+        private void OpusGlobal_SFMRegisterCave(object sender, OpusSFMNRegisterCaveEventArgs e)
+        {
+            var response = e.SfmController.GetKjAllergyIntolerance(e.PatientTicket);
+            e.SfmController.DisplayApiCallResponseStatus(response);
+            e.SfmController.ResponseToAllergy(response);
+            string cave = e.SfmController.PatientAllergyIntoleranceText;
+            SfmHelper helper = new SfmHelper(cave, cave != "", e.PatientActorId);
+            if (helper.GetLatestHdCave() != cave)
+            {
+                helper.HandleCaveUpdate();
+                SFMExternalCaveUpdated(this, new OPUS.BusinessLogic.EventArg.ExternalCaveUpdateEventArgs(DateTime.Now, cave, false));
             }
         }
 

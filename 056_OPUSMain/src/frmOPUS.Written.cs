@@ -130,6 +130,7 @@ namespace OPUS.Main
             _objGlobal.DelSFMActivatePatient = SFMActivatePatient;
             _objGlobal.DelStartSFM = OpusGlobal_StartSFM;
             _objGlobal.DelLoginSFM = (sender, e) => SFMLogin();
+            _objGlobal.DelSFMRegisterCave = OpusGlobal_SFMRegisterCave;
             _objGlobal.DelSFMNotificationColor = (sender, e) => _cmdSFMNotifications.ForeColor = e.Color;
             _objGlobal.DelCloseFM = CloseFM;
             _objGlobal.DelStartEPrescriptionNorway = (sender, e) => StartEPrescriptionNorway();

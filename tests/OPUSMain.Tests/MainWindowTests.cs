@@ -164,6 +164,20 @@ namespace OPUSMain.Tests
             }
         }
 
+        // The patient refresh hands the patient's SFM ticket to the main window (OpusGlobal.SFMRegisterCave), which asks SFM
+        // for the patient's allergies: the controller is made without its constructor (which reads the database) and so
+        // without its SFM client, where the call stops.
+        [Fact]
+        public void SFMCaveRegistrationAsksSFMForTheAllergies()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var sfm = (OPUS.BusinessLogic.Controllers.SfmController)System.Runtime.Serialization.FormatterServices.GetUninitializedObject(typeof(OPUS.BusinessLogic.Controllers.SfmController));
+                var ex = Assert.Throws<System.NullReferenceException>(() => OpusGlobal.Instance().SFMRegisterCave(main, new OpusSFMNRegisterCaveEventArgs(sfm, "ticket", 1)));
+                Assert.Contains("SfmController.GetKjAllergyIntolerance", ex.StackTrace);
+            }
+        }
+
         private static object Field(frmOPUS main, string name)
         {
             return typeof(frmOPUS).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
