@@ -822,6 +822,19 @@ Partial Public Class Journal
         RefreshAfterNewLine()
     End Sub
 
+    ' A surface marked or unmarked in the record graphics (and the panel's one mark per tooth for a whole-tooth code): the
+    ' tooth's old surface number (1-5) is marked for the next journal line in TArr, as the old chart's clicks mark theirs
+    ' (MerkFlater).
+    Private Sub JournalStatus1_SurfaceClicked(ByVal sender As Object, ByVal e As OPUS.UI.Components.SurfaceClickedEventArgs) Handles JournalStatus1.SurfaceClicked
+        If TArr Is Nothing Then JOURNAL1.InitierJournalReg()
+        TArr(e.toothNumber, e.oldSurfaceNumber) = e.surfaceMarked
+    End Sub
+
+    ' The panel cleared its marks (a code they do not fit, or before its one mark per tooth): so are the line's.
+    Private Sub JournalStatus1_AllSurfacesCleared() Handles JournalStatus1.AllSurfacesCleared
+        ResettFlater(False)
+    End Sub
+
     ' Change the referring dentist (mStatus): a journal line of code oKodeChangedReferencingDentist (22151), as the menu's
     ' other choices add theirs through InitNyJrLn.
     Friend Sub mChangeRefDentist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Click

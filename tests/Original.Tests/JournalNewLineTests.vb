@@ -7,7 +7,7 @@ Imports Xunit
 
 ' A new journal line (InitNyJrLn) as the record's menu starts it (mnuExSuperfluousTooth: code 29860, a tooth-level code):
 ' the marked tooth becomes the line editor's tooth choice, the editor opens for the code, and the marks are cleared after;
-' and as the status panel's finance menu starts it.
+' and as the status panel starts it: its finance menu, and a treatment chosen for the teeth marked on its chart.
 Public Class JournalNewLineTests
 
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -19,7 +19,7 @@ Public Class JournalNewLineTests
                        JOURNAL1.TArr(18, 1) = True
                        OnLineEditor(Sub(l)
                                         code = l.GrpCode
-                                        teeth = l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
+                                        teeth = ToothChoices(l)
                                     End Sub, Sub() j.mnuExSuperfluousTooth.PerformClick())
                        Assert.False(JOURNAL1.TArr(18, 1), "the marks are cleared once the line is done")
                    End Sub)
@@ -42,6 +42,51 @@ Public Class JournalNewLineTests
                    End Sub)
         Assert.Equal(2500S, code)
         Assert.Equal(3S, codeX)
+    End Sub
+
+    ' A surface marked in the status panel's chart (an incisal surface of tooth 46, raised through the chart as its hit test
+    ' raises it) and a surface-level treatment chosen in the panel (29600): the line editor opens with the marked tooth.
+    <Fact>
+    Public Sub PanelSurfaceMarkReachesTheLineEditorsTooth()
+        Dim teeth As String() = {}
+        WithRecord(Sub(j)
+                       j.JournalStatus1.RecordGraphics.FireSurfaceClickedEvent(New OPUS.UI.Components.SurfaceClickedEventArgs(46, OPUS.UI.Components.JournalUtils.MapSurfaceTypeToOldSurfaceNumber(46, OPUS.BusinessLogic.Enums.SurfaceTypes.Incisal), OPUS.BusinessLogic.Enums.SurfaceTypes.Incisal, True))
+                       OnLineEditor(Sub(l) teeth = ToothChoices(l), Sub() ChoosePlanned(j, "Planned1", "29600"))
+                   End Sub)
+        Assert.Single(teeth)
+        Assert.StartsWith("46", teeth(0))
+        Assert.EndsWith("/20000", teeth(0)) ' surface 1 of 5 marked
+    End Sub
+
+    ' A whole-tooth code (root filling 24400) chosen with a surface clicked on the chart: the panel hands the marks on as one
+    ' per tooth, and the line editor opens for the code with that tooth (no longer the panel's error box, and no line).
+    <Fact>
+    Public Sub PanelWholeToothCodeWithMarksOpensTheLineEditor()
+        Dim code As Short, teeth As String() = {}
+        WithRecord(Sub(j)
+                       Dim chart = j.JournalStatus1.RecordGraphics.PictureBox2
+                       GetType(Control).GetMethod("OnMouseDown", Flags).Invoke(chart, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 111, 216, 0)}) ' 46's occlusal
+                       OnLineEditor(Sub(l)
+                                        code = l.GrpCode
+                                        teeth = ToothChoices(l)
+                                    End Sub, Sub() ChoosePlanned(j, "Planned2", "24400"))
+                   End Sub)
+        Assert.Equal(24400S, code)
+        Assert.Single(teeth)
+        Assert.StartsWith("46", teeth(0))
+    End Sub
+
+    ' The line editor's tooth choices as "name/old surface string".
+    Private Shared Function ToothChoices(ByVal l As frmJrLinje) As String()
+        Return l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
+    End Function
+
+    ' An item of the status panel's planned bar clicked, as the bar's ItemClick reaches the panel.
+    Private Shared Sub ChoosePlanned(ByVal j As Journal, ByVal group As String, ByVal key As String)
+        Dim bar = DirectCast(GetType(OPUS.UI.Components.RecordGraphicsPanel).GetField("plannedExplorerBar", Flags).GetValue(j.JournalStatus1), Infragistics.Win.UltraWinExplorerBar.UltraExplorerBar)
+        Dim item = bar.Groups(group).Items(key)
+        bar.ActiveItem = item
+        GetType(OPUS.UI.Components.RecordGraphicsPanel).GetMethod("leftExplorerBar_ItemClick", Flags, Nothing, {GetType(Object), GetType(Infragistics.Win.UltraWinExplorerBar.ItemEventArgs)}, Nothing).Invoke(j.JournalStatus1, New Object() {bar, New Infragistics.Win.UltraWinExplorerBar.ItemEventArgs(item)})
     End Sub
 
     ' The record behind the login: settings, employee, clinic and combo lists (none), as the line editor's tests set them.
