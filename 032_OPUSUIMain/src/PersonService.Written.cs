@@ -23,7 +23,7 @@ namespace OPUS.UI.Main
                 bool active = false;
                 string url = string.Empty;
                 Hashtable buttonTexts = null;
-                DataSet dsExternalServices = null;
+                DataSet dsExternalServices = OPUS.Global.OpusGlobal.Instance().MainWebService.GetExternalServices(OPUS.Main.ExternalServiceValidFor.Database, -1);
                 bool testMode = false;
                 new ExternalServicesController().GetDetailsForExternalService(
                     ExternalServiceImplemenatation.ExternalServiceTypeID.PersonService,

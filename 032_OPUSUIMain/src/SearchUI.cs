@@ -117,6 +117,7 @@ namespace OPUS.UI.Main
             formSearch.DuplChoose_Click += cmdDuplChoose_Click;
             formSearch.cboProvider_IndexChanged += ChangeChooseButton;
             formSearch.chkShowActive_CheckChanged = ChangeChooseButton;
+            formSearch.SearchPRIVILIX_Click += SearchPRIVILIX;
         }
 
         /// <summary>
@@ -216,6 +217,7 @@ namespace OPUS.UI.Main
         {
             Cursor.Current = Cursors.WaitCursor;
             ResetResult();
+            formSearch.PRIVILIXSearch = false;
             PrepareSearchCriteriaActor();
             GetSearchResultActor();
             DisplayResult();
@@ -374,7 +376,9 @@ namespace OPUS.UI.Main
         /// </summary>
         protected internal void ActivateActor(object sender, EventArgs e)
         {
-            if (ResultCount() != 0)
+            if (ResultCount() != 0 && formSearch.PRIVILIXSearch)
+                OpenPatientFromPRIVILIX();
+            else if (ResultCount() != 0)
             {
                 ActorType actorType = IsPatientSearch(formSearch.SearchActor) ? ActorType.Patient : formSearch.SearchActor;
                 int actorID = CurrentActorID();
@@ -393,7 +397,9 @@ namespace OPUS.UI.Main
 
         protected internal void SelectActor(object sender, EventArgs e)
         {
-            if (ResultCount() != 0)
+            if (ResultCount() != 0 && formSearch.PRIVILIXSearch)
+                OpenPatientFromPRIVILIX();
+            else if (ResultCount() != 0)
             {
                 _customerSearchResult.CustomerID = CurrentActorID();
                 _customerSearchResult.ActorType = IsPatientSearch(formSearch.SearchActor) ? ActorType.Patient : formSearch.SearchActor;
@@ -491,6 +497,73 @@ namespace OPUS.UI.Main
                 orderBy.Add(new OrderBy("CustomerNo", OrderByType.Asc, "Customer", "C"));
             }
             return orderBy;
+        }
+
+        /// <summary>
+        /// The PRIVILIX button: the population register's persons of the window's names and personal number (the
+        /// active business's PRIVILIX settings), shown as a PRIVILIX search; a person there is chosen as a row is.
+        /// </summary>
+        protected internal void SearchPRIVILIX(object sender, EventArgs e)
+        {
+            try
+            {
+                PRIVILIXImportUI privilix = new PRIVILIXImportUI(OpusGlobal.Instance().ActiveBusiness.ActorID);
+                if (!privilix.HasPRIVILIXConfiguration)
+                {
+                    UserMessage.ShowWarning(Properties.Resources.PRIVILIXImport_MissingConfiguration);
+                    return;
+                }
+                bool advanced = formSearch.AdvancedView;
+                ResetResult();
+                dsSearchResult = privilix.SearchPersonInPRIVILIX(advanced ? formSearch.txtFirstName.Text : formSearch.txtFirstName2.Text,
+                    advanced ? formSearch.txtLastName.Text : formSearch.txtLastName2.Text,
+                    (advanced ? formSearch.opusSSN : formSearch.opusSSN2).getDisplayedSSN().Replace("-", ""));
+                formSearch.PRIVILIXSearch = true;
+                DisplayResult();
+                if (ResultCount() != 0)
+                {
+                    formSearch.cmdChoose.Tag = "1";
+                    formSearch.SetButtonText();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// A new patient card from the chosen register person: its full record and, for a minor, its guardians, as the
+        /// card's register update fetches them (PersonService), in the columns AddNewPatientFromPRIVILIX reads (the
+        /// whole national identity number as PersonalNo; sex, municipality, school district area and death as the update
+        /// takes them from the register row).
+        /// </summary>
+        private void OpenPatientFromPRIVILIX()
+        {
+            DataGridViewRow chosen = formSearch.gridSearch.CurrentCell != null ? formSearch.gridSearch.CurrentCell.OwningRow : formSearch.gridSearch.Rows[0];
+            PersonService register = new PersonService();
+            DataSet person = register.SearchPersonInPRIVILIX(string.Empty, string.Empty, ((DataRowView)chosen.DataBoundItem)["SSN"].ToString(), true, true, false);
+            if (person.Tables[0].Rows.Count == 0)
+                return;
+            DataRow row = person.Tables[0].Rows[0];
+            foreach (string column in new[] { "Sex", "MunicicpalityCode", "SchoolDistrictArea" })
+                person.Tables[0].Columns.Add(column);
+            person.Tables[0].Columns.Add("ImportedFromPRIVILIX", typeof(bool));
+            person.Tables[0].Columns.Add("Deceased", typeof(bool));
+            person.Tables[0].Columns.Add("DeceasedDate", typeof(DateTime));
+            row["PersonalNo"] = row["SSN"];
+            row["Sex"] = OPUS.General.Functions.SetSex(row["SSN"].ToString());
+            row["MunicicpalityCode"] = row["Municipality"];
+            row["SchoolDistrictArea"] = row["Municipality"].ToString() + row["SchoolDistrict"];
+            row["ImportedFromPRIVILIX"] = !string.IsNullOrWhiteSpace(row["SchoolDistrictArea"].ToString());
+            row["Deceased"] = OPUS.General.OpusConvertDBNull.NullToInt(row["RegStatus"]) == 5;
+            row["DeceasedDate"] = row["DateStatus"];
+            person.Tables.Add(PersonService.CreatePRIVILIXGuardianTable());
+            if (!OPUS.General.Functions.IsAdult(Convert.ToDateTime(row["BirthDate"]), OpusGlobal.Instance().App.Country))
+                register.AddPRIVILIXGuardians(person.Tables["Guardian"], row, PersonService.IsParentalResponsibilityKnown(row)
+                    ? PersonService.GetResponsibleGuardianNINs(row) : PersonService.GetParentNINs(row));
+            new PatientUIBase(person).Display(OpusGlobal.Instance().App.MainForm);
+            formSearch.Close();
         }
 
         private void GetSearchResultActor()
