@@ -1011,6 +1011,39 @@ namespace OPUS.Global
                 OnPrintPatientInfo(sender, requestPrintPatientInfo);
             }
 
+            // The business layer's questions for the session (022's OpusInformation, SettingController's owners, the
+            // journal lines of JournalController and SveaFinansController, 006's message centre): the active ids and the
+            // program's version, read back from the args when PostMessage returns.
+            // A business or employee not chosen yet stays 0: a new handler would load its permissions from the server.
+            OpusGlobalEventArgs activeIDs = e as OpusGlobalEventArgs;
+            if (activeIDs != null)
+            {
+                activeIDs.ActiveEnterpriseID = ActiveEnterprise.ActorID;
+                activeIDs.ActiveBusinessID = _activeBusinessHandler == null ? 0 : ActiveBusiness.ActorID;
+                activeIDs.ActiveBusinessBLID = _activeBusinessHandler == null ? 0 : ActiveBusiness.BLID;
+                activeIDs.ActiveEmployeeID = _activeEmployeeHandler == null ? 0 : ActiveEmployee.ActorID;
+                activeIDs.ActiveEmployeeLicenceID = _activeEmployeeHandler == null ? 0 : ActiveEmployee.ELID;
+                activeIDs.ActiveCustomerID = ActiveCustomer.ActorID;
+                activeIDs.ActiveUserID = ActiveUser.UserID;
+                activeIDs.ActiveTeamID = ActiveTeam.TeamID;
+                activeIDs.ActiveComputerID = ActiveComputer.ComputerID;
+                activeIDs.ActiveRoomID = ActiveRoom.RoomID;
+                activeIDs.ActiveOfficeID = ActiveOffice.OfficeID;
+            }
+            RequestUserIDsEventArgs userIDs = e as RequestUserIDsEventArgs;
+            if (userIDs != null)
+            {
+                userIDs.Customer_ID = ActiveCustomer.ActorID;
+                userIDs.Employee_ID = _activeEmployeeHandler == null ? 0 : ActiveEmployee.ActorID;
+                userIDs.Business_ID = _activeBusinessHandler == null ? 0 : ActiveBusiness.ActorID;
+                userIDs.User_ID = ActiveUser.UserID;
+            }
+            RequestOpusVersionEventArgs opusVersion = e as RequestOpusVersionEventArgs;
+            if (opusVersion != null)
+            {
+                opusVersion.Version = App.MinorType;
+                opusVersion.EconomyType = App.EconomyType;
+            }
         }
 
         /// <summary>
