@@ -572,7 +572,7 @@ UpdateErr:
 	Private Sub txtKontoID_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) 
 	End Sub
 	
-	Private Sub txtKontoNr_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) 
+	Private Sub txtKontoNr_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKontoNr.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		
 		Call pEndastSiffror(KeyAscii)
@@ -583,7 +583,7 @@ UpdateErr:
 		
 	End Sub
 	
-	Private Sub txtMotpart_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) 
+	Private Sub txtMotpart_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMotpart.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		
 		Call pEndastSiffror(KeyAscii)
@@ -609,7 +609,7 @@ UpdateErr:
 		
 	End Sub
 	
-	Private Sub txtProjekt_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) 
+	Private Sub txtProjekt_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtProjekt.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		
 		Call pEndastSiffror(KeyAscii)
@@ -1180,7 +1180,7 @@ UpdateErr:
         GetDataTable = objTable
     End Function
 
-	Private Sub txtKontoNr_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txtKontoNr_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKontoNr.TextChanged
         txtKontoNr.Tag = "1"
     End Sub
 
