@@ -76,6 +76,21 @@ Public Class JournalNewLineTests
         Assert.StartsWith("46", teeth(0))
     End Sub
 
+    ' A surface clicked on the status panel's chart (46's occlusal, a mouse-down as the chart's hit test takes it) and a
+    ' filling chosen in the panel (amalgam 29600): the line editor opens with the tooth and the surface's old number (3).
+    <Fact>
+    Public Sub PanelChartClickAndFillingOpenTheLineEditorWithToothAndSurface()
+        Dim teeth As String() = {}
+        WithRecord(Sub(j)
+                       Dim chart = j.JournalStatus1.RecordGraphics.PictureBox2
+                       GetType(Control).GetMethod("OnMouseDown", Flags).Invoke(chart, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 111, 216, 0)})
+                       OnLineEditor(Sub(l) teeth = ToothChoices(l), Sub() ChoosePlanned(j, "Planned1", "29600"))
+                   End Sub)
+        Assert.Single(teeth)
+        Assert.StartsWith("46", teeth(0))
+        Assert.EndsWith("/00200", teeth(0))
+    End Sub
+
     ' The line editor's tooth choices as "name/old surface string".
     Private Shared Function ToothChoices(ByVal l As frmJrLinje) As String()
         Return l.cboTn.Items.Cast(Of Object)().Select(Function(x) CStr(x.GetType().GetProperty("Displayedname").GetValue(x)) & "/" & CStr(x.GetType().GetProperty("OldSurfaceString").GetValue(x))).ToArray()
