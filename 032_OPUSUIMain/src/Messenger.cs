@@ -371,6 +371,9 @@ namespace OPUS.UI.Main
             // during those calls already reaches the lists.
             communication = new OPUS.Main.Communication();
             communication.ReceivedMessage += new OPUS.Main.MessengerEventHandler(communication_ReceivedMessage);
+            // The server's LOGON and LOGOFF (MessageType's Register and Quit) come on their own events.
+            communication.LogOnMessage += new OPUS.Main.MessengerEventHandler(communication_ReceivedMessage);
+            communication.LogOffMessage += new OPUS.Main.MessengerEventHandler(communication_ReceivedMessage);
             communication.Connect();
             communication.RecieveLists();
 
