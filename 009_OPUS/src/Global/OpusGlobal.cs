@@ -1010,6 +1010,12 @@ namespace OPUS.Global
             {
                 OnPrintPatientInfo(sender, requestPrintPatientInfo);
             }
+            // Help > Contents and F1 (the main window, 006's pediatric statistics, 007's oral-health report): the manual.
+            HelpRequestedEventArgs help = e as HelpRequestedEventArgs;
+            if (help != null)
+            {
+                HelpActivator.ShowHelp(sender as Control, help.TopicId);
+            }
 
             // The business layer's questions for the session (022's OpusInformation, SettingController's owners, the
             // journal lines of JournalController and SveaFinansController, 006's message centre): the active ids and the
