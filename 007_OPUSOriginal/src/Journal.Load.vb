@@ -53,13 +53,20 @@ Partial Public Class Journal
             Next
         End If
         ' In the main window (MDI child) the journal's file handling (fileController, which the grid fill and the files menu
-        ' read, and whose deletions and day's-code bypass Journal handles) is made, and the journal filled; built without a
-        ' parent (InitializeNoShow) it waits.
+        ' read, and whose saves, copies, deletions, delete warning, provider's password and day's code or its bypass Journal
+        ' handles) is made, and the journal filled; built without a parent (InitializeNoShow) it waits.
         If Me.MdiParent IsNot Nothing Then
             If fileController Is Nothing Then
                 fileController = New OPUS.BusinessLogic.Controllers.FileController()
                 AddHandler fileController.FileDeleted, AddressOf FileDeleted
                 AddHandler fileController.BypassDailyCode, AddressOf BypassTodaysCode
+                AddHandler fileController.VerifyDailyCode, AddressOf DeleteFileQuestion
+                AddHandler fileController.VerifyUserPassword, AddressOf VerifyUserPassword
+                AddHandler fileController.DeleteReqeusted, AddressOf DeleteReqeusted
+                AddHandler fileController.FileSaved, AddressOf FileSaved
+                AddHandler fileController.AllFilesSaved, AddressOf AllFilesSaved
+                AddHandler fileController.FileCopied, AddressOf FileCopied
+                AddHandler fileController.AllFilesCopied, AddressOf FileCopiedMessage
             End If
             ActiveEmployeeChanged(Me, System.EventArgs.Empty)
         End If

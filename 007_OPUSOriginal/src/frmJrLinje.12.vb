@@ -349,7 +349,7 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
-    Private Sub FileSaved(ByVal eventSender As Object, ByVal eventArgs As BusinessLogic.EventArg.FileChangeEventArgs)
+    Private Sub FileSaved(ByVal eventSender As Object, ByVal eventArgs As BusinessLogic.EventArg.FileChangeEventArgs) Handles fileController.FileSaved
         _files.Add(eventArgs.FileData)
     End Sub
 

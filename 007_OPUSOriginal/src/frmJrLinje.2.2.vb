@@ -50,7 +50,7 @@ Partial Public Class frmJrLinje
     ''' Liste med filer som avventer behandling
     ''' </summary>
     Dim _files As New List(Of FileData)
-    Private fileController As New FileController
+    Private WithEvents fileController As New FileController
 
 
     ''' <summary>

@@ -90,7 +90,7 @@ Public Class JournalNewLineTests
     End Sub
 
     ' The record behind the login: settings, employee, clinic and combo lists (none), as the line editor's tests set them.
-    Private Shared Sub WithRecord(ByVal body As Action(Of Journal))
+    Friend Shared Sub WithRecord(ByVal body As Action(Of Journal))
         Dim settings As New DataSet()
         settings.Tables.Add("Setting")
         GetType(OPUS.Global.OpusSetting).GetField("_dsSetting", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, settings)
