@@ -75,6 +75,7 @@ namespace OPUS.UI.Dental
             bool edit = viewMode == FileViewModeEnum.EDIT;
             txtComments.ReadOnly = !edit;
             cmdNewFile.Visible = edit;
+            lstFiles.Items.Clear();
             foreach (FileData file in _files)
                 lstFiles.Items.Add(file.GetFullName());
             if (lstFiles.Items.Count > 0)

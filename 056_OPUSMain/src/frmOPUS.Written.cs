@@ -103,6 +103,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenFileManagement = OpusGlobal_OpenFileManagement;
             _objGlobal.DelOpenFileManagementAttachment = OpusGlobal_OpenFileManagementSpecificFile;
             _objGlobal.DelAddFileManagement = OpusGlobal_AddFileManagement;
+            _objGlobal.DelFileViewer = () => new OPUS.UI.Dental.frmFileManagement();
             _objGlobal.DelOpenTreatmentPlan = OpusGlobal_OpenTreatmentPlan;
             _objGlobal.DelInsertDentalRecord = InsertDentalRecord;
             _objGlobal.DelInsertDentalRecords = InsertDentalRecords;

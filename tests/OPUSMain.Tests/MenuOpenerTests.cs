@@ -74,6 +74,7 @@ namespace OPUSMain.Tests
         [InlineData("frmDentalCareContract", "frmOPUS.OpenSeDentalCareContract")]
         [InlineData("RecordTexts", "You are not logged in.")] // the record-text dialog that 007's record line asks for
         [InlineData("frmFileManagement", "frmFileManagement ")] // a message's attachment (006's message header): 018's file viewer
+        [InlineData("FileViewer", "frmFileManagement.ShowFiles")] // a record file's Show in OPUS (022's FileController, its viewer answered through OpusGlobal): 018's file viewer
         [InlineData("frmTreatmentPlan", "OpenTreatmentPlan")]  // the record's execute order: 055's treatment plan at its fetch
         [InlineData("BWDate", "OpusGlobal_UpdatePatientBWDate")] // 007's frmUSBW stores a bitewing date: the main window's web service call
         [InlineData("ManyBusinesses", "OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses")] // 032's provider archive: a provider in several businesses gets the choice
@@ -102,6 +103,8 @@ namespace OPUSMain.Tests
                     if (screen == "frmDentalCareContract") g.OpenSeDentalCareContractWindow(main);
                     if (screen == "RecordTexts") g.OpenPredefinedRecordTextsShowDialog(main, EventArgs.Empty);
                     if (screen == "frmFileManagement") g.OpenFileManagement(new OPUS.BusinessLogic.Entities.FileData { FileTitle = "a", FileType = "txt" });
+                    if (screen == "FileViewer") typeof(OPUS.BusinessLogic.Controllers.FileController).GetMethod("ShowFileInOpus_Click", BindingFlags.NonPublic | BindingFlags.Instance)
+                        .Invoke(new OPUS.BusinessLogic.Controllers.FileController(), new object[] { new MenuItem { Tag = new OPUS.BusinessLogic.Entities.FileData { FileTitle = "a", FileType = "txt" } }, EventArgs.Empty });
                     if (screen == "frmTreatmentPlan") g.OpenTreatmentPlanWindow(new System.Collections.Generic.List<int> { 1 });
                     if (screen == "BWDate") g.DoUpdatePatientBWDate(1, DateTime.Today, false);
                     if (screen == "InsertRecords") g.InsertRecords(main, new System.Collections.ArrayList());

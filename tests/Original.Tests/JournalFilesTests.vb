@@ -14,6 +14,32 @@ Public Class JournalFilesTests
 
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
+    ' Attach files on a line of no provider (SBID -1): the provider OpusGlobal answers shows the open-file dialog, and the
+    ' picked file goes on to its save, which ends at the connection (the storage setting it reads first).
+    <Fact>
+    Public Sub AttachSavesThePickedFileUpToTheConnection()
+        Dim picked = IO.Path.GetTempFileName()
+        Dim seen As List(Of String) = Nothing
+        ' The business layer's login (the session's stays empty): a server on this machine that does not answer.
+        OPUS.BusinessLogic.Facade.Connection.LoginInfo = New OPUS.General.LoginInfo With {.ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=OPUS;User ID=opus;Password=a;Connect Timeout=1"}
+        Try
+            WithFiles(Sub(files)
+                          files.JournalSBID = -1
+                          seen = Dialogs(Sub() files.GetContextMenu(New List(Of Guid), True, False).MenuItems(0).PerformClick(),
+                                         Sub(f)
+                                             For Each name In AllControls(f).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+                                                 name.Text = picked
+                                             Next
+                                             AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                         End Sub)
+                      End Sub)
+        Finally
+            OPUS.BusinessLogic.Facade.Connection.ResetConnection()
+            IO.File.Delete(picked)
+        End Try
+        Assert.StartsWith("System.Data.SqlClient.SqlException", seen.Last())
+    End Sub
+
     ' Attach files on a provider's line (SBID 5): the Journal asks for that provider's password first, whose check ends at
     ' the provider's card ("You are not logged in.").
     <Fact>
@@ -78,6 +104,10 @@ Public Class JournalFilesTests
             End Try
         End Using
         Return seen
+    End Function
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
 End Class

@@ -391,6 +391,8 @@ namespace OPUS.Global
         public OpusFileManagementSpecificFileEventHandler DelOpenFileManagementAttachment;
         public delegate List<Guid> OpusAddFileManagementEventHandler(List<Guid> Files);
         public OpusAddFileManagementEventHandler DelAddFileManagement;
+        public delegate OPUS.BusinessLogic.Interfaces.IFileViewer OpusFileViewerEventHandler();
+        public OpusFileViewerEventHandler DelFileViewer;
         public EventHandler DelOpenAddEmployeeWindow;
 
         public delegate void StartEPrescriptionNorway(object sender, EventArgs e);
@@ -992,6 +994,16 @@ namespace OPUS.Global
                 // Hands the current login to a newly initialised connection controller, so
                 // LoginInfo must be set before the business layer initialises.
                 initBLEventArgs.ConnectionController.LoginInfo = this.LoginInfo;
+            }
+
+            // A new FileController (022) asks for its file provider and viewer: the files the user picks, and the main
+            // window's file management.
+            FileController fileController = sender as FileController;
+            if (e is AttachFileProviderEventArgs && fileController != null)
+            {
+                fileController.FileProvider = new OPUS.BusinessLogic.Interfaces.OpenFileDialogProvider(() => ActiveEmployee.DisplayedFirstNameLastName);
+                if (DelFileViewer != null)
+                    fileController.FileViewer = DelFileViewer();
             }
 
             ShowWarningEventArgs warningArgs = e as ShowWarningEventArgs;
