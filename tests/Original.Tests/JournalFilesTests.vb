@@ -73,6 +73,18 @@ Public Class JournalFilesTests
         Assert.Contains("Journal_WrongAccessCode", seen(2))
     End Sub
 
+    ' Copy of a file (the Journal's copy mode): to the clipboard, and the Journal tells how many were copied.
+    <Fact>
+    Public Sub CopyTellsTheCountCopied()
+        Dim seen As List(Of String) = Nothing
+        WithFiles(Sub(files)
+                      Dim copy = GetType(FileController).GetMethod("CopyFile_Click", Flags)
+                      files.FileCopyMode = OPUS.BusinessLogic.Enums.FileCopyMode.WithRelationship
+                      seen = Dialogs(Sub() copy.Invoke(files, New Object() {New MenuItem With {.Tag = New FileData With {.FileTitle = "a", .FileType = "txt", .FileItem = {65}}}, EventArgs.Empty}), Nothing)
+                  End Sub)
+        Assert.Contains("Journal_CopiedFile_Message", Assert.Single(seen))
+    End Sub
+
     ' The Journal behind the login (the new line tests' record), opened as the main window opens it (an MDI child) and
     ' loaded: its file handling is made, its filling ends at "You are not logged in.".
     Private Shared Sub WithFiles(ByVal body As Action(Of FileController))

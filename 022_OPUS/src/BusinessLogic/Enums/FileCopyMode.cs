@@ -5,7 +5,8 @@ namespace OPUS.BusinessLogic.Enums
     {
         CLIPBOARD = 1,
         FILE_BROWSER_DIALOG = 2,
-        // 007's Journal (s8): copied with the file's relation to the journal row; the next free value.
-        WithRelationship = 3
+        // 007's Journal: its copies go to the clipboard (its AllFilesCopied handler tells the count, which FileController
+        // raises in clipboard mode only), each audited with the file's journal row (FileCopied).
+        WithRelationship = CLIPBOARD
     }
 }
