@@ -153,6 +153,27 @@ namespace OPUSMain.Tests
             }
         }
 
+        // Options - all providers > Edit templates shows the template controller's provider, which 006's subscriber (added
+        // at the program's start) answers with 032's template editor: it opens up to its business list's login check.
+        [Fact]
+        public void EditTemplatesOpensTheTemplateEditor()
+        {
+            var subscriber = new Rallavik.UI.Wpf.Base.OpenViewSubscriber();
+            OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().AddSubscriber(subscriber);
+            try
+            {
+                using (var main = new frmOPUS(new string[0]))
+                {
+                    main.Show();
+                    Assert.Contains("You are not logged in.", Click(main, "mnuEditTemplates"));
+                }
+            }
+            finally
+            {
+                OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().RemoveSubscriber(subscriber);
+            }
+        }
+
         private static ToolStripItem Find(ToolStripItemCollection items, string name)
         {
             foreach (ToolStripItem item in items)

@@ -105,6 +105,14 @@ namespace Rallavik.UI.Wpf.Base
                 OPUS.Global.OpusGlobal.Instance().OpenPatientByID(sender, new OPUS.Data.Main.OpusActorEventArgs(card.actorID, card.actorType, card.setCustomerNo, card.activateMode));
                 return;
             }
+            // A new communication template controller (022's Facade.CommunicationTemplateManagement, which the main window's
+            // and the archive list's Edit templates show as their window) asks for its provider: 032's template editor.
+            OPUS.BusinessLogic.Controllers.CommunicationTemplateController templates = sender as OPUS.BusinessLogic.Controllers.CommunicationTemplateController;
+            if (e is OPUS.BusinessLogic.EventArg.AttachCommunicationTemplateProviderEventArgs && templates != null)
+            {
+                templates.CommunicationProvider = new OPUS.UI.Main.Communication.frmCommunicationTemplate();
+                return;
+            }
             string[] names = ViewFor(e == null ? null : e.GetType());
             if (names == null)
                 return;
