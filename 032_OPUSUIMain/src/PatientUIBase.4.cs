@@ -260,6 +260,14 @@ namespace OPUS.UI.Main
             frmPatient.txtOrderReference.DataBindings.Clear();
             frmPatient.txtOrderReference.DataBindings.Add("Text", dsActor, "Patient.EHFReference");
 
+            frmPatient.txtSSONo.DataBindings.Clear();
+            frmPatient.txtSSONo.DataBindings.Add("Text", dsActor, "Patient.SocialSecurityOfficeNo");
+
+            // A column of the Swedish patient table only.
+            frmPatient.txtPreliminaryAssessmentNr.DataBindings.Clear();
+            if (dsActor.Tables["Patient"].Columns.Contains("PreliminaryAssessmentNr"))
+                frmPatient.txtPreliminaryAssessmentNr.DataBindings.Add("Text", dsActor, "Patient.PreliminaryAssessmentNr");
+
             //binding the patient's groups into the new lstPatientGroups
             frmPatient.lstPatientGroups.DataSource = dsActor;
             frmPatient.lstPatientGroups.DisplayMember = "lnkActorGroup.GroupName";

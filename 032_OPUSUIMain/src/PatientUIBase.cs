@@ -240,6 +240,9 @@ namespace OPUS.UI.Main
                     }
                 }
 
+                // frmPatient's own fields (the Miscellaneous group and the consent box).
+                SetMiscellaneousFields(oActor.Row);
+
                 this.frmPatient.cmdChangeLastName.Enabled = false;
                 // Changing the last name is only offered for a saved actor.
                 if (oActor.Row["ActorID"] != DBNull.Value && (int)oActor.Row["ActorID"] != 0)
@@ -618,6 +621,17 @@ namespace OPUS.UI.Main
 
             //COMBOS
             this.frmPatient.Business_SelectedIndexChanged += cboBusiness_SelectedIndexChanged;
+            this.frmPatient.PatientClass_Click += cboPatientClass_SelectedIndexChanged;
+            this.frmPatient.CountryCode_Click += cboCountryCode_SelectedIndexChanged;
+            this.frmPatient.County_SelectedIndexChanged += cboCounty_SelectedIndexChanged;
+            this.frmPatient.CareModel_SelectedIndexChanged += cboCareModel_SelectedIndexChanged;
+            this.frmPatient.PatientCategory_Click += cboPatientCategory_SelectedIndexChanged;
+            this.frmPatient.PatientGroupSTB_SelectedIndexChanged += cboSTBPatientGroup_SelectedIndexChanged;
+            this.frmPatient.Subscription_Click += chkSubscription_Click;
+            this.frmPatient.NotInSkaPa_CheckedChanged += chkNotInSkaPa_CheckedChanged;
+            this.frmPatient.ConsentToMarketingSe_CheckedChanged += chkConsentToMarketingSe_CheckedChanged;
+            this.frmPatient.FreeCard_Leave += FreeCard_Leave;
+            this.frmPatient.CertificateNr_Leave += txtCertificateNr_Leave;
 
             this.frmPatient.OrthoRecord_Click += chkOrthoRecord_Click;
             this.frmPatient.OrthoRetention_Click += chkOrthoRetention_Click;

@@ -143,8 +143,12 @@ namespace OPUS.UI.Main
             SetPermissions();
             FillCboPatientCategory();
             FillCboCareModel();
+            FillCboPatientClass();
             FillCboCounty();
             FillSTBPatientGroup();
+            // The country codes are those of the Swedish patient table (SePatientActor.CountryCode).
+            if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
+                FillCboCountryCode();
             cmdAnnouncement.Enabled = OpusGlobal.Instance().Permission.HasAccess(Entity.Announcement, Permission.Yes);
             RepositionHomeControls(20);
         }
@@ -179,6 +183,32 @@ namespace OPUS.UI.Main
             foreach (DataRow row in data.Tables[0].Rows)
             {
                 cboSTBPatientGroup.Items.Add(new CboItemOpus((int)row["STBPatientGroupsID"], row["Code"].ToString() + ", " + row["Text"].ToString()));
+            }
+        }
+        /// <summary>
+        /// As with counties, a blank item comes first; each entry shows "Code, Description" and keeps the code as its
+        /// IdHelpString.
+        /// </summary>
+        private void FillCboCountryCode()
+        {
+            DataSet data = new OPUS.BusinessLogic.Controllers.PatientController().GetCountryCodes();
+            cboCountryCode.Items.Clear();
+            cboCountryCode.Items.Add(new CboItemOpus(0, "", ""));
+            foreach (DataRow row in data.Tables[0].Rows)
+            {
+                cboCountryCode.Items.Add(new CboItemOpus(0, row["Code"].ToString() + ", " + row["Description"].ToString(), row["Code"].ToString()));
+            }
+        }
+        /// <summary>
+        /// The patient classes (ePatientClass, stored in PatientClass) after a blank item with id 0.
+        /// </summary>
+        private void FillCboPatientClass()
+        {
+            cboPatientClass.Items.Clear();
+            cboPatientClass.Items.Add(new CboItemOpus(0, ""));
+            foreach (ePatientClass patientClass in Enum.GetValues(typeof(ePatientClass)))
+            {
+                cboPatientClass.Items.Add(new CboItemOpus((int)patientClass, patientClass.ToString()));
             }
         }
         /// <summary>

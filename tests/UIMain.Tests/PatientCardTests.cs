@@ -1,7 +1,13 @@
 using System;
 using System.Collections.Generic;
+using System.Data;
+using System.Linq;
 using System.Reflection;
+using System.Runtime.Serialization;
 using System.Windows.Forms;
+using OPUS.Data.Main;
+using OPUS.Global;
+using OPUS.UI.General;
 using OPUS.UI.Main;
 using Xunit;
 
@@ -55,6 +61,118 @@ namespace UIMain.Tests
                 }
                 Assert.False(errorShown);
                 Assert.Equal(new[] { "provider", "protected" }, raised);
+            }
+        }
+
+        private const BindingFlags Members = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
+
+        // The patient card as PatientUIBase makes it (its form, then InitActor joining the form's events), without the
+        // lists the form's constructor reads from the server (counties, STB groups), on one patient's row.
+        private static PatientUIBase Card(out DataRow patient)
+        {
+            var form = (frmPatient)FormatterServices.GetUninitializedObject(typeof(frmPatient));
+            typeof(frmPatientBase).GetConstructor(Type.EmptyTypes).Invoke(form, null);
+            typeof(frmPatient).GetMethod("InitializeComponent", Members).Invoke(form, null);
+            typeof(frmPatient).GetMethod("FillCboCareModel", Members).Invoke(form, null);
+            var card = (PatientUIBase)FormatterServices.GetUninitializedObject(typeof(PatientUIBase));
+            typeof(BaseUI).GetConstructor(Members, null, Type.EmptyTypes, null).Invoke(card, null);
+            card.frmPatient = form;
+            var employee = (EmployeeHandler)FormatterServices.GetUninitializedObject(typeof(EmployeeHandler));
+            employee.Orthodontist = false;
+            OpusGlobal.Instance().ActiveEmployeeHandler = employee;
+            typeof(MainActorBaseUI).GetMethod("InitActor", Members).Invoke(card, null);
+            OpusGlobal.Instance().ActiveEmployeeHandler = null;
+
+            var data = new DataSet();
+            DataTable table = data.Tables.Add("Patient");
+            var row = new Dictionary<string, object> { { "ActorID", 7 }, { "County_ID", 5 }, { "ConsentToMarketing", false },
+                { "SpecialDisease", false }, { "SubscriptionID", 31 }, { "FreePrescriptionCardNo", "F1" }, { "FreePrescriptionCardDate", new DateTime(2024, 1, 2) },
+                { "PatientClass", (byte)2 }, { "CountryCode", "SE" }, { "HealthGroup", "A" }, { "School_ID", 4 }, { "Class", "3B" },
+                { "FreePrescriptionCardDateEnd", new DateTime(2025, 1, 1) }, { "GreenCard", "G" }, { "CertificateNr", "" }, { "PreliminaryAssessmentNr", "P9" },
+                { "SpecialCondition", "S03" }, { "LastSubscriptionRisk", (short)1 }, { "PostalCode", "11122" }, { "BirthDate", new DateTime(1990, 5, 6) },
+                { "HasSamordNumber", false }, { "CareModel", DBNull.Value }, { "STBPatientGroup_ID", 2 }, { "NotSendToSkaPa", false } };
+            foreach (KeyValuePair<string, object> column in row)
+                table.Columns.Add(column.Key, column.Value == DBNull.Value ? typeof(string) : column.Value.GetType());
+            patient = table.Rows.Add(row.Values.ToArray());
+            data.AcceptChanges();
+            card.dsActor = data;
+            card.bmActor = form.BindingContext[data, "Patient"];
+            return card;
+        }
+
+        // Runs act with a timer that closes each window opening over the card; gives the texts they showed.
+        private static List<string> Shown(Action act)
+        {
+            var shown = new List<string>();
+            using (Timer timer = new Timer { Interval = 50 })
+            {
+                timer.Tick += delegate
+                {
+                    foreach (Form form in Application.OpenForms.Cast<Form>().Where(f => f.Visible).ToList())
+                    {
+                        FieldInfo text = form.GetType().GetFields(Members).FirstOrDefault(f => f.FieldType == typeof(string) && f.Name.Contains("text"));
+                        shown.Add(form.GetType().Name + " " + text?.GetValue(form));
+                        form.Close();
+                    }
+                };
+                timer.Start();
+                act();
+            }
+            return shown;
+        }
+
+        private static void Leave(Control control)
+        {
+            typeof(Control).GetMethod("OnLeave", Members).Invoke(control, new object[] { EventArgs.Empty });
+        }
+
+        // The card's own fields (frmPatient's): a care model chosen, the SkaPa box ticked and the free card's number left
+        // reach the patient's row, and the card is changed, with no error shown.
+        [Fact]
+        public void TheCardsOwnFieldsReachThePatientsRow()
+        {
+            PatientUIBase card = Card(out DataRow patient);
+            using (card.frmPatient)
+            {
+                List<string> shown = Shown(() =>
+                {
+                    card.frmPatient.cboCareModel.SelectedIndex = 3;
+                    card.frmPatient.chkNotInSkaPa.Checked = true;
+                    card.frmPatient.txtFreeCard.Text = "F2";
+                    Leave(card.frmPatient.txtFreeCard);
+                });
+                Assert.Empty(shown);
+                Assert.Equal(card.frmPatient.cboCareModel.Items[3], patient["CareModel"]);
+                Assert.Equal(true, patient["NotSendToSkaPa"]);
+                Assert.Equal("F2", patient["FreePrescriptionCardNo"]);
+                Assert.True(card.dirty);
+            }
+        }
+
+        // A certificate number that the patient's county checks against its pattern is refused when it does not fit
+        // (the user is told, the row keeps its number), taken when it does.
+        [Fact]
+        public void TheCountysPatternRefusesACertificateNumber()
+        {
+            PatientUIBase card = Card(out DataRow patient);
+            using (card.frmPatient)
+            {
+                var setting = new DataTable();
+                foreach (string column in new[] { "CheckCertificateNr", "DemandCertificateNr", "DemandSpecialCondition" })
+                    setting.Columns.Add(column, typeof(bool));
+                setting.Columns.Add("RegExCertificateNr");
+                var county = new CountySettings(5) { SettingRow = setting.Rows.Add(true, false, false, @"^\d{6}$") };
+                typeof(PatientUIBase).GetField("_countySettings", Members).SetValue(card, county);
+
+                card.frmPatient.txtCertificateNr.Text = "12AB";
+                List<string> shown = Shown(() => Leave(card.frmPatient.txtCertificateNr));
+                Assert.Contains("frmPatient_CertificateNrNotValid", Assert.Single(shown));
+                Assert.Equal("", patient["CertificateNr"]);
+                Assert.Equal("", card.frmPatient.txtCertificateNr.Text);
+
+                card.frmPatient.txtCertificateNr.Text = "123456";
+                Assert.Empty(Shown(() => Leave(card.frmPatient.txtCertificateNr)));
+                Assert.Equal("123456", patient["CertificateNr"]);
             }
         }
     }

@@ -1686,5 +1686,20 @@ namespace OPUS.UI.Main.Properties {
                 return ResourceManager.GetString("ctrlComputer_lblAliasName_Text", resourceCulture);
             }
         }
+        public static string frmPatient_CertificateNrDemanded {
+            get {
+                return ResourceManager.GetString("frmPatient_CertificateNrDemanded", resourceCulture);
+            }
+        }
+        public static string frmPatient_CertificateNrNotValid {
+            get {
+                return ResourceManager.GetString("frmPatient_CertificateNrNotValid", resourceCulture);
+            }
+        }
+        public static string frmPatient_SpecialConditionDemanded {
+            get {
+                return ResourceManager.GetString("frmPatient_SpecialConditionDemanded", resourceCulture);
+            }
+        }
     }
 }
