@@ -4974,6 +4974,13 @@ namespace OPUS.Server.Facade
                 return dal.UpdatePatientSubscription(actorID, subscriptionID);
             }
 
+            public bool UpdatePatientSe(int actorID, DataRow patient)
+            {
+                DataAccess.Main.PatientModifier dal = new DataAccess.Main.PatientModifier();
+                dal.LoginInfo = this.LoginInfo;
+                return dal.UpdatePatientSe(actorID, patient);
+            }
+
             public bool UpdateCustomerLocked(int actorID, bool locked)
             {
                 DataAccess.Main.CustomerModifier dal = new DataAccess.Main.CustomerModifier();

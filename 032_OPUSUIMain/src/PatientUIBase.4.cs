@@ -414,6 +414,11 @@ namespace OPUS.UI.Main
 
                     DataSet dChanges;
 
+                    // The card's row before the common save, whose answer is the stored patient: SaveCountrySpecificData
+                    // takes the country fields the card changed from it.
+                    _patientAsEntered = dsActor.Tables["Patient"].Clone();
+                    _patientAsEntered.ImportRow(((DataRowView)bmActor.Current).Row);
+
                     dChanges = dsActor.GetChanges();
                     if (dChanges != null)
                     {

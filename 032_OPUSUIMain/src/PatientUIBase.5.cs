@@ -430,7 +430,20 @@ namespace OPUS.UI.Main
         
         protected virtual void SaveCountrySpecificData(int patientId)
         {
-            // To be implemented by countries if they need to save additional patient data
+            // Sweden: the card's own fields stand in SePatientActor, which the common save (UpdatePatient) does not
+            // write; its answer brings back their stored values, so the ones the card changed are put back first.
+            DataRow patient = ((DataRowView)bmActor.Current).Row;
+            DataRow entered = _patientAsEntered != null ? _patientAsEntered.Rows[0] : patient;
+            _patientAsEntered = null;
+            if (OpusGlobal.Instance().App.Country != OpusCountry.Sweden || entered.RowState == DataRowState.Unchanged)
+                return;
+            foreach (string column in SwedishPatientFields)
+            {
+                if (entered.RowState == DataRowState.Added || !Equals(entered[column, DataRowVersion.Original], entered[column]))
+                    patient[column] = entered[column];
+            }
+            OpusGlobal.Instance().MainWebService.UpdatePatientSe(patientId, patient);
+            patient.AcceptChanges();
         }
 
         /// <summary>

@@ -16,6 +16,14 @@ namespace OPUS.UI.Main
 {
     public partial class PatientUIBase
     {
+        /// <summary>
+        /// The card's fields that only UpdatePatientSe saves (SaveCountrySpecificData).
+        /// </summary>
+        private static readonly string[] SwedishPatientFields = { "SubscriptionID", "PatientClass", "CountryCode",
+            "FreePrescriptionCardNo", "FreePrescriptionCardDate", "FreePrescriptionCardDateEnd", "CertificateNr",
+            "PreliminaryAssessmentNr", "SpecialCondition", "CareModel", "STBPatientGroup_ID", "NotSendToSkaPa" };
+
+        private DataTable _patientAsEntered;
         private CountySettings _countySettings;
 
         private void SetMiscellaneousFields(DataRow patient)

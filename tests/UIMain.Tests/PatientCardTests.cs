@@ -1,14 +1,18 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Data.SqlClient;
 using System.Linq;
 using System.Reflection;
 using System.Runtime.Serialization;
 using System.Windows.Forms;
 using OPUS.Data.Main;
+using OPUS.General;
 using OPUS.Global;
+using OPUS.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
+using OPUS.WebService;
 using Xunit;
 
 namespace UIMain.Tests
@@ -173,6 +177,67 @@ namespace UIMain.Tests
                 card.frmPatient.txtCertificateNr.Text = "123456";
                 Assert.Empty(Shown(() => Leave(card.frmPatient.txtCertificateNr)));
                 Assert.Equal("123456", patient["CertificateNr"]);
+            }
+        }
+
+        // The data call a Swedish save makes: the web service hands the row to PatientModifier, whose command is kept.
+        private class SwedishSave : MainWebService
+        {
+            public string Procedure;
+            public SqlParameter[] Sent;
+
+            public override bool UpdatePatientSe(int actorID, DataRow patient)
+            {
+                var save = new Capture();
+                save.UpdatePatientSe(actorID, patient);
+                Procedure = save.Procedure;
+                Sent = save.Sent;
+                return true;
+            }
+
+            private class Capture : OPUS.DataAccess.Main.PatientModifier
+            {
+                public string Procedure;
+                public SqlParameter[] Sent;
+
+                protected override int SaveData()
+                {
+                    Procedure = CmdType == CommandType.StoredProcedure ? UpdateString : null;
+                    Sent = updateParams;
+                    return 1;
+                }
+            }
+        }
+
+        // On the Swedish build the card's save sends UpdatePatientSe the patient's row (the Swedish columns the common
+        // save leaves out, a changed SkaPa box among them), with the patient's id.
+        [Fact]
+        public void TheSwedishSaveSendsUpdatePatientSeTheRowsValues()
+        {
+            OpusGlobal glob = OpusGlobal.Instance();
+            OpusCountry country = glob.App.Country;
+            glob.LoginInfo = new LoginInfo { DatabaseName = "OPUS" };
+            var service = new SwedishSave();
+            glob.MainWebService = service;
+            glob.App.Country = OpusCountry.Sweden;
+            try
+            {
+                PatientUIBase card = Card(out DataRow patient);
+                using (card.frmPatient)
+                {
+                    Shown(() => card.frmPatient.chkNotInSkaPa.Checked = true);
+                    typeof(PatientUIBase).GetMethod("SaveCountrySpecificData", Members).Invoke(card, new object[] { 7 });
+                    Assert.Equal("UpdatePatientSe", service.Procedure);
+                    Assert.Equal(22, service.Sent.Length);
+                    Assert.All(service.Sent, p => Assert.Equal(p.ParameterName == "@ActorID" ? 7 : patient[p.ParameterName.Substring(1)], p.Value));
+                    Assert.Equal(true, service.Sent.Single(p => p.ParameterName == "@NotSendToSkaPa").Value);
+                }
+            }
+            finally
+            {
+                glob.App.Country = country;
+                glob.MainWebService = null;
+                glob.LoginInfo = null;
             }
         }
     }

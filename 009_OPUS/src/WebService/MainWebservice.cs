@@ -801,6 +801,13 @@ namespace OPUS.WebService
             return mainFacade.UpdatePatientSubscription(actorID, subscriptionID);
         }
 
+        public virtual bool UpdatePatientSe(int actorID, DataRow patient)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.UpdatePatientSe(actorID, patient);
+        }
+
         public bool UpdateCustomerLocked(int actorID, bool locked)
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();

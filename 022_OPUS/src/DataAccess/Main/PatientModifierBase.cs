@@ -531,6 +531,30 @@ namespace OPUS.DataAccess.Main
         }
 
         /// <summary>
+        /// The Swedish patient columns (SePatientActor, the Swedish Patient view's) through UpdatePatientSe, which adds
+        /// the patient's row where it has none; each parameter takes the value of its column in the patient's row.
+        /// </summary>
+        public bool UpdatePatientSe(int actorID, DataRow patient)
+        {
+            List<SqlParameter> parameters = new List<SqlParameter> { new SqlParameter("@ActorID", actorID) };
+            foreach (string column in new[] { "SpecialDisease", "SubscriptionID", "FreePrescriptionCardNo", "FreePrescriptionCardDate",
+                "PatientClass", "CountryCode", "HealthGroup", "School_ID", "Class", "FreePrescriptionCardDateEnd", "GreenCard", "CertificateNr",
+                "PreliminaryAssessmentNr", "SpecialCondition", "LastSubscriptionRisk", "PostalCode", "BirthDate", "HasSamordNumber",
+                "CareModel", "STBPatientGroup_ID", "NotSendToSkaPa" })
+            {
+                parameters.Add(new SqlParameter("@" + column, patient[column]));
+            }
+            updateParams = parameters.ToArray();
+            InsertString = "";
+            UpdateString = "UpdatePatientSe";
+            DeleteString = "";
+            SourceTable = "Patient";
+            CmdType = CommandType.StoredProcedure;
+
+            return (this.SaveData() != 0);
+        }
+
+        /// <summary>
         /// Deletes the patient by ID through the DeletePatient procedure, with the row version
         /// the patient has now. False when there is no such patient or nothing was deleted.
         /// </summary>
