@@ -61,6 +61,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDeviationEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationView", "Rallavik.UI.Wpf.ViewModel.DeviationViewModel" } },
                 { typeof(OpenSchoolsEventArgs), new[] { "Rallavik.UI.Wpf.View.SchoolsView", "Rallavik.UI.Wpf.ViewModel.SchoolsViewModel" } },
                 { typeof(OpenPermissionGridEventArgs), new[] { "Rallavik.UI.Wpf.View.PermissionGridView", "Rallavik.UI.Wpf.ViewModel.PermissionGrid" } },
+                { typeof(OpenUserPKILoginListEventArgs), new[] { "Rallavik.UI.Wpf.View.UserPKILoginListView", "Rallavik.UI.Wpf.ViewModel.UserPKILoginListViewModel" } },
                 // a view model that opens its own window
                 { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },
                 // pages, hosted in frmMdiChild

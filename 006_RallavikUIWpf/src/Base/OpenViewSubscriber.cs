@@ -63,6 +63,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenSmsStatusEventArgs), new[] { "View.SmsStatusView" } },
             // 007's journal: a new treatment request, or the recorded one read-only.
             { typeof(OpenTreatmentRequestEventArgs), new[] { "Windows.frmTreatmentRequest" } },
+            // 056's Authority menu: the users' PKI logins.
+            { typeof(OpenUserPKILoginListEventArgs), new[] { "View.UserPKILoginListView", "ViewModel.UserPKILoginListViewModel" } },
         };
 
         /// <summary>
