@@ -78,6 +78,8 @@ namespace OPUS.Main
             _objGlobal.DelOpenBookRecall = OpusGlobal_OpenBookRecall;
             _objGlobal.DelOpenAnnouncementSearch = OpusGlobal_OpenAnnouncementSearch;
             _objGlobal.DelCreateBooking = OpusGlobal_CreateBooking;
+            _objGlobal.DelAuditAddRecord = (sender, e) => ClassicServiceObject.AuditAddRecord(e.EmployeeID, e.BusinessID, e.PatientID, (int)e.TableID,
+                e.RecordID, e.CodeID, (int)e.TypeID, (int)e.EventID, (int)e.SeverityID, e.Comment, e.SetSessionID);
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.ActiveEmployeeLinkedToManyBusinesses += OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses;

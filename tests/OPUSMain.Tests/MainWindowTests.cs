@@ -210,6 +210,21 @@ namespace OPUSMain.Tests
             }
         }
 
+        // OpusGlobal's audit records go to the classic service (007 Service.AuditAddRecord, clsAudit): the first makes the
+        // service, whose audit start ends here at the connection (IniAudit); the next reaches clsAudit.AddRecord, which,
+        // its audit not started, writes nothing and answers false.
+        [Fact]
+        public void AuditRecordGoesToTheClassicService()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var e = new OpusAuditEventArgs(1, 2, 3, OPUS.Main.AuditTable.None, 4, 5, OPUS.Main.AuditType.Edit, OPUS.Main.AuditEvent.PatientSelected, OPUS.Main.AuditSeverity.Information, "audited");
+                var ex = Assert.ThrowsAny<System.Exception>(() => OpusGlobal.Instance().AuditAddRecord(main, e));
+                Assert.Contains("Service.IniAudit", ex.StackTrace);
+                Assert.False(OpusGlobal.Instance().DelAuditAddRecord(main, e));
+            }
+        }
+
         // The main window's closing check (OkToCloseEPrescription) has OpusGlobal look for SFM tasks: with no patient and no
         // SFM session there are none, and the SFM task button turns black.
         [Fact]
