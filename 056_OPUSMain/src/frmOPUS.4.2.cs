@@ -901,7 +901,7 @@ namespace OPUS.Main
             bool hasUnresolvedTasks = false;
             // The refresh may already report unresolved tasks through the ref flag. The full task
             // check runs only when it did not, to avoid a second lookup.
-            _objGlobal.SFMRefreshRegistrations(_sfmController, this, ref hasUnresolvedTasks, true);
+            _objGlobal.SFMRefreshRegistrations(_objGlobal.GetSfmController(this, EventArgs.Empty), this, ref hasUnresolvedTasks, true);
             if (!hasUnresolvedTasks)
             {
                 hasUnresolvedTasks = _objGlobal.SFMCheckAllTasks(_sfmController);

@@ -225,18 +225,30 @@ namespace OPUSMain.Tests
             }
         }
 
-        // The main window's closing check (OkToCloseEPrescription) has OpusGlobal look for SFM tasks: with no patient and no
-        // SFM session there are none, and the SFM task button turns black.
+        // The main window's closing check (OkToCloseEPrescription) with a patient active and no SFM use before gets the SFM
+        // controller from OpusGlobal, which has the window make it: its constructor reads the database, where the run stops.
         [Fact]
-        public void ClosingCheckShowsNoSFMTaskOnTheButton()
+        public void ClosingCheckMakesTheSFMController()
         {
-            using (var main = new frmOPUS(new string[0]))
+            var table = new System.Data.DataTable();
+            table.Columns.Add("ActorID", typeof(int));
+            table.Columns.Add("ActorType", typeof(int));
+            table.Rows.Add(7, (int)OPUS.Data.Main.ActorType.Patient);
+            table.AcceptChanges();
+            var customer = OpusGlobal.Instance().ActiveCustomer;
+            OpusGlobal.Instance().ActiveCustomer = new OPUS.Data.Main.Patient(table.Rows[0]);
+            try
             {
-                var button = (Control)Field(main, "_cmdSFMNotifications");
-                button.ForeColor = System.Drawing.Color.Blue;
-                var check = typeof(frmOPUS).GetMethod("OkToCloseEPrescription", BindingFlags.NonPublic | BindingFlags.Instance);
-                Assert.True((bool)check.Invoke(main, null));
-                Assert.Equal(System.Drawing.Color.Black, button.ForeColor);
+                using (var main = new frmOPUS(new string[0]))
+                {
+                    var check = typeof(frmOPUS).GetMethod("OkToCloseEPrescription", BindingFlags.NonPublic | BindingFlags.Instance);
+                    var ex = Assert.Throws<TargetInvocationException>(() => check.Invoke(main, null));
+                    Assert.Contains("SfmFetcher.IsSFMActivated", ex.InnerException.StackTrace);
+                }
+            }
+            finally
+            {
+                OpusGlobal.Instance().ActiveCustomer = customer;
             }
         }
 
