@@ -210,18 +210,45 @@ namespace OPUSMain.Tests
             }
         }
 
-        // The main window's closing check (OkToCloseEPrescription) has OpusGlobal look for SFM tasks: with no patient and no
-        // SFM session there are none, and the SFM task button turns black.
+        // OpusGlobal's audit records go to the classic service (007 Service.AuditAddRecord, clsAudit): the first makes the
+        // service, whose audit start ends here at the connection (IniAudit); the next reaches clsAudit.AddRecord, which,
+        // its audit not started, writes nothing and answers false.
         [Fact]
-        public void ClosingCheckShowsNoSFMTaskOnTheButton()
+        public void AuditRecordGoesToTheClassicService()
         {
             using (var main = new frmOPUS(new string[0]))
             {
-                var button = (Control)Field(main, "_cmdSFMNotifications");
-                button.ForeColor = System.Drawing.Color.Blue;
-                var check = typeof(frmOPUS).GetMethod("OkToCloseEPrescription", BindingFlags.NonPublic | BindingFlags.Instance);
-                Assert.True((bool)check.Invoke(main, null));
-                Assert.Equal(System.Drawing.Color.Black, button.ForeColor);
+                var e = new OpusAuditEventArgs(1, 2, 3, OPUS.Main.AuditTable.None, 4, 5, OPUS.Main.AuditType.Edit, OPUS.Main.AuditEvent.PatientSelected, OPUS.Main.AuditSeverity.Information, "audited");
+                var ex = Assert.ThrowsAny<System.Exception>(() => OpusGlobal.Instance().AuditAddRecord(main, e));
+                Assert.Contains("Service.IniAudit", ex.StackTrace);
+                Assert.False(OpusGlobal.Instance().DelAuditAddRecord(main, e));
+            }
+        }
+
+        // The main window's closing check (OkToCloseEPrescription) with a patient active and no SFM use before gets the SFM
+        // controller from OpusGlobal, which has the window make it: its constructor reads the database, where the run stops.
+        [Fact]
+        public void ClosingCheckMakesTheSFMController()
+        {
+            var table = new System.Data.DataTable();
+            table.Columns.Add("ActorID", typeof(int));
+            table.Columns.Add("ActorType", typeof(int));
+            table.Rows.Add(7, (int)OPUS.Data.Main.ActorType.Patient);
+            table.AcceptChanges();
+            var customer = OpusGlobal.Instance().ActiveCustomer;
+            OpusGlobal.Instance().ActiveCustomer = new OPUS.Data.Main.Patient(table.Rows[0]);
+            try
+            {
+                using (var main = new frmOPUS(new string[0]))
+                {
+                    var check = typeof(frmOPUS).GetMethod("OkToCloseEPrescription", BindingFlags.NonPublic | BindingFlags.Instance);
+                    var ex = Assert.Throws<TargetInvocationException>(() => check.Invoke(main, null));
+                    Assert.Contains("SfmFetcher.IsSFMActivated", ex.InnerException.StackTrace);
+                }
+            }
+            finally
+            {
+                OpusGlobal.Instance().ActiveCustomer = customer;
             }
         }
 
