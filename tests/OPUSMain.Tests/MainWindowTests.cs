@@ -225,6 +225,20 @@ namespace OPUSMain.Tests
             }
         }
 
+        // OpusGlobal's SFM task check (as the closing check runs it) colours the main window's SFM task button: with no SFM
+        // session there is no task, and the button turns black.
+        [Fact]
+        public void SFMTaskCheckShowsNoTaskOnTheButton()
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                var button = (Control)Field(main, "_cmdSFMNotifications");
+                button.ForeColor = System.Drawing.Color.Blue;
+                Assert.False(OpusGlobal.Instance().SFMCheckAllTasks(null));
+                Assert.Equal(System.Drawing.Color.Black, button.ForeColor);
+            }
+        }
+
         // The main window's closing check (OkToCloseEPrescription) with a patient active and no SFM use before gets the SFM
         // controller from OpusGlobal, which has the window make it: its constructor reads the database, where the run stops.
         [Fact]
