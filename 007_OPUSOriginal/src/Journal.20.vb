@@ -383,7 +383,7 @@ Partial Public Class Journal
         Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
     End Function
 
-    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
+    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs) Handles mnuSjukraApplication1.Click, mnuSjukraApplication2.Click, mnuSjukraApplication3.Click, mnuSjukraApplication4.Click, mnuSjukraApplication5.Click
         Dim journalIds = GetSelectedRowsApplication()
         If journalIds.Count = 0 Then
             UserMessage.ShowWarning(ProjectResources.Journal_MissingSelectedPlannedTreatment)

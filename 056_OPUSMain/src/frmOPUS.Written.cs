@@ -99,6 +99,12 @@ namespace OPUS.Main
             _objGlobal.DelOpenSeDentalCareContract = OpusGlobal_OpenSeDentalCareContract;
             _objGlobal.DelOpenRecallUpdate = OpusGlobal_OpenRecallUpdate;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
+            _objGlobal.DelOpenSjukraApplication = (sender, e) =>
+            {
+                var args = (OPUS.BusinessLogic.EventArg.OpenSjukraApplicationEventArgs)e;
+                using (var window = new OPUS.UI.Dental.frmSjukraApplication(args.ApplicationType, args.ApplicationId, args.JournalIds))
+                    window.ShowDialog(this);
+            };
             _objGlobal.DelOpenInfoChannel = OpusGlobal_OpenInfoChannel;
             _objGlobal.DelOpenFileManagement = OpusGlobal_OpenFileManagement;
             _objGlobal.DelOpenFileManagementAttachment = OpusGlobal_OpenFileManagementSpecificFile;
