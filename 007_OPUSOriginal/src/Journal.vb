@@ -406,7 +406,7 @@ Partial Public Class Journal
     ''' </summary>
     Private ReadOnly EmptyBitmap As Bitmap
 
-    Private _opusGlobal As OPUS.Global.OpusGlobal
+    Private _opusGlobal As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance()
 
     ''' <summary>
     ''' Declared without WithEvents, so no Handles clause can attach to it. Its events must be
