@@ -72,6 +72,10 @@ namespace OPUS.Main
             _objGlobal.DelCheckOpenWindow = OpusGlobal_CheckOpenWindow;
             _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
+            _objGlobal.DelOpenSMSSendList = (sender, dsSMS, smsType) =>
+            {
+                using (var sendList = new OPUS.UI.Main.frmSMSSendList(dsSMS, smsType)) sendList.ShowDialog(this);
+            };
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
             _objGlobal.DelOpenSePaymentSpecificationByID = OpusGlobal_OpenSEPaymentSpecification;
             _objGlobal.DelOpenSePaymentSpecificationByGUID = OpusGlobal_OpenSEPaymentSpecificationByGUID;
