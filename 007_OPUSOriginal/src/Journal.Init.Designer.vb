@@ -4,7 +4,8 @@ Option Explicit On
 ' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
 ' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
-' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr), tool strip buttons into ToolStrip1 (the display
+' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr; where a first-commit line shows an item with
+' another menu, or handles it as another's own item, it goes there), tool strip buttons into ToolStrip1 (the display
 ' modes' check on click, as ToolStripButton1To4_Clicked reads them), grid columns into DV, and each control into the
 ' panel its name and the Dispose code place it in. Captions are the controls' own names.
 Partial Public Class Journal
@@ -1624,8 +1625,6 @@ Partial Public Class Journal
         Me.mUtførtUtskr.MenuItems.Add(Me.mEpiEndo)
         Me.mUtførtUtskr.MenuItems.Add(Me.mEpiPerio)
         Me.mnuDentool.MenuItems.Add(Me.mnuSendFileToKELA)
-        Me.mnuDentool.MenuItems.Add(Me.mnuImplant)
-        Me.mnuReport.MenuItems.Add(Me.mnuAdverseReport)
         Me.ctxMacro.MenuItems.Add(Me.mVivJrTxt)
         Me.mJrGrid.MenuItems.Add(Me.mnuSepAterforJournal)
         Me.mJrGrid.MenuItems.Add(Me.mnuAterforJournal)
@@ -1740,8 +1739,6 @@ Partial Public Class Journal
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mGenEpi)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mSurgeryEpicrisis)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mTraume)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mMal)
-        Me.mPlanlagtUtskr.MenuItems.Add(Me.mDocSystem)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mal1)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mal2)
         Me.mPlanlagtUtskr.MenuItems.Add(Me.mal3)
@@ -1837,14 +1834,18 @@ Partial Public Class Journal
         Me.mnuStatusColor.MenuItems.Add(Me.StatusColorNone)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecOrthoTreatContInRet)
         Me.mUtførtUtskr.MenuItems.Add(Me.mnuReports)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuGetReport)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuRemoveReport)
+        Me.mnuReports.MenuItems.Add(Me.mnuAdverseReport)
+        Me.mnuReports.MenuItems.Add(Me.mnuImplant)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mMal)
+        Me.mUtførtUtskr.MenuItems.Add(Me.mDocSystem)
+        Me.mnuReport.MenuItems.Add(Me.mnuGetReport)
+        Me.mnuReport.MenuItems.Add(Me.mnuRemoveReport)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuShowTreatmentRequest)
         Me.mUtførtUtskr.MenuItems.Add(Me.mnuTreatmentRequest)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuRecall)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuJournalPrintAnonymous)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuEQulanOpen)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuEqulanPatient)
+        Me.mnuEQulan.MenuItems.Add(Me.mnuEQulanOpen)
+        Me.mnuEQulan.MenuItems.Add(Me.mnuEqulanPatient)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuDeviation)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuNewDeviation)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuJournalRowSendRemittanceResponce)
@@ -1863,12 +1864,9 @@ Partial Public Class Journal
         Me.mnuStatusColor.MenuItems.Add(Me.mnuChangeTechnicianAmount)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuExportToFileMunter)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuEndSubscription)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication1)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication2)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication3)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication4)
-        Me.mnuStatusColor.MenuItems.Add(Me.mnuSjukraApplication5)
+        Me.mPlanlagtUtskr.MenuItems.Add(Me.mnuSjukraApplication)
+        Me.mnuSjukraApplication.Visible = False ' cmdStart_Action shows it for OpusLang 4
+        Me.mnuSjukraApplication.MenuItems.AddRange(New MenuItem() {Me.mnuSjukraApplication1, Me.mnuSjukraApplication2, Me.mnuSjukraApplication3, Me.mnuSjukraApplication4, Me.mnuSjukraApplication5})
         Me.mnuStatusColor.MenuItems.Add(Me.mnuSignatureCreate)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuSignatureHistory)
         Me.mnuStatusColor.MenuItems.Add(Me.mnuChangeBuyersReference)

@@ -35,6 +35,12 @@ Partial Public Class Journal
             AddHandler mnuDeviation.Click, AddressOf mnuDeviation_Click
             AddHandler mnuNewDeviation.Click, AddressOf mnuNewDeviation_Click
             AddHandler mnuGetReport.Click, AddressOf GetReport_Click
+            AddHandler mnuRemoveReport.Click, AddressOf RemoveReport_Click
+            AddHandler mnuEQulanOpen.Click, AddressOf mnuEQulanOpen_Click
+            AddHandler mnuEqulanPatient.Click, AddressOf mnuEqulanPatient_Click
+            AddHandler mnuRecOrthoTreatContInRet.Click, AddressOf mnuRecOrthoTreatContInRet_Click
+            AddHandler mnuEndSubscription.Click, AddressOf MenuEndSubscription_Click
+            AddHandler mnuChangeTechnicianAmount.Click, AddressOf mnuChangeTechnicianAmount_Click
             AddHandler mnuRecall.Click, AddressOf mnuRecall_Click
             AddHandler mLockLine.Click, AddressOf mLockLine_Click
             AddHandler mUnLockLine.Click, AddressOf mUnLockLine_Click
@@ -67,6 +73,7 @@ Partial Public Class Journal
                 AddHandler fileController.AllFilesSaved, AddressOf AllFilesSaved
                 AddHandler fileController.FileCopied, AddressOf FileCopied
                 AddHandler fileController.AllFilesCopied, AddressOf FileCopiedMessage
+                externalServiceController = New OPUS.BusinessLogic.Controllers.ExternalServicesController()
             End If
             ActiveEmployeeChanged(Me, System.EventArgs.Empty)
         End If

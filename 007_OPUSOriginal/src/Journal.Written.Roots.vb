@@ -381,9 +381,11 @@ Partial Public Class Journal
     End Sub
 
     ''' <summary>
-    ''' The row menu of the grid row a right click chose (ShowRightClickMenu): objJr.rs is put on the row and the row
-    ''' marked chosen (its Tag, as SelectGridRows keeps the selection), then the row menu shows with the items the row
-    ''' allows and acts on the chosen item (DailyNoticePopup). Every Elderix variant shows the same menu.
+    ''' The menu of the grid cell a right click chose (ShowRightClickMenu): objJr.rs is put on the row and the row
+    ''' marked chosen (its Tag, as SelectGridRows keeps the selection), then the menu of the column shows: the Files
+    ''' column the row's files (FilesColPopup), or the e-prescription service's on an e-prescription row, the Status
+    ''' column the colours (StatusColorPopup); else a printout row (oKodeReports) its report, any other row the row menu
+    ''' with the items the row allows, acting on the chosen item (DailyNoticePopup). Every Elderix variant shows the same.
     ''' </summary>
     Private Sub VisPopup(ByVal col As Integer, ByVal row As Integer, ByVal elderixMenu As OPUS.BusinessLogic.Enums.ElderixJournalRightClick)
         If row < 0 OrElse row >= DV.Rows.Count Then Exit Sub
@@ -392,7 +394,16 @@ Partial Public Class Journal
         SeekToJournalRow(id, objJr.rs)
         If objJr.rs.EOF Then Exit Sub
         DV.Rows(row).Tag = True
-        DailyNoticePopup()
+        Dim kode As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value))
+        If col = JOURNAL1.SSCol.Files Then
+            If IsEreseptNorway(kode, CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value))) Then EPrescriptionColPopup() Else FilesColPopup()
+        ElseIf col = JOURNAL1.SSCol.Status Then
+            StatusColorPopup()
+        ElseIf kode = oKodeReports Then
+            ReportPopup()
+        Else
+            DailyNoticePopup()
+        End If
     End Sub
 
     ''' <summary>
@@ -404,7 +415,7 @@ Partial Public Class Journal
     End Sub
 
     ''' <summary>
-    ''' The DenTool button's right-click menu (mnuDentool: the KELA file, the implant print) below the button.
+    ''' The DenTool button's right-click menu (mnuDentool: the KELA file) below the button.
     ''' </summary>
     Private Sub ShowDenToolMenu()
         mnuDentool.Show(_cmdStart_6, New Point(_cmdStart_6.Width, 0))

@@ -99,7 +99,7 @@ Public Class JournalFilesTests
 
     ' Runs act; each modal dialog it opens is noted (its type, title and texts) and handed to answer, or closed; an error
     ' that ends act is noted last (what the message loop's error box would show).
-    Private Shared Function Dialogs(ByVal act As Action, ByVal answer As Action(Of Form)) As List(Of String)
+    Friend Shared Function Dialogs(ByVal act As Action, ByVal answer As Action(Of Form)) As List(Of String)
         Dim seen As New List(Of String)
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
