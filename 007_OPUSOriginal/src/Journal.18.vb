@@ -367,6 +367,8 @@ Partial Public Class Journal
             End If
         End If
 
+        ShowRowItems()
+
         ' Control.MousePosition is in screen coordinates, so it is converted to coordinates
         ' relative to the form before the menu is shown.
         mJrGrid.Show(Me, PointToClient(New System.Drawing.Point(Control.MousePosition.X, Control.MousePosition.Y)))

@@ -385,7 +385,8 @@ Partial Public Class Journal
     ''' marked chosen (its Tag, as SelectGridRows keeps the selection), then the menu of the column shows: the Files
     ''' column the row's files (FilesColPopup), or the e-prescription service's on an e-prescription row, the Status
     ''' column the colours (StatusColorPopup); else a printout row (oKodeReports) its report, any other row the row menu
-    ''' with the items the row allows, acting on the chosen item (DailyNoticePopup). Every Elderix variant shows the same.
+    ''' with the items the row allows, acting on the chosen item (DailyNoticePopup, then ActOnRowChoice for the choices it
+    ''' leaves). Every Elderix variant shows the same.
     ''' </summary>
     Private Sub VisPopup(ByVal col As Integer, ByVal row As Integer, ByVal elderixMenu As OPUS.BusinessLogic.Enums.ElderixJournalRightClick)
         If row < 0 OrElse row >= DV.Rows.Count Then Exit Sub
@@ -403,6 +404,7 @@ Partial Public Class Journal
             ReportPopup()
         Else
             DailyNoticePopup()
+            ActOnRowChoice(id)
         End If
     End Sub
 

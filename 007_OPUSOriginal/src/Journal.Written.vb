@@ -68,6 +68,35 @@ Partial Public Class Journal
     End Sub
 
     ''' <summary>
+    ''' The row menu's items for the clicked row (objJr.rs's current row), shown by DailyNoticePopup beside its edit items:
+    ''' each item for the kind of row its handler acts on, where the first commit ties the two.
+    ''' </summary>
+    Private Sub ShowRowItems()
+        Dim kode As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value))
+
+        ' Invoices and payments
+
+        ' Referrals, epicrises and dialogues
+
+        ' Stored forms
+
+    End Sub
+
+    ''' <summary>
+    ''' After the row menu closes (VisPopup): the choices its items leave in GLBLong for the menu's caller, acted on for the
+    ''' row of that ID (the grid is filled again meanwhile).
+    ''' </summary>
+    Private Sub ActOnRowChoice(ByVal id As Integer)
+        Dim choice As Integer = GLBLong
+        If choice = 0 Then Exit Sub
+        GLBLong = 0
+        SeekToJournalRow(id, objJr.rs)
+        If objJr.rs.EOF Then Exit Sub
+        Select Case choice
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' The row text cut to its first maxLength characters, as the delete question and the log quote it.
     ''' </summary>
     Private Function GetShortText(ByVal text As String, ByVal maxLength As Integer) As String

@@ -40,6 +40,15 @@ Public Class JournalRowMenuTests
         Assert.Contains(errors, Function(e) e.Contains("Journal.FilesColPopup_GeneralJournalRecord"))
     End Sub
 
+    ' A plain text line (21000) of today, not signed, done: the row menu with the edit items only.
+    <Fact>
+    Public Sub TextLineShowsOnlyTheEditItems()
+        Dim shown = RightClick(Line(21000), Function() JOURNAL1.SSCol.Tekst)
+        Assert.Equal("mJrGrid", Assert.Single(shown).Key)
+        Assert.Equal({"mnuAterforJournal", "mSlett", "mnuSignJournal", "mAEndreBehTid", "mAEndre", "mAEndreTekst", "mEndreBeh"}.OrderBy(Function(x) x),
+                     shown(0).Value.OrderBy(Function(x) x))
+    End Sub
+
     ' The eQulan button (a mouse-up on it): its menu holds the open and patient items.
     <Fact>
     Public Sub QulanButtonShowsItsTwoItems()
