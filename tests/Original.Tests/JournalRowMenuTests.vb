@@ -40,6 +40,28 @@ Public Class JournalRowMenuTests
         Assert.Contains(errors, Function(e) e.Contains("Journal.FilesColPopup_GeneralJournalRecord"))
     End Sub
 
+    ' An e-prescription line (22200, CodeX 1) on the Files column in the main window: the e-prescription service's menu
+    ' (its status item) shows instead of the files menu. The service's menu is made anew, so it is closed from outside.
+    <Fact>
+    Public Sub EPrescriptionLineShowsTheServiceMenu()
+        Dim journal As Journal = Nothing
+        Dim errors As New List(Of String)
+        RightClick(Line(22200, "CodeX", 1), Function() JOURNAL1.SSCol.Files, errors:=errors, inMainWindow:=True,
+                   body:=Sub(j)
+                             journal = j
+                             Dim closer As New Threading.Thread(Sub()
+                                                                    Threading.Thread.Sleep(1500)
+                                                                    Try
+                                                                        j.BeginInvoke(New Action(Sub() CloseMenu(j.mnuEreceptHandler)))
+                                                                    Catch ex As InvalidOperationException ' the record closed before
+                                                                    End Try
+                                                                End Sub) With {.IsBackground = True}
+                             closer.Start()
+                         End Sub)
+        Assert.Equal({"Status för e-Recept"}, journal.mnuEreceptHandler.MenuItems.Cast(Of MenuItem)().Select(Function(m) m.Text).ToArray())
+        Assert.DoesNotContain(errors, Function(e) e.Contains("FilesColPopup"))
+    End Sub
+
     ' A plain text line (21000) of today, not signed, done: the row menu with the edit items only.
     <Fact>
     Public Sub TextLineShowsOnlyTheEditItems()
@@ -152,10 +174,7 @@ Public Class JournalRowMenuTests
             Dim noted As EventHandler = Sub()
                                             shown.Add(New KeyValuePair(Of String, String())(name, menu.MenuItems.Cast(Of MenuItem)().Where(Function(m) m.Visible).Select(Function(m) m.Text).ToArray()))
                                             menu.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = choose)?.PerformClick()
-                                            j.BeginInvoke(New Action(Sub()
-                                                                         Dim tracker = GetType(Menu).GetField("tracker", Flags).GetValue(menu)
-                                                                         tracker.GetType().GetMethod("Deactivate", Flags).Invoke(tracker, Nothing)
-                                                                     End Sub))
+                                            j.BeginInvoke(New Action(Sub() CloseMenu(menu)))
                                         End Sub
             AddHandler menu.Popup, noted
             hooks.Add(Sub() RemoveHandler menu.Popup, noted)
@@ -167,6 +186,12 @@ Public Class JournalRowMenuTests
         End Try
         Return shown
     End Function
+
+    ' Closes a menu that Mono shows in its own loop.
+    Private Shared Sub CloseMenu(ByVal menu As Menu)
+        Dim tracker = GetType(Menu).GetField("tracker", Flags).GetValue(menu)
+        tracker?.GetType().GetMethod("Deactivate", Flags).Invoke(tracker, Nothing)
+    End Sub
 
     ' The journal record set on the stand-in: the line's values, every other column the menus read empty.
     Private Shared Function JournalRecordSet(ByVal line As Dictionary(Of String, Object)) As ADODB.Recordset
