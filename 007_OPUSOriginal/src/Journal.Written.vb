@@ -77,6 +77,24 @@ Partial Public Class Journal
         ' Invoices and payments
 
         ' Referrals, epicrises and dialogues
+        ' A received referral (22150) is moved (frm_FlyttHenvisning's 22150 list), registered anew (OpenReceivedReferal) and
+        ' dated; a changed referrer's row (22151), whose RefDato is read as the referral date too, is dated. Each epicrisis row
+        ' offers its own kind (received 22850, general 22803, surgery 22806, endo 22801 through PrintEndo of its RefTBID), a
+        ' periodontal row (27000) its chart. An electronic referral, reply or dialogue (CodeX 1, as the delete tells them) is
+        ' found by the row's ID: the referral or reply can be cancelled, the dialogue shown or printed.
+        Dim electronic As Boolean = (DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value) = 1)
+        mnuFlyttHenvisning.Visible = (kode = oKodeMottattHenvisning)
+        mnuMottattHenvisning.Visible = (kode = oKodeMottattHenvisning)
+        mnuMottattHenvisningAddDate.Visible = (kode = oKodeMottattHenvisning Or kode = oKodeChangedReferencingDentist)
+        mnuMottattGenEpi.Visible = (kode = oKodeMottattEpikrise)
+        mnuGenEpi.Visible = (kode = oKodeGenerellEpikrise)
+        mnuGetSurgeryEpicrisis.Visible = (kode = oKodeSurgeryEpicrisis)
+        mEndoReg.Visible = (kode = oKodeSendtEndoEpikrise)
+        mJrEndoJuster.Visible = mEndoReg.Visible
+        mPerioReg.Visible = (kode = oKodePerio)
+        mnuRemittanceCancel.Visible = electronic And (kode = oKodeMottattHenvisning Or kode = oKodeMottattEpikrise)
+        mnuShowDialogue.Visible = electronic And (kode = oKodeDialogSent Or kode = oKodeDialogRecieved)
+        mnuPrintDialogue.Visible = mnuShowDialogue.Visible
 
         ' Stored forms
 
