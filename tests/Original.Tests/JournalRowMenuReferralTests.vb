@@ -9,56 +9,31 @@ Public Class JournalRowMenuReferralTests
                                                       "mnuGenEpi", "mnuMottattGenEpi", "mnuGetSurgeryEpicrisis", "mnuRemittanceCancel",
                                                       "mnuShowDialogue", "mnuPrintDialogue", "mJrEndoJuster", "mPerioReg", "mEndoReg"}
 
-    ' A received referral on paper (22150, CodeX 0): move it, register one, give its date; no remittance to cancel.
+    ' A received referral on paper (22150, CodeX 0): move it, register one, give its date; the electronic one (CodeX 1) can
+    ' be cancelled besides; a changed referrer's line (22151) carries the referral date only.
     <Fact>
     Public Sub ReceivedReferralShowsItsReferralItems()
         Assert.Equal({"mnuFlyttHenvisning", "mnuMottattHenvisning", "mnuMottattHenvisningAddDate"}, GroupShown(JournalRowMenuTests.Line(22150)))
-    End Sub
-
-    ' The electronic received referral (CodeX 1) can be cancelled besides.
-    <Fact>
-    Public Sub ElectronicReferralAlsoOffersTheCancel()
-        Assert.Contains("mnuRemittanceCancel", GroupShown(JournalRowMenuTests.Line(22150, "CodeX", 1)))
-    End Sub
-
-    ' A changed referrer's line (22151) carries the referral date too, but is no referral to move or register.
-    <Fact>
-    Public Sub ChangedReferrerLineOffersOnlyTheReferralDate()
+        Assert.Equal({"mnuFlyttHenvisning", "mnuMottattHenvisning", "mnuMottattHenvisningAddDate", "mnuRemittanceCancel"}, GroupShown(JournalRowMenuTests.Line(22150, "CodeX", 1)))
         Assert.Equal({"mnuMottattHenvisningAddDate"}, GroupShown(JournalRowMenuTests.Line(22151)))
     End Sub
 
-    ' A received epicrisis (22850): register a received epicrisis, and none of the referral items.
+    ' Each epicrisis line offers its own kind and none of the referral items: received (22850), general (22803), surgery
+    ' (22806), endo (22801: its registration and adjustment), and a periodontal chart line (27000) its registration.
     <Fact>
-    Public Sub ReceivedEpicrisisShowsItsItemNotTheReferralOnes()
+    Public Sub EpicrisisLinesOfferTheirOwnKind()
         Assert.Equal({"mnuMottattGenEpi"}, GroupShown(JournalRowMenuTests.Line(22850)))
-    End Sub
-
-    <Fact>
-    Public Sub GeneralEpicrisisOffersAGeneralEpicrisis()
         Assert.Equal({"mnuGenEpi"}, GroupShown(JournalRowMenuTests.Line(22803)))
-    End Sub
-
-    <Fact>
-    Public Sub SurgeryEpicrisisOffersItsEpicrisis()
         Assert.Equal({"mnuGetSurgeryEpicrisis"}, GroupShown(JournalRowMenuTests.Line(22806)))
-    End Sub
-
-    ' An endo epicrisis (22801): its registration and adjustment (both open the row's rptEndo epicrisis).
-    <Fact>
-    Public Sub EndoEpicrisisOffersTheEndoItems()
         Assert.Equal({"mJrEndoJuster", "mEndoReg"}, GroupShown(JournalRowMenuTests.Line(22801)))
-    End Sub
-
-    ' A periodontal chart line (27000): its periodontal registration.
-    <Fact>
-    Public Sub PerioLineOffersItsRegistration()
         Assert.Equal({"mPerioReg"}, GroupShown(JournalRowMenuTests.Line(27000)))
     End Sub
 
-    ' A received electronic dialogue (22951, CodeX 1): show and print it.
+    ' A received electronic dialogue (22951, CodeX 1) is shown and printed; one on paper has no message to find.
     <Fact>
     Public Sub ElectronicDialogueShowsAndPrintsIt()
         Assert.Equal({"mnuShowDialogue", "mnuPrintDialogue"}, GroupShown(JournalRowMenuTests.Line(22951, "CodeX", 1)))
+        Assert.Empty(GroupShown(JournalRowMenuTests.Line(22951)))
     End Sub
 
     ' The row menu's visible items of this group (in the menu's order) after a right click on the line's text.
