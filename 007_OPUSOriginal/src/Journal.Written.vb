@@ -75,6 +75,23 @@ Partial Public Class Journal
         Dim kode As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value))
 
         ' Invoices and payments
+        ' The receipt and its specification (GLBLong 9, 10: LagKvittering) of a cash or card payment, the codes
+        ' LagKvittering prints by; their card-receipt variants (GLBCardReceiptType) for a terminal payment (card, CodeX not
+        ' 1, RefTBID its CAT row), which LagKvittering hands to PrintCAT/PrintMiniCAT, the readers of the receipt type,
+        ' outside OpusLang 1, 2 and 3. The invoices of the row's visit (NoPrintAll, SEPrintAll, FiPrintAll: OpusLang 0, 1,
+        ' 3) and the delete of its part invoice (DeletePartialInvoice) for a row on an invoice (FaktID).
+        Dim payment As Boolean = kode = oKodeInnbetKontant OrElse kode = oKodeInnbetKort
+        mUtskrift.Visible = payment
+        mUtskriftSpes.Visible = payment
+        Dim terminal As Boolean = kode = oKodeInnbetKort AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value) <> 1 AndAlso
+            DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value) <> 0 AndAlso (OpusLang < 1 OrElse OpusLang > 3)
+        For Each item As MenuItem In {mUtskriftKortbetBeggeEks, mUtskriftKortbetKundeEks, mUtskriftKortbetKlinikkEks,
+                                      mUtskriftSpesKortBetBeggeEks, mUtskriftSpesKortBetKundeEks, mUtskriftSpesKortBetKlinikkEks}
+            item.Visible = terminal
+        Next
+        Dim invoiced As Boolean = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value) <> 0
+        mDeletePartInvoice.Visible = invoiced
+        mnuPrintAll.Visible = invoiced AndAlso (OpusLang = 0 OrElse OpusLang = 1 OrElse OpusLang = 3)
 
         ' Referrals, epicrises and dialogues
 
@@ -93,6 +110,8 @@ Partial Public Class Journal
         SeekToJournalRow(id, objJr.rs)
         If objJr.rs.EOF Then Exit Sub
         Select Case choice
+            Case 9, 10
+                LagKvittering(id, choice = 10)
         End Select
     End Sub
 
