@@ -79,7 +79,34 @@ Partial Public Class Journal
         ' Referrals, epicrises and dialogues
 
         ' Stored forms
-
+        ' The form a row's RefTBID holds, by the code the form writes for it: the Swedish pre-request (22301, OpusLang 1; its
+        ' print, status history and CTakt case not for a TVR2008 claim, 200807, as frmHenvList's list offers them), the
+        ' refund form (22400), the doctor's certificate of frmRptFDoctorCert2 (22303, CodeX 1), NAV 08-07 (22910), the
+        ' Danish DFG of a 2910 treatment (OpusLang 2: a new one, or the row's one), the orthodontic agreement (29370) and
+        ' evaluation (29380), the SE FK answer of a TVR2008 invoice (22000, 200807), the trauma form (12101, 24401), and
+        ' the history (FaktHist) of an invoice or a payment.
+        Dim refTBID As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
+        Dim tvr2008 As Boolean = DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value) = 200807
+        mnuGetPreRequest.Visible = OpusLang = 1 AndAlso kode = Svensk.oKodeForhandsprovning
+        mnuPrintPreRequest.Visible = mnuGetPreRequest.Visible AndAlso Not tvr2008
+        mnuSEFHPStatusHistory.Visible = mnuPrintPreRequest.Visible
+        mnuGetPreRequestCTakt.Visible = mnuPrintPreRequest.Visible AndAlso objNet.CTakt
+        mnuRefSkjema.Visible = kode = oKodeRefTrygd
+        mnuGetDoctorCert.Visible = kode = oKodeLakarIntyg AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value) = 1
+        mnuPrintDoctorCert.Visible = mnuGetDoctorCert.Visible
+        mnuGetNAV0807.Visible = kode = oKodeSicklistedForm
+        mnuPrintNAV0807.Visible = mnuGetNAV0807.Visible
+        Dim dfg As Boolean = OpusLang = 2 AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("TakstID").Value) = 2910
+        mnuCreateDKDFG.Visible = dfg AndAlso refTBID = 0
+        mnuGetDKDFG.Visible = dfg AndAlso refTBID <> 0
+        mnuPrintDKDFG.Visible = mnuGetDKDFG.Visible
+        mnuHentKjOrtBehAvtale.Visible = kode = oKodeKjOrtBehAvtale
+        mnuVisKjOrtBehAvtale.Visible = mnuHentKjOrtBehAvtale.Visible
+        mnuHentKjOrtBehEval.Visible = kode = oKodeKjOrtEval
+        mnuShowXML.Visible = kode = oKodeFaktura AndAlso tvr2008
+        mnuTraumeskjema.Visible = kode = oKodeTraumeDSkjema OrElse kode = oKodeTraumeSkjema
+        mnuVisHistorik.Visible = (kode = oKodeFaktura AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value) > 0) OrElse
+            {oKodeInnbetKontant, oKodeInnbetKort, oKodeInnbetBank, oKodeInnbetPost, oKodeTap}.Contains(CShort(kode))
     End Sub
 
     ''' <summary>
@@ -93,6 +120,14 @@ Partial Public Class Journal
         SeekToJournalRow(id, objJr.rs)
         If objJr.rs.EOF Then Exit Sub
         Select Case choice
+            Case 15
+                ' The history window: an invoice's rows (its FaktID), or a payment's own row with the rows it paid.
+                Dim hist As New FaktHist
+                hist.intType = If(CInt(objJr.rs.Fields("Kode").Value) = oKodeFaktura, 1, 2)
+                hist.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields(If(hist.intType = 1, "FaktID", "ID")).Value)
+                hist.ShowDialog()
+            Case oKodeTraumeDSkjema, oKodeTraumeSkjema
+                Start_Traume(CShort(choice))
         End Select
     End Sub
 

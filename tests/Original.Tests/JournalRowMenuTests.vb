@@ -172,7 +172,7 @@ Public Class JournalRowMenuTests
     Private Shared Function JournalRecordSet(ByVal line As Dictionary(Of String, Object)) As ADODB.Recordset
         Dim t As New DataTable("Journal")
         For Each name As String In {"ID", "Kode", "Status", "Dato", "SignDato", "BehDato", "BID", "PID", "RID", "SBID", "CodeX", "CodeY", "RefTBID",
-                                    "FaktID", "InsuranceSystem", "Tekst", "Tann", "Files", "Skjult", "LockedByPatient", "Color"}.Union(line.Keys)
+                                    "FaktID", "InsuranceSystem", "TakstID", "Tekst", "Tann", "Files", "Skjult", "LockedByPatient", "Color"}.Union(line.Keys)
             t.Columns.Add(name, GetType(Object))
         Next
         Dim row As DataRow = t.NewRow()
