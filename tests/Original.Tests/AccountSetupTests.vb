@@ -5,7 +5,7 @@ Imports OPUS.Original
 Imports Xunit
 
 ' The accounts link setup (frmCfgAccLink) as 056 opens it through Service, and the SIE lines of the turnover window's
-' exports (frmOmsetn), and the payment list's row marking (InngGiro2) (s9-economy).
+' exports (frmOmsetn), and the payment list's row marking (InngGiro2).
 Public Class AccountSetupTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public

@@ -5,7 +5,7 @@ Imports System.Threading
 Imports OPUS.Original
 Imports Xunit
 
-' The initial balance saved (Balanse.Lagre's journal line) and the Swedish receipt of a payment (s8-economy2).
+' The initial balance saved (Balanse.Lagre's journal line) and the Swedish receipt of a payment.
 Public Class InitialBalanceReceiptTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public

@@ -4,7 +4,7 @@ Imports OPUS.Original
 Imports Xunit
 
 ' The turnover window's load (frmOmsetn.HentData's row read, LesOmsetning) over journal rows built here on the ADODB
-' stand-in (s10).
+' stand-in.
 Public Class TurnoverLoadTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public

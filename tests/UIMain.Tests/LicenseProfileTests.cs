@@ -24,7 +24,7 @@ namespace UIMain.Tests
             }
         }
 
-        // The licence profile window as the main window's Internal > License profile opens it, over the first commit's
+        // The licence profile window as the main window's Internal > License profile opens it, over the program's
         // licence server, which refuses (no profile, no generated licence, no licence bytes): opening shows an error
         // message, and Create licence asks the server, shows no save dialog and writes no licence file.
         [Fact]
