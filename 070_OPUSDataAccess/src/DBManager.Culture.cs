@@ -5,7 +5,7 @@ using System.Data.SqlClient;
 namespace OPUS.DataAccess
 {
 	/// <summary>
-	/// The culture stamp of the database (Application.DBCulture of ApplicationID 1), written from its callers: 032
+	/// The culture stamp of the database (Application.DBCulture of ApplicationID 1), as its callers use it: 032
 	/// frmLogin.HandleDatabase reads it after the login and, when it is empty, frmLogin.UpdateDB saves the culture
 	/// chosen there (LoginInfo.DBCulture) once the update has run.
 	/// </summary>

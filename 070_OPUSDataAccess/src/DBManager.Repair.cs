@@ -1,4 +1,4 @@
-// Written from its callers (032 frmRepairDatabase and the login form's repairs): the repairs of the login's database,
+// The repairs of the login's database that 032 frmRepairDatabase and the login form's repairs call,
 // over MSSQLDM's RepairViews/RepairSP/RepairSF/RepairDB. The plain-text ones set the SkipEncryption switches that
 // OpusView, OpusSP and OpusFunction read (nothing set them), so the objects are created without WITH ENCRYPTION.
 using System;

@@ -228,7 +228,7 @@ namespace OPUS.DataAccess
         OK = 2,
         InProgress = 4,
         // 032's frmDbEventsViewer: a row with no status yet is New (None); after a repaired upgrade it sets Warning.
-        // The first commit gives Warning no value: new, the next unused bit.
+        // No other code gives Warning a value: new, the next unused bit.
         New = None,
         Warning = 8
     }

@@ -2,7 +2,7 @@ namespace OPUS.DataAccess
 {
     /// <summary>
     /// SchemeType of a Scheme row: 0 is the fixed scheme, the one GetScheme takes whatever its
-    /// dates (OpusConvert.5); the week index of a fixed scheme follows the calendar week.
+    /// dates (OpusConvert.Converts6068To6080); the week index of a fixed scheme follows the calendar week.
     /// </summary>
     internal enum EnumSchemeType : short
     {

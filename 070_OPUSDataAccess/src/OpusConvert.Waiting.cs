@@ -1,4 +1,4 @@
-// Members of the OpusConvert family moved unchanged out of their files, waiting: the classic licence reader BinReaderClassic (left out).
+// Members of the OpusConvert family that wait for the classic licence reader BinReaderClassic (left out).
 using System;
 using System.Windows.Forms;
 using System.Data.SqlClient;

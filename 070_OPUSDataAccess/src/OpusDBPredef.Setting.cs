@@ -362,7 +362,7 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      308,      308,     9000,       20,        5, "Boolean", "true", "If patient Invoice should be produced in automatic invoicing", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      309,      309,     9000,       21,       11, "Boolean", "false", "If the employee can use higher reference price", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      310,      310,     5000,       38,        5, "Boolean", "false", "SeShowCols", 71, CCountryNo, 32767, 0, 0);
-            // s9: the journal settings 007 reads that no row gave (next free IDs and codes): the general epicrisis' auto print
+            // The journal settings 007 reads that no row gave (next free IDs and codes): the general epicrisis' auto print
             // (modPrintOuts) and the diagnosis line's own window (Journal.InitNyJrLn, RecordSettings.ShowDocLineSepWin).
             SettingDataTabel.AddSettingRow(      443,      443,     5000,       79,        5, "Boolean", "false", "Print general epicrisis automatically", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      444,      444,     5000,       80,        5, "Boolean", "false", "ShowDocLineSepWin", 71, CCountryNo, 32767, 0, 0);
@@ -371,7 +371,7 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      554,      554,     5000,       81,        5, "Boolean", "false", "rsFKUtskrift", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      555,      555,     5000,       82,        5, "Boolean", "false", "kelaPrintReport", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      556,      556,     5000,       83,        5, "Boolean", "false", "TraumeUsesLHPR", 71, CCountryNo, 32767, 0, 0);
-            // s11: the record setting OpusGlobal reads that no row gave (RecordSettings.ShowNoRecallAlert): the next free ID, its code of group 5000.
+            // The record setting OpusGlobal reads that no row gave (RecordSettings.ShowNoRecallAlert): the next free ID, its code of group 5000.
             SettingDataTabel.AddSettingRow(      580,      580,     5000,       78,        5, "Boolean", "false", "ShowNoRecallAlert", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      311,      311,    10000,        2,       21, "Boolean", "true", "Gradient theme", 71, CCountryNo, 32767, 0, 0);
@@ -452,7 +452,7 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      372,      372,    11000,       24,        5, "String", "", "SETVRTransferFile", 71, CCountryNo, 32767, 0, 0);
 
             SettingDataTabel.AddSettingRow(      373,      373,    12000,       38,        5, "String", "", "ParodSettings.ParodPreDefShow", 71, CCountryNo, 32767, 0, 0);
-            // s11: the periodontal chart's settings the program reads that no row gave (ParodSettings 65-73): the next free IDs, their codes of group 12000.
+            // The periodontal chart's settings the program reads that no row gave (ParodSettings 65-73): the next free IDs, their codes of group 12000.
             SettingDataTabel.AddSettingRow(      571,      571,    12000,       65,        5, "Int32", "4", "opParodType", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      572,      572,    12000,       66,        5, "Boolean", "false", "DoInv", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      573,      573,    12000,       67,        5, "Boolean", "false", "KeyboardFilter", 71, CCountryNo, 32767, 0, 0);
@@ -583,7 +583,7 @@ namespace OPUS.DataAccess
             SettingDataTabel.AddSettingRow(      440,      440,     3000,       63,        5, "Boolean", "false", "Automatically assign the employee of a resource to a new booking", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      441,      441,     3000,       64,        5, "Boolean", "false", "Book a waiting-list entry on its own employee and clinic", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      442,      442,     3000,       65,        5, "Boolean", "false", "Activate the provider with the patient activated from a booking", 71, CCountryNo, 32767, 0, 0);
-            // s11: the planner settings the program reads that no row gave (PlannerSettings 49-62): the next free IDs, their codes of group 3000.
+            // The planner settings the program reads that no row gave (PlannerSettings 49-62): the next free IDs, their codes of group 3000.
             SettingDataTabel.AddSettingRow(      557,      557,     3000,       49,        5, "Boolean", "false", "Book by provider only (booking search)", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      558,      558,     3000,       50,        5, "Boolean", "false", "Do not shade other clinics' working hours in the planner", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      559,      559,     3000,       51,        5, "Boolean", "false", "The planner is a group planner", 71, CCountryNo, 32767, 0, 0);

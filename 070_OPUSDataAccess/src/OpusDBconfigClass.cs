@@ -1,7 +1,7 @@
 using System;
 
-// The configuration class whose OPUS path OpusSP.87's stored procedure descriptions read; stood nowhere:
-// written from that use (the folder the program runs from).
+// The configuration class whose OPUS path OpusSP.UpdateBusiness1500To1743's stored procedure descriptions read:
+// the folder the program runs from.
 namespace BelreVik.Kylix.DB
 {
 	internal static class OpusDBconfigClass

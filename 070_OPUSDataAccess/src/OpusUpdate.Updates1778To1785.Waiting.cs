@@ -1,4 +1,4 @@
-// steps of OpusUpdate.11.3 that read the classic licence file (BinReaderClassic, left out)
+// steps of OpusUpdate.Updates1733To1790 that read the classic licence file (BinReaderClassic, left out)
 using System.Data;
 using System;
 using Microsoft.Win32;

@@ -1,4 +1,4 @@
-// steps of OpusUpdate.12.3 that read the classic licence file (BinReaderClassic, left out)
+// steps of OpusUpdate.Updates1792To1842 that read the classic licence file (BinReaderClassic, left out)
 using System;
 using System.Linq;
 using System.Text;

@@ -1,4 +1,4 @@
-// steps of DM.Updates_7.1 that another file holds: 2160, 2162 build in OpusUpdate.41/.42; the later copies of 2155-2159, 2161 wait in OpusUpdate.41.Waiting
+// earlier copies of the steps 2155-2162: the later copies build in OpusUpdate.Updates2147To2161 and OpusUpdate.Update2162
 using System;
 using System.Linq;
 using System.Text;

@@ -1,4 +1,4 @@
-// steps of OpusUpdate2.4 that another built file holds (the later copies build); the later copies of 2483, 2491 wait in OpusUpdate.45.Waiting
+// earlier copies of the steps 2465-2501: the later copies build in OpusUpdate.Updates2426To2501
 using System.Linq;
 using OPUS.Main;
 using OPUS.BusinessLogic;

@@ -1,4 +1,4 @@
-// steps of OpusUpdate.20 that another built file holds (the later copies build); the later copies of 2606-2668 wait in OpusUpdate.47.Waiting
+// earlier copies of the steps 2596-2670: the later copies build in OpusUpdate.Updates2596To2695
 using System;
 using System.Data;
 using System.Data.SqlClient;

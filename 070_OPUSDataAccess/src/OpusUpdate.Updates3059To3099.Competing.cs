@@ -1,4 +1,4 @@
-// steps of OpusUpdate.23 that another built file holds (the later copies build, also UpdateClassic_226-229); the later copies of 3070, 3081 wait in OpusUpdate.51.Waiting
+// earlier copies of the steps 3059-3099 and UpdateClassic_226-229: the later copies build in OpusUpdate.Updates3059To3099
 using System;
 using System.Collections.Generic;
 using OPUS.Main;

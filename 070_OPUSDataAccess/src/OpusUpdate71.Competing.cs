@@ -1,4 +1,4 @@
-// steps of OpusUpdate71 that another built file holds (the later copies build); the later copies of 2285, 2300, 2352 wait in OpusUpdate.44.Waiting
+// earlier copies of the steps 2284-2372: the later copies build in OpusUpdate.Updates2284To2425
 using System;
 using System.Collections;
 using System.Text;

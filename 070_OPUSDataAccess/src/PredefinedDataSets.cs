@@ -153,7 +153,7 @@ namespace OPUS.DataAccess
 		}
 	}
 
-	// The seed tables OpusDBPredef.2/.3 fill: an ID column first (DBModifier leaves it out of the
+	// The seed tables OpusDBPredef.Setting/.PermissionEntity fill: an ID column first (DBModifier leaves it out of the
 	// insert with the five version columns, so Columns.Count - 6 is the number of columns it
 	// writes), then the table's own columns as its stored procedures and views name them.
 	[Serializable]
@@ -241,8 +241,8 @@ namespace OPUS.DataAccess
 	}
 
 	// ItemCode's own columns as the procedures join them (ItemCodeID, ItemCodeGroup_ID) and as
-	// Update1174 (OpusUpdate.2.3) writes them (FullName gets the resource's right text, as the
-	// seed's first text does; ShortName). ItemCodeGroup and TreatmentCode (OpusDBPredef.4/.6) below.
+	// Update1174 (OpusUpdate.Updates1153To1234) writes them (FullName gets the resource's right text, as the
+	// seed's first text does; ShortName). ItemCodeGroup and TreatmentCode (OpusDBPredef.PhoneTypeAndItemCodeGroup/.TreatmentCode) below.
 	[Serializable]
 	public partial class DSItemCode : DataSet
 	{
@@ -313,7 +313,7 @@ namespace OPUS.DataAccess
 
 		// TreatmentCode's columns as the procedures and Update1174 read them (TreatmentCodeID,
 		// FullName, ShortName, Type: 022's eTreatmentCodeType) and AppliesToArea, the eAppliesToArea
-		// bits OpusConvert.3 tests (1 no area, 2 tooth, 4 surface ...).
+		// bits OpusConvert.Convert6045 tests (1 no area, 2 tooth, 4 surface ...).
 		[Serializable]
 		public class TreatmentCodeDataTable : DataTable
 		{

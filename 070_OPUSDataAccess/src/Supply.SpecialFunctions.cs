@@ -12,8 +12,8 @@ namespace OPUS.DataAccess
 	/// <summary>
 	/// The special functions: each copies one kind of the supply's reference data (or the tables of
 	/// a DataSet handed in, as 019's SupplyServices does) into the tables of the same name in the OPUS
-	/// database, row by row on the table's key. Written from their callers (the upgrade steps and
-	/// SupplyServices); the tables are those 070's own SQL names for each kind.
+	/// database, row by row on the table's key, as their callers (the upgrade steps and SupplyServices)
+	/// use them; the tables are those 070's own SQL names for each kind.
 	/// </summary>
 	public partial class Supply
 	{

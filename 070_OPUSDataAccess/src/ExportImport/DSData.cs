@@ -1,11 +1,11 @@
-// The typed DataSet of the patient export (written from its callers: ExportFunctions fills the
+// The typed DataSet of the patient export (as its callers use it: ExportFunctions fills the
 // tables named here by Merge with MissingSchemaAction.Ignore, so only the columns a table has here
 // are exported; ImportFunctions bulk-copies each table into its <Table>Import staging table by
 // column name; BusinessTableAdapter fills and saves DSData.BusinessDataTable).
 // A table that mirrors a database table takes its columns and their types from that table's
 // definition in OpusTables (the staging table <Table>Import where the import copies into one,
 // without the Old*/ErrorCode columns the import itself adds); Patient and Business take theirs from
-// their table adapters. Where no definition is in the first commit, a table has the columns the
+// their table adapters. Where no other file defines it, a table has the columns the
 // export and import name whose types the code states; the others are named in its comment.
 // Timestamp columns (TS_*) carry the extended property DoNotBulcCopy that ImportFunctions reads:
 // the server writes a timestamp itself and a bulk copy into it fails.

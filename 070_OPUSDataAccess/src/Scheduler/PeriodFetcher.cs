@@ -1,4 +1,4 @@
-// Written from its callers (ExportFunctions.addPatientBookings, ImportFunctions.addPeriodExistInfo):
+// As its callers use it (ExportFunctions.addPatientBookings, ImportFunctions.addPeriodExistInfo):
 // they create it and set its LoginInfo, and call nothing more on it (the Period rows are saved by
 // 022's PeriodModifier).
 namespace OPUS.DataAccess.Scheduler

@@ -1,7 +1,7 @@
 // The core of the generated export table adapter PatientTableAdapter, whose Insert/Update/Delete pieces fill
-// its commands' parameters by position: written from those pieces (the commands name their parameters
-// in the order the pieces fill them; the WHERE clause of Update and Delete compares the original values,
-// a nullable one by its IsNull_ flag), the connection as BusinessTableAdapter's (the export's file).
+// its commands' parameters by position: the commands name their parameters
+// in the order the pieces fill them (the WHERE clause of Update and Delete compares the original values,
+// a nullable one by its IsNull_ flag); the connection as BusinessTableAdapter's (the export's file).
 using System.Data;
 using System.Data.Common;
 using System.Data.OleDb;
