@@ -15,9 +15,9 @@ namespace OPUS.DataAccess
         [OpusDB("Convert7100kjoBehAvtale", 7100, OpusAppVer.Opus71, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7100kjoBehAvtale()
         {
-            // num and lsRetErrorMess are passed by ref to every ExecuteSQL call below and are
+            // affectedRows and lsRetErrorMess are passed by ref to every ExecuteSQL call below and are
             // never read here, so an earlier statement's result does not stop the later ones.
-            int num = 0;
+            int affectedRows = 0;
             string lsRetErrorMess = "";
             System.Text.StringBuilder builder = new System.Text.StringBuilder();
             // TerminID is the source column suffix plus one, so TermDato0/TermHon0 becomes
@@ -35,7 +35,7 @@ namespace OPUS.DataAccess
             // The filter is on the date only; an instalment with a date but a NULL amount is still
             // copied, and one with an amount but no date is dropped.
             builder.Append("WHERE  NOT TermDato0 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             // A new builder is needed for each statement because Append would otherwise add the
             // next INSERT to the previous text.
             builder = new System.Text.StringBuilder();
@@ -50,7 +50,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon1 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato1 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -63,7 +63,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon2 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato2 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -76,7 +76,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon3 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato3 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -89,7 +89,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon4 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato4 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -102,7 +102,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon5 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato5 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -115,7 +115,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon6 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato6 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -128,7 +128,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon7 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato7 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -141,7 +141,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon8 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato8 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -154,7 +154,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon9 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato9 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -167,7 +167,7 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon10 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato10 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             builder = new System.Text.StringBuilder();
             builder.Append("INSERT INTO [dbo].[kjoBehAvtaleTermin] \n");
             builder.Append("            ([kjoBehAvtale_ID], \n");
@@ -180,36 +180,36 @@ namespace OPUS.DataAccess
             builder.Append("       TermHon11 \n");
             builder.Append("FROM   kjoBehAvtale \n");
             builder.Append("WHERE  NOT TermDato11 IS NULL ");
-            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL(builder.ToString(), ref affectedRows, ref lsRetErrorMess, 0);
             // The renames must run after all twelve inserts, because each INSERT reads the columns
             // by their original names. Renaming rather than dropping keeps the old values in
             // OldTermDato and OldTermHon columns.
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato0]', 'OldTermDato0', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato1]', 'OldTermDato1', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato2]', 'OldTermDato2', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato3]', 'OldTermDato3', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato4]', 'OldTermDato4', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato5]', 'OldTermDato5', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato6]', 'OldTermDato6', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato7]', 'OldTermDato7', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato8]', 'OldTermDato8', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato9]', 'OldTermDato9', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato10]', 'OldTermDato10', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato11]', 'OldTermDato11', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato0]', 'OldTermDato0', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato1]', 'OldTermDato1', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato2]', 'OldTermDato2', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato3]', 'OldTermDato3', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato4]', 'OldTermDato4', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato5]', 'OldTermDato5', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato6]', 'OldTermDato6', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato7]', 'OldTermDato7', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato8]', 'OldTermDato8', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato9]', 'OldTermDato9', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato10]', 'OldTermDato10', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermDato11]', 'OldTermDato11', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
             // Amount columns are renamed only after all date columns; the order between the two
             // groups does not matter once the copy is done.
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon0]', 'OldTermHon0', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon1]', 'OldTermHon1', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon2]', 'OldTermHon2', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon3]', 'OldTermHon3', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon4]', 'OldTermHon4', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon5]', 'OldTermHon5', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon6]', 'OldTermHon6', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon7]', 'OldTermHon7', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon8]', 'OldTermHon8', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon9]', 'OldTermHon9', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon10]', 'OldTermHon10', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
-            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon11]', 'OldTermHon11', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon0]', 'OldTermHon0', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon1]', 'OldTermHon1', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon2]', 'OldTermHon2', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon3]', 'OldTermHon3', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon4]', 'OldTermHon4', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon5]', 'OldTermHon5', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon6]', 'OldTermHon6', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon7]', 'OldTermHon7', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon8]', 'OldTermHon8', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon9]', 'OldTermHon9', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon10]', 'OldTermHon10', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
+            this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon11]', 'OldTermHon11', 'COLUMN'", ref affectedRows, ref lsRetErrorMess, 0);
         }
     }
 }

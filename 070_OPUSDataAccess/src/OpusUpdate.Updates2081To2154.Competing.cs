@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         public void Update2081()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntityGroup"], 18, true);
-            foreach (int num in new int[7]
+            foreach (int entityID in new int[7]
       {
         171,
         172,
@@ -22,7 +22,7 @@ namespace OPUS.DataAccess
         176,
         177
       })
-                this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], num, true);
+                this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], entityID, true);
         }
 
         [OpusDB(2082, OpusAppVer.Opus71, 2082, OPUS.Main.OpusBuild.General)]
@@ -116,14 +116,14 @@ namespace OPUS.DataAccess
         [OpusDB(2092, OpusAppVer.Opus71, 2092, OPUS.Main.OpusBuild.General)]
         public void Update2092()
         {
-            foreach (int num in new int[4]
+            foreach (int entityID in new int[4]
       {
         180,
         181,
         182,
         183
       })
-                this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], num, true);
+                this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], entityID, true);
         }
 
         [OpusDB(2093, OpusAppVer.Opus71, 2093, OPUS.Main.OpusBuild.General)]
