@@ -1,5 +1,5 @@
-// Written from its caller: frmPaymentSpecification reads and writes the ClaimType column of SeClaimMessage under these
-// names; it stood nowhere. The column holds 022's SeClaimMessageType (1 the claim, that the Tanden SQL selects as
+// frmPaymentSpecification reads and writes the ClaimType column of SeClaimMessage under these
+// names. The column holds 022's SeClaimMessageType (1 the claim, that the Tanden SQL selects as
 // "ClaimType = 1"; 2 the correction case).
 namespace OPUS.UI.Dental
 {
@@ -8,7 +8,7 @@ namespace OPUS.UI.Dental
         Initial = (short)OPUS.Main.SeClaimMessageType.Claim,
         Correction = (short)OPUS.Main.SeClaimMessageType.CorrectionCase,
         // new: the claim message the payment specification's auto-correction makes for a paid claim Opus holds no
-        // message of; no SQL or enum of the first commit gives its number, so it follows SeClaimMessageType's last (6).
+        // message of; no other SQL or enum gives its number, so it follows SeClaimMessageType's last (6).
         Invoicing = 7
     }
 }

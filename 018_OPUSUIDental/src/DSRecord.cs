@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers: UIDental builds one "Record" row per journal entry and sends it to
+// Typed DataSet: UIDental builds one "Record" row per journal entry and sends it to
 // DentalWebService.InsertRecord, whose RecordModifier.InsertRecord (022) maps these columns to the insert procedure's
 // parameters.
 using System;

@@ -1,6 +1,6 @@
-// Written from its callers (056 frmOPUS's e-archive sync at opening and changing a patient: Instance(), then
-// BackgroundTask_SyncEArchive_HealthScheme before 032's journal sync): this health-scheme half of the e-archive sync stood
-// nowhere. 032's OPUS.UI.Main.EArchiveFunctions is the journal half (the callers use both, one after the other). This one
+// The health-scheme half of the e-archive sync (056 frmOPUS's sync at opening and changing a patient: Instance(), then
+// BackgroundTask_SyncEArchive_HealthScheme before 032's journal sync).
+// 032's OPUS.UI.Main.EArchiveFunctions is the journal half (the callers use both, one after the other). This one
 // sends the active patient's health declarations that the sync table HealthEArchiveFi marks unsent, changed or deleted
 // (022's EPrescriptionFiController) through 050's controller, with HealthHelper's text of each declaration.
 using System;

@@ -1,5 +1,5 @@
-// Written from its callers: frmSeFKPatientActor and frmTVR2008.8 call 022's Functions.NotDBNull* conversions
-// in the extension form (row["X"].NotDBNullString()); they stand nowhere in that form. Functions itself cannot take
+// frmSeFKPatientActor and frmTVR2008.RowSubsidies.Competing.cs call 022's Functions.NotDBNull* conversions
+// in the extension form (row["X"].NotDBNullString()), which Functions does not offer. Functions itself cannot take
 // it: the VB parts (039) call Functions' members unqualified, which would then bind to the extension on Me. These
 // hand on to Functions.
 using OPUS.General;

@@ -1,5 +1,5 @@
-// Written from its callers: frmTVR2008List compares SeClaimMessage's and SeStatisticalVisit's columns with these names; the
-// class stood nowhere. Only the names with a value in the first commit are here, each pointing at it: a claim has
+// frmTVR2008List compares SeClaimMessage's and SeStatisticalVisit's columns with these names.
+// Only the names with a value in other code are here, each pointing at it: a claim has
 // PreAssessmentClaimStatus 0 and a pre-assessment not yet sent 1 (022's PreAssessmentClaimStatusType None/Saved; the
 // list's filter takes 0 for claims), the after-check is ClaimType 5 (SeClaimMessageType.AfterCheck; the list's filter),
 // a claim whose attachments got an error answer has FileItemStatus 1 (022's claim-list query: ErrorCode 1..999 gives 1),

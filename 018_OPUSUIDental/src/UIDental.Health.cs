@@ -1,4 +1,4 @@
-// Member moved unchanged out of UIDental.cs: it prints the health history through frmHealth (Health/), which is left out of 018.
+// The member of UIDental that prints the health history through frmHealth (Health/).
 using System;
 using System.Collections;
 using System.Data;

@@ -1,6 +1,6 @@
-// Försäkringskassan "Tanden" members moved unchanged out of DentalClaimUI.cs: they use the FK schema types of
+// Försäkringskassan "Tanden" members: they use the FK schema types of
 // OPUS.DataAccess.Dental.TandenV2..V8 (ValidateClaimResponse*Type, TreatmentPerformedType, DentistRoleType, ErrorResponseType ...)
-// and the Tanden pieces of 009 DentalWebService, which stand nowhere (not in the first commit).
+// and the Tanden pieces of 009 DentalWebService.
 using System;
 using System.Collections.Generic;
 using System.Data;

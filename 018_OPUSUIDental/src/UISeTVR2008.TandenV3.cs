@@ -1,4 +1,4 @@
-// Members of UISeTVR2008 moved unchanged out of DentalClaimUI.7.Tanden.Waits.cs: the V3 save, validate and validate-and-save calls. They name
+// Members of UISeTVR2008: the V3 save, validate and validate-and-save calls. They name
 // ValidateClaimResponse3Type, which stands in both 022 TandenV3 and TandenV4; the 009 DentalWebService members they call take
 // TandenV3's, so this piece imports TandenV3 only.
 using System;

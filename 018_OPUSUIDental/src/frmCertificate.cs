@@ -1,4 +1,4 @@
-// Written from its caller (the form stands nowhere in the first commit): UISeTVR2008.OpenCertificate (new
+// Opened by UISeTVR2008.OpenCertificate (new
 // frmCertificate(), ShowDialog), opened by 032's business screen (cmdCertificateInfo) through OpusGlobal. It shows the
 // active business's FK certificate as frmSubscription2008List.CertificateInfo does (009 TandenGetCertificateInfo: its
 // expiry date, whether it is valid, the message) with its remaining days (TandenGetCertificateRemainingDays).

@@ -1,6 +1,6 @@
-// Written from its caller (the form stands nowhere in the first commit): UISeTVR2008.OpenCertificateList (new
+// Opened by UISeTVR2008.OpenCertificateList (new
 // frmCertificateList(), ShowDialog), opened from the main window through OpusGlobal. It lists the FK certificates
-// (009 TandenGetCertificateList) in a read-only grid. Plainest layout.
+// (009 TandenGetCertificateList) in a read-only grid.
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;

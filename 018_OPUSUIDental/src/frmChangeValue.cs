@@ -1,6 +1,6 @@
-// Written from its caller (the form stands nowhere in the first commit): frmTVR2008List.mnuSetClaimID_Click
+// Opened by frmTVR2008List.mnuSetClaimID_Click
 // (new frmChangeValue(caption, prompt); ShowDialog(owner, ref value) gives back the value typed on OK, the caller
-// stores it as the claim's new claim ID). Plainest layout: the prompt, one text box, OK and Cancel.
+// stores it as the claim's new claim ID). It shows the prompt, one text box, OK and Cancel.
 using System.Drawing;
 using System.Windows.Forms;
 using OPUS.UI.General;

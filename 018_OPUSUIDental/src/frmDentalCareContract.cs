@@ -1,8 +1,8 @@
-// Written from its caller (the form stands nowhere in the first commit): UISeTVR2008.OpenSeDentalCareContract
+// Opened by UISeTVR2008.OpenSeDentalCareContract
 // (new frmDentalCareContract(businessID, patientID), ShowDialog; on OK it hands back SePreDefDentalCareContractID, ATB1,
 // ATB2, StartDate, Diagnosis, STB and STBCause), which 007's frmJrLinje opens through OpusGlobal when a subscription's
 // control group is chosen. The business's predefined contracts (009 GetSePreDefDentalContractByBusinessID, as
-// frmSePreDefDentalContract reads them) are offered; Diagnosis is the chosen contract's condition codes. Plainest layout.
+// frmSePreDefDentalContract reads them) are offered; Diagnosis is the chosen contract's condition codes.
 // frmJrLinje takes ATB1/ATB2 and STB as the contract's amounts (CDec: ATBDemandAmount, STBAmount) and Diagnosis as a
 // List(Of String): a ticked ATB is the patient's ATB amount of that number and STB the patient's available STB amount
 // (SeFKPatientActor, as frmTVR2008 reads the ATB amounts).

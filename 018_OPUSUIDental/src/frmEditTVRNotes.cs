@@ -1,9 +1,9 @@
-// Written from its callers (the form stands nowhere in the first commit): frmTVR2008List.mnuEditNotes_Click
+// Opened by frmTVR2008List.mnuEditNotes_Click
 // (new frmEditTVRNotes(dsClaimMessage): the claim row's notes and late-sending reason), frmTVR2008.btnEditNotes_Click
 // (new frmEditTVRNotes(_claim.dsTVR, false): the notes only, the claim form has its own late-reason box) and
 // frmPaymentSpecification.mnuCreateNote_Click (new frmEditTVRNotes(seClaimMessageID, false): the claim loaded by its
-// ID); ShowDialog(ref notes, ref lateReason) gives back the edited texts on OK, the callers store them. Plainest layout,
-// with the labels of frmTVR2008's notes and late-reason boxes.
+// ID); ShowDialog(ref notes, ref lateReason) gives back the edited texts on OK, the callers store them. It has
+// the labels of frmTVR2008's notes and late-reason boxes.
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;

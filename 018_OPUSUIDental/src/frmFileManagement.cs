@@ -1,6 +1,6 @@
-// Written from its callers (056's frmOPUS: OpusGlobal.OpenFileManagement for a message's attachment (006's
-// ctrlMessageHeader) and for a dental record's files, OpusGlobal.AddFileManagement) and its texts (frmFileManagement_* in
-// the resources): the file viewer (022's IFileViewer) over one or more stored files, shown as a dialog. A chosen file shows
+// Opened by 056's frmOPUS (OpusGlobal.OpenFileManagement for a message's attachment (006's ctrlMessageHeader) and for
+// a dental record's files, OpusGlobal.AddFileManagement), with its texts frmFileManagement_* in the resources: the file
+// viewer (022's IFileViewer) over one or more stored files, shown as a dialog. A chosen file shows
 // its name, author, date and comments; "Open in external program" and "Export" write it out (022's FileController); in
 // edit mode the comments can be changed (saved with OK) and "New file" stores a file from disk and adds it to the list.
 using System;

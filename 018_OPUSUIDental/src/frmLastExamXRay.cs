@@ -1,4 +1,4 @@
-// Written from its callers: UIDental.OpenLastCheckUps opens it modally for the active patient; its texts are the
+// UIDental.OpenLastCheckUps opens it modally for the active patient; its texts are the
 // frmLastExamXRay_* names of Properties/Resources. It shows the dates that DentalWebService.GetLastExamXrayByPatientID
 // reads from PatientActor (ExaminationDate, XRayDate, OPGDate, BWDate).
 using System;

@@ -1,6 +1,6 @@
-// Written from its caller (the form stands nowhere in the first commit): UISeTVR2008.OpenSeTVR2008Conditions
+// Opened by UISeTVR2008.OpenSeTVR2008Conditions
 // (new frmSeTVR2008Conditions(conditionText), ShowDialog), which 007's frmEndreJrBel opens through OpusGlobal with the
-// FK conditions text of the journal line. Plainest layout: the text, read only, and Close.
+// FK conditions text of the journal line. It shows the text, read only, and Close.
 using System.Drawing;
 using System.Windows.Forms;
 using OPUS.UI.General;

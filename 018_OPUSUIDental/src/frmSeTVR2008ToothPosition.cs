@@ -1,4 +1,4 @@
-// Written from its caller (the form stands nowhere in the first commit): UISeTVR2008.OpenSeTVR2008ToothPosition
+// Opened by UISeTVR2008.OpenSeTVR2008ToothPosition
 // (new frmSeTVR2008ToothPosition(dt), DtTeeth, ShowDialog), which 007's frmJrLinje opens through OpusGlobal with its
 // table "Teeth" (Tooth, Position: one row per marked tooth, the position first the tooth itself). The grid edits each
 // tooth's FK position in that table, which DtTeeth hands back; the journal line stores each tooth's position.

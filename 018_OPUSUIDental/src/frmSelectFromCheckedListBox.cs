@@ -1,7 +1,7 @@
-// Written from its caller: frmSePreDefDentalContract's diagnosis picker calls a frmSelectFromCheckedListBox of another
+// frmSePreDefDentalContract's diagnosis picker calls a frmSelectFromCheckedListBox of another
 // form than 032/055 hold (caption, the list DataSet with its table, key and name columns, the selection DataSet with
 // its table, the parent's key and column, the column that takes the chosen key) and reads ReturnSelected() as the
-// selection DataSet, merged back after OK. It stood nowhere. The plainest form: a checked list of the list table's
+// selection DataSet, merged back after OK. The form is a checked list of the list table's
 // rows, those already in the selection checked; OK adds a row per newly checked item and deletes the unchecked ones.
 using System;
 using System.Data;

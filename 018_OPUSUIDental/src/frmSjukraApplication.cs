@@ -1,4 +1,4 @@
-// Written from its texts (frmSjukraApplication_* in the resources) and the data layer it works on, which nothing called
+// Its texts are frmSjukraApplication_* in the resources; it works on a data layer that nothing else calls
 // (022's SjukraFetcher, SjukraDAC, ClaimSubmitter, SjukraModifier, SjukraService and the entity SjukraApplication): the
 // Sjukra application that 007's dental record opens through OpusGlobal.OpenSjukraApplication (056's main window), a new
 // one of the record menu's type for the chosen record lines (id -1) or the one a line holds (its RefTBID). The general

@@ -1,6 +1,6 @@
-// SendPreAssessmentClaimRequest_V2, moved unchanged out of frmTVR2008.9.cs (a competing copy left out): the copy of
-// frmTVR2008 that builds holds the V3..V8 members (frmTVR2008.2.2.cs) and the dispatcher SendPreAssessmentClaimRequest
-// (frmTVR2008.4.2.cs), but V2 stands only in the competing .4.cs and .9.cs.
+// SendPreAssessmentClaimRequest_V2: the copy of frmTVR2008 that builds holds the V3..V8 members
+// (frmTVR2008.SendClaims.cs) and the dispatcher SendPreAssessmentClaimRequest (frmTVR2008.PreassessmentAndSuperValidate.cs);
+// V2 stands otherwise only in the competing copies left out (frmTVR2008.SendClaims.Competing.cs, .Calculations.Competing.cs).
 using System;
 using System.Data;
 using OPUS.UI.General;

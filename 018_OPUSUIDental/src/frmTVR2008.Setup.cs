@@ -1,5 +1,5 @@
-// Written from its uses (s6): the piece of frmTVR2008 that held its fields, constructors, fillFormData, the
-// handlers frmTVR2008.2.Designer.cs wires and the GUI mode setters stood nowhere. The constructors are the two
+// The piece of frmTVR2008 that holds its fields, constructors, fillFormData, the
+// handlers frmTVR2008.Designer.cs wires and the GUI mode setters. The constructors are the two
 // forms the callers use (UISeTVR2008.OpenTVR2008: a saved claim by its SeClaimMessageID, or new journal rows by
 // their record IDs); the claim is loaded through 009 DentalWebService's GetClaimMessageByID_V8 /
 // GetNewClaimMessageByRecordID_V8 into 022's SeClaimMessage, which the other pieces read as _claim.
@@ -215,7 +215,7 @@ namespace OPUS.UI.Dental
                 HandleError(ex);
             }
         }
-        // Written from its callers (OpenFKFileManagement, after the attachment screen is posted): the claim's attachments
+        // Shown by OpenFKFileManagement, after the attachment screen is posted: the claim's attachments
         // sent to FK, from 022's FileController.GetClaimMessageFilesInformation (Status, RegDate, ErrorCode), in the
         // designer's text of lblFileStatusInformation (the number of sent files and the latest date); the box stays
         // hidden while the claim has none.

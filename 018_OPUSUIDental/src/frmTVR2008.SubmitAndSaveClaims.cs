@@ -17,7 +17,6 @@ using OPUS.DataAccess.Dental.TandenV7;
 using OPUS.DataAccess.Dental.TandenV8;
 using OPUS.BusinessLogic.Extensions;
 using OPUS.BusinessLogic.Migrated.OPUS.Data;
-// stands nowhere: using OPUS.BusinessLogic.Migrated.OPUS.Business;
 using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
 
 namespace OPUS.UI.Dental

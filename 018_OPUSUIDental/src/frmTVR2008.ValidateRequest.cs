@@ -3,7 +3,6 @@ using System.Linq;
 using System.Windows.Forms;
 using OPUS.Main;
 using OPUS.General;
-// stands nowhere: using OPUS.Resource;
 using OPUS.Global;
 using OPUS.Data;
 using OPUS.UI.General;

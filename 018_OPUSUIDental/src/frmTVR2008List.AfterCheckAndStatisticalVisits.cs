@@ -11,7 +11,6 @@ using OPUS.Data.Main;
 using OPUS.WebService;
 using OPUS.General;
 using OPUS.BusinessLogic.Controllers;
-// stands nowhere: using OPUS.BusinessLogic.ConfigurationManager;
 using OPUS.BusinessLogic.DA;
 using OPUS.UI.General;
 using System.Diagnostics;

@@ -13,11 +13,8 @@ using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Enums;
-// stands nowhere: using OPUS.BusinessLogic.General;
 using OPUS.UI.Dental.Properties;
-// stands nowhere: using OPUS.EPrescription.Finnish;
 using System.Collections;
-// stands nowhere: using OPUS.Original.UI.SpreadSheet;
 using Infragistics.Win.UltraWinGrid;
 
 namespace OPUS.UI.Dental

@@ -7,13 +7,10 @@ using OPUS.UI.General;
 using OPUS.BusinessLogic;
 using OPUS.Data.Dental;
 using OPUS.Data.Main;
-// stands nowhere: using OPUS.Data.User;
-// stands nowhere: using OPUS.Utils;
 using DataTable = System.Data.DataTable;
 using OPUS.Global;
 using System.Linq;
 using Actor = OPUS.Data.Main.Actor;
-// stands nowhere: using Patient = OPUS.Data.Dental.Patient;
 
 namespace OPUS.UI.Dental
 {

@@ -1,5 +1,4 @@
-// Written from the callers in frmHealth*.cs, HealthHelper.cs and frmHealthToolBox.cs: these types stand nowhere
-// in the first commit. Only the members those files use.
+// The types that frmHealth*.cs, HealthHelper.cs and frmHealthToolBox.cs use, with only the members those files use.
 using OPUS.UI.General;
 
 namespace OPUS.UI.Dental.Health

@@ -1,8 +1,8 @@
-// Written from its caller (frmHealthToolBox.cmdEditCave_Click: new frmGenCave(), ShowDialog, then the caller fetches the
-// health data again) and the names its texts have in Properties/Resources (frmGenCave_Text, _GroupOfDisease,
-// _ColHeader1, _ColHeader2): the cave editor stands nowhere in the first commit. It lists the health fields
+// The cave editor, opened by frmHealthToolBox.cmdEditCave_Click (new frmGenCave(), ShowDialog, then the caller fetches the
+// health data again); its texts are named in Properties/Resources (frmGenCave_Text, _GroupOfDisease,
+// _ColHeader1, _ColHeader2). It lists the health fields
 // (009 GetHealthField, 0 the generic ones) with their group, name and whether a ticked field generates a cave
-// (GenCave); OK saves the changed fields (009 UpdateHealthField, by the active employee). Plainest layout.
+// (GenCave); OK saves the changed fields (009 UpdateHealthField, by the active employee).
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// The missing piece of frmHealth, written from its uses: the other pieces (frmHealth.cs, .2, _CodedPartial,
+// The piece of frmHealth with its fields, constructor and load: the other pieces (frmHealth.cs, .SaveAndSign, _CodedPartial,
 // _HealthProp, .Designer) declare no field, no constructor, no load and none of the members below that they call;
 // the control fields follow what InitializeComponent creates, the rest what the pieces read, write and call.
 using System;

@@ -8,19 +8,12 @@ using DataDynamics.ActiveReports;
 
 using OPUS.BusinessLogic.Const;
 using OPUS.BusinessLogic.Controllers;
-// stands nowhere: using OPUS.BusinessLogic.Data;
-// stands nowhere: using OPUS.BusinessLogic.Data.Patient;
 using OPUS.Data;
 using OPUS.Data.Main;
 using OPUS.Global;
-// stands nowhere: using OPUS.Localization;
 using OPUS.Main;
-// stands nowhere: using OPUS.Report;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.General.Dialogs.Search;
-// stands nowhere: using OPUS.Utils;
 
-// stands nowhere: using finnishSocialSecurity = OPUS.EPrescription.Finnish.SocialSecurityConversation;
 
 namespace OPUS.UI.Dental.Health
 {

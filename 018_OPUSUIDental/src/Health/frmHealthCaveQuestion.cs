@@ -1,6 +1,6 @@
-// Written from its caller (frmHealth.OpenHealthCaveQuestion: new frmHealthCaveQuestion(), ShowDialog) and the names
-// its texts have in Properties/Resources (frmHealthCaveQuestion_lblInfo1_Text, _lblInfo2_Text, _btnCancel_Text):
-// the form stands nowhere in the first commit. In its plainest form: the two notes and the button that closes it.
+// Opened by frmHealth.OpenHealthCaveQuestion (new frmHealthCaveQuestion(), ShowDialog); its texts are named in
+// Properties/Resources (frmHealthCaveQuestion_lblInfo1_Text, _lblInfo2_Text, _btnCancel_Text):
+// the two notes and the button that closes it.
 using System.Drawing;
 using System.Windows.Forms;
 using OPUS.UI.General;

@@ -5,7 +5,6 @@ using System.Drawing;
 
 using DataDynamics.ActiveReports.Export.Pdf;
 
-// stands nowhere: using OPUS.Data.Database;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;

@@ -1,9 +1,9 @@
-// Written from its callers (the form stands nowhere in the first commit): frmHealth.GenerateNewMedication
+// Opened by frmHealth.GenerateNewMedication
 // (new frmMedicine(dsHealth, ref newRecords, ref deletedIds); on OK the caller adds each new medicament to the health
 // declaration and removes each deleted one). A checked list of the medicaments that 018's frmMedicineManager marks
 // active (009 GetAllMedicament), those of the declaration checked (frmHealth hands in
 // today's unsigned one, the only one that may be edited);
-// OK hands back the newly checked ones and the IDs of the unchecked ones. Plainest layout.
+// OK hands back the newly checked ones and the IDs of the unchecked ones.
 using System.Collections.Generic;
 using System.Data;
 using System.Drawing;
