@@ -5,8 +5,8 @@ Imports OPUS.UI.General
 
 Namespace GalbemexLink
 ''' <summary>
-''' Written from its callers: the log of HELFO's application receipts that the main menu's receipt item opens through
-''' Service.GetGalbemexLinkAppRec (New(AdoCon, pubCID)); it stood nowhere. One row per receipt of a collective claim,
+''' The log of HELFO's application receipts that the main menu's receipt item opens through
+''' Service.GetGalbemexLinkAppRec (New(AdoCon, pubCID)). One row per receipt of a collective claim,
 ''' in the columns of rpt_ApprecList (its print), found the way ShowHumanApprec finds a claim's receipt; a row opens
 ''' frmViewHuman with that receipt, as ShowHumanApprec does.
 ''' </summary>

@@ -6,8 +6,8 @@ Imports OPUS.Main
 
 Namespace GalbemexLink
 ''' <summary>
-''' Written from its callers: the GalbemexLink settings window that Service.GetGalbemexLinkSettings opens; it stood
-''' nowhere. It edits the settings that GalbemexExternalService.CheckGalbemexSettings reads: group 9005, at the places
+''' The GalbemexLink settings window that Service.GetGalbemexLinkSettings opens.
+''' It edits the settings that GalbemexExternalService.CheckGalbemexSettings reads: group 9005, at the places
 ''' of GalbemexLinkSettings (server, port, user name, password, window), read and saved as HELFO's frm_Settings does.
 ''' </summary>
 Public Class frm_LinkSettings

@@ -1,5 +1,5 @@
-' Written for cls_HELFO.5 (SkrivNoSamleregning12), which declares a doctor record and a system record of these names that
-' no file holds; it reads no member of either.
+' The doctor record and the system record that cls_HELFO.SkrivNoSamleregning12 declares under these names; it reads no
+' member of either.
 Namespace GalbemexLink
 Public Class Legeinfo
 End Class

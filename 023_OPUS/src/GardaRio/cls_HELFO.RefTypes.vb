@@ -97,7 +97,7 @@ Partial Public Class cls_HELFO
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
-        ' The transmission forms that SkrivNoSamleregning13 (.6) compares with: new values (no file gives them).
+        ' The transmission forms that SkrivNoSamleregning13 compares with: new values (no file gives them).
         Electronic = 1
         EDIFact = 2
     End Enum
@@ -129,7 +129,7 @@ Partial Public Class cls_HELFO
         ErklYrkesskade = 25
         RøntgenLege = 26
         TUFKjort = 27
-        ' Names the later claim writers (.23, .30) read that stand nowhere: new numbers, the next free after 007's
+        ' Names the later claim writers (SkrivNoTrygdSkjema12, 20) read that no other code gives: new numbers, the next free after 007's
         ' Orto (30) and Tak2Perio (31) of the same RegningType column.
         PerioFullA = 32
         PerioFullB = 33
@@ -165,7 +165,7 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         US75år = 28
-        ' .24 reads it; it stands nowhere: the next free number (see OpusNRefType09).
+        ' SkrivNoTrygdSkjema13 reads it; no other code gives it: the next free number (see OpusNRefType09).
         EngangUtgift = 37
     End Enum
 
@@ -262,7 +262,7 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
-        ' .25 reads RøntgenLege under this name too.
+        ' SkrivNoTrygdSkjema14 reads RøntgenLege under this name too.
         Rontgen = RøntgenLege
     End Enum
 
@@ -323,7 +323,7 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
-        ' The later claim writers (.26 to .36, .27, RALLAVIK) read these names. Those whose text
+        ' The later claim writers (SkrivNoTrygdSkjema15 to 26) read these names. Those whose text
         ' (NoRefTypeLangTekst15) names the same category are the same number:
         Sjeldne = sMT
         LKG = LKGSpalte
@@ -332,7 +332,7 @@ Partial Public Class cls_HELFO
         Infeksjon = IB
         Egenomsorg = MEvne
         Munntorrhet = Hypo
-        ' the others stand nowhere: the next free numbers (see OpusNRefType09).
+        ' no other code gives the others: the next free numbers (see OpusNRefType09).
         Protetikkrefusjon = 38
         DOKIRURGI = 39
         Konsesjon200 = 40
@@ -420,12 +420,12 @@ Partial Public Class cls_HELFO
         End Select
     End Function
 
-    ' The follow-up stay of a claim that SkrivNoTrygdSkjema18 (.28) starts from: stands nowhere; none is 0.
+    ' The follow-up stay of a claim that SkrivNoTrygdSkjema18 starts from: no other code gives it; none is 0.
     Enum TKassen_Oppfoelging_opphold
         Ikke_opphold = 0
     End Enum
 
-    ' The orthodontic refund (RefusjonOrto) of a Bitt line, read by .3: the numbers 007's Norsk (SkrivNoTrygdRegning)
+    ' The orthodontic refund (RefusjonOrto) of a Bitt line, read by SkrivNoSamleregning09: the numbers 007's Norsk (SkrivNoTrygdRegning)
     ' gives the same five lines (Bitt1 to Bitt5).
     Enum RefusjonsOrto
         Basisbehandling = 1
@@ -435,7 +435,7 @@ Partial Public Class cls_HELFO
         Grunnstønad = 5
     End Enum
 
-    ' The same five RefusjonOrto lines under the names .6 reads (BittF1 to BittF5).
+    ' The same five RefusjonOrto lines under the names SkrivNoSamleregning13 reads (BittF1 to BittF5).
     Enum OpusNRefTypeRefusjonsart
         BITTOkkGRUnnlag = 1
         BITTExtTT = 2
@@ -445,7 +445,7 @@ Partial Public Class cls_HELFO
     End Enum
 
     ' The patient's OrthoRefund (022's eOrthoRefund, 007's OpusNRefusion) that GalbemexLink/cls_HELFO gives sibling
-    ' discount for: they stand nowhere, the next free numbers of that column.
+    ' discount for: no other code gives them, the next free numbers of that column.
     Enum OpusNOrtoRef
         RefSkole4 = 9
         RefSkole5 = 11
