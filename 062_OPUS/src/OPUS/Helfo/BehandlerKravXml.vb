@@ -1,6 +1,7 @@
-' Written for the claim writers of cls_HELFO: the records that SkrivNoSamleregning (.5, .9, .18) declare and no file
-' holds (they read no member of them), and BehandlerKravHandler.getXml, which cls_HELFO.2 hands to MsgHeadHandler's
-' AddBehandlerKrav: the claim message as the Chilkat tree that MsgHeadHandler builds its envelope in.
+' For the claim writers of cls_HELFO: the records that SkrivNoSamleregning12, SkrivNoSamleregning21 and
+' SkrivNoTrygdSkjema20 declare and no file holds (they read no member of them), and BehandlerKravHandler.getXml, which
+' SkrivNoAlleRegn hands to MsgHeadHandler's AddBehandlerKrav: the claim message as the Chilkat tree that MsgHeadHandler
+' builds its envelope in.
 Imports System.IO
 Imports System.Runtime.CompilerServices
 

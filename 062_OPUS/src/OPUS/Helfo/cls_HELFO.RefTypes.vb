@@ -73,7 +73,7 @@ Partial Public Class cls_HELFO
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
-        ' The HELFO form of the collective claim that SkrivNoSamleregning26 (.12) compares with: stands nowhere, a new
+        ' The HELFO form of the collective claim that SkrivNoSamleregning26 compares with: no other code gives it, a new
         ' value (023's cls_HELFO gives its other transmission forms 1 and 2).
         HELFO = 3
     End Enum
@@ -197,8 +197,8 @@ Partial Public Class cls_HELFO
         TUFKjort = 27
 
         Tanntap = 29
-        ' Names the claim writers (.18 to .21, RALLAVIK .9, .10) read. Munntørrhet is Hyposaliviasjon (as 023's
-        ' Munntorrhet); the others stand nowhere: the next free numbers after 023's cls_HELFO (up to 56) and 007's
+        ' Names the claim writers (SkrivNoTrygdSkjema17, 18, 20 and 22 to 24) read. Munntørrhet is Hyposaliviasjon (as 023's
+        ' Munntorrhet); no other code gives the others: the next free numbers after 023's cls_HELFO (up to 56) and 007's
         ' Norsk (30, 31) of the same RegningType column.
         Munntørrhet = Hypo
         H12 = 57
@@ -267,7 +267,7 @@ Partial Public Class cls_HELFO
         OK = 1
         Avvist = 2
         Feil = 3
-        ' The receipt states SjekkRegningStatus (.23) returns under these names: the numbers 023's SjekkRegningStatus
+        ' The receipt states SjekkRegningStatus returns under these names: the numbers 023's SjekkRegningStatus
         ' returns in the same places (no link row 0, sent without answer -1, answer status 1, 2 and 3).
         EDIAvvist = Ingen
         Undefined = Sendt
@@ -276,7 +276,7 @@ Partial Public Class cls_HELFO
         SkjemaGodkjent = Feil
     End Enum
 
-    ' The orthodontic refund (RefusjonOrto) of a Bitt line that RALLAVIK .6 reads: the five lines 1 to 5 in the order
+    ' The orthodontic refund (RefusjonOrto) of a Bitt line that SkrivNoSamleregning23 (RALLAVIK/Helfo) reads: the five lines 1 to 5 in the order
     ' 023's cls_HELFO and 007's Norsk give them.
     Enum OrtoRefusjonType
         OrtoA = 1

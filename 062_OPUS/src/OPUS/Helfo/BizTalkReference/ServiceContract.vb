@@ -1,5 +1,5 @@
-' Gap: the WCF service contract and message contracts of the BizTalk claim endpoint (BehandlerkravWS), written from the
-' generated client in Reference.vb, which implements and calls them; the generated part that held them is absent.
+' The WCF service contract and message contracts of the BizTalk claim endpoint (BehandlerkravWS) that the generated
+' client in Reference.vb implements and calls.
 Option Strict Off
 Option Explicit On
 
