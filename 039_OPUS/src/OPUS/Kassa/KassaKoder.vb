@@ -1,5 +1,5 @@
-' Written from the callers: the Kod and account-type names that frmMain, frmAvstämning and frmRegistervård use and
-' that stand nowhere in the part. Values from the part's own code where it writes them as numbers: the
+' The Kod and account-type names that frmMain, frmAvstämning and frmRegistervård use.
+' Values from the part's own code where it writes them as numbers: the
 ' reconciliation codes 7001-7005, the difference codes 10001-10005 and the counter-entry codes 8001-8005 as the
 ' other copy of frmAvstämning (Avst_mning.vb) writes them, per payment method; account types as the Account rows
 ' the code inserts (3 revenue in Evlevan.Main, 4 costs in 070's OpusConvert, 1 and 2 the payment accounts

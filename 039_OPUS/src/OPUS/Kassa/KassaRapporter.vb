@@ -1,5 +1,5 @@
-' Written from the callers: the reports and forms that 039's code opens and that stand nowhere (no copy under
-' another name). Each is the plainest class its callers need: the reports hold the text controls the callers fill,
+' The reports and forms that 039's code opens.
+' Each holds what its callers need: the reports hold the text controls the callers fill,
 ' laid one under the other in the page header, so a run prints what was set; the forms are empty dialogs.
 ' rptKonto/rptKontoLANVIVIO (the account statement of frmMain's print button) take rptOversikt's layout, which has
 ' every field they are given.

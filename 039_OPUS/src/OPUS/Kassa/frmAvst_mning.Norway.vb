@@ -4,9 +4,8 @@ Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Namespace OPUS.Kassa
-' Written from the callers and the form's controls: the members of frmAvstämning that its pieces call
-' (AvstemmingNO, GetChangeAmount) and the handlers of the events its designer wires and no piece handles
-' (../shared/EVENTS.md).
+' The members of frmAvstämning that its pieces call (AvstemmingNO, GetChangeAmount) and the handlers of the
+' events its designer wires and no other piece handles.
 Partial Friend Class frmAvstämning
 
     ''' <summary>

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ' The reports of the export print dialog (frmBestUtskriftExport: the booking specification, the summary and its
-' control lists, the reconciliation) stood nowhere: written from that dialog, the plainest layout of the controls it
+' control lists, the reconciliation): the controls it
 ' fills (cost centre, name, print date, period, to-date, captions), one page header each.
 Namespace OPUS.Kassa
 

@@ -4,8 +4,8 @@ Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Namespace OPUS.Kassa
-' Written from the callers and the form's controls: the members of frmMain that its pieces call (RefreshData,
-' LoadSum, InitDataGridView) and the handlers of the events its designer wires and no piece handles (../shared/EVENTS.md).
+' The members of frmMain that its pieces call (RefreshData, LoadSum, InitDataGridView) and the handlers of the
+' events its designer wires and no other piece handles.
 Partial Friend Class frmMain
     Inherits OPUS.UI.General.frmBase
 

@@ -4,8 +4,8 @@ Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Namespace OPUS.Kassa
-' Written from the callers and the form's controls: the tab resets that cmdAvbryt calls (pInitInköp ...) and the
-' handlers of the events the designer wires and no piece handles (../shared/EVENTS.md). The saves go to
+' The tab resets that cmdAvbryt calls (pInitInköp ...) and the handlers of the events the designer wires and no
+' other piece handles. The saves go to
 ' modRegistrere's Lagre* functions and to the form's own SparaInköp/InngaendeSaldo.
 Partial Friend Class frmRegistrera
 

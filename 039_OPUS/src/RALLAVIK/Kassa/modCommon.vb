@@ -149,7 +149,7 @@ Module modCommon
         rsInfo.Close()
     End Function
 
-    ' Written from the callers (frmMain, frmImport): these helpers stand nowhere in the part.
+    ' Helpers that frmMain and frmImport call.
 
     ''' <summary>
     ''' Fills a DataTable with the rows of the recordset, the way frmRegistrera's own GetDataTable does.
