@@ -116,10 +116,10 @@ namespace OPUS.UI.Dental
                 return true;
             }
 
-            string text = new HealthHelper().WriteCurrentHealthDeclarationToString(OpusGlobal.Instance().DentalWebService.GetHealthByID(healthId));
+            string declarationText = new HealthHelper().WriteCurrentHealthDeclarationToString(OpusGlobal.Instance().DentalWebService.GetHealthByID(healthId));
             if (string.IsNullOrWhiteSpace(entryOid))
             {
-                if (!_eraController.AddHealthSchemeToEArchive(healthId, text, ref entryOid, ref serviceEventOid))
+                if (!_eraController.AddHealthSchemeToEArchive(healthId, declarationText, ref entryOid, ref serviceEventOid))
                 {
                     return false;
                 }
@@ -127,7 +127,7 @@ namespace OPUS.UI.Dental
                 return true;
             }
 
-            if (!_eraController.ModifyHealthSchemeToEArchive(healthId, text, entryOid, serviceEventOid))
+            if (!_eraController.ModifyHealthSchemeToEArchive(healthId, declarationText, entryOid, serviceEventOid))
             {
                 return false;
             }

@@ -141,8 +141,8 @@ namespace OPUS.UI.Dental
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V8(_fkActorID, claimIDList);
             }
 
-            DataRow row1 = null;
-            DataRow row2 = null;
+            DataRow reimbursedClaimRow = null;
+            DataRow rowWithExtraData = null;
             if (ds.Tables["ReimbursedClaim"].Rows.Count > 0)
             {
                 // This adds every ClaimInvoiceInfo column plus SeClaimMessageID and Active to the
@@ -153,25 +153,25 @@ namespace OPUS.UI.Dental
 
             for (int i = 0; i < ds.Tables["ReimbursedClaim"].Rows.Count; i++)
             {
-                row1 = ds.Tables["ReimbursedClaim"].Rows[i];
-                row2 = findInvoiceInfoRow(ref tempDS, Functions.NotDBNullString(row1["ClaimID"]));
+                reimbursedClaimRow = ds.Tables["ReimbursedClaim"].Rows[i];
+                rowWithExtraData = findInvoiceInfoRow(ref tempDS, Functions.NotDBNullString(reimbursedClaimRow["ClaimID"]));
                 // The SeClaimMessage table is searched only when the form is not tied to an
                 // invoice.
-                if (row2 == null && _faktID < 0)
+                if (rowWithExtraData == null && _faktID < 0)
                 {
-                    row2 = findSeClaimMessageRow(ref tempDS, Functions.NotDBNullString(row1["ClaimID"]));
+                    rowWithExtraData = findSeClaimMessageRow(ref tempDS, Functions.NotDBNullString(reimbursedClaimRow["ClaimID"]));
                 }
-                if (row2 == null)
+                if (rowWithExtraData == null)
                 {
                     // When no claim or invoice row matches, the ID is looked up as a care
                     // contract. A null result still goes through mergeContractRow, which then
                     // clears FaktID.
-                    row2 = findSeDentalCareContractRow(ref tempDS2, Functions.NotDBNullString(row1["ClaimID"]));
-                    mergeContractRow(row1, row2);
+                    rowWithExtraData = findSeDentalCareContractRow(ref tempDS2, Functions.NotDBNullString(reimbursedClaimRow["ClaimID"]));
+                    mergeContractRow(reimbursedClaimRow, rowWithExtraData);
                 }
                 else
                 {
-                    mergeClaimRow(row1, row2);
+                    mergeClaimRow(reimbursedClaimRow, rowWithExtraData);
                 }
             }
 			if (ds.Tables["PaymentSpecificationResponse"].Rows.Count > 0 )

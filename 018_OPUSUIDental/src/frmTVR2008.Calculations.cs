@@ -610,13 +610,13 @@ using OPUS.BusinessLogic.Helpers;
 
                 if (_claim.HasTreatments)
                 {
-                    object obj = _uiTVR2008Dental.ValidateRequest_V2(_claim.dsTVR, _ATBUsesCount, SelfDeductableAmount, withGiventTeethCount,
+                    object dResponse = _uiTVR2008Dental.ValidateRequest_V2(_claim.dsTVR, _ATBUsesCount, SelfDeductableAmount, withGiventTeethCount,
                         teethCount, untreatedTeethCount, resetAccHighCost, usePlannedTreatmentdate, resetAccHighCostDate, _claimMode, this, showValidatedOkMsg);
 
                     // The exact-type check means any other result leaves claimResponse2Type at its
                     // previous value.
-                    if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type))
-                        claimResponse2Type = (OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type)obj;
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type))
+                        claimResponse2Type = (OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type)dResponse;
 
                     if (_claimMode == FKClaimMode.PA)     // First sent preassessment only
                     {

@@ -172,19 +172,19 @@ namespace OPUS.UI.Dental
             // Items are appended without clearing, so calling this twice duplicates the combo
             // entries. The selection follows the matching group ID, and no selection is made when
             // none matches.
-            DataSet dataSet = DatabaseFactory.ExecuteDataSet(@"select STBPatientGroupsID, Code, [Text] from STBPatientGroups", null, null, null, 30, CommandType.Text);
-            if (dataSet.Tables[0] != null)
+            DataSet dsGroups = DatabaseFactory.ExecuteDataSet(@"select STBPatientGroupsID, Code, [Text] from STBPatientGroups", null, null, null, 30, CommandType.Text);
+            if (dsGroups.Tables[0] != null)
             {
-                if (dataSet.Tables[0].Rows.Count > 0)
+                if (dsGroups.Tables[0].Rows.Count > 0)
                 {
                     ComboBoxItem comboBoxItem = null;
-                    foreach (DataRow dataRow in dataSet.Tables[0].Rows)
+                    foreach (DataRow groupRow in dsGroups.Tables[0].Rows)
                     {
                         comboBoxItem = new ComboBoxItem();
-                        comboBoxItem.Code = dataRow["STBPatientGroupsID"].ToString();
-                        comboBoxItem.Text = dataRow["Code"].ToString();
+                        comboBoxItem.Code = groupRow["STBPatientGroupsID"].ToString();
+                        comboBoxItem.Text = groupRow["Code"].ToString();
                         cboSTBPatientGroup.Items.Add(comboBoxItem);
-                        if ((int)dataRow["STBPatientGroupsID"] == stbPatientGroup_ID)
+                        if ((int)groupRow["STBPatientGroupsID"] == stbPatientGroup_ID)
                         {
                             cboSTBPatientGroup.SelectedItem = comboBoxItem;
                         }
