@@ -1,104 +1,180 @@
-using System;
-using System.Drawing;
-using System.ComponentModel;
-using System.Windows.Forms;
 using OPUS.UI.General;
+using System.Windows.Forms;
 
-namespace OPUS.UI.Dental
-{
-	public partial class frmTVR2008 : OPUS.UI.General.frmBase
-	{	
-		#region Windows Form Designer generated code
-		/// <summary> 
-		/// Required method for Designer support - do not modify 
-		/// the contents of this method with the code editor.
-		/// </summary>
-		private void InitializeComponent() 
+namespace OPUS.UI.Dental {
+    partial class frmTVR2008 {
+        private OpusGroupBox grpPatient;
+        private OpusLabel lblPersonalNo;
+        private OpusLabel lblPatientname;
+        private PictureBox picPatWarning;
+        private PictureBox picATBWarning;
+        private OpusLabel lblCity;
+        private OpusLabel lblPostalCode;
+        private OpusLabel lblAddress1;
+        private OpusLabel lblTeethCount;
+        private OpusTextBox txtTeethCount;
+        private OpusLabel lblUntreatedTeethCount;
+        private OpusTextBox txtUntreatedTeethCount;
+        private OpusLabel lblProviderSocialInsuranceNo;
+        private OpusCheckBox chkValidated;
+        private OpusCheckBox chkATB1;
+        private OpusCheckBox chkATB2;
+        private OpusDataGridView gridTVRRows;
+        private OpusButton btnClose;
+        private OpusGroupBox grpFKStatus;
+        private OpusButton btnAction;
+        private OpusCheckBox chkSent;
+        private OpusButton cmdSave;
+        private OpusButton cmdSavePreassessment;
+        private OpusTextBox txtPreassessmentResponse;
+        private OpusPanel panel1;
+        private OpusTextBox txtRefPriceInClaim;
+        private OpusLabel lblRefPriceAmount;
+        private OpusGroupBox grpFKResponse;
+        private OpusTextBox txtFKResponseMessage;
+        private OpusTextBox txtClaimID;
+        private OpusTextBox txtClaimAmountResult;
+        private OpusTextBox txtClaimAmount;
+        private OpusLabel label4;
+        private OpusCheckBox chkFKResponse;
+        private OpusLabel label3;
+        private OpusLabel label1;
+        private OpusGroupBox grpHighCostAmount;
+        private OpusTextBox ttxtFKHighCostAmount;
+        private OpusLabel lblFKHighCostAmount;
+        private OpusTextBox txtOpusHighCostAmount;
+        private OpusLabel lblOpusHighCostAmount;
+        private OpusGroupBox groupBox3;
+        private OpusLabel lblATB;
+        private OpusLabel lblNotes;
+        private OpusTextBox txtNotes;
+        private OpusButton btnEditNotes;
+        private OpusButton btnAttachment;
+        private OpusButton cmdGetMessage;
+        private OpusButton cmdSuperValidateTVR;
+        private OpusButton btnSubmitClaim;
+        private OpusButton btnValidateRequest;
+        private OpusButton cmdSubmitPreassessment;
+        private OpusButton cmdValidatePreassessment;
+        private OpusDateTimePicker dtpPlannedTreatmentDate;
+        private OpusLabel lblPlannedTreatmentDate;
+        private global::System.Windows.Forms.GroupBox grpFKFileStatus;
+        private global::System.Windows.Forms.PictureBox pictureBoxFKFilesStatusLock;
+        private OpusButton btnFKFileStatusInfo;
+        private global::System.Windows.Forms.Label lblFileStatusInformation;
+        private OpusGroupBox grbNotes;
+        private OpusGroupBox grbLatereason;
+        private OpusCheckBox chkResult;
+        private OpusTextBox txtLateSendingReason;
+        private OpusLabel lblLateSendingReason;
+        private OpusCheckBox chkHighcostResetflag;
+        private System.Windows.Forms.GroupBox gbSTB;
+        private System.Windows.Forms.Label lblSTBPatientAmount;
+        private System.Windows.Forms.Label lblSTBPatient;
+        private System.Windows.Forms.Label lblSTBMaxAmount;
+        private System.Windows.Forms.Label lblSTBMax;
+        private OpusComboBox cboSTBPatientGroup;
+        private OpusLabel lblSTBUsed;
+        private System.Windows.Forms.Label lblSTBPatientGroup;
+        private System.Windows.Forms.TextBox txtSTBAmount;
+        private System.Windows.Forms.Label lblSTBAmount;
+        private System.Windows.Forms.CheckBox cbUseSTB;
+        private OpusGroupBox gbReason;
+        private OpusTextBox txtPreAssessmentReason;
+        private OpusGroupBox grpLocation;
+        private OpusComboBox cboTreatmentLocation;
+        private OpusGroupBox grpProviderRole;
+        private OpusComboBox cboProviderRole;
+
+        /// <summary>
+        /// Required method for Designer support - do not modify
+        /// the contents of this method with the code editor.
+        /// </summary>
+        private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmTVR2008));
-            this.grpPatient = new OPUS.UI.General.OpusGroupBox();
+            this.grpPatient = new OpusGroupBox();
             this.picPatWarning = new System.Windows.Forms.PictureBox();
-            this.lblCity = new OPUS.UI.General.OpusLabel();
-            this.lblPostalCode = new OPUS.UI.General.OpusLabel();
-            this.lblAddress1 = new OPUS.UI.General.OpusLabel();
-            this.lblPersonalNo = new OPUS.UI.General.OpusLabel();
-            this.lblPatientname = new OPUS.UI.General.OpusLabel();
-            this.grbNotes = new OPUS.UI.General.OpusGroupBox();
-            this.btnEditNotes = new OPUS.UI.General.OpusButton();
-            this.txtNotes = new OPUS.UI.General.OpusTextBox();
-            this.lblNotes = new OPUS.UI.General.OpusLabel();
-            this.txtLateSendingReason = new OPUS.UI.General.OpusTextBox();
-            this.lblLateSendingReason = new OPUS.UI.General.OpusLabel();
-            this.grpHighCostAmount = new OPUS.UI.General.OpusGroupBox();
-            this.chkHighcostResetflag = new OPUS.UI.General.OpusCheckBox();
-            this.ttxtFKHighCostAmount = new OPUS.UI.General.OpusTextBox();
-            this.lblFKHighCostAmount = new OPUS.UI.General.OpusLabel();
-            this.txtOpusHighCostAmount = new OPUS.UI.General.OpusTextBox();
-            this.lblOpusHighCostAmount = new OPUS.UI.General.OpusLabel();
-            this.groupBox3 = new OPUS.UI.General.OpusGroupBox();
+            this.lblCity = new OpusLabel();
+            this.lblPostalCode = new OpusLabel();
+            this.lblAddress1 = new OpusLabel();
+            this.lblPersonalNo = new OpusLabel();
+            this.lblPatientname = new OpusLabel();
+            this.grbNotes = new OpusGroupBox();
+            this.btnEditNotes = new OpusButton();
+            this.txtNotes = new OpusTextBox();
+            this.lblNotes = new OpusLabel();
+            this.txtLateSendingReason = new OpusTextBox();
+            this.lblLateSendingReason = new OpusLabel();
+            this.grpHighCostAmount = new OpusGroupBox();
+            this.chkHighcostResetflag = new OpusCheckBox();
+            this.ttxtFKHighCostAmount = new OpusTextBox();
+            this.lblFKHighCostAmount = new OpusLabel();
+            this.txtOpusHighCostAmount = new OpusTextBox();
+            this.lblOpusHighCostAmount = new OpusLabel();
+            this.groupBox3 = new OpusGroupBox();
             this.picATBWarning = new System.Windows.Forms.PictureBox();
-            this.txtTeethCount = new OPUS.UI.General.OpusTextBox();
-            this.chkATB1 = new OPUS.UI.General.OpusCheckBox();
-            this.chkATB2 = new OPUS.UI.General.OpusCheckBox();
-            this.txtUntreatedTeethCount = new OPUS.UI.General.OpusTextBox();
-            this.lblTeethCount = new OPUS.UI.General.OpusLabel();
-            this.lblUntreatedTeethCount = new OPUS.UI.General.OpusLabel();
-            this.lblATB = new OPUS.UI.General.OpusLabel();
-            this.dtpPlannedTreatmentDate = new OPUS.UI.General.OpusDateTimePicker();
-            this.lblPlannedTreatmentDate = new OPUS.UI.General.OpusLabel();
-            this.lblProviderSocialInsuranceNo = new OPUS.UI.General.OpusLabel();
-            this.chkValidated = new OPUS.UI.General.OpusCheckBox();
-            this.gridTVRRows = new OPUS.UI.General.OpusDataGridView();
-            this.btnClose = new OPUS.UI.General.OpusButton();
-            this.grpFKStatus = new OPUS.UI.General.OpusGroupBox();
-            this.chkResult = new OPUS.UI.General.OpusCheckBox();
-            this.btnAction = new OPUS.UI.General.OpusButton();
-            this.chkSent = new OPUS.UI.General.OpusCheckBox();
-            this.cmdSave = new OPUS.UI.General.OpusButton();
-            this.cmdSavePreassessment = new OPUS.UI.General.OpusButton();
-            this.txtPreassessmentResponse = new OPUS.UI.General.OpusTextBox();
-            this.panel1 = new OPUS.UI.General.OpusPanel();
-            this.txtRefPriceInClaim = new OPUS.UI.General.OpusTextBox();
-            this.lblRefPriceAmount = new OPUS.UI.General.OpusLabel();
-            this.grpFKResponse = new OPUS.UI.General.OpusGroupBox();
-            this.txtFKResponseMessage = new OPUS.UI.General.OpusTextBox();
-            this.txtClaimID = new OPUS.UI.General.OpusTextBox();
-            this.txtClaimAmountResult = new OPUS.UI.General.OpusTextBox();
-            this.txtClaimAmount = new OPUS.UI.General.OpusTextBox();
-            this.label4 = new OPUS.UI.General.OpusLabel();
-            this.chkFKResponse = new OPUS.UI.General.OpusCheckBox();
-            this.label3 = new OPUS.UI.General.OpusLabel();
-            this.label1 = new OPUS.UI.General.OpusLabel();
+            this.txtTeethCount = new OpusTextBox();
+            this.chkATB1 = new OpusCheckBox();
+            this.chkATB2 = new OpusCheckBox();
+            this.txtUntreatedTeethCount = new OpusTextBox();
+            this.lblTeethCount = new OpusLabel();
+            this.lblUntreatedTeethCount = new OpusLabel();
+            this.lblATB = new OpusLabel();
+            this.dtpPlannedTreatmentDate = new OpusDateTimePicker();
+            this.lblPlannedTreatmentDate = new OpusLabel();
+            this.lblProviderSocialInsuranceNo = new OpusLabel();
+            this.chkValidated = new OpusCheckBox();
+            this.gridTVRRows = new OpusDataGridView();
+            this.btnClose = new OpusButton();
+            this.grpFKStatus = new OpusGroupBox();
+            this.chkResult = new OpusCheckBox();
+            this.btnAction = new OpusButton();
+            this.chkSent = new OpusCheckBox();
+            this.cmdSave = new OpusButton();
+            this.cmdSavePreassessment = new OpusButton();
+            this.txtPreassessmentResponse = new OpusTextBox();
+            this.panel1 = new OpusPanel();
+            this.txtRefPriceInClaim = new OpusTextBox();
+            this.lblRefPriceAmount = new OpusLabel();
+            this.grpFKResponse = new OpusGroupBox();
+            this.txtFKResponseMessage = new OpusTextBox();
+            this.txtClaimID = new OpusTextBox();
+            this.txtClaimAmountResult = new OpusTextBox();
+            this.txtClaimAmount = new OpusTextBox();
+            this.label4 = new OpusLabel();
+            this.chkFKResponse = new OpusCheckBox();
+            this.label3 = new OpusLabel();
+            this.label1 = new OpusLabel();
             this.grpFKFileStatus = new System.Windows.Forms.GroupBox();
             this.pictureBoxFKFilesStatusLock = new System.Windows.Forms.PictureBox();
-            this.btnFKFileStatusInfo = new OPUS.UI.General.OpusButton();
+            this.btnFKFileStatusInfo = new OpusButton();
             this.lblFileStatusInformation = new System.Windows.Forms.Label();
-            this.grbLatereason = new OPUS.UI.General.OpusGroupBox();
-            this.btnAttachment = new OPUS.UI.General.OpusButton();
-            this.cmdGetMessage = new OPUS.UI.General.OpusButton();
-            this.cmdSuperValidateTVR = new OPUS.UI.General.OpusButton();
-            this.btnSubmitClaim = new OPUS.UI.General.OpusButton();
-            this.btnValidateRequest = new OPUS.UI.General.OpusButton();
-            this.cmdSubmitPreassessment = new OPUS.UI.General.OpusButton();
-            this.cmdValidatePreassessment = new OPUS.UI.General.OpusButton();
+            this.grbLatereason = new OpusGroupBox();
+            this.btnAttachment = new OpusButton();
+            this.cmdGetMessage = new OpusButton();
+            this.cmdSuperValidateTVR = new OpusButton();
+            this.btnSubmitClaim = new OpusButton();
+            this.btnValidateRequest = new OpusButton();
+            this.cmdSubmitPreassessment = new OpusButton();
+            this.cmdValidatePreassessment = new OpusButton();
             this.gbSTB = new System.Windows.Forms.GroupBox();
             this.lblSTBPatientAmount = new System.Windows.Forms.Label();
             this.lblSTBPatient = new System.Windows.Forms.Label();
             this.lblSTBMaxAmount = new System.Windows.Forms.Label();
             this.lblSTBMax = new System.Windows.Forms.Label();
-            this.cboSTBPatientGroup = new OPUS.UI.General.OpusComboBox();
-            this.lblSTBUsed = new OPUS.UI.General.OpusLabel();
+            this.cboSTBPatientGroup = new OpusComboBox();
+            this.lblSTBUsed = new OpusLabel();
             this.lblSTBPatientGroup = new System.Windows.Forms.Label();
             this.txtSTBAmount = new System.Windows.Forms.TextBox();
             this.lblSTBAmount = new System.Windows.Forms.Label();
             this.cbUseSTB = new System.Windows.Forms.CheckBox();
-            this.gbReason = new OPUS.UI.General.OpusGroupBox();
-            this.txtPreAssessmentReason = new OPUS.UI.General.OpusTextBox();
-            this.grpLocation = new OPUS.UI.General.OpusGroupBox();
-            this.cboTreatmentLocation = new OPUS.UI.General.OpusComboBox();
-            this.grpProviderRole = new OPUS.UI.General.OpusGroupBox();
-            this.cboProviderRole = new OPUS.UI.General.OpusComboBox();
-            this.btnShowProviderSSN = new OPUS.UI.General.OpusButton();
+            this.gbReason = new OpusGroupBox();
+            this.txtPreAssessmentReason = new OpusTextBox();
+            this.grpLocation = new OpusGroupBox();
+            this.cboTreatmentLocation = new OpusComboBox();
+            this.grpProviderRole = new OpusGroupBox();
+            this.cboProviderRole = new OpusComboBox();
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).BeginInit();
             this.grpPatient.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.picPatWarning)).BeginInit();
@@ -143,7 +219,7 @@ namespace OPUS.UI.Dental
             this.picPatWarning.TabIndex = 7;
             this.picPatWarning.TabStop = false;
             this.toolTip.SetToolTip(this.picPatWarning, "Vid inrapportering kommer ärendet handläggas manuellt för att fastställa om patie" +
-        "nten har rätt till statligt tandvårdsstöd.");
+                    "nten har rätt till statligt tandvårdsstöd.");
             this.picPatWarning.Visible = false;
             // 
             // lblCity
@@ -211,7 +287,7 @@ namespace OPUS.UI.Dental
             // 
             // btnEditNotes
             // 
-            this.btnEditNotes.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+            this.btnEditNotes.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Left)));
             this.btnEditNotes.DockingControl = null;
             this.btnEditNotes.Enabled = false;
             this.btnEditNotes.Location = new System.Drawing.Point(164, 100);
@@ -225,7 +301,7 @@ namespace OPUS.UI.Dental
             // txtNotes
             // 
             this.errorProvider.SetAllowEmpty(this.txtNotes, true);
-            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.Text);
             this.txtNotes.Location = new System.Drawing.Point(6, 23);
             this.errorProvider.SetMaxSize(this.txtNotes, 0);
             this.errorProvider.SetMinSize(this.txtNotes, 0);
@@ -234,6 +310,7 @@ namespace OPUS.UI.Dental
             this.txtNotes.ScrollBars = System.Windows.Forms.ScrollBars.Vertical;
             this.txtNotes.Size = new System.Drawing.Size(207, 76);
             this.txtNotes.TabIndex = 16;
+            this.txtNotes.TextChanged += new System.EventHandler(this.txtNotes_TextChanged);
             // 
             // lblNotes
             // 
@@ -249,7 +326,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtLateSendingReason, true);
             this.txtLateSendingReason.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtLateSendingReason, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtLateSendingReason, OPUS.UI.General.FieldType.Text);
             this.txtLateSendingReason.Location = new System.Drawing.Point(7, 23);
             this.errorProvider.SetMaxSize(this.txtLateSendingReason, 0);
             this.errorProvider.SetMinSize(this.txtLateSendingReason, 0);
@@ -259,6 +336,7 @@ namespace OPUS.UI.Dental
             this.txtLateSendingReason.Size = new System.Drawing.Size(271, 75);
             this.txtLateSendingReason.TabIndex = 16;
             this.txtLateSendingReason.Visible = false;
+            this.txtLateSendingReason.TextChanged += new System.EventHandler(this.txtLateReason_TextChanged);
             // 
             // lblLateSendingReason
             // 
@@ -299,7 +377,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.ttxtFKHighCostAmount, true);
             this.ttxtFKHighCostAmount.BackColor = System.Drawing.SystemColors.Control;
-            this.errorProvider.SetFieldType(this.ttxtFKHighCostAmount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.ttxtFKHighCostAmount, OPUS.UI.General.FieldType.Text);
             this.ttxtFKHighCostAmount.Location = new System.Drawing.Point(106, 81);
             this.errorProvider.SetMaxSize(this.ttxtFKHighCostAmount, 0);
             this.errorProvider.SetMinSize(this.ttxtFKHighCostAmount, 0);
@@ -322,7 +400,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtOpusHighCostAmount, true);
             this.txtOpusHighCostAmount.BackColor = System.Drawing.SystemColors.Control;
-            this.errorProvider.SetFieldType(this.txtOpusHighCostAmount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtOpusHighCostAmount, OPUS.UI.General.FieldType.Text);
             this.txtOpusHighCostAmount.Location = new System.Drawing.Point(7, 81);
             this.errorProvider.SetMaxSize(this.txtOpusHighCostAmount, 0);
             this.errorProvider.SetMinSize(this.txtOpusHighCostAmount, 0);
@@ -366,14 +444,14 @@ namespace OPUS.UI.Dental
             this.picATBWarning.TabIndex = 7;
             this.picATBWarning.TabStop = false;
             this.toolTip.SetToolTip(this.picATBWarning, "Vid inrapportering kommer ärendet handläggas manuellt för att fastställa om patie" +
-        "nten har rätt till statligt tandvårdsstöd.");
+                    "nten har rätt till statligt tandvårdsstöd.");
             this.picATBWarning.Visible = false;
             // 
             // txtTeethCount
             // 
             this.errorProvider.SetAllowEmpty(this.txtTeethCount, true);
             this.txtTeethCount.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtTeethCount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtTeethCount, OPUS.UI.General.FieldType.Text);
             this.txtTeethCount.Location = new System.Drawing.Point(140, 55);
             this.txtTeethCount.MaxLength = 2;
             this.errorProvider.SetMaxSize(this.txtTeethCount, 0);
@@ -411,7 +489,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtUntreatedTeethCount, true);
             this.txtUntreatedTeethCount.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtUntreatedTeethCount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtUntreatedTeethCount, OPUS.UI.General.FieldType.Text);
             this.txtUntreatedTeethCount.Location = new System.Drawing.Point(140, 78);
             this.txtUntreatedTeethCount.MaxLength = 2;
             this.errorProvider.SetMaxSize(this.txtUntreatedTeethCount, 0);
@@ -453,12 +531,12 @@ namespace OPUS.UI.Dental
             // 
             // dtpPlannedTreatmentDate
             // 
-            this.dtpPlannedTreatmentDate.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right)));
+            this.dtpPlannedTreatmentDate.Anchor = ((AnchorStyles)((AnchorStyles.Top | AnchorStyles.Right)));
             this.dtpPlannedTreatmentDate.CalendarDimensions = new System.Drawing.Size(3, 2);
             this.dtpPlannedTreatmentDate.Checked = false;
             this.dtpPlannedTreatmentDate.Location = new System.Drawing.Point(902, 101);
-            this.dtpPlannedTreatmentDate.MaxDate = new System.DateTime(2100, 1, 1, 0, 0, 0, 0);
-            this.dtpPlannedTreatmentDate.MinDate = new System.DateTime(1900, 1, 1, 0, 0, 0, 0);
+            this.dtpPlannedTreatmentDate.MaxDate = new global::System.DateTime(2100, 1, 1, 0, 0, 0, 0);
+            this.dtpPlannedTreatmentDate.MinDate = new global::System.DateTime(1900, 1, 1, 0, 0, 0, 0);
             this.dtpPlannedTreatmentDate.Name = "dtpPlannedTreatmentDate";
             this.dtpPlannedTreatmentDate.Size = new System.Drawing.Size(100, 20);
             this.dtpPlannedTreatmentDate.TabIndex = 10;
@@ -479,12 +557,11 @@ namespace OPUS.UI.Dental
             // 
             this.lblProviderSocialInsuranceNo.BorderColor = System.Drawing.Color.Black;
             this.lblProviderSocialInsuranceNo.BorderWidth = 1;
-            this.lblProviderSocialInsuranceNo.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.lblProviderSocialInsuranceNo.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.lblProviderSocialInsuranceNo.Location = new System.Drawing.Point(4, 222);
             this.lblProviderSocialInsuranceNo.Name = "lblProviderSocialInsuranceNo";
             this.lblProviderSocialInsuranceNo.Size = new System.Drawing.Size(734, 18);
             this.lblProviderSocialInsuranceNo.TabIndex = 0;
-            this.lblProviderSocialInsuranceNo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft;
             // 
             // chkValidated
             // 
@@ -501,9 +578,9 @@ namespace OPUS.UI.Dental
             // 
             this.gridTVRRows.AllowUserToAddRows = false;
             this.gridTVRRows.AllowUserToDeleteRows = false;
-            this.gridTVRRows.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
-            | System.Windows.Forms.AnchorStyles.Left) 
-            | System.Windows.Forms.AnchorStyles.Right)));
+            this.gridTVRRows.Anchor = ((AnchorStyles)((((AnchorStyles.Top | AnchorStyles.Bottom) 
+                        | AnchorStyles.Left) 
+                        | AnchorStyles.Right)));
             this.gridTVRRows.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize;
             this.gridTVRRows.Location = new System.Drawing.Point(3, 290);
             this.gridTVRRows.MultiSelect = false;
@@ -519,10 +596,10 @@ namespace OPUS.UI.Dental
             // 
             // btnClose
             // 
-            this.btnClose.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.btnClose.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.btnClose.BackColor = System.Drawing.Color.Transparent;
             this.btnClose.DockingControl = null;
-            this.btnClose.Location = new System.Drawing.Point(927, (575));
+            this.btnClose.Location = new System.Drawing.Point(927, 575);
             this.btnClose.Name = "btnClose";
             this.btnClose.Size = new System.Drawing.Size(75, 23);
             this.btnClose.TabIndex = 3;
@@ -556,7 +633,7 @@ namespace OPUS.UI.Dental
             // 
             // btnAction
             // 
-            this.btnAction.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.btnAction.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.btnAction.BackColor = System.Drawing.Color.Transparent;
             this.btnAction.DockingControl = null;
             this.btnAction.Location = new System.Drawing.Point(134, 64);
@@ -580,10 +657,10 @@ namespace OPUS.UI.Dental
             // 
             // cmdSave
             // 
-            this.cmdSave.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+            this.cmdSave.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Left)));
             this.cmdSave.BackColor = System.Drawing.Color.Transparent;
             this.cmdSave.DockingControl = null;
-            this.cmdSave.Location = new System.Drawing.Point(3, (575));
+            this.cmdSave.Location = new System.Drawing.Point(3, 575);
             this.cmdSave.Name = "cmdSave";
             this.cmdSave.Size = new System.Drawing.Size(99, 23);
             this.cmdSave.TabIndex = 12;
@@ -593,10 +670,10 @@ namespace OPUS.UI.Dental
             // 
             // cmdSavePreassessment
             // 
-            this.cmdSavePreassessment.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+            this.cmdSavePreassessment.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Left)));
             this.cmdSavePreassessment.BackColor = System.Drawing.Color.Transparent;
             this.cmdSavePreassessment.DockingControl = null;
-            this.cmdSavePreassessment.Location = new System.Drawing.Point(2, (575));
+            this.cmdSavePreassessment.Location = new System.Drawing.Point(2, 575);
             this.cmdSavePreassessment.Name = "cmdSavePreassessment";
             this.cmdSavePreassessment.Size = new System.Drawing.Size(131, 23);
             this.cmdSavePreassessment.TabIndex = 14;
@@ -608,9 +685,9 @@ namespace OPUS.UI.Dental
             // txtPreassessmentResponse
             // 
             this.errorProvider.SetAllowEmpty(this.txtPreassessmentResponse, true);
-            this.txtPreassessmentResponse.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
-            this.errorProvider.SetFieldType(this.txtPreassessmentResponse, OPUS.UI.General.FieldType.String);
-            this.txtPreassessmentResponse.Location = new System.Drawing.Point(273, (546));
+            this.txtPreassessmentResponse.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
+            this.errorProvider.SetFieldType(this.txtPreassessmentResponse, OPUS.UI.General.FieldType.Text);
+            this.txtPreassessmentResponse.Location = new System.Drawing.Point(273, 546);
             this.errorProvider.SetMaxSize(this.txtPreassessmentResponse, 0);
             this.errorProvider.SetMinSize(this.txtPreassessmentResponse, 0);
             this.txtPreassessmentResponse.Name = "txtPreassessmentResponse";
@@ -622,12 +699,12 @@ namespace OPUS.UI.Dental
             // 
             // panel1
             // 
-            this.panel1.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+            this.panel1.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Left)));
             this.panel1.BackColor = System.Drawing.Color.Transparent;
             this.panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.panel1.Controls.Add(this.txtRefPriceInClaim);
             this.panel1.Controls.Add(this.lblRefPriceAmount);
-            this.panel1.Location = new System.Drawing.Point(3, (541));
+            this.panel1.Location = new System.Drawing.Point(3, 541);
             this.panel1.Name = "panel1";
             this.panel1.Size = new System.Drawing.Size(226, 28);
             this.panel1.TabIndex = 23;
@@ -635,7 +712,7 @@ namespace OPUS.UI.Dental
             // txtRefPriceInClaim
             // 
             this.errorProvider.SetAllowEmpty(this.txtRefPriceInClaim, true);
-            this.errorProvider.SetFieldType(this.txtRefPriceInClaim, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtRefPriceInClaim, OPUS.UI.General.FieldType.Text);
             this.txtRefPriceInClaim.Location = new System.Drawing.Point(154, 3);
             this.errorProvider.SetMaxSize(this.txtRefPriceInClaim, 0);
             this.errorProvider.SetMinSize(this.txtRefPriceInClaim, 0);
@@ -675,7 +752,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtFKResponseMessage, true);
             this.txtFKResponseMessage.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtFKResponseMessage, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtFKResponseMessage, OPUS.UI.General.FieldType.Text);
             this.txtFKResponseMessage.Location = new System.Drawing.Point(9, 35);
             this.errorProvider.SetMaxSize(this.txtFKResponseMessage, 0);
             this.errorProvider.SetMinSize(this.txtFKResponseMessage, 0);
@@ -689,7 +766,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimID, true);
             this.txtClaimID.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimID, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtClaimID, OPUS.UI.General.FieldType.Text);
             this.txtClaimID.Location = new System.Drawing.Point(310, 16);
             this.errorProvider.SetMaxSize(this.txtClaimID, 0);
             this.errorProvider.SetMinSize(this.txtClaimID, 0);
@@ -701,7 +778,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimAmountResult, true);
             this.txtClaimAmountResult.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimAmountResult, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtClaimAmountResult, OPUS.UI.General.FieldType.Text);
             this.txtClaimAmountResult.Location = new System.Drawing.Point(310, 62);
             this.errorProvider.SetMaxSize(this.txtClaimAmountResult, 0);
             this.errorProvider.SetMinSize(this.txtClaimAmountResult, 0);
@@ -713,7 +790,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimAmount, true);
             this.txtClaimAmount.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimAmount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtClaimAmount, OPUS.UI.General.FieldType.Text);
             this.txtClaimAmount.Location = new System.Drawing.Point(310, 39);
             this.errorProvider.SetMaxSize(this.txtClaimAmount, 0);
             this.errorProvider.SetMinSize(this.txtClaimAmount, 0);
@@ -771,30 +848,30 @@ namespace OPUS.UI.Dental
             this.grpFKFileStatus.Controls.Add(this.pictureBoxFKFilesStatusLock);
             this.grpFKFileStatus.Controls.Add(this.btnFKFileStatusInfo);
             this.grpFKFileStatus.Controls.Add(this.lblFileStatusInformation);
-            this.grpFKFileStatus.Location = new System.Drawing.Point(588,2);
+            this.grpFKFileStatus.Location = new System.Drawing.Point(588, 2);
             this.grpFKFileStatus.Name = "grpFKFileStatus";
-            this.grpFKFileStatus.Size = new System.Drawing.Size(397,90);
+            this.grpFKFileStatus.Size = new System.Drawing.Size(397, 90);
             this.grpFKFileStatus.TabIndex = 34;
             this.grpFKFileStatus.TabStop = false;
             this.grpFKFileStatus.Text = "FK Filstatus";
             // 
             // pictureBoxFKFilesStatusLock
             // 
-            this.pictureBoxFKFilesStatusLock.Location = new System.Drawing.Point(11,17);
+            this.pictureBoxFKFilesStatusLock.Location = new System.Drawing.Point(11, 17);
             this.pictureBoxFKFilesStatusLock.Name = "pictureBoxFKFilesStatusLock";
-            this.pictureBoxFKFilesStatusLock.Size = new System.Drawing.Size(32,32);
+            this.pictureBoxFKFilesStatusLock.Size = new System.Drawing.Size(32, 32);
             this.pictureBoxFKFilesStatusLock.TabIndex = 3;
             this.pictureBoxFKFilesStatusLock.TabStop = false;
             // 
             // btnFKFileStatusInfo
             // 
             this.btnFKFileStatusInfo.DockingControl = null;
-            this.btnFKFileStatusInfo.Font = new System.Drawing.Font("Microsoft Sans Serif",18F,System.Drawing.FontStyle.Regular,System.Drawing.GraphicsUnit.Point,0);
+            this.btnFKFileStatusInfo.Font = new System.Drawing.Font("Microsoft Sans Serif", 18F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.btnFKFileStatusInfo.ImageAlign = System.Drawing.ContentAlignment.TopLeft;
-            this.btnFKFileStatusInfo.Location = new System.Drawing.Point(11,51);
+            this.btnFKFileStatusInfo.Location = new System.Drawing.Point(11, 51);
             this.btnFKFileStatusInfo.Margin = new System.Windows.Forms.Padding(0);
             this.btnFKFileStatusInfo.Name = "btnFKFileStatusInfo";
-            this.btnFKFileStatusInfo.Size = new System.Drawing.Size(32,32);
+            this.btnFKFileStatusInfo.Size = new System.Drawing.Size(32, 32);
             this.btnFKFileStatusInfo.TabIndex = 2;
             this.btnFKFileStatusInfo.TabStop = false;
             this.btnFKFileStatusInfo.UseVisualStyleBackColor = true;
@@ -803,9 +880,9 @@ namespace OPUS.UI.Dental
             // lblFileStatusInformation
             // 
             this.lblFileStatusInformation.BackColor = System.Drawing.Color.Transparent;
-            this.lblFileStatusInformation.Location = new System.Drawing.Point(51,16);
+            this.lblFileStatusInformation.Location = new System.Drawing.Point(51, 16);
             this.lblFileStatusInformation.Name = "lblFileStatusInformation";
-            this.lblFileStatusInformation.Size = new System.Drawing.Size(279,67);
+            this.lblFileStatusInformation.Size = new System.Drawing.Size(279, 67);
             this.lblFileStatusInformation.TabIndex = 0;
             this.lblFileStatusInformation.Text = "Status: Låst. Antal skickade filer {0}.  Datum: {1}";
             // 
@@ -822,10 +899,10 @@ namespace OPUS.UI.Dental
             // 
             // btnAttachment
             // 
-            this.btnAttachment.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.btnAttachment.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.btnAttachment.BackColor = System.Drawing.Color.Transparent;
             this.btnAttachment.DockingControl = null;
-            this.btnAttachment.Location = new System.Drawing.Point(837, (575));
+            this.btnAttachment.Location = new System.Drawing.Point(837, 575);
             this.btnAttachment.Name = "btnAttachment";
             this.btnAttachment.Size = new System.Drawing.Size(84, 23);
             this.btnAttachment.TabIndex = 27;
@@ -838,7 +915,7 @@ namespace OPUS.UI.Dental
             // 
             this.cmdGetMessage.BackColor = System.Drawing.Color.Transparent;
             this.cmdGetMessage.DockingControl = null;
-            this.cmdGetMessage.Location = new System.Drawing.Point(449, (575));
+            this.cmdGetMessage.Location = new System.Drawing.Point(449, 575);
             this.cmdGetMessage.Name = "cmdGetMessage";
             this.cmdGetMessage.Size = new System.Drawing.Size(164, 23);
             this.cmdGetMessage.TabIndex = 33;
@@ -849,10 +926,10 @@ namespace OPUS.UI.Dental
             // 
             // cmdSuperValidateTVR
             // 
-            this.cmdSuperValidateTVR.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.cmdSuperValidateTVR.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.cmdSuperValidateTVR.BackColor = System.Drawing.Color.Transparent;
             this.cmdSuperValidateTVR.DockingControl = null;
-            this.cmdSuperValidateTVR.Location = new System.Drawing.Point(448, (575));
+            this.cmdSuperValidateTVR.Location = new System.Drawing.Point(448, 575);
             this.cmdSuperValidateTVR.Name = "cmdSuperValidateTVR";
             this.cmdSuperValidateTVR.Size = new System.Drawing.Size(164, 23);
             this.cmdSuperValidateTVR.TabIndex = 32;
@@ -862,10 +939,10 @@ namespace OPUS.UI.Dental
             // 
             // btnSubmitClaim
             // 
-            this.btnSubmitClaim.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.btnSubmitClaim.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.btnSubmitClaim.BackColor = System.Drawing.Color.Transparent;
             this.btnSubmitClaim.DockingControl = null;
-            this.btnSubmitClaim.Location = new System.Drawing.Point(748, (575));
+            this.btnSubmitClaim.Location = new System.Drawing.Point(748, 575);
             this.btnSubmitClaim.Name = "btnSubmitClaim";
             this.btnSubmitClaim.Size = new System.Drawing.Size(82, 23);
             this.btnSubmitClaim.TabIndex = 29;
@@ -875,10 +952,10 @@ namespace OPUS.UI.Dental
             // 
             // btnValidateRequest
             // 
-            this.btnValidateRequest.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.btnValidateRequest.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.btnValidateRequest.BackColor = System.Drawing.Color.Transparent;
             this.btnValidateRequest.DockingControl = null;
-            this.btnValidateRequest.Location = new System.Drawing.Point(655, (575));
+            this.btnValidateRequest.Location = new System.Drawing.Point(655, 575);
             this.btnValidateRequest.Name = "btnValidateRequest";
             this.btnValidateRequest.Size = new System.Drawing.Size(85, 23);
             this.btnValidateRequest.TabIndex = 28;
@@ -888,10 +965,10 @@ namespace OPUS.UI.Dental
             // 
             // cmdSubmitPreassessment
             // 
-            this.cmdSubmitPreassessment.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+            this.cmdSubmitPreassessment.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Left)));
             this.cmdSubmitPreassessment.BackColor = System.Drawing.Color.Transparent;
             this.cmdSubmitPreassessment.DockingControl = null;
-            this.cmdSubmitPreassessment.Location = new System.Drawing.Point(709, (575));
+            this.cmdSubmitPreassessment.Location = new System.Drawing.Point(709, 575);
             this.cmdSubmitPreassessment.Name = "cmdSubmitPreassessment";
             this.cmdSubmitPreassessment.Size = new System.Drawing.Size(86, 23);
             this.cmdSubmitPreassessment.TabIndex = 30;
@@ -902,10 +979,10 @@ namespace OPUS.UI.Dental
             // 
             // cmdValidatePreassessment
             // 
-            this.cmdValidatePreassessment.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
+            this.cmdValidatePreassessment.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
             this.cmdValidatePreassessment.BackColor = System.Drawing.Color.Transparent;
             this.cmdValidatePreassessment.DockingControl = null;
-            this.cmdValidatePreassessment.Location = new System.Drawing.Point(654, (575));
+            this.cmdValidatePreassessment.Location = new System.Drawing.Point(654, 575);
             this.cmdValidatePreassessment.Name = "cmdValidatePreassessment";
             this.cmdValidatePreassessment.Size = new System.Drawing.Size(87, 23);
             this.cmdValidatePreassessment.TabIndex = 31;
@@ -975,7 +1052,7 @@ namespace OPUS.UI.Dental
             // 
             this.errorProvider.SetAllowEmpty(this.cboSTBPatientGroup, true);
             this.cboSTBPatientGroup.DisplayMember = "Text";
-            this.errorProvider.SetFieldType(this.cboSTBPatientGroup, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.cboSTBPatientGroup, OPUS.UI.General.FieldType.Text);
             this.cboSTBPatientGroup.FormattingEnabled = true;
             this.cboSTBPatientGroup.IntegralHeight = false;
             this.cboSTBPatientGroup.Location = new System.Drawing.Point(103, 65);
@@ -1008,7 +1085,7 @@ namespace OPUS.UI.Dental
             // txtSTBAmount
             // 
             this.errorProvider.SetAllowEmpty(this.txtSTBAmount, true);
-            this.errorProvider.SetFieldType(this.txtSTBAmount, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtSTBAmount, OPUS.UI.General.FieldType.Text);
             this.txtSTBAmount.Location = new System.Drawing.Point(52, 29);
             this.errorProvider.SetMaxSize(this.txtSTBAmount, 0);
             this.errorProvider.SetMinSize(this.txtSTBAmount, 0);
@@ -1052,7 +1129,7 @@ namespace OPUS.UI.Dental
             // txtPreAssessmentReason
             // 
             this.errorProvider.SetAllowEmpty(this.txtPreAssessmentReason, true);
-            this.errorProvider.SetFieldType(this.txtPreAssessmentReason, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.txtPreAssessmentReason, OPUS.UI.General.FieldType.Text);
             this.txtPreAssessmentReason.Location = new System.Drawing.Point(6, 19);
             this.errorProvider.SetMaxSize(this.txtPreAssessmentReason, 0);
             this.errorProvider.SetMinSize(this.txtPreAssessmentReason, 0);
@@ -1075,7 +1152,7 @@ namespace OPUS.UI.Dental
             // cboTreatmentLocation
             // 
             this.errorProvider.SetAllowEmpty(this.cboTreatmentLocation, true);
-            this.errorProvider.SetFieldType(this.cboTreatmentLocation, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.cboTreatmentLocation, OPUS.UI.General.FieldType.Text);
             this.cboTreatmentLocation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.cboTreatmentLocation.FormattingEnabled = true;
             this.cboTreatmentLocation.IntegralHeight = false;
@@ -1099,7 +1176,7 @@ namespace OPUS.UI.Dental
             // cboProviderRole
             // 
             this.errorProvider.SetAllowEmpty(this.cboProviderRole, true);
-            this.errorProvider.SetFieldType(this.cboProviderRole, OPUS.UI.General.FieldType.String);
+            this.errorProvider.SetFieldType(this.cboProviderRole, OPUS.UI.General.FieldType.Text);
             this.cboProviderRole.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.cboProviderRole.FormattingEnabled = true;
             this.cboProviderRole.IntegralHeight = false;
@@ -1110,26 +1187,11 @@ namespace OPUS.UI.Dental
             this.cboProviderRole.Size = new System.Drawing.Size(209, 21);
             this.cboProviderRole.TabIndex = 0;
             // 
-            // btnShowProviderSSN
-            // 
-            this.btnShowProviderSSN.DockingControl = null;
-            this.btnShowProviderSSN.Location = new System.Drawing.Point(6, 221);
-            this.btnShowProviderSSN.Name = "btnShowProviderSSN";
-            this.btnShowProviderSSN.Size = new System.Drawing.Size(310, 23);
-            this.btnShowProviderSSN.TabIndex = 38;
-            this.btnShowProviderSSN.Text = "Klicka här för att visa behandlarens personnummer";
-            this.btnShowProviderSSN.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
-            this.btnShowProviderSSN.UseVisualStyleBackColor = true;
-            this.btnShowProviderSSN.Visible = false;
-            this.btnShowProviderSSN.Click += new System.EventHandler(this.btnShowProviderSSN_Click);
-            this.btnShowProviderSSN.BackColor = System.Drawing.Color.Transparent;
-            // 
             // frmTVR2008
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.ClientSize = new System.Drawing.Size(1008, (604));
-            this.Controls.Add(this.btnShowProviderSSN);
+            this.ClientSize = new System.Drawing.Size(1008, 604);
             this.Controls.Add(this.grpProviderRole);
             this.Controls.Add(this.grpLocation);
             this.Controls.Add(this.grpFKFileStatus);
@@ -1192,6 +1254,5 @@ namespace OPUS.UI.Dental
             this.ResumeLayout(false);
             this.PerformLayout();
         }
-        #endregion
     }
 }
