@@ -1,20 +1,26 @@
-using OPUS.BusinessLogic.DA.ADO;
-using OPUS.BusinessLogic.Helpers;
-using OPUS.Main;
+using System;
+using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.Interfaces
 {
     /// <summary>
-    /// Export providers run inside the IDaoBase transaction lifecycle: BeginTransaction must be
-    /// called before any write so the datasets exist.
+    /// Internal, so it can be used only inside this assembly.
     /// </summary>
-    internal interface IEconomyExport : IDaoBase
+    interface IEconomyExport
     {
-        int ExpectedNumberOfStepsDuringExport { get; }
         int WriteEcoExportLine(bool isExternal = false);
-        void OrganiseAndWriteEcoExportItemLines(int ecoExportID, Entities.ExportEconomyAccounts ecoAccountsInfo);
-        dsEcoExport.EcoExportItemRow WriteEcoExportItemLine(int ecoExportID, EconomiAccountInternNo economiAccountInternNo, double amount, string comment);
-        bool PerformExport(int ecoExportID, Entities.ExportEconomyAccounts ecoAccountsInfo);
-        int GetNextEcoExportNumber();
+        void OrganiseAndWriteEcoExportItemLines(int ecoExportID, ExportEconomyAccounts ecoAccountsInfo);
+        bool PerformExport(int ecoExportID, ExportEconomyAccounts ecoAccountsInfo);
+        /// <summary>
+        /// Overload adding an optional reference date, with exportNumber defaulting to null.
+        /// </summary>
+        bool PerformExport(int ecoExportID, ExportEconomyAccounts ecoAccountsInfo, DateTime? refDate, string exportNumber = null);
+        int ExpectedNumberOfStepsDuringExport {get;}
+        /// <summary>
+        /// Begin is meant to be followed by exactly one commit or one rollback.
+        /// </summary>
+        void BeginTransaction();
+        void CommitTranscation();
+        void RollbackTransaction();
     }
 }
