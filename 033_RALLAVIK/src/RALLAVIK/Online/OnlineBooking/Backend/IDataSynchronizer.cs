@@ -1,19 +1,28 @@
-using System;
 using Rallavik.Online.OnlineBooking.Model;
+using System;
 
-namespace Rallavik.Online.OnlineBooking.Backend
-{
-    public interface IDataSynchronizer
-    {
-        /// <param name="forceSyncOnlineDatabase">Whether or not to force an update to the online Database</param>
-        bool Sync(bool forceSyncOnlineDatabase = false);
-        bool CheckRallavikVersion(Version minVersion);
-        bool ScheduleSync { get; set; }
-        bool ForceResync { get; set; }
+namespace Rallavik.Online.OnlineBooking.Backend {
+    /// <summary>
+    /// Contract for copying clinic data to the online booking database.
+    /// </summary>
+    public interface IDataSynchronizer {
         bool ForceOnlineUpdateOnNextSync { get; set; }
+        bool ForceResync { get; set; }
         uint MonthsToSync { get; set; }
-        void SyncFromTimeSlot(TimeSlot timeSlot);
-        void ClearTimeSlotCache();
+        bool ScheduleSync { get; set; }
+
+        [Obsolete("Does not seem to be referenced. Crosscheck with earlier version to see if it can be safely removed.")]
         void ClearDatabaseCache();
+        [Obsolete("Does not seem to be referenced. Crosscheck with earlier version to see if it can be safely removed.")]
+        void ClearTimeSlotCache();
+        /// <summary>
+        /// Returns whether the sync ran; passing true pushes the online database even without
+        /// scheduled changes.
+        /// </summary>
+        bool Sync(bool forceSyncOnlineDatabase = false);
+        /// <summary>
+        /// Syncs the data affected by a single time slot.
+        /// </summary>
+        void SyncFromTimeSlot(TimeSlot timeSlot);
     }
 }
