@@ -1,7 +1,3 @@
-// Moved here unchanged from Dental.4.cs: the members that pass or call Försäkringskassan "Tanden" web-service
-// types (the generated proxy classes of OPUS.DataAccess.Dental.TandenV2..V8 and the FK schema types are not in the
-// first commit), and the members that call 022 TandenFacade/TandenFetcher/SjukraFacade members which stand only in
-// 022 pieces left out for those types (or, a few, nowhere); left out of the build until those stand.
 using System;
 using System.Data;
 using System.Xml.Serialization;

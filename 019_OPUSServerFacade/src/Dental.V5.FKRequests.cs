@@ -1,4 +1,4 @@
-// Försäkringskassan "Tanden" members of Dental, moved unchanged out of Dental.5.cs.
+// Försäkringskassan "Tanden" members of Dental.
 using System;
 using System.Data;
 using System.Collections.Generic;

@@ -1,5 +1,4 @@
-// Main's patient export/import members, moved here unchanged from Main.cs while 070 DBManager's
-// getExportData/ImportData waited for the export's typed DataSet DSData; they build again as this piece of Main.
+// Main's patient export/import members (over 070 DBManager's getExportData/ImportData).
 using System;
 using System.Collections.Generic;
 using System.Data;

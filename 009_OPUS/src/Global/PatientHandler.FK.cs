@@ -1,6 +1,5 @@
-// The Försäkringskassan patient cache of PatientHandler, moved unchanged out of the left-out competing copy
-// PatientHandler.cs (s6): it builds now that OPUS.Data.Dental.SeFKPatient is written in 022; the rest of that
-// copy (the background check against FK) still waits there.
+// The Försäkringskassan patient cache of PatientHandler (over 022's OPUS.Data.Dental.SeFKPatient); the background
+// check against FK stands only in the left-out competing copy PatientHandler.cs.
 using System.Data;
 
 using FKT = OPUS.Data.Dental;

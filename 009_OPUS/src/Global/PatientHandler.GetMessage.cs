@@ -1,6 +1,6 @@
 // PatientHandler's fetch of FK's answer to a request sent in the background (GetMessageFromFKAsync, which 007's
-// JOURNAL1.RollBackTVR starts after sending a claim reversal), moved unchanged out of the left-out competing copy
-// PatientHandler.cs; the patient check's answer is the DataSet the TandenCheckPatient_Vn calls return.
+// JOURNAL1.RollBackTVR starts after sending a claim reversal); the patient check's answer is the DataSet the
+// TandenCheckPatient_Vn calls return.
 using System;
 using System.ComponentModel;
 using System.Data;

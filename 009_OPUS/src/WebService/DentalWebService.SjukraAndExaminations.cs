@@ -1,7 +1,3 @@
-// Moved here unchanged from DentalWebService.6.cs: the members that pass Försäkringskassan "Tanden" web-service types (the
-// generated proxy classes of OPUS.DataAccess.Dental.TandenV2..V8 and the FK schema types are not in the first
-// commit), or call Dental facade members that do so or wait for them (019 Dental.N.Tanden.cs pieces); left out
-// of the build until those types stand.
 using System;
 using System.Data;
 using System.Collections.Generic;

@@ -1,6 +1,3 @@
-// Moved here unchanged from DentalWebService.5.cs: the members that pass FK Tanden V3 web-service types (their
-// generated proxy classes are not in the first commit), or call Dental facade members that do so (019 Dental.3.Tanden.cs);
-// left out of the build until those types stand.
 using System;
 using System.Collections.Generic;
 using System.Linq;

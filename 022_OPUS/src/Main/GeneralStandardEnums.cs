@@ -104,19 +104,19 @@ namespace OPUS.Main
         SendAttachmentResponse = 8,
         PreAssessmentSTB = 9,
         ReverseClaim2 = 10,
-        // The names 022's TandenGetMessage_V5 (Rallavik TandenFacade_V4.cs) stores the answer kinds under; the
+        // The names 022's TandenGetMessage_V5 (TandenFacade.V5.ConnectivityAndContracts.cs) stores the answer kinds under; the
         // readers (GetSubmitClaimResponse_V4, GetAttachmentResponse_V4 ...) read the same answers under these
         SubmitClaim = Claim,
         PreAssesmentClaim = PreAssessment,
         SubscriptionDentalCare = Subscription,
         PaymentSpecification = Payment,
-        // The names 022's first-generation GetMessage (TandenFacade.32.cs) stores the answer kinds under
+        // The names 022's first-generation GetMessage (TandenFacade.FirstGeneration.ContractsAndGetMessage.cs) stores the answer kinds under
         PaymetSpecification = Payment,
         ErrorMessage = Error,
         ReverseClaimOrTransferClaim = ReverseClaim2,
         SendAttachment = SendAttachmentResponse,
         PreAssessmentSTBP = PreAssessmentSTB,
-        // The same kinds under the names 022's TandenGetMessage_V3 (TandenFacade.29.GetMessage.cs) stores them with
+        // The same kinds under the names 022's TandenGetMessage_V3 (TandenFacade.V3.GetMessage.cs) stores them with
         PreAssessmentClaim = PreAssessment,
         SubscriptionCareNotificationResponse = Subscription,
         ErrorResponse = Error,
@@ -176,7 +176,7 @@ namespace OPUS.Main
         Makulated = ManualHandling,
         Published = PartiallyApproved,
         NoStatusFound = PartOfSubscription,
-        // The names 022's GetFKResponseResultType_V8 (TandenFacade.8.cs) gives the statuses "3", "S" and "L",
+        // The names 022's GetFKResponseResultType_V8 (TandenFacade.V8.ConnectivityAndGetMessage.cs) gives the statuses "3", "S" and "L",
         // with the numbers its siblings _V6/_V7 store for them
         PartOk = 3,
         PreAssessmentDenied = PartOfSubscription,
@@ -193,8 +193,8 @@ namespace OPUS.Main
         // officer's individual handling, VF, and a partial approval) and shows each as approved/partly approved
         AcceptedIndividual = OKByManual,
         PartiallyApprovedIndividual = PartiallyApproved,
-        // The names 022's GetFKResponseResultType_V5 (TandenFacade_V4.cs) gives the statuses, with the numbers its
-        // twin _V6 (TandenFacade.26.cs) stores: A/1 -> 1, D/2 -> 2, 3 -> 3, P -> 5, S -> 6, L -> 9
+        // The names 022's GetFKResponseResultType_V5 (TandenFacade.V5.ConnectivityAndContracts.cs) gives the statuses, with the numbers its
+        // twin _V6 (TandenFacade.V6.ConnectivityAndGetMessage.cs) stores: A/1 -> 1, D/2 -> 2, 3 -> 3, P -> 5, S -> 6, L -> 9
         AuthorisationMessageSent = OK,
         Disapproved = NotOk,
         OtherInsurance = TechnicalError,

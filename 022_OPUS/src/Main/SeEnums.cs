@@ -52,9 +52,9 @@ namespace OPUS.Main
         Tandreglering = 900
     }
 
-    // Written from its one use: the attachment pass of TandenFacade.29's ProcessClaimResponses_V3 with a request id
+    // Its one use: the attachment pass of ProcessClaimResponses_V3 (TandenFacade.V3.ConnectivityAndTestRoundTrip.cs) with a request id
     // registers the FK file item under (IntegrationSystemEnum.Tandlakarforbundet, FKFileItemTypeEnum.RaintgenAttachment);
-    // the same pass in the other facade versions (TandenFacade.26, .8, .19, Rallavik TandenFacadeV3) passes 2 and 1000.
+    // the same pass in the other facade versions (the _V6, _V8, _V5 and _V7 ProcessClaimResponses) passes 2 and 1000.
     public enum IntegrationSystemEnum
     {
         Tandlakarforbundet = 2
@@ -83,7 +83,7 @@ namespace OPUS.Main
         Yes = 1
     }
 
-    // The FKResponse a sent request is stored with (TandenFacade.2.cs's V7 statistical visit); OK is 1, as the V5/V8
+    // The FKResponse a sent request is stored with (the V7 statistical visit of TandenFacade.V7.ReverseAndPreAssessmentRequests.cs); OK is 1, as the V5/V8
     // statistical visits store a receipt.
     public enum SERequestResponse
     {

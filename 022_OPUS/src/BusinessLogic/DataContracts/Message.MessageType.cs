@@ -1,5 +1,5 @@
-// Message.IsMessageType/GetMessageType, moved here unchanged from Message.cs: they detect the type through
-// 037's MessageSerializer.AutoDetectMessageType, which waits for 037's MessageSerializer and the handlers behind it (their XML classes are not in the first commit).
+// Message.IsMessageType/GetMessageType of another version: they detect the type through 037's
+// MessageSerializer.AutoDetectMessageType; Message.Namespace.cs holds the copy that builds.
     using OPUS.BusinessLogic.Enums;
     using System;
     using System.Collections.Generic;

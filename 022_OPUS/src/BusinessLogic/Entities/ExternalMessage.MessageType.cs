@@ -1,5 +1,5 @@
-// ExternalMessage.IsMessageType/GetMessageType, moved here unchanged from ExternalMessage.cs: they detect the
-// type through 037's MessageSerializer.AutoDetectMessageType, which waits for 037's MessageSerializer and the handlers behind it (their XML classes are not in the first commit).
+// ExternalMessage.IsMessageType/GetMessageType of another version: they detect the type through 037's
+// MessageSerializer.AutoDetectMessageType; ExternalMessage.Namespace.cs holds the copy that builds.
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -1,5 +1,3 @@
-// Moved unchanged out of OPUS.DataAccess.Dental.TandenFacade.cs: it calls GetFKResponseResultType_V3, which stands only in
-// TandenFacade.29.cs (left out), and waits for it.
 using OPUS.DataAccess.Dental.TandenV3;
 using OPUS.General;
 using OPUS.Main;

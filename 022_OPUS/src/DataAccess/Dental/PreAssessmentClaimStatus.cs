@@ -1,5 +1,5 @@
-// Written from its caller (TandenFacade.13's V4 pre-assessment sends, which mark the sent request): the claim row's
-// PreAssessmentClaimStatus after the send, the number the V5 twin (TandenFacade.17) writes there as
+// The claim row's PreAssessmentClaimStatus after the V4 pre-assessment sends (TandenFacade.V4.PreAssessmentRequests),
+// which mark the sent request: the number the V5 twin (TandenFacade.V5.SubmitAndPreAssessmentRequests) writes there as
 // OPUS.Main.PreAssessmentClaimStatusType.Submitted.
 namespace OPUS.DataAccess.Dental
 {

@@ -1,7 +1,5 @@
-// The certificate members of TandenFacade, moved here unchanged from TandenFacade.33.cs (and the _locker
-// field from TandenFacadeV2.cs): the Navet lookup (NavetWebServiceWrapper, AnnouncementController) loads the
-// clinic certificate through them, and those two files also hold FK proxy calls whose types are not in the
-// first commit.
+// The certificate members of TandenFacade (and their _locker field): the Navet lookup (NavetWebServiceWrapper,
+// AnnouncementController) loads the clinic certificate through them.
 using System;
 using System.Data;
 using System.Net.Security;

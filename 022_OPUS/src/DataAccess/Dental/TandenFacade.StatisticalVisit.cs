@@ -1,6 +1,6 @@
-// CreateStatisticalVisit of TandenFacade, moved here unchanged from TandenFacadeV3.2.cs: in this build OPUS.Crypto (its
-// internal Convert) is part of the same assembly, so under that file's `using OPUS.Crypto;` (kept there for Blowfish)
-// the method's Convert calls are ambiguous; this piece imports System without OPUS.Crypto.
+// CreateStatisticalVisit of TandenFacade: OPUS.Crypto (its internal Convert) is part of the same assembly, so under
+// the `using OPUS.Crypto;` of TandenFacade.V3.LookupsAndCertificates.cs (kept there for Blowfish) the method's Convert
+// calls would be ambiguous; this piece imports System without OPUS.Crypto.
 using System;
 using System.DirectoryServices;
 using System.Data;

@@ -1,5 +1,3 @@
-// Moved unchanged out of TandenFacade.35.cs: they call the TandenFacade.34 members that read stored messages of the
-// first Tanden schema (TandenFacade.34.TandenV1.cs) and wait with them.
 using System;
 using System.Collections.Generic;
 using System.Net;

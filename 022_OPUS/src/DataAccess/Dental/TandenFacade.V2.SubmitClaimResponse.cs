@@ -1,5 +1,3 @@
-// Moved unchanged out of TandenFacade.34.cs: they read stored messages of the first Tanden schema
-// (OPUS.DataAccess.Dental.GetMessageResponseType of TandenMessageTypes.cs, left out) and wait for it.
 using System;
 using System.Configuration;
 using System.Data;

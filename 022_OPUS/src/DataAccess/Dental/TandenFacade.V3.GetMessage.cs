@@ -1,5 +1,5 @@
-// Members moved unchanged out of TandenFacade.29.Waits.cs: FK's answer fetch of V3 (TandenGetMessage_V3 without a result form);
-// the kinds it stores are 022's FKResoponseType under the names it uses.
+// FK's answer fetch of V3 (TandenGetMessage_V3 without a result form); the kinds it stores are 022's FKResoponseType
+// under the names it uses.
 using System;
 using System.Data;
 using System.Data.SqlClient;

@@ -1,5 +1,5 @@
-// Moved unchanged out of TandenFacadeV3.2.Tanden.cs: a competing copy of GetPatientIdentity_V3(ref ItemChoiceType1) in
-// TandenFacade.V3.Tanden.cs (the one built, which hands on to the ItemChoiceType overload).
+// A competing copy of GetPatientIdentity_V3(ref ItemChoiceType1) in TandenFacade.V3.Tanden.cs (the one built,
+// which hands on to the ItemChoiceType overload).
 using System;
 using System.DirectoryServices;
 using System.Data;

@@ -1,4 +1,3 @@
-// Moved unchanged out of TandenFacade.V3.Tanden.cs: it builds TandenV6 requests and waits for the TandenV5..V8 types (s5-tanB).
 using System;
 using System.Collections.Generic;
 using System.Linq;

@@ -1,5 +1,4 @@
-// The TandenV4 members of TandenFacade.15.cs, moved unchanged out of it: the TandenV4 facade pieces call them, while
-// TandenFacade.15.cs itself waits for the TandenV5 types.
+// The TandenV4 error and check helpers that the TandenV4 facade pieces call.
 using System;
 using System.Collections.Generic;
 using System.Linq;

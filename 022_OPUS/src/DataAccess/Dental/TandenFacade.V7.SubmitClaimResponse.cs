@@ -1,5 +1,5 @@
-// Members moved unchanged out of TandenFacade.2.Waits.cs: the V7 claim-response fetch that ProcessClaimResponses_V7
-// (TandenFacadeV3.cs) calls; claimResponseTypes is written in TandenFacade.ClaimResponseTypes.Written.cs.
+// The V7 claim-response fetch that ProcessClaimResponses_V7 (TandenFacadeV3.cs) calls; claimResponseTypes stands in
+// TandenFacade.ClaimResponseTypes.cs.
 using System;
 using System.Data;
 using System.Collections.Generic;

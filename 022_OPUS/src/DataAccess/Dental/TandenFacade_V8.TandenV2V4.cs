@@ -1,7 +1,3 @@
-// Moved here unchanged from their file: members that read stored FK answers through the version chain
-// GetMessageResponseType_V7/_V8 (V2 -> V3 -> ... -> V8 conversions) or call TandenFacade/TandenFetcher members that stand
-// only in pieces left out for the FK "Tanden" V2..V4 schema types (TandenFacade.2/.7, TandenFacade.V6, TandenFetcher_V3.Tanden);
-// left out of the build until those stand.
 using System;
 using System.Data;
 using System.Runtime.Serialization.Formatters.Binary;

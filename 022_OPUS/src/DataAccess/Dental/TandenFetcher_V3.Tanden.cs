@@ -1,7 +1,3 @@
-// Moved here unchanged from TandenFetcher_V3.cs: the members that pass or call Försäkringskassan "Tanden" web-service
-// types (the generated proxy classes of OPUS.DataAccess.Dental.TandenV2..V8 and the FK schema types are not in the
-// first commit), directly or through TandenFacade/TandenFetcher members that stand only in pieces left out for
-// those types; left out of the build until those types stand.
 using System;
 using System.Collections;
 using System.Collections.Generic;

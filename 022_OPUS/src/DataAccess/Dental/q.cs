@@ -1,6 +1,5 @@
-// q<T>: the value holder that TandenFacade.CreateStatisticalVisit (TandenFacadeV3.2.StatisticalVisit.cs) selects the
-// visit days into before Distinct(); it stands nowhere in the first commit. Written from that caller: one value
-// `date`, equal by value (the other copies of that method select an anonymous { date } for the same job).
+// q<T>: the value holder that TandenFacade.CreateStatisticalVisit (TandenFacade.StatisticalVisit.cs) selects the
+// visit days into before Distinct(): one value `date`, equal by value (the other copies of that method select an anonymous { date } for the same job).
 namespace OPUS.DataAccess.Dental
 {
     internal class q<T>

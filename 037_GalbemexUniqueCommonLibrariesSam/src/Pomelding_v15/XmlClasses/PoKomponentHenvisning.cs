@@ -1,6 +1,5 @@
 // The PO component 1.5 next of kin, assisted communication and coded-value list with their parent interfaces, which the
-// first commit's Henvisning11Handler takes from this namespace and poKomponentHandlerBaseV15 reads and adds. Written by
-// an earlier round in Henvisning11.XmlClasses (Henvisning11.Written.cs) and moved here so that both use one class; the
+// Henvisning11Handler takes from this namespace and poKomponentHandlerBaseV15 reads and adds, one class for both; the
 // assisted communication also names the interpreter persons the 1.5 base targets.
 using System;
 using System.Collections;

@@ -1,5 +1,5 @@
 // Conversions of stored TandenV2 GetMessage responses into the TandenV3 ones. Written from their callers
-// (TandenFacade.2.Tanden.cs and TandenFacade.28.Tanden.cs read the FK messages saved as TandenV2 objects as
+// (TandenFacade.V3.PreAssessmentAndPaymentResponses.cs and TandenFacade.V3.ClaimResponses.cs read the FK messages saved as TandenV2 objects as
 // TandenV3.GetMessageResponseType), in the way TandenV3's response.cs converts its messages into TandenV4:
 // the message's own fields are copied and its item goes through the item's conversion; an item with no
 // TandenV3 counterpart is left out.

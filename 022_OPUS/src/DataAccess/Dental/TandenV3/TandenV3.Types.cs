@@ -1435,7 +1435,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         SubmitClaimv3,
         [System.Xml.Serialization.XmlEnumAttribute("Subscription Dental Care v3")]
         SubscriptionDentalCarev3,
-        // the two test calls, named as the TandenV2/V4 enums name them (TandenFacade.29.cs sends them)
+        // the two test calls, named as the TandenV2/V4 enums name them (TandenFacade.V3.ConnectivityAndTestRoundTrip.cs sends them)
         [System.Xml.Serialization.XmlEnumAttribute("Test Connectivity")]
         TestConnectivity,
         [System.Xml.Serialization.XmlEnumAttribute("Test Round-Trip")]

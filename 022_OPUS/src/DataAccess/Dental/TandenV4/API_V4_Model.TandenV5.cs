@@ -1,5 +1,4 @@
-// Conversions of these TandenV4 messages into the TandenV5 ones, moved unchanged out of API_V4_Model.cs:
-// they wait for the TandenV5..V8 types (s5-tanB).
+// Conversions of these TandenV4 messages into the TandenV5 ones.
     using System.Xml.Serialization;
 
 namespace OPUS.DataAccess.Dental.TandenV4

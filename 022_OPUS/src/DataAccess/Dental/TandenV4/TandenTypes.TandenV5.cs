@@ -1,5 +1,4 @@
-// Conversions of these TandenV4 messages into the TandenV5 ones, moved unchanged out of TandenTypes.cs:
-// they wait for the TandenV5..V8 types (s5-tanB).
+// Conversions of these TandenV4 messages into the TandenV5 ones.
 using V5 = OPUS.DataAccess.Dental.TandenV5;
 
 namespace OPUS.DataAccess.Dental.TandenV4

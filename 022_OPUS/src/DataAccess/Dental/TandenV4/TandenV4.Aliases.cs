@@ -1,6 +1,5 @@
-// Written from their caller: 022's TandenFacade.13.cs names TandenV4.Common, TandenV4.MessageType and
-// OPUS.General.FileSystem.TransferRootFolder in using aliases and reads no member of them; they stand nowhere in the
-// first commit, so they hold nothing.
+// TandenFacade.V4.PreAssessmentRequests.cs names TandenV4.Common, TandenV4.MessageType and
+// OPUS.General.FileSystem.TransferRootFolder in using aliases and reads no member of them, so they hold nothing.
 namespace OPUS.DataAccess.Dental.TandenV4
 {
     public static class Common

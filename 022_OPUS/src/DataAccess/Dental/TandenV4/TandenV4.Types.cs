@@ -829,7 +829,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         
         M,
         
-        // written from TandenFacade.TandenV4.2's contract answers, which read it as "N" (normal)
+        // TandenFacade.V4.ClaimMessagesAndContractResponses's contract answers, which read it as "N" (normal)
         [System.Xml.Serialization.XmlEnumAttribute("N")]
         Item0,
     }

@@ -618,7 +618,7 @@ namespace OPUS.DataAccess.Dental.TandenV5 {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class TestConnectivityResponseType : ReceiptType { // a receipt, as in V3 and V6 (TandenV6.Written.cs); the facade reads it as ReceiptType
+    public partial class TestConnectivityResponseType : ReceiptType { // a receipt, as in V3 and V6 (TandenV6.RequestsAndResponses.cs); the facade reads it as ReceiptType
     }
 
     [System.SerializableAttribute()]

@@ -104,7 +104,7 @@ namespace OPUS.DataAccess.Dental.TandenV5 {
         
         X,
         
-        // the names TandenFacade.17.cs gives (another version's): F is K (kvinna), M the other one
+        // the names TandenFacade.V5.SubmitAndPreAssessmentRequests.cs gives (another version's): F is K (kvinna), M the other one
         [System.Xml.Serialization.XmlIgnore()]
         F = K,
         

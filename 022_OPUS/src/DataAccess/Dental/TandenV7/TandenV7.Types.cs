@@ -526,7 +526,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
 }
 
 namespace OPUS.DataAccess.Dental.TandenV7 {
-    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.2.cs and GetPatientIdentity_V7 give it
+    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.V7.ReverseAndPreAssessmentRequests.cs and GetPatientIdentity_V7 give it
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1107,7 +1107,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         
         X,
         
-        // the names TandenFacade.2.cs gives (another version's): female is K (kvinna), male the other one
+        // the names TandenFacade.V7.ReverseAndPreAssessmentRequests.cs gives (another version's): female is K (kvinna), male the other one
         [System.Xml.Serialization.XmlIgnore()]
         female = K,
         

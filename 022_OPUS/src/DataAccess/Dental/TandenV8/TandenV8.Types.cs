@@ -575,7 +575,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
 }
 
 namespace OPUS.DataAccess.Dental.TandenV8 {
-    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.6.cs and GetPatientIdentity_V8 give it
+    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its identity kind is an ItemChoiceType7, as TandenFacade.V8.SubmitAndPreAssessmentRequests.cs and GetPatientIdentity_V8 give it
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1156,7 +1156,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
         
         X,
         
-        // the names TandenFacade.6.cs gives (another version's): Woman is K (kvinna), Man the other one
+        // the names TandenFacade.V8.SubmitAndPreAssessmentRequests.cs gives (another version's): Woman is K (kvinna), Man the other one
         [System.Xml.Serialization.XmlIgnore()]
         Woman = K,
         

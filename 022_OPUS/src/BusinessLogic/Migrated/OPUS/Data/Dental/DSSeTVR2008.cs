@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (SeClaimMessageBuilder, the V2 patient check in TandenFacade.33):
+// Typed DataSet of its callers (SeClaimMessageBuilder, the V2 patient check in TandenFacade.LookupsAndV2MessageUpdates):
 // the tables SeClaimMessage and SeFKPatientActor with the columns that TandenModifier saves, typed as
 // the modifier binds them; row properties only for the columns the code sets.
 using System;

@@ -1,5 +1,4 @@
-// The XML wrappers of the TandenV7 and V8 clients, moved unchanged out of TandenClientWrappers.cs:
-// they wait for the TandenV5..V8 types (s5-tanB).
+// The XML wrappers of the TandenV7 and V8 clients.
 using System;
 using System.Xml;
 using System.Net;
