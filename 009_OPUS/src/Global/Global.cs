@@ -38,9 +38,9 @@ namespace OPUS.Global
         Web = 3,
         // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
         Normal = Standard,
-        // 007's frmEpicrisis opens the receiver and copy-to searches with no special type: the standard search (s7-b).
+        // 007's frmEpicrisis opens the receiver and copy-to searches with no special type: the standard search.
         None = Standard,
-        // 007's HenvNy (s8) opens the patient and department searches picking on a double click, and the doctor search
+        // 007's HenvNy opens the patient and department searches picking on a double click, and the doctor search
         // by name; no value in the first commit: new.
         DblClick = 4,
         Navn = 5,

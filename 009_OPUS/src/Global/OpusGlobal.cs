@@ -3938,7 +3938,7 @@ namespace OPUS.Global
         /// </summary>
         /// <param name="sender"></param>
         /// <param name="CreateTeeth"></param>
-        // 007's JOURNAL1.SetNewTooth (s8) raises the refresh with no sender: OpusGlobal itself is the sender.
+        // 007's JOURNAL1.SetNewTooth raises the refresh with no sender: OpusGlobal itself is the sender.
         public void DoRefreshDentalForms()
         {
             DoRefreshDentalForms(this);

@@ -148,7 +148,7 @@ namespace OPUS.General
           throw new ArgumentOutOfRangeException();
       }
     }
-    // new (s7-r): 007's frm_KjOrtBehAvtale reads and writes a computer setting of the group under these names: the indexer's.
+    // new: 007's frm_KjOrtBehAvtale reads and writes a computer setting of the group under these names: the indexer's.
     public Setting SettingArray(ComputerSettings computerSetting) { return this[computerSetting]; }
     public Setting SettingObject(ComputerSettings computerSetting) { return this[computerSetting]; }
     public Setting this[ParodSettings parodSetting]
@@ -430,7 +430,7 @@ namespace OPUS.General
         case RecordSettings.ShowEmptyYTInvoices:
         case RecordSettings.ActivateInsurancePayeeWithSchool:
         // The journal's settings (group 5000) that 007 reads (Journal, frmOpJour, frmKelaRpt, FKassen): admitted, else
-        // each read throws (s9).
+        // each read throws.
         case RecordSettings.rsFKUtskrift:
         case RecordSettings.DocAlertNyJrLn:
         case RecordSettings.ShowDocLineSepWin:

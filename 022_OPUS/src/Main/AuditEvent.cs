@@ -110,16 +110,16 @@ namespace OPUS.Main
         AttemptWrongAdrProtLvl6Or7Pat = 121,
         // new: 007 Journal's file deletions and the auto-reader status change name these (the next free numbers).
         DeleteFileHandling = 127, DeleteFileHandlingPermanently = 128, DeleteFileHandlingReason = 129, JournalToAutoReaderStatus = 125,
-        // new (s9): 007's Service audits the print of an external message (OpusGlobal's PrintExternalMessage).
+        // new: 007's Service audits the print of an external message (OpusGlobal's PrintExternalMessage).
         PrintedEverything_ExternalMessage = 126,
-        // new (s9): 006's message centre audits a referral's status set by hand (AuditRemittanceChangeStatus); the next free number.
+        // new: 006's message centre audits a referral's status set by hand (AuditRemittanceChangeStatus); the next free number.
         REMITTANCE_CHANGE_STATUS = 130,
-        // new (s9): 056's main window audits the prescriptions the FM reports, by registration type and draft (the next free numbers).
+        // new: 056's main window audits the prescriptions the FM reports, by registration type and draft (the next free numbers).
         EPrescriptionDraftErespetCreate = 131, EPrescriptionRegisterErespetCreate = 132, EPrescriptionRegisterSend = 133,
         EPrescriptionRegisterPrint = 134, EPrescriptionDraftFaxCreate = 135, EPrescriptionRegisterFaxCreate = 136,
         EPrescriptionDraftSpokenCreate = 137, EPrescriptionRegisterSpokenCreate = 138, EPrescriptionDraftLocalCreate = 139,
         EPrescriptionRegisterLocalCreate = 140, EPrescriptionRegisterDiscontinued = 141,
-        // new (s9): 056's main window audits the prescription module opened on a patient.
+        // new: 056's main window audits the prescription module opened on a patient.
         EPrescriptionFMOpenedEvent = 142
     }
 }

@@ -46,11 +46,11 @@ namespace OPUS.Main
         NotSet = None,
         // 007 Journal's auto-reader status change names no table: NotDefined under another name.
         Undefined = NotDefined,
-        // new (s9): 007's Service audits the print of an external message under this table.
+        // new: 007's Service audits the print of an external message under this table.
         Business_License = 30,
-        // new (s9): 056's main window audits the prescriptions the FM reports under this table (the next free number).
+        // new: 056's main window audits the prescriptions the FM reports under this table (the next free number).
         EPrescriptionRegister = 31,
-        // new (s9): and the prescription module opened on a patient under this one.
+        // new: and the prescription module opened on a patient under this one.
         Eprescription = 32
     }
 }

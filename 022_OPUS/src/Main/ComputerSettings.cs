@@ -59,11 +59,11 @@ namespace OPUS.Main
         FullPatNum = TeknikerCustomerSSN,
         BirthDateReplacePatNo = TeknikerPasFDato,
         PatPhoneDsk = TeknikerPasFTel,
-        // new (s6-e): 007's frm_Tekniker.HentData reads the same two settings under its own names: _1 the full personal
+        // new: 007's frm_Tekniker.HentData reads the same two settings under its own names: _1 the full personal
         // number, _2 the birth date (or the full number where OpusLang 1-4 writes it so).
         iVis_Fullt_Fodselnummer_1 = TeknikerCustomerSSN,
         iVis_Fullt_Fodselnummer_2 = TeknikerPasFDato,
-        // new (s7-r): 007's frm_KjOrtBehAvtale reads the agreement's three invoice options of group 11000 (payment plan,
+        // new: 007's frm_KjOrtBehAvtale reads the agreement's three invoice options of group 11000 (payment plan,
         // invoice, first instalment) under these names and stores them under the second: KjOrtBetPlan/Faktura/Termin1.
         BehAvtJnl_Betpl = KjOrtBetPlan,
         BehAvtJnl_Faktura = KjOrtFaktura,

@@ -9,7 +9,7 @@ namespace OPUS.Main
     {
         MANUALLY = 1,
         FK = 2,
-        // 007's frmJrLinje (s8): a contract made by the simplified creation ends the diagnosis check; new.
+        // 007's frmJrLinje: a contract made by the simplified creation ends the diagnosis check; new.
         SimplifiedCreation = 3
     }
 }

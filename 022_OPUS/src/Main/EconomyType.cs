@@ -47,11 +47,11 @@ namespace OPUS.Main
         Classic = 33,
         // 007's frmTannlanradex reads its risk codes from CodeX in this economy (with MajorApplicationType.BookingSoftware); new.
         CapitationWithManualFee = 34,
-        // 007's frmJrLinje (s8) shows the deflection report button in this economy (the external Solvono one); new.
+        // 007's frmJrLinje shows the deflection report button in this economy (the external Solvono one); new.
         ExtSolvono = 35,
         // 056's main window names its economy button after the SIE export in this type; no value in the first commit: new, the next unused number.
         SIE5_UsingSIE5Only = 36,
-        // 007's frmCfgAccLink (s9) looks for the account file of these economies' exports; no value in the first commit:
+        // 007's frmCfgAccLink looks for the account file of these economies' exports; no value in the first commit:
         // new, the next unused numbers.
         UKVP = 37,
         Ekspederingsapoteket = 38

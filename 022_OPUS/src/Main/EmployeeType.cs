@@ -28,13 +28,13 @@ namespace OPUS.Main
         Tannpleier = DentalHygienist,
         Engangsstønad = Dentist,
         Helsesøster = DentalHygienist,
-        // 007's frmExaminationRptFI fills the provider from a dental employee (beside the hygienist): the dentist (s7-b).
+        // 007's frmExaminationRptFI fills the provider from a dental employee (beside the hygienist): the dentist.
         Dental = Dentist,
-        // new (s7-b): 007's frmExaminationRptFiSv3 lets these two types (beside the receptionist) fill the Finnish SV3 form;
+        // new: 007's frmExaminationRptFiSv3 lets these two types (beside the receptionist) fill the Finnish SV3 form;
         // they stand nowhere: unused numbers.
         SpecialisttandlakareOrParamedicinsktPersonal = 14,
         Sv3TreatmentReceptionist = 15,
-        // 007's Journal/JOURNAL1 (s8): the student under the name VB can tell from STUDENT (Student); the teacher who
+        // 007's Journal/JOURNAL1: the student under the name VB can tell from STUDENT (Student); the teacher who
         // approves students' rows stands nowhere: an unused number.
         StudentEmployee = Student,
         StudentTeacher = 16

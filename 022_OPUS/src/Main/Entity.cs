@@ -788,7 +788,7 @@ namespace OPUS.Main
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
         TVR2008Message = 1421,
-        // 007's frm_StatusAjour (s7-O): its permission provider's entity STATUS_AJOUR (the patient's queue status); no seed
+        // 007's frm_StatusAjour: its permission provider's entity STATUS_AJOUR (the patient's queue status); no seed
         // or upgrade step registers it: new. Its buttons ask Lab: the Laboratory entity under another name. frm_StatusSok
         // shows the protected-address box by PATIENTCUSTOMER: the patient entity (PATIENT) under another name.
         STATUS_AJOUR = 1431,
@@ -806,15 +806,15 @@ namespace OPUS.Main
         PatientOverview = 1423,
         // 007's frmKjOrtEval designer ties its OK/Close buttons to GeneralControl: a general control, no entity (None).
         GeneralControl = None,
-        // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
+        // 007's frmIsTrygdSoknad designer ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
         TrygdeSoknad = 1481,
-        // 007's frmJrLinje (s8) asks the price, price list and discount rights of the treatment line under these names:
+        // 007's frmJrLinje asks the price, price list and discount rights of the treatment line under these names:
         // the journal's price and price list entities and the manual discount.
         FTreatment_EditPrice = Journal_Price,
         fTreatment_EditPrisliste = Journal_PriceList,
         fTreatment_EditDiscount = Economy_ManualDiscount,
-        // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
+        // 007's frmSpectra (the Spectracard terminal dialog) ties its buttons to Faktura: the invoice entity (Invoice)
         // under its Norwegian name.
         Faktura = Invoice,
         // 056's archive list ties its buttons to these: the archive-listing entities 070 OpusDBPredef seeds (automatic
@@ -828,19 +828,19 @@ namespace OPUS.Main
         // the price entity.
         EntityUndefined = None,
         Tariff = Price,
-        // 007's frmEndreJrBel (s8) asks the same two rights of the row's amount and price list under these names.
+        // 007's frmEndreJrBel asks the same two rights of the row's amount and price list under these names.
         SeTVR2008Settings = Journal_Price,
         SeTVR2008SelectFee = Journal_PriceList,
-        // 007's frm_FlyttHenvisning (s8) shows the patient's conversation, procedure and examination rows (status PSD, PSP,
-        // PSU) only with read access to these; no seed or upgrade step registers them: new (the next free numbers after s8-core's).
+        // 007's frm_FlyttHenvisning shows the patient's conversation, procedure and examination rows (status PSD, PSP,
+        // PSU) only with read access to these; no seed or upgrade step registers them: new (the next free numbers after those of the upgrade steps' entities).
         PasientSamtale = 1521,
         PasientProsedyre = 1522,
         PasientUndersokelse = 1523,
-        // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
+        // 007's frmDigitalNorrador ties its copy buttons to the cash-register companion's settings (Kassakompis);
         // no seed or upgrade step registers it: new (a number well clear of the last one).
         Kassakompis = 1491,
         // Entities that 070's upgrade steps register in table PermissionEntity (DM.Updates_7.1, OpusUpdate71, .12.3, .13.3,
-        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last (s8-core).
+        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last.
         Resource = 1501,
         SocialInsuranceCoverage = 1502,
         ProjectLightList = 1503,
@@ -861,10 +861,10 @@ namespace OPUS.Main
         kPermissionActor_WorkInformation = 1518,
         POMenuSummary = 1519,
         BookingObject = 1520,
-        // 007's Journal (s8): the file, e-prescription, locked-document and received-referral rights under the names its
+        // 007's Journal: the file, e-prescription, locked-document and received-referral rights under the names its
         // menus use; the psychologist's three record modes, the Elderix journal view, the auto-reader status change, the
         // transfer (OpusTfr) and the planned/done notes have no seed or upgrade step: new (clear of the
-        // other helpers' 1491 and 1501-1523, s8).
+        // other helpers' 1491 and 1501-1523).
         AddFileHandling = Journal_FileHandling,
         DeleteFile = Application_AllowFileDeletionWithoutTodaysCode,
         EPrecription = E_Prescription,
@@ -878,12 +878,12 @@ namespace OPUS.Main
         OpusTfr = 1536,
         Jr_Note_P = 1537,
         Jr_Note_U = 1538,
-        // 007's outstanding survey (Utestående.SetPermissions, s8-economy2) opens its selection with the approval rights of
+        // 007's outstanding survey (Utestående.SetPermissions) opens its selection with the approval rights of
         // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
         Order = 1539,
-        // 007's account setup (frmCfgAccLink, s9) asks the export right of the company's economy: the economy export entity.
+        // 007's account setup (frmCfgAccLink) asks the export right of the company's economy: the economy export entity.
         CompanyECO = Economy_Export,
-        // 007's turnover window (frmOmsetn, s9): the selection button takes the enterprise's, the business's or the
+        // 007's turnover window (frmOmsetn): the selection button takes the enterprise's, the business's or the
         // employee's entity (all, clinic, own), the export buttons the economy export's; the export kinds' history,
         // temporary export, function settings, sales report, cash diary, file transfer, billing and business licence
         // have no seed or upgrade step: new (clear of the last ones).
@@ -899,7 +899,7 @@ namespace OPUS.Main
         FileTransfer = 1566,
         BILLING = 1567,
         BusinessLicense = 1568,
-        // 032's frmExternalService (s9) licenses the dental-care web service's tab by this right; no seed registers it: new,
+        // 032's frmExternalService licenses the dental-care web service's tab by this right; no seed registers it: new,
         // the next free number.
         DentalpleieWeb = 1540,
         // 032's licence profile window (frmLicenseProfile) ties its save, create-licence and import buttons to this

@@ -40,7 +40,7 @@ namespace OPUS.Main
         PatientInfo,
         PreblockModel,
         EconomyAgreementPrice,
-        // DM.Updates_7.1 registers the PACS permissions' group (s8-core): new.
+        // DM.Updates_7.1 registers the PACS permissions' group: new.
         PacsPermissions
     }
 
@@ -57,16 +57,16 @@ namespace OPUS.Main
         dentaltreatments = 7,
         // 032's frmFMNotifications reads the services set up for the whole database (business -1) under this name.
         Permanent = Database,
-        // 007's frmJrLinje (s8) reads the deflection report service under these scopes (the journal entry's, the dental
+        // 007's frmJrLinje reads the deflection report service under these scopes (the journal entry's, the dental
         // one's); the first commit gives them no number: new, the next unused numbers.
         JournalEntry = 8,
         Dental = 9,
-        // 032's ctrlWebServiceTab (s9) reads the whole database's scope and the logged-on user's under these names.
+        // 032's ctrlWebServiceTab reads the whole database's scope and the logged-on user's under these names.
         Global = Database,
         AppLoggedOnUser = User,
         // 056's main window opens the active provider's services under this name.
         Actor = Employee,
-        // 007's frmTannlanradex (s10) reads the risk-analysis service of the tooth-health data under this scope; the first
+        // 007's frmTannlanradex reads the risk-analysis service of the tooth-health data under this scope; the first
         // commit gives it no number: new, the next unused number.
         TannlanradexRiskEntry = 10,
         // 032's LANVIVIO frmReportPatients reads the patient report service under this scope: the LANVIVIO service that
@@ -142,11 +142,11 @@ namespace OPUS.Main
         // commit gives them no value: new bits, no country maps to them.
         Scandinavia = 0x2000000,
         Customized = 0x4000000,
-        // 007's frmJrLinje (s8) checks the light edition before it asks for the treatment list; no value in the first
+        // 007's frmJrLinje checks the light edition before it asks for the treatment list; no value in the first
         // commit: a new bit, no country maps to it.
         Light = 0x8000000,
         // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no value in the first
-        // commit: a new bit, no country maps to it (s8-core).
+        // commit: a new bit, no country maps to it.
         Build2070 = 0x10000000,
         // 070's OpusConvert.2 names the editions it converts by these short names: the internal build and the countries.
         Int = Internal,
@@ -166,7 +166,7 @@ namespace OPUS.Main
         PELTATO = 0x20000008,
         Lanvidex = 0x20000009,
         // The editions whose Start Patient item (056's mnuEreceptNorwayStartPatient) starts the Norwegian prescription
-        // module (KP) or the Finnish service event (DS); no value in the first commit: distinct new values as above (s9).
+        // module (KP) or the Finnish service event (DS); no value in the first commit: distinct new values as above.
         KP = 0x2000000A,
         DS = 0x2000000B
     }
@@ -263,7 +263,7 @@ namespace OPUS.Main
     public enum MajorApplicationType
     {
         None = 0,
-        // 070's OpusConvert.4 starts with the type not yet read from the licence under this name (s8-core).
+        // 070's OpusConvert.4 starts with the type not yet read from the licence under this name.
         Unset = None,
         Private = 1,
         PublicSector = 2,
@@ -298,7 +298,7 @@ namespace OPUS.Main
         PasPodc = 19,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
         BookingSoftware = 15,
-        // 007's frmJrLinje (s8) tells these apart: the public dental service is the public-sector install (ODP) under
+        // 007's frmJrLinje tells these apart: the public dental service is the public-sector install (ODP) under
         // another name; the care install (SkapaAb keeps its risk in Risk) and Vokenbarnehage (its price levels follow the
         // code's letter) have no value in the first commit: new, the next unused numbers.
         PublicDentalService = PublicSector,
@@ -309,7 +309,7 @@ namespace OPUS.Main
         // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
         // first commit: new, the next unused number.
         Schools = 20,
-        // 032's frmExternalService (s9) licenses the OPUSWeb/EhelseSSL tabs in this type; no value in the first commit: new,
+        // 032's frmExternalService licenses the OPUSWeb/EhelseSSL tabs in this type; no value in the first commit: new,
         // the next unused number.
         Lavtrofast = 21
     }
@@ -317,7 +317,7 @@ namespace OPUS.Main
     [Serializable]
     [Flags]
     // The automatic economy exports 007's frmOmsetn runs (RunAutomaticEcoReport: the SIE export, Sweden's, and the
-    // Bellaren export); written from that caller, numbered in order of first use (s8-economy).
+    // Bellaren export); written from that caller, numbered in order of first use.
     public enum AutoEcoExport
     {
         SieExport = 0,
@@ -394,20 +394,20 @@ namespace OPUS.Main
         // type; stands nowhere: new bit.
         PN = 268435456,
         // 007's HenvNy places a recipient button otherwise in the Helse Øst type, frmEpicrisis names the referring dentist
-        // as a doctor in the dental-education type (s7-b); they stand nowhere: new bits.
+        // as a doctor in the dental-education type; they stand nowhere: new bits.
         Helse_Øst = 536870912,
         DentEdu = 1073741824,
-        // 007's frm_StatusSok (s7-O) heads the birth-date column "customer number" in this minor type; stands nowhere: new
+        // 007's frm_StatusSok heads the birth-date column "customer number" in this minor type; stands nowhere: new
         // bit, the last one free (the sign bit).
         Denit = int.MinValue,
-        // 007's turnover history (frmOverfor, s10) writes the Agresso file again in the Sie minor type Acos; stands nowhere and
+        // 007's turnover history (frmOverfor) writes the Agresso file again in the Sie minor type Acos; stands nowhere and
         // no bit is free: the next value that no member has (the type is compared whole, as BaseDental).
         Acos = 13,
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
         Tannlege = Dentist,
-        // 007's modFaktura.GenerateReportTextQuery (s8-economy) takes the company's own report texts in Norwegian in this minor
+        // 007's modFaktura.GenerateReportTextQuery takes the company's own report texts in Norwegian in this minor
         // type, the rule rptTilbud keeps for TannlegeOPUS: the same type.
         OPUSKunde = TannlegeOPUS,
         // 056's archive list shows the queue categories and levels (its query's "university" filter) in these types.
@@ -421,20 +421,20 @@ namespace OPUS.Main
         // 055's frmAppointments reads the clinic's own card texts in the Danish installation of this type; its sibling
         // frmBooking reads them for the Danish Opus installation: the Opus type.
         Digitalrøntgen = Opus,
-        // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
+        // 007's BetAvt prints the payment plan's part invoices with the credit-information prints
         // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
         OpusKrone = Kredittinformasjon,
-        // 007's Journal (s8): the company's own report texts with language 0 (ReportText) are TannlegeOPUS's (as rptTilbud);
+        // 007's Journal: the company's own report texts with language 0 (ReportText) are TannlegeOPUS's (as rptTilbud);
         // the student button shows in the dental-education type (Student_Dental, DentEdu); the Swedish remittance items show
         // in the latest version's type: no bit is left, and this version is the latest, so the plain type (None).
         ReportText = TannlegeOPUS,
         Student_Dental = DentEdu,
         LatestOPUSVersion = None,
-        // 007's frmCfgAccLink (s9) reads the Agresso export folder in these types; no bit is left: the lowest values that
+        // 007's frmCfgAccLink reads the Agresso export folder in these types; no bit is left: the lowest values that
         // no member has (the type is compared whole, as BaseDental).
         Karius = 5,
         Kariusnord = 6,
-        // 007's turnover window (frmOmsetn, s9) asks these types (Ingen: none); no bit is left: the next lowest values that
+        // 007's turnover window (frmOmsetn) asks these types (Ingen: none); no bit is left: the next lowest values that
         // no member has.
         Ingen = None,
         SieV4 = 7,
@@ -551,7 +551,7 @@ namespace OPUS.Main
         eReadOnly = 10,
         WitnessOnly = 11,
         AdministrativePermission = 12,
-        // DM.Updates_7.1 writes the economy type (s8-core): the next free value.
+        // DM.Updates_7.1 writes the economy type: the next free value.
         Economy = 13
     }
 
@@ -658,13 +658,13 @@ namespace OPUS.Main
         GrantedAll = All,
         RootAccess = FullControl,
         ListAndPreview = View,
-        // 007's account setup (frmCfgAccLink, s9) asks the right to write (WRITE) and the right to export outside the
+        // 007's account setup (frmCfgAccLink) asks the right to write (WRITE) and the right to export outside the
         // program, the single right of an execute-type entity (Yes, as Execute): no bit is free.
         WriteAccess = WRITE,
         ExportOutsize = Yes,
-        // 007's turnover history (frmOverfor, s10) asks the right to make a SIE export: the export right (Export, Yes).
+        // 007's turnover history (frmOverfor) asks the right to make a SIE export: the export right (Export, Yes).
         SIE_export = Yes,
-        // 007's turnover window (frmOmsetn, s9) asks these rights by their letters (read, write, execute), read of one's
+        // 007's turnover window (frmOmsetn) asks these rights by their letters (read, write, execute), read of one's
         // own (Own), input with write and delete, and the billing master licence search; no bit is free: the rights of
         // those names (SEARCH_MASTER_LICENSE the right over all).
         R = Read,
@@ -710,7 +710,7 @@ namespace OPUS.Main
         UpdateSubordinate = Own,
         // 032's PatientUIBase (changing an SSN) and 055's SchedulerUI ask Change: the right to modify.
         Change = Modify,
-        // 007's frmJrLinje (s8) asks FileCreate to attach a file to the journal entry (the right to create), and
+        // 007's frmJrLinje asks FileCreate to attach a file to the journal entry (the right to create), and
         // Changeproperty/CanChangePrice (frmEndreJrBel) to change the price, price list and discount (the right to modify).
         FileCreate = Create,
         Changeproperty = Modify,
@@ -721,7 +721,7 @@ namespace OPUS.Main
         EconomyTypeBrilato = WRITE,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
         SKRIVE = WRITE,
-        // 007's frmDigitalNorrador (s8-economy) asks the cash-register companion's settings right: changing settings, Modify.
+        // 007's frmDigitalNorrador asks the cash-register companion's settings right: changing settings, Modify.
         KassakompisSettings = Modify,
         // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
         // right to run the export is the execute-type right, Yes (as Execute).
@@ -798,11 +798,11 @@ namespace OPUS.Main
         InstallBySite = Yes,
         InstallByOwn = Own,
         Install = All,
-        // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
+        // 007's frm_StatusSok shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
         VIEW_DETAILPROTECTEDADDRESS = View_Protected,
         // 055's frmBookingDuration ties its buttons to no permission check.
         ActionUndefined = NotSet,
-        // 007's Journal (s8): editing others' journal rows asks EditOthers (the All right, beyond one's own); Administrate is
+        // 007's Journal: editing others' journal rows asks EditOthers (the All right, beyond one's own); Administrate is
         // Admin (as Administrere); the Elderix row menus' edit and journal-change rights are the right to modify.
         EditOthers = All,
         Administrate = Admin,

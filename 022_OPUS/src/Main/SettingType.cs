@@ -78,14 +78,14 @@ namespace OPUS.Main
         // 055's SchedulerUI.NewPreblock reads the standard preblock length settings (3000/44, 45) at the employee's scope:
         // 070 seeds them with setting type 11.
         UserSetting = Employee,
-        // 007's frmJrLinje (s8) reads settings 215 (the material order) and 216 (the material columns) under these names;
+        // 007's frmJrLinje reads settings 215 (the material order) and 216 (the material columns) under these names;
         // 070's OpusDBPredef seeds both with setting type 13, the business.
         System = Business,
         GeneralTreatmentSettingsOfTypeString = Business,
         // 032's EnterpriseUI reads and saves the enterprise card's list defaults (groups 8001-8005, which 070 seeds as
         // economic-group settings, type 10) for the enterprise under this name: the enterprise's scope.
         Setting = Enterprise,
-        // 007's turnover window (frmOmsetn, s9) reads and saves the SIE path and program (9000/13, 9000/14) per computer under
+        // 007's turnover window (frmOmsetn) reads and saves the SIE path and program (9000/13, 9000/14) per computer under
         // these names, which frmCfgAccLink reads with setting type 21, the computer.
         Client_Computer = Computer,
         ComputerSetting = Computer,

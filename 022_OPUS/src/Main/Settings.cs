@@ -28,7 +28,7 @@ namespace OPUS.Main
         /// continuous range.
         /// </summary>
         SeTVR200807 = 200807,
-        // 007's Journal (s8) opens the Swedish claim with no system chosen: None.
+        // 007's Journal opens the Swedish claim with no system chosen: None.
         NotSet = None
     }
 
@@ -598,23 +598,23 @@ namespace OPUS.Main
         SoskenModeration = SoskenModerasjon,
         XrayWarning = AlertXray,
         XrayWeeks = AlertXrayNumberOfWeeks,
-        // 007's Journal.InitNyJrLn (s7-b): the warning when a treatment is registered on teeth with no diagnosis in the
+        // 007's Journal.InitNyJrLn: the warning when a treatment is registered on teeth with no diagnosis in the
         // last year is frmOpJour's "warning if diagnosis is not registered" (AlertDiagnose) under another name.
         DocAlertNyJrLn = AlertDiagnose,
-        // new (s7-b): InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
+        // new: InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
         // when this is set; no window sets it and the first commit gives it no value: the next free code of the journal's
         // settings (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
         ShowDocLineSepWin = 80,
-        // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
+        // new: 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
         // gives it no value: the next free code of group 5000, seeded in 070's OpusDBPredef.
         kelaPrintReport = 82,
-        // 007's frmJrLinje (s8) shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
+        // 007's frmJrLinje shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.
         TTE_TimeTakstEnabledSierra = ICD10Diag,
-        // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
+        // new: frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
         // gives it no code: the next unused code of group 9000 (OtherSettings ends at 46).
         JRE_UseRsHighRefPriceEnabled = 47,
-        // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
+        // 007's Journal reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
         // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
         // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
         // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: the next free codes of group 5000 (TraumeUsesLHPR seeded).

@@ -15,7 +15,7 @@ namespace OPUS.Main
 		UPDATE = 5,
 		// 007's rptSFaktura prints the InternalCode column for it, as DentalFetcher does for ProductID: the same type.
 		Internal = ProductID,
-		// 007's frmJrLinje.CheckMotivation (s8) compares the county's export type with these, each reading the code the
+		// 007's frmJrLinje.CheckMotivation compares the county's export type with these, each reading the code the
 		// type exports (code 1 the internal code, 2 the price code, 3 the insurance code TakstId): the same types.
 		USE_CODE1 = ProductID,
 		USE_CODE2 = PriceCode,

@@ -1,4 +1,4 @@
-// Written from its callers (007's turnover window frmOmsetn, s9): the export rights and the special county that its
+// Written from its callers (007's turnover window frmOmsetn): the export rights and the special county that its
 // constructor hands the controller.
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -59,7 +59,7 @@ namespace OPUS.BusinessLogic.Controllers
             return _accessor.GetEnterpriseSettings(entID);
         }
 
-        // 007's Journal (s8): PurreStatus 4, exported, as 007's payment screen reads it.
+        // 007's Journal: PurreStatus 4, exported, as 007's payment screen reads it.
         public const int InvoiceExportedStatus = 4;
     }
 }

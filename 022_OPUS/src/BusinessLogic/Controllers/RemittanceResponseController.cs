@@ -71,7 +71,7 @@ namespace OPUS.BusinessLogic.Controllers
             throw new System.Exception("GUID: " + guid.ToString() + " not found in table MessageCentral");
         }
 
-        // 007's Journal (s8): the referral the patient last received (a received KITH remittance in the message central,
+        // 007's Journal: the referral the patient last received (a received KITH remittance in the message central,
         // as RemittanceController.GetRemittanceByCustomerID reads it): its journal record and clinic (Business_ID);
         // (0, 0) when none.
         public System.Tuple<int, int> GetIdOfLastRemittanceReceived(int customerID)
@@ -84,7 +84,7 @@ namespace OPUS.BusinessLogic.Controllers
             return System.Tuple.Create(ToInt(t.Rows[0]["Record_ID"]), ToInt(t.Rows[0]["Business_ID"]));
         }
 
-        // 007's Journal (s8): the journal records of the patient's received referrals still waiting for their reply
+        // 007's Journal: the journal records of the patient's received referrals still waiting for their reply
         // (neither answered, completed nor cancelled).
         public System.Collections.Generic.List<int> GtalsaNixIdsOfUnrepliedRemittances(int customerID)
         {
@@ -98,7 +98,7 @@ namespace OPUS.BusinessLogic.Controllers
             return ids;
         }
 
-        // 007's Journal (s8): the reply of a journal record, and the replies of a conversation (as RemittanceController
+        // 007's Journal: the reply of a journal record, and the replies of a conversation (as RemittanceController
         // reads the referrals).
         public Entities.RemittanceResponse GetRemittanceResponseByRecordID(int recordID)
         {
@@ -115,7 +115,7 @@ namespace OPUS.BusinessLogic.Controllers
             return new Adapters.RemittanceResponseAdapter().ToBusiness(ds);
         }
 
-        // 006's message centre (s9): a response opened from the list is linked to the patient found for it, so that it is
+        // 006's message centre: a response opened from the list is linked to the patient found for it, so that it is
         // opened by its Customer_ID the next time; 006's response window stores a draft saved again, and a sent response's
         // journal row, through it: the message's columns are written, not its response status (it has setters of its own, and
         // a response built from a message starts UNREAD) nor the sender's ids (written when it is created).

@@ -1,4 +1,4 @@
-// Written from its caller (007's turnover window frmOmsetn, btnAgresso_Click, s10): settings read and saved by name and
+// Written from its caller (007's turnover window frmOmsetn, btnAgresso_Click): settings read and saved by name and
 // owner. The Agresso export folder is setting 9000/17 (007's frmCfgAccLink writes it, frmOverfor reads it so), the last
 // exported journal row of the business setting 1500/1 (007's MainOpus.HentSisteOvfID/SettSisteOvfID).
 using System;

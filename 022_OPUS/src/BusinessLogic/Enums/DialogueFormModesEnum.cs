@@ -16,7 +16,7 @@ namespace OPUS.BusinessLogic.Enums
         Forward = NEW_ANSER,
         Edit = 5,
         Update = 6,
-        // 007's Journal (s8): the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6, s8).
+        // 007's Journal: the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6).
         MessagesView = 7,
         SentInMessagesView = 8,
         // 006's message centre (frmMessageCentral.3): viewing a dialogue read-only, a saved one, a reply to a received one

@@ -9,7 +9,7 @@ namespace OPUS.BusinessLogic.Enums
         ANSWERD = 3,
         // A dialogue saved as a draft (006's DialogueUIController); stored by name, the next free value
         Editing = 4,
-        // 007's Journal (s8): replies sent in bulk; a value clear of the other helpers' (Editing 4, s8).
+        // 007's Journal: replies sent in bulk; a value clear of the other helpers' (Editing 4).
         ResponseIsSentInBolk = 5
     }
 }

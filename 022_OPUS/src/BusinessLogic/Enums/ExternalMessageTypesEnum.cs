@@ -55,7 +55,7 @@ namespace OPUS.BusinessLogic.Enums
         PrescriptionChange = 45,
         QuestionRegardingPrescription = 46,
         // 007's Service prints these through HelfoReports.PrintHenvEpi (a Norwegian consultation, specialist service or
-        // cooperation report; a Swedish Galbemex notification or invoice); no SQL gives them a value: the next free ones (s9)
+        // cooperation report; a Swedish Galbemex notification or invoice); no SQL gives them a value: the next free ones
         Consultation = 47,
         SpecialistServiceReport = 48,
         CooperationReport = 49,
@@ -63,7 +63,7 @@ namespace OPUS.BusinessLogic.Enums
         GalbemexInvoice = 51,
         // 006's message centre (frmMessageCentral.3, another version's names): a requested referral and its response, a
         // dialogue sent and received, the time request applied, therapy time, treatment cancelled and booking messages;
-        // no SQL gives them a value: the next free ones (s9). Its DialogueUpdate/DialogueNote/TimeBooking/TimeRequest are
+        // no SQL gives them a value: the next free ones. Its DialogueUpdate/DialogueNote/TimeBooking/TimeRequest are
         // DIALOGUE_UPDATE/DIALOGUE_NOTE/TIMEBOOKING/TIMEREQUEST (the type is stored by name, so no second name is given)
         RequestRemittance = 52,
         RequestRemittanceResponse = 53,

@@ -77,7 +77,7 @@ namespace OPUS.BusinessLogic.Enums
         Version4_9 = VersionFKInterface2b_3,
         Version5_0 = VersionFKInterface2b_5,
         Version6_0 = VersionFKInterface2b_8,
-        // 007's frmJrLinje.GetATBNumber (s8): interface 2.0 counts the ATB amounts, 2.2 and later flag them; the first two
+        // 007's frmJrLinje.GetATBNumber: interface 2.0 counts the ATB amounts, 2.2 and later flag them; the first two
         // interface-2 versions in order.
         Version20 = VersionFKInterface2ab_1,
         Version22 = VersionFKInterface2ab_2,

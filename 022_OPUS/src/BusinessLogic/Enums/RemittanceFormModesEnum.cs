@@ -3,7 +3,7 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceFormModesEnum
     {
-        // 007's Journal (s8): new from the auto text, cancel, view and create.
+        // 007's Journal: new from the auto text, cancel, view and create.
         CreateNewFromAuto = 1,
         Cancel = 2,
         ViewingOnly = 3,

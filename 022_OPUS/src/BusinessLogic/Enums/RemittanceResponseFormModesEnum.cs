@@ -3,7 +3,7 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceResponseFormModesEnum
     {
-        // 007's Journal (s8): the reply to several referrals, the cancel.
+        // 007's Journal: the reply to several referrals, the cancel.
         MultipleRemittancesResponse = 1,
         Cancel = 2,
         // 006's response window: a new response from the journal, the answer to a received one, a saved draft opened again,

@@ -5,7 +5,7 @@ namespace OPUS.BusinessLogic.Enums
     {
         CANCELLATION = 1,
         DELETE = 2,
-        // 007's Journal (s8): the referral read from the database; the next free value.
+        // 007's Journal: the referral read from the database; the next free value.
         FromDB = 3,
         // 006's message centre (frmMessageCentral.3's CancelRemittance): the treatment of a referral cancelled in the journal;
         // the next free value

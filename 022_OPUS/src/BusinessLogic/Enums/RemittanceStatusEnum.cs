@@ -23,7 +23,7 @@ namespace OPUS.BusinessLogic
         // new: 055's SchedulerUI.OpenNewBooking marks the patient's received referral resolved once a booking on or after
         // its date is made (the status is stored by name; 17 is the next free number)
         Resolved = 17,
-        // 007's Journal (s8): a referral the patient deleted: the next free number.
+        // 007's Journal: a referral the patient deleted: the next free number.
         DeletedByPatient = 18
     }
 }

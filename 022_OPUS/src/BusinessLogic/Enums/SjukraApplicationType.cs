@@ -3,7 +3,7 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum SjukraApplicationType
     {
-        // 007's Journal (s8): the five application kinds of its Sjukra menu (mnuSjukraApplication1-5), in that order.
+        // 007's Journal: the five application kinds of its Sjukra menu (mnuSjukraApplication1-5), in that order.
         KortTidTandVård = 1,
         UtvidadVård = 2,
         KäkOrtopedisk = 3,

@@ -1,10 +1,9 @@
-// The IClassicService members whose implementations in 007's Service open screens that build now (moved out of
-// IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
-// the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
-// CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
-// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2:
-// frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID; s6-e4, the sweep of 007's left-out Service
-// pieces: GetSESubscriptionForm, the IA130008/IA050620_09 prints, the imaging calls, GetDentalCompensationSumTVR2008).
+// The IClassicService members whose implementations in 007's Service open screens: the payment screen InngGiro2, the
+// prescription form Reseptutskrift, the setup and survey forms frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster,
+// frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt, frmOpJour, frmRptFDoctorCert2, RPTRegn
+// and frm_VelgDiagnose, frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd,
+// frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID, GetSESubscriptionForm, the
+// IA130008/IA050620_09 prints, the imaging calls and GetDentalCompensationSumTVR2008.
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
@@ -50,10 +49,10 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
-        // s7-c: the payment surveys frmPaymentView and frmOmsetn2 (007's forms (s7-c) block).
+        // the payment surveys frmPaymentView and frmOmsetn2 (007's forms block).
         System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTurnOverSurveyForm2();
-        // s7-I: the invoice and payment openers (007's StartFakturering/StartBetaling build with frmFaktKont)
+        // the invoice and payment openers (007's StartFakturering/StartBetaling build with frmFaktKont)
         void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenInvoice(bool plannedTreatment);
@@ -61,34 +60,34 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetListEpikrisForm();
         System.Windows.Forms.Form GetNotepadForm();
-        // s7-h: 007's frmAnnouncementSearch, frmUtskriftFakturor, the audit dialogs, frmDigitalNorrador and frmCfgAccLink build now.
+        // 007's frmAnnouncementSearch, frmUtskriftFakturor, the audit dialogs, frmDigitalNorrador and frmCfgAccLink build now.
         System.Windows.Forms.Form GetPrintInvoicesList();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();
         System.Windows.Forms.Form OpenAnnouncementSearch();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         System.Windows.Forms.Form GetCfgAccLinkForm();
-        // s7-k: the periodontal chart (frmPeriodontal)
+        // the periodontal chart (frmPeriodontal)
         void OpenPeriodontal(bool deleted);
-        // s7-k: the FK pre-assessment (frmSERequest)
+        // the FK pre-assessment (frmSERequest)
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
-        // s7-T: 007's turnover survey (frmOmsetn), the surveys of outstanding invoices / FK 65+ claims (Utestående) and the HELFO link settings build now.
+        // 007's turnover survey (frmOmsetn), the surveys of outstanding invoices / FK 65+ claims (Utestående) and the HELFO link settings build now.
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetHELFOLinkSettings();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
-        // s8-economy: back with Service's DoDividePayment, OKToOpenBalance, GetChildDentalCareForm and GetSETVRForm.
+        // back with Service's DoDividePayment, OKToOpenBalance, GetChildDentalCareForm and GetSETVRForm.
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
-        // s8-economy2: the initial balances (Balanse.Lagre written).
+        // the initial balances (Balanse.Lagre written).
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
-        // s8: the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
+        // the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
-        // s8-norsk: 007's Norwegian claim forms and collective claims of 2007-2010 (Service.PrintIA0506xx over Norsk's prints).
+        // 007's Norwegian claim forms and collective claims of 2007-2010 (Service.PrintIA0506xx over Norsk's prints).
         void PrintIA050612();
         void PrintIA050620();
         void PrintIA050614();
@@ -97,7 +96,7 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622();
         void PrintIA050622_09();
         void PrintIA050622_10();
-        // s8-economy: the Accounting menu's Danmark (056 mnuDanmark) opens 007's frmDKdanmark through it.
+        // the Accounting menu's Danmark (056 mnuDanmark) opens 007's frmDKdanmark through it.
         System.Windows.Forms.Form GetDKDanmarkForm();
     }
 }

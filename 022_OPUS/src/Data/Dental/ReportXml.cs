@@ -1,4 +1,4 @@
-// Written for the Libretto and Barn 2011 generators (s8): what both do with the DataSet their caller gathers.
+// Written for the Libretto and Barn 2011 generators: what both do with the DataSet their caller gathers.
 using System;
 using System.Data;
 using System.IO;

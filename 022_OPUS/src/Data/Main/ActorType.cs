@@ -81,14 +81,14 @@ namespace OPUS.Data.Main
         // card of the actor type's name (Enum.Parse of ToString), and an alias made them come out as Firmakasse/DentalHygienist.
         // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
         MainActor = Patient,
-        // 007's HenvNy (s8) searches a referral's receiver among doctors, clinical departments and other professionals;
+        // 007's HenvNy searches a referral's receiver among doctors, clinical departments and other professionals;
         // no value in the first commit: new, the next unused numbers.
         Lege = 61,
         Klinisk_avdeling = 62,
         Fagperson = 63,
-        // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
+        // 007's frmTrygdRef searches the insurance office among every actor (patients and suppliers): Any.
         PatientPatientAndSupplier = Any,
-        // 007's frmNOTrygdRegning searches the orthodontic specialist (btGetSpecialistHpr) under this name (s8-norsk).
+        // 007's frmNOTrygdRegning searches the orthodontic specialist (btGetSpecialistHpr) under this name.
         Orthodontist = SpecialistCustomer,
         // 007's frmNOTrygdSoknad searches the previous dentist (cmdForrigeTannlege) under this name, as frmNOTrygdRegning
         // does under Tannlege.

@@ -57,7 +57,7 @@ namespace OPUS.Data.Main
         /// <summary>
         /// True once the RegQuitted column holds any value, whatever the date.
         /// </summary>
-        // 007's frmNOTrygdRegning (GetEeaBannerLines) reads whether the active customer has a D number (s8-norsk): the
+        // 007's frmNOTrygdRegning (GetEeaBannerLines) reads whether the active customer has a D number: the
         // row's HasDNumber, as Patient reads it.
         public bool HasDNumber
         {

@@ -8,7 +8,7 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         // The FM's return codes (Returkode) that 021's reply mapper converts: OK and AUT_FEIL are the two codes the
         // controllers above test under their own names; the first commit gives no number for the others (new).
         OK = NONE,
-        // 032's frmExternalService (s9) tests the FM user's creation under this name.
+        // 032's frmExternalService tests the FM user's creation under this name.
         None = NONE,
         AUT_FEIL = USER_NOT_AUTHORIZED,
         ATA_FEIL = 2,
@@ -24,7 +24,7 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         PatientNotSubscribed = 10,
         // 006's e-prescription list (EprescriptionNorwayViewModel) names OK NoErrorOccurred.
         NoErrorOccurred = OK,
-        // 007's Journal (s8): OK as CodeOk; the FM library not found has no FM code: new.
+        // 007's Journal: OK as CodeOk; the FM library not found has no FM code: new.
         CodeOk = OK,
         FMLibNotFound = 11,
         // 056's main window (the FM polling and inbox): OK as Success and Ok; the message service not reached has no FM

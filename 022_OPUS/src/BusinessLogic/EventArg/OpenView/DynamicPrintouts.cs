@@ -8,7 +8,7 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
     {
         IMPLANT_REPORT_FIN = 1,
         ADVERSE_REPORT_NO = 2,
-        // 007's Journal (s8) asks for the implant report and the new adverse report under these names.
+        // 007's Journal asks for the implant report and the new adverse report under these names.
         CreateImplantPrintout = IMPLANT_REPORT_FIN,
         CreateNewAdverseReport = ADVERSE_REPORT_NO,
         // 006's frmDynamicPrintouts (stored as the number in DynamicPrintouts.ReportType) names them so.

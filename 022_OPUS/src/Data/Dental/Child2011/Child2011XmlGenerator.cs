@@ -1,4 +1,4 @@
-// Written from its callers (s8): 007's frmSnomedToothHealthStatus reports the children's dental health (US) and the
+// Written from its callers: 007's frmSnomedToothHealthStatus reports the children's dental health (US) and the
 // epidemiological data (EPI) to the national Barn 2011 service (ServiceChild2011.IService, SavePatientCareData and
 // SaveEpiData). The gathered DataSet is written to the report file by OpusXmlGenerator's Write(true) (shaped by the schema
 // of its name when one is embedded; none stands in the first commit, so the rows are written as gathered), with the

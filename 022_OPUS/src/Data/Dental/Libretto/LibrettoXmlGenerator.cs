@@ -1,4 +1,4 @@
-// Written from its caller (s8): 007's frmSnomedToothHealthStatus exports the children's dental health statistics to a
+// Written from its caller: 007's frmSnomedToothHealthStatus exports the children's dental health statistics to a
 // Libretto file. The DataSet it gathers (the patients' journal rows and their clinics) is written by OpusXmlGenerator's
 // Write(true), shaped by the Libretto schema (resource OPUS.General.Xml.Schemas.Libretto.xsd) when one is embedded; no
 // such schema stands in the first commit, so the rows are written as gathered. The period the form sets limits the

@@ -1,4 +1,4 @@
-// Written from its caller (s10): 007's frmRptTHD exports the adults' dental health statistics of its Symfoni tab
+// Written from its caller: 007's frmRptTHD exports the adults' dental health statistics of its Symfoni tab
 // (TransferSymfoni). The DataSet it gathers holds the grid's rows (table Table1, the columns the form names: ClinicId,
 // PatientId, date, ssn, NationalRegistryId, PatientWantsTreatment ... OralAssessmentPerformed) and its clinics' business
 // rows. SendReport writes the file the form names (Write(true), shaped by the schema of its name when one is embedded;

@@ -51,15 +51,15 @@ namespace OPUS.DataAccess.Main.ExternalService
             // new: 032's frmFMNotifications reads the administration inbox of the e-prescription module (FM) under
             // this service; no member here stands for it.
             ScriptCentral,
-            // 007's frmJrLinje (s8): the deflection report of the journal entry (new), and the patient transaction journal
+            // 007's frmJrLinje: the deflection report of the journal entry (new), and the patient transaction journal
             // it sends the deflection to, cast to the LANVIVIO service: that service under another name.
             SolvonoReportDeflection,
             PatientTransaksjonsJournal = LANVIVIO,
             // 032's LANVIVIO frmReportPatients: the LANVIVIO service under another version's name.
             LANVIVIO4 = LANVIVIO,
-            // 007's Journal (s8): the e-prescription service under another name.
+            // 007's Journal: the e-prescription service under another name.
             EPrecription = eRecept,
-            // 032's frmExternalService/ctrlWebServiceTab (s9) name services of another version. The same service under
+            // 032's frmExternalService/ctrlWebServiceTab name services of another version. The same service under
             // another name: E-resept Forskrivningsmodul is ServiceID 9 (070's seed), the window's "ServiceID = 28"
             // order-id row and the SFM-ID service are E-resept SFM (28, ExternalServiceModifier), the PACS host/port
             // service is Sectra Pacs (25), the production PayEx is PayEx (18).
@@ -99,7 +99,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             WebServiceExternalIdAuthorization = 58,
             ExternalServiceMaskinportenWebService = 59,
             WebServiceCertificateLogin = 60,
-            // 007's turnover transfer (frmOmsetn.Transfer, s10) names the SIE transaction file's format so: the Bellaren web
+            // 007's turnover transfer (frmOmsetn.Transfer) names the SIE transaction file's format so: the Bellaren web
             // service under another name; the ProgRegn11 (CM Connect) and plain XML (BAS) files go to no service: new, the next
             // free values.
             Bellaren_20 = BellarenEconomyWebService,
@@ -113,7 +113,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             ButtonRiskReport,
             ButtonPatientReport,
             ButtonQuavoRo,
-            // 007's frmJrLinje (s8) names the deflection report button's text so; new (GetButtonText keys on the name).
+            // 007's frmJrLinje names the deflection report button's text so; new (GetButtonText keys on the name).
             ReportDeflectionButtonText
         }
 

@@ -48,7 +48,7 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class Patient
     {
-        // The patient data 007's frmJrLinje sends with a deflection report (s8).
+        // The patient data 007's frmJrLinje sends with a deflection report.
         public bool Active { get; set; }
         public string Adress1 { get; set; }
         public string Adress2 { get; set; }
@@ -78,7 +78,7 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class RiscData
     {
-        // The risks and teeth 007's frmTannlanradex sends for a risk analysis (s10).
+        // The risks and teeth 007's frmTannlanradex sends for a risk analysis.
         public int CariesRisc { get; set; }
         public int PerioRisc { get; set; }
         public int TechnicalRisc { get; set; }
