@@ -1,5 +1,5 @@
-// Written from its caller (Main facade SelectAdultGuardianshipsByPatientID): reads a patient's adult guardianships
-// (table AdultGuardianship) through the stored procedure SelectAdultGuardianshipsByPatientID (070 OpusSP).
+// For Main facade SelectAdultGuardianshipsByPatientID: reads a patient's adult guardianships (table
+// AdultGuardianship) through the stored procedure SelectAdultGuardianshipsByPatientID (070 OpusSP).
 using System.Collections;
 using System.Data;
 using System.Data.SqlClient;

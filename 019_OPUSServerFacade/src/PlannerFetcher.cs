@@ -1,7 +1,7 @@
-// Written from its caller (Scheduler facade: GetPlannerDynamicByID, GetPlannerDynamic, GetPlannerList): reads
-// planners through the stored procedures SelectPlannerDynamicByID, SelectPlannerDynamic and SelectPlannerList
-// (070 OpusSP) into the given data set. PlannerDataSelection names no optional part yet, so the procedures run
-// with their defaults and return the Planner table only.
+// For its callers (Scheduler facade: GetPlannerDynamicByID, GetPlannerDynamic, GetPlannerList): reads planners
+// through the stored procedures SelectPlannerDynamicByID, SelectPlannerDynamic and SelectPlannerList (070 OpusSP)
+// into the given data set. PlannerDataSelection names no optional part yet, so the procedures run with their defaults
+// and return the Planner table only.
 using System.Collections;
 using System.Data;
 using System.Data.SqlClient;

@@ -31,17 +31,17 @@ namespace OPUS.Global
     {
         Standard = 0,
         Henvisning = 1,
-        // 008's ctrlCommunicationEditor opens the customer search for another recipient with this type; the first
-        // commit gives it no value: new.
+        // 008's ctrlCommunicationEditor opens the customer search for another recipient with this type; no other code
+        // gives it a value: new.
         AccessFromMainWindow = 2,
-        // 032's CustomerUI opens the social-insurance-office search with this type; the first commit gives it no value: new.
+        // 032's CustomerUI opens the social-insurance-office search with this type; no other code gives it a value: new.
         Web = 3,
         // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
         Normal = Standard,
         // 007's frmEpicrisis opens the receiver and copy-to searches with no special type: the standard search.
         None = Standard,
-        // 007's HenvNy opens the patient and department searches picking on a double click, and the doctor search
-        // by name; no value in the first commit: new.
+        // 007's HenvNy opens the patient and department searches picking on a double click, and the doctor search by
+        // name; no other code gives a value: new.
         DblClick = 4,
         Navn = 5,
         // 032's Master compares an announcement area's AreaType with these names: 022's AnnouncementController reads

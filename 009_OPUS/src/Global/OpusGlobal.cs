@@ -4912,11 +4912,11 @@ namespace OPUS.Global
 
         #endregion
 
-        // Written from 032's callers (SearchSettingsUI, frmRecordTextToolBox): the setting groups and codes of the search
-        // settings and the record-text toolbox, as 070's OpusDBPredef seeds them (group 2000 codes 1-4: search cursor,
-        // advanced search, century, include deactivated; group 4200 codes 3-4: four rows for surface treatments, VAT in
-        // record texts) and the values frmSearch reads (cursor 0/1/2: number, last name, SSN; century 0-3: 19, 20,
-        // typed, worked out).
+        // For 032's callers (SearchSettingsUI, frmRecordTextToolBox): the setting groups and codes of the search settings
+        // and the record-text toolbox, as 070's OpusDBPredef seeds them (group 2000 codes 1-4: search cursor, advanced
+        // search, century, include deactivated; group 4200 codes 3-4: four rows for surface treatments, VAT in record
+        // texts) and the values frmSearch reads (cursor 0/1/2: number, last name, SSN; century 0-3: 19, 20, typed, worked
+        // out).
         public enum PanelIDs : short
         {
             frmSearchSettings = 2000,

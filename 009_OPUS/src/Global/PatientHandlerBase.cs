@@ -408,8 +408,8 @@ namespace OPUS.Global
         {
             OpusGlobal.Instance().MainWebService.UpdateLastSubscriptionRisk(this.Data.ActorID, risk);
         }
-        // Written from its caller (049's Patient.UpdatePatientSubscription, after 007's frmJrLinje saves a subscription
-        // row): the patient's subscription, as the risks beside it are written.
+        // For 049's Patient.UpdatePatientSubscription, after 007's frmJrLinje saves a subscription row: the patient's
+        // subscription, as the risks beside it are written.
         public void UpdatePatientSubscription(int subscriptionID)
         {
             OpusGlobal.Instance().MainWebService.UpdatePatientSubscription(this.Data.ActorID, subscriptionID);

@@ -1,5 +1,5 @@
-// Written from its callers (062's Sykemelding): the setting groups of the sick-leave certificate's sending,
-// by the group codes that 062's frm_Settings reads and saves for the same settings.
+// For 062's Sykemelding: the setting groups of the sick-leave certificate's sending, by the group codes that 062's
+// frm_Settings reads and saves for the same settings.
 namespace OPUS.Global
 {
     public enum SettingStructureType

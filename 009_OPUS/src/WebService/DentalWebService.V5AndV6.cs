@@ -13,9 +13,6 @@ using OPUS.Data.Main;
 using System.Data.SqlClient;
 using OPUS.DataAccess;
 using OPUS.Server.Facade;
-// stands nowhere, used by no member: using SeCloseBandageResponseDataType = OPUS.DataAccess.Dental.TandenV5.SeCloseBandageResponseDataType;
-// stands nowhere, used by no member: using SeInsuranceResponseDataType = OPUS.DataAccess.Dental.TandenV5.SeInsuranceResponseDataType;
-// stands nowhere, used by no member: using SeCreateSubscriptionResponseDataType = OPUS.DataAccess.Dental.TandenV5.SeCreateSubscriptionResponseDataType;
 using ValidateClaimResponse4Type = OPUS.DataAccess.Dental.TandenV6.ValidateClaimResponse4Type;
 using OPUS.DataAccess.Dental.TandenV5;
 

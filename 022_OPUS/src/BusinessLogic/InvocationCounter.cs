@@ -1,5 +1,4 @@
-// Written from its caller PerformanceLogger: the event id, sequence numbers and stopwatch of the
-// feature being measured.
+// For PerformanceLogger: the event id, sequence numbers and stopwatch of the feature being measured.
 using System.Diagnostics;
 
 namespace OPUS.BusinessLogic

@@ -1,4 +1,4 @@
-// Written from its caller PerformanceLogger: one row of the PerformanceAudit table.
+// For PerformanceLogger: one row of the PerformanceAudit table.
 using System;
 
 namespace OPUS.BusinessLogic

@@ -1,8 +1,7 @@
-// Written from its callers: Blowfish.Encrypt(key, text) / Blowfish.Decrypt(key, text) and the
-// 8-byte block functions blf_EncryptBytes / blf_DecryptBytes that BlowfishFns calls. The block
-// cipher itself is BouncyCastle's BlowfishEngine (NuGet BouncyCastle.Cryptography).
-// Text is padded to whole 8-byte blocks as BlowfishFns does (each pad byte holds the pad count)
-// and the cipher bytes travel as hex, so they survive any string encoding.
+// Blowfish.Encrypt(key, text) / Blowfish.Decrypt(key, text) and the 8-byte block functions blf_EncryptBytes /
+// blf_DecryptBytes that BlowfishFns calls. The block cipher itself is BouncyCastle's BlowfishEngine (NuGet
+// BouncyCastle.Cryptography). Text is padded to whole 8-byte blocks as BlowfishFns does (each pad byte holds the pad
+// count) and the cipher bytes travel as hex, so they survive any string encoding.
 using System;
 using System.Text;
 using Org.BouncyCastle.Crypto.Engines;

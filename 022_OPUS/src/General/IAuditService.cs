@@ -1,5 +1,4 @@
-// Written from its callers: OpusEmailService writes its audit entries through it; the program's
-// AuditService (009 OpusGlobal) implements it.
+// OpusEmailService writes its audit entries through it; the program's AuditService (009 OpusGlobal) implements it.
 using OPUS.Main;
 
 namespace OPUS.General

@@ -1,6 +1,6 @@
-// Gap: the trace listener that LogFile.InitLog sets up and adds to Trace.Listeners, written from its calls:
-// static Directory, FileNameFormat ("$c" stands for the number of the file), MaxFiles and MaxSize (bytes).
-// Entries go to the current file until it reaches MaxSize; then the next of the MaxFiles files is started afresh.
+// The trace listener that LogFile.InitLog sets up and adds to Trace.Listeners: static Directory, FileNameFormat ("$c"
+// stands for the number of the file), MaxFiles and MaxSize (bytes). Entries go to the current file until it reaches
+// MaxSize; then the next of the MaxFiles files is started afresh.
 using System;
 using System.Diagnostics;
 using System.IO;

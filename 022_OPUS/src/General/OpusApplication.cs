@@ -1,6 +1,6 @@
-// Written from its callers: the running program's identity that the database manager (068) and the about box (038)
-// read through this base type, and that each program's OpusApp (009, 053) carries. The programs' own
-// Internal/Build/Country properties are meant to override these (until they do, they hide them: warning CS0114).
+// The running program's identity that the database manager (068) and the about box (038) read through this base type,
+// and that each program's OpusApp (009, 053) carries. The programs' own Internal/Build/Country properties are meant
+// to override these (until they do, they hide them: warning CS0114).
 namespace OPUS.General
 {
     public class OpusApplication

@@ -1,5 +1,5 @@
-// Written from its callers: 032's MainActorBaseUI stores the actor's account type (smallint AccountType) as these
-// values and reads "1" as Plus (postal giro) and "2" as Bank (setOptAccountTypeValues).
+// 032's MainActorBaseUI stores the actor's account type (smallint AccountType) as these values and reads "1" as Plus
+// (postal giro) and "2" as Bank (setOptAccountTypeValues).
 namespace OPUS.Main
 {
     public enum ActorAccountType : short

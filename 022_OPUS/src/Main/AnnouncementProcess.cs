@@ -1,7 +1,7 @@
-// Written from their callers (032's population register import, frmImportFolkeregister): how an announcement was
-// processed and with what result, as 007's clsAnnouncement keeps them in Announcement.ProcessType and ProcessResult:
-// type 1 processed automatically, 2 left for the user (the pending lists); result 1 created, 2 updated, 3 rejected
-// (GetProcessResult). NotSet is none.
+// For 032's population register import, frmImportFolkeregister: how an announcement was processed and with what
+// result, as 007's clsAnnouncement keeps them in Announcement.ProcessType and ProcessResult: type 1 processed
+// automatically, 2 left for the user (the pending lists); result 1 created, 2 updated, 3 rejected (GetProcessResult).
+// NotSet is none.
 namespace OPUS.Main
 {
     public enum AnnouncementProcessType

@@ -1,7 +1,7 @@
-// Written from its callers (032's population register import, frmImportFolkeregister): why an announcement of the
-// population register is made, as bits. The values are those 007's clsAnnouncement reads back from Announcement.Reason1
-// (GetReason: 1 personal number ... 128 found by search; its filter reads 16 moved in, 32 moved out); Unknown is none,
-// and the reasons no file gives a value (guardian changed, reactivated after moving or quitting) take the next free bits.
+// For 032's population register import, frmImportFolkeregister: why an announcement of the population register is made,
+// as bits. The values are those 007's clsAnnouncement reads back from Announcement.Reason1 (GetReason: 1 personal number
+// ... 128 found by search; its filter reads 16 moved in, 32 moved out); Unknown is none, and the reasons no file gives a
+// value (guardian changed, reactivated after moving or quitting) take the next free bits.
 namespace OPUS.Main
 {
     public enum AnnouncementReason

@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Main
 {
     public enum AuditEvent
@@ -81,7 +81,7 @@ namespace OPUS.Main
         ReadAction = 76,
         E9908_PatientRecallPrintCode6_7 = 77,
         PivotReportPrint = 78,
-        // Written from 056's SfmHelper (a health declaration confirmed or invalidated): new.
+        // For 056's SfmHelper (a health declaration confirmed or invalidated): new.
         DentalHealthDeclarationOk = 79,
         DentalHealthDeclarationInvalidated = 80,
         // new: 007 Journal's audits of a printed dialogue, remittance and remittance response (AuditRegister*Printed).

@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Main
 {
     public enum AuditSeverity
@@ -20,14 +20,14 @@ namespace OPUS.Main
         AUDIT = 15,
         INFORMATION = 16,
         SuperUserInfo = 17,
-        // Written from 056's SfmHelper: LOW is Low.
+        // For 056's SfmHelper: LOW is Low.
         LOW = Low,
         // new: 007 Journal's print audits (AuditRegister*Printed) pass no severity.
         Nothing = 0,
         // 056's archive list audits a printed list with this severity: the middle one.
         ModeratLoggableEvent = Medium,
-        // 056's main window audits a refused attempt on a protected patient with this severity; no value in the first
-        // commit: new.
+        // 056's main window audits a refused attempt on a protected patient with this severity; no other code gives a
+        // value: new.
         Assertion = 18,
         // 056's main window audits a patient's lock with the hard (high) severity.
         Hard = High

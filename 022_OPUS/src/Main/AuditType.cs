@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Main
 {
     public enum AuditType
@@ -37,7 +37,7 @@ namespace OPUS.Main
         REMOVE = 30,
         ReadRow = 31,
         PatientAudit = 32,
-        // Written from 056's SfmHelper (health-declaration audit record): new.
+        // For 056's SfmHelper (health-declaration audit record): new.
         Execute = 33,
         // 056's archive list: its printed list and its exported list.
         PrintEvent = Print,

@@ -1,6 +1,6 @@
-// Written from its callers (032 UICommunication/frmCommunicationTemplate/ComTemplateMgr, 008 ctrlCommunicationEditor,
-// 009 OpusGlobal.PrintCommunicationDocument): the layout a communication template prints in; the members are those
-// the code uses, numbered by first use (the format combo stores the number).
+// For 032 UICommunication/frmCommunicationTemplate/ComTemplateMgr, 008 ctrlCommunicationEditor, 009
+// OpusGlobal.PrintCommunicationDocument: the layout a communication template prints in; the members are those the
+// code uses, numbered by first use (the format combo stores the number).
 namespace OPUS.Main
 {
     public enum CommunicationTemplateFormat

@@ -1,5 +1,5 @@
-// Written from its callers (032 UICommunication, 008 ctrlCommunicationEditor, 009 OpusGlobal.PrintCommunicationDocument):
-// how a communication document is printed; the members are those the code uses.
+// For 032 UICommunication, 008 ctrlCommunicationEditor, 009 OpusGlobal.PrintCommunicationDocument: how a communication
+// document is printed; the members are those the code uses.
 namespace OPUS.Main
 {
     public enum CommunicationTemplateSettings

@@ -12,7 +12,7 @@ namespace OPUS.Main
     {
         Company = 0,
         Private = 1,
-        // 007's Journal prints a temporary contact's journal otherwise; no value in the first commit: the next free one.
+        // 007's Journal prints a temporary contact's journal otherwise; no other code gives a value: the next free one.
         TempContact = 2
     }
 }

@@ -1,5 +1,5 @@
-// Written from its callers: the members are those the code uses; each value is the Account table's InternNo code
-// where the first commit ties the member to one (007 clsAccounts keys its rows by InternNo and looks them up by member).
+// The members are those the code uses; each value is the Account table's InternNo code where the first commit ties the
+// member to one (007 clsAccounts keys its rows by InternNo and looks them up by member).
 namespace OPUS.Main
 {
     public enum EconomiAccountInternNo

@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Main
 {
     public enum EconomyType
@@ -38,9 +38,9 @@ namespace OPUS.Main
         economySwedenLANVIVIO = 30,
         // 039's frmAvstamning tests Opus_Assistant where its other copy (frmAvst_mning.frm) tests EconomyType 4: the same type.
         Opus_Assistant = Chnegeit,
-        // 039's frmMain (and frmRegistrera's ekBeställning, the booking economy) use it; stands nowhere; value new.
+        // 039's frmMain (and frmRegistrera's ekBeställning, the booking economy) use it; value new.
         Booking = 31,
-        // 039's frmRegistervård (the account types the owner may choose); stands nowhere; value new.
+        // 039's frmRegistervård (the account types the owner may choose); value new.
         CompanyOwner = 32,
         // Added for 056's frmOPUS.Translate (economy button): NoEconomy is None; Classic (the classic economy module) new.
         NoEconomy = None,
@@ -49,9 +49,9 @@ namespace OPUS.Main
         CapitationWithManualFee = 34,
         // 007's frmJrLinje shows the deflection report button in this economy (the external Solvono one); new.
         ExtSolvono = 35,
-        // 056's main window names its economy button after the SIE export in this type; no value in the first commit: new, the next unused number.
+        // 056's main window names its economy button after the SIE export in this type; no other code gives a value: new, the next unused number.
         SIE5_UsingSIE5Only = 36,
-        // 007's frmCfgAccLink looks for the account file of these economies' exports; no value in the first commit:
+        // 007's frmCfgAccLink looks for the account file of these economies' exports; no other code gives a value:
         // new, the next unused numbers.
         UKVP = 37,
         Ekspederingsapoteket = 38

@@ -1,6 +1,6 @@
-// Written from its callers: the permission entities that the screens check (OPUSPermission.HasAccess,
-// PermissionProvider.SetEntity) and that 070 OpusDBPredef writes as rows of table PermissionEntity (ID = the value).
-// The members are those the code uses: first in the order OpusDBPredef adds them, then the others by name. Names that differ only in case are one entity.
+// The permission entities that the screens check (OPUSPermission.HasAccess, PermissionProvider.SetEntity) and that 070 OpusDBPredef writes as rows of
+// table PermissionEntity (ID = the value). The members are those the code uses: first in the order OpusDBPredef adds them, then the others by name. Names
+// that differ only in case are one entity.
 namespace OPUS.Main
 {
     public enum Entity
@@ -693,7 +693,7 @@ namespace OPUS.Main
         frmPatientCountyJournal = 664,
         MainForm = 665,
         // The OK/cancel buttons and insurance-office screen entities that 007's form designers tie their controls to
-        // (PurreGebyr, frmTrygdRef); neither the first commit's seed nor 070 registers them: theirs are new.
+        // (PurreGebyr, frmTrygdRef); neither the seed nor 070 registers them: theirs are new.
         OK = 1401,
         AVBRYT = 1402,
         UT001_SREN = 1403,
@@ -701,8 +701,8 @@ namespace OPUS.Main
         NotSet = None,
         // 007's frmChoosePrintingText designer ties its OK button to noneAktuellt: no entity (None), as NotSet.
         noneAktuellt = None,
-        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
-        // commit gives them no value: theirs are new.
+        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; no other
+        // code gives them a value: theirs are new.
         ExportInvoice = 1404,
         AdministerInvoice = 1405,
         Fakturaer_Åpne_Regninger = 1406,
@@ -711,7 +711,7 @@ namespace OPUS.Main
         InvoiceExternal = 1409,
         ViewDeletedOrInactiveObject = 1410,
         // The entities 007's setup forms tie their buttons to or ask the rights of (Avtrykk, Notatblokk, frmOmsetn2,
-        // frmSelect); neither the first commit's seed nor 070 registers them: theirs are new.
+        // frmSelect); neither the seed nor 070 registers them: theirs are new.
         FormOriginal = 1415,
         PatientCardNotes = 1416,
         Section = 1417,
@@ -724,28 +724,28 @@ namespace OPUS.Main
         Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,
         // The payment entity 007's instalment agreement (BetAvt) ties its buttons to; new.
         Betaling = 1414,
-        // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
-        // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
+        // For 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the others are
+        // entities that 070 does not register; no other code gives them a value: theirs are new.
         NotDefined = None,
         Access_general = 666,
         CaptionOnly = 667,
         PivotGridReport = 668,
-        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); the first
-        // commit gives them no value: theirs are new.
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); no other code
+        // gives them a value: theirs are new.
         ClaimXMLSE = 669,
         StudentJournal_Patients_Edit = 670,
         StudentJournal_Patients_Create = 671,
         StudentJournal_Patients_Delete = 672,
         StudentJournal_Research = 673,
-        // 008's OpusAddress ties its address buttons to this entity; neither the first commit's seed nor 070's upgrade
-        // steps register it: new.
+        // 008's OpusAddress ties its address buttons to this entity; neither the seed nor 070's upgrade steps register
+        // it: new.
         ctMasterScreenBatch = 674,
         // 007's clsAccounts/clsAccountItem ask these licence-type entities whether the Brilato account defaults apply
-        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); the first commit gives them no value: new.
+        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); no other code gives them a value: new.
         Utskrift = 700,
         ERTEAM = 701,
         // Entities that 007's UpgradeSupport asks the permissions for (OCR payment files, SRE, the cash day-book, the
-        // economy licence per business and per organisation); the first commit gives them no value: theirs are new.
+        // economy licence per business and per organisation); no other code gives them a value: theirs are new.
         OCR = 679,
         SRE = 680,
         KasseDagbok = 681,
@@ -771,8 +771,8 @@ namespace OPUS.Main
         UserInterfaceScheduleWorkingHour = WorkingHour,
         // 032's price list toolbox (frmPriceListToolBox, the price list's column choice) ties its Close button to
         // Lists: the price-list entity of frmPriceList (Application_Pricelist) under another name. Its warning when a
-        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the first
-        // commit's seed nor 070's upgrade steps register: new.
+        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the seed
+        // nor 070's upgrade steps register: new.
         Lists = Application_Pricelist,
         PricelistPricesValidSurfaces = 688,
         // 032's materials register (frmMaterials) ties New/Save/Delete and the grid's rights to Materials: the materials

@@ -30,8 +30,8 @@ namespace OPUS.Main
         AccessSystem,
         PRIVILIX,
         V8Dashboard,
-        // Groups that 070's upgrade steps register in or remove from table PermissionEntityGroup (OpusUpdate.2.3,
-        // .3.3, .4.3, .9.3, .13.3, .39, .40, .41, in that order); the first commit gives them no value: theirs are new.
+        // Groups that 070's upgrade steps register in or remove from table PermissionEntityGroup (OpusUpdate.2.3, .3.3,
+        // .4.3, .9.3, .13.3, .39, .40, .41, in that order); no other code gives them a value: theirs are new.
         Settings,
         Statistics,
         ePaper,
@@ -53,12 +53,12 @@ namespace OPUS.Main
         Clinic = 4,
         OPUS = 5,
         Provider = 6,
-        // SjukraService (Icelandic TLK) reads its settings under this scope; the first commit gives it no number: new.
+        // SjukraService (Icelandic TLK) reads its settings under this scope; no other code gives it a number: new.
         dentaltreatments = 7,
         // 032's frmFMNotifications reads the services set up for the whole database (business -1) under this name.
         Permanent = Database,
         // 007's frmJrLinje reads the deflection report service under these scopes (the journal entry's, the dental
-        // one's); the first commit gives them no number: new, the next unused numbers.
+        // one's); no other code gives them a number: new, the next unused numbers.
         JournalEntry = 8,
         Dental = 9,
         // 032's ctrlWebServiceTab reads the whole database's scope and the logged-on user's under these names.
@@ -66,8 +66,8 @@ namespace OPUS.Main
         AppLoggedOnUser = User,
         // 056's main window opens the active provider's services under this name.
         Actor = Employee,
-        // 007's frmTannlanradex reads the risk-analysis service of the tooth-health data under this scope; the first
-        // commit gives it no number: new, the next unused number.
+        // 007's frmTannlanradex reads the risk-analysis service of the tooth-health data under this scope; no other
+        // code gives it a number: new, the next unused number.
         TannlanradexRiskEntry = 10,
         // 032's LANVIVIO frmReportPatients reads the patient report service under this scope: the LANVIVIO service that
         // carries the patient report button is stored with ValidFor 0 (022's ExternalServiceModifier).
@@ -120,8 +120,8 @@ namespace OPUS.Main
         /// Added to the build of internal installations, outside General.
         /// </summary>
         BrightPensionBuild = 0x8000,
-        // Product lines that 067's frmPrintSettings tells apart (dental, vision therapy, physiotherapy); the first
-        // commit gives them no value: theirs are new, bits above the editions, outside General.
+        // Product lines that 067's frmPrintSettings tells apart (dental, vision therapy, physiotherapy); no other
+        // code gives them a value: theirs are new, bits above the editions, outside General.
         Dental = 0x10000,
         VT = 0x20000,
         Physio = 0x40000,
@@ -129,24 +129,24 @@ namespace OPUS.Main
         // the first commit gives them no value: theirs are new bits outside General (its fifteen bits are all named).
         FM = 0x80000,
         HygienistKP = 0x100000,
-        // Names that 068's frmDatabaseManager uses: BuildInternational is the Internal flag; BuildJapanNoChoice
-        // (a Japan build that asks for the database language) has no value in the first commit: new bit, no country maps to it.
+        // Names that 068's frmDatabaseManager uses: BuildInternational is the Internal flag; BuildJapanNoChoice (a Japan build
+        // that asks for the database language) has no other code gives a value: new bit, no country maps to it.
         BuildInternational = Internal,
         BuildJapanNoChoice = 0x200000,
         // Editions that 008's RecordGraphicsPanel tells apart (fixed caries captions, the clinic's day note and planned
-        // item, a hidden caries entry); the first commit gives them no value: new bits, outside General.
+        // item, a hidden caries entry); no other code gives them a value: new bits, outside General.
         TAND07 = 0x400000,
         OpusClinic = 0x800000,
         Drabevik = 0x1000000,
-        // The editions in which 055's SchedulerUI.NewPreblock divides a type-7 preblock into standard-length parts; the first
-        // commit gives them no value: new bits, no country maps to them.
+        // The editions in which 055's SchedulerUI.NewPreblock divides a type-7 preblock into standard-length parts; no other
+        // code gives them a value: new bits, no country maps to them.
         Scandinavia = 0x2000000,
         Customized = 0x4000000,
-        // 007's frmJrLinje checks the light edition before it asks for the treatment list; no value in the first
-        // commit: a new bit, no country maps to it.
+        // 007's frmJrLinje checks the light edition before it asks for the treatment list; no other code gives a
+        // value: a new bit, no country maps to it.
         Light = 0x8000000,
-        // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no value in the first
-        // commit: a new bit, no country maps to it.
+        // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no other code gives a
+        // value: a new bit, no country maps to it.
         Build2070 = 0x10000000,
         // 070's OpusConvert.2 names the editions it converts by these short names: the internal build and the countries.
         Int = Internal,
@@ -166,7 +166,7 @@ namespace OPUS.Main
         PELTATO = 0x20000008,
         Lanvidex = 0x20000009,
         // The editions whose Start Patient item (056's mnuEreceptNorwayStartPatient) starts the Norwegian prescription
-        // module (KP) or the Finnish service event (DS); no value in the first commit: distinct new values as above.
+        // module (KP) or the Finnish service event (DS); no other code gives a value: distinct new values as above.
         KP = 0x2000000A,
         DS = 0x2000000B
     }
@@ -190,45 +190,45 @@ namespace OPUS.Main
         // Names that 068's frmDatabaseManager leaves out of its country list: no country and all countries.
         Undefined = None,
         AllCountries = General,
-        // The country 053's DB tool sets for itself; the first commit gives it no value: a new bit that no OpusBuild
+        // The country 053's DB tool sets for itself; no other code gives it a value: a new bit that no OpusBuild
         // member holds (GetBuild gives Default).
         US = 0x400000,
-        // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
+        // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no other code gives a value, new bits
         // that no OpusBuild flag uses.
         IN = 0x800000,
         RU = 0x1000000,
-        // Holland (language code 4 in 007's UpgradeSupport.OpusLang) has no value in the first commit: new bit.
+        // Holland (language code 4 in 007's UpgradeSupport.OpusLang) has no other code gives a value: new bit.
         Holland = 0x2000000,
         // Read by 007's Reseptutskrift (the prescription layouts per country): NotDefined is no country; Estonia, Germany,
-        // Bosnia and Herzegovina and Wuestenrot have no value in the first commit: new bits that no OpusBuild flag uses.
+        // Bosnia and Herzegovina and Wuestenrot have no other code gives a value: new bits that no OpusBuild flag uses.
         NotDefined = None,
         Estonia = 0x4000000,
         Germany = 0x8000000,
         BosniaAndHerzegovina = 0x10000000,
         Wuestenrot = 0x20000000,
         // 032's frmChangeLanguage lists every language but these two: no country and all countries (the top of the
-        // list). NorwayWithLSF (032's frmCustomer shows the SF number in the HPR box there) has no value in the first
-        // commit: new bit.
+        // list). NorwayWithLSF (032's frmCustomer shows the SF number in the HPR box there) has no other code gives a
+        // value: new bit.
         Unknown = None,
         Max = General,
         NorwayWithLSF = 0x40000000,
-        // 018's blank health declaration (rptHealth) leaves three fields out for Spanish installations; no value in the
-        // first commit: new bit that no OpusBuild flag uses.
+        // 018's blank health declaration (rptHealth) leaves three fields out for Spanish installations; no other code
+        // gives a value: new bit that no OpusBuild flag uses.
         Spanish = 0x10000,
         // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
-        // value in the first commit: new bit that no OpusBuild flag uses.
+        // other code gives a value: new bit that no OpusBuild flag uses.
         Azerbadjan = 0x20000,
-        // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no value in the first commit: new,
+        // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no other code gives a value: new,
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
-        // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no value in the first
-        // commit: a new bit, free among the countries.
+        // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no other code gives a
+        // value: a new bit, free among the countries.
         Qatar = 0x80000,
-        // 056's main window shows the e-prescription menus of this country; no value in the first commit: new bit that no
+        // 056's main window shows the e-prescription menus of this country; no other code gives a value: new bit that no
         // OpusBuild flag uses.
         Italy = 0x40000,
-        // 032's RecordTextData (another version) orders the tooth events otherwise in Portugal; no value in the first
-        // commit: a new bit that no other country or OpusBuild flag uses.
+        // 032's RecordTextData (another version) orders the tooth events otherwise in Portugal; no other code gives a
+        // value: a new bit that no other country or OpusBuild flag uses.
         Portugal = 0x100000
     }
 
@@ -271,45 +271,45 @@ namespace OPUS.Main
         Dental = 4,
         Call_Center = 5,
         NorwayPublicSector = 6,
-        // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); the first
-        // commit gives them no value: theirs are new.
+        // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); no other code
+        // gives them a value: theirs are new.
         UAD = 7,
         Familiy = 8,
-        // 039's two frmAvstämning copies test Kassa and SMS in the same place (comment limit 27): one type; stands nowhere; value new.
+        // 039's two frmAvstämning copies test Kassa and SMS in the same place (comment limit 27): one type; value new.
         Kassa = 9,
         SMS = Kassa,
-        // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no value
-        // in the first commit: new.
+        // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no other
+        // code gives a value: new.
         V1 = 10,
         V2 = 11,
         // 032's frmSearch shows the clinic and district columns only in ODP (the public-sector install, whose patients
         // belong to clinics and districts): PublicSector under another name.
         ODP = PublicSector,
         // 032's MainActorBaseUI shows OPplicare's patients by age group, and frmPatientSettings names the age-group
-        // option for TannhelseSky: one type under two names; no value in the first commit: new.
+        // option for TannhelseSky: one type under two names; no other code gives a value: new.
         OPplicare = 12,
         TannhelseSky = OPplicare,
-        // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
+        // 055's waiting-list statistics shows its age-group choices in Elderix; no other code gives a value: new.
         Elderix = 13,
-        // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
+        // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no other code gives a value: new.
         Opus_N = 14,
         // 056's SetCustomerStatus marks a finished treatment (" F ") in the Swedish PasPodc type with the BaseDental minor type;
         // stands nowhere: new, the next unused number.
         PasPodc = 19,
-        // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
+        // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no other code gives a value: new.
         BookingSoftware = 15,
-        // 007's frmJrLinje tells these apart: the public dental service is the public-sector install (ODP) under
-        // another name; the care install (SkapaAb keeps its risk in Risk) and Vokenbarnehage (its price levels follow the
-        // code's letter) have no value in the first commit: new, the next unused numbers.
+        // 007's frmJrLinje tells these apart: the public dental service is the public-sector install (ODP) under another
+        // name; the care install (SkapaAb keeps its risk in Risk) and Vokenbarnehage (its price levels follow the code's
+        // letter) have no other code gives a value: new, the next unused numbers.
         PublicDentalService = PublicSector,
         Care = 16,
         Vokenbarnehage = 17,
-        // 056's archive list shows its "D-letter" menu in this type; no value in the first commit: new, the next unused number.
+        // 056's archive list shows its "D-letter" menu in this type; no other code gives a value: new, the next unused number.
         AccountingProgram = 18,
-        // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
-        // first commit: new, the next unused number.
+        // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no other code
+        // gives a value: new, the next unused number.
         Schools = 20,
-        // 032's frmExternalService licenses the OPUSWeb/EhelseSSL tabs in this type; no value in the first commit: new,
+        // 032's frmExternalService licenses the OPUSWeb/EhelseSSL tabs in this type; no other code gives a value: new,
         // the next unused number.
         Lavtrofast = 21
     }
@@ -317,7 +317,7 @@ namespace OPUS.Main
     [Serializable]
     [Flags]
     // The automatic economy exports 007's frmOmsetn runs (RunAutomaticEcoReport: the SIE export, Sweden's, and the
-    // Bellaren export); written from that caller, numbered in order of first use.
+    // Bellaren export); for that caller, numbered in order of first use.
     public enum AutoEcoExport
     {
         SieExport = 0,
@@ -331,8 +331,8 @@ namespace OPUS.Main
         Military = 2,
         Shop = 4,
         StandAlone = 8,
-        // Written from 056's frmOPUS (Translate, SetPermissions): UniversityApp is University; SkuespillerEngine an
-        // unused bit, new.
+        // For 056's frmOPUS (Translate, SetPermissions): UniversityApp is University; SkuespillerEngine an unused
+        // bit, new.
         UniversityApp = University,
         SkuespillerEngine = 16,
         // Minor types that 007 asks for (clsAccounts: Nimi; modAReports: Opus_T; modFaktura's F-tax text: Business);
@@ -345,60 +345,59 @@ namespace OPUS.Main
         // 007's frmChoosePrintingText takes the company's own report texts in this minor type with language 0, the rule
         // rptTilbud keeps for TannlegeOPUS (no bit is left): the same type.
         OPUSTannhelsekontor = TannlegeOPUS,
-        // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
+        // Minor types that 049's Application.Utg2 asks for; no other code gives a value: new bits.
         ConnectOpus = 128,
         Practica = 32,
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
         OrdinationDoctor = 64,
-        // Minor types that 007's forms (InngGiro2, Kostnadsoverslag) ask for; no value in the first commit: new bits.
+        // Minor types that 007's forms (InngGiro2, Kostnadsoverslag) ask for; no other code gives a value: new bits.
         Kredittinformasjon = 4096,
         RomeService = 8192,
         CareSystemAdmin = 16384,
         Tandlakarnas = 32768,
-        // 032's frmSearch gives the dentist caption the doctor wording in this minor type; stands nowhere: new bit.
+        // 032's frmSearch gives the dentist caption the doctor wording in this minor type: new bit.
         Dentist = 65536,
         // 032's frmEmployeeArchive shows the university elements (year column, add button) in SEAM_HIU: the
         // University type under another name.
         SEAM_HIU = University,
-        // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
+        // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type: new bit.
         DentalCare = 131072,
-        // 007's rptTilbud prints the company's own report texts in this minor type (with language 0); stands nowhere: new bit.
+        // 007's rptTilbud prints the company's own report texts in this minor type (with language 0): new bit.
         TannlegeOPUS = 262144,
         // 007's frmPasientStat (Frontdesk: employee by the item's data) and frm_rptTekster (HMS: texts by pubCID) ask
-        // these minor types; no value in the first commit: new bits.
+        // these minor types; no other code gives a value: new bits.
         Frontdesk = 524288,
         HMS = 1048576,
-        // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
+        // 055's frmToday shows the clinical view of today's list in this minor type: new bit.
         Clinical = 2097152,
-        // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
+        // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build: new bit.
         Dalnovik = 4194304,
-        // 055's frmBooking shows pride providers and resource-type rules in these minor types; they stand nowhere: new bits.
+        // 055's frmBooking shows pride providers and resource-type rules in these minor types: new bits.
         Scheduler = 8388608,
         Planner = 16777216,
         // 055's CreateBooking gives a resource booking (resource type 2 and up) no responsible employee in the home-care
         // (Hjemmesykepleien) type, the rule frmBooking keeps for Planner: the same type.
         HomeCare = Planner,
         Opus = 33554432,
-        // 056's SetCustomerStatus (with the PasPodc major type); stands nowhere, and no single bit is free: the lowest
-        // value that no member has (the type is compared whole).
+        // 056's SetCustomerStatus (with the PasPodc major type), and no single bit is free: the lowest value that no
+        // member has (the type is compared whole).
         BaseDental = 3,
-        // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type; stands
-        // nowhere: new bit.
+        // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type: new bit.
         PatientRecall = 67108864,
         // 055's rptRecallCard: the same Norwegian type, whose recall cards take the report texts (type 100) of the
         // card's business, as the form takes the active business's.
         DentalPro = PatientRecall,
-        // 007's Journal grid (ProcessJournalRow) shows each row's clinic in this minor type; stands nowhere: new bit.
+        // 007's Journal grid (ProcessJournalRow) shows each row's clinic in this minor type: new bit.
         Odontology = 134217728,
         // 062's Sykemelding (CreateSykMeldMsgHead) takes the sender's name from the business's last name in this minor
-        // type; stands nowhere: new bit.
+        // type: new bit.
         PN = 268435456,
         // 007's HenvNy places a recipient button otherwise in the Helse Øst type, frmEpicrisis names the referring dentist
-        // as a doctor in the dental-education type; they stand nowhere: new bits.
+        // as a doctor in the dental-education type: new bits.
         Helse_Øst = 536870912,
         DentEdu = 1073741824,
-        // 007's frm_StatusSok heads the birth-date column "customer number" in this minor type; stands nowhere: new
-        // bit, the last one free (the sign bit).
+        // 007's frm_StatusSok heads the birth-date column "customer number" in this minor type: new bit, the last one
+        // free (the sign bit).
         Denit = int.MinValue,
         // 007's turnover history (frmOverfor) writes the Agresso file again in the Sie minor type Acos; stands nowhere and
         // no bit is free: the next value that no member has (the type is compared whole, as BaseDental).
@@ -529,7 +528,7 @@ namespace OPUS.Main
         None = 0,
         SePaymentSpec = 1,
         // The window kinds the main window's CheckOpenWindow tells apart (018's claim list asks for the payment
-        // specification under this name); the TVR window has no number in the first commit: the next free one.
+        // specification under this name); the TVR window has no other code gives a number: the next free one.
         PaymentSpecification = SePaymentSpec,
         Tvr2008 = 2
     }
@@ -547,7 +546,7 @@ namespace OPUS.Main
         UPBusiness_Yes = 8,
         UserGroup_Own_District_All = 9,
         // Types that 070's upgrade steps write into table PermissionType / PermissionEntity.PermissionType_ID
-        // (OpusUpdate.4.3, .6.3, .43, in that order); the first commit's seed (rows 1-9) gives them no value: theirs are new.
+        // (OpusUpdate.4.3, .6.3, .43, in that order); the seed (rows 1-9) gives them no value: theirs are new.
         eReadOnly = 10,
         WitnessOnly = 11,
         AdministrativePermission = 12,
@@ -607,7 +606,7 @@ namespace OPUS.Main
         ReadWrite = Read | WRITE,
         View_Protected = 1024,
         Levittivarning = 2048,
-        // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
+        // For 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
         // 007's frmChoosePrintingText designer: its OK button asks no right (NotSet).
@@ -624,8 +623,8 @@ namespace OPUS.Main
         // 055's frmBooking: the right to change SMS templates, the right to modify.
         UpdateAccess = Modify,
         Print = -32768, // the top bit of the short
-        // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
-        // it asks no right (NotSet), so the panels stay as the designer made them.
+        // 007's FKassen designer ties five panels to Hide; no bit is left and no other code gives it a value: it asks
+        // no right (NotSet), so the panels stay as the designer made them.
         Hide = NotSet,
         // 055's frmPrintRecallCard lets address-protected patients into the recall card list with this right of the
         // scheduler's second page: the All right (070's update 42: print one's own or all recall cards).
@@ -699,7 +698,7 @@ namespace OPUS.Main
         Insert = Create,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create,
-        // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
+        // For callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
         // 006's frmCountyInvoicing asks SaveDataRow of the county journal before it invoices its rows: saving
         // (creating and changing) data rows, the WRITE right.

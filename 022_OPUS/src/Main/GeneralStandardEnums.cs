@@ -252,9 +252,8 @@ namespace OPUS.Main
         None = 0,
         Color = 1,
         Line = 2,
-        // The names 067's rptDynamicDataset callers (007, 018, 006) set; they stood nowhere, values new:
-        // UseColor and AlternateRow shade every other row, AlternateALine draws a line under each row,
-        // Horizontal2 under every second row.
+        // The names 067's rptDynamicDataset callers (007, 018, 006) set, values new: UseColor and AlternateRow shade
+        // every other row, AlternateALine draws a line under each row, Horizontal2 under every second row.
         UseColor = 3,
         AlternateRow = 4,
         AlternateALine = 5,

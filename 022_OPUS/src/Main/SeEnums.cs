@@ -65,8 +65,8 @@ namespace OPUS.Main
         RaintgenAttachment = 1000
     }
 
-    // Written from 018's frmSubscription2008List: a care contract message's ReceivedStatus, which the facade writes as
-    // the FKResponseResultType numbers of the claims (ProcessDentalCareContractResponses_Vn: 1 answered, NotOk 2 for an
+    // For 018's frmSubscription2008List: a care contract message's ReceivedStatus, which the facade writes as the
+    // FKResponseResultType numbers of the claims (ProcessDentalCareContractResponses_Vn: 1 answered, NotOk 2 for an
     // error answer; reset to 0 unanswered); manual settlement as the claims' manual handling (4).
     public enum SeDentalCareContractStatus
     {

@@ -50,7 +50,7 @@ namespace OPUS.Main
         UsePEMessage = 550,
         OPUS7rpt1401TextDays = 551,
         // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
-        // The first commit gives it no value: new, the next unused number.
+        // No other code gives it a value: new, the next unused number.
         PartnerNonLocalPrinters = 26,
         // 067's LoadComboBox reads its quick-plan list defaults at these scopes: the employee's, the office's, and the
         // employee's at the active business (the two-owner read), i.e. Employee/Office/EmployeeBusiness under other names.

@@ -142,8 +142,8 @@ namespace OPUS.Main
         ParodToothHistoryTextColour = 36,
         ParodVisDialog = 37,
         ParodPreDefShow = 38,
-        // 007's BPerios gives an examination without a stored type the configured default type; the first commit gives
-        // it no value: new.
+        // 007's BPerios gives an examination without a stored type the configured default type; no other code gives it
+        // a value: new.
         opParodType = 65,
         Port = 39,
         Number = 40,
@@ -171,8 +171,8 @@ namespace OPUS.Main
         WriteProcedureCodeOnEHealthStatement = 62,
         Name = 63,
         EHealthUrlAppointments = 64,
-        // Written from 056's frmOPUS.ReadParodSettingsFromRegistry (the registry migration of group 12000): the same
-        // settings without the Parod prefix.
+        // For 056's frmOPUS.ReadParodSettingsFromRegistry (the registry migration of group 12000): the same settings
+        // without the Parod prefix.
         Suppuration = ParodSuppuration,
         SubCalculus = ParodSubCalculus,
         SupraCalculus = ParodSupraCalculus,
@@ -568,8 +568,8 @@ namespace OPUS.Main
         ActivateInsurancePayeeWithSchool = 76,
         DefaultPdf = 77,
         ShowNoRecallAlert = 78,
-        // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new,
-        // the next free code of group 5000 after ShowDocLineSepWin (a code is a byte), seeded in 070's OpusDBPredef.
+        // 007's FKassen keeps its 'print the claim' check box in this record setting; no other code gives it a value: new, the
+        // next free code of group 5000 after ShowDocLineSepWin (a code is a byte), seeded in 070's OpusDBPredef.
         rsFKUtskrift = 81,
         // 007's journal options window (frmOpJour) reads and writes these record settings under longer names: the same
         // settings of group 5000 (its check boxes chkAuto0..3, chkSpesialist ... are named after them). Its 8-surface
@@ -601,12 +601,12 @@ namespace OPUS.Main
         // 007's Journal.InitNyJrLn: the warning when a treatment is registered on teeth with no diagnosis in the
         // last year is frmOpJour's "warning if diagnosis is not registered" (AlertDiagnose) under another name.
         DocAlertNyJrLn = AlertDiagnose,
-        // new: InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
-        // when this is set; no window sets it and the first commit gives it no value: the next free code of the journal's
-        // settings (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
+        // new: InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once, when
+        // this is set; no window sets it and no other code gives it a value: the next free code of the journal's settings
+        // (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
         ShowDocLineSepWin = 80,
-        // new: 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
-        // gives it no value: the next free code of group 5000, seeded in 070's OpusDBPredef.
+        // new: 007's frmKelaRpt keeps its 'print the report' check box in this record setting; no other code gives it
+        // a value: the next free code of group 5000, seeded in 070's OpusDBPredef.
         kelaPrintReport = 82,
         // 007's frmJrLinje shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.

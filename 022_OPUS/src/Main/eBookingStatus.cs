@@ -36,7 +36,7 @@ namespace OPUS.Main
         // 055's UIScheduler: a booking moved by the quick call system (the booking history's MovedQuickCallSystem).
         MovedQuickCallSystem = MovedQS,
         // 055's frmToday: the patient did not come (shown as absentee): Absentee. A booking marked not to be booked
-        // (skipped like a no-show when the list scrolls to the next patient) has no value in the first commit: new.
+        // (skipped like a no-show when the list scrolls to the next patient) has no other code gives a value: new.
         NoShow = Absentee,
         DontBook = 12,
         // 055's appointment statistics counts the hours of kept (Confirmed, above) and missed bookings.

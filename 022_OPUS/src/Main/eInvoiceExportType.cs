@@ -20,8 +20,8 @@ namespace OPUS.Main
 		USE_CODE1 = ProductID,
 		USE_CODE2 = PriceCode,
 		USE_CODE3 = Taxa,
-		// 007's modFaktura.PrintSFaktura sets it for a patient no county's type is for; the first commit gives it no value:
-		// new, the next free one (rptSFaktura prints the TakstID column for it, as for every type but Internal and PriceCode).
+		// 007's modFaktura.PrintSFaktura sets it for a patient no county's type is for; no other code gives it a value: new,
+		// the next free one (rptSFaktura prints the TakstID column for it, as for every type but Internal and PriceCode).
 		GALBEMEX_EKONOMI = 6
 	};
 }

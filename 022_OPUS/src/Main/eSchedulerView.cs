@@ -17,7 +17,7 @@ namespace OPUS.Main
         TimeBook = Scheduler,
         Bookings = ScheduleBookings,
         BookingsAndWorkingHours = 4,
-        // 055's frmScheduler switches between the book and the sitting graph; stands nowhere: new.
+        // 055's frmScheduler switches between the book and the sitting graph: new.
         SittingGraph = 5,
         // 055's grid (GetTimeSlotFromXY) reads the form's view under these names: the normal view is the appointment
         // book; the service-request view (bookings without a patient) stands in no other form: new.

@@ -25,7 +25,7 @@ namespace OPUS.Main
         PsychologistPlannedCompletedTreatment = 12,
 
         // Names that 032's record-text screen (RecordTextUI, RecordTextData, GridHandler: three other versions) reads.
-        // Undefined is no kind (None); the categories have no value in the first commit: the next free ones, new.
+        // Undefined is no kind (None); the categories have no other code gives a value: the next free ones, new.
         Undefined = None,
         General = 13,
         Orthodonti = 14,

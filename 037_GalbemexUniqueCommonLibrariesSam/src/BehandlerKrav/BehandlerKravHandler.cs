@@ -1,4 +1,4 @@
-// Gap: handler of the KITH BehandlerKrav (HELFO claim) message, written from IBehandlerKravHandler, the XmlClasses beside it,
+// Handler of the KITH BehandlerKrav (HELFO claim) message, written from IBehandlerKravHandler, the XmlClasses beside it,
 // MessageSerializer (new BehandlerKravHandler(stream, verifySchema)) and the claim writers in 023/062.
 using System;
 using System.Collections;

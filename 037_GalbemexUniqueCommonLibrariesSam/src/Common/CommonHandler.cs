@@ -1,4 +1,4 @@
-// Gap: CommonHandler, base of MessageHandler (written from ICommonHandler, the Kith parent interfaces and the handlers' calls).
+// CommonHandler, base of MessageHandler.
 using System;
 using System.Collections;
 using System.Collections.Generic;

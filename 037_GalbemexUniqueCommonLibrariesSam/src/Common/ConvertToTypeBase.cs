@@ -1,4 +1,4 @@
-// Gap: base of the XSD classes that convert into the same-shaped class of another message version (written from IConvertToType and its callers).
+// Base of the XSD classes that convert into the same-shaped class of another message version.
 using System;
 using System.Collections;
 using System.Reflection;

@@ -1,5 +1,4 @@
-// Gap: MessageHandlerTargetingBase, the static value helpers the handlers call by that name or inherit through CommonHandler
-// (written from their calls: GetCSValue, GetCVValue, GetCVKodeverk, GetTS, GetTSValue, GetDateTime, GetNext ...).
+// MessageHandlerTargetingBase, the static value helpers the handlers call by that name or inherit through CommonHandler.
 using System;
 using System.Xml;
 using System.Collections;

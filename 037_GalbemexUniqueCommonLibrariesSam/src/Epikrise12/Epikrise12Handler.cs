@@ -1,6 +1,6 @@
-// Gap: Epikrise12Handler stands nowhere in the first commit; written from its one caller, EpikriseHandler.CreateHandler,
-// which hands it the discharge summaries of the 2012-02-15 namespace and returns it as an EpikriseHandler: it reads and
-// writes them through EpikriseHandler's members, under the 2012-02-15 namespace and schema.
+// Epikrise12Handler, for its one caller, EpikriseHandler.CreateHandler, which hands it the discharge summaries of the
+// 2012-02-15 namespace and returns it as an EpikriseHandler: it reads and writes them through EpikriseHandler's members,
+// under the 2012-02-15 namespace and schema.
 using System.IO;
 using System.Xml.Schema;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise;

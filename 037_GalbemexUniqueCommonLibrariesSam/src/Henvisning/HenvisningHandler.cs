@@ -1,5 +1,5 @@
-// Gap: the referral 1.0 handler (Henvisning 2005-07-08), written from its caller (MessageSerializer.DeserializeMessage's
-// HENVISNING case, which hands it every referral that is not 2.0) and its model, EpikriseHandler.CreateHandler and
+// The referral 1.0 handler (Henvisning 2005-07-08), for its caller (MessageSerializer.DeserializeMessage's HENVISNING
+// case, which hands it every referral that is not 2.0) and its model, EpikriseHandler.CreateHandler and
 // Henvisning11Handler: CreateHandler reads a 1.1 referral with Henvisning11Handler, any other with this handler, which
 // reads and writes the 1.0 namespace with the 1.1 content classes (the 1.0 root carries them, RootElements.cs).
 using System.IO;

@@ -1,6 +1,6 @@
-// Gap: the PO component 1.4 handlers that the 1.5 handlers fall back to when a message is in a 2008-02-20 namespace
-// (PoV14<message>HandlerObsolete), absent from the first commit. Written in the 1.5 handlers' form on
-// PoV14meldingHandlerBase: each reads its 1.4 root (Namespaces' 2008-02-20 entry, Pomelding_v14/Schemas) and pushes it.
+// The PO component 1.4 handlers that the 1.5 handlers fall back to when a message is in a 2008-02-20 namespace
+// (PoV14<message>HandlerObsolete). Written in the 1.5 handlers' form on PoV14meldingHandlerBase: each reads its 1.4
+// root (Namespaces' 2008-02-20 entry, Pomelding_v14/Schemas) and pushes it.
 using System.IO;
 using System.Xml.Schema;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;

@@ -1,6 +1,6 @@
-// Gap: SMSLinkHandler, named by MessageSerializer's SMSLINK case (which hands it no verifySchema) and absent from the first
-// commit; written from that call and the XML classes beside it. An SMS link message has no namespace and no schema, so
-// it is read and written by the root's own form (linkmessage.Serialize) rather than through MessageHandler.
+// SMSLinkHandler, named by MessageSerializer's SMSLINK case (which hands it no verifySchema); for that call and the XML
+// classes beside it. An SMS link message has no namespace and no schema, so it is read and written by the root's own form
+// (linkmessage.Serialize) rather than through MessageHandler.
 using System;
 using System.IO;
 using System.Xml;

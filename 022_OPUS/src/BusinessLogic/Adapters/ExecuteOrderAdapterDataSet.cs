@@ -14,7 +14,7 @@ namespace OPUS.BusinessLogic.Adapters
             return ret;
         }
 
-        // Gap: the way back, as empty as ToData.
+        // The way back, as empty as ToData.
         internal override BusinessLogic.Entities.ExecuteOrder ToBusiness(DA.EF.ExecuteOrderModel.ExecuteOrder data)
         {
             return new BusinessLogic.Entities.ExecuteOrder();
@@ -39,7 +39,7 @@ namespace OPUS.BusinessLogic.Adapters
             return ret;
         }
 
-        // Gap: the way back, the same fields as ToBusiness.
+        // The way back, the same fields as ToBusiness.
         internal override DA.EF.ExecuteOrderModel.Journal ToData(BusinessLogic.Entities.JournalRecord business)
         {
             DA.EF.ExecuteOrderModel.Journal ret = new DA.EF.ExecuteOrderModel.Journal();

@@ -1,10 +1,9 @@
-// Written from their callers (006 frmMessageCentral.3's UpdateTimeRequest/UpdateTimeBooking and the message centre's
-// time request and time booking lists): the received time requests and time bookings are MessageCentral rows of the
-// types TIMEREQUEST and TIMEBOOKING; their status is stored by name in MessageCentral.TimeRequestStatus and
-// TimeBookingStatus (070's updates 1845 and 1879 add the columns), as DialogController stores DialogueStatus.
-// A booking accepted or declined gets a receipt: a booking message of type "receipt" answering the reservation's id
-// (TimeBooking.GetOriginalGUID) for its Medaxess user, sent through GalbemexExternalService.Send, the client that
-// sends time booking receipts.
+// For 006 frmMessageCentral.3's UpdateTimeRequest/UpdateTimeBooking and the message centre's time request and time
+// booking lists: the received time requests and time bookings are MessageCentral rows of the types TIMEREQUEST and
+// TIMEBOOKING; their status is stored by name in MessageCentral.TimeRequestStatus and TimeBookingStatus (070's
+// updates 1845 and 1879 add the columns), as DialogController stores DialogueStatus. A booking accepted or declined
+// gets a receipt: a booking message of type "receipt" answering the reservation's id (TimeBooking.GetOriginalGUID)
+// for its Medaxess user, sent through GalbemexExternalService.Send, the client that sends time booking receipts.
 using System;
 using System.Collections.Generic;
 using System.Data;

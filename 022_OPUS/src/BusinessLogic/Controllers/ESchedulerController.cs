@@ -1,7 +1,6 @@
-// Written from its caller (Facade.EScheduler): the controller of the time bookings and time
-// requests received from the electronic scheduler.
-// ExportTimeSlotsToWeb written from its caller (055 frmSchedulerPublishToWeb: the provider, the period, the provider's
-// name and a count to stop after; the number of times published, -1 when none is found): the provider's free Internet
+// For Facade.EScheduler: the controller of the time bookings and time requests received from the electronic scheduler.
+// ExportTimeSlotsToWeb, for its caller (055 frmSchedulerPublishToWeb: the provider, the period, the provider's name
+// and a count to stop after; the number of times published, -1 when none is found): the provider's free Internet
 // preblocks, chosen as OnlineBookingController.GetFreeBookings chooses the web's free times, go out as a Medaxess
 // schedules-export message through GalbemexExternalService.Send, the client that sends time slots; the reservations
 // (TimeBooking) and receipts (TimeSlotExportReceipt) come back as external messages.

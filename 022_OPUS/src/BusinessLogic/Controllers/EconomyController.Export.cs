@@ -1,8 +1,8 @@
-// Written from its callers (007's turnover window frmOmsetn and its export history frmOverfor): the export's
-// transaction on the controller's side. The window writes the journal marks on its own connection (AdoConExp) and
-// commits or rolls back that first; CommitExport/RollbackExport then end the export that this controller opened (the
-// Brilato file export of CreateDevis, an Agresso file left open by FillExportEconomyAccounts). The Agresso export's
-// amounts are those of the export's own EcoExportItem rows, per internal account, as 007 writes them.
+// For 007's turnover window frmOmsetn and its export history frmOverfor: the export's transaction on the controller's
+// side. The window writes the journal marks on its own connection (AdoConExp) and commits or rolls back that first;
+// CommitExport/RollbackExport then end the export that this controller opened (the Brilato file export of
+// CreateDevis, an Agresso file left open by FillExportEconomyAccounts). The Agresso export's amounts are those of the
+// export's own EcoExportItem rows, per internal account, as 007 writes them.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,6 +1,6 @@
-// Written from its caller (018's frmTVR2008List.HandlePayment): whether the FK customer already has the gathered
-// invoice of a payment specification. The handling writes that invoice as a Betaling row of the clinic (RID), the FK
-// customer (PID) with the specification number as its OCR (022 RecordModifier.CreateInvoicePaymentGatheredInvoice).
+// For 018's frmTVR2008List.HandlePayment: whether the FK customer already has the gathered invoice of a payment
+// specification. The handling writes that invoice as a Betaling row of the clinic (RID), the FK customer (PID) with
+// the specification number as its OCR (022 RecordModifier.CreateInvoicePaymentGatheredInvoice).
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA;

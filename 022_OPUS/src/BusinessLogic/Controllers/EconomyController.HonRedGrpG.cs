@@ -1,7 +1,7 @@
-// Written from its caller (056 frmOPUS.UpdateAccountsNorwayAddHonRedGrpG, for each business with an active licence):
-// AddHonRedGrpGAccount stood nowhere. It adds the Norwegian account "discount and other sales income reduction, group
-// D2/D3" to the business's accounts when missing: internal account 312, external 3281, type 1, owner 1, as 007's account
-// defaults give it (clsAccountItem: the Norwegian standard and Bellaren plans), the name BellarenEconomyExternalAccount's.
+// For 056 frmOPUS.UpdateAccountsNorwayAddHonRedGrpG, for each business with an active licence: It adds the Norwegian
+// account "discount and other sales income reduction, group D2/D3" to the business's accounts when missing: internal
+// account 312, external 3281, type 1, owner 1, as 007's account defaults give it (clsAccountItem: the Norwegian standard
+// and Bellaren plans), the name BellarenEconomyExternalAccount's.
 using OPUS.BusinessLogic.Const;
 
 namespace OPUS.BusinessLogic.Controllers

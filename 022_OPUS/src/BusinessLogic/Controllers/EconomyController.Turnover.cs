@@ -1,5 +1,5 @@
-// Written from its callers (007's turnover window frmOmsetn): the export rights and the special county that its
-// constructor hands the controller.
+// For 007's turnover window frmOmsetn: the export rights and the special county that its constructor hands the
+// controller.
 namespace OPUS.BusinessLogic.Controllers
 {
     public partial class EconomyController

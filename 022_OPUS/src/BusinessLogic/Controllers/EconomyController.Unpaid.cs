@@ -1,8 +1,8 @@
-// Written from its caller (006's frmPatinetBalanceReport, the patients' balance at a date): the unpaid invoices
-// (Betaling) registered before the date, with the amount, the amount paid (Bel less RestBel), the patient's customer
-// number and name, grouped per patient and by age in UnpaidFeeStatistics. The caller's conditions are on the invoice's
-// journal rows (j.RID the clinic's business licence, j.BID the practitioner's employee licence, as the journal SQL
-// names them); their values are the active business and employee the program gives (OpusInformation).
+// For 006's frmPatinetBalanceReport, the patients' balance at a date: the unpaid invoices (Betaling) registered before
+// the date, with the amount, the amount paid (Bel less RestBel), the patient's customer number and name, grouped per
+// patient and by age in UnpaidFeeStatistics. The caller's conditions are on the invoice's journal rows (j.RID the
+// clinic's business licence, j.BID the practitioner's employee licence, as the journal SQL names them); their values
+// are the active business and employee the program gives (OpusInformation).
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,5 +1,5 @@
-// Written from its callers (Facade.Economy, KelaController, 017's GeneralAutoReader): the economy functions of the
-// business layer that the program calls.
+// For Facade.Economy, KelaController, 017's GeneralAutoReader: the economy functions of the business layer that the
+// program calls.
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA;

@@ -1,6 +1,6 @@
-// Written from their callers (006's DialogueUIController; frmRemittance and frmRemittanceResponse call the same names): the
-// type of a message in the message central by its GUID, the attachments of a message read back from the file table
-// (as SaveAttachements stores them, linked to the message's journal record), and the removal of a message's row.
+// For 006's DialogueUIController; frmRemittance and frmRemittanceResponse call the same names: the type of a message in the
+// message central by its GUID, the attachments of a message read back from the file table (as SaveAttachements stores them,
+// linked to the message's journal record), and the removal of a message's row.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -1,8 +1,7 @@
-// Written from its caller, the message service (028 MessageService: TransferMessage, the Navet receiver, the start's
-// notice to Galbemex, and TargetSystemController's AppRec routing): an incoming message is stored in the message
-// central as received; the Navet calls hand on to AnnouncementController, the service address to GalbemexExternalService.
-// A KITH referral is imported into its remittance (RemittanceController.ImportRemittance, which stores it and reads
-// its data from the KITH message).
+// The message service (028 MessageService: TransferMessage, the Navet receiver, the start's notice to Galbemex, and
+// TargetSystemController's AppRec routing): an incoming message is stored in the message central as received; the Navet
+// calls hand on to AnnouncementController, the service address to GalbemexExternalService. A KITH referral is imported
+// into its remittance (RemittanceController.ImportRemittance, which stores it and reads its data from the KITH message).
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;

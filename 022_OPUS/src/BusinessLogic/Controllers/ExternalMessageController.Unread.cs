@@ -1,6 +1,6 @@
-// Written from its caller (056's frmOPUS.TimerEventProcessor, the count on the message centre's button): the messages of a
-// business in the message central that are still unread up to a time. The read state is the one the message centre sets
-// (006: DialogueController.SetDialogStatus, RemittanceController.SetRemittanceStatus write the status name into
+// For 056's frmOPUS.TimerEventProcessor, the count on the message centre's button: the messages of a business in the
+// message central that are still unread up to a time. The read state is the one the message centre sets (006:
+// DialogueController.SetDialogStatus, RemittanceController.SetRemittanceStatus write the status name into
 // MessageCentral.DialogueStatus / RemittanceStatus).
 using System;
 using System.Collections.Generic;

@@ -1,7 +1,7 @@
-// Written from its callers (Facade.ExternalMessages, DialogueController, RemittanceController,
-// RemittanceResponse, FileController): stores and reads the attachments of the external messages
-// (remittances, responses, dialogues) in the file table, linked to the message's journal record; and, for
-// OpusGlobal, the incoming messages of a patient registered for an employee and their outgoing replies.
+// For Facade.ExternalMessages, DialogueController, RemittanceController, RemittanceResponse, FileController: stores
+// and reads the attachments of the external messages (remittances, responses, dialogues) in the file table, linked to
+// the message's journal record; and, for OpusGlobal, the incoming messages of a patient registered for an employee
+// and their outgoing replies.
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data.SqlClient;

@@ -1,5 +1,5 @@
-// Written from its caller, the message service's TargetSystemController (routing of an EgenandelSvar): the HER ids of
-// the receiver that HELFO's answer to a co-payment query names in its MsgHead (the xml's namespaces stripped, as
+// The message service's TargetSystemController (routing of an EgenandelSvar): the HER ids of the receiver that HELFO's
+// answer to a co-payment query names in its MsgHead (the xml's namespaces stripped, as
 // ExternalMessage.ConvertBase64ToXml gives it). And, for 056's exemption-card query (NavEgenandelHandler), the check of
 // HELFO's answer: the message service stores it in the message central (ExternalMessageController.ReceiveMessage, type
 // Egenandelsforsresponse, its parent the query's MsgId); no file gives the answer's fields, so a free card is read as an

@@ -1,5 +1,5 @@
-// Written from its callers (022's SveaFinansController, 007's Journal EHF-reference change, 006's county invoicing
-// screen, 007's Swedish invoices' business settings): invoice updates over InvoiceAccessor.
+// For 022's SveaFinansController, 007's Journal EHF-reference change, 006's county invoicing screen, 007's Swedish
+// invoices' business settings: invoice updates over InvoiceAccessor.
 using System;
 using System.Collections.Generic;
 using System.Data;

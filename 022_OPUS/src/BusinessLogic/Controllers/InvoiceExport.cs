@@ -1,5 +1,5 @@
-// Written from its caller, 032's frmExportedInvoiceHistory (the exported-invoice batches of a business or organisation,
-// export, export again, undo): the invoice export's static entry. Its members are InvoiceAccessor's batch queries and
+// 032's frmExportedInvoiceHistory (the exported-invoice batches of a business or organisation, export, export again,
+// undo): the invoice export's static entry. Its members are InvoiceAccessor's batch queries and
 // InvoiceExportController's export; exporting a batch again writes its file anew in the chosen file format.
 using System;
 using System.Collections.Generic;

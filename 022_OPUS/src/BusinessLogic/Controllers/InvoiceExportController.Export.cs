@@ -1,5 +1,5 @@
-// Written from its callers (007's InngGiro2 and frmUtskriftFakturor, Journal, 022's CredicareController): the invoice export
-// of Facade.Economy.InvoiceExport over InvoiceAccessor, whose queries and batch writing stand in the first commit. The export
+// For 007's InngGiro2 and frmUtskriftFakturor, Journal, 022's CredicareController: the invoice export of
+// Facade.Economy.InvoiceExport over InvoiceAccessor, whose queries and batch writing stand in the first commit. The export
 // itself (ExportInvoices) stood nowhere: it writes the batch (ExportedInvoiceBatch/ExportedInvoices, its format's name and
 // the status the invoices had) and hands it on as the format asks: Svea Finans and Credicare take it through their own
 // services (UploadToSveaFinans, UploadToCredicare); InkassoDirekt is a file of the entity's four posts per invoice, every

@@ -1,5 +1,5 @@
-// Written from its callers (Facade.Economy.InvoiceExport in 017's GeneralAutoReader, 022's SveaFinansController and
-// GeneralAutoReadingController): the remit-file queue of the invoice export, over InvoiceAccessor.
+// For Facade.Economy.InvoiceExport in 017's GeneralAutoReader, 022's SveaFinansController and
+// GeneralAutoReadingController: the remit-file queue of the invoice export, over InvoiceAccessor.
 using System.Data;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA.ADO;

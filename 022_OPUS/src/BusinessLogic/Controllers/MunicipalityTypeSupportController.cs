@@ -1,9 +1,9 @@
-// Written from its caller, 018's frmMunicipalityTypeSupport (municipality type support, kommuntypsstöd): the FK claims
-// (SeClaimMessage, SeClaimMessageTreatments, their Journal rows as the claim fetchers read them) of a period and scope,
-// each with the support percent of its patient's municipality type. The percent per type stands in no file: it is read
-// from the register table SeMunicipalityTypeRegister (one row per municipality code and valid-from date), as the
-// reference prices are read from their price rows; the register's table is created when missing, as PerformanceLogger
-// creates its own.
+// 018's frmMunicipalityTypeSupport (municipality type support, kommuntypsstöd): the FK claims (SeClaimMessage,
+// SeClaimMessageTreatments, their Journal rows as the claim fetchers read them) of a period and scope, each with the
+// support percent of its patient's municipality type. The percent per type stands in no file: it is read from the
+// register table SeMunicipalityTypeRegister (one row per municipality code and valid-from date), as the reference
+// prices are read from their price rows; the register's table is created when missing, as PerformanceLogger creates its
+// own.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,7 +1,7 @@
-// Written from its callers, the message service's online booking operations (IOnlineBooking: GetSettingsByClinic,
-// GetSettingsByTreater, RescheduleBooking, CancelBooking), beside CreateBooking and GetBookingByPatient: a booking made
-// on the web may be moved or cancelled when its booking model allows it (the ChangeInWeb / CancelInWeb columns that
-// CreateBooking stores and GetBookingByPatient reads).
+// The message service's online booking operations (IOnlineBooking: GetSettingsByClinic, GetSettingsByTreater,
+// RescheduleBooking, CancelBooking), beside CreateBooking and GetBookingByPatient: a booking made on the web may be
+// moved or cancelled when its booking model allows it (the ChangeInWeb / CancelInWeb columns that CreateBooking stores
+// and GetBookingByPatient reads).
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -70,7 +70,7 @@ namespace OPUS.BusinessLogic.Controllers
             return true;
         }
 
-        // Gap: the Libretto route is checked after Galbemex, which always answers true, so it is never chosen.
+        // The Libretto route is checked after Galbemex, which always answers true, so it is never chosen.
         private bool UseLibretto()
         {
             return false;

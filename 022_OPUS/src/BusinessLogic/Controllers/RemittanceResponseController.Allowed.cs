@@ -1,7 +1,7 @@
-// Written from its caller (006's ctrlRemittanceResponse offers only these kinds in its status list): the kinds of response a
-// patient may be sent. Before a final (complete) response the referral is answered completely or preliminarily; once a
-// final one is sent, only a supplement to it. The responses counted are the patient's sent ones (not drafts, cancelled or
-// deleted ones), apart from the one of the journal record being edited.
+// For 006's ctrlRemittanceResponse offers only these kinds in its status list: the kinds of response a patient may be sent.
+// Before a final (complete) response the referral is answered completely or preliminarily; once a final one is sent, only a
+// supplement to it. The responses counted are the patient's sent ones (not drafts, cancelled or deleted ones), apart from
+// the one of the journal record being edited.
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.Entities;

@@ -1,6 +1,6 @@
-// Written from their caller (006's frmRemittanceResponse): a response is saved, sent, cancelled and given its status in the
-// message central as RemittanceController does it for a referral; its findings and treatments are read from the patient's
-// journal since the referral was registered (code 22150, as frmRemittance writes it).
+// For 006's frmRemittanceResponse: a response is saved, sent, cancelled and given its status in the message central as
+// RemittanceController does it for a referral; its findings and treatments are read from the patient's journal since the
+// referral was registered (code 22150, as frmRemittance writes it).
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

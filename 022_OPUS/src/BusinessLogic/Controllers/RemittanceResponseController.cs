@@ -1,5 +1,5 @@
-// Written from its callers (Facade.RemittanceResponse, the message service, the response window):
-// the controller of the remittance responses; Swedish responses follow the Swedish remittance rules.
+// For Facade.RemittanceResponse, the message service, the response window: the controller of the remittance
+// responses; Swedish responses follow the Swedish remittance rules.
 using System.Xml.Linq;
 using OPUS.BusinessLogic.Helpers;
 

@@ -1,6 +1,6 @@
-// Written from its caller (007's turnover window frmOmsetn, btnAgresso_Click): settings read and saved by name and
-// owner. The Agresso export folder is setting 9000/17 (007's frmCfgAccLink writes it, frmOverfor reads it so), the last
-// exported journal row of the business setting 1500/1 (007's MainOpus.HentSisteOvfID/SettSisteOvfID).
+// For 007's turnover window frmOmsetn, btnAgresso_Click: settings read and saved by name and owner. The Agresso export
+// folder is setting 9000/17 (007's frmCfgAccLink writes it, frmOverfor reads it so), the last exported journal row of
+// the business setting 1500/1 (007's MainOpus.HentSisteOvfID/SettSisteOvfID).
 using System;
 // The owner type stands beside the key: the caller's "Opus.Common.Enums" would be a namespace OPUS.Common, which hides
 // the SMO "Common" namespace that 053 names so (the caller's two lines are mended to this name).

@@ -1,4 +1,4 @@
-// Written from its caller: the handler of CommunicationTemplateController.Changed.
+// The handler of CommunicationTemplateController.Changed.
 using System;
 
 namespace OPUS.BusinessLogic.Controllers

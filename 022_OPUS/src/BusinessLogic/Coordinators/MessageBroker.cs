@@ -1,6 +1,6 @@
-// Written from its callers: the broker through which the controllers and screens talk.
-// Subscribers (ISubscriber) register with AddSubscriber; PostMessage hands the message to every
-// subscriber's OnMessagePosted, on the posting thread, in the order they registered.
+// The broker through which the controllers and screens talk. Subscribers (ISubscriber) register with AddSubscriber;
+// PostMessage hands the message to every subscriber's OnMessagePosted, on the posting thread, in the order they
+// registered.
 using System;
 using System.Collections.Generic;
 using OPUS.BusinessLogic.Interfaces;

@@ -1,4 +1,4 @@
-// Written from its callers: the channels messages are posted on (MessageBroker.PostMessage).
+// The channels messages are posted on (MessageBroker.PostMessage).
 namespace OPUS.BusinessLogic.Coordinators
 {
     public enum MessageQueues

@@ -1,7 +1,7 @@
-// The service contract (IUSDFService) and the data contracts of the Credicare portal service that
-// PortalWebService.cs and Reference*.cs name and that are not in the first commit: written from USDFServiceClient (the
-// operations it forwards) and CredicareController (which sends the claims as XML text it builds itself, so the
-// contract classes carry no members that it reads or sets).
+// The service contract (IUSDFService) and the data contracts of the Credicare portal service that PortalWebService.cs
+// and Reference*.cs name and that stand in no other file: for USDFServiceClient (the operations it forwards) and
+// CredicareController (which sends the claims as XML text it builds itself, so the contract classes carry no members
+// that it reads or sets).
 namespace OPUS.BusinessLogic.CredicareWebService
 {
     using System.Runtime.Serialization;

@@ -1,6 +1,6 @@
-// Written from its callers: the ADO.NET gateway of the business layer. A command runs on the
-// caller's transaction when one is given, otherwise on a connection to the given connection
-// string, otherwise on a new connection from Facade.Connection (the current LoginInfo).
+// The ADO.NET gateway of the business layer. A command runs on the caller's transaction when one is given, otherwise
+// on a connection to the given connection string, otherwise on a new connection from Facade.Connection (the current
+// LoginInfo).
 using System;
 using System.Collections.Generic;
 using System.Data;

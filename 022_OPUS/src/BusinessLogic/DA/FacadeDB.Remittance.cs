@@ -1,4 +1,4 @@
-// Written from its callers (RemittanceController): the remittance accessor of FacadeDB.
+// For RemittanceController: the remittance accessor of FacadeDB.
 namespace OPUS.BusinessLogic.DA
 {
     public static partial class FacadeDB

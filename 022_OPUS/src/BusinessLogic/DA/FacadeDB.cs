@@ -1,7 +1,6 @@
-// Written from its callers: the business layer's entry to its data accessors
-// (FacadeDB.EF, .Dental, .FileManagement, .PediatricManagement, .TreatmentMacroAccessor,
-// .EmployeeAccessorReader, .EmployeeAccessorWriter, .Remittance), each
-// working under the current login (Facade.Connection.LoginInfo).
+// The business layer's entry to its data accessors (FacadeDB.EF, .Dental, .FileManagement, .PediatricManagement,
+// .TreatmentMacroAccessor, .EmployeeAccessorReader, .EmployeeAccessorWriter, .Remittance), each working under the
+// current login (Facade.Connection.LoginInfo).
 using OPUS.DataAccess.Main;
 
 namespace OPUS.BusinessLogic.DA

@@ -1,6 +1,5 @@
-// Written from its callers (KelaController, CustomerController): one scalar query, on the given
-// connection string or on a connection of the current login; the raw value of
-// SqlCommand.ExecuteScalar is returned (null when there is no row, DBNull for NULL).
+// For KelaController, CustomerController: one scalar query, on the given connection string or on a connection of the
+// current login; the raw value of SqlCommand.ExecuteScalar is returned (null when there is no row, DBNull for NULL).
 using System.Collections.Generic;
 using System.Data.SqlClient;
 

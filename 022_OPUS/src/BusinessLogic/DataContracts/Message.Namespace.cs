@@ -1,6 +1,6 @@
-// Written from its callers (the message service's TargetSystemController): the kind of the message carried in
-// MessageBase64, by ExternalMessage.GetMessageTypeFromXml. The other version's detection (Message.MessageType.cs,
-// through 037's MessageSerializer) waits.
+// For the message service's TargetSystemController: the kind of the message carried in MessageBase64, by
+// ExternalMessage.GetMessageTypeFromXml. The other version's detection (Message.MessageType.cs, through 037's
+// MessageSerializer) waits.
 namespace OPUS.BusinessLogic.DataContracts
 {
     using System;

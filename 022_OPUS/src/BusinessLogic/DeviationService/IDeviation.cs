@@ -1,5 +1,4 @@
-// Written from its implementer DeviationClient (Reference.cs): the service contract of the
-// deviation reporting service.
+// For its implementer DeviationClient (Reference.cs): the service contract of the deviation reporting service.
 namespace OPUS.BusinessLogic.DeviationService
 {
     [System.ServiceModel.ServiceContractAttribute(ConfigurationName="DeviationService.IDeviation")]

@@ -1,5 +1,5 @@
-// Written from its callers: a file attached to a remittance, dialogue or response message; the
-// content travels base64 encoded inside the message XML.
+// A file attached to a remittance, dialogue or response message; the content travels base64 encoded inside the
+// message XML.
 using System;
 using System.IO;
 

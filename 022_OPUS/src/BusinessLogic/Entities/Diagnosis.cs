@@ -1,4 +1,4 @@
-// Written from its callers: a coded diagnosis of a remittance or response (KITH InfItem).
+// A coded diagnosis of a remittance or response (KITH InfItem).
 using System;
 
 namespace OPUS.BusinessLogic.Entities

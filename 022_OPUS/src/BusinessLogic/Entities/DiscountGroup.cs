@@ -1,5 +1,4 @@
-// Written from its callers (DiscountGroupController): a named patient discount (table
-// DiscountGroup).
+// For DiscountGroupController: a named patient discount (table DiscountGroup).
 namespace OPUS.BusinessLogic.Entities
 {
     public class DiscountGroup

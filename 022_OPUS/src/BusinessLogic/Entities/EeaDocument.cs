@@ -1,5 +1,5 @@
-// Written from its callers: one EEA/migration document of a patient (NoPatientEeaDocument row),
-// as the foreign social security presenter and its accessor use it.
+// One EEA/migration document of a patient (NoPatientEeaDocument row), as the foreign social security presenter and
+// its accessor use it.
 using System;
 using OPUS.BusinessLogic.Enums;
 

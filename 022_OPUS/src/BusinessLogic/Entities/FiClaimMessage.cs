@@ -1,5 +1,4 @@
-// Written from its callers (KelaController): a KELA settlement claim of one invoice (table
-// FiClaimMessage).
+// For KelaController: a KELA settlement claim of one invoice (table FiClaimMessage).
 using System;
 
 namespace OPUS.BusinessLogic.Entities

@@ -1,5 +1,4 @@
-// Written from its callers (KelaController): a journal row settled under a KELA claim (table
-// FiClaimMessageTreatments).
+// For KelaController: a journal row settled under a KELA claim (table FiClaimMessageTreatments).
 namespace OPUS.BusinessLogic.Entities
 {
     public class FiClaimMessageTreatments

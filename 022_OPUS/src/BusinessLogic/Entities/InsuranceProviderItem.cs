@@ -1,4 +1,4 @@
-// Written from its caller (PatientInsuranceAccessor.GetInsurers): one row of the InsuranceProvider table.
+// For PatientInsuranceAccessor.GetInsurers: one row of the InsuranceProvider table.
 namespace OPUS.BusinessLogic.Entities
 {
     public class InsuranceProviderItem

@@ -1,5 +1,5 @@
-// Written from its callers (JournalController, JournalAccessor, the insurance settlement list):
-// one journal row settled directly with the insurer.
+// For JournalController, JournalAccessor, the insurance settlement list: one journal row settled directly with the
+// insurer.
 namespace OPUS.BusinessLogic.Entities
 {
     public class InsuranceSettlement

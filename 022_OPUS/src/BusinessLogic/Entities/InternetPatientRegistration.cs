@@ -1,8 +1,8 @@
-// Written from its callers: 022's InternetBookingPatientInfoAccessor (a row of InternetBookingPatientRegistration, which
-// the online booking fills: PatientId, Name, Surname, Email, MobileNr, Address1, Address2, PostalCode, City, made into the
-// registration of the clinic's country) and 056's frmOPUS (the registry card it updates, the search it asks with). The
-// personal number is the PatientId without separators; the sex is read from it as each country's number carries it
-// (ISO 5218 numbers, as the patient's Sex column holds them: 1 man, 2 woman, 0 not known).
+// 022's InternetBookingPatientInfoAccessor (a row of InternetBookingPatientRegistration, which the online booking fills:
+// PatientId, Name, Surname, Email, MobileNr, Address1, Address2, PostalCode, City, made into the registration of the
+// clinic's country) and 056's frmOPUS (the registry card it updates, the search it asks with). The personal number is the
+// PatientId without separators; the sex is read from it as each country's number carries it (ISO 5218 numbers, as the
+// patient's Sex column holds them: 1 man, 2 woman, 0 not known).
 using System;
 using System.Data;
 

@@ -1,5 +1,5 @@
-// Written from its callers (JournalController.InsertJournalTextComment, the add-comment window):
-// a text comment written into the journal right after the row it refers to.
+// For JournalController.InsertJournalTextComment, the add-comment window: a text comment written into the journal
+// right after the row it refers to.
 using System;
 using System.Data;
 

@@ -1,5 +1,5 @@
-// Written from its caller RemittanceResponse: the KI remittance response as it is serialized
-// into the message (the counterpart of KiRemittance).
+// For RemittanceResponse: the KI remittance response as it is serialized into the message (the counterpart of
+// KiRemittance).
 using System;
 using System.Collections.ObjectModel;
 using System.Xml.Serialization;

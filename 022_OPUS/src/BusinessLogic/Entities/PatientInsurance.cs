@@ -1,7 +1,7 @@
 using System;
 
-// Written from its caller (PatientInsuranceRules): a patient's insurance as entered, each part optional
-// (the lnkInsuranceProviderPatient row that PatientInsuranceAccessor.Save writes).
+// For PatientInsuranceRules: a patient's insurance as entered, each part optional (the lnkInsuranceProviderPatient
+// row that PatientInsuranceAccessor.Save writes).
 namespace OPUS.BusinessLogic.Entities
 {
     public class PatientInsurance

@@ -1,5 +1,5 @@
-// Written from its callers (PayTerminalController): the settings of the pay terminal linked to a
-// business on this computer (PayTerminalPhysical/PayTerminalLogical rows).
+// For PayTerminalController: the settings of the pay terminal linked to a business on this computer
+// (PayTerminalPhysical/PayTerminalLogical rows).
 using static OPUS.BusinessLogic.Entities.PayTerminalBase;
 
 namespace OPUS.BusinessLogic.Entities

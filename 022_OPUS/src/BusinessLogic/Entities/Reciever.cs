@@ -1,5 +1,4 @@
-// Written from its callers: the receiving side of a KI remittance or response (the counterpart
-// of Sender).
+// The receiving side of a KI remittance or response (the counterpart of Sender).
 using System;
 
 namespace OPUS.BusinessLogic.Entities

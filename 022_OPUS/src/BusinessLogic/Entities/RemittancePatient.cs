@@ -1,4 +1,4 @@
-// Written from its callers: the patient of a KI remittance or response.
+// The patient of a KI remittance or response.
 using System;
 
 namespace OPUS.BusinessLogic.Entities

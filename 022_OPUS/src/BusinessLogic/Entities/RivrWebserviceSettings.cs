@@ -1,7 +1,6 @@
-// Written from its callers: the Rivr merchant settings of a business (RegExternalService row) and
-// the service addresses. The addresses and the client secret come from the appSettings
-// (Rivr.ApiURL, Rivr.AuthorizationURL, Rivr.ClientSecret; with TestMode the keys that start
-// with Rivr.Test.), so a run points them at a host of its own.
+// The Rivr merchant settings of a business (RegExternalService row) and the service addresses. The addresses and the
+// client secret come from the appSettings (Rivr.ApiURL, Rivr.AuthorizationURL, Rivr.ClientSecret; with TestMode the
+// keys that start with Rivr.Test.), so a run points them at a host of its own.
 using System;
 using System.Configuration;
 

@@ -1,9 +1,8 @@
-// Written from its callers: the members are those the code uses.
-// The status of a read payment file (InvoicePaymentFile.StatusType). 017's auto reader names it in
-// two forms: the numbered names carry their value (_0_Unknown, _3_Success_Warning, _4_Error,
+// The members are those the code uses. The status of a read payment file (InvoicePaymentFile.StatusType). 017's auto
+// reader names it in two forms: the numbered names carry their value (_0_Unknown, _3_Success_Warning, _4_Error,
 // _5_Error); Ok is 1 (070's OpusUpdate sets 1 on files whose ReadStatus says the read succeeded),
-// OkWithWarning/Warnings 2 (AutoReadAccessor leaves files with 1 or 2 as they are), and
-// FeilVedImport, Failed and Error1 are the error status.
+// OkWithWarning/Warnings 2 (AutoReadAccessor leaves files with 1 or 2 as they are), and FeilVedImport, Failed and
+// Error1 are the error status.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum AutoReadStatusType

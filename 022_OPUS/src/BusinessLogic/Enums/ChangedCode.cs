@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum ChangedCode

@@ -1,5 +1,4 @@
-// Written from its caller (056's NavEgenandelHandler, the HELFO exemption-card query): what HelfoController's reply check
-// found for a query.
+// For 056's NavEgenandelHandler, the HELFO exemption-card query: what HelfoController's reply check found for a query.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum EgenandelSvarStatus

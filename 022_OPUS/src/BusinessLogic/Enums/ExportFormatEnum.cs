@@ -1,8 +1,7 @@
-// Written from its callers: the members are those the code uses. The values that the first commit's SQL
-// compares EconomySettingActor.ExportFileType with are kept: CREDICARE 3 (CredicareController), SveaFinans 5
-// (SveaFinansController), Payzmart 6 (PayzmartController), PayEx 7 (PayExController). The first commit gives
-// OPUS_DEFAULT, INKASSO_DIREKT, Rivr and NEW_FORMAT no value: theirs are new (1, 2 in the order ExportFormat
-// lists them; 8, 9 after PayEx).
+// The members are those the code uses. The values that the SQL compares EconomySettingActor.ExportFileType with are
+// kept: CREDICARE 3 (CredicareController), SveaFinans 5 (SveaFinansController), Payzmart 6 (PayzmartController),
+// PayEx 7 (PayExController). The first commit gives OPUS_DEFAULT, INKASSO_DIREKT, Rivr and NEW_FORMAT no value:
+// theirs are new (1, 2 in the order ExportFormat lists them; 8, 9 after PayEx).
 namespace OPUS.BusinessLogic.Enums
 {
     public enum ExportFormatEnum

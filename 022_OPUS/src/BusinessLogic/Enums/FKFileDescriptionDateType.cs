@@ -1,4 +1,4 @@
-// Written from its callers: the date a document type of SeFkFileDescription asks for, its DateType column as
+// The date a document type of SeFkFileDescription asks for, its DateType column as
 // ForsakringskassanController.FillEmptyTableSeFkFileDescription seeds it (0 none, 1 a date period, 2 the examination
 // date, 3 the exposure date).
 namespace OPUS.BusinessLogic.Enums

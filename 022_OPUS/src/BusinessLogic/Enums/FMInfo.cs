@@ -1,6 +1,6 @@
-// Written from its callers (032 Helper/SFMUpdateQuestionHelper, EPrescriptionNorwayFMUpdateQuestionHelper, 006
-// DialogueUIController, frmDialogue): which section of FM/SFM text a free-text field holds. No SQL stores it; the
-// numbering follows first use.
+// For 032 Helper/SFMUpdateQuestionHelper, EPrescriptionNorwayFMUpdateQuestionHelper, 006 DialogueUIController,
+// frmDialogue: which section of FM/SFM text a free-text field holds. No SQL stores it; the numbering follows first
+// use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum FMInfo

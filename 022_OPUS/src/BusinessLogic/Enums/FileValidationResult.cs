@@ -1,6 +1,6 @@
-// Written from its callers (006 FKFileManagement, FileCreatorValidationConverter): the result of checking a file sent to
-// Försäkringskassan, stored in SeClaimMessageFileItems.ErrorCode. FALTEXT is 104 (the caller says so); the codes of its
-// failure test run in the same order beside it (100 to 110); the other members are numbered by first use.
+// For 006 FKFileManagement, FileCreatorValidationConverter: the result of checking a file sent to Försäkringskassan,
+// stored in SeClaimMessageFileItems.ErrorCode. FALTEXT is 104 (the caller says so); the codes of its failure test run in
+// the same order beside it (100 to 110); the other members are numbered by first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum FileValidationResult

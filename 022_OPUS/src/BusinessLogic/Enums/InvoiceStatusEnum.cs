@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum InvoiceStatusEnum
@@ -12,7 +12,7 @@ namespace OPUS.BusinessLogic.Enums
         INVOICE_NOT_HANDLED_IN_OPUS = 6,
         EXPORT_AT_SPECIFIC_DATE = 7,
         ALL = 8,
-        // Written from 007's InngGiro2 (the export checks): no value in the first commit: new.
+        // For 007's InngGiro2 (the export checks): no other code gives a value: new.
         InvalidStatus = 9,
         MultipleStatus = 10,
         Registered = 11,

@@ -1,6 +1,5 @@
-// Written from its callers (ParentalResponsibilityRules, the announcement import): who holds the
-// parental responsibility for a child. Mother and Father share their values with ParentEnum, as
-// ParentalResponsibilityRules relies on.
+// For ParentalResponsibilityRules, the announcement import: who holds the parental responsibility for a child. Mother
+// and Father share their values with ParentEnum, as ParentalResponsibilityRules relies on.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum ParentalResponsibilityTypeEnum

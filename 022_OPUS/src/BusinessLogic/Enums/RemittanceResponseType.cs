@@ -1,5 +1,5 @@
-// Written from its caller (006's ctrlRemittanceResponse): the kinds of a remittance response, whose codes the response's
-// status (ServRprt_Status) stores: F complete (final), P preliminary, A supplement.
+// For 006's ctrlRemittanceResponse: the kinds of a remittance response, whose codes the response's status
+// (ServRprt_Status) stores: F complete (final), P preliminary, A supplement.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceResponseType

@@ -1,4 +1,4 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum SeSpecialCondition
@@ -45,8 +45,8 @@ namespace OPUS.BusinessLogic.Enums
         ATV = 40,
         Uppsökande = 41,
         Riskfond = 42,
-        // Written from 067's SeSpecialConditionTexts: Ingen is no category (0, the blank entry of the list); T is
-        // Riskfond under the name that list reads ("T Riskfond"); F1-F11 are new, the numbering follows on.
+        // For 067's SeSpecialConditionTexts: Ingen is no category (0, the blank entry of the list); T is Riskfond
+        // under the name that list reads ("T Riskfond"); F1-F11 are new, the numbering follows on.
         Ingen = 0,
         T = Riskfond,
         F1 = 43,

@@ -1,16 +1,16 @@
-// Written from its callers (008 OPUS.UI.Components, 007, 070's Journal.Surface column, "Surface code enum"): the
-// original enum is not in the tree. A value is the bit of Journal.Surface that the first commit's readers give it:
-//  - Crown bits 1-512 (JournalUtils.SurfaceToFlate per quadrant, inverse of MapOldSurfaceNumberToSurfaceType and
-//    MapSurfaceTypeToOldSurfaceNumber; RepaintSelectedSurfaces masks each group with the OR of its two halves; 007's
-//    frmEndreJrTn moves 64/128 to 256/512 across the jaws). Which named half of a group is which bit, no reader tells.
-//  - Root-surface triangles 1024-8192 and root canals 16384-131072 (ToothSurfaceAdapter's "r:" letters per jaw,
-//    TranslateEndoData, 007's 245760 and 1023, GetSurfaceType's 1024, 054's and 040's models of the column).
-//  - The chart's start surfaces are those bits (MarkSurfaces tests the stored bits against them, MarkSurfaces20 marks
-//    24, the occlusal ones; MapSurfaceNumber); the names the chart's readers compare them with (edge corners, apices,
-//    the old-number map) alias the same bits by the regions they draw.
-//  - Root1 and Palatinal bound RecordGraphicsPanel's bands at 1024 and 16384, as 007's Journal.17 bands them.
-// Members no reader pins (Root, S, Ansigt and SårtyggeFlad, which OverNumberedSurface only tells apart, SCB..SCP2,
-// the e* crown types) keep their earlier distinct values, above all bits.
+// For 008 OPUS.UI.Components, 007, 070's Journal.Surface column, "Surface code enum": the original enum is not in the
+// tree. A value is the bit of Journal.Surface that the readers give it: - Crown bits 1-512
+// (JournalUtils.SurfaceToFlate per quadrant, inverse of MapOldSurfaceNumberToSurfaceType and
+// MapSurfaceTypeToOldSurfaceNumber; RepaintSelectedSurfaces masks each group with the OR of its two halves; 007's
+// frmEndreJrTn moves 64/128 to 256/512 across the jaws). Which named half of a group is which bit, no reader tells. -
+// Root-surface triangles 1024-8192 and root canals 16384-131072 (ToothSurfaceAdapter's "r:" letters per jaw,
+// TranslateEndoData, 007's 245760 and 1023, GetSurfaceType's 1024, 054's and 040's models of the column). - The
+// chart's start surfaces are those bits (MarkSurfaces tests the stored bits against them, MarkSurfaces20 marks 24, the
+// occlusal ones; MapSurfaceNumber); the names the chart's readers compare them with (edge corners, apices, the
+// old-number map) alias the same bits by the regions they draw. - Root1 and Palatinal bound RecordGraphicsPanel's
+// bands at 1024 and 16384, as 007's Journal.17 bands them. Members no reader pins (Root, S, Ansigt and SårtyggeFlad,
+// which OverNumberedSurface only tells apart, SCB..SCP2, the e* crown types) keep their earlier distinct values, above
+// all bits.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum SurfaceTypes

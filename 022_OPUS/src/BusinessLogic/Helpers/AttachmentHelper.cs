@@ -1,5 +1,5 @@
-// Written from its caller OpusEmailService: an e-mail attachment whose file name is carried
-// UTF-8 encoded (for names that are long or not plain ASCII), with the given transfer encoding.
+// For OpusEmailService: an e-mail attachment whose file name is carried UTF-8 encoded (for names that are long or not
+// plain ASCII), with the given transfer encoding.
 using System.IO;
 using System.Net.Mail;
 using System.Net.Mime;

@@ -1,5 +1,5 @@
-// Written from its callers (the web-service clients and the e-mail service): lets the process
-// use TLS 1.2 for its outgoing HTTPS calls, besides the protocols already allowed.
+// For the web-service clients and the e-mail service: lets the process use TLS 1.2 for its outgoing HTTPS calls,
+// besides the protocols already allowed.
 using System.Net;
 
 namespace OPUS.BusinessLogic.Helpers

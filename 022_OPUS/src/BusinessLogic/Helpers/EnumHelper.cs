@@ -1,5 +1,5 @@
-// Written from its callers (the special-condition parsers of OPUS.General.Xml): parses an enum
-// member by name; an empty or unknown name gives null.
+// For the special-condition parsers of OPUS.General.Xml: parses an enum member by name; an empty or unknown name
+// gives null.
 using System;
 
 namespace OPUS.BusinessLogic.Helpers

@@ -1,6 +1,5 @@
-// Written from its callers (ExternalServicesController and the e-prescription screens): the
-// texts shown for the e-prescription enums. The texts are not in the first commit; a value
-// shows as its own name.
+// For ExternalServicesController and the e-prescription screens: the texts shown for the e-prescription enums. The
+// texts stand in no other file; a value shows as its own name.
 using OPUS.BusinessLogic.Entities.Eprescription;
 
 namespace OPUS.BusinessLogic.Helpers

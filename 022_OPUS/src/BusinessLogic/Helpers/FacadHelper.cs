@@ -1,9 +1,9 @@
-// Written from its callers (007's frm_KjeveOrt, its Facad tab: LoadFacadXML, DataBindCboAndTxtToFacad,
-// cboFacadTracings_SelectedIndexChanged, CheckFacadErrors); it stood nowhere. It reads the XML file that the Facad
-// cephalometric plugin writes (FacadExternalService.GenerateFacadDataFile) into a DataSet, whose tables the form reads:
-// "Case" (name, time, case_id) and "patient" (id, name, familyname). The other tables are found by the columns the
-// form reads from them, as the file names them: the error report (patient_found, error_msg), a case's tracing
-// (name, value, value_plan, norm, unit, dev, dev_plan) and analysis (comment), and its image data (imdata, base64).
+// Its callers: 007's frm_KjeveOrt, its Facad tab: LoadFacadXML, DataBindCboAndTxtToFacad,
+// cboFacadTracings_SelectedIndexChanged, CheckFacadErrors. It reads the XML file that the Facad cephalometric plugin
+// writes (FacadExternalService.GenerateFacadDataFile) into a DataSet, whose tables the form reads: "Case" (name, time,
+// case_id) and "patient" (id, name, familyname). The other tables are found by the columns the form reads from them, as
+// the file names them: the error report (patient_found, error_msg), a case's tracing (name, value, value_plan, norm,
+// unit, dev, dev_plan) and analysis (comment), and its image data (imdata, base64).
 namespace OPUS.BusinessLogic.Helpers
 {
     using System;

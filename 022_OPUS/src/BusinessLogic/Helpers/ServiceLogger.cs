@@ -1,5 +1,4 @@
-// Written from its callers: a log4net logger named after T (new ServiceLogger<T>(), Info/Error/
-// Debug/Warn, and usable as ILog).
+// A log4net logger named after T (new ServiceLogger<T>(), Info/Error/ Debug/Warn, and usable as ILog).
 using log4net;
 using log4net.Core;
 

@@ -1,5 +1,5 @@
-// Written from its callers: the screen that provides the communication templates (attached to a
-// CommunicationTemplateController through AttachCommunicationTemplateProviderEventArgs).
+// The screen that provides the communication templates (attached to a CommunicationTemplateController through
+// AttachCommunicationTemplateProviderEventArgs).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public interface ICommunicationTemplateProvider

@@ -1,7 +1,7 @@
-// Written from its callers: FileController.AddFiles stores the files its IFileProvider hands it (title, type without
-// the dot, author, comment, bytes; none when null), and no file implemented the interface. OpusGlobal (009) answers a
-// new FileController's AttachFileProviderEventArgs with this provider: the files the user picks in an open-file dialog,
-// their author the active provider (as 056's DentalInfoHandler names a stored file's creator).
+// FileController.AddFiles stores the files its IFileProvider hands it (title, type without the dot, author, comment,
+// bytes; none when null), and no file implemented the interface. OpusGlobal (009) answers a new FileController's
+// AttachFileProviderEventArgs with this provider: the files the user picks in an open-file dialog, their author the
+// active provider (as 056's DentalInfoHandler names a stored file's creator).
 using System;
 using System.Collections.Generic;
 using System.IO;

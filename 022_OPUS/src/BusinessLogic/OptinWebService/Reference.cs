@@ -1,7 +1,6 @@
-// Written from its callers (OptinController): the data contracts and the client of the Optin
-// account-balancing service (IAccountBalancing), whose generated proxy is not in the first commit.
-// Only the members the controller uses; the client is a plain WCF ClientBase on the binding and
-// address the controller gives it (the address comes from the RegExternalService row).
+// For OptinController: the data contracts and the client of the Optin account-balancing service (IAccountBalancing),
+// whose generated proxy stands in no other file. Only the members the controller uses; the client is a plain WCF
+// ClientBase on the binding and address the controller gives it (the address comes from the RegExternalService row).
 namespace OPUS.BusinessLogic.OptinWebService {
     using System.Runtime.Serialization;
     using System.ServiceModel;

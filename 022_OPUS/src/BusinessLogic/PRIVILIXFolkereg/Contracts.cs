@@ -1,6 +1,6 @@
 // The data contracts of the PRIVILIX population-register service (IPersonService) that Reference.cs and
-// IPersonService.cs name and that are not in the first commit: written from their caller, 032's PRIVILIXImportUI
-// (search by name, lookup by NIN, guardians), with only the members it reads or sets.
+// IPersonService.cs name and that stand in no other file: 032's PRIVILIXImportUI (search by name, lookup by NIN,
+// guardians), with only the members it reads or sets.
 namespace OPUS.BusinessLogic.PRIVILIXFolkereg
 {
     using System.Runtime.Serialization;

@@ -1,5 +1,5 @@
 // The data contracts and the client of the PayEx invoice service (IAddData) that Reference.cs and IAddData.cs name and
-// that are not in the first commit: written from PayExController, with only the members it reads or sets.
+// that stand in no other file: for PayExController, with only the members it reads or sets.
 namespace OPUS.BusinessLogic.PayExWebservice
 {
     using System.Runtime.Serialization;

@@ -1,6 +1,6 @@
 // The SOAP types and the client of the Payzmart service (soapFunctionsPort) that soapFunctionsPort.cs names and that
-// are not in the first commit: written from PayzmartController, with only the members it reads or sets. The client
-// wraps each call in its request/response message as the port's operations take them.
+// stand in no other file: for PayzmartController, with only the members it reads or sets. The client wraps each call
+// in its request/response message as the port's operations take them.
 namespace OPUS.BusinessLogic.PayzmartWebService
 {
     using System.ServiceModel;

@@ -1,6 +1,5 @@
-// Written from its callers: the library's user/application settings (Settings.Default.SIEPath,
-// ShowSaveFolderDialog, AlfaEreceptSenderID, AlfaEreceptSubSenderID, Save()). The values come
-// from the program's config file; unset ones are empty.
+// The library's user/application settings (Settings.Default.SIEPath, ShowSaveFolderDialog, AlfaEreceptSenderID,
+// AlfaEreceptSubSenderID, Save()). The values come from the program's config file; unset ones are empty.
 namespace OPUS.BusinessLogic.Properties
 {
     internal sealed partial class Settings : global::System.Configuration.ApplicationSettingsBase

@@ -1,7 +1,6 @@
 // The readiness snapshot contracts that the snapshot sources (Identity, OperatingSystem, Permissions, UserGroups,
-// UserList) build and ReadinessSyncAccessor hashes; they stood nowhere: written from those callers, the members they
-// set. A source gives one payload (null when there is nothing to report) of its kind, per computer or for the whole
-// database.
+// UserList) build and ReadinessSyncAccessor hashes: the members they set. A source gives one payload (null when there
+// is nothing to report) of its kind, per computer or for the whole database.
 using System;
 using System.Collections.Generic;
 using System.Security.Cryptography;

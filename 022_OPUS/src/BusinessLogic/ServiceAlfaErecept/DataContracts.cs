@@ -1,6 +1,6 @@
-// Written from its callers: the data contracts and the WCF client of the Alfa e-recept service
-// whose contract (IServiceAlfaErecept) stands in Reference.cs; the members are those the program
-// reads and writes. The endpoint comes from the program's config (or the address passed in).
+// The data contracts and the WCF client of the Alfa e-recept service whose contract (IServiceAlfaErecept) stands in
+// Reference.cs; the members are those the program reads and writes. The endpoint comes from the program's config (or
+// the address passed in).
 namespace OPUS.BusinessLogic.ServiceAlfaErecept
 {
     using System;

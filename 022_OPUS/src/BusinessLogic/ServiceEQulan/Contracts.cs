@@ -1,6 +1,6 @@
 // The SOAP (rpc/encoded) messages, types and client of the eQulan service (eQulanOpusPortType) that
-// eQulanOpusPortType.cs names and that are not in the first commit: written from 007's Journal eQulan menu
-// (Login, SSOUrl, DeviationUrl, DeviationData), with only the members it reads.
+// eQulanOpusPortType.cs names and that stand in no other file: for 007's Journal eQulan menu (Login, SSOUrl,
+// DeviationUrl, DeviationData), with only the members it reads.
 namespace OPUS.BusinessLogic.ServiceEQulan
 {
     using System.ServiceModel;

@@ -1,5 +1,5 @@
-// Written from its callers (NavetWebServiceWrapper): the messages and the WCF client of the Navet
-// name-search demo service whose contract (NaNamnsokningWS) stands in NaNamnsokningWS.cs.
+// For NavetWebServiceWrapper: the messages and the WCF client of the Navet name-search demo service whose contract
+// (NaNamnsokningWS) stands in NaNamnsokningWS.cs.
 namespace OPUS.BusinessLogic.ServiceNavetNameSearchDemo
 {
     using System.ServiceModel;

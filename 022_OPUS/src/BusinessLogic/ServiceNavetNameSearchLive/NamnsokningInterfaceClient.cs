@@ -1,5 +1,5 @@
-// Written from its callers (NavetWebServiceWrapper): the messages and the WCF client of the Navet
-// name-search service whose contract (NamnsokningInterface) stands in Reference.cs.
+// For NavetWebServiceWrapper: the messages and the WCF client of the Navet name-search service whose contract
+// (NamnsokningInterface) stands in Reference.cs.
 namespace OPUS.BusinessLogic.ServiceNavetNameSearchLive
 {
     using System.ServiceModel;

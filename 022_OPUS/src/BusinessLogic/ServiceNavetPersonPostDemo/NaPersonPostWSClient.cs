@@ -1,5 +1,5 @@
-// Written from its callers (NavetWebServiceWrapper): the messages and the WCF client of the Navet
-// person-post demo service whose contract (NaPersonPostWS) stands in NaPersonPostWS.cs.
+// For NavetWebServiceWrapper: the messages and the WCF client of the Navet person-post demo service whose contract
+// (NaPersonPostWS) stands in NaPersonPostWS.cs.
 namespace OPUS.BusinessLogic.ServiceNavetPersonPostDemo
 {
     using System.ServiceModel;

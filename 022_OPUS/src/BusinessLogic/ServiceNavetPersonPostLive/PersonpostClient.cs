@@ -1,6 +1,6 @@
-// Written from its callers (NavetWebServiceWrapper): the request and response messages and the
-// WCF client of the Navet person-post service whose contract (PersonpostInterface) stands in
-// PersonpostInterface.cs. The endpoint comes from the program's config.
+// For NavetWebServiceWrapper: the request and response messages and the WCF client of the Navet person-post service
+// whose contract (PersonpostInterface) stands in PersonpostInterface.cs. The endpoint comes from the program's
+// config.
 namespace OPUS.BusinessLogic.ServiceNavetPersonPostLive
 {
     using System.ServiceModel;

@@ -1,6 +1,6 @@
 // The response messages of the Icelandic TLK service (ITlk) and the request of its connection probe (profun) that
-// ITlk.cs and Reference.cs name and that are not in the first commit. Each response carries its operation's result
-// as <operation>Result (SjukraService, SjukraFacade and ClaimSubmitter read vistaskjalResult and
+// ITlk.cs and Reference.cs name and that stand in no other file. Each response carries its operation's result as
+// <operation>Result (SjukraService, SjukraFacade and ClaimSubmitter read vistaskjalResult and
 // greidsluthatttakaResult), typed with the result class of that operation that stands in this folder.
 namespace OPUS.BusinessLogic.Sjukra
 {

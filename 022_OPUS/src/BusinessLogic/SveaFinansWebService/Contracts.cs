@@ -1,6 +1,6 @@
-// The data contracts and the client of the Svea Finans invoice service (IAddData) that IAddData.cs names and that are
-// not in the first commit: written from SveaFinansController, with only the members it reads or sets (the types of the
-// order members as in the PayEx reference of the same service, PayExWebservice/Reference.cs).
+// The data contracts and the client of the Svea Finans invoice service (IAddData) that IAddData.cs names and that
+// stand in no other file: for SveaFinansController, with only the members it reads or sets (the types of the order
+// members as in the PayEx reference of the same service, PayExWebservice/Reference.cs).
 namespace OPUS.BusinessLogic.SveaFinansWebService
 {
     using System.Runtime.Serialization;

@@ -1,8 +1,8 @@
-// Written from its caller: 007's frmEndreJrBel reads the patient's Försäkringskassan dental care contract (the
-// subscription) from PatientHandler.FkPatientData: whether it is active and runs today, the clinic it belongs to and the
-// diagnoses it covers. The rows are those of DentalWebService.GetSeFKPatientByActorID's SeDentalCareContract table
-// (TandenFacade_v6 writes Active, StartDate, EndDate, ClinicID ...) and its diagnoses (diagnosisCode), which the same
-// form reads as the contract row's child rows. It stood nowhere.
+// 007's frmEndreJrBel reads the patient's Försäkringskassan dental care contract (the subscription) from
+// PatientHandler.FkPatientData: whether it is active and runs today, the clinic it belongs to and the diagnoses it
+// covers. The rows are those of DentalWebService.GetSeFKPatientByActorID's SeDentalCareContract table (TandenFacade_v6
+// writes Active, StartDate, EndDate, ClinicID ...) and its diagnoses (diagnosisCode), which the same form reads as the
+// contract row's child rows. It stood nowhere.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,7 +1,6 @@
-// Written from its callers: the patient's Försäkringskassan record that 009's PatientHandler.FkPatientData
-// caches (the SeFkPatientActor row of DentalWebService.GetSeFKPatientByActorID: the last check, the high-cost
-// period and the two dental care subsidies (ATB) with their use), and the ATB reservations frmTVR2008 sets
-// while a claim is open. It stood nowhere.
+// The patient's Försäkringskassan record that 009's PatientHandler.FkPatientData caches (the SeFkPatientActor row of
+// DentalWebService.GetSeFKPatientByActorID: the last check, the high-cost period and the two dental care subsidies
+// (ATB) with their use), and the ATB reservations frmTVR2008 sets while a claim is open. It stood nowhere.
 using System;
 using System.Data;
 

@@ -1,12 +1,12 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Data.Main
 {
     public enum ActorType
     {
         None = 0,
         Undefined = 0,
-        // Patient 1 and Section 3 are the numbers the first commit's SQL reads (ActorType = 1 for patients; the section
-        // procedure inserts ActorType 3); the two members that first held them take the numbers freed.
+        // Patient 1 and Section 3 are the numbers the SQL reads (ActorType = 1 for patients; the section procedure
+        // inserts ActorType 3); the two members that first held them take the numbers freed.
         Patient = 1,
         County = 2,
         Section = 3,

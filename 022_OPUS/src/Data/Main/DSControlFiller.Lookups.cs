@@ -1,6 +1,6 @@
-// Written from its callers (009 OpusGlobal, OPUSPermission, PatientHandlerBase): look-ups over the
-// cached control lists. The tables carry no primary key, so the Find methods search the rows; the
-// first matching row answers, as a key look-up would for unique keys.
+// For 009 OpusGlobal, OPUSPermission, PatientHandlerBase: look-ups over the cached control lists. The tables carry no
+// primary key, so the Find methods search the rows; the first matching row answers, as a key look-up would for unique
+// keys.
 using System;
 using System.Data;
 

@@ -1,5 +1,5 @@
-// Written from its caller (007 frmPeriodontal.GetEmployeeNo: the provider of an examination, whose Employee_ID
-// is the employee's licence id as the journal keeps it): the employee's number as the list holds it.
+// For its callers (007 frmPeriodontal.GetEmployeeNo: the provider of an examination, whose Employee_ID is the
+// employee's licence id as the journal keeps it): the employee's number as the list holds it.
 using System.Data;
 
 namespace OPUS.Data.Main

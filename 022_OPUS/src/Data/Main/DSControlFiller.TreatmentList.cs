@@ -1,5 +1,5 @@
-// Written from their caller (032's frmTreatmentList, which shows the owner of a treatment list in its actor choice and passes
-// the nullable owner ids it read): the first clinic of an employee and the enterprise above it, from the cached links.
+// For 032's frmTreatmentList, which shows the owner of a treatment list in its actor choice and passes the nullable owner ids
+// it read: the first clinic of an employee and the enterprise above it, from the cached links.
 using System.Data;
 
 namespace OPUS.Data.Main

@@ -1,5 +1,4 @@
-// Written from its implementer CustomerSimple: the light customer view the program hands out
-// (CustomerHandler.DataSimple).
+// For its implementer CustomerSimple: the light customer view the program hands out (CustomerHandler.DataSimple).
 using System;
 
 namespace OPUS.Data.Main

@@ -1,5 +1,4 @@
-// Written from its implementer PatientSimple: the light patient view with the guardians
-// (PatientHandler.DataSimple).
+// For its implementer PatientSimple: the light patient view with the guardians (PatientHandler.DataSimple).
 using System;
 
 namespace OPUS.Data.Main

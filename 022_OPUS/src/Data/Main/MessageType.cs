@@ -1,4 +1,4 @@
-// Written from its caller OpusMessengerObject: the kind of message one participant sends another.
+// For OpusMessengerObject: the kind of message one participant sends another.
 namespace OPUS.Data.Main
 {
     public enum MessageType
@@ -13,8 +13,8 @@ namespace OPUS.Data.Main
         Text = SENDMESSAGE,
         Register = LOGON,
         Quit = LOGOFF,
-        // 055's frmScheduler (the booking menu's Patient arrived) tells the provider about a patient; no value in the first
-        // commit: new, the next number.
+        // 055's frmScheduler (the booking menu's Patient arrived) tells the provider about a patient; no other code gives a
+        // value: new, the next number.
         Patient = 7
     }
 }

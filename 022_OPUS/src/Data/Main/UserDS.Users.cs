@@ -1,6 +1,6 @@
-// Written from its callers (032 frmUser, the user administration; 019 PermissionUserServices fills these tables with
-// 070's procedures SelectPermissionUserBusiness(List)/SelectPermissionUserEmployee(List)): the ExternalUser columns of
-// 070's table ExternalUser, the per-user business and employee link tables, and the typed relations frmUser reads.
+// For 032 frmUser, the user administration; 019 PermissionUserServices fills these tables with 070's procedures
+// SelectPermissionUserBusiness(List)/SelectPermissionUserEmployee(List): the ExternalUser columns of 070's table
+// ExternalUser, the per-user business and employee link tables, and the typed relations frmUser reads.
 using System;
 using System.Data;
 

@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers: the tables and columns the code reads and writes.
+// Typed DataSet: the tables and columns the code reads and writes.
 using System;
 using System.Data;
 

@@ -1,5 +1,5 @@
-// Written from its callers (055 UIScheduler, 009 SchedulerWebService, 019 Scheduler.GetPlannerDynamic*): which parts
-// of a planner the dynamic fetch loads; the members are those the code uses.
+// For 055 UIScheduler, 009 SchedulerWebService, 019 Scheduler.GetPlannerDynamic*: which parts of a planner the
+// dynamic fetch loads; the members are those the code uses.
 using System;
 
 namespace OPUS.Data.Scheduler

@@ -1,5 +1,5 @@
-// Written from its callers (009 SchedulerWebService, 019 Scheduler.GetEmployeePlannerDynamicByID): which parts of an
-// employee's planner settings the dynamic fetch loads; no caller names a part yet.
+// For 009 SchedulerWebService, 019 Scheduler.GetEmployeePlannerDynamicByID: which parts of an employee's planner
+// settings the dynamic fetch loads; no caller names a part yet.
 using System;
 
 namespace OPUS.Data.Scheduler

@@ -1,5 +1,5 @@
-// Written from its caller (ExternalServicesController): the kinds of journal record the program
-// writes; the e-prescription record is the one the callers name.
+// For ExternalServicesController: the kinds of journal record the program writes; the e-prescription record is the
+// one the callers name.
 namespace OPUS.DataAccess.Dental
 {
     public static class Record

@@ -1,7 +1,7 @@
-// The invoice line (gjaldlidafaersla) of the Icelandic TLK invoice TLK_reikningur and its prevention-check
-// statistics (forvarnarskodun), schema classes that TLK_reikningurGjaldlidafaerslur.cs names and that are not in the
-// first commit: written from SjukraFacade.SjukraSubmitClaimRequest, with only the elements it sets (in the order of
-// the same line in BusinessLogic/Entities/Sjukra/gjaldlidafaersla.cs).
+// The invoice line (gjaldlidafaersla) of the Icelandic TLK invoice TLK_reikningur and its prevention-check statistics
+// (forvarnarskodun), schema classes that TLK_reikningurGjaldlidafaerslur.cs names and that stand in no other file:
+// for SjukraFacade.SjukraSubmitClaimRequest, with only the elements it sets (in the order of the same line in
+// BusinessLogic/Entities/Sjukra/gjaldlidafaersla.cs).
 namespace OPUS.DataAccess.Dental
 {
     [System.SerializableAttribute()]

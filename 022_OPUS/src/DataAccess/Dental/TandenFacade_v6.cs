@@ -10,7 +10,6 @@ using System.Web.Services.Protocols;
 using OPUS.General;
 using OPUS.Main;
 using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
-// stands nowhere: using ExtensionMethods = OPUS.General.ExtensionMethods;
 using ClaimStatusType = OPUS.DataAccess.Dental.TandenV6.ClaimStatusType;
 
 namespace OPUS.DataAccess.Dental

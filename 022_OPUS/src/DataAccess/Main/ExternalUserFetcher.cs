@@ -1,6 +1,5 @@
-// Written from its callers (ExternalServicesController, the user services of 019): reads the
-// external-user rows (table ExternalUser, linked from [User].ExternalUser_ID) into the
-// "ExternalUser" table of the given data set.
+// For ExternalServicesController, the user services of 019: reads the external-user rows (table ExternalUser, linked
+// from [User].ExternalUser_ID) into the "ExternalUser" table of the given data set.
 using System.Collections;
 using System.Data;
 using System.Data.SqlClient;

@@ -1,5 +1,5 @@
-// Written from its callers (Facade.UpdatePermissionUser, Facade.UpdateActiveUsersPasswordExpiry, 070's Convert6044_LoginsToUsers): writes the changed rows of the
-// "ExternalUser" table of a user data set (table ExternalUser) and removes deleted ones.
+// For Facade.UpdatePermissionUser, Facade.UpdateActiveUsersPasswordExpiry, 070's Convert6044_LoginsToUsers: writes the changed rows of the "ExternalUser" table
+// of a user data set (table ExternalUser) and removes deleted ones.
 using System.Data;
 using System.Data.SqlClient;
 

@@ -1,5 +1,4 @@
-// Written from its callers (ExternalServiceFetcher, OpecExternalService): the Opec service's
-// answer to a sent file.
+// For ExternalServiceFetcher, OpecExternalService: the Opec service's answer to a sent file.
 namespace OPUS.DataAccess.Main
 {
     public class OpusResponse

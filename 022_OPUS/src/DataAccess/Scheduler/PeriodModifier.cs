@@ -1,5 +1,5 @@
-// Written from its caller (Scheduler Facade): saves the changed and deleted rows of the Period
-// table of a booking data set through the stored procedures UpdatePeriod and DeletePeriod.
+// For Scheduler Facade: saves the changed and deleted rows of the Period table of a booking data set through the
+// stored procedures UpdatePeriod and DeletePeriod.
 using System.Data;
 using System.Data.SqlClient;
 using OPUS.DataAccess.General;

@@ -1,6 +1,5 @@
-// Written from its caller (Scheduler Facade): saves the planners of a PlannerDS (table Planner)
-// through the stored procedures InsertPlanner, UpdatePlanner and DeletePlanner, and their resource
-// links through PlannerResourceModifier.
+// For Scheduler Facade: saves the planners of a PlannerDS (table Planner) through the stored procedures
+// InsertPlanner, UpdatePlanner and DeletePlanner, and their resource links through PlannerResourceModifier.
 using System.Data;
 using System.Data.SqlClient;
 using OPUS.DataAccess.General;

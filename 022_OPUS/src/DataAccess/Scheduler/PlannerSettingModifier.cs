@@ -1,7 +1,6 @@
-// Written from its caller (Scheduler Facade): saves an employee's resource links (table
-// lnkEmployeeResource) through the stored procedures InsertEmployeeResource,
-// UpdateEmployeeResource and DeleteEmployeeResource, and moves an employee's work periods that
-// have no business to the given business.
+// For Scheduler Facade: saves an employee's resource links (table lnkEmployeeResource) through the stored procedures
+// InsertEmployeeResource, UpdateEmployeeResource and DeleteEmployeeResource, and moves an employee's work periods
+// that have no business to the given business.
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;

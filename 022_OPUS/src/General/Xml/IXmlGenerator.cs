@@ -1,4 +1,4 @@
-// Written from its implementer OpusXmlGenerator: the XML export generators.
+// For its implementer OpusXmlGenerator: the XML export generators.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,4 +1,4 @@
-// Gap: Takst, EEA and BetaltEgenandel of the KITH BehandlerKrav (bkm 2006-12-20) classes, written from the fields that
+// Takst, EEA and BetaltEgenandel of the KITH BehandlerKrav (bkm 2006-12-20) classes, written from the fields that
 // Behandling, Patient and Enkeltregning declare and from IBehandlerKravHandler's Add/Get members.
 #pragma warning disable 1591
 using System;

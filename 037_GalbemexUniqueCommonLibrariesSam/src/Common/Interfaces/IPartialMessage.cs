@@ -1,4 +1,4 @@
-// Gap: IPartialMessage is named by the payload handlers' interfaces (IDialogmeldingHandler, IDialogmelding11Handler,
+// IPartialMessage is named by the payload handlers' interfaces (IDialogmeldingHandler, IDialogmelding11Handler,
 // IEPJMessage, IIncomeRequestHandler) and VederlagstrekkHandler's "IPartialMessage implementation" region, which
 // implements exactly IMessage's MessageType, MessageVersion and Validate: a message carried inside a MsgHead, that
 // has no message id of its own (the counterpart of ICompleteMessage).

@@ -1,5 +1,5 @@
-// Gap: root element class that the Namespaces registry derives its RootTag from, with the elements DialogmeldingHandler
-// uses (the content classes of this message were not in the first commit; the others are in XmlClasses.cs beside it).
+// Root element class that the Namespaces registry derives its RootTag from, with the elements DialogmeldingHandler uses
+// (the content classes of this message were not in the first commit; the others are in XmlClasses.cs beside it).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

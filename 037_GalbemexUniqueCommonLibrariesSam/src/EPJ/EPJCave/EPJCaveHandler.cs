@@ -1,5 +1,5 @@
-// Gap: EPJCaveHandler, named by MessageSerializer's EPJCAVE case and the PO handlers' cave members (Pomelding v14-v16),
-// absent from the first commit; written from IEPJCaveMessage and ICaveParent in EPJLegemiddelHandler's form.
+// EPJCaveHandler, named by MessageSerializer's EPJCAVE case and the PO handlers' cave members (Pomelding v14-v16); for
+// IEPJCaveMessage and ICaveParent in EPJLegemiddelHandler's form.
 using System;
 using System.Collections;
 using System.Collections.Generic;

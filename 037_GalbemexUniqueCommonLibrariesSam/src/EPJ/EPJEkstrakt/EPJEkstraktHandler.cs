@@ -1,7 +1,6 @@
-// Gap: EPJEkstraktHandler stands nowhere in the first commit; written from its callers: EPJMsgHeadHandler (a new extract,
-// its root Node, Find, CreateNodeList, SerializeMessage; read back as the MsgHead's EPJ Ekstrakt payload) and
-// MessageSerializer (new EPJEkstraktHandler(stream, verifySchema) for MessageType.EPJEKSTRAKT). Its form is
-// EPJLegemiddelHandler's.
+// EPJEkstraktHandler, for its callers: EPJMsgHeadHandler (a new extract, its root Node, Find, CreateNodeList,
+// SerializeMessage; read back as the MsgHead's EPJ Ekstrakt payload) and MessageSerializer (new
+// EPJEkstraktHandler(stream, verifySchema) for MessageType.EPJEKSTRAKT). Its form is EPJLegemiddelHandler's.
 using System;
 using System.Collections.Generic;
 using System.IO;

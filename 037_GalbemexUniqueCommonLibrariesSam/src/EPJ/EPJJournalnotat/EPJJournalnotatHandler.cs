@@ -1,6 +1,5 @@
-// Gap: EPJJournalnotatHandler, named by MessageSerializer's EPJJOURNALNOTAT case and the PO handlers' journal-note
-// members (Pomelding v14/v16), absent from the first commit; written from IEPJJournalnotatMessage in
-// EPJLegemiddelHandler's form.
+// EPJJournalnotatHandler, named by MessageSerializer's EPJJOURNALNOTAT case and the PO handlers' journal-note members
+// (Pomelding v14/v16); for IEPJJournalnotatMessage in EPJLegemiddelHandler's form.
 using System;
 using System.Collections;
 using System.Collections.Generic;

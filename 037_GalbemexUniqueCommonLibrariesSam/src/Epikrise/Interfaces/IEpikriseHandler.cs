@@ -1,5 +1,5 @@
-// Gap: IEpikriseHandler is named by EpikriseHandler's declaration and absent from the first commit: the members from the
-// handler's "IEpikriseHandler Members" region on.
+// IEpikriseHandler is named by EpikriseHandler's declaration: the members from the handler's "IEpikriseHandler Members"
+// region on.
 using System;
 using System.Collections.Generic;
 using System.IO;

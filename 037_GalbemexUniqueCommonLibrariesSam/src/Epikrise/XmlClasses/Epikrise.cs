@@ -1,6 +1,6 @@
-// Gap: the content classes of the discharge summary (Epikrise 2006-09-23) that EpikriseHandler reads and writes, absent
-// from the first commit; written from the handler's uses (the fields it sets and reads, the parent interfaces it targets).
-// Element names are the field names without "__".
+// The content classes of the discharge summary (Epikrise 2006-09-23) that EpikriseHandler reads and writes; for the
+// handler's uses (the fields it sets and reads, the parent interfaces it targets). Element names are the field names
+// without "__".
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,5 +1,5 @@
-// Gap: HealthcareProfessional and Organisation of the KITH felleskomponent1 schema (written from the message classes that
-// carry them and the Kith interfaces they are assigned through); Ident, Address, TeleCom and Person stand beside them.
+// HealthcareProfessional and Organisation of the KITH felleskomponent1 schema; Ident, Address, TeleCom and Person stand
+// beside them.
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,4 +1,4 @@
-// Gap: Ident and Address of the KITH felleskomponent1 schema (written from Person.cs and the message classes that carry them).
+// Ident and Address of the KITH felleskomponent1 schema.
 using System.ComponentModel;
 using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;

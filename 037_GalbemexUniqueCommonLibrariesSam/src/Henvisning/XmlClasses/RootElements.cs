@@ -1,4 +1,4 @@
-// Gap: root element class(es) that the Namespaces registry derives its RootTag from (referral 1.0 and 0.91). The content
+// Root element class(es) that the Namespaces registry derives its RootTag from (referral 1.0 and 0.91). The content
 // classes of this message were not in the first commit: it carries those of the referral 1.1 (Henvisning11), which
 // HenvisningHandler reads it with, in its own namespace.
 using System;

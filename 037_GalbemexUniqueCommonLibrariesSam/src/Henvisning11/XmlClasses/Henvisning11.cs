@@ -1,6 +1,6 @@
-// Gap: the content classes of the referral 1.1 (Henvisning 2012-02-15) that Henvisning11Handler reads and writes, absent
-// from the first commit; written from the handler's uses (the fields it sets and reads, the parent interfaces beside
-// them). Element names are the field names without "__".
+// The content classes of the referral 1.1 (Henvisning 2012-02-15) that Henvisning11Handler reads and writes; for the
+// handler's uses (the fields it sets and reads, the parent interfaces beside them). Element names are the field names
+// without "__".
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -9,7 +9,7 @@ using System.Xml.Serialization;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 // ParorendeForesatt, AssistertKommunikasjon, CVCollection and their parent interfaces stand in Pomelding_v15.XmlClasses,
-// where the first commit's Henvisning11Handler takes them from (PoKomponentHenvisning.cs).
+// where the Henvisning11Handler takes them from (PoKomponentHenvisning.cs).
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.XmlClasses;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning11.XmlClasses

@@ -1,4 +1,4 @@
-// Gap: the XML-DSIG Signature element as the message classes carry it (written from XmlDSigHandler.CreateSignatureObjectFromStream and MsgHead.__Signature).
+// The XML-DSIG Signature element as the message classes carry it.
 using System;
 using System.ComponentModel;
 using System.Xml;

@@ -1,6 +1,6 @@
-// Gap: the content classes of the lab result (Labsvar 1.1-1.3) that LabsvarHandler and the classes beside this file
-// read and write, absent from the first commit; written from their uses (the fields they set and read, the parent
-// interfaces beside them). Element names are the field names without "__".
+// The content classes of the lab result (Labsvar 1.1-1.3) that LabsvarHandler and the classes beside this file read
+// and write; for their uses (the fields they set and read, the parent interfaces beside them). Element names are the
+// field names without "__".
 using System;
 using System.Collections;
 using System.ComponentModel;

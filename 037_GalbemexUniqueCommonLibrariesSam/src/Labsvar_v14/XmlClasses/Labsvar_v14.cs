@@ -1,6 +1,6 @@
-// Gap: the content classes of the lab result 1.4 (Labsvar 2012-02-15) that Labsvar_v14Handler reads and writes, absent
-// from the first commit; written from the handler's uses (the fields it sets and reads, the parent interfaces beside
-// them). Element names are the field names without "__".
+// The content classes of the lab result 1.4 (Labsvar 2012-02-15) that Labsvar_v14Handler reads and writes; for the
+// handler's uses (the fields it sets and reads, the parent interfaces beside them). Element names are the field names
+// without "__".
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,6 +1,6 @@
-// Gap: the Regarding element (whom a Medaxess message concerns) that IRegardingParent names; absent from the first commit.
-// Its fields are the values IMedaxessHandler.GetRegarding/SetRegarding carry, under the lower-case element names the
-// message's other elements have (MedaxessHandler: header/senttime, body/typeid ...).
+// The Regarding element (whom a Medaxess message concerns) that IRegardingParent names. Its fields are the values
+// IMedaxessHandler.GetRegarding/SetRegarding carry, under the lower-case element names the message's other elements have
+// (MedaxessHandler: header/senttime, body/typeid ...).
 using System;
 using System.Xml.Serialization;
 

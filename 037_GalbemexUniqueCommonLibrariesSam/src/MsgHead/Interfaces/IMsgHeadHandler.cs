@@ -1,4 +1,4 @@
-// Gap: interface of the MsgHead envelope handler (written from MsgHeadHandler and its callers AppRecCommon/IEPJMsgHeadHandler).
+// Interface of the MsgHead envelope handler.
 using System;
 using System.IO;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;

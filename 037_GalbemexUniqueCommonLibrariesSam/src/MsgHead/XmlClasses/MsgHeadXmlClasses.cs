@@ -1,5 +1,5 @@
-// Gap: XML classes of the KITH MsgHead v1.2 (2006-05-24) envelope, written from MsgHeadHandler's use of them and the
-// Kith parent interfaces; element order follows the MsgHead schema.
+// XML classes of the KITH MsgHead v1.2 (2006-05-24) envelope, written from MsgHeadHandler's use of them and the Kith
+// parent interfaces; element order follows the MsgHead schema.
 using System;
 using System.Collections;
 using System.Collections.Generic;

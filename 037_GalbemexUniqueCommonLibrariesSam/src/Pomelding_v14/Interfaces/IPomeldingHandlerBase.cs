@@ -1,5 +1,5 @@
-// Gap: IPomeldingHandlerBase of the PO component 1.4 is named only by PoV14meldingHandlerBase's declaration and absent
-// from the first commit; nothing calls through it, so it names the message only (as ISysvakHendelseRequest does).
+// IPomeldingHandlerBase of the PO component 1.4 is named only by PoV14meldingHandlerBase's declaration; nothing calls
+// through it, so it names the message only (as ISysvakHendelseRequest does).
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v14.Interfaces

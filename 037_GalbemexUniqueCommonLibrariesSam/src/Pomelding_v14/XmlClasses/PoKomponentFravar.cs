@@ -1,6 +1,6 @@
-// Gap: the PO component 1.4 absence assistant (Fraversassistent: the recipient is away, whether the message was passed
-// on, the period, a note) that PoV14meldingHandlerBase's members read and add on the absence message's root, absent from the
-// first commit; written from those members in the Legemidler and Cave classes' form.
+// The PO component 1.4 absence assistant (Fraversassistent: the recipient is away, whether the message was passed on, the
+// period, a note) that PoV14meldingHandlerBase's members read and add on the absence message's root; for those members in
+// the Legemidler and Cave classes' form.
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

@@ -1,7 +1,7 @@
-// Gap: the PO component 1.4 timed event (TidsfestetHendelse: code, description, time, estimated or not, place, note) and
-// its parent interfaces, absent from the first commit; written from PoV14meldingHandlerBase's members in the Legemidler
-// and Cave classes' form. A list of events stands in the IPLOS-relevant information (as TargetNextTidsfestetHendelse
-// reads it); each patient-logistics notice carries the one event it tells of.
+// The PO component 1.4 timed event (TidsfestetHendelse: code, description, time, estimated or not, place, note) and its
+// parent interfaces; for PoV14meldingHandlerBase's members in the Legemidler and Cave classes' form. A list of events
+// stands in the IPLOS-relevant information (as TargetNextTidsfestetHendelse reads it); each patient-logistics notice
+// carries the one event it tells of.
 using System;
 using System.Collections;
 using System.ComponentModel;

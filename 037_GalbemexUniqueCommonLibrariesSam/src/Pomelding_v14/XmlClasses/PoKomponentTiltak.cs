@@ -1,9 +1,9 @@
-// Gap: the PO component 1.4 measures and assessments (Tiltaksbeskrivelse with its codes, its carrying out and its plan
-// with fixed weekdays; InfoVurderinger with the assessment's content, keywords and single assessments) and the parent
-// interfaces that PoV14meldingHandlerBase's members target, absent from the first commit; written from those members in
-// the Legemidler and Cave classes' form (a list keeps its reading position). No member says which part holds them: the
-// part whose name fits does (a measure taken holds its descriptions, a recommended measure its description, the nursing
-// documentation its assessments, an assessment's content its keywords).
+// The PO component 1.4 measures and assessments (Tiltaksbeskrivelse with its codes, its carrying out and its plan with
+// fixed weekdays; InfoVurderinger with the assessment's content, keywords and single assessments) and the parent
+// interfaces that PoV14meldingHandlerBase's members target; for those members in the Legemidler and Cave classes' form
+// (a list keeps its reading position). No member says which part holds them: the part whose name fits does (a measure
+// taken holds its descriptions, a recommended measure its description, the nursing documentation its assessments, an
+// assessment's content its keywords).
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,7 +1,7 @@
-// Gap: the PO component 1.4 pieces that PoV14meldingHandlerBase's members read and that 1.5/1.6 no longer carry: the
+// The PO component 1.4 pieces that PoV14meldingHandlerBase's members read and that 1.5/1.6 no longer carry: the
 // application information's medicine list and medicines brought along, and the consultation's contact episodes
-// (common and additional information), absent from the first commit; written from those members in the Legemidler and
-// Cave classes' form. No member says which part holds the contact episodes: the consultation root does.
+// (common and additional information); for those members in the Legemidler and Cave classes' form. No member says
+// which part holds the contact episodes: the consultation root does.
 using System;
 using System.Collections;
 using System.ComponentModel;

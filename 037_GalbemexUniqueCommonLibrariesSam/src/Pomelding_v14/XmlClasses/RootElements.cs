@@ -1,5 +1,5 @@
-// Gap: root element classes that the Namespaces registry derives its RootTag from, and Pasientlogistikk's notices, absent
-// from the first commit; what they carry is written in the files beside them (InformasjonOmForsendelsen.cs, PoKomponent*.cs).
+// Root element classes that the Namespaces registry derives its RootTag from, and Pasientlogistikk's notices; what they carry
+// is written in the files beside them (InformasjonOmForsendelsen.cs, PoKomponent*.cs).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

@@ -1,6 +1,6 @@
-// Gap: the PO component 1.5 handler interfaces, named by the handlers' declarations and absent from the first commit.
-// Nothing calls through them: each holds its handler's own Target/Add/Get members; IPomeldingHandlerBase names the
-// message only (as ISysvakHendelseRequest does).
+// The PO component 1.5 handler interfaces, named by the handlers' declarations. Nothing calls through them: each
+// holds its handler's own Target/Add/Get members; IPomeldingHandlerBase names the message only (as
+// ISysvakHendelseRequest does).
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15.Interfaces

@@ -1,8 +1,7 @@
-// Gap: the PO component 1.5 services and diagnoses (existing services, information for an application, medical
-// diagnosis information with its diagnoses, a diagnosis period) and the parent interfaces that poKomponentHandlerBaseV15's
-// members target, absent from the first commit; written from those members in the Legemidler and Cave classes' form.
-// The message root carries the services and a list of diagnosis information; the medical-information root the
-// application information (as the 1.4 base reads it there).
+// The PO component 1.5 services and diagnoses (existing services, information for an application, medical diagnosis
+// information with its diagnoses, a diagnosis period) and the parent interfaces that poKomponentHandlerBaseV15's members
+// target; for those members in the Legemidler and Cave classes' form. The message root carries the services and a list of
+// diagnosis information; the medical-information root the application information (as the 1.4 base reads it there).
 using System;
 using System.Collections;
 using System.ComponentModel;

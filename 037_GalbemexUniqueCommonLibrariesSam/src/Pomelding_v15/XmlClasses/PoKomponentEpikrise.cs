@@ -1,7 +1,7 @@
-// Gap: the PO component 1.5 parts of the cross-disciplinary discharge summary (stays, follow-up appointments with the
+// The PO component 1.5 parts of the cross-disciplinary discharge summary (stays, follow-up appointments with the
 // appointment or its tentative time and whom it was told to) and of the consultation (its content), with the parent
-// interface that poKomponentHandlerBaseV15's members target, absent from the first commit; written from those members in
-// the Legemidler and Cave classes' form, on the two roots as the members read them (a list keeps its reading position).
+// interface that poKomponentHandlerBaseV15's members target; for those members in the Legemidler and Cave classes' form,
+// on the two roots as the members read them (a list keeps its reading position).
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,6 +1,5 @@
-// Gap: the PO component 1.5 medical information (MedisinskfagligeOpplysninger with the registered blood type and
-// earlier illnesses, the IPLOS-relevant information with its diagnosis periods) and its parent interface, absent from the first commit; written from poKomponentHandlerBaseV15's
-// members in the Legemidler and Cave classes' form. The medical-information message's root carries them, as
+// The PO component 1.5 medical information (MedisinskfagligeOpplysninger with the registered blood type and earlier illnesses, the IPLOS-relevant information with its diagnosis
+// periods) and its parent interface; for poKomponentHandlerBaseV15's members in the Legemidler and Cave classes' form. The medical-information message's root carries them, as
 // TargetNextMedisinskfagligeOpplysninger and TargetInfoIPLOSrelevantInformasjon read them there.
 using System;
 using System.Collections;

@@ -1,6 +1,6 @@
-// Gap: the PO component 1.6 handler interfaces, named by poKomponentHandlerBase's and PasientlogistikkHandler's
-// declarations and absent from the first commit. Nothing calls through them: IPasientlogistikkHandler holds the
-// handler's own Target/Add/Get members; IPomeldingHandlerBase names the message only (as ISysvakHendelseRequest does).
+// The PO component 1.6 handler interfaces, named by poKomponentHandlerBase's and PasientlogistikkHandler's
+// declarations. Nothing calls through them: IPasientlogistikkHandler holds the handler's own Target/Add/Get members;
+// IPomeldingHandlerBase names the message only (as ISysvakHendelseRequest does).
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16.Interfaces

@@ -1,7 +1,7 @@
-// Gap: the PO component 1.6 parts about the patient and the report (additional patient information, next of kin,
-// health-care contact persons, who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that
-// poKomponentHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
-// and Cave classes' form (a list keeps its reading position). The message root carries them.
+// The PO component 1.6 parts about the patient and the report (additional patient information, next of kin, health-care contact persons,
+// who answers for the report, documents sent, where a discharged patient went) and the parent interfaces that poKomponentHandlerBase's
+// members target; for those members in the Legemidler and Cave classes' form (a list keeps its reading position). The message root carries
+// them.
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,10 +1,9 @@
-// Gap: the PO component 1.6 information from other professions with their reports,
-// aids (fixed aids, aid status and description) and service needs, with the parent interfaces that
-// poKomponentHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
-// and Cave classes' form (a list keeps its reading position). No member says which part holds them: the part whose name
-// fits does (the medical-information root the information
-// from other professions, the cross-disciplinary discharge summary a list of it, the nursing documentation the aids,
-// the discharge summary the service needs, as the 1.4 base reads them there).
+// The PO component 1.6 information from other professions with their reports, aids (fixed aids, aid status and
+// description) and service needs, with the parent interfaces that poKomponentHandlerBase's members target; for those
+// members in the Legemidler and Cave classes' form (a list keeps its reading position). No member says which part holds
+// them: the part whose name fits does (the medical-information root the information from other professions, the
+// cross-disciplinary discharge summary a list of it, the nursing documentation the aids, the discharge summary the
+// service needs, as the 1.4 base reads them there).
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,9 +1,9 @@
-// Gap: the PO component 1.6 mapping of function level, information given, assisted communication, reservations and
-// who is responsible, with the parent interfaces that poKomponentHandlerBase's members target, absent from the first
-// commit; written from those members in the Legemidler and Cave classes' form (a list keeps its reading position). No
-// member says which part holds them: the part whose name fits does (the nursing documentation its mapping and the
-// information given, the additional patient information the assisted communication and reservations, a goal those
-// responsible, a measure's description the one responsible).
+// The PO component 1.6 mapping of function level, information given, assisted communication, reservations and who is
+// responsible, with the parent interfaces that poKomponentHandlerBase's members target; for those members in the
+// Legemidler and Cave classes' form (a list keeps its reading position). No member says which part holds them: the
+// part whose name fits does (the nursing documentation its mapping and the information given, the additional patient
+// information the assisted communication and reservations, a goal those responsible, a measure's description the one
+// responsible).
 using System;
 using System.Collections;
 using System.ComponentModel;

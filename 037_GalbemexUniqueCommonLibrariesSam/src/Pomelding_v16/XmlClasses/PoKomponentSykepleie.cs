@@ -1,7 +1,7 @@
-// Gap: the PO component 1.6 nursing documentation (Sykepleierdokumentasjon: information from the nurse, the agreement
-// on giving medicines with its instructions, measures taken and recommended, goals) and the parent interfaces that
-// poKomponentHandlerBase's members target, absent from the first commit; written from those members in the Legemidler
-// and Cave classes' form (a list keeps its reading position). The medical-information message's root carries it.
+// The PO component 1.6 nursing documentation (Sykepleierdokumentasjon: information from the nurse, the agreement on
+// giving medicines with its instructions, measures taken and recommended, goals) and the parent interfaces that
+// poKomponentHandlerBase's members target; for those members in the Legemidler and Cave classes' form (a list keeps
+// its reading position). The medical-information message's root carries it.
 using System;
 using System.Collections;
 using System.ComponentModel;

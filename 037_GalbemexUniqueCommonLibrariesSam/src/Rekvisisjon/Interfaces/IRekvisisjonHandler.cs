@@ -1,5 +1,4 @@
-// Gap: IRekvisisjonHandler is named by RekvisisjonHandler's declaration and absent from the first commit: the public
-// members the handler holds.
+// IRekvisisjonHandler is named by RekvisisjonHandler's declaration: the public members the handler holds.
 using System;
 using System.Collections.Generic;
 using System.IO;

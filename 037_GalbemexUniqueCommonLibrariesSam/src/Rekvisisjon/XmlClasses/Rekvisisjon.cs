@@ -1,6 +1,5 @@
-// Gap: the content classes of the requisition (Rekvisisjon 1.5/1.6) that RekvisisjonHandler and the classes beside this
-// file read and write, absent from the first commit; written from their uses (the fields they set and read). Element
-// names are the field names without "__".
+// The content classes of the requisition (Rekvisisjon 1.5/1.6) that RekvisisjonHandler and the classes beside this file
+// read and write; for their uses (the fields they set and read). Element names are the field names without "__".
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,7 +1,7 @@
-// Gap: SysvakHandlerBase, the base of the Sysvak handlers (found through the Sysvak.CommonTypes namespace they import).
-// Written from its heirs: they override MessageType and MessageVersion and the MessageHandler members; the message
-// surface (IMessage, as MessageSerializer hands the handlers on) and Validate, which no heir writes, sit here, and the
-// reading of the validation result (Behandlingsresultat) the responses carry.
+// SysvakHandlerBase, the base of the Sysvak handlers (found through the Sysvak.CommonTypes namespace they import). For
+// its heirs: they override MessageType and MessageVersion and the MessageHandler members; the message surface
+// (IMessage, as MessageSerializer hands the handlers on) and Validate, which no heir writes, sit here, and the reading
+// of the validation result (Behandlingsresultat) the responses carry.
 using System.Collections;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;

@@ -1,5 +1,5 @@
-// Gap: SysvakHendelseResponseHandler, named by MessageSerializer's SYSVAKHENDELSERESPONSE case and absent from the first commit; written in
-// SysvakHendelseRequestHandler's form: the registry's answer to an event, read through the base's validation-result members.
+// SysvakHendelseResponseHandler, named by MessageSerializer's SYSVAKHENDELSERESPONSE case; written in SysvakHendelseRequestHandler's form:
+// the registry's answer to an event, read through the base's validation-result members.
 using System;
 using System.IO;
 using System.Xml.Schema;

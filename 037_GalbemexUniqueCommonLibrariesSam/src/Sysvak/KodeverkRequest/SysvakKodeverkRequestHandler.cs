@@ -1,5 +1,5 @@
-// Gap: SysvakKodeverkRequestHandler, named by MessageSerializer's SYSVAKKODEVERKREQUEST case and absent from the first commit; written in
-// SysvakHendelseRequestHandler's form: the code list asked for.
+// SysvakKodeverkRequestHandler, named by MessageSerializer's SYSVAKKODEVERKREQUEST case; written in SysvakHendelseRequestHandler's form:
+// the code list asked for.
 using System;
 using System.IO;
 using System.Xml.Schema;

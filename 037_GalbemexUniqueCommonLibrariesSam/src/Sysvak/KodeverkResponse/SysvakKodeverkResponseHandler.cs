@@ -1,5 +1,5 @@
-// Gap: SysvakKodeverkResponseHandler, named by MessageSerializer's SYSVAKKODEVERKRESPONSE case and absent from the first commit; written in
-// SysvakHendelseRequestHandler's form: the code list sent back and its codes.
+// SysvakKodeverkResponseHandler, named by MessageSerializer's SYSVAKKODEVERKRESPONSE case; written in SysvakHendelseRequestHandler's form:
+// the code list sent back and its codes.
 using System;
 using System.IO;
 using System.Xml.Schema;

@@ -1,5 +1,5 @@
-// Gap: SysvakSokResponseHandler, named by MessageSerializer's SYSVAKSOKRESPONSE case and absent from the first commit; written in
-// SysvakHendelseRequestHandler's form: the persons a search found.
+// SysvakSokResponseHandler, named by MessageSerializer's SYSVAKSOKRESPONSE case; written in SysvakHendelseRequestHandler's form:
+// the persons a search found.
 using System;
 using System.IO;
 using System.Xml.Schema;

@@ -1,4 +1,4 @@
-// Gap: ITjenesteOversiktHandler is named only by TjenesteOversiktHandler's declaration, and MessageSerializer hands the
+// ITjenesteOversiktHandler is named only by TjenesteOversiktHandler's declaration, and MessageSerializer hands the
 // handler on as an IMessage; nothing calls through the interface itself.
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
 

@@ -1,8 +1,7 @@
-// The economy export's data sets (written from their callers, EconomyExportProviderBase and
-// AgressoController): dsAccounts holds the accounts of the active business and its financial year,
-// dsEcoExport the export header (EcoExport) and the item lines (EcoExportItem) written in this run.
-// Their SQL follows 039's cash day-book export (modExport: SaveEcoExport, SaveCashExportItem,
-// GetAccountID, GetFinancialYearFrom/To, GetNextExportNo), with parameters.
+// The economy export's data sets: dsAccounts holds the accounts of the active business and its financial year,
+// dsEcoExport the export header (EcoExport) and the item lines (EcoExportItem) written in this run. Their SQL follows
+// 039's cash day-book export (modExport: SaveEcoExport, SaveCashExportItem, GetAccountID, GetFinancialYearFrom/To,
+// GetNextExportNo), with parameters.
 using System;
 using System.Data;
 using System.Data.SqlClient;

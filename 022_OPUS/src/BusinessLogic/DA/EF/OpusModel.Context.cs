@@ -1,6 +1,6 @@
-// Written from its callers (MacroController, FacadeDB.EF): the object context of the OpusBModel
-// entities. Its metadata names res://*/DA.EF.OpusModel.* (LoginInfo.ConnectionStringEF); that
-// model is not in the first commit, so creating the context ends with EF's own metadata error.
+// For MacroController, FacadeDB.EF: the object context of the OpusBModel entities. Its metadata names
+// res://*/DA.EF.OpusModel.* (LoginInfo.ConnectionStringEF); that model stands in no other file, so creating the
+// context ends with EF's own metadata error.
 namespace OPUS.BusinessLogic.DA.EF
 {
     using System.Data.Objects;

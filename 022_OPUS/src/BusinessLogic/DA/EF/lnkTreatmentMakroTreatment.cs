@@ -1,5 +1,5 @@
-// Written from its callers: the link of a treatment macro to one of its treatments
-// (TreatmentMakro.lnkTreatmentMakroTreatment; table lnkTreatmentMakroTreatment).
+// The link of a treatment macro to one of its treatments (TreatmentMakro.lnkTreatmentMakroTreatment; table
+// lnkTreatmentMakroTreatment).
 using System;
 using System.Data.Objects.DataClasses;
 using System.Runtime.Serialization;

@@ -1,4 +1,4 @@
-// Written from its callers: an online booking data contract (IOnlineBooking, OnlineBookingController).
+// An online booking data contract (IOnlineBooking, OnlineBookingController).
 namespace OPUS.BusinessLogic.DataContracts.OnlineBooking
 {
     using System;

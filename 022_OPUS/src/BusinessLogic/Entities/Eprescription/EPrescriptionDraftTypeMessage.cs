@@ -1,6 +1,6 @@
-// Written from its callers (032's EPrescriptionNorwayEpicrisisHelper, 007's journal, 006's dialogue): the kind of message
-// being started when the patient has a prescription draft in the FM, which picks the warning shown. The members are those
-// the code uses; the numbering follows first use.
+// For 032's EPrescriptionNorwayEpicrisisHelper, 007's journal, 006's dialogue: the kind of message being started when the
+// patient has a prescription draft in the FM, which picks the warning shown. The members are those the code uses; the
+// numbering follows first use.
 namespace OPUS.BusinessLogic.Entities.Eprescription
 {
     public enum EPrescriptionDraftTypeMessage

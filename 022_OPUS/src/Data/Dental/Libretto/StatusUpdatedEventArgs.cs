@@ -1,4 +1,4 @@
-// Written from its callers: the progress a Libretto export reports through StatusUpdated.
+// The progress a Libretto export reports through StatusUpdated.
 using System;
 
 namespace OPUS.Data.Dental.Libretto

@@ -1,5 +1,4 @@
-// Written from its caller HealthFetcher: which health tables to read and what the select
-// parameter stands for.
+// For HealthFetcher: which health tables to read and what the select parameter stands for.
 namespace OPUS.DataAccess.Dental.Health
 {
     public enum TableType

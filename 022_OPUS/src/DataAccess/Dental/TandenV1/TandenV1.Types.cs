@@ -1,6 +1,6 @@
 // FK "Tanden" schema classes of the first schema (TandenMessageTypes.cs, SchemaV8-1.cs, namespace TandenV1 as its
-// siblings' are) that stand in no file of it: written from their callers, the schema's XmlInclude/XmlElement lists and
-// the conversions into TandenV2/TandenV3 (plain XmlSerializer classes with the members those read).
+// siblings' are) that stand in no file of it: the schema's XmlInclude/XmlElement lists and the conversions into
+// TandenV2/TandenV3 (plain XmlSerializer classes with the members those read).
 namespace OPUS.DataAccess.Dental.TandenV1 {
 
     [System.SerializableAttribute()]

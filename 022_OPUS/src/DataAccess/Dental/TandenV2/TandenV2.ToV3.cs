@@ -1,8 +1,7 @@
-// Conversions of stored TandenV2 GetMessage responses into the TandenV3 ones. Written from their callers
+// Conversions of stored TandenV2 GetMessage responses into the TandenV3 ones. For their callers
 // (TandenFacade.V3.PreAssessmentAndPaymentResponses.cs and TandenFacade.V3.ClaimResponses.cs read the FK messages saved as TandenV2 objects as
-// TandenV3.GetMessageResponseType), in the way TandenV3's response.cs converts its messages into TandenV4:
-// the message's own fields are copied and its item goes through the item's conversion; an item with no
-// TandenV3 counterpart is left out.
+// TandenV3.GetMessageResponseType), in the way TandenV3's response.cs converts its messages into TandenV4: the message's own fields are copied
+// and its item goes through the item's conversion; an item with no TandenV3 counterpart is left out.
 namespace OPUS.DataAccess.Dental.TandenV2 {
     using tanden_v3 = OPUS.DataAccess.Dental.TandenV3;
 

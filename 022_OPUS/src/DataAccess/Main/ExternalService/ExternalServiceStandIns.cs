@@ -1,7 +1,7 @@
-// Stand-ins for the SOAP clients of the outside services Opec (IdbService), QuavoRo
-// (QuavoRoServices) and IntelliCount (IntelliCountWS), whose generated proxies are not in the
-// first commit: the types and members the program uses. The services are outside; each call
-// ends with the service-unavailable error that the program's callers already report.
+// Stand-ins for the SOAP clients of the outside services Opec (IdbService), QuavoRo (QuavoRoServices) and
+// IntelliCount (IntelliCountWS), whose generated proxies stand in no other file: the types and members the program
+// uses. The services are outside; each call ends with the service-unavailable error that the program's callers
+// already report.
 using System;
 using System.Net;
 using System.Xml;

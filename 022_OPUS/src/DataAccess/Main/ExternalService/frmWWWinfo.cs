@@ -1,5 +1,5 @@
-// Written from its caller ExternalServiceImplemenatation.CreateBrowserWindow: a window that
-// shows a page of an external service in a WinForms WebBrowser.
+// For ExternalServiceImplemenatation.CreateBrowserWindow: a window that shows a page of an external service in a
+// WinForms WebBrowser.
 using System;
 using System.Windows.Forms;
 

@@ -1,6 +1,6 @@
-// Stand-in for the LANVIVIO (Praktikertjänst) risk-analysis web service client, whose generated
-// proxy is not in the first commit: the types and members the program uses. The service itself
-// is outside; every call ends with the service-unavailable error the callers already pass on.
+// Stand-in for the LANVIVIO (Praktikertjänst) risk-analysis web service client, whose generated proxy stands in no
+// other file: the types and members the program uses. The service itself is outside; every call ends with the
+// service-unavailable error the callers already pass on.
 using System;
 using System.Net;
 

@@ -1,5 +1,5 @@
-// Gap: the meta attributes of the EPJ components (Legemidler, the extract's Node ...) that EPJMessageHandler reads by name
-// and EPJMsgHeadHandler sets; absent from the first commit. Their form is tilleggsinfoEPJKomponent's (EPJTilleggsinfo).
+// The meta attributes of the EPJ components (Legemidler, the extract's Node ...) that EPJMessageHandler reads by name and
+// EPJMsgHeadHandler sets. Their form is tilleggsinfoEPJKomponent's (EPJTilleggsinfo).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

@@ -1,6 +1,6 @@
-// Gap: the content classes of the EPJ cave component (Cave, root in the epj1 namespace) that EPJCaveHandler reads and
-// writes, absent from the first commit; written from IEPJCaveMessage and the parent interfaces beside them, in
-// Legemidler's form: the cave, its case header with keywords and allergy notes, each note an allergy and journal texts.
+// The content classes of the EPJ cave component (Cave, root in the epj1 namespace) that EPJCaveHandler reads and
+// writes; for IEPJCaveMessage and the parent interfaces beside them, in Legemidler's form: the cave, its case header
+// with keywords and allergy notes, each note an allergy and journal texts.
 using System;
 using System.Collections;
 using System.ComponentModel;

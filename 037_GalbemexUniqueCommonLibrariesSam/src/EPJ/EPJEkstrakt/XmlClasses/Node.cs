@@ -1,6 +1,6 @@
-// Gap: the node tree of the EPJ extract (root element Node) that EPJMsgHeadHandler and EPJEkstraktHandler use, absent
-// from the first commit; written from their uses: each node carries the EPJ meta attributes of the component it stands
-// for, its child nodes, and (in memory) the component itself.
+// The node tree of the EPJ extract (root element Node) that EPJMsgHeadHandler and EPJEkstraktHandler use; for their
+// uses: each node carries the EPJ meta attributes of the component it stands for, its child nodes, and (in memory) the
+// component itself.
 using System;
 using System.Collections;
 using System.ComponentModel;

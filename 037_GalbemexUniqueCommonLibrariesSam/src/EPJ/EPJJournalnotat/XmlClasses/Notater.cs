@@ -1,6 +1,6 @@
-// Gap: the content classes of the EPJ journal-note component (Notater, root in the epj2 namespace) that
-// EPJJournalnotatHandler reads and writes, absent from the first commit; written from IEPJJournalnotatMessage and the
-// collection-parent interfaces beside them, in Legemidler's form. Journaltekst is also what a cave's allergy note holds.
+// The content classes of the EPJ journal-note component (Notater, root in the epj2 namespace) that
+// EPJJournalnotatHandler reads and writes; for IEPJJournalnotatMessage and the collection-parent interfaces beside them,
+// in Legemidler's form. Journaltekst is also what a cave's allergy note holds.
 using System;
 using System.Collections;
 using System.ComponentModel;

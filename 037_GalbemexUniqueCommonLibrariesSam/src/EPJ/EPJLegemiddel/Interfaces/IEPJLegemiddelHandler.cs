@@ -1,5 +1,5 @@
-// Gap: IEPJLegemiddelHandler is named by EPJLegemiddelHandler's declaration and absent from the first commit: the EPJ
-// handler members (IEPJMessageHandler) and the medication component's Target/Add/Get members the handler holds.
+// IEPJLegemiddelHandler is named by EPJLegemiddelHandler's declaration: the EPJ handler members (IEPJMessageHandler)
+// and the medication component's Target/Add/Get members the handler holds.
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.Common.Interfaces;
 

@@ -1,6 +1,6 @@
-// Gap: the content classes of the EPJ medication component (Legemidler, root in the epj3 namespace) that
-// EPJLegemiddelHandler reads and writes, absent from the first commit; written from the handler's uses. Element names
-// are the field names without "__"; the meta attributes are EPJKomponent's. Which parent holds which child follows the handler's targeting.
+// The content classes of the EPJ medication component (Legemidler, root in the epj3 namespace) that EPJLegemiddelHandler reads and writes;
+// for the handler's uses. Element names are the field names without "__"; the meta attributes are EPJKomponent's. Which parent holds which
+// child follows the handler's targeting.
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,6 +1,6 @@
-// Gap: Sysvak common types named by the Sysvak XML classes but absent from the first commit: the parent markers that
-// Adresse and Hendelse implement, and the two enums (HendelseAksjon's values are not in the first commit and no code
-// names one); the responses' validation-result parent.
+// Sysvak common types named by the Sysvak XML classes but: the parent markers that Adresse and Hendelse implement,
+// and the two enums (HendelseAksjon's values are not in the first commit and no code names one); the responses'
+// validation-result parent.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.CommonTypes.XmlClasses
 {
     public interface IBostedsomradeParent

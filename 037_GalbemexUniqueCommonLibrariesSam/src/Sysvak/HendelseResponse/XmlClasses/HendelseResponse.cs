@@ -1,5 +1,5 @@
-// Gap: the content of the Sysvak event response (HendelseResponse, root in its own namespace) that SysvakHendelseResponseHandler reads and writes, absent from
-// the first commit; written in HendelseRequest's form from its handler: the registry's validation result (Behandlingsresultat) of the registered event.
+// The content of the Sysvak event response (HendelseResponse, root in its own namespace) that SysvakHendelseResponseHandler reads and writes; written in
+// HendelseRequest's form from its handler: the registry's validation result (Behandlingsresultat) of the registered event.
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,5 +1,5 @@
-// Gap: the content of the Sysvak code-list request (KodeverkRequest, root in its own namespace) that SysvakKodeverkRequestHandler reads and writes, absent from
-// the first commit; written in HendelseRequest's form from its handler: the code list asked for, by its OID (the code lists MessageCode names, 9501-9555).
+// The content of the Sysvak code-list request (KodeverkRequest, root in its own namespace) that SysvakKodeverkRequestHandler reads and writes; written in
+// HendelseRequest's form from its handler: the code list asked for, by its OID (the code lists MessageCode names, 9501-9555).
 using System;
 using System.Collections;
 using System.ComponentModel;

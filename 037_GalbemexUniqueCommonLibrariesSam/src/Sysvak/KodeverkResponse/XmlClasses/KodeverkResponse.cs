@@ -1,5 +1,5 @@
-// Gap: the content of the Sysvak code-list response (KodeverkResponse, root in its own namespace) that SysvakKodeverkResponseHandler reads and writes, absent from
-// the first commit; written in HendelseRequest's form from its handler: the validation result, the code list's OID and its codes (KITH coded values).
+// The content of the Sysvak code-list response (KodeverkResponse, root in its own namespace) that SysvakKodeverkResponseHandler reads and writes; written in
+// HendelseRequest's form from its handler: the validation result, the code list's OID and its codes (KITH coded values).
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -1,5 +1,5 @@
-// Gap: the content of the Sysvak search response (SokResponse, root in its own namespace) that SysvakSokResponseHandler reads and writes, absent from
-// the first commit; written in HendelseRequest's form from its handler: the validation result and the persons found (the common type Person2, which no request holds).
+// The content of the Sysvak search response (SokResponse, root in its own namespace) that SysvakSokResponseHandler reads and writes; written in HendelseRequest's form
+// from its handler: the validation result and the persons found (the common type Person2, which no request holds).
 using System;
 using System.Collections;
 using System.ComponentModel;

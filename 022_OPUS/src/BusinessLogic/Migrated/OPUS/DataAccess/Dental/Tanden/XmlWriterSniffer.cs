@@ -1,6 +1,5 @@
-// Written from its callers (the TandenServiceXmlWrapper* classes): an XmlWriter that passes every
-// call on to the writer of the outgoing SOAP message and keeps a copy of the same XML, read back
-// through Xml.
+// For the TandenServiceXmlWrapper* classes: an XmlWriter that passes every call on to the writer of the outgoing SOAP
+// message and keeps a copy of the same XML, read back through Xml.
 using System.Text;
 using System.Xml;
 

@@ -1,5 +1,5 @@
-// Gap: AttachmentRequestCreator (written from XmlDSigHandler): lets signature references "cid:<id>" read the attachment
-// streams XmlDSigHandler publishes while it signs or verifies.
+// AttachmentRequestCreator: lets signature references "cid:<id>" read the attachment streams XmlDSigHandler publishes
+// while it signs or verifies.
 using System;
 using System.Collections.Generic;
 using System.IO;

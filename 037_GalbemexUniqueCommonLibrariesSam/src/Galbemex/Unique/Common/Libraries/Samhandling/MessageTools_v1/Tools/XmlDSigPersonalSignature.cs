@@ -1,4 +1,4 @@
-// Gap: personal (smart-card) signature of a whole message, called by MsgHeadHandler.Sign; hands on to XmlDSigHandler.
+// Personal (smart-card) signature of a whole message, called by MsgHeadHandler.Sign; hands on to XmlDSigHandler.
 using System.IO;
 using System.Security.Cryptography.X509Certificates;
 
