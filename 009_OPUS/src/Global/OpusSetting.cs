@@ -90,18 +90,18 @@ namespace OPUS.Global
                         // the active business, in that order.
                         case SettingType.EmployeeBusiness:
                         {
-                            int num2 = this.GetOwnerIDFromSettingType(SettingType.Employee);
-                            int num3 = this.GetOwnerIDFromSettingType(SettingType.Business);
-                            opusGlobal.MainWebService.UpdateRegSetting(num2, num3, settingId, type, settingValue.ToString());
+                            int employeeID = this.GetOwnerIDFromSettingType(SettingType.Employee);
+                            int businessID = this.GetOwnerIDFromSettingType(SettingType.Business);
+                            opusGlobal.MainWebService.UpdateRegSetting(employeeID, businessID, settingId, type, settingValue.ToString());
                             break;
                         }
                         // Room-computer values are keyed by the active user and the active
                         // computer, in that order.
                         case SettingType.UserComputer:
                         {
-                            int num4 = this.GetOwnerIDFromSettingType(SettingType.User);
-                            int num5 = this.GetOwnerIDFromSettingType(SettingType.Computer);
-                            opusGlobal.MainWebService.UpdateRegSetting(num4, num5, settingId, type, settingValue.ToString());
+                            int userID = this.GetOwnerIDFromSettingType(SettingType.User);
+                            int computerID = this.GetOwnerIDFromSettingType(SettingType.Computer);
+                            opusGlobal.MainWebService.UpdateRegSetting(userID, computerID, settingId, type, settingValue.ToString());
                             break;
                         }
                         // The group types fall through to here. They cannot be written as single
@@ -185,16 +185,16 @@ namespace OPUS.Global
                     }
                     case SettingType.EmployeeBusiness:
                     {
-                        int ownerIDFromSettingType = this.GetOwnerIDFromSettingType(SettingType.Employee);
-                        int num2 = this.GetOwnerIDFromSettingType(SettingType.Business);
-                        opusGlobal.MainWebService.UpdateRegSetting(ownerIDFromSettingType, num2, setting.SettingId, setting.SettingType, setting.ValueToString());
+                        int employeeID = this.GetOwnerIDFromSettingType(SettingType.Employee);
+                        int businessID = this.GetOwnerIDFromSettingType(SettingType.Business);
+                        opusGlobal.MainWebService.UpdateRegSetting(employeeID, businessID, setting.SettingId, setting.SettingType, setting.ValueToString());
                         break;
                     }
                     case SettingType.UserComputer:
                     {
-                        int num3 = this.GetOwnerIDFromSettingType(SettingType.User);
-                        int num4 = this.GetOwnerIDFromSettingType(SettingType.Computer);
-                        opusGlobal.MainWebService.UpdateRegSetting(num3, num4, setting.SettingId, setting.SettingType, setting.ValueToString());
+                        int userID = this.GetOwnerIDFromSettingType(SettingType.User);
+                        int computerID = this.GetOwnerIDFromSettingType(SettingType.Computer);
+                        opusGlobal.MainWebService.UpdateRegSetting(userID, computerID, setting.SettingId, setting.SettingType, setting.ValueToString());
                         break;
                     }
                     default:
