@@ -1,5 +1,5 @@
-// Namespaces that the PO message files import (using lines of the handlers and bases) and no file of the first commit
-// declares. Nothing of them is used by the code that builds, so they hold no types.
+// Namespaces that the PO message files import (using lines of the handlers and bases) and no other file declares.
+// Nothing of them is used by the code that builds, so they hold no types.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Enums { }
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MessageCodes.XmlClasses { }
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Validation { }

@@ -1,5 +1,5 @@
 // 022's TandenFacade.TVv4.Tanden.cs names OPUS.General.Constants.ExceptionMessages in a using alias and reads no
-// member of it; the class stands nowhere in the first commit, so it holds nothing.
+// member of it; the class stands in no other file, so it holds nothing.
 namespace OPUS.General.Constants
 {
     public static class ExceptionMessages

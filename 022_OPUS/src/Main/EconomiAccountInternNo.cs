@@ -1,5 +1,5 @@
-// The members are those the code uses; each value is the Account table's InternNo code where the first commit ties the
-// member to one (007 clsAccounts keys its rows by InternNo and looks them up by member).
+// The members are those the code uses; each value is the Account table's InternNo code where the code ties the member
+// to one (007 clsAccounts keys its rows by InternNo and looks them up by member).
 namespace OPUS.Main
 {
     public enum EconomiAccountInternNo
@@ -41,8 +41,8 @@ namespace OPUS.Main
         FeeSpecialCounty = 997,
         InvoicedSpecialCounty = 998,
         OutStandingSpecialCounty = 999,
-        // 007's account setups (frmCfgAccLink) and turnover exports (frmOmsetn) read these accounts; no code in the
-        // first commit ties them to an Account InternNo: the next free values, from 1000 on (above every code).
+        // 007's account setups (frmCfgAccLink) and turnover exports (frmOmsetn) read these accounts; no other code
+        // ties them to an Account InternNo: the next free values, from 1000 on (above every code).
         AccountsReceivable = 1000,
         AgressoAccountCredits = 1001,
         AgressoConsultingRoom = 1002,
@@ -226,7 +226,7 @@ namespace OPUS.Main
         // Codes by 070's upgrade SQL: Kassadifferens (OpusUpdate.19) and Presentkort 3113 (OpusUpdate.6).
         CashDiff = 310,
         GiftCertificate2 = 702,
-        // No code in the first commit: numbers new (below 100, clear of every Account code).
+        // No other code: numbers new (below 100, clear of every Account code).
         CashCard = 3,
         ChangesFeeFK = 14,
         CentralPayment = 15,
@@ -244,15 +244,15 @@ namespace OPUS.Main
         HygienistFee = 50,
         AssistantFee = 51,
         PatientFee = 52,
-        // 039's frmImport (LANVIVIO import of bank and post giro, currency, PRINO and savings rows) uses them; no code
-        // in the first commit: numbers new.
+        // 039's frmImport (LANVIVIO import of bank and post giro, currency, PRINO and savings rows) uses them; no
+        // other code: numbers new.
         BG = 53,
         PG = 54,
         Valutakonto = 55,
         PRINO = 56,
         Bosparmedel = 57,
         // 007's clsAccounts checks that the accounts of the Bellaren and SIE economies exist (cash shortfall, means of
-        // payment, credit and incoming-payment accounts); no code in the first commit: numbers new.
+        // payment, credit and incoming-payment accounts); no other code: numbers new.
         GiroAvgang = 58,
         KasseAutomater = 59,
         Fordringer = 60,

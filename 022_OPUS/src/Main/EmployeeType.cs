@@ -30,8 +30,8 @@ namespace OPUS.Main
         Helsesøster = DentalHygienist,
         // 007's frmExaminationRptFI fills the provider from a dental employee (beside the hygienist): the dentist.
         Dental = Dentist,
-        // new: 007's frmExaminationRptFiSv3 lets these two types (beside the receptionist) fill the Finnish SV3 form;
-        // they stand nowhere: unused numbers.
+        // new: 007's frmExaminationRptFiSv3 lets these two types (beside the receptionist) fill the Finnish SV3 form:
+        // unused numbers.
         SpecialisttandlakareOrParamedicinsktPersonal = 14,
         Sv3TreatmentReceptionist = 15,
         // 007's Journal/JOURNAL1: the student under the name VB can tell from STUDENT (Student); the teacher who

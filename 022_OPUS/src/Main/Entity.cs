@@ -754,13 +754,13 @@ namespace OPUS.Main
         // 032's frmSearchSettings ties its OK/Cancel buttons to no entity under this name.
         Nothing = None,
         // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
-        // neither the first commit's seed nor 070's upgrade steps register them: new.
+        // neither the seed nor 070's upgrade steps register them: new.
         Service = 685,
         KEP = 686,
         // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
         // Application_Pricelist, "strPricelist", with read/write rights) under another name.
         _109_pricelist = Application_Pricelist,
-        // 032's frmEvents ties its OK/Cancel buttons to Common; the first commit registers no such entity: new.
+        // 032's frmEvents ties its OK/Cancel buttons to Common; no seed registers such an entity: new.
         Common = 687,
         // 055's recall settings window (its save and update buttons). The value is new: OpusDBPredef names no
         // such entity.

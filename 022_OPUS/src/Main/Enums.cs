@@ -125,8 +125,8 @@ namespace OPUS.Main
         Dental = 0x10000,
         VT = 0x20000,
         Physio = 0x40000,
-        // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5);
-        // the first commit gives them no value: theirs are new bits outside General (its fifteen bits are all named).
+        // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5); no other
+        // code gives them a value: theirs are new bits outside General (its fifteen bits are all named).
         FM = 0x80000,
         HygienistKP = 0x100000,
         // Names that 068's frmDatabaseManager uses: BuildInternational is the Internal flag; BuildJapanNoChoice (a Japan build
@@ -153,8 +153,8 @@ namespace OPUS.Main
         Fi = Finland,
         Nor = Norway,
         Se = Sweden,
-        // Editions that 032's record-text grid (GridHandler, RecordTextData: other versions) tells apart; no value in the
-        // first commit and only two bits free: distinct new values above bit 29 (compared by equality only), no country
+        // Editions that 032's record-text grid (GridHandler, RecordTextData: other versions) tells apart; no other code
+        // gives a value and only two bits free: distinct new values above bit 29 (compared by equality only), no country
         // maps to them.
         Public = 0x20000001,
         Electron = 0x20000002,
@@ -293,8 +293,8 @@ namespace OPUS.Main
         Elderix = 13,
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no other code gives a value: new.
         Opus_N = 14,
-        // 056's SetCustomerStatus marks a finished treatment (" F ") in the Swedish PasPodc type with the BaseDental minor type;
-        // stands nowhere: new, the next unused number.
+        // 056's SetCustomerStatus marks a finished treatment (" F ") in the Swedish PasPodc type with the BaseDental minor type:
+        // new, the next unused number.
         PasPodc = 19,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no other code gives a value: new.
         BookingSoftware = 15,
@@ -336,7 +336,7 @@ namespace OPUS.Main
         UniversityApp = University,
         SkuespillerEngine = 16,
         // Minor types that 007 asks for (clsAccounts: Nimi; modAReports: Opus_T; modFaktura's F-tax text: Business);
-        // no value in the first commit: new bits.
+        // no other code gives a value: new bits.
         Nimi = 256,
         Opus_T = 512,
         Business = 1024,
@@ -597,8 +597,8 @@ namespace OPUS.Main
         
         District = 512,
 
-        // Written from callers (009 handlers, 055, 007): WRITE asks for both create and modify;
-        // View_Protected and Levittivarning are rights of their own, each an unused bit.
+        // For callers (009 handlers, 055, 007): WRITE asks for both create and modify; View_Protected and
+        // Levittivarning are rights of their own, each an unused bit.
         WRITE = Create | Modify,
         // Read as Write by 006 (frmPatientCategory), 018 and 055: the same right as WRITE.
         Write = WRITE,

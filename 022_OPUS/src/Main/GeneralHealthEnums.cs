@@ -64,7 +64,7 @@ namespace OPUS.Main
         AutoimmuneDisease = 59,
         NeurologicalDisease = 60,
         // Fields that 070's upgrade steps register in table HealthField (OpusUpdate.2.3, .3.3, .45, in that order);
-        // the first commit gives them no value: theirs are new.
+        // no other code gives them a value: theirs are new.
         LacksAntibiotics = 61,
         MatricesAndWoodwedges = 62,
         eroTop = 63,

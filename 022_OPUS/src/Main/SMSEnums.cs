@@ -293,7 +293,7 @@ namespace OPUS.Main
         // 055's frmPrintRecallCard fetches the supplier's recall SMS template under this name: the recall message.
         PatientRecall = Recall,
         // 055's SchedulerUI (the reminders carried over to a moved booking): the three reminders and the message sent
-        // when a booking is made are the types above; a voucher reminder stands nowhere in the first commit: new.
+        // when a booking is made are the types above; a voucher reminder stands in no other file: new.
         FirstReminder = Reminder1,
         SecondReminder = Reminder2,
         ThirdReminder = Reminder3,
@@ -305,7 +305,7 @@ namespace OPUS.Main
         // 055's SchedulerUI (the booking menu's SMS and reminders, the moved booking's messages) names the types after
         // another version: the appointment reminder, the payment message, a message of no particular type, the
         // confirmation and the patient's reminder are the types above; extra appointment information, the care
-        // contact, its reminder and the rebooking reminder stand nowhere in the first commit: new, the next numbers.
+        // contact, its reminder and the rebooking reminder stand in no other file: new, the next numbers.
         AppReminder = Reminder1,
         AppInvoiceReminder = PaymentInfo,
         NoPreference = General,

@@ -40,8 +40,8 @@ namespace OPUS.Main
         Room = 22,
         Office = 23,
         UserComputer = 25,
-        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name;
-        // the first commit gives them no value (no seed row names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
+        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name; no other code gives them a value (no seed row
+        // names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
         SpinningPic = 545,
         TimeLogType = 546,
         UseCheckConnectionThread = 547,

@@ -332,11 +332,11 @@ namespace OPUS.Main
         V8Setting47,
         DisplayClinicInBooking = 48,
         // 055's booking search: the planner books by provider only (the search then offers the chosen provider and
-        // the resources of the same clinic). The value is new: no SQL or seed data of the first commit names it.
+        // the resources of the same clinic). The value is new: no SQL or seed data names it.
         BookingModeProvider = 49,
         // 006's free-time search (frmSearchFreeWorkPeriods) without a booking: the search starts with the employees of the
-        // planner's resources selected under all clinics. The value is new: no SQL or seed data of the first commit names it
-        // (60, clear of the new 50/51 that 055's grid and frmScheduler take).
+        // planner's resources selected under all clinics. The value is new: no SQL or seed data names it (60, clear of the
+        // new 50/51 that 055's grid and frmScheduler take).
         StandardBusinessIsSelectedResource = 60,
         // The short names of 055's scheduler settings form (frmSchedulerSetting) and the grid, for the settings above
         // in the same order (show in booking, its order, moved appointments, week button, icons, call centre ...).
@@ -367,15 +367,15 @@ namespace OPUS.Main
         autoUpdateScheduler = AutomaticallyUpdateScheduler,
         autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval,
         // 055's appointment grid: do not hatch other clinics' working hours in the planner. The value is new: no SQL or
-        // seed data of the first commit names it.
+        // seed data names it.
         DoNotShadeOthersWorkingHours = 50,
         // 055's frmScheduler names settings above under other names (the recall stamp on working hours, the number of
         // days shown, refresh the shared planner when the window is activated).
         AcceptRecall = WorkingHourAcceptRecall,
         numOfDaysDisplay = ShowNumberOfDays,
         AutoRefreshSharedPlanner = UpdateSchedulerWhenActivated,
-        // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data of
-        // the first commit names it.
+        // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data
+        // names it.
         PlannerIsGroupPlanner = 51,
         // 055's SchedulerUI reads and saves the planner's settings under another version's names: the first and last
         // shown time, the day choice, the last planner, the time line, the work week's days, the recall flag of working
@@ -404,7 +404,7 @@ namespace OPUS.Main
         ShowTreatmentPart = BookingShowTreatments,
         ShowPatient = BookingShowPrideAndOtherBookings,
         boolSeeSchedulerPrideEmployeeOnly = ShowOnlyPersonalAppointmentTexts,
-        // 055's frmBooking: these stand in no seed row or SQL of the first commit: new, unused numbers.
+        // 055's frmBooking: these stand in no seed row or SQL: new, unused numbers.
         RespByWorkingHours = 52,
         CheckWorkingPeriod = 53,
         OtherDentistFreeTime = 54,
@@ -418,7 +418,7 @@ namespace OPUS.Main
         // all working hours and bookings on the resources) a booking takes its employee from the working hours.
         InheritEmpBooking = Callcenterfunction,
         // 055's UIScheduler.DeleteBooking: deleting another employee's booking goes without a warning. No seed row or
-        // SQL of the first commit names it: new, the next unused number.
+        // SQL names it: new, the next unused number.
         DELETE_BOOKING_CROSS_EMPLOYEES = 62,
         // 055's UIScheduler.GetBusinessIDForPreblock: the clinic of the working hours, the setting frmBooking reads as
         // PlannerSettUseBusiness.
@@ -427,7 +427,7 @@ namespace OPUS.Main
         UseClassicWorkHoursView = ShowWeekButton,
         // 055's SchedulerUI.OpenNewBooking: a booking on a resource takes its employee from the resource, without the
         // warnings that the resource is not the employee's or lies in another clinic's working hours. No seed row or
-        // SQL of the first commit names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
+        // SQL names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
         AutomaticAssignEmployeeResource = 63,
         // 055's SchedulerUI (New Booking from the waiting-list panel) books the entry on its own responsible employee and
         // clinic; UIScheduler.ActivatePatient hands the planner's double-click setting on with the patient's activation
@@ -611,8 +611,8 @@ namespace OPUS.Main
         // 007's frmJrLinje shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.
         TTE_TimeTakstEnabledSierra = ICD10Diag,
-        // new: frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
-        // gives it no code: the next unused code of group 9000 (OtherSettings ends at 46).
+        // new: frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; no other code
+        // gives it a code: the next unused code of group 9000 (OtherSettings ends at 46).
         JRE_UseRsHighRefPriceEnabled = 47,
         // 007's Journal reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
         // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form

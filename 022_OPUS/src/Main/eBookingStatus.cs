@@ -16,8 +16,8 @@ namespace OPUS.Main
         MovedQS = 6,
         DeletedBySchedular = 7,
         ActiveWithHistory = 8,
-        // The names below are read by the booking notification sync (BookingNotificationSyncCollection);
-        // the first commit gives no values for the last three: they are new numbers after the others.
+        // The names below are read by the booking notification sync (BookingNotificationSyncCollection); no other
+        // code gives values for the last three: they are new numbers after the others.
         CANCELLED = Cancelled,
         CANCELLED_LATE = 9,
         CANCELLED_NO_SHOW = 10,

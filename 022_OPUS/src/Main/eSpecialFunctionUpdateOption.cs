@@ -16,10 +16,10 @@ namespace OPUS.Main
         ConnectToProvider = 4,
         ExcludeTreatmentCodeUpdate = 5,
         DoNotDeleteExtractedSource = 6,
-        // The options 070's upgrade steps pass to Supply's special functions (another version's names; the first
-        // commit gives no value, they go nowhere but to Supply): the next free values. Those that add only the
-        // rows the database lacks, those that fill only empty values, and the run modes (the DB tool runs without
-        // a dialog: the modes update all).
+        // The options 070's upgrade steps pass to Supply's special functions (another version's names; no other code
+        // gives a value, they go nowhere but to Supply): the next free values. Those that add only the rows the
+        // database lacks, those that fill only empty values, and the run modes (the DB tool runs without a dialog:
+        // the modes update all).
         Add = 7,
         Insert = 8,
         CreateIfNeeded = 9,

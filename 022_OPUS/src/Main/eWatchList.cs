@@ -30,7 +30,7 @@ namespace OPUS.Main
 		NotArrivedPatient = Absentee,
 		Control = 7,
 		// 055's UIScheduler.SetToWaitingList names the quick-call list QuickRecall; its TimeWatch and OpenHealth lists
-		// stand nowhere in the first commit and no caller passes them: new, the next unused numbers.
+		// stand in no other file and no caller passes them: new, the next unused numbers.
 		QuickRecall = QuickCallSystem,
 		TimeWatch = 8, // new
 		OpenHealth = 9, // new

@@ -1,5 +1,5 @@
-// Gap: the basis (grunnlag) code type that 023's claim writer SkrivNoTrygdSkjema18 declares its grunnlagstype as;
-// stands nowhere, and no line reads a member of it.
+// The basis (grunnlag) code type that 023's claim writer SkrivNoTrygdSkjema18 declares its grunnlagstype as, and no
+// line reads a member of it.
 using System;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common

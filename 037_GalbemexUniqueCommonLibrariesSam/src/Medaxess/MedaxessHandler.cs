@@ -1,5 +1,5 @@
-// MedaxessHandler stands nowhere in the first commit, nor do the Medaxess message classes (its schema resource is a
-// placeholder, maMessage in XmlClasses/RootElements.cs has no members). For its callers: MessageSerializer
+// The Medaxess message handler; no file gives the Medaxess message classes (its schema resource is a placeholder,
+// maMessage in XmlClasses/RootElements.cs has no members). For its callers: MessageSerializer
 // (MedaxessHandler.Create(stream, verifySchema, out discardMessage) for MessageType.MEDAXESS, found by the root element
 // maMessage or bookingMessage), OPUS 022 (ExternalMessage: new MedaxessHandler(stream, true), GetConvenienceClass() telling
 // reservation/export/receipt apart, GetBodyType giving "appointment-request"; TimeRequest: GetAppointmentRequestBody and the

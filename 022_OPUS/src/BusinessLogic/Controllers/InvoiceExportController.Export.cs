@@ -1,6 +1,6 @@
 // For 007's InngGiro2 and frmUtskriftFakturor, Journal, 022's CredicareController: the invoice export of
-// Facade.Economy.InvoiceExport over InvoiceAccessor, whose queries and batch writing stand in the first commit. The export
-// itself (ExportInvoices) stood nowhere: it writes the batch (ExportedInvoiceBatch/ExportedInvoices, its format's name and
+// Facade.Economy.InvoiceExport over InvoiceAccessor, with its queries and batch writing. The export
+// itself (ExportInvoices) writes the batch (ExportedInvoiceBatch/ExportedInvoices, its format's name and
 // the status the invoices had) and hands it on as the format asks: Svea Finans and Credicare take it through their own
 // services (UploadToSveaFinans, UploadToCredicare); InkassoDirekt is a file of the entity's four posts per invoice, every
 // other format the entity's default XML, written to the path given or the business's export path (EconomySettingActor).

@@ -17,7 +17,7 @@ namespace OPUS.BusinessLogic.Controllers
     {
         #region Settings
         /// <summary>
-        /// The online booking settings of a clinic. The settings contract holds no members in the first commit, so
+        /// The online booking settings of a clinic. The settings contract holds no members, so
         /// the settings are the contract's own defaults.
         /// </summary>
         public OnlineBookingSettings GetSettingsByClinic(Clinic clinic)

@@ -1,5 +1,4 @@
-// Written from its callers: a medication listed in a remittance or response (KITH InfItem);
-// an unstructured list is kept as one text.
+// A medication listed in a remittance or response (KITH InfItem); an unstructured list is kept as one text.
 using System;
 
 namespace OPUS.BusinessLogic.Entities

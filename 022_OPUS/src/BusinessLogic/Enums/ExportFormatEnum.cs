@@ -1,7 +1,7 @@
 // The members are those the code uses. The values that the SQL compares EconomySettingActor.ExportFileType with are
 // kept: CREDICARE 3 (CredicareController), SveaFinans 5 (SveaFinansController), Payzmart 6 (PayzmartController),
-// PayEx 7 (PayExController). The first commit gives OPUS_DEFAULT, INKASSO_DIREKT, Rivr and NEW_FORMAT no value:
-// theirs are new (1, 2 in the order ExportFormat lists them; 8, 9 after PayEx).
+// PayEx 7 (PayExController). No other code gives OPUS_DEFAULT, INKASSO_DIREKT, Rivr and NEW_FORMAT a value: theirs
+// are new (1, 2 in the order ExportFormat lists them; 8, 9 after PayEx).
 namespace OPUS.BusinessLogic.Enums
 {
     public enum ExportFormatEnum

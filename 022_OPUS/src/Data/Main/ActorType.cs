@@ -81,8 +81,8 @@ namespace OPUS.Data.Main
         // card of the actor type's name (Enum.Parse of ToString), and an alias made them come out as Firmakasse/DentalHygienist.
         // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
         MainActor = Patient,
-        // 007's HenvNy searches a referral's receiver among doctors, clinical departments and other professionals;
-        // no value in the first commit: new, the next unused numbers.
+        // 007's HenvNy searches a referral's receiver among doctors, clinical departments and other professionals; no
+        // other code gives a value: new, the next unused numbers.
         Lege = 61,
         Klinisk_avdeling = 62,
         Fagperson = 63,

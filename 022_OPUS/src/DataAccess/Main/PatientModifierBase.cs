@@ -1,12 +1,10 @@
-// Written from its callers (PatientModifier, which overrides UpdatePatientToSource,
-// UpdatePatientImportToSource and saveNSBValues; DataAccess/Main/Facade; 070 ImportFunctions):
-// the common patient save over the procedures that 070 creates (InsertPatient, UpdatePatient,
-// DeletePatient, InsertDentalPatient, UpdateDentalPatient, DeleteDentalPatient), beside
-// PatientFetcherBase. Patient rows are keyed by ActorID and carry the row version TS_MainActor,
-// as in CustomerModifier. The single-value updates at the end (called by 019 Main) have no
-// procedure of their own in 070: they are parameterized SQL over the columns 070 defines
-// (PatientActor, Impression, CustomerActor; the country columns through the Patient view);
-// DeletePatient runs the DeletePatient procedure.
+// For PatientModifier, which overrides UpdatePatientToSource, UpdatePatientImportToSource and saveNSBValues;
+// DataAccess/Main/Facade; 070 ImportFunctions: the common patient save over the procedures that 070 creates
+// (InsertPatient, UpdatePatient, DeletePatient, InsertDentalPatient, UpdateDentalPatient, DeleteDentalPatient),
+// beside PatientFetcherBase. Patient rows are keyed by ActorID and carry the row version TS_MainActor, as in
+// CustomerModifier. The single-value updates at the end (called by 019 Main) have no procedure of their own in 070:
+// they are parameterized SQL over the columns 070 defines (PatientActor, Impression, CustomerActor; the country
+// columns through the Patient view); DeletePatient runs the DeletePatient procedure.
 using System;
 using System.Collections.Generic;
 using System.Data;

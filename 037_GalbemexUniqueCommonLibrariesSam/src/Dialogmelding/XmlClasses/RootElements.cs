@@ -1,5 +1,5 @@
 // Root element class that the Namespaces registry derives its RootTag from, with the elements DialogmeldingHandler uses
-// (the content classes of this message were not in the first commit; the others are in XmlClasses.cs beside it).
+// (the content classes of this message are in XmlClasses.cs beside it).
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

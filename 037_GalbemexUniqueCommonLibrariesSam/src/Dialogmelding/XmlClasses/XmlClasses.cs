@@ -1,5 +1,5 @@
-// The Dialogmelding 2006-10-11 content classes (Foresporsel, Notat, Person) were not in the first commit. Written in
-// the plainest form from DialogmeldingHandler (the elements it reads and writes), the interfaces beside them
+// The Dialogmelding 2006-10-11 content classes (Foresporsel, Notat, Person) in a minimal form, after DialogmeldingHandler
+// (the elements it reads and writes), the interfaces beside them
 // (IRollerRelatertNotatCollectionParent, IPersonTarget, IAddressTarget, IPersonIdentCollectionParent,
 // ITelecomCollectionParent) and the element names of their 2013-01-23 counterparts in Dialogmelding11/XmlClasses.
 using System;

@@ -1,5 +1,5 @@
-// Root element class(es) that the Namespaces registry derives its RootTag from (referral 1.0 and 0.91). The content
-// classes of this message were not in the first commit: it carries those of the referral 1.1 (Henvisning11), which
+// Root element class(es) that the Namespaces registry derives its RootTag from (referral 1.0 and 0.91). This message
+// has no content classes of its own: it carries those of the referral 1.1 (Henvisning11), which
 // HenvisningHandler reads it with, in its own namespace.
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;

@@ -1,8 +1,8 @@
-// The booking message classes (MedaxessBookingMessage and its reservation, schedules-export and receipt forms) stand
-// nowhere in the first commit. For their callers: MedaxessHandler.GetConvenienceClass (022 ExternalMessage tells them
-// apart by class), 022 GalbemexExternalService.Send (SerializeMessage(true) of an export and of any booking message, sent
-// base64) and ExtensionsEntities.ToXml (reads the serialized export as ISO-8859-1). A booking message's kind is its
-// "type", written with the wire names of MedaxessMessageType (schedules-export, receipt, reservation, ...).
+// The booking message classes (MedaxessBookingMessage and its reservation, schedules-export and receipt forms). For
+// their callers: MedaxessHandler.GetConvenienceClass (022 ExternalMessage tells them apart by class),
+// 022 GalbemexExternalService.Send (SerializeMessage(true) of an export and of any booking message, sent base64) and
+// ExtensionsEntities.ToXml (reads the serialized export as ISO-8859-1). A booking message's kind is its "type", written
+// with the wire names of MedaxessMessageType (schedules-export, receipt, reservation, ...).
 using System;
 using System.IO;
 using System.Reflection;

@@ -1,5 +1,5 @@
-// Root element class(es) that the Namespaces registry derives its RootTag from. The content classes of this message
-// were not in the first commit; its handler stays out of the build (README), so the root carries no members.
+// Root element class(es) that the Namespaces registry derives its RootTag from. No file gives the content classes of
+// this message; its handler stays out of the build (README), so the root carries no members.
 using System;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common;
 

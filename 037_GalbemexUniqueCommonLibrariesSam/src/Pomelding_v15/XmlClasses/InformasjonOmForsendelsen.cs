@@ -1,7 +1,6 @@
-// Gap: the PO component 1.5 dispatch information (InformasjonOmForsendelsen, its request Foresporsel and the parent
-// interface the base's InformasjonOmForsendelsen members target), absent from the first commit; written from those
-// members in the Legemidler classes' form. The elements stand in the po namespace that poKomponentHandlerBaseV15 writes;
-// each message root carries the dispatch information.
+// The PO component 1.5 dispatch information (InformasjonOmForsendelsen, its request Foresporsel and the parent interface
+// the base's InformasjonOmForsendelsen members target); for those members in the Legemidler classes' form. The elements
+// stand in the po namespace that poKomponentHandlerBaseV15 writes; each message root carries the dispatch information.
 using System;
 using System.ComponentModel;
 using System.Xml.Schema;

@@ -1,9 +1,9 @@
-// Gap: the PO component 1.6 associated units, the type of content in the message, and the persons an assisted
-// communication or a reservation names (person needing an interpreter, preferred interpreter, who made and who withdrew
-// a reservation), with the parent interfaces that poKomponentHandlerBase's members target, absent from the first commit;
-// written from those members in the Legemidler and Cave classes' form. The medical-information root holds the content
-// type (as poKomponentHandlerBaseV15.GetTypeInnholdIMelding reads it there); no member says which part holds the units:
-// the part whose name fits does (a contact person's units).
+// The PO component 1.6 associated units, the type of content in the message, and the persons an assisted communication
+// or a reservation names (person needing an interpreter, preferred interpreter, who made and who withdrew a
+// reservation), with the parent interfaces that poKomponentHandlerBase's members target; for those members in the
+// Legemidler and Cave classes' form. The medical-information root holds the content type (as
+// poKomponentHandlerBaseV15.GetTypeInnholdIMelding reads it there); no member says which part holds the units: the part
+// whose name fits does (a contact person's units).
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -6,7 +6,7 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         NONE = 0,
         USER_NOT_AUTHORIZED = 1,
         // The FM's return codes (Returkode) that 021's reply mapper converts: OK and AUT_FEIL are the two codes the
-        // controllers above test under their own names; the first commit gives no number for the others (new).
+        // controllers above test under their own names; no other code gives a number for the others (new).
         OK = NONE,
         // 032's frmExternalService tests the FM user's creation under this name.
         None = NONE,
@@ -19,7 +19,7 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         TEKN_FEIL = 7,
         TX_FEIL = 8,
         SIK_FEIL = 9,
-        // 032's e-prescription helper names OK AllGood; PatientNotSubscribed has no FM code in the first commit (new).
+        // 032's e-prescription helper names OK AllGood; PatientNotSubscribed has no FM code (new).
         AllGood = OK,
         PatientNotSubscribed = 10,
         // 006's e-prescription list (EprescriptionNorwayViewModel) names OK NoErrorOccurred.

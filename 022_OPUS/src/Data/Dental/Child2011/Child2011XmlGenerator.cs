@@ -1,9 +1,9 @@
 // 007's frmSnomedToothHealthStatus reports the children's dental health (US) and the epidemiological data (EPI) to the
 // national Barn 2011 service (ServiceChild2011.IService, SavePatientCareData and SaveEpiData). The gathered DataSet is
 // written to the report file by OpusXmlGenerator's Write(true) (shaped by the schema of its name when one is embedded;
-// none stands in the first commit, so the rows are written as gathered), with the registering employee's personal number
-// on the root, and the file's text is sent with the password of the service's settings (ExternalService, service
-// Child2011) to their address. False when anything fails, as the form tells the user.
+// none stands in any file, so the rows are written as gathered), with the registering employee's personal number on the
+// root, and the file's text is sent with the password of the service's settings (ExternalService, service Child2011) to
+// their address. False when anything fails, as the form tells the user.
 using System;
 using System.Collections.Generic;
 using System.Data;

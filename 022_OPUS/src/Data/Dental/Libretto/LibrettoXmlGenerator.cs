@@ -1,8 +1,8 @@
 // 007's frmSnomedToothHealthStatus exports the children's dental health statistics to a Libretto file. The DataSet it
 // gathers (the patients' journal rows and their clinics) is written by OpusXmlGenerator's Write(true), shaped by the
-// Libretto schema (resource OPUS.General.Xml.Schemas.Libretto.xsd) when one is embedded; no such schema stands in the
-// first commit, so the rows are written as gathered. The period the form sets limits the journal rows; the prepared
-// document and the patients written are reported through the events the form shows.
+// Libretto schema (resource OPUS.General.Xml.Schemas.Libretto.xsd) when one is embedded; no such schema stands in any
+// file, so the rows are written as gathered. The period the form sets limits the journal rows; the prepared document
+// and the patients written are reported through the events the form shows.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,10 +1,10 @@
-// Written from its caller: 007's frmRptTHD exports the adults' dental health statistics of its Symfoni tab
-// (TransferSymfoni). The DataSet it gathers holds the grid's rows (table Table1, the columns the form names: ClinicId,
-// PatientId, date, ssn, NationalRegistryId, PatientWantsTreatment ... OralAssessmentPerformed) and its clinics' business
-// rows. SendReport writes the file the form names (Write(true), shaped by the schema of its name when one is embedded;
-// none stands in the first commit): under the root of the schema's name with the registering employee's personal number,
-// one Patient element a row with the columns the form names (the grid's other columns carry only their position) and the
-// other tables' rows as gathered. No Symfoni address stands in any file: the report is the file, as the form tells the user.
+// 007's frmRptTHD exports the adults' dental health statistics of its Symfoni tab (TransferSymfoni). The DataSet it gathers
+// holds the grid's rows (table Table1, the columns the form names: ClinicId, PatientId, date, ssn, NationalRegistryId,
+// PatientWantsTreatment ... OralAssessmentPerformed) and its clinics' business rows. SendReport writes the file the form
+// names (Write(true), shaped by the schema of its name when one is embedded; none stands in any file): under the root of the
+// schema's name with the registering employee's personal number, one Patient element a row with the columns the form names
+// (the grid's other columns carry only their position) and the other tables' rows as gathered. No Symfoni address stands in
+// any file: the report is the file, as the form tells the user.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,6 +1,6 @@
 // The wsdl completion delegates and event-argument classes of the TandenService client beside this file
-// (TandenService.cs): the client raises them from its *Async calls; they were not in the first commit and are
-// written as wsdl writes them, each Result typed as the operation's return type.
+// (TandenService.cs): the client raises them from its *Async calls; they are as wsdl writes them, each Result typed
+// as the operation's return type.
 namespace OPUS.DataAccess.Dental.TandenV3 {
 
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]

@@ -1,6 +1,6 @@
-// Schema classes of the FK Tanden TandenV4 messages that the client and its callers use and that were not in the
-// first commit: those that stand in another Tanden version's files are written as there (named on each);
-// the others are written from their callers, holding only the members these read or set.
+// Schema classes of the FK Tanden TandenV4 messages that the client and its callers use and that no other file of
+// this version holds: those that stand in another Tanden version's files are written as there (named on each); the
+// others hold only the members these read or set.
 namespace OPUS.DataAccess.Dental.TandenV4 {
     using System.Xml.Serialization;
 

@@ -1,5 +1,5 @@
-// The patient identity of the FK "Tanden" V5 check-patient request, which no file of the first commit holds for this
-// version: written as TandenV4's CheckPatientRequest3Type has it (the facade's TandenCheckPatient_V5 sets both).
+// The patient identity of the FK "Tanden" V5 check-patient request, which no other file holds for this version:
+// written as TandenV4's CheckPatientRequest3Type has it (the facade's TandenCheckPatient_V5 sets both).
 namespace OPUS.DataAccess.Dental.TandenV5 {
     public partial class CheckPatientRequest3Type {
 

@@ -1,6 +1,6 @@
-// FK "Tanden" schema classes of this version that stand in no file of the first commit, for their callers (the
-// clients, the facade): plain XmlSerializer classes in the form of the generated ones around them, holding the
-// members the callers read or set, with the element names of the schema's naming (lower-case words joined by "-").
+// FK "Tanden" schema classes of this version that stand in no other file, for their callers (the clients, the
+// facade): plain XmlSerializer classes in the form of the generated ones around them, holding the members the callers
+// read or set, with the element names of the schema's naming (lower-case words joined by "-").
 namespace OPUS.DataAccess.Dental.TandenV6 {
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]

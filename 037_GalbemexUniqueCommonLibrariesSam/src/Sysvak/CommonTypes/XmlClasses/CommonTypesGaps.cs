@@ -1,5 +1,5 @@
-// Sysvak common types named by the Sysvak XML classes but: the parent markers that Adresse and Hendelse implement,
-// and the two enums (HendelseAksjon's values are not in the first commit and no code names one); the responses'
+// Sysvak common types named by the Sysvak XML classes: the parent markers that Adresse and Hendelse implement,
+// and the two enums (no file gives HendelseAksjon's values and no code names one); the responses'
 // validation-result parent.
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.CommonTypes.XmlClasses
 {

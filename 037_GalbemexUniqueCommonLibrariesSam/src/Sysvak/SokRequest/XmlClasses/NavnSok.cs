@@ -1,6 +1,6 @@
 // Name search fields of the Sysvak search request and their operators, named by SokRequest and
-// SysvakSokRequestHandler but. Each holds the operator and the value searched for. The operator names stand in no
-// file (the handler parses them by name from the caller's text and writes them as the element's text): the plainest
+// SysvakSokRequestHandler. Each holds the operator and the value searched for. The operator names stand in no
+// file (the handler parses them by name from the caller's text and writes them as the element's text): the simplest
 // set is given, exact match and starts-with for a name, the extended set adding contains; their numbers are the next
 // free ones, 0 upwards.
 using System;

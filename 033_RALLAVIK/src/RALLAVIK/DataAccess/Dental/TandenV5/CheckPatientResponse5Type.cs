@@ -1,5 +1,5 @@
 // The answer of the Social Insurance Office's CheckPatient v5 contract, with the fields the backend reads.
-// The rest of the generated TandenMessage-1.8 classes is not in the first commit (those files stay out of the build).
+// The other generated TandenMessage-1.8 classes stay out of the build.
 namespace RALLAVIK.DataAccess.Dental.TandenV5 {
 
     [System.SerializableAttribute()]
