@@ -3938,7 +3938,7 @@ namespace OPUS.Global
         /// </summary>
         /// <param name="sender"></param>
         /// <param name="CreateTeeth"></param>
-        // 007's JOURNAL1.SetNewTooth (s8) raises the refresh with no sender: OpusGlobal itself is the sender.
+        // 007's JOURNAL1.SetNewTooth raises the refresh with no sender: OpusGlobal itself is the sender.
         public void DoRefreshDentalForms()
         {
             DoRefreshDentalForms(this);
@@ -4912,11 +4912,11 @@ namespace OPUS.Global
 
         #endregion
 
-        // Written from 032's callers (SearchSettingsUI, frmRecordTextToolBox): the setting groups and codes of the search
-        // settings and the record-text toolbox, as 070's OpusDBPredef seeds them (group 2000 codes 1-4: search cursor,
-        // advanced search, century, include deactivated; group 4200 codes 3-4: four rows for surface treatments, VAT in
-        // record texts) and the values frmSearch reads (cursor 0/1/2: number, last name, SSN; century 0-3: 19, 20,
-        // typed, worked out).
+        // For 032's callers (SearchSettingsUI, frmRecordTextToolBox): the setting groups and codes of the search settings
+        // and the record-text toolbox, as 070's OpusDBPredef seeds them (group 2000 codes 1-4: search cursor, advanced
+        // search, century, include deactivated; group 4200 codes 3-4: four rows for surface treatments, VAT in record
+        // texts) and the values frmSearch reads (cursor 0/1/2: number, last name, SSN; century 0-3: 19, 20, typed, worked
+        // out).
         public enum PanelIDs : short
         {
             frmSearchSettings = 2000,

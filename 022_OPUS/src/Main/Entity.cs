@@ -1,6 +1,6 @@
-// Written from its callers: the permission entities that the screens check (OPUSPermission.HasAccess,
-// PermissionProvider.SetEntity) and that 070 OpusDBPredef writes as rows of table PermissionEntity (ID = the value).
-// The members are those the code uses: first in the order OpusDBPredef adds them, then the others by name. Names that differ only in case are one entity.
+// The permission entities that the screens check (OPUSPermission.HasAccess, PermissionProvider.SetEntity) and that 070 OpusDBPredef writes as rows of
+// table PermissionEntity (ID = the value). The members are those the code uses: first in the order OpusDBPredef adds them, then the others by name. Names
+// that differ only in case are one entity.
 namespace OPUS.Main
 {
     public enum Entity
@@ -693,7 +693,7 @@ namespace OPUS.Main
         frmPatientCountyJournal = 664,
         MainForm = 665,
         // The OK/cancel buttons and insurance-office screen entities that 007's form designers tie their controls to
-        // (PurreGebyr, frmTrygdRef); neither the first commit's seed nor 070 registers them: theirs are new.
+        // (PurreGebyr, frmTrygdRef); neither the seed nor 070 registers them: theirs are new.
         OK = 1401,
         AVBRYT = 1402,
         UT001_SREN = 1403,
@@ -701,8 +701,8 @@ namespace OPUS.Main
         NotSet = None,
         // 007's frmChoosePrintingText designer ties its OK button to noneAktuellt: no entity (None), as NotSet.
         noneAktuellt = None,
-        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
-        // commit gives them no value: theirs are new.
+        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; no other
+        // code gives them a value: theirs are new.
         ExportInvoice = 1404,
         AdministerInvoice = 1405,
         Fakturaer_Åpne_Regninger = 1406,
@@ -711,7 +711,7 @@ namespace OPUS.Main
         InvoiceExternal = 1409,
         ViewDeletedOrInactiveObject = 1410,
         // The entities 007's setup forms tie their buttons to or ask the rights of (Avtrykk, Notatblokk, frmOmsetn2,
-        // frmSelect); neither the first commit's seed nor 070 registers them: theirs are new.
+        // frmSelect); neither the seed nor 070 registers them: theirs are new.
         FormOriginal = 1415,
         PatientCardNotes = 1416,
         Section = 1417,
@@ -724,28 +724,28 @@ namespace OPUS.Main
         Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,
         // The payment entity 007's instalment agreement (BetAvt) ties its buttons to; new.
         Betaling = 1414,
-        // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
-        // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
+        // For 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the others are
+        // entities that 070 does not register; no other code gives them a value: theirs are new.
         NotDefined = None,
         Access_general = 666,
         CaptionOnly = 667,
         PivotGridReport = 668,
-        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); the first
-        // commit gives them no value: theirs are new.
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); no other code
+        // gives them a value: theirs are new.
         ClaimXMLSE = 669,
         StudentJournal_Patients_Edit = 670,
         StudentJournal_Patients_Create = 671,
         StudentJournal_Patients_Delete = 672,
         StudentJournal_Research = 673,
-        // 008's OpusAddress ties its address buttons to this entity; neither the first commit's seed nor 070's upgrade
-        // steps register it: new.
+        // 008's OpusAddress ties its address buttons to this entity; neither the seed nor 070's upgrade steps register
+        // it: new.
         ctMasterScreenBatch = 674,
         // 007's clsAccounts/clsAccountItem ask these licence-type entities whether the Brilato account defaults apply
-        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); the first commit gives them no value: new.
+        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); no other code gives them a value: new.
         Utskrift = 700,
         ERTEAM = 701,
         // Entities that 007's UpgradeSupport asks the permissions for (OCR payment files, SRE, the cash day-book, the
-        // economy licence per business and per organisation); the first commit gives them no value: theirs are new.
+        // economy licence per business and per organisation); no other code gives them a value: theirs are new.
         OCR = 679,
         SRE = 680,
         KasseDagbok = 681,
@@ -754,13 +754,13 @@ namespace OPUS.Main
         // 032's frmSearchSettings ties its OK/Cancel buttons to no entity under this name.
         Nothing = None,
         // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
-        // neither the first commit's seed nor 070's upgrade steps register them: new.
+        // neither the seed nor 070's upgrade steps register them: new.
         Service = 685,
         KEP = 686,
         // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
         // Application_Pricelist, "strPricelist", with read/write rights) under another name.
         _109_pricelist = Application_Pricelist,
-        // 032's frmEvents ties its OK/Cancel buttons to Common; the first commit registers no such entity: new.
+        // 032's frmEvents ties its OK/Cancel buttons to Common; no seed registers such an entity: new.
         Common = 687,
         // 055's recall settings window (its save and update buttons). The value is new: OpusDBPredef names no
         // such entity.
@@ -771,8 +771,8 @@ namespace OPUS.Main
         UserInterfaceScheduleWorkingHour = WorkingHour,
         // 032's price list toolbox (frmPriceListToolBox, the price list's column choice) ties its Close button to
         // Lists: the price-list entity of frmPriceList (Application_Pricelist) under another name. Its warning when a
-        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the first
-        // commit's seed nor 070's upgrade steps register: new.
+        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the seed
+        // nor 070's upgrade steps register: new.
         Lists = Application_Pricelist,
         PricelistPricesValidSurfaces = 688,
         // 032's materials register (frmMaterials) ties New/Save/Delete and the grid's rights to Materials: the materials
@@ -788,7 +788,7 @@ namespace OPUS.Main
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
         TVR2008Message = 1421,
-        // 007's frm_StatusAjour (s7-O): its permission provider's entity STATUS_AJOUR (the patient's queue status); no seed
+        // 007's frm_StatusAjour: its permission provider's entity STATUS_AJOUR (the patient's queue status); no seed
         // or upgrade step registers it: new. Its buttons ask Lab: the Laboratory entity under another name. frm_StatusSok
         // shows the protected-address box by PATIENTCUSTOMER: the patient entity (PATIENT) under another name.
         STATUS_AJOUR = 1431,
@@ -806,15 +806,15 @@ namespace OPUS.Main
         PatientOverview = 1423,
         // 007's frmKjOrtEval designer ties its OK/Close buttons to GeneralControl: a general control, no entity (None).
         GeneralControl = None,
-        // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
+        // 007's frmIsTrygdSoknad designer ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
         TrygdeSoknad = 1481,
-        // 007's frmJrLinje (s8) asks the price, price list and discount rights of the treatment line under these names:
+        // 007's frmJrLinje asks the price, price list and discount rights of the treatment line under these names:
         // the journal's price and price list entities and the manual discount.
         FTreatment_EditPrice = Journal_Price,
         fTreatment_EditPrisliste = Journal_PriceList,
         fTreatment_EditDiscount = Economy_ManualDiscount,
-        // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
+        // 007's frmSpectra (the Spectracard terminal dialog) ties its buttons to Faktura: the invoice entity (Invoice)
         // under its Norwegian name.
         Faktura = Invoice,
         // 056's archive list ties its buttons to these: the archive-listing entities 070 OpusDBPredef seeds (automatic
@@ -828,19 +828,19 @@ namespace OPUS.Main
         // the price entity.
         EntityUndefined = None,
         Tariff = Price,
-        // 007's frmEndreJrBel (s8) asks the same two rights of the row's amount and price list under these names.
+        // 007's frmEndreJrBel asks the same two rights of the row's amount and price list under these names.
         SeTVR2008Settings = Journal_Price,
         SeTVR2008SelectFee = Journal_PriceList,
-        // 007's frm_FlyttHenvisning (s8) shows the patient's conversation, procedure and examination rows (status PSD, PSP,
-        // PSU) only with read access to these; no seed or upgrade step registers them: new (the next free numbers after s8-core's).
+        // 007's frm_FlyttHenvisning shows the patient's conversation, procedure and examination rows (status PSD, PSP,
+        // PSU) only with read access to these; no seed or upgrade step registers them: new (the next free numbers after those of the upgrade steps' entities).
         PasientSamtale = 1521,
         PasientProsedyre = 1522,
         PasientUndersokelse = 1523,
-        // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
+        // 007's frmDigitalNorrador ties its copy buttons to the cash-register companion's settings (Kassakompis);
         // no seed or upgrade step registers it: new (a number well clear of the last one).
         Kassakompis = 1491,
         // Entities that 070's upgrade steps register in table PermissionEntity (DM.Updates_7.1, OpusUpdate71, .12.3, .13.3,
-        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last (s8-core).
+        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last.
         Resource = 1501,
         SocialInsuranceCoverage = 1502,
         ProjectLightList = 1503,
@@ -861,10 +861,10 @@ namespace OPUS.Main
         kPermissionActor_WorkInformation = 1518,
         POMenuSummary = 1519,
         BookingObject = 1520,
-        // 007's Journal (s8): the file, e-prescription, locked-document and received-referral rights under the names its
+        // 007's Journal: the file, e-prescription, locked-document and received-referral rights under the names its
         // menus use; the psychologist's three record modes, the Elderix journal view, the auto-reader status change, the
         // transfer (OpusTfr) and the planned/done notes have no seed or upgrade step: new (clear of the
-        // other helpers' 1491 and 1501-1523, s8).
+        // other helpers' 1491 and 1501-1523).
         AddFileHandling = Journal_FileHandling,
         DeleteFile = Application_AllowFileDeletionWithoutTodaysCode,
         EPrecription = E_Prescription,
@@ -878,12 +878,12 @@ namespace OPUS.Main
         OpusTfr = 1536,
         Jr_Note_P = 1537,
         Jr_Note_U = 1538,
-        // 007's outstanding survey (Utestående.SetPermissions, s8-economy2) opens its selection with the approval rights of
+        // 007's outstanding survey (Utestående.SetPermissions) opens its selection with the approval rights of
         // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
         Order = 1539,
-        // 007's account setup (frmCfgAccLink, s9) asks the export right of the company's economy: the economy export entity.
+        // 007's account setup (frmCfgAccLink) asks the export right of the company's economy: the economy export entity.
         CompanyECO = Economy_Export,
-        // 007's turnover window (frmOmsetn, s9): the selection button takes the enterprise's, the business's or the
+        // 007's turnover window (frmOmsetn): the selection button takes the enterprise's, the business's or the
         // employee's entity (all, clinic, own), the export buttons the economy export's; the export kinds' history,
         // temporary export, function settings, sales report, cash diary, file transfer, billing and business licence
         // have no seed or upgrade step: new (clear of the last ones).
@@ -899,7 +899,7 @@ namespace OPUS.Main
         FileTransfer = 1566,
         BILLING = 1567,
         BusinessLicense = 1568,
-        // 032's frmExternalService (s9) licenses the dental-care web service's tab by this right; no seed registers it: new,
+        // 032's frmExternalService licenses the dental-care web service's tab by this right; no seed registers it: new,
         // the next free number.
         DentalpleieWeb = 1540,
         // 032's licence profile window (frmLicenseProfile) ties its save, create-licence and import buttons to this

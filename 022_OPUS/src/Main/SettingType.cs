@@ -40,8 +40,8 @@ namespace OPUS.Main
         Room = 22,
         Office = 23,
         UserComputer = 25,
-        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name;
-        // the first commit gives them no value (no seed row names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
+        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name; no other code gives them a value (no seed row
+        // names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
         SpinningPic = 545,
         TimeLogType = 546,
         UseCheckConnectionThread = 547,
@@ -50,7 +50,7 @@ namespace OPUS.Main
         UsePEMessage = 550,
         OPUS7rpt1401TextDays = 551,
         // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
-        // The first commit gives it no value: new, the next unused number.
+        // No other code gives it a value: new, the next unused number.
         PartnerNonLocalPrinters = 26,
         // 067's LoadComboBox reads its quick-plan list defaults at these scopes: the employee's, the office's, and the
         // employee's at the active business (the two-owner read), i.e. Employee/Office/EmployeeBusiness under other names.
@@ -78,14 +78,14 @@ namespace OPUS.Main
         // 055's SchedulerUI.NewPreblock reads the standard preblock length settings (3000/44, 45) at the employee's scope:
         // 070 seeds them with setting type 11.
         UserSetting = Employee,
-        // 007's frmJrLinje (s8) reads settings 215 (the material order) and 216 (the material columns) under these names;
+        // 007's frmJrLinje reads settings 215 (the material order) and 216 (the material columns) under these names;
         // 070's OpusDBPredef seeds both with setting type 13, the business.
         System = Business,
         GeneralTreatmentSettingsOfTypeString = Business,
         // 032's EnterpriseUI reads and saves the enterprise card's list defaults (groups 8001-8005, which 070 seeds as
         // economic-group settings, type 10) for the enterprise under this name: the enterprise's scope.
         Setting = Enterprise,
-        // 007's turnover window (frmOmsetn, s9) reads and saves the SIE path and program (9000/13, 9000/14) per computer under
+        // 007's turnover window (frmOmsetn) reads and saves the SIE path and program (9000/13, 9000/14) per computer under
         // these names, which frmCfgAccLink reads with setting type 21, the computer.
         Client_Computer = Computer,
         ComputerSetting = Computer,

@@ -28,7 +28,7 @@ namespace OPUS.Main
         /// continuous range.
         /// </summary>
         SeTVR200807 = 200807,
-        // 007's Journal (s8) opens the Swedish claim with no system chosen: None.
+        // 007's Journal opens the Swedish claim with no system chosen: None.
         NotSet = None
     }
 
@@ -142,8 +142,8 @@ namespace OPUS.Main
         ParodToothHistoryTextColour = 36,
         ParodVisDialog = 37,
         ParodPreDefShow = 38,
-        // 007's BPerios gives an examination without a stored type the configured default type; the first commit gives
-        // it no value: new.
+        // 007's BPerios gives an examination without a stored type the configured default type; no other code gives it
+        // a value: new.
         opParodType = 65,
         Port = 39,
         Number = 40,
@@ -171,8 +171,8 @@ namespace OPUS.Main
         WriteProcedureCodeOnEHealthStatement = 62,
         Name = 63,
         EHealthUrlAppointments = 64,
-        // Written from 056's frmOPUS.ReadParodSettingsFromRegistry (the registry migration of group 12000): the same
-        // settings without the Parod prefix.
+        // For 056's frmOPUS.ReadParodSettingsFromRegistry (the registry migration of group 12000): the same settings
+        // without the Parod prefix.
         Suppuration = ParodSuppuration,
         SubCalculus = ParodSubCalculus,
         SupraCalculus = ParodSupraCalculus,
@@ -332,11 +332,11 @@ namespace OPUS.Main
         V8Setting47,
         DisplayClinicInBooking = 48,
         // 055's booking search: the planner books by provider only (the search then offers the chosen provider and
-        // the resources of the same clinic). The value is new: no SQL or seed data of the first commit names it.
+        // the resources of the same clinic). The value is new: no SQL or seed data names it.
         BookingModeProvider = 49,
         // 006's free-time search (frmSearchFreeWorkPeriods) without a booking: the search starts with the employees of the
-        // planner's resources selected under all clinics. The value is new: no SQL or seed data of the first commit names it
-        // (60, clear of the new 50/51 that 055's grid and frmScheduler take).
+        // planner's resources selected under all clinics. The value is new: no SQL or seed data names it (60, clear of the
+        // new 50/51 that 055's grid and frmScheduler take).
         StandardBusinessIsSelectedResource = 60,
         // The short names of 055's scheduler settings form (frmSchedulerSetting) and the grid, for the settings above
         // in the same order (show in booking, its order, moved appointments, week button, icons, call centre ...).
@@ -367,15 +367,15 @@ namespace OPUS.Main
         autoUpdateScheduler = AutomaticallyUpdateScheduler,
         autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval,
         // 055's appointment grid: do not hatch other clinics' working hours in the planner. The value is new: no SQL or
-        // seed data of the first commit names it.
+        // seed data names it.
         DoNotShadeOthersWorkingHours = 50,
         // 055's frmScheduler names settings above under other names (the recall stamp on working hours, the number of
         // days shown, refresh the shared planner when the window is activated).
         AcceptRecall = WorkingHourAcceptRecall,
         numOfDaysDisplay = ShowNumberOfDays,
         AutoRefreshSharedPlanner = UpdateSchedulerWhenActivated,
-        // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data of
-        // the first commit names it.
+        // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data
+        // names it.
         PlannerIsGroupPlanner = 51,
         // 055's SchedulerUI reads and saves the planner's settings under another version's names: the first and last
         // shown time, the day choice, the last planner, the time line, the work week's days, the recall flag of working
@@ -404,7 +404,7 @@ namespace OPUS.Main
         ShowTreatmentPart = BookingShowTreatments,
         ShowPatient = BookingShowPrideAndOtherBookings,
         boolSeeSchedulerPrideEmployeeOnly = ShowOnlyPersonalAppointmentTexts,
-        // 055's frmBooking: these stand in no seed row or SQL of the first commit: new, unused numbers.
+        // 055's frmBooking: these stand in no seed row or SQL: new, unused numbers.
         RespByWorkingHours = 52,
         CheckWorkingPeriod = 53,
         OtherDentistFreeTime = 54,
@@ -418,7 +418,7 @@ namespace OPUS.Main
         // all working hours and bookings on the resources) a booking takes its employee from the working hours.
         InheritEmpBooking = Callcenterfunction,
         // 055's UIScheduler.DeleteBooking: deleting another employee's booking goes without a warning. No seed row or
-        // SQL of the first commit names it: new, the next unused number.
+        // SQL names it: new, the next unused number.
         DELETE_BOOKING_CROSS_EMPLOYEES = 62,
         // 055's UIScheduler.GetBusinessIDForPreblock: the clinic of the working hours, the setting frmBooking reads as
         // PlannerSettUseBusiness.
@@ -427,7 +427,7 @@ namespace OPUS.Main
         UseClassicWorkHoursView = ShowWeekButton,
         // 055's SchedulerUI.OpenNewBooking: a booking on a resource takes its employee from the resource, without the
         // warnings that the resource is not the employee's or lies in another clinic's working hours. No seed row or
-        // SQL of the first commit names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
+        // SQL names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
         AutomaticAssignEmployeeResource = 63,
         // 055's SchedulerUI (New Booking from the waiting-list panel) books the entry on its own responsible employee and
         // clinic; UIScheduler.ActivatePatient hands the planner's double-click setting on with the patient's activation
@@ -568,8 +568,8 @@ namespace OPUS.Main
         ActivateInsurancePayeeWithSchool = 76,
         DefaultPdf = 77,
         ShowNoRecallAlert = 78,
-        // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new,
-        // the next free code of group 5000 after ShowDocLineSepWin (a code is a byte), seeded in 070's OpusDBPredef.
+        // 007's FKassen keeps its 'print the claim' check box in this record setting; no other code gives it a value: new, the
+        // next free code of group 5000 after ShowDocLineSepWin (a code is a byte), seeded in 070's OpusDBPredef.
         rsFKUtskrift = 81,
         // 007's journal options window (frmOpJour) reads and writes these record settings under longer names: the same
         // settings of group 5000 (its check boxes chkAuto0..3, chkSpesialist ... are named after them). Its 8-surface
@@ -598,23 +598,23 @@ namespace OPUS.Main
         SoskenModeration = SoskenModerasjon,
         XrayWarning = AlertXray,
         XrayWeeks = AlertXrayNumberOfWeeks,
-        // 007's Journal.InitNyJrLn (s7-b): the warning when a treatment is registered on teeth with no diagnosis in the
+        // 007's Journal.InitNyJrLn: the warning when a treatment is registered on teeth with no diagnosis in the
         // last year is frmOpJour's "warning if diagnosis is not registered" (AlertDiagnose) under another name.
         DocAlertNyJrLn = AlertDiagnose,
-        // new (s7-b): InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
-        // when this is set; no window sets it and the first commit gives it no value: the next free code of the journal's
-        // settings (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
+        // new: InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once, when
+        // this is set; no window sets it and no other code gives it a value: the next free code of the journal's settings
+        // (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
         ShowDocLineSepWin = 80,
-        // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
-        // gives it no value: the next free code of group 5000, seeded in 070's OpusDBPredef.
+        // new: 007's frmKelaRpt keeps its 'print the report' check box in this record setting; no other code gives it
+        // a value: the next free code of group 5000, seeded in 070's OpusDBPredef.
         kelaPrintReport = 82,
-        // 007's frmJrLinje (s8) shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
+        // 007's frmJrLinje shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.
         TTE_TimeTakstEnabledSierra = ICD10Diag,
-        // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
-        // gives it no code: the next unused code of group 9000 (OtherSettings ends at 46).
+        // new: frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; no other code
+        // gives it a code: the next unused code of group 9000 (OtherSettings ends at 46).
         JRE_UseRsHighRefPriceEnabled = 47,
-        // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
+        // 007's Journal reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
         // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
         // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
         // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: the next free codes of group 5000 (TraumeUsesLHPR seeded).

@@ -16,8 +16,8 @@ namespace OPUS.Main
         MovedQS = 6,
         DeletedBySchedular = 7,
         ActiveWithHistory = 8,
-        // The names below are read by the booking notification sync (BookingNotificationSyncCollection);
-        // the first commit gives no values for the last three: they are new numbers after the others.
+        // The names below are read by the booking notification sync (BookingNotificationSyncCollection); no other
+        // code gives values for the last three: they are new numbers after the others.
         CANCELLED = Cancelled,
         CANCELLED_LATE = 9,
         CANCELLED_NO_SHOW = 10,
@@ -36,7 +36,7 @@ namespace OPUS.Main
         // 055's UIScheduler: a booking moved by the quick call system (the booking history's MovedQuickCallSystem).
         MovedQuickCallSystem = MovedQS,
         // 055's frmToday: the patient did not come (shown as absentee): Absentee. A booking marked not to be booked
-        // (skipped like a no-show when the list scrolls to the next patient) has no value in the first commit: new.
+        // (skipped like a no-show when the list scrolls to the next patient) has no other code gives a value: new.
         NoShow = Absentee,
         DontBook = 12,
         // 055's appointment statistics counts the hours of kept (Confirmed, above) and missed bookings.

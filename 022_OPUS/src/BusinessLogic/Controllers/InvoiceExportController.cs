@@ -1,5 +1,5 @@
-// Written from its callers (Facade.Economy.InvoiceExport in 017's GeneralAutoReader, 022's SveaFinansController and
-// GeneralAutoReadingController): the remit-file queue of the invoice export, over InvoiceAccessor.
+// For Facade.Economy.InvoiceExport in 017's GeneralAutoReader, 022's SveaFinansController and
+// GeneralAutoReadingController: the remit-file queue of the invoice export, over InvoiceAccessor.
 using System.Data;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA.ADO;
@@ -59,7 +59,7 @@ namespace OPUS.BusinessLogic.Controllers
             return _accessor.GetEnterpriseSettings(entID);
         }
 
-        // 007's Journal (s8): PurreStatus 4, exported, as 007's payment screen reads it.
+        // 007's Journal: PurreStatus 4, exported, as 007's payment screen reads it.
         public const int InvoiceExportedStatus = 4;
     }
 }

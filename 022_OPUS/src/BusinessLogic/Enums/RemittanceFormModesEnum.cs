@@ -1,9 +1,9 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceFormModesEnum
     {
-        // 007's Journal (s8): new from the auto text, cancel, view and create.
+        // 007's Journal: new from the auto text, cancel, view and create.
         CreateNewFromAuto = 1,
         Cancel = 2,
         ViewingOnly = 3,

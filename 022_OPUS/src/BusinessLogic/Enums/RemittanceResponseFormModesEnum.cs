@@ -1,9 +1,9 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceResponseFormModesEnum
     {
-        // 007's Journal (s8): the reply to several referrals, the cancel.
+        // 007's Journal: the reply to several referrals, the cancel.
         MultipleRemittancesResponse = 1,
         Cancel = 2,
         // 006's response window: a new response from the journal, the answer to a received one, a saved draft opened again,

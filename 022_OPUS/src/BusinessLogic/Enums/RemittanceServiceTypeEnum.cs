@@ -1,11 +1,11 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceServiceTypeEnum
     {
         CANCELLATION = 1,
         DELETE = 2,
-        // 007's Journal (s8): the referral read from the database; the next free value.
+        // 007's Journal: the referral read from the database; the next free value.
         FromDB = 3,
         // 006's message centre (frmMessageCentral.3's CancelRemittance): the treatment of a referral cancelled in the journal;
         // the next free value

@@ -1,9 +1,9 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum SjukraApplicationType
     {
-        // 007's Journal (s8): the five application kinds of its Sjukra menu (mnuSjukraApplication1-5), in that order.
+        // 007's Journal: the five application kinds of its Sjukra menu (mnuSjukraApplication1-5), in that order.
         KortTidTandVård = 1,
         UtvidadVård = 2,
         KäkOrtopedisk = 3,

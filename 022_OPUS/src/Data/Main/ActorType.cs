@@ -1,12 +1,12 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// The members are those the code uses; the numbering follows first use.
 namespace OPUS.Data.Main
 {
     public enum ActorType
     {
         None = 0,
         Undefined = 0,
-        // Patient 1 and Section 3 are the numbers the first commit's SQL reads (ActorType = 1 for patients; the section
-        // procedure inserts ActorType 3); the two members that first held them take the numbers freed.
+        // Patient 1 and Section 3 are the numbers the SQL reads (ActorType = 1 for patients; the section procedure
+        // inserts ActorType 3); the two members that first held them take the numbers freed.
         Patient = 1,
         County = 2,
         Section = 3,
@@ -81,14 +81,14 @@ namespace OPUS.Data.Main
         // card of the actor type's name (Enum.Parse of ToString), and an alias made them come out as Firmakasse/DentalHygienist.
         // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
         MainActor = Patient,
-        // 007's HenvNy (s8) searches a referral's receiver among doctors, clinical departments and other professionals;
-        // no value in the first commit: new, the next unused numbers.
+        // 007's HenvNy searches a referral's receiver among doctors, clinical departments and other professionals; no
+        // other code gives a value: new, the next unused numbers.
         Lege = 61,
         Klinisk_avdeling = 62,
         Fagperson = 63,
-        // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
+        // 007's frmTrygdRef searches the insurance office among every actor (patients and suppliers): Any.
         PatientPatientAndSupplier = Any,
-        // 007's frmNOTrygdRegning searches the orthodontic specialist (btGetSpecialistHpr) under this name (s8-norsk).
+        // 007's frmNOTrygdRegning searches the orthodontic specialist (btGetSpecialistHpr) under this name.
         Orthodontist = SpecialistCustomer,
         // 007's frmNOTrygdSoknad searches the previous dentist (cmdForrigeTannlege) under this name, as frmNOTrygdRegning
         // does under Tannlege.

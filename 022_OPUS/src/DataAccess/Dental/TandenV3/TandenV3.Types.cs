@@ -1,6 +1,6 @@
-// Schema classes of the FK Tanden TandenV3 messages that the client and its callers use and that were not in the
-// first commit: those that stand in another Tanden version's files are written as there (named on each);
-// the others are written from their callers, holding only the members these read or set.
+// Schema classes of the FK Tanden TandenV3 messages that the client and its callers use and that no other file of
+// this version holds: those that stand in another Tanden version's files are written as there (named on each); the
+// others hold only the members these read or set.
 namespace OPUS.DataAccess.Dental.TandenV3 {
     using System.Xml.Serialization;
 
@@ -1435,7 +1435,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         SubmitClaimv3,
         [System.Xml.Serialization.XmlEnumAttribute("Subscription Dental Care v3")]
         SubscriptionDentalCarev3,
-        // the two test calls, named as the TandenV2/V4 enums name them (TandenFacade.29.cs sends them)
+        // the two test calls, named as the TandenV2/V4 enums name them (TandenFacade.V3.ConnectivityAndTestRoundTrip.cs sends them)
         [System.Xml.Serialization.XmlEnumAttribute("Test Connectivity")]
         TestConnectivity,
         [System.Xml.Serialization.XmlEnumAttribute("Test Round-Trip")]

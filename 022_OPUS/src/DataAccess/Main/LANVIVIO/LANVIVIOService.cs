@@ -1,6 +1,6 @@
-// Stand-in for the LANVIVIO (Praktikertjänst) risk-analysis web service client, whose generated
-// proxy is not in the first commit: the types and members the program uses. The service itself
-// is outside; every call ends with the service-unavailable error the callers already pass on.
+// Stand-in for the LANVIVIO (Praktikertjänst) risk-analysis web service client, whose generated proxy stands in no
+// other file: the types and members the program uses. The service itself is outside; every call ends with the
+// service-unavailable error the callers already pass on.
 using System;
 using System.Net;
 
@@ -48,7 +48,7 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class Patient
     {
-        // The patient data 007's frmJrLinje sends with a deflection report (s8).
+        // The patient data 007's frmJrLinje sends with a deflection report.
         public bool Active { get; set; }
         public string Adress1 { get; set; }
         public string Adress2 { get; set; }
@@ -78,7 +78,7 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class RiscData
     {
-        // The risks and teeth 007's frmTannlanradex sends for a risk analysis (s10).
+        // The risks and teeth 007's frmTannlanradex sends for a risk analysis.
         public int CariesRisc { get; set; }
         public int PerioRisc { get; set; }
         public int TechnicalRisc { get; set; }
