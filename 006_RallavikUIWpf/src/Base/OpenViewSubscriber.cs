@@ -9,7 +9,7 @@ using OPUS.BusinessLogic.Interfaces;
 namespace Rallavik.UI.Wpf.Base
 {
     /// <summary>
-    /// Written from its callers: the screens post OPUS.BusinessLogic.EventArg.OpenView.*EventArgs through the
+    /// The screens post OPUS.BusinessLogic.EventArg.OpenView.*EventArgs through the
     /// MessageBroker and read the results back from the args after PostMessage returns. This subscriber opens the
     /// WPF screen of each args type: the screen takes the args in its constructor (or BindData, or a view model
     /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form; a view
@@ -44,7 +44,7 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.frmFKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
             { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
-            // 056's menu (Economy): the patients' balance report (the class keeps its first-commit name).
+            // 056's menu (Economy): the patients' balance report (the class keeps its misspelt name).
             { typeof(OpenPatientBalanceReportEventArgs), new[] { "Windows.frmPatinetBalanceReport" } },
             { typeof(OpenPatientCategoryEventArgs), new[] { "Windows.frmPatientCategory" } },
             { typeof(OpenPatientCategoryStatisticsEventArgs), new[] { "Windows.frmPatientCategoryStatistics" } },

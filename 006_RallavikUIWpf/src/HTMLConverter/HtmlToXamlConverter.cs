@@ -1,5 +1,5 @@
-// A plain replacement of the HTML-to-XAML converter that the project's HTMLConverter folder lacks (of it only the token
-// kinds, HtmlTokenType.cs, stand), written from its one caller, Converters/HtmlToFlowDocumentConverter.cs: it turns an
+// A plain HTML-to-XAML converter beside the token kinds of the HTMLConverter folder (HtmlTokenType.cs), for its one
+// caller, Converters/HtmlToFlowDocumentConverter.cs: it turns an
 // HTML snippet into flow-content XAML that TextRange.Load(stream, DataFormats.Xaml) reads. p/div give a Paragraph,
 // br a LineBreak, b/strong Bold, i/em Italic, u Underline, ul/ol/li a List of ListItems; other tags pass their text through.
 using System;

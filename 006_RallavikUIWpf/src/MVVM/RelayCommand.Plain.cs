@@ -4,8 +4,8 @@ using System.Windows.Input;
 namespace Rallavik.UI.Wpf.MVVM
 {
     /// <summary>
-    /// Written from its callers (the statistics view models build it from a parameterless action and an optional
-    /// enable check): the parameterless form of RelayCommand&lt;T&gt;, working the same way.
+    /// The parameterless form of RelayCommand&lt;T&gt;, working the same way: the statistics view models build it from a
+    /// parameterless action and an optional enable check.
     /// </summary>
     public class RelayCommand : ICommand
     {

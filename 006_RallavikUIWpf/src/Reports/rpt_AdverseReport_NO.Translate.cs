@@ -1,5 +1,5 @@
-// Written from its caller (the constructor in rpt_AdverseReport_NO.2.cs): the report's captions from the texts named
-// rpt_AdverseNO_<control> (Properties.Resources), for each control of the designer pieces (.3, .4, .5) that has one.
+// The report's captions, set by its constructor (rpt_AdverseReport_NO.Constructor.cs), from the texts named
+// rpt_AdverseNO_<control> (Properties.Resources), for each control of the designer pieces that has one.
 namespace Rallavik.UI.Wpf.Reports
 {
     public partial class rpt_AdverseReport_NO

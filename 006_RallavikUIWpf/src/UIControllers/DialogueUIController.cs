@@ -8,20 +8,16 @@ using System.Text;
 using System.Windows;
 using OPUS.UI.General;
 using OPUS.UI.Main.Helper;
-//using Rallavik.UI.Wpf.Controls; (stands nowhere; nothing in this file uses it)
 using Rallavik.UI.Wpf.Windows;
 using Rallavik.UI.Wpf.Properties;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Const;
 using OPUS.BusinessLogic.Controllers;
-//using OPUS.BusinessLogic.Elements.DataBlock; (stands nowhere; nothing in this file uses it)
 using OPUS.BusinessLogic.EventArg.OpenView;
-//using OPUS.BusinessLogic.EventArg.OpenWindow; (stands nowhere; nothing in this file uses it)
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using static OPUS.BusinessLogic.Facade;
-//using OPUS.BusinessLogic.Search; (stands nowhere; nothing in this file uses it)
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;

@@ -1,8 +1,8 @@
 namespace Rallavik.UI.Wpf.UserControls
 {
     /// <summary>
-    /// Item shape for a service-type list (ctrlRemittance's cboServReqType); moved unchanged from
-    /// ctrlRemittanceResponse.xaml.cs, whose combo boxes are filled with dictionaries instead.
+    /// Item shape for a service-type list (ctrlRemittance's cboServReqType); ctrlRemittanceResponse's combo boxes are
+    /// filled with dictionaries instead.
     /// </summary>
     public class ServReqType
     {

@@ -6,7 +6,7 @@ using System.Windows.Controls;
 namespace Rallavik.UI.Wpf.UserControls
 {
     /// <summary>
-    /// Written from its callers: the time picker of frmSearchFreeWorkPeriods (tpBefore/tpAfter, read through
+    /// The time picker of frmSearchFreeWorkPeriods (tpBefore/tpAfter, read through
     /// SelectedTime) whose change event and args stand in ctrlTimeSelector.xaml.cs and
     /// TimeSelectedChangedRoutedEventArgs.cs. Hours and minutes are typed in two boxes; a value out of range or not
     /// a number leaves the time as it was.

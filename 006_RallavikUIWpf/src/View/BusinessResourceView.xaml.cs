@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// The resources of a business (written from BusinessResourceViewModel, which closes it through View).
+    /// The resources of a business (the view of BusinessResourceViewModel, which closes it through View).
     /// </summary>
     public partial class BusinessResourceView : Base.frmBase
     {

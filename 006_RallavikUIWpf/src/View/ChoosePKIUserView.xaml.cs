@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// The PKI user choice (written from ChoosePKIUserViewModel, which closes it through View).
+    /// The PKI user choice (the view of ChoosePKIUserViewModel, which closes it through View).
     /// </summary>
     public partial class ChoosePKIUserView : Base.frmBase
     {

@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// The exported deviation batches (written from DeviationsHistoryViewModel, which closes it through View).
+    /// The exported deviation batches (the view of DeviationsHistoryViewModel, which closes it through View).
     /// </summary>
     public partial class DeviationsHistory : Base.frmBase
     {

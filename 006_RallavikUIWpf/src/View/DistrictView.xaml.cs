@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// The district screen (written from DistrictViewModel, which closes it and owns its message boxes through View).
+    /// The district screen (the view of DistrictViewModel, which closes it and owns its message boxes through View).
     /// </summary>
     public partial class DistrictView : Base.frmBase
     {

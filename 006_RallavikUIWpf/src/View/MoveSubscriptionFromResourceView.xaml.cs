@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// Moving an employee's subscriptions to another (written from MoveSubscriptionFromResourceViewModel, which closes it
+    /// Moving an employee's subscriptions to another (the view of MoveSubscriptionFromResourceViewModel, which closes it
     /// through View).
     /// </summary>
     public partial class MoveSubscriptionFromResourceView : Base.frmBase

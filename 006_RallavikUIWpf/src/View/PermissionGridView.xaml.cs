@@ -1,6 +1,5 @@
-// Written from its view model (PermissionGrid: the table PermissionGridDS, its hidden ID, tooltip and right columns, and
-// PermissionChange) and its title resource: the user groups' rights side by side, a check box a group; OK saves the
-// changed check boxes.
+// The view of PermissionGrid (the table PermissionGridDS, its hidden ID, tooltip and right columns, and PermissionChange),
+// titled from its resource: the user groups' rights side by side, a check box a group; OK saves the changed check boxes.
 using System.Collections.Generic;
 using System.Data;
 using System.Windows;

@@ -6,7 +6,7 @@ using Rallavik.UI.Wpf.ViewModel;
 namespace Rallavik.UI.Wpf.View
 {
     /// <summary>
-    /// The users' PKI logins (written from UserPKILoginListViewModel): Get data fills the list, a changed box is saved,
+    /// The users' PKI logins (the view of UserPKILoginListViewModel): Get data fills the list, a changed box is saved,
     /// Close closes; an error (no session, no server) is shown.
     /// </summary>
     public partial class UserPKILoginListView : Base.frmBase

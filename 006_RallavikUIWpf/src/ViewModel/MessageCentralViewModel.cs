@@ -9,9 +9,8 @@ namespace Rallavik.UI.Wpf.ViewModel
     using Rallavik.UI.Wpf.Windows;
 
     /// <summary>
-    /// Written from its callers (frmMessageCentral's Refresh, which the status and dialogue menus call after each change
-    /// and which stood in no piece) and 022's message searches: the message centre's lists of the chosen kinds
-    /// (MessageCentralModes), each narrowed by one filter, the GlobalSearchCriteria the controllers' searches take
+    /// The message centre's lists of the chosen kinds (MessageCentralModes), loaded by frmMessageCentral's Refresh (which
+    /// the status and dialogue menus call after each change) through 022's message searches, each narrowed by one filter, the GlobalSearchCriteria the controllers' searches take
     /// (organisation, clinic or provider, period, the active patient).
     /// </summary>
     public class MessageCentralViewModel : ObservableObject

@@ -6,7 +6,7 @@ using Rallavik.UI.Wpf.MVVM;
 namespace Rallavik.UI.Wpf.ViewModel
 {
     /// <summary>
-    /// Written from its caller, BookingModelAndPreblockListViewModel: one list of models (booking models, preblocks,
+    /// One list of models of BookingModelAndPreblockListViewModel (booking models, preblocks,
     /// prescription or price lists) with its owner (enterprise, business or employee; none of them: the whole
     /// organisation) and its models. Every model of the screen starts in NotConnectedModelsUnsorted; connecting moves
     /// it to ConnectedModels with a priority, disconnecting moves it back. ConnectedModels stay in priority order

@@ -8,7 +8,7 @@ using Rallavik.UI.Wpf.Properties;
 namespace Rallavik.UI.Wpf.ViewModel
 {
     /// <summary>
-    /// Written from its caller PerioStatisticsViewModel: one gum examination (a PeriodontalEx row joined with its
+    /// A row of PerioStatisticsViewModel: one gum examination (a PeriodontalEx row joined with its
     /// Patient, PerioStatisticsController.GetStatistics) with its counts. The pocket depths are the examination's own:
     /// Pocket holds 8 sites per tooth for the 32 teeth 11-18, 21-28, 31-38, 41-48 (007 BPerios), one character a site,
     /// blank for none, A/B/C for 10/11/12 (BPerios.ConvertValueFromDB). Which teeth are implants or missing on the

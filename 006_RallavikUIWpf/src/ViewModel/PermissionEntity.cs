@@ -1,4 +1,4 @@
-// Written from its callers (PermissionEntityGroup, PermissionGrid's table): one permission entity of the permission grid,
+// One permission entity of the permission grid (PermissionEntityGroup, PermissionGrid's table),
 // a row for each right its permission type offers (the rights and labels of 032's ctrlPermissionRow), with a column a user
 // group telling whether the group holds that right on the entity.
 using System;

@@ -1,5 +1,5 @@
-// Written from its opener (032 frmUserGroup's Permissions button posts OpenPermissionGridEventArgs) and from
-// PermissionChange: the grid's data is every user group's permission list as 032's frmUserGroupPermission reads one group's
+// The permission grid that 032 frmUserGroup's Permissions button opens (it posts OpenPermissionGridEventArgs), and its
+// save of each PermissionChange: the grid's data is every user group's permission list as 032's frmUserGroupPermission reads one group's
 // (MainWebService.GetUserGroupList, GetPermissionList), the entities and groups of the first list, the groups' rights side
 // by side; a changed right is saved into its group's list and sent as frmUserGroupPermission sends it (UpdatePermission).
 using System;

@@ -1,5 +1,5 @@
-// Written from its opener (056's Authority > User PKI login list posts OpenUserPKILoginListEventArgs), its texts
-// (UserPKILoginListView_*) and the data 032's frmLogin reads of a PKI login: the users (MainWebService.GetUserList), each
+// The user PKI login list that 056's Authority > User PKI login list opens (it posts OpenUserPKILoginListEventArgs), with
+// its texts (UserPKILoginListView_*) and the data 032's frmLogin reads of a PKI login: the users (MainWebService.GetUserList), each
 // with its login (ExternalUser), whether it logs in with the card (UsePKILogin), whether card data is stored on its login
 // (ExternalUser.PKIData) and whether the login asks the card again (ForceUpdatePassword, "force update card"). A changed
 // setting is saved as the user's row (MainWebService.UpdateUser, 022's UserModifier).

@@ -9,10 +9,7 @@ using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.DA;
 using OPUS.Data.Main;
-//using OPUS.BusinessLogic.BusinessRules; (stands nowhere; nothing in this file uses it)
-//using OPUS.BusinessLogic.Loader; (stands nowhere; nothing in this file uses it)
 using System.Collections.ObjectModel;
-//using OPUS.BusinessLogic.BusinessRules.Discount; (stands nowhere; nothing in this file uses it)
 using System.ComponentModel;
 
 namespace Rallavik.UI.Wpf.Windows

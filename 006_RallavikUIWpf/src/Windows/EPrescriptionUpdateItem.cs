@@ -1,5 +1,5 @@
-// Written from its caller (frmDialogue's QuestionUpdateFromSfm/QuestionUpdateFromFm): which FM/SFM text the user chose
-// to update the question with in frmQuestionUpdateFromSfm/frmQuestionUpdateFromFm. No SQL stores it.
+// Which FM/SFM text the user chose to update the question with in frmQuestionUpdateFromSfm/frmQuestionUpdateFromFm
+// (frmDialogue's QuestionUpdateFromSfm/QuestionUpdateFromFm). No SQL stores it.
 namespace Rallavik.UI.Wpf.Windows
 {
     public enum EPrescriptionUpdateItem

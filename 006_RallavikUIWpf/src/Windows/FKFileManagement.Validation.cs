@@ -1,4 +1,4 @@
-// Written from its callers (OpenViewSubscriber for OpenFileManagementFKEventArgs; btnTransferFiles_Click) and the code beside it: the check before the files go to
+// The window opened by OpenViewSubscriber for OpenFileManagementFKEventArgs, and btnTransferFiles_Click's check before the files go to
 // Försäkringskassan, with the window's own error texts (frmFKFileManagement_ClinicIdNonDigitError; the file rows' in FkFileItem.GetFileDescriptionError), and the
 // name each file is sent under (GetUniqueFkFileName into the row's FileName, which FkFileItem.FkFilename hands to the send).
 using System;

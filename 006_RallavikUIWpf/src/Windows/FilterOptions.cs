@@ -1,4 +1,4 @@
-// Written from its caller (frmPediatricsStatistics): a filter combo box's key, 0, 1 or 2, cast to FilterOptions
+// A filter combo box's key of frmPediatricsStatistics, 0, 1 or 2, cast to FilterOptions
 // ("Alla", "Ja", "Nej").
 namespace Rallavik.UI.Wpf.Windows
 {

@@ -1,5 +1,5 @@
-// Written from its callers (FKFileManagement, FileCreatorValidationConverter): one file of a claim sent to
-// Försäkringskassan, a row of the file grid, and how the screen's file list is locked.
+// One file of a claim sent to Försäkringskassan, a row of the file grid (FKFileManagement, FileCreatorValidationConverter),
+// and how the screen's file list is locked.
 using System;
 using System.ComponentModel;
 using System.Data;

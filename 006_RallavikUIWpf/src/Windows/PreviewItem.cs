@@ -1,5 +1,4 @@
-// PreviewItem moved unchanged from frmMessageCentral.4 (another version's piece, left out): the preview row that
-// frmMessageCentral.3's UpdateTimeRequest/UpdateTimeBooking show.
+// The preview row that frmMessageCentral's UpdateTimeRequest/UpdateTimeBooking (frmMessageCentral.MessageActions.cs) show.
 using OPUS.BusinessLogic.Entities;
 using Rallavik.UI.Wpf.Properties;
 using Rallavik.UI.Wpf.UserControls;

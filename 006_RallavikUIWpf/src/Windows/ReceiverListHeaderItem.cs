@@ -1,8 +1,8 @@
 namespace Rallavik.UI.Wpf.Windows
 {
     /// <summary>
-    /// Written from its caller (RecieverItem's header constructor): a group header of the recipient list, the business and
-    /// its enterprise with their numbers.
+    /// A group header of the recipient list (RecieverItem's header constructor), the business and its enterprise with
+    /// their numbers.
     /// </summary>
     public class ReceiverListHeaderItem
     {

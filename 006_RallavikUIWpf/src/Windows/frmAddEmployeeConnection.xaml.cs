@@ -8,7 +8,6 @@ using System.Data;
 using Rallavik.UI.Wpf.Properties;
 using OPUS.UI.General.Properties;
 using OPUS.Global;
-// stands nowhere: using OPUS.Translation; (nothing here uses it)
 using OPUS.Data.Main;
 
 namespace Rallavik.UI.Wpf.Windows

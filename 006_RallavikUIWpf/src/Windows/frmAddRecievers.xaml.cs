@@ -24,7 +24,6 @@ using OPUS.BusinessLogic.Helpers;
 using System.Collections.Generic;
 using System.Security.Cryptography;
 using System.Windows.Media;
-//using Syncfusion.Windows.Controls.Input; (stands nowhere; nothing in this file uses it)
 using Syncfusion.Windows.Controls.Grid;
 using System.Data;
 using System.Collections.ObjectModel;

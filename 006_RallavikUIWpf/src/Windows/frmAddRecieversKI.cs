@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.Windows
 {
     /// <summary>
-    /// Written from its callers (ctrlMessageHeader's To and Copy buttons when the Swedish remittance is in use) and its twin
+    /// The receiver choice of ctrlMessageHeader's To and Copy buttons when the Swedish remittance is in use, a twin of
     /// frmAddRecievers: the Swedish messages (Remittance_KI, Remittance.ToKiInternalXml) go between the clinics of this
     /// database, so the receivers are its own staff only: frmAddRecievers on its internal staff list, the other lists shut.
     /// </summary>

@@ -1,7 +1,7 @@
 namespace Rallavik.UI.Wpf.Windows
 {
     /// <summary>
-    /// Written from its opener: OpenViewSubscriber creates the dialogue window for a posted OpenDialogueEventArgs, which
+    /// OpenViewSubscriber creates the dialogue window for a posted OpenDialogueEventArgs, which
     /// carries no service sender row, and hands it the args through BindData.
     /// </summary>
     public partial class frmDialogue

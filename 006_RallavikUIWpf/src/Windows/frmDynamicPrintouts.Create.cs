@@ -1,5 +1,5 @@
-// Written from its caller (007's journal posts OpenDynamicPrintoutEventArgs; OpenViewSubscriber opens the window through
-// Create): a stored printout by its ID, else a new one of the asked type.
+// The window that OpenViewSubscriber opens through Create when 007's journal posts OpenDynamicPrintoutEventArgs: a stored
+// printout by its ID, else a new one of the asked type.
 using OPUS.BusinessLogic.EventArg.OpenView;
 
 namespace Rallavik.UI.Wpf.Windows

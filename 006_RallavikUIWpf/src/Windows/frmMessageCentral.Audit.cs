@@ -1,5 +1,5 @@
-// Written from its callers (the referral status items of the message list, frmMessageCentral.3): the audit row of a
-// status set by hand, as the response window audits its send and save (frmRemittanceResponse's AuditRemittanceResponse*).
+// The audit row of a referral status set by hand (the status items of the message list, frmMessageCentral.MessageActions.cs),
+// as the response window audits its send and save (frmRemittanceResponse's AuditRemittanceResponse*).
 using OPUS.Data.Main;
 using OPUS.Global;
 

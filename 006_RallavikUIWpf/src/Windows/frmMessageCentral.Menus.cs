@@ -1,6 +1,6 @@
-// Written from frmMessageCentral.5 (another version's piece, left out: its namespaces stand nowhere), the only place that
-// wires the referral and dialogue handlers of .3: the context menus of the referral and dialogue lists, built when a
-// row's menu opens, as .5 builds them by the message's status (a read referral gets the status items, a requested one
+// The context menus of the referral and dialogue lists, which wire the referral and dialogue handlers of
+// frmMessageCentral.MessageActions.cs, built when a row's menu opens, as the left-out frmMessageCentral.MenuItems.cs (of
+// another version) builds them by the message's status (a read referral gets the status items, a requested one
 // the response items, one waiting to be cancelled the cancel item; an unread dialogue view and register, a read incoming
 // one view, status unread and answer, a saved one its viewer, an update dialogue the update item).
 using System.Windows;

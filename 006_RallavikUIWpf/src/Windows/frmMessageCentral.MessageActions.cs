@@ -15,7 +15,6 @@ using OPUS.UI.General;
 using Rallavik.UI.Wpf.Base;
 using OPUS.Global;
 using OPUS.DataAccess.Main;
-//using OPUS.BusinessLogic.Controllers.Base; (a namespace of another version that stands nowhere; nothing left in this piece uses it)
 
 namespace Rallavik.UI.Wpf.Windows
 {

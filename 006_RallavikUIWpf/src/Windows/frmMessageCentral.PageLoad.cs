@@ -7,9 +7,8 @@ using Rallavik.UI.Wpf.ViewModel;
 namespace Rallavik.UI.Wpf.Windows
 {
     /// <summary>
-    /// Written from its callers: the piece of frmMessageCentral that loads the page (constructor,
-    /// OnMessagePosted, the list loader Refresh that the status and dialogue menus call) stands in none of the code-behinds
-    /// (.3 builds; .cs, .2, .4 and .5 are of other versions). Its XAML holds the elements the code-behind names (the time
+    /// The piece of frmMessageCentral that loads the page: constructor, OnMessagePosted, and the list loader Refresh that
+    /// the status and dialogue menus call. Its XAML holds the elements the code-behind names (the time
     /// request and time booking grids) and the message lists of MessageCentralViewModel.
     /// </summary>
     public partial class frmMessageCentral : pageBase, ISubscriber

@@ -1,4 +1,4 @@
-// Written from their callers (frmMessageCentral.3's CheckAndActivatePatientFromExternalMessage and RegisterDialogue): the
+// For CheckAndActivatePatientFromExternalMessage and RegisterDialogue (frmMessageCentral.MessageActions.cs): the
 // patient a referral or dialogue names, found by birth date and personal number as the patient register stores them
 // (0 when none); the type's name for the inactive-patient question; the check that a dialogue is connected to a
 // department and treater before it is registered (as Dialogue.RecieverInformationDescription tells the user); the journal

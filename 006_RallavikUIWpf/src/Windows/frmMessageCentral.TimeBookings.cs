@@ -1,7 +1,7 @@
-// Written from frmMessageCentral.2 (another version's piece, left out: its namespaces stand nowhere), the only place that
-// wires UpdateTimeRequest/UpdateTimeBooking of .3: the context menus of the time request and time booking lists (a
-// request offers "booked", or "unread" once booked; a booking unread, booked and rejected), their click handlers that
-// .2 names, the lists' load (as UpdateTime* reload them) and SetPreviewItems, the preview pane the two show their
+// The context menus of the time request and time booking lists, which wire UpdateTimeRequest/UpdateTimeBooking of
+// frmMessageCentral.MessageActions.cs (a request offers "booked", or "unread" once booked; a booking unread, booked and
+// rejected), their click handlers that the left-out frmMessageCentral.ContextMenus.cs (of another version) names, the
+// lists' load (as UpdateTime* reload them) and SetPreviewItems, the preview pane the two show their
 // reloaded message in (one tab a message: its header, and its free text under its title).
 using System.Collections;
 using System.Windows;

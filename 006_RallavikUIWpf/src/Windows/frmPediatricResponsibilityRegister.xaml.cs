@@ -5,7 +5,6 @@ using System.Windows.Controls;
 using System.Windows.Documents;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.Global;
-//using OPUS.History; (stands nowhere; nothing in this file uses it)
 
 namespace Rallavik.UI.Wpf.Windows
 {

@@ -8,7 +8,6 @@ using OPUS.Global;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.EventArg.OpenView;
 using OPUS.UI.General;
-//using Syncfusion.Windows.Controls.Spreadsheet.Implementation; (stands nowhere; nothing in this file uses it)
 using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Main;

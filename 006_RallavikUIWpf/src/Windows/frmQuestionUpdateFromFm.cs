@@ -1,4 +1,4 @@
-// Written from its caller (frmDialogue.QuestionUpdateFromFm): the same question as frmQuestionUpdateFromSfm for the
+// Asked by frmDialogue.QuestionUpdateFromFm: the same question as frmQuestionUpdateFromSfm for the
 // e-prescription (FM) texts, whose sections carry the FM markers (032 EPrescriptionNorwayFMUpdateQuestionHelper).
 using OPUS.BusinessLogic.Enums;
 using OPUS.UI.Main.Helper;

@@ -1,5 +1,5 @@
-// Written from its caller (frmDialogue.QuestionUpdateFromSfm): asks which SFM text (cave, prescription or both) replaces
-// the section saved in the question, when they differ. Plainest working form: a window of four buttons, built in code.
+// Asked by frmDialogue.QuestionUpdateFromSfm: which SFM text (cave, prescription or both) replaces the section saved in
+// the question, when they differ. A window of four buttons, built in code.
 using System.Windows;
 using System.Windows.Controls;
 using OPUS.BusinessLogic.Enums;

@@ -6,8 +6,8 @@ namespace Rallavik.UI.Wpf.Windows
     public partial class frmRemittance
     {
         /// <summary>
-        /// Written from its opener (007's Journal posts a new referral, CreateNewFromAuto, or the cancel of one by its GUID):
-        /// the window for OpenViewSubscriber, through the window's own constructors (a new referral with the journal's cave
+        /// The window for OpenViewSubscriber when 007's Journal posts a new referral (CreateNewFromAuto) or the cancel of one
+        /// by its GUID, through the window's own constructors (a new referral with the journal's cave
         /// texts; the update of a stored one as a cancellation, loaded by its journal record).
         /// </summary>
         public static frmRemittance Create(OpenRemittanceEventArgs e)

@@ -11,7 +11,6 @@ using System.Xml.XPath;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Controllers;
-//using OPUS.BusinessLogic.DataSets; (a namespace of another version that stands nowhere)
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Entities.Eprescription;
 using OPUS.BusinessLogic.Enums;

@@ -6,8 +6,8 @@ namespace Rallavik.UI.Wpf.Windows
     public partial class frmRemittanceResponse
     {
         /// <summary>
-        /// Written from its openers (007's Journal posts the reply to the referral of a journal record, with the prescriptions'
-        /// cave and library texts, or the cancel of a sent reply): the window for OpenViewSubscriber, through the window's own
+        /// The window for OpenViewSubscriber when 007's Journal posts the reply to the referral of a journal record, with the
+        /// prescriptions' cave and library texts, or the cancel of a sent reply, through the window's own
         /// LoadData. A new reply whose referral or journal data is missing (or that the user drops) opens nothing.
         /// </summary>
         public static frmRemittanceResponse Create(OpenRemittanceResponseEventArgs e)

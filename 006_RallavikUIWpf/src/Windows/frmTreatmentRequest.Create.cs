@@ -4,7 +4,7 @@ namespace Rallavik.UI.Wpf.Windows
 {
     public partial class frmTreatmentRequest
     {
-        /// <summary>Written from its opener (007's Journal posts the mode and, to view one, the request): the window for OpenViewSubscriber.</summary>
+        /// <summary>The window for OpenViewSubscriber when 007's Journal posts the mode and, to view one, the request.</summary>
         public static frmTreatmentRequest Create(OpenTreatmentRequestEventArgs e)
         {
             return new frmTreatmentRequest(e.Mode, e.tr);

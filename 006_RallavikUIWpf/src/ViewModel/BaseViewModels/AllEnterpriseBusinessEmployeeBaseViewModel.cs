@@ -5,7 +5,7 @@ namespace Rallavik.UI.Wpf.ViewModel.BaseViewModels
     using Rallavik.UI.Wpf.MVVM;
 
     /// <summary>
-    /// Written from its callers (the statistics view models): the scope of a statistics screen, one of all, an
+    /// The scope of a statistics screen (the statistics view models derive from it), one of all, an
     /// enterprise, a clinic or an employee (checking one clears the others). A clinic or employee that is not chosen
     /// is the active one of the session.
     /// </summary>

@@ -4,7 +4,7 @@ namespace Rallavik.UI.Wpf.ViewModel.BaseViewModels
     using Rallavik.UI.Wpf.MVVM;
 
     /// <summary>
-    /// Written from its caller (PerioStatisticsViewModel): the birth year filter of a statistics screen. Checked, it
+    /// The birth year filter of a statistics screen (PerioStatisticsViewModel). Checked, it
     /// gives the birth dates from the first day of the first year to the last day of the last year (the query compares
     /// BirthDate BETWEEN them); unchecked, it leaves the caller's dates as they are (DateTime.MinValue turns the filter off).
     /// </summary>

@@ -4,7 +4,7 @@ namespace Rallavik.UI.Wpf.ViewModel.BaseViewModels
     using Rallavik.UI.Wpf.MVVM;
 
     /// <summary>
-    /// Written from its callers (the statistics view models): the period filter of a statistics screen. FromDate and
+    /// The period filter of a statistics screen (the statistics view models derive from it). FromDate and
     /// ToDate are the chosen days; From and To are the query's bounds: From the start of the first day, To the start
     /// of the day after the last (an exclusive end, which the deviation printout shows as To - 1 day).
     /// </summary>

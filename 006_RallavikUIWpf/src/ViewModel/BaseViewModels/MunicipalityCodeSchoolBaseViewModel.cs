@@ -4,8 +4,8 @@ namespace Rallavik.UI.Wpf.ViewModel.BaseViewModels
     using Rallavik.UI.Wpf.MVVM;
 
     /// <summary>
-    /// Written from its caller (PerioStatisticsViewModel, whose query is PerioStatisticsController.GetStatistics): the
-    /// municipality and school filter of a statistics screen. A municipality's ID is its code (Skolekretser.Kommunekode);
+    /// The municipality and school filter of a statistics screen (PerioStatisticsViewModel, whose query is
+    /// PerioStatisticsController.GetStatistics). A municipality's ID is its code (Skolekretser.Kommunekode);
     /// a school is its number (Skolekretser.Nr), or, for a school imported from PRIVILIX, its district area carried in
     /// IdHelpString (as 055's frmAppointmentStatistics keeps the schools of GetSchoolsWithMunicipality).
     /// </summary>
