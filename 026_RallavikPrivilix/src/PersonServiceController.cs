@@ -1,7 +1,6 @@
-// Written from its caller PrivilixData (the first commit holds no PRIVILIX register client): the person-register
-// client over Persontjenesten. Its HelseID token comes through 060's Authorize handler (the same exchange as 060's
-// controller, at the AuthorizationURL of the part's ExternalService settings); its person requests go through this
-// part's PersonHandler and BaseHandler. The national service itself is outside: URL points it at a host.
+// PrivilixData's person-register client over Persontjenesten. Its HelseID token comes through 060's Authorize handler
+// (the same exchange as 060's controller, at the AuthorizationURL of the ExternalService settings); its person requests
+// go through PersonHandler and BaseHandler. The national service itself is outside: URL points it at a host.
 using System;
 using System.Collections.Generic;
 using System.Linq;

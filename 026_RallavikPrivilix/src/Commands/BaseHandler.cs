@@ -1,5 +1,5 @@
-// Written from its callers (PersonHandler, PersonServiceController): the request base of this part's register
-// client, as 060's BaseHandler is for Rallavik.PersonService: a DPoP-bound POST, its reply read into a Response.
+// The request base of Privilix's register client (PersonHandler, PersonServiceController), as 060's BaseHandler is for
+// Rallavik.PersonService: a DPoP-bound POST, its reply read into a Response.
 using System.Collections.Generic;
 using System.Net;
 using Newtonsoft.Json;

@@ -1,14 +1,9 @@
 using System;
-// stands nowhere: using Rallavik.Privilix.Functions; (nothing here uses it)
-// stands nowhere: using Rallavik.Privilix.Registers; (nothing here uses it)
-// stands nowhere: using Rallavik.Privilix.Repositories; (nothing here uses it)
-// stands nowhere: using Rallavik.Privilix.Services; (nothing here uses it)
 using System.ServiceModel;
 using System.ServiceModel.Security;
 using System.Net.NetworkInformation;
 using System.ServiceModel.Description;
 using System.Security.Cryptography.X509Certificates;
-// stands nowhere: using Rallavik.Privilix.Miscellaneous; (nothing here uses it)
 using log4net;
 
 namespace Rallavik.Privilix.Commands

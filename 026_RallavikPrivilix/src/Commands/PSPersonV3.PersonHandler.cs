@@ -8,10 +8,7 @@ using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
 using System.Net.Http;
 using System.Net.Http.Headers;
-// stands nowhere: using Opus.Helpers; (nothing here uses it)
 using System.IO;
-// stands nowhere: using Opus.DataAccess; (nothing here uses it)
-// stands nowhere: using Opus.Messaging.Tasks; (nothing here uses it)
 using Jose;
 using Rallavik.Privilix.Helpers;
 using Newtonsoft.Json;

@@ -1,6 +1,6 @@
-// Written from its callers (Response, GetAddress of PSPersonV3.2): one person of a register reply read into this
-// part's PSPerson. The fields both parts' PSPerson hold are read by 060's mapping (the same v3 reply); this part adds
-// its own address reading, the guardianships and the death status.
+// One person of a register reply read into Privilix's PSPerson (for Response; the address through GetAddress). The
+// fields both parts' PSPerson hold are read by 060's mapping (the same v3 reply); Privilix adds its own address reading,
+// the guardianships and the death status.
 using System;
 using Rallavik.PersonService;
 using Rallavik.Privilix.Helpers;

@@ -1,4 +1,4 @@
-// Written from its callers (PrivilixData, BaseHandler): a register reply, read into persons or a page of person ids.
+// A register reply (PrivilixData, BaseHandler), read into persons or a page of person ids.
 using System.Collections.Generic;
 using Rallavik.PersonService;
 

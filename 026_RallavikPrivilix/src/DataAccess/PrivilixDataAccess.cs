@@ -1,4 +1,4 @@
-// Written from its caller (DataFilter): the register layer's error log (the service's log4net log).
+// The register layer's error log for DataFilter (the service's log4net log).
 using System;
 
 namespace Rallavik.Privilix.DataAccess

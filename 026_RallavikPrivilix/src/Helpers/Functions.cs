@@ -1,4 +1,4 @@
-// Written from its callers (PrivilixData, DataFilter, PSPersonV3): the register layer's person and announcement rules.
+// The register layer's person and announcement rules (PrivilixData, DataFilter, PSPersonV3).
 using System;
 using System.Data;
 using System.Linq;

@@ -1,4 +1,4 @@
-// Written from their callers (DataFilter, PSPersonV3.3): the register status, the guardians a child's parental
+// For DataFilter and PersonHandler: the register status, the guardians a child's parental
 // responsibility names, the municipality code, and the Base64Url of the DPoP proof (060's TokenHelper).
 using System.Collections.Generic;
 using System.Linq;

@@ -1,4 +1,4 @@
-// Written from its callers (DataFilter, ParentalResponsibilityHelper): what the sync keeps of a child's guardians.
+// What the sync keeps of a child's guardians (DataFilter, ParentalResponsibilityHelper).
 using System.Collections.Generic;
 using Rallavik.Privilix.Commands;
 
