@@ -1,4 +1,4 @@
-// Written from its caller (032's BusinessUI: today's code, asked through UserMessage.InputBox): what the input box accepts.
+// What the input box accepts (032's BusinessUI asks today's code through UserMessage.InputBox).
 namespace OPUS.UI.General
 {
     public enum BoxType

@@ -171,7 +171,7 @@ namespace OPUS.UI.General
 		}
 
 		/// <summary>
-		/// The panel's tooltip (018's frmHealth sets the toolbox button's text through it); written from the callers.
+		/// The panel's tooltip (018's frmHealth sets the toolbox button's text through it).
 		/// </summary>
 		public System.Windows.Forms.ToolTip ToolTip
 		{

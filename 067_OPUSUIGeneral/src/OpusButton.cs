@@ -28,7 +28,7 @@ namespace OPUS.UI.General {
 			MiddleLeft,
 			MiddleRight,
 			Right,
-			// new (s7-r): 007's FaktHist print button puts its image behind the text (the Overlay of the setter's default).
+			// 007's FaktHist print button puts its image behind the text (the Overlay of the setter's default).
 			Behind
 		}
 

@@ -1,8 +1,8 @@
 namespace OPUS.UI.General
 {
     /// <summary>
-    /// Written from its caller (PrintUI.PrintMiniAppmtCard): the stored tiny-format value under which the mini
-    /// appointment card is not printed, the print setting's TinyFormat.No.
+    /// The stored tiny-format value under which PrintUI.PrintMiniAppmtCard does not print the mini appointment card, the
+    /// print setting's TinyFormat.No.
     /// </summary>
     public static class OpusConst
     {

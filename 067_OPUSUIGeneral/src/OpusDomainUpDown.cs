@@ -1,5 +1,5 @@
-// Written from its caller (032 frmUserSettings: the expiry months of a strong password), on the pattern of
-// OpusNumericUpDown: the domain up-down of the OPUS screens.
+// The domain up-down of the OPUS screens, on the pattern of OpusNumericUpDown (032 frmUserSettings: the expiry months of
+// a strong password).
 using System.Drawing;
 using System.Windows.Forms;
 

@@ -1,5 +1,5 @@
-// Written from its callers (007's Reseptutskrift designer and code: Minimum, Maximum, LargeChange, Value,
-// Enabled, Visible, Scroll): the library's horizontal scroll bar, in the same form as its other Opus controls.
+// The library's horizontal scroll bar, in the same form as its other Opus controls (007's Reseptutskrift designer and
+// code: Minimum, Maximum, LargeChange, Value, Enabled, Visible, Scroll).
 namespace OPUS.UI.General {
 	using System.Windows.Forms;
 	using System.Drawing;

@@ -16,7 +16,7 @@ namespace OPUS.UI.General
 		{
 		}
 
-		// Written from 032 frmUser's calls: the list shows the ticks of one base value (a user) in a link table
+		// As 032 frmUser calls it, the list shows the ticks of one base value (a user) in a link table
 		// (lnkUserUserGroup, lnkPermissionUserBusiness ...): each link row holds the base value in ForeignBaseColumn and
 		// an item's value (ValueMember) in ForeignValueColumn.
 		private DataTable _foreignDataTable;

@@ -27,7 +27,7 @@ namespace OPUS.UI.General
 		// The names the designers of 008/018/032/046/055/056/067/068 pass to OPUSErrorProvider.SetFieldType. OPUSErrorProvider
 		// has rules for String and Number only and skips General; these names have no rule of their own, so each
 		// stands for General (not validated). STRING and TEXT are not among them: Visual Basic reads names without case, so
-		// they would make String (first commit) and Text ambiguous there. The C# files that write them (032 frmCustomerBase,
+		// they would make String and Text ambiguous there. The C# files that write them (032 frmCustomerBase,
 		// frmEmployeeChangeActive, 018 frmTVR2008.2.Designer; all left out) take String and Text.
 		AlfaNum_NoSpace = General, ALPHABETIC_NUMERIC_HYPHEN = General, Character = General, CheckBox = General, Code = General, Combo = General,
 		ComboBox = General, ComboBoxWithErrorProvider = General, Cpr = General, Currency = General, DetectUpperCase = General, Enum = General,
@@ -47,11 +47,11 @@ namespace OPUS.UI.General
 		// The names 007's form designers pass (PurrEnkeltGebyr, frmAbonn ...); likewise General.
 		CurrencyField = General, CHAR = General, Constant = General, RTFText = General, Alphanummeric = General, FDecimal = General,
 		DEFAULT = General,
-		// frmJrLinje's designer (s4-forms2); likewise General.
+		// frmJrLinje's designer; likewise General.
 		GridField = General, Operational = General,
-		// frmNOTrygdRegning's designer (s4-forms2); likewise General.
+		// frmNOTrygdRegning's designer; likewise General.
 		MobileNr = General, DateTime = General, IntNum = General,
-		// 007's frmJournalPrint designer (s8); likewise General.
+		// 007's frmJournalPrint designer; likewise General.
 		TextString = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number,
@@ -69,28 +69,28 @@ namespace OPUS.UI.General
 		NumericExLeadingZero = General,
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,
-		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
+		// 007's frm_KjOrtTekster designer; likewise General.
 		Control = General,
-		// new (s7-E): 007's frmJrBehTid designer; likewise General.
+		// 007's frmJrBehTid designer; likewise General.
 		TextBlankNull = General,
-		// 007's Utestående designer (s7-c); likewise General.
+		// 007's Utestående designer; likewise General.
 		NotEditable = General,
-		// new (s7-b): 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
+		// 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
 		// designer) is String under its VB upgrade name.
 		que01 = General, Tekst = General, String_Renamed = String,
-		// 007's frm_NAV0807 designer (s7-O); likewise General.
+		// 007's frm_NAV0807 designer; likewise General.
 		Plain = General,
-		// new (s7-h): 007's frmQueryAuditDB designer; likewise General.
+		// 007's frmQueryAuditDB designer; likewise General.
 		OpusUniqueidentifier = General,
-		// new (s7-K): 007's frmSERequest designer pieces; likewise General.
+		// 007's frmSERequest designer pieces; likewise General.
 		Caries = General, Alfanumeric = General, RegularText = General, NumericTextBox = General,
-		// new (s7-p): 007's frm_TraumeU, frm_TraumeD and frm_KjeveOrt designers; likewise General.
+		// 007's frm_TraumeU, frm_TraumeD and frm_KjeveOrt designers; likewise General.
 		Chars = General, IntField1 = General, LongNumber = General, NoType = General, STRING_CONTROL = General, StringNotNull = General,
 		TextArea = General, TextFieldDefaultFrom = General, _Number = General, fcDescription = General, strType = General,
 		uFreeText = General,
-		// new (s7-r): 007's frmDKDiagnostic designer; FT_STRING is String under another name, DBField likewise General.
+		// 007's frmDKDiagnostic designer; FT_STRING is String under another name, DBField likewise General.
 		FT_STRING = String, DBField = General,
-		// new (s7-v): 007's frmKelaRpt and frmNOTrygdSoknad designers; likewise General.
+		// 007's frmKelaRpt and frmNOTrygdSoknad designers; likewise General.
 		OptionalTextBox = General, StringProperty = General
 	}
 
@@ -193,25 +193,25 @@ namespace OPUS.UI.General
 		RecallCard,
         TVR,
         NameLabel,
-        // 039's print calls (and 006's) pass them; they stand nowhere and have no seeded profile; values new.
+        // 039's print calls (and 006's) pass them; no other code gives them a value and they have no seeded profile; values new.
         PrintPreview,
         AllPages,
         Kvittojournal,
         Direct,
-        // Print types that 007 passes (modCAT's 80 mm receipt printer, Service's Drabevik print); no value in the
-        // first commit: new, following NameLabel.
+        // Print types that 007 passes (modCAT's 80 mm receipt printer, Service's Drabevik print); no other code
+        // gives them a value: new, following NameLabel.
         ThermalKvitteringsskriver80mm,
         PRINTTYPE_DRABEVIK,
-        // 032's frmUserGroupPermission prints the group's rights (rptGroupPermissions) with this type; no value in the
-        // first commit: new.
+        // 032's frmUserGroupPermission prints the group's rights (rptGroupPermissions) with this type; no other
+        // code gives it a value: new.
         UserGroupPermissions,
-        // 032's frmPrintMergeReport prints the merge report with no print type of its own; stands nowhere: new.
+        // 032's frmPrintMergeReport prints the merge report with no print type of its own; no other code gives it a value: new.
         None,
-        // 018's health declaration prints the blank form (UI_Health) and the filled ones (PatientHealthHistory); stand nowhere: new.
+        // 018's health declaration prints the blank form (UI_Health) and the filled ones (PatientHealthHistory); no other code gives them a value: new.
         UI_Health,
         PatientHealthHistory,
         // The print types 007's forms and modules pass (Norsk's claim forms, modFaktura, modKjOrt, RPTRegn, frmHenvList,
-        // frmTimepriser, frmOmsetn2, frmFritekstjournal ...); no value in the first commit and no seeded profile: new.
+        // frmTimepriser, frmOmsetn2, frmFritekstjournal ...); no other code gives them a value and no profile is seeded: new.
         Preview,
         Trygdeskjema,
         ReVerReport,
@@ -222,14 +222,14 @@ namespace OPUS.UI.General
         Export_CurrentView,
         // 007's modFinsk.PrintFDoctorCert2 (the Finnish doctor's certificate) prints with this type; new.
         Journal,
-        // 006's PerioStatisticsViewModel prints its statistics list (rptDynamicDataset) with this type; stands nowhere: new.
+        // 006's PerioStatisticsViewModel prints its statistics list (rptDynamicDataset) with this type; no other code gives it a value: new.
         ThermalPrint,
         // 018's frmPaymentSpecification prints the payment specification (rptPaymentSpecification) with it; new.
         NoETK,
         // 007's modAReports.PrintAb (a subscription agreement) prints with this type; new.
         Abonnement,
         // 007's Svensk.PrintSEPreRequest/PrintSEPreRequestCost print the Swedish pre-request on the multifunction printer
-        // profile with it; no value in the first commit: new.
+        // profile with it; no other code gives it a value: new.
         Multifunksjon,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
@@ -246,7 +246,7 @@ namespace OPUS.UI.General
 		Automatic = Standard,
 		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
 		BasisUtskrift = Standard,
-		// 007's frmDKDiagnostic prints the Danish diagnostic form (rptDKDiagnostic) with it: the plain report profile (s8).
+		// 007's frmDKDiagnostic prints the Danish diagnostic form (rptDKDiagnostic) with it: the plain report profile.
 		Diagnostic = Standard,
 		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
 		DentalExamination = Report,
@@ -298,7 +298,7 @@ namespace OPUS.UI.General
 		// cards on the card's profile (A4_RECEIPT), as frmBooking and frmScheduler print the same card.
 		A4_PORTRAIT = Standard,
 		A4_RECEIPT = AppmtCard,
-		// 007's Norsk claim prints of the other years (s8-norsk) pass these: the claim forms (NAV 05-06.12 and 05-06.20,
+		// 007's Norsk claim prints of the other years pass these: the claim forms (NAV 05-06.12 and 05-06.20,
 		// Del I/II) print on the claim form type, as their siblings SkrivNoTrygdSkjema17/18 do; the bills and collective
 		// claims (NAV 05-06.14/.16/.18/.22) as a plain report, the Standard profile, as SkrivNoSamleregning20/21 do.
 		SELECTED_PAGE = Trygdeskjema, LabelPrint = Trygdeskjema, ptPrint = Trygdeskjema, PRINTER_AUTO_END_DOCKED = Trygdeskjema,

@@ -1,7 +1,7 @@
-// Written from its callers: the status window that 018's FK screens and facade (frmSeFKPatientActor, frmTVR2008,
-// UISeTVR2008 ...) and 056's e-archive sync show while a blocking call runs: new frmSynchronousStatusInfo(1) for an FK
-// request, (2) for the e-archive sync, then Show(), Application.DoEvents() so it paints, and Close(). It stood
-// nowhere. The plainest form: a small fixed window with one line of status text (frmSynchronousStatusInfo.resx).
+// The status window that 018's FK screens and facade (frmSeFKPatientActor, frmTVR2008, UISeTVR2008 ...) and 056's
+// e-archive sync show while a blocking call runs: new frmSynchronousStatusInfo(1) for an FK request, (2) for the e-archive
+// sync, then Show(), Application.DoEvents() so it paints, and Close(): a small fixed window with one line of status text
+// (frmSynchronousStatusInfo.resx).
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;

@@ -1,5 +1,5 @@
-// Written: the progress window that 023's and 062's HELFO claim writers (cls_HELFO.SkrivNoAlleRegn) show while they
-// read the invoice's claims; stands nowhere. Its callers set ProgressBar's range and value, the caption and TopMost.
+// The progress window that 023's and 062's HELFO claim writers (cls_HELFO.SkrivNoAlleRegn) show while they
+// read the invoice's claims. Its callers set ProgressBar's range and value, the caption and TopMost.
 using System.Windows.Forms;
 
 namespace OPUS.UI.General

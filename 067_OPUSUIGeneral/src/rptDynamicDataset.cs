@@ -10,8 +10,8 @@ using OPUS.Main;
 namespace OPUS.UI.General
 {
     /// <summary>
-    /// Written from its callers (007 frm_StatusSok/frm_StatusAjour, 018 frmMunicipalityTypeSupport, 055 frmToday,
-    /// 006 PerioStatisticsViewModel/DeviationStatisticsViewModel): a generic list report that prints one table of a
+    /// For 007 frm_StatusSok/frm_StatusAjour, 018 frmMunicipalityTypeSupport, 055 frmToday and 006
+    /// PerioStatisticsViewModel/DeviationStatisticsViewModel: a generic list report that prints one table of a
     /// DataSet (or the rows of a grid) as columns. The page header holds the title, the sub title and the two
     /// selection lines above one column header per printed column; the detail holds one row per data row. The
     /// row styles (022 RowStyle) choose the printed columns, their order (VisiblePosition), header text, data

@@ -7,7 +7,7 @@ using System.Windows.Forms;
 namespace OPUS.UI.General
 {
     /// <summary>
-    /// Written from its caller (018 frmPaymentSpecification's export): writes what a grid shows to a
+    /// For 018 frmPaymentSpecification's export: writes what a grid shows to a
     /// separated-values file.
     /// </summary>
     public static class rptDynamicDatasetUtils

@@ -5,7 +5,7 @@ using DataDynamics.ActiveReports;
 namespace OPUS.UI.General
 {
     /// <summary>
-    /// Written from its callers (PrintUI's screen printouts): a page with the given header text above one picture,
+    /// For PrintUI's screen printouts: a page with the given header text above one picture,
     /// pic1, that the caller fills with the captured image.
     /// </summary>
     public class rptGeneralPrint : DataDynamics.ActiveReports.ActiveReport
