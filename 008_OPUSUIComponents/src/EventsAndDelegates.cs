@@ -79,7 +79,7 @@ namespace OPUS.UI.Components
         /// Represents the major dental record display mode for completed psychological treatments.
         /// </summary>
         PsychologistCompleted,
-        // 007's Journal (s8): its macros apply in the planning and the maintenance (performed) modes, the modes of
+        // 007's Journal: its macros apply in the planning and the maintenance (performed) modes, the modes of
         // the grid under other names; its orthodontic macro list shows all steps or only the active ones (new).
         Planning = Planned,
         Maintenance = Completed,
@@ -528,8 +528,8 @@ namespace OPUS.UI.Components
         ///<para>oKodeExSuperfluousTooth </para>   [29860L]  
         ///</summary>
         oKodeExSuperfluousTooth = 0x74A4,
-        // The paint styles that 032's RecordTextData (another version) fills the tooth-event list by; no value in the
-        // first commit: the next free ones, new.
+        // The paint styles that 032's RecordTextData (another version) fills the tooth-event list by; no other code
+        // gives them a value: the next free ones, new.
         RootArea = 0x74A5,
         RootArea2 = 0x74A6,
         RootArea3 = 0x74A7,

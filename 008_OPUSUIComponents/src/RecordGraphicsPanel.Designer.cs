@@ -3,8 +3,7 @@ namespace OPUS.UI.Components
     using System.Windows.Forms;
     using Infragistics.Win.UltraWinExplorerBar;
 
-    // The designer part of RecordGraphicsPanel (missing from the first commit), written from the panel's code: the four
-    // explorer bars hold the groups and item keys that Translate, SetPermissions and the click handlers read, in the order
+    // The designer part of RecordGraphicsPanel: the four explorer bars hold the groups and item keys that Translate, SetPermissions and the click handlers read, in the order
     // they name them; a group the code indexes beyond its named items gets empty items (shown disabled by
     // AddHotTrackAppearance). The context menus hold the items their Click handlers serve.
     public partial class RecordGraphicsPanel

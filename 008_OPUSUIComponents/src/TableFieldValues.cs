@@ -1,8 +1,8 @@
 namespace OPUS.UI.Components
 {
     /// <summary>
-    /// Written from its caller, JournalUtils.PaintRecordGraphics: the option state of a journal entry (index 5 of
-    /// each entry) is compared with these. option1 entries show only in the planned mode ("P"), the done mode
+    /// JournalUtils.PaintRecordGraphics compares the option state of a journal entry (index 5 of each entry) with
+    /// these. option1 entries show only in the planned mode ("P"), the done mode
     /// ("D") keeps only option4, the "U" mode keeps option2.
     /// </summary>
     public class TableFieldValues

@@ -1,4 +1,4 @@
-' Written from its callers (modP27Norway, modP27Ocr, modP27Sweden, modP27SEB): the section type that
+' For modP27Norway, modP27Ocr, modP27Sweden and modP27SEB: the section type that
 ' a read P27 section is stored with (InvoicePaymentSection.FileSectionType; 1 is the payment section
 ' of every file system, see modAutoReader.ReadSection) and the journal code of a read customer
 ' payment (2200, as BAutoReadRecord.CreateRecord gives it).

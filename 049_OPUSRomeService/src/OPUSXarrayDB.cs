@@ -345,7 +345,7 @@ namespace OPUS.Rome.Service
             XTYPE_STRING,
             XTYPE_STRINGCASESENSITIVE,
             XTYPE_NUMBER,
-            // 007's frmHenvList sorts its date columns and its text columns in the current culture (s8-economy): the date
+            // 007's frmHenvList sorts its date columns and its text columns in the current culture: the date
             // and text types, which QuickSort already compares by value and as text ignoring case.
             AT_XDATE_CURRENT_CULTURE = XTYPE_DATE,
             AT_XSTRING_CURRENT_CULTURE = XTYPE_STRING

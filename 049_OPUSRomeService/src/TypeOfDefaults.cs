@@ -1,4 +1,4 @@
-// Written from its caller (s8-economy): 007's BetAvt (the payment plan) shows the personal-number choice in a central
+// 007's BetAvt (the payment plan) shows the personal-number choice in a central
 // invoicing edition, objNet.Utg1 = OPUS.Defaults.TypeOfDefaults.opFakturaSentrert. No file gives that edition a code
 // (Application.Utg1 gives 0-10): new, the next free code.
 namespace OPUS.Defaults

@@ -1,5 +1,5 @@
-// The dental examination report that ExaminationFormObject.Print fills and prints; stood nowhere: written from
-// that caller, the plainest layout of the controls it fills (visit date, health status, the four risk boxes,
+// The dental examination report that ExaminationFormObject.Print fills and prints: a plain
+// layout of the controls it fills (visit date, health status, the four risk boxes,
 // diagnosis, recommendation, provider, patient name and number, the business's logo and print lines).
 using System.Drawing;
 using DataDynamics.ActiveReports;

@@ -1,5 +1,5 @@
-' Written from its caller (frmMain's RALLAVIKService menu item, shown by ShowRALLAVIKService when the OPUSSERVICE
-' Windows service is installed): the plainest window over that service, its status and Start/Stop.
+' The window of frmMain's RALLAVIKService menu item (shown by ShowRALLAVIKService when the OPUSSERVICE Windows service
+' is installed) over that service: its status and Start/Stop.
 Namespace Global.OPUS.UI.DBTools
 Public Class frmRALLAVIKService
     Inherits System.Windows.Forms.Form
