@@ -1,8 +1,8 @@
 namespace Rallavik.Online.OnlineBooking.Enums
 {
     /// <summary>
-    /// The provider of an online payment (written from OnlinePaymentLog). PayEx is the one provider whose payments
-    /// this part handles (its callback contract, sessions and invoices); no number is given anywhere, so it is the first.
+    /// The provider of an online payment (OnlinePaymentLog's). PayEx is the one provider whose payments
+    /// the online booking handles (its callback contract, sessions and invoices); no number is given anywhere, so it is the first.
     /// </summary>
     public enum OnlinePaymentProvider
     {

@@ -11,7 +11,7 @@ namespace Rallavik.Online.OnlineBooking.Enums
 		OptinStartupDate = 417,
 		OptinInvoiceDateInUse = 418,
 		/// <summary>
-		/// Opt-in display settings the clinic permission repository defaults; their ids are not in the first commit.
+		/// Opt-in display settings the clinic permission repository defaults; no file gives their ids.
 		/// </summary>
 		ShowWaitingList = 419,
 		ShowOnlyIntakeForm = 420

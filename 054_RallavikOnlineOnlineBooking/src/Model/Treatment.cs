@@ -12,7 +12,7 @@ namespace Rallavik.Online.OnlineBooking.Model
     {
         /// <summary>
         /// Booking categories whose bookings HelseNorge gets as priority appointments (BookingType).
-        /// Their GUIDs are not in the first commit, so none is listed and every booking goes as regular.
+        /// No file gives their GUIDs, so none is listed and every booking goes as regular.
         /// </summary>
         public static readonly Guid[] PriorityTreatmentCodes = Array.Empty<Guid>();
 

@@ -7,7 +7,7 @@ using Rallavik.Online.OnlineBooking.Model;
 namespace Rallavik.Online.OnlineBooking.Validation
 {
     /// <summary>
-    /// Validates icelandic personalnumber (kennitala), written from its caller TenantCountry.Iceland in the shape of the
+    /// Validates icelandic personalnumber (kennitala) for TenantCountry.Iceland, in the shape of the
     /// other countries' PersonalNumberValidation: ddMMyy-NNKC, where K is the check digit (weights 3 2 7 6 5 4 3 2 over
     /// the first eight digits, modulo 11) and C the century (8 1800s, 9 1900s, 0 2000s), as PersonalIdentification reads it.
     /// </summary>

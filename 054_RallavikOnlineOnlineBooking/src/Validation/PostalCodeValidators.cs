@@ -2,7 +2,7 @@ using System.Text.RegularExpressions;
 
 namespace Rallavik.Online.OnlineBooking.Validation
 {
-    // The postal-code rules of the tenant countries (TenantCountry), written from that caller: Sweden five digits
+    // The postal-code rules of the tenant countries (TenantCountry): Sweden five digits
     // (written "NNN NN" or together), Norway four, Finland five, Iceland three.
 
     public abstract class PostalCodeValidator : IPostalCodeValidator

@@ -165,8 +165,8 @@ namespace Rallavik.Online.Infrastructure.Extensions {
             string.Join(includeSpaceAroundComma ? " , " : ",", source);
 
         /// <summary>
-        /// As above; with enquote each item stands in double quotes ("\"a\" , \"b\""). Written from 054's
-        /// ConnectionAudit, which lists database ids and relay addresses this way.
+        /// As above; with enquote each item stands in double quotes ("\"a\" , \"b\""). 054's
+        /// ConnectionAudit lists database ids and relay addresses this way.
         /// </summary>
         public static string ToCommaDelimitedString<T>(this IEnumerable<T> source, bool enquote, bool includeSpaceAroundComma = true) =>
             string.Join(includeSpaceAroundComma ? " , " : ",", enquote ? source.Select(item => "\"" + item + "\"") : source.Select(item => (object)item));

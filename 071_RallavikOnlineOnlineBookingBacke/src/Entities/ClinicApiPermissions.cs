@@ -9,8 +9,8 @@ using Rallavik.Online.OnlineBooking.Model;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
 {
     /// <summary>
-    /// One clinic's API permissions and opt-in settings as a row of the permission screen (written from
-    /// ClinicApiPermissionViewModel's calls). Permissions and settings are keyed by clinic id followed by the
+    /// One clinic's API permissions and opt-in settings as a row of the permission screen (of
+    /// ClinicApiPermissionViewModel). Permissions and settings are keyed by clinic id followed by the
     /// permission or setting name ("14Optin"); a type the database holds no row for is listed as not granted / unset,
     /// so every name has its entry. A property named after a permission or setting raises PropertyChanged under that name.
     /// </summary>

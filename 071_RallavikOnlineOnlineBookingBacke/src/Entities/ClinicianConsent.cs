@@ -3,8 +3,8 @@ using Rallavik.Online.OnlineBooking.Model;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
 {
     /// <summary>
-    /// One row of the clinicians' consent window: an active clinician of a clinic (written from
-    /// ClinicianConsentViewModel, which builds one per active clinician of each clinic).
+    /// One row of the clinicians' consent window: an active clinician of a clinic
+    /// (ClinicianConsentViewModel builds one per active clinician of each clinic).
     /// </summary>
     public class ClinicianConsent
     {

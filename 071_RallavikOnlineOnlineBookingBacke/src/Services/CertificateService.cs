@@ -6,7 +6,7 @@ using System.Collections.Generic;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services
 {
     /// <summary>
-    /// The client's certificate service (written from the view models' calls): hands each call on
+    /// The client's certificate service for the view models: hands each call on
     /// to the certificate repository.
     /// </summary>
     public class CertificateService : ICertificateService

@@ -7,7 +7,7 @@ using System.Collections.Generic;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services
 {
     /// <summary>
-    /// The client's database connection service (written from the view models' calls): the
+    /// The client's database connection service for the view models: the
     /// connection list, its configuration entries and online registration through the repository.
     /// </summary>
     public class DatabaseConnectionService : IDatabaseConnectionService

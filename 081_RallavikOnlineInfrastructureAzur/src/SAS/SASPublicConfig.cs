@@ -4,7 +4,7 @@ using System.Configuration;
 namespace Rallavik.Online.Infrastructure.Azure.SAS
 {
     /// <summary>
-    /// The service bus namespaces the relay addresses live in (written from OnPremiseAddressCreator,
+    /// The service bus namespaces the relay addresses live in (for OnPremiseAddressCreator,
     /// ServiceBusRelayAddressService and OnPremiseChannelFactory), read as ServiceBusConfig and ACSConfig read theirs:
     /// the namespace under ACSConfig's key, the primary and fallback relays under keys of the same family.
     /// </summary>

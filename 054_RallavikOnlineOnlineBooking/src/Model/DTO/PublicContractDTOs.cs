@@ -1,8 +1,8 @@
 namespace Rallavik.Online.OnlineBooking.Model.DTO
 {
-    // The DTOs of the public web API's contracts (ServiceContracts/Public/**) and of the DTOs built on them, written
-    // from those callers: the contracts take and give them whole and read none of their members, so none is written.
-    // The contracts are implemented by the cloud service, which is not in the first commit.
+    // The DTOs of the public web API's contracts (ServiceContracts/Public/**) and of the DTOs built on them: the
+    // contracts take and give them whole and read none of their members, so they have none.
+    // The contracts are implemented by the cloud service, whose code is not among these parts.
 
     public class PatientDTO
     {

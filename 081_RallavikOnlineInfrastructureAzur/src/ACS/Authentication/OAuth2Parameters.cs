@@ -10,7 +10,7 @@ using System.Text;
 namespace Rallavik.Online.Infrastructure.Azure.ACS.Authentication
 {
     /// <summary>
-    /// The OAuth2 request and response parameters of ACSAuthenticator (written from its calls): a form-encoded
+    /// The OAuth2 request and response parameters of ACSAuthenticator: a form-encoded
     /// request body, the JSON response read into the dictionary, the parameters as JSON for the log.
     /// </summary>
     public static class OAuth2Parameters
@@ -42,7 +42,7 @@ namespace Rallavik.Online.Infrastructure.Azure.ACS.Authentication
     }
 
     /// <summary>
-    /// The lifetime left of an access control token (written from ACSAuthenticator): the token is form-encoded
+    /// The lifetime left of an access control token (for ACSAuthenticator): the token is form-encoded
     /// (simple web token) and its ExpiresOn field holds the expiry in seconds since 1970 (UTC); a token without it has
     /// none left.
     /// </summary>

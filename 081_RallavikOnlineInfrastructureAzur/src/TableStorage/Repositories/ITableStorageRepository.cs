@@ -3,7 +3,7 @@ using Microsoft.WindowsAzure.Storage.Table;
 
 namespace Rallavik.Online.Infrastructure.Azure.TableStorage.Repositories
 {
-    /// <summary>The entities of one storage table (written from TableStorageRepository, its implementer).</summary>
+    /// <summary>The entities of one storage table (implemented by TableStorageRepository).</summary>
     public interface ITableStorageRepository<T> where T : ITableEntity, new()
     {
         void Add(T entity);

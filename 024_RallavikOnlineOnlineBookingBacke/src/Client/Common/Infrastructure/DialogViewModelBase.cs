@@ -4,8 +4,7 @@ using System.Windows.Input;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 {
     /// <summary>
-    /// Open/close state of a modal dialog (written from ChangeAccountInfoViewModel's and ClinicianConsentViewModel's
-    /// calls): OK checks the input through EvaluateInputData and, when it passes, closes with a true result; Cancel
+    /// Open/close state of a modal dialog (of ChangeAccountInfoViewModel and ClinicianConsentViewModel): OK checks the input through EvaluateInputData and, when it passes, closes with a true result; Cancel
     /// closes with a false one.
     /// </summary>
     public class DialogViewModelBase : ObservableObject

@@ -4,7 +4,7 @@ using System.Collections.ObjectModel;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 {
     /// <summary>
-    /// AddRange on an observable list (written from ClinicianConsentViewModel's call): each item is added in turn,
+    /// AddRange on an observable list (ClinicianConsentViewModel's): each item is added in turn,
     /// so a bound view sees every addition.
     /// </summary>
     public static class ObservableCollectionExtensions

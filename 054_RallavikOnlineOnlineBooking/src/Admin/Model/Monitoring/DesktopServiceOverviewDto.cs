@@ -2,7 +2,7 @@ namespace Rallavik.Online.OnlineBooking.Admin.Model.Monitoring
 {
     /// <summary>
     /// A desktop service connected to a relay (ServiceBusRelayOverviewDto.ConnectedDesktopServices),
-    /// written from that caller, which only counts them.
+    /// which only counts them.
     /// </summary>
     public class DesktopServiceOverviewDto
     {
