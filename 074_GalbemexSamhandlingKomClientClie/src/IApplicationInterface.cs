@@ -1,4 +1,4 @@
-// Gap: IApplicationInterface, the client API that ApplicationInterface implements (written from ApplicationInterface's public members).
+// IApplicationInterface: the client API that ApplicationInterface implements (its public members).
 namespace Galbemex.Samhandling.KomClient.ClientCore
 {
     using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;

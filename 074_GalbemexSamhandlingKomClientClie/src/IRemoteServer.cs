@@ -1,5 +1,5 @@
-// Gap: IRemoteServer, the messaging-server client that RemoteServer implements (written from ApplicationInterface and
-// 062's GalbemexHelper, which set it up and call it through this interface).
+// IRemoteServer: the messaging-server client that RemoteServer implements (ApplicationInterface and 062's
+// GalbemexHelper set it up and call it through this interface).
 namespace Galbemex.Samhandling.KomClient.ClientCore
 {
     using System.Net;

@@ -1,5 +1,5 @@
-// The general resource class that the callers name (Rallavik.i18n.Resource); written in the form of its two
-// sibling classes, with the names the code reads. The texts are not in the first commit: each value is its own name.
+// The general resource class that the callers name (Rallavik.i18n.Resource), in the form of its two
+// sibling classes, with the names the code reads. No file gives the texts: each value is its own name.
 namespace Rallavik.i18n {
     
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "17.0.0.0")]

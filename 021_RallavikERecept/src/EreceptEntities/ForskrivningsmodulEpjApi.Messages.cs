@@ -1,5 +1,5 @@
 // The FM EPJ API messages (KITH forskrivningsmodul/epjapi 2018-07-30) that the adapter and the mappers send and read.
-// Written from those callers: each class holds only the elements they set or read; requests serialize and
+// Each class holds only the elements they set or read; requests serialize and
 // replies deserialize through XmlSerializer in the schema's namespace, as the generated Virkestoff does.
 using System;
 using System.Collections.Generic;

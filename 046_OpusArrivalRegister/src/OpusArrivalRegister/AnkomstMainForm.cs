@@ -6,7 +6,7 @@ using System.Windows.Forms;
 namespace OpusArrivalRegister
 {
     /// <summary>
-    /// The kiosk window of the arrival register (written from its callers in App and frmSettings:
+    /// The kiosk window of the arrival register (opened by App and frmSettings:
     /// new AnkomstMainForm(standalone, busID)). The patient types a personal number; SqlService
     /// finds today's booking and registers the arrival. Texts, delay, greeting time, exit code
     /// and image come from setting group 6000 (busID 0) or 6001, as frmSettings stores them.

@@ -1,4 +1,4 @@
-// Gap: the completion delegates of the generated ASMX client RemoteServer (its events name them; the generated file that held them is absent).
+// The completion delegates of the generated ASMX client RemoteServer (its events name them; the generated file that held them is absent).
 namespace Galbemex.Samhandling.KomClient.ClientCore.GalbemexLink {
 
     public delegate void ListMessagesCompletedEventHandler(object sender, ListMessagesCompletedEventArgs e);
