@@ -161,15 +161,15 @@ namespace OPUS.UI.Components
         private bool CheckForIllegalSurfaces(int oCode)
         {
             List<int> list = new List<int>();
-            // Surfaces sort into three bands by enum order: below Root1 counts as crown (flag),
-            // Root1 up to but not including Palatinal counts as root (flag2), and Palatinal or
-            // above falls in the third band (flag3). These checks depend on that enum order
+            // Surfaces sort into three bands by enum order: below Root1 counts as crown (hasCrownMark),
+            // Root1 up to but not including Palatinal counts as root (hasRootMark), and Palatinal or
+            // above falls in the third band (hasPalatinalMark). These checks depend on that enum order
             // staying as it is.
-            bool flag = false;
-            bool flag2 = false;
-            bool flag3 = false;
+            bool hasCrownMark = false;
+            bool hasRootMark = false;
+            bool hasPalatinalMark = false;
             // Starts as accepted; each failing branch sets it to false.
-            bool flag4 = true;
+            bool selectionAccepted = true;
             // The code number is cast straight to PaintStyle, so the enum values must equal the
             // treatment code numbers.
             OPUS.UI.Components.PaintStyle paintStyle = (OPUS.UI.Components.PaintStyle)oCode;
@@ -184,20 +184,20 @@ namespace OPUS.UI.Components
                     {
                         if ((surface.SurfaceType >= SurfaceTypes.Root1) && (surface.SurfaceType < SurfaceTypes.Palatinal))
                         {
-                            flag2 = true;
+                            hasRootMark = true;
                         }
                         else if (surface.SurfaceType >= SurfaceTypes.Palatinal)
                         {
-                            flag3 = true;
+                            hasPalatinalMark = true;
                         }
                         else if (surface.SurfaceType < SurfaceTypes.Root1)
                         {
-                            flag = true;
+                            hasCrownMark = true;
                         }
                     }
                     // This check comes first, so a selection with marks in all three bands gets
                     // the root channel message, not the crown-and-root one.
-                    if (flag3)
+                    if (hasPalatinalMark)
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.RootChannelForbidden);
                         markedCollection.Clear();
@@ -205,9 +205,9 @@ namespace OPUS.UI.Components
                         {
                             this.AllSurfacesCleared();
                         }
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
-                    else if ((flag && flag2) && !list.Contains(oCode))
+                    else if ((hasCrownMark && hasRootMark) && !list.Contains(oCode))
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.CrownRootSurfaceSimultaneously);
                         markedCollection.Clear();
@@ -215,7 +215,7 @@ namespace OPUS.UI.Components
                         {
                             this.AllSurfacesCleared();
                         }
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
                 }
             }
@@ -226,23 +226,23 @@ namespace OPUS.UI.Components
                 // crown marks, is rejected.
                 if (markedCollection.Count != 0)
                 {
-                    foreach (ToothSurface surface2 in markedCollection)
+                    foreach (ToothSurface surface in markedCollection)
                     {
-                        if ((surface2.SurfaceType >= SurfaceTypes.Root1) && (surface2.SurfaceType < SurfaceTypes.Palatinal))
+                        if ((surface.SurfaceType >= SurfaceTypes.Root1) && (surface.SurfaceType < SurfaceTypes.Palatinal))
                         {
-                            flag2 = true;
+                            hasRootMark = true;
                         }
-                        else if (surface2.SurfaceType >= SurfaceTypes.Palatinal)
+                        else if (surface.SurfaceType >= SurfaceTypes.Palatinal)
                         {
-                            flag2 = true;
+                            hasRootMark = true;
                         }
-                        else if (surface2.SurfaceType < SurfaceTypes.Root1)
+                        else if (surface.SurfaceType < SurfaceTypes.Root1)
                         {
-                            flag = true;
+                            hasCrownMark = true;
                         }
                     }
                     // Passes only when at least one crown surface and no other surface is marked.
-                    if (!flag || (flag2 & flag))
+                    if (!hasCrownMark || (hasRootMark & hasCrownMark))
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.CrownSurfaceRequired);
                         markedCollection.Clear();
@@ -250,7 +250,7 @@ namespace OPUS.UI.Components
                         {
                             this.AllSurfacesCleared();
                         }
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
                 }
             }
@@ -260,35 +260,35 @@ namespace OPUS.UI.Components
                 // Root1 up to Palatinal count as crown for this check.
                 if (markedCollection.Count > 0)
                 {
-                    foreach (ToothSurface surface3 in markedCollection)
+                    foreach (ToothSurface surface in markedCollection)
                     {
-                        if (surface3.SurfaceType >= SurfaceTypes.Palatinal)
+                        if (surface.SurfaceType >= SurfaceTypes.Palatinal)
                         {
-                            flag2 = true;
+                            hasRootMark = true;
                         }
-                        else if (surface3.SurfaceType < SurfaceTypes.Palatinal)
+                        else if (surface.SurfaceType < SurfaceTypes.Palatinal)
                         {
-                            flag = true;
+                            hasCrownMark = true;
                         }
                     }
                     // Collects tooth numbers that cannot take the hemisection codes: 11 to 13, 21
                     // to 23, 31 to 35 and 41 to 45. For example, marks on teeth 13 and 16 give the
                     // list "13".
-                    List<string> list2 = new List<string>();
+                    List<string> invalidToothNumbers = new List<string>();
                     if ((paintStyle == OPUS.UI.Components.PaintStyle.oKodeHemiSekt) || (paintStyle == OPUS.UI.Components.PaintStyle.oKodeHemiSektT))
                     {
-                        foreach (ToothSurface surface4 in markedCollection)
+                        foreach (ToothSurface surface in markedCollection)
                         {
-                            if ((((surface4.ToothNumber >= 11) && (surface4.ToothNumber <= 13)) || ((surface4.ToothNumber >= 0x15) && (surface4.ToothNumber <= 0x17))) || (((surface4.ToothNumber >= 0x1f) && (surface4.ToothNumber <= 0x23)) || ((surface4.ToothNumber >= 0x29) && (surface4.ToothNumber <= 0x2d))))
+                            if ((((surface.ToothNumber >= 11) && (surface.ToothNumber <= 13)) || ((surface.ToothNumber >= 0x15) && (surface.ToothNumber <= 0x17))) || (((surface.ToothNumber >= 0x1f) && (surface.ToothNumber <= 0x23)) || ((surface.ToothNumber >= 0x29) && (surface.ToothNumber <= 0x2d))))
                             {
-                                list2.Add(surface4.ToothNumber.ToString());
+                                invalidToothNumbers.Add(surface.ToothNumber.ToString());
                             }
                         }
                     }
                     // Passes only when every mark is at Palatinal or above. The tooth number check
                     // runs only after this passes, so a selection failing both shows just the root
                     // surface message.
-                    if (!flag2 || (flag2 & flag))
+                    if (!hasRootMark || (hasRootMark & hasCrownMark))
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.RootSurfaceRequired);
                         markedCollection.Clear();
@@ -296,68 +296,68 @@ namespace OPUS.UI.Components
                         {
                             this.AllSurfacesCleared();
                         }
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
-                    else if (list2.Count > 0)
+                    else if (invalidToothNumbers.Count > 0)
                     {
-                        OPUS.UI.General.UserMessage.ShowWarning(string.Format(OPUS.UI.Components.Properties.Resources.InvalidRootToothNumberSelected, string.Join(",", list2.ToArray())));
+                        OPUS.UI.General.UserMessage.ShowWarning(string.Format(OPUS.UI.Components.Properties.Resources.InvalidRootToothNumberSelected, string.Join(",", invalidToothNumbers.ToArray())));
                         markedCollection.Clear();
                         if (this.AllSurfacesCleared != null)
                         {
                             this.AllSurfacesCleared();
                         }
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
                 }
             }
             else if (paintStyle == OPUS.UI.Components.PaintStyle.oKodeOvertallig)
             {
-                bool flag5 = false;
-                bool flag6 = false;
-                bool flag7 = false;
+                bool isMesial = false;
+                bool isDistal = false;
+                bool isOtherSurface = false;
                 if (markedCollection.Count > 0)
                 {
                     if (markedCollection.Count > 1)
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.DistalOrMesialRequired);
-                        flag4 = false;
+                        selectionAccepted = false;
                     }
                     else
                     {
-                        foreach (ToothSurface surface5 in markedCollection)
+                        foreach (ToothSurface surface in markedCollection)
                         {
-                            if (surface5.SurfaceType == SurfaceTypes.Mesial)
+                            if (surface.SurfaceType == SurfaceTypes.Mesial)
                             {
-                                flag5 = true;
+                                isMesial = true;
                             }
-                            else if (surface5.SurfaceType == SurfaceTypes.Distal)
+                            else if (surface.SurfaceType == SurfaceTypes.Distal)
                             {
-                                flag6 = true;
+                                isDistal = true;
                             }
                             else
                             {
-                                flag7 = true;
-                                flag4 = false;
+                                isOtherSurface = true;
+                                selectionAccepted = false;
                             }
                         }
-                        // flag5 and flag6 can both be true only with two marks, and the count
-                        // check above already rules that out. flag7 carries the rejection for any
+                        // isMesial and isDistal can both be true only with two marks, and the count
+                        // check above already rules that out. isOtherSurface carries the rejection for any
                         // other surface type.
-                        if (flag7 || (flag5 & flag6))
+                        if (isOtherSurface || (isMesial & isDistal))
                         {
                             OPUS.UI.General.UserMessage.ShowInformation(this, OPUS.UI.Components.Properties.Resources.DistalOrMesialRequired);
-                            flag4 = false;
+                            selectionAccepted = false;
                         }
                     }
                 }
             }
             // Marks are trimmed only after the selection has passed, so the host never gets the
             // trimmed set for a rejected code.
-            if (flag4)
+            if (selectionAccepted)
             {
                 this.RemoveSuperfluousSurfaces((int)paintStyle);
             }
-            return flag4;
+            return selectionAccepted;
         }
 
         /// <summary>
@@ -452,20 +452,20 @@ namespace OPUS.UI.Components
         {
             for (int i = 0; i <= 1; i++)
             {
-                int num2 = 0;
+                int completedIndex = 0;
                 foreach (UltraExplorerBarItem item in this.plannedExplorerBar.Groups[i].Items)
                 {
                     if (!item.Key.Equals(""))
                     {
-                        UltraExplorerBarItem item2 = this.completedExplorerBar.Groups[i].Items[num2++];
+                        UltraExplorerBarItem completedItem = this.completedExplorerBar.Groups[i].Items[completedIndex++];
                         // Only one "thdata" item is skipped in a row. Two adjacent ones would
                         // leave the second one overwritten.
-                        if (item2.Key == "thdata")
+                        if (completedItem.Key == "thdata")
                         {
-                            item2 = this.completedExplorerBar.Groups[i].Items[num2++];
+                            completedItem = this.completedExplorerBar.Groups[i].Items[completedIndex++];
                         }
-                        item2.Tag = item.Tag;
-                        item2.Key = item.Key;
+                        completedItem.Tag = item.Tag;
+                        completedItem.Key = item.Key;
                     }
                 }
             }
@@ -686,49 +686,49 @@ namespace OPUS.UI.Components
         private void SetPermissions()
         {
             var permission = OpusGlobal.Instance().Permission;
-            bool flag = base.PermissionProvider.HasAccess(permission, Entity.OdontogramElement, Permission.Execute);
-            bool flag2 = base.PermissionProvider.HasAccess(permission, Entity.DiagnosisStatusElement, Permission.Read);
-            bool flag3 = base.PermissionProvider.HasAccess(permission, Entity.PlannedProcedureElement, Permission.Read);
-            bool flag4 = base.PermissionProvider.HasAccess(permission, Entity.CompletedProcedureElement, Permission.Read);
-            bool flag5 = base.PermissionProvider.HasAccess(permission, Entity.PsychologistDiagonsisElement, Permission.Read);
-            bool flag6 = base.PermissionProvider.HasAccess(permission, Entity.PsychologistPlannedElement, Permission.Read);
-            bool flag7 = base.PermissionProvider.HasAccess(permission, Entity.PsychologistCompletedElement, Permission.Read);
-            this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = flag && flag2;
-            this.plannedExplorerBar.Groups["Planned1"].Enabled = flag && flag3;
-            this.plannedExplorerBar.Groups["Planned2"].Enabled = flag && flag3;
-            this.completedExplorerBar.Groups["Completed1"].Enabled = flag && flag4;
-            this.completedExplorerBar.Groups["Completed2"].Enabled = flag && flag4;
+            bool canUseOdontogram = base.PermissionProvider.HasAccess(permission, Entity.OdontogramElement, Permission.Execute);
+            bool canReadDiagnosis = base.PermissionProvider.HasAccess(permission, Entity.DiagnosisStatusElement, Permission.Read);
+            bool canReadPlanned = base.PermissionProvider.HasAccess(permission, Entity.PlannedProcedureElement, Permission.Read);
+            bool canReadCompleted = base.PermissionProvider.HasAccess(permission, Entity.CompletedProcedureElement, Permission.Read);
+            bool canReadPsychologistDiagnosis = base.PermissionProvider.HasAccess(permission, Entity.PsychologistDiagonsisElement, Permission.Read);
+            bool canReadPsychologistPlanned = base.PermissionProvider.HasAccess(permission, Entity.PsychologistPlannedElement, Permission.Read);
+            bool canReadPsychologistCompleted = base.PermissionProvider.HasAccess(permission, Entity.PsychologistCompletedElement, Permission.Read);
+            this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = canUseOdontogram && canReadDiagnosis;
+            this.plannedExplorerBar.Groups["Planned1"].Enabled = canUseOdontogram && canReadPlanned;
+            this.plannedExplorerBar.Groups["Planned2"].Enabled = canUseOdontogram && canReadPlanned;
+            this.completedExplorerBar.Groups["Completed1"].Enabled = canUseOdontogram && canReadCompleted;
+            this.completedExplorerBar.Groups["Completed2"].Enabled = canUseOdontogram && canReadCompleted;
             // The previous bar's completed groups follow the completed permission, like those in
             // the completed bar.
-            this.previousExplorerBar.Groups["Completed1"].Enabled = flag && flag4;
-            this.previousExplorerBar.Groups["Completed2"].Enabled = flag && flag4;
-            this.previousExplorerBar.Groups["Previous1"].Enabled = flag;
-            this.previousExplorerBar.Groups["Previous2"].Enabled = flag;
-            this.previousExplorerBar.Groups["Status1"].Enabled = flag;
-            this.previousExplorerBar.Groups["Status2"].Enabled = flag;
-            this.statusDiagnosisExplorerBar.Groups["Findings"].Enabled = flag;
-            this.statusDiagnosisExplorerBar.Groups["Therapy"].Enabled = flag;
+            this.previousExplorerBar.Groups["Completed1"].Enabled = canUseOdontogram && canReadCompleted;
+            this.previousExplorerBar.Groups["Completed2"].Enabled = canUseOdontogram && canReadCompleted;
+            this.previousExplorerBar.Groups["Previous1"].Enabled = canUseOdontogram;
+            this.previousExplorerBar.Groups["Previous2"].Enabled = canUseOdontogram;
+            this.previousExplorerBar.Groups["Status1"].Enabled = canUseOdontogram;
+            this.previousExplorerBar.Groups["Status2"].Enabled = canUseOdontogram;
+            this.statusDiagnosisExplorerBar.Groups["Findings"].Enabled = canUseOdontogram;
+            this.statusDiagnosisExplorerBar.Groups["Therapy"].Enabled = canUseOdontogram;
             // In psychologist modes the diagnosis group and one group in the completed or planned
             // bar follow only the psychologist permission. This replaces the odontogram check made
             // above for those groups.
             if (this._displayMode == OPUS.UI.Components.DisplayMode.PsychologistCompleted)
             {
-                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = flag7;
+                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = canReadPsychologistCompleted;
                 // Item 17 is enabled or disabled on its own as well as through its group.
-                this.completedExplorerBar.Groups["Completed1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(flag7);
-                this.completedExplorerBar.Groups["Completed1"].Enabled = flag7;
+                this.completedExplorerBar.Groups["Completed1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(canReadPsychologistCompleted);
+                this.completedExplorerBar.Groups["Completed1"].Enabled = canReadPsychologistCompleted;
             }
             else if (this._displayMode == OPUS.UI.Components.DisplayMode.PsychologistDiagnosis)
             {
-                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = flag5;
-                this.completedExplorerBar.Groups["Completed1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(flag5);
-                this.completedExplorerBar.Groups["Completed1"].Enabled = flag5;
+                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = canReadPsychologistDiagnosis;
+                this.completedExplorerBar.Groups["Completed1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(canReadPsychologistDiagnosis);
+                this.completedExplorerBar.Groups["Completed1"].Enabled = canReadPsychologistDiagnosis;
             }
             else if (this._displayMode == OPUS.UI.Components.DisplayMode.PsychologistPlanned)
             {
-                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = flag6;
-                this.plannedExplorerBar.Groups["Planned1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(flag6);
-                this.plannedExplorerBar.Groups["Planned1"].Enabled = flag6;
+                this.statusDiagnosisExplorerBar.Groups["Diagnosis"].Enabled = canReadPsychologistPlanned;
+                this.plannedExplorerBar.Groups["Planned1"].Items[0x11].Settings.Enabled = this.ToDefaultableBoolean(canReadPsychologistPlanned);
+                this.plannedExplorerBar.Groups["Planned1"].Enabled = canReadPsychologistPlanned;
             }
         }
 

@@ -274,14 +274,14 @@ namespace OPUS.UI.Components
 			// A negative surface number stands for every surface: the indices 0 to 13.
 			if (surfaceNumber < 0)
 			{
-				int[] array = new int[14];
-				for (int i = 0; i < array.Length; i++)
+				int[] allSurfaces = new int[14];
+				for (int i = 0; i < allSurfaces.Length; i++)
 				{
-					array[i] = i;
+					allSurfaces[i] = i;
 				}
-				return array;
+				return allSurfaces;
 			}
-			int[] array2 = new int[]
+			int[] surfaceIndices = new int[]
 			{
 				-1,
 				-1
@@ -293,92 +293,92 @@ namespace OPUS.UI.Components
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 4;
-					array2[1] = 5;
+					surfaceIndices[0] = 4;
+					surfaceIndices[1] = 5;
 					break;
 				case 2:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 3:
-					array2[0] = 6;
+					surfaceIndices[0] = 6;
 					break;
 				case 4:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 5:
-					array2[0] = 1;
-					array2[1] = 2;
+					surfaceIndices[0] = 1;
+					surfaceIndices[1] = 2;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 15 && toothNumber > 10)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 2:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 3:
-					array2[0] = 4;
+					surfaceIndices[0] = 4;
 					break;
 				case 4:
-					array2[0] = 2;
+					surfaceIndices[0] = 2;
 					break;
 				case 5:
-					array2[0] = 1;
+					surfaceIndices[0] = 1;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 48 && toothNumber > 45)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 4;
-					array2[1] = 5;
+					surfaceIndices[0] = 4;
+					surfaceIndices[1] = 5;
 					break;
 				case 2:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 3:
-					array2[0] = 6;
+					surfaceIndices[0] = 6;
 					break;
 				case 4:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 5:
-					array2[0] = 1;
-					array2[1] = 2;
+					surfaceIndices[0] = 1;
+					surfaceIndices[1] = 2;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 45 && toothNumber > 40)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 2:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 3:
-					array2[0] = 4;
+					surfaceIndices[0] = 4;
 					break;
 				case 4:
-					array2[0] = 2;
+					surfaceIndices[0] = 2;
 					break;
 				case 5:
-					array2[0] = 1;
+					surfaceIndices[0] = 1;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			// Quadrants 2 and 3 swap the targets of surfaces 2 and 4 compared with quadrants 1 and
 			// 4. For example, surface 2 on tooth 26 gives 3, but on tooth 16 it gives 0.
@@ -387,92 +387,92 @@ namespace OPUS.UI.Components
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 4;
-					array2[1] = 5;
+					surfaceIndices[0] = 4;
+					surfaceIndices[1] = 5;
 					break;
 				case 2:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 3:
-					array2[0] = 6;
+					surfaceIndices[0] = 6;
 					break;
 				case 4:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 5:
-					array2[0] = 1;
-					array2[1] = 2;
+					surfaceIndices[0] = 1;
+					surfaceIndices[1] = 2;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 25 && toothNumber > 20)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 2:
-					array2[0] = 2;
+					surfaceIndices[0] = 2;
 					break;
 				case 3:
-					array2[0] = 4;
+					surfaceIndices[0] = 4;
 					break;
 				case 4:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 5:
-					array2[0] = 1;
+					surfaceIndices[0] = 1;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 38 && toothNumber > 35)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 4;
-					array2[1] = 5;
+					surfaceIndices[0] = 4;
+					surfaceIndices[1] = 5;
 					break;
 				case 2:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 3:
-					array2[0] = 6;
+					surfaceIndices[0] = 6;
 					break;
 				case 4:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 5:
-					array2[0] = 1;
-					array2[1] = 2;
+					surfaceIndices[0] = 1;
+					surfaceIndices[1] = 2;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			if (toothNumber <= 35 && toothNumber > 30)
 			{
 				switch (surfaceNumber)
 				{
 				case 1:
-					array2[0] = 3;
+					surfaceIndices[0] = 3;
 					break;
 				case 2:
-					array2[0] = 2;
+					surfaceIndices[0] = 2;
 					break;
 				case 3:
-					array2[0] = 4;
+					surfaceIndices[0] = 4;
 					break;
 				case 4:
-					array2[0] = 0;
+					surfaceIndices[0] = 0;
 					break;
 				case 5:
-					array2[0] = 1;
+					surfaceIndices[0] = 1;
 					break;
 				}
-				return array2;
+				return surfaceIndices;
 			}
 			return null;
 		}

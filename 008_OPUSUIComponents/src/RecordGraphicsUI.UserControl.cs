@@ -2604,7 +2604,7 @@ namespace OPUS.UI.Components
             byte i = 0;
             int count = 0;
             Tooth2 tooth;
-            bool flag2 = false;
+            bool rootCopied = false;
 
             // Maps every outline onto the left half of the picture with x' = (Width - 4) - x and y
             // unchanged. With the default prepend order, Translate followed by Scale(-1, 1)
@@ -2635,7 +2635,7 @@ namespace OPUS.UI.Components
             for (byte j = 28; j >= 21; j--)
             {
                 tooth = new Tooth2(j);
-                flag2 = false;
+                rootCopied = false;
                 // The surface count is read from the source tooth once, before the copy loop. The
                 // loop only adds to the new tooth, so the count of the source stays fixed while it
                 // runs.
@@ -2688,7 +2688,7 @@ namespace OPUS.UI.Components
                         surface1.SurfaceType = tmpsurface1.SurfaceType;
                         // Marks this pass as a root so the shared copy block below is skipped. The
                         // root has already been added to the tooth above.
-                        flag2 = true;
+                        rootCopied = true;
 
                         surface1.ShortRootPath.Transform(mirrormatrix100);
                         surface1.SurfaceGraphicsPath.Transform(mirrormatrix100);
@@ -2700,7 +2700,7 @@ namespace OPUS.UI.Components
                     }
                     // Shared copy for crown and triangle surfaces. It relies on surface having
                     // been created by one of the type branches above.
-                    if (!flag2)
+                    if (!rootCopied)
                     {
                         // TransformPoints works only on arrays, so the single anchor is wrapped in
                         // a one-element array and read back. Triangles never set SurfacePoint, so
@@ -2736,7 +2736,7 @@ namespace OPUS.UI.Components
             for (byte j = 38; j >= 31; j--)
             {
                 tooth = new Tooth2(j);
-                flag2 = false;
+                rootCopied = false;
                 count = _teethCollection2[j + 10].StartSurfacesCollection.Count;
                 tooth.IsUp = _teethCollection2[j + 10].IsUp;
 
@@ -2766,7 +2766,7 @@ namespace OPUS.UI.Components
                         surface1.ShortRootPath = (GraphicsPath)tmpsurface1.ShortRootPath.Clone();
                         surface1.OCode = tmpsurface1.OCode;
                         surface1.SurfaceType = tmpsurface1.SurfaceType;
-                        flag2 = true;
+                        rootCopied = true;
 
                         surface1.ShortRootPath.Transform(mirrormatrix100);
                         surface1.SurfaceGraphicsPath.Transform(mirrormatrix100);
@@ -2777,7 +2777,7 @@ namespace OPUS.UI.Components
                     {
                         surface = new StartTriangleSurface(j);
                     }
-                    if (!flag2)
+                    if (!rootCopied)
                     {
                         System.Drawing.PointF pnt = tmpsurface.SurfacePoint;
                         System.Drawing.PointF[] spt = new System.Drawing.PointF[1]; spt[0] = pnt;
