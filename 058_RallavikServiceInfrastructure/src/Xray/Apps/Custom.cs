@@ -101,21 +101,21 @@ public class Custom : IXrayApp
     /// </summary>
     public void Start()
     {
-        string text = "Foreground";
+        string mode = "Foreground";
         if (_startMode == "Background")
         {
-            text = "Background";
+            mode = "Background";
         }
-        string text2 = "PatID";
+        string uniqueId = "PatID";
         if (_typeOfPatientId == "SSN")
         {
-            text2 = "SSN";
+            uniqueId = "SSN";
         }
-        string text3 = DateTime.UtcNow.ToString("dd.MM.yyyy");
-        string text4 = DateTime.UtcNow.ToString("hh:mm:ss");
+        string date = DateTime.UtcNow.ToString("dd.MM.yyyy");
+        string time = DateTime.UtcNow.ToString("hh:mm:ss");
         _birthDate = DateTime.ParseExact(_birthDate, "yyMMdd", new CultureInfo("en-US")).ToString("yyyy-MM-dd");
-        string[] array = _employee.Split(' ');
-        string[] array2 = _modifiedDate.Split(' ');
+        string[] employeeNameParts = _employee.Split(' ');
+        string[] modifiedDateParts = _modifiedDate.Split(' ');
         StringBuilder stringBuilder = new StringBuilder();
         stringBuilder.AppendLine("<?xml version=\"1.0\" encoding=\"ISO-8859-1\"?>");
         stringBuilder.AppendLine("<CustomLink Version=\"1.3\">");
@@ -127,10 +127,10 @@ public class Custom : IXrayApp
         stringBuilder.AppendLine("</Host>");
         stringBuilder.AppendLine("<Link>");
         stringBuilder.AppendLine("<Name>IbLink</Name>");
-        stringBuilder.AppendLine($"<Mode>{XrayUtils.ReplaceXmlCharacters(text)}</Mode>");
-        stringBuilder.AppendLine($"<UniqueID>{XrayUtils.ReplaceXmlCharacters(text2)}</UniqueID>");
-        stringBuilder.AppendLine($"<Date>{XrayUtils.ReplaceXmlCharacters(text3)}</Date>");
-        stringBuilder.AppendLine($"<Time>{XrayUtils.ReplaceXmlCharacters(text4)}</Time>");
+        stringBuilder.AppendLine($"<Mode>{XrayUtils.ReplaceXmlCharacters(mode)}</Mode>");
+        stringBuilder.AppendLine($"<UniqueID>{XrayUtils.ReplaceXmlCharacters(uniqueId)}</UniqueID>");
+        stringBuilder.AppendLine($"<Date>{XrayUtils.ReplaceXmlCharacters(date)}</Date>");
+        stringBuilder.AppendLine($"<Time>{XrayUtils.ReplaceXmlCharacters(time)}</Time>");
         stringBuilder.AppendLine("</Link>");
         stringBuilder.AppendLine("</AppData>");
         stringBuilder.AppendLine("<RallavikData>");
@@ -141,8 +141,8 @@ public class Custom : IXrayApp
         stringBuilder.AppendLine($"<BirthDate>{XrayUtils.ReplaceXmlCharacters(_birthDate)}</BirthDate>");
         stringBuilder.AppendLine($"<SSN>{XrayUtils.ReplaceXmlCharacters(_patientSsn)}</SSN>");
         stringBuilder.AppendLine($"<RegDate>{XrayUtils.ReplaceXmlCharacters(_regDate)}</RegDate>");
-        stringBuilder.AppendLine($"<ModDate>{XrayUtils.ReplaceXmlCharacters(array2[0])}</ModDate>");
-        stringBuilder.AppendLine($"<ModTime>{XrayUtils.ReplaceXmlCharacters(array2[1])}</ModTime>");
+        stringBuilder.AppendLine($"<ModDate>{XrayUtils.ReplaceXmlCharacters(modifiedDateParts[0])}</ModDate>");
+        stringBuilder.AppendLine($"<ModTime>{XrayUtils.ReplaceXmlCharacters(modifiedDateParts[1])}</ModTime>");
         stringBuilder.AppendLine($"<Gender>{XrayUtils.ReplaceXmlCharacters(_sex)}</Gender>");
         stringBuilder.AppendLine($"<Address1>{XrayUtils.ReplaceXmlCharacters(_address1)}</Address1>");
         stringBuilder.AppendLine($"<Address2>{XrayUtils.ReplaceXmlCharacters(_address2)}</Address2>");
@@ -156,23 +156,23 @@ public class Custom : IXrayApp
         stringBuilder.AppendLine($"<Email>{XrayUtils.ReplaceXmlCharacters(_email)}</Email>");
         stringBuilder.AppendLine("</Patient>");
         stringBuilder.AppendLine("<Provider>");
-        stringBuilder.AppendLine($"<Title>{XrayUtils.ReplaceXmlCharacters(array[0])}</Title>");
-        stringBuilder.AppendLine($"<Name>{XrayUtils.ReplaceXmlCharacters(array[2])}</Name>");
-        stringBuilder.AppendLine($"<FirstName>{XrayUtils.ReplaceXmlCharacters(array[1])}</FirstName>");
+        stringBuilder.AppendLine($"<Title>{XrayUtils.ReplaceXmlCharacters(employeeNameParts[0])}</Title>");
+        stringBuilder.AppendLine($"<Name>{XrayUtils.ReplaceXmlCharacters(employeeNameParts[2])}</Name>");
+        stringBuilder.AppendLine($"<FirstName>{XrayUtils.ReplaceXmlCharacters(employeeNameParts[1])}</FirstName>");
         stringBuilder.AppendLine("</Provider>");
         stringBuilder.AppendLine("</RallavikData>");
         stringBuilder.AppendLine("</CustomLink>");
-        string text6 = _folder;
+        string xmlPath = _folder;
         if (string.IsNullOrEmpty(_folder))
         {
-            text6 = Path.GetTempPath() + "RallavikData.xml";
+            xmlPath = Path.GetTempPath() + "RallavikData.xml";
         }
         else
         {
-            text6 = (text6.EndsWith('\\') ? (text6 + "RallavikData.xml") : (text6 + "\\RallavikData.xml"));
+            xmlPath = (xmlPath.EndsWith('\\') ? (xmlPath + "RallavikData.xml") : (xmlPath + "\\RallavikData.xml"));
         }
         string contents = stringBuilder.ToString();
-        File.WriteAllText(text6, contents);
+        File.WriteAllText(xmlPath, contents);
         XrayUtils.StartProcess(_path, "", useShellExecute: true, ProcessWindowStyle.Normal);
     }
 }

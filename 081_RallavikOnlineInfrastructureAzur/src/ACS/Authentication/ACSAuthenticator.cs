@@ -146,10 +146,10 @@ namespace Rallavik.Online.Infrastructure.Azure.ACS.Authentication
                     // The signed assertion is swapped out so it is never written to the log.
                     if (loggedParameters.ContainsKey(OAuth2Constants.Assertion))
                         loggedParameters[OAuth2Constants.Assertion] = "[redacted]";
-                    var list = new List<string>();
-                    list.AddRange(loggedParameters.Values);
-                    string list2 = string.Join("\r\n\r\n", list);
-                    Logger.Warn("Details:\r\nRequest:\r\n" + loggedParameters.EncodeToJson() + "\r\nResponse:\r\n" + responseText + "\r\nParameters:" + list2 + " ");
+                    var parameterValues = new List<string>();
+                    parameterValues.AddRange(loggedParameters.Values);
+                    string parametersText = string.Join("\r\n\r\n", parameterValues);
+                    Logger.Warn("Details:\r\nRequest:\r\n" + loggedParameters.EncodeToJson() + "\r\nResponse:\r\n" + responseText + "\r\nParameters:" + parametersText + " ");
                 }
                 return null;
             }
