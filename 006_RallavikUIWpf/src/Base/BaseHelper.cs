@@ -398,17 +398,17 @@ namespace Rallavik.UI.Wpf.Base
         /// </summary>
         private static System.Data.DataTable GetEmployees(bool activeOnly)
         {
-            System.Data.DataTable dt1 = OPUS.Global.OpusGlobal.Instance().DSControlFiller.BusinessEmployee;
+            System.Data.DataTable businessEmployees = OPUS.Global.OpusGlobal.Instance().DSControlFiller.BusinessEmployee;
 
             System.Data.DataTable dt = null;
 
             if (activeOnly)
             {
-                dt = dt1.AsEnumerable().Where(r => r.Field<bool>("ActiveLicense") && r.Field<bool>("Active")).CopyToDataTable();
+                dt = businessEmployees.AsEnumerable().Where(r => r.Field<bool>("ActiveLicense") && r.Field<bool>("Active")).CopyToDataTable();
             }
             else
             {
-                dt = dt1.AsEnumerable().Where(r => r.Field<bool>("ActiveLicense")).CopyToDataTable();
+                dt = businessEmployees.AsEnumerable().Where(r => r.Field<bool>("ActiveLicense")).CopyToDataTable();
             }
             return dt;
         }

@@ -84,8 +84,8 @@ namespace Rallavik.UI.Wpf.UserControls
 
             // The unit box is editable, so these are suggestions only and any typed unit is
             // accepted.
-            List<string> list2 = new List<string> { "mg", "g", "ml", "stk", "doser", "dråper", "cm", "cm2", "dose", "dosebeholder", "E", "GBq", "IE", "IU", "kg", "klyster", "kule", "kuler", "L", "m", "MBq", "mikrog", "mikroliter", "mill IE", "mol", "OMEQ", "par", "penn", "S", "spray", "sprøyte", "SQ-E/ml", "SQ-T", "time", "timer" };
-            cboPharmaceuticalsUnit.ItemsSource = list2;
+            List<string> units = new List<string> { "mg", "g", "ml", "stk", "doser", "dråper", "cm", "cm2", "dose", "dosebeholder", "E", "GBq", "IE", "IU", "kg", "klyster", "kule", "kuler", "L", "m", "MBq", "mikrog", "mikroliter", "mill IE", "mol", "OMEQ", "par", "penn", "S", "spray", "sprøyte", "SQ-E/ml", "SQ-T", "time", "timer" };
+            cboPharmaceuticalsUnit.ItemsSource = units;
         }
 
         public void FillMedicationsFromEPrescription(List<Prescription> list)

@@ -96,9 +96,9 @@ namespace Rallavik.UI.Wpf.Windows
 
             // The treatment form columns come from this second data set, which is the one
             // converted below.
-            var ds2 = journalController.GetTreatmentForm(ds);
+            var treatmentForms = journalController.GetTreatmentForm(ds);
 
-            this.allInsurensSettlementNotTransfered = this.FromDataSetToList(ds2);
+            this.allInsurensSettlementNotTransfered = this.FromDataSetToList(treatmentForms);
             // A new collection each time, so any sort applied in the grid is reset after a reload.
             this.list.ItemsSource = new ObservableCollection<InsuranceSettlement>(this.allInsurensSettlementNotTransfered);
         }
