@@ -64,7 +64,7 @@ namespace Rallavik.UI.Wpf.Windows
         {
             OpusGlobal opusGlobal = OpusGlobal.Instance();
             DataRecord rec = new DataRecord();
-            rec.Code = 22951;
+            rec.Code = OPUS.Original.MainOpus.oKodeDialogRecieved;
             rec.CodeX = 1;
             rec.Status = "U";
             rec.BusinessLicenseID = opusGlobal.ActiveBusiness.BLID;
