@@ -28,7 +28,7 @@ namespace OPUS.UI.General
 		// has rules for String and Number only and skips General; these names have no rule of their own, so each
 		// stands for General (not validated). STRING and TEXT are not among them: Visual Basic reads names without case, so
 		// they would make String and Text ambiguous there. The C# files that write them (032 frmCustomerBase,
-		// frmEmployeeChangeActive, 018 frmTVR2008.2.Designer; all left out) take String and Text.
+		// frmEmployeeChangeActive, 018 frmTVR2008.Designer; all left out) take String and Text.
 		AlfaNum_NoSpace = General, ALPHABETIC_NUMERIC_HYPHEN = General, Character = General, CheckBox = General, Code = General, Combo = General,
 		ComboBox = General, ComboBoxWithErrorProvider = General, Cpr = General, Currency = General, DetectUpperCase = General, Enum = General,
 		FieldNonUpdateable = General, FirstOrLastName = General, ForeignKey = General, Free = General, FreeText = General, Guid = General,

@@ -223,7 +223,7 @@ namespace OPUS.Main
         VatForPatientTreatment = 1177,
         VATSE = 1178,
         VATSE_Credit = 1179,
-        // Codes by 070's upgrade SQL: Kassadifferens (OpusUpdate.19) and Presentkort 3113 (OpusUpdate.6).
+        // Codes by 070's upgrade SQL: Kassadifferens (OpusUpdate.Updates2378To2464.Competing) and Presentkort 3113 (OpusUpdate.Updates1562To1631.Competing).
         CashDiff = 310,
         GiftCertificate2 = 702,
         // No other code: numbers new (below 100, clear of every Account code).

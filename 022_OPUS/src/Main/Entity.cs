@@ -730,7 +730,7 @@ namespace OPUS.Main
         Access_general = 666,
         CaptionOnly = 667,
         PivotGridReport = 668,
-        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); no other code
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.Updates1525To1579, .Updates1843To1879); no other code
         // gives them a value: theirs are new.
         ClaimXMLSE = 669,
         StudentJournal_Patients_Edit = 670,
@@ -839,8 +839,8 @@ namespace OPUS.Main
         // 007's frmDigitalNorrador ties its copy buttons to the cash-register companion's settings (Kassakompis);
         // no seed or upgrade step registers it: new (a number well clear of the last one).
         Kassakompis = 1491,
-        // Entities that 070's upgrade steps register in table PermissionEntity (DM.Updates_7.1, OpusUpdate71, .12.3, .13.3,
-        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last.
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.Updates2173To2255, OpusUpdate71,
+        // OpusUpdate.Updates1792To1842, .Updates1843To1879, .Updates1929To1957, .Updates3023To3101, .Updates2147To2161); no seed row or SQL gives their numbers: the next free ones, well clear of the last.
         Resource = 1501,
         SocialInsuranceCoverage = 1502,
         ProjectLightList = 1503,

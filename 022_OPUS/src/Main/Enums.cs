@@ -30,8 +30,9 @@ namespace OPUS.Main
         AccessSystem,
         PRIVILIX,
         V8Dashboard,
-        // Groups that 070's upgrade steps register in or remove from table PermissionEntityGroup (OpusUpdate.2.3, .3.3,
-        // .4.3, .9.3, .13.3, .39, .40, .41, in that order); no other code gives them a value: theirs are new.
+        // Groups that 070's upgrade steps register in or remove from table PermissionEntityGroup (OpusUpdate.Updates1153To1234,
+        // .Updates1235To1316, .Updates1317To1393, .Updates1637To1686, .Updates1843To1879, .Updates1997To2070, .Updates2071To2146,
+        // .Updates2147To2161, in that order); no other code gives them a value: theirs are new.
         Settings,
         Statistics,
         ePaper,
@@ -40,7 +41,7 @@ namespace OPUS.Main
         PatientInfo,
         PreblockModel,
         EconomyAgreementPrice,
-        // DM.Updates_7.1 registers the PACS permissions' group: new.
+        // OpusUpdate.Updates2173To2255 registers the PACS permissions' group: new.
         PacsPermissions
     }
 
@@ -125,7 +126,7 @@ namespace OPUS.Main
         Dental = 0x10000,
         VT = 0x20000,
         Physio = 0x40000,
-        // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5); no other
+        // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.Setting, OpusConvert.Converts6068To6080); no other
         // code gives them a value: theirs are new bits outside General (its fifteen bits are all named).
         FM = 0x80000,
         HygienistKP = 0x100000,
@@ -148,7 +149,7 @@ namespace OPUS.Main
         // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no other code gives a
         // value: a new bit, no country maps to it.
         Build2070 = 0x10000000,
-        // 070's OpusConvert.2 names the editions it converts by these short names: the internal build and the countries.
+        // 070's OpusConvert.Converts6031To6044 names the editions it converts by these short names: the internal build and the countries.
         Int = Internal,
         Fi = Finland,
         Nor = Norway,
@@ -263,7 +264,7 @@ namespace OPUS.Main
     public enum MajorApplicationType
     {
         None = 0,
-        // 070's OpusConvert.4 starts with the type not yet read from the licence under this name.
+        // 070's OpusConvert.Converts6046To6065 starts with the type not yet read from the licence under this name.
         Unset = None,
         Private = 1,
         PublicSector = 2,
@@ -271,7 +272,7 @@ namespace OPUS.Main
         Dental = 4,
         Call_Center = 5,
         NorwayPublicSector = 6,
-        // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); no other code
+        // Types that 070 compares the licence's application type with (OpusUpdate.Updates1525To1579, OpusConvert.Converts6046To6065); no other code
         // gives them a value: theirs are new.
         UAD = 7,
         Familiy = 8,
@@ -546,11 +547,11 @@ namespace OPUS.Main
         UPBusiness_Yes = 8,
         UserGroup_Own_District_All = 9,
         // Types that 070's upgrade steps write into table PermissionType / PermissionEntity.PermissionType_ID
-        // (OpusUpdate.4.3, .6.3, .43, in that order); the seed (rows 1-9) gives them no value: theirs are new.
+        // (OpusUpdate.Updates1317To1393, .Updates1471To1524, .Updates2173To2283.Competing, in that order); the seed (rows 1-9) gives them no value: theirs are new.
         eReadOnly = 10,
         WitnessOnly = 11,
         AdministrativePermission = 12,
-        // DM.Updates_7.1 writes the economy type: the next free value.
+        // OpusUpdate.Updates2173To2255 writes the economy type: the next free value.
         Economy = 13
     }
 

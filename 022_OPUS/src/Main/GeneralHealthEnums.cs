@@ -63,7 +63,7 @@ namespace OPUS.Main
         StomachAndIntestinalDisease = 58,
         AutoimmuneDisease = 59,
         NeurologicalDisease = 60,
-        // Fields that 070's upgrade steps register in table HealthField (OpusUpdate.2.3, .3.3, .45, in that order);
+        // Fields that 070's upgrade steps register in table HealthField (OpusUpdate.Updates1153To1234, .Updates1235To1316, .Updates2426To2501, in that order);
         // no other code gives them a value: theirs are new.
         LacksAntibiotics = 61,
         MatricesAndWoodwedges = 62,

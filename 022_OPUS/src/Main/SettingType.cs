@@ -28,7 +28,7 @@ namespace OPUS.Main
         OwnerSetting = Business,
         // 055's recall settings window saves that same owner's setting under this name.
         Valueless = OwnerSetting,
-        // 070's OpusConvert.4 saves setting 157 ("Last DentalRecord ID exported to external eco") of each company under
+        // 070's OpusConvert.Converts6046To6065 saves setting 157 ("Last DentalRecord ID exported to external eco") of each company under
         // this name; 070 seeds that setting with setting type 13, the business.
         Text = Business,
         Enterprise = 14,
@@ -40,7 +40,7 @@ namespace OPUS.Main
         Room = 22,
         Office = 23,
         UserComputer = 25,
-        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name; no other code gives them a value (no seed row
+        // Setting numbers that 070's upgrade steps (OpusUpdate.Updates1997To2070) register in table Setting under this enum's name; no other code gives them a value (no seed row
         // names them): theirs are new, after the highest Setting ID the seed and 070's SettingNumbers take (544).
         SpinningPic = 545,
         TimeLogType = 546,

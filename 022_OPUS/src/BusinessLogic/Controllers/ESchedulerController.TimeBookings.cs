@@ -1,4 +1,4 @@
-// For 006 frmMessageCentral.3's UpdateTimeRequest/UpdateTimeBooking and the message centre's time request and time
+// For 006 frmMessageCentral.MessageActions' UpdateTimeRequest/UpdateTimeBooking and the message centre's time request and time
 // booking lists: the received time requests and time bookings are MessageCentral rows of the types TIMEREQUEST and
 // TIMEBOOKING; their status is stored by name in MessageCentral.TimeRequestStatus and TimeBookingStatus (070's
 // updates 1845 and 1879 add the columns), as DialogController stores DialogueStatus. A booking accepted or declined

@@ -19,7 +19,7 @@ namespace OPUS.BusinessLogic.Enums
         // 007's Journal: the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6).
         MessagesView = 7,
         SentInMessagesView = 8,
-        // 006's message centre (frmMessageCentral.3): viewing a dialogue read-only, a saved one, a reply to a received one
+        // 006's message centre (frmMessageCentral.MessageActions): viewing a dialogue read-only, a saved one, a reply to a received one
         Readonly = Edit,
         Saved = SavedDialogue,
         Response = Reply

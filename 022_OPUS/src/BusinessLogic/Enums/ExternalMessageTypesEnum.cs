@@ -61,7 +61,7 @@ namespace OPUS.BusinessLogic.Enums
         CooperationReport = 49,
         GalbemexNotification = 50,
         GalbemexInvoice = 51,
-        // 006's message centre (frmMessageCentral.3, another version's names): a requested referral and its response, a
+        // 006's message centre (frmMessageCentral.MessageActions, another version's names): a requested referral and its response, a
         // dialogue sent and received, the time request applied, therapy time, treatment cancelled and booking messages;
         // no SQL gives them a value: the next free ones. Its DialogueUpdate/DialogueNote/TimeBooking/TimeRequest are
         // DIALOGUE_UPDATE/DIALOGUE_NOTE/TIMEBOOKING/TIMEREQUEST (the type is stored by name, so no second name is given)

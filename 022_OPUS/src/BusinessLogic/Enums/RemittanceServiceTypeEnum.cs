@@ -7,7 +7,7 @@ namespace OPUS.BusinessLogic.Enums
         DELETE = 2,
         // 007's Journal: the referral read from the database; the next free value.
         FromDB = 3,
-        // 006's message centre (frmMessageCentral.3's CancelRemittance): the treatment of a referral cancelled in the journal;
+        // 006's message centre (frmMessageCentral.MessageActions's CancelRemittance): the treatment of a referral cancelled in the journal;
         // the next free value
         Treat = 4,
         // 006's remittance window: the kinds of request it sends (codes A, M, N of its request-type list; a cancellation is

@@ -4,7 +4,7 @@ namespace OPUS.BusinessLogic.Enums
     public enum TimeBookingStatusEnum
     {
         Unread = 1,
-        // 006's message centre (frmMessageCentral.3's UpdateTimeBooking): a booking accepted or declined; the next free values
+        // 006's message centre (frmMessageCentral.MessageActions's UpdateTimeBooking): a booking accepted or declined; the next free values
         Accepted = 2,
         Decline = 3
     }

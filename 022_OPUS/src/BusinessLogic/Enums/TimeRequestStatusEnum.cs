@@ -4,7 +4,7 @@ namespace OPUS.BusinessLogic.Enums
     public enum TimeRequestStatusEnum
     {
         Unread = 1,
-        // 006's message centre (the time request menu of frmMessageCentral.2): a request that got its booking; the next free value
+        // 006's message centre (the time request menu of frmMessageCentral.ContextMenus): a request that got its booking; the next free value
         Booked = 2
     }
 }

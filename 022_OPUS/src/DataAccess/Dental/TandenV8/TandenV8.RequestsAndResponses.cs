@@ -1551,7 +1551,7 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
 
     // The responsible-treatment and dentist-role members that TandenSubmitAndSaveClaimRequest_V8 sets and
     // 018's UISeTVR2008.SetV8Parameters/009's DentalWebService pass; the enums carry the member
-    // names of the built copy (DentalClaimUI.5.Tanden: the stored TreatmentPerformed 1-3 and ProviderRole 1-4 in order).
+    // names of the built copy (UISeTVR2008.TandenV7V8: the stored TreatmentPerformed 1-3 and ProviderRole 1-4 in order).
     public partial class SubmitClaimRequest6Type {
         private TreatmentPerformedType treatmentperformedField;
         
