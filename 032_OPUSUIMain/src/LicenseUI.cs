@@ -8,7 +8,6 @@ using OPUS.Global;
 using OPUS.UI.General;
 
 
-// stands nowhere: using Rallavik.EPrescription.Finnish.ValueLists; (nothing here uses it)
 
 using OPUS.Main;
 using System.Diagnostics;
@@ -17,7 +16,6 @@ using OPUS.General;
 
 using System.IO;
 
-// stands nowhere: using OPUS.Business; (nothing here uses it)
 
 namespace OPUS.UI.Main
 {

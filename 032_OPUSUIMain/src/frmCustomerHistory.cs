@@ -3,12 +3,10 @@ using System.ComponentModel;
 using System.Data;
 using System.Linq;
 using System.Windows.Forms;
-// stands nowhere: using DataAccessLayer;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.Components;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.Main.Person;
 
 namespace OPUS.UI.Main {
     public partial class frmCustomerHistory : frmBase {

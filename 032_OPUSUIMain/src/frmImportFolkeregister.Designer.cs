@@ -12,7 +12,6 @@ using System.Windows.Forms;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
-// stands nowhere (nothing here is used from it): using OPUS.Util;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Main.Properties;

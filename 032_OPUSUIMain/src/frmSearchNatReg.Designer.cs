@@ -1,6 +1,5 @@
 using System.Windows.Forms;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.DataAccess.Enums; (its setting names are in SearchNatRegSettings.Written.cs)
 
 namespace OPUS.UI.Main
 {

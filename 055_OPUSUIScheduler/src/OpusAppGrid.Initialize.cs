@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 using log4net;
-// stands nowhere: using OpusGlobal;
 using OPUS.Global;
 using OPUS.BusinessLogic;
 using OPUS.UI.General;

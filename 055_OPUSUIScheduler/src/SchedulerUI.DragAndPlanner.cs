@@ -8,7 +8,6 @@ using OPUS.Main;
 using OPUS.UI.General;
 using OPUS.Global;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler;
 using OPUS.Data.Main;
 using Infragistics.Win;
 

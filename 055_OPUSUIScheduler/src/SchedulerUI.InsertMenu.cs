@@ -16,15 +16,8 @@ using System.Collections.Generic;
 using Infragistics.UltraChart.Data.Series;
 using OPUS.UI.Main;
 
-// stands nowhere: using OPUS.Shared.Utils;
 using Infragistics.Win;
 using OPUS.Original;
-// stands nowhere: using OPUS.Original.Business.OrganizationClasses;
-// stands nowhere: using OPUS.Original.Business.Carmel;
-// stands nowhere: using OPUS.Original.Business.WorkClasses;
-// stands nowhere: using OPUS.Original.Business.SupervisorClasses;
-// stands nowhere: using ReportTest;
-// stands nowhere: using ReportTdmSchedulerTest;
 
 namespace OPUS.UI.Scheduler
 {

@@ -12,7 +12,6 @@ using OPUS.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Main.Communication;
-// stands nowhere: using OPUS.UI.Main.Journal;
 using OPUS.UI.Scheduler.Properties;
 // bookingMI_Click names the booking's patient and the communication form it opens under these names.
 using OpusPatient = OPUS.Data.Main.Patient;

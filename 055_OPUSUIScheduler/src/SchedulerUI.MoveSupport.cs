@@ -5,59 +5,25 @@ using System.Drawing;
 using System.Data;
 using Opus = OPUS.Global;
 using OPUS.BusinessLogic;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler;
 using OPUS.Global;
 using System.Collections;
 using System.Windows.Forms;
-// stands nowhere: using GapOptionInterval = OPUS.BusinessLogic.WorkingHour.GapOptionInterval;
-// stands nowhere: using OpusWorkingHour = OPUS.BusinessLogic.WorkingHour;
 
 namespace OPUS.UI.Scheduler
 {
     using Infragistics.Win.UltraWinGrid;
     using OPUS.DataAccess.Main;
-    // stands nowhere: using OPUS.Main.Print;
-    // stands nowhere: using OPUS.Shared.UI;
     using OPUS.Main; // 022's SMS_State/SMS_Type/SMS_Status, which SalesOfferSms names
     using OPUS.UI.General;
     using OPUS.UI.Main;
-    // stands nowhere: using OPUS.Utilities;
-    // stands nowhere: using OPUS.Utilities.Sort;
-    // stands nowhere: using ActiveReportsSleeper = OPUS.Utilities.ActiveReportsSleeper;
     using BookingDataSelection = OPUS.Data.Scheduler.BookingDataSelection;
-    // stands nowhere: using BusinessLogic.Common.UI;
     using DataAccess.Main;
-    // stands nowhere: using Feature = OPUS.Global.Feature;
-    // stands nowhere: using FolderNames = OPUS.Global.FolderNames;
-    // stands nowhere: using FromOperation = OPUS.Lib.FromOperation;
     using IntPtr = System.IntPtr;
-    // stands nowhere: using OpusBilling = OPUS.UI.Billing.OpusBilling;
     using OpusBusiness = OPUS.Data.Main.Business;
-    // stands nowhere: using OpusDictionary = OPUS.UI.Main.OpusDictionary;
-    // stands nowhere: using OpusHBF = OPUS.UI.Main.OpusHBF;
-    // stands nowhere: using OpusHelpDesk = OPUS.UI.HelpDesk.OpusHelpDesk;
-    // stands nowhere: using OpusMain = OPUS.UI.Main.OpusMain;
-    // stands nowhere: using OpusMessageBox = OPUS.UI.Main.OpusMessageBox;
-    // stands nowhere: using Patient = OPUS.BusinessLogic.Patient;
-    // stands nowhere: using PeriodicModes = OPUS.Utilities.PeriodicModes;
-    // stands nowhere: using ReminderTicket = OPUS.Data.Main.ReminderTicket;
-    // stands nowhere: using ReminderTicketDataSelection = OPUS.Data.Main.ReminderTicketDataSelection;
-    // stands nowhere: using ReportNames = OPUS.Global.ReportNames;
-    // stands nowhere: using ReportPrint = OPUS.Main.Print.ReportPrint;
-    // stands nowhere: using ScheduleWorkingHourDataSelection = OPUS.Data.Scheduler.ScheduleWorkingHourDataSelection;
-    // stands nowhere: using UIMain = OPUS.UI.Main.UIMain;
-    // stands nowhere: using OPUS.Utilities.Debug;
-    // stands nowhere: using OPUS.UI.General.PrintS;
-    // stands nowhere: using OPUS.UI.Scheduler.AppGrid;
-    // stands nowhere: using OPUS.UI.Scheduler.AppGrid.Handlers;
     using Infragistics.Win;
     using Infragistics.Win.UltraWinEditors;
     using Color = System.Drawing.Color;
     using Cursors = System.Windows.Forms.Cursors;
-    // stands nowhere: using OPUS.UI.Scheduler.Data;
-    // stands nowhere: using ActionParams = OPUS.Main.ActionParams;
-    // stands nowhere: using CreateBookingCallListProgram = OPUS.Main.CreateBookingCallListProgram;
-    // stands nowhere: using OPUS.UI.Scheduler.Sms;
 
     public partial class SchedulerUI : BaseUI
     {

@@ -12,7 +12,6 @@ using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
-// stands nowhere: using OPUS.UI.Main.CollectionClasses;
 using OPUS.UI.Scheduler.Properties;
 
 using Infragistics.Win;

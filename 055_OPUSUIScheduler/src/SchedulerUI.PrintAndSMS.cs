@@ -9,7 +9,6 @@ using Infragistics.Win.UltraWinChart;
 using Infragistics.Win.UltraWinGrid;
 using log4net;
 using OPUS.Data.Main;
-// stands nowhere: using OPUS.Data.Main.Printer;
 using OPUS.Data.Scheduler;
 using OPUS.General;
 using OPUS.Global;

@@ -4,10 +4,8 @@ using OPUS.Global;
 using OPUS.Data.Main;
 using OPUS.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.HelpClasses;
 using OPUS.BusinessLogic;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.General.DataSources;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinToolbars;
@@ -16,15 +14,12 @@ using System.Data;
 using System.Collections.Generic;
 using OPUS.Data;
 using OPUS.UI.Main.Communication;
-// stands nowhere: using OPUS.Data.Reporting;
-// stands nowhere: using OPUS.Reporting;
 using OPUS.UI.Main;
 using OPUS.UI.Main.Properties;
 
 
 namespace OPUS.UI.Scheduler
 {
-    // stands nowhere: using OPUS.ExtensionMethods;
 
     public partial class SchedulerUI:BaseUI
     {

@@ -6,28 +6,14 @@ using System.Linq;
 using System.Security.Cryptography;
 using System.Windows.Forms;
 using OPUS.BusinessLogic;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler;
 using OPUS.Data.Main;
-// stands nowhere: using OPUS.Data.Main.Print;
 using OPUS.Data.Scheduler;
 using OPUS.DataAccess.Main;
 using OPUS.Global;
-// stands nowhere: using OPUS.Main.Print;
-// stands nowhere: using OPUS.Main.Print.ReportV2;
-// stands nowhere: using OPUS.Shared.UI;
-// stands nowhere: using OPUS.UI.Billing;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.General.PrintS;
 using OPUS.UI.Main;
-// stands nowhere: using OPUS.Utilities;
-// stands nowhere: using OPUS.Utilities.Debug;
 using Infragistics.Win;
-// stands nowhere: using OPUS.UI.Scheduler.Data;
-// stands nowhere: using Feature = OPUS.Global.Feature;
 using Infragistics.Win.UltraWinEditors;
-// stands nowhere: using OPUS.UI.HelpDesk;
-// stands nowhere: using OPUS.Feature.Sms;
-// stands nowhere: using OPUS.UI.Scheduler.Sms;
 
 namespace OPUS.UI.Scheduler
 {
@@ -36,8 +22,6 @@ namespace OPUS.UI.Scheduler
     using DataSet = System.Data.DataSet;
     using DataTable = System.Data.DataTable;
     using DataRow = System.Data.DataRow;
-    // stands nowhere: using FolderNames = OPUS.Global.FolderNames;
-    // stands nowhere: using FromOperation = OPUS.Lib.FromOperation;
     using String = System.String;
 
     internal static class UIBookingService

@@ -19,12 +19,6 @@ using OPUS.Data.Scheduler;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.Original.Controls;
-// stands nowhere: using OPUS.Original.UserControls;
-// stands nowhere: using OPUS.ProdLogger.BusinessLogic;
-// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler;
-// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop;
-// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop.TimeStructures;
-// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.Arguments;
 
 
 

@@ -10,16 +10,12 @@ using OPUS.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OpusMessage;
 using Booking = OPUS.UI.Scheduler.Booking;
 using Color = System.Drawing.Color;
 using Font = System.Drawing.Font;
 using Resources = OPUS.UI.Scheduler.Resources;
 using Period = OPUS.UI.Scheduler.Period;
 using Infragistics.Win.UltraWinGrid;
-// stands nowhere: using OPUS.Main.MultiLang;
-// stands nowhere: using OPUS.UI.General.DataCacheService;
-// stands nowhere: using OPUS.BusinessLogic.PriceLists.Services;
 using log4net;
 
 namespace OPUS.UI.Scheduler

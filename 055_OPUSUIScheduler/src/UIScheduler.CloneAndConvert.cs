@@ -14,13 +14,8 @@ using OPUS.UI.Scheduler.Properties;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
 using OPUS.Global;
-// stands nowhere: using OPUS.Lists;
-// stands nowhere: using OPUS.Language;
-// stands nowhere: using OPUS.Logger;
-// stands nowhere: using OPUS.Security;
 using OPUS.Main;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.Security.AuthorizationLogic;
 
 namespace OPUS.UI.Scheduler
 {

@@ -6,7 +6,6 @@ using OPUS.BusinessLogic.Helpers;
 using OPUS.UI.General;
 using OPUS.Data.Dental;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.Data.WebService;
 using OPUS.Main;
 using OPUS.General;
 using OPUS.Data.Main;

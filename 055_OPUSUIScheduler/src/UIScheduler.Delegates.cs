@@ -1,6 +1,5 @@
 using OPUS.BusinessLogic;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.Main.Forms.NoteTracker;
 using System;
 using System.Windows.Forms;
 

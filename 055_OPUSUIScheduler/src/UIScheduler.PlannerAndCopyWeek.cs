@@ -8,8 +8,6 @@ using System.Windows.Forms;
 
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.DA;
-// stands nowhere: using OPUS.BusinessLogic.SD;
-// stands nowhere: using OPUS.BusinessLogic.UT;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
 using OPUS.General;

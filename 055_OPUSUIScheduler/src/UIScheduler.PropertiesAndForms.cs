@@ -7,15 +7,10 @@ using System.Linq;
 using System.Windows.Forms;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.Exceptions;
-// stands nowhere: using OPUS.Extensions;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
-// stands nowhere: using OPUS.OPUSWebService.Customer;
-// stands nowhere: using OPUS.SchedulerWebServiceV7;
 using OPUS.UI;
-// stands nowhere: using OPUS.UI.Forms;
 using OPUS.UI.General;
 using AuditTable = OPUS.Main.AuditTable;
 using frmPlanner = OPUS.UI.Main.frmPlanner; // the planner dialog, in the namespace SchedulerUI names it under

@@ -15,27 +15,13 @@ using Infragistics.Win.UltraWinEditors;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.BusinessLogic.Migrated.OPUS.Data.Scheduler;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
-// stands nowhere: using OPUS.Main.Reports;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.Data.Mail;
 using System.Threading.Tasks;
 using System.Threading;
 using System.IO.Compression;
-// stands nowhere: using OPUS.Data.MasterFile;
-// stands nowhere: using OPUS.Processing;
-// stands nowhere: using OPUS.Processing.DynamicSchedulerOverview.Excel;
-// stands nowhere: using OPUS.WebService.Scheduler;
-// stands nowhere: using OPUS.WebService.Reception;
-// stands nowhere: using OPUS.WebService.Patient;
-// stands nowhere: using OPUS.Other.SendWealVouchers;
-// stands nowhere: using OPUS.Other;
-// stands nowhere: using OPUS.Data.MasterFile.Wrappers;
-// stands nowhere: using OPUS.Processing.Strategies;
-// stands nowhere: using OPUS.Data.MasterFile.Interfaces;
 
 namespace OPUS.UI.Scheduler
 {

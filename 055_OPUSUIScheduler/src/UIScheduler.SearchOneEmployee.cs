@@ -5,24 +5,11 @@ using System.Drawing;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using log4net;
-// stands nowhere: using OPUS.BusinessLogic.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
-// stands nowhere: using OPUS.UI.Main.Helpers;
-// stands nowhere: using OPUS.UI.Scheduler._Helpers;
-// stands nowhere: using OPUS.UI.Scheduler.Forms;
-// stands nowhere: using OPUS.Data.CommonGeneral;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.BusinessLogic.General;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler.Forms;
-// stands nowhere: using OPUS.BusinessLogic.Scheduler.Forms.Procedures;
-// stands nowhere: using OPUS.Core;
-// stands nowhere: using OPUS.Core.Constants;
-// stands nowhere: using OPUS.Core.Structs;
 using OPUS.Main;
-// stands nowhere: using Resource = OPUS.Data.Main.Resource;
 
 namespace OPUS.UI.Scheduler
 {

@@ -16,17 +16,13 @@ using Infragistics.Win.UltraWinGrid.ExcelExport;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.EventArg.OpenView;
-// stands nowhere: using OPUS.BusinessLogic.LocalWebService;
-// stands nowhere: using OPUS.BusinessLogic.SO;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-// stands nowhere: using OPUS.Logging;
 using OPUS.Main;
 using OPUS.Original;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;
-// stands nowhere: using OPUS.WebReference2;
 using RowStyle = OPUS.Main.RowStyle; // the print row style that .2 names (System.Windows.Forms has one too)
 
 namespace OPUS.UI.Scheduler

@@ -14,11 +14,9 @@ using OPUS;
 using OPUS.General;
 
 using OPUS.Main;
-// stands nowhere: using ctl = OPUS.General.Controls;
 
 using OPUS.UI.General;
 
-// stands nowhere: using OpusGlobal;
 
 using eBookingStatus = OPUS.Main.eBookingStatus;
 

@@ -5,7 +5,6 @@ namespace OPUS.UI.Scheduler {
     using OPUS.Data.Scheduler;
     using OPUS.General;
     using OPUS.Global;
-    // stands nowhere: using OPUS.LangOpus;
     using OPUS.BusinessLogic.Enums; // ActorSelection
     using OPUS.Main;
     using OPUS.UI.General;

@@ -6,7 +6,6 @@ using System.Threading;
 using System.Windows.Forms;
 
 using OPUS.UI.General;
-// stands nowhere: using Rallavik.BusinessLogic.Patients;
 
 namespace OPUS.UI.Scheduler
 {

@@ -6,20 +6,14 @@ using System.Linq;
 using System.Windows.Forms;
 using System.Drawing;
 using OPUS.Global;
-// stands nowhere: using OPUS.DLL.WebServices;
 using OPUS.UI.General;
 using OPUS.Main;
 using OPUS.Data.Main;
-// stands nowhere: using OPUS.BusinessLogic.Calculators;
-// stands nowhere: using OPUS.BusinessLogic.Calculators.WorkingHours;
-// stands nowhere: using OPUS.BusinessLogic.Caching.Settings;
 using DataDynamics.ActiveReports;
 using Label = System.Windows.Forms.Label; // the warning strip's labels are the form's, not the report engine's
 using OPUS.BusinessLogic.Controllers;
 using OPUS.UI.Scheduler.Reports;
 using OPUS.General;
-// stands nowhere: using OPUS.SMSCentral.SMSLog;
-// stands nowhere: using OPUS.UI.Scheduler.SS;
 
 namespace OPUS.UI.Scheduler
 {

@@ -2,8 +2,6 @@ using OPUS;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
-// stands nowhere: using OPUS.UI.Appointment_Book;
-// stands nowhere: using OPUS.UI.Detail.Patient;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;

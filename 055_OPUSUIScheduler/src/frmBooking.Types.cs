@@ -3,8 +3,6 @@ using System;
 using System.Windows.Forms;
 using log4net;
 using OPUS.BusinessLogic;
-// stands nowhere: using OPUS.BusinessLogic.Subsystems;
-// stands nowhere: using OPUS.Core;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;

@@ -7,7 +7,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Data;
 using OPUS.Global;
-// stands nowhere: using OPUS.Log;
 using OPUS.Main;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic;

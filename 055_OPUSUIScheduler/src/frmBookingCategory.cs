@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
-// stands nowhere: using OPUS.BusinessLogic.Subsystems;
 using OPUS.UI.General;
 using OPUS.UI.Scheduler.Properties;
 

@@ -5,19 +5,14 @@ namespace OPUS.UI.Scheduler
 
     using OPUS.Global;
     using OPUS.BusinessLogic;
-    // stands nowhere: using OPUS.BusinessRule;
     using OPUS.Data.Main;
-    // stands nowhere: using OPUS.ConfigReader;
     using OPUS.UI.Main;
     using OPUS.UI.General;
     using OPUS.Main;
-    // stands nowhere: using OPUS.Synchronizer;
-    // stands nowhere: using OPUS.ELDERIXServices;
     using OPUS.BusinessLogic.Controllers;
 
     using Infragistics.Win.UltraWinGrid;
 
-    // stands nowhere: using OPUS.Archive;
     using log4net;
 
     /// <summary>

@@ -6,26 +6,15 @@ using System.Drawing;
 using OPUS.UI;
 using OPUS.UI.General;
 
-// stands nowhere: using OPUSColours;
 
-// stands nowhere: using TimeSlots;
 
 using OPUS.BusinessLogic;
 
-// stands nowhere: using OPUS.Core;
 
-// stands nowhere: using OPUSBinding;
 
-// stands nowhere: using OpusKlient;
 
-// stands nowhere: using OPUSLogging;
-// stands nowhere: using OPUSGlobal;
-// stands nowhere: using OPUSLogin;
 
-// stands nowhere: using OPUS.UI.Booking;
 
-// stands nowhere: using OPUSAccess;
-// stands nowhere: using OPUS.UI.Planner;
 using OPUS.UI.Main;
 using System.Collections.Generic;
 using System.Linq;

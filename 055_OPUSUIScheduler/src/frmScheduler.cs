@@ -7,7 +7,6 @@ using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.General;
-// stands nowhere: using OPUS.UI.General.SmsDialog;
 using OPUS.UI.Scheduler.Properties;
 using DA = OPUS.BusinessLogic.DA;
 using System;

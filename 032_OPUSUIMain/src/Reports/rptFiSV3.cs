@@ -2,7 +2,6 @@ using System;
 using DataDynamics.ActiveReports;
 using DataDynamics.ActiveReports.Document;
 using OPUS.Data.Main;
-// stands nowhere: using OPUS.UI.Main.Forms; (nothing here uses it)
 using OPUS.General;
 using System.Data;
 namespace OPUS.UI.Main.Reports
