@@ -1,4 +1,4 @@
-// Written from BusinessUI's reads: the table and column names that it reads as static names of the tables (another
+// The table and column names that BusinessUI reads as static names of the tables (another
 // version's schema classes: Business.InvoiceFee, PayTerminalLink._name ...). Each value is the name the table or column
 // has in this version's SQL (022's BusinessFetcher, PayTerminalFetcher, 070's tables); only the names BusinessUI reads.
 namespace OPUS.UI.Main

@@ -1,5 +1,4 @@
-// Written from its callers (BusinessUI: fillCboCATType's list and the OpenCfgCATForm delegate): the card terminal
-// type of the clinic, stored in column Business.CATType with the values the combo lists.
+// Used by BusinessUI (fillCboCATType's list and the OpenCfgCATForm delegate): the card terminal type of the clinic, stored in column Business.CATType with the values the combo lists.
 namespace OPUS.UI.Main
 {
     public enum CATType

@@ -1,5 +1,4 @@
-// Written from its callers: the common base of the customer cards (PatientUIBase, CustomerUI) stands nowhere in
-// the first commit. It is a main-actor screen (MainActorUI: the search, the SSN check, OKToSave) whose form is a
+// The common base of the customer cards (PatientUIBase, CustomerUI). It is a main-actor screen (MainActorUI: the search, the SSN check, OKToSave) whose form is a
 // frmCustomerBase (CustomerUI reads frmCustomerBase.txtFirmBaseNo); everything else its callers override stands in
 // MainActorBaseUI.
 namespace OPUS.UI.General

@@ -1,5 +1,5 @@
-// The e-archive sync's timer, error item and work result: they stood nowhere and are written from their callers
-// (EArchiveFunctions, 056 frmOPUS's patient open/change syncs and 018's health-scheme sync).
+// The e-archive sync's timer, error item and work result, used by EArchiveFunctions, 056 frmOPUS's patient open/change
+// syncs and 018's health-scheme sync.
 using System.Timers;
 using OPUS.BusinessLogic.Enums.Finland;
 using Rallavik.EPrescription.Finnish;

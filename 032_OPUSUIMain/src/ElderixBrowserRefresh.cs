@@ -1,5 +1,5 @@
-// Written from its caller (056 frmOPUS.ElderixBrowserRefresh, after the card, cash and invoicing functions that the Elderix
-// web client starts): ElderixBrowserRefresh stood nowhere. The command hands the title of the browser page it came from
+// Used by 056's frmOPUS.ElderixBrowserRefresh, after the card, cash and invoicing functions that the Elderix web client
+// starts. The command hands the title of the browser page it came from
 // (ElderixBridge.ValidateCommand's title); once the payment window is done, that page is brought to the front and
 // reloaded (F5), as 067's PrintUI brings a program's window forward and sends it keys.
 using System.Diagnostics;

@@ -1,4 +1,4 @@
-// Written from its caller PatientUIBase.OKToSave (txtEmail.Text.IsValidEmail()): the extension form of 022's Functions.IsValidEmail.
+// The extension form of 022's Functions.IsValidEmail, as PatientUIBase.OKToSave calls it (txtEmail.Text.IsValidEmail()).
 using OPUS.General;
 
 namespace OPUS.UI.Main

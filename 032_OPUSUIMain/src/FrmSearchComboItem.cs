@@ -1,5 +1,5 @@
-// Written from its caller (frmSearch.SetPermissionCboSearchCustomer): the kinds of search that the items of the
-// customer combo (CboItemOpus.ID) stand for. The first commit gives no values (what fills the combo stands nowhere): new.
+// The kinds of search that the items of frmSearch's customer combo (CboItemOpus.ID, SetPermissionCboSearchCustomer)
+// stand for. No other code gives them values (nothing fills the combo): new.
 namespace OPUS.UI.Main
 {
     public enum FrmSearchComboItem

@@ -3,7 +3,7 @@ using System.Security.Cryptography.X509Certificates;
 namespace OPUS.UI.Main
 {
     /// <summary>
-    /// Smart-card (PKI) login: written from its callers (frmLogin's PKILoginManager, KRRHelper, frmOPUS's card check).
+    /// Smart-card (PKI) login, used by frmLogin's PKILoginManager, KRRHelper and frmOPUS's card check.
     /// One manager per process. The login marks the user that must sign in with the card; the card's certificates
     /// are read from the current user's certificate store, where the card middleware puts them while the card is in.
     /// </summary>

@@ -1,5 +1,4 @@
-// Written from frmPatient's own events, which nothing took (each change showed the card's error box): the card's
-// own fields (the Miscellaneous group, the consent box) are filled from the patient's row when the card loads and a
+// frmPatient's own events (without a handler each change showed the card's error box): the card's own fields (the Miscellaneous group, the consent box) are filled from the patient's row when the card loads and a
 // change goes back into the row, as PatientUIBase does for frmPatientBase's boxes. A column the build's Patient view
 // lacks (the Swedish ones outside Sweden) leaves its field empty and takes nothing. The county's settings
 // (CountySettings) check the certificate number against the county's pattern and tell what the county demands.

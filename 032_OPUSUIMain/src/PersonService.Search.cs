@@ -1,5 +1,5 @@
-// Written from its callers (PatientUIBase.UpdatePatientFromPRIVILIX, the card's register update, and PersonalServiceHelper,
-// the check on opening a patient from the SFM notifications): the population-register search of the person service. It asks
+// The population-register search of the person service, used by PatientUIBase.UpdatePatientFromPRIVILIX (the card's
+// register update) and PersonalServiceHelper (the check on opening a patient from the SFM notifications). It asks
 // the register (022's PRIVILIX PersonServiceClient, as PRIVILIXImportUI does, at the URL and user of the person service's
 // external-service settings) for the person of a national identity number (or by name), and gives the row the card reads
 // (table Patient), and the guardians' rows (table Guardian) of the NINs the parental responsibility names.

@@ -1,7 +1,6 @@
-// Written from its callers (frmPatientBase: new PersonService() and HasCompleteConfiguration, which shows the card's
-// register check box): the population-register person service wrapper stands nowhere in the first commit. Only
-// the members the building callers read are here; the search members PatientUIBase and PersonalServiceHelper call
-// come with them.
+// The population-register person service wrapper, used by frmPatientBase (new PersonService() and
+// HasCompleteConfiguration, which shows the card's register check box); the search members PatientUIBase and
+// PersonalServiceHelper call are in PersonService.Search.cs.
 using System.Collections;
 using System.Data;
 using OPUS.BusinessLogic.Controllers;

@@ -1,10 +1,10 @@
-// Written from their caller (frmPivotReport): the two dialogs it opens, which stand nowhere. frmNewPivotReport asks the
+// The two dialogs frmPivotReport opens. frmNewPivotReport asks the
 // name of a new report or of a copy saved under another name (its caption tells which); the report keeps the business
 // and user the caller hands in. frmPivotGridParameters asks the dates of a report whose data is read with its date
 // parameters (PivotReportParameterType.Date): one date for each parameter element of the report's parameter XML
 // (<PivotGridParam ParamType="..."><...><Parametername/><ParameterValue/></...></PivotGridParam>, as 022's
 // PivotReportDataFetcher reads it; its Caption attribute names it), and the name when the report is new. OK hands the
-// values back and closes with DialogResult.OK. The plainest layout: a label and a box per value, OK, Cancel.
+// values back and closes with DialogResult.OK. Layout: a label and a box per value, OK, Cancel.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -90,7 +90,7 @@ namespace OPUS.UI.Main
         }
     }
 
-    /// <summary>The two dialogs' plainest layout: the controls one under the other, then OK and Cancel.</summary>
+    /// <summary>The two dialogs' layout: the controls one under the other, then OK and Cancel.</summary>
     internal static class PivotDialogLayout
     {
         public static Label Label(string text)

@@ -1,4 +1,4 @@
-// Written from its callers (PriceListUI, frmPrices): the names under which the price screens read the price list
+// The names under which the price screens (PriceListUI, frmPrices) read the price list
 // toolbox settings, rights and treatment-code types. The settings are those 070's OpusDBPredef seeds in group 4200
 // (code 1 "Show PriceGroup column", code 2 "Show VAT column", read through 009's OpusSetting); the rights are 022's
 // price-list entity and its rights; the treatment-code types are the TreatmentCode.Type values that PriceListData

@@ -1,6 +1,6 @@
 namespace OPUS.UI.Main
 {
-    // Written from its callers (OpusSSN.FormatCulture, frmMainActorBase/frmSearchNatReg designers): the personal-number
+    // Used by OpusSSN.FormatCulture and the frmMainActorBase/frmSearchNatReg designers: the personal-number
     // format the control shows. GetFromBuild is read as the build's own format; NoFormat shows the number as typed.
     public enum SSNFormatCulture
     {

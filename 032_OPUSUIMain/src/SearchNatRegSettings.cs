@@ -1,5 +1,5 @@
-// The search settings frmSearchNatReg reads under another version's names, written from it and its built twin frmSearch,
-// which reads the same settings as group 2000: code 1 the field that gets focus first, 2 the advanced view,
+// The search settings frmSearchNatReg reads under another version's names; its twin frmSearch reads the same settings
+// as group 2000: code 1 the field that gets focus first, 2 the advanced view,
 // 3 the century mode of the SSN boxes (0 fills in 19, 1 fills in 20, 2 typed in, 3 worked out from the year).
 namespace OPUS.UI.Main
 {

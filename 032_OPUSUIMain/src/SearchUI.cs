@@ -1,6 +1,6 @@
-// Written from its callers (MainActorBaseUI/MainActorUI: new SearchUI(actorType, searchDuplicates, activateMode) and
-// SearchDuplicates; 055's frmWatchList: new SearchUI(actorType, activateMode, changeSearch, searchField, searchTerm,
-// null, null).SearchCustomer()) and from the form it drives (frmSearch, whose events it answers), on the pattern of
+// The patient and customer search, used by MainActorBaseUI/MainActorUI (new SearchUI(actorType, searchDuplicates,
+// activateMode) and SearchDuplicates) and 055's frmWatchList (new SearchUI(actorType, activateMode, changeSearch,
+// searchField, searchTerm, null, null).SearchCustomer()); it drives frmSearch, whose events it answers, on the pattern of
 // its twin over the national register, SearchNatRegUI, in this version's search model: 022's Condition (field, data
 // type, group, operator, table, alias, value) as PatientQueryBuilder and CustomerFetcher read it, and the searches
 // of MainWebService (GetPatientSearchResult for patients, GetCustomerSearchResult for the other actors).

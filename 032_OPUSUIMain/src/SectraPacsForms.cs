@@ -1,10 +1,10 @@
-// Written from their callers (056's Options - all providers > Sectra Pacs: Accession number, Radiographic examination
-// types, Radiographic locations), their resource names and the data layer 022 holds for them; they stand nowhere.
+// 056's Options - all providers > Sectra Pacs: Accession number, Radiographic examination types, Radiographic locations,
+// over the data layer 022 holds for them.
 // frmSecraPacs edits the accession numbers' prefix and start number (settings 14000/1-2, which 022's
 // RadiographicRequestModifier.GetNewAccessionNumber joins with the used counter 14000/3). frmRadiographicExamType and
 // frmRadiographicLocation edit the examination types and locations that frmRadiographicRequest offers
 // (RadiographicRequestFetcher.GetExaminationType/GetLocation), saved through RadiographicRequestModifier; an examination
-// type needs its description and DICOM modality. The plainest layout: the fields or the grid, OK/Save and Cancel.
+// type needs its description and DICOM modality. Layout: the fields or the grid, OK/Save and Cancel.
 using System;
 using System.Data;
 using System.Drawing;

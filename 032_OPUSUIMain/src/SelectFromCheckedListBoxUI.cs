@@ -1,7 +1,6 @@
-// Written from its callers: this part's frmSelectFromCheckedListBox (Initialize on load, ReturnSelected on OK,
-// CheckAllChanged) and the employee card frmEmployee, whose Business and Team buttons (tool tips
-// SelectFromCheckedListBoxUI_resSelectBusinesses/_resSelectTeams) choose the employee's businesses and teams. It
-// stands nowhere in this part; it follows its twin in 055 (OPUS.UI.Scheduler.SelectFromCheckedListBoxUI, the
+// Used by frmSelectFromCheckedListBox (Initialize on load, ReturnSelected on OK, CheckAllChanged) and the employee card
+// frmEmployee, whose Business and Team buttons (tool tips SelectFromCheckedListBoxUI_resSelectBusinesses/_resSelectTeams)
+// choose the employee's businesses and teams. It follows its twin in 055 (OPUS.UI.Scheduler.SelectFromCheckedListBoxUI, the
 // resources of an employee): the list's checked items become the child rows of the employee row under the relation
 // EmployeeBusiness (Business_ID, CompanyName) or EmployeeTeam (Team_ID, TeamName), as 022's EmployeeFetcher relates them.
 using System;

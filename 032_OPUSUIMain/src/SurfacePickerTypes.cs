@@ -1,4 +1,4 @@
-// Written from its callers (PriceListUI, PriceListData): the surface counts a price is valid for, kept as bits of the
+// The surface counts a price is valid for (PriceListUI, PriceListData), kept as bits of the
 // byte column ValidSurfaces and shown as "1, 2, 3, 4+".
 using System;
 

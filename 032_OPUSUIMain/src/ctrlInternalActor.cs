@@ -1,4 +1,4 @@
-// Written from its callers (frmTreatmentList's selection and owner boxes; 055's frmAppointmentStatistics names it as
+// Used by frmTreatmentList's selection and owner boxes (055's frmAppointmentStatistics names it as
 // OPUS.UI.Main.ctrlInternalActor): the choice of an internal actor level, enterprise, business or employee, each a
 // radio button with its combo. The combos are filled from 022's DSControlFiller (DataSource): the enterprises, the
 // businesses of the chosen enterprise (EnterpriseBusiness) and the employees of the chosen business (BusinessEmployee,

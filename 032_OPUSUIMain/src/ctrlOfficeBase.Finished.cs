@@ -1,5 +1,5 @@
-// Written from its callers: ctrlComputer, ctrlOffice and ctrlRoom tell when a save, delete or undo is done
-// (OnSaveFinished(this) ...), and the computer wizard's page listens to SaveFinished.
+// ctrlComputer, ctrlOffice and ctrlRoom tell when a save, delete or undo is done (OnSaveFinished(this) ...), and the
+// computer wizard's page listens to SaveFinished.
 using System;
 
 namespace OPUS.UI.Main

@@ -1,4 +1,4 @@
-// DataSet written from its caller frmKIR (the Swedish population register files it reads, all columns text as read from
+// DataSet of frmKIR (the Swedish population register files it reads, all columns text as read from
 // the tab-separated lines): Patient for the child and adult files, Deceased for the deceased file.
 using System;
 using System.Data;

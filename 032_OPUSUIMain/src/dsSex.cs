@@ -1,5 +1,5 @@
-// Typed DataSet written from its callers (MainActorBaseUI.InitializeDataSetSex, frmMainActorBase's cboSex with
-// ValueMember "ID" and DisplayMember "Name"): the sexes the actor card offers.
+// Typed DataSet of the sexes the actor card offers (MainActorBaseUI.InitializeDataSetSex, frmMainActorBase's cboSex
+// with ValueMember "ID" and DisplayMember "Name").
 using System;
 using System.Data;
 

@@ -1,7 +1,7 @@
-// Written from its callers (056's OpusGlobal_LockPatient and OpusGlobal_UnLockPatient): after the main window has asked
+// Opened by 056's OpusGlobal_LockPatient and OpusGlobal_UnLockPatient: after the main window has asked
 // whether a patient's dental record is to be locked (new frmActivateCustomerLock(actorID)) or unlocked
 // (new frmActivateCustomerLock(patientID, false)), this dialog names the patient and the change and confirms it: OK
-// (DialogResult.OK) lets the caller store the lock, Cancel leaves it. The plainest layout: the patient's line, OK, Cancel.
+// (DialogResult.OK) lets the caller store the lock, Cancel leaves it. Layout: the patient's line, OK, Cancel.
 using System;
 using System.Drawing;
 using System.Windows.Forms;

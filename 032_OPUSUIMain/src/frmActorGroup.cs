@@ -1,5 +1,5 @@
-// Written from its caller (PatientUIBase.ManageCategories, the patient card's group button without the patient
-// categories licence): the choice of the actor's groups. It lists every group of the actor's group set (table
+// The choice of the actor's groups, which PatientUIBase.ManageCategories (the patient card's group button without the
+// patient categories licence) opens. It lists every group of the actor's group set (table
 // ActorGroup of 070's SelectActorGroups: ActorGroupID, GroupName), ticked where the actor is linked (lnkActorGroup).
 // On OK it hands back, in the two lists the caller gave, the groups ticked that were not linked (to add) and the ids of
 // the linked groups that were unticked (to remove).

@@ -1,6 +1,6 @@
-// Written from its caller (056's frmOPUS.OpenAuthorizationAssignment: Tools > Authorization assignment, superuser only, and
-// the Elderix function "AuthorizationAssignment"): the authorization assignment window, shown as a dialog. No file holds
-// what it assigns, so it is the plainest window: its title (the menu item's) and Close.
+// The authorization assignment window, shown as a dialog by 056's frmOPUS.OpenAuthorizationAssignment (Tools >
+// Authorization assignment, superuser only, and the Elderix function "AuthorizationAssignment"). No file holds what it
+// assigns, so it holds only its title (the menu item's) and Close.
 using System.Windows.Forms;
 
 namespace OPUS.UI.Main

@@ -1,4 +1,4 @@
-// Written from its caller (PriceListUI's delete of price lists): a large warning that asks the user to confirm;
+// A large warning that asks the user to confirm (PriceListUI's delete of price lists);
 // ShowBox is true when the user answers Yes.
 using System.Drawing;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// Written from its caller PasswordControler (it stood nowhere): the dialog that changes or removes the password of the
+// PasswordControler's dialog that changes or removes the password of the
 // active employee or business. Its OK button asks the caller's entity and right. The service the caller hands the
 // values on to (MainWebService.UpdatePWToSourceByID(actorId, type, oldPwd, newPwd)) takes the current password first
 // and the new one second, so the dialog gives them back in that order.

@@ -1,4 +1,4 @@
-// Retry, moved out of frmDbEventRetry.cs: cmdRetry_Click calls its partial declaration there.
+// Retry: cmdRetry_Click calls its partial declaration in frmDbEventRetry.cs.
 using System;
 using System.Data;
 using System.Data.SqlClient;

@@ -1,5 +1,5 @@
-// Written from its caller (007's Journal.BypassTodaysCode, s8): the reason a file is deleted permanently without the day's
-// code. The caller reads txtReason after OK (and accepts 20 to 255 characters); plainest layout.
+// The reason a file is deleted permanently without the day's code (007's Journal.BypassTodaysCode). The caller reads
+// txtReason after OK (and accepts 20 to 255 characters).
 using System.Drawing;
 using System.Windows.Forms;
 

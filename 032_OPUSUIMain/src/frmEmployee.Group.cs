@@ -1,5 +1,4 @@
-// Written from its designer statement (frmEmployee.2.2.cs, cmdAddGroup.Click) and its sibling cmdRemoveGroup_Click: the
-// employee card's Add group button. The choice is frmActorGroup's over the employee's groups (MainWebService.GetActorGroups,
+// The employee card's Add group button (frmEmployee.Designer.cs wires cmdAddGroup.Click), beside cmdRemoveGroup_Click. The choice is frmActorGroup's over the employee's groups (MainWebService.GetActorGroups,
 // as the patient card's ManageCategories); the links chosen and unchosen change the card's lnkActorGroup table.
 using System;
 using System.Collections.Generic;

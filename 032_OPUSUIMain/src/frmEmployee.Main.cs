@@ -1,5 +1,5 @@
-// Written from its callers: the employee card's main piece stands nowhere in the first commit. Its pieces (.2.2 the
-// designer, .3/.4 the handlers, .5 the fields) and its caller, 056's OpusGlobal_ActiveEmployeeNotLinkedToBusiness
+// The employee card's main piece. Its pieces (.Designer the designer, .CardFields/.SSNAndProvider the handlers, .Fields
+// the fields) and its caller, 056's OpusGlobal_ActiveEmployeeNotLinkedToBusiness
 // (new frmEmployee(employeeID) { SetBusinessOnly = true }, ShowDialog, GetBusinessIDs), use: the constructor, Load
 // and FormClosing, Save/Undo, SetModified, ClearControls, Position_Changed, SetDataBoundControls, the helper and the
 // two texts Translate sets, getCountryFromAsc, the e-prescription list's timer, the Business/Team buttons, the

@@ -1,4 +1,4 @@
-// Written from its callers (CustomerUI and PatientUIBase, cmdInvoicingRefNo_Click) and its resource names: the dialog that
+// Opened by CustomerUI and PatientUIBase (cmdInvoicingRefNo_Click): the dialog that
 // makes a customer's invoicing reference number (KID or OCR) from a date part (yyMMdd) and the eight-digit customer number.
 // The number is the two parts followed by the modulus 10 check digit; an OCR number carries its length digit before it.
 using System;

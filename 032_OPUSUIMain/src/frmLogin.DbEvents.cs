@@ -1,5 +1,4 @@
-// Moved out of frmLogin.2.2.cs; UpdateDB's call goes to the partial declaration in frmLogin.Main.cs, which
-// DbEventsViewer(bool) below implements.
+// UpdateDB's call goes to the partial declaration in frmLogin.Main.cs, which DbEventsViewer(bool) below implements.
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;

@@ -1,7 +1,7 @@
-// frmLogin's constructor, the controls and fields its designer (RALLAVIK/UI/Main/frmLogin.Designer.cs) and its
-// pieces (frmLogin.4.cs, .2.2.cs, .3.2.cs) use, and the handlers and members they call that stand nowhere: written
-// from the designer, the callers (056 program.cs and frmOPUS: new frmLogin(false, "", "", "", "", "", "", false,
-// false, false); frmOPUS sets emergencyLogin and EmergencyLogin_respEmployee_ID) and the pieces themselves.
+// frmLogin's constructor, the controls and fields its designer (frmLogin.Designer.cs) and its pieces (frmLogin.Login.cs,
+// .Databases.cs, .Translate.cs) use, and the handlers and members they call; its callers are 056's program.cs and frmOPUS
+// (new frmLogin(false, "", "", "", "", "", "", false, false, false); frmOPUS sets emergencyLogin and
+// EmergencyLogin_respEmployee_ID).
 namespace OPUS.UI.Main
 {
     using OPUS.DataAccess;
@@ -677,7 +677,7 @@ namespace OPUS.UI.Main
         }
 
         /// <summary>
-        /// Opens the database events viewer (after a failed upgrade); its body is in frmLogin.2.2.DbEvents.cs.
+        /// Opens the database events viewer (after a failed upgrade); its body is in frmLogin.DbEvents.cs.
         /// </summary>
         partial void DbEventsViewer(bool loginSqlDirect);
 

@@ -1,4 +1,4 @@
-// Written from its caller frmRepairDatabase (login-screen mode): the repairs of the database chosen on the login form
+// frmRepairDatabase (login-screen mode): the repairs of the database chosen on the login form
 // (the login that SetOpusGlobal keeps in step with the server and database boxes), through 070's DBManager.
 namespace OPUS.UI.Main
 {

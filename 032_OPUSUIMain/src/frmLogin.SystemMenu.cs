@@ -1,10 +1,9 @@
-// Written from the pieces of frmLogin (it stood nowhere): the items of the login form's system menu and their
-// dispatch. The designer declares the item ids (SystemMenuID), Translate reads their texts (_resManageUsers,
+// The items of the login form's system menu and their dispatch. The designer declares the item ids (SystemMenuID), Translate reads their texts (_resManageUsers,
 // _resSelectDatabases, _resResetOpusDatabaseUser, _resDbEventsViewer, _resOptions, which nothing else reads),
 // SetOpusGlobal enables 0x102/0x103/0x105/0x106 as a server and database are chosen, and the handlers stand in the
 // pieces (EditUsers, SelectDatabases, ResetOpusDatabaseUser, DbEventsViewer, cmdCreateDB_Click, Expand) and in
-// frmRepairDatabase. Items whose handler stands nowhere (language, about, info channel, roles, office settings,
-// remote help) are not added.
+// frmRepairDatabase. Items that have no handler (language, about, info channel, roles, office settings, remote help)
+// are not added.
 namespace OPUS.UI.Main
 {
     using System;

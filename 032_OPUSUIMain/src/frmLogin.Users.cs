@@ -1,5 +1,4 @@
-// EditUsers, moved unchanged out of frmLogin.2.2.cs while frmUser was out; the login's system menu item Manage users
-// opens it (frmLogin.SystemMenu.Written.cs).
+// EditUsers: the login's system menu item Manage users opens it (frmLogin.SystemMenu.cs).
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;

@@ -1,4 +1,4 @@
-// frmMessageBox, written from its callers (007 frmJrLinje.cmdInfo_Click): a window built with a message type and a list
+// frmMessageBox, opened by 007's frmJrLinje.cmdInfo_Click: a window built with a message type and a list
 // of (kind, code) pairs, e.g. ("Åtgärd", "101"), ("Tillstånd", "3021"); it lists them and hands back in Result "Cancel" or
 // the address of the chosen code's information page. No file or setting gives such an address, so OK hands back "".
 using System;

@@ -1,7 +1,7 @@
-// Written from its caller (frmEmployee.chkFiIndependentPractitioner_Click): before an employee is marked an independent
+// Opened by frmEmployee.chkFiIndependentPractitioner_Click: before an employee is marked an independent
 // practitioner, this dialog is shown without arguments and asks the user to confirm that the employee's bookings and
 // treatments stay connected to the employee (none is disconnected). The caller reads didValidate: true only when the box
-// is checked and OK pressed; otherwise the caller unchecks the practitioner box. The plainest layout: text, box, OK, Cancel.
+// is checked and OK pressed; otherwise the caller unchecks the practitioner box. Layout: text, box, OK, Cancel.
 using System;
 using System.Drawing;
 using System.Windows.Forms;

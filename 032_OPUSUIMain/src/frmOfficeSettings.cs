@@ -1,8 +1,7 @@
-// Written from its callers (032's ctrlWizardOffice, 056's Options - active office > Offices and Office info): the
-// offices of the database (MainWebService.GetOfficeList, table Office), one list and the office card ctrlOffice beside
+// Opened by ctrlWizardOffice and by 056's Options - active office > Offices and Office info: the offices of the database (MainWebService.GetOfficeList, table Office), one list and the office card ctrlOffice beside
 // it, both on the list's binding, so that the card shows the office chosen (its own Save, Delete and Undo write it
 // through SaveOfficeDynamic); New adds an office row for the card to fill. Made with an office ID, it opens on that
-// office (Office info: the active office). The plainest layout: the list, the card, New and Close.
+// office (Office info: the active office). Layout: the list, the card, New and Close.
 using System;
 using System.Data;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// Written from its caller PasswordControler (it stood nowhere): the password prompt shown before a protected action.
+// The password prompt that PasswordControler shows before a protected action.
 // The header and the holder's label and name come from the caller; ShowDialog hands back the password typed.
 using System.Windows.Forms;
 using OPUS.UI.General;

@@ -1,7 +1,7 @@
-// Written from PatientUIBase's calls (the register import and update, the save check, the record display, the adult
-// guardianship view): the card controls they fill and read that frmPatient's designer lacks (citizenship, residence permit,
-// address protection, parental responsibility, adult guardianship, data-export reservation, SMS sales offers), in the plainest
-// layout (one group at the foot of panelOther), and the caption setters of the two guardian slots.
+// The card controls that PatientUIBase fills and reads (the register import and update, the save check, the record
+// display, the adult guardianship view) and frmPatient's designer lacks (citizenship, residence permit, address
+// protection, parental responsibility, adult guardianship, data-export reservation, SMS sales offers), in one group at the
+// foot of panelOther, and the caption setters of the two guardian slots.
 using System.Data;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinEditors;
@@ -34,7 +34,7 @@ namespace OPUS.UI.Main
             get { return txtParentalResponsibility.Tag is int ? (int)txtParentalResponsibility.Tag : 0; }
         }
 
-        private void InitializeWrittenComponent()
+        private void InitializeRegisterControls()
         {
             chkAcceptsSMSSalesOffers = new OpusCheckBox { Name = "chkAcceptsSMSSalesOffers", Text = "AcceptsSMSSalesOffers", AutoSize = true };
             chkReservedFromDataExport = new OpusCheckBox { Name = "chkReservedFromDataExport", Text = "ReservedFromDataExport", AutoSize = true };

@@ -32,7 +32,7 @@ namespace OPUS.UI.Main
         public frmPatientBase()
         {
             InitializeComponent();
-            InitializeWrittenComponent();
+            InitializeRegisterControls();
             Translate();
             SetPermissions();
             _privilixSearchService = new PersonService();

@@ -1,7 +1,7 @@
-// Written from its caller (BusinessUI's terminal button: opened, then the business's available terminals and its link
-// are read again): the pay terminals of the installation, the physical terminals and the logical terminals under the
+// Opened by BusinessUI's terminal button (then the business's available terminals and its link are read again): the pay
+// terminals of the installation, the physical terminals and the logical terminals under the
 // chosen one, as 009's GetPayTerminals gives them (tables PayTerminalPhysical and PayTerminalLogical, relation
-// PhysicalToLogical); Save hands the changed rows to SaveDynamicPayTerminal. Plainest layout: two grids, Save and Close.
+// PhysicalToLogical); Save hands the changed rows to SaveDynamicPayTerminal. Layout: two grids, Save and Close.
 using System;
 using System.Data;
 using System.Windows.Forms;

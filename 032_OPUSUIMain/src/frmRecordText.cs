@@ -1,5 +1,4 @@
-// Written from its callers (RecordTextUI, RecordTextData, GridHandler, TabControlHandler): the predefined record-text
-// screen. It holds the record-text grid (moved between the four tab pages by GridHandler), the hidden drop-downs
+// The predefined record-text screen, used by RecordTextUI, RecordTextData, GridHandler and TabControlHandler. It holds the record-text grid (moved between the four tab pages by GridHandler), the hidden drop-downs
 // that the grid's columns use as value lists, the category/group/price list combos, the macro panel and the buttons
 // RecordTextUI answers. The column captions are the frmRecordTexts_Col_* resources.
 using System;

@@ -1,7 +1,7 @@
-// Written from its caller (032's ctrlWizardOffice, the computer wizard's "..." beside the room): the room card ctrlRoom on
+// Opened by ctrlWizardOffice (the computer wizard's "..." beside the room): the room card ctrlRoom on
 // the wizard's own room list, so that a room saved here (ctrlRoom's Save writes it through MainWebService.UpdateRoom)
-// shows in the wizard's room combo; it opens on a new room of the office chosen in the wizard. The plainest layout: the
-// card and Close.
+// shows in the wizard's room combo; it opens on a new room of the office chosen in the wizard. Layout: the card and
+// Close.
 using System;
 using System.Data;
 using System.Windows.Forms;

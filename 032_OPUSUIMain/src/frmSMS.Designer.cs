@@ -1,5 +1,5 @@
-// The designer part of frmSMS, written from the controls, fields and handlers its three pieces (frmSMS.cs, .2.cs, .3.cs)
-// use: the first commit has no InitializeComponent for it. Plainest layout: the receivers on top, the four message
+// The designer part of frmSMS: the controls, fields and handlers its pieces (frmSMS.cs, .ReminderAndSend.cs,
+// .EditMessages.cs) use. Layout: the receivers on top, the four message
 // panels (reminder 1-3, the message after the appointment) with their check boxes in one table, the buttons below.
 namespace OPUS.UI.Main
 {

@@ -1,9 +1,8 @@
-// Written from its caller (056's Options - active provider > SMS for several appointments), its resource names and its
-// data: whether the active clinic's SMS reminders gather a patient's several appointments of a day into one reminder
+// Options - active provider > SMS for several appointments (056): whether the active clinic's SMS reminders gather a patient's several appointments of a day into one reminder
 // (SMSSettings.MultipleAppointmentReminder, which 032's ConsolidatedSMSVisitor reads when the reminders are made), read
 // and saved through the main web service as the other SMS settings are (GetSMSSettingsByBusinessID, UpdateSMSSettings).
-// The example is ConsolidatedSMSVisitor's preview of such a reminder. The plainest layout: the description, the box, the
-// example, OK and Cancel.
+// The example is ConsolidatedSMSVisitor's preview of such a reminder. Layout: the description, the box, the example, OK
+// and Cancel.
 using System;
 using System.Data;
 using System.Drawing;

@@ -1,10 +1,10 @@
-// Written from its callers (055's day list and 056's archive list, their SMS menus, through OpusGlobal.OpenSMSSendListWindow),
-// its resource names (frmSMSSendList_*) and what 032's SMS does for one patient (056's SendPatientSMS): the chosen rows (a
+// Opened by the SMS menus of 055's day list and 056's archive list (OpusGlobal.OpenSMSSendListWindow); it does for many
+// what SMS does for one patient (056's SendPatientSMS): the chosen rows (a
 // Booking table, its name column renamed DisplayedName, or a Patient table) in the grid with their mobile numbers and whether
 // they want SMS, one text for them all (the type's default text, which Default text puts back) and the hours before the
 // activity to send it (0: the clinic's setting). Send, once confirmed, saves each recipient's SMS for the SMS service (a
 // booking row's times as the activity) and shows its status in the row; a recipient with no valid mobile number is shown
-// with the reason and not sent. The plainest layout: the grid, the text, the hours and the two buttons.
+// with the reason and not sent. Layout: the grid, the text, the hours and the two buttons.
 using System;
 using System.Data;
 using System.Windows.Forms;

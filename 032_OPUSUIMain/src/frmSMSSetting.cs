@@ -1,6 +1,6 @@
-// Written from its callers (BusinessUI's SMS tool button and frmSMS's Setup button, which reloads the booking's messages
-// after it closes) and the texts that stand for it (Resources frmSMSSetting_*): the SMS settings of the active business,
-// the SMSSettings row that SMS.GetSMSSettings reads and SMS.SaveSMSSettings stores. Plainest layout: SMS in use (UseSMS),
+// Opened by BusinessUI's SMS tool button and frmSMS's Setup button (which reloads the booking's messages after it
+// closes); texts frmSMSSetting_*: the SMS settings of the active business, the SMSSettings row that SMS.GetSMSSettings
+// reads and SMS.SaveSMSSettings stores. Layout: SMS in use (UseSMS),
 // the weekdays not counted when a reminder is timed (DontCountWeekdays: Monday 1 ... Sunday 64, as SMS reads the mask),
 // whose reminders are sent (HandleSMSReminder: 0 each one's own wish, 1 everyone with a mobile, 2 none, as SMS reads it),
 // the two guardians (SMSGuardian1/2), Save and Close.

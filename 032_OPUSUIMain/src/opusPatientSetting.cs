@@ -1,5 +1,5 @@
-// Written from its caller (frmPatientSettings, which hands these to OpusSetting.GetSetting/SaveSetting(int, byte, ..)):
-// the patient settings group and codes as 070's OpusDBPredef seeds them (group 9000: code 1 "Show age - Patient",
+// Read by frmPatientSettings, which hands these to OpusSetting.GetSetting/SaveSetting(int, byte, ..): the patient
+// settings group and codes as 070's OpusDBPredef seeds them (group 9000: code 1 "Show age - Patient",
 // 3 "Automatic century - Patient", 15 "Warning no complete SSN - Patient").
 namespace OPUS.UI.Main
 {

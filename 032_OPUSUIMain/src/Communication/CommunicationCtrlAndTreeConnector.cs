@@ -1,5 +1,5 @@
-// Written from its callers (frmCommunicationItem, frmCommunicationTemplate: SetUpAndManageConnection(editor, tree)) and
-// from the editor it serves (008's ctrlCommunicationEditor): the tag tree lists the placeholders the editor replaces when
+// Used by frmCommunicationItem and frmCommunicationTemplate (SetUpAndManageConnection(editor, tree)) for the editor it
+// serves (008's ctrlCommunicationEditor): the tag tree lists the placeholders the editor replaces when
 // it prints ([PATIENT_FIRSTNAME] ...), grouped by what they come from, and a double-clicked tag goes into the editor's
 // last focused box through HandleTagSelected, which adds the brackets.
 using System.Windows.Forms;

@@ -1,5 +1,4 @@
-// Written from its caller UICommunication, which reads its rows with row["..."].NotDBNullString()/.NotDBNullInt(): the
-// extension form of 022's Functions.NotDBNullString/NotDBNullInt (those stay plain methods: VB callers use them unqualified).
+// UICommunication reads its rows with row["..."].NotDBNullString()/.NotDBNullInt(): the extension form of 022's Functions.NotDBNullString/NotDBNullInt (those stay plain methods: VB callers use them unqualified).
 // Namespace OPUS.UI.Main, so that the reports and screens in its sub-namespaces that read rows this way (rptFiSV3_1015) see it too.
 using OPUS.General;
 

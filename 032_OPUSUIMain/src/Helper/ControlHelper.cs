@@ -9,7 +9,7 @@ namespace OPUS.UI.Main.Helper
 {
     public class ControlHelper
     {
-        // Written from its caller (ctrlWebServiceTab, s9): a column's number as a member of the default's enum; a
+        // Used by ctrlWebServiceTab: a column's number as a member of the default's enum; a
         // missing or unparsable value gives the default.
         public object ParseIntToEnum(object value, Enum defaultValue)
         {

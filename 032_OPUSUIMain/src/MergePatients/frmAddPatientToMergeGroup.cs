@@ -1,5 +1,5 @@
-// Written from its caller (ctrlWizard1PatientList.btnAdd_Click: new frmAddPatientToMergeGroup(includeAddressProtection),
-// ShowDialog, SelectedPatientRow) and the service call made for it that no screen used (MainWebService.GetMainActorsBySearchText
+// Opened by ctrlWizard1PatientList.btnAdd_Click (new frmAddPatientToMergeGroup(includeAddressProtection), ShowDialog,
+// SelectedPatientRow), over the service call made for it that no other screen uses (MainWebService.GetMainActorsBySearchText
 // with MainActorSearchRequest: customer number, name prefixes or a birth date). Title text: 067's frmAddPatientToMergeGroup_Title.
 using System;
 using System.Data;

@@ -1,5 +1,5 @@
 namespace OPUS.UI.Main.Properties {
-    // Names the code reads that no Resources piece declares; their values are in Resources.resx (plainest form).
+    // Names the code reads that no Resources piece declares; their values are in Resources.resx.
     public partial class Resources {
         public static global::System.Drawing.Bitmap Binocular {
             get {

@@ -1,5 +1,5 @@
-// Written from its caller (SubscriptionFunctions, which 007's Journal ends a subscription through, s8): a date dialog with
-// a prompt and a start date; the caller reads GetSelectedDate after OK. Plainest layout.
+// A date dialog with a prompt and a start date, opened by SubscriptionFunctions (which 007's Journal ends a subscription
+// through); the caller reads GetSelectedDate after OK.
 using System;
 using System.Drawing;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// Written from its caller frmMacro.GetNumberOfDuplicates: the (treatment list, treatment code) pair of a macro's
+// frmMacro.GetNumberOfDuplicates: the (treatment list, treatment code) pair of a macro's
 // treatment-list link, compared by value so that LINQ's group by finds the duplicate links.
 using System.Collections.Generic;
 

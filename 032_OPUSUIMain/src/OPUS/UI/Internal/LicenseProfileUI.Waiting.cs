@@ -1,7 +1,7 @@
-// LicenseProfileUI's classic licence import, moved here unchanged from LicenseProfileUI.cs: GetClassicFile waits for
+// LicenseProfileUI's classic licence import: GetClassicFile waits for
 // MainWebService.ConvertClassicBinToRomeLicense (009's MainWebservice.Waiting.cs, behind 019's Main.License.cs and 070's
 // classic licence reader BinReaderClassic, which stay out by the licence rule) and for OPUS.Data.Internal.LicenseProfileDS
-// (stands nowhere); ShowFileDialog (the "Get classic license file" button's branch of cmdClassic_Click) waits for
+// (which no file holds); ShowFileDialog (the "Get classic license file" button's branch of cmdClassic_Click) waits for
 // GetClassicFile. Left out of the build until those build.
 using System;
 using System.Windows.Forms;
