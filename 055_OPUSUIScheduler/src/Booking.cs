@@ -1,7 +1,7 @@
-// Written from its callers: the appointment grid's booking, which stands nowhere in the first commit. A booking
-// is a TimeSlot (the grid orders, draws and hit-tests it as one) with its Periods (the employees' parts of it),
+// The appointment grid's booking. A booking is a TimeSlot (the grid orders, draws and hit-tests it as one) with its Periods (the employees' parts of it),
 // its Treatments and the columns of the Booking table that UIScheduler reads into it and writes back
-// (UIScheduler.4 CreateBooking, UIScheduler.5/.8 the row writers, UIScheduler.3.2 the clone).
+// (UIScheduler.Bookings CreateBooking, UIScheduler.Data/.PlannerAndCopyWeek the row writers, UIScheduler.CloneAndConvert
+// the clone).
 using System;
 using System.Drawing;
 using OPUS.Data.Main;
@@ -13,7 +13,7 @@ namespace OPUS.UI.Scheduler
     {
         /// <summary>
         /// Booking.ValidFor: what an unavailable booking blocks (OpusAppGrid draws the resource's own blocks).
-        /// The values are new: no SQL or seed data of the first commit names them.
+        /// The values are new: no SQL or seed data names them.
         /// </summary>
         public enum TValidFor
         {

@@ -1,5 +1,5 @@
-// Typed DataSet written from its users (UIScheduler.SetToWaitingList, which moves a booking to a waiting list, and the
-// waiting-list save it hands it to, 022's Facade.SaveDynamicWaitingList): the tables GhostBooking, Period,
+// Typed DataSet of UIScheduler.SetToWaitingList, which moves a booking to a waiting list, and of the waiting-list save
+// it hands it to (022's Facade.SaveDynamicWaitingList): the tables GhostBooking, Period,
 // lnkBookingTreatment and BookingHistory with the columns that SetToWaitingList fills and the modifiers
 // (WaitingListModifier, PeriodModifier, BookingModifier, BookingHistoryModifier) write. Keys and relations are
 // added by SetToWaitingList itself.

@@ -1,4 +1,4 @@
-// Written from its callers (frmPrintRecallCard): it stood nowhere in the first commit. The outcome of one delivery of a
+// Used by frmPrintRecallCard: the outcome of one delivery of a
 // recall (card, e-mail or SMS) for one booking, in the namespace the form names: the booking, the way it went out, the
 // message the form also writes to the booking's notification row, and whether it went out.
 using OPUS.Main;

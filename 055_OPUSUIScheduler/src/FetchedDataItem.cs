@@ -1,4 +1,4 @@
-// Written from its caller: UIScheduler.GetBookingsWorkingHoursFromDB keeps one of these per active employee in its
+// UIScheduler.GetBookingsWorkingHoursFromDB keeps one of these per active employee in its
 // cache (arrBookingsHash): when the employee's bookings were fetched and the date range they cover, which the next
 // call widens when the shown days leave it.
 using System;

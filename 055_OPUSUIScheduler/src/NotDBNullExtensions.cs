@@ -1,6 +1,6 @@
-// Written from its callers: frmPrintRecallCard (and UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, NullToDecimal) calls 022's Functions.NotDBNull* and OpusConvertDBNull.NullTo* conversions in
-// the extension form (row["X"].NotDBNullInt()); they stand nowhere in that form (018 writes the same for its own
-// screens; Functions cannot take them, see there). These hand on to 022's conversions.
+// frmPrintRecallCard (and UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, NullToDecimal) calls 022's Functions.NotDBNull*
+// and OpusConvertDBNull.NullTo* conversions in the extension form (row["X"].NotDBNullInt()); 022 has them only as plain
+// methods (018 holds the same for its own screens; Functions cannot take them, see there). These hand on to 022's conversions.
 using OPUS.General;
 
 namespace OPUS.UI.Scheduler

@@ -1,5 +1,4 @@
-// Written from their callers: the appointment grid's event arguments, which stand nowhere in the first commit.
-// OpusAppGrid raises them (the arguments of its raise sites), and frmScheduler, frmBooking and SchedulerUI read them.
+// The appointment grid's event arguments. OpusAppGrid raises them (the arguments of its raise sites), and frmScheduler, frmBooking and SchedulerUI read them.
 using System;
 using System.Windows.Forms;
 

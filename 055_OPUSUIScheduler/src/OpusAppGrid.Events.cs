@@ -1,5 +1,4 @@
-// Written from their callers: the appointment grid's events, their delegates and event arguments, which stand
-// nowhere in the first commit. OpusAppGrid raises them (the names and arguments of its raise sites), and
+// The appointment grid's events, their delegates and event arguments. OpusAppGrid raises them (the names and arguments of its raise sites), and
 // frmScheduler, frmBooking and SchedulerUI handle them.
 using System;
 using System.Windows.Forms;

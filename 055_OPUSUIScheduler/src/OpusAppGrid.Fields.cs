@@ -1,6 +1,5 @@
-// Written from their uses: the appointment grid's fields, properties and controls that its pieces (.2, .2.2, .3,
-// .5, .6) read and write and that stand nowhere in the first commit. Each has the type its uses require; the
-// controls are the ones InitializeComponent (OpusAppGrid.6.cs) creates.
+// The appointment grid's fields, properties and controls that its pieces read and write. Each has the type its uses
+// require; the controls are the ones InitializeComponent (OpusAppGrid.Initialize.cs) creates.
 using System;
 using System.Collections;
 using System.Drawing;
@@ -452,7 +451,7 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Written from the drag's callers (OnDragOver, OnMouseMove): a dragged booking's periods follow it. With a shift
+        /// Used by the drag (OnDragOver, OnMouseMove): a dragged booking's periods follow it. With a shift
         /// (the rows the booking moved), each period moves by as many rows; then each period is cut to the booking's rows,
         /// and a period left without length is dropped, as the booking form trims its periods (frmBooking.RecalculatePeriods).
         /// </summary>
@@ -476,7 +475,7 @@ namespace OPUS.UI.Scheduler
         }
 
         #region Handlers wired by InitializeComponent
-        // They stand nowhere; each does only what the grid's own uses of its timer and fields show.
+        // Each does only what the grid's own uses of its timer and fields show.
 
         // The tip shown by ShowToolTip is taken away after the timer's 5 seconds, as OnMouseMove takes it away.
         private void timerToolTip_Tick(object sender, EventArgs e)

@@ -1,5 +1,5 @@
-// Written from their callers: the appointment grid's painting helpers that OnPaint/DoPage, OPUSPaintBackground and
-// GetImageForPrint call and that stand in no piece of the first commit (the time column, the column bookings, the
+// The appointment grid's painting helpers that OnPaint/DoPage, OPUSPaintBackground and GetImageForPrint call (the
+// time column, the column bookings, the
 // resource/notification headers, the footer, the borders, the time line, the selected bookings, the drag tool tip and
 // the drag slot's mark in the time column). Plain GDI+ drawing in the grid's own coordinates: a five-minute row r
 // (1-based, Time.FiveMinutesRow) starts (r - 1) * _rowHeight5 pixels below the column top, as

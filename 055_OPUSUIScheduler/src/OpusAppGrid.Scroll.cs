@@ -1,5 +1,5 @@
-// Moved unchanged out of the left-out copy OpusAppGrid.4.2.cs: the keyboard/drag scroll step DoScroll(eScroll, eScrollDirection),
-// which the built pieces (.2, .3) call and which stands in no built piece.
+// The keyboard/drag scroll step DoScroll(eScroll, eScrollDirection), which OpusAppGrid.PaintAndMouse.cs and
+// .DragAndKeys.cs call.
 using System;
 using System.Collections.Generic;
 using System.Drawing;

@@ -1,5 +1,5 @@
-// Written from its callers: the month calendar that frmScheduler shows to pick a day (InitializeComponent in
-// frmScheduler.4.cs, SchedulerUI's calendar button). It stands nowhere in the first commit; its callers use only
+// The month calendar that frmScheduler shows to pick a day (InitializeComponent in frmScheduler.Layout.Designer.cs,
+// SchedulerUI's calendar button). Its callers use only
 // MonthCalendar members (bolded dates, CalendarDimensions, SetDate, DateSelected, Leave).
 namespace OPUS.UI.General
 {

@@ -1,4 +1,4 @@
-// Written from its callers (frmPrintRecallCard): it stood nowhere in the first commit. The recall card settings as one
+// The recall card settings of frmPrintRecallCard as one
 // value, read and saved by the form under SettingGroup.PrintRecallCard (070's group 13000, seeded as rows 391-399) with
 // the codes of 022's enum OPUS.Main.PrintRecallSettings, which holds the name in OPUS.Main: so this one stands in the
 // form's own namespace. A value type: the form fills its field without creating it.

@@ -1,4 +1,4 @@
-// Written from its callers (it stands nowhere in the first commit): 056's OpenRecall shows a patient's recalls in the main
+// A patient's recalls: 056's OpenRecall shows a patient's recalls in the main
 // window (new RecallUI(patientID, false, area, null), ShowButtonPanel, OpenForm(ui.frm)), and OpenRecallUpdate, which
 // 009's OpusGlobal.UpdateNextRecall asks when the patient has more than one recall, lets the user choose the recall whose
 // next date follows a new booking (new RecallUI(patientID, true, area, bookingDate), DisplayDialog, RecallGUID). The

@@ -1,4 +1,4 @@
-// Written from their callers: the appointment grid's own enums, which stand nowhere in the first commit.
+// The appointment grid's own enums, named by their callers.
 // eTimeUnit's values are the row lengths in five-minute rows (UIScheduler.timeUnit casts the planner's TimePeriod / 5 to it,
 // Cell.FiveMinRow multiplies the row number by it, the grid steps its 5-minute rows by it); `minute` is the
 // not-yet-read mark that UIScheduler.timeUnit tests for, so it takes no row length; the other values
@@ -88,9 +88,9 @@ namespace OPUS.UI.Scheduler
 
 namespace OPUS.UI.Scheduler
 {
-    // Written from its callers: the role of a booking period's employee (frmBooking's pride combos, OPUSColours'
-    // period colours) and the free-time search's wish for a slot (busy, mustHave, preffered, secondTime ...).
-    // The values are new: no SQL or seed data of the first commit names them.
+    // The role of a booking period's employee (frmBooking's pride combos, OPUSColours' period colours) and the free-time
+    // search's wish for a slot (busy, mustHave, preffered, secondTime ...). The values are new: no SQL or seed data
+    // names them.
     public enum ePride
     {
         None = 0,
@@ -110,9 +110,9 @@ namespace OPUS.UI.Scheduler
 
 namespace OPUS.UI.Scheduler
 {
-    // Written from its callers: the place of a booking period within the booking's column (frmBooking gives
-    // the employees' period arrays pos1..pos4; UIScheduler.4 gives each different employee the next one and
-    // leaves a fifth at the default pos1). The values are new: no SQL or seed data of the first commit names them.
+    // The place of a booking period within the booking's column (frmBooking gives the employees' period arrays
+    // pos1..pos4; UIScheduler.ConvertRows gives each different employee the next one and leaves a fifth at the default
+    // pos1). The values are new: no SQL or seed data names them.
     public enum ePosition
     {
         pos1 = 0,

@@ -1,4 +1,4 @@
-// Written from their callers: types of the appointment book that stand nowhere in the first commit.
+// Types of the appointment book, named by their callers.
 using System;
 
 namespace OPUS.UI.Scheduler
@@ -22,8 +22,8 @@ namespace OPUS.UI.Scheduler
 namespace OPUS.UI.Scheduler
 {
     // The kind of a preblock (Preblock.PreblockType, a tinyint). The first eight in the order that
-    // UIScheduler.3.2 and PreblockToolTipHelper list them in their switches; the values are new: no SQL or
-    // seed data of the first commit names them.
+    // UIScheduler.CloneAndConvert and PreblockToolTipHelper list them in their switches; the values are new: no SQL or
+    // seed data names them.
     public enum ePreblockType : byte
     {
         None = 0,
@@ -49,8 +49,8 @@ namespace OPUS.UI.Scheduler
 namespace OPUS.Data.Scheduler
 {
     // The age groups a preblock is narrowed to or widened by (Preblock.PatientHealthGroup/-None): bits, as
-    // UIScheduler.9's IsAge tests them (a power of two each). The values are new: no SQL or seed data of the
-    // first commit names them.
+    // UIScheduler.SearchOneEmployee's IsAge tests them (a power of two each). The values are new: no SQL or seed data
+    // names them.
     [Flags]
     public enum ePatientHealthGroup
     {
@@ -90,22 +90,22 @@ namespace OPUS.UI.Scheduler
         MovedQuickCallSystem = 6,
         CanceledClinic = 7,
         // UIScheduler.SetToWaitingList's names (as BookingHistoryType): the move to the quick-call list; the move to
-        // the TimeWatch list (022 eWatchList.TimeWatch, new) stands nowhere: new, after eBookingStatus's numbers.
+        // the TimeWatch list (022 eWatchList.TimeWatch, new) has no number elsewhere: new, after eBookingStatus's numbers.
         MovedToQuickRecall = MovedQuickCallSystem,
         MovedToTimeWatch = 12 // new
     }
 
     // A resource's type (Resource.ResourceType) as frmBooking compares it: its other pieces test the same
     // conditions as "ResourceType < 2" and "ResourceType > 1", so the treatment room is 1 and the assistant
-    // room 2. New: no other name stands in the first commit.
+    // room 2. New: no other code names them.
     public enum ResourceType
     {
         TreatmentRoom = 1,
         AssistantRoom = 2
     }
 
-    // The planner's colouring of bookings (Planner.Colour; SchedulerUI.5 shows the stored value 5 as the
-    // default). The values are new: no SQL or seed data of the first commit names them.
+    // The planner's colouring of bookings (Planner.Colour; SchedulerUI.DragAndPlanner shows the stored value 5 as the
+    // default). The values are new: no SQL or seed data names them.
     public enum eColorToDisplay
     {
         ctdDefault = 0,
@@ -154,7 +154,7 @@ namespace OPUS.Main
         // SchedulerUI's moved-booking notices spell the SMS flag this way.
         SMS = Sms,
         // SchedulerUI.GetDeliveryTypeDescription reads another version's states of each way (being printed/sent,
-        // done, the print verified); no SQL of the first commit sets them: new, the next bits.
+        // done, the print verified); no SQL sets them: new, the next bits.
         PrintInProcess = 128,
         PrintComplete = 256,
         PrintVerfied = 512,
@@ -168,8 +168,7 @@ namespace OPUS.Main
 namespace OPUS.UI.Scheduler
 {
     // The days of the week as flags: a planner's ShowWeekDay (smallint) is a mask of them, and SchedulerUI shows only
-    // the days whose flag is set (None: every day). The bits run from Monday; no SQL or form of the first commit
-    // gives them: new.
+    // the days whose flag is set (None: every day). The bits run from Monday; no SQL or form gives them: new.
     [Flags]
     public enum OpusWeekDay : short
     {
@@ -188,7 +187,7 @@ namespace OPUS.UI.Scheduler
 {
     // Whether the clinic reached the patient about a missed booking: the CodeX of the booking's Journal row with
     // Kode 3100 (070's waiting-list SQL reads it as AbsentCodeX), shown by frmWatchList in its PhoneContact column.
-    // The first commit names no values (the cancel dialog that writes them stands nowhere): new.
+    // No other code names the values (nor writes them): new.
     public enum CancelAbsentType
     {
         ContactReached = 1,
@@ -199,7 +198,7 @@ namespace OPUS.UI.Scheduler
 namespace OPUS.UI.Scheduler
 {
     // What a batch screen (frmGetBatchBookings) lists: frmPrintRecallCard and UIScheduler open it for the recall card
-    // print batches. The first commit names no value: new.
+    // print batches. No other code names a value: new.
     public enum BatchObjectType
     {
         BatchPrint = 1
@@ -210,7 +209,7 @@ namespace OPUS.UI.Scheduler
 {
     // The code of a booking (Booking.BookingCode, 070's Booking.BookingCode int). UIScheduler.DeleteBooking audits the
     // permanent deletion of a temporary patient's booking whose code lies in the ranges OPEN..COOP or HMO2..CARIOUS;
-    // the booking form writes 0 (no code). The first commit names no values: new, in the order of those ranges.
+    // the booking form writes 0 (no code). No other code names the values: new, in the order of those ranges.
     public enum eBookingCode
     {
         BOOKING_CODE_OPEN = 1,

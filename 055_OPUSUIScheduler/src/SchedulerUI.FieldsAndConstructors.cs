@@ -1,6 +1,5 @@
-// Written: the piece of SchedulerUI that holds its fields, its constructors and what its pieces call and stood
-// nowhere in the first commit (SetPermissions, RefreshForm).
-// Worked out from the uses: UIScheduler's GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm,
+// The piece of SchedulerUI that holds its fields, its constructors and members its pieces call (SetPermissions,
+// RefreshForm). UIScheduler's GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm,
 // the grid's Ctrl+E makes a SchedulerUI() and changes its date, and the pieces read and set the fields below.
 // frmScheduler hands each user action on through its events; the constructor subscribes the built handlers to them and fills the grid.
 using System;
@@ -258,7 +257,7 @@ namespace OPUS.UI.Scheduler
             PopulateGrid(true, true, false);
         }
         /// <summary>
-        /// Written from its callers (DragCompleted, DragOutsideCompleted): saves a booking dropped on a new time, day or
+        /// Used by DragCompleted and DragOutsideCompleted: saves a booking dropped on a new time, day or
         /// resource. The dropped booking's periods follow its new start, keeping their gaps. A move asked for by the
         /// patient or by the clinic (the booking menu's move commands) keeps the old booking, marked moved, in the history
         /// and books the dropped one as a new booking with a history row from the old one (SaveBooking's booking history);
@@ -343,7 +342,7 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Written from its callers (MoveAllPatient, MoveAllClinic) and what HideMoveAllOverlay takes down again: while all
+        /// Used by MoveAllPatient and MoveAllClinic (HideMoveAllOverlay takes it down again): while all
         /// bookings are moved, a message filter follows the mouse (MoveAllMouseFilter); a column under it where the move-all
         /// check of DragOver refuses the booking (another resource, or no working hour of its employee) is covered by the
         /// drop-block overlay, and the cursor shows No there.

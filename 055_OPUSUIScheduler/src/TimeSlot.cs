@@ -212,7 +212,7 @@ namespace OPUS.UI.Scheduler
         public int RespEmployeeID { get; set; }
         public int BusinessID { get; set; }
 
-        // Written: a slot's employee periods and the booking it was moved from, which frmBooking reads of every
+        // A slot's employee periods and the booking it was moved from, which frmBooking reads of every
         // slot in the grid (another version held them here); a Booking fills them, other slots have none.
         protected internal Periods _periods = new Periods();
 

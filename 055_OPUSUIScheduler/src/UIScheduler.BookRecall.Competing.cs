@@ -1,7 +1,7 @@
-// Competing copy of UIScheduler.2.cs BookRecallAsync (the same recall batch booking, step by step, with renamed locals;
-// its searches GetSearchBooking/GetSearchBookingForResourceforRecall and a progress bar field progBar stand nowhere):
-// BookRecallAsync builds and frmBookRecall's OK runs it (UIScheduler.Recall.Written.cs). Left out of the build.
-// Moved unchanged from UIScheduler.13.cs; each member with its first error:
+// Competing copy of UIScheduler.BookRecall.cs BookRecallAsync (the same recall batch booking, step by step, with renamed
+// locals; its searches GetSearchBooking/GetSearchBookingForResourceforRecall and a progress bar field progBar are held by
+// no file): BookRecallAsync builds and frmBookRecall's OK runs it (UIScheduler.Recall.cs). Left out of the build.
+// Each member with its first error:
 //   public async Task<TimeSlots> BookRecall(Form parentForm, DataView dvRecall, DateTime searc  --  CS0103: The name 'progBar' does not exist in the current context
 using System;
 using System.Collections;

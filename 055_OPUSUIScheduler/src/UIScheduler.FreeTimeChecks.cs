@@ -1,10 +1,9 @@
-// Written from its callers: the free-time check's result (UIScheduler.11 IsTimeSlotFreeForBooking and its
-// booking, preblock and working-hour checks; the searches of UIScheduler.8/.9/.13) and the working-hour and
-// preblock checks that IsTimeSlotFreeForBooking and SearchFreeBlockOneEmployee call, which stand nowhere. They read
-// the WorkPeriod and Preblock tables of 022's GetDataForSearchFreeBooking (PeriodStart/PeriodEnd, Start/End,
-// Employee_ID, Resource_ID, IsBlocking) as UIScheduler.11's booking check reads its Booking table.
-// Also written from the callers (ConvertDataToBookings, CreateBooking, ConvertDataRowToBooking, frmBooking, SchedulerUI):
-// GetBookingCaption, a booking's text from the patient and the planner's show-in-booking settings (frmSchedulerSetting
+// The free-time check's result (UIScheduler.FreeTimeSearch's IsTimeSlotFreeForBooking and its booking, preblock and
+// working-hour checks; the searches of UIScheduler.PlannerAndCopyWeek and .SearchOneEmployee) and the working-hour and
+// preblock checks that IsTimeSlotFreeForBooking and SearchFreeBlockOneEmployee call. They read the WorkPeriod and
+// Preblock tables of 022's GetDataForSearchFreeBooking (PeriodStart/PeriodEnd, Start/End, Employee_ID, Resource_ID,
+// IsBlocking) as UIScheduler.FreeTimeSearch's booking check reads its Booking table.
+// For ConvertDataToBookings, CreateBooking, ConvertDataRowToBooking, frmBooking and SchedulerUI: GetBookingCaption, a booking's text from the patient and the planner's show-in-booking settings (frmSchedulerSetting
 // saves which parts show and their order), and GetPatientColour, the colour of the patient's age group.
 using System;
 using System.Collections.Generic;
@@ -249,7 +248,7 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Written from its callers (OpenBooking, SchedulerUI's booking and print menus): the address-protection check
+        /// Used by OpenBooking and SchedulerUI's booking and print menus: the address-protection check
         /// before a protected patient's details are shown, as OpusGlobal makes it when such a patient is selected. A
         /// patient without protection passes; a protected one only when the login OpusGlobal.AddressProtectionLogin asks
         /// for succeeds, and that view is written to the audit log with the caller's table, type, event and text.

@@ -1,5 +1,4 @@
-// Written from their callers (SchedulerUI's DeletePreblock_Click, DeletePreblockSerie_Click and RepeatPreBlock, the
-// preblock menu of the book): deleting one preblock, or the series it belongs to; repeating it.
+// The book's preblock menu (SchedulerUI's DeletePreblock_Click, DeletePreblockSerie_Click and RepeatPreBlock): deleting one preblock, or the series it belongs to; repeating it.
 using System.Data;
 using System.Windows.Forms;
 using OPUS.Data.Scheduler;

@@ -1,9 +1,9 @@
 // Competing copy of RecallSearchFreeBlockAsync, another version's (its time structures, namespace
 // OPUS.ProdLogger...TimeStructures, with the day's resource batches and patients, patient search strategies, referral
 // validation and master-file services, and recall columns Patient_ID/PreferredDate/Attempts this version's recall list
-// lacks): the one that builds is UIScheduler.Recall.Written.cs (the book's own recall search and booking,
+// lacks): the one that builds is UIScheduler.Recall.cs (the book's own recall search and booking,
 // BookRecallAsync). Left out of the build.
-// Moved unchanged from UIScheduler.10.cs; each member with its first error:
+// Each member with its first error:
 //   public async Task<TimeSlots> RecallSearchFreeBlockAsync(ProgressBar progBar, Form parentFo  --  CS1729: 'TimeSlots' does not contain a constructor that takes 3 arguments
 using System;
 using System.Collections.Generic;

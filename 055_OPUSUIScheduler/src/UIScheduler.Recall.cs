@@ -1,6 +1,6 @@
-// Written from its callers: frmBookRecall's OK hands the recall list to RecallSearchFreeBlockAsync and closes; the
+// frmBookRecall's OK hands the recall list to RecallSearchFreeBlockAsync and closes; the
 // archive list then shows each recall's NewBookingDate/NewBookingResource/NewBookingEmployeeNo. The book's own recall
-// batch booking, BookRecallAsync (UIScheduler.2.cs), searches each recall's free time with SearchFreeBlockWithConditions
+// batch booking, BookRecallAsync (UIScheduler.BookRecall.cs), searches each recall's free time with SearchFreeBlockWithConditions
 // and books it with SaveBooking, writing those columns. GetPatientOrGuardiansMobile is SchedulerUI's, with the
 // recall's choice for unverified guardians.
 using System;

@@ -1,7 +1,6 @@
-// Written from its callers: ValidateBookings (SaveBooking with validateBooking, OpenNewBooking before it opens the
-// booking form or saves) and SetEmptyBookingPeriodsToDentist (SaveBooking's first step), which stood nowhere.
-// ValidateBookings refuses a booking without length, one that a preblock of the book holds back (the first commit's
-// CheckPreblock, its price and treatment rules where the booking is saved) and, where the double booking is checked, a
+// ValidateBookings (SaveBooking with validateBooking, OpenNewBooking before it opens the booking form or saves) and
+// SetEmptyBookingPeriodsToDentist (SaveBooking's first step).
+// ValidateBookings refuses a booking without length, one that a preblock of the book holds back (CheckPreblock, its price and treatment rules where the booking is saved) and, where the double booking is checked, a
 // booking over another open booking of the same resource (HasOverlappingBooking, the rule frmBooking's warning strip
 // shows); where booking over part of an appointment is allowed, the user may accept it (the resources
 // frmScheduler_msgDoubleBooking/2).

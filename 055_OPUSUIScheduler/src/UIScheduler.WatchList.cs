@@ -1,5 +1,5 @@
-// Written from its callers (frmWatchList.GetWaitingList, GetSelectedCustomers and cmdPrintAbsentee_Click, SchedulerUI's
-// waiting list and absentee menu): what they use of UIScheduler and stood nowhere.
+// What frmWatchList (GetWaitingList, GetSelectedCustomers, cmdPrintAbsentee_Click) and SchedulerUI's waiting list and
+// absentee menu use of UIScheduler.
 using System;
 using System.Data;
 using OPUS.Data.Main;
@@ -53,8 +53,8 @@ namespace OPUS.UI.Scheduler
 
         // The standard absentee letter (rptAbsenteeLetter) to the patient: the patient's name and address, the missed
         // appointment's time and provider, and the letter's heading and text from the report texts (the clinic's own
-        // where it uses them, as the recall reminder reads its texts). No report text type of the first commit is the
-        // absentee letter's: 461, the next after the recall reminder's 460.
+        // where it uses them, as the recall reminder reads its texts). No other code gives the absentee letter a report
+        // text type: 461, the next after the recall reminder's 460.
         private const int AbsenteeLetterTextType = 461;
 
         public void PrintAbsenteeLetter(DateTime periodStart, int respEmployeeID, int customerID)

@@ -1,4 +1,4 @@
-// Written from its caller: Save, which the OK button (cmdOK_Click) calls and which stood nowhere. It checks the
+// Save, which the OK button (cmdOK_Click) calls. It checks the
 // form's fields, trims the periods to the booking (RecalculatePeriods), saves the bookings through
 // UIScheduler.SaveBooking (which validates them: ValidateBookings), then handles what the form holds beside the
 // booking as the silent constructors and OpenNewBooking do: the quick-call entry and reminders (CreateSMS), the

@@ -1,4 +1,4 @@
-// Written from its uses: frmBooking's InitBooking caps the form's height at the screen's, which stood nowhere.
+// frmBooking's InitBooking caps the form's height at the screen's.
 using System.Drawing;
 using System.Windows.Forms;
 

@@ -1,5 +1,5 @@
-// Written from its callers (UIScheduler.DeleteBooking: cancel a booking; frmScheduler's Absent menu: register an
-// absentee) and from its strings in Properties/Resources (frmCancelBooking_*): the plainest form of the cancel dialog.
+// The cancel dialog (UIScheduler.DeleteBooking: cancel a booking; frmScheduler's Absent menu: register an absentee;
+// strings frmCancelBooking_*).
 // It asks who cancelled (the patient or the clinic), whether the booking is deleted or kept as cancelled, and a text;
 // the caller does the rest with the answers.
 using System;

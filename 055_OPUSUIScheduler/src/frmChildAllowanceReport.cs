@@ -1,6 +1,6 @@
-// Written from its caller (UIScheduler.GetChildAllowanceReport: 056's Reports > Child allowance report, a statistic of
-// the Economic Timebook Statistics licence), its strings (frmChildAllowanceReport_Text, _Sum_Child_Time,
-// _NoCompanySelected) and 070's BusinessActor.ChildAllowance ("Used in the Child Allowance Report with Economic Timebook
+// The child allowance report (UIScheduler.GetChildAllowanceReport: 056's Reports > Child allowance report, a statistic
+// of the Economic Timebook Statistics licence; strings frmChildAllowanceReport_Text, _Sum_Child_Time,
+// _NoCompanySelected), over 070's BusinessActor.ChildAllowance ("Used in the Child Allowance Report with Economic Timebook
 // Statistics licence", read through the Business view as 022's BusinessFetcher reads it): for the chosen companies and
 // period, the booked time of children (patients not adult at the booking, 022 Functions.IsAdult), summed over the
 // patient bookings' periods as the Economic Timebook Statistics sums a provider's patient time, in hours, and that time

@@ -1,5 +1,4 @@
-// Written from its callers (EmpDayUI: the form that shows the active employee's day): it stood nowhere in the
-// first commit. It holds what EmpDayUI reads: the grid opusAppGrid1 and a tool bar whose buttons EmpDayUI tells
+// The form of EmpDayUI that shows the active employee's day. It holds what EmpDayUI reads: the grid opusAppGrid1 and a tool bar whose buttons EmpDayUI tells
 // apart by their Tag ("cmdShowTimeLine", pushed while the grid shows its time line, and "cmdRefresh"), handed on
 // through the ToolBar_ButtonClick event. The caption is the string resource frmEmpDay_Text.
 using System.Windows.Forms;

@@ -1,6 +1,5 @@
-// Written from its callers (frmPrintRecallCard.OpenGetBatchBookings after a recall delivery with errors,
-// UIScheduler.GetBatchBookingsForm for 056's menu): it stood nowhere in the first commit. Its plainest form: the
-// recall delivery batches registered between two dates (SchedulerWebService.GetAppointmentNotificationBatch, whose
+// Opened by frmPrintRecallCard.OpenGetBatchBookings after a recall delivery with errors and by
+// UIScheduler.GetBatchBookingsForm for 056's menu: the recall delivery batches registered between two dates (SchedulerWebService.GetAppointmentNotificationBatch, whose
 // columns and the form's string resources name what it shows) and, for the chosen batch, its bookings with the
 // card, e-mail and SMS outcome of each.
 using System;

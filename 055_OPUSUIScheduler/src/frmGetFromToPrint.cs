@@ -1,8 +1,8 @@
-// Written from its caller (SchedulerUI.printFromTo, the book's print menu "patients from - to") and its strings in
-// Properties/Resources (frmGetFromToPrint_Text, _lblFrom_Text, _lblTo_Text): the plainest form of the dialog. It asks the
+// The dialog of the book's print menu "patients from - to" (SchedulerUI.printFromTo; strings frmGetFromToPrint_Text,
+// _lblFrom_Text, _lblTo_Text). It asks the
 // first and last day and the resources whose bookings are printed (the planner's resources, all ticked at first);
 // the resources come back as their IDs joined by commas, as UIScheduler.GetResourceConcatString joins them. The
-// report's economy choice (forPlannerPrint) has no string in the first commit: the dialog leaves it as the caller set it.
+// report's economy choice (forPlannerPrint) has no string: the dialog leaves it as the caller set it.
 using System;
 using System.Windows.Forms;
 using OPUS.UI.General;

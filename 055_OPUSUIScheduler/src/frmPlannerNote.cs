@@ -1,4 +1,4 @@
-// Written from its caller PlannerNoteUI (it stands nowhere in the first commit): the planner note dialog, built like
+// The planner note dialog of PlannerNoteUI, built like
 // this part's frmBookingCategory. Its controls are public for PlannerNoteUI, which binds the note's text and date,
 // shows the resource or employee, and enables the buttons; the buttons' clicks are handed on as events.
 using System;

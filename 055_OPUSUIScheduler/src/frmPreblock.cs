@@ -1,10 +1,9 @@
-// Written from its caller (UIScheduler.OpenPreblock: new frmPreblock().ShowDialog(parent), then the book reads its
-// preblock models anew) and its strings in Properties/Resources (frmPreblock_*): the plainest form of the preblock model
-// editor. It lists the preblock models (070's PreblockModel rows) and edits a model's name, code, colour, type, for whom
+// The preblock model editor (UIScheduler.OpenPreblock: new frmPreblock().ShowDialog(parent), then the book reads its
+// preblock models anew; strings frmPreblock_*). It lists the preblock models (070's PreblockModel rows) and edits a model's name, code, colour, type, for whom
 // it holds (resources or the personal book), whether it blocks, the amount per hour, the patients' age bands, the days
 // before it expires and whether all may move bookings in it; New, Delete (after the frmPreblock_DeletePreblock
 // question), OK saves the changes through the service. The treatment group's lists (the models' item code group and
-// booking category links) have no string of their own and are not written: a model keeps the links it has.
+// booking category links) have no string of their own and are not edited: a model keeps the links it has.
 using System;
 using System.Data;
 using System.Drawing;

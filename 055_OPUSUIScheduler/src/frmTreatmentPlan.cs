@@ -1,7 +1,7 @@
-// Written from its caller (056's frmOPUS.OpenTreatmentPlan, for OpusGlobal.OpenTreatmentPlanWindow from 007's record,
-// "execute order": the chosen record rows): the treatment plan of those rows (code, tooth, surface, text, fee), fetched as
-// 022's ScheduleController.GetRecordsFromJournal gives them. Its texts are frmTreatmentPlan_* in the resources. The
-// plainest layout: the grid and Close.
+// Opened by 056's frmOPUS.OpenTreatmentPlan (for OpusGlobal.OpenTreatmentPlanWindow from 007's record, "execute
+// order": the chosen record rows): the treatment plan of those rows (code, tooth, surface, text, fee), fetched as
+// 022's ScheduleController.GetRecordsFromJournal gives them. Its texts are frmTreatmentPlan_* in the resources.
+// Layout: the grid and Close.
 using System.Collections.Generic;
 using System.Data;
 using System.Windows.Forms;

@@ -1,4 +1,4 @@
-// Written from its uses in frmWaitingListCategories.cs (it stands nowhere): the dialog's two modes, the book's waiting-list
+// The dialog's two modes (frmWaitingListCategories.cs): the book's waiting-list
 // categories (Scheduler) and the recall queue's categories (RecallQueue). No SQL stores them: new values.
 namespace OPUS.UI.Scheduler
 {

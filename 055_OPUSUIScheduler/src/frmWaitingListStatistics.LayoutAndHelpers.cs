@@ -1,6 +1,5 @@
-// Written from its code (frmWaitingListStatistics.cs, .2.cs and the field list of .Designer.cs): the designer part that
-// stands nowhere (InitializeComponent: the controls the fields name, wired to the handlers the two pieces hold) and the
-// members the pieces call that stand nowhere: the three selections (per provider and month, the list of moved
+// The designer part (InitializeComponent: the controls the fields of .Designer.cs name, wired to the handlers that
+// frmWaitingListStatistics.cs and .Calculations.cs hold) and the members those pieces call: the three selections (per provider and month, the list of moved
 // bookings with its age groups, the chart of the months), their tables and the small helpers.
 using System;
 using System.Data;

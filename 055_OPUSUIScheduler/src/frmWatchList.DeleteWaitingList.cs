@@ -1,4 +1,4 @@
-// Written from its callers (the list's context menu and its Delete button): what frmWatchList uses and stood nowhere.
+// The delete of the list's context menu and its Delete button.
 using System;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;

@@ -1,5 +1,5 @@
-// Written from its callers (frmReCallingSettings: the rebooked-history check box, bound to this setting and saved):
-// the user settings of OPUS.UI.Scheduler that the code reads; defaults in their plainest form.
+// The user settings of OPUS.UI.Scheduler that the code reads (frmReCallingSettings: the rebooked-history check box,
+// bound to this setting and saved).
 namespace OPUS.UI.Scheduler.Properties {
     
     

@@ -1,4 +1,4 @@
-// Written from its caller (rptAppointments.Detail_Format, the patient's appointments list with history): the subreport of a
+// rptAppointments.Detail_Format (the patient's appointments list with history) uses it: the subreport of a
 // booking's history, one line per BookingHistory row its data view holds (GetAppointments' BookingHistory table, sorted by
 // Date): the time the booking had, when it changed, who changed it and how (the row's Type, read as Status).
 using System;

@@ -1,5 +1,5 @@
-// Written from its caller (rptMiniAppmtCard, which sizes its footer by the message text: new rptMeasureText(text, width)
-// in a using block, then Measure()): the height in inches that a text takes when it wraps in a report text box of the
+// Used by rptMiniAppmtCard, which sizes its footer by the message text (new rptMeasureText(text, width) in a using block,
+// then Measure()): the height in inches that a text takes when it wraps in a report text box of the
 // given width in inches, in the report text box's default font (Arial 10 pt), measured with GDI+.
 using System;
 using System.Drawing;
