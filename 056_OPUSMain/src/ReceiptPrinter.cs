@@ -1,4 +1,4 @@
-// Written from its caller: 032's IPrintReceipt, which the reprint of a card-terminal reconciliation (frmReprintReconciliation,
+// 032's IPrintReceipt, which the reprint of a card-terminal reconciliation (frmReprintReconciliation,
 // its Print button) hands the receipt text to, and which nothing implements. The receipt goes to the default printer as
 // it stands, line for line, in a fixed-width font (the terminals' receipts are laid out in columns).
 using System.Drawing;

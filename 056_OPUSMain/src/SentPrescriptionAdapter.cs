@@ -1,4 +1,4 @@
-// Written from its callers (frmOPUS.7.2.cs UnregisteredPrescriptionFound): SentPrescriptionAdapter stood nowhere. It turns
+// Used by frmOPUS.EPrescriptionAndEArchive.cs (UnregisteredPrescriptionFound). It turns
 // the sent prescription that 050's eRA controller reports (Rallavik.EPrescription.Finnish) into 022's entity of the same
 // fields, which the journal row and the EPrescriptionFi table are written from.
 using BLSentPrescription = OPUS.BusinessLogic.Entities.EprescriptionFi.SentPrescription;

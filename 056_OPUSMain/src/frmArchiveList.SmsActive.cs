@@ -1,4 +1,4 @@
-// Written from its caller: frmArchiveList's recall booking sets a new booking's SMS choice under this name.
+// frmArchiveList's recall booking sets a new booking's SMS choice under this name.
 namespace OPUS.Main
 {
     public partial class frmArchiveList

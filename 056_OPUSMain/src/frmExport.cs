@@ -1,6 +1,5 @@
-// frmExport stood nowhere: written from its callers (frmArchiveList.ExportData hands it the chosen patients as table
-// "Actors": ActorID, DisplayedName; frmOPUS.OpenExportForm opens it for the active patient) and the texts the program
-// keeps for it (frmExport_*). The checked patients' record rows (DentalWebService.GetPatientRecordsForLibrettoExport),
+// frmExport: frmArchiveList.ExportData hands it the chosen patients as table "Actors" (ActorID, DisplayedName);
+// frmOPUS.OpenExportForm opens it for the active patient; texts frmExport_*. The checked patients' record rows (DentalWebService.GetPatientRecordsForLibrettoExport),
 // health declarations (GetHealthByCID) and appointments (SchedulerWebService.GetAppointments), as chosen, are written as
 // one data set into a zip file, encrypted when a password is given.
 using System;

@@ -1,6 +1,6 @@
-// Written from its callers (frmOPUS.OpenInfoChannel: Help > Info channel and OpusGlobal.OpenInfoChannel): the info channel
-// window. No file holds what it shows (022 has only InfoChannelActionType), so it is the plainest window: its title (the
-// menu item's text, handed in) and Close.
+// The info channel window (frmOPUS.OpenInfoChannel: Help > Info channel and OpusGlobal.OpenInfoChannel). No file holds
+// what it shows (022 has only InfoChannelActionType), so it holds only its title (the menu item's text, handed in) and
+// Close.
 using System.Windows.Forms;
 
 namespace OPUS.Main

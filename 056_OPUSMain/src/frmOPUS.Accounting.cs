@@ -1,6 +1,6 @@
-// Written from their callers: OpenAutoReaderReadFile and OpenAutoReaderReports stand nowhere. The Accounting menu's
-// Automatic entry of payments items (frmOpus.5.2.cs: Read file without a kind, Credicare, Svea Finans, Payzmart, PayEx,
-// Rivr) and the Elderix functions of the other versions' timers ("ReadFile", the reports) call them with the kind of reading
+// OpenAutoReaderReadFile and OpenAutoReaderReports. The Accounting menu's Automatic entry of payments items
+// (frmOpus.WindowsAndMenus.cs: Read file without a kind, Credicare, Svea Finans, Payzmart, PayEx,
+// Rivr) and the Elderix functions ("ReadFile", the reports) call them with the kind of reading
 // (AutoReadEnum; None reads a file from disk); they hand on to 007's auto reader, clsUOAutoReader.AutoRead2, which opens
 // the payment reading window frmAutoRead for that kind, and OpenReports2, which opens the read files' reports
 // (frmAutoReadReports).

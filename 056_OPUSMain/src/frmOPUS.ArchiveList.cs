@@ -1,5 +1,4 @@
-// Written from their callers: the Reports > Archive listing item (the designer wires mnuArchiveList_Click, which no
-// piece held), Tools > Automatic recall (OpenArchiveList(true, false)), OpusGlobal_OpenArchiveList (false, false) and
+// The Reports > Archive listing item (the designer wires mnuArchiveList_Click), Tools > Automatic recall (OpenArchiveList(true, false)), OpusGlobal_OpenArchiveList (false, false) and
 // Elderix's "ExportArchiveQuery" (false, true). The archive list opens as a child window sized to this window's client
 // area (it books recalls into the appointment book there); autoRecall ticks its recall-provider filter.
 using System;

@@ -1,4 +1,4 @@
-// Written from its callers: the card openers of the main window stand nowhere in the first commit. OpenCustomerFormByID
+// The card openers of the main window. OpenCustomerFormByID
 // (actorID, actorType, activateMode, setCustomerNo, businessID, employeeID) is what the menus (New card, the FK
 // registration cards), OpusGlobal's OpenActor event (OpusGlobal.OpenPatientByID, OpusGlobal_OpenCustomerFormByID) and
 // 032's search (its OpenActorFormByID delegate: New/Edit) call; OpenPatient is the Registration card menu's. They

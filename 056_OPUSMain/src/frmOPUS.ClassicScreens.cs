@@ -1,11 +1,10 @@
-// Written from their callers: the handler that the designer wires to the Print menu's mnuPrescription
-// (frmOPUS.2.Designer.cs), which opens the prescription printout through OpenPrescription (frmOPUS.Menu.cs), and
-// OpenInvoicePayment, which the Accounting menu's mnuInvoicePayment handlers (frmOPUS.4.2.cs) and the Elderix
-// functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) call with the Elderix function,
+// The handler that the designer wires to the Print menu's mnuPrescription (frmOPUS.MainMenu.Designer.cs), which opens the prescription printout through OpenPrescription (frmOPUS.Menu.cs), and
+// OpenInvoicePayment, which the Accounting menu's mnuInvoicePayment handlers (frmOPUS.LoadAndMenus.cs) and the Elderix
+// functions (frmOPUS.TimersAndElderix.cs) call with the Elderix function,
 // the V8 ids and the Elderix parameter: it opens the payment window through 007's Service.GetPaymentForm, handing
 // it the pay terminal of the active business (none when no terminal is set up for it): the main window's
 // PayTerminalController (022) is made on first use and InitAllPayTerminals connects the terminals of this computer's businesses. OpenPatientStatistics and
-// OpenPatientLoyalty, which the Reports menu's handlers (frmOPUS.4.2.cs) call with false and the Elderix functions
+// OpenPatientLoyalty, which the Reports menu's handlers (frmOPUS.LoadAndMenus.cs) call with false and the Elderix functions
 // with true, open 007's patient statistics form through Service.GetPatientStatisticsForm/GetPatientLoyaltyForm.
 using System;
 using System.Collections.Generic;

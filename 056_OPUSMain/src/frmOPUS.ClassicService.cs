@@ -16,7 +16,7 @@ namespace OPUS.Main
     {
 		private Service												_classicServiceObject;
 
-		// Written from its callers (the menu handlers that open the classic screens): made on first use (after the login),
+		// Used by the menu handlers that open the classic screens: made on first use (after the login),
 		// when it also starts 007's audit on its connection (IClassicService.IniAudit), so that clsAudit writes.
 		private Service ClassicServiceObject
 		{

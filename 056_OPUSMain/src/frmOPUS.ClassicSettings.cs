@@ -1,7 +1,7 @@
-// Written from their callers, openers that stood nowhere, each opening a classic screen as the others are opened: the
-// Accounting menu's mnuInvoices handler (frmOpus.5.2.cs, and frmRALLAVIK's copy) opens the invoice list through
+// Openers, each opening a classic screen as the others are opened: the Accounting menu's mnuInvoices handler
+// (frmOpus.WindowsAndMenus.cs, and frmRALLAVIK's copy) opens the invoice list through
 // OpenPrintInvoicesList (007's Service.GetPrintInvoicesList, frmUtskriftFakturor); Options - This workstation > Digital
-// imaging software (mnuDigtalImgSoftw_Click in frmOPUS.4.2.cs) the X-ray link settings through
+// imaging software (mnuDigtalImgSoftw_Click in frmOPUS.LoadAndMenus.cs) the X-ray link settings through
 // OpenSetupWorkstationDigitalImaging (Service.GetCfgDigitalNorradorForm, frmDigitalNorrador). OpusGlobal's
 // DelOpenAnnouncementSearch, which 032's patient search calls (its Master and Navet buttons, the latter with the Tag
 // "Navet" on the search form, which closes when the window returns), was set by nothing: OpusGlobal_OpenAnnouncementSearch

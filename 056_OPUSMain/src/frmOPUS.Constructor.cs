@@ -1,5 +1,4 @@
-// Members of frmOPUS that the files call but that stand nowhere in the first commit, written from their callers:
-// the constructor, InitializeComponentPart3 (the menus and controls that InitializeComponent creates but no designer
+// Members of frmOPUS that the other pieces call: the constructor, InitializeComponentPart3 (the menus and controls that InitializeComponent creates but no designer
 // piece sets up), the status texts Translate sets, UpdateDynamicPermissions, and the command-line switches.
 using System;
 using System.Drawing;
@@ -10,7 +9,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS
     {
-        // Status texts set by Translate (frmOPUS.3.2.cs) and read by the status fields (SetOfficeFooter ...).
+        // Status texts set by Translate (frmOPUS.Translate.cs) and read by the status fields (SetOfficeFooter ...).
         private string _resAll;
         private string _resNone;
         private string _resOffice;
@@ -447,7 +446,7 @@ namespace OPUS.Main
         }
 
         /// <summary>
-        /// Written from its callers (the menus, OpusGlobal_OpenSearch for OpusGlobal.OpenCustomerSearchWindow): shows 032's
+        /// Used by the menus and OpusGlobal_OpenSearch (for OpusGlobal.OpenCustomerSearchWindow): shows 032's
         /// search window for the actor type and returns what was chosen. Without arguments it is the patient search that
         /// activates its choice, as OpusGlobal asks for it. The search's New/Edit buttons open the card through
         /// OpenCustomerFormByID (frmOPUS.Cards.cs); Edit all (a card over several actors) gets no opener.
@@ -461,7 +460,7 @@ namespace OPUS.Main
         }
 
         /// <summary>
-        /// Written from its caller (OpusGlobal_OpenNatRegSearch for OpusGlobal.OpenNatRegSearchWindow), as OpenSearch: shows
+        /// Used by OpusGlobal_OpenNatRegSearch (for OpusGlobal.OpenNatRegSearchWindow), as OpenSearch: shows
         /// 032's population-register search for the actor type and returns what was chosen.
         /// </summary>
         private NatRegSearchResult OpenNatRegSearch(OPUS.Data.Main.ActorType typeOfActor, bool activateMode, bool changeSearch)

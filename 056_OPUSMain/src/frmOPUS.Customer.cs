@@ -1,4 +1,4 @@
-// Written from their callers: the members of the customer change that stand nowhere in the first commit.
+// Members of the customer change.
 // RefreshCustomerMenu (called when the active customer, user or language changes) lists the last customers that 009's
 // OpusGlobal.SetLatestCustomers keeps in setting group 400, slots 1-10 ("ActorID;CustomerNumber Name", newest first),
 // under the Archive menu; an entry's Tag is its CustomerMenuObject, which mnuLastCustomer_Click activates, and the list

@@ -1,6 +1,6 @@
 // The patient card's History button (032 PatientUIBase.cmdHistory_Click, through OpusGlobal.OpenCustomerHistoryWindow):
-// nothing handed OpusGlobal its opener, so the button failed with "No delegate on DelOpenCustomerHistory"; written from
-// the caller and its sibling openers: the active customer's history of names and addresses, 032's frmCustomerHistory.
+// this hands OpusGlobal its opener (without it the button failed with "No delegate on DelOpenCustomerHistory"), as its
+// sibling openers do: the active customer's history of names and addresses, 032's frmCustomerHistory.
 using System;
 
 namespace OPUS.Main

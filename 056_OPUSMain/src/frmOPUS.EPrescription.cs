@@ -1,6 +1,6 @@
-// Written from its callers: the main window's logger (_logger, which its e-prescription and message-centre members
-// write to and no file declares) and the error observer that the Norwegian prescription module's polling
-// (frmOPUS.6.cs, EprescriptionNorwayStartPolling) subscribes; Polling hands it the exception a poll threw, on the
+// The main window's logger (_logger, which its e-prescription and message-centre members write to) and the error
+// observer that the Norwegian prescription module's polling (frmOPUS.PrescriptionModuleAndAutoRead.cs,
+// EprescriptionNorwayStartPolling) subscribes; Polling hands it the exception a poll threw, on the
 // polling thread, so it is logged, not shown.
 using System;
 using log4net;

@@ -1,5 +1,5 @@
-// Written from its callers (the Economy menu's mnuOpusEconomy_Click, and the Elderix "CheckoutDiary" function of the
-// other versions' timers, frmOPUS.9.cs / frmOPUSMain.Waiting.cs): opens the economy module (039's cash day-book) through
+// Called by the Economy menu's mnuOpusEconomy_Click and the Elderix "CheckoutDiary" function
+// (frmOPUS.TimersAndElderix.cs): opens the economy module (039's cash day-book) through
 // 007's Service; withCommand is true where the Elderix browser asked for it.
 using System;
 

@@ -1,7 +1,7 @@
 // OpusGlobal.StartFKInfoWaitAnimation (007's record, after an FK claim reversal is sent; 018's claim window): the FK
-// patient-info button tells that the update against FK runs. StartFKInfoWaitAnimation is the left-out copy's
-// (frmOPUSGlobalEvents.cs), its comment mended; its StartFKPatientInfoAnimation calls a button animation
-// (OpusButton.StartAnimation) that 067's button lacks, so it is written here from that call: 018's FK animation frames,
+// patient-info button tells that the update against FK runs. StartFKInfoWaitAnimation is the one of the left-out copy
+// frmOPUS.PatientGlobalEvents.Competing.cs; its StartFKPatientInfoAnimation calls a button animation
+// (OpusButton.StartAnimation) that 067's button lacks, so it is done here: 018's FK animation frames,
 // one each 200 ms, for 50 seconds, after which the button shows its image again.
 using System;
 using System.Drawing;

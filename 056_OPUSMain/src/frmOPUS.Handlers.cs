@@ -1,9 +1,9 @@
-// Written from their callers: menu items and buttons of the main window whose handlers stand nowhere in the first
-// commit (each named by a designer line, by the item's twin or by the job its name tells), with the openers they call.
+// Handlers of menu items and buttons of the main window (each named by a designer line, by the item's twin or by the job
+// its name tells), with the openers they call.
 // WireHandlers (called by the constructor) wires the items and buttons no designer piece wires: the tool strip's buttons
 // do what their twins of the main tool bar do (the same texts: Patient, Health, Record, App.book ...), the options
-// items whose job a twin does elsewhere in the menus use the twin's handler, and the handlers of the first commit that
-// no designer line attaches (the FK patient-info, pediatric and status buttons, the language change, Gradient, the
+// items whose job a twin does elsewhere in the menus use the twin's handler, and the handlers that no designer line
+// attaches (the FK patient-info, pediatric and status buttons, the language change, Gradient, the
 // provider list's painting) are attached.
 using System;
 using System.Windows.Forms;

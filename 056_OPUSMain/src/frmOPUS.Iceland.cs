@@ -1,6 +1,5 @@
-// Written from their callers: Print > Iceland Sick Forms, the ten forms of the Icelandic health insurance (Sjukra) that
-// the designer wires (mnuIceland*_Click) and that stand nowhere else, nor does any file say what they hold beyond their
-// names. Each prints, as the Print menu's other claim forms do for the active patient, a plain form headed by its menu
+// Print > Iceland Sick Forms, the ten forms of the Icelandic health insurance (Sjukra) that the designer wires
+// (mnuIceland*_Click); no file says what they hold beyond their names. Each prints, as the Print menu's other claim forms do for the active patient, a plain form headed by its menu
 // text: the patient (name, personal number, address), the active clinic and provider and the date, shown in the print
 // preview, from which it is printed. Without an active patient nothing is printed.
 using System;

@@ -1,4 +1,4 @@
-// Written from its caller (StartUserInactivityCheck, frmOPUS.11.cs): the check that logs the user out after the minutes
+// Started by StartUserInactivityCheck (frmOPUS.GlobalEvents.cs): the check that logs the user out after the minutes
 // of inactivity the user settings give (032's frmUserSettings: "log out an inactive user", settings 9000/8-9). Each
 // keyboard or mouse message of the program starts the wait again; when it runs out, the main window logs the user out
 // as a pulled-out smart card does (Logout(true, true, false), on the window's thread). StartTimers starts the check

@@ -1,5 +1,5 @@
-// Written from its callers: the Internal menu's License profile item (frmOPUS.2.Designer.cs creates it under menuInternal,
-// frmOPUS.3.2.cs gives it its text) has no handler; as the main window's other items do, it opens the window of its
+// The Internal menu's License profile item (frmOPUS.MainMenu.Designer.cs creates it, frmOPUS.Constructor.cs puts it under
+// menuInternal, frmOPUS.Translate.cs gives it its text): as the main window's other items do, it opens the window of its
 // name, 032's licence profile window LicenseProfileUI (frmLicenseProfile) of the active customer, as an MDI child.
 using System;
 using System.Windows.Forms;

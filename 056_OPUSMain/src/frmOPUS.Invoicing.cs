@@ -1,10 +1,10 @@
-// Written from their callers: OpenInvoice, OpenCash and OpenCard stand nowhere. The Accounting menu's Planned Treatment
-// Invoicing (mnuPlannedTreatmentInvoicing_Click, frmOPUS.4.2.cs) calls OpenInvoice(true), its Cash/Card Payment
-// (mnuCashCardPayment_Click) OpenCash(), the Elderix functions of the other versions' timers (frmOPUS.9.cs,
-// frmOPUSMain.Waiting.cs) OpenInvoice(false), OpenCash() and OpenCard(); each hands on to 007's Service.OpenInvoice/OpenCash/
+// OpenInvoice, OpenCash and OpenCard. The Accounting menu's Planned Treatment Invoicing
+// (mnuPlannedTreatmentInvoicing_Click, frmOPUS.LoadAndMenus.cs) calls OpenInvoice(true), its Cash/Card Payment
+// (mnuCashCardPayment_Click) OpenCash(), the Elderix functions (frmOPUS.TimersAndElderix.cs) OpenInvoice(false),
+// OpenCash() and OpenCard(); each hands on to 007's Service.OpenInvoice/OpenCash/
 // OpenCard (IClassicService), the payments with the pay terminal of the active business, as OpenInvoicePayment does.
-// _cmdInvoice_Click, which the designer wires to Completed Treatment Invoicing (mnuCompletedTreatmentInvoicing), stood
-// nowhere either: it invoices the completed treatment, OpenInvoice(false).
+// _cmdInvoice_Click, which the designer wires to Completed Treatment Invoicing (mnuCompletedTreatmentInvoicing), invoices
+// the completed treatment, OpenInvoice(false).
 using System;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Entities;

@@ -1,6 +1,5 @@
-// Written from their callers: the Pricelist and Materials/Bonding/Liner menus (OpenPriceList(false),
-// OpenMaterials(false)) and the Elderix bridge's "Pricelist" and materials functions in the competing frmOPUS.9.cs
-// (OpenPriceList(true), OpenMaterials(true), which keep the window up). They open 032's price list screen PriceListUI
+// The Pricelist and Materials/Bonding/Liner menus (OpenPriceList(false), OpenMaterials(false)) and the Elderix bridge's
+// "Pricelist" and materials functions in the competing frmOPUS.TimersAndElderix.Competing.cs (OpenPriceList(true), OpenMaterials(true), which keep the window up). They open 032's price list screen PriceListUI
 // (frmPriceList) and its materials register frmMaterials, as MDI children, or as dialogs when showDialog is set.
 using System.Windows.Forms;
 using OPUS.UI.Main;

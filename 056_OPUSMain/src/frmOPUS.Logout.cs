@@ -1,4 +1,4 @@
-// Written from their callers: File > Log out (the designer wires mnuLogout_Click, which no piece held), the closing of
+// File > Log out (the designer wires mnuLogout_Click), the closing of
 // the main window (Logout(true, false, false)), the smart-card timer when the card is pulled out (true, true, false),
 // the unlock of a locked patient record, which asks another user to log in over the open windows (false, true, false),
 // and Elderix's logout request (PerformLogout). Logging out ends the session in OpusGlobal (Logout: no active user, no

@@ -1010,7 +1010,7 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
         }
 
-        // Written from their menu items (the designer wires them; no file held them), as their siblings above: Accounting >
+        // Handlers of menu items the designer wires, as their siblings above: Accounting >
         // Initial balance and the two initial high-cost-protection amounts, by the load types of the same names.
         private void menuInitialBalance_Click(object sender, EventArgs e)
         {

@@ -1,4 +1,4 @@
-// Written from their callers: the openers of the main window's menus that frmOPUS calls and that stand nowhere.
+// The openers of the main window's menus that frmOPUS calls.
 // OpenSMSSetting (Options > Active provider > SMS settings, and the Elderix function with true) shows 032's SMS settings
 // of the active business as a dialog, as the business screen's SMS tool button does (BusinessUI.cmdSMSTool_Click);
 // OpenChildAllowanceReport (Reports > Child allowance report) opens 055's report inside the main window, as the

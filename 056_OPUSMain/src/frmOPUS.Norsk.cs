@@ -1,6 +1,5 @@
-// s8-norsk: the handlers of Print > Insurance forms that stood nowhere (the designer wires them): the claim forms and
-// bills of 2007-2010, printed blank by 007's Service as the sibling items of the same menu are (PrintClassic,
-// frmOPUS.Openers.Written.cs): IA 05-06.12 and 05-06.20 (PrintIA050612/050620), the bills IA 05-06.14 and 05-06.16
+// The handlers of Print > Insurance forms (the designer wires them): the claim forms and bills of 2007-2010, printed
+// blank by 007's Service as the sibling items of the same menu are (PrintClassic, frmOPUS.Openers.cs): IA 05-06.12 and 05-06.20 (PrintIA050612/050620), the bills IA 05-06.14 and 05-06.16
 // (PrintIA050614/050616), the collective claims IA 05-06.18 and 05-06.22 of 2008 and 2009 (PrintIA050618/050622/050622_09).
 using System;
 

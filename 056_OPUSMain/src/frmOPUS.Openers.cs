@@ -1,5 +1,4 @@
-// Openers of the main window that its menu handlers, Elderix's run function and the OpusGlobal delegates call but that
-// stand nowhere in the first commit, written from their callers: each opens the screen of its name through the part
+// Openers of the main window that its menu handlers, Elderix's run function and the OpusGlobal delegates call: each opens the screen of its name through the part
 // that holds it, as the sibling openers of frmOPUS.Menu.cs do: 007's Service (the notepad, the referral list, the
 // tooth-health status, the imaging program, DentiGroup, the dental record), 018's health declaration, 055's appointment
 // book settings, preblocks and day list.
@@ -328,7 +327,7 @@ namespace OPUS.Main
         /// <summary>
         /// OpusGlobal.OpenTabsEmployeeWindow (032's provider archive, Registration card; it reloads its list after): the
         /// provider's card (032's frmEmployee), as Provider info opens the active one's. The tabbed provider window that the
-        /// name and the resources frmOpusTabsEmployee_* tell of (the card beside its planner) stands nowhere.
+        /// name and the resources frmOpusTabsEmployee_* tell of (the card beside its planner) is held by no file.
         /// </summary>
         private void OpusGlobal_OpenTabsEmployee(object sender, int employeeID)
         {

@@ -1,5 +1,4 @@
-// Written from its caller (mnuReconciliation_Click, Accounting > Reconciliation, right TransactionReport/View):
-// OpenReconciliation stood nowhere. It opens the pay terminal's day-end reconciliation, 052's ReconciliationForm (the
+// OpenReconciliation (mnuReconciliation_Click, Accounting > Reconciliation, right TransactionReport/View) opens the pay terminal's day-end reconciliation, 052's ReconciliationForm (the
 // window DagsAvslut.exe runs alone), inside the program's session, as the other version's main window used DagsAvslut.
 namespace OPUS.Main
 {

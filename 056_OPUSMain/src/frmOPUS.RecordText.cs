@@ -1,4 +1,4 @@
-// Written from its callers: Options - all providers > Predefined Record Texts (OpenRecordText(false, false)),
+// Options - all providers > Predefined Record Texts (OpenRecordText(false, false)),
 // OpusGlobal's HandleOpenPredefinedRecordTextsShowDialog (OpenPredefinedRecordTextsShowDialog: true, false) and Elderix's
 // "PredefinedRecordTexts" (false, true). It opens 032's record-text screen (RecordTextUI, built as frmMacro builds it,
 // without a diagnosis chooser): as a dialog over this window, else as a child window. Started from Elderix, this window

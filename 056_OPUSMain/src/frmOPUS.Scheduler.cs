@@ -16,7 +16,7 @@ namespace OPUS.Main
     {
 		OPUS.UI.Scheduler.UIScheduler								_objUIScheduler;
 
-		// Written from its callers (menu handlers, bookings, recalls): the appointment book's facade kept in
+		// Used by menu handlers, bookings, recalls: the appointment book's facade kept in
 		// _objUIScheduler, made on first use over this window's client area.
 		internal OPUS.UI.Scheduler.UIScheduler ObjUIScheduler
 		{
@@ -28,8 +28,7 @@ namespace OPUS.Main
 			}
 		}
 
-		// Written from its callers: the Appointment Book menu (mnuAppointmentBook1_Click) and the other menus of the
-		// first commit call OpenScheduler(view, false); it stands nowhere. It opens the book of the facade
+		// The Appointment Book menu (mnuAppointmentBook1_Click) and the other menus call OpenScheduler(view, false). It opens the book of the facade
 		// (UIScheduler.GetSchedulerForm, sized to this window's client area) as a child window; the flag is the form's
 		// IsStartedFromElderix. The book opens in its own view, and is switched only to another one.
 		private void OpenScheduler(eSchedulerView schedulerView, bool isStartedFromElderix)
@@ -42,7 +41,7 @@ namespace OPUS.Main
 				frm.SchedulerView = schedulerView;
 		}
 
-		// Written from their callers (the statistics menus and Elderix's run function): 055's statistics screens
+		// Used by the statistics menus and Elderix's run function: 055's statistics screens
 		// opened as child windows; isStartedFromElderix tells the form that Elderix started it.
 		private void OpenAppointmentStatistics(bool isStartedFromElderix)
 		{
@@ -58,7 +57,7 @@ namespace OPUS.Main
 			}
 		}
 
-		// Written from its caller (the designer wires it to the Resources menu item): 055's resource screen as a dialog.
+		// The designer wires it to the Resources menu item: 055's resource screen as a dialog.
 		private void mnuResources_Click(object sender, EventArgs e)
 		{
 			try

@@ -1,10 +1,10 @@
-// Written from their callers (the waiting members of frmOPUS.5.designer.cs, .6.2.cs, frmOpus.5.2.cs and the designer's
-// wiring lines), as the sibling items do: the openers of the info channel (Help > Info channel, OpusGlobal.OpenInfoChannel),
+// Called by frmOPUS.PatientGlobalEvents.cs, .MenuHandlers.cs, frmOpus.WindowsAndMenus.cs and the designer's wiring
+// lines, as the sibling items are: the openers of the info channel (Help > Info channel, OpusGlobal.OpenInfoChannel),
 // the service functions (Tools > Service functions), the file management (OpusGlobal.OpenFileManagement/AddFileManagement:
 // 018's frmFileManagement over a dental record's files or the files handed in) and the treatment plan (OpusGlobal
 // .OpenTreatmentPlanWindow from the record's "execute order": 055's frmTreatmentPlan over the chosen record rows); the
 // count of unread messages on the message centre's button (TimerEventProcessor, every minute as the window's other
-// timers); the handlers the designer wires but no file held: Accounting > Partial invoice sent (the invoice printing list,
+// timers); the handlers the designer wires: Accounting > Partial invoice sent (the invoice printing list,
 // 007's frmUtskriftFakturor, which lists and prints the partial invoices "B-no-part"), the treatment period start (as
 // mnuTreatmentPeriod2 of the same text), Print > NSB claim (the record for its printout, as the cost estimate: the NSB
 // form is a record printout, code 22804), and the window's KeyUp (F1 opens the help, as Help > Contents and the program's

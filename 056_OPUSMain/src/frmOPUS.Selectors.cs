@@ -1,7 +1,6 @@
-// The business button and the provider list of the main window's bar (cmdBusiness with its menu mnuBusiness, cboEmployee)
-// stand filled and chosen nowhere: written from their callers (OpusGlobal's BusinessesRefreshed/EmployeesRefreshed,
-// ActiveBusinessChanged and ActiveEmployeeChanged handlers, Elderix's business/provider choice) and from the same
-// selector of 032's frmEmployeeArchive. The menu lists the active businesses (OpusGlobal's DSControlFiller.Business),
+// The business button and the provider list of the main window's bar (cmdBusiness with its menu mnuBusiness, cboEmployee),
+// filled and chosen for OpusGlobal's BusinessesRefreshed/EmployeesRefreshed, ActiveBusinessChanged and
+// ActiveEmployeeChanged handlers and Elderix's business/provider choice, as 032's frmEmployeeArchive's selector is. The menu lists the active businesses (OpusGlobal's DSControlFiller.Business),
 // the button shows the active one, and choosing one makes it active (OpusGlobal.ChangeActiveBusiness). The list holds
 // the providers of the business (OpusGlobal.FilterEmployeeBusiness: Employee_ID, DisplayedName, which the list's
 // DrawItem reads); choosing one makes that provider active (OpusGlobal.ChangeActiveEmployee). _loadingData tells a

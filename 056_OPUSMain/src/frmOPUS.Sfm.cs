@@ -1,4 +1,4 @@
-// Written from their callers: the main window's part in the Norwegian prescription module (SFM) that stands nowhere.
+// The main window's part in the Norwegian prescription module (SFM).
 // OpusGlobal asks the window for its SfmController (DelGetSfmController: the patient refresh, the prescriptions); it is
 // made on first use over 014's proxy adapter, with the SFM menu whose colour tells the login (SfmController.SetToken), and
 // with the viewer controller (022) that starts the local viewer. SFMLogin logs the user in through the viewer with the

@@ -1,9 +1,9 @@
-// Written from their callers (s7-c): OpenPaymentSurvey, which the Accounting menu's Payment Survey handler (frmOPUS.4.2.cs)
-// calls with false and the Elderix functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) with
-// true, and OpenTurnoverSurvey2, which mnuTurnoverSurvey2_Click (frmOPUS.6.2.cs; the designer wires it to Turnover
+// OpenPaymentSurvey, which the Accounting menu's Payment Survey handler (frmOPUS.LoadAndMenus.cs) calls with false and
+// the Elderix functions (frmOPUS.TimersAndElderix.cs) with true, and OpenTurnoverSurvey2, which mnuTurnoverSurvey2_Click
+// (frmOPUS.MenuHandlers.cs; the designer wires it to Turnover
 // Survey 2, mnuPaymentSurvey2) calls: they open 007's payment surveys through Service.GetPaymentSurveyForm (frmPaymentView)
-// and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs). s7-T: OpenClaimFK_FK65Plus_Patient,
-// which mnuClaimFK_FK65Plus_Patient_Click (frmOPUS.6.2.cs) calls, opens Service.GetClaimFK_FK65Plus_Patient (Utestående) the same way. So do OpenTurnoverSurvey
+// and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs). OpenClaimFK_FK65Plus_Patient,
+// which mnuClaimFK_FK65Plus_Patient_Click (frmOPUS.MenuHandlers.cs) calls, opens Service.GetClaimFK_FK65Plus_Patient (Utestående) the same way. So do OpenTurnoverSurvey
 // (Service.GetTurnOverSurveyForm, frmOmsetn), called by the Elderix timers with true, and mnuTurnoverSurvay_Click, the name the designer
 // wires Turnover Survey (mnuTurnoverSurvey) to, which calls it with false as mnuPaymentSurvey_Click calls OpenPaymentSurvey.
 using System;

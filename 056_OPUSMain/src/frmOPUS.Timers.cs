@@ -1,5 +1,5 @@
-// Written from their callers: the main window's background timers, whose handlers (frmOPUSMain.cs, frmOPUS.6.cs) stop
-// their timer, do their job and start it again, but whose fields and start stand nowhere. StartTimers (called when the
+// The main window's background timers, whose handlers (frmOPUS.TimersAndElderix.cs,
+// frmOPUS.PrescriptionModuleAndAutoRead.cs) stop their timer, do their job and start it again. StartTimers (called when the
 // window loads) starts them for a logged-in user: the auto reading of the Norwegian OCR files when setting 11000/25 is
 // on, every "auto reading interval in hours" (11000/26, GetAutoReadingInterval); the general auto reading in Denmark
 // and Sweden (its handler keeps it at one hour); the card check after a smart-card login (its handler keeps it at one

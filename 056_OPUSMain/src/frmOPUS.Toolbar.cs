@@ -1,8 +1,7 @@
 // The buttons of the main window's tool bar: the designer makes them and Translate gives each the tool tip of the menu
 // item whose job it does (Registration card, Health declaration, Dental record, Appointment book, Select patient, Today,
-// Appointments, Cash and Card payment, Invoice payment), but no piece wired them. They are wired here to those items'
-// handlers; _cmdCash_Click, _cmdCard_Click and _cmdPayment_Click, which the designer's waiting lines name, stood nowhere
-// and are written as the Accounting menu's payment handlers. Tools > Word processor (and the economy button's handler)
+// Appointments, Cash and Card payment, Invoice payment). They are wired here to those items' handlers; _cmdCash_Click,
+// _cmdCard_Click and _cmdPayment_Click, which the designer's lines name, do what the Accounting menu's payment handlers do. Tools > Word processor (and the economy button's handler)
 // starts the word processor of the workstation (a host program); OPUS_msgNoWordProcessor tells when there is none.
 using System;
 

@@ -1,6 +1,5 @@
-// Written from its caller (frmOPUS.OpenServiceFunctions, Tools > Service functions, superuser only): the service
-// functions window. No file holds its functions (only their texts, frmServiceFunctions_* in the resources), so it is the
-// plainest window: its title and Close.
+// The service functions window (frmOPUS.OpenServiceFunctions, Tools > Service functions, superuser only). No file holds
+// its functions (only their texts, frmServiceFunctions_* in the resources), so it holds only its title and Close.
 using System.Windows.Forms;
 
 namespace OPUS.Main

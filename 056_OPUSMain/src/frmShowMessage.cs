@@ -1,6 +1,6 @@
-// Written from its caller (frmOPUS.OpusMessenger_ReceivedMessage: new frmShowMessage().Show(message)): the messenger's
-// pop-up for a received message, its sender and text as 032's Messenger writes them ("From : .. To : .. :: .."). The
-// plainest layout: the text and Close.
+// The messenger's pop-up for a received message (frmOPUS.OpusMessenger_ReceivedMessage: new
+// frmShowMessage().Show(message)), its sender and text as 032's Messenger writes them ("From : .. To : .. :: ..").
+// Layout: the text and Close.
 using System.Windows.Forms;
 using OPUS.Data.Main;
 

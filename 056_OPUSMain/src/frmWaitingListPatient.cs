@@ -1,8 +1,8 @@
-// Written from its callers (frmOPUS.OpenWaitingList: Patient > Waiting list, and OpusGlobal's OpenWaitingListPatient): the
-// active patient's entries on the waiting lists (the ghost bookings), fetched as the appointment book's waiting-list panel
+// Opened by frmOPUS.OpenWaitingList (Patient > Waiting list) and OpusGlobal's OpenWaitingListPatient: the active
+// patient's entries on the waiting lists (the ghost bookings), fetched as the appointment book's waiting-list panel
 // fetches them (055's SchedulerUI.GetWaitingList: the active clinic's entries, with their pride strings from the scheduler
 // facade). A double-click on an entry opens its note (055's frmWaitingListNote, as the watch list does) and reads the
-// list again. Opened as a child window or, when asked, as a dialog. The plainest layout: the grid and Close.
+// list again. Opened as a child window or, when asked, as a dialog. Layout: the grid and Close.
 using System;
 using System.Data;
 using System.Windows.Forms;

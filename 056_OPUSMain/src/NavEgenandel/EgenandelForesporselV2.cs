@@ -1,4 +1,4 @@
-// Written from its caller (NavEgenandelHandler.GetEgenandelXml): the NAV exemption-card query, its parameters (the
+// The NAV exemption-card query of NavEgenandelHandler.GetEgenandelXml, its parameters (the
 // citizen's national id, the date and the service type: TjenestetypeKode, whose schema namespace names this one's, less
 // "/kodeverk").
 using System;

@@ -1,5 +1,5 @@
-// Written from its callers (frmOPUS.4.2.cs LoadSettings/SaveSettings, frmOpus.5.2.cs language change): the user
-// settings of OPUS.Main that the code reads; defaults in their plainest form.
+// The user settings of OPUS.Main that the code reads (frmOPUS.LoadAndMenus.cs LoadSettings/SaveSettings,
+// frmOpus.WindowsAndMenus.cs language change).
 namespace OPUS.Main.Properties {
     
     
