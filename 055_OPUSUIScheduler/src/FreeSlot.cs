@@ -36,7 +36,7 @@ namespace OPUS.UI.Scheduler
         }
 
         // UIScheduler's free-time and recall-desire conversions make their slots without a colour (the empty colour,
-        // as UIScheduler.3.2 gives its free slots).
+        // as UIScheduler.CloneAndConvert gives its free slots).
         public FreeSlot(int startHour, int startMinute, int duration)
             : this(startHour, startMinute, duration, new Color())
         {

@@ -35,7 +35,7 @@ namespace OPUS.UI.Scheduler
         Recall = 6,
         Internet = 7,
         // The names 006's free-time search (frmSearchFreeWorkPeriods.RemovePreBlocks/JoinPreBlockAndFreeTimes) reads, joined
-        // by what each does there and in UIScheduler.10's preblock check: the age-group preblock is Patient, the one that
+        // by what each does there and in UIScheduler.WaitingListAndPreblock's preblock check: the age-group preblock is Patient, the one that
         // lets only recall bookings through is Recall, the booking-category preblock is Treatment (its category list).
         PatientHealthGroup = Patient,
         Situation = Recall,
@@ -69,7 +69,7 @@ namespace OPUS.Data.Scheduler
 
 namespace OPUS.UI.Scheduler
 {
-    // What an unavailable booking category blocks (Booking row's ValidFor, read by UIScheduler.11's free-time
+    // What an unavailable booking category blocks (Booking row's ValidFor, read by UIScheduler.FreeTimeSearch's free-time
     // check): the employee or the resource; the same numbers as Booking.TValidFor.
     public enum primOption : short
     {
@@ -118,7 +118,7 @@ namespace OPUS.UI.Scheduler
 
 namespace OPUS.UI.Scheduler
 {
-    // The booking search's day steps, passed as the search direction (UIScheduler.9 reads 0 as backward and 1 as
+    // The booking search's day steps, passed as the search direction (UIScheduler.SearchOneEmployee reads 0 as backward and 1 as
     // forward): frmSearchBooking's previous-day button passes Day, its next-day button NextDay.
     public enum eSearch : byte
     {

@@ -322,7 +322,7 @@ namespace OPUS.UI.Scheduler
                         UpdateMovedBookingsBatchHistory(original, Convert.ToInt64(row["NewBooking_ID"]), original.DeliveryMessageType);
             }
 
-            // A booking made from a waiting-list entry (its New booking, SchedulerUI.8): the new booking (the highest id
+            // A booking made from a waiting-list entry (its New booking, SchedulerUI.PrintAndSMS): the new booking (the highest id
             // of the saved set, as the database numbers them) takes over the entry's call flags and SMS and the ghosts
             // of its original booking; the entry leaves the list as the waiting-list window removes one.
             if (_ghostBookingID != 0)

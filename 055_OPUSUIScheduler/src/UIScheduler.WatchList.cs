@@ -12,7 +12,7 @@ namespace OPUS.UI.Scheduler
     {
         // Adds to each waiting-list entry (table GhostBooking) the string column Pride that the lists show: one
         // symbol per started five minutes of each of its periods (child relation Period, in their order), the
-        // symbols of the booking model's search string (UIScheduler.11's AssignBookingModel).
+        // symbols of the booking model's search string (UIScheduler.FreeTimeSearch's AssignBookingModel).
         public DataSet CreatePrideStringOnGhostBookingDataSets(DataSet ds)
         {
             DataTable ghost = ds.Tables["GhostBooking"];

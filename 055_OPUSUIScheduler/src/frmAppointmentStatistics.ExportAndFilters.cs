@@ -23,7 +23,7 @@ using OPUS.Original;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;
-using RowStyle = OPUS.Main.RowStyle; // the print row style that .2 names (System.Windows.Forms has one too)
+using RowStyle = OPUS.Main.RowStyle; // the print row style that frmAppointmentStatistics.Search.cs names (System.Windows.Forms has one too)
 
 namespace OPUS.UI.Scheduler
 {

@@ -53,7 +53,7 @@ namespace UIScheduler.Tests
             Assert.Equal("You are not logged in.", e.Message);
         }
 
-        // "New booking" on an entry of the book's waiting list (SchedulerUI.8 keeps its id), here a quick-call entry of
+        // "New booking" on an entry of the book's waiting list (SchedulerUI.PrintAndSMS keeps its id), here a quick-call entry of
         // booking 12, dropped in the book: once the booking is saved (the server's answer stands in the book's Booking
         // table: the new booking is 4711), the entry's call flags go to the new booking, fetching the entry's booking 12
         // from the server first, which without a login answers with its error.
