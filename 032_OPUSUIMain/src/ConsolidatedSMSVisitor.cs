@@ -41,8 +41,8 @@ namespace OPUS.UI.Main
             int actorID = ((Actor)_opusGlobal.ActiveBusiness).ActorID;
             DataRowCollection rows = new SMSFetcher().GetSMSSettingsByBusinessID(actorID).Tables["SMSSettings"].Rows;
             if (rows.Count == 0) return false;
-            object obj = rows[0]["MultipleAppointmentReminder"];
-            return obj != DBNull.Value && (bool)obj;
+            object value = rows[0]["MultipleAppointmentReminder"];
+            return value != DBNull.Value && (bool)value;
         }
 
     /// <summary>
@@ -53,15 +53,15 @@ namespace OPUS.UI.Main
     public static string BuildExampleText(OpusGlobal opusGlobal)
             {
                 CultureInfo culture = System.Globalization.CultureInfo.CurrentUICulture;
-                string text = DateTime.Today.ToString("dddd d MMMM yyyy", culture);
-                string text2 = " 1. 09:00 – Prophylaxis, Anna Hansen\n 2. 11:00 – Check-up, Erik Larsen";
+                string today = DateTime.Today.ToString("dddd d MMMM yyyy", culture);
+                string appointmentList = " 1. 09:00 – Prophylaxis, Anna Hansen\n 2. 11:00 – Check-up, Erik Larsen";
                 string companyName = ((MainActor)opusGlobal.ActiveBusiness).CompanyName;
                 return string.Format(Resources.frmSMS_MultipleAppointmentsReminder, new object[]
                 {
                     "John Doe",
                     2,
-                    text,
-                    text2,
+                    today,
+                    appointmentList,
                     companyName
                 });
             }
@@ -144,15 +144,15 @@ namespace OPUS.UI.Main
                 // Appointments are counted by distinct start time, so several reminder rows for
                 // one slot count as one appointment. Two or more distinct times are needed before
                 // a merged message exists.
-                int num = rows.Cast<DataRow>().Select(r => (DateTime) r["AppointmentTime"])
+                int appointmentTimes = rows.Cast<DataRow>().Select(r => (DateTime) r["AppointmentTime"])
                     .Distinct<DateTime>().Count<DateTime>();
-                int num2 = FetchPendingConsolidatedSmsId(customerID, date.Date);
+                int pendingSmsId = FetchPendingConsolidatedSmsId(customerID, date.Date);
                 // With fewer than two distinct times, any pending merged message no longer applies
                 // and is cancelled instead of rewritten.
-                if (num < 2)
+                if (appointmentTimes < 2)
                 {
-                    if (num2 <= 0) return;
-                    DataSet dataSet = FetchSmsById(num2);
+                    if (pendingSmsId <= 0) return;
+                    DataSet dataSet = FetchSmsById(pendingSmsId);
                     if (dataSet.Tables["SMS"].Rows.Count == 0) return;
                     DataSMS dataSMS =
                         _sms.ConvertSMSDataRowToDataSMS(dataSet.Tables["SMS"].Rows[0], 0L);
@@ -174,9 +174,9 @@ namespace OPUS.UI.Main
                         DateTime.Now.AddHours(1.0)
                     }.Max<DateTime>();
                     string text =this.BuildText(customerID, rows);
-                    if (num2 > 0)
+                    if (pendingSmsId > 0)
                     {
-                        DataSet dataSet2 = FetchSmsById(num2);
+                        DataSet dataSet2 = FetchSmsById(pendingSmsId);
                         if (dataSet2.Tables["SMS"].Rows.Count == 0) return;
                         DataSMS dataSMS2 =
                             _sms.ConvertSMSDataRowToDataSMS(dataSet2.Tables["SMS"].Rows[0], 0L);
@@ -240,9 +240,9 @@ namespace OPUS.UI.Main
                 DateTime date = sms.ActivityStart.Date;
                 DataRowCollection rows =
                     FetchSameDayReminders(sms.SMSCustomer_ID, date).Tables["Reminders"].Rows;
-                int num = rows.Cast<DataRow>().Select(r => (DateTime) r["AppointmentTime"])
+                int appointmentTimes = rows.Cast<DataRow>().Select(r => (DateTime) r["AppointmentTime"])
                     .Distinct<DateTime>().Count<DateTime>();
-                if (num < 2) return;
+                if (appointmentTimes < 2) return;
 
                 DateTime t = rows.Cast<DataRow>().Select(r => (DateTime) r["Scheduled"])
                     .Max<DateTime>();
@@ -282,14 +282,14 @@ namespace OPUS.UI.Main
                 if (!IsConsolidatedReminderEnabled()) return;
                 if (sms.SMSCustomer_ID <= 0 || sms.ActivityStart == DateTime.MinValue) return;
                 DateTime date = sms.ActivityStart.Date;
-                int num = FetchPendingConsolidatedSmsId(sms.SMSCustomer_ID, date);
-                if (num <= 0)
+                int pendingSmsId = FetchPendingConsolidatedSmsId(sms.SMSCustomer_ID, date);
+                if (pendingSmsId <= 0)
                 {
                     return;
                 }
                 DataRowCollection rows =
                     FetchSameDayReminders(sms.SMSCustomer_ID, date).Tables["Reminders"].Rows;
-                DataSet dataSet = FetchSmsById(num);
+                DataSet dataSet = FetchSmsById(pendingSmsId);
                 if (dataSet.Tables["SMS"].Rows.Count == 0) return;
                 // After a cancellation, a single remaining appointment time means the merged
                 // message is cancelled. Otherwise only its text is rebuilt, and its schedule is
@@ -297,20 +297,20 @@ namespace OPUS.UI.Main
                 if (rows.Cast<DataRow>().Select((r) => (DateTime) r["AppointmentTime"]).Distinct<DateTime>()
                         .Count<DateTime>() < 2)
                 {
-                    DataSMS obj =
+                    DataSMS cancelledSms =
                         _sms.ConvertSMSDataRowToDataSMS(dataSet.Tables["SMS"].Rows[0], 0L);
-                    obj.SMSStatus = SMS_Status.Cancelled;
-                    obj.SMSDirty = true;
-                    _sms.UpdateSMS(dataSet, obj);
+                    cancelledSms.SMSStatus = SMS_Status.Cancelled;
+                    cancelledSms.SMSDirty = true;
+                    _sms.UpdateSMS(dataSet, cancelledSms);
                     return;
                 }
                 else
                 {
                     string text = this.BuildText(sms.SMSCustomer_ID, rows);
-                    DataSMS obj2 = _sms.ConvertSMSDataRowToDataSMS(dataSet.Tables["SMS"].Rows[0],0L);
-                    obj2.SMSText = text;
-                    obj2.SMSDirty = true;
-                    _sms.UpdateSMS(dataSet, obj2);
+                    DataSMS updatedSms = _sms.ConvertSMSDataRowToDataSMS(dataSet.Tables["SMS"].Rows[0],0L);
+                    updatedSms.SMSText = text;
+                    updatedSms.SMSDirty = true;
+                    _sms.UpdateSMS(dataSet, updatedSms);
 
                 }
             }

@@ -157,18 +157,18 @@ namespace OPUS.UI.Main {
             int count = 0;
             DateTime dateChanged = new DateTime();
 
-            System.Data.DataSet ds3 = OpusGlobal.Instance().MainWebService.GetAnnouncementSettings(company_ID);
+            System.Data.DataSet announcementSettings = OpusGlobal.Instance().MainWebService.GetAnnouncementSettings(company_ID);
 
-            if (ds3.Tables["AnnouncementSetting"].Rows.Count > 0) {
+            if (announcementSettings.Tables["AnnouncementSetting"].Rows.Count > 0) {
                 // Column 2 of the first setting row holds the reason mask that decides the
                 // processing type below.
-                iDReasons = Int32.Parse((ds3.Tables["AnnouncementSetting"].Rows[0])[2].ToString());
+                iDReasons = Int32.Parse((announcementSettings.Tables["AnnouncementSetting"].Rows[0])[2].ToString());
             } else {
                 return false;
             }
 
-            if (ds3.Tables["AnnouncementArea"].Rows.Count > 0) {
-                searchType = Int16.Parse((ds3.Tables["AnnouncementArea"].Rows[0])[2].ToString());
+            if (announcementSettings.Tables["AnnouncementArea"].Rows.Count > 0) {
+                searchType = Int16.Parse((announcementSettings.Tables["AnnouncementArea"].Rows[0])[2].ToString());
             } else {
                 return false;
             }
@@ -187,16 +187,16 @@ namespace OPUS.UI.Main {
                 }
 
                 using (StreamReader sr = new StreamReader(openFileDialog.FileName, encodingStreamReader)) {
-                    string str;
+                    string line;
 
-                    while ((str = sr.ReadLine()) != null) {
+                    while ((line = sr.ReadLine()) != null) {
                         // Both tests run on every line, so a "#DATUM_ÄNDRING" line also reaches
                         // the 10-character term-code switch below; it matches no case there. The
                         // date is taken from offset 15, one character past the 14-character tag,
                         // and it applies to every record that follows until another date line
                         // appears.
-                        if (str.Length > 13 && str.Substring(0, 14) == "#DATUM_ÄNDRING") {
-                            _announcementDateString = str.Substring(15);
+                        if (line.Length > 13 && line.Substring(0, 14) == "#DATUM_ÄNDRING") {
+                            _announcementDateString = line.Substring(15);
                             dateChanged = this.General.ConvertStringToDate(_announcementDateString);
                         }
 
@@ -204,8 +204,8 @@ namespace OPUS.UI.Main {
                         // so a line must be at least 10 long to carry a value. A line of exactly
                         // 10 characters gives an empty value, because Substring(10) returns "" at
                         // the end of the string.
-                        if (str.Length > 9) {
-                            _termCode = str.Substring(0, 10);
+                        if (line.Length > 9) {
+                            _termCode = line.Substring(0, 10);
 
                             // Field values live in instance fields and pile up until "#POST_SLUT"
                             // ends the record. Every exit from that case must call ResetVariables,
@@ -213,41 +213,41 @@ namespace OPUS.UI.Main {
                             // written in a file is saved; an unterminated tail is dropped.
                             switch (_termCode) {
                                 case "#UP 01001 ":
-                                    _personalNo = str.Substring(10);
+                                    _personalNo = line.Substring(10);
                                     break;
                                 case "#UP 01004 ":
-                                    _announcementType = str.Substring(10);
+                                    _announcementType = line.Substring(10);
                                     // The reason is set when the type line is read, so a "#UP
                                     // 01005 " line only keeps the old personal number if it comes
                                     // after the type line in the record.
                                     this._reason = GetReason(this._announcementType);
                                     break;
                                 case "#UP 01005 ":
-                                    if (this._reason == 1) _oldPersonalNo = str.Substring(10);
+                                    if (this._reason == 1) _oldPersonalNo = line.Substring(10);
                                     break;
                                 case "#UP 01006 ":
-                                    _unregisterType = str.Substring(10);
+                                    _unregisterType = line.Substring(10);
                                     break;
                                 case "#UP 01012 ":
-                                    _firstName = str.Substring(10);
+                                    _firstName = line.Substring(10);
                                     break;
                                 case "#UP 01014 ":
-                                    _lastName = str.Substring(10);
+                                    _lastName = line.Substring(10);
                                     break;
                                 case "#UP 01022 ":
-                                    _lan = str.Substring(10);
+                                    _lan = line.Substring(10);
                                     break;
                                 case "#UP 01023 ":
-                                    _kommun = str.Substring(10);
+                                    _kommun = line.Substring(10);
                                     break;
                                 case "#UP 01024 ":
-                                    _forsamling = str.Substring(10);
+                                    _forsamling = line.Substring(10);
                                     break;
                                 case "#UP 01031 ":
-                                    _address1 = str.Substring(10);
+                                    _address1 = line.Substring(10);
                                     break;
                                 case "#UP 01032 ":
-                                    _address1_2 = str.Substring(10);
+                                    _address1_2 = line.Substring(10);
                                     break;
                                 case "#UP 01033 ":
                                     // A "#UP 01032 " line must come before "#UP 01033 " to be
@@ -256,24 +256,24 @@ namespace OPUS.UI.Main {
                                     // space. For example "Main St 1" plus "c/o X" gives "Main St 1
                                     // c/o X".
                                     if (_address1 == "") {
-                                        _address1 = str.Substring(10);
+                                        _address1 = line.Substring(10);
                                         _address1 = _address1 + " " + _address1_2;
                                     } else {
-                                        _address2 = str.Substring(10);
+                                        _address2 = line.Substring(10);
                                         _address2 = _address2 + " " + _address1_2;
                                     }
                                     break;
                                 case "#UP 01034 ":
-                                    _postalCode = str.Substring(10);
+                                    _postalCode = line.Substring(10);
                                     break;
                                 case "#UP 01035 ":
-                                    _city = str.Substring(10);
+                                    _city = line.Substring(10);
                                     break;
                                 case "#UP 09050 ":
-                                    _keyCode = str.Substring(10);
+                                    _keyCode = line.Substring(10);
                                     break;
                                 case "#UP 09536 ":
-                                    _clinikCode = str.Substring(10);
+                                    _clinikCode = line.Substring(10);
                                     break;
 
                                 //Endoffile
@@ -329,21 +329,21 @@ namespace OPUS.UI.Main {
                                         switch (searchType) {
                                             //Check if county id doesn't exist
                                             case (short)SearchType.County:
-                                                if (!SameArea(ds3, _lan + _kommun + _forsamling)) {
+                                                if (!SameArea(announcementSettings, _lan + _kommun + _forsamling)) {
                                                     isImporting = true;
                                                     ResetVariables();
                                                 }
                                                 break;
                                             //Check if zip code doesn't exist
                                             case (short)SearchType.ZipCode:
-                                                if (!SameArea(ds3, _postalCode)) {
+                                                if (!SameArea(announcementSettings, _postalCode)) {
                                                     isImporting = true;
                                                     ResetVariables();
                                                 }
                                                 break;
                                             //Check if key code doesn't exist
                                             case (short)SearchType.KeyCode:
-                                                if (!SameArea(ds3, _clinikCode)) {
+                                                if (!SameArea(announcementSettings, _clinikCode)) {
                                                     isImporting = true;
                                                     ResetVariables();
                                                 }
@@ -383,17 +383,17 @@ namespace OPUS.UI.Main {
                                         if (nowFullYear - c < 20) {
                                             switch (searchType) {
                                                 case (short)SearchType.County:
-                                                    if (!SameArea(ds3, _lan + _kommun + _forsamling)) {
+                                                    if (!SameArea(announcementSettings, _lan + _kommun + _forsamling)) {
                                                         this._reason = (short)AnnouncementReason.AddressEndedInOrganisation;
                                                     }
                                                     break;
                                                 case (short)SearchType.ZipCode:
-                                                    if (!SameArea(ds3, _postalCode)) {
+                                                    if (!SameArea(announcementSettings, _postalCode)) {
                                                         this._reason = (short)AnnouncementReason.AddressEndedInOrganisation;
                                                     }
                                                     break;
                                                 case (short)SearchType.KeyCode:
-                                                    if (!SameArea(ds3, _clinikCode)) {
+                                                    if (!SameArea(announcementSettings, _clinikCode)) {
                                                         this._reason = (short)AnnouncementReason.AddressEndedInOrganisation;
                                                     }
                                                     break;

@@ -142,10 +142,10 @@ namespace OPUS.UI.Main
 
 		private string GetFirstName(Person person)
 		{
-			string text = person.GivenName ?? "";
-			string text2 = person.MiddleName ?? "";
+			string givenName = person.GivenName ?? "";
+			string middleName = person.MiddleName ?? "";
 			// With no middle name the join leaves a trailing space; the outer Trim removes it.
-			return string.Join(" ", text.Trim(), text2.Trim()).Trim();
+			return string.Join(" ", givenName.Trim(), middleName.Trim()).Trim();
 		}
 
 		private DataRow PRIVILIXPersonToDataRow(DataRow dataRow, Person person)
@@ -317,12 +317,12 @@ namespace OPUS.UI.Main
 			// The filter drops empty user names and passwords, but whitespace-only values still
 			// match, so the loop repeats the check with IsNullOrWhiteSpace.
 			DataRow[] array = dataTable.Select("Username <> '' AND Password <> '' AND Business_ID = " + businessId + " AND ServiceID = " + 14, "Username");
-			int num = 0;
+			int index = 0;
 			// This loop runs at most once: only the first row sorted by Username is checked, and
 			// if that row has a blank URL, user name or password, later rows are not tried.
-			while (num < array.Length)
+			while (index < array.Length)
 			{
-				DataRow dataRow = array[num];
+				DataRow dataRow = array[index];
 				if (string.IsNullOrWhiteSpace(dataRow["URL"].ToString()) || string.IsNullOrWhiteSpace(dataRow["UserName"].ToString()) || string.IsNullOrWhiteSpace(dataRow["Password"].ToString()))
 				{
 					break;
@@ -343,10 +343,10 @@ namespace OPUS.UI.Main
 			// The same check as PreparePRIVILIXConfig, but across every business, so it can be true
 			// while this business has no configuration of its own.
 			DataRow[] array = dataTable.Select("Username <> '' AND Password <> '' AND ServiceID = " + 14, "Username");
-			int num = 0;
-			while (num < array.Length)
+			int index = 0;
+			while (index < array.Length)
 			{
-				DataRow dataRow = array[num];
+				DataRow dataRow = array[index];
 				if (string.IsNullOrWhiteSpace(dataRow["URL"].ToString()) || string.IsNullOrWhiteSpace(dataRow["UserName"].ToString()) || string.IsNullOrWhiteSpace(dataRow["Password"].ToString()))
 				{
 					break;

@@ -442,25 +442,25 @@ namespace OPUS.UI.Main
                 this.selectPriceList(this._priceListData.SelectedPriceListGUID);
                 IEnumerator enumerator = all.GetEnumerator();
                 ColumnFilter filter = null;
-                int num = 0;
+                int columnIndex = 0;
                 while (enumerator.MoveNext())
                 {
                     filter = (ColumnFilter)enumerator.Current;
                     for (int j = 0; j < filter.FilterConditions.Count; j++)
                     {
-                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].ColumnFilters[num].FilterConditions.Add((FilterCondition)filter.FilterConditions[j].Clone());
+                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].ColumnFilters[columnIndex].FilterConditions.Add((FilterCondition)filter.FilterConditions[j].Clone());
                     }
-                    num++;
+                    columnIndex++;
                 }
                 if (sortedColumns != null)
                 {
-                    bool flag = false;
+                    bool descending = false;
                     for (int i = 0; i < sortedColumns.Count; i++)
                     {
-                        flag = sortedColumns[i].SortIndicator == SortIndicator.Descending;
+                        descending = sortedColumns[i].SortIndicator == SortIndicator.Descending;
                         // The flag passed with each key is true only when that column was sorted
                         // descending.
-                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].SortedColumns.Add(sortedColumns[i].Key, flag);
+                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].SortedColumns.Add(sortedColumns[i].Key, descending);
                     }
                 }
             }
@@ -537,39 +537,39 @@ namespace OPUS.UI.Main
                 }
                 else
                 {
-                    bool flag = false;
+                    bool connectedToTreatment = false;
                     foreach (UltraGridRow row in this._grdPriceList.UltraGrid.Selected.Rows)
                     {
                         if (opus.MainWebService.GetTreatmentCountForPriceGUID((Guid)row.Cells["PriceGUID"].Value) != 0)
                         {
-                            flag = true;
+                            connectedToTreatment = true;
                         }
                     }
-                    if (flag)
+                    if (connectedToTreatment)
                     {
-                        string text2 = OPUS.UI.Main.Properties.Resources.frmPriceList_ConnectedToTreatment.Replace(@"\n", "\n");
-                        if (UserMessage.ShowQuestion(this.FrmPriceList, text2) != DialogResult.Yes)
+                        string question = OPUS.UI.Main.Properties.Resources.frmPriceList_ConnectedToTreatment.Replace(@"\n", "\n");
+                        if (UserMessage.ShowQuestion(this.FrmPriceList, question) != DialogResult.Yes)
                         {
                             return;
                         }
                     }
                 }
                 string messageToDisplay = OPUS.UI.Main.Properties.Resources.UltraGrid_DeleteRowsPrompt.ToString();
-                int num = this._grdPriceList.UltraGrid.Selected.Rows.Count;
-                messageToDisplay = string.Format(messageToDisplay, num.ToString());
+                int selectedCount = this._grdPriceList.UltraGrid.Selected.Rows.Count;
+                messageToDisplay = string.Format(messageToDisplay, selectedCount.ToString());
                 if (UserMessage.ShowQuestion(this.FrmPriceList, messageToDisplay) == DialogResult.Yes)
                 {
                     int index = 0;
                     // The selection is copied first because deleting rows changes Selected.Rows
                     // while it is being enumerated.
                     UltraGridRow[] rowArray = new UltraGridRow[this._grdPriceList.UltraGrid.Selected.Rows.Count];
-                    foreach (UltraGridRow row3 in this._grdPriceList.UltraGrid.Selected.Rows)
+                    foreach (UltraGridRow selectedRow in this._grdPriceList.UltraGrid.Selected.Rows)
                     {
-                        rowArray[index++] = row3;
+                        rowArray[index++] = selectedRow;
                     }
-                    foreach (UltraGridRow row4 in rowArray)
+                    foreach (UltraGridRow rowToDelete in rowArray)
                     {
-                        row4.Delete(false);
+                        rowToDelete.Delete(false);
                     }
                     if (this._priceListData.Save())
                     {
@@ -582,8 +582,8 @@ namespace OPUS.UI.Main
                 // Every failure here, including web service errors, is shown as the
                 // delete-constraint message.
                 Trace.WriteLine("Exception: " + exception.Message);
-                string str2 = OPUS.UI.Main.Properties.Resources.frmPriceList_DeleteConstraintErrorMessage.Replace(@"\n", "\n");
-                UserMessage.ShowError(this.FrmPriceList, str2);
+                string errorMessage = OPUS.UI.Main.Properties.Resources.frmPriceList_DeleteConstraintErrorMessage.Replace(@"\n", "\n");
+                UserMessage.ShowError(this.FrmPriceList, errorMessage);
             }
         }
 
@@ -599,16 +599,16 @@ namespace OPUS.UI.Main
                 if (((cell != null) && (cell.Text != "")) && (this._grdPriceList.UltraGrid.ActiveRow.Cells["ValidSurfacesView"].Text == ""))
                 {
                     ArrayList tag = (ArrayList)cell.Tag;
-                    bool flag = false;
+                    bool hasSurfaceRelatedGroup = false;
                     foreach (TreatmentCodeItem item in tag)
                     {
                         if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                         {
-                            flag = true;
+                            hasSurfaceRelatedGroup = true;
                             break;
                         }
                     }
-                    if (flag)
+                    if (hasSurfaceRelatedGroup)
                     {
                         string message = OPUS.UI.Main.Properties.Resources.frmPriceList_MustEnterSurfacePrompt;
                         UserMessage.ShowWarning(this.FrmPriceList, message);
@@ -642,16 +642,16 @@ namespace OPUS.UI.Main
                         continue;
                     }
                     ArrayList tag = (ArrayList)row.Cells["TreatmentCodeView"].Tag;
-                    bool flag = false;
+                    bool hasSurfaceRelatedGroup = false;
                     foreach (TreatmentCodeItem item in tag)
                     {
                         if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                         {
-                            flag = true;
+                            hasSurfaceRelatedGroup = true;
                             break;
                         }
                     }
-                    if (flag)
+                    if (hasSurfaceRelatedGroup)
                     {
                         string message = OPUS.UI.Main.Properties.Resources.frmPriceList_MustEnterSurfacePrompt;
                         UserMessage.ShowWarning(this.FrmPriceList, message);
@@ -677,9 +677,9 @@ namespace OPUS.UI.Main
         public void HandleSurfacePicker()
         {
             this._canFireCheckedEvent = false;
-            foreach (int num in this._frmSurfacePicker.SurfacePickerCheckedListBox.CheckedIndices)
+            foreach (int checkedIndex in this._frmSurfacePicker.SurfacePickerCheckedListBox.CheckedIndices)
             {
-                this._frmSurfacePicker.SurfacePickerCheckedListBox.SetItemChecked(num, false);
+                this._frmSurfacePicker.SurfacePickerCheckedListBox.SetItemChecked(checkedIndex, false);
             }
             this._frmSurfacePicker.SurfacePickerCheckedListBox.ClearSelected();
             this._frmSurfacePicker.Hide();
@@ -691,21 +691,21 @@ namespace OPUS.UI.Main
         public void HandleGroups()
         {
             this._canFireCheckedEvent = false;
-            foreach (int num in this._frmGroups.SurfaceRelatedListBox.CheckedIndices)
+            foreach (int checkedIndex in this._frmGroups.SurfaceRelatedListBox.CheckedIndices)
             {
-                this._frmGroups.SurfaceRelatedListBox.SetItemChecked(num, false);
+                this._frmGroups.SurfaceRelatedListBox.SetItemChecked(checkedIndex, false);
             }
-            foreach (int num2 in this._frmGroups.NonSurfaceRelatedListBox.CheckedIndices)
+            foreach (int checkedIndex in this._frmGroups.NonSurfaceRelatedListBox.CheckedIndices)
             {
-                this._frmGroups.NonSurfaceRelatedListBox.SetItemChecked(num2, false);
+                this._frmGroups.NonSurfaceRelatedListBox.SetItemChecked(checkedIndex, false);
             }
-            foreach (int num3 in this._frmGroups.OtherCategoryListBox.CheckedIndices)
+            foreach (int checkedIndex in this._frmGroups.OtherCategoryListBox.CheckedIndices)
             {
-                this._frmGroups.OtherCategoryListBox.SetItemChecked(num3, false);
+                this._frmGroups.OtherCategoryListBox.SetItemChecked(checkedIndex, false);
             }
-            foreach (int num4 in this._frmGroups.OrthoCategoryListBox.CheckedIndices)
+            foreach (int checkedIndex in this._frmGroups.OrthoCategoryListBox.CheckedIndices)
             {
-                this._frmGroups.OrthoCategoryListBox.SetItemChecked(num4, false);
+                this._frmGroups.OrthoCategoryListBox.SetItemChecked(checkedIndex, false);
             }
             this._frmGroups.SurfaceRelatedListBox.ClearSelected();
             this._frmGroups.NonSurfaceRelatedListBox.ClearSelected();
@@ -755,41 +755,41 @@ namespace OPUS.UI.Main
             this._activeCell.GetUIElement();
             foreach (TreatmentCodeItem item in tag)
             {
-                int num;
-                TreatmentCodeItem item2;
-                for (num = 0; num < this._frmGroups.SurfaceRelatedListBox.Items.Count; num++)
+                int listIndex;
+                TreatmentCodeItem listItem;
+                for (listIndex = 0; listIndex < this._frmGroups.SurfaceRelatedListBox.Items.Count; listIndex++)
                 {
-                    item2 = (TreatmentCodeItem)this._frmGroups.SurfaceRelatedListBox.Items[num];
-                    if (item.treatmentCodeID == item2.treatmentCodeID)
+                    listItem = (TreatmentCodeItem)this._frmGroups.SurfaceRelatedListBox.Items[listIndex];
+                    if (item.treatmentCodeID == listItem.treatmentCodeID)
                     {
-                        this._frmGroups.SurfaceRelatedListBox.SetItemChecked(num, true);
+                        this._frmGroups.SurfaceRelatedListBox.SetItemChecked(listIndex, true);
                         break;
                     }
                 }
-                for (num = 0; num < this._frmGroups.NonSurfaceRelatedListBox.Items.Count; num++)
+                for (listIndex = 0; listIndex < this._frmGroups.NonSurfaceRelatedListBox.Items.Count; listIndex++)
                 {
-                    item2 = (TreatmentCodeItem)this._frmGroups.NonSurfaceRelatedListBox.Items[num];
-                    if (item.treatmentCodeID == item2.treatmentCodeID)
+                    listItem = (TreatmentCodeItem)this._frmGroups.NonSurfaceRelatedListBox.Items[listIndex];
+                    if (item.treatmentCodeID == listItem.treatmentCodeID)
                     {
-                        this._frmGroups.NonSurfaceRelatedListBox.SetItemChecked(num, true);
+                        this._frmGroups.NonSurfaceRelatedListBox.SetItemChecked(listIndex, true);
                         break;
                     }
                 }
-                for (num = 0; num < this._frmGroups.OtherCategoryListBox.Items.Count; num++)
+                for (listIndex = 0; listIndex < this._frmGroups.OtherCategoryListBox.Items.Count; listIndex++)
                 {
-                    item2 = (TreatmentCodeItem)this._frmGroups.OtherCategoryListBox.Items[num];
-                    if (item.treatmentCodeID == item2.treatmentCodeID)
+                    listItem = (TreatmentCodeItem)this._frmGroups.OtherCategoryListBox.Items[listIndex];
+                    if (item.treatmentCodeID == listItem.treatmentCodeID)
                     {
-                        this._frmGroups.OtherCategoryListBox.SetItemChecked(num, true);
+                        this._frmGroups.OtherCategoryListBox.SetItemChecked(listIndex, true);
                         break;
                     }
                 }
-                for (num = 0; num < this._frmGroups.OrthoCategoryListBox.Items.Count; num++)
+                for (listIndex = 0; listIndex < this._frmGroups.OrthoCategoryListBox.Items.Count; listIndex++)
                 {
-                    item2 = (TreatmentCodeItem)this._frmGroups.OrthoCategoryListBox.Items[num];
-                    if (item.treatmentCodeID == item2.treatmentCodeID)
+                    listItem = (TreatmentCodeItem)this._frmGroups.OrthoCategoryListBox.Items[listIndex];
+                    if (item.treatmentCodeID == listItem.treatmentCodeID)
                     {
-                        this._frmGroups.OrthoCategoryListBox.SetItemChecked(num, true);
+                        this._frmGroups.OrthoCategoryListBox.SetItemChecked(listIndex, true);
                         break;
                     }
                 }
@@ -841,19 +841,19 @@ namespace OPUS.UI.Main
                 }
                 e.Row.Cells["TreatmentCodeView"].Tag = treatmentCodes;
                 UltraGridCell cell = e.Row.Cells["TreatmentCodeView"];
-                bool flag = false;
+                bool hasSurfaceRelatedGroup = false;
                 if (cell != null)
                 {
                     foreach (TreatmentCodeItem item in (ArrayList)cell.Tag)
                     {
                         if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                         {
-                            flag = true;
+                            hasSurfaceRelatedGroup = true;
                             break;
                         }
                     }
                 }
-                if (!flag)
+                if (!hasSurfaceRelatedGroup)
                 {
                     e.Row.Cells["ValidSurfacesView"].Activation = Activation.NoEdit;
                     return;
@@ -1026,15 +1026,15 @@ namespace OPUS.UI.Main
                 this.selectPriceList(this._priceListData.SelectedPriceListGUID);
                 IEnumerator enumerator = all.GetEnumerator();
                 ColumnFilter filter = null;
-                int num = 0;
+                int columnIndex = 0;
                 while (enumerator.MoveNext())
                 {
                     filter = (ColumnFilter)enumerator.Current;
                     for (int i = 0; i < filter.FilterConditions.Count; i++)
                     {
-                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].ColumnFilters[num].FilterConditions.Add((FilterCondition)filter.FilterConditions[i].Clone());
+                        this._grdPriceList.UltraGrid.DisplayLayout.Bands[0].ColumnFilters[columnIndex].FilterConditions.Add((FilterCondition)filter.FilterConditions[i].Clone());
                     }
-                    num++;
+                    columnIndex++;
                 }
                 this._grdPriceList.Focus();
             }
@@ -1095,7 +1095,7 @@ namespace OPUS.UI.Main
         }
 
         /// <summary>
-        /// _deleteHandled is only true during DeleteRows, which lets row4.Delete pass
+        /// _deleteHandled is only true during DeleteRows, which lets rowToDelete.Delete pass
         /// BeforeRowsDeleted. An exception inside is caught in DeleteRows, so the flag is reset.
         /// </summary>
         private void CmdDelete_Click(object sender, EventArgs e)
@@ -1215,7 +1215,7 @@ namespace OPUS.UI.Main
                 if (e.Cell.Column.ToString() == "ValidSurfacesView")
                 {
                     UltraGridCell cell = e.Cell.Row.Cells["TreatmentCodeView"];
-                    bool flag = false;
+                    bool hasSurfaceRelatedGroup = false;
                     if (cell != null)
                     {
                         // Tag must already hold the ArrayList set in InitializeRow; a row whose
@@ -1224,14 +1224,14 @@ namespace OPUS.UI.Main
                         {
                             if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                             {
-                                flag = true;
+                                hasSurfaceRelatedGroup = true;
                                 break;
                             }
                         }
                     }
                     // Surfaces may only be edited when at least one of the row's groups is
                     // surface-related. Otherwise the cell is locked and cannot be activated.
-                    if (!flag)
+                    if (!hasSurfaceRelatedGroup)
                     {
                         e.Cell.Activation = Activation.NoEdit;
                         e.Cancel = true;
@@ -1243,18 +1243,18 @@ namespace OPUS.UI.Main
                 if (((this._activeCell != null) && (e.Cell.Column.ToString() == "Rate1")) && ((this._activeCell.Column.ToString() == "ValidSurfacesView") && (this._activeCell.Text == "")))
                 {
                     UltraGridCell cell3 = this._activeCell.Row.Cells["TreatmentCodeView"];
-                    bool flag2 = false;
+                    bool hasSurfaceRelatedGroup = false;
                     if (cell3 != null)
                     {
                         foreach (TreatmentCodeItem item3 in (ArrayList)cell3.Tag)
                         {
                             if (this._priceListData.IsSurfaceRelated(item3.treatmentCodeID))
                             {
-                                flag2 = true;
+                                hasSurfaceRelatedGroup = true;
                                 break;
                             }
                         }
-                        if (flag2)
+                        if (hasSurfaceRelatedGroup)
                         {
                             string message = "You must enter value for surfaces since one or more surfacerelated values exists in column Groups";
                             UserMessage.ShowWarning(this.FrmPriceList, message);
@@ -1301,13 +1301,13 @@ namespace OPUS.UI.Main
                 }
                 if (this._activeCell.Column.ToString().StartsWith("Rate"))
                 {
-                    string str = this._grdPriceList.UltraGrid.ActiveCell.Text.ToString().Replace(",", ".");
-                    if ((str != null) && (str != ""))
+                    string rateText = this._grdPriceList.UltraGrid.ActiveCell.Text.ToString().Replace(",", ".");
+                    if ((rateText != null) && (rateText != ""))
                     {
                         // decimal.Parse throws on text it cannot read. The exception is not caught
                         // here, so it goes to the grid's edit-mode exit.
-                        decimal num = decimal.Parse(str, this.currencyFormatInfo);
-                        this._activeCell.Value = num;
+                        decimal rate = decimal.Parse(rateText, this.currencyFormatInfo);
+                        this._activeCell.Value = rate;
                     }
                 }
             }
@@ -1504,12 +1504,12 @@ namespace OPUS.UI.Main
                 if (((this._grdPriceList.UltraGrid.ActiveCell != null) && !this._grdPriceListHandledDoesNotWorkSubstitute) && !this._grdPriceList.UltraGrid.ActiveRow.IsFilterRow)
                 {
                     string text = this._activeCell.Text;
-                    string str2 = this._activeCell.Column.ToString();
-                    if (str2 != null)
+                    string columnName = this._activeCell.Column.ToString();
+                    if (columnName != null)
                     {
-                        if (!(str2 == "PriceCode"))
+                        if (!(columnName == "PriceCode"))
                         {
-                            if (str2 == "Description")
+                            if (columnName == "Description")
                             {
                                 if (this._activeCell.Text.Length >= 200)
                                 {
@@ -1520,7 +1520,7 @@ namespace OPUS.UI.Main
                                     this._activeCell.Value = text;
                                 }
                             }
-                            else if ((((str2 == "Rate1") || (str2 == "Rate2")) || (str2 == "Rate3")) || (str2 == "Rate4"))
+                            else if ((((columnName == "Rate1") || (columnName == "Rate2")) || (columnName == "Rate3")) || (columnName == "Rate4"))
                             {
                                 if (e.KeyCode == Keys.Oemcomma)
                                 {
@@ -1565,26 +1565,26 @@ namespace OPUS.UI.Main
                 {
                     return;
                 }
-                string str = this._grdPriceList.UltraGrid.ActiveCell.Column.ToString();
+                string columnName = this._grdPriceList.UltraGrid.ActiveCell.Column.ToString();
                 switch (e.KeyData)
                 {
                     case Keys.OemQuestion:
-                        if (str == "TreatmentCodeView")
+                        if (columnName == "TreatmentCodeView")
                         {
                             this.HandleTreatmentCodeClick();
                         }
-                        else if (str == "ValidSurfacesView")
+                        else if (columnName == "ValidSurfacesView")
                         {
                             this.HandleSurfacePickerClick();
                         }
                         break;
 
                     case Keys.Multiply:
-                        if (str == "TreatmentCodeView")
+                        if (columnName == "TreatmentCodeView")
                         {
                             this.HandleTreatmentCodeClick();
                         }
-                        else if (str == "ValidSurfacesView")
+                        else if (columnName == "ValidSurfacesView")
                         {
                             this.HandleSurfacePickerClick();
                         }
@@ -1681,8 +1681,8 @@ namespace OPUS.UI.Main
             {
                 if (this._activeCell != null)
                 {
-                    string str = this._activeCell.Column.ToString();
-                    if ((((str == "Rate1") || (str == "Rate2")) || (str == "Rate3")) || (str == "Rate4"))
+                    string columnName = this._activeCell.Column.ToString();
+                    if ((((columnName == "Rate1") || (columnName == "Rate2")) || (columnName == "Rate3")) || (columnName == "Rate4"))
                     {
                         if (char.IsDigit(e.KeyChar) || (e.KeyChar == ','))
                         {
@@ -1745,13 +1745,13 @@ namespace OPUS.UI.Main
                 dialog.Filter = "Excel(*.xls)|*.xls";
                 if (dialog.ShowDialog(base.frm) == DialogResult.OK)
                 {
-                    string str = dialog.FileName;
+                    string fileName = dialog.FileName;
                     UltraGridExcelExporter exporter = new UltraGridExcelExporter();
                     // The export is saved in the older .xls format. Any failure, including the
                     // dialog, is swallowed, so the user gets no message.
                     exporter.EndExport += new EndExportEventHandler(this.exporter_EndExport);
-                    exporter.Export(this._grdPriceList.UltraGrid, str);
-                    string text = string.Format(OPUS.UI.Main.Properties.Resources.frmPriceList_Exported, str);
+                    exporter.Export(this._grdPriceList.UltraGrid, fileName);
+                    string text = string.Format(OPUS.UI.Main.Properties.Resources.frmPriceList_Exported, fileName);
                     UserMessage.ShowInformation(base.frm, text);
                 }
             }
@@ -1789,16 +1789,16 @@ namespace OPUS.UI.Main
                 if (((cell != null) && (cell.Text != "")) && (this._grdPriceList.UltraGrid.ActiveRow.Cells["ValidSurfacesView"].Text == ""))
                 {
                     ArrayList tag = (ArrayList)cell.Tag;
-                    bool flag = false;
+                    bool hasSurfaceRelatedGroup = false;
                     foreach (TreatmentCodeItem item in tag)
                     {
                         if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                         {
-                            flag = true;
+                            hasSurfaceRelatedGroup = true;
                             break;
                         }
                     }
-                    if (flag && OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.PricelistPricesValidSurfaces, OPUS.Main.Permission.Create))
+                    if (hasSurfaceRelatedGroup && OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.PricelistPricesValidSurfaces, OPUS.Main.Permission.Create))
                     {
                         string message = OPUS.UI.Main.Properties.Resources.frmPriceList_MustEnterSurfacePrompt;
                         UserMessage.ShowWarning(this.FrmPriceList, message);
@@ -1895,8 +1895,8 @@ namespace OPUS.UI.Main
             this._selText = "";
             // This reads the name of the active row in the list grid, so an active row must exist
             // when this runs.
-            string str = this._grdPriceLists.UltraGrid.ActiveRow.Cells["Name"].Value.ToString();
-            this._grdPriceList.UltraGrid.Text = string.Format(this.FrmPriceList._grdPriceList_Text, str);
+            string priceListName = this._grdPriceLists.UltraGrid.ActiveRow.Cells["Name"].Value.ToString();
+            this._grdPriceList.UltraGrid.Text = string.Format(this.FrmPriceList._grdPriceList_Text, priceListName);
             this.FrmPriceList.SetModified_PriceList(false);
         }
 
@@ -1971,8 +1971,8 @@ namespace OPUS.UI.Main
                 sourcePl = selectedItem.Guid;
             }
             DataSet changes = pricesTables.GetChanges();
-            DataSet set3 = opus.MainWebService.CreateNewPricelist(changes, sourcePl, percentIncrease, round);
-            table.Merge(set3.Tables["PriceList"]);
+            DataSet newPriceList = opus.MainWebService.CreateNewPricelist(changes, sourcePl, percentIncrease, round);
+            table.Merge(newPriceList.Tables["PriceList"]);
             table.AcceptChanges();
         }
 
@@ -1982,31 +1982,31 @@ namespace OPUS.UI.Main
         /// </summary>
         private double GetPercentIncrease()
         {
-            double num = 0.0;
+            double percentIncrease = 0.0;
             try
             {
                 string text = this._newPriceListUI.NewPriceListForm.TxtPercentIncrease.Text;
                 if (!string.IsNullOrWhiteSpace(text))
                 {
-                    num = double.Parse(text);
+                    percentIncrease = double.Parse(text);
                 }
             }
             catch (Exception exception)
             {
                 UserMessage.ShowError("Error when parsing percent increase, 0 will be used.\n\n" + exception.ToString());
             }
-            return num;
+            return percentIncrease;
         }
 
         private double GetRounding()
         {
-            double num = 1.0;
+            double rounding = 1.0;
             try
             {
                 string text = this._newPriceListUI.NewPriceListForm.TxtRounding.Text;
                 if (!string.IsNullOrWhiteSpace(text))
                 {
-                    num = double.Parse(text);
+                    rounding = double.Parse(text);
                 }
             }
             catch (Exception exception)
@@ -2014,11 +2014,11 @@ namespace OPUS.UI.Main
                 UserMessage.ShowError("Error when parsing rounding, 1 will be used.\n\n" + exception.ToString());
             }
             // Rounding must be positive; 0, negative numbers or unparsable text fall back to 1.
-            if (num <= 0.0)
+            if (rounding <= 0.0)
             {
-                num = 1.0;
+                rounding = 1.0;
             }
-            return num;
+            return rounding;
         }
 
         private DataSet getDataSetToPrint()

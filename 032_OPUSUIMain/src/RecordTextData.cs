@@ -28,19 +28,19 @@ namespace OPUS.UI.Main
             this._form = form;
             try
             {
-                string str;
+                string priceListGUID;
                 // Setting 8002 holds the price list GUID last chosen. When it is missing or
                 // DBNull, the latest price list of list type 1 by date is used instead.
-                object obj2 = new OpusSetting(false).GetSetting(PRICELIST_GROUPCODE, 1);
-                if ((obj2 == DBNull.Value) || (obj2 == null))
+                object storedPriceListGUID = new OpusSetting(false).GetSetting(PRICELIST_GROUPCODE, 1);
+                if ((storedPriceListGUID == DBNull.Value) || (storedPriceListGUID == null))
                 {
-                    str = OpusGlobal.Instance().MainWebService.GetLatestPriceListByDate(1).ToString();
+                    priceListGUID = OpusGlobal.Instance().MainWebService.GetLatestPriceListByDate(1).ToString();
                 }
                 else
                 {
-                    str = (string) obj2;
+                    priceListGUID = (string) storedPriceListGUID;
                 }
-                this._form.RecTextUI._selectedPriceListGUID = str;
+                this._form.RecTextUI._selectedPriceListGUID = priceListGUID;
                 this.LoadDataSets(form);
             }
             catch
@@ -192,14 +192,14 @@ namespace OPUS.UI.Main
             this._form.cmbGroup.Items.Add(item);
             // Code 24600 is listed only in the Lanvidex build. checkOptionalValue also exempts
             // 24600 from the price list requirement.
-            bool flag = OpusGlobal.Instance().App.Build == OpusBuild.Lanvidex;
+            bool isLanvidexBuild = OpusGlobal.Instance().App.Build == OpusBuild.Lanvidex;
             for (int i = 0; i < view.Count; i++)
             {
                 item = new TreatmentCodeItem {
                     treatmentCodeID = (int) view[i]["TreatmentCodeID"],
                     itemName = view[i]["FullName"].ToString()
                 };
-                if (flag || (item.treatmentCodeID != 24600))
+                if (isLanvidexBuild || (item.treatmentCodeID != 24600))
                 {
                     this._form.cmbGroup.Items.Add(item);
                 }
@@ -336,40 +336,40 @@ namespace OPUS.UI.Main
         /// </summary>
         public System.Guid CopyToNewTreatmentCode(System.Guid TreatmentGUID, int newTreatmentCodeID, bool deleteOriginal)
         {
-            DataRow row2 = null;
-            DataRow row3 = null;
+            DataRow row = null;
+            DataRow sourceRow = null;
             int index = 0;
             System.Guid guid = System.Guid.Empty;
             while (index < this._recordTextDataSet.Tables["RecordTextView"].Rows.Count)
             {
-                row2 = this._recordTextDataSet.Tables["RecordTextView"].Rows[index];
+                row = this._recordTextDataSet.Tables["RecordTextView"].Rows[index];
                 // Deleted rows are skipped first, because reading a field of a deleted row throws
                 // DeletedRowInaccessibleException.
-                if (((row2.RowState != DataRowState.Deleted) && (row2["TreatmentGUID"] != DBNull.Value)) && (((System.Guid) row2["TreatmentGUID"]) == TreatmentGUID))
+                if (((row.RowState != DataRowState.Deleted) && (row["TreatmentGUID"] != DBNull.Value)) && (((System.Guid) row["TreatmentGUID"]) == TreatmentGUID))
                 {
-                    row3 = row2;
+                    sourceRow = row;
                     break;
                 }
                 index++;
             }
-            if (row3 == null)
+            if (sourceRow == null)
             {
                 UserMessage.ShowError("Kunde inte kopiera vald rad!");
                 return System.Guid.Empty;
             }
-            DataRow row4 = this._recordTextDataSet.Tables["RecordTextView"].NewRow();
+            DataRow newRow = this._recordTextDataSet.Tables["RecordTextView"].NewRow();
             // ItemArray copies every column, including Parent_GUID and EventValue. Only the key
             // and the code are replaced, so the new row does not clash with the source key.
-            row4.ItemArray = row3.ItemArray;
+            newRow.ItemArray = sourceRow.ItemArray;
             guid = System.Guid.NewGuid();
-            row4["TreatmentGUID"] = guid;
-            row4["TreatmentCode_ID"] = newTreatmentCodeID;
-            this._recordTextDataSet.Tables["RecordTextView"].Rows.Add(row4);
+            newRow["TreatmentGUID"] = guid;
+            newRow["TreatmentCode_ID"] = newTreatmentCodeID;
+            this._recordTextDataSet.Tables["RecordTextView"].Rows.Add(newRow);
             if (deleteOriginal)
             {
                 // The source is deleted after the copy has been added, so a failure in Rows.Add
                 // leaves the source untouched.
-                row3.Delete();
+                sourceRow.Delete();
             }
             return guid;
         }
@@ -403,9 +403,9 @@ namespace OPUS.UI.Main
             {
                 foreach (DataRow row in fromServer.Tables[0].Select())
                 {
-                    foreach (DataRow row2 in changes.Tables[0].Select())
+                    foreach (DataRow changedRow in changes.Tables[0].Select())
                     {
-                        if (row["TreatmentGUID"].ToString().Equals(row2["TreatmentGUID"].ToString()))
+                        if (row["TreatmentGUID"].ToString().Equals(changedRow["TreatmentGUID"].ToString()))
                         {
                             row.Delete();
                             break;
@@ -600,8 +600,8 @@ namespace OPUS.UI.Main
         {
             DataRow[] rowArray = this._recordTextDataSet.Tables[0].Select("TreatmentGUID = '" + treatmentGUID + "'");
             DataRow row = rowArray[0];
-            int num = (int) row["EventValue"];
-            row["EventValue"] = num - eventID;
+            int eventValue = (int) row["EventValue"];
+            row["EventValue"] = eventValue - eventID;
         }
 
         /// <summary>

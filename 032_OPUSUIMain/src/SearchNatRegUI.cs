@@ -278,8 +278,8 @@ namespace OPUS.UI.Main
                 else
                 {
                     SearchActor();
-                    bool flag = formSearch.gridSearch.BindingContext[formSearch.gridSearch.DataSource, formSearch.gridSearch.DataMember].Count != 0;
-                    if (flag)
+                    bool hasResults = formSearch.gridSearch.BindingContext[formSearch.gridSearch.DataSource, formSearch.gridSearch.DataMember].Count != 0;
+                    if (hasResults)
                     {
                         formSearch.cmdChoose.Tag = "1";
                         formSearch.SetButtonText();

@@ -250,16 +250,16 @@ namespace OPUS.UI.Main
 
 		private void txtMunterClinicId_TextChanged(object sender, EventArgs e)
 		{
-			string str;
+			string text;
 			string digits;
 
-			str = this.txtMunterClinicId.Text;
-			digits = this.GetDigits(str);
+			text = this.txtMunterClinicId.Text;
+			digits = this.GetDigits(text);
 
 			// Text is reassigned only when something was removed. This stops the TextChanged event
 			// from running again without end. For example, "12a3" becomes "123", and the next
 			// event finds nothing to change.
-			if (digits != str)
+			if (digits != text)
 			{
 				this.txtMunterClinicId.Text = digits;
 				// Unlike cmdSelectFolder_Click, this assumes a binding exists and throws if there

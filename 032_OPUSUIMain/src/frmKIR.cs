@@ -109,10 +109,10 @@ namespace OPUS.UI.Main
                                     "Personnr, Namn, Adress, Postnr, Ort, Uppd.datum, SAdress, SPostnr, SOrt");
                                 return false;
                             }
-                            int num;
+                            int birthYear;
                             // Lines whose personal number does not start with four digits, such as
                             // a header line, are skipped silently.
-                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out num))
+                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
                             {
                                 DataRow r = dsRead.Tables["Patient"].NewRow();
                                 r["PersonNr"] = buf[0];
@@ -166,8 +166,8 @@ namespace OPUS.UI.Main
                                     "Personnr, Namn, Avregdat, Bearbdat");
                                 return false;
                             }
-                            int num;
-                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out num))
+                            int birthYear;
+                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
                             {
                                 DataRow r = dsRead.Tables["Deceased"].NewRow();
                                 r["PersonNr"] = buf[0];

@@ -564,8 +564,8 @@ namespace OPUS.UI.Main
                             case OPUS.Main.DBStatus.VersionTooHigh:
                             case OPUS.Main.DBStatus.DBNotFound:
                                 {
-                                    string str = this.GetDbStatusMessage(dbStatus, this.cboDatabase.Text.Trim());
-                                    UserMessage.ShowError(this, str);
+                                    string statusMessage = this.GetDbStatusMessage(dbStatus, this.cboDatabase.Text.Trim());
+                                    UserMessage.ShowError(this, statusMessage);
                                     this.Refresh();
                                     dbReady = true;
                                 }
@@ -573,8 +573,8 @@ namespace OPUS.UI.Main
 
                             case OPUS.Main.DBStatus.NeedUpdate:
                                 {
-                                    string str2 = string.Format(this._resDBStatus_NeedUpdate, this.cboDatabase.Text.Trim());
-                                    DialogResult result2 = UserMessage.ShowQuestion(this, str2);
+                                    string updateQuestion = string.Format(this._resDBStatus_NeedUpdate, this.cboDatabase.Text.Trim());
+                                    DialogResult result2 = UserMessage.ShowQuestion(this, updateQuestion);
                                     this.Refresh();
                                     if (result2 == DialogResult.Yes)
                                     {
@@ -592,8 +592,8 @@ namespace OPUS.UI.Main
 
                             case OPUS.Main.DBStatus.NeedConversion:
                                 {
-                                    string str3 = string.Format(this._resDBStatus_NeedConversion, this.cboDatabase.Text.Trim());
-                                    DialogResult result = UserMessage.ShowWarningQuestion(this, str3);
+                                    string conversionQuestion = string.Format(this._resDBStatus_NeedConversion, this.cboDatabase.Text.Trim());
+                                    DialogResult result = UserMessage.ShowWarningQuestion(this, conversionQuestion);
                                     this.Refresh();
                                     // The duplicate check runs even if the user answered No. A hit
                                     // turns the answer into Abort, so no conversion starts.
@@ -642,15 +642,15 @@ namespace OPUS.UI.Main
                                                 case OPUS.Main.BackupStatus.OutdatedBackup:
                                                     {
                                                         DateTime lastBackupDate = opusGlobal.MainWebService.GetLastBackupDate();
-                                                        string text2 = string.Format("{0} {1}", lastBackupDate.ToShortDateString(), lastBackupDate.ToShortTimeString());
-                                                        string resBackupStatus_OldBackup = string.Format(this._resBackupStatus_OldBackup, opusGlobal.LoginInfo.DatabaseName, text2);
+                                                        string lastBackupTime = string.Format("{0} {1}", lastBackupDate.ToShortDateString(), lastBackupDate.ToShortTimeString());
+                                                        string resBackupStatus_OldBackup = string.Format(this._resBackupStatus_OldBackup, opusGlobal.LoginInfo.DatabaseName, lastBackupTime);
                                                         resBackupStatus_OldBackup = resBackupStatus_OldBackup + "\n" + this._resBackupStatus_NoValidBackup;
                                                         result = UserMessage.ShowErrorRetryCancelHiddenIgnore(this, resBackupStatus_OldBackup);
                                                         this.Refresh();
                                                         if (result == DialogResult.Ignore)
                                                         {
-                                                            string str6 = this._resBackupStatus_NoBackup_Warning;
-                                                            UserMessage.ShowWarning(this, str6);
+                                                            string warning = this._resBackupStatus_NoBackup_Warning;
+                                                            UserMessage.ShowWarning(this, warning);
                                                             backupOk = true;
                                                             dbReady = false;
                                                         }
@@ -714,19 +714,19 @@ namespace OPUS.UI.Main
             catch (SqlException exc)
             {
                 Trace.WriteLine(string.Format("Exception: {0} ({1})", exc.Message, exc.Number));
-                string str5 = "";
+                string errorMessage = "";
                 // Error number 53 gets the "server does not exist" message with only the instance
                 // name. Every other SQL error number gets the generic connection message with the
                 // text and number added.
                 if (exc.Number == 53)
                 {
-                    str5 = string.Format(this._resDatabaseServerDoesNotExist, opusGlobal.LoginInfo.ServerInstanceName);
+                    errorMessage = string.Format(this._resDatabaseServerDoesNotExist, opusGlobal.LoginInfo.ServerInstanceName);
                 }
                 else
                 {
-                    str5 = string.Format(this._resDatabaseConnectionFailed, opusGlobal.LoginInfo.ServerInstanceName, exc.Message, exc.Number);
+                    errorMessage = string.Format(this._resDatabaseConnectionFailed, opusGlobal.LoginInfo.ServerInstanceName, exc.Message, exc.Number);
                 }
-                UserMessage.ShowError(this, str5);
+                UserMessage.ShowError(this, errorMessage);
                 this.Refresh();
             }
             catch (Exception exc2)

@@ -506,11 +506,11 @@ namespace OPUS.UI.Main
                         dgvSMSList.Rows.Clear();
                         dgvSMSList.AutoGenerateColumns = false;
 
-                        DataTable dt1 = new DataTable("DataGridViewRow");
+                        DataTable smsTable = new DataTable("DataGridViewRow");
                         // create a corresponding column in the data table for each column in the DataGridView              
                         foreach (DataGridViewColumn dc in dgvSMSList.Columns)
                         {
-                            dt1.Columns.Add(dc.Name, typeof(object));
+                            smsTable.Columns.Add(dc.Name, typeof(object));
                             dc.DataPropertyName = dc.Name;
                             dc.ValueType = typeof(object);
                         }
@@ -564,10 +564,10 @@ namespace OPUS.UI.Main
                             OPUS.BusinessLogic.Helpers.AddressProtection.GetPatientNamesReverseOrder(ref firstName, ref lastName, addressProtection);
 
                             object[] rowData = new object[] { smsReplyId, employeeId, businessId, patientId, readByUser, smsFollowUp, mobileNo, patientNo, lastName, firstName, replied, registered, smsMessage };
-                            dt1.Rows.Add(rowData);
+                            smsTable.Rows.Add(rowData);
                         }
 
-                        dgvSMSList.DataSource = dt1;
+                        dgvSMSList.DataSource = smsTable;
                         dgvSMSList.Enabled = (dt.Rows.Count != 0);
                         if (dgvSMSList.SelectedRows.Count > 0) dgvSMSList.SelectedRows[0].Selected = false;
                     }

@@ -2080,8 +2080,8 @@ namespace OPUS.UI.Main
                             // The account is reset to a generated password and then changed to the
                             // typed one. This sets the password without knowing the old one, which
                             // is why password reset must be enabled on the provider.
-                            string str = mu.ResetPassword();
-                            if (mu.ChangePassword(str, userPassword))
+                            string generatedPassword = mu.ResetPassword();
+                            if (mu.ChangePassword(generatedPassword, userPassword))
                             {
                                 mu.Comment = "Password Changed";
                                 provider.UpdateUser(mu);
@@ -2379,8 +2379,8 @@ namespace OPUS.UI.Main
 
                     UserDS.UserRow userRow = (UserDS.UserRow)((DataRowView)_bindingManager.Current).Row;
 
-                    string str = string.Format(_resDeleteUser, txtName.Text);
-                    DialogResult res = UserMessage.ShowWarningQuestion(this, str);
+                    string question = string.Format(_resDeleteUser, txtName.Text);
+                    DialogResult res = UserMessage.ShowWarningQuestion(this, question);
                     this.Refresh();
 
                     if (res == DialogResult.Yes)
