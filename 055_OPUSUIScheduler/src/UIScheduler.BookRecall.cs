@@ -458,24 +458,24 @@ namespace OPUS.UI.Scheduler
                                             DataRow[] drarr2 = this.dsPlanner.Employee.Select("ActorID = " + empID);
                                             if (drarr2.Length == 0)
                                                 break;
-                                            DataRow dr4 = (DataRow)drarr2[0];
-                                            if (dr4["Pride1Emp_ID"] == System.DBNull.Value)
+                                            DataRow provider1Row = (DataRow)drarr2[0];
+                                            if (provider1Row["Pride1Emp_ID"] == System.DBNull.Value)
                                                 break;
-                                            OpusGlobal.Instance().SetColorOnEmployee((int)dr4["Pride1Emp_ID"], ref c1, ref c2);
+                                            OpusGlobal.Instance().SetColorOnEmployee((int)provider1Row["Pride1Emp_ID"], ref c1, ref c2);
                                             period1.Colour = c2;
-                                            period1.EmployeeID = (int)dr4["Pride1Emp_ID"];
+                                            period1.EmployeeID = (int)provider1Row["Pride1Emp_ID"];
                                             break;
 
                                         case ePride.Provider2:
                                             DataRow[] drarr3 = this.dsPlanner.Employee.Select("ActorID = " + empID);
                                             if (drarr3.Length == 0)
                                                 break;
-                                            DataRow dr5 = (DataRow)drarr3[0];
-                                            if (dr5["Pride2Emp_ID"] == System.DBNull.Value)
+                                            DataRow provider2Row = (DataRow)drarr3[0];
+                                            if (provider2Row["Pride2Emp_ID"] == System.DBNull.Value)
                                                 break;
-                                            OpusGlobal.Instance().SetColorOnEmployee((int)dr5["Pride2Emp_ID"], ref c1, ref c2);
+                                            OpusGlobal.Instance().SetColorOnEmployee((int)provider2Row["Pride2Emp_ID"], ref c1, ref c2);
                                             period1.Colour = c2;
-                                            period1.EmployeeID = (int)dr5["Pride2Emp_ID"];
+                                            period1.EmployeeID = (int)provider2Row["Pride2Emp_ID"];
                                             break;
 
                                         case ePride.Free1:

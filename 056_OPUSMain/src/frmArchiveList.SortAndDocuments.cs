@@ -127,8 +127,8 @@ namespace OPUS.Main {
         }
 
         private string GetSortString() {
-            string str = "";
-            string str2 = "";
+            string sortString = "";
+            string separator = "";
             SortedColumnsCollection sortedColumns = this.gridList.DisplayLayout.Bands[0].SortedColumns;
             // Only band 0 is read, so sorting on child bands has no effect on the result.
             for (int i = 0; i < sortedColumns.Count; i++) {
@@ -136,16 +136,16 @@ namespace OPUS.Main {
                     case SortIndicator.Ascending:
                         // Uses the header caption, so the result follows the displayed, translated
                         // column names; GetInternationalSortString gives the Key-based form.
-                        str = str + str2 + sortedColumns[i].Header.Caption + " ASC";
+                        sortString = sortString + separator + sortedColumns[i].Header.Caption + " ASC";
                         break;
 
                     case SortIndicator.Descending:
-                        str = str + str2 + sortedColumns[i].Header.Caption + " DESC";
+                        sortString = sortString + separator + sortedColumns[i].Header.Caption + " DESC";
                         break;
                 }
-                str2 = ", ";
+                separator = ", ";
             }
-            return str;
+            return sortString;
         }
 
         private void ManageCategoriesNew() {
@@ -201,14 +201,14 @@ namespace OPUS.Main {
                     // Additions are matched by ID, so a category already in the list is not added
                     // twice. Removals run after additions, so an ID in both lists ends up removed.
                     foreach (OPUS.UI.General.CboItemOpus current2 in list) {
-                        bool flag = false;
+                        bool alreadyListed = false;
                         foreach (CboItemOpus current3 in this.lstPatientCat.Items) {
                             if (current3.ID == current2.ID) {
-                                flag = true;
+                                alreadyListed = true;
                                 break;
                             }
                         }
-                        if (!flag) {
+                        if (!alreadyListed) {
                             this.lstPatientCat.Items.Add(current2);
                         }
                     }
@@ -221,9 +221,9 @@ namespace OPUS.Main {
                             }
                         }
                         if (opusComboBoxItem != null) {
-                            int num = this.lstPatientCat.Items.IndexOf(opusComboBoxItem);
-                            if (num != -1) {
-                                this.lstPatientCat.Items.RemoveAt(num);
+                            int itemIndex = this.lstPatientCat.Items.IndexOf(opusComboBoxItem);
+                            if (itemIndex != -1) {
+                                this.lstPatientCat.Items.RemoveAt(itemIndex);
                             }
                         }
                     }
@@ -319,8 +319,8 @@ namespace OPUS.Main {
 
         private string GetInternationalSortString() {
 
-            string str = "";
-            string str2 = "";
+            string sortString = "";
+            string separator = "";
             SortedColumnsCollection sortedColumns = this.gridList.DisplayLayout.Bands[0].SortedColumns;
             // Builds a comma-separated sort clause in the order the user sorted, e.g. a descending
             // Key "LastName" then ascending "FirstName" gives "LastName DESC, FirstName ASC".
@@ -329,19 +329,19 @@ namespace OPUS.Main {
                     case SortIndicator.Ascending:
                         // Uses the column Key, not the caption, so the sort string names internal
                         // fields and does not change with the display language.
-                        str = str + str2 + sortedColumns[i].Key + " ASC";
+                        sortString = sortString + separator + sortedColumns[i].Key + " ASC";
                         break;
 
                     case SortIndicator.Descending:
-                        str = str + str2 + sortedColumns[i].Key + " DESC";
+                        sortString = sortString + separator + sortedColumns[i].Key + " DESC";
                         break;
                 }
                 // The separator is set after every sorted column, even one whose indicator is
                 // neither Ascending nor Descending. Such a column adds nothing, but the next
                 // column is still prefixed with ", ".
-                str2 = ", ";
+                separator = ", ";
             }
-            return str;
+            return sortString;
         }
 
         /// <summary>

@@ -348,26 +348,26 @@ namespace OPUS.Main
                         if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber"]))
                         {
 
-                            string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                            string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
 
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
                                 int isNumber = 0;
-                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                if (int.TryParse(birthDate.Substring(0, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
-                                    num = num.Remove(0, 1);
-                                    num = num.Insert(0, isNumber.ToString());
+                                    birthDate = birthDate.Remove(0, 1);
+                                    birthDate = birthDate.Insert(0, isNumber.ToString());
                                 }
                             }
                             int isNumber3 = 0;
-                            if (int.TryParse(num.Substring(3, 1), out isNumber3))
+                            if (int.TryParse(birthDate.Substring(3, 1), out isNumber3))
                             {
                                 isNumber3 = isNumber3 + 8;
-                                num = num.Remove(3, 1);
-                                num = num.Insert(3, isNumber3.ToString());
+                                birthDate = birthDate.Remove(3, 1);
+                                birthDate = birthDate.Insert(3, isNumber3.ToString());
                             }
-                            passiveCustomerName = passiveCustomerName + " " + num;
+                            passiveCustomerName = passiveCustomerName + " " + birthDate;
 
                             if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
                             {
@@ -377,26 +377,26 @@ namespace OPUS.Main
                         else if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber65"]))
                         {
 
-                            string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                            string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
 
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
                                 int isNumber = 0;
-                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                if (int.TryParse(birthDate.Substring(0, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
-                                    num = num.Remove(0, 1);
-                                    num = num.Insert(0, isNumber.ToString());
+                                    birthDate = birthDate.Remove(0, 1);
+                                    birthDate = birthDate.Insert(0, isNumber.ToString());
                                 }
                             }
                             int isNumber3 = 0;
-                            if (int.TryParse(num.Substring(3, 2), out isNumber3))
+                            if (int.TryParse(birthDate.Substring(3, 2), out isNumber3))
                             {
                                 isNumber3 = isNumber3 + 65;
-                                num = num.Remove(3, 2);
-                                num = num.Insert(3, isNumber3.ToString());
+                                birthDate = birthDate.Remove(3, 2);
+                                birthDate = birthDate.Insert(3, isNumber3.ToString());
                             }
-                            passiveCustomerName = passiveCustomerName + " " + num;
+                            passiveCustomerName = passiveCustomerName + " " + birthDate;
 
                             if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
                             {
@@ -408,14 +408,14 @@ namespace OPUS.Main
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
                                 int isNumber = 0;
-                                string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
-                                if (int.TryParse(num.Substring(0, 1), out isNumber))
+                                string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                if (int.TryParse(birthDate.Substring(0, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
-                                    num = num.Remove(0, 1);
-                                    num = num.Insert(0, isNumber.ToString());
+                                    birthDate = birthDate.Remove(0, 1);
+                                    birthDate = birthDate.Insert(0, isNumber.ToString());
                                 }
-                                passiveCustomerName = passiveCustomerName + " " + num;
+                                passiveCustomerName = passiveCustomerName + " " + birthDate;
 
                                 if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
                                 {
@@ -425,14 +425,14 @@ namespace OPUS.Main
                             else if ((passiveCus as OPUS.Data.Main.Patient).HasHNumber)
                             {
                                 int isNumber = 0;
-                                string num = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
-                                if (int.TryParse(num.Substring(3, 1), out isNumber))
+                                string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                if (int.TryParse(birthDate.Substring(3, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
-                                    num = num.Remove(3, 1);
-                                    num = num.Insert(3, isNumber.ToString());
+                                    birthDate = birthDate.Remove(3, 1);
+                                    birthDate = birthDate.Insert(3, isNumber.ToString());
                                 }
-                                passiveCustomerName = passiveCustomerName + " " + num;
+                                passiveCustomerName = passiveCustomerName + " " + birthDate;
 
                                 if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
                                 {

@@ -26,24 +26,24 @@ namespace OPUS.UI.Scheduler.Reports
         /// </summary>
         public int calculateAge(DateTime birthDate)
         {
-            int num = -1;
+            int age = -1;
             try
             {
-                num = DateTime.Now.Year - (birthDate.Year + 1);
+                age = DateTime.Now.Year - (birthDate.Year + 1);
                 if (birthDate.Month < DateTime.Now.Month)
                 {
-                    num++;
-                    return num;
+                    age++;
+                    return age;
                 }
                 if (birthDate.Month == DateTime.Now.Month)
                 {
                     if (birthDate.Day <= DateTime.Now.Day)
                     {
-                        num++;
+                        age++;
                     }
-                    return num;
+                    return age;
                 }
-                return num;
+                return age;
             }
             catch (Exception exception)
             {
@@ -66,17 +66,17 @@ namespace OPUS.UI.Scheduler.Reports
                 actorID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             }
             OpusGlobal.GetPrintInfo info = new OpusGlobal.GetPrintInfo(actorID, 0);
-            string str2 = info.Line1;
+            string printInfoLine = info.Line1;
             // Only the part before the first comma goes on the first line. If there is no comma,
             // or it is the first character, the whole line is used.
-            int length = str2.IndexOf(",");
+            int length = printInfoLine.IndexOf(",");
             if (length > 0)
             {
-                this.arlblPrintInfo1.Text = str2.Substring(0, length);
+                this.arlblPrintInfo1.Text = printInfoLine.Substring(0, length);
             }
             else
             {
-                this.arlblPrintInfo1.Text = str2;
+                this.arlblPrintInfo1.Text = printInfoLine;
             }
             this.arlblPrintInfo2.Text = info.Line2;
             this.arlblPrintInfo3.Text = info.Line3;
@@ -173,18 +173,18 @@ namespace OPUS.UI.Scheduler.Reports
             {
                 DataSet other = OpusGlobal.Instance().MainWebService.GetBusinessByID(actorID);
                 DataSet reportTexts = OpusGlobal.Instance().MainWebService.GetReportTexts((int)other.Tables[0].Rows[0]["BusinessLicenseID"], 100);
-                string str3 = reportTexts.Tables[0].AsEnumerable().Where<DataRow>(myRow => myRow.Field<int>("RID") == ((int)other.Tables[0].Rows[0]["BusinessLicenseID"])).Select<DataRow, string>(myRow => myRow.Field<string>("Overskrift")).FirstOrDefault<string>();
-                if (str3 == null)
+                string header = reportTexts.Tables[0].AsEnumerable().Where<DataRow>(myRow => myRow.Field<int>("RID") == ((int)other.Tables[0].Rows[0]["BusinessLicenseID"])).Select<DataRow, string>(myRow => myRow.Field<string>("Overskrift")).FirstOrDefault<string>();
+                if (header == null)
                 {
-                    str3 = reportTexts.Tables[0].AsEnumerable().Select<DataRow, string>(myRow => myRow.Field<string>("Overskrift")).FirstOrDefault<string>();
+                    header = reportTexts.Tables[0].AsEnumerable().Select<DataRow, string>(myRow => myRow.Field<string>("Overskrift")).FirstOrDefault<string>();
                 }
-                string str4 = reportTexts.Tables[0].AsEnumerable().Where<DataRow>(myRow => myRow.Field<int>("RID") == ((int)other.Tables[0].Rows[0]["BusinessLicenseID"])).Select<DataRow, string>(myRow => myRow.Field<string>("Tekst")).FirstOrDefault<string>();
-                if (str4 == null)
+                string messageText = reportTexts.Tables[0].AsEnumerable().Where<DataRow>(myRow => myRow.Field<int>("RID") == ((int)other.Tables[0].Rows[0]["BusinessLicenseID"])).Select<DataRow, string>(myRow => myRow.Field<string>("Tekst")).FirstOrDefault<string>();
+                if (messageText == null)
                 {
-                    str4 = reportTexts.Tables[0].AsEnumerable().Select<DataRow, string>(myRow => myRow.Field<string>("Tekst")).FirstOrDefault<string>();
+                    messageText = reportTexts.Tables[0].AsEnumerable().Select<DataRow, string>(myRow => myRow.Field<string>("Tekst")).FirstOrDefault<string>();
                 }
-                this.arlblHeader.Text = str3;
-                this.artxtMessageText.Text = str4;
+                this.arlblHeader.Text = header;
+                this.artxtMessageText.Text = messageText;
             }
         }
 
