@@ -88,9 +88,9 @@ namespace OPUS.UI.Main
                 for (int i = 0; i < 7; i++)
                     chkWeekDays[i].Checked = (dontCount & (1 << i)) != 0;
                 int handle = Functions.NotDBNullInt(row["HandleSMSReminder"]);
-                optEveryone.Checked = handle == 1;
-                optNone.Checked = handle == 2;
-                optOnlyChosen.Checked = handle != 1 && handle != 2;
+                optEveryone.Checked = handle == (int)SMS_HandleSMSReminder.Mobile;
+                optNone.Checked = handle == (int)SMS_HandleSMSReminder.NoSMS;
+                optOnlyChosen.Checked = handle != (int)SMS_HandleSMSReminder.Mobile && handle != (int)SMS_HandleSMSReminder.NoSMS;
                 chkSMSGuardian1.Checked = Functions.NotDBNullBool(row["SMSGuardian1"]);
                 chkSMSGuardian2.Checked = Functions.NotDBNullBool(row["SMSGuardian2"]);
             }
@@ -121,7 +121,7 @@ namespace OPUS.UI.Main
                     dontCount |= 1 << i;
             row["UseSMS"] = (short)(chkActive.Checked ? SMS_State.Active : SMS_State.Inactive);
             row["DontCountWeekdays"] = dontCount;
-            row["HandleSMSReminder"] = (short)(optEveryone.Checked ? 1 : optNone.Checked ? 2 : 0);
+            row["HandleSMSReminder"] = (short)(optEveryone.Checked ? SMS_HandleSMSReminder.Mobile : optNone.Checked ? SMS_HandleSMSReminder.NoSMS : SMS_HandleSMSReminder.WantsSMS);
             row["SMSGuardian1"] = chkSMSGuardian1.Checked;
             row["SMSGuardian2"] = chkSMSGuardian2.Checked;
             try
