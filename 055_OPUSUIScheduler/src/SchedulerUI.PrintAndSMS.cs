@@ -518,7 +518,7 @@ namespace OPUS.UI.Scheduler {
 						if (drWL["BookingOriginalID"] != System.DBNull.Value) {
 							// The column holds an int, so it is unboxed as int before widening to
 							// long. A direct cast to long would throw.
-							book.OriginalBookingID = (long)(int)drWL["BookingOriginalID"];
+							book.OriginalBookingID = (int)drWL["BookingOriginalID"];
 						}
 
 						book.AllDayEvent = (bool)drWL["AllDayEvent"];
