@@ -1,411 +1,581 @@
 using System;
-using System.Data;
-using System.Data.SqlClient;
+using System.Collections.Generic;
 using System.Windows.Forms;
-using System.Text.RegularExpressions;
-using OPUS.DataAccess.DBManager;
-using OPUS.UI;
+using System.Data;
 using OPUS.UI.General;
-using OPUS.General;
 using OPUS.Global;
+using OPUS.Data.Main;
+using System.Text.RegularExpressions;
+using OPUS.Data;
+using System.ServiceModel;
 
 namespace OPUS.UI.Main
 {
-    public class MainActorUI : MainActorBaseUI
-    {
-        protected MainActorUI() { }
+	public class MainActorUI : MainActorBaseUI
+	{
+		private bool _loadingSSN = false;
 
-        public MainActorUI(string tableName)
-        {
-            frmMainActor = new frmMainActor();
-            InitActor();
-        }
+		#region Constructors
+		protected MainActorUI() { }
+		public MainActorUI(string tableName)
+		{
+			frmMainActor = new frmMainActor();
+			InitActor();
+		}
+		#endregion Constructors
 
-        public frmMainActor frmMainActor
-        {
-            get { return (frmMainActor)frm; }
-            set { frm = value; }
-        }
+		#region Properties
+		/// <summary>
+		/// frmActor
+		/// </summary>
+		public frmMainActor frmMainActor
+		{
+			get { return (frmMainActor)frm; }
+			set { frm = value; }
+		}
+		#endregion Properties
 
-        public override System.Windows.Forms.DialogResult OKToSave()
-        {
-            DataRowView currentRow = (DataRowView)bmActor.Current;
-            bool hasSamordNo = false;
-            if (currentRow["HasSamordNumber"] != DBNull.Value)
-                hasSamordNo = bool.Parse(currentRow["HasSamordNumber"].ToString());
-            
-            // The SSN parts are read before base.OKToSave runs. d1 is written back into the day
-            // field further down.
-            string d1 = frmMainActorBase.opusSSN.txtSSNDay.Text;
-            string d2 = frmMainActorBase.opusSSN.txtSSNMonth.Text;
-            string d3 = frmMainActorBase.opusSSN.txtSSNCentury.Text;
-            string d4 = frmMainActorBase.opusSSN.txtSSNYear.Text;
-            string d5 = frmMainActorBase.opusSSN.txtSSNNo.Text;
+		#region Methods
+		/// <summary>
+		/// Check if SSN and businessName and companyName is OK or if the user selected to use a verified duplicate.
+		/// </summary>
+		public override DialogResult OKToSave()
+		{
+			// The result starts as OK, so when no duplicate search runs, the save goes ahead
+			// unless a later check cancels it.
+			CustomerSearchResult _searchResult = new CustomerSearchResult();
+			_searchResult.DialogResult = DialogResult.OK;
+			bool checkDuplicates = false;
 
-            System.Windows.Forms.DialogResult res = base.OKToSave();
+			DataRowView currentActor = (DataRowView)bmActor.Current;
+			bool HasDNumber = false;
+			bool HasHNumber = false;
+			bool HasFHNumber = false;
+			bool HasTestNumber = false;
+			bool HasTestNumber65 = false;
 
-            if (res == DialogResult.OK)
-            {
-                // The pattern is not anchored, so any run of five digits anywhere in the text
-                // matches.
-                bool isDigits = System.Text.RegularExpressions.Regex.IsMatch(frmMainActor.txtPostalCode.Text, @"[0-9][0-9][0-9][0-9][0-9]");
-                if ((frmMainActor.txtPostalCode.ValidateText() != null) && (!isDigits))
+			if (currentActor["HasDNumber"] != DBNull.Value)
+			{
+				HasDNumber = bool.Parse(currentActor["HasDNumber"].ToString());
+			}
+			if (currentActor["HasHNumber"] != DBNull.Value)
+			{
+				HasHNumber = bool.Parse(currentActor["HasHNumber"].ToString());
+			}
+			if (currentActor["HasFHNumber"] != DBNull.Value)
+			{
+				HasFHNumber = bool.Parse(currentActor["HasFHNumber"].ToString());
+			}
+			if (currentActor["HasTestNumber"] != DBNull.Value)
+			{
+				HasTestNumber = bool.Parse(currentActor["HasTestNumber"].ToString());
+			}
+			if (currentActor["HasTestNumber65"] != DBNull.Value)
+			{
+				HasTestNumber65 = bool.Parse(currentActor["HasTestNumber65"].ToString());
+			}
+
+			string tmpDay = frmMainActorBase.opusSSN.txtSSNDay.Text;
+			string tmpMonth = frmMainActorBase.opusSSN.txtSSNMonth.Text;
+			string tmpCentury = frmMainActorBase.opusSSN.txtSSNCentury.Text;
+			string tmpYear = frmMainActorBase.opusSSN.txtSSNYear.Text;
+			string tmpNo = frmMainActorBase.opusSSN.txtSSNNo.Text;
+
+
+			// A D-number stores its day with 4 added to the first digit, so the first digit runs 4
+			// to 7. For the date check and duplicate search it is put back to a real day, e.g.
+			// "45" becomes "05". The handler is detached first so that rewriting the text does not
+			// fire SSN_Leave and classify the number again.
+			if (HasDNumber == true)
+			{
+				frmMainActorBase.opusSSN.Leave -= frmMainActorBase.opusSSN_Leave;
+				int number = 0;
+				if (int.TryParse(frmMainActorBase.opusSSN.txtSSNDay.Text.Substring(0, 1), out number))
+				{
+					if (number >= 4 && number <= 7)
+					{
+						number = number - 4;
+						frmMainActorBase.opusSSN.txtSSNDay.Text = frmMainActorBase.opusSSN.txtSSNDay.Text.Remove(0, 1);
+						frmMainActorBase.opusSSN.txtSSNDay.Text = frmMainActorBase.opusSSN.txtSSNDay.Text.Insert(0, number.ToString());
+					}
+				}
+			}
+			else if (HasHNumber == true)
+			{
+				frmMainActorBase.opusSSN.Leave -= frmMainActorBase.opusSSN_Leave;
+				int number = 0;
+				if (int.TryParse(frmMainActorBase.opusSSN.txtSSNMonth.Text.Substring(0, 1), out number))
+				{
+					if (number == 4 || number == 5)
+					{
+						number = number - 4;
+						frmMainActorBase.opusSSN.txtSSNMonth.Text = frmMainActorBase.opusSSN.txtSSNMonth.Text.Remove(0, 1);
+						frmMainActorBase.opusSSN.txtSSNMonth.Text = frmMainActorBase.opusSSN.txtSSNMonth.Text.Insert(0, number.ToString());
+					}
+				}
+			}
+
+			// Test numbers have 80 added to the month, e.g. "85" becomes "05". D2 keeps two digits
+			// so "5" is written as "05".
+			if (HasTestNumber == true)
+			{
+				frmMainActorBase.opusSSN.Leave -= frmMainActorBase.opusSSN_Leave;
+				int month = 0;
+				if (int.TryParse(frmMainActorBase.opusSSN.txtSSNMonth.Text, out month) && month > 80)
+				{
+					month = month - 80;
+					frmMainActorBase.opusSSN.txtSSNMonth.Text = month.ToString("D2");
+				}
+			}
+
+			// The same as above for test numbers with 65 added to the month, e.g. "70" becomes
+			// "05".
+			if (HasTestNumber65 == true)
+			{
+				frmMainActorBase.opusSSN.Leave -= frmMainActorBase.opusSSN_Leave;
+				int month = 0;
+				if (int.TryParse(frmMainActorBase.opusSSN.txtSSNMonth.Text, out month) && month > 65)
+				{
+					month = month - 65;
+					frmMainActorBase.opusSSN.txtSSNMonth.Text = month.ToString("D2");
+				}
+			}
+
+			//Start Search dialog if an SSN is entered and/or is a new actor
+			if (((int)((DataRowView)bmActor.Current)["ActorID"]) > 0)
+			{
+				//Start search if edit and an SSN is entered
+				if (CleanSSN(frmMainActorBase.opusSSN.getText()).Length > 0) checkDuplicates = true;
+			}
+			else
+			{
+				//Start search if new actor
+				checkDuplicates = true;
+			}
+
+
+			if (checkDuplicates == true)
+			{
+				SearchUI srU = new SearchUI(((ActorType)((DataRowView)bmActor.Current)["ActorType"]), true, activateMode);
+				// For an existing actor only the SSN is passed, while a new actor is also matched
+				// on company, first and last name. The displayed SSN is the normalized one from
+				// above.
+				if (((int)((DataRowView)bmActor.Current)["ActorID"]) > 0)
+				{
+					_searchResult = srU.SearchDuplicates(((int)((DataRowView)bmActor.Current)["ActorID"]), "", "", "", frmMainActorBase.opusSSN.getDisplayedSSN());
+				}
+				else
+				{
+					_searchResult = srU.SearchDuplicates((int)((DataRowView)bmActor.Current)["ActorID"], frmMainActorBase.txtCompanyName.Text, frmMainActorBase.txtFirstName.Text, frmMainActorBase.txtLastName.Text, frmMainActorBase.opusSSN.getDisplayedSSN());
+				}
+
+				if (_searchResult.DialogResult == DialogResult.Cancel)
+				{
+					//Do not save and close frmActor
+					_searchResult.DialogResult = DialogResult.Cancel;
+				}
+				else if (_searchResult.CustomerID != 0)
+				{
+					//User has clicked on a customer (and that customer is selected)
+					//Show that customer
+					GetActor(_searchResult.CustomerID);
+				}
+
+				// The postal code must contain four digits in a row. The mask set in
+				// InitializeComponent limits input to four characters.
+				if (frmMainActor.txtPostalCode.ValidateText() != null && !Regex.IsMatch(frmMainActor.txtPostalCode.Text, "[0-9][0-9][0-9][0-9]"))
+				{
+					UserMessage.ShowWarning("Du kan bare angi tall i feltet Postnr.");
+					_searchResult.DialogResult = DialogResult.Cancel;
+				}
+				else if (!CheckSSN(true)) _searchResult.DialogResult = DialogResult.Cancel;
+			}
+
+			// The fields are restored from the copies taken before normalization, so the user sees
+			// and stores the number as typed. The FH branch puts back all five fields.
+			if (HasDNumber == true)
+			{
+				frmMainActorBase.opusSSN.txtSSNDay.Text = tmpDay;
+			}
+			else if (HasHNumber == true)
+			{
+				frmMainActorBase.opusSSN.txtSSNMonth.Text = tmpMonth;
+			}
+			else if (HasFHNumber == true)
+			{
+				frmMainActorBase.opusSSN.txtSSNDay.Text = tmpDay;
+				frmMainActorBase.opusSSN.txtSSNMonth.Text = tmpMonth;
+				frmMainActorBase.opusSSN.txtSSNNo.Text = tmpNo;
+				frmMainActorBase.opusSSN.txtSSNCentury.Text = tmpCentury;
+				frmMainActorBase.opusSSN.txtSSNYear.Text = tmpYear;
+			}
+
+			if (HasTestNumber == true || HasTestNumber65 == true)
+			{
+				frmMainActorBase.opusSSN.txtSSNDay.Text = tmpDay;
+				frmMainActorBase.opusSSN.txtSSNMonth.Text = tmpMonth;
+			}
+
+			// The Leave handler is attached again only when one of the flags was set, matching the
+			// branches that detached it. Focus goes to the company name before that, so this step
+			// does not trigger Leave on the SSN control.
+			if (HasDNumber == true || HasHNumber == true || HasFHNumber == true || HasTestNumber == true || HasTestNumber65 == true)
+			{
+				frmMainActorBase.txtCompanyName.Focus();
+				frmMainActorBase.opusSSN.Leave += frmMainActorBase.opusSSN_Leave;
+			}
+
+			return _searchResult.DialogResult;
+		}
+		#endregion Methods
+
+		protected override void InitializeComponent()
+		{
+			base.InitializeComponent();
+			loadingData = true;
+
+			frmMainActor.txtPostalCode.Mask = "####";
+
+			loadingData = false;
+		}
+
+		protected override void SSN_Leave(object sender, EventArgs e)
+		{
+            // This is read before any validation, because warning dialogs and Focus calls move
+            // focus away from the Save button. It records that the user left the SSN field by
+            // clicking Save.
+            bool _buttonIsPressed = frmMainActor.buttonPanel1.Save_Button.Focused;
+
+            // This guard stops re-entry while SetSex and CalculateAge change controls and focus.
+            if (!_loadingSSN) 
+			{
+                if (CheckSSN(false))
                 {
-                    UserMessage.ShowWarning(frmMainActor, "Du måste ange siffror i fältet Postnr.");
-                    res = DialogResult.Cancel;
+                    _loadingSSN = true;
+                    //Set sex defined by birthday
+                    SetSex();
+                    CalculateAge(frmMainActor.opusSSN.GetBirthDate());
+
+                    // Once a D, H or FH number has been accepted, the control's matching check
+                    // flag is cleared.
+                    if (((DataRowView)bmActor.Current)["HasDNumber"] != DBNull.Value &&
+                        bool.Parse(((DataRowView)bmActor.Current)["HasDNumber"].ToString()))
+                    {
+                        frmMainActor.opusSSN.DNumberChecked = false;
+                    }
+                    if (((DataRowView)bmActor.Current)["HasHNumber"] != DBNull.Value &&
+                        bool.Parse(((DataRowView)bmActor.Current)["HasHNumber"].ToString()))
+                    {
+                        frmMainActor.opusSSN.HNumberChecked = false;
+                    }
+                    if (((DataRowView)bmActor.Current)["HasFHNumber"] != DBNull.Value &&
+                        bool.Parse(((DataRowView)bmActor.Current)["HasFHNumber"].ToString()))
+                    {
+                        frmMainActor.opusSSN.FHNumberChecked = false;
+                    }
+
+                    _loadingSSN = false;
                 }
-                else if (!CheckSSN(true))
-                {
-                    res = DialogResult.Cancel;
-                }
-                else if (res == System.Windows.Forms.DialogResult.OK)
-                {
-                    res = System.Windows.Forms.DialogResult.OK;
-                }
-            }
-
-            if (hasSamordNo)
-            {
-                // Detached so that changing the day text and moving focus below does not fire
-                // SSN_Leave. That handler would re-run CheckSSN and reset HasSamordNumber. It is
-                // attached again at the end.
-                frmMainActorBase.opusSSN.Leave -= new EventHandler(frmMainActorBase.opusSSN_Leave);
-                int coordDay = 0;
-                // Coordination numbers carry the birth day plus 60, so 61–91 maps to days 1–31.
-                // Example: 75 becomes "15".
-                if ((int.TryParse(frmMainActorBase.opusSSN.txtSSNDay.Text, out coordDay)) && (coordDay >= 61 && coordDay <= 91))
-                {
-                    coordDay = coordDay - 60;
-                    frmMainActorBase.opusSSN.txtSSNDay.Text = coordDay.ToString().PadLeft(2, '0');
-                }
-                // The day text is set back to the value read at the start of this method.
-                frmMainActorBase.opusSSN.txtSSNDay.Text = d1;
-                frmMainActorBase.txtCompanyName.Focus();
-                frmMainActorBase.opusSSN.Leave += new EventHandler(frmMainActorBase.opusSSN_Leave);
-            }
-            return res;
-        }
-
-        protected override void InitializeComponent()
-        {
-            base.InitializeComponent();
-
-            _loadingData = true;
-            _loadingData = false;
-        }
-
-        protected override void SSN_Leave(object sender, System.EventArgs e)
-        {
-            // Read before the dialogs below can take focus from the Save button, so the click can
-            // be replayed afterwards.
-            bool didClickSave = frmMainActor.buttonPanel1.Save_Button.Focused;
-            SetSex();
-
-            if (CheckSSN(false))
-                CalculateAge(frmMainActor.opusSSN.GetBirthDate());
-
-            // The coordination flag on the SSN control is cleared whenever the row is marked as
-            // having a coordination number.
-            if (((DataRowView)bmActor.Current)["HasSamordNumber"] != DBNull.Value)
-                if (bool.Parse(((DataRowView)bmActor.Current)["HasSamordNumber"].ToString()))
-                    frmMainActor.opusSSN.SamordNumberChecked = false;
-
-            if (didClickSave)
-                frmMainActor.buttonPanel1.Save_Button.PerformClick();
-        }
-
-        private void SetSex()
-        {
-            string ssnSex = frmMainActor.opusSSN.txtSSNNo.Text.Trim();
-            // The sex comes from the third character of the number part, which needs at least four
-            // characters. An even digit gives 2 and an odd digit gives 1. Anything else gives 0.
-            // Example: "AA1A" from GetTempSSN gives 1.
-            if (ssnSex.Length > 3 && Functions.IsInteger(ssnSex.Substring(2, 1)))
-            {
-                if (int.Parse(ssnSex.Substring(2, 1)) % 2 == 0)
-                    frmMainActor.cboSex.SelectedValue = 2;
                 else
-                    frmMainActor.cboSex.SelectedValue = 1;
-            }
-            else
-            {
-                frmMainActor.cboSex.SelectedValue = 0;
+                {
+                    // On an invalid number, focus goes back to the number part and the return
+                    // skips the delayed Save click, so nothing is saved.
+                    frmMainActor.opusSSN.txtSSNNo.Focus();
+                    return;
+                }
             }
 
-            // Pushes the new value into the bound row right away instead of waiting for the combo
-            // to be validated.
-            if (frmMainActor.cboSex.DataBindings != null && frmMainActor.cboSex.DataBindings.Count > 0)
-                frmMainActor.cboSex.DataBindings[0].WriteValue();
-        }
+            // The click swallowed by the validation is replayed so that one click still saves.
+            if (_buttonIsPressed)
+            {
+                frmMainActor.buttonPanel1.Save_Button.PerformClick();
+            }
+		}
+
+		/// <summary>
+		/// Set sex defined by social security number
+		/// </summary>
+		private void SetSex()
+		{
+			// Determine man or woman, by last digit is even or odd
+			string ssn = frmMainActor.opusSSN.GetText();
+
+			if (ssn.Length >= 14)
+			{
+				switch (Convert.ToInt32(ssn.Substring(13, 1)))
+				{
+					case 1:
+					case 3:
+					case 5:
+					case 7:
+					case 9:
+						frmMainActor.cboSex.SelectedIndex = 1;
+						frmMainActor.txtCompanyName.Focus();
+						break;
+					default:
+						frmMainActor.cboSex.SelectedIndex = 2;
+						frmMainActor.txtCompanyName.Focus();
+						break;
+				}
+				// WriteValue pushes the selection into the bound row at once instead of waiting
+				// for the binding to update on its own.
+				if (frmMainActor.cboSex.DataBindings != null && frmMainActor.cboSex.DataBindings.Count > 0)
+					frmMainActor.cboSex.DataBindings[0].WriteValue();
+			}
+		}
 
         /// <summary>
-        /// save is true from OKToSave and false from SSN_Leave. The two modes ask different
-        /// questions and may assign reserve numbers.
+        /// save=false runs the full classification, as on leaving the field. save=true only checks
+        /// completeness. When the application is internal, everything except the date check is
+        /// skipped.
         /// </summary>
         public virtual bool CheckSSN(bool save)
         {
-            bool ok = false;
-            string testSSN = frmMainActor.opusSSN.GetText();
-            short res = 0;
 
-            // Check base class first
-            if ((!frmMainActor.opusSSN.DateIsValid()) && (SSNValidate(frmMainActor.opusSSN.GetText()) != 9))
+            bool valid = false;
+
+            string ssn = frmMainActor.opusSSN.Text;
+
+            OpusGlobal globals = OpusGlobal.Instance();
+
+            if (!frmMainActor.opusSSN.IsDateValid())
             {
-                UserMessage.ShowWarning("Ogiltigt datum i personnumret!");
-                ok = false;
-            }   // If Super User just exit
-            else if (OpusGlobal.Instance().App.Internal)
+                UserMessage.ShowWarning("Ugyldig fødselsdato!");
+                valid = false;
+            }
+            else if (globals.App.Internal)
             {
-                if(((DataRowView)bmActor.Current).Row["HasSamordNumber"] == DBNull.Value)
-                    ((DataRowView)bmActor.Current)["HasSamordNumber"] = false;
-                ok = true;
+                valid = true;
             }
             else
             {
-                // If this is a val we don't want to add SamordNumber checkbox
-                // value everytime
-                if (!save)
-                    ((DataRowView)bmActor.Current)["HasSamordNumber"] = false;
-
-                // On leave with a non-numeric number part, such as a reserve number already
-                // assigned, nothing is validated and the result is false, so the age is not
-                // recalculated.
-                if (!save && frmMainActor.opusSSN.txtSSNNo.TextLength != 0)
+                // All type flags are cleared and committed first, so the answer given for this
+                // number alone sets the flags again.
+                if (save == false)
                 {
-                    int SSNNo;
-                    if (int.TryParse(frmMainActor.opusSSN.txtSSNNo.Text, out SSNNo))
+                    ((DataRowView)bmActor.Current)["HasDNumber"] = false;
+                    ((DataRowView)bmActor.Current)["HasHNumber"] = false;
+                    ((DataRowView)bmActor.Current)["HasFHNumber"] = false;
+                    ((DataRowView)bmActor.Current)["HasTestNumber"] = false;
+                    ((DataRowView)bmActor.Current)["HasTestNumber65"] = false;
+
+                    //Commit changes to underlying dataset
+                    ((DataRowView)bmActor.Current).EndEdit();
+
+                    // Code 1 leaves valid false with no message. Unknown codes count as valid.
+                    switch (SSNValidate(ssn))
                     {
-                        res = SSNValidate(frmMainActor.opusSSN.GetText());
-                        switch (res)
-                        {
-                            case 0:
-                                // A number that validates but is 0000 or a repeated digit such as
-                                // 1111 or 7777 is offered a reserve number.
-                                if (SSNNo % 1111 == 0 || SSNNo == 0)
-                                { // Fejlaktig reserv nr
-                                    if (UserMessage.ShowWarningQuestionCancel("Vill du tilldela reservnummer?") == DialogResult.Yes)
-                                    {
-                                        ok = true;
-                                        // The character at index 11 of the full SSN text becomes
-                                        // the sex digit of the reserve number. GetText must return
-                                        // at least 12 characters or Substring throws.
-                                        frmMainActor.opusSSN.setSSNNo(GetTempSSN(testSSN.Substring(11, 1)));
-                                    }
-                                }
-                                break;
-                            case 1:// Felaktigt pnr
-                            case 5:
-                                // Answering No or Cancel leaves ok false and the number unchanged.
-                                if (UserMessage.ShowWarningQuestionCancel("Personnummer ej korrekt. Är detta ett reservnummer?") == DialogResult.Yes)
-                                {
-                                    ok = true;
-                                    frmMainActor.opusSSN.setSSNNo(GetTempSSN(testSSN.Substring(11, 1)));
-                                }
-                                break;
-                            case 3:// Kontroll dod
-                                ok = false;
-                                UserMessage.ShowWarning("Ogiltigt datum i personnummer.");
-                                break;
-                            case 4:// Felaktigt pnr
-                                ok = false;
-                                UserMessage.ShowWarning("Ogiltigt personnummer. Checksiffra stämmer ej.");
-                                break;
-                            case 7:// Felaktigt reservnr
-                                ok = false;
-                                UserMessage.ShowWarning("Felaktigt reservnr.");
-                                break;
-                            // Swedish coordination numbers are not validated by the prescription service.
-                            // These number can be added into the frmMainActor. The birth day will be
-                            // changed when the check are made. 61-91
-                            case 9:
-                                if (UserMessage.ShowWarningQuestion("Ogiltigt datum i personnummer. Är detta ett samordningsnummer?") == DialogResult.Yes)
-                                {
-                                    ((DataRowView)bmActor.Current)["HasSamordNumber"] = true;
-                                    ((DataRowView)bmActor.Current).EndEdit();
-                                    ok = true;
-                                }
-                                else
-                                {
-                                    ((DataRowView)bmActor.Current)["HasSamordNumber"] = false;
-                                    ((DataRowView)bmActor.Current).EndEdit();
-                                    ok = false;
-                                }
-                                break;
-                            default:
-                                ok = true;
-                                break;
-                        }
+                        case 1: break;
+                        case 0:
+                            valid = true;
+                            break;
+                        case 2:
+                            valid = true;
+                            break;
+                        case 3:
+                            valid = false;
+                            UserMessage.ShowWarning("Ugyldig dato i fødselsnummer.");
+                            break;
+                        case 4:
+                            valid = false;
+                            UserMessage.ShowWarning("Ugyldig fødselsnummer. Sjekksum stemmer ikke."); ;
+                            break;
+                        case 5:
+                            valid = false;
+                            UserMessage.ShowWarning("Fødselsnummer er ikke korrekt.");
+                            break;
+                        case 7:
+                            valid = false;
+                            UserMessage.ShowWarning("Feilaktigt reservenr.");
+                            break;
+                        case 8:
+                            valid = false;
+                            UserMessage.ShowWarning("Ugyldig fødselsnummer.");
+                            break;
+                        case 9:
+                            if (UserMessage.ShowWarningQuestion("Ugyldig dato i fødselsnummer. Er dette et D-nummer?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasDNumber"] = true;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = true;
+                            }
+                            else
+                            {
+                                ((DataRowView)bmActor.Current)["HasDNumber"] = false;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = false;
+                            }
+                            break;
+                        case 10:
+                            if (UserMessage.ShowWarningQuestion("Ugyldig dato i fødselsnummer. Er dette et H-nummer?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasHNumber"] = true;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = true;
+                            }
+                            else
+                            {
+                                ((DataRowView)bmActor.Current)["HasHNumber"] = false;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = false;
+                            }
+                            break;
+                        case 11:
+                            if (UserMessage.ShowWarningQuestion("Ugyldig dato i fødselsnummer. Er dette et FH-nummer?") == DialogResult.Yes)
+                            {
+                                //Only store the FH number, not the whole social security number (personal number)
+                                ((DataRowView)bmActor.Current)["FHNumber"] = CleanSSN(ssn);
+                                ((DataRowView)bmActor.Current)["PersonalNo"] = DBNull.Value;
+
+                                ((DataRowView)bmActor.Current)["HasFHNumber"] = true;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = true;
+                            }
+                            else
+                            {
+                                ((DataRowView)bmActor.Current)["FHNumber"] = DBNull.Value;
+                                ((DataRowView)bmActor.Current)["HasFHNumber"] = false;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = false;
+                            }
+                            break;
+                        case 12:
+                            valid = false;
+                            UserMessage.ShowWarning("Ugyldig fødselsnummer. Århundre stemmer ikke.");
+                            break;
+                        // If the user answers no here, the number is rejected without any further
+                        // message.
+                        case 13:
+                            if (UserMessage.ShowWarningQuestion("Du har registrert et fødselsnummer som tilhører en testperson (måned +80). Vil du lagre personen som testpasient?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasTestNumber"] = true;
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = true;
+                            }
+                            break;
+
+                        case 14:
+                            if (UserMessage.ShowWarningQuestion("Du har registrert et fødselsnummer med D-nummer som tilhører en testperson (måned +80). Vil du lagre personen som testpasient?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasTestNumber"] = true;
+                                ((DataRowView)bmActor.Current)["HasDNumber"] = true;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+                            }
+                            // A D-number test person is accepted even when the user answers no. In
+                            // that case the test and D flags are not set.
+                            valid = true;
+                            break;
+
+                        case 15:
+                            valid = false;
+                            UserMessage.ShowWarning("Fødselsnummer for testperson er ikke korrekt.");
+                            break;
+
+                        case 16:
+                            if (UserMessage.ShowWarningQuestion("Du har registrert et fødselsnummer som tilhører en testperson (måned +65). Vil du lagre personen som testpasient?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasTestNumber65"] = true;
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+
+                                valid = true;
+                            }
+                            break;
+
+                        case 17:
+                            if (UserMessage.ShowWarningQuestion("Du har registrert et fødselsnummer med D-nummer som tilhører en testperson (måned +65). Vil du lagre personen som testpasient?") == DialogResult.Yes)
+                            {
+                                ((DataRowView)bmActor.Current)["HasTestNumber65"] = true;
+                                ((DataRowView)bmActor.Current)["HasDNumber"] = true;
+
+                                //Commit changes to underlying dataset
+                                ((DataRowView)bmActor.Current).EndEdit();
+                            }
+                            valid = true;
+                            break;
+
+                        default:
+                            valid = true;
+                            break;
                     }
                 }
                 else
                 {
-                    if (save)
+                    // save
+                    if ((bool)(OpusGlobal.Instance()).Setting.GetSetting(9000, (byte)15))
                     {
-                        res = SSNValidate(frmMainActor.opusSSN.GetText());
-                        switch (res)
+                        //Check for social security number usage
+                        if( frmMainActor.opusSSN.txtSSNYear.TextLength == 2 && frmMainActor.opusSSN.txtSSNMonth.TextLength == 2 &&
+                            frmMainActor.opusSSN.txtSSNDay.TextLength == 2 && frmMainActor.opusSSN.txtSSNNo.TextLength != 0)
                         {
-                            case 1:// Felaktigt pnr
-                            case 5:
-                                if (UserMessage.ShowWarningQuestionCancel("Personnummer ej korrekt. Är detta ett reservnummer?") == DialogResult.Yes)
-                                {
-                                    ok = true;
-                                    frmMainActor.opusSSN.setSSNNo(GetTempSSN(testSSN.Substring(11, 1)));
-                                }
-                                break;
-                            case 3:// Kontroll dod
-                                ok = false;
-                                UserMessage.ShowWarning("Ogiltigt datum i personnummer.");
-                                break;
-                            case 4:// Felaktigt pnr
-                                ok = false;
-                                UserMessage.ShowWarning("Ogiltigt personnummer. Checksiffra stämmer ej.");
-                                break;
-                            case 7:// Felaktigt reservnr
-                                ok = false;
-                                UserMessage.ShowWarning("Felaktigt reservnr.");
-                                break;
-                            case 9:
-                                // This relies on the flag set when the field was left. The leave
-                                // path sets it true only if the user confirmed a coordination
-                                // number.
-                                if ((bool)((DataRowView)bmActor.Current)["HasSamordNumber"])
-                                {
-                                    ok = true;
-                                }
-                                else
-                                {
-                                    ok=false;
-                                }
-                                
-                                break;
-                            default:
-                                ok = true;
-                                break;
+                            valid = true;
+                        }
+                        else
+                        {
+                            DialogResult result = UserMessage.ShowWarningQuestion("Hele personnummeret er ikke lagt inn. Vil du lagre uten komplett personnummer?");
+                            if(DialogResult.Yes == result)
+                                valid = true;
+                            else
+                                valid = false;
                         }
                     }
                     else
                     {
-                            // Reached only on leave with an empty number part. Yes assigns the odd
-                            // digit "1" and No assigns "0", so SetSex then picks 1 or 2. Cancel
-                            // leaves ok false.
-                            if (frmMainActor.opusSSN.txtSSNNo.TextLength == 0)
-                            {
-                                DialogResult dlgRes = UserMessage.ShowWarningQuestionCancel("Man kan ej ha tomt i personnummerfältet, reservnummer kommer att tilldelas. Är detta en man?");
-                                if (dlgRes == DialogResult.Yes)
-                                {
-                                    frmMainActor.opusSSN.setSSNNo(GetTempSSN("1"));
-                                    ok = true;
-                                    SetSex();
-                                }
-                                else if (dlgRes == DialogResult.No)
-                                {
-                                    frmMainActor.opusSSN.setSSNNo(GetTempSSN("0"));
-                                    ok = true;
-                                    SetSex();
-                                }
-                            }
-
-                     }
-                } 
-            }
-            return ok;
-        }
-
-        public override void CalculateAge(System.DateTime birthDate)
-        {
-            base.CalculateAge(birthDate);
-        }
-
-        private short SSNValidate(string pPnr)
-        {
-            return Functions.ValidateSwedishSSN(pPnr);
-        }
-
-        /// <summary>
-        /// Returns a four-character reserve number whose third character is iSex. The last issued
-        /// value is kept in item 1 of setting group 300.
-        /// </summary>
-        private string GetTempSSN(string iSex)
-        {
-            OpusSetting objUser = new OpusSetting(false);
-            OPUS.General.GroupSetting groupSetting = objUser.GetSettingGroup(300);
-            string tempNo = groupSetting[1].ValueToString();
-            if (tempNo == "")
-            {
-                // The first number ever issued, for example "AA1A" for iSex "1".
-                tempNo = "AA" + iSex + "A";
-                groupSetting[1].Value = tempNo.ToString();
-                objUser.SaveSettingGroup(groupSetting);
-            }
-            else
-            {
-                // Counts like an odometer over positions 3, 1 and 0, skipping position 2, which
-                // holds the sex digit. A "Z" rolls over to "A" and carries left. Example: "AB1Z"
-                // becomes "AC1A".
-                for (int i = 3; i >= 0; i--)
-                {
-                    if (i != 2)
-                    {
-                        if (tempNo.Substring(i, 1) != "Z")
-                        {
-                            if (i == 0)
-                                tempNo = Functions.Chr(Functions.Asc(char.Parse(tempNo.Substring(i, 1))) + 1) + tempNo.Substring(1, 3);
-                            else if (i != 3)
-                                tempNo = tempNo.Substring(0, i) + Functions.Chr(Functions.Asc(char.Parse(tempNo.Substring(i, 1))) + 1) + tempNo.Substring(i + 1, 3 - i);
-                            else
-                                tempNo = tempNo.Substring(0, i) + Functions.Chr(Functions.Asc(char.Parse(tempNo.Substring(i, 1))) + 1);
-                            // Position 2 is rewritten with the requested sex because both sexes
-                            // share one stored counter. Example: stored "AB1A" with iSex "0"
-                            // returns "AB0B".
-                            tempNo = tempNo.Substring(0, 2) + iSex + tempNo.Substring(3, 1);
-                            // The counter is saved on every call, so a number stays used even if
-                            // the person is never saved.
-                            groupSetting[1].Value = tempNo;
-                            objUser.SaveSettingGroup(groupSetting);
-                            return tempNo;
-                        }
-                        else
-                        {
-                            if (i == 0)
-                                tempNo = "A" + tempNo.Substring(1, 3);
-                            else if (i != 3)
-                                tempNo = tempNo.Substring(0, i) + "A" + tempNo.Substring(i + 1, 3 - i);
-                            else
-                                tempNo = tempNo.Substring(0, i) + "A";
-                        }
+                        valid = true;
                     }
                 }
             }
-            return tempNo;
-        }
 
-        public override string CleanSSN(string ssn)
-        {
-            // Only spaces and hyphens are removed. Other separators are kept.
-            return ssn.Replace(" ", "").Replace("-", "");
-        }
-
-    }
-    #region ResourceHelper
-    static class ResourceHelper
-    {
-        public static string GetString(string key)
-        {
-            String skey;
-            skey = OPUS.UI.Main.Properties.Resources.ResourceManager.GetString(key, global::OPUS.UI.Main.Properties.Resources.Culture);
-            
-
-
-            // Never returns null; a missing or empty resource gives an empty string.
-            if (!String.IsNullOrEmpty(skey))
+            // When saving with an empty number part, any stored PersonalNo is cleared so that no
+            // stale value remains in the row.
+            if (save && ((DataRowView)bmActor.Current)["PersonalNo"] != DBNull.Value && frmMainActor.opusSSN.txtSSNNo.TextLength == 0)
             {
-                return skey;
+                //Set PersonalNo to NULL when no personal number is entered
+                ((DataRowView)bmActor.Current)["PersonalNo"] = DBNull.Value;
             }
-
-            return "";
+            return valid;
         }
-    }
 
-    #endregion
+		public override void CalculateAge(DateTime birthDate)
+		{
+			base.CalculateAge(birthDate);
+		}
 
+		private short SSNValidate(string ssn)
+		{
+			return OPUS.General.Functions.ValidateNorwegianSSN(ssn);
+		}
+
+		/// <summary>
+		/// Spaces, dots and hyphens are removed, e.g. "010190 123.45" becomes "01019012345". An
+		/// empty result means no SSN was entered.
+		/// </summary>
+		public override string CleanSSN(string ssn)
+		{
+			return ssn.Replace(" ", "").Replace(".", "").Replace("-", "");
+		}
+
+	}
 }
