@@ -1,7 +1,7 @@
 namespace OPUS.UI.Main
 {
     // Setting codes that the login and the password rules read; the values are those of the seed data (070
-    // OpusDBPredef.2: table Setting).
+    // OpusDBPredef.Setting: table Setting).
 
     /// <summary>Codes of setting group 9000 (system) that PasswordValidator reads.</summary>
     internal enum settingKey : byte

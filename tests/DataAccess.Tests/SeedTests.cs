@@ -48,7 +48,7 @@ namespace DataAccess.Tests
             for (ParodSettings s = ParodSettings.opParodType; s <= ParodSettings.eToothNumberingSystem; s++)
                 Assert.NotNull(parod[s].Value);
             Assert.False(record[RecordSettings.ShowNoRecallAlert].ValueToBool());
-            // frmBooking.4 searches a moved booking's day from MaxStart to MinEnd (minutes): the whole day, not an empty window.
+            // frmBooking.PatientAndLists searches a moved booking's day from MaxStart to MinEnd (minutes): the whole day, not an empty window.
             Assert.True(planner[PlannerSettings.MaxStart].ValueToInt32() < planner[PlannerSettings.MinEnd].ValueToInt32());
         }
 

@@ -269,7 +269,7 @@ namespace OPUS.Main
         // frmSMSListSent: NONE is the list's "all" entry (and an empty type); a new message to the patient of a sent one.
         NONE = All,
         DOUBLE_BOOKING = General,
-        // new (frmSMS.cs, frmSMS.2.cs): one-off messages of other versions with no type here: a waiting-list message,
+        // new (frmSMS.cs, frmSMS.ReminderAndSend.cs): one-off messages of other versions with no type here: a waiting-list message,
         // a fourth reminder and the message asking for a mobile number.
         // 056's SendPatientSMS/SendGeneralSMS: a message written by hand, on the general message's settings.
         _NONE = General,
