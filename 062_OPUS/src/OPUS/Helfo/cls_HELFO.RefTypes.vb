@@ -276,7 +276,7 @@ Partial Public Class cls_HELFO
         SkjemaGodkjent = Feil
     End Enum
 
-    ' The orthodontic refund (RefusjonOrto) of a Bitt line that SkrivNoSamleregning23 (RALLAVIK/Helfo) reads: the five lines 1 to 5 in the order
+    ' The orthodontic refund (RefusjonOrto) of a Bitt line that SkrivNoSamleregning23 reads: the five lines 1 to 5 in the order
     ' 023's cls_HELFO and 007's Norsk give them.
     Enum OrtoRefusjonType
         OrtoA = 1
