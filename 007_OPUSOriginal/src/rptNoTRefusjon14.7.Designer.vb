@@ -1,4 +1,0 @@
-Partial Public Class rptNoTRefusjon14
-    Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class rptNoTRefusjon16
-    Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class

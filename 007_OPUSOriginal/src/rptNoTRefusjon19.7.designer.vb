@@ -1,3 +1,0 @@
-Partial Public Class rptNoTRefusjon19
-    Inherits DataDynamics.ActiveReports.ActiveReport
-End Class

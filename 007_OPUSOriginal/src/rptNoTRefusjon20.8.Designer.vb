@@ -1,4 +1,0 @@
-Partial Public Class rptNoTRefusjon20 
-  Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class

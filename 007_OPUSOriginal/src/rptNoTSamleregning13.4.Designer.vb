@@ -1,4 +1,0 @@
-Partial Public Class rptNoTSamleregning13
-    Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class

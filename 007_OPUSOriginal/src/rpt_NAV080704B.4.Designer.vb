@@ -1,4 +1,0 @@
-Partial Public Class rpt_NAV080704B
-    Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class rpt_NAV080704D
-    Inherits DataDynamics.ActiveReports.ActiveReport
-
-End Class
