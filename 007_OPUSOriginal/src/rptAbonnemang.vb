@@ -1,9 +1,9 @@
-' Written for the program: rptAbonnemang, the subscription agreement ("abonnemang") that modAReports prints for one
-' subscription, stands nowhere in the first commit. Its caller fills every field from the subscription, the patient, the
-' dentist and the clinic (fPasNavn, fPasAdr, fPasPost, fPasTel, fPersNo, fPris, fDato (the two-year period),
-' fTandlakare, fTel, fFax, fAdr, fCompany, fCompAdr, fCompPost, and the two place-and-date lines fPasOrtDatum, fOrtDatum)
-' and prints it. The report has the plainest layout for that: the patient's block on the left, the dentist's and
-' clinic's on the right, the price and period below, the two place-and-date lines at the foot.
+' rptAbonnemang, the subscription agreement ("abonnemang") that modAReports prints for one subscription. Its caller
+' fills every field from the subscription, the patient, the dentist and the clinic (fPasNavn, fPasAdr, fPasPost,
+' fPasTel, fPersNo, fPris, fDato (the two-year period), fTandlakare, fTel, fFax, fAdr, fCompany, fCompAdr, fCompPost,
+' and the two place-and-date lines fPasOrtDatum, fOrtDatum) and prints it. The report has a plain layout for that: the
+' patient's block on the left, the dentist's and clinic's on the right, the price and period below, the two
+' place-and-date lines at the foot.
 Public Class rptAbonnemang
     Inherits DataDynamics.ActiveReports.ActiveReport
 

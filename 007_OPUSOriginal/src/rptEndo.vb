@@ -1,11 +1,11 @@
-' Written for the program: rptEndo, the endodontic (or, with Traume, trauma) epicrisis that modEndo.PrintEndo prints for
-' one row of the rptEndo table, stands nowhere in the first commit. Its caller hands it that row (rs) and fills the
-' referring specialist's block (S1-S4, FinnSpesialist), the clinic's print lines and logo (C1-C6, Logo), the clinician
-' (wrkNavn, wrkTitle), the date, the patient (Pasientnr, lblCustomer, Telefon, Kommune, FDato), the tooth (tTann) and the
-' treatment period (tDato), and says whether it is a trauma epicrisis (Traume). The row's own texts are the rptEndo
-' table's text columns that 070's OpusUpdate names (Diagnose, Terapi, Behandling, Prognose); the report prints them under
-' their column names, in the plainest layout: the clinic's block and logo, the specialist's block, the patient, the tooth
-' and period, the four texts, the clinician at the foot.
+' rptEndo, the endodontic (or, with Traume, trauma) epicrisis that modEndo.PrintEndo prints for one row of the rptEndo
+' table. Its caller hands it that row (rs) and fills the referring specialist's block (S1-S4, FinnSpesialist), the
+' clinic's print lines and logo (C1-C6, Logo), the clinician (wrkNavn, wrkTitle), the date, the patient (Pasientnr,
+' lblCustomer, Telefon, Kommune, FDato), the tooth (tTann) and the treatment period (tDato), and says whether it is a
+' trauma epicrisis (Traume). The row's own texts are the rptEndo table's text columns that 070's OpusUpdate names
+' (Diagnose, Terapi, Behandling, Prognose); the report prints them under their column names, in a plain layout: the
+' clinic's block and logo, the specialist's block, the patient, the tooth and period, the four texts, the clinician at
+' the foot.
 Public Class rptEndo
     Inherits DataDynamics.ActiveReports.ActiveReport
 

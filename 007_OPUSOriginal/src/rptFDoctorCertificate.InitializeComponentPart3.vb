@@ -1,6 +1,6 @@
-' Written for the report: the first commit holds no InitializeComponentPart3 of rptFDoctorCertificate (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name; sizes and places are the stand-in's defaults.
+' rptFDoctorCertificate's InitializeComponentPart3 (no file gives its designer layout), made from the control fields the
+' report's own code declares and uses: each control is created under its own name; sizes and places are the stand-in's
+' defaults.
 Partial Public Class rptFDoctorCertificate
 
     Private Sub InitializeComponentPart3()

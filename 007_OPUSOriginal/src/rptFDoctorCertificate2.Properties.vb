@@ -1,5 +1,5 @@
-' Left out: moved unchanged out of rptFDoctorCertificate2.vb; a competing copy of the control declarations that
-' rptFDoctorCertificate2.Constructor.vb and .Declarations.vb hold as WithEvents fields (all 91 names stand there too).
+' Left out: a competing copy of the control declarations that rptFDoctorCertificate2.Constructor.vb and .Declarations.vb
+' hold as WithEvents fields (all 91 names stand there too).
 Imports DataDynamics.ActiveReports
 
 Partial Friend Class rptFDoctorCertificate2

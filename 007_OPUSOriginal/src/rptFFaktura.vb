@@ -1,11 +1,11 @@
-' Written for the program: rptFFaktura, the Finnish invoice, receipt and reminder that modFaktura.PrintFInvoice prints (through
-' PrintInvoice: the payment list's reminders, the interest invoices, the receipts), stands nowhere in the first commit. Its
-' caller sets the captions, the clinic's lines C1-C7, logo and treater, the invoice's number, dates, patient, payer, OCR
-' (and its bar code) and payment text, hides the column captions that a layout does not use, the giro part (the page
-' footer) for receipts and Norwegian payers, and hands it the invoice (lngInvoiceID, opEnumInvoiceType, tmpAdoCon and, for a
-' reminder, the reminder item). The report has the plainest layout for that: the header block, one line per invoice line
-' (date, tooth, surface, rate number, minutes, description, amount; a reminder lists the invoice's remaining amount), the
-' total, and the giro part with the payer, due date and OCR.
+' rptFFaktura, the Finnish invoice, receipt and reminder that modFaktura.PrintFInvoice prints (through PrintInvoice: the
+' payment list's reminders, the interest invoices, the receipts). Its caller sets the captions, the clinic's lines
+' C1-C7, logo and treater, the invoice's number, dates, patient, payer, OCR (and its bar code) and payment text, hides
+' the column captions that a layout does not use, the giro part (the page footer) for receipts and Norwegian payers, and
+' hands it the invoice (lngInvoiceID, opEnumInvoiceType, tmpAdoCon and, for a reminder, the reminder item). The report
+' has a plain layout for that: the header block, one line per invoice line (date, tooth, surface, rate number, minutes,
+' description, amount; a reminder lists the invoice's remaining amount), the total, and the giro part with the payer,
+' due date and OCR.
 Public Class rptFFaktura
     Inherits DataDynamics.ActiveReports.ActiveReport
 

@@ -1,10 +1,9 @@
-' Written for the program: rptFSamling, the Finnish gathered invoice ("kassasamling", its giro) that
-' modFaktura.PrintFGatheredInvoices_SV132 prints, stands nowhere in the first commit. Its caller fills the clinic's head
-' and address and who made the account (lblAccounterHead, lblAddress, lblAccountMadeOf), the payment block
-' (lblReferenceNr, lblBank, lblBicCode), the date (lblDateSign) and the code in the top right corner (lblCodeHead), and
-' passes the invoice (lngFaktID) and the language (bSwedish). The invoice's own rows by lngFaktID need SQL that no
-' source gives, so the report prints what its caller fills, in the plainest layout: the code top right, the clinic's
-' block on the left, the payment block below it, the date at the foot.
+' rptFSamling, the Finnish gathered invoice ("kassasamling", its giro) that modFaktura.PrintFGatheredInvoices_SV132
+' prints. Its caller fills the clinic's head and address and who made the account (lblAccounterHead, lblAddress,
+' lblAccountMadeOf), the payment block (lblReferenceNr, lblBank, lblBicCode), the date (lblDateSign) and the code in the
+' top right corner (lblCodeHead), and passes the invoice (lngFaktID) and the language (bSwedish). The invoice's own rows
+' by lngFaktID need SQL that no source gives, so the report prints what its caller fills, in a plain layout: the code
+' top right, the clinic's block on the left, the payment block below it, the date at the foot.
 Public Class rptFSamling
     Inherits DataDynamics.ActiveReports.ActiveReport
 

@@ -1,9 +1,9 @@
-' Written for the program: rptFakturaOversikt, the invoice overview that modFaktura.PrintFakturaOversikt prints from the
-' payment screen (InngGiro2: the outstanding invoices it lists, GiroRs, in the list's sort order), stands nowhere in the
-' first commit. Its caller hands it that recordset (Betaling.* with the customer's Code1, Navn, Fornavn) and sets the
-' clinic's lines C1-C7 and logo. The report has the plainest layout for that: the clinic's lines and logo on each page,
-' one line per invoice (number, B-no-part or BP-no-part where the invoice has parts; customer number, name, date,
-' amount, due date, remaining) and the sums of the amounts and of the remaining amounts at the end.
+' rptFakturaOversikt, the invoice overview that modFaktura.PrintFakturaOversikt prints from the payment screen
+' (InngGiro2: the outstanding invoices it lists, GiroRs, in the list's sort order). Its caller hands it that recordset
+' (Betaling.* with the customer's Code1, Navn, Fornavn) and sets the clinic's lines C1-C7 and logo. The report has a
+' plain layout for that: the clinic's lines and logo on each page, one line per invoice (number, B-no-part or BP-no-part
+' where the invoice has parts; customer number, name, date, amount, due date, remaining) and the sums of the amounts and
+' of the remaining amounts at the end.
 Public Class rptFakturaOversikt
     Inherits DataDynamics.ActiveReports.ActiveReport
 

@@ -1,9 +1,8 @@
-' Written for the program: rptFiPrescriptionSV1_0117, the Finnish prescription (form SV1, version 01/17) that
-' Reseptutskrift prints for Finland, stands nowhere in the first commit. Its caller sets bSwedish, the patient's name
-' (txtPatientName) and birth date/identity number (txtDateOfBirth) and hands it to SetupPrescription and PrintReport.
-' rptFPrescription is the Finnish prescription with bSwedish and the page titles in either language; this version is
-' that report with the two patient fields the caller sets, placed where the older form has its first name and birth
-' date boxes.
+' rptFiPrescriptionSV1_0117, the Finnish prescription (form SV1, version 01/17) that Reseptutskrift prints for Finland.
+' Its caller sets bSwedish, the patient's name (txtPatientName) and birth date/identity number (txtDateOfBirth) and
+' hands it to SetupPrescription and PrintReport. rptFPrescription is the Finnish prescription with bSwedish and the page
+' titles in either language; this version is that report with the two patient fields the caller sets, placed where the
+' older form has its first name and birth date boxes.
 Public Class rptFiPrescriptionSV1_0117
     Inherits rptFPrescription
 

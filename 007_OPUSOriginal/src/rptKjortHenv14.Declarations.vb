@@ -1,5 +1,5 @@
-' Written for the report: no piece of rptKjortHenv14 in the first commit declares the controls that its InitializeComponent
-' creates; each is declared here as the designer declares the others (Friend WithEvents, its own type).
+' The controls that rptKjortHenv14's InitializeComponent creates and no other piece declares, each declared as the
+' designer declares the others (Friend WithEvents, its own type).
 Partial Public Class rptKjortHenv14
     Friend WithEvents Picture1 As DataDynamics.ActiveReports.Picture
     Friend WithEvents Label2 As DataDynamics.ActiveReports.Label

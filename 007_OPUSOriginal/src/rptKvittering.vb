@@ -1,11 +1,11 @@
-' Written for the program: rptKvittering, the card payment receipt that modCAT prints on the 80 mm receipt printer
-' (CAT_SKRIV_UT), stands nowhere in the first commit (rptIsKvittering, the Icelandic receipt, has most of its fields but
-' its own captions and rows). Its caller fills the clinic's print lines and logo (C1-C7, Logo), the date, receipt number
-' and payment kind (Dato, KvittoNr, Label4), the patient (PasNr, P1-P4), the patient's share (lblPatAvg), shows lKopia on a
-' copy, and passes the terminal's receipt text (CardReceipt, with CardOK), the terminal kind (IsVerifoneTerminal) and
-' Spes; it sets fldKortInfo's font. The report has the plainest layout for that: the clinic's block and logo, the
-' receipt's number, date and kind, the patient's block, the share, and the terminal's receipt text, which it prints
-' only when CardOK is set (as rptIsKvittering does: "Kvittering blir ikke skrevet ut uten denne linjen").
+' rptKvittering, the card payment receipt that modCAT prints on the 80 mm receipt printer (CAT_SKRIV_UT);
+' rptIsKvittering, the Icelandic receipt, has most of its fields but its own captions and rows. Its caller fills the
+' clinic's print lines and logo (C1-C7, Logo), the date, receipt number and payment kind (Dato, KvittoNr, Label4), the
+' patient (PasNr, P1-P4), the patient's share (lblPatAvg), shows lKopia on a copy, and passes the terminal's receipt
+' text (CardReceipt, with CardOK), the terminal kind (IsVerifoneTerminal) and Spes; it sets fldKortInfo's font. The
+' report has a plain layout for that: the clinic's block and logo, the receipt's number, date and kind, the patient's
+' block, the share, and the terminal's receipt text, which it prints only when CardOK is set (as rptIsKvittering does:
+' "Kvittering blir ikke skrevet ut uten denne linjen").
 Public Class rptKvittering
     Inherits DataDynamics.ActiveReports.ActiveReport
 

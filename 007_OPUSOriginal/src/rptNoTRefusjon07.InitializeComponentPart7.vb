@@ -1,6 +1,6 @@
-' Written for the report: the first commit holds no InitializeComponentPart7 of rptNoTRefusjon07 (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name; sizes and places are the stand-in's defaults.
+' rptNoTRefusjon07's InitializeComponentPart7 (no file gives its designer layout), made from the control fields the
+' report's own code declares and uses: each control is created under its own name; sizes and places are the stand-in's
+' defaults.
 Partial Class rptNoTRefusjon07
 
     Private Sub InitializeComponentPart7()

@@ -1,6 +1,6 @@
-' Written for the report: the first commit holds no InitializeComponentPart2 of rptNoTRegningOrto04 (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name; sizes and places are the stand-in's defaults.
+' rptNoTRegningOrto04's InitializeComponentPart2 (no file gives its designer layout), made from the control fields the
+' report's own code declares and uses: each control is created under its own name; sizes and places are the stand-in's
+' defaults.
 Partial Public Class rptNoTRegningOrto04
 
     Private Sub InitializeComponentPart2()

@@ -1,6 +1,6 @@
-' Written for the report: the first commit holds no InitializeComponent of rptNoTSamleregning (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name in its section, in declaration order; sizes and places are the stand-in's defaults.
+' rptNoTSamleregning's InitializeComponent (no file gives its designer layout), made from the control fields the
+' report's own code declares and uses: each control is created under its own name in its section, in declaration order;
+' sizes and places are the stand-in's defaults.
 Partial Public Class rptNoTSamleregning
 
     Private Sub InitializeComponent()

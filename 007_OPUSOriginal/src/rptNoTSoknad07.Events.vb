@@ -1,7 +1,7 @@
-' Written for the report: the first commit handles neither ReportStart nor Detail.Format of rptNoTSoknad07. Both are
-' written as the other HELFO forms of the family have them (rptNoTSoknad, rptNoTRefusjon07, rptNoTSamleregning07): an
-' empty ReportStart, and a Detail.Format that bookmarks the form under the section's Tag; this form's ID stands in
-' lblID1 ("ID: n", set by Norsk.SkrivNoTrygdSoknadStonadBidrag).
+' rptNoTSoknad07's ReportStart and Detail.Format handlers (no other piece handles them), as the other HELFO forms of the
+' family have them (rptNoTSoknad, rptNoTRefusjon07, rptNoTSamleregning07): an empty ReportStart, and a Detail.Format
+' that bookmarks the form under the section's Tag; this form's ID stands in lblID1 ("ID: n", set by
+' Norsk.SkrivNoTrygdSoknadStonadBidrag).
 Partial Public Class rptNoTSoknad07
 
     Private Sub rptNoTSoknad07_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

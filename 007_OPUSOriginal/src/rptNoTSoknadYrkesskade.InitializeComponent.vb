@@ -1,7 +1,7 @@
-' Written for the report: the first commit holds no InitializeComponent of rptNoTSoknadYrkesskade (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name in its section, in declaration order. The first commit's parts 3 to 10 then place the controls from Line168 on,
-' set the page and add the section (part 2 is not there: the controls before Line168 keep the stand-in's defaults).
+' rptNoTSoknadYrkesskade's InitializeComponent (no file gives its designer layout), made from the control fields the
+' report's own code declares and uses: each control is created under its own name in its section, in declaration order.
+' Its parts 3 to 10 then place the controls from Line168 on, set the page and add the section (no file gives a part 2:
+' the controls before Line168 keep the stand-in's defaults).
 Partial Public Class rptNoTSoknadYrkesskade
 
     Private Sub InitializeComponent()

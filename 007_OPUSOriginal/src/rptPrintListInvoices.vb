@@ -1,9 +1,9 @@
-' Written for the program: rptPrintListInvoices, the printed list of frmUtskriftFakturor.PrintListInvoices, stands
-' nowhere in the first commit. Its caller hands it the recordset of invoices the list shows (Betaling rows joined to the
-' patient: No, NoX, PL, Code1, Navn, Fornavn, Dato, Bel, RestBel, Forfall), sets the header, business and print lines
-' and the two totals the screen computed, and prints it. The report has the plainest layout for that: the three header
-' lines on each page, one line per invoice (number as the list writes it, B-no-part or BP-no-part where the invoice
-' has parts; patient number, name, date, amount, due date, remaining), and the totals at the end.
+' rptPrintListInvoices, the printed list of frmUtskriftFakturor.PrintListInvoices. Its caller hands it the recordset of
+' invoices the list shows (Betaling rows joined to the patient: No, NoX, PL, Code1, Navn, Fornavn, Dato, Bel, RestBel,
+' Forfall), sets the header, business and print lines and the two totals the screen computed, and prints it. The report
+' has a plain layout for that: the three header lines on each page, one line per invoice (number as the list writes it,
+' B-no-part or BP-no-part where the invoice has parts; patient number, name, date, amount, due date, remaining), and the
+' totals at the end.
 Public Class rptPrintListInvoices
     Inherits DataDynamics.ActiveReports.ActiveReport
 

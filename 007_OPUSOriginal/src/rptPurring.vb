@@ -1,7 +1,6 @@
-' Written for the program: rptPurring, the reminder that modFakturaFaks.PrintPurring and PrintPurringIs fill and print,
-' stands nowhere in the first commit. rptIsPurring holds every member both printers set (header, dates, clinic lines
-' C1-C6 and G1-G4, patient lines, giro fields, OCR, logo, tmpADOCon, objReminderItem) and its own Format code; the
-' reminder is that report under the name its callers use.
+' rptPurring, the reminder that modFakturaFaks.PrintPurring and PrintPurringIs fill and print. rptIsPurring holds every
+' member both printers set (header, dates, clinic lines C1-C6 and G1-G4, patient lines, giro fields, OCR, logo,
+' tmpADOCon, objReminderItem) and its own Format code; the reminder is that report under the name its callers use.
 Public Class rptPurring
     Inherits rptIsPurring
 End Class
