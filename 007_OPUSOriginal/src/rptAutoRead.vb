@@ -1495,7 +1495,7 @@ Imports OPUS.BusinessLogic
 
         lblPrintDateData.Text = Now.ToString()
 
-        Dim str3 As String, strSQL2 As String, strFrom As String, strOrder As String, str4 As String
+        Dim strFileWhere As String, strSQL2 As String, strFrom As String, strOrder As String, strSQLDeniedNoInvoice As String
         Dim strSQLDenied As String, strSQLMatched As String, strSQLNotFound As String, strSQL3 As String
         ' These are the defaults used by sUnion. Payment system 7 replaces all three because its
         ' records hold the fields at other positions. SUBSTRING positions are 1-based, as Mid is
@@ -1537,7 +1537,7 @@ Imports OPUS.BusinessLogic
         strOrder = " ORDER BY CompanyName, payGroup, [No], [NoX]"
 
         ' Every branch of the UNION must return the same columns in the same order: payGroup, this
-        ' list, LossInvoice, RolledBack, RejectedPayment. str4 and sUnion repeat the list by
+        ' list, LossInvoice, RolledBack, RejectedPayment. strSQLDeniedNoInvoice and sUnion repeat the list by
         ' position with nulls, so a column added here must be added there too.
         strSQL1 = ", MA.CompanyName AS CompanyName, I.InvoicePaymentRecordID, P.AddressProtection, P.CustomerNo AS Code1, " & _
             "P.BirthDate AS FDato, P.PersonalNo AS PersNr, (CASE WHEN P.CustomerNo < 0 THEN P.CompanyName ELSE P.LastName END) AS Navn, " & _
@@ -1551,28 +1551,28 @@ Imports OPUS.BusinessLogic
         ' Rolled back is the negated sum of the journal lines restored through the link table for
         ' this payment record.
         strSQL3 = ", (SELECT SUM(J.Hon) * -1 FROM Journal AS J WHERE ID IN (SELECT JrRestored_ID FROM JrRestored WHERE JrRestoredID IN (SELECT JrRestored_Id from lnkinvoicepaymentrecordjrrestored where invoicepaymentrecord_id = I.invoicepaymentrecordid))) AS RolledBack, RejectedPayment"
-        str3 = " WHERE I.InvoicePaymentSection_ID IN (SELECT InvoicePaymentSectionID FROM InvoicePaymentSection WHERE InvoicePaymentFile_ID = " & ID & ") "
+        strFileWhere = " WHERE I.InvoicePaymentSection_ID IN (SELECT InvoicePaymentSectionID FROM InvoicePaymentSection WHERE InvoicePaymentFile_ID = " & ID & ") "
         ' These are rejected records with no Betaling row at all. Only the payer fields from the
         ' file are known, so the customer and invoice columns are null and the name falls back to
         ' the OCR read from RecordText.
-        str4 = " (SELECT 3 as payGroup, null AS CompanyName, I.InvoicePaymentRecordID, null AS AddressProtection, null AS Code1, null AS FDato, null AS PersNr, null AS Navn, null AS Fornavn, I.RecordText, null AS OCR, null AS [No], null AS [NoX], " & _
+        strSQLDeniedNoInvoice = " (SELECT 3 as payGroup, null AS CompanyName, I.InvoicePaymentRecordID, null AS AddressProtection, null AS Code1, null AS FDato, null AS PersNr, null AS Navn, null AS Fornavn, I.RecordText, null AS OCR, null AS [No], null AS [NoX], " & _
             "null AS PurreStatus, null AS RestBel, null AS PL, I.PayDate, I.AmountAgainstInvoice, I.AmountAgainstDeposit, I.Amount, " & _
             "I.CustomerInfo, I.CustomerName, I.CustomerAddress, I.CustomerPostalCode, I.CustomerCity, I.CustomerOrgNo, NULL as LossInvoice, NULL AS RolledBack, RejectedPayment" & _
-            " FROM InvoicePaymentRecord As I " & str3 & " AND I.Betaling_ID IS null AND I.Success = 0) "
+            " FROM InvoicePaymentRecord As I " & strFileWhere & " AND I.Betaling_ID IS null AND I.Success = 0) "
 
         ' These are rejected records that still point at a Betaling row. Loss and rollback are not
         ' fetched for them, so they print as zero.
         strSQLDenied = "(SELECT 3 as payGroup" & strSQL1 & ", NULL as LossInvoice, NULL AS RolledBack, RejectedPayment " & _
-            strFrom & str3 & " AND P.ActorID = B.PID AND B.ID = I.Betaling_ID AND I.Success = 0)"
+            strFrom & strFileWhere & " AND P.ActorID = B.PID AND B.ID = I.Betaling_ID AND I.Success = 0)"
 
         'a) Matched payment
         strSQLMatched = "(SELECT 2 as payGroup" & strSQL1 & strSQL2 & strSQL3 & _
-            strFrom & str3 & " AND P.ActorID = B.PID AND B.ID = I.Betaling_ID AND I.Success <> 0)"
+            strFrom & strFileWhere & " AND P.ActorID = B.PID AND B.ID = I.Betaling_ID AND I.Success <> 0)"
 
         'b) PatID not found or not relation with patient
         strSQLNotFound = "(SELECT 1 as payGroup" & strSQL1 & strSQL2 & strSQL3 & _
             " FROM (((InvoicePaymentRecord AS I LEFT JOIN Betaling AS B ON " & strWhere & " ) LEFT JOIN Customer AS P ON P.ActorID = B.PID) LEFT JOIN BusinessActor AS BA ON B.RID = BA.BusinessLicenseID LEFT JOIN mainactor as MA ON MA.actorid = BA.ActorID)  " & _
-            str3 & " AND (I.Betaling_ID IS null " & " OR (I.Betaling_ID = -1 AND I.AmountAgainstDeposit = 0)) AND I.Success <> 0)"
+            strFileWhere & " AND (I.Betaling_ID IS null " & " OR (I.Betaling_ID = -1 AND I.AmountAgainstDeposit = 0)) AND I.Success <> 0)"
 
         ' This string starts with its own UNION keyword, so it is appended without a separator. It
         ' covers records with Betaling_ID -1 and a deposit amount. The customer is matched by
@@ -1601,9 +1601,9 @@ Imports OPUS.BusinessLogic
                 strSQL = strSQLMatched & " UNION " & _
                 strSQLNotFound & sUnion & strOrder
             Case 2 'Discarded payments
-                strSQL = strSQLDenied & " UNION " & str4 & strOrder
+                strSQL = strSQLDenied & " UNION " & strSQLDeniedNoInvoice & strOrder
             Case 3 'All
-                strSQL = strSQLMatched & " UNION " & strSQLDenied & " UNION " & strSQLNotFound & " UNION " & str4 & _
+                strSQL = strSQLMatched & " UNION " & strSQLDenied & " UNION " & strSQLNotFound & " UNION " & strSQLDeniedNoInvoice & _
                     sUnion & strOrder
         End Select
 
