@@ -38,21 +38,21 @@ Public Class rptFFaktura
         ReportFooter = New DataDynamics.ActiveReports.ReportFooter() With {.Name = "ReportFooter", .Height = 0.9F}
         PageFooter = New DataDynamics.ActiveReports.PageFooter() With {.Name = "PageFooter", .Height = 1.6F}
         Logo = New DataDynamics.ActiveReports.Picture() With {.Name = "Logo", .Left = 4.5F, .Top = 0, .Width = 2.0F, .Height = 0.8F}
-        C1 = L("C1", 0, 0, 3) : C2 = L("C2", 0, 0.2F, 3) : C3 = L("C3", 0, 0.4F, 3) : C4 = L("C4", 0, 0.6F, 3) : C5 = L("C5", 0, 0.8F, 3)
-        C6 = L("C6", 0, 1.0F, 3) : C7 = L("C7", 0, 1.2F, 3) : Dentist = L("Dentist", 0, 1.4F, 3)
-        lblHeader = L("lblHeader", 3.2F, 0.9F, 3)
-        lblInvoiceNoCaption = L("lblInvoiceNoCaption", 3.2F, 1.1F, 1.4F) : lblInvoiceNr = L("lblInvoiceNr", 4.6F, 1.1F, 1.9F)
-        lblInvoiceDateCaption = L("lblInvoiceDateCaption", 3.2F, 1.3F, 1.4F) : lblInvoiceDate = L("lblInvoiceDate", 4.6F, 1.3F, 1.9F)
-        lblDueDateCaption = L("lblDueDateCaption", 3.2F, 1.5F, 1.4F) : lblDueDate = L("lblDueDate", 4.6F, 1.5F, 1.9F)
-        lblPageCaption = L("lblPageCaption", 3.2F, 1.7F, 1.4F) : lblTermin = L("lblTermin", 4.6F, 1.7F, 1.9F)
-        lblPatNoCaption = L("lblPatNoCaption", 3.2F, 1.9F, 1.4F) : lblPatNo = L("lblPatNo", 4.6F, 1.9F, 1.9F)
-        lblBirthDateCaption = L("lblBirthDateCaption", 3.2F, 2.1F, 1.4F) : lblBirthDate = L("lblBirthDate", 4.6F, 2.1F, 1.9F)
-        lblPatient = L("lblPatient", 0, 1.7F, 3) : lblPatient.Height = 0.8F
-        lblPayType = L("lblPayType", 0, 2.5F, 6.5F)
-        lblDateCaption = L("lblDateCaption", 0, 2.95F, 0.8F) : lblToothCaption = L("lblToothCaption", 0.8F, 2.95F, 0.4F)
-        lblsurfaceCaption = L("lblsurfaceCaption", 1.2F, 2.95F, 0.5F) : lblRateNoCaption = L("lblRateNoCaption", 1.7F, 2.95F, 0.6F)
-        lblMinuteCaption = L("lblMinuteCaption", 2.3F, 2.95F, 0.5F) : lblDescriptionCaption = L("lblDescriptionCaption", 2.8F, 2.95F, 2.8F)
-        lblAmountCaption = L("lblAmountCaption", 5.6F, 2.95F, 0.9F)
+        C1 = NewLabel("C1", 0, 0, 3) : C2 = NewLabel("C2", 0, 0.2F, 3) : C3 = NewLabel("C3", 0, 0.4F, 3) : C4 = NewLabel("C4", 0, 0.6F, 3) : C5 = NewLabel("C5", 0, 0.8F, 3)
+        C6 = NewLabel("C6", 0, 1.0F, 3) : C7 = NewLabel("C7", 0, 1.2F, 3) : Dentist = NewLabel("Dentist", 0, 1.4F, 3)
+        lblHeader = NewLabel("lblHeader", 3.2F, 0.9F, 3)
+        lblInvoiceNoCaption = NewLabel("lblInvoiceNoCaption", 3.2F, 1.1F, 1.4F) : lblInvoiceNr = NewLabel("lblInvoiceNr", 4.6F, 1.1F, 1.9F)
+        lblInvoiceDateCaption = NewLabel("lblInvoiceDateCaption", 3.2F, 1.3F, 1.4F) : lblInvoiceDate = NewLabel("lblInvoiceDate", 4.6F, 1.3F, 1.9F)
+        lblDueDateCaption = NewLabel("lblDueDateCaption", 3.2F, 1.5F, 1.4F) : lblDueDate = NewLabel("lblDueDate", 4.6F, 1.5F, 1.9F)
+        lblPageCaption = NewLabel("lblPageCaption", 3.2F, 1.7F, 1.4F) : lblTermin = NewLabel("lblTermin", 4.6F, 1.7F, 1.9F)
+        lblPatNoCaption = NewLabel("lblPatNoCaption", 3.2F, 1.9F, 1.4F) : lblPatNo = NewLabel("lblPatNo", 4.6F, 1.9F, 1.9F)
+        lblBirthDateCaption = NewLabel("lblBirthDateCaption", 3.2F, 2.1F, 1.4F) : lblBirthDate = NewLabel("lblBirthDate", 4.6F, 2.1F, 1.9F)
+        lblPatient = NewLabel("lblPatient", 0, 1.7F, 3) : lblPatient.Height = 0.8F
+        lblPayType = NewLabel("lblPayType", 0, 2.5F, 6.5F)
+        lblDateCaption = NewLabel("lblDateCaption", 0, 2.95F, 0.8F) : lblToothCaption = NewLabel("lblToothCaption", 0.8F, 2.95F, 0.4F)
+        lblsurfaceCaption = NewLabel("lblsurfaceCaption", 1.2F, 2.95F, 0.5F) : lblRateNoCaption = NewLabel("lblRateNoCaption", 1.7F, 2.95F, 0.6F)
+        lblMinuteCaption = NewLabel("lblMinuteCaption", 2.3F, 2.95F, 0.5F) : lblDescriptionCaption = NewLabel("lblDescriptionCaption", 2.8F, 2.95F, 2.8F)
+        lblAmountCaption = NewLabel("lblAmountCaption", 5.6F, 2.95F, 0.9F)
         For Each c As DataDynamics.ActiveReports.Label In {lblDateCaption, lblToothCaption, lblsurfaceCaption, lblRateNoCaption, lblMinuteCaption, lblDescriptionCaption}
             c.Visible = False
         Next
@@ -60,19 +60,19 @@ Public Class rptFFaktura
         PageHeader.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {Logo, C1, C2, C3, C4, C5, C6, C7, Dentist, lblHeader, lblInvoiceNoCaption, lblInvoiceNr,
             lblInvoiceDateCaption, lblInvoiceDate, lblDueDateCaption, lblDueDate, lblPageCaption, lblTermin, lblPatNoCaption, lblPatNo, lblBirthDateCaption, lblBirthDate,
             lblPatient, lblPayType, lblDateCaption, lblToothCaption, lblsurfaceCaption, lblRateNoCaption, lblMinuteCaption, lblDescriptionCaption, lblAmountCaption})
-        txtDate = T("txtDate", 0, 0.8F) : txtTooth = T("txtTooth", 0.8F, 0.4F) : txtSurface = T("txtSurface", 1.2F, 0.5F)
-        txtRateNo = T("txtRateNo", 1.7F, 0.6F) : txtMinutes = T("txtMinutes", 2.3F, 0.5F) : txtDescription = T("txtDescription", 2.8F, 2.8F)
-        txtAmount = T("txtAmount", 5.6F, 0.9F)
+        txtDate = NewTextBox("txtDate", 0, 0.8F) : txtTooth = NewTextBox("txtTooth", 0.8F, 0.4F) : txtSurface = NewTextBox("txtSurface", 1.2F, 0.5F)
+        txtRateNo = NewTextBox("txtRateNo", 1.7F, 0.6F) : txtMinutes = NewTextBox("txtMinutes", 2.3F, 0.5F) : txtDescription = NewTextBox("txtDescription", 2.8F, 2.8F)
+        txtAmount = NewTextBox("txtAmount", 5.6F, 0.9F)
         Detail.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {txtDate, txtTooth, txtSurface, txtRateNo, txtMinutes, txtDescription, txtAmount})
-        lblTotalGroupCatpion = L("lblTotalGroupCatpion", 2.8F, 0.05F, 2.8F) : lblTotalGroupPreKela = L("lblTotalGroupPreKela", 2.8F, 0.25F, 2.8F)
-        lblTotalCaption = L("lblTotalCaption", 2.8F, 0.45F, 2.8F) : lblTotal = L("lblTotal", 5.6F, 0.45F, 0.9F)
-        lblInfo = L("lblInfo", 0, 0.05F, 2.7F) : lblInfo.Height = 0.6F
-        txtTerminalReceipt = T("txtTerminalReceipt", 0, 2.7F) : txtTerminalReceipt.Top = 0.65F
+        lblTotalGroupCatpion = NewLabel("lblTotalGroupCatpion", 2.8F, 0.05F, 2.8F) : lblTotalGroupPreKela = NewLabel("lblTotalGroupPreKela", 2.8F, 0.25F, 2.8F)
+        lblTotalCaption = NewLabel("lblTotalCaption", 2.8F, 0.45F, 2.8F) : lblTotal = NewLabel("lblTotal", 5.6F, 0.45F, 0.9F)
+        lblInfo = NewLabel("lblInfo", 0, 0.05F, 2.7F) : lblInfo.Height = 0.6F
+        txtTerminalReceipt = NewTextBox("txtTerminalReceipt", 0, 2.7F) : txtTerminalReceipt.Top = 0.65F
         ReportFooter.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {lblTotalGroupCatpion, lblTotalGroupPreKela, lblTotalCaption, lblTotal, lblInfo, txtTerminalReceipt})
-        lblPayer = L("lblPayer", 0, 0.1F, 3) : lblPayer.Height = 0.8F
-        txtInvoiceText = T("txtInvoiceText", 3.2F, 3.3F) : txtInvoiceText.Top = 0.1F : txtInvoiceText.Visible = False
-        lblDueDate2 = L("lblDueDate2", 3.2F, 0.5F, 1.5F) : lblDueDate2.Visible = False
-        lblOCRIdentity = L("lblOCRIdentity", 3.2F, 0.7F, 3.3F)
+        lblPayer = NewLabel("lblPayer", 0, 0.1F, 3) : lblPayer.Height = 0.8F
+        txtInvoiceText = NewTextBox("txtInvoiceText", 3.2F, 3.3F) : txtInvoiceText.Top = 0.1F : txtInvoiceText.Visible = False
+        lblDueDate2 = NewLabel("lblDueDate2", 3.2F, 0.5F, 1.5F) : lblDueDate2.Visible = False
+        lblOCRIdentity = NewLabel("lblOCRIdentity", 3.2F, 0.7F, 3.3F)
         Barcode1 = New DataDynamics.ActiveReports.Barcode() With {.Name = "Barcode1", .Left = 0, .Top = 1.1F, .Width = 6.5F, .Height = 0.4F, .Visible = False}
         PageFooter.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {lblPayer, txtInvoiceText, lblDueDate2, lblOCRIdentity, Barcode1})
         Sections.Add(PageHeader)
@@ -81,11 +81,11 @@ Public Class rptFFaktura
         Sections.Add(PageFooter)
     End Sub
 
-    Private Shared Function L(ByVal name As String, ByVal left As Single, ByVal top As Single, ByVal width As Single) As DataDynamics.ActiveReports.Label
+    Private Shared Function NewLabel(ByVal name As String, ByVal left As Single, ByVal top As Single, ByVal width As Single) As DataDynamics.ActiveReports.Label
         Return New DataDynamics.ActiveReports.Label() With {.Name = name, .Left = left, .Top = top, .Width = width, .Height = 0.2F}
     End Function
 
-    Private Shared Function T(ByVal name As String, ByVal left As Single, ByVal width As Single) As DataDynamics.ActiveReports.TextBox
+    Private Shared Function NewTextBox(ByVal name As String, ByVal left As Single, ByVal width As Single) As DataDynamics.ActiveReports.TextBox
         Return New DataDynamics.ActiveReports.TextBox() With {.Name = name, .Left = left, .Top = 0, .Width = width, .Height = 0.2F}
     End Function
 
