@@ -1,7 +1,7 @@
-' Written for the report: the first commit holds no InitializeComponentPart2 of rptNoTRegningOrto04 (its designer layout is not
-' there). Made from the control fields the report's own code declares and uses: each control is created under its
-' own name; sizes and places are the stand-in's defaults.
-Partial Public Class rptNoTRegningOrto04
+' rptNoTRegningOrto07's InitializeComponentPart2 and InitializeComponentPart7 (no file gives its designer layout), made
+' from the control fields the report's own code declares and uses: each control is created under its own name; sizes and
+' places are the stand-in's defaults.
+Partial Public Class rptNoTRegningOrto07
 
     Private Sub InitializeComponentPart2()
         Me.Label32.Name = "Label32"
@@ -25,6 +25,9 @@ Partial Public Class rptNoTRegningOrto04
         Me.Line2.Name = "Line2"
         Me.Line158.Name = "Line158"
         Me.Line66.Name = "Line66"
+    End Sub
+
+    Private Sub InitializeComponentPart7()
         Me.Line185.Name = "Line185"
         Me.lblDate.Name = "lblDate"
         Me.Label72.Name = "Label72"
@@ -43,6 +46,8 @@ Partial Public Class rptNoTRegningOrto04
         Me.Label102.Name = "Label102"
         Me.imgPartialClaimNo.Name = "imgPartialClaimNo"
         Me.Line214.Name = "Line214"
+        Me.Label48.Name = "Label48"
+        Me.Line37.Name = "Line37"
     End Sub
 
 End Class
