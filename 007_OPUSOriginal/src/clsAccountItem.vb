@@ -1,304 +1,308 @@
+Option Strict Off
+Option Explicit On
 ''' <summary>
-''' One bookkeeping account: its internal code plus external number, name and type. The three string
-''' properties fill themselves on first read from GetItemsDefaultValue whenever their stored value
-''' is blank. The result depends on the active accounting setup. The account owner the lookup
-''' returns is not kept by this class.
+''' One ledger account linked to an internal posting category (InternNo). ExternNo, AccountName and
+''' accountType fall back to the defaults from GetItemsDefaultValue while blank. No property keeps
+''' the default owner it returns.
 ''' </summary>
 Friend Class clsAccountItem
-
     Private mlngAccountID As Integer
     Private mlngAccounting_ID As Integer
     Private menumInternNo As Main.EconomiAccountInternNo
     Private mstrExternNo As String
     Private mstrAccountName As String
     Private mstrAccountType As String
+    Private mstrProject As String
+    Private mstrVatCode As String
 
-	Public Property accountType() As String
-		Get
-            ' These starting values are what the getter keeps when the lookup leaves an argument
-            ' untouched, so an unlisted code reads back as "".
-            Dim tmpAccountName As String = ""
-            Dim tmpExternNo As String = ""
-            Dim tmpAccountType As String = ""
-			Dim tmpAccountOwner As Integer = 0
-			
-			' Trim treats Nothing as "", so both an unset field and a whitespace-only value fall
-			' back to the default. Only the account type from the lookup is kept and the other out
-			' values are discarded. If the active setup gives this code no type, the field stays
-			' blank and the lookup runs again on every read.
-			If Trim(mstrAccountType) = "" Then
-                ' CStr on an enum gives its numeric value as text, so Val and CShort turn InternNo
-                ' into the numeric code the Select Case tables key on; an InternNo of 300 becomes
-                ' 300. A value above 32767 would make CShort throw OverflowException.
-                GetItemsDefaultValue(CShort(Val(CStr(menumInternNo))), tmpExternNo, tmpAccountName, tmpAccountType, tmpAccountOwner)
-                mstrAccountType = tmpAccountType
-			End If
-			
-			accountType = mstrAccountType
-		End Get
-		Set(ByVal Value As String)
-			' Assigning a blank or whitespace value does not keep the property blank, because the
-			' next Get replaces it with the setup's default.
-			mstrAccountType = Value
-		End Set
-	End Property
-	
-	Public Property AccountID() As Integer
-		Get
-			AccountID = mlngAccountID
-		End Get
-		Set(ByVal Value As Integer)
-			mlngAccountID = Value
-		End Set
-	End Property
-	
-	Public Property Accounting_ID() As Integer
-		Get
-			Accounting_ID = mlngAccounting_ID
-		End Get
-		Set(ByVal Value As Integer)
-			mlngAccounting_ID = Value
-		End Set
-	End Property
-	
-    ''' <summary>
-    ''' Changing InternNo does not refresh the defaulted properties. Values already filled from the
-    ''' previous code stay until they are set blank again.
-    ''' </summary>
-    Public Property InternNo() As Main.EconomiAccountInternNo
-		Get
-			InternNo = menumInternNo
-		End Get
-        Set(ByVal value As Main.EconomiAccountInternNo)
-			menumInternNo = Value
-		End Set
-	End Property
-	
-	Public Property ExternNo() As String
-		Get
-            Dim tmpAccountName As String = ""
-            Dim tmpExternNo As String = ""
-            Dim tmpAccountType As String = ""
-            Dim tmpAccountOwner As Integer = 0
+    Public Property accountType As String
+        Get
+            ' Starting at "" makes an unlisted category come back as "" rather than Nothing.
+            Dim strExt As String = ""
+            Dim strAccountName As String = ""
+            Dim strAccountType As String = "", intAccountOwner As Integer = 0
 
-            ' Same lazy default as accountType, so for code 300 in the SIE and cash-journal setups
-            ' the first read here also runs the Audit query.
-            If Trim(mstrExternNo) = "" Then
-                GetItemsDefaultValue(CShort(Val(CStr(menumInternNo))), tmpExternNo, tmpAccountName, tmpAccountType, tmpAccountOwner)
-                mstrExternNo = tmpExternNo
+            ' Trim returns "" for Nothing, so a field that was never set also falls back to the
+            ' default. A default that is itself blank is never cached, so every read repeats the
+            ' whole lookup.
+            If Trim(mstrAccountType) = "" Then
+                ' CShort throws if the category number is outside the Short range. Each defaulting
+                ' getter runs its own lookup, so under SIE, reading all three properties for
+                ' category 300 queries the audit table three times.
+                Call GetItemsDefaultValue(CShort(Val(menumInternNo)), strExt, strAccountName, strAccountType, intAccountOwner)
+                mstrAccountType = strAccountType
             End If
-			
-			ExternNo = mstrExternNo
-		End Get
-		Set(ByVal Value As String)
-			mstrExternNo = Value
-		End Set
-	End Property
-	
-	Public Property AccountName() As String
-		Get
-            Dim tmpAccountName As String = ""
-            Dim tmpExternNo As String = ""
-            Dim tmpAccountType As String = ""
-            Dim tmpAccountOwner As Integer = 0
 
-            ' Same lazy default as the other two getters. A code with no name in the active table
-            ' reads back as "" every time and repeats the lookup.
-            If Trim(mstrAccountName) = "" Then
-                GetItemsDefaultValue(CShort(Val(CStr(menumInternNo))), tmpExternNo, tmpAccountName, tmpAccountType, tmpAccountOwner)
-                mstrAccountName = tmpAccountName
-            End If
-			
-			AccountName = mstrAccountName
-		End Get
-		Set(ByVal Value As String)
-			mstrAccountName = Value
-		End Set
+            accountType = mstrAccountType
+        End Get
+        Set(ByVal value As String)
+            ' Setting a blank or Nothing value makes the next read fall back to the default again.
+            Me.mstrAccountType = value
+        End Set
+    End Property
+
+    Public Property AccountID() As Integer
+        Get
+            accountID = mlngAccountID
+        End Get
+        Set(ByVal value As Integer)
+            mlngAccountID = value
+        End Set
+    End Property
+
+    Public Property Accounting_ID() As Integer
+        Get
+            Accounting_ID = mlngAccounting_ID
+        End Get
+        Set(ByVal value As Integer)
+            mlngAccounting_ID = value
+        End Set
     End Property
 
     ''' <summary>
-    ''' Project and VatCode get no defaults and stay Nothing until set.
+    ''' Changing InternNo does not refresh values the getters have already cached. Only fields that
+    ''' are still blank take the new category's defaults.
     ''' </summary>
-    Public Property Project As String
-    Public Property VatCode As String
+    Public Property InternNo() As Main.EconomiAccountInternNo
+        Get
+            InternNo = menumInternNo
+        End Get
+        Set(ByVal value As Main.EconomiAccountInternNo)
+            menumInternNo = value
+        End Set
+    End Property
+
+    Public Property ExternNo() As String
+        Get
+            Dim strExt As String = ""
+            Dim strAccountName As String = ""
+            Dim strAccountType As String = "", intAccountOwner As Integer = 0
+
+            If Trim(mstrExternNo) = "" Then
+                Call GetItemsDefaultValue(CShort(Val(menumInternNo)), strExt, strAccountName, strAccountType, intAccountOwner)
+                mstrExternNo = strExt
+            End If
+
+            ExternNo = mstrExternNo
+
+        End Get
+        Set(ByVal value As String)
+            mstrExternNo = value
+        End Set
+    End Property
+
+    Public Property AccountName() As String
+        Get
+            Dim strExt As String = ""
+            Dim strAccountName As String = ""
+            Dim strAccountType As String = "", intAccountOwner As Integer = 0
+
+            If Trim(mstrAccountName) = "" Then
+                Call GetItemsDefaultValue(CShort(Val(menumInternNo)), strExt, strAccountName, strAccountType, intAccountOwner)
+                mstrAccountName = strAccountName
+            End If
+
+            AccountName = mstrAccountName
+
+        End Get
+        Set(ByVal value As String)
+            mstrAccountName = value
+        End Set
+    End Property
 
     ''' <summary>
-    ''' Picks the default external number for code 300 in the SIE and cash-journal tables. It
-    ''' compares an Audit timestamp with a fixed cutoff, so two installations with the same setup
-    ''' can get different accounts.
+    ''' Project and VatCode have no default fallback and return Nothing until set.
+    ''' </summary>
+    Public Property Project As String
+        Get
+            Project = mstrProject
+        End Get
+        Set(ByVal value As String)
+            mstrProject = value
+        End Set
+    End Property
+
+    Public Property VatCode As String
+        Get
+            VatCode = mstrVatCode
+        End Get
+        Set(ByVal value As String)
+            mstrVatCode = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Default ExternNo for category 300 under SIE. Returns "3004" when the audit timestamp the
+    ''' query returns is later than the cutoff, otherwise "3300".
     ''' </summary>
     Private Function GetSwedenSieExternNoForInternNo300() As String
-        ' Runs a database query on every call. Callers reach it through the property getters, so
-        ' reading ExternNo, AccountName or accountType for code 300 under the SIE or cash-journal
-        ' setups queries the database while the stored value is blank. When the Audit table is
-        ' empty, ISNULL substitutes the server's current time, so CDate always gets a date and
-        ' never DBNull.
-        Dim firstDate As Date = CDate(OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT ISNULL((SELECT TOP 1 [TimeStamp] FROM [Audit]), GETDATE()) AS FirstDate ", Nothing, Nothing, Nothing, 30, CommandType.Text).Tables(0).Rows(0).Item("FirstDate"))
-        Dim changeDate As New Date(2024, 12, 10)
 
-        ' The test is strictly greater than. A timestamp exactly equal to the cutoff still gives
-        ' "3300", and only later ones give "3004".
-        If firstDate > changeDate Then
+        ' ISNULL makes an empty Audit table yield GETDATE(), so a fresh database is judged by the
+        ' current date. The select always returns exactly one row, so Rows(0) exists.
+        Dim ds As System.Data.DataSet = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT ISNULL((SELECT TOP 1 [TimeStamp] FROM [Audit]), GETDATE()) AS FirstDate ", Nothing, Nothing)
+        Dim firstAuditSignDate As Date = CType(ds.Tables(0).Rows(0).Item("FirstDate"), Date)
+
+        Dim minDateForNewExternNoExtern = New DateTime(2024, 12, 10)
+        ' The comparison is strictly later and includes the time of day. A timestamp exactly at
+        ' midnight of the cutoff day returns "3300", while any later time that same day returns
+        ' "3004".
+        If firstAuditSignDate > minDateForNewExternNoExtern Then
             Return "3004"
         Else
             Return "3300"
         End If
+
     End Function
 
     ''' <summary>
-    ''' Defaults for the Bellaren setup. Codes 102 and 105 share external account 1930, and 301 and
-    ''' 500 share 3280. This table has no VAT codes 200 or 201, so those get no default under
-    ''' Bellaren.
+    ''' Bellaren table. Categories 301 and 500 share account "3280", so both post to the same
+    ''' account. Unlisted categories keep the caller's values.
     ''' </summary>
     Private Sub GetItemsForBellarenEconomy(ByRef intInternNo As Short, ByRef strExternNo As String, ByRef strAccountName As String, ByRef strAccountType As String, ByRef intAccountOwner As Integer)
+
         Select Case intInternNo
-            Case 100 '567 Kasseantal
-                strExternNo = "1900"
-                strAccountName = "Kontant"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 101 '552 Bankbetalningskort
-                strExternNo = "1925"
-                strAccountName = "Betalkort"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 102 '554 Swikhkort
-                strExternNo = "1930"
-                strAccountName = "Swish"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 106 '565 Postgiro
-                strExternNo = "1970"
-                strAccountName = "PlusGiro"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 105 '561 Bank
-                strExternNo = "1930"
-                strAccountName = "Bank"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 303 '537 Tilsynsbehandling
-                strExternNo = "3100"
-                strAccountName = "Försäljning momsfri"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 305 '8507 Ränteintekt
-                strExternNo = "8050"
-                strAccountName = "Ränta"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 302 '8550 Andre finansinnter
-                strExternNo = "8070"
-                strAccountName = "Finansintäkter"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 300 '531 Arvode
+            Case 300
+                'BellaRen Regnskap
                 strExternNo = "3200"
-                strAccountName = "Arvode"
+                strAccountName = "Salgsinntekt, unntatt avgiftsplikt"
                 strAccountType = "3"
                 intAccountOwner = 1
-            Case 309 'Arvode tekniker
+            Case 309
                 strExternNo = "3201"
-                strAccountName = "Arvode tekniker"
+                strAccountName = "Teknikerinntekt, unntat avgiftplikt"
                 strAccountType = "3"
                 intAccountOwner = 1
-            Case 301 'Landsting
+            Case 301
+                'BellaRen Regnskap
                 strExternNo = "3280"
-                strAccountName = "Landsting"
+                strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D1"
                 strAccountType = "1"
                 intAccountOwner = 1
-            Case 312 'Rabatt
+            Case 312
+                'BellaRen Regnskap
                 strExternNo = "3281"
                 strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D2/D3"
                 strAccountType = "1"
                 intAccountOwner = 1
             Case 150
+                'Ord Regnskap
                 strExternNo = "1510"
                 strAccountName = "Utestående"
                 strAccountType = "1"
                 intAccountOwner = 1
+            Case 100
+                strExternNo = "1900"
+                strAccountName = "Kontant"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 101
+                strExternNo = "1925"
+                strAccountName = "Kort"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 106
+                strExternNo = "1970"
+                strAccountName = "Post"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 105
+                strExternNo = "1930"
+                strAccountName = "Bankinnskudd"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 303
+                'BellaRen
+                strExternNo = "3100"
+                strAccountName = "Salgsinntekter, avgiftfrie"
+                strAccountType = "3"
+                intAccountOwner = 1
+            Case 305
+                strExternNo = "8050"
+                strAccountName = "Renter"
+                strAccountType = "3"
+                intAccountOwner = 1
+            Case 302
+                strExternNo = "8070"
+                strAccountName = "Gebyrer"
+                strAccountType = "3"
+                intAccountOwner = 1
             Case 400
                 strExternNo = "7830"
-                strAccountName = "Avskrivning"
+                strAccountName = "Tap på fordringer"
                 strAccountType = "4"
+                intAccountOwner = 1
+            Case 407
+                strExternNo = "3000"
+                strAccountName = "Salgsinntekter avgiftspliktig, høy sats"
+                strAccountType = "3"
+                intAccountOwner = 1
+            Case 406
+                strExternNo = "3001"
+                strAccountName = "Salgsinntekter avgiftspliktig, lav sats"
+                strAccountType = "3"
                 intAccountOwner = 1
             Case 411
                 strExternNo = "7831"
-                strAccountName = "Avskrivning låg momssats"
+                strAccountName = "Tap på fordringer lav sats"
                 strAccountType = "4"
                 intAccountOwner = 1
             Case 412
                 strExternNo = "7832"
-                strAccountName = "Avskrivning hög momssats"
+                strAccountName = "Tap på fordringer høy sats"
                 strAccountType = "4"
                 intAccountOwner = 1
-            Case 406
-                strExternNo = "3001"
-                strAccountName = "Försäljning låg momssats"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 407
-                strExternNo = "3000"
-                strAccountName = "Försäljning hög momssats"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 500 'Rabatt
+            Case 500
                 strExternNo = "3280"
-                strAccountName = "Rabatt"
+                strAccountName = "Rabatt og annen salgsinntektsreduksjon"
                 strAccountType = "1"
                 intAccountOwner = 1
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Brilato table. Categories 150 and 107 both post to "155100" but with types "3" and "1".
+    ''' Categories 301, 304 and 307 are listed with no assignments, so like unlisted numbers they
+    ''' keep the caller's values.
+    ''' </summary>
     Private Sub GetItemsForBrilato(ByRef intInternNo As Short, ByRef strExternNo As String, ByRef strAccountName As String, ByRef strAccountType As String, ByRef intAccountOwner As Integer)
+
         Select Case intInternNo
             Case 308
                 strExternNo = "155740"
                 strAccountName = "Klinikens centrala intäktskonto"
                 strAccountType = "3"
                 intAccountOwner = 1
-
             Case 306
                 strExternNo = "316300"
                 strAccountName = "Vårdavgift staten"
                 strAccountType = "3"
                 intAccountOwner = 3
-            Case 150 'Patientfordringar
+            Case 150
                 strExternNo = "155100"
                 strAccountName = "Fordringar patienter"
                 strAccountType = "3"
                 intAccountOwner = 1
-            ' Shares external account 155100 with code 150, under a different name and account
-            ' type.
-            Case 107 'Staten
+            Case 107
                 strExternNo = "155100"
                 strAccountName = "Fordringar staten"
                 strAccountType = "1"
                 intAccountOwner = 1
-
-            ' These codes are matched but set nothing, so they keep the caller's values and get no
-            ' default under Brilato.
-            Case 301, 304, 307
-
             Case 300
                 strExternNo = "315300"
                 strAccountName = "Patient avgifter"
                 strAccountType = "3"
                 intAccountOwner = 1
-
-            Case 200 'Momskod 3 - 211
+            Case 200
                 strExternNo = "262100"
                 strAccountName = "Moms 12%"
                 strAccountType = "2"
                 intAccountOwner = 1
-
-            Case 201 'Momskod 1 - 212
+            Case 201
                 strExternNo = "261100"
                 strAccountName = "Moms 25%"
                 strAccountType = "2"
                 intAccountOwner = 1
-
-            Case 302 '7401 Utgiftsavsnitt 6 - Finansal Costs
+            Case 302
                 strExternNo = "319800"
                 strAccountName = "Faktura avgifter"
                 strAccountType = "3"
@@ -318,7 +322,9 @@ Friend Class clsAccountItem
                 strAccountName = "Avskrivningar Kundförluster"
                 strAccountType = "4"
                 intAccountOwner = 1
+
             Case 100
+                'Global
                 strExternNo = "155380"
                 strAccountName = "Kassa Klinikens centrala intäktskont"
                 strAccountType = "1"
@@ -333,56 +339,39 @@ Friend Class clsAccountItem
                 strAccountName = "Plusgiro"
                 strAccountType = "1"
                 intAccountOwner = 3
+
+                'Exepsion fr Opus Forenklet
+            Case 301, 304, 307
         End Select
+
     End Sub
 
     ''' <summary>
-    ''' Fills the ByRef arguments with defaults for one internal code. Only one setup branch runs,
-    ''' the first whose test passes, so the order of the ElseIf tests decides which table wins when
-    ''' several flags are set. A code the chosen branch does not list, or lists with an empty Case,
-    ''' leaves every argument as the caller passed it. A listed code may also leave some arguments
-    ''' untouched, since many entries set no account type. Across all tables, account type "2" is
-    ''' used only for codes 200 and 201, and "4" only for codes 400, 411, 412 and 156. Codes 100,
-    ''' 101, 102, 105 and 106 always get owner 3 wherever they are listed.
+    ''' Fills the four outputs for one internal category from the first setup that matches, checked
+    ''' in this order: Bellaren, ProgRegn10 or 11, President, ProgRegn5 without the Brilato
+    ''' permission, cash journal (IHHT first), SIE, REGNSKAP 7. A number the chosen table does not
+    ''' list, or no matching setup, leaves the outputs as passed in, so callers must initialize
+    ''' them. The getters pass "" and 0. intInternNo is ByRef but is never changed.
     ''' </summary>
     Public Sub GetItemsDefaultValue(ByRef intInternNo As Short, ByRef strExternNo As String, ByRef strAccountName As String, ByRef strAccountType As String, ByRef intAccountOwner As Integer)
 
+        If UpgradeSupport.IsBellaren Then
+            Call GetItemsForBellarenEconomy(intInternNo, strExternNo, strAccountName, strAccountType, intAccountOwner)
+            ' Bellaren defaults must win over every other setup. The If blocks below are separate
+            ' statements, so without this exit a later matching branch would overwrite these
+            ' values.
+            Exit Sub
+        End If
 
-        ' Bellaren is tested before every other flag, so its table overrides them all, including
-        ' the permission-dependent Brilato branch.
-        If IsBellaren() Then
-            GetItemsForBellarenEconomy(intInternNo, strExternNo, strAccountName, strAccountType, intAccountOwner)
+        ' Or evaluates both flags, and either one selects this table. It differs from the
+        ' cash-journal table further down only in some account names, in listing 500, and in not
+        ' listing 304.
+        If (UpgradeSupport.ProgRegn10 Or UpgradeSupport.ProgRegn11) Then
 
-        ElseIf ProgRegn10() Or ProgRegn11() Then
-            ' Reached when ProgRegn10 or ProgRegn11 is true. The test uses Or rather than OrElse,
-            ' so both functions are called every time.
             Select Case intInternNo
-                Case 100 'Kasse
-                    strExternNo = "1900"
-                    strAccountName = "Kasse"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 101 'Bankterminal
-                    strExternNo = "1925"
-                    strAccountName = "Kort"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 105 'Bankkonto
-                    strExternNo = "1930"
-                    strAccountName = "Bankinnskudd"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 106 'Postgiro
-                    strExternNo = "1932"
-                    strAccountName = "Post"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 303 'Patient momsfritt
-                    strExternNo = "3102"
-                    strAccountName = "Salgsinntekter dentalprodukter"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 300 'Arvode
+
+                Case 300
+                    'Ord Regnskap
                     strExternNo = "3100"
                     strAccountName = "Salgsinntekter, avg.frie"
                     strAccountType = "3"
@@ -392,19 +381,66 @@ Friend Class clsAccountItem
                     strAccountName = "Rabatt/salgsinntektsreduksjon gr. D1, avg frie"
                     strAccountType = "1"
                     intAccountOwner = 1
-                Case 150 ' Utestående
+                Case 312
+                    strExternNo = "3181"
+                    strAccountName = "Rabatt/salgsinntektsreduksjon gr. D2/D3, avg frie"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 150
+                    'Ord Regnskap
                     strExternNo = "1500"
                     strAccountName = "Kundefordringer"
                     strAccountType = "1"
                     intAccountOwner = 1
-                Case 302 'Renås
-                    strExternNo = "8070"
-                    strAccountName = "Annen finansinntekt"
+                Case 200
+                    strExternNo = "2700"
+                    strAccountName = "Utgående mva."
+                    strAccountType = "2"
+                    intAccountOwner = 1
+                Case 201
+                    strExternNo = "2701"
+                    strAccountName = "Utgående mva. redusert sats"
+                    strAccountType = "2"
+                    intAccountOwner = 1
+                Case 100
+                    'Global
+                    strExternNo = "1900"
+                    strAccountName = "Kasse"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 101
+                    strExternNo = "1925"
+                    strAccountName = "Kort"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 106
+                    strExternNo = "1932"
+                    strAccountName = "Post"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 105
+                    strExternNo = "1930"
+                    strAccountName = "Bankinnskudd"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 303
+                    strExternNo = "3102"
+                    strAccountName = "Salgsinntekter dentalprodukter"
                     strAccountType = "3"
                     intAccountOwner = 1
-                Case 305 '7401 Utgiftsavsnitt 6 - Finansal Costs
+                Case 305
                     strExternNo = "8050"
                     strAccountName = "Annen renteinntekt"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 400
+                    strExternNo = "7830"
+                    strAccountName = "Tap på fordringer"
+                    strAccountType = "4"
+                    intAccountOwner = 1
+                Case 302
+                    strExternNo = "8070"
+                    strAccountName = "Annen finansinntekt"
                     strAccountType = "3"
                     intAccountOwner = 1
                 Case 500
@@ -412,20 +448,223 @@ Friend Class clsAccountItem
                     strAccountName = "Rabatt/salgsinntektsreduksjon"
                     strAccountType = "1"
                     intAccountOwner = 1
-                Case 200 'Momskod 3 - 211
+            End Select
+
+            ' The President, Brilato, cash-journal, SIE and REGNSKAP 7 chain below is a separate
+            ' If. Without this exit it would run too and overwrite these values whenever one of
+            ' its conditions also holds.
+            Exit Sub
+        End If
+
+        ' President table, reached only when neither Bellaren nor ProgRegn10/11 applies. Integer
+        ' literal ToString gives plain digits, for example 3000.ToString is "3000". Categories 156
+        ' and 400 both map to "6350" but with types "3" and "4". Category 405 repeats the values
+        ' of 300.
+        If UpgradeSupport.IsEconomyTypePresident() Then
+
+            Select Case intInternNo
+
+                Case 300
+                    strExternNo = 3000.ToString
+                    strAccountName = "Patientarvode"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 200
+                    strExternNo = 2620.ToString
+                    strAccountName = "Utgående moms 12%"
+                    strAccountType = "2"
+                    intAccountOwner = 1
+                Case 201
+                    strExternNo = 2610.ToString
+                    strAccountName = "Utgående moms 25%"
+                    strAccountType = "2"
+                    intAccountOwner = 1
+                Case 107
+                    strExternNo = 1541.ToString
+                    strAccountName = "Fordran FK betalfil"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 305
+                    strExternNo = 8313.ToString
+                    strAccountName = "Ränteintäkt dröjsmålsränta"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 400
+                    strExternNo = 6350.ToString
+                    strAccountName = "Konstaterade kundförluster"
+                    strAccountType = "4"
+                    intAccountOwner = 1
+                Case 100
+                    strExternNo = 1911.ToString
+                    strAccountName = "Kontant/växelkassa"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 101
+                    strExternNo = 1581.ToString
+                    strAccountName = "Fordringar för kontokort"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 106
+                    strExternNo = 1583.ToString
+                    strAccountName = "Avräkningskonto plusgiro"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 105
+                    strExternNo = 1584.ToString
+                    strAccountName = "Bankgiro"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 103
+                    strExternNo = 1520.ToString
+                    strAccountName = "Fordran patient journalsystem"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 104
+                    strExternNo = 1470.ToString
+                    strAccountName = "Pågående produktion"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 108
+                    strExternNo = 1540.ToString
+                    strAccountName = "Fordran FK ersättningsbegäran"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 306
+                    strExternNo = 3300.ToString
+                    strAccountName = "Intäkt Försäkringskassan"
+                    strAccountType = "3"
+                    intAccountOwner = 3
+                Case 309
+                    strExternNo = 4625.ToString
+                    strAccountName = "Opus Teknikerkostnad"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 308
+                    strExternNo = 1585.ToString
+                    strAccountName = "Avräkningskonto centralt inbetalt"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 302
+                    strExternNo = 3540.ToString
+                    strAccountName = "Faktureringsavgift momsfri"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 156
+                    strExternNo = 6350.ToString
+                    strAccountName = "Konstaterade kundförluster"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 405
+                    strExternNo = 3000.ToString
+                    strAccountName = "Patientarvode"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 155
+                    strExternNo = 1586.ToString
+                    strAccountName = "Avräkningskonto inbetalt FK"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 406
+                    strExternNo = 3998.ToString
+                    strAccountName = "Övriga rörelseintäkter 12% moms"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 407
+                    strExternNo = 3610.ToString
+                    strAccountName = "Försäljning varor 25% moms"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+            End Select
+
+        ElseIf (UpgradeSupport.ProgRegn5 And Not OPUS.Global.OpusGlobal.Instance.App.Permission.HasAccess(OPUS.Main.Entity.ERTEAM, OPUS.Main.Permission.EconomyTypeBrilato)) Then
+
+            ' Brilato defaults apply only when ProgRegn5 is set and ERTEAM lacks the
+            ' EconomyTypeBrilato permission. And does not short-circuit, so HasAccess is evaluated
+            ' even when ProgRegn5 is False.
+            Call GetItemsForBrilato(intInternNo, strExternNo, strAccountName, strAccountType, intAccountOwner)
+
+        ElseIf UpgradeSupport.GlbUseKasseDagbok Then
+
+            If UpgradeSupport.CanAddEconomyTypeNorwegianStandardIhht Then
+                GetItemsForNorwegianStandardIhht(intInternNo, strExternNo, strAccountName, strAccountType, intAccountOwner)
+                ' This exit is required. Without it, the generic cash-journal table below would
+                ' run next and overwrite the IHHT values for every category that both tables list.
+                Exit Sub
+            End If
+            ' Generic cash-journal table, used only when the IHHT setup cannot be added.
+            Select Case intInternNo
+
+                Case 300
+                    'Ord Regnskap
+                    strExternNo = "3100"
+                    strAccountName = "Salgsinntekter, avg.frie"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 301
+                    strExternNo = "3180"
+                    strAccountName = "Rabatt/salgsinntektsreduksjon gr. D, avg frie"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 302
+                    strExternNo = "8070"
+                    strAccountName = "Annen finansinntekt"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 303
+                    strExternNo = "3102"
+                    strAccountName = "Salgsinntekter dentalprodukter"
+                    strAccountType = "3"
+                    intAccountOwner = 1
+                Case 312
+                    strExternNo = "3181"
+                    strAccountName = "Rabatt/salgsinntektsreduksjon gr. G, avg frie"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 150
+                    'Ord Regnskap
+                    strExternNo = "1500"
+                    strAccountName = "Kundefordringer"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 200
                     strExternNo = "2700"
                     strAccountName = "Utgående mva."
                     strAccountType = "2"
                     intAccountOwner = 1
-                Case 201 'Momskod 1 - 212
+                Case 201
                     strExternNo = "2701"
                     strAccountName = "Utgående mva. redusert sats"
                     strAccountType = "2"
                     intAccountOwner = 1
-                Case 312
-                    strExternNo = "3181"
-                    strAccountName = "Rabatt/salgsinntektsreduksjon gr. D2/D3, avg frie"
+                Case 100
+                    'Global
+                    strExternNo = "1900"
+                    strAccountName = "Kasse"
                     strAccountType = "1"
+                    intAccountOwner = 3
+                Case 101
+                    strExternNo = "1925"
+                    strAccountName = "Kort"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 105
+                    strExternNo = "1930"
+                    strAccountName = "Bankinnskudd"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 106
+                    strExternNo = "1932"
+                    strAccountName = "Post"
+                    strAccountType = "1"
+                    intAccountOwner = 3
+                Case 304
+                    ' Leaves every output as passed in, which is the same result as an unlisted
+                    ' number.
+                    Exit Sub
+                Case 305
+                    strExternNo = "8050"
+                    strAccountName = "Annen renteinntekt"
+                    strAccountType = "3"
                     intAccountOwner = 1
                 Case 400
                     strExternNo = "7830"
@@ -433,260 +672,151 @@ Friend Class clsAccountItem
                     strAccountType = "4"
                     intAccountOwner = 1
             End Select
-        ElseIf IsEconomyTypePresident() Then 'PRESIDENT
-            ' Codes 102, 301, 303, 304 and 307 have empty Case bodies. Under this setup they get
-            ' no default even though other tables define them.
+
+        ElseIf UpgradeSupport.IsEconomyTypeSie Then
+
+            '---System 40 Sweden
             Select Case intInternNo
-                Case 102
+
+                ' SIE account names prefix "Opus " to resource strings, so they follow the loaded
+                ' resource language. Categories 102 to 108 and 306 to 308 set no type, and 309,
+                ' 151 and 153 set a blank one. For all of these, accountType stays "" and repeats
+                ' the lookup on each read. Categories 150, 151 and 153 give a blank ExternNo, with
+                ' the same effect on ExternNo.
+                Case 300
+                    ' This is the only default that depends on stored data. It queries the
+                    ' database on every call, whichever property asked for it.
+                    strExternNo = GetSwedenSieExternNoForInternNo300()
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3317)
+                    strAccountType = "3"
+                    intAccountOwner = 1
                 Case 301
+                    strExternNo = "3180"
+                    strAccountName = "Opus Landsting"
+                    strAccountType = "1"
+                    intAccountOwner = 1
+                Case 302
+                    strExternNo = "3450"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3323)
+                    strAccountType = "3"
+                    intAccountOwner = 1
                 Case 303
-                Case 304
-                Case 307
-                Case 300 'Arvode
-                    ' Integer.ToString uses no group separators, so 3000.ToString() yields "3000",
-                    ' the same form as the string literals in the other tables.
-                    strExternNo = 3000.ToString()
-                    strAccountName = "Patientarvode"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 200 'Momskod 3 - 211
-                    strExternNo = 2620.ToString()
-                    strAccountName = "Utgående moms 12%"
-                    strAccountType = "2"
-                    intAccountOwner = 1
-                Case 201 'Momskod 1 - 212
-                    strExternNo = 2610.ToString()
-                    strAccountName = "Utgående moms 25%"
-                    strAccountType = "2"
-                    intAccountOwner = 1
-                Case 107 'Fordrings konto
-                    strExternNo = 1541.ToString()
-                    strAccountName = "Fordran FK betalfil"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 305 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = 8313.ToString()
-                    strAccountName = "Ränteintäkt dröjsmålsränta"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 400
-                    strExternNo = 6350.ToString()
-                    strAccountName = "Konstaterade kundförluster"
-                    strAccountType = "4"
-                    intAccountOwner = 1
-                Case 100
-                    strExternNo = 1911.ToString()
-                    strAccountName = "Kontant/växelkassa"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 101
-                    strExternNo = 1581.ToString()
-                    strAccountName = "Fordringar för kontokort"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 106
-                    strExternNo = 1583.ToString()
-                    strAccountName = "Avräkningskonto plusgiro"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 105
-                    strExternNo = 1584.ToString()
-                    strAccountName = "Bankgiro"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 103
-                    strExternNo = 1520.ToString()
-                    strAccountName = "Fordran patient journalsystem"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 104
-                    strExternNo = 1470.ToString()
-                    strAccountName = "Pågående produktion"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 108
-                    strExternNo = 1540.ToString()
-                    strAccountName = "Fordran FK ersättningsbegäran"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 306
-                    strExternNo = 3300.ToString()
-                    strAccountName = "Intäkt Försäkringskassan"
-                    strAccountType = "3"
-                    intAccountOwner = 3
-                Case 309 'Arvode tekniker
-                    strExternNo = 4625.ToString()
-                    strAccountName = "Opus Teknikerkostnad"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 308
-                    strExternNo = 1585.ToString()
-                    strAccountName = "Avräkningskonto centralt inbetalt"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 302 'Externt admin
-                    strExternNo = 3540.ToString()
-                    strAccountName = "Faktureringsavgift momsfri"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 156
-                    strExternNo = 6350.ToString()
-                    strAccountName = "Konstaterade kundförluster"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 405
-                    strExternNo = 3000.ToString()
-                    strAccountName = "Patientarvode"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                ' 300 and 405 both map to 3000, and 400 and 156 both map to 6350, so postings
-                ' under either code of a pair reach the same ledger account.
-                Case 155
-                    strExternNo = 1586.ToString()
-                    strAccountName = "Avräkningskonto inbetalt FK"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 406
-                    strExternNo = 3998.ToString()
-                    strAccountName = "Övriga rörelseintäkter 12% moms"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 407
-                    strExternNo = 3610.ToString()
-                    strAccountName = "Försäljning varor 25% moms"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-            End Select
-        ElseIf (ProgRegn5() And Not OPUS.Global.OpusGlobal.Instance.App.Permission.HasAccess(Main.Entity.EgendefinertFelt, Main.Permission.Administrator)) Then 'Brilato
-            GetItemsForBrilato(intInternNo, strExternNo, strAccountName, strAccountType, intAccountOwner)
-        ElseIf (GlbUseKasseDagbok) Then
-            ' This table matches the SIE table below entry for entry, including the date-dependent
-            ' code 300. Because GlbUseKasseDagbok is tested first, a setup with both flags uses
-            ' this table, and editing one table does not change the other.
-            Select Case intInternNo
-                Case 300 'Arvode
-                    strExternNo = GetSwedenSieExternNoForInternNo300()
-                    ' The name depends on the loaded resource strings. Only the "Opus " prefix and
-                    ' any literal suffix are fixed, so the same code can produce different names.
-                    strAccountName = "Opus " & LoadResString(3317) '"Arvode"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 301
-                    strExternNo = "3180"
-                    strAccountName = "Opus Landsting"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 302 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = "3450"
-                    strAccountName = "Opus " & LoadResString(3323) 'Faktura avgifter
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 303 'Tilsynsbehandling - Moms 25 %
                     strExternNo = "3401"
-                    strAccountName = "Opus " & LoadResString(3326) & " momsfri" ' "tillsynsbehandling momsfri
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3326) & " momsfri"
                     strAccountType = "3"
                     intAccountOwner = 1
-                Case 400
-                    strExternNo = "6350"
-                    strAccountName = "Opus " & LoadResString(3324)
-                    strAccountType = "4"
-                    intAccountOwner = 1
-                Case 156
-                    strExternNo = "6352"
-                    strAccountName = "Opus " & LoadResString(3324) & " FK"
-                    strAccountType = "4"
-                    intAccountOwner = 1
+
                 Case 100
                     strExternNo = "1910"
-                    strAccountName = "Opus " & LoadResString(3318) 'Kassaantalet"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3318)
                     strAccountType = "1"
                     intAccountOwner = 3
                 Case 101
                     strExternNo = "1925"
-                    strAccountName = "Opus " & LoadResString(3319) 'Bankgironummer för betalkortslager"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3319)
                     strAccountType = "1"
                     intAccountOwner = 3
                 Case 105
                     strExternNo = "1930"
-                    strAccountName = "Opus " & LoadResString(5383) 'Bankinnskudd "
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(5383)
                     strAccountType = "1"
                     intAccountOwner = 3
                 Case 106
                     strExternNo = "1920"
-                    strAccountName = "Opus " & LoadResString(5384) ' postgiro och Centr.
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(5384)
                     strAccountType = "1"
                     intAccountOwner = 3
-                Case 305 '7401 Utgiftsavsnitt 6 - Finansal Costs
+                Case 400
+                    strExternNo = "6350"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3324)
+                    strAccountType = "4"
+                    intAccountOwner = 1
+                Case 156
+                    strExternNo = "6352"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(3324) & " FK"
+                    strAccountType = "4"
+                    intAccountOwner = 1
+                Case 305
                     strExternNo = "8301"
-                    strAccountName = "Opus " & LoadResString(2862) 'Ränta"
+                    strAccountName = "Opus " & UpgradeSupport.LoadResString(2862)
                     strAccountType = "3"
                     intAccountOwner = 1
-                Case 309 'Arvode tekniker
+                Case 309
                     strExternNo = "3301"
                     strAccountName = "Opus Tekniker"
                     strAccountType = ""
                     intAccountOwner = 1
-                ' Codes 151, 150 and 153 default to an empty external number. ExternNo for them
-                ' stays blank, and its getter repeats the whole lookup on every read.
-                Case 151 ' Fakturert
+                Case 151
                     strExternNo = ""
                     strAccountName = "Opus Fakturert"
                     strAccountType = ""
                     intAccountOwner = 1
-                Case 150 ' Utestående
+                Case 150
                     strExternNo = ""
                     strAccountName = "Opus Utestående"
                     strAccountType = "1"
                     intAccountOwner = 1
-                Case 153 ' InbetMFaktura
+                Case 153
                     strExternNo = ""
                     strAccountName = "Opus InbetMFaktura"
                     strAccountType = ""
                     intAccountOwner = 1
-                Case 200 'Momskod 3 - 211
+
+                    ' mva
+                Case 200
                     strExternNo = "2621"
                     strAccountName = "Opus Utgående Moms 12%"
                     strAccountType = "2"
                     intAccountOwner = 1
-                Case 201 'Momskod 1 - 212
+                Case 201
                     strExternNo = "2611"
                     strAccountName = "Opus Utgående Moms 25%"
                     strAccountType = "2"
                     intAccountOwner = 1
-                ' Entries from here to 308 set no account type, so under this setup accountType
-                ' for these codes stays blank unless it is set explicitly.
+
+                    ' bank
                 Case 102
-                    strExternNo = "1930"
-                    strAccountName = "Swish"
+                    strExternNo = "1581"
+                    strAccountName = "Opus Cash-kort"
                     intAccountOwner = 3
+
                 Case 103
                     strExternNo = "1510"
                     strAccountName = "Opus Utestående fakturerat"
                     intAccountOwner = 1
+
                 Case 104
                     strExternNo = "1582"
                     strAccountName = "Opus Utestående ej fakturerat"
                     intAccountOwner = 1
+
                 Case 107
                     strExternNo = "1589"
                     strAccountName = "Opus Utestående fakturerat FK"
                     intAccountOwner = 1
+
                 Case 108
                     strExternNo = "1511"
                     strAccountName = "Opus Utestående ej fakturerat FK"
                     intAccountOwner = 1
+
                 Case 306
                     strExternNo = "3310"
                     strAccountName = "Opus Tandvårdsintäkter FKandel"
                     intAccountOwner = 1
+
                 Case 307
                     strExternNo = "3330"
                     strAccountName = "Opus Tandvårdsintäkter Lt andel"
                     intAccountOwner = 1
+
                 Case 308
                     strExternNo = "1921"
                     strAccountName = "Opus Centr. inbet"
                     intAccountOwner = 3
+
+                    ' från förskott
+
                 Case 406
                     strExternNo = "3052"
                     strAccountName = "Opus Försäljning 12 %"
@@ -697,329 +827,117 @@ Friend Class clsAccountItem
                     strAccountName = "Opus Försäljning 25 %"
                     strAccountType = "3"
                     intAccountOwner = 1
+
+
             End Select
-        ElseIf OPUS.Global.OpusGlobal.Instance.App.MinorType = Main.MinorApplicationType.EhtStandard Then
-            ' No entry in this table sets the account type, so under the EhtStandard minor type
-            ' accountType stays blank and its getter repeats the lookup on every read. Codes 997,
-            ' 998 and 999 appear only in this table.
+        ElseIf UpgradeSupport.objNet.REGNSKAP = 7 Then
+
+            ' REGNSKAP 7: no category here sets a type, so accountType always stays blank in this
+            ' setup. Categories 102 and 104 are listed with no assignments and keep the caller's
+            ' values.
             Select Case intInternNo
-                Case 300 'Arvode
-                    strExternNo = "3300"
-                    strAccountName = "Opus " & LoadResString(3317) '"Arvode"
-                    intAccountOwner = 1
-                Case 309 'Arvode tekniker
-                    strExternNo = "3301"
-                    strAccountName = "Opus " & LoadResString(3317) & "Tekniker"
-                    intAccountOwner = 1
-                Case 200 'Momskod 3 - 211
-                    strExternNo = "2621"
-                    strAccountName = "Opus Utgående Moms 1"
-                    intAccountOwner = 1
-                Case 201 'Momskod 1 - 212
-                    strExternNo = "2611"
-                    strAccountName = "Opus " & "Utgående Moms 2"
-                    intAccountOwner = 1
-                Case 107 'Fordrings konto
-                    strExternNo = "1589"
-                    strAccountName = "Opus Utestående fakturerat FK"
-                    intAccountOwner = 1
-                Case 302 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = "3450"
-                    strAccountName = "Opus " & LoadResString(3323) 'Faktura avgifter
-                    intAccountOwner = 1
-                Case 305 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = "8301"
-                    strAccountName = "Opus Ränta"
-                    intAccountOwner = 1
-                Case 303 'Tilsynsbehandling - Moms 25 %
-                    strExternNo = "3401"
-                    strAccountName = "Opus " & LoadResString(3326) & " momsfri" ' "tillsynsbehandling momsfri
-                    intAccountOwner = 1
-                Case 400
-                    strExternNo = "6350"
-                    strAccountName = "Opus " & LoadResString(3324)
-                    intAccountOwner = 1
-                Case 100
-                    strExternNo = "1910"
-                    strAccountName = "Opus " & LoadResString(3318) 'Kassaantalet"
-                    intAccountOwner = 3
-                Case 101
-                    strExternNo = "1580"
-                    strAccountName = "Opus " & LoadResString(3319) 'Bankgironummer för betalkortslager"
-                    intAccountOwner = 3
+                    ' bank
                 Case 102
-                    strExternNo = "1930"
-                    strAccountName = "Swish"
-                    intAccountOwner = 3
-                Case 106
-                    strExternNo = "1920"
-                    strAccountName = "Opus " & LoadResString(5384)
-                    intAccountOwner = 3
-                Case 105
-                    strExternNo = "1930"
-                    strAccountName = "Opus " & LoadResString(5383) 'Bankkonto"
-                    intAccountOwner = 3
-                Case 103
-                    strExternNo = "1510"
-                    strAccountName = "Opus Utestående fakturerat"
-                    intAccountOwner = 1
-                Case 301
-                    strExternNo = "3180"
-                    strAccountName = "Opus Landsting"
-                    intAccountOwner = 1
+
                 Case 104
-                    strExternNo = "1582"
-                    strAccountName = "Opus Utestående ej fakturerat"
-                    intAccountOwner = 1
-                Case 108
-                    strExternNo = "1511"
-                    strAccountName = "Opus Utestående ej fakturerat FK"
-                    intAccountOwner = 1
-                Case 306
-                    strExternNo = "3310"
-                    strAccountName = "Opus Tandvårdsintäkter FKandel"
-                    intAccountOwner = 1
-                Case 307
-                    strExternNo = "3330"
-                    strAccountName = "Opus Tandvårdsintäkter Lt andel"
-                    intAccountOwner = 1
-                Case 308
-                    strExternNo = "1921"
-                    strAccountName = "Centr. inbet"
-                    intAccountOwner = 1
-                Case 999
-                    strExternNo = "1583" 'Nya baserat på tidigare 1500
-                    strAccountName = "Utestående SL, ej fakturerat"
-                    intAccountOwner = 1
-                Case 998
-                    strExternNo = "1512" 'Nya baserat på tidigare 1500
-                    strAccountName = "Utestående SL, fakturerat"
-                    intAccountOwner = 1
-                Case 500
-                    strExternNo = "3181"
-                    strAccountName = "Rabatt"
-                    intAccountOwner = 1
-                Case 997 'Intäkt, Särredovisat Landsting
-                    strExternNo = "3312"
-                    strAccountName = "Intäkt, Särredovisat Landsting"
-                    intAccountOwner = 1
-            End Select
-        ElseIf IsEconomyTypeSie() Then
-            ' Reached only when none of the earlier flags apply, including GlbUseKasseDagbok and
-            ' the EhtStandard minor type.
-            Select Case intInternNo
-                Case 300 'Arvode
-                    strExternNo = GetSwedenSieExternNoForInternNo300()
-                    strAccountName = "Opus " & LoadResString(3317) '"Arvode"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 301
-                    strExternNo = "3180"
-                    strAccountName = "Opus Landsting"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 302 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = "3450"
-                    strAccountName = "Opus " & LoadResString(3323) 'Faktura avgifter
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 303 'Tilsynsbehandling - Moms 25 %
-                    strExternNo = "3401"
-                    strAccountName = "Opus " & LoadResString(3326) & " momsfri" ' "tillsynsbehandling momsfri
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 400
-                    strExternNo = "6350"
-                    strAccountName = "Opus " & LoadResString(3324)
-                    strAccountType = "4"
-                    intAccountOwner = 1
-                Case 156
-                    strExternNo = "6352"
-                    strAccountName = "Opus " & LoadResString(3324) & " FK"
-                    strAccountType = "4"
-                    intAccountOwner = 1
-                Case 100
-                    strExternNo = "1910"
-                    strAccountName = "Opus " & LoadResString(3318) 'Kassaantalet"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 101
-                    strExternNo = "1925"
-                    strAccountName = "Opus " & LoadResString(3319) 'Bankgironummer för betalkortslager"
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 105
-                    strExternNo = "1930"
-                    strAccountName = "Opus " & LoadResString(5383) 'Bankinnskudd "
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 106
-                    strExternNo = "1920"
-                    strAccountName = "Opus " & LoadResString(5384) ' postgiro och Centr.
-                    strAccountType = "1"
-                    intAccountOwner = 3
-                Case 305 '7401 Utgiftsavsnitt 6 - Finansal Costs
-                    strExternNo = "8301"
-                    strAccountName = "Opus " & LoadResString(2862) 'Ränta"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 309 'Arvode tekniker
-                    strExternNo = "3301"
-                    strAccountName = "Opus Tekniker"
-                    strAccountType = ""
-                    intAccountOwner = 1
-                Case 151 ' Fakturert
-                    strExternNo = ""
-                    strAccountName = "Opus Fakturert"
-                    strAccountType = ""
-                    intAccountOwner = 1
-                Case 150 ' Utestående
-                    strExternNo = ""
-                    strAccountName = "Opus Utestående"
-                    strAccountType = "1"
-                    intAccountOwner = 1
-                Case 153 ' InbetMFaktura
-                    strExternNo = ""
-                    strAccountName = "Opus InbetMFaktura"
-                    strAccountType = ""
-                    intAccountOwner = 1
-                Case 200 'Momskod 3 - 211
-                    strExternNo = "2621"
-                    strAccountName = "Opus Utgående Moms 12%"
-                    strAccountType = "2"
-                    intAccountOwner = 1
-                Case 201 'Momskod 1 - 212
-                    strExternNo = "2611"
-                    strAccountName = "Opus Utgående Moms 25%"
-                    strAccountType = "2"
-                    intAccountOwner = 1
-                ' As in the cash-journal table, entries from here to 308 leave the account type as
-                ' passed.
-                Case 102
-                    strExternNo = "1930"
-                    strAccountName = "Swish"
-                    intAccountOwner = 3
-                Case 103
-                    strExternNo = "1510"
-                    strAccountName = "Opus Utestående fakturerat"
-                    intAccountOwner = 1
-                Case 104
-                    strExternNo = "1582"
-                    strAccountName = "Opus Utestående ej fakturerat"
-                    intAccountOwner = 1
-                Case 107
-                    strExternNo = "1589"
-                    strAccountName = "Opus Utestående fakturerat FK"
-                    intAccountOwner = 1
-                Case 108
-                    strExternNo = "1511"
-                    strAccountName = "Opus Utestående ej fakturerat FK"
-                    intAccountOwner = 1
-                Case 306
-                    strExternNo = "3310"
-                    strAccountName = "Opus Tandvårdsintäkter FKandel"
-                    intAccountOwner = 1
-                Case 307
-                    strExternNo = "3330"
-                    strAccountName = "Opus Tandvårdsintäkter Lt andel"
-                    intAccountOwner = 1
-                Case 308
-                    strExternNo = "1921"
-                    strAccountName = "Opus Centr. inbet"
-                    intAccountOwner = 3
-                Case 406
-                    strExternNo = "3052"
-                    strAccountName = "Opus Försäljning 12 %"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-                Case 407
-                    strExternNo = "3051"
-                    strAccountName = "Opus Försäljning 25 %"
-                    strAccountType = "3"
-                    intAccountOwner = 1
-            End Select
-        ElseIf objNet.REGNSKAP = 7 Then
-            ' Names here come only from resource strings, with no "Opus " prefix, and no entry
-            ' sets an account type. The external numbers have five digits.
-            Select Case intInternNo
-                Case 300 'Arvode
+
+                Case 300
                     strExternNo = "10300"
-                    strAccountName = LoadResString(3317) '"Arvode"
+                    strAccountName = UpgradeSupport.LoadResString(3317)
                     intAccountOwner = 1
-                Case 100 'Swedish 567 Kasseantal, 559 Växel Kassa
+
+                Case 100
                     strExternNo = "35100"
-                    strAccountName = LoadResString(3318) 'Kassaantalet"
+                    strAccountName = UpgradeSupport.LoadResString(3318)
                     intAccountOwner = 3
-                Case 101 'Swedish 552 Bankbetalningskort
+
+                Case 101
                     strExternNo = "35400"
-                    strAccountName = LoadResString(3319) 'Bankgironummer för betalkortslager"
+                    strAccountName = UpgradeSupport.LoadResString(3319)
                     intAccountOwner = 3
+
                 Case 103
                     strExternNo = "34200"
-                    strAccountName = LoadResString(3320) 'Folketrygden"
+                    strAccountName = UpgradeSupport.LoadResString(3320)
                     intAccountOwner = 1
-                Case 105 'Swedish 561 Bank
+
+                Case 105
                     strExternNo = "35300"
-                    strAccountName = LoadResString(5383) 'Bankinnskudd "
+                    strAccountName = UpgradeSupport.LoadResString(5383)
                     intAccountOwner = 3
+
                 Case 106
                     strExternNo = "35200"
-                    strAccountName = LoadResString(5384) ' postgiro och Centr.
+                    strAccountName = UpgradeSupport.LoadResString(5384)
                     intAccountOwner = 3
-                Case 302 '7401 Utgiftsavsnitt 6 - Finansal Costs
+
+                Case 302
                     strExternNo = "25260"
-                    strAccountName = LoadResString(3323) 'Faktura avgifter
+                    strAccountName = UpgradeSupport.LoadResString(3323)
                     intAccountOwner = 1
+
                 Case 400
                     strExternNo = "23800"
-                    strAccountName = LoadResString(3324) '"Konstaterade kundförluster"
+                    strAccountName = UpgradeSupport.LoadResString(3324)
                     intAccountOwner = 1
+
                 Case 303
                     strExternNo = "10500"
-                    strAccountName = LoadResString(3326)
+                    strAccountName = UpgradeSupport.LoadResString(3326)
                     intAccountOwner = 1
+
+                    '---  uthoppningskonto not used in the multi user system
                 Case 107
                     strExternNo = "34100"
-                    strAccountName = LoadResString(7003) '"Landsting"
+                    strAccountName = UpgradeSupport.LoadResString(7003)
                     intAccountOwner = 1
+
                 Case 304
                     strExternNo = "25851"
-                    strAccountName = LoadResString(3342) ' "Forvarsret tannpleie etter 105
+                    strAccountName = UpgradeSupport.LoadResString(3342)
                     intAccountOwner = 1
+
+
             End Select
+
+
         End If
+
     End Sub
 
+
     ''' <summary>
-    ''' Same keying as the other tables. Here 101 and 105 both map to 1930, and 301 and 500 both map
-    ''' to 3280.
+    ''' Returns account items for 'Regnskap standard IHHT'.
     ''' </summary>
     Private Sub GetItemsForNorwegianStandardIhht(ByRef intInternNo As Short, ByRef strExternNo As String, ByRef strAccountName As String, ByRef strAccountType As String, ByRef intAccountOwner As Integer)
+
+        ' Categories 101 and 105 both map to "1930", and 301 and 500 both map to "3280", so each
+        ' pair posts to the same account.
         Select Case intInternNo
-            Case 100 'Kasse
-                strExternNo = "1900"
-                strAccountName = "Kontanter"
+            Case 300
+                strExternNo = "3200"
+                strAccountName = "Salgsinntekt, unntatt avg.pl."
+                strAccountType = "3"
+                intAccountOwner = 1
+            Case 301
+                strExternNo = "3280"
+                strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D1"
                 strAccountType = "1"
-                intAccountOwner = 3
-            Case 101 'Bankterminal
-                strExternNo = "1930"
-                strAccountName = "Bankinnskudd"
+                intAccountOwner = 1
+            Case 312
+                strExternNo = "3281"
+                strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D2/D3"
                 strAccountType = "1"
-                intAccountOwner = 3
-            Case 105 'Bankkonto
-                strExternNo = "1930"
-                strAccountName = "Bankinnskudd"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 106 'Postgiro
-                strExternNo = "1970"
-                strAccountName = "Postgiro"
-                strAccountType = "1"
-                intAccountOwner = 3
-            Case 150 ' Utestående
-                strExternNo = "1510"
-                strAccountName = "Kundefordringer"
-                strAccountType = "1"
+                intAccountOwner = 1
+            Case 302
+                strExternNo = "8070"
+                strAccountName = "Annen finansinntekt"
+                strAccountType = "3"
+                intAccountOwner = 1
+            Case 303 '2.
+                strExternNo = "3100"
+                strAccountName = "Salgsinntekt, avgiftsfri"
+                strAccountType = "3"
                 intAccountOwner = 1
             Case 200
                 strExternNo = "2700"
@@ -1031,34 +949,38 @@ Friend Class clsAccountItem
                 strAccountName = "Utgående mva. redusert sats"
                 strAccountType = "2"
                 intAccountOwner = 1
-            Case 300 'Arvode
-                strExternNo = "3200"
-                strAccountName = "Salgsinntekt, unntatt avg.pl."
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 301
-                strExternNo = "3280"
-                strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D1"
+            Case 100
+                'Global '5.
+                strExternNo = "1900"
+                strAccountName = "Kontanter"
                 strAccountType = "1"
-                intAccountOwner = 1
-            Case 302
-                strExternNo = "8070"
-                strAccountName = "Annen finansinntekt"
-                strAccountType = "3"
-                intAccountOwner = 1
-            Case 303
-                strExternNo = "3100"
-                strAccountName = "Salgsinntekt, avgiftsfri"
-                strAccountType = "3"
-                intAccountOwner = 1
+                intAccountOwner = 3
+            Case 101 '3.
+                strExternNo = "1930"
+                strAccountName = "Bankinnskudd"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 105
+                'Global '4.
+                strExternNo = "1930"
+                strAccountName = "Bankinnskudd"
+                strAccountType = "1"
+                intAccountOwner = 3
+            Case 106
+                'Global '8.
+                strExternNo = "1970"
+                strAccountName = "Postgiro"
+                strAccountType = "1"
+                intAccountOwner = 3
             Case 305
                 strExternNo = "8055"
                 strAccountName = "Andre renteinntekter"
                 strAccountType = "3"
                 intAccountOwner = 1
-            Case 312
-                strExternNo = "3281"
-                strAccountName = "Rabatt og annen salgsinntektsreduksjon gr. D2/D3"
+            Case 150
+                '1. 
+                strExternNo = "1510"
+                strAccountName = "Kundefordringer"
                 strAccountType = "1"
                 intAccountOwner = 1
             Case 400
@@ -1073,4 +995,5 @@ Friend Class clsAccountItem
                 intAccountOwner = 1
         End Select
     End Sub
+
 End Class
