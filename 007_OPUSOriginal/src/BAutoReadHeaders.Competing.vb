@@ -1,4 +1,5 @@
-' Competing copy (s8-economy): 007's older SaveData, moved unchanged out of BAutoReadHeaders.vb; 017's Rallavik.AutoReader.BAutoReadHeaders.SaveData is the one frmAutoRead's reading runs. Left out of the build (README).
+' Competing copy: 007's older SaveData of BAutoReadHeaders; 017's Rallavik.AutoReader.BAutoReadHeaders.SaveData is the
+' one frmAutoRead's reading runs. Left out of the build (README).
 Option Strict Off
 Option Explicit On
 

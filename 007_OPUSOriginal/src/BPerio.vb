@@ -243,8 +243,8 @@ Option Explicit On
         End Get
     End Property
 
-    ' Written from the callers (BPerios.CopyLatestRegistration reads a tooth as Item, BPerios.SaveData as Perios): the
-    ' default property Tooth under the names they use.
+    ' The default property Tooth under the names its callers use (BPerios.CopyLatestRegistration reads a tooth as Item,
+    ' BPerios.SaveData as Perios).
     Public ReadOnly Property Item(ByVal vntIndexKey As Object) As BTooth
         Get
             Item = Tooth(vntIndexKey)

@@ -1,9 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-' Written from its caller (frmPeriodontal.mnuToolsOptions_Click, which shows an examination's PType in the
-' options window's optSurface buttons): the registration types as PType holds them, the numbers of surfaces
-' frmPeriodontalOptions stores for those buttons (2, 4, 6).
+' The registration types as PType holds them (frmPeriodontal.mnuToolsOptions_Click shows an examination's PType in the
+' options window's optSurface buttons): the numbers of surfaces frmPeriodontalOptions stores for those buttons (2, 4, 6).
 Partial Public Class BPerios
     Public Enum EnumRegistrationType
         Text = 2

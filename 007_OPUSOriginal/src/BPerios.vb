@@ -87,7 +87,8 @@ ErrHandler:
         End Get
     End Property
 
-    ' Written from the callers (BPerios.3, .4, .7 read an examination as Item): the default property Perio under that name.
+    ' The default property Perio under the name its callers use (BPerios.RecordSets, .Helpers, .EnumsAndStatus read an
+    ' examination as Item).
     Public ReadOnly Property Item(ByVal vntIndexKey As Object) As BPerio
         Get
             Item = Perio(vntIndexKey)

@@ -1,4 +1,4 @@
-' BROGroupItemType stood nowhere: written from its caller frmSnomedToothHealthStatus (cmdBROAdd_Click sets
+' BROGroupItemType: the choice of frmSnomedToothHealthStatus (cmdBROAdd_Click sets
 ' frm_SelectBRO.BROType from its options Behandler, Regnskap, Organisasjon) and the list frm_SelectBRO shows for each
 ' BROType (its comment: 1 = employee, 2 = business, 3 = enterprise).
 Public Enum BROGroupItemType

@@ -1,4 +1,4 @@
-' Balanse stood nowhere: its designer part written in the plainest form its callers need (InngGiro2.mEndreForfall_Click and
+' Balanse's designer part, with what its callers need (InngGiro2.mEndreForfall_Click and
 ' frmUtskriftFakturor's due-date change, LoadType 5: the date it is handed, OK and cancel); the initial balances
 ' (Service.OpenInitialBalance, Balanse.InitialBalance.vb) add the amount and the caregiver it comes from.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

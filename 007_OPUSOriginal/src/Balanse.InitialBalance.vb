@@ -1,5 +1,5 @@
 ' Balanse's initial balances (Service.OpenInitialBalance, the main window's initial-balance menus through 018's
-' UIDental.OpenInitialBalance), written from their callers and from the journal lines the treatment-period code reads:
+' UIDental.OpenInitialBalance), saved as the journal lines the treatment-period code reads:
 ' a patient's treatment round starts after the last 1300 line (Journal.FinnBehStart), the Swedish compensation sums
 ' count the incoming qualifying amount of a 1400 line (under 65) and a 1401 line (65+, Fordeling Ä) and the incoming
 ' high-cost fee of a 1100 line by their RefHon (Svensk.TVRHelpSumJTOT), FKassen reads the caregiver after "från" in their

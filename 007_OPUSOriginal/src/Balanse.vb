@@ -1,4 +1,4 @@
-' Balanse stood nowhere: written from its callers. InngGiro2.mEndreForfall_Click and frmUtskriftFakturor hand it the window
+' Balanse, the due-date dialog. InngGiro2.mEndreForfall_Click and frmUtskriftFakturor hand it the window
 ' to answer (frmInngGiro2), LoadType 5 and the due date (dtmDate), show it as a dialog and then read the window's dtmForFall
 ' and bCancel: OK hands back the date chosen, cancel or closing sets bCancel. Service.OpenInitialBalance's other load
 ' types, the initial balances, are saved by Lagre (Balanse.InitialBalance.vb).

@@ -1,4 +1,6 @@
-' Competing copy (s8-economy): 007's older RegisterPayments, MarkInvoiceAsCanceled and MarkInvoiceAsLoss, moved unchanged out of DBAutoRead.vb; 017's Rallavik.AutoReader.DBAutoRead holds the ones frmAutoRead's reading runs (through 017's ReadFile and BAutoReadHeaders.SaveData). Left out of the build (README).
+' Competing copy: 007's older RegisterPayments, MarkInvoiceAsCanceled and MarkInvoiceAsLoss of DBAutoRead; 017's
+' Rallavik.AutoReader.DBAutoRead holds the ones frmAutoRead's reading runs (through 017's ReadFile and
+' BAutoReadHeaders.SaveData). Left out of the build (README).
 Option Strict Off
 Option Explicit On
 Imports OPUS.Global

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (Journal.7 and others compare OpusLang with DKRegCS.RegionISO.*): the region numbers are
+' Journal.SetDone and others compare OpusLang with DKRegCS.RegionISO.*: the region numbers are
 ' UpgradeSupport.OpusLang's language index (Denmark 0, Norway 1, Sweden 2, Finland 3).
 Public Class DKRegCS
     Public Enum RegionISO As Short

@@ -1,13 +1,13 @@
-' FKassen.TVRDrawDynamic99 stood nowhere: written from its callers (LoadForm after the static part, the division's change)
-' and from what reads what it draws. d_rs holds the lines the claim takes, the ones TVRUpdateJournalRecords links to it for
-' the chosen division, in date order (dLinjer of them: TVRSaveData writes them page by page with TVRSkrivDatabaseDebitering99);
-' g_rs the period's payments (Kode 2000-2300) that divisions 1, 5 and 6 link too, shown on the overview (gLinjer). The grid
-' shows each line with its basic and prosthetic compensation (Svensk.TVRBasProtProt65, split by the rule
-' TVRSkrivDatabaseDebitering99 stores); the claim's sums follow the form's layout: the fees (P0), less the basic (P1) and
-' the prosthetic compensation (P2), give the patient's part (P3); the prosthetic compensation (FK2 0) less the qualifying
-' amount (FK2 1) plus the basic one (FK2 3) is the total compensation (FK2 4, what cmdDebiter_Click debits), the total
-' Svensk.TVRHelpSumJTOT computes for the period; txtInKarens the qualifying amount counted so far. bProtetik65 (prosthetics
-' for a patient the claim sends as 65+) and bTimeDebit81 (a line of measure 81) are the checks cmdDebiter_Click asks.
+' FKassen.TVRDrawDynamic99, called by LoadForm after the static part and by the division's change. d_rs holds the lines
+' the claim takes, the ones TVRUpdateJournalRecords links to it for the chosen division, in date order (dLinjer of them:
+' TVRSaveData writes them page by page with TVRSkrivDatabaseDebitering99); g_rs the period's payments (Kode 2000-2300)
+' that divisions 1, 5 and 6 link too, shown on the overview (gLinjer). The grid shows each line with its basic and
+' prosthetic compensation (Svensk.TVRBasProtProt65, split by the rule TVRSkrivDatabaseDebitering99 stores); the claim's
+' sums follow the form's layout: the fees (P0), less the basic (P1) and the prosthetic compensation (P2), give the
+' patient's part (P3); the prosthetic compensation (FK2 0) less the qualifying amount (FK2 1) plus the basic one (FK2 3)
+' is the total compensation (FK2 4, what cmdDebiter_Click debits), the total Svensk.TVRHelpSumJTOT computes for the
+' period; txtInKarens the qualifying amount counted so far. bProtetik65 (prosthetics for a patient the claim sends as
+' 65+) and bTimeDebit81 (a line of measure 81) are the checks cmdDebiter_Click asks.
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

@@ -48,8 +48,8 @@ Partial Friend Class FKassen
 
 
     ''' <summary>
-    ''' Written from its callers (frmTVR's intFordelning, optTVRType_CheckedChanged): the item data of the
-    ''' selected distribution, the same number GetFordelningForhojd maps.
+    ''' The item data of the selected distribution (read by frmTVR's intFordelning and optTVRType_CheckedChanged), the
+    ''' same number GetFordelningForhojd maps.
     ''' </summary>
     Private Function GetFordelning() As Short
         Return VB6.GetItemData(cboFordelning, cboFordelning.SelectedIndex())

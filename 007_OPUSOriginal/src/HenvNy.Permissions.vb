@@ -1,8 +1,8 @@
-' Written for the program (s7-b): HenvNy's SetPermissions and SetModified stand nowhere in the first commit. Written from
-' their callers: the constructor sets the permissions once; the load and the save call SetModified with whether the referral
-' may be saved (a new one, or one made today and not yet signed, "unlocked on change"). The save and print buttons take the
-' journal's referral registration and printout rights (022 Entity.Journal_ReferralRegistration/_ReferralPrintout, Yes
-' rights in 070's permission table), as the load and save enable the print button through the PermissionProvider.
+' HenvNy's SetPermissions and SetModified: the constructor sets the permissions once; the load and the save call
+' SetModified with whether the referral may be saved (a new one, or one made today and not yet signed, "unlocked on
+' change"). The save and print buttons take the journal's referral registration and printout rights (022
+' Entity.Journal_ReferralRegistration/_ReferralPrintout, Yes rights in 070's permission table), as the load and save
+' enable the print button through the PermissionProvider.
 Partial Friend Class HenvNy
 
     Private Sub SetPermissions()

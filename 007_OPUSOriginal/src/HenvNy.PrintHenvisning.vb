@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' Written from its caller (s8): HenvNy's print button prints the saved referral (the ID it was saved under) and closes.
-' No report of the referral stands in any file: it prints as the form shows the saved referral, in a plain report made in
+' HenvNy's print button prints the saved referral (the ID it was saved under) and closes.
+' There is no report of the referral: it prints as the form shows the saved referral, in a plain report made in
 ' code (rptHenvisning below): the date, the receiver's and the patient's name and address, the three texts and the
 ' specialist list, one line each, with the journal's referral printout audited as the other printouts are.
 Partial Friend Class HenvNy

@@ -1,4 +1,4 @@
-' ImpKontroll stood nowhere: written from the patient import's check windows (frmFRImpKontroll, frmImpKontroll2), which
+' ImpKontroll: the answer of the patient import's check windows (frmFRImpKontroll, frmImpKontroll2), which
 ' leave their answer in it for the import that opened them: Imp_New (register the imported patient as new), Imp_Update
 ' (update the existing patient the window's ID names); both False skips the patient.
 Friend Module ImpKontrollAnswer

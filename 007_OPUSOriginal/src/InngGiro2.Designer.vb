@@ -1,8 +1,8 @@
-' InngGiro2's designer part stood nowhere: written in the plainest form from its control fields (InngGiro2.*.vb) and from
-' what its code does with them (Translate, InitializeTabPages, IniDV's 27 grid columns, InngGiro2_Load's layout); its
-' handlers, which carry no Handles clause, are attached here; the RefreshDentalForms handler that Closing/FormClosed remove
-' is attached in the constructor (and removed on Disposed too, for a form disposed unshown); _opusGlobal (read by
-' Translate and IniDV, set nowhere) is set as frm_NAV0807_2019 sets it.
+' InngGiro2's designer part: its control fields (InngGiro2.*.vb) laid out as its code uses them (Translate,
+' InitializeTabPages, IniDV's 27 grid columns, InngGiro2_Load's layout); its handlers, which carry no Handles clause,
+' are attached here; the RefreshDentalForms handler that Closing/FormClosed remove is attached in the constructor (and
+' removed on Disposed too, for a form disposed unshown); _opusGlobal (read by Translate and IniDV, set nowhere) is set
+' as frm_NAV0807_2019 sets it.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class InngGiro2
 #Region "Windows Form Designer generated code "
@@ -212,7 +212,7 @@ Partial Class InngGiro2
         AddHandler Me.mEndreForfall.Popup, AddressOf mEndreForfall_Popup
         AddHandler Me.mEndreForfall.Click, AddressOf mEndreForfall_Click
         AddHandler Me.mHistory.Click, AddressOf mHistory_Click
-        ' s8-economy: the payment buttons (RegBet), the list print and its Excel export, the reminder run, and the regress payment OpusGlobal asks for.
+        ' The payment buttons (RegBet), the list print and its Excel export, the reminder run, and the regress payment OpusGlobal asks for.
         AddHandler Me.FullBetPB.Click, AddressOf FullBetPB_Click
         AddHandler Me.DelBetPB.Click, AddressOf DelBetPB_Click
         AddHandler Me.AKontoBetPB.Click, AddressOf AKontoBetPB_Click
@@ -220,7 +220,7 @@ Partial Class InngGiro2
         AddHandler Me.cmdPrint.Click, AddressOf cmdPrint_Click
         AddHandler Me.PurringPB.Click, AddressOf PurringPB_Click
         AddHandler Me.cmdExcel.Click, AddressOf cmdExcel_Click
-        ' s8-economy2: the undo of an export (the grid's menu) and the all-providers view.
+        ' The undo of an export (the grid's menu) and the all-providers view.
         AddHandler Me.mUndoExport.Click, AddressOf mUndoExport_Click
         AddHandler Me.AlleBehOpt.CheckedChanged, AddressOf AlleBehOpt_CheckedChanged
         OPUS.Global.OpusGlobal.Instance.RegisterRegressPayment = AddressOf RegisterRegressPayment

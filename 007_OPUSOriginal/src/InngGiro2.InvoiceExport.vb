@@ -1,4 +1,4 @@
-' Written from its callers: InngGiro2's organisation and export members call InvoiceExport unqualified (InngGiro2.5.vb imports
+' InngGiro2's organisation and export members call InvoiceExport unqualified (InngGiro2.StatusSettings.vb imports
 ' OPUS.BusinessLogic.Facade.Economy); in this build that is 022's invoice export controller that Facade.Economy.InvoiceExport holds.
 Partial Friend Class InngGiro2
     Private ReadOnly Property InvoiceExport As OPUS.BusinessLogic.Controllers.InvoiceExportController
@@ -8,8 +8,8 @@ Partial Friend Class InngGiro2
     End Property
 End Class
 
-' s8-economy2, written from the export members that call them (GetSelectedInvoices, mExportWithRules_Click, CanExportInvoices,
-' AddOcrWhenMissing, mUndoExport_Click): the menu choice that DV_MouseUp reads back from GLBLong (5 undoes the export, after
+' For the export members (GetSelectedInvoices, mExportWithRules_Click, CanExportInvoices, AddOcrWhenMissing,
+' mUndoExport_Click): the menu choice that DV_MouseUp reads back from GLBLong (5 undoes the export, after
 ' 1, 3 and 4 of the other menu items), an invoice row fit for export (the checks its query carries: an address, and a full
 ' personal number for a person or an organisation number for another customer), the invoices with no OCR yet, and whether
 ' OCR can be made for them (the business's UseOCR; otherwise the message the module has for it).

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its caller (modFinsk compares the patient's SikringsType1 with NoInsurance): the Finnish patient classes
+' modFinsk compares the patient's SikringsType1 with NoInsurance: the Finnish patient classes
 ' (022's ePatientClassFI, where 1 is not insured) under the name modFinsk uses.
 Friend Enum InsuranceType As Short
     NoInsurance = OPUS.Main.ePatientClassFI.NoInsurance

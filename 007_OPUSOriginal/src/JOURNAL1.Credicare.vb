@@ -1,5 +1,5 @@
-' JOURNAL1.CreditFeesForCredicare stood nowhere: written from its callers (InngGiro2.CreditReminderFee and 056's answer to
-' CredicareController.CreditFeesForCredicare), which hand it the reminder fee line (Kode 3200) that
+' JOURNAL1.CreditFeesForCredicare: its callers (InngGiro2.CreditReminderFee and 056's answer to
+' CredicareController.CreditFeesForCredicare) hand it the reminder fee line (Kode 3200) that
 ' InvoiceExport.GtalsaNixIDForRollbackFees finds on an invoice sent to the collection agency: the fee is taken back by a
 ' line of the opposite amount on the same invoice, as the reminder wrote the fee (InngGiro2.PrintReminders: Kode 3200,
 ' Status U, the invoice's FaktID).

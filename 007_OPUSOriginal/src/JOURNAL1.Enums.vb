@@ -1,4 +1,4 @@
-' Enums of JOURNAL1 that its callers use and no file holds, written from their uses.
+' Enums of JOURNAL1, named as its callers use them.
 Partial Public Module JOURNAL1
 
     ''' <summary>

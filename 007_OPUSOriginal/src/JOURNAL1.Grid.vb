@@ -1,5 +1,5 @@
-' JOURNAL1.IsPrintoutRecord, which Journal's grid fill (ProcessJournalRow) calls, moved here unchanged from the left-out
-' JOURNAL1.3.Gaps.vb once it compiles (JOURNAL1.9.vb's competing copy stays out with its file).
+' JOURNAL1.IsPrintoutRecord, which Journal's grid fill (ProcessJournalRow) calls (the competing copy in
+' JOURNAL1.DeleteAndRollBack.Competing.vb stays out with its file).
 Option Strict Off
 Option Explicit On
 Imports OPUS.General

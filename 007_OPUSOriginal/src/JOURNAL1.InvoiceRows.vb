@@ -1,11 +1,11 @@
 Option Strict Off
 Option Explicit On
-' JOURNAL1's members that its pieces call and no file holds (issue 37), written from their callers.
+' JOURNAL1's invoice-row members that its pieces call.
 Partial Public Module JOURNAL1
 
     ''' <summary>
     ''' The journal codes DeletePartialInvoice treats apart on a part invoice: an external settlement row (which owns
-    ''' its own Betaling row) and an advance payment. The first commit gives them no number: the next free codes after
+    ''' its own Betaling row) and an advance payment. No other code gives them a number: the next free codes after
     ''' the payment rows (2000-2700; 2600 is the rounding row).
     ''' </summary>
     Public Const EKSTERN_AVREGNING As Short = 2800 ' new
@@ -13,7 +13,7 @@ Partial Public Module JOURNAL1
 
     ''' <summary>
     ''' The membership fee's main and three additional tariff codes (Journal.RevInfridd sums them with code 3200, the
-    ''' fee, when a paid invoice is reopened). The first commit gives them no number: the codes following 3200.
+    ''' fee, when a paid invoice is reopened). No other code gives them a number: the codes following 3200.
     ''' </summary>
     Public Const PUB_HTARIF As Short = 3201 ' new
     Public Const PUB_TTARIF_1 As Short = 3202 ' new
@@ -93,7 +93,7 @@ End Module
 
 ''' <summary>
 ''' The resource names JOURNAL1.SetMakulerat reads (LoadResString): the text a voided row's text starts with.
-''' ProjectResources holds it in its plainest form (its value is its name).
+''' ProjectResources holds it with its name as its value.
 ''' </summary>
 Friend NotInheritable Class OpusResources
     Public Const Salary16 As String = "Salary16"

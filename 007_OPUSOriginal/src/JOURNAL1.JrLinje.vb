@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers (s8): Journal's new line (InitNyJrLn) puts the marked
+' Journal's new line (InitNyJrLn) puts the marked
 ' teeth into the line editor's tooth list, opens the examination forms and prints the Finnish SV3 form.
 Partial Module JOURNAL1
 

@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
-' The FK claim reversal's members that JOURNAL1.RollBackTVR calls and no file held (issues 37/45), written from their
-' caller and the FK code beside it: 022's SeClaimMessage fetch by ID and the TandenReverseAndSaveClaimRequest_Vn
-' facades that 009's DentalWebService serves.
+' The FK claim reversal's members that JOURNAL1.RollBackTVR calls, after the FK code beside it: 022's SeClaimMessage
+' fetch by ID and the TandenReverseAndSaveClaimRequest_Vn facades that 009's DentalWebService serves.
 Imports System.Data.SqlClient
 
 Partial Public Module JOURNAL1

@@ -1,5 +1,5 @@
-' Written from its callers (Journal.2's SetColNumber, the grid code that reads JOURNAL1.SSCol): the
-' positions of the dental record grid's columns, set once by SetColNumber.
+' The positions of the dental record grid's columns, set once by SetColNumber (Journal.SetupAndHighCost.vb) and read
+' by the grid code through JOURNAL1.SSCol.
 Public Structure JRColType
     Public Status As Short
     Public BID As Short

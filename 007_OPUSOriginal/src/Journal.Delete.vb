@@ -2,10 +2,10 @@ Option Strict Off
 Option Explicit On
 Imports OPUS.Global
 Imports OPUS.UI.General
-' The members SlettLinje (a journal row deleted) calls and no file holds (issue 37), written from their calls there and
-' the tables the part's own SQL names: the electronic messages of a row stand in MessageCentral by its Record_ID, the
-' SFU loss and administration allowance in Payments (types 3 and 4 of its Type column), the SFU increase as journal rows
-' of code 2450 (oKodeSFUIncrease) on the invoice, the subscription risk of code 4350 on the patient (frmTannlanradex).
+' The members SlettLinje (a journal row deleted) calls, over the tables the part's own SQL names: the electronic
+' messages of a row stand in MessageCentral by its Record_ID, the SFU loss and administration allowance in Payments
+' (types 3 and 4 of its Type column), the SFU increase as journal rows of code 2450 (oKodeSFUIncrease) on the invoice,
+' the subscription risk of code 4350 on the patient (frmTannlanradex).
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 

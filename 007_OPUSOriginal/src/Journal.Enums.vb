@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
-' Enums that the Journal pieces use and no file holds, written from their callers (names and members as called).
+' Enums that the Journal pieces use (names and members as called).
 Partial Public Class Journal
 
-    ''' <summary>The marking colour SetColor gives the selected journal lines (Journal.17, Journal.11).</summary>
+    ''' <summary>The marking colour SetColor gives the selected journal lines (Journal.MarkingAndMacros, Journal.ProcessJournalRow).</summary>
     Private Enum eColor
         None
         Red
@@ -11,7 +11,7 @@ Partial Public Class Journal
         Blue
     End Enum
 
-    ''' <summary>The answer of DoDeleteCardPaymentByPayTerminal (Journal.8): whether a card payment line may be deleted.</summary>
+    ''' <summary>The answer of DoDeleteCardPaymentByPayTerminal (Journal.RefPriceAndLayout): whether a card payment line may be deleted.</summary>
     Private Enum DeleteCardPaymentByPayTerminal
         none
         yesDelete
@@ -19,7 +19,7 @@ Partial Public Class Journal
     End Enum
 
     ''' <summary>The Norwegian e-prescription's state that eReseptStatus reads (EprescriptionNorway.ExternalPrescriptionStatus
-    ''' of the journal row), whose icon ProcessJournalRow shows in the Files column (Journal.11). Each value is the number
+    ''' of the journal row), whose icon ProcessJournalRow shows in the Files column (Journal.ProcessJournalRow). Each value is the number
     ''' of the icon the caller gives it (EPrescriptionNorway_status_1_er_ready_to_send ... _status_8_er_rf_status_T_seponering,
     ''' Numbers_9); the numbering is read from those names.</summary>
     ' new: no file holds this enum; its values are read from the icon numbers above.

@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On
 Imports OPUS.Global
 Imports OPUS.UI.General
-' Handlers of the shared EVENTS list that no piece held (issue 37), written as their names and their menus call for, after
-' the sibling items of the same menus (Journal.Events.vb): the row menu's items act on the row ShowRightClickMenu put
+' Handlers of the shared EVENTS list, as their names and their menus call for, after the sibling items of the same menus
+' (Journal.Events.vb): the row menu's items act on the row ShowRightClickMenu put
 ' objJr.rs on; the planned-print menu's items print the epicrisis of their name; the document items hand on to the
 ' document menu; the preview's picture and layout buttons work as their siblings btnSplitterHor/Ver and PictureSelected.
 Partial Public Class Journal

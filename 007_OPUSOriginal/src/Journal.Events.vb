@@ -1,11 +1,9 @@
 Option Strict Off
 Option Explicit On
-' Journal's event handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the form's
-' code. Menu items of the VB6 kind (a Click and a Popup) tell the code that showed their menu which item was chosen
-' through GLBLong, as the standing ones in Journal.frm.3.vb do, and their Popup forwards to the Click; the codes are the
-' ones the standing readers act on (cmdStart_Action, DailyNoticePopup, ShowRightClickMenu). Items whose names carry a
-' screen or routine that stands open it. The handlers that add journal lines (InitNyJrLn), fetch the grid again
-' (VelgFraBase) or open left-out forms wait in Journal.Events.Waiting.vb.
+' Journal's event handlers of the shared EVENTS list, after their names and the form's code. Menu items of the VB6 kind
+' (a Click and a Popup) tell the code that showed their menu which item was chosen through GLBLong, as the ones in
+' Journal.MenuItems.vb do, and their Popup forwards to the Click; the codes are the ones the readers act on
+' (cmdStart_Action, DailyNoticePopup, ShowRightClickMenu). Items whose names carry a screen or routine open it.
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
@@ -57,7 +55,7 @@ Partial Public Class Journal
     End Sub
 
     ' The row menu of DailyNoticePopup: 2 edits the text (frmEndreJrTxt), 14 resets the journal row, 24 changes the
-    ' treatment date/time (frmJrBehTid; offered for status U/STU); 1 (mSlett) stands in Journal.frm.3.vb.
+    ' treatment date/time (frmJrBehTid; offered for status U/STU); 1 (mSlett) stands in Journal.MenuItems.vb.
     Friend Sub mAEndreTekst_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreTekst.Click
         GLBLong = 2
     End Sub
@@ -329,7 +327,7 @@ Partial Public Class Journal
 
 #End Region
 
-#Region "The row menu's items (s6-e)"
+#Region "The row menu's items"
     ' The row menu of DailyNoticePopup reads 3 and 4 besides the codes above: 4 changes the row's tooth (frmEndreJrTn), 3
     ' stands empty there. The row menu shows Endre behandling (mEndreBeh) and Endre (mAEndre) besides Tekst (2).
     Friend Sub mEndreBeh_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreBeh.Click
@@ -438,7 +436,7 @@ Partial Public Class Journal
 
 #End Region
 
-#Region "Grid and orthodontic panel (s6-e)"
+#Region "Grid and orthodontic panel"
     ' A row counts as chosen while its Tag is True (SelectGridRows/DeselectGridRows set the Tags with the grid's
     ' selection; the row menus and GetSelectedRowsApplication read them), so the Tags follow the selection.
     Private Sub DV_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.SelectionChanged
@@ -475,7 +473,7 @@ Partial Public Class Journal
 
 #End Region
 
-#Region "Image previews and orthodontic pictures (s6-e)"
+#Region "Image previews and orthodontic pictures"
     ' The image viewer (frmDxImageViewer) shows a preview's pictures large: the viewer button all of the upper preview's
     ' pictures, a double click the one picture clicked (its file name from the preview's Directory, as GetImages reads it).
     Private Sub ShowInViewer(ByVal preview As ctlDxPreview, ByVal files As ArrayList)
@@ -519,7 +517,7 @@ Partial Public Class Journal
 
 #End Region
 
-#Region "Orthodontic agreement and lists (s6-e: modKjOrt's prints stand again)"
+#Region "Orthodontic agreement and lists"
     ' The treatment agreement of the row, as mnuVisKjOrtBehAvtale shows it.
     Friend Sub mnuHentKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Click
         PrintBehAvtale(objJr.rs.Fields("RefTBID").Value, False, "", "", True, False)
@@ -566,7 +564,7 @@ Partial Public Class Journal
         PrintElectronicDialogue()
     End Sub
 
-#Region "Sick-leave form and Swedish pre-requests of the print menus (s7-S: frm_NAV0807, frmSERequest build)"
+#Region "Sick-leave form and Swedish pre-requests of the print menus"
     ' The sick-leave form of the row (22910; RefTBID, CodeX 2019 for the 2019 form) opened again, as the print menu's
     ' mnuNav0807 opens a new one, through Norsk.StartNAV0807 (frm_NAV0807, frm_NAV0807_2019).
     Friend Sub mnuGetNAV0807_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetNAV0807.Click
@@ -698,7 +696,6 @@ Partial Public Class Journal
         ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
     End Sub
 
-    ' waits for: JOURNAL1.DeletePartialInvoice (JOURNAL1.8.Gaps.vb)
     ' The row's part invoice deleted (JOURNAL1.DeletePartialInvoice over the row and its invoice), then the grid again.
     Friend Sub mDeletePartInvoice_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Click
         If objJr.rs.EOF Then Exit Sub

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' Journal's own members that stood nowhere, written in their smallest working form from their callers (issue 14, s7-Q):
-' SettKnapper (Journal.3.vb) and the journal options menu (cmdStart_Action in Journal.Forms.vb, after it reloads
+' Journal's graphics members: SettKnapper (Journal.SettKnapper.vb) and the journal options menu (cmdStart_Action in
+' Journal.StartAction.vb, after it reloads
 ' _recordSettings) call ShowGraphics; the diagnosis buttons 10100/10200 (cmdDiag_MouseDown) and VelgFraBase call
 ' ResizeTeethBoxes after the teeth may have changed.
 Partial Public Class Journal

@@ -1,10 +1,10 @@
 Option Strict Off
 Option Explicit On
-' Journal's constructor and designer part, which are not in the first commit: written from the WithEvents fields, the
-' handlers and the Dispose of the Journal pieces. Each field gets its control; each MenuItem goes into the ContextMenu
+' Journal's constructor and designer part, after the WithEvents fields, the handlers and the Dispose of the Journal
+' pieces. Each field gets its control; each MenuItem goes into the ContextMenu
 ' declared before it (else the grid menu mJrGrid; the row's items that DailyNoticePopup and mJrGrid_Popup show go into
 ' mJrGrid, those ShowRightClickMenu's hidden menu shows into mnuJournalHidden, those the print button shows with the done
-' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr; where a first-commit line shows an item with
+' or the planned rows' print menu into mUtførtUtskr or mPlanlagtUtskr; where a line of the pieces shows an item with
 ' another menu, or handles it as another's own item, it goes there), tool strip buttons into ToolStrip1 (the display
 ' modes' check on click, as ToolStripButton1To4_Clicked reads them), grid columns into DV, and each control into the
 ' panel its name and the Dispose code place it in. Captions are the controls' own names.

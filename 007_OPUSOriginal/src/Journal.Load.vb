@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' Journal's Load handler, which is not in the first commit (Journal.2's InitializeNoShow calls it): written from what
-' the pieces leave undone at start. It numbers the grid columns (SetColNumber, called nowhere else), hooks the OpusGlobal
+' Journal's Load handler (InitializeNoShow in Journal.SetupAndHighCost.vb calls it): what the pieces leave undone at
+' start. It numbers the grid columns (SetColNumber, called nowhere else), hooks the OpusGlobal
 ' events whose handlers Dispose unhooks (RemoveHandler of the same events) and the handlers no Handles clause joins to
 ' their controls (by their names), and, in the main window, sets the journal up for the active employee and patient as
 ' a change of employee does (ActiveEmployeeChanged: IniForm, the grid fill VelgFraBase, the documents menu, the audit).

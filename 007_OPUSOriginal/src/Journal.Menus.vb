@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
-' Journal's print, claim and row menu handlers of the shared EVENTS list (issue 14, s7-M) whose routines build, written
-' from their names and the routines that do their job. As in Journal.Events.vb, a Popup forwards to its Click. The items
+' Journal's print, claim and row menu handlers of the shared EVENTS list, after their names and the routines that do
+' their job. As in Journal.Events.vb, a Popup forwards to its Click. The items
 ' of the row menu mJrGrid act on the current row (objJr.rs, which ShowRightClickMenu seeks to), as the standing
-' mnuRefSkjema/mnuGetDoctorCert do; the handlers whose routines wait stand in Journal.Events.Waiting.vb.
+' mnuRefSkjema/mnuGetDoctorCert do.
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
@@ -73,9 +73,9 @@ Partial Public Class Journal
     End Sub
 #End Region
 
-#Region "The row's windows (s7-r): the Danish DFG, the orthodontic evaluation and agreement, the pre-request's history"
+#Region "The row's windows: the Danish DFG, the orthodontic evaluation and agreement, the pre-request's history"
     ' The Danish diagnostic and preventive basic service (DKDFG: frmDKDiagnostic, its DKDiagnosticID in the row's RefTBID):
-    ' a new one for the row as frmJrLinje creates it, or the row's one opened again (its print waits in Journal.Events.Waiting.vb).
+    ' a new one for the row as frmJrLinje creates it, or the row's one opened again (its print: Journal.Events.vb).
     Friend Sub mnuCreateDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateDKDFG.Click
         frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
         frmDKDiagnostic.DefInstance.ShowDialog()
@@ -127,7 +127,7 @@ Partial Public Class Journal
     End Sub
 #End Region
 
-#Region "The received referral's date and place (s7-u)"
+#Region "The received referral's date and place"
     ' The referral date of the row's received referral (code 22150/22151, whose RefDato SjekkKjOrt reads): frmSetRefDato
     ' offers a past date, and OK stores it in the row, as InitNyJrLn stores the date OpenReceivedReferal asks for.
     Friend Sub mnuMottattHenvisningAddDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisningAddDate.Click
@@ -156,7 +156,7 @@ Partial Public Class Journal
         mnuFlyttHenvisning_Click(eventSender, eventArgs)
     End Sub
 
-    ' The row's record info (frmRecordInfo), moved unchanged from Journal.Forms.vb/Journal.Gaps.vb (s7-u).
+    ' The row's record info (frmRecordInfo).
 	Friend Sub mVivJrTxt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Click
         ' Shows the shared DefInstance modally, so the journal waits until it is closed.
         frmRecordInfo.DefInstance.ShowDialog()

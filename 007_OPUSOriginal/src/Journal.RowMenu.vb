@@ -1,11 +1,11 @@
 Option Strict Off
 Option Explicit On
-' Journal's own members that stood nowhere, written in their smallest working form from their callers (issue 14):
-' ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth (Journal.13.vb); VelgFraBase (Journal.frm.2.vb)
+' Journal's row-menu and helper members: ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth
+' (Journal.SelectionAndClear.vb); VelgFraBase (Journal.VelgFraBase.vb)
 ' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR; the zoom menu (mnuZoom_Click), the picture
 ' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments;
 ' DailyNoticePopup calls SetAllMenuesVisibleFalse and GetShortText, SlettLinje GetShortText, ShowRightClickMenu
-' SeekToJournalRow (those callers still wait in Journal.Gaps.vb for what their comments name).
+' SeekToJournalRow.
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
@@ -69,7 +69,7 @@ Partial Public Class Journal
 
     ''' <summary>
     ''' The row menu's items for the clicked row (objJr.rs's current row), shown by DailyNoticePopup beside its edit items:
-    ''' each item for the kind of row its handler acts on, where the first commit ties the two.
+    ''' each item for the kind of row its handler acts on, where the pieces tie the two.
     ''' </summary>
     Private Sub ShowRowItems()
         Dim kode As Integer = CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value))

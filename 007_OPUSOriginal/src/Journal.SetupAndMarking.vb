@@ -3,7 +3,7 @@ Option Explicit On
 Imports OPUS.Global
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-' Journal's own members that no file holds (issue 37), written from their callers in the pieces: the form's setup and
+' Journal's own members that its pieces call: the form's setup and
 ' layout (IniForm, JusterHori, PosSpesialist, ShowImageList, ShowFilters/ResetFilters), the tooth marking of the old
 ' status chart (MerkFlater, Merk20T, Merk28T, MerkAlleOver/Under, VisTenner), the display-mode buttons, the start
 ' buttons' helpers (cmdStart_Action: ShowXRayLinkMenu, ShowDenToolMenu, SkrivJournal, Slett, OpenSeTVR, the HELFO

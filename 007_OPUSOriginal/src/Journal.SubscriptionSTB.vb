@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Journal's members and names that stood nowhere, written from their callers (s8, issue 37): the Swedish subscription's
+' Journal's members and names for the Swedish subscription's
 ' STB row that CreateSeDentalCareContractSTBRecord's menu handler makes (JournalProcedures.vb), and the edition code UtgK
-' that mnuChangeEHFReference_Click compares objNet.Utg1 with (Journal.20.vb).
+' that mnuChangeEHFReference_Click compares objNet.Utg1 with (Journal.Helpers.vb).
 Imports OPUS.Global
 
 Partial Public Class Journal
@@ -30,7 +30,7 @@ End Class
 ''' <summary>
 ''' Edition codes of objNet.Utg1 (049's Application.Utg1) that Journal names. No file gives Ledsaga_uten_utgutter's code:
 ''' the EHF reference (the electronic invoice between organisations) is the organisation edition's, the code Application.Utg1
-''' gives Norway's V2 (the edition whose invoices print the organisation number, Norsk.46.vb).
+''' gives Norway's V2 (the edition whose invoices print the organisation number, Norsk.SkrivNoSamleregning14.vb).
 ''' </summary>
 Public Enum UtgK As Short
     Ledsaga_uten_utgutter = 2

@@ -316,7 +316,7 @@ Partial Public Class Journal
     Friend WithEvents USButton1 As System.Windows.Forms.Button
     Friend WithEvents NORRADORButton1 As System.Windows.Forms.Button
 
-    ' addFilesToRemittance is declared in Journal.frm.3.vb.
+    ' addFilesToRemittance is declared in Journal.MenuItems.vb.
     Dim addFilesToKjeveortopediskAvtale As Boolean
     ''' <summary>
     ''' Friend, so code elsewhere in the assembly can change it directly.

@@ -1,4 +1,5 @@
-' Left out: members of an older copy of Kostnadsoverslag (with Kostnadsoverslag.frm.vb and .2.2.vb; no VAT columns), moved unchanged out of Kostnadsoverslag.2.vb; the newer copy in Kostnadsoverslag.vb, .3.vb and .4.vb builds.
+' Left out: members of an older copy of Kostnadsoverslag (with Kostnadsoverslag.OlderCopy.vb and .Grid.OlderCopy.vb; no
+' VAT columns); the newer copy in Kostnadsoverslag.vb, .Grid.vb and .Edit.vb builds.
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports Rallavik.BusinessLogic
 Imports Opus.Global

@@ -1,8 +1,8 @@
-' Kostnadsoverslag's handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the
-' form's code. Edit opens a saved estimate for change (SetEditMode, which the load calls with False for a saved one).
-' The estimate stores one ATB (CostEstimate.ATB, read back as one number), so checking one ATB box clears the other.
-' Validera mot FK: no validation of an estimate stands; it opens the TVR 2008 list, as the journal's cmdTVR2008List does.
-' Hent tekster fetches the estimate's texts (notes, header, print text) and rows again, as the form's reload does.
+' Kostnadsoverslag's handlers of the shared EVENTS list, after their names and the form's code. Edit opens a saved
+' estimate for change (SetEditMode, which the load calls with False for a saved one). The estimate stores one ATB
+' (CostEstimate.ATB, read back as one number), so checking one ATB box clears the other. Validera mot FK: there is no
+' validation of an estimate; it opens the TVR 2008 list, as the journal's cmdTVR2008List does. Hent tekster fetches the
+' estimate's texts (notes, header, print text) and rows again, as the form's reload does.
 Partial Friend Class Kostnadsoverslag
 
     Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEdit.Click

@@ -1,12 +1,12 @@
-' Kostnadsoverslag's members that stood nowhere, written from their callers (the load, Reload and OKPB_Click):
+' Kostnadsoverslag's members that the load, Reload and OKPB_Click call:
 ' ShowData(SQL) fills the estimate grid from journal lines (the strID, SubID and quotation queries), FillGrid(SQL) from a
 ' saved estimate's lnkCostEstimateDentalRecord rows (the load's query), SaveData(SendTo, CostEstimateID, RecordID) saves
 ' the estimate as the load reads it back (CostEstimate with its totals and texts, one link row per grid row) and
 ' AutoResizeGridRows fits the rows to the treatment text. The grid's columns are those IniGrid sets up (col* and
 ' SetColumnMappings); the summary rows carry the form's KOSTOV_ texts. Amounts of a journal line: Hon the fee, FKHon the
 ' reference price (the queries' ReferencePrice), RefHon the insurance's refund, the rest the patient's share; MvaSats
-' the VAT rate. Also the names the form's pieces read and that stood nowhere: UpgradeSupport.LANG and
-' OPUS.Klinobj.MainType (the actor types its older copy, Kostnadsoverslag.frm.vb, reads as numbers).
+' the VAT rate. Also the names the form's pieces read: UpgradeSupport.LANG and OPUS.Klinobj.MainType (the actor types
+' its older copy, Kostnadsoverslag.OlderCopy.vb, reads as numbers).
 Imports System.ComponentModel
 
 Partial Friend Class Kostnadsoverslag
@@ -192,7 +192,7 @@ End Module
 
 Namespace Global.OPUS.Klinobj
     ''' <summary>
-    ''' The actor types Kostnadsoverslag's lists select by; the numbers are those its older copy (Kostnadsoverslag.frm.vb)
+    ''' The actor types Kostnadsoverslag's lists select by; the numbers are those its older copy (Kostnadsoverslag.OlderCopy.vb)
     ''' writes into the same queries.
     ''' </summary>
     Friend Enum MainType

@@ -1,8 +1,8 @@
-' MainOpus.DKIsYdernrOK and modFaktura.EDIFakturaType stood nowhere: written from their callers, MainOpus.StartFakturering
-' and StartBetaling ("Dansk versjon - kontroll av at yderperson er satt": in Denmark they stop before any window when the
-' active provider has no yder number, which the provider's ProviderID holds, "YderNo in Denmark" in 070's EmployeeActor)
-' and the invoicing window frmFaktKont's FakturaType (the 90-account's single bills of a scheme year from 2009 on, once
-' without and once with an electronic settlement).
+' MainOpus.DKIsYdernrOK and modFaktura.EDIFakturaType, for MainOpus.StartFakturering and StartBetaling ("Dansk versjon -
+' kontroll av at yderperson er satt": in Denmark they stop before any window when the active provider has no yder
+' number, which the provider's ProviderID holds, "YderNo in Denmark" in 070's EmployeeActor) and the invoicing window
+' frmFaktKont's FakturaType (the 90-account's single bills of a scheme year from 2009 on, once without and once with an
+' electronic settlement).
 Imports OPUS.UI.General
 
 Partial Public Module MainOpus

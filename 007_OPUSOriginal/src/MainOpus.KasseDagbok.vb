@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' MainOpus's member that Journal.SlettLinje (qualified) and JOURNAL1.CheckDeleteEconomicSoftware call and no file holds (issue 37).
+' MainOpus's member that Journal.SlettLinje (qualified) and JOURNAL1.CheckDeleteEconomicSoftware call.
 Partial Public Module MainOpus
     ''' <summary>
     ''' True when the row lies in a cash day-book (KassaDagbok) transfer to the cash register (039): the cash diary

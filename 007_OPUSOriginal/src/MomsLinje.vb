@@ -1,6 +1,5 @@
-' Written from its caller (BetAvt.SkapaMomsLinjer copies each line into a new Journal row): one VAT line of an instalment
-' agreement, with the Journal columns it fills. The window that fills BetAvt.MomsLinjerForAvbetalning (frmFaktKont)
-' stands nowhere.
+' One VAT line of an instalment agreement, with the Journal columns it fills (BetAvt.SkapaMomsLinjer copies each line
+' into a new Journal row). The window that fills BetAvt.MomsLinjerForAvbetalning is frmFaktKont.
 Public Class MomsLinje
     Public Hon As Double
     Public Tekst As String

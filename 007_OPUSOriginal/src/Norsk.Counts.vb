@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Norsk's counters of the settle button (Journal's cmdStart 10 and VelgFraBase's button colours) and the claim's invoice
-' SlettLinje asks for, which no file holds: written from their callers (issue 37) over the journal lines the same
-' button's HELFO menus list (Journal.6.vb).
+' SlettLinje asks for, over the journal lines the same button's HELFO menus list (Journal.StartAction.vb).
 ' Flags the callers pass that these lines do not need (b1...) narrow nothing.
 Partial Public Module Norsk
 

@@ -27,8 +27,8 @@ Partial Public Module Norsk
         Ref20Min = 20
         Ref15Min = 15
         Ref10Min = 10
-        ' s8-norsk: the orthodontic refund classes SkrivNoTrygdSkjema18 names; their numbers are the RefusjonOrto codes that
-        ' SkrivNoTrygdSkjema14/15/16 (Norsk.33-35) tick the same report boxes with (Image11 3, Image18 5, Image13 2, Image19 4,
+        ' The orthodontic refund classes SkrivNoTrygdSkjema18 names; their numbers are the RefusjonOrto codes that
+        ' SkrivNoTrygdSkjema14/15/16 tick the same report boxes with (Image11 3, Image18 5, Image13 2, Image19 4,
         ' Image15 1).
         BarnaTK18 = 3
         VoksneTK65 = 5
@@ -62,7 +62,7 @@ Partial Public Module Norsk
         TannskadeA = 22
         TannskadeB = 23
         MEvne = 24
-        ' s8-norsk: the names frmNOTrygdRegning's VisData08/26 give the 2008 claim types: each name carries its number, which
+        ' The names frmNOTrygdRegning's VisData08/26 give the 2008 claim types: each name carries its number, which
         ' is the type's value above (IkkeSatt, "not set", is Ingen). BroF, BittFTKJ and EkstraKjFK are the free-card types
         ' VisType08-24 show the chkFrikort08 box of their number for beside BittF: the others of IsFrikortRef08/09 (PerioA 11,
         ' SAMK 12, PerioB 9).
@@ -87,7 +87,7 @@ Partial Public Module Norsk
         BroF = 11
         BittFTKJ = 12
         EkstraKjFK = 9
-        ' s8-norsk: the RALLAVIK pieces of frmNOTrygdRegning (VisData24) name the claim type "not in use" _0 (Ingen) and these
+        ' The RALLAVIK pieces of frmNOTrygdRegning (VisData24) name the claim type "not in use" _0 (Ingen) and these
         ' others; no option button or sibling gives them a number: the next free values.
         _0 = 0
         Kombinert = 25
@@ -133,7 +133,7 @@ Partial Public Module Norsk
         ErklYrkesskade = 25
         RøntgenLege = 26
         TUFKjort = 27
-        ' Names SettNoRef09/10/13 (Norsk.2) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
+        ' Names SettNoRef09/10/13 (Norsk.SettNoHon) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
         ' their numbers from the older refund type (022's eNorwayRefType), free here; Tanntap takes 29 from the later
         ' enums (023's cls_HELFO); Orto and Tak2Perio (7 and 11 there are Bitt and PerioA here) are new numbers.
         Tak2 = 1
@@ -142,7 +142,7 @@ Partial Public Module Norsk
         Tanntap = 29
         Orto = 30
         Tak2Perio = 31
-        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' The free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
         ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
         BroF = 11
         BittFTKJ = 12
@@ -176,12 +176,12 @@ Partial Public Module Norsk
         ' new: the IS2013 coverage list (FillcboNODekning) ends with this member, shown with NoRefTypeLangTekst13, whose only
         ' text past the named members is 28 (the 2013 set's US75år, "Undersøkelse fra fylte 75 år"); 28 is free here.
         Jegeriskole = 28
-        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' The free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
         ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
         BroF = 11
         BittFTKJ = 12
         EkstraKjFK = 9
-        ' s8-norsk: the claim types the RALLAVIK piece of frmNOTrygdRegning (VisData22) names; no option button or sibling
+        ' The claim types the RALLAVIK piece of frmNOTrygdRegning (VisData22) names; no option button or sibling
         ' gives them a number: the next free values.
         IT_GTbFp2014 = 30
         IT_GKbEp2014 = 31
@@ -238,12 +238,12 @@ Partial Public Module Norsk
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
-        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' The free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
         ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
         BroF = 11
         BittFTKJ = 12
         EkstraKjFK = 9
-        ' s8-norsk: aBitt stands beside Bitt and BittF in IsFrikortRef15/24, whose sets differ from IsFrikortRef09/14 only in
+        ' aBitt stands beside Bitt and BittF in IsFrikortRef15/24, whose sets differ from IsFrikortRef09/14 only in
         ' PerioB: its place there is SAMK's. BittFSenior (SkrivNoTrygdSkjema17, beside BittF), Readmition/ReadOnly
         ' (SkrivNoTrygdSkjema21) and Tillegg_G/exc_Tillegg_G (SkrivNoTrygdSkjema25), the fillings, root fillings and extractions
         ' under supplement G, stand for no type of this list: the next free values.
@@ -312,11 +312,11 @@ Partial Public Module Norsk
         ' _insuranceSystem with (= 200807 in ShowJaw and SetTVR2008: the dental care support of July 2008): new.
         IS200801 = IS2008
         System200807 = 200807 ' new
-        ' s8-norsk: frmNOTrygdRegning (and frmNoEndreRefusjon) name the unset system None, Unknown and Unknow beside IS2007.
+        ' frmNOTrygdRegning (and frmNoEndreRefusjon) name the unset system None, Unknown and Unknow beside IS2007.
         None = NoDefined
         Unknown = NoDefined
         Unknow = NoDefined
-        ' s9-norsk: frmNoEndreRefusjon's coverage change shows the working-time box for HTYPE beside IS2007, as its OK saves
+        ' frmNoEndreRefusjon's coverage change shows the working-time box for HTYPE beside IS2007, as its OK saves
         ' None with IS2007: the unset system.
         HTYPE = NoDefined
         ' The systems IS2007 ... IS2026 have no other names: frmNOTrygdRegning reads the year out of the name
@@ -398,7 +398,7 @@ Partial Public Module Norsk
         ErklYrkesskade = 25
         RøntgenLege = 26
         TUFKjort = 27
-        ' Names SettNoRef09/10/13 (Norsk.2) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
+        ' Names SettNoRef09/10/13 (Norsk.SettNoHon) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
         ' their numbers from the older refund type (022's eNorwayRefType), free here; Tanntap takes 29 from the later
         ' enums (023's cls_HELFO); Orto and Tak2Perio (7 and 11 there are Bitt and PerioA here) are new numbers.
         Tak2 = 1
@@ -458,7 +458,7 @@ Partial Public Module Norsk
         RøntgenLege = 26
         TUFKjort = 27
         US75år = 28
-        ' Names SettNoRef09/10/13 (Norsk.2) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
+        ' Names SettNoRef09/10/13 (Norsk.SettNoHon) ask for that this enum lacks: Tak2, Implantat and PerioRehabImplantat take
         ' their numbers from the older refund type (022's eNorwayRefType), free here; Tanntap takes 29 from the later
         ' enums (023's cls_HELFO); Orto and Tak2Perio (7 and 11 there are Bitt and PerioA here) are new numbers.
         Tak2 = 1
@@ -467,7 +467,7 @@ Partial Public Module Norsk
         Tanntap = 29
         Orto = 30
         Tak2Perio = 31
-        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' The free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
         ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
         BroF = 11
         BittFTKJ = 12
@@ -491,7 +491,7 @@ Partial Public Module Norsk
         StonadUbet = 13
         Infeksjonsforebyggende = 14
         Kreft = 15
-        ' s8-norsk: frmNOTrygdSoknad names the types by their numbers (Ref0 none, Ref4 occupational injury, Ref7 orthodontics,
+        ' frmNOTrygdSoknad names the types by their numbers (Ref0 none, Ref4 occupational injury, Ref7 orthodontics,
         ' Ref9/Ref10 perio rehabilitation) and the unset type ErklUtenRef (0, as its RALLAVIK copy sets it).
         Ref0 = Ingen
         Ref4 = YrkesSkade
@@ -499,7 +499,7 @@ Partial Public Module Norsk
         Ref9 = PerioRehab
         Ref10 = PerioRehabImplantat
         ErklUtenRef = Ingen
-        ' s8-norsk: the claim types of another version that frmNOTrygdRegning's VisData/IniGridCols (conservation, endodontics,
+        ' The claim types of another version that frmNOTrygdRegning's VisData/IniGridCols (conservation, endodontics,
         ' prosthetics, periodontitis, sick bay, tooth, prosthesis kinds) and frmNOTrygdSoknad's IniGridCols (TR, TRBarn) name;
         ' no option button or sibling gives them a number: the next free values.
         Konservering = 16

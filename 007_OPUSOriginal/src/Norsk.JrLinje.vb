@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (s8): frmJrLinje's LoadForm and frmNoEndreRefusjon's Load show the patient's frikort (the
+' frmJrLinje's LoadForm and frmNoEndreRefusjon's Load show the patient's frikort (the
 ' exemption card) beside the free-card box.
 Partial Module Norsk
 

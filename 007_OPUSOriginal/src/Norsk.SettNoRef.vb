@@ -1,7 +1,7 @@
-' SettNoRef14..SettNoRef26 stand nowhere: written from their callers (frmJrLinje's price members call SettNoRef<year> for
-' the insurance systems IS2014..IS2026 with the same arguments as SettNoRef13) and from SettNoRef09/10/13, whose steps
-' they repeat. Each year's refund types (OpusNRefType14/15/19/25/26; the years without an enum of their own take the
-' latest one before them) are the 13 set's types with the same numbers, so each type is paid by the 13 set's rule for it.
+' SettNoRef14..SettNoRef26: frmJrLinje's price members call SettNoRef<year> for the insurance systems IS2014..IS2026
+' with the same arguments as SettNoRef13; they repeat the steps of SettNoRef09/10/13. Each year's refund types
+' (OpusNRefType14/15/19/25/26; the years without an enum of their own take the latest one before them) are the 13 set's
+' types with the same numbers, so each type is paid by the 13 set's rule for it.
 Partial Module Norsk
 
     Public Function SettNoRef14(ByVal RefType As OpusNRefType14, ByVal Hon As Double, ByVal OffHon As Double,
@@ -319,8 +319,8 @@ Partial Module Norsk
             SettNoRef26 = Split(str, ",")(0)
         End If
     End Function
-    ' SettNoRef (the general rule, for IS2007/IS2008 and an unset insurance system) stood nowhere: written from its caller
-    ' (frmJrLinje.SettNoPriser, with the same arguments as SettNoRef09) over the older refund types OpusNRefType, with
+    ' SettNoRef (the general rule, for IS2007/IS2008 and an unset insurance system; frmJrLinje.SettNoPriser calls it with
+    ' the same arguments as SettNoRef09) over the older refund types OpusNRefType, with
     ' SettNoRef09's steps: each type is paid as the 09 set pays the type of that name; Tak2Kirurgi and PerioRehab go with
     ' Tak2Perio (as 023's cls_HELFO groups them), Infeksjonsforebyggende with IB; the types without a rule there pay nothing.
     Public Function SettNoRef(ByVal RefType As OpusNRefType, ByVal Hon As Double, ByVal OffHon As Double,

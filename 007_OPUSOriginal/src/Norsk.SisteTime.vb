@@ -1,4 +1,4 @@
-' SisteTime stands nowhere: written from its caller (frmJrBehTid's load: the treatment time offered for a date is the
+' SisteTime (frmJrBehTid's load: the treatment time offered for a date is the
 ' patient's last appointment on it, else the date itself) over the bookings that form lists (Booking of the patient,
 ' not deleted, status not 2-5).
 Partial Module Norsk

@@ -1,15 +1,15 @@
 Option Strict Off
 Option Explicit On
-' s8-norsk: names the Norwegian claim prints and forms read and no file holds, written from their callers.
+' Names the Norwegian claim prints and forms read.
 
 Partial Module Norsk
-    ' ThGruppe (Norsk.30.vb) compares OpusLang with OpuslangTyper.Norsk: Norway's language index (OpusLanguages.vb).
+    ' ThGruppe (Norsk.FnrAndFrikort.vb) compares OpusLang with OpuslangTyper.Norsk: Norway's language index (OpusLanguages.vb).
     Friend Enum OpuslangTyper As Short
         Norsk = 1
     End Enum
 
-    ' SkrivNoSamleregning25 (Norsk.55.vb) sums the orthodontic lines by their RefusjonOrto code into the report's rows 11-15,
-    ' which its siblings (SkrivNoSamleregning17, Norsk.48.vb) fill from the codes 3, 5, 2, 4 and 1.
+    ' SkrivNoSamleregning25 (Norsk.SkrivNoSamleregning25.vb) sums the orthodontic lines by their RefusjonOrto code into the report's rows 11-15,
+    ' which its siblings (SkrivNoSamleregning17, Norsk.SkrivNoSamleregning17.vb) fill from the codes 3, 5, 2, 4 and 1.
     Friend Enum RefOrtoType As Integer
         BIAFYO = 3
         SykUlykke = 5
@@ -26,8 +26,8 @@ Partial Module Norsk
         REF21 = 21 : REF22 = 22 : REF23 = 23 : REF24 = 24
     End Enum
 
-    ' SkrivNoTrygdRegning13 ... 26 (frmNOTrygdRegning's OK and print call them for the systems of 2013-2026) stood nowhere:
-    ' clones of SkrivNoTrygdRegning09/11/12 (Norsk.14.vb), each over the claim form of its year.
+    ' SkrivNoTrygdRegning13 ... 26 (frmNOTrygdRegning's OK and print call them for the systems of 2013-2026): clones of
+    ' SkrivNoTrygdRegning09/11/12 (Norsk.SkrivNoTrygdRegning.vb), each over the claim form of its year.
     Function SkrivNoTrygdRegning13(ByVal jrID As Integer, ByVal PrintRpt As Boolean, Optional ByVal bForce As Boolean = False, Optional ByVal TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         Return SkrivNoTrygdRegningAar(jrID, PrintRpt, bForce, TOCItem, AddressOf SkrivNoTrygdSkjema13, "Norsk.SkrivNoTrygdRegning13")
     End Function
@@ -123,7 +123,7 @@ Partial Module Norsk
         Return rs.Fields(0).Value
     End Function
 
-    ' The latest date, in "Short Date" as the DatoTSiste* siblings (Norsk.3.vb) give it, of the patient's journal rows of the
+    ' The latest date, in "Short Date" as the DatoTSiste* siblings (Norsk.DatoTSisteDel.vb) give it, of the patient's journal rows of the
     ' given codes; RID, BID, the refund type (Fordeling) and the refund (Refusjon) narrow it only when above zero, and
     ' InsuranceSystem ("0/200701") keeps the rows of the 2007 system, which also holds the rows stored without one.
     Private Function SisteJournalDato(ByVal Koder As String, ByVal PID As Integer, ByVal RID As Integer, ByVal BID As Integer,

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers, which compare UpgradeSupport.OpusLang with them: the values are the language indexes
+' Their callers compare UpgradeSupport.OpusLang with them: the values are the language indexes
 ' OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, Holland 4, every other country 5, "uk").
 
 ' modAReports.GenerateReportTextQuery: all languages is the index of every other country.
@@ -32,8 +32,8 @@ Friend Enum RallavikLangType As Short
     [IS] = 6
 End Enum
 
-' JOURNAL1.7 (CheckDeleteInvoice, GetJawText, GetToothNoJaw) compares OpusLang with these: the same language indexes under
-' short names (written from those callers).
+' JOURNAL1.CombosAndDeleteChecks (CheckDeleteInvoice, GetJawText, GetToothNoJaw) compares OpusLang with these: the same
+' language indexes under the short names it uses.
 Friend Enum Lang As Short
     NOR = 1
     SWE = 2
@@ -57,15 +57,15 @@ Partial Module Norsk
     End Enum
 End Module
 
-' frm_TraumeU (PrintSkjema) and frm_TraumeD (PrintSkjema) compare OpusLang with these to print the birth field (s7-p): the
+' frm_TraumeU (PrintSkjema) and frm_TraumeD (PrintSkjema) compare OpusLang with these to print the birth field: the
 ' same language indexes under the names they use; the USA and "other" are among every other country (5).
 Friend Enum OpusLanguage As Short
     Svenska = 2
     Finland = 3
     USA = 5
-    ' Journal's SV3 menus (Journal.frm.4.vb) compare OpusLang with Finnish: Finland's index under that name.
+    ' Journal's SV3 menus (Journal.SjukraAndSv3.vb) compare OpusLang with Finnish: Finland's index under that name.
     Finnish = Finland
-    ' JOURNAL1.ReverseInvoice and Journal's technician amount (s8) compare OpusLang with these: OpusLang's Denmark 0,
+    ' JOURNAL1.ReverseInvoice and Journal's technician amount compare OpusLang with these: OpusLang's Denmark 0,
     ' Norway 1 and Sweden 2, and every other country (5) for English.
     Denmark = 0
     Norway = 1
@@ -79,7 +79,7 @@ Friend Enum LanguageCodes As Short
     Other = 5
 End Enum
 
-' modFaktura.GenerateReportTextQuery (s8-economy) compares OpusLang with Languages.Norwegian: Norway's index under that name.
+' modFaktura.GenerateReportTextQuery compares OpusLang with Languages.Norwegian: Norway's index under that name.
 Friend Enum Languages As Short
     Norwegian = 1
 End Enum

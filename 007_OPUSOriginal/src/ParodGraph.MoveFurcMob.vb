@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 Imports OPUS.Original.clsGraphicTeeth
 
-' Written from their callers (members of another version of the chart: frmPeriodontal's keypad buttons,
-' ValidateKeyPress, ValidateSpeech and MovePosition; ParodGraph's PrintAllExamines2 and MovePosition), after the
-' sibling code of this control (MovePosition, MoveRight/MoveUp/MoveDown, MovePocketToothByTooth).
+' For their callers (members of another version of the chart: frmPeriodontal's keypad buttons, ValidateKeyPress,
+' ValidateSpeech and MovePosition; ParodGraph's PrintAllExamines2 and MovePosition), after the sibling code of this
+' control (MovePosition, MoveRight/MoveUp/MoveDown, MovePocketToothByTooth).
 Partial Public Class ParodGraph
 
     ' The statuses (intCurrentStatus, a ToothStatus) under which the keypad buttons enter a value, under the names

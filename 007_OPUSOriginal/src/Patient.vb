@@ -3,7 +3,7 @@
 ''' </summary>
 Friend Class Patient
 
-    ' Written from Onyx, its caller: the values are those of MainActor.Sex (022's Functions.SetSex:
+    ' Onyx reads it: the values are those of MainActor.Sex (022's Functions.SetSex:
     ' 1 = man, 2 = woman).
     Public Enum SexEnum As Byte
         Male = 1

@@ -1,4 +1,4 @@
-' RegBet stands nowhere: its designer part written in the plainest form its callers need (the labels and payment-method
+' RegBet's designer part, with what its callers need (the labels and payment-method
 ' options InngGiro2 hides for a payment on account, the invoice number it fills, Sweden's invoiced check box), with the
 ' amount, the payment date, OK and cancel.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -1,4 +1,4 @@
-' RegBet stands nowhere: written from its callers, the payment window of the invoice list InngGiro2: the full payment
+' RegBet, the payment window of the invoice list InngGiro2: the full payment
 ' (FullBetPB: FullBet, the invoice amount dblFaktBel), the part payment (DelBetPB), the loss (TapPB: sType "Tap"), the
 ' payment on account (AKontoBetPB: no invoice, the invoice and payment-method fields hidden, Sweden's chkFakturerad) and
 ' the regress payment (RegisterRegressPayment: sType "Regress", its DialogResult); MainOpus.CloseFaktBetForm knows it as

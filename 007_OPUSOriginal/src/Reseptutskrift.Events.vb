@@ -1,8 +1,8 @@
-' Reseptutskrift's handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the form's
-' code. The medicament scroll bar picks which of the two prescriptions the shared fields show (SetValues reads its value).
-' Norway's add button does what NewNormal does for Norway: the prescription dialog, and on OK the new prescription goes
-' into the current list and the data is fetched again. A prescription chosen in the combo is read into the form (NOSetDBItem,
-' as cmdEdit does after editing); one chosen in the selected list is shown (NOShowItem).
+' Reseptutskrift's handlers of the shared EVENTS list, after their names and the form's code. The medicament scroll bar
+' picks which of the two prescriptions the shared fields show (SetValues reads its value). Norway's add button does what
+' NewNormal does for Norway: the prescription dialog, and on OK the new prescription goes into the current list and the
+' data is fetched again. A prescription chosen in the combo is read into the form (NOSetDBItem, as cmdEdit does after
+' editing); one chosen in the selected list is shown (NOShowItem).
 Partial Friend Class Reseptutskrift
 
     Private Sub scrollMedicament_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles scrollMedicament.Scroll

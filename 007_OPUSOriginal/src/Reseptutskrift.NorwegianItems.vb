@@ -1,5 +1,5 @@
-' Reseptutskrift's Norwegian prescription members that stood nowhere, written from their callers (cmdEdit_Click,
-' txtArrayDefault_Leave, the combo and selected-list handlers) and from what reads their result (modResept.NOResept, which
+' Reseptutskrift's Norwegian prescription members, for their callers (cmdEdit_Click, txtArrayDefault_Leave, the combo
+' and selected-list handlers) and for what reads their result (modResept.NOResept, which
 ' the Norwegian prescription reports print: the active entries' Resept and Dssn1-5; NORefreshLstRecSel reads LagreSom).
 ' An entry holds an Utskrifter row as SetValues shows it in the default fields: IndeksTekst (field 0) the prescription,
 ' TekstLinje1-5 (fields 1-5) the directions, SavedName (field 6) the name it is saved as.

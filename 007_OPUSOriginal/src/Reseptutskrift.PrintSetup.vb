@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Reseptutskrift's printing members that stood nowhere (s9), written from their callers: Print asks IsMedChosen before it
+' Reseptutskrift's printing members: Print asks IsMedChosen before it
 ' prints, and LagResept hands the Swedish (rptSeRecept2021) and the Finnish SV1 (rptFPrescription's rptFiPrescriptionSV1_0117)
 ' prescriptions to SetupPrescription for their medicine fields, which no caller fills. The medicines are the form's two
 ' prescriptions (_prescr1, _prescr2: the scroll bar's 1 and 2) as OppdaterJournal writes them into the journal.

@@ -163,7 +163,8 @@ ErrorHandler:
                     ' The audit record is written for every Norwegian message routed by E2eSmtp,
                     ' whatever its type and whether or not it was printed above.
                     If e.ExternalMessage.MessageRoutingType = BusinessLogic.MessageRoutingTypeEnum.E2eSmtp Then
-                        ' 022's AuditSeverity holds Information and INFORMATION, which Visual Basic cannot tell apart by name (s9).
+                        ' 022's AuditSeverity holds Information and INFORMATION, which Visual Basic cannot tell apart by
+                        ' name.
                         [Global].OpusGlobal.Instance.AuditAddRecord(Me, New [Global].OpusAuditEventArgs(Main.AuditEvent.PrintedEverything_ExternalMessage, CType([Enum].Parse(GetType(Main.AuditSeverity), "Information"), Main.AuditSeverity), Main.AuditType.Edit, "Print external message", Main.AuditTable.Business_License, e.ExternalMessage.Record_ID, 0, False))
                     End If
                 End If

@@ -1,4 +1,7 @@
-' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2: frmSnomedToothHealthStatus, and CheckToothHelathInfoByPatientID over THStatBas.SjekkPasient).
+' The classic screens Service opens: InngGiro2, Reseptutskrift, frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster,
+' frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt, frm_RptJourLabel, frm_JournalStat,
+' frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd, frmSnomedToothHealthStatus, and
+' CheckToothHelathInfoByPatientID over THStatBas.SjekkPasient.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -307,7 +310,7 @@ ErrorHandler:
         End Try
     End Function
 
-    ' s7-c: moved unchanged back out of Service.Forms.vb: the payment survey frmPaymentView and the payment survey 2 frmOmsetn2 build (forms (s7-c)).
+    ' The payment survey frmPaymentView and the payment survey 2 frmOmsetn2.
     Public Function GetPaymentSurveyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentSurveyForm
         Try
             Return New frmPaymentView With {.IsStartedFromElderix = isStartedFromElderix}
@@ -325,7 +328,7 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
-    ' s7-I: OpenInvoice, OpenCard and OpenCash moved unchanged back out of Service.Forms.vb (StartFakturering/StartBetaling build with frmFaktKont).
+    ' OpenInvoice, OpenCard and OpenCash (StartFakturering/StartBetaling, with frmFaktKont).
     Sub OpenInvoice(ByVal plannedTreatment As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenInvoice
 
         On Error GoTo ErrorHandler
@@ -482,8 +485,9 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
-    ' s7-h: the registry search frmAnnouncementSearch, the invoice list frmUtskriftFakturor and the audit dialogs (clsAudit's
-    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now, and the X-ray link settings frmDigitalNorrador and the accounts link frmCfgAccLink (its Load and OK wait).
+    ' The registry search frmAnnouncementSearch, the invoice list frmUtskriftFakturor, the audit dialogs (clsAudit's
+    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB), the X-ray link settings frmDigitalNorrador and the
+    ' accounts link frmCfgAccLink.
     Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
         On Error GoTo ErrorHandler
         Return New frmAnnouncementSearch

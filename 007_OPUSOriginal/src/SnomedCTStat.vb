@@ -1,12 +1,12 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (issue 37): SnomedCTStat stands nowhere in the first commit, while Journal (CreateTeeth,
-' SetDone, SlettLinje), frm_TraumeU/D, frmEndreJrTn, clsPerio and frmJrLinje create it over the program's connection
-' and call Snomed_UpdateStatFromID with a journal row's ID after the row is made, changed or deleted (clsPerio and
-' BPerios call Snomed_UpdatePerioFromID with a periodontal chart's ID). It keeps the SNOMED
-' CT statistics of the practice: 070 seeds its settings as group 9007 (0 "Use SnomedStat", 1 the server URL, 2 the user,
-' 3 the password). With the setting off (as seeded) nothing is sent; on, the row's code, tooth, surfaces, status and
-' date go to the statistics server (a national terminology service that is not rebuilt: posted as form fields).
+' SnomedCTStat: Journal (CreateTeeth, SetDone, SlettLinje), frm_TraumeU/D, frmEndreJrTn, clsPerio and frmJrLinje create
+' it over the program's connection and call Snomed_UpdateStatFromID with a journal row's ID after the row is made,
+' changed or deleted (clsPerio and BPerios call Snomed_UpdatePerioFromID with a periodontal chart's ID). It keeps the
+' SNOMED CT statistics of the practice: 070 seeds its settings as group 9007 (0 "Use SnomedStat", 1 the server URL, 2
+' the user, 3 the password). With the setting off (as seeded) nothing is sent; on, the row's code, tooth, surfaces,
+' status and date go to the statistics server (a national terminology service that is not rebuilt: posted as form
+' fields).
 Public Class SnomedCTStat
 
     Private Const SnomedSettingGroup As Integer = 9007

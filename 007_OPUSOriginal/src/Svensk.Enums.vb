@@ -1,4 +1,4 @@
-' Enum of Svensk that its callers use and no file holds, written from their uses.
+' Enum of Svensk, named as its callers use it.
 Partial Public Module Svensk
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' ExportDGXL stands nowhere: written from its caller (Service.ExportDG, the Tools menu's export to DentiGroup,
-' 056's OpenToolsExportDentiGroup) and its sibling StartDGXL (svensk.3.vb), which adds the chosen patient to DentiGroup
+' ExportDGXL (Service.ExportDG, the Tools menu's export to DentiGroup, 056's OpenToolsExportDentiGroup), after its
+' sibling StartDGXL (svensk.DGXLAndPreRequest.vb), which adds the chosen patient to DentiGroup
 ' XL's register in front of OPUS's window: the export adds the same record with no window handed on (0).
 Partial Module Svensk
     Public Sub ExportDGXL()

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers in frmJrLinje (s8): the Swedish checks of OKPB_Click and the subscription box (_chk_0), and
+' For frmJrLinje: the Swedish checks of OKPB_Click and the subscription box (_chk_0), and
 ' the text of a high-cost period's start line (AskUserForNewTreatmentPeriodSweden).
 Partial Module Svensk
 

@@ -5,10 +5,10 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic.DA
 
-' Written from its caller, 006's frmCountyInvoicing (after it has created and printed a county invoice, with "patient
-' invoice" or "attachment" ticked), and from its Norwegian and Finnish siblings Norsk.NoPrintAll and modFinsk.FiPrintAll,
-' which print "all" of an invoice alike: each other invoiced journal line of the same visit (anbetid) and clinic (RID)
-' as the invoice's lines, 22000 lines left out, has its invoice printed. The county invoice itself, which the caller has
+' Called by 006's frmCountyInvoicing (after it has created and printed a county invoice, with "patient invoice" or
+' "attachment" ticked); as its Norwegian and Finnish siblings Norsk.NoPrintAll and modFinsk.FiPrintAll, which print
+' "all" of an invoice alike: each other invoiced journal line of the same visit (anbetid) and clinic (RID) as the
+' invoice's lines, 22000 lines left out, has its invoice printed. The county invoice itself, which the caller has
 ' just printed, is not printed again. A Swedish invoice prints through modFaktura.PrintSFaktura: specified, original,
 ' without the personal number, on the bank layout unless the clinic prints PlusGiro (WkrPrint.UtsPG, as modFaktura's
 ' Swedish prints choose).

@@ -1,5 +1,5 @@
-' THStatBas, the tooth-health statistics module, stood nowhere: written from its callers (frmRptTHD and frmrpttHD.frm.2,
-' frmSnomedToothHealthStatus, frmTannlanradex, frm_KjeveOrt, Service.CheckToothHelathInfoByPatientID, 056 frmArchiveList).
+' THStatBas, the tooth-health statistics module of frmRptTHD and frmrpttHD.frm.2, frmSnomedToothHealthStatus,
+' frmTannlanradex, frm_KjeveOrt, Service.CheckToothHelathInfoByPatientID and 056 frmArchiveList.
 ' The registrations it reads are the ones frmTannlanradex's OKPB_Click writes to the Journal table (4000 finished,
 ' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4310-4360 the risks, subscription risk and chewing ability in CodeY (CodeX), 4370/4380 below, 44xx oral, 45xx fluor,
 ' 46xx diet, 465x self-perceived oral health, 47xx/475x hygiene/tobacco, 48xx hygiene index, 485x TMDS, 4900 did not come,

@@ -1,5 +1,5 @@
-' pubLanguage stands nowhere: written from its caller (frmTannlegevakt.GetPatGruppe compares it, upper-cased, with
-' "NORSK"): the name of the language whose index OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, Holland 4).
+' pubLanguage (frmTannlegevakt.GetPatGruppe compares it, upper-cased, with "NORSK"): the name of the language whose
+' index OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, Holland 4).
 Partial Module UpgradeSupport
     Public ReadOnly Property pubLanguage() As String
         Get

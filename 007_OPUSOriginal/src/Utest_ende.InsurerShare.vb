@@ -1,9 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers in Utest_ende.frm.vb (the outstanding-invoice survey Utestående), which compare
-' UpgradeSupport.OpusLang with it: the language indexes OpusLang gives (Norway 1, Sweden 2, Finland 3). OpusLang gives
-' Iceland and Estonia no index of their own in this version: Iceland takes the same new value as RallavikLangType.IS (6),
-' EstoniaEST is new.
+' Its callers in Utest_ende.vb (the outstanding-invoice survey Utestående) compare UpgradeSupport.OpusLang with it: the
+' language indexes OpusLang gives (Norway 1, Sweden 2, Finland 3). OpusLang gives Iceland and Estonia no index of their
+' own in this version: Iceland takes the same new value as RallavikLangType.IS (6), EstoniaEST is new.
 Partial Class Utestående
     Private Enum CountryCode As Short
         Norway = 1
@@ -13,8 +12,8 @@ Partial Class Utestående
         EstoniaEST = 10 ' new
     End Enum
 
-    ' The insurer's share per patient that Vis shows in the TVR column (s8-economy2, written from Vis and the Finnish
-    ' sibling modFinsk.PatientHasTVRFi): the patient's coded lines not deleted or planned, of the clinic (rid) or the
+    ' The insurer's share per patient that Vis shows in the TVR column (as the Finnish sibling modFinsk.PatientHasTVRFi):
+    ' the patient's coded lines not deleted or planned, of the clinic (rid) or the
     ' provider (bid) when one is given; 0 for none.
     Private Shared Function InsurerShareSql(ByVal sum As String, ByVal onlyUnclaimed As Boolean, ByVal rid As Integer, ByVal bid As Integer) As String
         Return "SELECT " & sum & " FROM Journal WHERE PID = ? AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND (NOT Status IN ('P', 'STP'))" &

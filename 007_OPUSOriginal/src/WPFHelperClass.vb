@@ -1,5 +1,5 @@
 ''' <summary>
-''' Written from its caller (006's frmRemittanceResponse builds the journal's findings and treatments as text): the classic
+''' For 006's frmRemittanceResponse, which builds the journal's findings and treatments as text: the classic
 ''' program's resource strings and tooth-surface text, which stand in Friend modules (UpgradeSupport.LoadResString,
 ''' JOURNAL1.Flater), for the WPF screens.
 ''' </summary>

@@ -4,7 +4,7 @@ Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Module XRayVision
 	
-	' Written from their use in StartXVa3: the OpusLang indexes of Norway (1) and of every other country (5, "uk", the
+	' As StartXVa3 uses them: the OpusLang indexes of Norway (1) and of every other country (5, "uk", the
 	' English program), as UpgradeSupport.OpusLang gives them.
 	Private Const NORSK As Short = 1
 	Private Const ENGELSK As Short = 5

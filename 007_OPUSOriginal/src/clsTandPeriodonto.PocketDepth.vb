@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (frmPeriodontal's pieces of another version: ShowNumbersChart, ShowSelectedTooth, GetCurrentValue,
-' ShowToothHistory, SetTemporaryToothData, ValidateKeyPress, ValidateSpeech): the pocket depth of a surface under the names
+' For frmPeriodontal's pieces of another version (ShowNumbersChart, ShowSelectedTooth, GetCurrentValue, ShowToothHistory,
+' SetTemporaryToothData, ValidateKeyPress, ValidateSpeech): the pocket depth of a surface under the names
 ' they read and set, Pocket, Depth and Item, which are BTooth's PerioPocket (its default property) under those names.
 Partial Public Class BTooth
     Public Property Pocket(ByVal opEnumSurface As EnumSurface) As String

@@ -183,8 +183,8 @@ PROC_ERR:
         '#####################################################
     End Property
 
-    ' Written from the caller (BPerios.PickOutDeepestValue reads a surface's pocket depth as Surface): the default
-    ' property PerioPocket under that name.
+    ' The default property PerioPocket under the name its caller uses (BPerios.PickOutDeepestValue reads a surface's
+    ' pocket depth as Surface).
     Public ReadOnly Property Surface(ByVal opEnumSurface As EnumSurface) As String
         Get
             Surface = PerioPocket(opEnumSurface)

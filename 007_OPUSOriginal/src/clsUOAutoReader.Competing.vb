@@ -1,4 +1,6 @@
-' Competing copy (s8-economy): 007's older RaiseEventCreateInvoice2, moved unchanged out of clsUOAutoReader.vb; only 007's older RegisterPayments (DBAutoRead.Competing.vb) called it. frmAutoRead hands 017's interest invoices to modFaktura.CreateInterestInvoice itself. Left out of the build (README).
+' Competing copy: 007's older RaiseEventCreateInvoice2 of clsUOAutoReader; only 007's older RegisterPayments
+' (DBAutoRead.Competing.vb) called it. frmAutoRead hands 017's interest invoices to modFaktura.CreateInterestInvoice
+' itself. Left out of the build (README).
 Option Strict Off
 Option Explicit On
 

@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Written from its caller (frmPeriodontal.SetTemporaryToothData, which stores an entered value by the examination code its
-' callers pass: CStr(EnumExamine.opExBleeding), CStr(2) for plaque, CStr(3) for bleeding, CStr(.intExamineType)): the codes
-' are ParodGraph.EnumExamine's values.
+' The examination codes of frmPeriodontal.SetTemporaryToothData, which stores an entered value by the code its callers
+' pass (CStr(EnumExamine.opExBleeding), CStr(2) for plaque, CStr(3) for bleeding, CStr(.intExamineType)): the codes are
+' ParodGraph.EnumExamine's values.
 Partial Public Class clsUOPeriodontal
     Public Const EXAM_DEPTH As Short = ParodGraph.EnumExamine.opExPocket
     Public Const EXAM_PLAQUE As Short = ParodGraph.EnumExamine.opExPlaque

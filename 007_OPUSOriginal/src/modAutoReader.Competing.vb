@@ -1,4 +1,6 @@
-' Competing copy (s8-economy): 007's older ReadFile, moved unchanged out of modAutoReader.vb. The payment reader that frmAutoRead runs is 017's Rallavik.AutoReader.modAutoReader.ReadFile (its own ReadFile calls it, with the interest invoices and the info log); this one nothing calls. Left out of the build (README).
+' Competing copy: 007's older ReadFile of modAutoReader. The payment reader that frmAutoRead runs is 017's
+' Rallavik.AutoReader.modAutoReader.ReadFile (its own ReadFile calls it, with the interest invoices and the info log);
+' this one nothing calls. Left out of the build (README).
 Imports System.IO
 Imports log4net.Config
 Imports log4net

@@ -1,4 +1,4 @@
-' Written from their callers: GetAutoReadSettings and ConfigConstants stand nowhere.
+' GetAutoReadSettings and ConfigConstants.
 ' GetAutoReadSettings: the settings that 017's auto reader (modAutoReader.ReadFile, modDividePayment.DivideOpusPayment)
 ' takes from the desktop program, as the main window's own auto readings give them (056 frmOPUS.OptinAutoReading: the active
 ' user, the classic connection, the program's language as OpusGlobal.GetOpusLanguage numbers it, Norway 0 and Sweden 1, not

@@ -35,9 +35,9 @@ Partial Module modAutoReader
         opNBBS
         opSEBGMax
         opTotalIN
-        ' Names DBAutoRead uses that stand nowhere else: opBGMax and opBGFinnerTotalIn are taken as
-        ' the BGMax and TotalIN systems above; opOCRGiro, opSENonStandard and opOCRGiroNedlastning
-        ' have no value in the first commit and get new ones (9 is opP27 in 017's twin enum).
+        ' Names DBAutoRead uses: opBGMax and opBGFinnerTotalIn are taken as the BGMax and TotalIN
+        ' systems above; opOCRGiro, opSENonStandard and opOCRGiroNedlastning have no value in the
+        ' other code and get new ones (9 is opP27 in 017's twin enum).
         opBGMax = opSEBGMax
         opBGFinnerTotalIn = opTotalIN
         opOCRGiro = 10

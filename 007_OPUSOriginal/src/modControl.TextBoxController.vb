@@ -1,4 +1,4 @@
-' c1TextBoxControllerInit (s8-economy) stands nowhere: written from its caller, BetAvt's load, which hands it the payment
+' c1TextBoxControllerInit: BetAvt's load hands it the payment
 ' plan window once its boxes are filled: the window's text boxes select their whole text when they get the focus, as the
 ' module's selText does for a box and the fee dialogs do on activation (PurrEnkeltGebyr), so a typed amount replaces it.
 Partial Module modControl

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers in frmJrLinje (s8): the Danish subsidy types of a price row and the check of a Danish line.
+' For frmJrLinje: the Danish subsidy types of a price row and the check of a Danish line.
 Partial Module modDansk
 
     ' The price row's InsuranceType: 1 is the standard type (SaveData takes its distribution from optDKSS); SettAvListe

@@ -1,10 +1,9 @@
 Option Strict Off
 Option Explicit On
-' modDansk's price check that Journal.SetDone calls when a Danish planned line is done, which no file holds (issue 37):
-' written from that caller. The Danish rates of a code (RateDK1/PercentageDK1/MaxDK1 of the price list) are read only by
-' the line editor (frmJrLinje's price rows), so the amounts the line was planned with stay: intNr, intSFU and intDanmark
-' come back 0 (SetDone then copies Hon, FKHon and FKHon2 unchanged); the check refuses (-1) a line that is no longer in
-' the journal.
+' modDansk's price check that Journal.SetDone calls when a Danish planned line is done. The Danish rates of a code
+' (RateDK1/PercentageDK1/MaxDK1 of the price list) are read only by the line editor (frmJrLinje's price rows), so the
+' amounts the line was planned with stay: intNr, intSFU and intDanmark come back 0 (SetDone then copies Hon, FKHon and
+' FKHon2 unchanged); the check refuses (-1) a line that is no longer in the journal.
 Partial Module modDansk
     Public Function DKCheckPricesSFUdanmark(ByRef intNr As Short, ByRef intSFU As Short, ByRef intDanmark As Short, ByVal journalID As Integer,
                                             ByVal noOfSurfaces As Integer, ByVal debitType As Short,

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (PASIENT.CreatePersonalNumber, frmDKdanmark, Reseptutskrift): the Danish CPR number, built
+' The Danish CPR number (PASIENT.CreatePersonalNumber, frmDKdanmark, Reseptutskrift), built
 ' as the Norwegian one beside it (Norsk.CreateNOFnr): the birth date as DDMMYY, then "-" and the control number.
 Partial Module modDansk
     Public Function DKCreateCPR(ByVal FDato As Date, ByVal PNr As Object) As String

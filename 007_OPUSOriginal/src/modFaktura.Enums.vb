@@ -1,4 +1,4 @@
-' Enums of modFaktura that its callers use and no file holds, written from their uses.
+' Enums of modFaktura, named as its callers use them.
 Partial Public Module modFaktura
 
     ''' <summary>

@@ -1,5 +1,5 @@
-' modFaktura.ValidateInvoiceData stood nowhere: written from its callers, the invoice exports (InngGiro2.ValidateExportData
-' once per patient, frmUtskriftFakturor's Svea Finans notes): whether the customer has what an exported invoice is sent to,
+' modFaktura.ValidateInvoiceData, for the invoice exports (InngGiro2.ValidateExportData once per patient,
+' frmUtskriftFakturor's Svea Finans notes): whether the customer has what an exported invoice is sent to,
 ' the fields the export batch copies (ExportedInvoices: name, address, postal code, city, and the personal number of a
 ' person or the organisation number of another customer); errorText names what is missing, "" when nothing is.
 Partial Public Module modFaktura

@@ -1,12 +1,12 @@
-' PrintSKvitto and PrintKvittering stood nowhere: written from their caller MainOpus.LagKvittering, which sets prnFaktId
-' to the payment's journal line, leaves objJr.rs on it and hands the payment kind's text ("Kontant", "Kort", Swish or
-' "Cashkort", "Kortbetaling"), Spes (specified) and kopia, and from the sibling receipts PrintKvitteringIs and
-' PrintMiniKvittering (modFaktura.9.vb): the clinic's print lines and logo of the line's provider, the receipt number, the
+' PrintSKvitto and PrintKvittering: their caller MainOpus.LagKvittering sets prnFaktId to the payment's journal line,
+' leaves objJr.rs on it and hands the payment kind's text ("Kontant", "Kort", Swish or "Cashkort", "Kortbetaling"), Spes
+' (specified) and kopia. As the sibling receipts PrintKvitteringIs and PrintMiniKvittering
+' (modFaktura.ReceiptsAndTVR.vb): the clinic's print lines and logo of the line's provider, the receipt number, the
 ' date, the payment kind, the patient, KOPI on a copy, then the report on the receipt printer; without a line, message
-' 4008. Sweden's receipt is rptSKvitto, which reads the payment's treatment lines itself (BetID = prnFaktId); with a card
-' it also shows the terminal's customer receipt, read from CAT as the Swedish card invoice does (modFaktura.14.vb). The
-' other countries' receipt is rptKvittering (the card receipt's report, modCAT.PrintCAT), the amount paid as the
-' patient's share.
+' 4008. Sweden's receipt is rptSKvitto, which reads the payment's treatment lines itself (BetID = prnFaktId); with a
+' card it also shows the terminal's customer receipt, read from CAT as the Swedish card invoice does
+' (modFaktura.PrintFInvoice.vb). The other countries' receipt is rptKvittering (the card receipt's report,
+' modCAT.PrintCAT), the amount paid as the patient's share.
 Imports OPUS.UI.General
 
 Partial Public Module modFaktura

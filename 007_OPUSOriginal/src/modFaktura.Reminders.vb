@@ -1,10 +1,11 @@
-' Written from their callers; they stood nowhere.
-' pPurring, pInkasso, pBGFalsk (modFaktura.12's Danish reminder print) and TypeAvRykk (modFaktura.4.2's Finnish reminder
-' print) name a reminder item's status, the invoice's reminder level (Betaling.PurreStatus) that InngGiro2.PrintReminders
-' raises: 1 the first reminder, 2 the second (the collection notice), 3 the third; each reads the report texts of that type
-' (rptTekster.Type 1-3) as the other reminder prints (modFakturaFaks.PrintPurring) do.
-' PrintPatientDetails (modFaktura.4.2/.5's Swedish part invoices, and PrintSFaktura's invoice): the patient's own name and address on the report, from
-' the address history as of the invoice's date, before the invoice's recipient is set (as modFaktura.3's PrintFaktura does).
+' pPurring, pInkasso, pBGFalsk (modFaktura.PrintInvoice's Danish reminder print) and TypeAvRykk
+' (modFaktura.SDelBankFaktura's Finnish reminder print) name a reminder item's status, the invoice's reminder level
+' (Betaling.PurreStatus) that InngGiro2.PrintReminders raises: 1 the first reminder, 2 the second (the collection
+' notice), 3 the third; each reads the report texts of that type (rptTekster.Type 1-3) as the other reminder prints
+' (modFakturaFaks.PrintPurring) do.
+' PrintPatientDetails (modFaktura.SDelBankFaktura/.SwedishInvoices' Swedish part invoices, and PrintSFaktura's invoice):
+' the patient's own name and address on the report, from the address history as of the invoice's date, before the
+' invoice's recipient is set (as modFaktura.PrintFaktura does).
 Partial Public Module modFaktura
     Public Const pPurring As Short = 1
     Public Const pInkasso As Short = 2
@@ -34,7 +35,7 @@ Partial Public Module modFaktura
     End Sub
 End Module
 
-' PrintDFaktura (s8-economy) stood nowhere: written from its callers (the payment list's reminder run with the reminder item,
+' PrintDFaktura (its callers: the payment list's reminder run with the reminder item,
 ' the receipts of MainOpus.LagKvittering, the payment plan, the interest invoice, the invoice list, which pass the invoice or
 ' receipt ID, the layout, the payment text, the connection, the reminder run's invoice row, the municipality's amount, the
 ' giro-slip flag and the reminder item). Layout 7 with a reminder item is the Danish reminder (rptDPurring through
@@ -57,7 +58,7 @@ Partial Public Module modFaktura
     End Sub
 End Module
 
-' PrintSPurring (s8-economy) stood nowhere: the Swedish reminder that the payment list's reminder run prints outside the
+' PrintSPurring: the Swedish reminder that the payment list's reminder run prints outside the
 ' Kredittinformasjon install (where PrintSPurringKI prints it). The one Swedish reminder print of the module is
 ' PrintSBankPurring (rptSPurring on the bank-giro slip), which nothing else calls; it prints the reminder.
 Partial Public Module modFaktura

@@ -1,14 +1,13 @@
-' PrintSFaktura (the Swedish invoice on rptSFaktura, read by prnFaktId) stood only in the left-out RALLAVIK/Original/modFaktura.vb
-' (a competing copy of modFaktura.vb's fields): moved here. modFaktura.5's PrintSFaktura(FaktID, ...) hands on to it, and the
-' callers of this form (BetAvt, frmUtskriftFakturor, the interest invoice) call it; without it both bound to modFaktura.5's
-' wrapper, which then called itself without end.
+' PrintSFaktura (the Swedish invoice on rptSFaktura, read by prnFaktId). modFaktura.SwedishInvoices' PrintSFaktura(FaktID,
+' ...) hands on to it, and the callers of this form (BetAvt, frmUtskriftFakturor, the interest invoice) call it; without
+' it both bound to modFaktura.SwedishInvoices' wrapper, which then called itself without end.
 Imports OPUS.UI.General
 Imports System.Linq
 
 Partial Public Module modFaktura
 
-    ' The contact type it compares MainOpus.IsTypeOfContact's result (-32000, 1 or the actor's ActorType) with stands nowhere:
-    ' new, the next value after ActorType's highest (63).
+    ' The contact type it compares MainOpus.IsTypeOfContact's result (-32000, 1 or the actor's ActorType) with: no other
+    ' code gives it a number, so it is new, the next value after ActorType's highest (63).
     Private Enum TypeOfContact
         DentalReferer = 64
     End Enum

@@ -1,4 +1,4 @@
-' FinnBehNavn stood nowhere: written from its callers. The statistics forms (frmSnomedToothHealthStatus, frmRptTHD) put
+' FinnBehNavn. The statistics forms (frmSnomedToothHealthStatus, frmRptTHD) put
 ' it after pubWID in their print titles and frm_StatusAjour shows it for a journal row's BID: the employee's licence
 ' number, as frm_SelectBRO lists the employees (Employee's EmployeeLicenseID). It gives the employee's displayed name, or
 ' "" when there is none (as FinnKlinikkNavn does for the clinic).

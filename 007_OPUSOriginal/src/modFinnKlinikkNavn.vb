@@ -1,8 +1,7 @@
-' Written for the program: FinnKlinikkNavn ("find the clinic's name") stands nowhere in the first commit, while the
-' invoices, reminders and giro slips (rptFaktura, rptDFaktura, rptDPurring, rptIsGreidslusedill), the record's invoice
-' grid and the recall and health-data screens call it with a clinic's number (pubCID, Journal.RID, KID): the number of
-' the business, as frm_Tekniker reads the clinic (Business WHERE BusinessLicenseID = pubCID). It gives the business's
-' displayed name, or "" when there is none.
+' FinnKlinikkNavn ("find the clinic's name"): the invoices, reminders and giro slips (rptFaktura, rptDFaktura,
+' rptDPurring, rptIsGreidslusedill), the record's invoice grid and the recall and health-data screens call it with a
+' clinic's number (pubCID, Journal.RID, KID): the number of the business, as frm_Tekniker reads the clinic (Business
+' WHERE BusinessLicenseID = pubCID). It gives the business's displayed name, or "" when there is none.
 Module modFinnKlinikkNavn
 
     Public Function FinnKlinikkNavn(ByVal KID As Integer) As String

@@ -1,8 +1,7 @@
-' Written for the program (issue 37): FinnTKNavn ("find the NAV office's name") stands nowhere in the first commit, while
-' the journal labels (rptJourLabel) print the patient's NAV office by its number (Patient.SocialSecurityOfficeNo,
-' objPasRS.PasFKNr). The offices are customers of their own actor type, as Kostnadsoverslag lists them (Customer WHERE
-' ActorType = SocialSecurityOffice, with SocialSecurityOfficeNo); it gives the office's displayed name, or "" when there
-' is none.
+' FinnTKNavn ("find the NAV office's name"): the journal labels (rptJourLabel) print the patient's NAV office by its
+' number (Patient.SocialSecurityOfficeNo, objPasRS.PasFKNr). The offices are customers of their own actor type, as
+' Kostnadsoverslag lists them (Customer WHERE ActorType = SocialSecurityOffice, with SocialSecurityOfficeNo); it gives
+' the office's displayed name, or "" when there is none.
 Module modFinnTKNavn
 
     Public Function FinnTKNavn(ByVal fkNr As String) As String

@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
-' modIslandsk's members that Journal calls and no file holds (issue 37), written from their callers beside the module's
-' Icelandic siblings: the orthodontic refund rate (read where the rates are read: the record settings, group 5000, beside
-' ISSjukraName/ISSjukraPass; no file gives a number), the counters of the settle button (over the same journal lines
-' as Norsk's) and the two checks of ValidateIsCompensation.
+' modIslandsk's members that Journal calls, beside the module's Icelandic siblings: the orthodontic refund rate (read
+' where the rates are read: the record settings, group 5000, beside ISSjukraName/ISSjukraPass; no file gives a number),
+' the counters of the settle button (over the same journal lines as Norsk's) and the two checks of
+' ValidateIsCompensation.
 Partial Module modIslandsk
 
     ''' <summary>

@@ -1,11 +1,11 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers (s8): frmJrLinje's Icelandic branch (LoadForm, SettIsPriser) and JOURNAL1.ShowFordelningText.
+' For frmJrLinje's Icelandic branch (LoadForm, SettIsPriser) and JOURNAL1.ShowFordelningText.
 Partial Module modIslandsk
 
     ' The refund percent of an Icelandic orthodontic refund class (SettIsPriser's coverage 1, ShowFordelningText's
-    ' distribution 1), beside SetRefundRateIs for the patient classes. No rate for these classes stands in any file: each is
-    ' the class's record setting (group 5000, RecordSettings.ISOrthoRefundRate*, as issue 37's Journal work reads it);
+    ' distribution 1), beside SetRefundRateIs for the patient classes. No other code gives a rate for these classes: each
+    ' is the class's record setting (group 5000, RecordSettings.ISOrthoRefundRate*, as Journal reads it);
     ' EALM (no refund) and a class without a setting give 0.
     Public Function SetRefundRateOrthoIs(ByVal RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs) As Integer
         Dim setting As OPUS.Main.RecordSettings

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports OPUS.UI.General
 
-' Written from its callers (frmIsTrygdRegning's OK and Print: SkrivIsTrygdRegning(RegnID, True), RegnID being the claim's
+' SkrivIsTrygdRegning (frmIsTrygdRegning's OK and Print: SkrivIsTrygdRegning(RegnID, True), RegnID being the claim's
 ' journal line, code 22400/32000/32001): the Icelandic claim to the insurer (Sjukratryggingar) on rptIsTReikningur, as
 ' Norsk.SkrivNoTrygdSkjema09 prints the Norwegian one. The claim line's TVRID names its TKassen row; its Fordeling holds the
 ' claim kind (0 treatment, 1 assignment) and its Debitering 'D' a direct settlement, as frmIsTrygdRegning.NyTrygdRegning

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its caller (PASIENT.CreatePersonalNumber): the Icelandic kennitala, built as the Norwegian number beside
+' The Icelandic kennitala (PASIENT.CreatePersonalNumber), built as the Norwegian number beside
 ' it (Norsk.CreateNOFnr): the birth date as DDMMYY, then "-" and the control number.
 Partial Module modIslandsk
     Public Function CreateIcelandicSSN(ByVal FDato As Date, ByVal PNr As Object) As String
@@ -14,14 +14,14 @@ Partial Module modIslandsk
         End If
     End Function
 
-    ' Written from its caller (frmdeftrygd: the Icelandic price lists' insurance types, as NoRefTypeTekst gives the Norwegian
-    ' ones): no text for the two types stands anywhere, so each is shown by its name; Debitering chooses nothing here.
+    ' For frmdeftrygd (the Icelandic price lists' insurance types, as NoRefTypeTekst gives the Norwegian ones): no other
+    ' code gives a text for the two types, so each is shown by its name; Debitering chooses nothing here.
     Public Function IsTreatmentTypeText(ByVal TreatmentType As OPUS.BusinessLogic.Enums.Iceland.OpusIsTreatmentType, Optional ByVal Debitering As String = "") As String
         IsTreatmentTypeText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OpusIsTreatmentType), TreatmentType)
         If IsTreatmentTypeText Is Nothing Then IsTreatmentTypeText = ""
     End Function
 
-    ' Written from its callers (JOURNAL1.ShowFordelningText, IcelandChangeReimbursementForm, frmJrLinje.SettIsPriser): the refund
+    ' For JOURNAL1.ShowFordelningText, IcelandChangeReimbursementForm and frmJrLinje.SettIsPriser: the refund
     ' percent of an Icelandic patient class; the class rates stand in 022's SjukraTreatmentFactory.GetCompensationPercentage,
     ' which this hands on to.
     Public Function SetRefundRateIs(ByVal RefClass As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs) As Integer
@@ -30,20 +30,20 @@ Partial Module modIslandsk
         Return OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraTreatmentFactory.GetCompensationPercentage(treatment)
     End Function
 
-    ' Written from its callers (JOURNAL1.ShowFordelningText, rptIsFaktura): the text of a dental row's patient class. No text
-    ' for the classes stands anywhere, so each is shown by its name (as IsTreatmentTypeText above); an unknown value gives "".
+    ' For JOURNAL1.ShowFordelningText and rptIsFaktura: the text of a dental row's patient class. No other code gives a text
+    ' for the classes, so each is shown by its name (as IsTreatmentTypeText above); an unknown value gives "".
     Public Function OpusIsTRRefundText(ByVal RefClass As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs) As String
         OpusIsTRRefundText = [Enum].GetName(GetType(OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs), RefClass)
         If OpusIsTRRefundText Is Nothing Then OpusIsTRRefundText = ""
     End Function
 
-    ' Written from its callers (JOURNAL1.ShowFordelningText, rptIsFaktura): the text of an orthodontic row's refund class, 022's
+    ' For JOURNAL1.ShowFordelningText and rptIsFaktura: the text of an orthodontic row's refund class, 022's
     ' OrthoRefundIs (rptIsFaktura names it modIslandsk.OpusIsRefundOrtho); shown by its name as OpusIsTRRefundText.
     Public Function OpusIsTRRefundOrthoText(ByVal RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs) As String
         OpusIsTRRefundOrthoText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs), RefClass)
         If OpusIsTRRefundOrthoText Is Nothing Then OpusIsTRRefundOrthoText = ""
     End Function
-    ' Written from its callers (IcelandChangeReimbursementForm.SetPredefinedValues, frmJrLinje's Icelandic branch): fills the
+    ' For IcelandChangeReimbursementForm.SetPredefinedValues and frmJrLinje's Icelandic branch: fills the
     ' combo with the patient classes, each shown by OpusIsTRRefundText and kept as its value (as Norsk.FillcboNODekning does for
     ' the Norwegian categories), and selects the first.
     Public Sub FillcboIsRef(ByRef cbo As System.Windows.Forms.ComboBox)
@@ -54,7 +54,7 @@ Partial Module modIslandsk
         If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
     End Sub
 
-    ' Written from its callers (IcelandChangeReimbursementForm.UpdateSjukraCompensation, frmJrLinje.SettIsPriser): the refund
+    ' For IcelandChangeReimbursementForm.UpdateSjukraCompensation and frmJrLinje.SettIsPriser: the refund
     ' of a fee, the rate (percent) of the lesser of the charged fee and the reference amount, as UpdateSjukraCompensation works
     ' out beside its call.
     Public Function SettRefundIs(ByVal ChargedFee As Double, ByVal ReferenceAmount As Double, ByVal RatePercent As Double) As Double

@@ -339,7 +339,7 @@ eTrap:
                         If MeasureArr(i).intRow = intRow Then
                             If MeasureArr(i).intExamineType = intExamineType Then
                                 Select Case intExamineType
-                                    ' BOP, bleeding on probing, is clsGraphicTeeth's opExBleeding (s8).
+                                    ' BOP, bleeding on probing, is clsGraphicTeeth's opExBleeding.
                                     Case clsGraphicTeeth.EnumExamineType.opExBleeding, clsGraphicTeeth.EnumExamineType.opExPli
                                         If MeasureArr(i).intPLIGIPos = intPLIGIPos Then
                                             lngCurrentMeasure = i

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' objUser stands nowhere: written from its caller (TIMEBOK.FormatAppointmentDate reads objUser.vspraakKode and writes
+' objUser (TIMEBOK.FormatAppointmentDate reads objUser.vspraakKode and writes
 ' Norwegian dates for "NO1"): the user's language code, from the language index OpusLang gives (RallavikLangType: DK, NO,
 ' SE, FI) and "1" (Norway gives "NO1").
 Friend Class OpusUserLanguage

@@ -1,4 +1,4 @@
-' Written for the program (s7-b): modValg stands nowhere in the first commit. frmExaminationRpt's load clears its choice
+' modValg: frmExaminationRpt's load clears its choice
 ' flag Valg (no code reads it); the module holds that flag only.
 Module modValg
     Public Valg As Boolean

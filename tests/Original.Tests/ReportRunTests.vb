@@ -42,7 +42,7 @@ Public Class ReportRunTests
 
     <Fact>
     Public Sub SwedishInvoicePrintWithoutAnInvoiceSaysItCannotPrint()
-        ' modFaktura.5's PrintSFaktura(FaktID, ...) (Svensk.SEPrintAll, the county invoice) hands on to the print of prnFaktId,
+        ' modFaktura.SwedishInvoices' PrintSFaktura(FaktID, ...) (Svensk.SEPrintAll, the county invoice) hands on to the print of prnFaktId,
         ' as BetAvt and frmUtskriftFakturor call it; it had bound to itself (a stack overflow).
         Dim shown As New System.Collections.Generic.List(Of String)
         Using closer As New Timer With {.Interval = 200}

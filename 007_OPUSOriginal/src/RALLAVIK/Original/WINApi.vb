@@ -380,7 +380,7 @@ Namespace Global.OPUS.Original
             Public wMilliseconds As Short
         End Structure
 
-        ' Written from their caller (clsDentalEye.ExecDDEMessage): the Win32 values of WinExec's show command, of its
+        ' For clsDentalEye.ExecDDEMessage: the Win32 values of WinExec's show command, of its
         ' file-not-found result and of DdeInitialize's client flags.
         Public Enum ShowWindowCommands As Integer
             SW_RESTORE = 9
