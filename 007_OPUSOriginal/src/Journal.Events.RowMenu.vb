@@ -83,7 +83,7 @@ Partial Public Class Journal
         Dim rs As ADODB.Recordset = cmd.Execute()
         Dim perioId As Integer = CInt(DataKonv.IkkeNullTall(rs.Fields(0).Value))
         rs.Close()
-        If perioId > 0 Then PrintEpicrisis2(perioId, 0, CStr(22803), True)
+        If perioId > 0 Then PrintEpicrisis2(perioId, 0, CStr(oKodeGenerellEpikrise), True)
     End Sub
     Friend Sub mEpicriseBarChart_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mEpicriseBarChart.Popup, mEpicriseVisualTeeth.Popup
         mEpicriseBarChart_Click(eventSender, eventArgs)

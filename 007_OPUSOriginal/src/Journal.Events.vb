@@ -405,7 +405,7 @@ Partial Public Class Journal
     Friend Sub mHentEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHentEpikrise.Click
         Dim refTBID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
         Dim kode As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value)
-        If kode = 22801 Then
+        If kode = oKodeSendtEndoEpikrise Then
             modEndo.PrintEndo(refTBID, 0, False)
         Else
             PrintEpicrisis2(refTBID, 0, CStr(kode), True)
@@ -416,7 +416,7 @@ Partial Public Class Journal
     End Sub
 
     Friend Sub mnuGetSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetSurgeryEpicrisis.Click
-        PrintEpicrisis2(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), 0, CStr(22806), True)
+        PrintEpicrisis2(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), 0, CStr(oKodeSurgeryEpicrisis), True)
     End Sub
     Friend Sub mnuGetSurgeryEpicrisis_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetSurgeryEpicrisis.Popup
         mnuGetSurgeryEpicrisis_Click(eventSender, eventArgs)

@@ -247,7 +247,7 @@ Partial Public Class Journal
         If TArr Is Nothing Then JOURNAL1.InitierJournalReg()
         Dim surface As Short = SurfaceAt(x, y)
         TArr(index, surface) = Not TArr(index, surface)
-        Status1.XFlate(If(TArr(index, surface), ColorTranslator.ToOle(Color.Red), CInt(-2147483633)), index, surface)
+        Status1.XFlate(If(TArr(index, surface), ColorTranslator.ToOle(Color.Red), -2147483633), index, surface)
         TnDirty(index) = True
     End Sub
 

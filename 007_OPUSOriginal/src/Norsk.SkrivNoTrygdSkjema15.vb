@@ -947,7 +947,7 @@ Partial Public Module Norsk
             If PrintRpt Then
                 ' The job name is the document name followed directly by the account ID, for
                 ' example "...Del I123".
-                PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del I" & s24, CType(7000, PrintType))
+                PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del I" & s24, PrintType.Standard)
             End If
             ' Lets pending window messages run before the next copy is built.
             System.Windows.Forms.Application.DoEvents()
@@ -1219,7 +1219,7 @@ Partial Public Module Norsk
 
             SkrivNoTrygdSkjema15 = oTrygg1
             If PrintRpt Then
-                PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & s24, CType(7000, PrintType))
+                PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & s24, PrintType.Standard)
             End If
             System.Windows.Forms.Application.DoEvents()
         End If

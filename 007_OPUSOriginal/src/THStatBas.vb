@@ -28,7 +28,7 @@ Public Module THStatBas
 
     Private ReadOnly FillingCodes As Integer() = {29600, 29700, 29800, 29850, 26000, 26100}
     Private ReadOnly CrownCodes As Integer() = {26300, 26600}
-    Private ReadOnly MissingCodes As Integer() = {10300, 28000, 28200, 26500}
+    Private ReadOnly MissingCodes As Integer() = {oKodeManglende, oKodeEx, oKodeImplantat, oKodeBroledd}
     Private Const ToothCodeList As String = "10000, 10100, 10200, 10300, 28000, 28200, 26500, 29600, 29700, 29800, 29850, 26000, 26100, 26300, 26600, 25100"
 
     ''' <summary>A share that is 0 where the divisor is 0.</summary>
@@ -41,23 +41,23 @@ Public Module THStatBas
 
     ''' <summary>Declined: the latest of the declined (5001) and withdrawn (5000) rows up to the date is 5001.</summary>
     Public Function RegNeiTakk(ByVal ActorID As Integer, ByVal Dato As Date) As Boolean
-        Dim row As DataRow = LatestRow(ActorID, Dato, 5000, 5001, "")
-        Return row IsNot Nothing AndAlso CInt(row("Kode")) = 5001
+        Dim row As DataRow = LatestRow(ActorID, Dato, 5000, oKodeNeitakk, "")
+        Return row IsNot Nothing AndAlso CInt(row("Kode")) = oKodeNeitakk
     End Function
 
     ''' <summary>Did not come (4900) within the period. The flag is passed as False by every caller.</summary>
     Public Function SettIkkeMøtt(ByVal ActorID As Integer, ByVal FraDato As String, ByVal TilDato As String, Optional ByVal bFlag As Boolean = False, Optional ByVal sWhere As String = "") As Boolean
-        Return LastInPeriod(ActorID, FraDato, TilDato, 4900, sWhere) IsNot Nothing
+        Return LastInPeriod(ActorID, FraDato, TilDato, oKodeUteblittIPeriode, sWhere) IsNot Nothing
     End Function
 
     ''' <summary>Finished (4000) within the period; SisteDato gets the latest one's date.</summary>
     Public Function SettFerdig(ByVal ActorID As Integer, ByVal FraDato As String, ByVal TilDato As String, ByRef SisteDato As String, Optional ByVal sWhere As String = "") As Boolean
-        Return DateInPeriod(ActorID, FraDato, TilDato, 4000, SisteDato, sWhere)
+        Return DateInPeriod(ActorID, FraDato, TilDato, oKodeFerdig, SisteDato, sWhere)
     End Function
 
     ''' <summary>Examined (24000) within the period; SisteDato gets the latest examination's date.</summary>
     Public Function SettUs(ByVal ActorID As Integer, ByVal FraDato As String, ByVal TilDato As String, ByRef SisteDato As String, Optional ByVal sWhere As String = "") As Boolean
-        Return DateInPeriod(ActorID, FraDato, TilDato, 24000, SisteDato, sWhere)
+        Return DateInPeriod(ActorID, FraDato, TilDato, oKodeUs, SisteDato, sWhere)
     End Function
 
     ''' <summary>Registered again after the date: the patient's register history has an entry later than it.</summary>
@@ -313,21 +313,21 @@ Public Module THStatBas
             Dim surface As Integer = If(rows.Columns.Contains("Surface") AndAlso Not IsDBNull(row("Surface")), CInt(row("Surface")), 0)
             Dim place As Integer = If(tann >= 51, tann - 40, tann)
             If place \ 10 < 1 OrElse place \ 10 > 4 OrElse place Mod 10 < 1 OrElse place Mod 10 > 8 Then Continue For
-            If kode = 10100 Then primaryPlace(place) = False
-            If kode = 10200 Then primaryPlace(place) = True
+            If kode = oKodePermanenttann Then primaryPlace(place) = False
+            If kode = oKodeMelketann Then primaryPlace(place) = True
             Dim isPrimary As Boolean = tann >= 51 OrElse (primaryPlace.ContainsKey(place) AndAlso primaryPlace(place))
             Dim key As Integer = If(isPrimary, place + 40, place)
             If Not teeth.ContainsKey(key) Then teeth(key) = New ToothState()
             Dim tooth As ToothState = teeth(key)
             Dim faces As List(Of Char) = SurfaceLetters(surface)
 
-            If kode = 25100 Then
+            If kode = oKodeFissur Then
                 If dato >= FraDato.Date Then
                     fissureTeeth.Add(key)
                     fissureSurfaces += Math.Max(faces.Count, 1)
                 End If
                 tooth.Present = True
-            ElseIf kode = 10000 Then
+            ElseIf kode = oKodeKaries Then
                 tooth.Present = True : tooth.Missing = False
                 If faces.Count = 0 Then tooth.ToothGrade = Math.Max(tooth.ToothGrade, grade)
                 For Each f As Char In faces
@@ -345,8 +345,8 @@ Public Module THStatBas
                     tooth.Decayed.Remove(f)
                 Next
             ElseIf Array.IndexOf(MissingCodes, kode) >= 0 Then
-                teeth(key) = New ToothState() With {.Missing = True, .Implant = (kode = 28200)}
-            ElseIf kode = 10100 OrElse kode = 10200 Then
+                teeth(key) = New ToothState() With {.Missing = True, .Implant = (kode = oKodeImplantat)}
+            ElseIf kode = oKodePermanenttann OrElse kode = oKodeMelketann Then
                 tooth.Present = True
             End If
         Next
