@@ -17,17 +17,17 @@ Partial Module JOURNAL1
     ' surfaces count only for codes at the surface level (Tannivå 3); a root part (isCombi, 1024 and up) has no crown
     ' surfaces.
     Public Sub AddComboBoxToothItem(ByVal tooth As Short, ByVal form As frmJrLinje, ByVal level As Short, ByVal surfaceIndex As Integer, ByVal isCombi As Boolean)
-        Dim f(5) As Boolean
+        Dim markedSurfaces(5) As Boolean
         Dim oldSurface As String = ""
         Dim surfaces As String = ""
         If level = 3 Then
             If Not (isCombi AndAlso surfaceIndex >= 1024) Then
                 For n As Short = 1 To 5
-                    f(n) = TArr(tooth, n)
-                    oldSurface = oldSurface & IIf(f(n), "2", "0")
+                    markedSurfaces(n) = TArr(tooth, n)
+                    oldSurface = oldSurface & IIf(markedSurfaces(n), "2", "0")
                 Next
             End If
-            surfaces = Flater(tooth, f(1), f(2), f(3), f(4), f(5), surfaceIndex, form.GrpCode)
+            surfaces = Flater(tooth, markedSurfaces(1), markedSurfaces(2), markedSurfaces(3), markedSurfaces(4), markedSurfaces(5), surfaceIndex, form.GrpCode)
         Else
             surfaceIndex = 0
         End If
