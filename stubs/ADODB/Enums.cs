@@ -44,7 +44,7 @@ namespace ADODB
 
     public enum SaveOptionsEnum { adSaveCreateNotExist = 1, adSaveCreateOverWrite = 2 }
 
-    // Norsk.26.vb imports these two names (ADO's own names are SchemaEnum and ConnectModeEnum).
+    // Norsk.LinesAndPrintAll.vb imports these two names (ADO's own names are SchemaEnum and ConnectModeEnum).
     public enum SchemaTypeEnum
     {
         adSchemaProviderSpecific = -1, adSchemaCatalogs = 1, adSchemaColumns = 4, adSchemaIndexes = 12,

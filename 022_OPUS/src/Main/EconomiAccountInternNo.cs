@@ -5,7 +5,7 @@ namespace OPUS.Main
     public enum EconomiAccountInternNo
     {
         // Codes by 022 EconomyLanvivioExternalAccountNo's external number and text per member, the same pair as in
-        // 007 clsAccountItem.2.vb's President table (Case code -> ExternNo, AccountName).
+        // 007 clsAccountItem.vb's President table (Case code -> ExternNo, AccountName).
         Cash = 100,
         Card = 101,
         Payable = 103,

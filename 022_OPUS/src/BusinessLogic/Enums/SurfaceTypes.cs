@@ -8,7 +8,7 @@
 // chart's start surfaces are those bits (MarkSurfaces tests the stored bits against them, MarkSurfaces20 marks 24, the
 // occlusal ones; MapSurfaceNumber); the names the chart's readers compare them with (edge corners, apices, the
 // old-number map) alias the same bits by the regions they draw. - Root1 and Palatinal bound RecordGraphicsPanel's
-// bands at 1024 and 16384, as 007's Journal.17 bands them. Members no reader pins (Root, S, Ansigt and SårtyggeFlad,
+// bands at 1024 and 16384, as 007's Journal.MarkingAndMacros bands them. Members no reader pins (Root, S, Ansigt and SårtyggeFlad,
 // which OverNumberedSurface only tells apart, SCB..SCP2, the e* crown types) keep their earlier distinct values, above
 // all bits.
 namespace OPUS.BusinessLogic.Enums

@@ -253,7 +253,7 @@ namespace OPUS.Data.Main
                 Columns.Add("Active", typeof(bool));
                 Columns.Add("ActiveLicense", typeof(bool));
                 Columns.Add("Colour", typeof(int));
-                // 007's svensk.3 (StartDGXL) reads the names of the employee; the stored procedure SelectMainDataControlFiller returns them.
+                // 007's svensk.DGXLAndPreRequest (StartDGXL) reads the names of the employee; the stored procedure SelectMainDataControlFiller returns them.
                 Columns.Add("FirstName", typeof(string));
                 Columns.Add("LastName", typeof(string));
             }
