@@ -50,7 +50,7 @@ namespace DataAccess.Tests
         [Fact]
         public void Steps_Of71_FromTheirOnlyBuiltCopies_AreRun()
         {
-            // Steps that stand only in OpusUpdate.Updates2173To2255, OpusUpdate71, .Updates2502To2563 and .Updates2564To2595 run;
+            // Steps that stand only in OpusUpdate.Updates2173To2255, .Updates2256To2283, .Updates2502To2563 and .Updates2564To2595 run;
             // a step that another file also holds runs once.
             var track = new Dictionary<short, short> { { 60, 1999 }, { 71, 2172 } };
 

@@ -1,5 +1,5 @@
 // The Försäkringskassan patient cache of PatientHandler (over 022's OPUS.Data.Dental.SeFKPatient); the background
-// check against FK stands only in the left-out competing copy PatientHandler.cs.
+// check against FK stands only in the left-out competing copy PatientHandler.Competing.cs.
 using System.Data;
 
 using FKT = OPUS.Data.Dental;

@@ -1,4 +1,4 @@
-// Read by frmHealth_HealthProp.cs. The texts of the
+// Read by frmHealth.HealthProp.cs. The texts of the
 // standard health fields are 070's (OPUS.DataAccess.Properties.Resources, the names its database manager seeds the
 // [HealthField] rows with, per code); a field the clinic added itself (IsStandard = 0) keeps its own FieldName.
 using System.Collections.Generic;

@@ -36,7 +36,7 @@ namespace OPUS.Main
         economySwedenLANVIVIOFunk = 28,
         economySwedenOrtopedi = 29,
         economySwedenLANVIVIO = 30,
-        // 039's frmAvstamning tests Opus_Assistant where its other copy (frmAvst_mning.LoadAndButtons) tests EconomyType 4: the same type.
+        // 039's frmAvstamning.vb tests Opus_Assistant where frmAvstamning.LoadAndButtons.vb tests EconomyType 4: the same type.
         Opus_Assistant = Chnegeit,
         // 039's frmMain (and frmRegistrera's ekBeställning, the booking economy) use it; value new.
         Booking = 31,

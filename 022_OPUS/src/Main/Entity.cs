@@ -839,7 +839,7 @@ namespace OPUS.Main
         // 007's frmDigitalNorrador ties its copy buttons to the cash-register companion's settings (Kassakompis);
         // no seed or upgrade step registers it: new (a number well clear of the last one).
         Kassakompis = 1491,
-        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.Updates2173To2255, OpusUpdate71,
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.Updates2173To2255, .Updates2256To2283,
         // OpusUpdate.Updates1792To1842, .Updates1843To1879, .Updates1929To1957, .Updates3023To3101, .Updates2147To2161); no seed row or SQL gives their numbers: the next free ones, well clear of the last.
         Resource = 1501,
         SocialInsuranceCoverage = 1502,

@@ -170,7 +170,7 @@ namespace OPUS.Main
         NF = FKInternalError,
         ERROR_ = TechnicalError,
         MANUALHANDLE = ManualHandling,
-        // The names 022's ProcessClaimResponses_V4 (Tanden.ProcessClaims.V2.cs) gives the FK claim statuses; its
+        // The names 022's ProcessClaimResponses_V4 (TandenFacade.V4.ProcessClaimResponses.cs) gives the FK claim statuses; its
         // siblings _V2/_V3/_V6/_V7 store the same statuses as numbers: A/1 -> 1, M -> 4, P -> 5, S -> 6
         Ok = OK,
         Makulated = ManualHandling,

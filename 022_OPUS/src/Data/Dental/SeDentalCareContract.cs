@@ -1,6 +1,6 @@
 // 007's frmEndreJrBel reads the patient's Försäkringskassan dental care contract (the subscription) from
 // PatientHandler.FkPatientData: whether it is active and runs today, the clinic it belongs to and the diagnoses it
-// covers. The rows are those of DentalWebService.GetSeFKPatientByActorID's SeDentalCareContract table (TandenFacade_v6
+// covers. The rows are those of DentalWebService.GetSeFKPatientByActorID's SeDentalCareContract table (TandenFacade.V6.ContractsAndPreAssessmentResponses
 // writes Active, StartDate, EndDate, ClinicID ...) and its diagnoses (diagnosisCode), which the same form reads as the
 // contract row's child rows. It stood nowhere.
 using System;

@@ -18,7 +18,7 @@ namespace OPUS.Data.Dental
             DentalCareContract = new SeDentalCareContract(contracts != null && contracts.Rows.Count > 0 ? contracts.Rows[0] : null);
         }
 
-        /// <summary>The patient's dental care contract (the first row, as TandenFacade_v6 keeps one per patient; s8).</summary>
+        /// <summary>The patient's dental care contract (the first row, as TandenFacade.V6.ContractsAndPreAssessmentResponses keeps one per patient; s8).</summary>
         public SeDentalCareContract DentalCareContract { get; private set; }
 
         /// <summary>Set while a claim reserves the first resp. second subsidy; not stored.</summary>

@@ -1,5 +1,5 @@
 // The helpers that the unversioned first-generation FK calls (TandenFacade.FirstGeneration.*.cs over the first schema,
-// TandenV1) call without a version suffix. Each does what its _V2 twin does (TandenFacadeV2.cs, TandenFacadeV2.Tanden.cs,
+// TandenV1) call without a version suffix. Each does what its _V2 twin does (TandenFacade.V2.Lookups.cs, TandenFacade.V2.ErrorsAndResets.cs,
 // TandenFacade.V2.PreAssessmentAndPaymentResponses.cs): the checks, error readings and stored-answer readings are the same,
 // so they hand on to it; those that take or give a first-schema type repeat the twin over that type.
 using System;

@@ -1,7 +1,7 @@
 // The unversioned 019 Dental members that 009 DentalWebService hands on for 018's frmSePreDefDentalContract
 // (GetSePreDefDentalContractByBusinessID, UpdateSePreDefDentalContract) and frmSeFKPatientActor (GetSeFKPatientByActorID,
 // GetExtendedSeFKInfoByActorID) and frmTVR2008List's submit (GetSeFKPatientByActors); the FK answer, contract and ATB fetches by ID that 009
-// hands on (007's journal, 018). They follow their _V2 twins (TandenFacade.V2.PreAssessmentAndPaymentResponses.cs, TandenFacadeV2.cs) over the
+// hands on (007's journal, 018). They follow their _V2 twins (TandenFacade.V2.PreAssessmentAndPaymentResponses.cs, TandenFacade.V2.Lookups.cs) over the
 // unversioned TandenFetcher/TandenModifier members.
 using System;
 using System.Data;

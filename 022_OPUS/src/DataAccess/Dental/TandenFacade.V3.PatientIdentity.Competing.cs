@@ -1,4 +1,4 @@
-// A competing copy of GetPatientIdentity_V3(ref ItemChoiceType1) in TandenFacade.V3.Tanden.cs (the one built,
+// A competing copy of GetPatientIdentity_V3(ref ItemChoiceType1) in TandenFacade.V3.PatientIdentity.cs (the one built,
 // which hands on to the ItemChoiceType overload).
 using System;
 using System.DirectoryServices;

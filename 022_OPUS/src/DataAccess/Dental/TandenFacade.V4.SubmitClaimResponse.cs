@@ -24,7 +24,7 @@ using OPUS.BusinessLogic.Helpers;
 namespace OPUS.DataAccess.Dental
 {
     using Main = global::OPUS.Main; // Main.* here means OPUS.Main, not OPUS.DataAccess.Main
-    // The claim-response fetch and save that ProcessClaimResponses_V4 (Tanden.ProcessClaims.V2.cs) calls.
+    // The claim-response fetch and save that ProcessClaimResponses_V4 (TandenFacade.V4.ProcessClaimResponses.cs) calls.
     public partial class TandenFacade
     {
         /// <summary>

@@ -1,4 +1,4 @@
-// The V7 claim-response fetch that ProcessClaimResponses_V7 (TandenFacadeV3.cs) calls; claimResponseTypes stands in
+// The V7 claim-response fetch that ProcessClaimResponses_V7 (TandenFacade.V7.AttachmentsAndClaimResponses.cs) calls; claimResponseTypes stands in
 // TandenFacade.ClaimResponseTypes.cs.
 using System;
 using System.Data;

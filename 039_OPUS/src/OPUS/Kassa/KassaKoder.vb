@@ -1,7 +1,7 @@
 ' The Kod and account-type names that frmMain, frmAvstämning and frmRegistervård use.
 ' Values from the part's own code where it writes them as numbers: the
 ' reconciliation codes 7001-7005, the difference codes 10001-10005 and the counter-entry codes 8001-8005 as the
-' other copy of frmAvstämning (Avst_mning.vb) writes them, per payment method; account types as the Account rows
+' other copy of frmAvstämning (frmAvstamning.Competing.vb) writes them, per payment method; account types as the Account rows
 ' the code inserts (3 revenue in Evlevan.Main, 4 costs in 070's OpusConvert, 1 and 2 the payment accounts
 ' frmRegistrera lists).
 
@@ -9,7 +9,7 @@ Namespace OPUS.Kassa
 
     Friend Class util
         ''' <summary>
-        ''' Reconciliation Kod per payment method (Avst_mning.vb: kontant 7001, betalkort 7002, cashkort 7003,
+        ''' Reconciliation Kod per payment method (frmAvstamning.Competing.vb: kontant 7001, betalkort 7002, cashkort 7003,
         ''' bankgiro 7004, postgiro 7005).
         ''' </summary>
         Public Enum PaymentType

@@ -241,7 +241,7 @@ ErrorHandler:
 
         ' Set last, so it is only true once loading has finished.
         Loaded = True
-        ' The payment-type buttons and the to-date reload the values from here on (their handlers stand in frmAvst_mning.vb);
+        ' The payment-type buttons and the to-date reload the values from here on (their handlers stand in frmAvstamning.SaldoAndHandlers.vb);
         ' joined once loaded, as the designer's own defaults (optKontant, the date) would load them before the layout is set.
         AddHandler optKontant.CheckedChanged, AddressOf optKontant_CheckedChanged
         AddHandler optCashkort.CheckedChanged, AddressOf optCashkort_CheckedChanged

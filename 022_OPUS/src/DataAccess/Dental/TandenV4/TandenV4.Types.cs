@@ -1243,7 +1243,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum ValidateClaimItemStatusType {
         
-        A, // the approval the facade compares with (TandenFacade.TVv4.Tanden)
+        A, // the approval the facade compares with (TandenFacade.V4.ClaimRequests)
         
         S,
         
