@@ -1,4 +1,4 @@
-// Written from its caller (Scheduler facade GetEmployeePlannerDynamicByID) and its counterpart
+// For its caller (Scheduler facade GetEmployeePlannerDynamicByID), the counterpart of
 // SavePlannerSettingDynamic, which saves the tables Employee and lnkEmployeeResource: reads an employee's planner
 // settings through the stored procedures SelectEmployeeByID and SelectEmployeeResourceByEmployeeID (070 OpusSP).
 // PlannerSettingDataSelection names no optional part yet.

@@ -315,7 +315,7 @@ namespace OPUS.UI.General
 		AReport = Standard,
 		// 007's payment survey (frmPaymentView) prints its grid (rptTurnover) with it: a plain report, the Standard profile.
 		OpenDocument = Standard,
-		// 007's turnover window (frmOmsetn, s9) prints its grid with UsePrinterDialog (a plain report, the Standard profile) and
+		// 007's turnover window (frmOmsetn) prints its grid with UsePrinterDialog (a plain report, the Standard profile) and
 		// the cash diary receipt with Posts (the Receipt profile).
 		UsePrinterDialog = Standard,
 		Posts = Receipt,

@@ -31,7 +31,7 @@ namespace OPUS.DataAccess
             set { this._loginInfo = value; }
         }
 
-        // Written from its callers (TandenFacade.V4.ContractsAndPreAssessmentResponses.cs: base.GetOpusException_V4 with a V4 error answer), as
+        // For its callers (TandenFacade.V4.ContractsAndPreAssessmentResponses.cs: base.GetOpusException_V4 with a V4 error answer), as
         // the facade's twins GetOpusException_V3/_V8 build the exception: the error texts as its message when asked, each
         // error a row of its ErrorTable.
         public OpusException GetOpusException_V4(OPUS.DataAccess.Dental.TandenV4.ErrorResponseType errorResponse, bool createErrorMessage)

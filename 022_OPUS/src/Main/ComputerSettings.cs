@@ -26,7 +26,7 @@ namespace OPUS.Main
         AutomateProcedureCodes = 20,
         SendBasedOnTypePatientEHealth = 21,
         SendDiagnosesToEHealth = 22,
-        // Written from 056's frmOPUS SetWindowState/SaveWindowState (setting group 11000): the setting codes of the
+        // 056's frmOPUS SetWindowState/SaveWindowState (setting group 11000): the setting codes of the
         // window state and bounds and the other settings ReadSettingsFromRegistry moves there, as 070's OpusDBPredef
         // seeds them (rows 312-335).
         WindowState = 1,

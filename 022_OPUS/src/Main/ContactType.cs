@@ -4,7 +4,7 @@ namespace OPUS.Main
 {
     /// <summary>
     /// The patient's contact type as 007's classic screens compare it with PASIENT.ContactType (Journal.SettKnapper).
-    /// Written from its callers: no definition stands; the numbers are those 007's Reseptutskrift tells by its branches on
+    /// No other code defines it; the numbers are those 007's Reseptutskrift tells by its branches on
     /// the same field (1 prints the person's name and identity number, 0 the company name).
     /// </summary>
     [Serializable]

@@ -34,8 +34,8 @@ namespace OPUS.Main
         // unused numbers.
         SpecialisttandlakareOrParamedicinsktPersonal = 14,
         Sv3TreatmentReceptionist = 15,
-        // 007's Journal/JOURNAL1: the student under the name VB can tell from STUDENT (Student); the teacher who
-        // approves students' rows stands nowhere: an unused number.
+        // 007's Journal/JOURNAL1: the student under the name VB can tell from STUDENT (Student); no other code numbers
+        // the teacher who approves students' rows: an unused number.
         StudentEmployee = Student,
         StudentTeacher = 16
     }

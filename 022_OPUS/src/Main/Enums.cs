@@ -400,8 +400,8 @@ namespace OPUS.Main
         // 007's frm_StatusSok heads the birth-date column "customer number" in this minor type: new bit, the last one
         // free (the sign bit).
         Denit = int.MinValue,
-        // 007's turnover history (frmOverfor) writes the Agresso file again in the Sie minor type Acos; stands nowhere and
-        // no bit is free: the next value that no member has (the type is compared whole, as BaseDental).
+        // 007's turnover history (frmOverfor) writes the Agresso file again in the Sie minor type Acos; no other code gives it a
+        // value and no bit is free: the next value that no member has (the type is compared whole, as BaseDental).
         Acos = 13,
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
@@ -498,14 +498,14 @@ namespace OPUS.Main
     }
 
     /// <summary>
-    /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
+    /// For its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
     /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
     /// load types 3 (the initial balance, saved at once with the first language index), 4 and 6 (the incoming qualifying amount under and over
     /// 65: Service.OKToOpenBalance checks them) and 5 (the due date) are named by Balanse's callers; no file gives the
     /// other three, so they take the next free values after 6.
     /// </summary>
     /// <summary>
-    /// Written from its reader (007's InngGiro2: the care system's administration business may do the invoice tasks in the
+    /// For its reader (007's InngGiro2: the care system's administration business may do the invoice tasks in the
     /// all-providers view): the business's ActorID. No file gives it; 0 is no business's ActorID, so no business is taken
     /// for it until one is given here.
     /// </summary>
@@ -619,7 +619,7 @@ namespace OPUS.Main
         Execute = Yes,
         // Read by 006 frmCustomer: activating/deactivating a home customer, a right of its own; unused bit, new.
         Active = 16384,
-        // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
+        // As 056's frmOPUS SetPermissions (and 032, 018, 055) use it: Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
         // 055's frmBooking: the right to change SMS templates, the right to modify.
         UpdateAccess = Modify,
@@ -697,7 +697,7 @@ namespace OPUS.Main
         AdvancedSettings = Modify,
         // 007's BetAvt designer asks Insert: the right to create.
         Insert = Create,
-        // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
+        // As 056's frmOPUS.SetPermissions/Translate use it: New is the right to create.
         New = Create,
         // For callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,

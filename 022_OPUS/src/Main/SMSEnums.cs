@@ -9,8 +9,8 @@ namespace OPUS.Main
         Mobile = 1,
         NoSMS = 2,
         // 032's SMS.cs (reminders for moved bookings): the patient's own SMS setting is WantsSMS (the fetcher keeps only
-        // patients with SMS = 1); a valid mobile number alone is Mobile. Overriding the patient's setting by the dropped
-        // booking's SMS stands nowhere: new.
+        // patients with SMS = 1); a valid mobile number alone is Mobile. No other code gives a value for overriding the
+        // patient's setting by the dropped booking's SMS: new.
         ReminderSMSHandlingUseObservationSettingOnPatient = WantsSMS,
         NoReminderSMSHandling = Mobile,
         ReminderSMSHandlingOverrideObservationSettingOnPatient = 3,
@@ -278,7 +278,7 @@ namespace OPUS.Main
         SMS_SetMobile = 18,
         // 055's UIScheduler (the booking's SMS marks) names the booking messages after another version: the message
         // sent when the booking is made, the reminder, the confirmation, the thank-you after the visit, the sales
-        // offer and the recall (calling card) message are the types above; paging the patient stands nowhere: new.
+        // offer and the recall (calling card) message are the types above; no other code gives paging the patient a value: new.
         DentalInvitation = Booking,
         DentalReminder = Reminder1,
         DentalConfirmation = BookingConfirmation,

@@ -76,7 +76,7 @@ namespace OPUS.Main
         ManualSettlement = 4
     }
 
-    // Written from 018's frmSubscription2008List, which reads the contract's ReceivedStatus/RfrStatus 1 as yes and 0 as no.
+    // 018's frmSubscription2008List reads the contract's ReceivedStatus/RfrStatus 1 as yes and 0 as no.
     public enum YesNo
     {
         No = 0,

@@ -19,7 +19,7 @@ namespace OPUS.Main
 		Endodontics = 64,
 		// 007's modFinsk (Finnish specialist rates) names the specialities as the Finnish licence does: maxillofacial
 		// surgery is OralSurgery and orthodontics Orthodontics under other names; oral medicine, paedodontics,
-		// physiotherapy, prosthodontics and implantology stand nowhere: new bits.
+		// physiotherapy, prosthodontics and implantology have no bit in any other code: new bits.
 		eMaxfac = OralSurgery,
 		eOrt = Orthodontics,
 		eOral = 128,

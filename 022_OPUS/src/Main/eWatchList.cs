@@ -25,7 +25,7 @@ namespace OPUS.Main
 		AbsenteeAppmnts = Absentee,
 		CancelledAppmnts = Cancelled,
 		// 055's frmBooking opens the lists by these names: the quick-call list, the absentees (not arrived);
-		// the control list stands nowhere: new, the next unused number.
+		// no other code numbers the control list: new, the next unused number.
 		QuickCall = QuickCallSystem,
 		NotArrivedPatient = Absentee,
 		Control = 7,
@@ -39,7 +39,7 @@ namespace OPUS.Main
         WAITING_RESURVEYQUESTION_CLINICCANCELLED = WaitingList,
         // 055's SchedulerUI (the book's waiting-list panel and its New Booking menu) names the lists after another
         // version: the absentee, cancelled, planned-treatment and call (quick call) lists, the waiting list and the
-        // to-be-called list (the quick call list); its emergency (sos) list stands nowhere: new, the next unused number.
+        // to-be-called list (the quick call list); no other code numbers its emergency (sos) list: new, the next unused number.
         AbsenceList = Absentee,
         CancelledBookingList = Cancelled,
         PlannedList = PlannedTreatment,

@@ -1,6 +1,6 @@
 // For its callers (032's BusinessUI and EnterpriseUI: the export format and export status combos, bound to ID and
-// DisplayName): the formats and statuses that have a display text (ExportFormat, ExportStatus). Which statuses each format
-// offers stands nowhere, so every format gets the whole list.
+// DisplayName): the formats and statuses that have a display text (ExportFormat, ExportStatus). No code tells which statuses each
+// format offers, so every format gets the whole list.
 using System.Collections.Generic;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;

@@ -197,7 +197,7 @@ namespace OPUS.BusinessLogic.Controllers
         }
 
         /// <summary>
-        /// Written from 006's PerioStatisticsRow: per tooth the latest status code on or before Date (the codes and ranking
+        /// For 006's PerioStatisticsRow: per tooth the latest status code on or before Date (the codes and ranking
         /// of 007's DBPerio.GetToothStatus), whether the tooth has an implant registration (20950, 28200) by then, and
         /// whether it has a missing or extraction registration (10300, 28000) before that day (DBPerio.ToothCheckExistenceOfRegistration,
         /// BPerios.SetStatusMissingOrExtracted: a tooth extracted on the examination day was still there to be probed).

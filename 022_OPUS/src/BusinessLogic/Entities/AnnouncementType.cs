@@ -1,4 +1,4 @@
-// Written from its callers AnnouncementController.HandleFile, 056's announcement menu (Manual) and the message
+// For its callers AnnouncementController.HandleFile, 056's announcement menu (Manual) and the message
 // service's Navet receiver (Automatic): the kind of announcement file read.
 namespace OPUS.BusinessLogic.Entities
 {

@@ -1,5 +1,5 @@
-// The four InkassoDirekt posts that ToInkassoDirektFormat builds (case, debtor, debtor's other address, invoice),
-// written from their names and the entity's fields. The record layout of the collection agency stands in no other
+// The four InkassoDirekt posts that ToInkassoDirektFormat builds (case, debtor, debtor's other address, invoice):
+// their fields follow their names and the entity's fields. The record layout of the collection agency stands in no other
 // file: each post is its number (InkassoDirektPost) followed by its fields, separated by ';'.
 using System;
 using System.Globalization;

@@ -10,7 +10,7 @@ namespace OPUS.BusinessLogic.Entities
     public abstract class PayTerminalBase
     {
         /// <summary>
-        /// Values for Result.RejectedTransaction (written from the wrappers: they reset it to 0,
+        /// Values for Result.RejectedTransaction (the wrappers reset it to 0,
         /// so 0 is the approved state).
         /// </summary>
         public enum RejectedTransactionEnum

@@ -16,8 +16,8 @@ namespace OPUS.BusinessLogic.Enums
         InvalidStatus = 9,
         MultipleStatus = 10,
         Registered = 11,
-        // 007's modFaktura (invoice export checks): an exported invoice is Exported under another name; the final export
-        // status and the mixed status of a batch stand nowhere: values new.
+        // 007's modFaktura (invoice export checks): an exported invoice is Exported under another name; no other code gives the
+        // final export status and the mixed status of a batch a value: values new.
         ExportInvoice = Exported,
         FinalExportInvoice = 12,
         Invoice = 13,

@@ -1,4 +1,4 @@
-// ExcelHelper stands nowhere. 007's payment list (InngGiro2.cmdExcel_Click) and status search (frm_StatusSok), 032's
+// 007's payment list (InngGiro2.cmdExcel_Click) and status search (frm_StatusSok), 032's
 // licence profiles and 006's deviation statistics hand it the rows they show (a DataSet of one table per sheet, or one
 // DataTable), the file name the user chose and a writer on that file: it writes them as an Excel workbook in Excel's
 // XML spreadsheet format, one worksheet per table, the column names as the first row, numbers as numbers, and closes

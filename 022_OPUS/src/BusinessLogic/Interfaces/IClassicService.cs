@@ -3,7 +3,7 @@ using OPUS.BusinessLogic.Entities;
 namespace OPUS.BusinessLogic.Interfaces
 {
     /// <summary>
-    /// The classic screens' service (007's OPUS.Original.Service). Members written from the
+    /// The classic screens' service (007's OPUS.Original.Service). Its members are the
     /// signatures that Service implements (its Implements clauses), in its order.
     /// </summary>
     public partial interface IClassicService

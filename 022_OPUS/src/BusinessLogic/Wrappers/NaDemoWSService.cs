@@ -1,4 +1,4 @@
-// Written from its caller NavetWebServiceWrapper (demo mode): the SOAP client of the Navet demo
+// For its caller NavetWebServiceWrapper (demo mode): the SOAP client of the Navet demo
 // service that answers the registration date of a person. The address comes from the appSettings
 // key Navet.DemoServiceUrl.
 using System.Configuration;

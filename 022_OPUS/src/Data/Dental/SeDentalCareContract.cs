@@ -2,7 +2,7 @@
 // PatientHandler.FkPatientData: whether it is active and runs today, the clinic it belongs to and the diagnoses it
 // covers. The rows are those of DentalWebService.GetSeFKPatientByActorID's SeDentalCareContract table (TandenFacade.V6.ContractsAndPreAssessmentResponses
 // writes Active, StartDate, EndDate, ClinicID ...) and its diagnoses (diagnosisCode), which the same form reads as the
-// contract row's child rows. It stood nowhere.
+// contract row's child rows.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,6 +1,6 @@
 // The patient's Försäkringskassan record that 009's PatientHandler.FkPatientData caches (the SeFkPatientActor row of
 // DentalWebService.GetSeFKPatientByActorID: the last check, the high-cost period and the two dental care subsidies
-// (ATB) with their use), and the ATB reservations frmTVR2008 sets while a claim is open. It stood nowhere.
+// (ATB) with their use), and the ATB reservations frmTVR2008 sets while a claim is open.
 using System;
 using System.Data;
 
@@ -18,7 +18,7 @@ namespace OPUS.Data.Dental
             DentalCareContract = new SeDentalCareContract(contracts != null && contracts.Rows.Count > 0 ? contracts.Rows[0] : null);
         }
 
-        /// <summary>The patient's dental care contract (the first row, as TandenFacade.V6.ContractsAndPreAssessmentResponses keeps one per patient; s8).</summary>
+        /// <summary>The patient's dental care contract (the first row, as TandenFacade.V6.ContractsAndPreAssessmentResponses keeps one per patient).</summary>
         public SeDentalCareContract DentalCareContract { get; private set; }
 
         /// <summary>Set while a claim reserves the first resp. second subsidy; not stored.</summary>

@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (032 LicenseUI/frmUserSettings, 070 OpusUpdateNewDB/OpusConvert, 009
+// Typed DataSet for its callers (032 LicenseUI/frmUserSettings, 070 OpusUpdateNewDB/OpusConvert, 009
 // MainWebService and 019 Get/SaveApplication, filled by ApplicationFetcher into table Application, saved by
 // ApplicationModifier through SaveApplication): the one application row with the columns SelectApplication returns.
 // AddApplicationRow takes two more texts after the messenger port; every caller passes them empty and no code names

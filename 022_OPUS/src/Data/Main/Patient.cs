@@ -403,9 +403,9 @@ namespace OPUS.Data.Main
                 return (String)drActor["InsuranceCompany"];
             }
         }
-        // Written from 049's Patient wrapper (PasFreePrescriptionCardNo, PasFKDatoEnd, GreenCard, CertificateNr,
+        // For 049's Patient wrapper (PasFreePrescriptionCardNo, PasFKDatoEnd, GreenCard, CertificateNr,
         // PreliminaryAssessmentNr, LastSubscriptionRisk, HasExtraNumber, Country): columns of the patient views
-        // (070's OpusSP/OpusViews), read and set like the ones above.
+        // (070's OpusSP/OpusView), read and set like the ones above.
         public string FreePrescriptionCardNo
         {
             get

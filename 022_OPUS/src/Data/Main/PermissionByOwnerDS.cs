@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (009 OPUSPermission, MainWebService and 019 Main Get*PermissionList,
+// Typed DataSet for its callers (009 OPUSPermission, MainWebService and 019 Main Get*PermissionList,
 // filled by PermissionFetcher/UserPermissionFetcher, whose table mapping names the table Permission): the permission
 // of each permission entity for one owner (user, application, employee or business).
 using System;

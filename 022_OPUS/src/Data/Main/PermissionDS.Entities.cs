@@ -1,4 +1,4 @@
-// Typed tables of PermissionDS written from their callers (032's ctrlPermissionEntity, ctrlPermissionRow, ctrlPermissionGrid,
+// Typed tables of PermissionDS for their callers (032's ctrlPermissionEntity, ctrlPermissionRow, ctrlPermissionGrid,
 // frmUserGroupPermission, rptGroupPermissions), with the columns 070's SelectPermissionEntityGroupList, SelectPermissionEntityList,
 // SelectPermissionTypeList and SelectPermissionIntViewList return (the fetchers map their results to these table names). An entity
 // belongs to a group and a type and has the Permission rows of its owners; the relations make no constraints, as the tables

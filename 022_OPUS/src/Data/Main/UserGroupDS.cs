@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (032 frmUserGroup/frmUser, 019 UserGroupServices and Main, filled by
+// Typed DataSet for its callers (032 frmUserGroup/frmUser, 019 UserGroupServices and Main, filled by
 // UserGroupFetcher and UserUserGroupFetcher, saved by UserGroupModifier and UserUserGroupModifier): the user groups
 // and the users' membership of them, with the columns the modifiers' parameters name.
 using System;

@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (032's Announcement/AnnouncementGeneral and Master): the announcement settings of
+// Typed DataSet for its callers (032's Announcement/AnnouncementGeneral and Master): the announcement settings of
 // a company and its areas, as AnnouncementFetcher.GetAnnouncementSettings selects them.
 using System;
 using System.Data;

@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (008's ctrlCommunicationEditor, 032's UICommunication): the table and columns
+// Typed DataSet for its callers (008's ctrlCommunicationEditor, 032's UICommunication): the table and columns
 // they read and write. It is the XML that communication templates and items keep in TemplateContentXML /
 // CommunicationContentXML (GetXml, ReadXml).
 using System;

@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (Internal Facade.UpdateDynamicAndGenerateXml, LicenseProfileXmlModifier):
+// Typed DataSet for its callers (Internal Facade.UpdateDynamicAndGenerateXml, LicenseProfileXmlModifier):
 // the snapshot table LicenseProfileXMLInt with the columns the modifier's parameters name.
 using System;
 using System.Data;

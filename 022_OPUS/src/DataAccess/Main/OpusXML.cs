@@ -1,5 +1,5 @@
-// The tables of the typed DataSet OpusXML (its row classes stand in OpusXML.Designer.cs), written from the rows and
-// their relations and from the readers of the document: OpecExternalService.SendOpecXml and the export history of
+// The tables of the typed DataSet OpusXML (its row classes stand in OpusXML.Designer.cs), as its rows and
+// their relations and the readers of the document use them: OpecExternalService.SendOpecXml and the export history of
 // 007 frmOverfor (tables RequestId, FileInfo, Company, Account, FinancialYear, Balance). InsertSIE fills the document
 // from the economy export (dsOpusEcoExport) and returns it as xml; MainFunctions stores that xml and sends it.
 using System;

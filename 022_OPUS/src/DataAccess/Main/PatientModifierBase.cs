@@ -288,7 +288,7 @@ namespace OPUS.DataAccess.Main
             return ExecuteNonQuery(ref command) > 0;
         }
 
-        #region Single patient values (written from the callers in 019 Main and 009 PatientHandlerBase)
+        #region Single patient values (for the callers in 019 Main and 009 PatientHandlerBase)
 
         /// <summary>
         /// The stored web booking password of a web application user; the user name is the

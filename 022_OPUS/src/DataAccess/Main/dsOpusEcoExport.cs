@@ -1,4 +1,4 @@
-// Typed DataSet written from its callers (MainFunctions: the SIE/economy export and its rewrite, BrilatoEconomyController:
+// Typed DataSet for its callers (MainFunctions: the SIE/economy export and its rewrite, BrilatoEconomyController:
 // the Brilato file export): the unexported economy export items of one business and financial year (or of one earlier
 // export), with the accounting system row, the account names and the financial year they belong to, and the FileEcoExport
 // record of each export. The tables are those of 070 (AccountingSystem, Account, EcoExport, EcoExportItem, FileEcoExport);

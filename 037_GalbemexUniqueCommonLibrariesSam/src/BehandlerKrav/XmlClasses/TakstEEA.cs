@@ -1,5 +1,5 @@
-// Takst, EEA and BetaltEgenandel of the KITH BehandlerKrav (bkm 2006-12-20) classes, written from the fields that
-// Behandling, Patient and Enkeltregning declare and from IBehandlerKravHandler's Add/Get members.
+// Takst, EEA and BetaltEgenandel of the KITH BehandlerKrav (bkm 2006-12-20) classes, as the fields that
+// Behandling, Patient and Enkeltregning declare and IBehandlerKravHandler's Add/Get members use them.
 #pragma warning disable 1591
 using System;
 using System.ComponentModel;

@@ -1,4 +1,4 @@
-// KITH base data types CV (coded value), PQ (quantity) and MO (amount), written from the per-message classes that convert to and from them.
+// KITH base data types CV (coded value), PQ (quantity) and MO (amount), as the per-message classes that convert to and from them use them.
 using System;
 using System.ComponentModel;
 using System.Xml.Serialization;

@@ -1,5 +1,5 @@
-// XML classes of the KITH MsgHead v1.2 (2006-05-24) envelope, written from MsgHeadHandler's use of them and the Kith
-// parent interfaces; element order follows the MsgHead schema.
+// XML classes of the KITH MsgHead v1.2 (2006-05-24) envelope, as MsgHeadHandler uses them and the Kith
+// parent interfaces name them; element order follows the MsgHead schema.
 using System;
 using System.Collections;
 using System.Collections.Generic;

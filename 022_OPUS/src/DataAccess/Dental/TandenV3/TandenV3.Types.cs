@@ -872,7 +872,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SendAttachmentResponse2Type : AsyncResponseContentType {
         
-        // written from GetMessageResponseType's conversion into TandenV4 (response.cs): the message holds only its request id
+        // as GetMessageResponseType's conversion into TandenV4 (response.cs) has it: the message holds only its request id
         public static explicit operator OPUS.DataAccess.Dental.TandenV4.SendAttachmentResponse2Type(SendAttachmentResponse2Type msg)
         {
             return new OPUS.DataAccess.Dental.TandenV4.SendAttachmentResponse2Type()
@@ -1008,7 +1008,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class TestRoundTripResponseType : AsyncResponseContentType {
         
-        // written from GetMessageResponseType's conversion into TandenV4 (response.cs): the message holds only its request id
+        // as GetMessageResponseType's conversion into TandenV4 (response.cs) has it: the message holds only its request id
         public static explicit operator OPUS.DataAccess.Dental.TandenV4.TestRoundTripResponseType(TestRoundTripResponseType msg)
         {
             return new OPUS.DataAccess.Dental.TandenV4.TestRoundTripResponseType()

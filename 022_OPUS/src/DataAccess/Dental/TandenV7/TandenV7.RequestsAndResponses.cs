@@ -851,7 +851,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
 
         private ValidateClaimResponse5TypeCommentary[] commentaryField;
 
-        // read by 022's TandenValidateClaimRequest_V7 (TandenFacade.Waits.cs): each FK commentary with its int id, code and text
+        // read by 022's TandenValidateClaimRequest_V7 (TandenFacade.cs): each FK commentary with its int id, code and text
         [System.Xml.Serialization.XmlElementAttribute("commentary")]
         public ValidateClaimResponse5TypeCommentary[] commentary {
             get {
@@ -864,7 +864,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
 
     }
 
-    // written from the same caller: the commentary it reads (id as an int, code, text)
+    // the commentary the same caller reads (id as an int, code, text)
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ValidateClaimResponse5TypeCommentary {

@@ -1,6 +1,6 @@
 // FK "Tanden" schema classes of this version that the clients and the facade use and that stand in no file of
 // this namespace: copied from the same generated class of another version where it stands there (source named
-// above each), else written from the callers (plain XmlSerializer classes with the members they read or set).
+// above each), else plain XmlSerializer classes with the members the callers read or set.
 namespace OPUS.DataAccess.Dental.TandenV7 {
     // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6)
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
