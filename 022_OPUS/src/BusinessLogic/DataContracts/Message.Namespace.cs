@@ -1,6 +1,6 @@
 // For the message service's TargetSystemController: the kind of the message carried in MessageBase64, by
-// ExternalMessage.GetMessageTypeFromXml. The other version's detection (Message.MessageType.cs, through 037's
-// MessageSerializer) waits.
+// ExternalMessage.GetMessageTypeFromXml. The other version's detection (Message.MessageType.Competing.cs, through
+// 037's MessageSerializer) competes with it and stays out.
 namespace OPUS.BusinessLogic.DataContracts
 {
     using System;

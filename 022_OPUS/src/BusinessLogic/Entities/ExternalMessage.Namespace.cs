@@ -1,7 +1,7 @@
 // For the message service's TargetSystemController, which routes by the names it switches on: the kind of an incoming
 // KITH message, read from the namespace of its root element as 037's MessageSerializer.AutoDetectMessageType does it
 // ("the namespace of the message"), a MsgHead envelope by its first payload. The other version's detection
-// (ExternalMessage.MessageType.cs, through 037's MessageSerializer) waits.
+// (ExternalMessage.MessageType.Competing.cs, through 037's MessageSerializer) competes with it and stays out.
 using System;
 using System.Linq;
 using System.Xml.Linq;
