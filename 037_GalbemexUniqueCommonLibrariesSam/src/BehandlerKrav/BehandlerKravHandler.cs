@@ -1,5 +1,5 @@
-// Handler of the KITH BehandlerKrav (HELFO claim) message, written from IBehandlerKravHandler, the XmlClasses beside it,
-// MessageSerializer (new BehandlerKravHandler(stream, verifySchema)) and the claim writers in 023/062.
+// Handler of the KITH BehandlerKrav (HELFO claim) message, as IBehandlerKravHandler, the XmlClasses beside it,
+// MessageSerializer (new BehandlerKravHandler(stream, verifySchema)) and the claim writers in 023/062 use it.
 using System;
 using System.Collections;
 using System.IO;

@@ -1,5 +1,5 @@
 // FK "Tanden" first schema (namespace TandenV1): what its service client (Forsakringskassan.Tandvardsstod.cs) and the
-// first-generation facade (TandenFacade.FirstGeneration.*.cs) use and no file of it holds, written from those callers as the
+// first-generation facade (TandenFacade.FirstGeneration.*.cs) use and no file of it holds, as the
 // TandenV2/V3 siblings have them: the completion delegates of the client's asynchronous calls, the invoked-interface and
 // identity-choice enums, the treatment fields that ClaimTypeTreatment (SchemaV10-0.cs) inherits, and the request and
 // answer members the facade sets and reads (the XML names as the TandenV2/V3 siblings give them).
