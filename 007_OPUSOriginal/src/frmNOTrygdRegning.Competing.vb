@@ -2,7 +2,7 @@
 ' comment above it names, and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Public Class frmNOTrygdRegning
-    ' frmNOTrygdRegning.frm.vb: competing copy of the member that builds in frmNOTrygdRegning.8.vb
+    ' competing copy of the member that builds in frmNOTrygdRegning.VisData12.vb
     Private Sub VisData12(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.OpusNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
 
         Dim lVal As Long, lType As Integer, sSQL08 As String, lRet As Long
@@ -742,7 +742,7 @@ ErrH:
 
     End Sub
 
-    ' frmNOTrygdRegning.vb: competing copy of the member that builds in frmNOTrygdRegning.frm.2.vb
+    ' frmNOTrygdRegning.vb: competing copy of the member that builds in frmNOTrygdRegning.VisData09.vb
     ''' <summary>
     ''' Fills the form for one claim or settlement. With RegnID = 0 it gathers the patient's
     ''' unsettled journal lines for RegnType. Otherwise it loads the stored settlement and its
