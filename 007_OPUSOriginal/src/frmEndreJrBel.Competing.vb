@@ -2,7 +2,7 @@
 ' comment above it names, and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmEndreJrBel
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub LoadReferencepriseListAlternateTreatment(ByVal selectedValue As String)
         cboAlternateTreatment.DataSource = Nothing
         cboAlternateTreatment.Enabled = False
@@ -54,7 +54,7 @@ Partial Friend Class frmEndreJrBel
         SetSeTvr2008Controls()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTreatment.SelectedValueChanged
         If loadingSeTVR2008PriceList Then Exit Sub
 
@@ -78,7 +78,7 @@ Partial Friend Class frmEndreJrBel
         UpdateSio10T()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboDiagnose_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDiagnose.SelectedValueChanged
         If Not loadingSeTVR2008PriceList Then
             Dim tra, trtmnt As String
@@ -123,19 +123,19 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cmdInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdInfo.Click
         OpusGlobal.Instance.OpenSeTVR2008Conditions((sender), New OpusSeTVR2008ConditionsEventArgs(Me, _seTvr2008ConditionsText))
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged
         If loadingSeTVR2008PriceList Then Exit Sub
 
         SetReferencePriceData()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cbUseHighRefPrice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbUseHighRefPrice.CheckedChanged
         If bLoaded = False Then Exit Sub
 
@@ -143,11 +143,11 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008.CheckedChanged
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub PrepareForPermissions()
         _canChangePrice = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.Priserprosedyre, Main.Permission.ACL)
         _canChangePricelist = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.Priskategori, Main.Permission.ACL)
@@ -158,7 +158,7 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub txtPrice_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Enter
         If Not bLoaded Then Exit Sub
         ' The first entry into the price box passes silently, for example the initial focus. Later
@@ -176,12 +176,12 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008Subscription_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008Subscription.CheckedChanged
         FKCheckPatient()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub FKCheckPatient()
         If cboTreatment.SelectedValue <> 0 Then
             If optTVR2008.Checked OrElse optTVR2008Subscription.Checked Then
@@ -190,7 +190,7 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub UpdateSio10T()
         ' The reimbursement check applies only to Norway and never before the form has finished
         ' loading.
@@ -268,7 +268,7 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub SetValidationTooltip(ByVal validationResults As List(Of SioValidationHttpClient.ValidationResult))
 
         Dim hasFailingRule As Boolean
@@ -284,18 +284,18 @@ Partial Friend Class frmEndreJrBel
         _lbl_2.Refresh()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008Compensation67_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008Compensation67.CheckedChanged
 
         UpdateSio10T()
     End Sub
 
-    ' frmEndreJrBel.2.2.vb: competing copy of the member that builds in frmEndreJrBel.3.vb
+    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Leave
         UpdateSio10T()
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     ''' <summary>
     ''' Field 1 writes AHon, 2 writes RefHon, and any other value writes Hon. An empty price stores
     ''' DBNull rather than 0, and non-numeric text makes CDbl raise.
@@ -325,7 +325,7 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub SettFiPriser(ByVal dblPrice As Double, ByRef AntFl As Short, ByRef intAntal As Short, ByRef dblMaxRate As Double, ByRef dblKela As Double)
         On Error GoTo feil
         Dim dblPricePerTooth As Double
@@ -342,7 +342,7 @@ feil:
         MessageBox.Show(CStr(Err.Number) & " " & Err.Description & " frmEndreJrBel: SettFiPriser")
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub TidsdebOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TidsdebOpt.CheckedChanged
         ' CheckedChanged also fires when the option is unchecked, so the rate list is only rebuilt
         ' when hourly billing is selected.
@@ -357,7 +357,7 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub SettTimepriser()
         Dim objPris As New ADODB.Recordset
 
@@ -388,7 +388,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     ''' <summary>
     ''' Minutes can be typed or picked from the list, so both events recompute.
     ''' </summary>
@@ -396,12 +396,12 @@ feil:
         SettDeb()
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMin.SelectedIndexChanged
         SettDeb()
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub ControlSettings(ByRef bEnabled As Boolean)
         With Me
             Me.lstHon.Enabled = bEnabled
@@ -412,7 +412,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub ShowToothTechnique()
         ' The technician amount is handled only for OpusLang 0, 1 and 4.
         If OpusLang = 0 OrElse OpusLang = 1 OrElse OpusLang = 4 Then
@@ -435,7 +435,7 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub ShowAmount()
         If OpusLang = 1 Then
             ' When OpusLang is 1, Fordeling A and B, and P with an AID above 0, show the stored
@@ -495,7 +495,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub sTranslate()
         ' A missing resource string leaves that caption as designed instead of stopping the
         ' translation.
@@ -533,7 +533,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub txtTandTeknik_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTandTeknik.TextChanged
         ' Blank technician text becomes "0" and is selected, so typing replaces it. Setting "0"
         ' raises this event again, but the text is no longer blank, so it does not loop.
@@ -544,7 +544,7 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.4.vb: competing copy of the member that builds in frmEndreJrBel.2.vb
+    ' competing copy of the member that builds in frmEndreJrBel.Amounts.vb
     Private Sub FillPrices()
         ' Without a Price_GUID the rate labels keep their previous values, and only ShowAmount
         ' runs.
@@ -583,12 +583,12 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub AvbrytPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytPB.Click
         Me.Close()
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub EgenOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EgenOpt.CheckedChanged
         ' CheckedChanged fires both for the button losing the check and the one gaining it. Only
         ' the newly checked button updates the amount.
@@ -601,7 +601,7 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub frmEndreJrBel_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         Dim i As Short
@@ -797,7 +797,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Function rowHasSpecRefPrice() As Boolean
 
         Try
@@ -829,7 +829,7 @@ feil:
 
     End Function
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub HøyOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HøyOpt.CheckedChanged
         If eventSender.Checked Then
 
@@ -840,7 +840,7 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub LavOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LavOpt.CheckedChanged
         If eventSender.Checked Then
 
@@ -851,14 +851,14 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub lstHon_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstHon.SelectedIndexChanged
 
         SettDeb()
 
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub SettDeb()
 
         '--Setter debitert tid for gitt honorar brukt
@@ -878,7 +878,7 @@ feil:
 
     End Sub
 
-    ' frmEndreJrBel.frm.vb: competing copy of the member that builds in frmEndreJrBel.vb
+    ' competing copy of the member that builds in frmEndreJrBel.vb
     Private Sub MiddelsOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MiddelsOpt.CheckedChanged
         If eventSender.Checked Then
 
@@ -890,10 +890,10 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.3.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' frmEndreJrBel.SeTVR2008.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
     Private _seTvr2008ConditionsText As String
 
-    ' frmEndreJrBel.3.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' frmEndreJrBel.SeTVR2008.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
     Private _firstPriceControlFocus As Boolean
 
     ' frmEndreJrBel.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value

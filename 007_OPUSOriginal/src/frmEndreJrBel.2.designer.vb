@@ -1,4 +1,0 @@
-Partial Class frmEndreJrBel
-    Inherits OPUS.UI.General.frmBase
-
-End Class
