@@ -1,4 +1,0 @@
-Partial Class frmRptTHD
-    Inherits OPUS.UI.General.frmBase
-
-End Class
