@@ -2,22 +2,22 @@
 ' that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.3.vb: the same constant (&HC000 = 49152) builds in frmPeriodontal.vb
+    ' frmPeriodontal.EnableControls.vb: the same constant (&HC000 = 49152) builds in frmPeriodontal.vb
     Const constStrImpColour As Integer = &HC000&
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.14.vb: the same constant (49152) builds in frmPeriodontal.vb
+    ' frmPeriodontal.SurfacesAndBarChart.vb: the same constant (49152) builds in frmPeriodontal.vb
 	Private Const constStrImpColour As Integer = 49152
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.13.vb: the same field builds in frmPeriodontal.2.vb (WithEvents, for its PerioCol handlers)
+    ' frmPeriodontal.ResizeControls.vb: the same field builds in frmPeriodontal.ChartEvents.vb (WithEvents, for its PerioCol handlers)
     Private Property PerioCol As OPUS.Original.BPerios
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' RALLAVIK/Original/frmPeriodontal.vb: the same field builds in frmPeriodontal.2.vb
+    ' RALLAVIK/Original/frmPeriodontal.vb: the same field builds in frmPeriodontal.ChartEvents.vb
 	Private WithEvents PerioCol As BPerios
 End Class
 
