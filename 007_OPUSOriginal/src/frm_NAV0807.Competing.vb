@@ -1,5 +1,5 @@
 ' Competing copies of frm_NAV0807 members: each field here stands again, with the same type, in frm_NAV0807.designer.vb,
-' frm_NAV0807.2.designer.vb or frm_NAV0807.2.vb, and that copy builds. These copies stay out of the build (a second
+' frm_NAV0807.Sections4To8Controls.designer.vb or frm_NAV0807.Handlers.vb, and that copy builds. These copies stay out of the build (a second
 ' copy would not compile).
 
 Partial Friend Class frm_NAV0807
