@@ -1,4 +1,0 @@
-Partial Class frmTannlanradex
-    Inherits OPUS.UI.General.frmBase
-
-End Class
