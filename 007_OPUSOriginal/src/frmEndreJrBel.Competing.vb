@@ -2,7 +2,7 @@
 ' comment above it names, and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmEndreJrBel
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub LoadReferencepriseListAlternateTreatment(ByVal selectedValue As String)
         cboAlternateTreatment.DataSource = Nothing
         cboAlternateTreatment.Enabled = False
@@ -54,7 +54,7 @@ Partial Friend Class frmEndreJrBel
         SetSeTvr2008Controls()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTreatment.SelectedValueChanged
         If loadingSeTVR2008PriceList Then Exit Sub
 
@@ -78,7 +78,7 @@ Partial Friend Class frmEndreJrBel
         UpdateSio10T()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboDiagnose_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDiagnose.SelectedValueChanged
         If Not loadingSeTVR2008PriceList Then
             Dim tra, trtmnt As String
@@ -123,19 +123,19 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cmdInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdInfo.Click
         OpusGlobal.Instance.OpenSeTVR2008Conditions((sender), New OpusSeTVR2008ConditionsEventArgs(Me, _seTvr2008ConditionsText))
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged
         If loadingSeTVR2008PriceList Then Exit Sub
 
         SetReferencePriceData()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub cbUseHighRefPrice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbUseHighRefPrice.CheckedChanged
         If bLoaded = False Then Exit Sub
 
@@ -143,11 +143,11 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008.CheckedChanged
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub PrepareForPermissions()
         _canChangePrice = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.Priserprosedyre, Main.Permission.ACL)
         _canChangePricelist = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.Priskategori, Main.Permission.ACL)
@@ -158,7 +158,7 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub txtPrice_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Enter
         If Not bLoaded Then Exit Sub
         ' The first entry into the price box passes silently, for example the initial focus. Later
@@ -176,12 +176,12 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008Subscription_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008Subscription.CheckedChanged
         FKCheckPatient()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub FKCheckPatient()
         If cboTreatment.SelectedValue <> 0 Then
             If optTVR2008.Checked OrElse optTVR2008Subscription.Checked Then
@@ -190,7 +190,7 @@ Partial Friend Class frmEndreJrBel
         End If
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub UpdateSio10T()
         ' The reimbursement check applies only to Norway and never before the form has finished
         ' loading.
@@ -268,7 +268,7 @@ Partial Friend Class frmEndreJrBel
 
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub SetValidationTooltip(ByVal validationResults As List(Of SioValidationHttpClient.ValidationResult))
 
         Dim hasFailingRule As Boolean
@@ -284,13 +284,13 @@ Partial Friend Class frmEndreJrBel
         _lbl_2.Refresh()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub optTVR2008Compensation67_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008Compensation67.CheckedChanged
 
         UpdateSio10T()
     End Sub
 
-    ' frmEndreJrBel.Imports.vb: competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmEndreJrBel.SeTVR2008.vb
     Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Leave
         UpdateSio10T()
     End Sub
@@ -890,16 +890,16 @@ feil:
         End If
     End Sub
 
-    ' frmEndreJrBel.SeTVR2008.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' An older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
     Private _seTvr2008ConditionsText As String
 
-    ' frmEndreJrBel.SeTVR2008.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' An older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
     Private _firstPriceControlFocus As Boolean
 
-    ' frmEndreJrBel.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' An older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
 	Dim bLoaded As Boolean ' True dersom loading av data fra recordset er fullført
 
-    ' frmEndreJrBel.vb: an older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
+    ' An older declaration of a field that frmEndreJrBel.Designer.vb declares with its start value
     Dim fordelingLoaded As String
 
 End Class

@@ -2,7 +2,7 @@
 ' comment above it names, and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Public Class frmJrLinje
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	''' <summary>
 	''' Fills the Kela refund into txtDKSFU, but only when a row is selected and the insurance-code
 	''' box is visible. Errors are shown to the user, not thrown.
@@ -109,7 +109,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	''' <summary>
 	''' Fills the Danish insurance subsidy. A fixed rate for the chosen cover takes precedence over
 	''' a percentage. The percentage applies to the patient amount and is capped by the max: patient
@@ -170,7 +170,7 @@ Partial Public Class frmJrLinje
 		End If
 	End Sub
 
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	''' <summary>
 	''' Fee = minutes / 60 × the hourly rate in the selected item's data, rounded to whole units; 45
 	''' minutes at 800 gives 600. Language 2 takes the rate from cboTimeDeb and the others from
@@ -210,7 +210,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Try
 			SettDeb()
@@ -219,7 +219,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	''' <summary>
 	''' VAT = (fee − discount) × VATValue %. A fee of 1000, a discount of 200 and VAT of 25 give
 	''' 200.00. The discount counts only in insurance system 200807.
@@ -262,7 +262,7 @@ Partial Public Class frmJrLinje
 
 	End Sub
 
-    ' frmJrLinje.RiskAndNordicFields.vb: competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
+    ' Competing copy of the member that builds in frmJrLinje.FiDkPrices.vb
 	Private Function SkapaAb(ByRef PID As Integer, ByRef Belop As Double, ByRef Contract_ID As Integer, ByRef startDate As DateTime) As Integer
 
 		Try
@@ -318,7 +318,7 @@ Partial Public Class frmJrLinje
 
 	End Function
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub SetTreatmentsDataGridView()
 
 		Me.dgvTreatments.Rows.Clear()
@@ -357,7 +357,7 @@ Partial Public Class frmJrLinje
 
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub frmJrLinje_Closing(eventSender As Object, eventArgs As System.ComponentModel.CancelEventArgs)
 		Dim Cancel As Boolean = eventArgs.Cancel
 		On Error Resume Next
@@ -365,7 +365,7 @@ Partial Public Class frmJrLinje
 		eventArgs.Cancel = Cancel
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub lstHon_SelectedIndexChanged(eventSender As System.Object, eventArgs As System.EventArgs)
 
 		Try
@@ -376,7 +376,7 @@ Partial Public Class frmJrLinje
 
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub CreateTVR2008()
 
 		Dim objWebservice As OPUS.WebService.DentalWebService
@@ -449,7 +449,7 @@ Partial Public Class frmJrLinje
 
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub OKPB_Click(eventSender As System.Object, eventArgs As System.EventArgs)
 		PerformanceLogger.Instance.FeatureStarted("Create journal row", "OKPB_Click")
 		Dim iX As Short
@@ -719,7 +719,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub optFiKela_Click(eventSender As System.Object, eventArgs As System.EventArgs)
 		Try
 			Dim Fee1 As Double
@@ -743,7 +743,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub optDKdanmark_CheckedChanged(eventSender As System.Object, eventArgs As System.EventArgs)
 		Try
 			If eventSender.Checked Then
@@ -760,7 +760,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.PriceType.vb: competing copy of the member that builds in FrmJrLinje.OKPB.vb
+    ' Competing copy of the member that builds in FrmJrLinje.OKPB.vb
 	Private Sub optDKSS_CheckedChanged(eventSender As System.Object, eventArgs As System.EventArgs)
 		Try
 			If eventSender.Checked Then
@@ -782,7 +782,7 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJrLinje.Checks.vb
+    ' Competing copy of the member that builds in frmJrLinje.Checks.vb
     ''' <summary>
     ''' True only when every surface from GetAllToothSurfaces counts exactly count groups; an empty
     ''' list also gives True.
@@ -797,7 +797,7 @@ Partial Public Class frmJrLinje
         Return True
     End Function
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJrLinje.Checks.vb
+    ' Competing copy of the member that builds in frmJrLinje.Checks.vb
     ''' <summary>
     ''' Counts surface groups, not bits: 1 or 2 count once, 8 or 16 once, and 64, 128, 256 or 512
     ''' once, while 4 and 32 count once each. The result runs from 0 to 5, and bits above 512 are
@@ -830,7 +830,7 @@ Partial Public Class frmJrLinje
         Return surfaceCount
     End Function
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     ''' <summary>
     ''' Runs at most once per form instance. The flag is set only after the call returns, so if the
     ''' update throws, the next call tries again.
@@ -844,7 +844,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     Private Sub UpdateOPG()
         If Not _opgUpdated Then
             PerformanceLogger.Instance.LogPerformance("NYJRREG UpdateOPG", "Start", "UpdateOPG")
@@ -854,7 +854,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     Private Sub UpdateXray()
         If Not _xrayUpdated Then
             PerformanceLogger.Instance.LogPerformance("NYJRREG UpdateXray", "Start", "UpdateXray")
@@ -864,7 +864,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     Private Sub UpdateRecDate()
         If Not _recDateUpdated Then
             PerformanceLogger.Instance.LogPerformance("NYJRREG UpdateRecDate", "Start", "UpdateRecDate")
@@ -874,7 +874,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     Private Sub UpdateExamDate()
         If Not _examDateUpdated Then
             PerformanceLogger.Instance.LogPerformance("NYJRREG UpdateExamDate", "Start", "UpdateExamDate")
@@ -884,7 +884,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     ''' <summary>
     ''' This overload ignores and never sets _examDateUpdated, so it runs on every call and does not
     ''' stop a later parameterless UpdateExamDate.
@@ -895,7 +895,7 @@ Partial Public Class frmJrLinje
         PerformanceLogger.Instance.LogPerformance("NYJRREG UpdateExamDate", "End", "UpdateExamDate")
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     Private Sub txtDiscount_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDiscount.Enter
         Try
             ' Entering a hidden box raises no message.
@@ -913,7 +913,7 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
     ''' <summary>
     ''' patientGroup must be two characters, a letter followed by a digit; a null value throws on
     ''' Length. "G3" gives index 2 and reads the third of the first five flags.
@@ -941,7 +941,7 @@ Partial Public Class frmJrLinje
         End If
     End Function
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
         Public Property Displayedname() As String
             Get
                 Return _displayedName
@@ -951,7 +951,7 @@ Partial Public Class frmJrLinje
             End Set
         End Property
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
         Public Property OldSurfaceString() As String
             Get
                 Return _oldSurfaceString
@@ -961,7 +961,7 @@ Partial Public Class frmJrLinje
             End Set
         End Property
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
         Public Property NewSurface() As Integer
             Get
                 Return _newSurface
@@ -971,14 +971,14 @@ Partial Public Class frmJrLinje
             End Set
         End Property
 
-    ' frmJrLinje.MarkedToothComment.vb: competing copy of the member that builds in frmJRLinje.UpdateDates.vb
+    ' Competing copy of the member that builds in frmJRLinje.UpdateDates.vb
         Public Sub New(ByVal dispName As String, ByVal oldSurfaceStr As String, ByVal newSurf As Integer)
             Displayedname = dispName
             OldSurfaceString = oldSurfaceStr
             NewSurface = newSurf
         End Sub
 
-    ' frmJrLinje.Imports.vb: competing copy of the member that builds in frmJrLinje.SaveData.vb
+    ' Competing copy of the member that builds in frmJrLinje.SaveData.vb
     ''' <summary>
     ''' Adds one journal row for the tooth at index i of cboTn and is called once per marked tooth.
     ''' Amounts governed by chkAmountOnlyOnce are written only when i = 0 if that box is checked,
@@ -2150,7 +2150,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.PriceListsAndJaw.vb
+    ' Competing copy of the member that builds in frmJrLinje.PriceListsAndJaw.vb
     ''' <summary>
     ''' An empty or Nothing text hides the banner and button and moves the content back up by the
     ''' full stored shift, so the layout returns to its state before any banner was shown.
@@ -2200,7 +2200,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.PriceListsAndJaw.vb
+    ' Competing copy of the member that builds in frmJrLinje.PriceListsAndJaw.vb
     ''' <summary>
     ''' A positive shift moves the content down and a negative shift moves it back. Zero returns at
     ''' once, so neither the stored total nor the form size changes.
@@ -2227,7 +2227,7 @@ Exit_Sub:
         Next
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     ''' <summary>
     ''' The id status and the open documents are cached per form. Only the final rule evaluation
     ''' runs on every call, with the current treatment date.
@@ -2254,7 +2254,7 @@ Exit_Sub:
         Return EeaRules.GetCoverageLock(Me._coverageLockIdStatus.Value, Me._coverageLockDocuments, Me.dtpBehDato.Value.Date, Today)
     End Function
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub btnEeaFillInPersonalia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEeaFillInPersonalia.Click
         Try
             Dim actorId As Integer = OPUS.Global.OpusGlobal.Instance.ActiveCustomer.ActorID
@@ -2279,7 +2279,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub SettNoRefusjonPriser()
         Dim rValue As Boolean = True
         ' Select Case True picks the first checked price-type option; if none is checked, nothing
@@ -2322,7 +2322,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub SetInsuranceSystem()
 
         Dim dtTreatment As DataTable = cboInsurancelist.DataSource
@@ -2337,7 +2337,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub SetSeTVRControls()
 #Region "TVR 2008 Refvisning Changes"
         'OPUS-2046.
@@ -2419,7 +2419,7 @@ Exit_Sub:
 #End Region
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     ''' <summary>
     ''' Special method for OPUS2046, to set the new SeTVR2008 fields.
     ''' </summary>
@@ -2510,11 +2510,11 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub FKCheckPatient()
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub SetSeTvr2008Controls()
 #Region "TVR 2008 Refvisning Changes"
         'OPUS-2046 Cleanup.
@@ -2555,7 +2555,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub SetReferencePriceData(Optional ByRef columnName As String = "ReferencePrice")
 #Region "TVR 2008 Refvisning Changes"
         'OPUS-2046 Rework to instead use the Dataset loaded from database.
@@ -2606,21 +2606,21 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub optTVR2008Patient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTVR2008Patient.Click
         ShowNoOf()
 
         Call UpdateSio10T()
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub optTVR2008Child_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTVR2008Child.Click
         ShowNoOf()
 
         Call UpdateSio10T()
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     ''' <summary>
     ''' This also handles optTVR2008Child.Click, so a child click runs both this handler and
     ''' optTVR2008Child_Click.
@@ -2636,7 +2636,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub optTVR2008_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTVR2008.Click
         'INSERT STA OPUS-547
         FKCheckPatient()
@@ -2648,14 +2648,14 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub optTVR2008Compensation67_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTVR2008Compensation67.Click
         FKCheckPatient()
         ShowNoOf()
         Me.UpdateSio10T()
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub LoadReferencepriseListDiagnosis(ByVal selectedValue As String)
         'Get the where criteria
         Dim whereCriteria As String = ""
@@ -2695,7 +2695,7 @@ Exit_Sub:
         Me.SetSeTvr2008Controls()
     End Sub
 
-    ' frmJrLinje.CoverageFields.vb: competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
+    ' Competing copy of the member that builds in frmJrLinje.SeTVR2008.vb
     Private Sub LoadReferencepriseListTreatment(ByVal selectedValue As String)
         'Get the where criteria
         Dim whereCriteria As String = ""
@@ -5002,7 +5002,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.vb: competing copy of the member that builds in frmJrLinje.ActivateForm.vb
+    ' Competing copy of the member that builds in frmJrLinje.ActivateForm.vb
     Public Sub LoadTVR2008ToothPostition()
         _dtTVR2008ToothPostition = New DataTable("Teeth")
         _dtTVR2008ToothPostition.Columns.Add("Tooth")
@@ -5034,7 +5034,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.vb: competing copy of the member that builds in frmJrLinje.ActivateForm.vb
+    ' Competing copy of the member that builds in frmJrLinje.ActivateForm.vb
     Public Sub ActivateForm()
 
         ' Drawing the jaw, clearing the grid selection and VisRegBehTid run only on the first
@@ -5058,7 +5058,7 @@ Exit_Sub:
 
     End Sub
 
-    ' frmJrLinje.vb: competing copy of the member that builds in frmJrLinje.ActivateForm.vb
+    ' Competing copy of the member that builds in frmJrLinje.ActivateForm.vb
     Private Sub PrepareForPermissions()
         _canChangePrice = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, OPUS.Main.Entity.Take_Write_Price, Permission.Create)
         _canChangePricelist = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, OPUS.Main.Entity.Take_Assign_PriceList, Permission.Create)
@@ -5074,7 +5074,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.DesignerRegions.vb: competing copy of the member that builds in frmJrLinje.HentData.vb
+    ' Competing copy of the member that builds in frmJrLinje.HentData.vb
     Private Sub UpdateSio10T()
         ' Validation runs only after the form has loaded, for Sweden, in compensation-67 mode, and
         ' never while rows are being saved. The old tooltip and colour are cleared first, so a
@@ -5167,7 +5167,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.DesignerRegions.vb: competing copy of the member that builds in frmJrLinje.HentData.vb
+    ' Competing copy of the member that builds in frmJrLinje.HentData.vb
     Private Sub SetValidationTooltip(ByVal validationResults As List(Of OPUS.UI.Dental.Services.SioValidationHttpClient.ValidationResult))
         Dim isFailing As Boolean
         Dim validationText As String
@@ -5182,12 +5182,12 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.DesignerRegions.vb: competing copy of the member that builds in frmJrLinje.HentData.vb
+    ' Competing copy of the member that builds in frmJrLinje.HentData.vb
     Private Sub tBel_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tBel.Leave
         UpdateSio10T()
     End Sub
 
-    ' frmJrLinje.DesignerRegions.vb: competing copy of the member that builds in frmJrLinje.HentData.vb
+    ' Competing copy of the member that builds in frmJrLinje.HentData.vb
     Public Function GetCurrentInsuranceList() As Guid
         Dim activeInsuranceListGuid As Guid
         Dim rs As New ADODB.Recordset
@@ -5200,7 +5200,7 @@ Exit_Sub:
         Return activeInsuranceListGuid
     End Function
 
-    ' frmJrLinje.DesignerRegions.vb: competing copy of the member that builds in frmJrLinje.HentData.vb
+    ' Competing copy of the member that builds in frmJrLinje.HentData.vb
     Private Sub HentData()
         Dim i As Short
         Dim j As Short
@@ -5308,7 +5308,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.PriceType.vb
+    ' Competing copy of the member that builds in frmJrLinje.PriceType.vb
     Private Sub optPriceType_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optPriceType0.CheckedChanged, _
     optPriceType1.CheckedChanged, _
     optPriceType2.CheckedChanged, _
@@ -5399,7 +5399,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub pbForhåndslagre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbForhåndslagre.Click
         Dim rs As Recordset
         Dim sKortTekst As String
@@ -5450,7 +5450,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub pbRegbilde_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbRegbilde.Click
         Dim Epicrisis As frmEpicrisis
         ' Errors from the dialogs below are ignored and execution carries on.
@@ -5541,7 +5541,7 @@ Exit_Sub:
         End Select
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub pbTimetakster_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbTimetakster.Click
         Try
 
@@ -5573,7 +5573,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub pbVisForhåndslagring_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbVisForhåndslagring.Click
         Try
             OPUS.Global.OpusGlobal.Instance().OpenPredefinedRecordTextsShowDialog(Me, eventArgs)
@@ -5584,7 +5584,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub Prognose_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Prognose.CheckedChanged
         Try
             If eventSender.Checked Then
@@ -5600,7 +5600,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub TakstVerdiL_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TakstVerdiL.TextChanged
         Try
             Select Case OpusLang
@@ -5613,7 +5613,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     ''' <summary>
     ''' Outside save mode every fee edit resets dblMaxRate to 0. During a save the value is kept.
     ''' </summary>
@@ -5715,7 +5715,7 @@ Exit_Sub:
         End Select
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub tBel_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tBel.Enter
         Try
             ' Without price-change rights the user is told so and focus moves to OK, so the fee
@@ -5734,7 +5734,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     Private Sub txtDiscount_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDiscount.TextChanged
         ' VAT is only recalculated while its field is visible.
         If txtMoms.Visible Then
@@ -5742,7 +5742,7 @@ Exit_Sub:
         End If
     End Sub
 
-    ' frmJrLinje.PublicVariablesRegion.vb: competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
+    ' Competing copy of the member that builds in frmJrLinje.ButtonsAndAmount.vb
     ''' <summary>
     ''' Counts the marked surfaces of the selected tooth from the last five characters of its
     ''' OldSurfaceString, where each "2" is one surface. With no teeth in the list it returns 1. The
@@ -6300,7 +6300,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.SettAvListe.vb
+    ' Competing copy of the member that builds in frmJrLinje.SettAvListe.vb
     Private Function LagreRensing() As Integer
         Dim blnHasVal As Boolean
         Try
@@ -6375,7 +6375,7 @@ Exit_Sub:
         End Try
     End Function
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.Lagre.vb
+    ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     ''' <summary>
     ''' Antal and strRensning are ByRef accumulators shared across the seven calls. A channel is
     ''' counted only when its reamer box has text; its length and reference are ignored otherwise.
@@ -6403,7 +6403,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.Lagre.vb
+    ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Private Sub SettRensing()
         Try
             Dim Antal As Short
@@ -6436,7 +6436,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.Lagre.vb
+    ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Private Sub SettTimepriser()
         Try
             Dim rs As New ADODB.Recordset
@@ -6500,7 +6500,7 @@ Exit_Sub:
         End Try
     End Sub
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.Lagre.vb
+    ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Public Sub Lagre(Optional ByRef lngGlobalID As Integer = 0)
         'Save records after journal field is visited
         Dim lngEndoID As Integer
@@ -6764,35 +6764,35 @@ Ferdig:
         End Try
     End Sub
 
-    ' frmJrLinje.SaveRegions.vb: competing copy of the member that builds in frmJrLinje.Lagre.vb
+    ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Private Sub SaveSeTVR2008StartTreatmentRecord(ByVal opusGlobalInstance As OpusGlobal, ByVal treatmentDate As Date, ByVal recordText As String)
         ' The start record uses the active employee, business, customer and user, and always
         ' passes 0 as the last argument.
         opusGlobalInstance.DentalWebService.TandenCreateSeTVR2008StartTreatmentRecord(opusGlobalInstance.ActiveEmployee.ELID, opusGlobalInstance.ActiveBusiness.BLID, opusGlobalInstance.ActiveCustomer.ActorID, opusGlobalInstance.ActiveUser.UserID, treatmentDate, recordText, 0)
     End Sub
 
-    ' frmJrLinje.Handlers.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private _allowDeleteTextInTextbox As Boolean
 
-    ' frmJrLinje.Handlers.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private _tempText As String
 
-    ' frmJrLinje.Handlers.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private _files As List(Of OPUS.BusinessLogic.Entities.FileData)
 
-    ' frmJrLinje.Handlers.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private WithEvents fileController As OPUS.BusinessLogic.Controllers.FileController
 
-    ' frmJRLinje.UpdateDates.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private _opusSetting As OpusSetting
 
-    ' frmJrLinje.HentData.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
     Private _insuranceSystem As Integer
 
-    ' frmJrLinje.RiskAndNordicFields.vb: an older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
+    ' An older declaration of a field that frmJrLinje.Constructor.vb declares with its start value
 	Private _rowSelected As Boolean
 
-    ' frmJrLinje.MarkedToothComment.vb: a competing copy of the class that builds in frmJRLinje.UpdateDates.vb
+    ' A competing copy of the class that builds in frmJRLinje.UpdateDates.vb
     Friend Class comboItemMarkedTeeth
 
         Private _displayedName As String = ""

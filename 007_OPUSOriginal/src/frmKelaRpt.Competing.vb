@@ -2,8 +2,6 @@
 ' Add calls need), and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmKelaRpt
-    ' frmKelaRpt.OpenReport.vb
     Public Property JournalRowIds As List(Of Integer)
-    ' frmKelaRpt.Handlers.vb
     Public Property JournalRowIds As List(Of Integer)
 End Class

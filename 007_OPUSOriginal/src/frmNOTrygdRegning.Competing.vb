@@ -742,7 +742,7 @@ ErrH:
 
     End Sub
 
-    ' frmNOTrygdRegning.vb: competing copy of the member that builds in frmNOTrygdRegning.VisData09.vb
+    ' Competing copy of the member that builds in frmNOTrygdRegning.VisData09.vb
     ''' <summary>
     ''' Fills the form for one claim or settlement. With RegnID = 0 it gathers the patient's
     ''' unsettled journal lines for RegnType. Otherwise it loads the stored settlement and its

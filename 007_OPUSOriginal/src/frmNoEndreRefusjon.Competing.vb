@@ -2,7 +2,7 @@
 ' comment above it names, and that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmNoEndreRefusjon
-    ' frmNoEndreRefusjon.vb: competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
+    ' Competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
     Private Sub LagreNorsk15()
         ' Index 0 means no coverage; in that case the else branch clears every reimbursement
         ' field.
@@ -206,7 +206,7 @@ Partial Friend Class frmNoEndreRefusjon
         End If
     End Sub
 
-    ' frmNoEndreRefusjon.vb: competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
+    ' Competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
     Private Sub VisRegBehTid()
         Dim InsuranceYear As Integer
 
@@ -251,7 +251,7 @@ Partial Friend Class frmNoEndreRefusjon
         FillcboTime(cboBehTime, 5, dt)
     End Sub
 
-    ' frmNoEndreRefusjon.vb: competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
+    ' Competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
     Private Sub cmdFinnBehTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'mr054
         Try
@@ -273,12 +273,12 @@ Partial Friend Class frmNoEndreRefusjon
         End Try
     End Sub
 
-    ' frmNoEndreRefusjon.vb: competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
+    ' Competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
     Private Sub dtpBehDato_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
         isDirtyDatoTid = True
     End Sub
 
-    ' frmNoEndreRefusjon.vb: competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
+    ' Competing copy of the member that builds in frmNoEndreRefusjon.LagreNorsk15.vb
     Private Sub dtpBehDato_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Changing the date also re-runs the insurance check; closing the drop-down only marks the
         ' date and time as changed.

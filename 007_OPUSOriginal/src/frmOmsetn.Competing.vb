@@ -3,11 +3,8 @@
 ' that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Public Class frmOmsetn
-    ' From frmOmsetn.Agresso.vb
     Private Property IsAutomaticAgressoExport As Boolean
-    ' From frmOmsetn.UntransferedAndSie.vb
     Private Property IsAutomaticEcoExport As Boolean
-    ' From frmOmsetn.CreateEconomyFile.vb
 	Private AdoConExp As ADODB.Connection
 	Private arrGrid As OPUSXarrayDB
 	Private bTransactionStarted As Boolean

@@ -2,27 +2,27 @@
 ' that copy builds. These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.EnableControls.vb: the same constant (&HC000 = 49152) builds in frmPeriodontal.vb
+    ' The same constant (&HC000 = 49152) builds in frmPeriodontal.vb
     Const constStrImpColour As Integer = &HC000&
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.SurfacesAndBarChart.vb: the same constant (49152) builds in frmPeriodontal.vb
+    ' The same constant (49152) builds in frmPeriodontal.vb
 	Private Const constStrImpColour As Integer = 49152
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' frmPeriodontal.ResizeControls.vb: the same field builds in frmPeriodontal.ChartEvents.vb (WithEvents, for its PerioCol handlers)
+    ' The same field builds in frmPeriodontal.ChartEvents.vb (WithEvents, for its PerioCol handlers)
     Private Property PerioCol As OPUS.Original.BPerios
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' RALLAVIK/Original/frmPeriodontal.vb: the same field builds in frmPeriodontal.ChartEvents.vb
+    ' The same field builds in frmPeriodontal.ChartEvents.vb
 	Private WithEvents PerioCol As BPerios
 End Class
 
 Partial Friend Class frmPeriodontal
-    ' RALLAVIK/Original/frmPeriodontal.vb: these fields build in frmPeriodontal.vb/.2.vb/.12.vb/.designer.vb and the other root pieces
+    ' These fields build in frmPeriodontal.vb/.ChartEvents.vb/.ShowData.vb/.designer.vb and the other root pieces
 	Dim bIsFinishLoading As Boolean
 	Private varPerioIDDateArray(,) As Object
 	Private PreviousTab As System.Windows.Forms.TabPage

@@ -1,4 +1,4 @@
-' Competing copy (left out): these field declarations, moved unchanged out of frmRptTHD.vb, repeat the fields of frmRptTHD.Constructor.vb,
+' Competing copy (left out): these field declarations repeat the fields of frmRptTHD.Constructor.vb,
 ' which builds (its copies give the values the form's code reads: the grids, IndKull, MINCOLWIDTH, _fsData ...; these leave them Nothing).
 Partial Friend Class frmRptTHD
     ''' <summary>
@@ -28,38 +28,38 @@ Partial Friend Class frmRptTHD
     Private showLibretto As Boolean
     Private showChild2011 As Boolean
     Private _showTabSymfoni As Boolean
-    ' From frmRptTHD.LibrettoTransfer.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
     ''' <summary>
     ''' This is also the column index that SetupLibrettoDataTable renames to NationalRegistryId.
     ''' </summary>
     Const maxCol As Integer = 43
 
-    ' From frmRptTHD.TranslateLibrettoGrid.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
     ''' <summary>
     ''' Index of the national registry id column in both grids. The second grid's columns are placed
     ''' at offsets from it (47 to 61), so changing this value moves all of them.
     ''' </summary>
     Const maxCol As Integer = 43
 
-    ' From frmRptTHD.TranslateGrid.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
 	''' <summary>
 	''' The grid must have at least maxCol + 1 columns, because column 43 is addressed directly.
 	''' </summary>
 	Private Const maxCol As Integer = 43
 
-    ' From frmRptTHD.IniGrids.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
     Private Const maxCol As Int32 = 43
 
-    ' From frmRptTHD.CreateColumns.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
     Const maxCol As Integer = 43 'Number of columns ini C1TDBGrid
 
-    ' From frmRptTHD.HentTHRapport.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
 	''' <summary>
 	''' Last column index the per-column resize walks through.
 	''' </summary>
 	Const maxCol As Integer = 43
 
-    ' From frmRptTHD.Load.vb: repeats frmRptTHD.vb's maxCol (43), which builds
+    ' Repeats frmRptTHD.vb's maxCol (43), which builds
     Const maxCol As Integer = 43
 
 End Class

@@ -1,5 +1,5 @@
-' Competing copies left out (frmTannlanradex): the copies of .vb's combo and NeitakkChk handlers (without Handles, so never run; .3.2's
-' copies, with Handles, build) and .3.2's copies of the label handlers, Dispose and the empty UpdateAbonnemangRisk (.vb's, with its body, builds).
+' Competing copies left out (frmTannlanradex): the copies of .vb's combo and NeitakkChk handlers (without Handles, so never run; .RiskHandlers.vb's
+' copies, with Handles, build) and .RiskHandlers.vb's copies of the label handlers, Dispose and the empty UpdateAbonnemangRisk (.vb's, with its body, builds).
 Partial Friend Class frmTannlanradex
     Private Sub NeitakkChk_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' Neitakk cannot be ticked while Ferdig is ticked. Otherwise ticking it needs the user's

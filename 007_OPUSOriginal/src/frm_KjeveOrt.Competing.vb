@@ -1,6 +1,5 @@
-' Competing copies of frm_KjeveOrt members: the fields that RALLAVIK/Original/frm_KjeveOrt.2.vb declared again (moved
-' unchanged; each stands in the root pieces frm_KjeveOrt.vb/.Designer.vb/.N.Designer.vb, and that copy builds). These copies
-' stay out of the build (a second copy would not compile).
+' Competing copies of frm_KjeveOrt members: fields declared a second time (each stands in the root pieces frm_KjeveOrt.vb,
+' .Designer.vb and its other designer pieces, and that copy builds). These copies stay out of the build (a second copy would not compile).
 
 Partial Friend Class frm_KjeveOrt
 

@@ -3,7 +3,6 @@
 ' copy would not compile).
 
 Partial Friend Class frm_NAV0807
-    ' From RALLAVIK/Original/frm_nav0807_sub.vb
 	Public WithEvents Field_3_1_1 As OPUS.UI.General.OpusDateTimePicker
 	Public WithEvents Field_3_1_2 As OPUS.UI.General.OpusDateTimePicker
 	Public WithEvents Field_2_3_2 As OPUS.UI.General.OpusCheckBox
