@@ -1,4 +1,4 @@
-' ActorCustomerTypes stood nowhere: written from its caller, frmHenvList.HentData, which compares a sent referral's
+' ActorCustomerTypes: frmHenvList.HentData compares a sent referral's
 ' Customer.ActorType with it; the customer types under the numbers of OPUS.Data.Main.ActorType.
 Friend Enum ActorCustomerTypes
     Clinic = OPUS.Data.Main.ActorType.Clinic

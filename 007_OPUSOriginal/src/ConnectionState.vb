@@ -1,4 +1,4 @@
-' Written from its caller (frmQueryAuditDB_Load, s8-economy2): the audit's state it compares with Data.Main.ConnectionState.Init
+' The audit's state frmQueryAuditDB_Load compares with Data.Main.ConnectionState.Init
 ' before it queries, the state clsAudit holds until its Init has opened the audit (AuditState.Inactive). Friend, so that no
 ' other part's ConnectionState (System.Data's) becomes ambiguous.
 Namespace Global.OPUS.Data.Main

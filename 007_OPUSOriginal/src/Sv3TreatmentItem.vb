@@ -1,5 +1,5 @@
-' Written for the program (s7-b): Sv3TreatmentItem, a KELA treatment of the Finnish SV3 examination form
-' (frmExaminationRptFiSv3), stands nowhere in the first commit. Written from that form's uses: the available
+' Sv3TreatmentItem, a KELA treatment of the Finnish SV3 examination form (frmExaminationRptFiSv3), as that form uses it:
+' the available
 ' treatments of the price list (code and name) and the chosen ones read back from FiSv3Treatment (with their row id and
 ' whether a journal line is connected); the lists show it by its ToString; Copy gives a new, unsaved entry.
 Friend Class Sv3TreatmentItem

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' frmAbonn's code, which is not in the first commit (its designer and fields are; shared EVENTS list, issue 14): written
-' from its controls and the subscription code that stands. A subscription (Abonnement: AbID, PID, RID clinic, BID
+' frmAbonn's code (its designer and fields stand in its other pieces), after its controls and the subscription code
+' elsewhere. A subscription (Abonnement: AbID, PID, RID clinic, BID
 ' worker, AbDato, Belop, Status, Gruppe/Risk) runs two years from AbDato (PrintAb); it is active while Status <> 3 and
 ' AbDato lies within the last two years (FKassen's check), expired after that, ended with Status 3 (Svensk's contract
 ' end). Its journal rows carry its AbID in Journal.AID. IniForm and FillAbGrid are the members Service's subscription
@@ -265,7 +265,7 @@ Partial Friend Class frmAbonn
         PasRs = Nothing
     End Sub
 
-    ' Print (s6-e): the button on the search tab prints the agreement of the chosen row, the one on the patient tab the
+    ' Print: the button on the search tab prints the agreement of the chosen row, the one on the patient tab the
     ' agreement shown there (modAReports.PrintAb).
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         Dim id As Integer
@@ -273,13 +273,13 @@ Partial Friend Class frmAbonn
         If id > 0 Then modAReports.PrintAb(id)
     End Sub
 
-    ' s7-E: the image buttons beside the two lists export the list of their tab to Excel, as the image button beside
+    ' The image buttons beside the two lists export the list of their tab to Excel, as the image button beside
     ' frmTannlegevakt's list does (TDBExportExcel).
     Private Sub img_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles img.Click
         If img.GetIndex(eventSender) = 0 Then TDBExportExcel(TDBGridPas) Else TDBExportExcel(TDBGridJr)
     End Sub
 
-    ' s7-E: the tabs follow the window's size (the designer anchors nothing): the lists grow with them and the buttons
+    ' The tabs follow the window's size (the designer anchors nothing): the lists grow with them and the buttons
     ' under the search list keep their place at its bottom right, as frmTannlegevakt's and frmHenvList's Resize do.
     Private Sub frmAbonn_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
         If Not bLoaded Or Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
@@ -296,7 +296,7 @@ Partial Friend Class frmAbonn
         chkSSN.Location = New System.Drawing.Point(490 + dw, 326 + dh)
     End Sub
 
-    ' s8-economy: the children's dental care (Service.GetChildDentalCareForm, the main window's Children's Dental Care menu):
+    ' The children's dental care (Service.GetChildDentalCareForm, the main window's Children's Dental Care menu):
     ' the subscriptions of the children, the patients Svensk.TVRAldersKategori counts as children (under 22 years in the
     ' year: born in this year less 21 or later), through the search tab's patient birth-date condition.
     Public Sub HentDataBarn()
@@ -306,13 +306,13 @@ Partial Friend Class frmAbonn
         FillAbGrid()
     End Sub
 
-    ' s8-economy: the list of the search tab has the focus when the window is activated, as the sibling windows give their
+    ' The list of the search tab has the focus when the window is activated, as the sibling windows give their
     ' main control (BetAvt, CfgSkolekrets).
     Private Sub frmAbonn_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
         If SSTab.SelectedIndex = 0 Then TDBGridPas.Focus()
     End Sub
 
-    ' s8-economy: Faktura on the search tab invoices the chosen subscription's patient as the main window's invoicing does
+    ' Faktura on the search tab invoices the chosen subscription's patient as the main window's invoicing does
     ' (Service.OpenInvoice: MainOpus.StartFakturering for the active patient): the patient becomes the active one first.
     Private Sub cmdFaktur_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFaktur.Click
         Try

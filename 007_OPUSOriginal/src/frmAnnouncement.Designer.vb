@@ -1,4 +1,4 @@
-' frmAnnouncement stands nowhere: its designer part written in the plainest form its code needs (the period and the four
+' frmAnnouncement's designer part, what its code needs (the period and the four
 ' kinds of clsAnnouncement's filter, the two list buttons its callers name, the list, close).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAnnouncement

@@ -1,4 +1,4 @@
-' frmAnnouncement stands nowhere: written in plainest form from its callers. Service.OpenAnnouncement sets startMode
+' frmAnnouncement, the notices window: Service.OpenAnnouncement sets startMode
 ' (1: the selected patient's notices, from the announcement event of the main window; other values: the notices of a period);
 ' frmAnnouncementDetail calls cmdCustomerAnnouncement_Click (startMode 1) or cmdChose_Click (the others) to list the notices
 ' again after an action. The lists are clsAnnouncement's (GetCustomerAnnouncement, GetNewAnnouncement,

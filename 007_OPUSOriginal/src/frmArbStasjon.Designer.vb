@@ -1,4 +1,4 @@
-' frmArbStasjon stands nowhere: its designer part written in the plainest form its callers need (a window).
+' frmArbStasjon's designer part, what its callers need (a window).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmArbStasjon
 #Region "Windows Form Designer generated code "

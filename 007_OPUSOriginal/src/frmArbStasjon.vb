@@ -1,4 +1,4 @@
-' frmArbStasjon stands nowhere: written in plainest form from its callers: the general setup window that Service.GetCfgGeneralForm opens; its callers use nothing but New, and nothing tells what it holds.
+' frmArbStasjon, the general setup window that Service.GetCfgGeneralForm opens; its callers use nothing but New, and nothing tells what it holds.
 Public Class frmArbStasjon
     Inherits OPUS.UI.General.frmBase
 

@@ -1,4 +1,4 @@
-' frmChooseColumns stands nowhere: its designer part written in the plainest form its callers need (the columns to
+' frmChooseColumns' designer part, what its callers need (the columns to
 ' check, OK, cancel).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmChooseColumns

@@ -1,4 +1,4 @@
-' frmChooseColumns stands nowhere: written from its callers (frm_StatusSok, frmHenvList, 055's frmAppointments, 006's
+' frmChooseColumns, the column chooser of its callers (frm_StatusSok, frmHenvList, 055's frmAppointments, 006's
 ' frmEconomicScedularStatistic). They hand in the column names and the stored setting, one character per column in the
 ' order of the names ("1" shown, "0" hidden, padded with "1" before the call), and after OK read Setting back in the same
 ' form. The third argument is Nothing and the fourth True or False in every call: read from the form's two texts as the

@@ -1,7 +1,7 @@
 Partial Friend Class frmDigitalNorrador
 
-    ' The form's designer, which its constructor (frmDigitalNorrador.5.vb) calls and which stands nowhere: written from the
-    ' fields (frmDigitalNorrador.vb, .2.vb, .5.vb, .Designer.vb) and the handlers. The systems' check boxes and tab pages carry
+    ' The form's designer, which its constructor (frmDigitalNorrador.Constructor.vb) calls, for the fields
+    ' (frmDigitalNorrador.vb, .PatientIdFields.vb, .Constructor.vb, .Designer.vb) and the handlers. The systems' check boxes and tab pages carry
     ' the names of modDigitalNorrador.XRayLinkName (1 to 28 and 31; 29 and 30 are excluded systems with neither); the
     ' tab strip only chooses the system, and the one settings frame below it shows the chosen system's fields (UpdateTab).
     Private Sub InitializeComponent()

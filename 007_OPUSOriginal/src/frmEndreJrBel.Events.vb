@@ -1,5 +1,4 @@
-' frmEndreJrBel's handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the form's
-' code. OK writes the amount back into the journal row in the field ShowAmount read it from (AHon for Swedish rows with
+' frmEndreJrBel's handlers that no other piece holds, each doing what its name and the form's code tell. OK writes the amount back into the journal row in the field ShowAmount read it from (AHon for Swedish rows with
 ' distribution A/B or a subscription row P with AID, Hon otherwise; SetAmount) and closes. A price list chosen fetches
 ' its price levels (FillPrices) and shows the amount of the chosen level (ShowAmount). A changed price is checked as
 ' leaving the field checks it (UpdateSio10T). A new insurance list fetches its reference price list, as the load does.

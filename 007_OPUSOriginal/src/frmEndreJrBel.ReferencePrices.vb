@@ -1,8 +1,7 @@
-' frmEndreJrBel's reference-price members, which stood only as frmJrLinje's own (frmJrLinje.11.vb, .3.vb), written as this
-' form's from those copies and its callers (the insurance-list handler, the load and the combo handlers in
-' frmEndreJrBel.Waiting.vb): the row is the journal row the form edits (objJr.rs: its TakstID is the treatment code and its
+' frmEndreJrBel's reference-price members, as frmJrLinje's own (frmJrLinje.SeTVR2008.vb, .HentData.vb) for this form's
+' callers (the insurance-list handler, the load and the combo handlers in frmEndreJrBel.SeTVR2008.vb): the row is the journal row the form edits (objJr.rs: its TakstID is the treatment code and its
 ' DiagnosisCode the diagnosis, as Kostnadsoverslag's queries join them to SeReferencePriceList), not frmJrLinje's grid row.
-' LoadcboAlternateTreatment, which the combo handlers call and which stood nowhere, is the alternate-treatment list's load.
+' LoadcboAlternateTreatment, which the combo handlers call, is the alternate-treatment list's load.
 Imports OPUS.General
 Imports OPUS.UI.General
 

@@ -1,10 +1,10 @@
 Option Strict Off
 Option Explicit On
-' frmEpicrisisChooseText stood nowhere: written from its caller (frmEpicrisis' "choose text" button, which puts strBehPlan,
-' strDiagnose and strJournal into the epicrisis' treatment plan, diagnosis and journal boxes after OK). The texts are
+' frmEpicrisisChooseText, the text chooser of frmEpicrisis' "choose text" button, which puts strBehPlan,
+' strDiagnose and strJournal into the epicrisis' treatment plan, diagnosis and journal boxes after OK. The texts are
 ' chosen from the patient's journal lines of the three kinds (the group letter that ends a line's Status, as SaveData
 ' writes it: P planned, D diagnosis, U done), each kind in a list of its own; OK joins the ticked lines of each list, one
-' line each. Plainest layout, made in code.
+' line each. Its layout is made in code.
 Friend Class frmEpicrisisChooseText
     Inherits OPUS.UI.General.frmBase
 

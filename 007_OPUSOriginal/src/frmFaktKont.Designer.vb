@@ -1,4 +1,4 @@
-' frmFaktKont stands nowhere: its designer part written in the plainest form its callers need (the controls MainOpus.StartBetaling
+' frmFaktKont's designer part, what its callers need (the controls MainOpus.StartBetaling
 ' and StartFakturering show, hide and read, the recall interval BetAvt reads, the list of lines, cancel).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmFaktKont

@@ -1,4 +1,4 @@
-' frmFaktKont stands nowhere: written from its callers, the invoicing and payment window of the main window's Invoice, Card
+' frmFaktKont, the invoicing and payment window of the main window's Invoice, Card
 ' and Cash (MainOpus.StartFakturering, per insurance-scheme year for the 90-account, and StartBetaling, through
 ' Service.OpenInvoice/OpenCard/OpenCash) and of the payment plan (BetAvt.RefForm: FakturaReg, bCanceled, txtRecallIntervall).
 ' FormLoad lists the patient's uninvoiced lines at the business (Status U, P for a planned treatment) and their total in

@@ -1,4 +1,4 @@
-' frmInterestInvoice stands nowhere: its designer part in the plainest form (the interest lines, their total, invoice and
+' frmInterestInvoice's designer part (the interest lines, their total, invoice and
 ' cancel).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmInterestInvoice

@@ -1,4 +1,4 @@
-' frmInterestInvoice stands nowhere: written from its caller, modFaktura.CreateInterestInvoice, which opens it for a patient
+' frmInterestInvoice, the interest invoice of modFaktura.CreateInterestInvoice, which opens it for a patient
 ' (lngPid) at a provider and clinic (lngBID, lngRID) once CreateInterestRecord has written the interest lines of a late
 ' payment (Journal Kode 2500, CodeX 1, not invoiced), with FakturaOption "Rente": shown as a dialog, or, for the auto reader
 ' (bAutoReader), shown and invoiced at once with Fakturer. Fakturer registers the lines as one invoice as the other invoicing

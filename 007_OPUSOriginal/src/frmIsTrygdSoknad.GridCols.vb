@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Written from the form's own callers (VisData, OppdaterTrygdSoknad, Stopp), which no piece of the Icelandic application holds:
+' What the form's own members (VisData, OppdaterTrygdSoknad, Stopp) use:
 ' - SoknadsType, the application kinds they compare SoknadType/m_SoknType with; the values are those the Norwegian
-'   application (frmNOTrygdSoknad.4/.5) compares the same places with: 0 none/refusal, 4 occupational injury (with form
+'   application (frmNOTrygdSoknad.NyTrygdSoknad/.OppdaterTrygdSoknad) compares the same places with: 0 none/refusal, 4 occupational injury (with form
 '   IA130008), 7 exempt from the ICD10 check beside it, 8 contribution ("som Bidrag").
 ' - IniGridCols/ResizeGridCols, the grid's columns as VisData fills them, in the style of frmIsTrygdRegning's: types 9 and 10
 '   (12 columns: tooth, minutes, rate, text, fee, refund, own share), the others (tooth, rate, hourly fee, minutes, price,

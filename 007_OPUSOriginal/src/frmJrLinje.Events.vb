@@ -1,4 +1,4 @@
-' Handlers of frmJrLinje's events that no piece holds (shared EVENTS list), written from their names (s4-forms2).
+' Handlers of frmJrLinje's events that no other piece holds, each doing what its name says.
 Partial Public Class frmJrLinje
 
     ' Avbryt (cancel) leaves the line editor without saving, as the cancel button of frmEndreJrBel does.
@@ -8,7 +8,7 @@ Partial Public Class frmJrLinje
 
 
     ' The number of treatments takes 1 to 99 only: a typed number selects its entry, anything else loses its last
-    ' character (written for the shared EVENTS list as the same field of frmNoEndreRefusjon, a copy of this editor, does).
+    ' character (as the same field of frmNoEndreRefusjon, a copy of this editor, does).
     Private Sub cboAntall_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboAntall.TextChanged
         Dim sCombo As String = CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text
         If sCombo Like "[1-9]" Or sCombo Like "[1-9][0-9]" Then
@@ -27,14 +27,14 @@ Partial Public Class frmJrLinje
     End Sub
 
     ' The Finnish hygienist's opening hours (evening/night double the hygienist refund) price the line again from its
-    ' amount, as a new prescription date does (cboPrescrDate_ValueChanged; s6-e).
+    ' amount, as a new prescription date does (cboPrescrDate_ValueChanged).
     Private Sub cboOpeningHours_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboOpeningHours.SelectedIndexChanged
         If IsNumeric(tBel.Text) Then
             Dim dBel As Double = CDbl(tBel.Text)
             SettFiPriser(dBel)
         End If
     End Sub
-    ' The price conditions (s5-ev7, back from frmJrLinje.Events.Waiting.vb): the Norwegian ones as the same controls of
+    ' The price conditions: the Norwegian ones as the same controls of
     ' frmNoEndreRefusjon (a copy of this editor) price the line again (SettNoPriser from the amount and the reference
     ' rate); the Swedish ones once the form is loaded, as chkTilleggSpesialistIs does (SettPriser).
     ' The amount and the reference rate priced again (the copy in frmNoEndreRefusjon repeats this in each handler).
@@ -67,7 +67,7 @@ Partial Public Class frmJrLinje
         PrisNoIgjen()
     End Sub
 
-    ' s7-E: the coverage (FillcboNODekning's refund types) is the refund type SettNoPriser prices by (m_lNoRefType, set
+    ' The coverage (FillcboNODekning's refund types) is the refund type SettNoPriser prices by (m_lNoRefType, set
     ' nowhere else; frmNoEndreRefusjon, a copy of this editor, takes it from the same combo), priced again as cboRef does.
     ' The EEA coverage banner its RALLAVIK copy also shows (ApplyCoverageLock) waits with GetCoverageLock.
     Private Sub cboDekning_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDekning.SelectedIndexChanged
@@ -87,20 +87,20 @@ Partial Public Class frmJrLinje
         If Not bStartup Then PrisNoIgjen()
     End Sub
 
-    ' s7-E: the MouseUp of six of these boxes (no code for it stands anywhere) joins the same repricing: a click of the
+    ' The MouseUp of six of these boxes (no other code handles it) joins the same repricing: a click of the
     ' user's prices the line as the box's change does.
     Private Sub SvPrisVilkaar_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk65.CheckStateChanged, chkAb.CheckStateChanged, chkBarn.CheckStateChanged, chkFK100.CheckStateChanged, chkPar9.CheckStateChanged, chkPasient100.CheckStateChanged, chkTVR99.CheckStateChanged, chk99.CheckStateChanged, chk65.MouseUp, chkAb.MouseUp, chkBarn.MouseUp, chkFK100.MouseUp, chkPar9.MouseUp, chkPasient100.MouseUp
         If bFormLoaded = False Then Exit Sub
         SettPriser()
     End Sub
 
-    ' The Swedish hourly rate: the fee is worked out again from the minutes and the chosen rate (SettDeb; s6-e).
+    ' The Swedish hourly rate: the fee is worked out again from the minutes and the chosen rate (SettDeb).
     Private Sub cboTimeDeb_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboTimeDeb.SelectedIndexChanged
         If bFormLoaded = False Then Exit Sub
         SettDeb()
     End Sub
 
-    ' s7-E: the treatment time from the patient's bookings (frmJrBehTid, built by name), as the same button of
+    ' The treatment time from the patient's bookings (frmJrBehTid, built by name), as the same button of
     ' frmNoEndreRefusjon (a copy of this editor) asks for it; the coverage type is the chosen cboDekning item's.
     Private Sub cmdFinnBehTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFinnBehTid.Click
         Try
@@ -120,7 +120,7 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
-    ' s7-E: marking the line as already invoiced asks first and then for the day's code, as the same box of frmBel does.
+    ' Marking the line as already invoiced asks first and then for the day's code, as the same box of frmBel does.
     Private Sub chkFakturerad_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFakturerad.CheckStateChanged
         Try
             If chkFakturerad.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -138,7 +138,7 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
-    ' s7-E: ActivateForm (frmJrLinje.3.2.vb; nothing else calls it) is the form's activation, as its first-time flag bLoaded
+    ' ActivateForm (frmJrLinje.ActivateForm.vb; nothing else calls it) is the form's activation, as its first-time flag bLoaded
     ' and the reamer focus "every time the form is activated" tell.
     Private Sub frmJrLinje_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
         ActivateForm()
@@ -153,13 +153,13 @@ Partial Public Class frmJrLinje
         LoadForm()
     End Sub
 
-    ' s8: the check boxes of the line (chk, a control array): a change of the first, the subscription box of control group
+    ' The check boxes of the line (chk, a control array): a change of the first, the subscription box of control group
     ' 512, runs its own handler (_chk_0_CheckedChanged, which nothing joined); the others are read when the line is saved.
     Private Sub chk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk.CheckStateChanged
         If eventSender Is _chk_0 Then _chk_0_CheckedChanged(eventSender, eventArgs)
     End Sub
 
-    ' s8: the Finnish debit choice (FillcboFiDebitering: 0 the plain fee, 1 the specialist's or the hygienist's) is the fee
+    ' The Finnish debit choice (FillcboFiDebitering: 0 the plain fee, 1 the specialist's or the hygienist's) is the fee
     ' type SettFiPriser prices the Kela refund by (jrDentistFee, set nowhere else), priced again as SettPriser does; the
     ' Swedish choice (FillcboSVDebitering) is read when the line is saved.
     Private Sub cboDebitering_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDebitering.SelectedIndexChanged
@@ -168,7 +168,7 @@ Partial Public Class frmJrLinje
         If bFormLoaded Then SettFiPriser(IIf(IsNumeric(tBel.Text), BNum(tBel.Text), 0))
     End Sub
 
-    ' s8: the Icelandic coverage (FillcboIsDekning: general care or orthodontics) tells which refund classes cboRefIs holds:
+    ' The Icelandic coverage (FillcboIsDekning: general care or orthodontics) tells which refund classes cboRefIs holds:
     ' SettIsPriser reads the patient classes (SetRefundRateIs) under the first and the orthodontic refund classes
     ' (SetRefundRateOrthoIs) under the second, from the same list.
     Private Sub cboDekningIs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDekningIs.SelectedIndexChanged
@@ -184,7 +184,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' s8: "the patient pays all" (Denmark): SaveData then stores no public share (distribution 0, no FKHon), so the shares
+    ' "The patient pays all" (Denmark): SaveData then stores no public share (distribution 0, no FKHon), so the shares
     ' shown are cleared; unticked, the line is priced again from its price row (SettPriser).
     Private Sub chkDKPat100_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkDKPat100.CheckStateChanged
         If Not bFormLoaded Then Exit Sub

@@ -1,7 +1,6 @@
 Partial Class frmJrLinje
 
-    ' The last part of the designer, which InitializeComponent calls and which stands nowhere: written from the fields
-    ' and parts 1-4. It ends the configuration part 4 begins (grpExaminationPurpose), names the controls no part
+    ' The last part of the designer, which InitializeComponent calls, after the fields and parts 1-4. It ends the configuration part 4 begins (grpExaminationPurpose), names the controls no part
     ' names, puts the children into their group boxes and the top-level controls on the form, and ends the layout.
     Private Sub InitializeComponentPart5()
         Me.grpExaminationPurpose.Controls.Add(Me.TableLayoutPanel2)

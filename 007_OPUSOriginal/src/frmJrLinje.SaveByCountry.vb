@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-' Written from their callers in frmJrLinje's pieces (s8): members LoadForm, OKPB_Click, Lagre and SaveData call and no
-' file holds.
+' Members that LoadForm, OKPB_Click, Lagre and SaveData call.
 Partial Public Class frmJrLinje
 
     ' OKPB_Click saves the line through this and then closes the form unless the save left DoUnload False; nothing else

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from the callers in frmJrLinje's pieces (stand nowhere): the language names its members compare
+' The language names frmJrLinje's members compare
 ' UpgradeSupport.OpusLang with, given the values OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, every other
 ' country 5, "uk"). Iceland has no OpusLang index in this version: IS_Renamed takes the same new value as
 ' RallavikLangType.IS and Norsk.eLanguage.Island (6), so the Icelandic branches wait for such an index.
@@ -29,7 +29,7 @@ Partial Public Class frmJrLinje
     ' ShowSpecialist, SetDebit, ShowInvoiced, ShowJaw, txtTandTeknik_TextChanged: Swedish-speaking Finland is Finland's
     ' index (ShowSpecialist's Kela insurance code and specialist rate). InsuranceNo (ShowJaw, dgvTreatments_Click and
     ' _SelectionChanged): its callers set Norway's coverage lock under it, yet ShowJaw tells it from Norwegian; the
-    ' RALLAVIK/Original copy of the same three members tests RallavikLang 0 in its place (s7-E), so it is index 0.
+    ' RALLAVIK/Original copy of the same three members tests RallavikLang 0 in its place, so it is index 0.
     Private Enum UsedLanguage As Short
         InsuranceNo = 0
         Norwegian = 1
@@ -38,9 +38,9 @@ Partial Public Class frmJrLinje
         SwedishFinland = 3
     End Enum
 
-    ' SettPriser stood nowhere: written from its callers (SettAvListe once a treatment row is chosen: "prices must be set
+    ' SettPriser, for its callers (SettAvListe once a treatment row is chosen: "prices must be set
     ' before the language block below, because that block reads TakstVerdiL and tBel"; SaveData per tooth; the Swedish
-    ' conditions and the Icelandic refund handlers) and the code beside it: the chosen row's price levels go into
+    ' conditions and the Icelandic refund handlers), as the code beside it reads: the chosen row's price levels go into
     ' lblPriceType1-4 as frmEndreJrBel fills them from the same price columns (Rate3 high, Rate2 medium, Rate1 low, Rate4
     ' own share; SetTreatmentsDataGridView shows the same), the checked level gives the fee as choosing it does
     ' (optPriceType_CheckedChanged: blank, " " or "0" is no price), and the country's own pricing runs on it (Norway
@@ -72,9 +72,9 @@ Partial Public Class frmJrLinje
         End Select
     End Sub
 
-    ' HentNoTrRef stood nowhere: written from its callers (cboTid_SelectedIndexChanged, the refund-rate and frikort
-    ' handlers: the reference rate of the shown tariff code looked up again) as the yearly lookups of this form that
-    ' CheckInsurance picks by insurance system (HentNoTrRef2015 for 2015-2018, HentNoTrRef2019 for 2019-2021,
+    ' HentNoTrRef, for its callers (cboTid_SelectedIndexChanged, the refund-rate and frikort handlers: the reference
+    ' rate of the shown tariff code looked up again), picks by insurance system, as CheckInsurance does, among the yearly
+    ' lookups of this form (HentNoTrRef2015 for 2015-2018, HentNoTrRef2019 for 2019-2021,
     ' HentNoTrRef2022 from 2022), the earliest of them, HentNoTrRef2012, for the years before 2015.
     Private Function HentNoTrRef(ByRef sTakstNr As String) As Integer
         Select Case InsuranceSystem

@@ -1,5 +1,5 @@
-' frmNOTrygdRegning's handler of the second coverage list (type 18, raised/ordinary coverage), which no piece holds
-' (shared EVENTS list, issue 14). The date listings read its choice for type 18 (VisDatoer09/VisDatoer14 keep only the
+' frmNOTrygdRegning's handler of the second coverage list (type 18, raised/ordinary coverage), which no other piece
+' holds. The date listings read its choice for type 18 (VisDatoer09/VisDatoer14 keep only the
 ' dates with or without ForhojdErs), so a new choice lists the dates again, as the first coverage list's handler does for
 ' direct settlement (VisDatoer14 from 2014, VisDatoer09 before). In a direct settlement the disease-list point is saved
 ' only for a treatment form with code "1" (OppdaterTrygdRegning), so the field shows for that form, as the journal's

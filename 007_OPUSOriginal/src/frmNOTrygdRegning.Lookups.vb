@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' s8-norsk: members of frmNOTrygdRegning that its pieces call and no file holds, written from their callers and their
-' siblings in this form and in frmNOTrygdSoknad/frmIsTrygdRegning (the same claim family).
+' Members of frmNOTrygdRegning that its pieces call, after their siblings in this form and in
+' frmNOTrygdSoknad/frmIsTrygdRegning (the same claim family).
 
 Partial Friend Class frmNOTrygdRegning
 

@@ -11,7 +11,7 @@ Partial Friend Class frmNoEndreRefusjon
         Standard = 0
         BehDato = 1
         NoEdit = 2
-        ' OK saves the refund of 2014 on only in Undefined, the mode a line the load finds editable (Standard) is in (s9-norsk).
+        ' OK saves the refund of 2014 on only in Undefined, the mode a line the load finds editable (Standard) is in.
         Undefined = Standard
     End Enum
 

@@ -1,4 +1,4 @@
-' frmNoEndreRefusjon's TextChanged handler of the technician amount, which no piece holds (shared EVENTS list, issue 14).
+' frmNoEndreRefusjon's TextChanged handler of the technician amount, which no other piece holds.
 ' The amount is only read when the refund is saved (LagreNorsk*), so the handler does what the same field's handler of
 ' frmEndreJrBel does: an emptied field becomes "0", selected, so the next keystroke replaces it.
 Partial Friend Class frmNoEndreRefusjon

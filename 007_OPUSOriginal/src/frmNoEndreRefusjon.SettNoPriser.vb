@@ -1,9 +1,8 @@
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-' Written from their callers (s9-norsk): the members frmNoEndreRefusjon's load, OK and change handlers call and no piece
-' of the form holds. frmNoEndreRefusjon is a copy of the journal line editor for the refund part of a Norwegian line:
-' its SettNoPriser and VisNoTrRef are frmJrLinje's (frmJrLinje.15.vb, frmJrLinje.14.2.vb), which read the same
+' The members frmNoEndreRefusjon's load, OK and change handlers call. frmNoEndreRefusjon is a copy of the journal line editor for the refund part of a Norwegian line:
+' its SettNoPriser and VisNoTrRef are frmJrLinje's (frmJrLinje.SettNoPriser.vb, frmJrLinje.HentNoTrRef2022.vb), which read the same
 ' controls and fields this form holds (its price types are the control array optPriceType(0-4) where frmJrLinje has
 ' optPriceType0-4). The frikort, direct settlement, refund list and amount names follow the types SettNoPriser and the
 ' LagreNorsk* of this form give; VisData shows the stored line as LagreNorsk15 writes it.

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Written from its callers (s9): frmOmsetn's members read these and no piece holds them.
+' What frmOmsetn's members read.
 Partial Public Class frmOmsetn
     ' SetcboKlinikk's first entry (3301); frmOmsetn2 gives the same entry the item data 0, and cboKlinikk_SelectedIndexChanged
     ' tells the second (3302, item data 1) apart.
@@ -10,10 +10,10 @@ Partial Public Class frmOmsetn
     Private makeMapping As Boolean
 End Class
 
-' The turnover read HentData (s10), written from its 15 callers (the Select button, the history reprint, the SIE, Galbemex,
+' The turnover read HentData, for its 15 callers (the Select button, the history reprint, the SIE, Galbemex,
 ' Evlevan/cash-day-book and Agresso exports): it reads the journal rows of the chosen period (the window's dates when
 ' none are given, or the rows of one earlier export) into the grid, a row per day or, with names shown, per patient, the
-' columns as GridCons names them and the history reads (frmOmsetn.2/.3) fill them. The callers disagree on the order of
+' columns as GridCons names them and the history reads (frmOmsetn.SwedishHistory/.NExportHistory) fill them. The callers disagree on the order of
 ' the journal-ID bounds; HentData takes the lower and the upper of the two. When a caller asks for the export (any of the
 ' first three flags) on the export connection it opened (AdoConExp), the read opens the export's transaction, its EcoExport
 ' header (the SQL of 039's SaveEcoExport) and an EcoExportItem per account amount of each row, and tells its ID back;

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers in frmPaymentView.vb (the payment survey), which compare UpgradeSupport.OpusLang with it: the
+' The languages frmPaymentView.vb (the payment survey) compares UpgradeSupport.OpusLang with: the
 ' language indexes OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, every other country 5, "uk", the English program).
 Partial Class frmPaymentView
     Private Enum lan As Short
@@ -12,7 +12,7 @@ Partial Class frmPaymentView
     End Enum
 End Class
 
-' s8-economy2, written from HentData: the payment kinds it sums, which are the Payments.Type values the payment split
+' The payment kinds HentData sums, which are the Payments.Type values the payment split
 ' writes (017 modDividePayment, the table's own description in 070 OpusTables.12): 0 standard (a payment), 1 other payer
 ' (the transfer to another payer), 2 the insurer (SIO/SFU) as payer, 3 the insurer's loss (a 2400 loss line, CodeX 2),
 ' 5 the county's loss (CodeX 3), 6 what another payer paid on the patient's line (the 32004 line), 7 the patient's share

@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-' Written from its caller (GetBarChartData, which reads an examination's PType under these names): the
-' registration types as PType holds them (frmPeriodontalOptions stores 2, 4 or 6 surfaces).
+' The registration types as an examination's PType holds them, the names GetBarChartData reads it under
+' (frmPeriodontalOptions stores 2, 4 or 6 surfaces).
 Partial Friend Class frmPeriodontal
     Friend Enum TPoint
         op2P = 2

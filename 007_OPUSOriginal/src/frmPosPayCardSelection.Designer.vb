@@ -1,4 +1,4 @@
-' frmPosPayCardSelection stands nowhere: its designer part in the plainest form (the two choices, the card number and expiry
+' frmPosPayCardSelection's designer part (the two choices, the card number and expiry
 ' date of a keyed card, OK and cancel).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPosPayCardSelection

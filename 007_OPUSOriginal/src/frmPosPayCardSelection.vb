@@ -1,4 +1,4 @@
-' frmPosPayCardSelection stands nowhere: written from its callers, the choice modCAT.RegCAT and MainOpus.EnterManualPayment
+' frmPosPayCardSelection, the choice modCAT.RegCAT and MainOpus.EnterManualPayment
 ' offer before a PosPay card payment when the terminal takes manual entry: the card in the terminal, the card number and
 ' expiry date keyed in (ManualEntry, which RegCAT reads as 1 and hands to OpusPosPay.PurchaseManual), or no card payment
 ' (None, -1: cancel, which RegCAT returns as -1).

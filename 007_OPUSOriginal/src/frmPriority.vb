@@ -1,12 +1,12 @@
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-' frmPriority stood nowhere: written from its caller (Reseptutskrift's priority button: type 1, the prescriptions of the
-' prescription list prescriptionListID, the list's caption in lblName; OK makes the caller refill its lists) and the copy
-' of its move buttons in frm_BehGrupper (whose error texts still name frmPriority). The prescriptions are the list's links
+' frmPriority, the prescription order window of Reseptutskrift's priority button (type 1, the prescriptions of the
+' prescription list prescriptionListID, the list's caption in lblName; OK makes the caller refill its lists); frm_BehGrupper
+' holds a copy of its move buttons (whose error texts still name frmPriority). The prescriptions are the list's links
 ' (lnkPrescriptionList, ordered by Priority, as Reseptutskrift adds them with Priority 1, 2, ...; the Utskrifter row's
 ' IndeksTekst names each, as BookingModelAndPreblockListController reads them); up and down move the chosen one, OK stores
-' the order shown as Priority 1, 2, ... Plainest layout, made in code.
+' the order shown as Priority 1, 2, ... Its layout is made in code.
 Friend Class frmPriority
     Inherits OPUS.UI.General.frmBase
 

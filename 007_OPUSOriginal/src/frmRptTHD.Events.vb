@@ -3,8 +3,8 @@ Imports OPUS.BusinessLogic.EventArg.OpenView
 Imports OPUS.BusinessLogic.Coordinators
 Imports OPUS.BusinessLogic.DA
 
-' The four buttons of the home and patient-group filters (../shared/EVENTS.md) had no handler: written from their names and
-' from what CreatePatientListSql (frmRptTHD.3.vb) reads of the two lists: a home is an item with the home's ActorID, a section
+' The four buttons of the home and patient-group filters, each doing what its name and what CreatePatientListSql
+' (frmRptTHD.CreatePatientListSql.vb) reads of the two lists tell: a home is an item with the home's ActorID, a section
 ' one under its home's ID with its own ActorID in IdHelpString; a patient group an item with the ActorGroupID.
 Partial Friend Class frmRptTHD
 

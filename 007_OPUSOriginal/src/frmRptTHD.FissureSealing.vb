@@ -1,5 +1,5 @@
-' FissureSealingData stood nowhere: written from its callers in frmRptTHD (_fsData, ResetFSData in .14.vb, HentData in .2.vb):
-' the fissure-sealing counts of one age group, which HentData adds up patient by patient.
+' FissureSealingData, as frmRptTHD uses it (_fsData, ResetFSData in .TranslateGrid.vb, HentData in .HentData.vb): the
+' fissure-sealing counts of one age group, which HentData adds up patient by patient.
 Friend Class FissureSealingData
     Public AgeGroup As Integer
     Public PatientCount As Integer
@@ -8,7 +8,7 @@ Friend Class FissureSealingData
     Public SurfaceCount As Integer
 End Class
 
-' frmRptTHD members that stood nowhere, written from their callers (the load, frmRptTHD.frm.vb).
+' frmRptTHD members that its load (frmRptTHD.Load.vb) calls.
 Partial Friend Class frmRptTHD
 
     ' The Libretto file TransferLibretto writes: the standard one (btnTransfer_Click) or Östergötland's (its export name).

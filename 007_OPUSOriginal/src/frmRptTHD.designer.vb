@@ -136,7 +136,7 @@ Partial Friend Class frmRptTHD
         '
         'C1TDBGrid0
         '
-        ' The summary's seven unbound columns that IniC1TDBGrid0 and HentData fill (its layout resource in plainest form).
+        ' The summary's seven unbound columns that IniC1TDBGrid0 and HentData fill (its layout resource, the PropBag, holds none).
         For i As Integer = 0 To 6
             Me.C1TDBGrid0.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
         Next

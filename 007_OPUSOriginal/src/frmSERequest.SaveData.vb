@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Written from its callers (cmdSave_Click: SaveData, then bSaved and lngID for the print and the C-takt transfer) and from
+' What its callers use (cmdSave_Click: SaveData, then bSaved and lngID for the print and the C-takt transfer) and
 ' what the form reads back (GetProvider, GetPreRequest, PopulateGeneralGrid, CheckPreRequest): the FK pre-assessment is
 ' saved in SEPrerequest (the columns GetPreRequest reads, the tooth texts as PrepareDataForSaving tags them), its selected
 ' treatments in SEPrerequestEstimateRows (the columns PopulateGeneralGrid reads, Amount as the row's total), and a new one

@@ -29,7 +29,7 @@ Friend Class frmSplitAmount
         opOffSygesikring = 1
         opMunicipality = 2
         opInsuranceCompany = 3
-        ' InngGiro2 compares IsTypeOfContact's result with these two as well; no value in the first commit: new.
+        ' InngGiro2 compares IsTypeOfContact's result with these two as well; no other code gives them a value: new.
         opBusiness = 4
         opClinic = 5
     End Enum

@@ -1,15 +1,15 @@
-' frmTannlanradex had no constructor: written as the project's other forms (Notatblokk) have it, so that New (Service.GetTHDataForm)
-' builds the designer's controls (InitializeComponent, frmTannlanradex.4.vb) and their texts (Translate, frmTannlanradex.frm.2.vb).
-' Its ActorChanged had no hook: joined to OpusGlobal's ActiveCustomerChanged until the form is closed or disposed.
-' The subscription risk that UpdateAbonnemangRisk shows (htAbRisk, GetAbValueForRisks) and the CPI index's save stood nowhere:
-' written from their callers below.
+' frmTannlanradex's constructor, as the other forms (Notatblokk) have it, so that New (Service.GetTHDataForm) builds the
+' designer's controls (InitializeComponent, frmTannlanradex.InitializeComponent.vb) and their texts (Translate,
+' frmTannlanradex.SettData.vb). Its ActorChanged is joined to OpusGlobal's ActiveCustomerChanged until the form is closed or
+' disposed. Below, the subscription risk that UpdateAbonnemangRisk shows (htAbRisk, GetAbValueForRisks) and the CPI index's
+' save, for their callers.
 Partial Friend Class frmTannlanradex
     Public Sub New()
         MyBase.New()
         InitializeComponent()
         Translate()
         htAbRisk = AbRiskTable()
-        ' ActorChanged (frmTannlanradex.2.2.vb) reloads the data for the newly chosen patient, as Journal hooks its own.
+        ' ActorChanged (frmTannlanradex.Risks.vb) reloads the data for the newly chosen patient, as Journal hooks its own.
         AddHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
         AddHandler Me.FormClosed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
         AddHandler Me.Disposed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged

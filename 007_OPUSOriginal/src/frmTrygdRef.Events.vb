@@ -1,9 +1,8 @@
 Option Strict Off
 Option Explicit On
-' frmTrygdRef's handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the form's
-' code. A double click on a refund code puts it into the chosen list, as a double click on a diagnosis does (the
+' frmTrygdRef's handlers that no other piece holds, each doing what its name and the form's code tell. A double click on a refund code puts it into the chosen list, as a double click on a diagnosis does (the
 ' text cut to 68 characters, as the load puts saved codes back; at most 19 lines, Takst0 to Takst18); a double click
-' on a chosen diagnosis or code takes it out of its list again. Next, OK and the grid's KeyUp below (s6-e).
+' on a chosen diagnosis or code takes it out of its list again. Next, OK and the grid's KeyUp below.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmTrygdRef
 
@@ -24,7 +23,7 @@ Partial Friend Class frmTrygdRef
         If VRefLst.SelectedIndex <> -1 Then VRefLst.Items.RemoveAt(VRefLst.SelectedIndex)
     End Sub
 
-    ' Next (s6-e): from the choice page (patient, diagnoses and refund codes) to the form page (dentist, patient status, own
+    ' Next: from the choice page (patient, diagnoses and refund codes) to the form page (dentist, patient status, own
     ' share, performed treatment), as the load shows a saved form that may not change. A new form's grid gets one row per
     ' chosen code, paired with the chosen diagnosis of the same place, the code in column 3 and the form's date in column
     ' 0, as the load puts saved rows (Takst k, Tid k) there.

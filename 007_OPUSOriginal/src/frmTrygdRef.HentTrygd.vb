@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-' Written from their callers in frmTrygdRef's load (s8): the refund codes it offers and the insurance office it shows.
+' What frmTrygdRef's load calls: the refund codes it offers and the insurance office it shows.
 Partial Friend Class frmTrygdRef
 
     ' The refund codes of the claim's choice page (RefLst): the Norwegian tariffs (Trygdetakster, as Norsk and

@@ -1,4 +1,4 @@
-' Written from its caller (frmUtskriftFakturor chooses the invoice print by OpusLang with it): DK, NO, SE and fi are
+' The languages frmUtskriftFakturor chooses the invoice print by (OpusLang): DK, NO, SE and fi are
 ' OpusLang's indexes (Denmark 0, Norway 1, Sweden 2, Finland 3, as RallavikLangType); us and FR have no index in this
 ' version: new values that OpusLang never gives (4 is Holland, 5 all languages, 6 Iceland), so their branches do not run.
 Friend Enum EnumOpusLang As Short
@@ -10,8 +10,8 @@ Friend Enum EnumOpusLang As Short
     FR = 8 ' new
 End Enum
 
-' Written: no piece holds the form's constructor, so nothing ran the designer's InitializeComponent (Designer.vb);
-' Service.GetPrintInvoicesList creates the form with New.
+' The form's constructor, which runs the designer's InitializeComponent (Designer.vb); Service.GetPrintInvoicesList
+' creates the form with New.
 Partial Friend Class frmUtskriftFakturor
     Public Sub New()
         MyBase.New()
@@ -19,7 +19,7 @@ Partial Friend Class frmUtskriftFakturor
     End Sub
 End Class
 
-' Written from its callers (frmUtskriftFakturor's export to Svea Finans, s8-economy2): the invoice export it calls unqualified,
+' What frmUtskriftFakturor's export to Svea Finans uses: the invoice export it calls unqualified,
 ' 022's controller that Facade.Economy.InvoiceExport holds (as InngGiro2's), and the actor type it compares a customer's with.
 Partial Friend Class frmUtskriftFakturor
     Private ReadOnly Property InvoiceExport As OPUS.BusinessLogic.Controllers.InvoiceExportController

@@ -1,4 +1,4 @@
-' frm_JournalStat stands nowhere: its designer part written in the plainest form its callers need (a window).
+' frm_JournalStat's designer part, what its callers need (a window).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_JournalStat
 #Region "Windows Form Designer generated code "

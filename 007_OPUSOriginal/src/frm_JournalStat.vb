@@ -1,4 +1,4 @@
-' frm_JournalStat stands nowhere: written in plainest form from its callers: the dental-record statistics window that Service.GetDentalRecordStatForm opens; its callers set IsStartedFromElderix, which, as in frmPasientStat, minimizes the program again when the window closes.
+' frm_JournalStat, the dental-record statistics window that Service.GetDentalRecordStatForm opens; its callers set IsStartedFromElderix, which, as in frmPasientStat, minimizes the program again when the window closes.
 Public Class frm_JournalStat
     Inherits OPUS.UI.General.frmBase
 

@@ -2,11 +2,10 @@ Option Strict Off
 Option Explicit On
 Imports OPUS.Global
 Imports OPUS.UI.General
-' Written from its caller (issue 37): frm_LockLine stands nowhere in the first commit, while Journal.LockUnlockLine opens
-' it with the patient, the journal row and what to do (its LockType): lock the row (the patient's locked row: a copy in
+' frm_LockLine: the window Journal.LockUnlockLine opens with the patient, the journal row and what to do (its LockType): lock the row (the patient's locked row: a copy in
 ' JrLocked, 070's table of locked rows, and Journal.LockedByPatient set), unlock it (the copy goes, the flag is
 ' cleared), delete it (locked first, then hidden as deleted rows are) or delete it permanently (locked first, then
-' removed; the copy in JrLocked stays). It shows the row's text and does the change on OK, in the plainest layout.
+' removed; the copy in JrLocked stays). It shows the row's text and does the change on OK.
 Friend Class frm_LockLine
     Inherits OPUS.UI.General.frmBase
 

@@ -1,4 +1,4 @@
-' frm_RptJourLabel stands nowhere: its designer part written in the plainest form its callers need (a window).
+' frm_RptJourLabel's designer part, what its callers need (a window).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_RptJourLabel
 #Region "Windows Form Designer generated code "

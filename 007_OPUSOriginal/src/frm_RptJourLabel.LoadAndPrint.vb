@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' The printout-labels window's choices and print (issue 37), written from its report: rptJourLabel takes the kind of
+' The printout-labels window's choices and print, as its report needs them: rptJourLabel takes the kind of
 ' labels (1 journal labels, 2 address labels, 3 one of each), a text and the number of pages, and prints the current
 ' patient's (objPasRS) labels; the window offers those three choices and prints on the label printer (RecordLabel).
 Partial Public Class frm_RptJourLabel

@@ -1,4 +1,4 @@
-' frm_RptJourLabel stands nowhere: written in plainest form from its callers: the printout-labels window that Service.GetPrintoutLabelsForm opens; its callers use nothing but New (its report rptJourLabel waits for FinnTKNavn).
+' frm_RptJourLabel, the printout-labels window that Service.GetPrintoutLabelsForm opens; its callers use nothing but New (its report rptJourLabel waits for FinnTKNavn).
 Public Class frm_RptJourLabel
     Inherits OPUS.UI.General.frmBase
 

@@ -1,5 +1,5 @@
-' frm_StatusAjour: what its grids and print data (SettGrid1, SettGrid2, SettPrintDS, the cell tooltips) call and that stood
-' nowhere, written from those callers (s7-O). The names come from the tables the form itself fills its combos from
+' frm_StatusAjour: what its grids and print data (SettGrid1, SettGrid2, SettPrintDS, the cell tooltips) call.
+' The names come from the tables the form itself fills its combos from
 ' (WorkerGroup, BehandlingsGruppe); the next booking and recall follow frm_StatusSok's search (the patient's bookings from
 ' today at the business, his latest NextRecall). PID is the patient's ActorID, KID the clinic's BusinessLicenseID.
 Imports System.Data.SqlClient

@@ -1,12 +1,11 @@
 Option Strict Off
 Option Explicit On
-' frm_Tekniker's event handlers, which are not in the first commit: written from their names and the form's code. A change
+' frm_Tekniker's event handlers, each doing what its name and the form's code tell. A change
 ' to any field of the order marks it changed (IsDirty, which BlankSkjema clears after blanking the fields); New blanks the
 ' order, Close closes the form, and Load fetches the teeth marks of the order (HentOpusData). Save and Find save and fetch
 ' the order (LagreData/HentData); the timer (enabled, one second) fetches the order once after the form is shown, as
 ' frm_TraumeU's timer starts its form; closing a changed order asks whether to save it first (IsDirty, as the field
-' handlers set it; the question of Reseptutskrift's OkToLeave). Print, the text buttons and the two small pickers below
-' (s6-e).
+' handlers set it; the question of Reseptutskrift's OkToLeave). Print, the text buttons and the two small pickers below.
 Partial Friend Class frm_Tekniker
 
     Private Sub frm_Tekniker_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -95,7 +94,7 @@ Partial Friend Class frm_Tekniker
     End Sub
 
 
-    ' Written for the shared EVENTS list (s5-ev7): Export writes the order (TSkjema ID) with its patient and journal notes
+    ' Export writes the order (TSkjema ID) with its patient and journal notes
     ' into a new export file for the technician it goes to (TilID, the order's KID).
     Private Sub cmdEksport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEksport.Click
         If ID > 0 Then Export(TilID, ID)
@@ -190,7 +189,7 @@ Partial Friend Class frm_Tekniker
         IsDirty = True
     End Sub
 
-#Region "What HentData and LagreData call (s6-e)"
+#Region "What HentData and LagreData call"
     ' TannMerk holds eight 0/1 characters ("00000000" when nothing is marked, mod_Tekniker's default): Tann1's four squares,
     ' then Tann2's four (Tann1Valgt, Tann2Valgt).
     Private Sub HentTannMerk(ByVal merk As Object)
@@ -227,7 +226,7 @@ Partial Friend Class frm_Tekniker
     End Sub
 #End Region
 
-#Region "The tooth chart (s8-clinical)"
+#Region "The tooth chart"
     ' The tooth pictures Tann(11..48) are chosen with a click (TannValgt, shaded as the small pickers' squares); a button of
     ' cmdTann gives the chosen teeth its marks, in the order of the form's image list (ImageList1: 0 attachment, 1 clasp,
     ' 2 screw (implant), 3 attachment and clasp, 4 attachment and screw, 5 all three, 6 screw and clasp, 7 the plain

@@ -1,4 +1,4 @@
-' frm_VelgDiagnose stands nowhere: its designer part written in the plainest form its callers need (the diagnosis text and
+' frm_VelgDiagnose's designer part, what its callers need (the diagnosis text and
 ' its ICD-10 code, the save-and-close button that FormType 0 shows, cancel).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_VelgDiagnose

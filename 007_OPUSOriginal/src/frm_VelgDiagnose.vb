@@ -1,4 +1,4 @@
-' frm_VelgDiagnose stands nowhere: written from its callers (frmRptFDoctorCert2, frmTrygdRef, frmIsTrygdRegning,
+' frm_VelgDiagnose, the diagnosis chooser of its callers (frmRptFDoctorCert2, frmTrygdRef, frmIsTrygdRegning,
 ' frmNOTrygdSoknad, frm_NAV0807_2019, frmNOTrygdRegning, 006's remittance controls, Service.GetVelgDiagnoseForm). It hands
 ' the chosen diagnosis back through GLBString (the text) and GLBString2 (the ICD-10 code), which the callers clear before
 ' and after; a dialog closed without a choice leaves them empty.

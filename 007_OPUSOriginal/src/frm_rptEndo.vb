@@ -1,12 +1,12 @@
-' Written for the program (s7-b): frm_rptEndo, the window where an endodontic (or, with Traume, trauma) epicrisis is written,
-' stands nowhere in the first commit (rptEndo.vb is its report, not this window). Written from its callers: Journal's
+' frm_rptEndo, the window where an endodontic (or, with Traume, trauma) epicrisis is written (rptEndo.vb is its report, not
+' this window). Journal's
 ' InitNyJrLn opens a new one for codes 22801/22250 (New, Traume, ShowDialog) and, when MainOpus.GLBLong is not zero
 ' afterwards, prints it with modEndo.PrintEndo(GLBEndoID, GLBLong, Traume); modPrintOuts' PrintEpicrisisEndo sets the ID of a
 ' journal row's epicrisis on the default instance and clicks cmdOK to print it. So OK on a new epicrisis saves one row of the
 ' rptEndo table and hands back its ID in JOURNAL1.GLBEndoID and the receiver (the Customer whose ActorID PrintEndo's
 ' FinnSpesialist reads) in GLBLong; OK on a saved one prints it; Cancel hands back 0 in both, as frmEpicrisis does. The row's
 ' columns are those PrintEndo reads (PID, BID, SID, Tann, FraDato, TilDato, Klinisk and the text columns 070 names: Diagnose,
-' Terapi, Behandling, Prognose). The receiver is searched as frmEpicrisis searches its receiver. Plainest layout.
+' Terapi, Behandling, Prognose). The receiver is searched as frmEpicrisis searches its receiver.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic.DA
 
@@ -67,7 +67,7 @@ Friend Class frm_rptEndo
         End Set
     End Property
 
-    ' A caption (its name) and its box, one row of the plainest layout.
+    ' A caption (its name) and its box, one row of the layout.
     Private Sub AddRow(ByVal labelName As String, ByVal box As System.Windows.Forms.Control, ByVal top As Integer, ByVal height As Integer)
         Dim caption As New System.Windows.Forms.Label With {.Name = labelName, .Text = labelName.Substring(3)}
         caption.SetBounds(10, top + 3, 110, 18)

@@ -2,13 +2,12 @@ Option Strict Off
 Option Explicit On
 Imports OPUS.Global
 Imports OPUS.UI.General
-' Written from its callers (issue 37): frm_rptJournal stands nowhere in the first commit, while Journal's print button
-' (cmdStart_Action, SkrivJournal), its print menu (JournalM), its anonymous print (mnuJournalPrintAnonymous) and
-' modPrintOuts.PrintJourn open it. It is the journal print's window: which rows (chkLinjer: 0 diagnoses, 1 planned,
+' frm_rptJournal, the journal print's window, which Journal's print button (cmdStart_Action, SkrivJournal), its print
+' menu (JournalM), its anonymous print (mnuJournalPrintAnonymous) and modPrintOuts.PrintJourn open: which rows (chkLinjer: 0 diagnoses, 1 planned,
 ' 2 done, 3 the other rows (texts, economy), 4 deleted rows, 5 the other clinics' rows), whose (optBehandler: 0 the
 ' active employee's, 1 the active clinic's, 2 everybody's), which (optUtvalg: 0 the whole journal, 1 the rows chosen in
 ' the grid), fees and refunds shown (chkHon, chkTVR), anonymised (chkAnonymize_Journal) and the period; OK prints
-' rptJournal over the patient's rows (modAReports.journal_rs, which the report walks), in the plainest layout; in Sweden
+' rptJournal over the patient's rows (modAReports.journal_rs, which the report walks); in Sweden
 ' after frmJournalPrint (the orderer and the copies, its text kept in the print audit).
 Friend Class frm_rptJournal
     Inherits OPUS.UI.General.frmBase
