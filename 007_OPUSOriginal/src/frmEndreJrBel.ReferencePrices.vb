@@ -21,7 +21,7 @@ Partial Friend Class frmEndreJrBel
     ''' diagnosis chosen, then the patient check and the Sio validation.
     ''' </summary>
     Private Sub SetTVR2008()
-        If _insuranceSystem = 200807 AndAlso dsReferencePriceList IsNot Nothing Then
+        If _insuranceSystem = OPUS.Main.InsuranceSystemType.SeTVR200807 AndAlso dsReferencePriceList IsNot Nothing Then
             loadingSeTVR2008PriceList = True
             cboTreatment.SelectedValue = 0
             cboDiagnose.SelectedValue = 0

@@ -108,7 +108,7 @@ Public Class frmFaktKont
             End If
             pbOK.Visible = bFakturering
             pbBetal.Visible = Not bFakturering
-            txtRecallIntervall.Visible = (OpusLang = 2)
+            txtRecallIntervall.Visible = (OpusLang = OpusLanguages.Swedish)
             lblRecallIntervall.Visible = txtRecallIntervall.Visible
 
             If bFakturering AndAlso jLinjer.Count = 0 Then

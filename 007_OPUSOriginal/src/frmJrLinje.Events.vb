@@ -10,20 +10,20 @@ Partial Public Class frmJrLinje
     ' The number of treatments takes 1 to 99 only: a typed number selects its entry, anything else loses its last
     ' character (as the same field of frmNoEndreRefusjon, a copy of this editor, does).
     Private Sub cboAntall_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboAntall.TextChanged
-        Dim sCombo As String = CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text
+        Dim sCombo As String = cboAntall.Text
         If sCombo Like "[1-9]" Or sCombo Like "[1-9][0-9]" Then
             ' LoadForm puts "1" to "99" at indexes 0 to 98 (frmNoEndreRefusjon's list starts at index 1).
             For x As Short = 0 To CShort(Me.cboAntall.Items.Count - 1)
                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemString(Me.cboAntall, x) = sCombo Then
-                    CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectedIndex = x
+                    cboAntall.SelectedIndex = x
                     Exit For
                 End If
             Next x
         Else
-            If sCombo <> "" Then CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text = Microsoft.VisualBasic.Left(sCombo, Len(sCombo) - 1)
+            If sCombo <> "" Then cboAntall.Text = Microsoft.VisualBasic.Left(sCombo, Len(sCombo) - 1)
         End If
-        CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectionStart = Len(CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text)
-        CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectionLength = 0
+        cboAntall.SelectionStart = Len(cboAntall.Text)
+        cboAntall.SelectionLength = 0
     End Sub
 
     ' The Finnish hygienist's opening hours (evening/night double the hygienist refund) price the line again from its

@@ -408,17 +408,17 @@ Partial Friend Class frmSnomedToothHealthStatus
                     ' A school is identified by Nr together with ImportedFromPRIVILIX. The same Nr from
                     ' both sources therefore counts as two different schools.
                     If school.Id = CInt(row.Item("Nr")) AndAlso school.ImportedFromPRIVILIX = CBool(row.Item("ImportedFromPRIVILIX")) Then
-                        Dim obj As New CboItemOpus(CInt(row.Item("Nr")), row.Item("Tekst").ToString, row.Item("SchoolDistrictArea").ToString)
+                        Dim newSchool As New CboItemOpus(CInt(row.Item("Nr")), row.Item("Tekst").ToString, row.Item("SchoolDistrictArea").ToString)
                         Dim exist As Boolean = False
                         ' Duplicates are judged by ID and IdHelpString, not by the displayed name.
-                        For Each obj2 As CboItemOpus In lstSchool.Items
-                            If obj2.ID = obj.ID AndAlso obj2.IdHelpString = obj.IdHelpString Then
+                        For Each listedSchool As CboItemOpus In lstSchool.Items
+                            If listedSchool.ID = newSchool.ID AndAlso listedSchool.IdHelpString = newSchool.IdHelpString Then
                                 exist = True
                                 Exit For
                             End If
                         Next
                         If exist = False Then
-                            lstSchool.Items.Add(obj)
+                            lstSchool.Items.Add(newSchool)
                             ' Once this row has been added, the remaining picker results are not
                             ' checked against it.
                             Exit For
