@@ -1,4 +1,4 @@
-' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members, moved unchanged out of frmDigitalNorrador.vb (handlers without Handles, no Sidexis setting) and frmDigitalNorrador.2.vb (handlers without Handles, eCaller.XRayLink); the newer copies in frmDigitalNorrador.2.2.vb and .4.vb build (Handles clauses, the Sidexis unique-id setting read before InitTabs), as do .5.vb's _isFacad and _opusChryptoKey. SetPermission's newer copy (the Kassakompis permission, .2.2.vb) builds since s8-economy; the older one (Clinic, Write) from .vb waits here too.
+' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members (handlers without Handles, no Sidexis setting; handlers without Handles, eCaller.XRayLink); the newer copies in frmDigitalNorrador.LoadAndSave.vb and .XRayLink.vb build (Handles clauses, the Sidexis unique-id setting read before InitTabs), as do .Constructor.vb's _isFacad and _opusChryptoKey. SetPermission's newer copy (the Kassakompis permission, .LoadAndSave.vb) builds; the older one (Clinic, Write) waits here too.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports OPUS.Main

@@ -1,4 +1,4 @@
-' frmFaktKont stands nowhere: written from its callers, the invoicing and payment window of the main window's Invoice, Card
+' frmFaktKont, the invoicing and payment window of the main window's Invoice, Card
 ' and Cash (MainOpus.StartFakturering, per insurance-scheme year for the 90-account, and StartBetaling, through
 ' Service.OpenInvoice/OpenCard/OpenCash) and of the payment plan (BetAvt.RefForm: FakturaReg, bCanceled, txtRecallIntervall).
 ' FormLoad lists the patient's uninvoiced lines at the business (Status U, P for a planned treatment) and their total in
@@ -108,7 +108,7 @@ Public Class frmFaktKont
             End If
             pbOK.Visible = bFakturering
             pbBetal.Visible = Not bFakturering
-            txtRecallIntervall.Visible = (OpusLang = 2)
+            txtRecallIntervall.Visible = (OpusLang = OpusLanguages.Swedish)
             lblRecallIntervall.Visible = txtRecallIntervall.Visible
 
             If bFakturering AndAlso jLinjer.Count = 0 Then
