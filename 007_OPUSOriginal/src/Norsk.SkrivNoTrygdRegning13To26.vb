@@ -146,7 +146,7 @@ Partial Module Norsk
     End Function
 
     ' The date of the patient's last application (frmNOTrygdSoknad's VisData): its journal row is code 22301, a
-    ' supplementary application's 22304 (frmNOTrygdSoknad.4's save).
+    ' supplementary application's 22304 (frmNOTrygdSoknad.NyTrygdSoknad's save).
     Public Function DatoTSisteSoknad(ByVal Tillegg As Boolean, ByVal PID As Integer, Optional ByVal RID As Integer = 0, Optional ByVal BID As Integer = 0,
         Optional ByVal SoknadType As Integer = 0, Optional ByVal Refusjon As OpusNRefusion = OpusNRefusion.Ref0) As String
         Return SisteJournalDato(If(Tillegg, "22304", "22301"), PID, RID, BID, SoknadType, Refusjon, False)

@@ -17,7 +17,7 @@ End Enum
 Friend Enum LanguageCode As Short
     Norsk = 1
     IceLand = 6
-    ' frmRptTHD.9 compares OpusLang with NO and EN (Norway, and every other country, "uk"): new names.
+    ' frmRptTHD.HentTHRapport compares OpusLang with NO and EN (Norway, and every other country, "uk"): new names.
     NO = Norsk
     EN = 5
 End Enum

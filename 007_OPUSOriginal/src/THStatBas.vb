@@ -1,4 +1,4 @@
-' THStatBas, the tooth-health statistics module of frmRptTHD and frmrpttHD.frm.2, frmSnomedToothHealthStatus,
+' THStatBas, the tooth-health statistics module of frmRptTHD and frmrpttHD.HentData.Competing, frmSnomedToothHealthStatus,
 ' frmTannlanradex, frm_KjeveOrt, Service.CheckToothHelathInfoByPatientID and 056 frmArchiveList.
 ' The registrations it reads are the ones frmTannlanradex's OKPB_Click writes to the Journal table (4000 finished,
 ' 41xx OI, 4150/4151 BI/SI in CodeY, 42xx/425x CPITN, 430x risk, 4310-4360 the risks, subscription risk and chewing ability in CodeY (CodeX), 4370/4380 below, 44xx oral, 45xx fluor,

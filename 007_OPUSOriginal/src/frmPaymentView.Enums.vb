@@ -13,7 +13,7 @@ Partial Class frmPaymentView
 End Class
 
 ' The payment kinds HentData sums, which are the Payments.Type values the payment split
-' writes (017 modDividePayment, the table's own description in 070 OpusTables.12): 0 standard (a payment), 1 other payer
+' writes (017 modDividePayment, the table's own description in 070 OpusTables.PasientAndPayments): 0 standard (a payment), 1 other payer
 ' (the transfer to another payer), 2 the insurer (SIO/SFU) as payer, 3 the insurer's loss (a 2400 loss line, CodeX 2),
 ' 5 the county's loss (CodeX 3), 6 what another payer paid on the patient's line (the 32004 line), 7 the patient's share
 ' of dental technology; 17 (the insurer's share of dental technology) HentData reads as a number.

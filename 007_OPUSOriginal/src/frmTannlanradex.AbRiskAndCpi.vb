@@ -15,7 +15,7 @@ Partial Friend Class frmTannlanradex
         AddHandler Me.Disposed, Sub() RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveCustomerChanged, AddressOf ActorChanged
     End Sub
 
-    ' The subscription risk of a sum of the four risks, as 070's update (OpusUpdate.7) sets Patient.LastSubscriptionRisk
+    ' The subscription risk of a sum of the four risks, as 070's update (OpusUpdate.Updates1632To1680.Competing) sets Patient.LastSubscriptionRisk
     ' from the same sum: 0 and 1 give 1, each further pair one step more up to 12-13 = 7, then 14, 15, 16 give 8, 9, 10.
     Private Shared Function AbRiskTable() As Hashtable
         Dim table As New Hashtable

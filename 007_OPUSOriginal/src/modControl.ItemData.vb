@@ -1,4 +1,4 @@
-' frmDigitalNorrador.2.2.vb reads its combo boxes' item data with GetItemData unqualified and imports
+' frmDigitalNorrador.LoadAndSave.vb reads its combo boxes' item data with GetItemData unqualified and imports
 ' no VB6 support module (importing it for the project makes Format ambiguous); these hand on to that module's
 ' GetItemData, in both its forms, as the files that import the module now find these first.
 Partial Module modControl

@@ -1,4 +1,4 @@
-' modFaktura.IsOcrEnabled and CreateOCR (055 UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, frm_KjOrtBehAvtale.5 for each
+' modFaktura.IsOcrEnabled and CreateOCR (055 UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, frm_KjOrtBehAvtale.PrintOgOppdater for each
 ' instalment, InngGiro2 and BetAvt for invoices missing an OCR), as the prints make the reference (modFakturaFaks,
 ' modFaktura.PrintFaktura): the KID is the invoice number [No] followed by MakeNoX, made into
 ' an OCR by MakeNOCR with the business's OCRID, and saved to Betaling.OCR when the invoice has none yet; a stored one is reused.

@@ -603,7 +603,7 @@ namespace OPUS.Main
         DocAlertNyJrLn = AlertDiagnose,
         // new: InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once, when
         // this is set; no window sets it and no other code gives it a value: the next free code of the journal's settings
-        // (group 5000; a setting's code is a byte, so 902 could never be read: s9), seeded in 070's OpusDBPredef.
+        // (group 5000; a setting's code is a byte, so 902 could never be read), seeded in 070's OpusDBPredef.
         ShowDocLineSepWin = 80,
         // new: 007's frmKelaRpt keeps its 'print the report' check box in this record setting; no other code gives it
         // a value: the next free code of group 5000, seeded in 070's OpusDBPredef.
