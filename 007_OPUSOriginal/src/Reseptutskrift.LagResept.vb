@@ -3,7 +3,7 @@ Imports RALLAVIK.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Friend Class Reseptutskrift
-    ' The base class and the fields below stand in the root pieces under their OPUS names (Reseptutskrift.designer.vb
+    ' The base class and the fields below stand in the other pieces under their OPUS names (Reseptutskrift.designer.vb
     ' and its parts, frmBase of OPUS.UI.General, the country in _opusDbCountry): this copy of them stays out of the build.
 #If False Then
     Inherits frmBase

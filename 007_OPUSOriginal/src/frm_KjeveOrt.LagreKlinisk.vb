@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ' The saves of the two clinical tabs, which cmdSave_Click/cmdSave2_Click call.
-' Each writes back what Hent_Klinisk1 (frm_KjeveOrt.ClinicalFindings.vb) and Hent_Klinisk (RALLAVIK/Original/frm_KjeveOrt.vb) read, column
+' Each writes back what Hent_Klinisk1 (frm_KjeveOrt.ClinicalFindings.vb) and Hent_Klinisk (frm_KjeveOrt.HentKlinisk.vb) read, column
 ' for column, in the way Lagre_Funksjon/Lagre_Kasus/Lagre_Modell save their tabs: today's date in the tab's date list
 ' updates the current row, any other date adds one.
 Partial Friend Class frm_KjeveOrt
