@@ -18,7 +18,10 @@ Public Class JournalFilesTests
     ' picked file goes on to its save, which ends at the connection (the storage setting it reads first).
     <Fact>
     Public Sub AttachSavesThePickedFileUpToTheConnection()
-        Dim picked = IO.Path.GetTempFileName()
+        ' The picked file stands alone in a folder of its own (the dialog reads the folder it shows).
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Dim picked = IO.Path.Combine(folder, "picked.txt")
+        IO.File.WriteAllText(picked, "")
         Dim seen As List(Of String) = Nothing
         ' The business layer's login (the session's stays empty): a server on this machine that does not answer.
         OPUS.BusinessLogic.Facade.Connection.LoginInfo = New OPUS.General.LoginInfo With {.ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=OPUS;User ID=opus;Password=a;Connect Timeout=1"}
@@ -27,15 +30,18 @@ Public Class JournalFilesTests
                           files.JournalSBID = -1
                           seen = Dialogs(Sub() files.GetContextMenu(New List(Of Guid), True, False).MenuItems(0).PerformClick(),
                                          Sub(f)
-                                             For Each name In AllControls(f).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
-                                                 name.Text = picked
+                                             ' The dialog first goes to the file's folder: its remembered folder may not exist.
+                                             For Each typed In {IO.Path.GetDirectoryName(picked), picked}
+                                                 For Each name In AllControls(f).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+                                                     name.Text = typed
+                                                 Next
+                                                 AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                                              Next
-                                             AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                                          End Sub)
                       End Sub)
         Finally
             OPUS.BusinessLogic.Facade.Connection.ResetConnection()
-            IO.File.Delete(picked)
+            IO.Directory.Delete(folder, True)
         End Try
         Assert.StartsWith("System.Data.SqlClient.SqlException", seen.Last())
     End Sub
