@@ -259,7 +259,7 @@ namespace OPUS.BusinessLogic.DA.ADO
             sqlBuilder.AppendLine(
 " 					 GA.Address2 AS GuardianAddress2,GA.PostalCode AS GuardianPostalCode, GA.City AS GuardianCity, Guard.Home AS GuardianPhoneHome, Betaling.Dato AS InvoiceDate,Betaling.Bel AS InvoiceOrgAmount, Betaling.PID as CustomerActor_ID,");
             sqlBuilder.AppendLine(
-" 					 RestBel AS InvoiceRemainingAmount, Forfall AS InvoiceDueDate, NULL AS InvoicePayedDate,Purr1Dto AS InvoiceReminderDate, Cust.OrgNo AS Sender, BusinessActor.OCRID AS BusinessOCR, Betaling.PurreStatus AS StatusBeforeExport,BusinessActor.CostCenter AS CostCenter, BusinessActor.ActorID,");
+" 					 RestBel AS InvoiceRemainingAmount, Forfall AS InvoiceDueDate, NULL AS InvoicePayedDate,Purr1Dto AS InvoiceReminderDate, (SELECT TOP 1 Business.OrgNo FROM Business WHERE Business.ActorID = BusinessActor.ActorID) AS Sender, BusinessActor.OCRID AS BusinessOCR, Betaling.PurreStatus AS StatusBeforeExport,BusinessActor.CostCenter AS CostCenter, BusinessActor.ActorID,");
             sqlBuilder.AppendLine(
 " 					 Guard.DisplayedPersonalNo AS GuardianSSN, Cust.DisplayedPersonalNo AS CustomerPersonalNumber, Cust.OrgNo, Cust.AddressProtection");
             sqlBuilder.AppendLine(
@@ -607,7 +607,7 @@ namespace OPUS.BusinessLogic.DA.ADO
                 // Each invoice's own StatusBeforeExport is used, so invoices that had different
                 // statuses before export are restored individually.
                 updateInvoiceStatus.AppendLine("UPDATE Betaling SET PurreStatus = StatusBeforeExport ");
-                updateInvoiceStatus.AppendLine("FROM Betaling, ExportedInvoices WHERE Betaling.ID = ExportedInvoices.Betaling_ID ");
+                updateInvoiceStatus.AppendLine("FROM Betaling, ExportedInvoices WHERE Betaling.ID = ExportedInvoices.Betaling_ID AND ExportedInvoices.ExportedInvoiceBatch_GUID = @ExportedInvoiceBatch_GUID ");
                 updateInvoiceStatus.AppendLine("AND Betaling.ID IN (SELECT Betaling_ID FROM ExportedInvoices WHERE ExportedInvoiceBatch_GUID = @ExportedInvoiceBatch_GUID) ");
 
                 DatabaseFactory.ExecuteDataSet(updateInvoiceStatus.ToString(), sqlTrans, parameters2);
