@@ -181,7 +181,7 @@ namespace OPUS.BusinessLogic.DA.ADO
                 List<SqlParameter> parameters = new List<SqlParameter>();
                 parameters.Add(new SqlParameter("ID", journalId));
 
-                return DatabaseFactory.ExecuteDataSet("SELECT 1 FROM JrRestored WHERE JrOrg_ID = @ID OR JrRestored_ID = @ID", null, parameters, null, 30, CommandType.Text).Tables[0].Rows.Count == 1;
+                return DatabaseFactory.ExecuteDataSet("SELECT 1 FROM JrRestored WHERE JrOrg_ID = @ID OR JrRestored_ID = @ID", null, parameters, null, 30, CommandType.Text).Tables[0].Rows.Count > 0;
             } catch (Exception) {
 		        throw;
 	        }
