@@ -140,14 +140,14 @@ namespace OPUS.BusinessLogic.DA.ADO
         }
 
         /// <summary>
-        /// Setting a start date also marks the row active. A null date is passed as a null
-        /// parameter value, not DBNull, which may leave the parameter without a value when sent.
+        /// Setting a start date also marks the row active. A null date is passed as DBNull so the
+        /// column is cleared.
         /// </summary>
         internal bool UpdatePediatricInfoListedStart(int pediatricId, DateTime? dtListedStart)
         {
             string sql = "UPDATE SePediatricResponsibility SET ListedStartDate = @ListedStartDate, Active = 1 WHERE PediatricResponsibilityID = @PediatricResponsibilityID";
             List<SqlParameter> parameters = new List<SqlParameter>();
-            parameters.Add(new SqlParameter("@ListedStartDate", dtListedStart));
+            parameters.Add(new SqlParameter("@ListedStartDate", (object)dtListedStart ?? DBNull.Value));
             parameters.Add(new SqlParameter("@PediatricResponsibilityID", pediatricId));
             return DatabaseFactory.ExecuteNonQuery(sql, null, parameters, 30) > 0;
         }
@@ -156,7 +156,7 @@ namespace OPUS.BusinessLogic.DA.ADO
         {
             string sql = "UPDATE SePediatricResponsibility SET ListedEndDate = @ListedEndDate WHERE PediatricResponsibilityID = @PediatricResponsibilityID";
             List<SqlParameter> parameters = new List<SqlParameter>();
-            parameters.Add(new SqlParameter("@ListedEndDate", pedInfo.EndDate));
+            parameters.Add(new SqlParameter("@ListedEndDate", (object)pedInfo.EndDate ?? DBNull.Value));
             parameters.Add(new SqlParameter("@PediatricResponsibilityID", pedInfo.PediatricID));
             return DatabaseFactory.ExecuteNonQuery(sql, null, parameters, 30) > 0;
         }
