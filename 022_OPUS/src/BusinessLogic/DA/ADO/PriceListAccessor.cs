@@ -142,7 +142,7 @@ namespace OPUS.BusinessLogic.DA.ADO
             {
                 new SqlParameter("@GroupCode", criteria.JournalButtonCode),
                 new SqlParameter("@PriceListGuid", criteria.PriceListId),
-                new SqlParameter("@InsuranceListGuid", criteria.InsuranceListId),
+                new SqlParameter("@InsuranceListGuid", (object)criteria.InsuranceListId ?? DBNull.Value),
                 new SqlParameter("@TreatmentDate", criteria.TreatmentDate)
             };
 
@@ -246,8 +246,8 @@ namespace OPUS.BusinessLogic.DA.ADO
             List<SqlParameter> parameters = new List<SqlParameter>
             {
                 new SqlParameter("@GroupCode", criteria.JournalButtonCode),
-                new SqlParameter("@PriceListId", criteria.PriceListId),
-                new SqlParameter("@InsuranceListId", criteria.InsuranceListId),
+                new SqlParameter("@PriceListId", (object)criteria.PriceListId ?? DBNull.Value),
+                new SqlParameter("@InsuranceListId", (object)criteria.InsuranceListId ?? DBNull.Value),
                 new SqlParameter("@TreatmentListId", criteria.TreatementListId)
             };
 
