@@ -43,7 +43,8 @@ namespace OPUS.BusinessLogic.DA.ADO
                             from MessageCentral t                            
                             where MessageType in ('REMITTANCE_KITH','REMITTANCE_INTERNAL') 
                             and MessageDirection = 'O' 
-                            and RefToParentGUID IS NULL";
+                            and RefToParentGUID IS NULL
+";
 
             List<SqlParameter> lSqlParams = new List<SqlParameter>();
 
@@ -80,13 +81,14 @@ namespace OPUS.BusinessLogic.DA.ADO
                             , 
                             MessageGUID, RefToParentGUID, RefToConversationGUID, XmlMessage, MessageDate, MessageType, MessageStatus,
                             MessageDirection, ErrorMessage, RemittanceStatus, MessageBase64, Receivername, Sendername, ReceiverTopOrganization, SenderTopOrganization,
-                            RemittancePriority, RemittanceResponseStatus, DialogueStatus, Record_ID, TimeRequestStatus, User_ID, t.Business_ID, Employee_ID, Customer_ID,RemittanceDeadline, MessageInfo.Actor_ID, MessageRoutingType, Enterprise_ID, ExternalMessageId                                                  
+                            RemittancePriority, RemittanceResponseStatus, DialogueStatus, Record_ID, TimeRequestStatus, User_ID, t.Business_ID, Employee_ID, Customer_ID,RemittanceDeadline, MessageInfo.Actor_ID, MessageRoutingType, t.Enterprise_ID, ExternalMessageId                                                  
                             from MessageCentral t
-                               LEFT JOIN MessageInfo
+                               LEFT JOIN (SELECT Message_GUID, Actor_ID FROM MessageInfo) MessageInfo
                                  ON t.MessageGUID = MessageInfo.Message_GUID                          
                             where MessageType in ('REMITTANCE_KITH','REMITTANCE_INTERNAL') 
                             and MessageDirection = 'I' 
-                            and RefToParentGUID IS NULL";
+                            and RefToParentGUID IS NULL
+";
 
             List<SqlParameter> lSqlParams = new List<SqlParameter>();
 
@@ -218,8 +220,9 @@ namespace OPUS.BusinessLogic.DA.ADO
         }
 
         /// <summary>
-        /// Same filter as ConstructFilter but applied to the copy receiver's MessageInfo row, where
-        /// the employee is stored as Actor_ID. The parameter names match ConstructFilter's, so one
+        /// Same filter as ConstructFilter, with organization, business and employee applied to the
+        /// copy receiver's MessageInfo row, where the employee is stored as Actor_ID, and date and
+        /// patient applied to the message itself. The parameter names match ConstructFilter's, so one
         /// set of values can serve both halves of the grid query.
         /// </summary>
         private string ConstructFilterForCopyReceivers(GlobalSearchCriteria gsc, out List<SqlParameter> sqlParams)
@@ -257,6 +260,24 @@ namespace OPUS.BusinessLogic.DA.ADO
                     SqlParameter lEnterEmplo = new SqlParameter("@Employee_ID", gsc.Employee);
                     sqlParams.Add(lEnterEmplo);
                 }
+            }
+            if (gsc.FromDate != DateTime.MinValue)
+            {
+                sb.AppendLine("AND t.MessageDate >= @MessageDateFrom");
+                SqlParameter lMessFrom = new SqlParameter("@MessageDateFrom", gsc.FromDate);
+                sqlParams.Add(lMessFrom);
+            }
+            if (gsc.ToDate != DateTime.MinValue)
+            {
+                sb.AppendLine("AND t.MessageDate < @MessageDateTo");
+                SqlParameter lMesTo = new SqlParameter("@MessageDateTo", gsc.ToDate.AddDays(1));
+                sqlParams.Add(lMesTo);
+            }
+            if (gsc.ActivePatientId > 0)
+            {
+                sb.AppendLine("AND t.Customer_ID = @Customer_ID");
+                SqlParameter lCustom = new SqlParameter("@Customer_ID", gsc.ActivePatientId);
+                sqlParams.Add(lCustom);
             }
             return sb.ToString();
         }
@@ -304,8 +325,8 @@ namespace OPUS.BusinessLogic.DA.ADO
                             select
                             (
 	                            select COUNT(*)
-	                            from MessageCentral
-	                            where RefToParentGUID = MessageGUID
+	                            from MessageCentral mc
+	                            where mc.RefToParentGUID = MessageCentral.MessageGUID
 	                            and MessageDirection = 'O' 
                             )  as ResponseCount
                             , 
