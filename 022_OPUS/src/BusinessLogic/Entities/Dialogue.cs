@@ -361,9 +361,22 @@ namespace OPUS.BusinessLogic.Entities
                             if (dialogue.PatientBirthDate == DateTime.MinValue)
                             {
                                 string t = "";
-                                // FNR positions are ddMMyy. The century is always taken as 19.
+                                // FNR positions are ddMMyy. The century follows from the individual
+                                // number in positions 6-8 together with the year digits.
                                 // Example: "05038712345" gives "1987-03-05" and the SSN "12345".
-                                t = "19" + dialogue.PatientIdent.Substring(4, 2) + "-";
+                                string century = "19";
+                                int yy;
+                                int individual;
+                                if (dialogue.PatientIdent.Length >= 9
+                                    && int.TryParse(dialogue.PatientIdent.Substring(4, 2), out yy)
+                                    && int.TryParse(dialogue.PatientIdent.Substring(6, 3), out individual))
+                                {
+                                    if (individual >= 500 && individual <= 749 && yy >= 54)
+                                        century = "18";
+                                    else if (individual >= 500 && yy <= 39)
+                                        century = "20";
+                                }
+                                t = century + dialogue.PatientIdent.Substring(4, 2) + "-";
                                 t += dialogue.PatientIdent.Substring(2, 2) + "-";
                                 t += dialogue.PatientIdent.Substring(0, 2);
                                 dialogue.PatientBirthDate = DateTime.Parse(t);
