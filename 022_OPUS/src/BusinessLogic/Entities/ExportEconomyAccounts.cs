@@ -107,6 +107,7 @@ namespace OPUS.BusinessLogic.Entities
                 // The code names and property names differ for some accounts. Landsting maps to
                 // County, FinanceInc to FinanceIncome and OtherFinanceInc to OtherFinanceIncome.
                 // FeeLandsting is a separate property from County.
+                case EconomiAccountInternNo.Fee: Fee = amount; break;
                 case EconomiAccountInternNo.Landsting: County = amount; break;
                 case EconomiAccountInternNo.FinanceInc: FinanceIncome = amount; break;
                 case EconomiAccountInternNo.Sales: Sales = amount; break;
