@@ -141,10 +141,10 @@ namespace OPUS.BusinessLogic.Entities
 
         public string DateOfVisitAsString { get { return string.Format("{0:ddMMyyyy}", DateOfVisit); } }
         /// <summary>
-        /// No Guard here, so a value longer than 30 characters is kept whole and widens the H1
-        /// record. A null value throws NullReferenceException from PadRight.
+        /// No Guard here; a value longer than 30 characters is cut to 30 so the H1 record keeps
+        /// its width. A null value throws NullReferenceException.
         /// </summary>
-        public string CommissionOtherInfo { get { return commissionOtherInfo; } set { commissionOtherInfo = value.PadRight(30, ' '); } }
+        public string CommissionOtherInfo { get { return commissionOtherInfo; } set { if (value.Length > 30) value = value.Remove(30); commissionOtherInfo = value.PadRight(30, ' '); } }
         public string NeededExaminationFrequency { get { return _neededExaminationFrequency; } set { Guard(1, value); _neededExaminationFrequency = value; } }
 #endregion
 
