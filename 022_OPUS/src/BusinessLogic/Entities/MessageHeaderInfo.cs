@@ -262,10 +262,10 @@ namespace OPUS.BusinessLogic.Entities
                         PersonTypeId = copyRec.PersonTypeId,
                         MessageSendMode = copyRec.MessageSendMode
                     };
-                    // DepartmentTypeId must be non-null on every copy recipient, or ToUpper
-                    // throws. The match is case-insensitive on "HER". The actor id is then tested
+                    // A copy recipient with no DepartmentTypeId is not treated as a service.
+                    // The match is case-insensitive on "HER". The actor id is then tested
                     // as a service HerId.
-                    if (cpRec.DepartmentTypeId.ToUpper() == "HER" && Helpers.TbaHelper.IsServiceHerId(cpRec.DepartmentActorId))
+                    if ((cpRec.DepartmentTypeId ?? "").ToUpper() == "HER" && Helpers.TbaHelper.IsServiceHerId(cpRec.DepartmentActorId))
                     {
                         // Service copy recipients are shifted one level down. The institution
                         // moves into the department fields, the department name becomes the
