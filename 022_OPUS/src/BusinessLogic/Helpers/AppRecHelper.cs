@@ -59,9 +59,9 @@ namespace OPUS.BusinessLogic.Helpers
                                ,SenderName
                                ,ReceiverTopOrganization
                                ,SenderTopOrganization
-                               ,RemittanceStatus
                                ,Business_ID
                                ,Employee_ID
+                               ,Customer_ID
                                ,User_ID
                                ,MessageRoutingType
                                ,Enterprise_ID)
