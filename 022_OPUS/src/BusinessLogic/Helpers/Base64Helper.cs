@@ -25,7 +25,7 @@ namespace OPUS.BusinessLogic.Helpers
                     int blockSizeBytes = transform.InputBlockSize;
                     while (data.Length - count > blockSizeBytes)
                     {
-                        transform.TransformBlock(data, count, data.Length - count, outputBytes, 0);
+                        transform.TransformBlock(data, count, blockSizeBytes, outputBytes, 0);
                         count += blockSizeBytes;
                         // Base64 output is ASCII, so each byte decodes to exactly one character.
                         writer.Write(Encoding.UTF8.GetString(outputBytes));
@@ -62,9 +62,9 @@ namespace OPUS.BusinessLogic.Helpers
                     // go to TransformFinalBlock, which handles '=' padding.
                     while (inputBytes.Length - count > 4)
                     {
-                        transform.TransformBlock(inputBytes, count, 4, outputByteBuffer, 0);
+                        int bytesWritten = transform.TransformBlock(inputBytes, count, 4, outputByteBuffer, 0);
                         count += 4;
-                        ms.Write(outputByteBuffer, 0, transform.OutputBlockSize);
+                        ms.Write(outputByteBuffer, 0, bytesWritten);
                     }
 
                     outputByteBuffer = transform.TransformFinalBlock(inputBytes, count, inputBytes.Length - count);
