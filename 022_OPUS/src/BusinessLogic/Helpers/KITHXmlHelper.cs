@@ -129,9 +129,9 @@ namespace OPUS.BusinessLogic.Helpers
         /// <returns>Teken för dialogmelding som innehåller namespaces</returns>
         public static string StripKITHXmlFromNamespace(string xml)
         {
-            // This parse happens before the leading characters are trimmed, so input with text
-            // before the first '<' throws here.
-            XDocument dialogMessage = XDocument.Parse(xml);
+            // This parse skips any characters before the first '<', in the same way as the
+            // trimming below.
+            XDocument dialogMessage = XDocument.Parse(xml.Substring(Math.Max(xml.IndexOf('<'), 0)));
 
             XDocument dialogToServer = null;
 
@@ -310,7 +310,7 @@ namespace OPUS.BusinessLogic.Helpers
 
                     if (!string.IsNullOrEmpty(dialogue.Sender.InstAddress) && !string.IsNullOrEmpty(dialogue.Sender.InstCity) && !string.IsNullOrEmpty(dialogue.Sender.InstPostalCode))
                     {
-                        msgHeadHandler.AddAddress("H", dialogue.Sender.InstAddress, dialogue.Sender.InstPostalCode, dialogue.Sender.InstAddress);
+                        msgHeadHandler.AddAddress("H", dialogue.Sender.InstAddress, dialogue.Sender.InstPostalCode, dialogue.Sender.InstCity);
                     }
 
                     if (dialogue.MessageRoutingType == MessageRoutingTypeEnum.INTERNAL && !string.IsNullOrEmpty(dialogue.Sender.PersonId))
@@ -571,9 +571,9 @@ namespace OPUS.BusinessLogic.Helpers
                     }
                     msgHeadHandler.AddHCPTarget(null, null, words[words.Length - 1].ToString(), GetMiddleName(words), words[0].ToString());
 
-                    if (!string.IsNullOrEmpty(dialogue.Sender.InstAddress) && !string.IsNullOrEmpty(dialogue.Sender.InstAddress) && !string.IsNullOrEmpty(dialogue.Sender.InstPostalCode))
+                    if (!string.IsNullOrEmpty(dialogue.Sender.InstAddress) && !string.IsNullOrEmpty(dialogue.Sender.InstCity) && !string.IsNullOrEmpty(dialogue.Sender.InstPostalCode))
                     {
-                        msgHeadHandler.AddAddress("H", dialogue.Sender.InstAddress, dialogue.Sender.InstPostalCode, dialogue.Sender.InstAddress);
+                        msgHeadHandler.AddAddress("H", dialogue.Sender.InstAddress, dialogue.Sender.InstPostalCode, dialogue.Sender.InstCity);
                     }
 
                     if (!string.IsNullOrEmpty(dialogue.Sender.PersonHerId))
