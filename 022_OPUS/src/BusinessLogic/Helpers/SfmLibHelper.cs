@@ -9,10 +9,11 @@ namespace OPUS.BusinessLogic.Helpers
 {
     public class SfmLibHelper
     {
+        [ThreadStatic]
         private static DataSet _sfmProviders;
         /// <summary>
-        /// Stores sfmProviders in a static field that GetSfmProvider reads. Concurrent calls with
-        /// different provider sets can therefore interfere with each other.
+        /// Stores sfmProviders in a per-thread static field that GetSfmProvider reads. Concurrent calls with
+        /// different provider sets on different threads therefore do not interfere with each other.
         /// </summary>
         public static List<Lib> GetLib(SfmLibList libList, DataSet sfmProviders)
         {
