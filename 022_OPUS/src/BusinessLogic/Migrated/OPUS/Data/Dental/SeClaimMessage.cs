@@ -423,7 +423,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.Data.Dental
             {
                 // AcceptChanges first is needed when the row is Modified, because SetAdded
                 // requires an Unchanged row.
-                if (acceptChangesOnAdd)
+                if (acceptChangesOnAdd || this.FirstClaimRow.RowState == System.Data.DataRowState.Modified)
                     this.FirstClaimRow.AcceptChanges();
 
                 this.FirstClaimRow.SetAdded();
