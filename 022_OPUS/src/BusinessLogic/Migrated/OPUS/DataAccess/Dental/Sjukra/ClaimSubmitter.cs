@@ -326,8 +326,22 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
             claimRequest.tilvisun_bakfaerslu = claim.ClaimResponseId.ToString(_integerFormat);
             claimRequest.gjaldlidafaerslur = this.CreateCompensationRequestTreatments(claim.Treatments, true);
 
-            var serializedClient = this.SerializeClaimRequest(claimRequest);
-            vistaskjalResponse response = _service.SjukraSubmitClaim(serializedClient);
+            vistaskjalResponse response;
+            bool accepted = false;
+            try
+            {
+                var serializedClient = this.SerializeClaimRequest(claimRequest);
+                response = _service.SjukraSubmitClaim(serializedClient);
+                accepted = response.vistaskjalResult.tokst == 1;
+            }
+            finally
+            {
+                // A reversal that is not accepted leaves the treatment values as they were before the call.
+                if (!accepted)
+                {
+                    NegateTreatmentValues(claim.Treatments);
+                }
+            }
 
 
             if (response.vistaskjalResult.tokst == 1)
@@ -583,6 +597,17 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
             }
 
             return requestTreatments.ToArray();
+        }
+
+        private static void NegateTreatmentValues(IEnumerable<SjukraTreatment> treatments)
+        {
+            foreach (SjukraTreatment sjukraTreatment in treatments)
+            {
+                sjukraTreatment.RequestedCompensation = -1 * sjukraTreatment.RequestedCompensation;
+                sjukraTreatment.Count = -1 * sjukraTreatment.Count;
+                sjukraTreatment.SjukraReferencePrice = -1 * sjukraTreatment.SjukraReferencePrice;
+                sjukraTreatment.TotalTreatmentPrice = -1 * sjukraTreatment.TotalTreatmentPrice;
+            }
         }
     }
 }
