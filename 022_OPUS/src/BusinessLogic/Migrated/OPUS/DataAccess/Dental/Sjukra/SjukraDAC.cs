@@ -76,11 +76,12 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
                         transaction.Commit();
                     }
                 }
-                catch (Exception)
+                catch (Exception ex)
                 {
                     // The exception is not rethrown. Callers see a normal return whether the claim
                     // was saved or rolled back.
                     transaction.Rollback();
+                    MessageBox.Show(@"Error in CreateCompensationRequest: " + ex.Message);
                 }
             }
         }
@@ -478,7 +479,7 @@ VALUES (@FileTitle, @FileType, @FileItem, @FileAuthor, @FileCreationDate, @Comme
 
         /// <summary>
         /// Inserts one fee row linked to applicationId within the caller's transaction. Any error
-        /// is shown but not rethrown, so the caller continues and may commit.
+        /// is shown and rethrown, so the caller rolls back.
         /// </summary>
         private void InsertGridRow(SjukraGridRow gridRow, int applicationId, SqlConnection connection, SqlTransaction transaction)
         {
@@ -505,6 +506,7 @@ VALUES (@FileTitle, @FileType, @FileItem, @FileAuthor, @FileCreationDate, @Comme
             catch (Exception ex)
             {
                 MessageBox.Show(@"Error in InsertGridRow: " + ex.Message);
+                throw;
             }
         }
 
@@ -707,8 +709,8 @@ WHERE IsClaimApplicationID = @IsClaimApplicationID ";
 
         /// <summary>
         /// Rewrites the application fields and, when flagged, replaces the fee rows and attachments
-        /// in one transaction. Returns 1 on commit and -1 on error. Unlike creation, JournalID is
-        /// passed as it is, so -1 is stored rather than NULL.
+        /// in one transaction. Returns 1 on commit and -1 on error. As in creation, a JournalID of
+        /// -1 is stored as NULL.
         /// </summary>
         private int UpdateApplicationInDB(SjukraApplication application, int applicationID, string documentAuthor)
         {
@@ -724,7 +726,7 @@ WHERE IsClaimApplicationID = @IsClaimApplicationID ";
                 SqlParameter[] parameters = new SqlParameter[]
                 { 
                     new SqlParameter("@IsClaimApplicationID", applicationID),
-                    new SqlParameter("@Journal_ID", application.JournalID),
+                    new SqlParameter("@Journal_ID", application.JournalID != -1 ? (object)application.JournalID : DBNull.Value),
                     new SqlParameter("@ApplicationType", application.ApplicationType),
                     new SqlParameter("@Test", application.Test),
                     new SqlParameter("@ApplicationDate", application.ApplicationDate),
