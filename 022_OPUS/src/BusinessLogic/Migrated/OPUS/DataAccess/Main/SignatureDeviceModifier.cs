@@ -32,7 +32,8 @@ new System.Data.SqlClient.SqlParameter("@Computer_ID", System.Data.SqlDbType.Int
 
 // SignatureDeviceID is left out of the insert, so the database assigns it.
 InsertString = 
-"INSERT INTO SignatureDevice (Date, Name, Description, X, Y, InkWidth, InkColor, BackColor, Computer_ID) VALUES (@Date, @Name, @Description, @X, @Y, @InkWidth, @InkColor, @BackColor, @Computer_ID) ";
+"INSERT INTO SignatureDevice (Date, Name, Description, X, Y, InkWidth, InkColor, BackColor, Computer_ID) VALUES (@Date, @Name, @Description, @X, @Y, @InkWidth, @InkColor, @BackColor, @Computer_ID); " +
+"SELECT SignatureDeviceID, Date, Name, Description, X, Y, InkWidth, InkColor, BackColor, Computer_ID FROM SignatureDevice WHERE SignatureDeviceID = SCOPE_IDENTITY() ";
 UpdateString = "";
 updateParams = null;
 DeleteString = "";
