@@ -127,6 +127,7 @@ namespace OPUS.BusinessLogic.Presenters
 
         private void Dispatch(HprLookupResult result)
         {
+            _confirmed = null;
             // A kind not listed here shows nothing.
             switch (result.ResultKind)
             {
