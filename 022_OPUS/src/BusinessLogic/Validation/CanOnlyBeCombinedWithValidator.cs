@@ -43,7 +43,7 @@ namespace OPUS.BusinessLogic.Validation
             // order.
             var problemCodes = allRows
                 .Where( row => row.RowId != rowToValidate.RowId )
-                .Where( row => !_whiteList.Any( code => row.TreatmentCode.StartsWith( code ) ) )
+                .Where( row => !row.HasBeenReversed && row.KelaFee > 0 && !_whiteList.Contains( row.TreatmentCode ) )
                 .Select( row => row.TreatmentCode )
                 .ToList()
                 .Distinct();
