@@ -46,11 +46,13 @@ namespace OPUS.BusinessLogic.Validation
             if( otherValidCodesToTheDay )
                 return new ValidationResult( false );
             
-            // Any other row with the same treatment date counts here; rows without a treatment
+            // Any other unreversed row with a fee and the same treatment date counts here; rows without a treatment
             // date never match.
             bool invalidTreatmentsToThisTreatmentCodeTheSameDay = allRows.Any(
                 row => row.RowId != rowToValidate.RowId
                    && row.TreatedDate.HasValue
+                   && !row.HasBeenReversed
+                   && row.KelaFee > 0
                    && ( ( rowToValidate.TreatedDate.HasValue && row.TreatedDate.Value.Date == rowToValidate.TreatedDate.Value.Date ) ) );
 
             if(invalidTreatmentsToThisTreatmentCodeTheSameDay)
