@@ -190,9 +190,8 @@ namespace OPUS.BusinessLogic.Validation
 	public class Validators
 	{
 		/// <summary>
-		/// The cache is keyed by treatment code only. The date passed on the first call for a code
-		/// decides the validator used for every later date with that code; this matters for the EC
-		/// group, which depends on the year.
+		/// The cache is keyed by treatment code and by whether the date falls in 2015 or later;
+		/// this matters for the EC group, which depends on the year.
 		/// </summary>
 		private readonly Dictionary<string, IInvoicedRowValidator> _validators = new Dictionary<string, IInvoicedRowValidator>();
 		private const int WarningAgeInMonths = 5;
@@ -214,12 +213,13 @@ namespace OPUS.BusinessLogic.Validation
 			}
 			// The code is used as given, so "sa001" and "SA001" are cached separately, even though
 			// both are upper-cased later to choose the validator.
-			if (_validators.ContainsKey(treatmentCode))
+			var cacheKey = treatmentCode + (treatmentDate.HasValue && treatmentDate.Value.Year >= 2015 ? "|2015" : "");
+			if (_validators.ContainsKey(cacheKey))
 			{
-				return _validators[treatmentCode];
+				return _validators[cacheKey];
 			}
-			_validators.Add(treatmentCode, CreateValidator(treatmentCode, treatmentDate));
-			return _validators[treatmentCode];
+			_validators.Add(cacheKey, CreateValidator(treatmentCode, treatmentDate));
+			return _validators[cacheKey];
 		}
 
 		private IInvoicedRowValidator CreateValidator(string treatmentCode, DateTime? treatmentDate)
@@ -333,7 +333,7 @@ namespace OPUS.BusinessLogic.Validation
 
 		private IInvoicedRowValidator HandleGroupEB(string treatmentCode)
 		{
-			var firstThree = treatmentCode.Substring(0, 3).ToUpper();
+			var firstThree = treatmentCode.Substring(0, Math.Min(3, treatmentCode.Length)).ToUpper();
 			switch (firstThree)
 			{
 				case "EB1":
@@ -461,7 +461,7 @@ namespace OPUS.BusinessLogic.Validation
 
 		private IInvoicedRowValidator HandleGroupSC(string treatmentCode)
 		{
-			switch (treatmentCode.Substring(0, 3).ToUpper())
+			switch (treatmentCode.Substring(0, Math.Min(3, treatmentCode.Length)).ToUpper())
 			{
 				case "SCA":
 					// "SCA" is listed as a prefix group, so at most one SCA-code row is allowed
