@@ -123,9 +123,9 @@ namespace OPUS.BusinessLogic.Wrappers
                     switch (this.ApplicationMode)
                     {
                         case Mode.Live:
-                            // The certificate is only set when the proxy has none, so a later
-                            // SetCertificate does not reach a proxy that already has one.
-                            if (ProxyPersonPostInstance().ClientCredentials.ClientCertificate.Certificate == null)
+                            // The certificate is set when the proxy holds a different one. If the
+                            // proxy rejects the change, a fresh client is created below.
+                            if (ProxyPersonPostInstance().ClientCredentials.ClientCertificate.Certificate != certificate)
                                 try
                                 {
                                     ProxyPersonPostInstance().ClientCredentials.ClientCertificate.Certificate = certificate;
@@ -333,13 +333,18 @@ namespace OPUS.BusinessLogic.Wrappers
                 req.ContentType = "application/x-www-form-urlencoded";
                 req.ContentLength = data.Length;
 
-                // The response is never read, so a server-side rejection is not detected here.
-                Stream stream = req.GetRequestStream();
+                // The response is fetched and closed so the connection is released. Its body is
+                // not read.
+                using (Stream stream = req.GetRequestStream())
+                {
+                    // write data
+                    stream.Write(data, 0, data.Length);
 
-                // write data
-                stream.Write(data, 0, data.Length);
-
-                stream.Close();
+                    stream.Close();
+                }
+                using (WebResponse resp = req.GetResponse())
+                {
+                }
             }
             catch (WebException webex)
             {
