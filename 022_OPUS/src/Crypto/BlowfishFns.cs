@@ -133,7 +133,7 @@ namespace OPUS.Crypto
             {
                 return "";
             }
-            iPad = (int)Char.GetNumericValue(strData.Substring(strData.Length - 1, 1), 0);
+            iPad = strData[L - 1];
 
             if (iPad > 8)
             {
