@@ -170,8 +170,8 @@ namespace OPUS.Data.Main
 
         public bool AddressDiffer
         {
-            // True whenever the column is not DBNull, so a stored false still reads as true.
-            get { return (drActor == null) ? false : (drActor["AddressDiffer"] == System.DBNull.Value) ? false : true; }
+            // DBNull reads as false; otherwise the stored value is returned.
+            get { return (drActor == null) ? false : (drActor["AddressDiffer"] == System.DBNull.Value) ? false : (bool)drActor["AddressDiffer"]; }
             set {_dr["AddressDiffer"] = value;     }
         }
 
