@@ -589,6 +589,8 @@ namespace OPUS.Data.Main
             // Builds "function operand literal", with the value inlined rather than passed as a
             // parameter. For a Text Equal on Name with alias p and value Ann the result is roughly
             // " ISNULL(p.Name, '')  = 'Ann'", with extra spaces.
+            if (cond.Operator == CondOperandType.IsNotNull)
+                return cond.GetParametrizedCondition();
             return GetFunction(cond) + " " + GetOperand(cond) + " " + GetQuotation(cond);
         }
 
@@ -633,12 +635,14 @@ namespace OPUS.Data.Main
         {
             string s = " ";//default
 
-            // IsNotNull has no case here and falls to "=", unlike Condition.Operand, which returns
-            // "IS NOT NULL".
+            // IsNotNull returns "IS NOT NULL", the same as Condition.Operand.
             switch (cond.Operator)
             {
                 case CondOperandType.LIKE :
                     s = "LIKE";
+                    break;
+                case CondOperandType.IsNotNull:
+                    s = "IS NOT NULL";
                     break;
                 case CondOperandType.NotEqual:
                     s = "<>";
