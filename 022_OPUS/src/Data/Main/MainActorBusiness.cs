@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Data.SqlTypes;
 using System.Drawing;
+using System.Drawing.Imaging;
 using System.IO;
 
 using OPUS.Data.Main;
@@ -62,13 +63,24 @@ namespace OPUS.Data.Main
 
                 return null;
             }
-            // Assigns the Image object itself to the column, while the getter casts the column to
-            // byte[]; with no child row the value is silently dropped.
+            // Stores the image as PNG bytes, which the getter reads back as byte[]; with no child
+            // row the value is silently dropped.
             set
             {
                 DataRow[] drs = drActor.GetChildRows("ImageActor");
                 if (drs != null && drs.Length > 0)
-                    drs[0]["ActorImage"] = value;
+                {
+                    if (value == null)
+                        drs[0]["ActorImage"] = System.DBNull.Value;
+                    else
+                    {
+                        using (MemoryStream ms = new MemoryStream())
+                        {
+                            value.Save(ms, ImageFormat.Png);
+                            drs[0]["ActorImage"] = ms.ToArray();
+                        }
+                    }
+                }
             }
         }
 
