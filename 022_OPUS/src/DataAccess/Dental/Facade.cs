@@ -317,7 +317,7 @@ namespace OPUS.DataAccess.Dental
 							// "L" uses insRateLow. Any other rate leaves the amount at 0.
 							if (recordPriceRate == "H")
 							{
-								if (trowRow["insRateHigh"] != DBNull.Value && (int)trowRow["insRateHigh"] != 0)
+								if (trowRow["insRateHigh"] != DBNull.Value && (decimal)trowRow["insRateHigh"] != 0)
 								{
 									recordInsAmount = (decimal)trowRow["insRateHigh"];
 								}
