@@ -140,12 +140,14 @@ namespace OPUS.DataAccess.Dental
 					{
 						lngTemp = "";
 					}
+					lngTemp = lngTemp.PadRight(256);
 
 					for (int j = 1; j <= 32; j++)
 					{
 						// Each tooth takes 8 characters, one per surface. A space counts as 0, A,
 						// B and C stand for 10, 11 and 12, and any other character must be a
-						// single digit. A null or short Pocket string causes an error here.
+						// single digit. A null or short Pocket string is padded with spaces, so
+						// missing surfaces count as 0.
 						string str = lngTemp.Substring(0, 8);
 						short lng = 0;
 						eSurface surface = eSurface.DB;
