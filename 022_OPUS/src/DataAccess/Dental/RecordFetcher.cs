@@ -4,6 +4,7 @@ using System.Collections.Generic;
 using System.Data.Common;
 using System.Data.SqlClient;
 using System.Data;
+using System.Globalization;
 using System.Linq;
 using System.Text;
 using System.Xml.Linq;
@@ -1131,7 +1132,7 @@ WHERE MA.ActorType = -16 AND HerID = @HerId AND ServiceType_Guid = (SELECT Servi
             selectParamsArrList.Add(new SqlParameter("@Tekst", row["Tekst"]));
 
             tableMapArray = new ArrayList();
-            SelectString = "SELECT ID, BID, RID, PID, Tekst FROM Journal WHERE PID = @PID AND Dato = @Dato AND CONVERT(VarChar, Tekst) = @Tekst ";
+            SelectString = "SELECT ID, BID, RID, PID, Tekst FROM Journal WHERE PID = @PID AND Dato = @Dato AND CONVERT(VarChar(MAX), Tekst) = @Tekst ";
             tableMapArray.Add(new DataTableMapping("Table", "Journal"));
             CmdType = CommandType.Text;
 
@@ -1212,7 +1213,7 @@ WHERE MA.ActorType = -16 AND HerID = @HerId AND ServiceType_Guid = (SELECT Servi
             strSQL += " FROM Journal WHERE PID = " + patientID.ToString() + " AND not Kode in(0) \n";
             if (treatmentDate.HasValue)
             {
-                strSQL += " AND Dato <= '" + treatmentDate.Value.ToString() + "." + treatmentDate.Value.Millisecond.ToString().PadLeft(3, '0') + "' ";
+                strSQL += " AND Dato <= '" + treatmentDate.Value.ToString("yyyy-MM-dd'T'HH:mm:ss", CultureInfo.InvariantCulture) + "." + treatmentDate.Value.Millisecond.ToString().PadLeft(3, '0') + "' ";
             }
             strSQL += "AND InsuranceSystem = 200807 AND STATUS = 'U' AND ISNULL(BehDato, Dato) >= (SELECT TOP 1 ISNULL(BehDato, Dato) as TreatmentDate FROM Journal WHERE PID = " + patientID.ToString() + "\n";
             strSQL += "AND InsuranceSystem = 200807 AND Kode = 1300 AND STATUS = 'U' ORDER BY TreatmentDate DESC)\n";
@@ -1221,7 +1222,7 @@ WHERE MA.ActorType = -16 AND HerID = @HerId AND ServiceType_Guid = (SELECT Servi
             strSQL += " FROM Journal WHERE PID = " + patientID.ToString() + " AND not Kode in(0) \n";
             if (treatmentDate.HasValue)
             {
-                strSQL += " AND Dato <= '" + treatmentDate.Value.ToString() + "." + treatmentDate.Value.Millisecond.ToString().PadLeft(3, '0') + "' ";
+                strSQL += " AND Dato <= '" + treatmentDate.Value.ToString("yyyy-MM-dd'T'HH:mm:ss", CultureInfo.InvariantCulture) + "." + treatmentDate.Value.Millisecond.ToString().PadLeft(3, '0') + "' ";
             }
             strSQL += "AND InsuranceSystem = 200807 AND STATUS = 'U' AND ISNULL(BehDato, Dato) >= (SELECT TOP 1 ISNULL(BehDato, Dato) as Treatmentdate from journal WHERE PID = " + patientID.ToString() + " AND InsuranceSystem = 200807 \n";
             strSQL += "AND NOT EXISTS (SELECT Kode FROM Journal WHERE PID = " + patientID.ToString() + " AND InsuranceSystem = 200807 AND Kode = 1300 AND STATUS = 'U') ORDER BY TreatmentDate ASC)\n";
