@@ -356,16 +356,17 @@ namespace OPUS.DataAccess.Dental
                         dsToSave.Merge(dsMessageToSend.Tables["IsClaimMessageStatistics"]);
                     }
 
-                    // AcceptChanges runs before Commit. If Commit throws, the catch rolls back
-                    // while the rows already show no pending changes.
-                    dsToSave.AcceptChanges();
+                    // Commit runs before AcceptChanges, so the rows keep their pending changes
+                    // if Commit throws.
                     txn.Commit();
+                    dsToSave.AcceptChanges();
                 }
                 catch (Exception)
                 {
-                    // Errors are swallowed after rollback; the data set is still returned, and the
-                    // caller cannot tell a failed save from a successful one.
+                    // Errors are rethrown after rollback, so the caller can tell a failed save
+                    // from a successful one.
                     if(txn != null) txn.Rollback();
+                    throw;
                 }
             }
             return dsToSave;
