@@ -324,17 +324,19 @@ namespace OPUS.DataAccess.Dental
                 new SqlParameter("@ApplicationId", applicationId),
             };
 
-            // The FileItem delete selects its GUIDs from IsClaimFile rows that the line before has
-            // already removed, so as ordered it matches nothing; moving the IsClaimFile delete
-            // after it changes which FileItem rows go. Child rows go before IsClaimApplication and
+            // The FileItem GUIDs are copied before the IsClaimFile rows that link them are
+            // removed, and the FileItem rows go after them, so no link row refers to a FileItem
+            // while it is being deleted. Child rows go before IsClaimApplication and
             // Journal so that references to the application are gone when it is deleted.
-            string deleteRecord = @"DELETE FROM IsClaimFile WHERE IsClaimApplication_ID = @ApplicationId; 
-DELETE FROM FileItem WHERE FileItemGUID IN (SELECT FileItem_GUID FROM IsClaimFile WHERE IsClaimApplication_ID = @ApplicationId); 
+            string deleteRecord = @"DECLARE @TmpTable TABLE (FileItemGUID UNIQUEIDENTIFIER);
+INSERT INTO @TmpTable (FileItemGUID) SELECT FileItem_GUID FROM IsClaimFile WHERE IsClaimApplication_ID = @ApplicationId;
+DELETE FROM IsClaimFile WHERE IsClaimApplication_ID = @ApplicationId; 
+DELETE FROM FileItem WHERE FileItemGUID IN (SELECT FileItemGUID FROM @TmpTable); 
 DELETE FROM IsClaimGridRow WHERE IsClaimApplication_ID = @ApplicationId;
 DELETE FROM IsClaimApplication WHERE IsClaimApplicationID = @ApplicationId;
 DELETE FROM Journal WHERE ID = @ID";
 
-            // All five statements go in one batch on one call, so they share a round trip; the
+            // All statements go in one batch on one call, so they share a round trip; the
             // shown code opens no transaction around them.
             DatabaseFactory.ExecuteNonQuery(deleteRecord, null, deleteParams);
         }
