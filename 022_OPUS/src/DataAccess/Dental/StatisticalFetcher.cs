@@ -86,9 +86,9 @@ namespace OPUS.DataAccess.Dental
 
             List<SqlParameter> parameters = new List<SqlParameter>();
             parameters.Add(new SqlParameter("PatientActor_ID", patientID));
-            // The date is sent as the current culture's short date string, so the match relies on
-            // SQL Server reading that format as the same day.
-            parameters.Add(new SqlParameter("TreatmentDate", DateTime.Now.ToShortDateString()));
+            // The date is sent as a typed DateTime value for today at midnight, so the match does
+            // not depend on how SQL Server reads a date string.
+            parameters.Add(new SqlParameter("TreatmentDate", DateTime.Today));
 
             DataSet ds = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(query.ToString(), null, parameters);
 
