@@ -103,7 +103,7 @@ namespace OPUS.DataAccess.Dental
 
                     // check if enrolled in high cost reset
 
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         dateFrom =
                             (DateTime)
@@ -126,7 +126,7 @@ namespace OPUS.DataAccess.Dental
                         recordTextPatient, recordTextTVR, userID,
                         (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"],
                         claimAmount, dateFrom, comment,
-                        0, (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount,
+                        0, Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount,
                         stbAmount, steAmount);
                 }
 
@@ -146,9 +146,13 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 tr.Rollback();
-                // The connection is never closed in this method, whether it ends in commit,
+                // The connection is closed in this method, whether it ends in commit,
                 // rollback or exception.
                 throw GetOpusException(ex);
+            }
+            finally
+            {
+                cn.Close();
             }
         }
 
@@ -181,6 +185,10 @@ namespace OPUS.DataAccess.Dental
             {
                 tr.Rollback();
                 throw GetOpusException(ex);
+            }
+            finally
+            {
+                cn.Close();
             }
         }
 
@@ -416,9 +424,8 @@ namespace OPUS.DataAccess.Dental
                 DataSet dsDentalCareContracts = GetDentalCareContractByPatientID_V7(int.Parse(SeCMRow["PatientActor_ID"].ToString()), DentalCareContractCreationType.FK);
                 bool dateValid_1 = request.date > DateTime.MinValue && dsDentalCareContracts.Tables[0].Rows.Count > 0 && request.date < (DateTime)(dsDentalCareContracts.Tables[0].Rows[0]["StartDate"]);
 
-                // This loop looks at every row in the treatments table, not just the current
-                // claim's children.
-                foreach (DataRow seCMTreatmentRow in ds.Tables["SEClaimMessageTreatments"].Rows)
+                // This loop looks only at the current claim's children.
+                foreach (DataRow seCMTreatmentRow in seClaimMessageTreatmentsRows)
                 {
                     if (dsDentalCareContracts.Tables[0].Rows.Count > 0 && seCMTreatmentRow["Fordeling"].ToString() == "N" && !dateValid_1)
                     {
@@ -489,6 +496,13 @@ namespace OPUS.DataAccess.Dental
                     tr.Rollback();
                 }
                 throw ex;
+            }
+            finally
+            {
+                if (cn != null)
+                {
+                    cn.Close();
+                }
             }
         }
         
