@@ -339,7 +339,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         {
             tanden_v3.PaymentSpecificationResponse2Type retVal = new tanden_v3.PaymentSpecificationResponse2Type();
 
-            tanden_v3.PaymentSpecificationResponse2TypeReimbursedclaim[] claimlines = new tanden_v3.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
+            tanden_v3.PaymentSpecificationResponse2TypeReimbursedclaim[] claimlines = msg.reimbursedclaim == null ? null : new tanden_v3.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
             
             retVal.clinicid = msg.clinicid;
             retVal.issuedate = msg.issuedate;
@@ -347,7 +347,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
             retVal.requestid = msg.requestid;
             retVal.totalamount = msg.totalamount;
             retVal.reimbursedclaim = claimlines;
-            for (int i = 0; i < msg.reimbursedclaim.Length; i++)
+            for (int i = 0; msg.reimbursedclaim != null && i < msg.reimbursedclaim.Length; i++)
             {
                 retVal.reimbursedclaim[i] = new tanden_v3.PaymentSpecificationResponse2TypeReimbursedclaim()
                 {
@@ -592,8 +592,8 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
                 claimstatus = (tanden_v3.ClaimStatusType)msg.claimstatus
             };
             
-            retVal.itemresult = new tanden_v3.PAClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            retVal.itemresult = msg.itemresult == null ? null : new tanden_v3.PAClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                     retVal.itemresult[i] = new tanden_v3.PAClaimItemResultType()
                     {
@@ -729,8 +729,8 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
                 claimstatus = (tanden_v3.ClaimStatusType)msg.claimstatus
             };
             
-            retVal.itemresult = new tanden_v3.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            retVal.itemresult = msg.itemresult == null ? null : new tanden_v3.ClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 retVal.itemresult[i] = new tanden_v3.ClaimItemResultType() 
                 { 
