@@ -207,18 +207,21 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
                 claimstatus = (OPUS.DataAccess.Dental.TandenV4.ClaimStatusType)msg.claimstatus,
                 obsoleteclaimid = msg.obsoleteclaimid,
             };
-            ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.PAClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
-                ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.PAClaimItemResultType()
-                {
-                    status = (OPUS.DataAccess.Dental.TandenV4.PAClaimItemStatusType)msg.itemresult[i].status,
-                    reimbursementcomment = msg.itemresult[i].reimbursementcomment,
-                    diagnosis = msg.itemresult[i].diagnosis,
-                    treatment = msg.itemresult[i].treatment,
-                    tooth = msg.itemresult[i].tooth,
-                    position = msg.itemresult[i].position,
-                    itemid = msg.itemresult[i].itemid,
-                };
+            if (msg.itemresult != null)
+            {
+                ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.PAClaimItemResultType[msg.itemresult.Length];
+                for (int i = 0; i < msg.itemresult.Length; i++)
+                    ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.PAClaimItemResultType()
+                    {
+                        status = (OPUS.DataAccess.Dental.TandenV4.PAClaimItemStatusType)msg.itemresult[i].status,
+                        reimbursementcomment = msg.itemresult[i].reimbursementcomment,
+                        diagnosis = msg.itemresult[i].diagnosis,
+                        treatment = msg.itemresult[i].treatment,
+                        tooth = msg.itemresult[i].tooth,
+                        position = msg.itemresult[i].position,
+                        itemid = msg.itemresult[i].itemid,
+                    };
+            }
             if (msg.commentary != null)
             {
                 ret.commentary = new OPUS.DataAccess.Dental.TandenV4.CommentaryType[msg.commentary.Length];
@@ -424,14 +427,17 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
                 claimamount = msg.claimamount,
                 claimamountSpecified = msg.claimamountFieldSpecified,
             };
-            ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
-                ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType()
-                {
-                    itemid = msg.itemresult[i].itemid,
-                    reimbursementcomment = msg.itemresult[i].reimbursementcomment,
-                    status = (OPUS.DataAccess.Dental.TandenV4.ClaimItemStatusType)msg.itemresult[i].status,
-                };
+            if (msg.itemresult != null)
+            {
+                ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType[msg.itemresult.Length];
+                for (int i = 0; i < msg.itemresult.Length; i++)
+                    ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType()
+                    {
+                        itemid = msg.itemresult[i].itemid,
+                        reimbursementcomment = msg.itemresult[i].reimbursementcomment,
+                        status = (OPUS.DataAccess.Dental.TandenV4.ClaimItemStatusType)msg.itemresult[i].status,
+                    };
+            }
             if (msg.commentary != null)
             {
                 ret.commentary = new OPUS.DataAccess.Dental.TandenV4.CommentaryType[msg.commentary.Length];
@@ -528,14 +534,17 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
                 claimamount = msg.claimamount,
                 claimamountSpecified = msg.claimamountSpecified,
             };
-            ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
-                ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType()
-                {
-                    itemid = msg.itemresult[i].itemid,
-                    reimbursementcomment = msg.itemresult[i].reimbursementcomment,
-                    status = (OPUS.DataAccess.Dental.TandenV4.ClaimItemStatusType)msg.itemresult[i].status,
-                };
+            if (msg.itemresult != null)
+            {
+                ret.itemresult = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType[msg.itemresult.Length];
+                for (int i = 0; i < msg.itemresult.Length; i++)
+                    ret.itemresult[i] = new OPUS.DataAccess.Dental.TandenV4.ClaimItemResultType()
+                    {
+                        itemid = msg.itemresult[i].itemid,
+                        reimbursementcomment = msg.itemresult[i].reimbursementcomment,
+                        status = (OPUS.DataAccess.Dental.TandenV4.ClaimItemStatusType)msg.itemresult[i].status,
+                    };
+            }
             return ret;
         }
     }
