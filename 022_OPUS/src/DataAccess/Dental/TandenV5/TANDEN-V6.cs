@@ -156,6 +156,10 @@ namespace OPUS.DataAccess.Dental.TandenV5 {
             {
                 resType.Item = (OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type)(ReverseClaimResponse2Type)msg.Item;
             }
+            else if(msg.Item.GetType() == typeof(QueueEmptyResponseType))
+            {
+                resType.Item = new OPUS.DataAccess.Dental.TandenV6.QueueEmptyResponseType() { requestid = ((QueueEmptyResponseType)msg.Item).requestid };
+            }
             return resType;
         }
     }
