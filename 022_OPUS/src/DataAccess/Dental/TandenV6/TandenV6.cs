@@ -555,14 +555,14 @@ namespace OPUS.DataAccess.Dental.TandenV6 {
         {
             OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3Type V7msg = new OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3Type();
             OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3TypeReimbursedclaim[] v7Claims
-                = new OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
+                = msg.reimbursedclaim == null ? null : new OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
             V7msg.clinicid = msg.clinicid;
             V7msg.issuedate = msg.issuedate;
             V7msg.paymentid = msg.paymentid;
             V7msg.requestid = msg.requestid;
             V7msg.totalamount = msg.totalamount;
             V7msg.reimbursedclaim = v7Claims;
-            for (int i = 0; i < msg.reimbursedclaim.Length; i++)
+            for (int i = 0; msg.reimbursedclaim != null && i < msg.reimbursedclaim.Length; i++)
             {
                 V7msg.reimbursedclaim[i] = new OPUS.DataAccess.Dental.TandenV7.PaymentSpecificationResponse3TypeReimbursedclaim()
                 {
