@@ -579,19 +579,24 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         public static explicit operator TandenV8.PaymentSpecificationResponse3Type(PaymentSpecificationResponse3Type msg)
         {
             TandenV8.PaymentSpecificationResponse3Type result = new TandenV8.PaymentSpecificationResponse3Type();
-            TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[] claims = new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
+            TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[] claims = msg.reimbursedclaim == null ? null : new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
             result.clinicid = msg.clinicid;
             result.issuedate = msg.issuedate;
             result.paymentid = msg.paymentid;
             result.requestid = msg.requestid;
             result.totalamount = msg.totalamount;
+            result.totalmunicipalamount = msg.totalmunicipalamount;
             result.reimbursedclaim = claims;
-            for (int idx = 0; idx < msg.reimbursedclaim.Length; idx++)
+            for (int idx = 0; msg.reimbursedclaim != null && idx < msg.reimbursedclaim.Length; idx++)
             {
                 result.reimbursedclaim[idx] = new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim()
                                               {
                                                   claimamount = msg.reimbursedclaim[idx].claimamount,
-                                                  claimid = msg.reimbursedclaim[idx].claimid
+                                                  claimid = msg.reimbursedclaim[idx].claimid,
+                                                  municipalamount = msg.reimbursedclaim[idx].municipalamount,
+                                                  Item = msg.reimbursedclaim[idx].Item,
+                                                  ItemElementName = (TandenV8.ItemChoiceType9)msg.reimbursedclaim[idx].ItemElementName,
+                                                  originalclaimid = msg.reimbursedclaim[idx].originalclaimid
                                               };
             }
             return result;
@@ -752,19 +757,22 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         public static explicit operator TandenV8.PaymentSpecificationResponse3Type(PaymentSpecificationResponse2Type msg)
         {
             TandenV8.PaymentSpecificationResponse3Type result = new TandenV8.PaymentSpecificationResponse3Type();
-            TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[] claims = new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
+            TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[] claims = msg.reimbursedclaim == null ? null : new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim[msg.reimbursedclaim.Length];
             result.clinicid = msg.clinicid;
             result.issuedate = msg.issuedate;
             result.paymentid = msg.paymentid;
             result.requestid = msg.requestid;
             result.totalamount = msg.totalamount;
             result.reimbursedclaim = claims;
-            for (int idx = 0; idx < msg.reimbursedclaim.Length; idx++)
+            for (int idx = 0; msg.reimbursedclaim != null && idx < msg.reimbursedclaim.Length; idx++)
             {
                 result.reimbursedclaim[idx] = new TandenV8.PaymentSpecificationResponse3TypeReimbursedclaim()
                                               {
                                                   claimamount = msg.reimbursedclaim[idx].claimamount,
-                                                  claimid = msg.reimbursedclaim[idx].claimid
+                                                  claimid = msg.reimbursedclaim[idx].claimid,
+                                                  Item = msg.reimbursedclaim[idx].Item,
+                                                  ItemElementName = (TandenV8.ItemChoiceType9)msg.reimbursedclaim[idx].ItemElementName,
+                                                  originalclaimid = msg.reimbursedclaim[idx].originalclaimid
                                               };
             }
             return result;
