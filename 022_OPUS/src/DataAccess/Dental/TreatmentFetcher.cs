@@ -117,8 +117,8 @@ namespace OPUS.DataAccess.Dental
 
         /// <summary>
         /// When ortho is true, the orthodontic code set and Type 5 price lists are used; otherwise
-        /// the general code set and Type 1 lists. The first SELECT returns Type 1 active lists in
-        /// both cases.
+        /// the general code set and Type 1 lists. The first SELECT returns active lists of that
+        /// same type.
         /// </summary>
         public virtual DataSet GetTreatmentSchedularPriceList(bool ortho)
         {
@@ -127,7 +127,7 @@ namespace OPUS.DataAccess.Dental
 
             fetchString += "SELECT PriceListGUID, TS_PriceList, Business_ID, Enterprise_ID, [Name], StartDate, Active\n";
             fetchString += "\tFROM PriceList\n";
-            fetchString += "\tWHERE Active = 1 AND Type = 1\n";
+            fetchString += "\tWHERE Active = 1 AND Type = " + (ortho ? "5" : "1") + "\n";
             fetchString += "\n";
             fetchString += "SELECT [TreatmentCodeID], TreatmentCode.FullName, TreatmentCode.ShortName \n";
             fetchString += "\tFROM [TreatmentCode]\n";
