@@ -87,9 +87,15 @@ namespace OPUS.DataAccess.General
 
             command.Connection = Conn;
             command.CommandText = commandLine;
-            object returnValue = command.ExecuteScalar();
-
-            if (wasClosed) { Conn.Close(); }
+            object returnValue;
+            try
+            {
+                returnValue = command.ExecuteScalar();
+            }
+            finally
+            {
+                if (wasClosed) { Conn.Close(); }
+            }
             return returnValue;
         }
         
@@ -134,9 +140,15 @@ namespace OPUS.DataAccess.General
             }
 
             command.Connection = conn;
-            object returnValue = command.ExecuteScalar();
-            
-            if (wasClosed) { conn.Close(); }
+            object returnValue;
+            try
+            {
+                returnValue = command.ExecuteScalar();
+            }
+            finally
+            {
+                if (wasClosed) { conn.Close(); }
+            }
             
             return returnValue;
         }
@@ -172,9 +184,15 @@ namespace OPUS.DataAccess.General
             }
 
             command.Connection = Conn;
-            int returnValue = command.ExecuteNonQuery();
-
-            if (wasClosed) { Conn.Close(); }
+            int returnValue;
+            try
+            {
+                returnValue = command.ExecuteNonQuery();
+            }
+            finally
+            {
+                if (wasClosed) { Conn.Close(); }
+            }
             return returnValue;
         }
 
@@ -219,9 +237,15 @@ namespace OPUS.DataAccess.General
             }
 
             command.Connection = conn;
-            int returnValue = command.ExecuteNonQuery(); ;
-
-            if (wasClosed) { conn.Close(); }
+            int returnValue;
+            try
+            {
+                returnValue = command.ExecuteNonQuery();
+            }
+            finally
+            {
+                if (wasClosed) { conn.Close(); }
+            }
             return returnValue;
         }
 
