@@ -416,7 +416,7 @@ namespace OPUS.DataAccess.General
 			DataColumn parentTableColumn = ds.Tables[parentTableName].Columns[parentColumn];
 
 			//create a foreignkeyconstraint based on the relationship from these two columns
-			ForeignKeyConstraint csForeignKeyConstraint = new ForeignKeyConstraint("FK_"+constraintName, parentTableColumn, DataSetToUse.Tables[childTableName].Columns[childColumn]);
+			ForeignKeyConstraint csForeignKeyConstraint = new ForeignKeyConstraint("FK_"+constraintName, parentTableColumn, ds.Tables[childTableName].Columns[childColumn]);
 
 			//specify the rule to take when a delete or update is applied to the parent table and its related columns in the child table
 			csForeignKeyConstraint.DeleteRule = Rule.Cascade;
@@ -446,7 +446,7 @@ namespace OPUS.DataAccess.General
 			if(isAutoIncrement)
 			{
 				//make column autoincrement
-				DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrement = true;
+				ds.Tables[tableName].Columns[columnName].AutoIncrement = true;
 			}
 		}
 		/// <summary>
@@ -460,8 +460,8 @@ namespace OPUS.DataAccess.General
 
 			//add extras
 			//set seed value
-			DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrementSeed = autoIncrementSeed;
-			DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrementStep = autoIncrementStep;
+			ds.Tables[tableName].Columns[columnName].AutoIncrementSeed = autoIncrementSeed;
+			ds.Tables[tableName].Columns[columnName].AutoIncrementStep = autoIncrementStep;
 		}
 
 		/// <summary>
@@ -477,7 +477,7 @@ namespace OPUS.DataAccess.General
 			DataColumn parentTableColumn = ds.Tables[parentTableName].Columns[parentColumn];
 			
 			//create a foreignkeyconstraint based on the relationship from these two columns
-			ForeignKeyConstraint csForeignKeyConstraint = new ForeignKeyConstraint("FK_"+childTableName, parentTableColumn, DataSetToUse.Tables[childTableName].Columns[childColumn]);
+			ForeignKeyConstraint csForeignKeyConstraint = new ForeignKeyConstraint("FK_"+childTableName, parentTableColumn, ds.Tables[childTableName].Columns[childColumn]);
 
 			//specify the rule to take when a delete or update is applied to the parent table and its related columns in the child table
 			csForeignKeyConstraint.DeleteRule = Rule.Cascade;
