@@ -146,19 +146,19 @@ namespace OPUS.DataAccess.General
 				dataSetToDelete = updatedDataSet.GetChanges(DataRowState.Deleted);
 				if (dataSetToDelete != null)
 				{
-					retVal += Adapter.Update(dataSetToDelete, SourceTable);
+					retVal += Adapter.Update(updatedDataSet.Tables[SourceTable].Select(null, null, DataViewRowState.Deleted));
 				}
 				
 				dataSetToUpdate = updatedDataSet.GetChanges(DataRowState.Modified);
 				if (dataSetToUpdate != null)
 				{
-					retVal += Adapter.Update(dataSetToUpdate, SourceTable);
+					retVal += Adapter.Update(updatedDataSet.Tables[SourceTable].Select(null, null, DataViewRowState.ModifiedCurrent));
 				}
 
 				dataSetToAdd = updatedDataSet.GetChanges(DataRowState.Added);
 				if (dataSetToAdd != null)
 				{
-					retVal += Adapter.Update(dataSetToAdd, SourceTable);
+					retVal += Adapter.Update(updatedDataSet.Tables[SourceTable].Select(null, null, DataViewRowState.Added));
 				}
 			}
 			catch(Exception ex)
