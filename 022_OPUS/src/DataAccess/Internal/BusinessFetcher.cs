@@ -68,7 +68,10 @@ namespace OPUS.DataAccess.Internal
 
             GetData();
 
-            // No negative seed is set here, unlike the other reads.
+            // Increment Seeds
+            DataSetToUse.Tables["BusinessInt"].Columns["BusinessIntID"].AutoIncrementSeed = -1;
+            DataSetToUse.Tables["BusinessInt"].Columns["BusinessIntID"].AutoIncrementStep = -1;
+
             return DataSetToUse;
         }
 
