@@ -53,7 +53,14 @@ namespace OPUS.DataAccess.Main
 			
 			//make do a get
 			tableMapArray = new System.Collections.ArrayList();
-			SelectString = String.Format("SELECT * FROM Audit WHERE EventID IN (4601,4611,4621) AND CompanyID = @CompanyId;");
+			List<string> eventParams = new List<string>();
+			for (int i = 0; i < auditEvents.Count; i++)
+			{
+				string paramName = "@EventID" + i;
+				eventParams.Add(paramName);
+				selectParamsArrList.Add(new SqlParameter(paramName, auditEvents[i]));
+			}
+			SelectString = String.Format("SELECT * FROM Audit WHERE EventID IN ({0}) AND CompanyID = @CompanyId;", String.Join(",", eventParams.ToArray()));
 			tableMapArray.Add(new DataTableMapping("Table", "Audit"));
 			CmdType = CommandType.Text;
 
@@ -84,6 +91,7 @@ namespace OPUS.DataAccess.Main
             strQuery.AppendLine("INNER JOIN Audit ON Comment LIKE ('%' + CAST(UserGroup.UserGroupGUID as varchar(36))  + '%') ");
             // The parentheses stop user 4 from matching a comment that contains 42.
             strQuery.AppendLine("AND COMMENT LIKE ('%(' + CAST([User].UserID as varchar(10)) + ')%') ");
+            strQuery.AppendLine("AND Audit.CompanyID = @CompanyId ");
             // User2 is the user who made the audited change, found through Audit.LoginID.
             strQuery.AppendLine("INNER JOIN [User] as User2 ON User2.UserID = Audit.LoginID ");
             strQuery.AppendLine("GROUP BY [User].UserID, UserGroupGUID ,");
@@ -122,6 +130,7 @@ namespace OPUS.DataAccess.Main
             strQuery.AppendLine("AND COMMENT LIKE ('%(' + CAST([User].UserID as varchar(10)) + ')%') ");
             // BETWEEN includes both ends, so a row stamped exactly at dateTo is kept.
             strQuery.AppendLine("AND Audit.TimeStamp BETWEEN @DateFrom AND @DateTo");
+            strQuery.AppendLine("AND Audit.CompanyID = @CompanyId ");
             strQuery.AppendLine("INNER JOIN [User] as User2 ON User2.UserID = Audit.LoginID ");
             strQuery.AppendLine("GROUP BY [User].UserID, UserGroupGUID ,");
             strQuery.AppendLine("UserGroup.UserGroupName ,");
