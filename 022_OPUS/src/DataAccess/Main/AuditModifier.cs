@@ -182,6 +182,7 @@ namespace OPUS.DataAccess.Main
             strQueryU.AppendLine("AssignedByUserName = @AssignedByUserName, UserGroupName = @UserGroupName, UserGroupGUID = @UserGroupGUID,");
             strQueryU.AppendLine("EndedByUserName = @EndedByUserName, EndedbyUserId = @EndedbyUserId, DateAssigned = @DateAssigned,");
             strQueryU.AppendLine("DateEnded = @DateEnded, EventId = @EventId, BusinessId = @BusinessId, Active = @Active");
+            strQueryU.AppendLine("WHERE UserGroupGUID = @UserGroupGUID AND AssignedToUser_Id = @AssignedToUserId AND Active = 1");
 
             InsertString = strQueryI.ToString();
             UpdateString = strQueryU.ToString();
