@@ -218,14 +218,14 @@ namespace OPUS.DataAccess.Main
 
             retVal = ExecuteSQLScalar("select PopupRememberNotes from ActorRememberNotes where actorid = " + actorID.ToString());
 
-            if (retVal == null)
+            if (retVal == null || retVal is DBNull)
             {
                 return false;
             }
             else
             {
-                // A NULL PopupRememberNotes value arrives as DBNull and would make this cast
-                // throw; only a missing row is mapped to false.
+                // A missing row and a NULL PopupRememberNotes value (DBNull) are both mapped to
+                // false above.
                 return (bool)retVal;
             }
         }
