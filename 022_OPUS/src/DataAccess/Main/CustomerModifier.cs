@@ -36,11 +36,11 @@ namespace OPUS.DataAccess.Main
 			// CustomerImport afterwards holds the new ActorIDs. The order matters: refilling
 			// before this delete would duplicate every staged row.
 			UpdateString += "DELETE FROM CustomerImport " + System.Environment.NewLine;
-			// Every MainActor row with a non-null OldActorID is copied back, not only the ones
-			// inserted by this batch. Rows left by an earlier import therefore reappear here and
-			// get CustomerActor rows again below.
+			// Only MainActor rows with a non-null OldActorID and no CustomerActor row yet are
+			// copied back. Rows left by an earlier import already have CustomerActor rows and are
+			// therefore not copied again.
 			UpdateString += "INSERT INTO CustomerImport (ActorID, ActorType, Country, RegDate, RevDate,Active,Notes,CreationType, HaveNBActor, Email, Title, FirstName, LastName, Initials, BirthDate, PersonalNo, Sex, CompanyName, OrgNo, Profession, AccountNumber,Home,Work,Fax,Mobile, OldActorID) " + System.Environment.NewLine;
-			UpdateString += "SELECT ActorID, ActorType, Country, RegDate, RevDate,Active,Notes,CreationType, HaveNBActor, Email, Title, FirstName, LastName, Initials, BirthDate, PersonalNo, Sex, CompanyName, OrgNo, Profession, AccountNumber,Home,Work,Fax,Mobile, OldActorID FROM MainActor WHERE OldActorID is not null;" + System.Environment.NewLine;
+			UpdateString += "SELECT ActorID, ActorType, Country, RegDate, RevDate,Active,Notes,CreationType, HaveNBActor, Email, Title, FirstName, LastName, Initials, BirthDate, PersonalNo, Sex, CompanyName, OrgNo, Profession, AccountNumber,Home,Work,Fax,Mobile, OldActorID FROM MainActor WHERE OldActorID is not null AND ActorID NOT IN (SELECT ActorID FROM CustomerActor);" + System.Environment.NewLine;
 			// This has no WHERE clause, so it sets the responsible employee and business on every
 			// row now in CustomerImport.
 			UpdateString += "UPDATE CustomerImport set RespEmployee_ID = " + respEmployee_ID.ToString() + ", RespBusiness_ID = " + respBusiness_ID.ToString() + " " + System.Environment.NewLine;
