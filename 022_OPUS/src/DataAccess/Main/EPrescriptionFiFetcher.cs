@@ -211,7 +211,7 @@ namespace OPUS.DataAccess.Main
             selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Patient_ID", patientActorId));
             // The pending status parameter is always added, even when the SQL text does not
             // reference it; an unused parameter is harmless to SQL Server.
-            selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@PendingStatus_ID", pendingStatusId));
+            selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@PendingStatus_ID", (object)pendingStatusId ?? DBNull.Value));
             selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@EmployeeLicenceId", employeeLicenceId));
 
             tableMapArray = new ArrayList();
