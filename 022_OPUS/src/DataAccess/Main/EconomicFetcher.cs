@@ -598,23 +598,23 @@ ORDER BY j.Dato
             // Copied before any date filter is added, so whereB holds only the status, amount,
             // export and actor conditions.
             string whereB = baseStringWhere; // This will hold the discount lines we will use do we ue refdato
-            // The upper bound is stop plus one day, and BETWEEN includes both ends. For a stop on
-            // the 10th, rows dated the 11th at midnight are still included. Both dates are
+            // The range is half-open: from start inclusive up to, but not including, midnight
+            // of the day after stop. {0} is replaced by the filtered column. Both dates are
             // embedded as MM-dd-yyyy literals.
-            string dateString = " between '" + start.ToString("MM-dd-yyyy") + "' AND '" + stop.AddDays(1).ToString("MM-dd-yyyy") + "'";
+            string dateString = " >= '" + start.ToString("MM-dd-yyyy") + "' AND {0} < '" + stop.AddDays(1).ToString("MM-dd-yyyy") + "'";
             if (useDato)
             {
-                baseStringWhere = baseStringWhere + " AND Journal.Dato " + dateString;
+                baseStringWhere = baseStringWhere + " AND Journal.Dato " + string.Format(dateString, "Journal.Dato");
             }
             else
             {
                 // THis is to keep correct document codes for reserved paym. verification
-                baseStringWhere = baseStringWhere + " AND Journal.Dato " + dateString + " AND Not  Journal.KODE in (2000,2100,2200,2300) ";
+                baseStringWhere = baseStringWhere + " AND Journal.Dato " + string.Format(dateString, "Journal.Dato") + " AND Not  Journal.KODE in (2000,2100,2200,2300) ";
                 // Without useDato, payment codes 2000-2300 are filtered on Refdato here, and all
                 // other codes on Dato above. The UNION joins the two halves, so both must keep the
                 // same column list and order. UNION also drops rows that are identical in both
                 // halves.
-                whereB = whereB + " AND Journal.Refdato " + dateString + " AND  Journal.KODE in (2000,2100,2200,2300) ";
+                whereB = whereB + " AND Journal.Refdato " + string.Format(dateString, "Journal.Refdato") + " AND  Journal.KODE in (2000,2100,2200,2300) ";
             }
 
             string sqlString = baseStringA + baseStringFrom + baseStringWhere;
