@@ -65,6 +65,7 @@ namespace OPUS.DataAccess.Main
         /// <param name="emailId">ID of the email which information are to be fetched from DB</param>
         public virtual List<string> GetFileNameOfEmailAttachments(int emailId)
         {
+            DataSetToUse = new DataSet();
             var selectStatement = new StringBuilder();
             selectStatement.AppendLine("SELECT FileTitle FROM lnkEmailHistoryFileItem ");
             selectStatement.AppendLine("JOIN FileItem ON lnkEmailHistoryFileItem.FileItem_GUID = FileItem.FileItemGUID ");
@@ -103,7 +104,7 @@ namespace OPUS.DataAccess.Main
             // once per linked booking. Only the first 200 characters of the message are loaded;
             // GetEmailMessageText reads the full text.
             selectStatement.AppendLine("SELECT DISTINCT EH.ID, EH.Type, EH.Created, EH.Sent, EH.Status, EH.Employee_ID, EH.Business_ID, EH.Customer_ID, EH.[User_ID], EH.ReceiverTo, EH.ReceiverCc, EH.ReceiverBcc, EH.Subject, LEFT(EH.Message, 200) AS Message, EH.BookingStart, ");
-            selectStatement.AppendLine("BO.Start, E.EmployeeNo, P.CustomerNo, P.FirstName, P.LastName, P.AddressProtection, ");
+            selectStatement.AppendLine("(SELECT MIN(BO2.Start) FROM lnkEmailHistoryBooking LEH2 JOIN Booking BO2 ON BO2.BookingID = LEH2.Booking_ID WHERE LEH2.EmailHistory_ID = EH.ID) AS Start, E.EmployeeNo, P.CustomerNo, P.FirstName, P.LastName, P.AddressProtection, ");
             // AttachmentCount is a correlated subquery on the outer EH.ID, so each row counts the
             // link rows of its own email.
             selectStatement.AppendLine("(SELECT COUNT(*) ");
@@ -153,10 +154,10 @@ namespace OPUS.DataAccess.Main
                     whereClause += useAndInWhere + "(EH.Customer_ID = 0)";
                 }
 
-                // Set after every branch, even when nothing was appended (for example patientID =
-                // 0). A later condition then starts with " AND ", which still works only while
-                // some earlier filter has already put text into the clause.
-                useAndInWhere = " AND ";
+                // Set only when the clause already holds a condition, so that nothing appended
+                // here (for example patientID = 0) does not make a later condition start with " AND ".
+                if (whereClause != "")
+                    useAndInWhere = " AND ";
             }
             
             if (type.HasValue)
