@@ -186,13 +186,14 @@ namespace OPUS.DataAccess.Main
                 status = 4;
 
             var updateStatement = new StringBuilder();
-            // Only the first email linked to the booking is updated. If there is no link, the ID
-            // falls back to 0 and the updates match no row.
-            updateStatement.AppendLine("DECLARE @EmailHistoryID INT = ISNULL((SELECT TOP 1 EmailHistory_ID FROM lnkEmailHistoryBooking WHERE Booking_ID = @BookingID), 0);");
-            updateStatement.AppendLine("UPDATE EmailHistory SET Status = (Status | @Status) WHERE ID = @EmailHistoryID; ");
+            // Every email linked to the booking is updated. If there is no link, the updates
+            // match no row.
+            updateStatement.AppendLine("DECLARE @EmailHistoryIDs TABLE (ID INT);");
+            updateStatement.AppendLine("INSERT INTO @EmailHistoryIDs SELECT EmailHistory_ID FROM lnkEmailHistoryBooking WHERE Booking_ID = @BookingID;");
+            updateStatement.AppendLine("UPDATE EmailHistory SET Status = (Status | @Status) WHERE ID IN (SELECT ID FROM @EmailHistoryIDs); ");
             if (permanentDeleteOfBooking)
             {
-                // The email ID is read before this delete, so unlinking the booking does not stop
+                // The email IDs are read before this delete, so unlinking the booking does not stop
                 // the updates that follow.
                 updateStatement.AppendLine("DELETE FROM lnkEmailHistoryBooking WHERE Booking_ID = @BookingID;");
             }
@@ -200,7 +201,7 @@ namespace OPUS.DataAccess.Main
             // so the start that was recorded first is kept. If the Booking row is already gone,
             // the subquery gives NULL.
             updateStatement.AppendLine("UPDATE EmailHistory SET BookingStart = (SELECT Start FROM Booking WHERE BookingID = @BookingID) ");
-            updateStatement.AppendLine("  WHERE ID = @EmailHistoryID AND BookingStart IS NULL; ");
+            updateStatement.AppendLine("  WHERE ID IN (SELECT ID FROM @EmailHistoryIDs) AND BookingStart IS NULL; ");
 
             List<SqlParameter> paramList = new List<SqlParameter>();
 
