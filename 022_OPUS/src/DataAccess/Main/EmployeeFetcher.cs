@@ -268,7 +268,12 @@ namespace OPUS.DataAccess.Main
         public int GetLargestEmployeeNo()
         {
             // The result is cast straight to int, so the database value must be an integer.
-            return (int)ExecuteSQLScalar("Select max(EmployeeNo) from EmployeeActor");
+            object largestEmployeeNo = ExecuteSQLScalar("Select max(EmployeeNo) from EmployeeActor");
+            if (largestEmployeeNo == null || largestEmployeeNo == DBNull.Value)
+            {
+                return 0;
+            }
+            return (int)largestEmployeeNo;
         }
 
         public virtual DataSet GetEmployeeDynamicByID(OPUS.Data.Main.EmployeeDataSelection DS, int employeeID)
@@ -630,7 +635,7 @@ namespace OPUS.DataAccess.Main
             {
                 SelectString += " and Active = 1";
             }
-            selectParamsArrList = new ArrayList() { new SqlParameter("@firstName", firstName), new SqlParameter("@lastName", lastName), new SqlParameter("@title", title), new SqlParameter("@companyName", companyName) };
+            selectParamsArrList = new ArrayList() { new SqlParameter("@firstName", firstName ?? ""), new SqlParameter("@lastName", lastName ?? ""), new SqlParameter("@title", title ?? ""), new SqlParameter("@companyName", companyName ?? "") };
 
             tableMapArray = new ArrayList();
             tableMapArray.Add(new System.Data.Common.DataTableMapping("Table", "ExternalPartners"));
