@@ -45,6 +45,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             try
             {
                 var tempFileName = GetTempDataFileName(facadeFolder);
+                File.Delete(tempFileName);
                 var facadPlugin = new Process();
 
                 facadPlugin.StartInfo.FileName = GetPathToFacadPlugin(pathToFacadeExe);
