@@ -114,7 +114,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             TempMessage.MessageType = "MEDAXESS"; // ? Vilken typ av meddelande, máste finnas dokumenterat i Galbemex
             TempMessage.ReceiverName = "Galbemex medaxess";
             TempMessage.SenderName = senderName; 
-            TempMessage.MessageBase64 = Convert.ToBase64String(exportMessage.SerializeMessage(true).GetBuffer());
+            TempMessage.MessageBase64 = Convert.ToBase64String(exportMessage.SerializeMessage(true).ToArray());
             try
             {
                 var GalbemexClient = ConnectToGalbemex();
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             TempMessage.MessageType = "MEDAXESS"; // ? Vilken typ av meddelande, máste finnas dokumenterat i Galbemex
             TempMessage.ReceiverName = "Galbemex medaxess";
             TempMessage.SenderName = senderName;
-            TempMessage.MessageBase64 = Convert.ToBase64String(exportMessage.SerializeMessage(true).GetBuffer());
+            TempMessage.MessageBase64 = Convert.ToBase64String(exportMessage.SerializeMessage(true).ToArray());
             try
             {
                 var GalbemexClient = ConnectToGalbemex();
