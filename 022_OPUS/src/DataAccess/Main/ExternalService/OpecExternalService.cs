@@ -3,6 +3,7 @@ using System.Text;
 using System.Xml;
 using System.IO;
 using System.Net;
+using System.Globalization;
 
 namespace OPUS.DataAccess.Main.ExternalService
 {
@@ -219,10 +220,9 @@ namespace OPUS.DataAccess.Main.ExternalService
                     }
                     else if (nodee.Name.Equals(AMOUNT))
                     {
-                        // Dots are replaced with commas before parsing, so this parse depends on a
-                        // culture whose decimal separator is a comma. Under a dot culture, "12.50"
-                        // becomes "12,50" and is read as 1250.
-                        newOpusXMLFinancialYearsBalance[j].Amount = decimal.Parse(nodee.InnerXml.Replace(".", ","));
+                        // Commas are replaced with dots and the amount is parsed with the invariant
+                        // culture, so either separator is read as the decimal point on any server.
+                        newOpusXMLFinancialYearsBalance[j].Amount = decimal.Parse(nodee.InnerXml.Replace(",", "."), CultureInfo.InvariantCulture);
                     }
                     else if (nodee.Name.Equals(TRANSACTION_DATE))
                     {
