@@ -55,6 +55,7 @@ namespace OPUS.DataAccess.Main.ExternalService
             catch (Exception ex)
             {
                 Console.Write("Error uploading file: " + ex.Message);
+                throw;
             }
         }
 
