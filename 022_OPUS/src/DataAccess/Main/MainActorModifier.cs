@@ -267,12 +267,12 @@ namespace OPUS.DataAccess.Main
 
             this.insertParams[0] = new SqlParameter("@ActorID", SqlDbType.Int, 4, "ActorID");
             this.insertParams[1] = new SqlParameter("@ImageType", SqlDbType.TinyInt, 2, "ImageType");
-            // The image column has a fixed size of 100000 bytes in both commands.
-            this.insertParams[2] = new SqlParameter("@Image", SqlDbType.VarBinary, 100000, "ActorImage");
+            // The image parameter has no fixed size limit in both commands.
+            this.insertParams[2] = new SqlParameter("@Image", SqlDbType.VarBinary, -1, "ActorImage");
 
             this.updateParams[0] = new SqlParameter("@ActorID", SqlDbType.Int, 4, "ActorID");
             this.updateParams[1] = new SqlParameter("@ImageType", SqlDbType.TinyInt, 2, "ImageType");
-            this.updateParams[2] = new SqlParameter("@Image", SqlDbType.VarBinary, 100000, "ActorImage");
+            this.updateParams[2] = new SqlParameter("@Image", SqlDbType.VarBinary, -1, "ActorImage");
 
             this.InsertString = "INSERT INTO ImageActor (ActorID, ImageType, ActorImage) VALUES(@ActorID, @ImageType, @Image)";
             // Only the image data is changed; ActorID and ImageType pick the row.
@@ -334,7 +334,7 @@ namespace OPUS.DataAccess.Main
             this.InsertString = "InsertLnkActorGroup";
             
             this.updateParams = new SqlParameter[2];
-            this.updateParams[0] = new SqlParameter("@ActorID", "Actor_ID");
+            this.updateParams[0] = new SqlParameter("@ActorID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "Actor_ID", DataRowVersion.Current, "");
             this.updateParams[1] = new SqlParameter("@ActorGroupID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "ActorGroupID", DataRowVersion.Current, "");
             
             this.UpdateString = "UpdateLnkActorGroup";
@@ -361,15 +361,17 @@ namespace OPUS.DataAccess.Main
             this.insertParams[1] = new SqlParameter("@ActorGroup_ID", SqlDbType.Int, 4, "ActorGroup_ID");
 
             //Upprätta parametrar för update kommandot
-            this.updateParams = new SqlParameter[2];
+            this.updateParams = new SqlParameter[4];
 
             this.updateParams[0] = new SqlParameter("@Actor_ID", SqlDbType.Int, 4, "Actor_ID");
             this.updateParams[1] = new SqlParameter("@ActorGroup_ID", SqlDbType.Int, 4, "ActorGroup_ID");
+            this.updateParams[2] = new SqlParameter("@Original_Actor_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "Actor_ID", DataRowVersion.Original, "");
+            this.updateParams[3] = new SqlParameter("@Original_ActorGroup_ID", SqlDbType.Int, 4, ParameterDirection.Input, false, 10, 0, "ActorGroup_ID", DataRowVersion.Original, "");
 
             this.InsertString = "INSERT INTO lnkActorGroup (Actor_ID, ActorGroup_ID) VALUES(@Actor_ID, @ActorGroup_ID)";
-            // The WHERE clause matches on the values being set, so a row is found only when its
-            // key stays the same.
-            this.UpdateString = "UPDATE lnkActorGroup SET Actor_ID = @Actor_ID, ActorGroup_ID = @ActorGroup_ID WHERE Actor_ID = @Actor_ID AND ActorGroup_ID = @ActorGroup_ID";
+            // The WHERE clause matches on the original values, so the row is found even when its
+            // key changes.
+            this.UpdateString = "UPDATE lnkActorGroup SET Actor_ID = @Actor_ID, ActorGroup_ID = @ActorGroup_ID WHERE Actor_ID = @Original_Actor_ID AND ActorGroup_ID = @Original_ActorGroup_ID";
             this.DeleteString = "DELETE FROM lnkActorGroup WHERE Actor_ID = @Actor_ID AND ActorGroup_ID = @ActorGroup_ID";
             this.SourceTable = "lnkActorGroup";
             this.CmdType = CommandType.Text;
