@@ -423,7 +423,7 @@ namespace OPUS.DataAccess.Main
 						}
 						else
 						{
-							s = ")";
+							s = "";
 						}
 
 						sb.Append(" P.ActorID IN (SELECT Actor_ID FROM lnkActorGroup " + s + ")");
@@ -520,6 +520,7 @@ namespace OPUS.DataAccess.Main
 				if (excludeAppointment)
 				{
 					if (where) sb.Append("  AND "); else sb.Append("  WHERE ");
+					if (sql.Length == 0) sql = "' " + GetSQLDate(new DateTime(bookingDate.Date.Year, bookingDate.Date.Month, bookingDate.Date.Day)) + "' ";
 					sb.Append("NOT EXISTS (SELECT 1 FROM Booking WHERE Status = 1 AND Actor_ID = P.ActorID AND [Start] >= " + sql + ") ");
 				}
 
@@ -782,7 +783,7 @@ namespace OPUS.DataAccess.Main
 		public virtual OPUS.Data.Main.ActorType GetActorType(int actorID)
 		{
 			int retValue = 0;
-			retValue = (int)ExecuteSQLScalar("SELECT ActorType FROM MainActor WHERE ActorID = " + actorID.ToString());
+			retValue = Convert.ToInt32(ExecuteSQLScalar("SELECT ActorType FROM MainActor WHERE ActorID = " + actorID.ToString()));
 			switch (retValue)
 			{
 				case 1: return OPUS.Data.Main.ActorType.Patient;
