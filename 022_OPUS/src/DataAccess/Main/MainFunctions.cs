@@ -95,6 +95,8 @@ namespace OPUS.DataAccess.Main
 
             //Open transaction
             SqlConnection conn = new SqlConnection(connectionString);
+            try
+            {
             conn.Open();
             SqlTransaction transaction = conn.BeginTransaction();
 
@@ -435,6 +437,11 @@ namespace OPUS.DataAccess.Main
             transaction.Commit();
 
             return retval;
+            }
+            finally
+            {
+                conn.Dispose();
+            }
         }
 
         /// <summary>
