@@ -83,7 +83,7 @@ namespace OPUS.DataAccess.Main
             {
                 int result = base.CheckUniqueSSN(actorID, birthDate, ssn);
                 // The extra lookup runs only when the base check found no conflict; a nonzero base
-                // result is discarded and 0 is returned.
+                // result is returned as it is.
                 if (result == 0)
                 {
                     // Builds an ISO date such as 2004-03-07 from year, zero-padded month and day,
@@ -97,7 +97,7 @@ namespace OPUS.DataAccess.Main
                     if ((obj != null)&&(obj != System.DBNull.Value))
                         return (int)obj;
                 }
-                return 0;
+                return result;
             }
             catch (Exception)
             {
