@@ -521,6 +521,7 @@ namespace OPUS.DataAccess.Main
 
         public DataSet GetImpressionTray(int actorID)
         {
+            DataSetToUse = new DataSet();
             SelectString = "Select * from Impression WHERE PatientID = " + actorID;
             selectParamsArrList = new ArrayList();
             tableMapArray = new ArrayList();
