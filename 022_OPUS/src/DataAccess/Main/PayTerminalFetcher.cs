@@ -152,6 +152,7 @@ namespace OPUS.DataAccess.Main
         {
             DataSetToUse = new DataSet("PayTerminalLinks");
             SelectString = "SelectPayTerminalLinksAll";
+            selectParamsArrList = null;
 
             UpdRowSource = UpdateRowSource.Both;
 
