@@ -87,6 +87,7 @@ namespace OPUS.DataAccess.Main
         {
             this.DataSetToUse = dataSet;
             this.SelectString = "SelectPermissionList";
+            this.selectParamsArrList = new ArrayList();
             this.SetTableMapArray();
             this.UpdRowSource = UpdateRowSource.Both;
             this.CmdType = CommandType.StoredProcedure;
@@ -106,6 +107,7 @@ namespace OPUS.DataAccess.Main
         {
             this.DataSetToUse = dataSet;
             this.SelectString = "SelectPermissionLicenseList";
+            this.selectParamsArrList = new ArrayList();
             this.SetTableMapArray();
             this.UpdRowSource = UpdateRowSource.Both;
             this.CmdType = CommandType.StoredProcedure;
@@ -127,6 +129,7 @@ namespace OPUS.DataAccess.Main
         {
             this.DataSetToUse = dataSet;
             this.SelectString = "SelectApplicationPermissionList";
+            this.selectParamsArrList = new ArrayList();
             this.SetTableMapArray();
             // This setting changes the DataSet the caller passed in and is not restored
             // afterwards.
