@@ -118,7 +118,7 @@ namespace OPUS.DataAccess.Main
         public DataSet GetPivotReportData(string commandTSQL,string dataSourceName)
         {
             DataSetToUse = new DataSet();
-            SelectString += commandTSQL;
+            SelectString = commandTSQL;
 
             CmdType = CommandType.Text;
 
@@ -153,9 +153,13 @@ namespace OPUS.DataAccess.Main
                 foreach (XElement element in xDoc.Element("PivotGridParam").Elements().ToList())
                 {
                     parameterName = element.Element("Parametername") != null ? element.Element("Parametername").Value.ToString() : "";
-                    parameterValue = element.Element("ParameterValue") != null ? DateTime.Parse(element.Element("ParameterValue").Value.ToString()).ToString("dd-MM-yy") : "";
+                    parameterValue = element.Element("ParameterValue") != null ? element.Element("ParameterValue").Value.ToString() : "";
 
-                    selectParamsArrList.Add(new SqlParameter(parameterName, parameterValue));
+                    DateTime dateValue;
+                    if (DateTime.TryParse(parameterValue, out dateValue))
+                        selectParamsArrList.Add(new SqlParameter(parameterName, dateValue));
+                    else
+                        selectParamsArrList.Add(new SqlParameter(parameterName, parameterValue));
                 }
 
                 SelectString = commandTSQL;
