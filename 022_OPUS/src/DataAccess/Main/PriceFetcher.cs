@@ -194,11 +194,11 @@ namespace OPUS.DataAccess.Main
                     {
                         // The leading space comes from the "WHERE ... " text before it, so the two
                         // conditions stay apart.
-                        sb.Append("AND treatmentCode = @TreatmentCode");
+                        sb.Append("AND TreatmentCode_ID = @TreatmentCode");
                     }
                     else
                     {
-                        sb.Append("WHERE treatmentCode = @TreatmentCode");
+                        sb.Append("WHERE TreatmentCode_ID = @TreatmentCode");
                     }
                     selectParamsArrList.Add(new SqlParameter("@TreatmentCode", treatmentCode));
                 }
@@ -579,11 +579,14 @@ namespace OPUS.DataAccess.Main
                         strDelim = ",";
                     }
 
-                    // With an empty actors list this produces "in()", which SQL Server does not
-                    // accept.
-                    strSQL = strSQL + "Business_ID in(" + delimList + ") ";
-                    strSQL = strSQL + "or Enterprise_ID in(SELECT Enterprise_ID FROM Business WHERE Business_ID in(" + delimList + "))";
-                    orderby = " or ";
+                    // With an empty actors list the owner filter is skipped, so only unowned
+                    // lists are matched.
+                    if (actors.Count != 0)
+                    {
+                        strSQL = strSQL + "Business_ID in(" + delimList + ") ";
+                        strSQL = strSQL + "or Enterprise_ID in(SELECT Enterprise_ID FROM Business WHERE Business_ID in(" + delimList + "))";
+                        orderby = " or ";
+                    }
                 }
 
                 if (insuranceListSelection == InsuranceListSelection.Enterprise)
