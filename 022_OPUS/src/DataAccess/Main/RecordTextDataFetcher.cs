@@ -362,9 +362,9 @@ namespace OPUS.DataAccess.Main
         if (enterpriseFlag == true)
           SelectString += "\n";
 
-        // The unowned clause is appended only when at least one ID condition was written, because
-        // each of those ends in "or".
-        if ((treatmentListView == TreatmentListView.AccessibleFor) && (conditionsFlag == true))
+        // The unowned clause is appended when at least one ID condition was written, because
+        // each of those ends in "or", and also when the where clause has no condition yet.
+        if (SelectString.EndsWith("where ") || ((treatmentListView == TreatmentListView.AccessibleFor) && (conditionsFlag == true)))
           SelectString += "(T.[Enterprise_ID] is null and T.[Business_ID] is null and T.[Employee_ID] is null)";
 
         GetData();
@@ -587,8 +587,8 @@ namespace OPUS.DataAccess.Main
         if (treatmentCodeID != null)
         {
           SelectString += string.Format("[TreatmentCode_ID] = {0} ", treatmentCodeID.ToString());
-          SelectString += "and ";
-          SelectString += "(";
+          if ((enterpriseID != null) | (businessID != null) | (employeeID != null))
+            SelectString += "and (";
         }
 
         // Enterprise ID
@@ -618,12 +618,12 @@ namespace OPUS.DataAccess.Main
         if (conditionsFlag == true)
           SelectString += "\n";
 
-        // The clause for unowned treatments is added only when all three owner IDs are given.
-        if ((enterpriseID != null) && (businessID != null) && (employeeID != null))
+        // The clause for unowned treatments ends the chain whenever an owner ID condition was written.
+        if (conditionsFlag == true)
           SelectString += "([Enterprise_ID] is null and [Business_ID] is null and [Employee_ID] is null)";
 
         // Closes the bracket that was opened after the treatment code condition.
-        if (treatmentCodeID != null)
+        if ((treatmentCodeID != null) && (conditionsFlag == true))
           SelectString += ")";
 
         GetData();
@@ -735,7 +735,7 @@ namespace OPUS.DataAccess.Main
 
       CmdType = CommandType.Text;
       selectParamsArrList = new ArrayList();
-      selectParamsArrList.Add(new SqlParameter("@TreatmentGUID", TreatmentGuid));
+      selectParamsArrList.Add(new SqlParameter("@TreatmentGUID", TreatmentGuid.HasValue ? (object)TreatmentGuid.Value : DBNull.Value));
       SetLnkTreatmentListTableMapArray();
       try
       {
