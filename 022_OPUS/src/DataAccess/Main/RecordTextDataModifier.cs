@@ -369,7 +369,6 @@ namespace OPUS.DataAccess.Main
                     if (materialGuids.Contains(lineguid))
                     {
                         sb.AppendLine("UPDATE Treatment SET Liner_GUID = NULL WHERE Liner_GUID = '" + lineguid.ToString() + "';");
-                        break;
                     }
                 }
                 if (row["Bonding_GUID"] != DBNull.Value)
@@ -378,7 +377,6 @@ namespace OPUS.DataAccess.Main
                     if (materialGuids.Contains(bonGuid))
                     {
                         sb.AppendLine("UPDATE Treatment SET Bonding_GUID = NULL WHERE Bonding_GUID = '" + bonGuid.ToString() + "';");
-                        break;
                     }
                 }
                 if (row["Etch_GUID"] != DBNull.Value)
@@ -387,7 +385,6 @@ namespace OPUS.DataAccess.Main
                     if (materialGuids.Contains(etchGuid))
                     {
                         sb.AppendLine("UPDATE Treatment SET Etch_GUID = NULL WHERE Etch_GUID = '" + etchGuid.ToString() + "';");
-                        break;
                     }
                 }
                 if (row["Cement_GUID"] != DBNull.Value)
@@ -396,7 +393,6 @@ namespace OPUS.DataAccess.Main
                     if (materialGuids.Contains(cemGuid))
                     {
                         sb.AppendLine("UPDATE Treatment SET Cement_GUID = NULL WHERE Cement_GUID = '" + cemGuid.ToString() + "';");
-                        break;
                     }
                 }
             }
