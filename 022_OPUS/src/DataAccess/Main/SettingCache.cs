@@ -50,8 +50,8 @@ namespace OPUS.DataAccess.Main
                 AbsoluteExpiration = new DateTimeOffset(DateTime.UtcNow.Add(_expirationTimeSpan))
             };
             // MemoryCache.Add leaves an existing entry in place and keeps its value and expiry.
-            // Remove the key first to replace it.
-            cache.Add(pCacheKey, pData, policy);
+            // Set replaces any existing entry with the new value and expiry.
+            cache.Set(pCacheKey, pData, policy);
         }
 
         /// <summary>
