@@ -161,8 +161,15 @@ namespace OPUS.DataAccess.Main
                 }
             }
 
-            dbCommand.ExecuteNonQuery();
-            Conn.Close();
+            try
+            {
+                dbCommand.ExecuteNonQuery();
+            }
+            finally
+            {
+                Conn.Close();
+                dbCommand.Dispose();
+            }
 
             // Cache data
             object value = dbCommand.Parameters["@SettingValue"].Value;
