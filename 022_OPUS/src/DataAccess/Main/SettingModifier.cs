@@ -125,10 +125,17 @@ namespace OPUS.DataAccess.Main
                     LoginInfo.StopImpersonate();
                 }
             }
-            // The command runs outside the try block; if it throws, the connection stays open and
-            // the cache is not cleared.
-            comm.ExecuteNonQuery();
-            Conn.Close();
+            // The command runs outside the impersonation block; if it throws, the connection is
+            // still closed but the cache is not cleared.
+            try
+            {
+                comm.ExecuteNonQuery();
+            }
+            finally
+            {
+                Conn.Close();
+                comm.Dispose();
+            }
             SettingCache.ClearCache();
         }
 
