@@ -189,9 +189,8 @@ WHERE Sfm = 1
 
         public virtual bool WasSFMAlreadyActivated()
         {
-            // True only when exactly one SFM business unit has a GUID; zero or two or more units
-            // give false.
-            return DatabaseFactory.ExecuteScalarNoTrans("SELECT COUNT(*) FROM Business B JOIN SfmJson S ON B.ActorID = S.Actor_ID  WHERE Sfm = " + 1 + " AND SfmGUID IS NOT NULL") == 1;
+            // True when at least one SFM business unit has a GUID; zero units give false.
+            return DatabaseFactory.ExecuteScalarNoTrans("SELECT COUNT(*) FROM Business B JOIN SfmJson S ON B.ActorID = S.Actor_ID  WHERE Sfm = " + 1 + " AND SfmGUID IS NOT NULL") > 0;
         }
 
         public virtual DataSet GetSfmAssistants()
