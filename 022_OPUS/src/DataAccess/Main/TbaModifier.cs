@@ -63,17 +63,19 @@ namespace OPUS.DataAccess.Main {
         public virtual DataSet SaveTbaCustomer(DataSet dataSet)
         {
             //Sets insert params
-            insertParams = new SqlParameter[6];
+            insertParams = new SqlParameter[7];
             insertParams[0] = new SqlParameter("@Actor_Id", SqlDbType.Int, 4, "Actor_Id");
             insertParams[1] = new SqlParameter("@BusinessType_Guid", SqlDbType.UniqueIdentifier, 4, "BusinessType_Guid");
             insertParams[2] = new SqlParameter("@ServiceType_Guid", SqlDbType.UniqueIdentifier, 4, "ServiceType_Guid");
             insertParams[3] = new SqlParameter("@HerId", SqlDbType.VarChar, 10, "HerId");
             insertParams[4] = new SqlParameter("@Description", SqlDbType.VarChar, 255, "Description");
             insertParams[5] = new SqlParameter("@ExpiryDate", SqlDbType.DateTime, 4, "ExpiryDate");
+            insertParams[6] = new SqlParameter("@CustomerTbaServiceTypeGuid", SqlDbType.UniqueIdentifier, 0, "CustomerTbaServiceTypeGuid");
+            insertParams[6].Direction = ParameterDirection.Output;
 
-            // The GUID is left out so the database assigns its default. That new GUID is not read
-            // back by this statement, so the inserted row keeps whatever value it had before.
-            InsertString = "INSERT INTO CustomerTbaServiceType (Actor_Id, BusinessType_Guid, ServiceType_Guid, HerId, Description, ExpiryDate) VALUES (@Actor_Id, @BusinessType_Guid, @ServiceType_Guid, @HerId, @Description, @ExpiryDate) ";
+            // The GUID is left out so the database assigns its default. That new GUID is read
+            // back into an output parameter, so the inserted row receives the assigned value.
+            InsertString = "DECLARE @NewIds TABLE (Id uniqueidentifier); INSERT INTO CustomerTbaServiceType (Actor_Id, BusinessType_Guid, ServiceType_Guid, HerId, Description, ExpiryDate) OUTPUT INSERTED.CustomerTbaServiceTypeGuid INTO @NewIds VALUES (@Actor_Id, @BusinessType_Guid, @ServiceType_Guid, @HerId, @Description, @ExpiryDate); SELECT TOP 1 @CustomerTbaServiceTypeGuid = Id FROM @NewIds; ";
 
             //Sets update params
             updateParams = new SqlParameter[7];
