@@ -145,11 +145,11 @@ WHERE  UserID = @UserID";
 
             // The parameter is sent only when it is true; otherwise the procedure gets no
             // parameter and uses its own default.
+            // selectParamsArrList is reset here, so nothing an earlier call on this instance
+            // left in it is sent.
+            selectParamsArrList = new ArrayList();
             if (includeNonInteractiveUsers)
             {
-                // Without this branch selectParamsArrList is not reset here, so whatever an
-                // earlier call on this instance left in it would be sent.
-                selectParamsArrList = new ArrayList();
                 selectParamsArrList.Add(new SqlParameter("@IncludeNonInteractiveUsers", true));
             }
 
@@ -209,6 +209,8 @@ LEFT JOIN ExternalUser EU ON U.ExternalUser_ID = EU.ExternalUserID
 ";
 
             SelectString = cmdText.ToString();
+            selectParamsArrList = new ArrayList();
+            CmdType=CommandType.Text;
             SetTableMapArray();
             GetData();
 
