@@ -51,6 +51,8 @@ namespace OPUS.DataAccess.Main
 
 			SelectString = "SelectUserGroupList";
 
+			selectParamsArrList = new ArrayList();
+
 			SetTableMapArray();
 			
 			UpdRowSource = UpdateRowSource.Both;
