@@ -71,7 +71,7 @@ namespace OPUS.DataAccess.Scheduler
     {
       // Both lists are pasted into the SQL text below, so only numeric IDs may remain.
       EmployeeIDs = SanitizeIdList(EmployeeIDs);
-      ResourceIDs = SanitizeIdList(ResourceIDs);
+      ResourceIDs = SanitizeIdList(ResourceIDs) ?? "";
 
       DataSetToUse = new DataSet();
 
