@@ -1574,6 +1574,7 @@ WHERE AppointmentNotificationBatch_ID = {0}", batchID);
 				restriction = restriction + " AND AppointmentNotificationBatch.User_ID = " + userID.ToString();
 
 			tableMapArray = new System.Collections.ArrayList();
+			SelectString = "";
 			if (batchID > 0)
 			{
 				
@@ -1641,6 +1642,7 @@ WHERE AppointmentNotificationBatch_ID = {0}", batchID);
 				restriction = restriction + " AND AppointmentNotificationBatch.User_ID = " + userID.ToString();
 
 			tableMapArray = new System.Collections.ArrayList();
+			SelectString = "";
 			if (batchID > 0)
 			{
 				SelectString += "SELECT AppointmentNotificationBatch.AppointmentNotificationBatchID, AppointmentNotificationBatch.RegDate, [User].ShortName, ";
@@ -1657,7 +1659,8 @@ WHERE AppointmentNotificationBatch_ID = {0}", batchID);
 				SelectString += " MainActor ON Booking.Actor_ID = MainActor.ActorID LEFT OUTER JOIN ";
 				SelectString += " Employee ON Booking.RespEmployee_ID = Employee.ActorID LEFT OUTER JOIN ";
 				SelectString += " lnkBookingNotification ON Booking.BookingID = lnkBookingNotification.Booking_ID WHERE AppointmentNotificationBatch_ID = " + batchID.ToString();
-				SelectString = SelectString + " AND Booking.BookingID NOT IN (" + GetExcludeBookingsAsString(excludeBookings) + ")";
+				if (excludeBookings.Count > 0)
+					SelectString = SelectString + " AND Booking.BookingID NOT IN (" + GetExcludeBookingsAsString(excludeBookings) + ")";
 				SelectString += " ORDER BY Booking.Start ";
 				tableMapArray.Add(new System.Data.Common.DataTableMapping("Table1", "Booking"));
 			}
@@ -1717,7 +1720,7 @@ WHERE AppointmentNotificationBatch_ID = {0}", batchID);
 			andStr = andStr + " AND '" + GetSQLDate(new DateTime(getToDate.Year, getToDate.Month, getToDate.Day)) + " 23:59:59' ";
 
 			// Select Employees
-            SelectString += " SELECT DISTINCT ActorID, RIGHT('0000' + Convert(varchar, EmployeeNo), 4) as EmployeeNo, DisplayedName FROM Booking ";
+            SelectString = " SELECT DISTINCT ActorID, RIGHT('0000' + Convert(varchar, EmployeeNo), 4) as EmployeeNo, DisplayedName FROM Booking ";
 			SelectString = SelectString + " LEFT JOIN Employee ON Employee.ActorID = RespEmployee_ID " + andStr;
 
 			// Select the relations
