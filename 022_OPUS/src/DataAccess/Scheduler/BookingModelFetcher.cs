@@ -145,8 +145,7 @@ namespace OPUS.DataAccess.Scheduler
             CmdType = CommandType.StoredProcedure;
             GetData();
             SetDataSetRelations(ds);
-            // Description is stored encrypted; only this overload decrypts it, so the by-ID result
-            // keeps the stored form.
+            // Description is stored encrypted and is decrypted before the DataSet is returned.
             Decrypt(DataSetToUse, "BookingModel", "Description", "", true);
             return DataSetToUse;
         }
@@ -161,6 +160,7 @@ namespace OPUS.DataAccess.Scheduler
             CmdType = CommandType.StoredProcedure;
             GetData();
             SetDataSetRelations(ds);
+            Decrypt(DataSetToUse, "BookingModel", "Description", "", true);
             return DataSetToUse;
         }
         
