@@ -33,7 +33,7 @@ namespace OPUS.DataAccess.Scheduler
         public virtual DataSet UpdateBookingModelToSource(DataSet updatedDataSet)
         {
             // Description is encrypted before saving and decrypted after, so the DataSet returns
-            // to the caller readable. If SaveData throws, it stays encrypted.
+            // to the caller readable, also when SaveData throws.
             Encrypt(updatedDataSet, "BookingModel", "Description", "", false);
             insertParams = new SqlParameter[27];
             insertParams[0] = new SqlParameter("@Business_ID", SqlDbType.Int, 4, "Business_ID");
@@ -106,8 +106,14 @@ namespace OPUS.DataAccess.Scheduler
             this.CmdType = CommandType.StoredProcedure;
             // FirstReturnedRecord lets a row returned by the procedure, such as a new ID or
             // timestamp, refresh the DataSet row.
-            this.SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
-            Decrypt(updatedDataSet, "BookingModel", "Description", "", false);
+            try
+            {
+                this.SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
+            }
+            finally
+            {
+                Decrypt(updatedDataSet, "BookingModel", "Description", "", false);
+            }
             return updatedDataSet;
         }
 
