@@ -152,10 +152,13 @@ namespace OPUS.DataAccess.Scheduler {
             this.CmdType = System.Data.CommandType.StoredProcedure;
             // FirstReturnedRecord copies the first row each procedure returns back into the
             // DataRow, so generated keys and new timestamps reach the caller.
-            this.SaveData(updatedDataSet, System.Data.UpdateRowSource.FirstReturnedRecord, System.Data.UpdateRowSource.FirstReturnedRecord, System.Data.UpdateRowSource.None);
-            // Decrypting here returns plain Description text to the caller. The in-memory rows
-            // stay encrypted if SaveData throws before this line runs.
-            this.Decrypt(updatedDataSet, "Booking", "Description", "", false);
+            try {
+                this.SaveData(updatedDataSet, System.Data.UpdateRowSource.FirstReturnedRecord, System.Data.UpdateRowSource.FirstReturnedRecord, System.Data.UpdateRowSource.None);
+            } finally {
+                // Decrypting here returns plain Description text to the caller. The in-memory rows
+                // are decrypted again even if SaveData throws.
+                this.Decrypt(updatedDataSet, "Booking", "Description", "", false);
+            }
             System.Data.DataSet notificationTable = colNotification.GetNotificationData(updatedDataSet);
             this.SaveBookingNotification(notificationTable);
             return updatedDataSet;
