@@ -200,8 +200,8 @@ namespace OPUS.DataAccess.Scheduler
 
 
         /// <summary>
-        /// Unlike the other save methods, this one runs only when there are added or modified rows.
-        /// Delete-only changes skip the database entirely, and then AcceptChanges is never called.
+        /// Like the other save methods, this one runs when there are added, modified or deleted rows.
+        /// Delete-only changes are sent to the database and then committed with AcceptChanges.
         /// </summary>
         public virtual DataSet SaveDynamicWaitingList(DataSet dsToSave)
         {
@@ -210,7 +210,7 @@ namespace OPUS.DataAccess.Scheduler
             // Of all deleted rows, only Period rows are removed; see DeleteDynamicGhostBooking.
             DataSet dsDeletedRows = dsToSave.GetChanges(DataRowState.Deleted);
 
-            if (dsInsertedRows != null)
+            if ((dsInsertedRows != null) || (dsDeletedRows != null))
             {
                 try
                 {
