@@ -154,8 +154,8 @@ namespace OPUS.DataAccess.Scheduler
 			useSql += "\n";
 			// The from date is cut to midnight and the to date (line 143) is pushed to 23:59:59,
 			// so a range of 2024-03-05 to 2024-03-05 covers that whole day.
-			useSql += "SET @FromDateText = CAST(DatePart(yyyy, @GetFromDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetFromDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetFromDate) as varchar(4)) + ' 00:00:00'\n";
-			useSql += "SET @ToDateText = CAST(DatePart(yyyy, @GetToDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetToDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetToDate) as varchar(4)) + ' 23:59:59'\n";
+			useSql += "SET @FromDateText = CONVERT(varchar(8), @GetFromDate, 112) + ' 00:00:00'\n";
+			useSql += "SET @ToDateText = CONVERT(varchar(8), @GetToDate, 112) + ' 23:59:59'\n";
 			useSql += "\n";
 			// A non-empty list matches notes on those resources or the employee's own notes. An
 			// empty list matches only the employee's notes that have no resource.
@@ -205,8 +205,8 @@ namespace OPUS.DataAccess.Scheduler
 			useSql += "DECLARE @Select varchar(2000)\n";
 			useSql += "DECLARE @SelectPlannerNote nvarchar(3000)\n";
 			useSql += "\n";
-			useSql += "SET @FromDateText = CAST(DatePart(yyyy, @GetFromDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetFromDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetFromDate) as varchar(4)) + ' 00:00:00'\n";
-			useSql += "SET @ToDateText = CAST(DatePart(yyyy, @GetToDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetToDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetToDate) as varchar(4)) + ' 23:59:59'\n";
+			useSql += "SET @FromDateText = CONVERT(varchar(8), @GetFromDate, 112) + ' 00:00:00'\n";
+			useSql += "SET @ToDateText = CONVERT(varchar(8), @GetToDate, 112) + ' 23:59:59'\n";
 			useSql += "\n";
 			useSql += "if (@Resources <> '')\n";
 			// With no resource list, the call centre query keeps every note in the date range,
