@@ -186,6 +186,11 @@ namespace OPUS.DataAccess.Scheduler
                 {
                     SelectString += "(P.[Enterprise_ID] is null and P.[Business_ID] is null and P.[Employee_ID] is null)";
                 }
+                // With no ID filter added, only the global texts follow the WHERE.
+                if (SelectString.EndsWith("where "))
+                {
+                    SelectString += "(P.[Enterprise_ID] is null and P.[Business_ID] is null and P.[Employee_ID] is null)";
+                }
                 // Priority, then Text, sets the order in which the texts are shown.
                 SelectString += " ORDER BY Priority, Text";
 						
