@@ -65,21 +65,22 @@ namespace OPUS.DataAccess.Scheduler
             updateParams[5] = new SqlParameter("@Text", SqlDbType.NVarChar, 50, "Text");
             updateParams[6] = new SqlParameter("@Priority", SqlDbType.Decimal, 9, "Priority");
 
-            // A stale timestamp makes the update match zero rows; no row is read back because the
-            // update row source is None.
+            // A stale timestamp makes the update match zero rows; the SELECT after the update
+            // reads back the new server timestamp into the row.
             UpdateString = "update [PreDefBookingText]\n" + 
                 "set [Enterprise_ID] = @Enterprise_ID, [Business_ID] = @Business_ID, [Employee_ID] = @Employee_ID, [Text] = @Text, [Priority] = @Priority\n" +
-                "where [PreDefBookingTextGUID] = @PreDefBookingTextGUID and [TS_PreDefBookingText] = @TS_PreDefBookingText";
+                "where [PreDefBookingTextGUID] = @PreDefBookingTextGUID and [TS_PreDefBookingText] = @TS_PreDefBookingText;\n" +
+                "select * from PreDefBookingText where [PreDefBookingTextGUID] = @PreDefBookingTextGUID";
 
             DeleteString = "";
             SourceTable = "PreDefBookingText";
             CmdType = CommandType.Text;
             try
             {
-                // Only inserts read back a row. After an update the row keeps its old timestamp,
-                // so a second save of the same row fails the check.
+                // Inserts and updates read back the row, so it carries the current timestamp
+                // for the next save.
                 UpdateRowSource insertRowSource = UpdateRowSource.FirstReturnedRecord;
-                UpdateRowSource updateRowSource = UpdateRowSource.None;
+                UpdateRowSource updateRowSource = UpdateRowSource.FirstReturnedRecord;
                 UpdateRowSource deleteRowSource = UpdateRowSource.None;
                 SaveData(updatedDataSet, insertRowSource, updateRowSource, deleteRowSource);
             }
