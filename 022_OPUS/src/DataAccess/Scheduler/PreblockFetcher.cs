@@ -374,7 +374,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             else
             {
-                filterString = "WHERE Preblock.Employee_ID = @EmployeeID \n"; 
+                filterString = "WHERE Preblock.Deleted_ID IS NULL AND Preblock.Employee_ID = @EmployeeID \n"; 
             }
  
             // Blocks must lie wholly inside the range: they start on or after @DateFrom and end on
