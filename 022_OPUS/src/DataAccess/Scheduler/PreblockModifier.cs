@@ -246,6 +246,9 @@ public virtual DataSet UpdatePreblockToSource( DataSet updatedDataSet )
         /// </summary>
         public void UpdatePreblocksInAppointmentBook(int preblockModelId, List<int> updatedPreblockIds)
         {
+            if (updatedPreblockIds.Count == 0)
+                return;
+
             // First batch: copies the template's settings onto every listed block and clears their
             // booking category links. Times, resource, employee and item code group links are left
             // as they are.
@@ -299,9 +302,9 @@ public virtual DataSet UpdatePreblockToSource( DataSet updatedDataSet )
             q.AppendLine(") ");
             q.AppendLine("");
             // ExpireDate is the date part of End minus Expires days. For example, an End at 14:30
-            // with Expires 3 gives midnight three days earlier. Blocks with Expired equal to -1
+            // with Expires 3 gives midnight three days earlier. Blocks with Expires equal to -1
             // are skipped.
-            q.AppendLine("UPDATE Preblock SET ExpireDate = CAST(DATEADD(day, -expires, [End]) AS DATE) WHERE Expired <> -1 AND PreblockID = @Preblock_ID");
+            q.AppendLine("UPDATE Preblock SET ExpireDate = CAST(DATEADD(day, -expires, [End]) AS DATE) WHERE Expires <> -1 AND PreblockID = @Preblock_ID");
             // A separate call per block is needed because @Preblock_ID is a single value used in
             // both the insert and the date update.
             foreach (Int32 updatedBlockId in updatedPreblockIds)
