@@ -440,6 +440,11 @@ namespace OPUS.DataAccess.Scheduler
             generic = "NoPatientActor";
             string schoolSql = GetSchoolQuery(schoolID, schoolDistrictArea);
             string homeSectionSql = GetHomeSectionPatientCategoryQuery("MainActor", homeID, sectionID, patientGroupID);
+            // Home_ID and Section_ID are columns of PatientActor only, none of the tables joined
+            // below, so the filter runs in a subquery on PatientActor.
+            string patientFilterSql = GetHomeSectionPatientCategoryQuery("PatientActor", homeID, sectionID, patientGroupID);
+            if (patientFilterSql != "")
+                schoolSql += " AND " + generic + ".ActorID IN (SELECT PatientActor.ActorID FROM PatientActor WHERE 1 = 1" + patientFilterSql + ") ";
 
             subAll.Append("SELECT COUNT(*) as [count], EmployeeActor.ActorID AS Employee_ID ");
             subAll.Append("FROM EmployeeActor INNER JOIN Journal ON ");
