@@ -84,7 +84,7 @@ namespace OPUS.DataAccess.Scheduler
 			switch(oldEmpID)
 				{
 					case -2:
-						empQuery = "Employee_ID  IS NULL ";
+						empQuery = "RespEmployee_ID  IS NULL ";
 						break;
 					case -1:
 						empQuery = " 1 = 0";
@@ -93,31 +93,32 @@ namespace OPUS.DataAccess.Scheduler
 						empQuery = " 1 = 1";
 						break;
 					default :
-						// The -2 case filters on Employee_ID while this case filters on
-						// RespEmployee_ID, so the two codes test different columns.
+						// Like the -2 case, this case filters on RespEmployee_ID.
 						empQuery = "RespEmployee_ID = " + oldEmpID.ToString();
 						break;
 				}
 
 			// The new IDs are joined into the SQL as integer text. Only int values reach the
 			// statement.
-			this.UpdateString = "UPDATE ghostbooking " + 
+			// ghostbooking is a view over two tables, so employee and business need two UPDATE
+			// statements. The matching rows are noted first, so both statements move only them.
+			this.UpdateString = "SET NOCOUNT ON; DECLARE @Moved TABLE (GhostBookingID int); " + 
+								"INSERT INTO @Moved SELECT GhostBookingID FROM ghostbooking" + 
+								" WHERE " + busQuery + " AND " + empQuery + "; SET NOCOUNT OFF;";
+			
+			this.UpdateString += "UPDATE ghostbooking " + 
 								"Set RespEmployee_ID = " + newEmpID.ToString() + 
-								" WHERE " + busQuery + " AND " + empQuery + ";";
+								" WHERE GhostBookingID IN (SELECT GhostBookingID FROM @Moved);";
 			
-			
-			// Runs after the employee update, so it matches rows by the new RespEmployee_ID. Any
-			// row that already had newEmpID and matches busQuery is also moved to newBusID.
 			this.UpdateString += "UPDATE ghostbooking " + 
 								 "Set Business_ID = " + newBusID.ToString() + 
-								" WHERE " + busQuery + " AND RespEmployee_ID = " + newEmpID.ToString();
+								" WHERE GhostBookingID IN (SELECT GhostBookingID FROM @Moved)";
 
 			this.DeleteString = "";
 			this.SourceTable = "ghostbooking";
 			this.CmdType = CommandType.Text;
-			// Two UPDATE statements run in this one batch, so the affected count is halved to
-			// approximate the number of entries moved. Example: 3 rows in each statement give 6,
-			// which returns 3.
+			// Both UPDATE statements change the same rows and the note is not counted, so
+			// half the affected count is the number of entries moved.
 			return this.SaveData()/2;
 		}
 
