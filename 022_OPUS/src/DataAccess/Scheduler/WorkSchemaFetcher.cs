@@ -381,11 +381,18 @@ namespace OPUS.DataAccess.Scheduler
             cmd.CommandText = cmd.CommandText + "UPDATE BookingObject SET Status = 1, Deleted_ID = NULL WHERE Deleted_ID = " + schemaBatchID.ToString() + " AND Start > GETDATE() \n";
             cmd.CommandText = cmd.CommandText + "UPDATE WorkPeriod SET Status = 1, Deleted_ID = NULL WHERE Deleted_ID = " + schemaBatchID.ToString() + " AND PeriodStart > GETDATE() \n";
             cmd.CommandText = cmd.CommandText + " COMMIT TRAN\n";
-            // The connection is opened and closed here around a single command, so a failing
-            // statement throws before Close is reached.
+            // The connection is opened and closed here around a single command, and is closed
+            // even when a statement fails.
             Conn.Open();
-            cmd.ExecuteNonQuery();
-            Conn.Close();
+            try
+            {
+                cmd.ExecuteNonQuery();
+            }
+            finally
+            {
+                Conn.Close();
+                cmd.Dispose();
+            }
         }
 
 
