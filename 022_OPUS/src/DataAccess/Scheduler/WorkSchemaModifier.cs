@@ -307,10 +307,17 @@ namespace OPUS.DataAccess.Scheduler
                 }
               
             }
-            // Connection closes only when the command succeeds.
+            // Connection closes whether or not the command succeeds.
             Conn.Open();
-            cmd.ExecuteNonQuery();
-            Conn.Close();
+            try
+            {
+                cmd.ExecuteNonQuery();
+            }
+            finally
+            {
+                Conn.Close();
+                cmd.Dispose();
+            }
         }
 
         //MoveToAnylabServer - sets the preblocks for a specific data range and/or resource as deleted
@@ -407,8 +414,15 @@ namespace OPUS.DataAccess.Scheduler
                 "WHERE  RegDate = '1975-03-20 14:00:00' ";
 
             Conn.Open();
-            cmd.ExecuteNonQuery();
-            Conn.Close();
+            try
+            {
+                cmd.ExecuteNonQuery();
+            }
+            finally
+            {
+                Conn.Close();
+                cmd.Dispose();
+            }
 
         }
     }
