@@ -1183,7 +1183,7 @@ namespace OPUS.General
 			{
 				// j keeps its value when no hyphen is found, and j is searched in the string
 				// rebuilt after the space step.
-				j = Str.IndexOf(" ", i + 1, Str.Length - (i + 1));
+				j = Str.IndexOf(" ", i + 1, Str.Length - (i + 2));
 				Char1 = Str.Substring(0, i + 1);
 				Char2 = Str.Substring(i + 1, 1);
 				Char2 = Char2.ToUpper();
@@ -1203,7 +1203,7 @@ namespace OPUS.General
 			i = Str.IndexOf("-", 0, Str.Length - 1);
 			if (i > 0)
 			{
-				j = Str.IndexOf("-", i + 1, Str.Length - (i + 1));
+				j = Str.IndexOf("-", i + 1, Str.Length - (i + 2));
 				Char1 = Str.Substring(0, i + 1);
 				Char2 = Str.Substring(i + 1, 1);
 				Char2 = Char2.ToUpper();
