@@ -205,7 +205,7 @@ namespace OPUS.General
                     AppDomain.CurrentDomain.SetPrincipalPolicy(PrincipalPolicy.WindowsPrincipal);
 
                     currentPrincipal = Thread.CurrentPrincipal;
-                    WindowsIdentity currentWindowsIdentity = (WindowsIdentity)(Thread.CurrentPrincipal.Identity);
+                    WindowsIdentity currentWindowsIdentity = Thread.CurrentPrincipal.Identity as WindowsIdentity;
 
                     // Change to another principal
                     Thread.CurrentPrincipal = p;
@@ -214,7 +214,16 @@ namespace OPUS.General
 
                     foreach (IdentityReference group in currentIdentity.Groups)
                     {
-                        string accountName = group.Translate(typeof(System.Security.Principal.NTAccount)).Value;
+                        string accountName;
+                        try
+                        {
+                            accountName = group.Translate(typeof(System.Security.Principal.NTAccount)).Value;
+                        }
+                        catch (Exception ex)
+                        {
+                            Trace.WriteLine("Exception: " + ex.Message);
+                            accountName = group.Value;
+                        }
                         groups.Add(accountName);
                     }
                 }
