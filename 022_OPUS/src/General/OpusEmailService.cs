@@ -618,6 +618,7 @@ namespace OPUS.General
                         // sized from Length, so the stream is expected to be at position 0 and to
                         // return everything in one call.
                         attachment.ContentStream.Read(fileContent, 0, (int)attachment.ContentStream.Length);
+                        attachment.ContentStream.Position = 0;
                         // create attachment
                         Guid newFileItemGuid = IntToGuid(countFiles);
                         string ext = System.IO.Path.GetExtension(attachment.Name);
