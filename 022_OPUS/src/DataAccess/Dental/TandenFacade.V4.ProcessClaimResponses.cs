@@ -284,6 +284,10 @@ namespace OPUS.DataAccess.Dental
                 transactionObj?.Rollback();
                 throw error;
             }
+            finally
+            {
+                connectionObj?.Dispose();
+            }
         }
 
         DataSet GetSentAttachments_V4(int businessID)
@@ -597,6 +601,9 @@ namespace OPUS.DataAccess.Dental
                     fileController.SetTransactionContext(transactionObj);
                     fileController.RegisterFKFileItemResponse(attachmentRequestID,
                         int.Parse(claim[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    transactionObj.Commit();
+                    connectionObj.Dispose();
+                    transactionObj = null;
 
                     requestIDs.Add(attachmentRequestID);
                 }
@@ -631,6 +638,10 @@ namespace OPUS.DataAccess.Dental
             {
                 transactionObj?.Rollback();
                 throw error;
+            }
+            finally
+            {
+                connectionObj?.Dispose();
             }
         }
         #endregion
