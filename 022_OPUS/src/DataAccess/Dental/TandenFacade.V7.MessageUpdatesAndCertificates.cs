@@ -146,6 +146,10 @@ namespace OPUS.DataAccess.Dental
                 sqlTransaction.Rollback();
                 throw ex;
             }
+            finally
+            {
+                sqlConn.Close();
+            }
         }
         #endregion
 
@@ -176,6 +180,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
         #endregion
