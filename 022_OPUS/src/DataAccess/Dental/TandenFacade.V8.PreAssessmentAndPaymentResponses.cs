@@ -241,6 +241,11 @@ namespace OPUS.DataAccess.Dental
                 tran.Rollback();
                 throw e;
             }
+            finally
+            {
+                tran.Dispose();
+                conn.Close();
+            }
         }
         public int CountInvoiceByRequestID_V8(Guid requestID)
         {
