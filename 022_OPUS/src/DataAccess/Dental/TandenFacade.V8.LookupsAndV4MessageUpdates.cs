@@ -119,9 +119,26 @@ namespace OPUS.DataAccess.Dental
                 stream = new MemoryStream((byte[])patientDS.Tables["SeFkPatientActor"].Rows[0]["XMLMessage"]);
                 test = b.Deserialize(stream);
 
-                PaymentSpecificationResponse = (TandenV8.PaymentSpecificationResponse3Type)GetMessageResponseType_V8(test).Item;
+                object responseItem = GetMessageResponseType_V8(test).Item;
 
-				isReset = ResetPaymentSpecRow_V8(PaymentSpecificationResponse, ref modifier);
+                if (responseItem is TandenV8.PaymentSpecificationResponse2Type)
+                {
+                    TandenV8.PaymentSpecificationResponse2Type paymentSpecificationResponse2 = (TandenV8.PaymentSpecificationResponse2Type)responseItem;
+                    if (paymentSpecificationResponse2.reimbursedclaim != null)
+                    {
+                        for (int i = 0; i < paymentSpecificationResponse2.reimbursedclaim.Length; i++)
+                        {
+                            modifier.ResetSeClaimMessageTreated_V3("", paymentSpecificationResponse2.reimbursedclaim[i].claimid);
+                            isReset = true;
+                        }
+                    }
+                }
+                else
+                {
+                    PaymentSpecificationResponse = (TandenV8.PaymentSpecificationResponse3Type)responseItem;
+
+				    isReset = ResetPaymentSpecRow_V8(PaymentSpecificationResponse, ref modifier);
+                }
 
 				stream.Close();
 				PaymentSpecificationResponse = null;
