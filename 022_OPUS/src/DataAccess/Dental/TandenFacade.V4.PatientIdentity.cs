@@ -530,6 +530,7 @@ namespace OPUS.DataAccess.Dental
                 else if (ex.GetType() == typeof(OPUS.General.OpusException))
                 {
                     OPUS.General.OpusException oEx = (OPUS.General.OpusException)ex;
+                    throw oEx;
                 }
                 else
                 {
