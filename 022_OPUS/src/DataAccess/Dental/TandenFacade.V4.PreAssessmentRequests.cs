@@ -330,6 +330,11 @@ namespace OPUS.DataAccess.Dental
 
                             throw ex;
                         }
+                        finally
+                        {
+                            if (sqlCon != null)
+                                sqlCon.Close();
+                        }
                     }
                     else
                         return Guid.Empty;
@@ -598,6 +603,11 @@ namespace OPUS.DataAccess.Dental
                             if (trans != null)
                                 trans.Rollback();
                             throw ex;
+                        }
+                        finally
+                        {
+                            if (sqlCon != null)
+                                sqlCon.Close();
                         }
                     }
                     else
