@@ -342,6 +342,7 @@ namespace OPUS.DataAccess.Dental {
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.ErrorMessageType)) {
                         myRow["ResponseType"] = (short)6;
+                        result = GetSubmitClaimResponseType(getMessageResponse);
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.TestRoundTripResponseType)) {
                         myRow["ResponseType"] = (short)5; // test round trip message resp.
