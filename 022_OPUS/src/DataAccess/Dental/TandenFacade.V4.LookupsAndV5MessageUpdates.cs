@@ -493,7 +493,7 @@ namespace OPUS.DataAccess.Dental
         {
             // The record is created in its own transaction. A returned ID of 0 is treated as
             // failure and rolled back without an exception, so the caller is not told. The
-            // connection is never closed here.
+            // connection is closed when the method ends.
             SqlTransaction transaction;
             SqlConnection conn = new SqlConnection(this.LoginInfo.ConnectionString);
             conn.Open();
@@ -520,6 +520,10 @@ namespace OPUS.DataAccess.Dental
                 transaction.Rollback();
                 throw ex;
             }
+            finally
+            {
+                conn.Close();
+            }
         }
         /// <summary>
         /// Creates the records in SeTVR2008HighCostRecord.
@@ -537,7 +541,7 @@ namespace OPUS.DataAccess.Dental
                 DateTime dtmReferenceDate, String recordText, String state, decimal amount, int codeX)
         {
             // Same commit-on-nonzero-ID, roll-back-on-zero rule as the start-treatment record. The
-            // connection is not closed here either.
+            // connection is closed when the method ends here too.
             SqlTransaction trans;
             SqlConnection conn = new SqlConnection(this.LoginInfo.ConnectionString);
             conn.Open();
@@ -561,6 +565,10 @@ namespace OPUS.DataAccess.Dental
             {
                 trans.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                conn.Close();
             }
         }
         #endregion
