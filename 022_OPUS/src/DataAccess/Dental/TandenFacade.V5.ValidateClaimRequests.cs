@@ -176,7 +176,7 @@ namespace OPUS.DataAccess.Dental
             }
             string strHighCostComment = "";
 
-            // The connection is never closed in this method, including when an exception occurs.
+            // The connection is closed when this method ends, including when an exception occurs.
             SqlConnection sqlConn = new SqlConnection(LoginInfo.ConnectionString);
             sqlConn.Open();
             //start a transaction in this connection (has to be rolled back or commited later)
@@ -208,7 +208,7 @@ namespace OPUS.DataAccess.Dental
                     // When the high-cost period restarts, its start is the first treatment's date
                     // at 00:01, and that date goes into the comment. In all other cases the start
                     // date stays DateTime.MinValue and the comment stays empty.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         HighCostStartDate = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         // Record is stored as one minute after midnight, this is for the DSA studenteas
@@ -221,7 +221,7 @@ namespace OPUS.DataAccess.Dental
                                               recordTextPatient, recordTextTVR, userID,
                                               (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, HighCostStartDate, strHighCostComment,
                                               0, //EUClaimID is in SEClaimMessage for Sweden!
-                                              (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount, stbAmount, 0);
+                                              Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount, stbAmount, 0);
                 }//end if/else preassementsave
                 //End of new ZoomNote-format for SE
 
@@ -242,6 +242,10 @@ namespace OPUS.DataAccess.Dental
                 OpusException oex = this.GetOpusException(ex);
                 //throw the opusexception from the claim save failing
                 throw oex;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
@@ -273,6 +277,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw GetOpusException(ex);
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
