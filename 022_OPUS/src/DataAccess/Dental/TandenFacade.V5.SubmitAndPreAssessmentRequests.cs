@@ -211,10 +211,10 @@ namespace OPUS.DataAccess.Dental
                 isAfterStartDate = (fullClaimRequest.date > DateTime.MinValue &&
                     ds_dentalCareContract.Tables[0].Rows.Count > 0 &&
                     fullClaimRequest.date < (DateTime)ds_dentalCareContract.Tables[0].Rows[0]["StartDate"]);
-                // This loop scans every row of the treatments table, not only this claim message's
-                // children. The first row with Fordeling "N" decides the flag when a contract
+                // This loop scans only this claim message's treatments. The first row with
+                // Fordeling "N" decides the flag when a contract
                 // exists and the claim date is not before its start.
-                foreach (DataRow row in ds.Tables["SEClaimMessageTreatments"].Rows)
+                foreach (DataRow row in treatments)
                 {
                     
                     if (ds_dentalCareContract.Tables[0].Rows.Count > 0 &&
@@ -291,12 +291,16 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 // Rollback runs only if the transaction was started. A failure before
-                // BeginTransaction leaves the connection as it was.
+                // BeginTransaction has nothing to roll back.
                 if (transaction != null)
                 {
                     transaction.Rollback();
                 }
                 throw ex;
+            }
+            finally
+            {
+                if (sqlConn != null) sqlConn.Close();
             }
         }
 
@@ -588,6 +592,10 @@ namespace OPUS.DataAccess.Dental
                         }
                         throw ex;
                     }
+                    finally
+                    {
+                        if (sqlConn != null) sqlConn.Close();
+                    }
                 }
                 else
                 {
@@ -720,6 +728,10 @@ namespace OPUS.DataAccess.Dental
                             transaction.Rollback();
                         }
                         throw ex;
+                    }
+                    finally
+                    {
+                        if (sqlConn != null) sqlConn.Close();
                     }
                 }
                 else
