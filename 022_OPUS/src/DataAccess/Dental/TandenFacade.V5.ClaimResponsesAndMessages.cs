@@ -544,6 +544,7 @@ namespace OPUS.DataAccess.Dental
                 for (int j = 0; j < contractResponseV4.commentary.Length; j++)
                 {
                     contractRow = returnDataSet.Tables["CommentaryDetails"].NewRow();
+                    contractRow["RequestID"] = new Guid(contractResponseV4.requestid);
                     contractRow["Id"] = contractResponseV4.commentary[j].id;
                     contractRow["Code"] = contractResponseV4.commentary[j].code;
                     contractRow["Commentary"] = contractResponseV4.commentary[j].commentary;
