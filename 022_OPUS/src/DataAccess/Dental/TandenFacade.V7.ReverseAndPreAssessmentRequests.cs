@@ -475,6 +475,13 @@ namespace OPUS.DataAccess.Dental
                         }
                         throw ex;
                     }
+                    finally
+                    {
+                        if (sqlCon != null)
+                        {
+                            sqlCon.Dispose();
+                        }
+                    }
                 }
                 else
                 {
@@ -618,6 +625,13 @@ namespace OPUS.DataAccess.Dental
                             trans.Rollback();
                         }
                         throw ex;
+                    }
+                    finally
+                    {
+                        if (sqlCon != null)
+                        {
+                            sqlCon.Dispose();
+                        }
                     }
                 }
                 else
