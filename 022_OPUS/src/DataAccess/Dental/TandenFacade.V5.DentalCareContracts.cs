@@ -151,7 +151,14 @@ namespace OPUS.DataAccess.Dental
                 {
                     sqlTransaction.Rollback();
                 }
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                {
+                    sqlConn.Close();
+                }
             }
         }
 
@@ -435,6 +442,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTrans.Rollback();
                 throw exc;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
