@@ -785,7 +785,7 @@ namespace OPUS.DataAccess.Dental
             }
 
             //Datum
-            List<DateTime> visitDates = dt.AsEnumerable().Select(names => new { date = names.IsNull("BehDato") ? DateTime.Parse(names.Field<DateTime>("Dato").ToShortDateString()) : DateTime.Parse(names.Field<DateTime>("BehDato").ToShortDateString()) }).Distinct().Select(x => x.date).ToList();
+            List<DateTime> visitDates = dt.AsEnumerable().Where(names => !(names.IsNull("BehDato") && names.IsNull("Dato"))).Select(names => new { date = names.IsNull("BehDato") ? DateTime.Parse(names.Field<DateTime>("Dato").ToShortDateString()) : DateTime.Parse(names.Field<DateTime>("BehDato").ToShortDateString()) }).Distinct().Select(x => x.date).ToList();
 
             foreach (var date in visitDates)
             {
