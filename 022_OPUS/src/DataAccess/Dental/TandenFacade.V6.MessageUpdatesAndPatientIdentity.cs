@@ -91,10 +91,14 @@ namespace OPUS.DataAccess.Dental
             }
             catch (Exception ex)
             {
-                // The error is rethrown after rollback. The connection is not closed on any path
+                // The error is rethrown after rollback. The connection is closed on every path
                 // here.
                 sqlTransaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
@@ -125,6 +129,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
