@@ -359,9 +359,8 @@ namespace OPUS.DataAccess.Dental
 
                     //FK2008HighCostReset
                     DateTime dtHighCostReset = new DateTime();
-                    // The cast requires HighCostResetFlag to be non-null here. The validate step
-                    // instead tolerates DBNull.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    // A DBNull HighCostResetFlag counts as false, as in the validate step.
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         dtHighCostReset = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         // The reset time is fixed at 00:01 on the first treatment's date, which
@@ -370,7 +369,7 @@ namespace OPUS.DataAccess.Dental
                         memotextSTB = "Ersättningsperiod påbörjad, Datum " + dtHighCostReset.ToShortDateString();
                     }
 
-                    // The ATBUsageCount cast throws if the column is DBNull.
+                    // A DBNull ATBUsageCount is passed as 0.
                     numberOfCreatedRecords = recordModifier.CreateSeTVR2008Record(ref sqlCon,
                                                                               ref trans,
                                                                               dsJournal,
@@ -385,7 +384,7 @@ namespace OPUS.DataAccess.Dental
                                                                               claimAmount,
                                                                               dtHighCostReset,
                                                                               memotextSTB,
-                                                                              0, (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount, stbAmount, 0);
+                                                                              0, Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount, stbAmount, 0);
                 }
 
                 if (numberOfCreatedRecords != 0)
@@ -399,6 +398,10 @@ namespace OPUS.DataAccess.Dental
             {
                 trans.Rollback();
                 throw GetOpusException(ex);
+            }
+            finally
+            {
+                sqlCon.Close();
             }
 
             #endregion
@@ -431,6 +434,10 @@ namespace OPUS.DataAccess.Dental
             {
                 trans.Rollback();
                 throw GetOpusException(ex);
+            }
+            finally
+            {
+                sqlCon.Close();
             }
 
             #endregion
@@ -753,6 +760,11 @@ namespace OPUS.DataAccess.Dental
                     trans.Rollback();
 
                 throw ex;
+            }
+            finally
+            {
+                if (sqlCon != null)
+                    sqlCon.Close();
             }
         }
 
