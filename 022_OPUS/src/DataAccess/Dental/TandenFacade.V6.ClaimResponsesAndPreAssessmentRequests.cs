@@ -903,6 +903,13 @@ namespace OPUS.DataAccess.Dental
 
                         throw ex;
                     }
+                    finally
+                    {
+                        if (transaction != null)
+                            transaction.Dispose();
+                        if (myConnection != null)
+                            myConnection.Dispose();
+                    }
                 }
                 else
                     return Guid.Empty;
@@ -1065,6 +1072,13 @@ namespace OPUS.DataAccess.Dental
                             transaction.Rollback();
 
                         throw ex;
+                    }
+                    finally
+                    {
+                        if (transaction != null)
+                            transaction.Dispose();
+                        if (myConnection != null)
+                            myConnection.Dispose();
                     }
                 }
                 else
