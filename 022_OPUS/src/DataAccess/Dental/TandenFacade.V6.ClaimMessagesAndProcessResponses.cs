@@ -380,6 +380,12 @@ namespace OPUS.DataAccess.Dental {
                     transaction.Rollback();
                 throw saveException;
             }
+            finally {
+                if (transaction != null)
+                    transaction.Dispose();
+                if (connection != null)
+                    connection.Dispose();
+            }
         }
 
 
@@ -468,7 +474,7 @@ namespace OPUS.DataAccess.Dental {
                         }
                         for (int j = 0; j < paResponsesView.Count; j++) {
                             claimTreatmentsMessagesView.RowFilter = "SEClaimMessage_ID = " + claimMessagesView[0]["SeClaimMessageID"].ToString() + " and ItemID = " + paResponsesView[j]["ItemID"].ToString();
-                            if (claimTreatmentsMessagesView.Count > 0 && Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                            if (claimTreatmentsMessagesView.Count > 0) {
                                 claimTreatmentsMessagesView[0]["SubmitResult"] = paResponsesView[j]["ItemStatus"];
                                 claimTreatmentsMessagesView[0]["SubmitResultComment"] += Functions.NotDBNullString(paResponsesView[j]["ReimbursementComment"]);
                             }
@@ -585,6 +591,12 @@ namespace OPUS.DataAccess.Dental {
                 if (transaction != null)
                     transaction.Rollback();
                 throw saveException;
+            }
+            finally {
+                if (transaction != null)
+                    transaction.Dispose();
+                if (connection != null)
+                    connection.Dispose();
             }
         }
 
