@@ -136,7 +136,7 @@ namespace OPUS.DataAccess.Dental
                         for (int j = 0; j < preAssessmentitemResult.Count; j++)
                         {
                             treatmentView.RowFilter = "SEClaimMessage_ID = " + claimMessageView[0]["SeClaimMessageID"].ToString() + " and ItemID = " + preAssessmentitemResult[j]["ItemID"].ToString();
-                            if (treatmentView.Count > 0 && Functions.NotDBNullInt(claimMessageView[0]["FKResponse"]) != (int)OPUS.Main.FKResponseResultType.OK)
+                            if (treatmentView.Count > 0)
                             {
                                 treatmentView[0]["SubmitResult"] = preAssessmentitemResult[j]["ItemStatus"];
                                 treatmentView[0]["SubmitResultComment"] = treatmentView[0]["SubmitResultComment"]?.ToString() + Functions.NotDBNullString(preAssessmentitemResult[j]["ReimbursementComment"]);
@@ -259,6 +259,9 @@ namespace OPUS.DataAccess.Dental
                     FileController mgc = new FileController();
                     mgc.SetTransactionContext(transaction);
                     mgc.RegisterFKFileItemResponse(guid, int.Parse(claimMessageView[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    transaction.Commit();
+                    conn.Close();
+                    transaction = null;
                     requestIDs.Add(guid);
                 }
             }
@@ -293,6 +296,13 @@ namespace OPUS.DataAccess.Dental
                 }
 
                 throw ex;
+            }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
             }
 
 
