@@ -49,7 +49,12 @@ namespace OPUS.DataAccess.Dental
             {
                 if (sqlTransaction != null)
                     sqlTransaction.Rollback();
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
         public DataSet TandenSaveDentalCareContract(DataSet dsToSave, ref SqlTransaction sqlTransaction, ref SqlConnection sqlConn)
@@ -796,6 +801,11 @@ namespace OPUS.DataAccess.Dental
                 if(transaction != null)
                     transaction.Rollback();
                 throw exc;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
 
