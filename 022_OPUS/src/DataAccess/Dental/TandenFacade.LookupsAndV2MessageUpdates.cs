@@ -360,8 +360,8 @@ namespace OPUS.DataAccess.Dental {
         public void CreateSeTVR2008StartTreatmentRecord_V2(int employeeLicenseID, int businessLicenseID, int customerID, int userID, 
                                                         DateTime dtmStartTreatmentDate, string recordText, int codeX){
             // The connection is opened and the transaction started before the try block, so a
-            // failure there reaches the caller without a rollback. The connection is not closed in
-            // this method.
+            // failure there reaches the caller without a rollback. The connection is closed once
+            // the try block ends.
             SqlTransaction trans = null;
 			SqlConnection sqlConn = new SqlConnection(LoginInfo.ConnectionString);
             sqlConn.Open();
@@ -382,6 +382,9 @@ namespace OPUS.DataAccess.Dental {
             catch (Exception ex){
                 trans.Rollback();
                 throw (ex);
+            }
+            finally{
+                sqlConn.Close();
             }
 		}
 
@@ -413,6 +416,9 @@ namespace OPUS.DataAccess.Dental {
             catch (Exception ex) {
                 trans.Rollback();
                 throw (ex);
+            }
+            finally {
+                sqlConn.Close();
             }
         }
         #endregion POST METODER
@@ -648,6 +654,7 @@ namespace OPUS.DataAccess.Dental {
                     }
                 } else if (exc.GetType() == typeof(OPUS.General.OpusException)) {
                     OPUS.General.OpusException opusExc = ((OPUS.General.OpusException)exc);
+                    opusException = opusExc;
                 } else
                     throw new OPUS.General.OpusException(exc.Message, OPUS.General.OpusExceptionType.ServerGeneral, exc);
             }
@@ -659,8 +666,8 @@ namespace OPUS.DataAccess.Dental {
                 throw opusException;
 
             try {
-                // The response may be null at this point, after a swallowed OpusException. The
-                // cast then yields null, no row is written, and an empty data set is returned.
+                // If the response were null here, the cast would yield null, no row would be
+                // written, and an empty data set would be returned.
                 respType = ((CheckPatientResponse2Type)response);
                 if (respType != null) {
                     DSSeTVR2008.SeFKPatientActorRow paRow = (DSSeTVR2008.SeFKPatientActorRow)tandenDataSet.SeFKPatientActor.NewRow();
