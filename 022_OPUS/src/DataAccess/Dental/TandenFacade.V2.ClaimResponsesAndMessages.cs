@@ -362,6 +362,13 @@ namespace OPUS.DataAccess.Dental
 
 				            throw ex2;
                         }
+                        finally
+                        {
+                            if (sqlCon != null)
+                            {
+                                sqlCon.Close();
+                            }
+                        }
                     }
                 
 				else
