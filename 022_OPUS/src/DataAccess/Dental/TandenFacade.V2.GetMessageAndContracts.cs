@@ -636,9 +636,10 @@ namespace OPUS.DataAccess.Dental
             else
             {
 
+                SqlConnection myConnection = null;
                 try
                 {
-                    SqlConnection myConnection = new SqlConnection();
+                    myConnection = new SqlConnection();
                     myConnection.ConnectionString = this.LoginInfo.ConnectionString;
                     myConnection.Open();
                     // The contract and message ids are passed as strings. A DBNull id becomes an
@@ -651,6 +652,11 @@ namespace OPUS.DataAccess.Dental
                 catch (Exception ex)
                 {
                     throw ex;
+                }
+                finally
+                {
+                    if (myConnection != null)
+                        myConnection.Dispose();
                 }
             }
         }
@@ -791,8 +797,7 @@ namespace OPUS.DataAccess.Dental
 
         /// <summary>
         /// Saves the contract inside one transaction. On success it returns the error dataset from
-        /// the overload that takes the transaction. On any failure it rolls back and returns the
-        /// input dataset instead of throwing.
+        /// the overload that takes the transaction. On any failure it rolls back and rethrows.
         /// </summary>
         public DataSet SaveDentalCareContract_V2(DataSet dsToSave)
         {
@@ -818,7 +823,14 @@ namespace OPUS.DataAccess.Dental
                 // to roll back in that case.
                 if (myTransaction != null)
                     myTransaction.Rollback();
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (myTransaction != null)
+                    myTransaction.Dispose();
+                if (myConnection != null)
+                    myConnection.Dispose();
             }
         }
     }
