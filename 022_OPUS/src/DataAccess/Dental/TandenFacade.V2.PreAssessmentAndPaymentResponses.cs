@@ -279,6 +279,10 @@ namespace OPUS.DataAccess.Dental
 				transaction.Rollback();
 				throw exp;
 			}
+			finally
+			{
+				conn.Close();
+			}
 		}
 
 		public int CountInvoiceByRequestID(Guid requestID)
