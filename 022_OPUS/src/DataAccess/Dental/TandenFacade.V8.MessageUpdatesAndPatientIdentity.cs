@@ -245,6 +245,11 @@ namespace OPUS.DataAccess.Dental
                 sqlTransaction.Rollback();
                 throw e;
             }
+            finally
+            {
+                sqlTransaction.Dispose();
+                sqlConn.Dispose();
+            }
         }
 
         /// <summary>
@@ -274,6 +279,11 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw e;
+            }
+            finally
+            {
+                sqlTransaction.Dispose();
+                sqlConn.Dispose();
             }
         }
         #endregion
