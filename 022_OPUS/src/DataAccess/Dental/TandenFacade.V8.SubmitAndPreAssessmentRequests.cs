@@ -209,9 +209,9 @@ namespace OPUS.DataAccess.Dental
                                                         dentalCareContractDs.Tables[0].Rows.Count > 0) &&
                                                         reqSubmitClaim6.date < (DateTime)dentalCareContractDs.Tables[0].Rows[0]["StartDate"];
 
-                // This loop scans every row in the treatments table, not only this claim's child
-                // rows. The first row marked "N" sets the flag and ends the loop.
-                foreach (System.Data.DataRow seClaimMessageTreatment in ds.Tables["SEClaimMessageTreatments"].Rows)
+                // This loop scans only this claim's child rows. The first row marked "N" sets the
+                // flag and ends the loop.
+                foreach (System.Data.DataRow seClaimMessageTreatment in childRows)
                 {
                     if (dentalCareContractDs.Tables[0].Rows.Count > 0 && seClaimMessageTreatment["Fordeling"].ToString() == "N" && !isTreatmentCaredForByEUContract)
                     {
@@ -268,6 +268,11 @@ namespace OPUS.DataAccess.Dental
                     transaction.Rollback();
 
                 throw ex;
+            }
+            finally
+            {
+                if (sqlCon != null)
+                    sqlCon.Close();
             }
         }
         #endregion
@@ -536,6 +541,10 @@ namespace OPUS.DataAccess.Dental
 
                         throw ex;
                     }
+                    finally
+                    {
+                        if (sqlCon != null) sqlCon.Close();
+                    }
                 }
                 else
                 {
@@ -657,6 +666,10 @@ namespace OPUS.DataAccess.Dental
                         if (transaction != null) transaction.Rollback();
 
                         throw ex;
+                    }
+                    finally
+                    {
+                        if (sqlCon != null) sqlCon.Close();
                     }
                 }
                 else
