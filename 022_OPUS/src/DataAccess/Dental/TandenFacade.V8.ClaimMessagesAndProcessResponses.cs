@@ -54,6 +54,7 @@ namespace OPUS.DataAccess.Dental
                 for (int i = 0; i < contractResponseV5.commentary.Length; i++)
                 {
                     tempRow = returnDataSet.Tables["CommentaryDetails"].NewRow();
+                    tempRow["RequestID"] = new Guid(contractResponseV5.requestid);
                     tempRow["Id"] = contractResponseV5.commentary[i].id;
                     tempRow["Code"] = contractResponseV5.commentary[i].code;
                     tempRow["Commentary"] = contractResponseV5.commentary[i].commentary;
@@ -401,6 +402,13 @@ namespace OPUS.DataAccess.Dental
                 }
                 throw e;
             }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
+            }
         }
 
         public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
@@ -545,8 +553,7 @@ namespace OPUS.DataAccess.Dental
                             seClaimMessagetreatmentsView.RowFilter = "SEClaimMessage_ID = " + seClaimMessageView[0]["SeClaimMessageID"].ToString()
                                 + " and ItemID = " + PreClaimResponseView[x]["ItemID"].ToString();
 
-                            if (seClaimMessagetreatmentsView.Count > 0
-                                && Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != 1)
+                            if (seClaimMessagetreatmentsView.Count > 0)
                             {
 
                                 seClaimMessagetreatmentsView[0]["SubmitResult"] = PreClaimResponseView[x]["ItemStatus"];
@@ -727,6 +734,13 @@ namespace OPUS.DataAccess.Dental
                     trans.Rollback();
                 }
                 throw e;
+            }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
             }
         }
     }
