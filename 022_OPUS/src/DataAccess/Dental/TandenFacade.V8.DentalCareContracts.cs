@@ -332,9 +332,10 @@ namespace OPUS.DataAccess.Dental
                 throw opusException;
             }
 
+            SqlConnection sqlConn = null;
             try
             {
-                SqlConnection sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
+                sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
                 sqlConn.Open();
                 // The contract is marked as submitted only after the service accepted the request.
                 tandenModifier.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref sqlConn);
@@ -344,6 +345,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 throw ex;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
 
@@ -446,9 +452,10 @@ namespace OPUS.DataAccess.Dental
                 throw opusException;
             }
 
+            SqlConnection sqlConn = null;
             try
             {
-                SqlConnection sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
+                sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
                 sqlConn.Open();
                 tandenModifier.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref sqlConn);
                 return new Guid(resultResponseType.requestid);
@@ -456,6 +463,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 throw ex;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
 
@@ -565,9 +577,7 @@ namespace OPUS.DataAccess.Dental
         }
 
         /// <summary>
-        /// Runs the save in its own transaction. On any failure it rolls back and returns the
-        /// dataset it was given, without rethrowing, so the caller cannot tell success from failure
-        /// by the return value alone.
+        /// Runs the save in its own transaction. On any failure it rolls back and rethrows.
         /// </summary>
         public DataSet SaveDentalCareContract_V8(DataSet dsToSave)
         {
@@ -588,7 +598,12 @@ namespace OPUS.DataAccess.Dental
             {
                 if (trans != null)
                     trans.Rollback();
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
 
