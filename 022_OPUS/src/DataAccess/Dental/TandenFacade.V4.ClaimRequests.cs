@@ -387,8 +387,8 @@ namespace OPUS.DataAccess.Dental
                     // When the flag is false, the reset date stays at DateTime.MinValue and the
                     // comment stays empty.
                     DateTime highCostResetDate = new DateTime();
-                    // The cast requires HighCostResetFlag to be non-null.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    // A DBNull HighCostResetFlag counts as false.
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         highCostResetDate = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         // The reset time is fixed at 00:01 on the first treatment's date, so a
@@ -412,7 +412,7 @@ namespace OPUS.DataAccess.Dental
                     highCostResetDate,
                     commentString,
                     0,
-                    (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"],
+                    Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]),
                     atbAmount,
                     stbAmount,
                     0);
@@ -451,6 +451,10 @@ namespace OPUS.DataAccess.Dental
                     opEx = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
                 }
                 throw opEx;
+            }
+            finally
+            {
+                sqlConn.Dispose();
             }
         }
 
@@ -495,6 +499,10 @@ namespace OPUS.DataAccess.Dental
 
                 }
                 throw opEx;
+            }
+            finally
+            {
+                sqlConn.Dispose();
             }
         }
 
@@ -853,6 +861,10 @@ namespace OPUS.DataAccess.Dental
                 // rollback is guarded.
                 if (sqlTransaction != null) sqlTransaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                if (sqlConn != null) sqlConn.Dispose();
             }
         }
         #endregion
