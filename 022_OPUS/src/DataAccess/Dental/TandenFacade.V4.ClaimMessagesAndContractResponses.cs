@@ -225,7 +225,7 @@ namespace OPUS.DataAccess.Dental {
 		{
 			DataRow addResponse = returnDataSet.Tables["ContractResponse"].NewRow();
 			addResponse["RequestID"] = new Guid(contractResponseV3.requestid);
-			addResponse["contractID"] = Int32.Parse(contractResponseV3.contractid);
+			addResponse["contractID"] = Int64.Parse(contractResponseV3.contractid);
 			if (contractResponseV3.totalreimbursementamount != null)
 				addResponse["AtbUsageTotal"] = decimal.Parse(contractResponseV3.totalreimbursementamount);
 			addResponse["ReceivedTime"] = receivedTime;
@@ -367,6 +367,13 @@ namespace OPUS.DataAccess.Dental {
 					Tranny.Rollback();
 				}
 				throw RogueException;
+			}
+			finally
+			{
+				if (Connection != null)
+				{
+					Connection.Close();
+				}
 			}
 		}
 	}
