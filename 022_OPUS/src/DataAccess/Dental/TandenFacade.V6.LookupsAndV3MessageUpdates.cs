@@ -536,6 +536,10 @@ namespace OPUS.DataAccess.Dental
                 sqlTransaction.Rollback();
                 throw ex;
             }
+            finally
+            {
+                sqlConn.Close();
+            }
         }
 
         /// <summary>
@@ -588,6 +592,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
