@@ -209,7 +209,7 @@ namespace OPUS.DataAccess.Dental
            
             returnDataSet.Tables["SubscriptionDentalCareNotificationResponse"].Rows.Add(row);
 
-            for (int i = 0; i < subscriptionDentalCareResponse3.commentary.Length; i++)
+            for (int i = 0; subscriptionDentalCareResponse3.commentary != null && i < subscriptionDentalCareResponse3.commentary.Length; i++)
             {
                 row = returnDataSet.Tables["CommentaryDetail"].NewRow();
                 row["RequestID"] = new Guid(subscriptionDentalCareResponse3.requestid);
@@ -249,7 +249,7 @@ namespace OPUS.DataAccess.Dental
 
             returnDataSet.Tables["SubscriptionDentalCareNotificationResponse"].Rows.Add(row); 
 
-            for (int i = 0; i < subscriptionDentalCareResponse4.commentary.Length; i++)
+            for (int i = 0; subscriptionDentalCareResponse4.commentary != null && i < subscriptionDentalCareResponse4.commentary.Length; i++)
             {
                 row = returnDataSet.Tables["CommentaryDetail"].NewRow();
                 row["RequestID"] = new Guid(subscriptionDentalCareResponse4.requestid);
