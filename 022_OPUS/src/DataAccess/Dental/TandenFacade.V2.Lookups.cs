@@ -25,7 +25,7 @@ namespace OPUS.DataAccess.Dental
             DataRow row = null;
             XmlNode response = null;
 
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
@@ -89,7 +89,7 @@ namespace OPUS.DataAccess.Dental
         {
 
             XmlNode response = null;
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
