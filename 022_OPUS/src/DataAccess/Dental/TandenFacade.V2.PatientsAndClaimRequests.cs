@@ -422,9 +422,9 @@ namespace OPUS.DataAccess.Dental
                 else
                 {
                     DateTime highCostStartDate = new DateTime();
-                    // The (bool) cast throws if HighCostResetFlag is DBNull; without the flag the
-                    // default DateTime is passed as the start date.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    // A DBNull HighCostResetFlag counts as false; without the flag the default
+                    // DateTime is passed as the start date.
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         highCostStartDate = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         // The reset period start is the first treatment's date at 00:01, e.g. a
@@ -436,7 +436,7 @@ namespace OPUS.DataAccess.Dental
                     newJournalRecordID = rm.CreateSeTVR2008Record(ref sqlConn, ref sqlTransaction, journalRecords, employeeLicenseID,
                         businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID,
                         (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount,
-                        highCostStartDate, highCostDate, 0, (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"],
+                        highCostStartDate, highCostDate, 0, Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]),
                         atbAmount, Decimal.Zero, Decimal.Zero);
                 }
                 // A journal id of zero rolls back the claim table update as well, yet the DataSet
@@ -473,6 +473,10 @@ namespace OPUS.DataAccess.Dental
                     myExp = new OpusException(tandenExp.Message, OpusExceptionType.ServerGeneral, tandenExp);
                 }
                 throw myExp;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
@@ -518,6 +522,10 @@ namespace OPUS.DataAccess.Dental
                     myExp = new OpusException(tandenExp.Message, OpusExceptionType.ServerGeneral, tandenExp);
                 }
                 throw myExp;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
@@ -835,6 +843,13 @@ namespace OPUS.DataAccess.Dental
                     sqlTransaction.Rollback();
                 }
                 throw tandenExp;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                {
+                    sqlConn.Close();
+                }
             }
         }
     }
