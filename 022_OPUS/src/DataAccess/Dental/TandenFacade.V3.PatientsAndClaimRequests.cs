@@ -641,7 +641,7 @@ namespace OPUS.DataAccess.Dental
             DataSet journalDS = new DataSet();
             journalDS.Tables.Add("Journal");
 
-            // The connection is not closed or disposed here; callees share cn and tn by ref so all
+            // The connection is closed in the finally block; callees share cn and tn by ref so all
             // writes join one transaction.
             SqlConnection cn = new SqlConnection(this.LoginInfo.ConnectionString);
             cn.Open();
@@ -662,9 +662,8 @@ namespace OPUS.DataAccess.Dental
                     // Without a reset this stays DateTime.MinValue and journalTVR stays empty.
                     DateTime highCostResetDate = new DateTime();
 
-                    // HighCostResetFlag must hold a bool here; DBNull throws an
-                    // InvalidCastException and rolls back.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"] == true)
+                    // A DBNull HighCostResetFlag counts as false.
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         highCostResetDate = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         // The reset date is set to 00:01 on the first treatment's day. Example:
@@ -673,7 +672,7 @@ namespace OPUS.DataAccess.Dental
                         journalTVR = "Ersättningsperiod påbörjad, Datum " + highCostResetDate.ToShortDateString();
                     }
 
-                    success = record.CreateSeTVR2008Record(ref cn, ref tn, journalDS, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, highCostResetDate, journalTVR, 0, (int)ds.Tables["SeClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount, stbAmount);
+                    success = record.CreateSeTVR2008Record(ref cn, ref tn, journalDS, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, highCostResetDate, journalTVR, 0, Functions.NotDBNullInt(ds.Tables["SeClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount, stbAmount);
                 }
                 else
                 {
@@ -710,6 +709,10 @@ namespace OPUS.DataAccess.Dental
                     innerEx = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
 
                 throw innerEx;
+            }
+            finally
+            {
+                cn.Close();
             }
         }
 
@@ -749,6 +752,10 @@ namespace OPUS.DataAccess.Dental
                     innerEx = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
 
                 throw innerEx;
+            }
+            finally
+            {
+                cn.Close();
             }
         }
 
