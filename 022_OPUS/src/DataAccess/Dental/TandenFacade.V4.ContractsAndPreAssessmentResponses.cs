@@ -27,9 +27,7 @@ namespace OPUS.DataAccess.Dental
 
 
         /// <summary>
-        /// Runs the save in its own transaction. On any error it rolls back and returns the input
-        /// DataSet unchanged instead of throwing, so callers cannot tell failure from success by
-        /// exceptions.
+        /// Runs the save in its own transaction. On any error it rolls back and rethrows.
         /// </summary>
         public DataSet SaveDentalCareContract_V4(DataSet dsToSave)
 		{
@@ -51,7 +49,12 @@ namespace OPUS.DataAccess.Dental
 			{
 				if (transaction != null)
 					transaction.Rollback();
-				return dsToSave;
+				throw;
+			}
+			finally
+			{
+				if (sqlConn != null)
+					sqlConn.Close();
 			}
 		}
 
@@ -327,6 +330,9 @@ namespace OPUS.DataAccess.Dental
                 transaction.Rollback();
 
                 throw ex;
+            }
+            finally {
+                sqlConn.Close();
             }
         }
 
@@ -715,8 +721,9 @@ namespace OPUS.DataAccess.Dental
 
             // The contract is marked as submitted only after the service accepted it. A failed
             // send never reaches this point.
+            SqlConnection sqlConn = null;
             try {
-                SqlConnection sqlConn = new SqlConnection(LoginInfo.ConnectionString);
+                sqlConn = new SqlConnection(LoginInfo.ConnectionString);
                 sqlConn.Open();
                 tModifier.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref sqlConn);
                 // The returned Guid is parsed from the service reply's requestid, not from the
@@ -725,6 +732,10 @@ namespace OPUS.DataAccess.Dental
             }
             catch (Exception ex2) {
                 throw ex2;
+            }
+            finally {
+                if (sqlConn != null)
+                    sqlConn.Close();
             }
         }
     }
