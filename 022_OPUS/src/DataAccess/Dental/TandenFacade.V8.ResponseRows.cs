@@ -62,7 +62,7 @@ namespace OPUS.DataAccess.Dental
             r["ClaimID"] = response.claimid;
             r["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
             r["ClaimStatus"] = 1;
-            if (response.claimamount != "")
+            if (!string.IsNullOrEmpty(response.claimamount))
             {
                 r["ClaimAmount"] = decimal.Parse(response.claimamount);
             }
