@@ -343,8 +343,9 @@ namespace OPUS.DataAccess.Dental
         {
             DataSetToUse = new System.Data.DataSet();
             tableMapArray = new ArrayList();
-            // No parameter list is used here. The id is written straight into the text, and an
-            // empty parameter list is set up as usual by tableMapArray only.
+            // No parameter is used here. The id is written straight into the text, and an
+            // empty parameter list is set up as usual.
+            selectParamsArrList = new ArrayList();
             SelectString = "SELECT * FROM SeFKResponseMessage WHERE SeFKResponseMessageID = " + messageID.ToString();
             // The response message rows are exposed under the table name "SeFkPatientActor".
             // Callers must look them up by that name.
@@ -360,7 +361,7 @@ namespace OPUS.DataAccess.Dental
             CmdType = CommandType.Text;
             // CmdType is set before the scalar call, as the other queries do.
             object obj = ExecuteSQLScalar("SELECT LastCheckedDate FROM SeFKPatientActor WHERE PatientActorID = " + actorID.ToString());
-            if (obj == null)
+            if (obj == null || obj == System.DBNull.Value)
             {
                 // A patient with no SeFKPatientActor row gets 1901-01-01, which callers can treat
                 // as "never checked".
@@ -392,6 +393,11 @@ namespace OPUS.DataAccess.Dental
                 selectParamsArrList.Add(new SqlParameter(paramName, row[patientPK]));
                 patients.Append(paramName);
             }
+            // An empty patient table would leave "in ()" with nothing inside, which is not valid SQL.
+            if (patients.Length == 0)
+            {
+                patients.Append("-1");
+            }
             selectString.Append("Select MainActor.ActorID,SeFKPatientActor.*,DisplayedPersonalNo,SePatientActor.CountryCode ,EUCertificateNo,PassportNo ");
             selectString.Append("FROM MainActor INNER JOIN ");
             selectString.Append("PatientActor ON MainActor.ActorID = PatientActor.ActorID INNER JOIN ");
@@ -419,6 +425,7 @@ namespace OPUS.DataAccess.Dental
         {
             DataSetToUse = new System.Data.DataSet();
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
             SelectString = "SELECT ID FROM Journal WHERE Kode = 32001 and insurancesystem = 200807 AND TVRID = " + seClaimMessageID.ToString();
             tableMapArray.Add(new System.Data.Common.DataTableMapping("Table", "Journal"));
             CmdType = CommandType.Text;
