@@ -210,14 +210,18 @@ namespace OPUS.DataAccess.Dental
             GetData();
 
             // Treatment rows coming from Journal have no SeClaimMessageTreatmentsID of their own,
-            // so every row gets a distinct negative key: -1, -2, -3 and so on, in the row order
-            // the query returns. Negative values cannot clash with identity values already stored,
-            // and the relation set up below needs unique keys.
+            // so each such row gets a distinct negative key: -1, -2, -3 and so on, in the row order
+            // the query returns. Rows already stored keep their own key. Negative values cannot
+            // clash with identity values already stored, and the relation set up below needs unique keys.
             Int32 i2 = -1;
             if (DataSetToUse.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
             {
                 foreach (System.Data.DataRow Row in DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
                 {
+                    if (Row["SeClaimMessageTreatmentsID"] != DBNull.Value)
+                    {
+                        continue;
+                    }
                     Row["SeClaimMessageTreatmentsID"] = i2;
                     i2 = i2 - 1;
                 }
