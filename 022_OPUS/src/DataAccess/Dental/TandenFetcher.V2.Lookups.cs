@@ -89,9 +89,9 @@ namespace OPUS.DataAccess.Dental
         {
             CmdType = System.Data.CommandType.Text;
             object obj = ExecuteSQLScalar("SELECT LastTreatmentDate FROM SeClaimMessage WHERE SeClaimMessageID = " + SeClaimMessageID);
-            // The fallback runs only when the first result is null. A row whose LastTreatmentDate
-            // is DBNull skips it and falls through to the 1901 default.
-            if (obj == null)
+            // The fallback runs when there is no row or its LastTreatmentDate is DBNull. If it
+            // also finds nothing, the 1901 default is returned.
+            if (obj == null || obj == DBNull.Value)
                 obj = ExecuteSQLScalar("SELECT TOP 1 TreatmentDate FROM SeClaimMessageTreatments WHERE SeClaimMessage_ID = " + SeClaimMessageID + " ORDER By TreatmentDate DESC");
             if (obj == null || obj == DBNull.Value)                
                 return new DateTime(1901, 1, 1);
@@ -371,6 +371,7 @@ namespace OPUS.DataAccess.Dental
         {
             DataSetToUse = new DataSet();
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             SelectString = "SELECT * FROM SeFKResponseMessage WHERE SeFKResponseMessageID = " + messageID;
             tableMapArray.Add(new DataTableMapping("Table", "SeFkPatientActor"));
@@ -405,6 +406,7 @@ namespace OPUS.DataAccess.Dental
             StringBuilder queryString = new StringBuilder();
             StringBuilder idString = new StringBuilder();
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             foreach (DataRow dr in ds.Tables[PatientTableName].Rows)
             {
@@ -413,6 +415,8 @@ namespace OPUS.DataAccess.Dental
                     idString.Append(",");
                 idString.Append(dr[patientPK].ToString());
             }
+            if (idString.Length == 0)
+                idString.Append("NULL");
 
 
             queryString.Append("Select MainActor.ActorID,SeFKPatientActor.*,DisplayedPersonalNo,SePatientActor.CountryCode ,EUCertificateNo,PassportNo ");
@@ -441,6 +445,7 @@ namespace OPUS.DataAccess.Dental
         {
             DataSetToUse = new DataSet();
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             // Returns only the journal IDs. Callers test the row count to see whether such a
             // record exists.
