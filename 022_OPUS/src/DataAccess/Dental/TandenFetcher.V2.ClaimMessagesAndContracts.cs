@@ -168,14 +168,14 @@ namespace OPUS.DataAccess.Dental
             upsc.Append("SELECT * FROM SeClaimMessage WHERE SeClaimMessageID = @SeClaimMessageID \n");
             upsc.Append("SELECT *, ");
             // For each treatment, this gets the highest status and the number of file items whose
-            // SeClaimMessage_SeClaimMessageID equals the treatment ID. With no file items, the
-            // status is NULL and the count is 0.
+            // SeClaimMessage_SeClaimMessageID equals the treatment's claim ID. With no file items,
+            // the status is NULL and the count is 0.
             upsc.Append("(select MAX(Status) from SeClaimMessageFileItems where ");
             upsc.Append("SeClaimMessageFileItems.SeClaimMessage_SeClaimMessageID = ");
-            upsc.Append("SeClaimMessageTreatments.SeClaimMessageTreatmentsID) as FileItemStatus,");
+            upsc.Append("SeClaimMessageTreatments.SeClaimMessage_ID) as FileItemStatus,");
             upsc.Append("(select COUNT(*) from SeClaimMessageFileItems where ");
             upsc.Append("SeClaimMessageFileItems.SeClaimMessage_SeClaimMessageID = ");
-            upsc.Append("SeClaimMessageTreatments.SeClaimMessageTreatmentsID) as FileItemCount, ");
+            upsc.Append("SeClaimMessageTreatments.SeClaimMessage_ID) as FileItemCount, ");
             // The LEFT JOIN keeps treatments whose journal record is missing. In that case
             // ReferencePrice and Text come back NULL.
             upsc.Append("FKHon2 AS ReferencePrice, Tekst AS [Text] FROM SeClaimMessageTreatments LEFT JOIN Journal ON SeClaimMessageTreatments.Record_ID = Journal.ID WHERE SeClaimMessage_ID = @SeClaimMessageID ORDER BY TreatmentDate\n");
@@ -285,8 +285,11 @@ namespace OPUS.DataAccess.Dental
                     // Each unsaved treatment row gets its own negative ID: three rows become -1,
                     // -2 and -3. Negative values cannot collide with stored IDs, and the rows stay
                     // unique within the DataSet.
-                    row["SeClaimMessageTreatmentsID"] = minus;
-                    minus--;
+                    if (row.IsNull("SeClaimMessageTreatmentsID"))
+                    {
+                        row["SeClaimMessageTreatmentsID"] = minus;
+                        minus--;
+                    }
                 }
             }
             // Accepting changes marks the overwritten IDs as original values. Without it, the rows
