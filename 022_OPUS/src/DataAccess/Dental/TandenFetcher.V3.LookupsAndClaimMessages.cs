@@ -117,6 +117,7 @@ namespace OPUS.DataAccess.Dental
             DataSetToUse = new DataSet();
 
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             // The message ID is an int concatenated into the SQL, so it cannot carry SQL text.
             SelectString = "SELECT * FROM SeFKResponseMessage WHERE SeFKResponseMessageID = " + messageID.ToString();
@@ -133,20 +134,19 @@ namespace OPUS.DataAccess.Dental
 
         /// <summary>
         /// Returns the patient's LastCheckedDate, or 1901-01-01 when the patient has no
-        /// SeFKPatientActor row, so callers can treat "never checked" as a very old date.
+        /// SeFKPatientActor row or no date in it, so callers can treat "never checked" as a very
+        /// old date.
         /// </summary>
         public DateTime GetCheckPatientDate_V3(int actorID)
         {
             CmdType = CommandType.Text;
             object lastcheckDate = ExecuteSQLScalar("SELECT LastCheckedDate FROM SeFKPatientActor WHERE PatientActorID = " + actorID.ToString());
-            if (lastcheckDate == null)
+            if (lastcheckDate == null || lastcheckDate == DBNull.Value)
             {
                 return new DateTime(1901, 1, 1);
             }
             else
             {
-                // A row whose LastCheckedDate is NULL comes back as DBNull, not null, and this
-                // cast then throws InvalidCastException.
                 return (DateTime)lastcheckDate;
             }
         }
@@ -167,6 +167,7 @@ namespace OPUS.DataAccess.Dental
 
             StringBuilder patientList = new StringBuilder();
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             // Builds a comma-separated ID list such as "12,57,90" from the patient key column; the
             // comma check keeps a leading separator out of the list.
@@ -178,6 +179,8 @@ namespace OPUS.DataAccess.Dental
                 }
                 patientList.Append(row[patientPK].ToString());
             }
+            if (patientList.Length == 0)
+                patientList.Append("NULL");
 
 
             SB.Append("Select MainActor.ActorID,SeFKPatientActor.*,DisplayedPersonalNo,SePatientActor.CountryCode ,EUCertificateNo,PassportNo ");
@@ -186,8 +189,7 @@ namespace OPUS.DataAccess.Dental
             SB.Append("SePatientActor ON PatientActor.ActorID = SePatientActor.ActorID LEFT OUTER JOIN ");
             SB.Append("SeFKPatientActor ON MainActor.ActorID = SeFKPatientActor.PatientActorID ");
             SB.Append(" WHERE  MainActor.ActorID in (");
-            // With no patient rows the list is empty and "IN ()" is a SQL syntax error, so callers
-            // must pass at least one patient.
+            // With no patient rows the list is "NULL", which matches no row.
             SB.Append(patientList + ") \n");
 
             SB.Append("SELECT * FROM SeDentalcareContract WHERE PatientActor_ID in (");
@@ -219,6 +221,7 @@ namespace OPUS.DataAccess.Dental
             DataSetToUse = new DataSet();
 
             tableMapArray = new ArrayList();
+            selectParamsArrList = new ArrayList();
 
             SelectString = "SELECT ID FROM Journal WHERE Kode = 32001 and insurancesystem = 200807 AND TVRID = " + seClaimMessageID.ToString();
 
@@ -528,14 +531,14 @@ namespace OPUS.DataAccess.Dental
 
             SB.Append("SELECT * FROM SeClaimMessage WHERE SeClaimMessageID = @SeClaimMessageID \n");
             SB.Append("SELECT *, ");
-            // The file item subqueries match the claim column against the treatment ID, so the
-            // counts reflect file items whose claim ID equals that treatment ID.
+            // The file item subqueries match the claim column against the treatment's claim ID, so
+            // the counts reflect file items of that treatment's claim.
             SB.Append("(select MAX(Status) from SeClaimMessageFileItems where ");
             SB.Append("SeClaimMessageFileItems.SeClaimMessage_SeClaimMessageID = ");
-            SB.Append("SeClaimMessageTreatments.SeClaimMessageTreatmentsID) as FileItemStatus,");
+            SB.Append("SeClaimMessageTreatments.SeClaimMessage_ID) as FileItemStatus,");
             SB.Append("(select COUNT(*) from SeClaimMessageFileItems where ");
             SB.Append("SeClaimMessageFileItems.SeClaimMessage_SeClaimMessageID = ");
-            SB.Append("SeClaimMessageTreatments.SeClaimMessageTreatmentsID) as FileItemCount, ");
+            SB.Append("SeClaimMessageTreatments.SeClaimMessage_ID) as FileItemCount, ");
 			// coalesce turns a treatment without a linked journal subscription into SubscriptionID
 			// 0.
 			SB.Append("FKHon2 AS ReferencePrice, Tekst AS [Text], PriceType As Referral, coalesce(AID, 0) as SubscriptionID FROM SeClaimMessageTreatments LEFT JOIN Journal ON SeClaimMessageTreatments.Record_ID = Journal.ID WHERE SeClaimMessage_ID = @SeClaimMessageID ORDER BY TreatmentDate\n");
