@@ -186,9 +186,9 @@ namespace OPUS.DataAccess.Dental
             updateParams[15] = new System.Data.SqlClient.SqlParameter("@UntreatedTeethCount", System.Data.SqlDbType.Int, 4, "UntreatedTeethCount");
 
             //Insert Commands
-            InsertString = "INSERT INTO SeDentalCareContractMessage ([SeDentalCareContractMessageID],[SeDentalCareContract_ID],[CreatedDate],[SubmitDate],[ReceivedStatus],[ReceivedDate],";
+            InsertString = "INSERT INTO SeDentalCareContractMessage ([SeDentalCareContract_ID],[CreatedDate],[SubmitDate],[ReceivedStatus],[ReceivedDate],";
             InsertString += "[ResponseMessage],[ATBDemand],[ATBDemandAmount],[ATBResponse],[RequestID],[MainContractMessage],[Active],[Treated],[TeethCount],[UntreatedTeethCount]) ";
-            InsertString += "VALUES (@SeDentalCareContractMessageID,@SeDentalCareContract_ID,@CreatedDate,@SubmitDate,@ReceivedStatus,@ReceivedDate,";
+            InsertString += "VALUES (@SeDentalCareContract_ID,@CreatedDate,@SubmitDate,@ReceivedStatus,@ReceivedDate,";
             InsertString += "@ResponseMessage,@ATBDemand,@ATBDemandAmount,@ATBResponse,@RequestID,@MainContractMessage,@Active,@Treated,@TeethCount,@UntreatedTeethCount) \n";
             InsertString += "SELECT * FROM SeDentalcareContractMessage WHERE SeDentalCareContractMessageID = @@identity ";
 
@@ -478,6 +478,8 @@ namespace OPUS.DataAccess.Dental
             UpdateString += "WHERE SeFKResponseMessageGUID = @SeFKResponseMessageGUID ";
 
             //Delete Commands
+            deleteParams = new System.Data.SqlClient.SqlParameter[1];
+            deleteParams[0] = new System.Data.SqlClient.SqlParameter("@SeFkResponseMessageGUID", System.Data.SqlDbType.UniqueIdentifier, 4, "SeFkResponseMessageGUID");
             DeleteString = "DELETE FROM SeFKResponseMessage ";
             DeleteString += "WHERE SeFKResponseMessageGUID = @SeFKResponseMessageGUID";
 
