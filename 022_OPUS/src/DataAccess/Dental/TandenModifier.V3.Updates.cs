@@ -115,7 +115,7 @@ namespace OPUS.DataAccess.Dental
          public void UpdateSeClaimMessageActive_V3(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, int seClaimMessageID, bool active)
 			{
 			this.InsertString = "";
-			this.UpdateString = "UPDATE SeClaimMessage SET Active = " + active.ToString() + " WHERE seClaimMessageID = " + seClaimMessageID.ToString();
+			this.UpdateString = "UPDATE SeClaimMessage SET Active = " + (active ? "1" : "0") + " WHERE seClaimMessageID = " + seClaimMessageID.ToString();
 			this.DeleteString = "";
 			SourceTable = "SeClaimMessage";
 			CmdType = CommandType.Text;	
