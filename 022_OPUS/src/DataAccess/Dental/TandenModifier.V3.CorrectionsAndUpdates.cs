@@ -165,9 +165,9 @@ namespace OPUS.DataAccess.Dental
             object result = null;
             updateParams = new SqlParameter[3];
 
-            // Calling GetType on the scalar result throws when the query returns no row, so a
-            // request id with no SeClaimMessage row does not reach this check.
-            if (seClaimMessageId.GetType() == typeof(int))
+            // The scalar result is null when the query returns no row, so a request id with no
+            // SeClaimMessage row skips the update.
+            if (seClaimMessageId != null && seClaimMessageId.GetType() == typeof(int))
             {
                 int claimMessageId = (int)seClaimMessageId;
                 updateParams[0] = new SqlParameter("@SeClaimMessageID", (int)claimMessageId);
