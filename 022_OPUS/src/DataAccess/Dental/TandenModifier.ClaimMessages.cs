@@ -288,8 +288,9 @@ namespace OPUS.DataAccess.Dental {
             UpdateString = "UPDATE SeFKResponseMessage SET Business_ID = @Business_ID,ResponseType = @ResponseType,ReceivedTime = @ReceivedTime, XMLMessage = @XMLMessage,Handled = @Handled ";
             UpdateString += "WHERE SeFKResponseMessageGUID = @SeFKResponseMessageGUID ";
 
-            // The delete command has no deleteParams set here, so @SeFKResponseMessageGUID depends
-            // on whatever parameters the base class binds.
+            // The delete command binds @SeFKResponseMessageGUID from the row's GUID column.
+            deleteParams = new SqlParameter[1];
+            deleteParams[0] = new SqlParameter("@SeFkResponseMessageGUID", SqlDbType.UniqueIdentifier, 4, "SeFkResponseMessageGUID");
             DeleteString = "DELETE FROM SeFKResponseMessage ";
             DeleteString += "WHERE SeFKResponseMessageGUID = @SeFKResponseMessageGUID";
 
