@@ -121,6 +121,32 @@ namespace OPUS.Core.Tests
             Assert.Equal(new[] { "5", "Fritekst" }, new[] { received.TypeForesp, received.TypeForespDN });
         }
 
+        // The sender's address goes out with the sender's own city in the city field.
+        [Fact]
+        public void External_dialogue_carries_the_senders_city()
+        {
+            var xml = Build(ExternalMessageTypesEnum.DIALOGUE_QUESTION, d => { d.TypeForesp = "1"; d.Sender.InstAddress = "Strandgaten 1"; d.Sender.InstPostalCode = "5013"; d.Sender.InstCity = "Bergen"; });
+            var address = xml.Descendants().Single(e => e.Name.LocalName == "Sender").Descendants().Single(e => e.Name.LocalName == "Address");
+            Assert.Equal(new[] { "Strandgaten 1", "5013", "Bergen" }, new[] { "StreetAdr", "PostalCode", "City" }.Select(n => (string)address.Element(address.Name.Namespace + n)));
+        }
+
+        // A received message's Base64 broken into lines (76 characters each) reads back whole.
+        [Fact]
+        public void A_received_message_with_line_broken_Base64_reads_back_whole()
+        {
+            var xml = Build(ExternalMessageTypesEnum.DIALOGUE_QUESTION, d => d.TypeForesp = "1");
+            var base64 = Convert.ToBase64String(Encoding.UTF8.GetBytes(xml.ToString()), Base64FormattingOptions.InsertLineBreaks);
+            Assert.Equal(xml.Root.Value, ExternalMessage.ConvertBase64ToXml(base64).Root.Value);
+        }
+
+        // A reply's header keeps a copy recipient that is a person only, with no department type.
+        [Fact]
+        public void Reply_header_keeps_a_copy_recipient_without_department_type()
+        {
+            var info = new RemittanceInfo { CopyRecipients = new ObservableCollection<MessageRecipients> { new MessageRecipients { PersonName = "Ola Lege", PersonId = "4712", PersonTypeId = "HPR" } } };
+            Assert.Equal("Ola Lege", new MessageHeaderInfo(info).MessageCopyRecipients.Single().PersonName);
+        }
+
         private static System.Xml.Linq.XDocument Build(ExternalMessageTypesEnum type, Action<Dialogue> choose)
         {
             var d = new Dialogue { MessageType = type, MessageRoutingType = OPUS.BusinessLogic.MessageRoutingTypeEnum.EXTERNAL, Header = "Sp", MainContent = "Journal", PatientFirstName = "Kari", PatientLastName = "Nordmann", PatientIdent = "17058012345" };
