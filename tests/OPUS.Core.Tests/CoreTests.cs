@@ -5,6 +5,7 @@ using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Interfaces;
 using OPUS.BusinessLogic.Validation;
 using OPUS.Crypto;
+using OPUS.Data.Main;
 using OPUS.General.Xml;
 using Xunit;
 
@@ -136,6 +137,49 @@ namespace OPUS.Core.Tests
 
             Assert.True(alone[0].ValidationResult.HasError);
             Assert.Contains("EB1CAInvalidTreatmentCombination", alone[0].ValidationResult.ErrorMessages);
+        }
+
+        [Fact]
+        public void SXC02WhoseOnlyCompanionThatDayIsReversedCountsAsAlone()
+        {
+            var day = new DateTime(2020, 6, 1);
+            var rows = new KelaInvoicedRowCollection { Row(1, "SXC02"), new KelaInvoicedRow(2, "SCE01", day, 11, null, "SCE01", 30.0, 80.0, day, true, 0) };
+            var validator = new MustBeCombinedWithOrAloneValidator(new[] { "WYA20" }, "SxcInvalidTreatmentCombination");
+
+            Assert.False(validator.Validate(rows[0], rows).HasError);
+        }
+    }
+
+    public class PatientEntityTests
+    {
+        private static Patient NewPatient()
+        {
+            var table = new DataTable("Patient");
+            table.Columns.Add("ActorType", typeof(object));
+            table.Columns.Add("AddressDiffer", typeof(bool));
+            table.Columns.Add("FreeCardCheckDate", typeof(DateTime));
+            var row = table.NewRow();
+            table.Rows.Add(row);
+            return new Patient(row);
+        }
+
+        [Fact]
+        public void StoredFalseAddressDifferReadsBackFalse()
+        {
+            var patient = NewPatient();
+            patient.AddressDiffer = false;
+
+            Assert.False(patient.AddressDiffer);
+        }
+
+        [Fact]
+        public void NullFreeCardCheckDateClearsTheColumn()
+        {
+            var patient = NewPatient();
+            patient.FreeCardCheckDate = new DateTime(2020, 6, 1);
+            patient.FreeCardCheckDate = null;
+
+            Assert.Null(patient.FreeCardCheckDate);
         }
     }
 }
