@@ -36,7 +36,7 @@ namespace OPUS.UI.General
         protected virtual void SetForeignKeyConstraint(DataSet dataSet, string parentTableName, string childTableName, string parentColumn, string childColumn, string constraintName)
         {
             var parentCol = dataSet.Tables[parentTableName].Columns[parentColumn];
-            var foreignKeyCon = new ForeignKeyConstraint("FK_" + constraintName, parentCol, DataSetToUse.Tables[childTableName].Columns[childColumn]);
+            var foreignKeyCon = new ForeignKeyConstraint("FK_" + constraintName, parentCol, dataSet.Tables[childTableName].Columns[childColumn]);
             // Deleting a parent row deletes its child rows, and changing a parent key value
             // rewrites the matching child column.
             foreignKeyCon.DeleteRule = Rule.Cascade;
@@ -52,7 +52,7 @@ namespace OPUS.UI.General
             dataSet.Tables[tableName].Constraints.Add("PK_" + tableName, idColumn, true);
             if (isAutoIncrement == true)
             {
-                DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrement = true;
+                dataSet.Tables[tableName].Columns[columnName].AutoIncrement = true;
             }
         }
         protected virtual void SetPrimaryKeyConstraint(DataSet dataSet, string tableName, string columnName, bool isAutoIncrement, int autoIncrementSeed, int autoIncrementStep)
@@ -60,8 +60,8 @@ namespace OPUS.UI.General
             SetPrimaryKeyConstraint(dataSet, tableName, columnName, isAutoIncrement);
             // A seed of 1000 with step 10 numbers new rows 1000, 1010, 1020. These are stored even
             // when isAutoIncrement is false.
-            DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrementSeed = autoIncrementSeed;
-            DataSetToUse.Tables[tableName].Columns[columnName].AutoIncrementStep = autoIncrementStep;
+            dataSet.Tables[tableName].Columns[columnName].AutoIncrementSeed = autoIncrementSeed;
+            dataSet.Tables[tableName].Columns[columnName].AutoIncrementStep = autoIncrementStep;
         }
     }
 }
