@@ -158,6 +158,28 @@ namespace DataAccess.Tests
             AssertSends(group.Name, group.Parameters, OpusBuild.Norway);
         }
 
+        // A pivot report's dates (032 frmPivotGridParameters writes them as yyyy-MM-dd) reach its procedure as dates, not
+        // as day-month-year text that the server reads month first.
+        [Fact]
+        public void PivotReportDates_AreSentAsDates()
+        {
+            PivotRead read = new PivotRead();
+            read.GetPivotReportData("EXEC PivotReport @DateFrom", "Report", System.Xml.Linq.XDocument.Parse(
+                "<PivotGridParam ParamType=\"1\"><Param><Parametername>@DateFrom</Parametername><ParameterValue>2024-03-05</ParameterValue></Param></PivotGridParam>"));
+            Assert.Equal(new System.DateTime(2024, 3, 5), read.Parameters.Single().Value);
+        }
+
+        private class PivotRead : PivotReportDataFetcher
+        {
+            public SqlParameter[] Parameters;
+
+            protected override int GetData()
+            {
+                Parameters = selectParamsArrList.Cast<SqlParameter>().ToArray();
+                return 0;
+            }
+        }
+
         private static void AssertSends(string procedure, IEnumerable<SqlParameter> parameters, OpusBuild build)
         {
             string text = new OpusSP(new DB(OpusAppVer.Opus71, short.MaxValue, build)).AddSP(procedure).CommandLine ?? "";
