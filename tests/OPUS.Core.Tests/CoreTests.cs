@@ -1,11 +1,16 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
+using System.IO;
+using System.Net.Mail;
+using System.Reflection;
 using System.Xml.Linq;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Interfaces;
 using OPUS.BusinessLogic.Validation;
 using OPUS.Crypto;
 using OPUS.Data.Main;
+using OPUS.General;
 using OPUS.General.Xml;
 using Xunit;
 
@@ -180,6 +185,29 @@ namespace OPUS.Core.Tests
             patient.FreeCardCheckDate = null;
 
             Assert.Null(patient.FreeCardCheckDate);
+        }
+    }
+
+    public class OpusEmailServiceTests
+    {
+        [Fact]
+        public void AttachmentIsStillWholeForSendingAfterItsHistoryCopy()
+        {
+            var settings = new DataSet();
+            settings.Tables.Add("EmailSetting");
+            var service = new OpusEmailService(settings, null, null);
+            byte[] content = System.Text.Encoding.ASCII.GetBytes("Invoice 1042");
+            var message = new MailMessage("clinic@localhost", "patient@localhost", "Invoice", "See the attachment.");
+            message.Attachments.Add(new Attachment(new MemoryStream(content), "invoice.txt"));
+            var email = new OpusEmailClass { MailMessage = message, ExtraInfo = new EmailExtraInfo { BookingID = -1, EmployeeName = "" }, Created = DateTime.Now };
+            MethodInfo convert = typeof(OpusEmailService).GetMethod("ConvertEmailsToDataSet", BindingFlags.NonPublic | BindingFlags.Instance);
+
+            var history = (DataSet)convert.Invoke(service, new object[] { new List<OpusEmailClass> { email } });
+
+            Assert.Equal(content, (byte[])history.Tables["Attachments"].Rows[0]["Attachment"]);
+            var left = new MemoryStream();
+            message.Attachments[0].ContentStream.CopyTo(left);
+            Assert.Equal(content, left.ToArray());
         }
     }
 }
