@@ -165,8 +165,24 @@ namespace OPUS.DataAccess.Dental
 				bFormatter.Binder = new BusinessLogic.Helpers.BusinessLogicSerializationBinder();
 				ms = new System.IO.MemoryStream((byte[])dsResult.Tables["SeFkPatientActor"].Rows[0]["XMLMessage"]);
 				deSerializedObject = bFormatter.Deserialize(ms);
-                dr = (PaymentSpecificationResponse3Type)this.GetMessageResponseType_V7(deSerializedObject).Item;
-				response = ResetPaymentSpecRow_V7(dr,ref modifier);
+				object responseItem = this.GetMessageResponseType_V7(deSerializedObject).Item;
+				if (responseItem is PaymentSpecificationResponse2Type)
+				{
+					PaymentSpecificationResponse2Type paymentSpecificationResponse2 = (PaymentSpecificationResponse2Type)responseItem;
+					if (paymentSpecificationResponse2.reimbursedclaim != null)
+					{
+						for (int i = 0; i < paymentSpecificationResponse2.reimbursedclaim.Length; i++)
+						{
+							modifier.ResetSeClaimMessageTreated_V3("", paymentSpecificationResponse2.reimbursedclaim[i].claimid);
+							response = true;
+						}
+					}
+				}
+				else
+				{
+					dr = (PaymentSpecificationResponse3Type)responseItem;
+					response = ResetPaymentSpecRow_V7(dr,ref modifier);
+				}
 				ms.Close();
 
 				dr = null;
