@@ -33,6 +33,7 @@ namespace OPUS.DataAccess.Dental
             // short-date round trip. For example, two rows at 09:00 and 14:00 on the same day give
             // one visit. Distinct relies on q<DateTime> equality, which is not shown here.
             var visists = (from names in dt.AsEnumerable()
+                           where !(names.IsNull("BehDato") && names.IsNull("Dato"))
                            select new q<DateTime>(
                               names.IsNull("BehDato")
                               ? Convert.ToDateTime(names.Field<DateTime>("Dato").ToShortDateString())
