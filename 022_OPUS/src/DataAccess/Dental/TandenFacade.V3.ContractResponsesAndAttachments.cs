@@ -154,6 +154,10 @@ namespace OPUS.DataAccess.Dental
             {
                 if (transaction != null) transaction.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                if (connection != null) connection.Close();
             };
 
 
