@@ -132,6 +132,10 @@ namespace OPUS.DataAccess.Dental
 
                 throw exc;
             }
+            finally
+            {
+                if (conn != null) conn.Close();
+            }
         }        
 
         /// <summary>
