@@ -303,7 +303,7 @@ namespace OPUS.DataAccess.Dental
                 dr["RfrStatus"] = sdcnr.rfrstatus;
                 ds.Tables["SubscriptionDentalCareNotificationResponse"].Rows.Add(dr);
 
-                for (int j = 0; j < sdcnr.commentary.Length; j++)
+                for (int j = 0; sdcnr.commentary != null && j < sdcnr.commentary.Length; j++)
                 {
                     dr = ds.Tables["CommentaryDetail"].NewRow();
                     dr["RequestID"] = new Guid(sdcnr.requestid);
