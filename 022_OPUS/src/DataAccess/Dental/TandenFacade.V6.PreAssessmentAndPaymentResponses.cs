@@ -632,14 +632,14 @@ namespace OPUS.DataAccess.Dental
         /// <returns></returns>
         public OpusException GetOpusException_V6(SoapException errorResponse, bool createErrorMessage)
         {
-            OpusException oe = new OpusException(errorResponse.Message + "\n" + errorResponse.Detail.InnerText, errorResponse);
+            OpusException oe = new OpusException(errorResponse.Message + "\n" + (errorResponse.Detail != null ? errorResponse.Detail.InnerText : ""), errorResponse);
             oe.ExceptionType = OpusExceptionType.WebService;
             oe.ExceptionSubType = OpusExceptionSubType.FKTVR2008;
 
             DataRow newRow = null;
             XmlNode detailNode = null;
 
-            for (int j = 0; j < errorResponse.Detail.ChildNodes.Count; j++)
+            for (int j = 0; errorResponse.Detail != null && j < errorResponse.Detail.ChildNodes.Count; j++)
             {
                 if (errorResponse.Detail.ChildNodes[j].Name == "FK.TV.ErrorResponse")
                 {
