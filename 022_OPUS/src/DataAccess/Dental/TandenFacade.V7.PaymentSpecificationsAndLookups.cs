@@ -202,13 +202,13 @@ namespace OPUS.DataAccess.Dental
 		}
 		public OpusException GetOpusException_V7(System.Web.Services.Protocols.SoapException errorResponse, bool createErrorMessage)
 		{
-			OpusException oe = new OpusException(errorResponse.Message + "\n" + errorResponse.Detail.InnerText,errorResponse);
+			OpusException oe = new OpusException(errorResponse.Message + "\n" + (errorResponse.Detail != null ? errorResponse.Detail.InnerText : ""),errorResponse);
 			oe.ExceptionType = OpusExceptionType.WebService;
 			oe.ExceptionSubType = OpusExceptionSubType.FKTVR2008;
 			DataRow dr = null;
 
 			System.Xml.XmlNode xNode = null;
-			for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+			for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
 			{
 				if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
 					xNode = errorResponse.Detail.ChildNodes[i];
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess.Dental
 		{
 			System.Xml.XmlNode xNode = null;
 
-			for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+			for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
 			{
 				if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
 					xNode = errorResponse.Detail.ChildNodes[i];
