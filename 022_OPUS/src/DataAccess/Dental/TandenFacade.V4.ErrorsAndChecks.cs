@@ -32,7 +32,7 @@ namespace OPUS.DataAccess.Dental
             // it finds. Later errors in the same response are never looked at.
             XmlNode node = null;
 
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
@@ -185,10 +185,10 @@ namespace OPUS.DataAccess.Dental
             DataRow newRow = null;
             XmlNode node = null;
 
-            // Detail is read without a null check, so a SoapException built without a detail
-            // element will throw here. If several children are named FK.TV.ErrorResponse, the last
-            // one wins because the loop does not stop at the first match.
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            // A SoapException built without a detail element gives an empty error table. If
+            // several children are named FK.TV.ErrorResponse, the last one wins because the loop
+            // does not stop at the first match.
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
