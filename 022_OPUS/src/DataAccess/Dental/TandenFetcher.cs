@@ -103,17 +103,19 @@ namespace OPUS.DataAccess.Dental
             this.GetData(); // This is the existing methods named GetData 
 
             int tempInt = -1;
-            // Every treatment row gets a distinct negative key (-1, -2, -3, ...) because journal
-            // rows not yet in a claim come back with a NULL SeClaimMessageTreatmentsID, and stored
-            // rows may repeat when one record is linked more than once. The primary key set later
-            // in SetDataSetRelations_V3 would fail on NULLs or duplicates, so this renumbering has
-            // to run before it. With three rows the keys become -1, -2 and -3.
+            // Journal rows not yet in a claim come back with a NULL SeClaimMessageTreatmentsID, and
+            // each gets a distinct negative key (-1, -2, -3, ...); stored rows keep their own key.
+            // The primary key set later in SetDataSetRelations_V3 would fail on NULLs, so this
+            // numbering has to run before it.
             if (this.DataSetToUse.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
             {
                 foreach (DataRow dataRow in this.DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
                 {
-                    dataRow["SeClaimMessageTreatmentsID"] = tempInt;
-                    tempInt --;
+                    if (dataRow.IsNull("SeClaimMessageTreatmentsID"))
+                    {
+                        dataRow["SeClaimMessageTreatmentsID"] = tempInt;
+                        tempInt --;
+                    }
                 }
             }
 
@@ -201,8 +203,11 @@ namespace OPUS.DataAccess.Dental
             {
                 foreach (DataRow dataRow in this.DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
                 {
-                    dataRow["SeClaimMessageTreatmentsID"] = tempInt;
-                    tempInt--;
+                    if (dataRow.IsNull("SeClaimMessageTreatmentsID"))
+                    {
+                        dataRow["SeClaimMessageTreatmentsID"] = tempInt;
+                        tempInt--;
+                    }
                 }
             }
 
