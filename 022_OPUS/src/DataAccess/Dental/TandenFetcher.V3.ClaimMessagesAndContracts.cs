@@ -117,9 +117,9 @@ namespace OPUS.DataAccess.Dental
             //setter manglende verdier i treatemnt der de ikke ble satt i spørring
             int nextIDValue = -1;
 
-            // Every treatment row is given a distinct negative ID: -1, -2, -3 and so on. This
-            // covers stored lines too, whose real IDs the query returned, so all rows have a
-            // unique key that cannot collide with positive database identities. The lookup uses
+            // Each treatment row without an ID (new lines from Journal) is given a distinct
+            // negative ID: -1, -2, -3 and so on, which cannot collide with positive database
+            // identities. Stored lines keep the real IDs the query returned. The lookup uses
             // "SEClaimMessageTreatments", which DataSet table lookup matches without regard to
             // case.
             if (DataSetToUse.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
@@ -127,8 +127,11 @@ namespace OPUS.DataAccess.Dental
                 foreach (DataRow dr in DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
                 {
 
-                    dr["SeClaimMessageTreatmentsID"] = nextIDValue;
-                    nextIDValue--;
+                    if (dr.IsNull("SeClaimMessageTreatmentsID"))
+                    {
+                        dr["SeClaimMessageTreatmentsID"] = nextIDValue;
+                        nextIDValue--;
+                    }
 
                 }
             }
