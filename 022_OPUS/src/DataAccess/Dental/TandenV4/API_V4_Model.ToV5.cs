@@ -93,8 +93,8 @@ namespace OPUS.DataAccess.Dental.TandenV4
                 obsoleteclaimid = msg.obsoleteclaimid,
             };
 
-            t.itemresult = new TandenV5.PAClaimItemResultType[msg.itemresult.Length];
-            for (var i = 0; i < msg.itemresult.Length; i++)
+            t.itemresult = msg.itemresult == null ? null : new TandenV5.PAClaimItemResultType[msg.itemresult.Length];
+            for (var i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 t.itemresult[i] = new TandenV5.PAClaimItemResultType
                 {
@@ -138,8 +138,8 @@ namespace OPUS.DataAccess.Dental.TandenV4
                 obsoleteclaimid = msg.obsoleteclaimid,
             };
 
-            t.itemresult = new TandenV5.PAClaimItemResultType[msg.itemresult.Length];
-            for (var i = 0; i < msg.itemresult.Length; i++)
+            t.itemresult = msg.itemresult == null ? null : new TandenV5.PAClaimItemResultType[msg.itemresult.Length];
+            for (var i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 t.itemresult[i] = new TandenV5.PAClaimItemResultType
                 {
@@ -184,8 +184,8 @@ namespace OPUS.DataAccess.Dental.TandenV4
                 claimamountSpecified = msg.claimamountFieldSpecified,
             };
 
-            t.itemresult = new TandenV5.ClaimItemResultType[msg.itemresult.Length];
-            for (var i = 0; i < msg.itemresult.Length; i++)
+            t.itemresult = msg.itemresult == null ? null : new TandenV5.ClaimItemResultType[msg.itemresult.Length];
+            for (var i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 t.itemresult[i] = new TandenV5.ClaimItemResultType
                 {
@@ -226,8 +226,8 @@ namespace OPUS.DataAccess.Dental.TandenV4
                 claimamountSpecified = msg.claimamountFieldSpecified,
             };
 
-            t.itemresult = new TandenV5.ClaimItemResultType[msg.itemresult.Length];
-            for (var i = 0; i < msg.itemresult.Length; i++)
+            t.itemresult = msg.itemresult == null ? null : new TandenV5.ClaimItemResultType[msg.itemresult.Length];
+            for (var i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 t.itemresult[i] = new TandenV5.ClaimItemResultType
                 {
