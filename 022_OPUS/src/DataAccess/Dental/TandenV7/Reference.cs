@@ -333,8 +333,8 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
                         obsoleteclaimid = msg.obsoleteclaimid
                     };
 
-            items.itemresult = new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            items.itemresult = msg.itemresult == null ? null : new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 items.itemresult[i] = new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType
                     {
@@ -444,8 +444,8 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
                         obsoleteclaimid = msg.obsoleteclaimid
                     };
 
-            items.itemresult = new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            items.itemresult = msg.itemresult == null ? null : new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 items.itemresult[i] = new OPUS.DataAccess.Dental.TandenV8.PAClaimItemResultType
                     {
@@ -592,8 +592,8 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
                         claimamountSpecified = msg.claimamountFieldSpecified
                     };
 
-            items.itemresult = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            items.itemresult = msg.itemresult == null ? null : new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 items.itemresult[i] = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType
                 {
@@ -712,8 +712,8 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
                         claimamountSpecified = msg.claimamountFieldSpecified
                     };
 
-            items.itemresult = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            items.itemresult = msg.itemresult == null ? null : new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 items.itemresult[i] = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType
                 {
@@ -832,8 +832,8 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
                         claimamountSpecified = msg.claimamountFieldSpecified
                     };
 
-            items.itemresult = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
-            for (int i = 0; i < msg.itemresult.Length; i++)
+            items.itemresult = msg.itemresult == null ? null : new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType[msg.itemresult.Length];
+            for (int i = 0; msg.itemresult != null && i < msg.itemresult.Length; i++)
             {
                 items.itemresult[i] = new OPUS.DataAccess.Dental.TandenV8.ClaimItemResultType
                 {
