@@ -64,7 +64,7 @@ namespace OPUS.DataAccess.Dental.TandenV4
         {
             var newV5 = new V5.PaymentSpecificationResponse2Type();
             V5.PaymentSpecificationResponse2TypeReimbursedclaim[] listV5 =
-                new V5.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
+                msg.reimbursedclaim == null ? null : new V5.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
 
             newV5.clinicid = msg.clinicid;
             newV5.issuedate = msg.issuedate;
@@ -73,7 +73,7 @@ namespace OPUS.DataAccess.Dental.TandenV4
             newV5.totalamount = msg.totalamount;
             newV5.reimbursedclaim = listV5;
 
-            for (int i = 0; i < msg.reimbursedclaim.Length; i++)
+            for (int i = 0; msg.reimbursedclaim != null && i < msg.reimbursedclaim.Length; i++)
             {
                 newV5.reimbursedclaim[i] = new V5.PaymentSpecificationResponse2TypeReimbursedclaim()
                 {
