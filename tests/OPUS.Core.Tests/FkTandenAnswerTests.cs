@@ -8,6 +8,7 @@ using Xunit;
 using V1 = OPUS.DataAccess.Dental.TandenV1;
 using V2 = OPUS.DataAccess.Dental.TandenV2;
 using V3 = OPUS.DataAccess.Dental.TandenV3;
+using V5 = OPUS.DataAccess.Dental.TandenV5;
 using V6 = OPUS.DataAccess.Dental.TandenV6;
 using V7 = OPUS.DataAccess.Dental.TandenV7;
 using V8 = OPUS.DataAccess.Dental.TandenV8;
@@ -125,6 +126,38 @@ namespace OPUS.Core.Tests
             Assert.Equal(new object[] { 7, "D", "Saknar underlag" }, new[] { ds.Tables["ItemResult"].Rows[0]["ItemID"],
                 ds.Tables["ItemResult"].Rows[0]["ItemStatus"], ds.Tables["ItemResult"].Rows[0]["ReimbursementComment"] });
             Assert.Equal((short)OPUS.Main.FKResponseResultType.OK, Call(facade, "GetFKResponseResultType_V3", rows[1]["ClaimStatus"].ToString()));
+        }
+
+        // The contract processing (ProcessDentalCareContractResponses_V5) picks an answer's commentary by its RequestID.
+        [Fact]
+        public void AV5ContractAnswersCommentaryIsFoundUnderItsRequestID()
+        {
+            var facade = new OPUS.DataAccess.Dental.TandenFacade();
+            var ds = new DataSet();
+            ds.Tables.Add("ContractResponse");
+            ds.Tables["ContractResponse"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["ContractResponse"].Columns.Add("ContractID", typeof(long));
+            ds.Tables["ContractResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+            ds.Tables["ContractResponse"].Columns.Add("AtbUsageTotal", typeof(decimal));
+            ds.Tables["ContractResponse"].Columns.Add("RfrID", typeof(long));
+            ds.Tables["ContractResponse"].Columns.Add("RfrStatus", typeof(int));
+            ds.Tables.Add("CommentaryDetails");
+            ds.Tables["CommentaryDetails"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["CommentaryDetails"].Columns.Add("Id", typeof(int));
+            ds.Tables["CommentaryDetails"].Columns.Add("Code", typeof(int));
+            ds.Tables["CommentaryDetails"].Columns.Add("Commentary", typeof(string));
+            string requestID = Guid.NewGuid().ToString();
+            var answer = new V5.SubscriptionDentalCareNotificationResponse4Type
+            {
+                requestid = requestID, contractid = "77", totalreimbursementamount = "1200",
+                commentary = new[] { new V5.CommentaryType { id = "1", code = "12", commentary = "Avtal mottaget" } }
+            };
+
+            Call(facade, "AddDentalCareContractResponseV4_V5", answer, ds, new DateTime(2024, 5, 2));
+
+            var commentary = new DataView(ds.Tables["CommentaryDetails"]) { RowFilter = "RequestID = '" + requestID + "'" };
+            Assert.Equal(1, commentary.Count);
+            Assert.Equal("Avtal mottaget", commentary[0]["Commentary"]);
         }
 
         [Fact]
