@@ -168,5 +168,35 @@ namespace OPUS.Core.Tests
                 Assert.Equal(Call(facade, "GetFKResponseResultType_V6", status),
                     Convert.ToInt16(Call(facade, "GetFKResponseResultType_V4", status)));
         }
+
+        // ProcessDentalCareContractResponses_V8 picks a contract answer's commentary lines by the answer's RequestID.
+        [Fact]
+        public void AV8ContractAnswerCommentaryIsFoundUnderTheAnswersRequestId()
+        {
+            var ds = new DataSet();
+            ds.Tables.Add("ContractResponse");
+            ds.Tables["ContractResponse"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["ContractResponse"].Columns.Add("ContractID", typeof(long));
+            ds.Tables["ContractResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+            ds.Tables["ContractResponse"].Columns.Add("AtbUsageTotal", typeof(decimal));
+            ds.Tables["ContractResponse"].Columns.Add("RfrID", typeof(long));
+            ds.Tables["ContractResponse"].Columns.Add("RfrStatus", typeof(int));
+            ds.Tables.Add("CommentaryDetails");
+            ds.Tables["CommentaryDetails"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["CommentaryDetails"].Columns.Add("Id", typeof(int));
+            ds.Tables["CommentaryDetails"].Columns.Add("Code", typeof(int));
+            ds.Tables["CommentaryDetails"].Columns.Add("Commentary", typeof(string));
+            var answer = new V8.SubscriptionDentalCareNotificationResponse5Type
+            {
+                requestid = Guid.NewGuid().ToString(), contractid = "17",
+                commentary = new[] { new V8.Commentary2Type { id = "1", code = "5", commentary = "Manuell handlaggning" } }
+            };
+
+            Call(new OPUS.DataAccess.Dental.TandenFacade(), "AddDentalCareContractResponseV5_V8", new object[] { answer, ds, new DateTime(2024, 5, 2) });
+
+            var commentaries = new DataView(ds.Tables["CommentaryDetails"]) { RowFilter = " RequestID = '" + answer.requestid + "'" };
+            Assert.Equal(1, commentaries.Count);
+            Assert.Equal("Manuell handlaggning", commentaries[0]["Commentary"]);
+        }
     }
 }
