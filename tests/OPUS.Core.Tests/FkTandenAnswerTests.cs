@@ -39,6 +39,27 @@ namespace OPUS.Core.Tests
             Assert.Equal("2", Assert.Single(claim.failedreimbursement).itemid);
             Assert.Equal("Saknar underlag", claim.failedreimbursement[0].reimbursementcomment);
         }
+
+        // A V7 payment specification carried up to V8 keeps the municipal amounts, the patient's identity and the
+        // original claim id of each reimbursed claim.
+        [Fact]
+        public void AV7PaymentSpecificationIsCarriedUpToV8WithMunicipalAmountsAndPatientIdentity()
+        {
+            var v7 = new V7.PaymentSpecificationResponse3Type
+            {
+                requestid = "p-1", clinicid = "12", paymentid = "9", totalamount = 500m, totalmunicipalamount = 120m,
+                reimbursedclaim = new[] { new V7.PaymentSpecificationResponse3TypeReimbursedclaim {
+                    claimid = "42", claimamount = 500m, municipalamount = 120m, Item = "191212121212",
+                    ItemElementName = V7.ItemChoiceType9.socialsecuritynumber, originalclaimid = "41" } }
+            };
+
+            var v8 = (V8.PaymentSpecificationResponse3Type)v7;
+
+            Assert.Equal(120m, v8.totalmunicipalamount);
+            var claim = Assert.Single(v8.reimbursedclaim);
+            Assert.Equal(new object[] { "42", 500m, 120m, "191212121212", V8.ItemChoiceType9.socialsecuritynumber, "41" },
+                new object[] { claim.claimid, claim.claimamount, claim.municipalamount, claim.Item, claim.ItemElementName, claim.originalclaimid });
+        }
     
 
         static object Call(object facade, string name, params object[] args)
