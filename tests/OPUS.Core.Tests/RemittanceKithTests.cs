@@ -121,6 +121,16 @@ namespace OPUS.Core.Tests
             Assert.Equal(new[] { "5", "Fritekst" }, new[] { received.TypeForesp, received.TypeForespDN });
         }
 
+        // A received patient's birth number with an individual number of 500-999 and year digits 00-39 is born in the 2000s.
+        [Fact]
+        public void A_received_patients_birth_number_from_the_2000s_reads_as_born_in_the_2000s()
+        {
+            var xml = Build(ExternalMessageTypesEnum.DIALOGUE_QUESTION, d => { d.TypeForesp = "1"; d.PatientIdent = "01051050012"; });
+            var received = new Dialogue { MessageBase64 = Convert.ToBase64String(Encoding.UTF8.GetBytes(xml.ToString())) };
+            received.FromXmlToString(received);
+            Assert.Equal(new DateTime(2010, 5, 1), received.PatientBirthDate);
+        }
+
         // The sender's address goes out with the sender's own city in the city field.
         [Fact]
         public void External_dialogue_carries_the_senders_city()
