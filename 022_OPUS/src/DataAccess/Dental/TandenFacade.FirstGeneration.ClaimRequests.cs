@@ -43,7 +43,7 @@ namespace OPUS.DataAccess.Dental
             string regulationPeriodSub = "";
 
             // The connection is opened and the transaction begun outside the try, so an open
-            // failure escapes without wrapping. The connection is not closed on any path.
+            // failure escapes without wrapping. The connection is closed once the try ends.
             SqlConnection sqlCon = new SqlConnection(LoginInfo.ConnectionString);
             sqlCon.Open();
             SqlTransaction sqlTransaction = sqlCon.BeginTransaction();
@@ -75,15 +75,15 @@ namespace OPUS.DataAccess.Dental
                     // at 00:01. The row is read by the lower-case "treatmentDate", which DataRow
                     // resolves case-insensitively. Otherwise highCostDate stays at
                     // DateTime.MinValue.
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         highCostDate = (DateTime)ds.Tables["SeClaimMessageTreatments"].Rows[0]["treatmentDate"];
                         highCostDate = new DateTime(highCostDate.Year, highCostDate.Month, highCostDate.Day, 0, 1, 0);
                         regulationPeriodSub = "Ersättningsperiod påbörjad, Datum " + highCostDate.ToShortDateString();
                     }
 
-                    // This cast requires ATBUsageCount to be non-null; DBNull throws here.
-                    result = rm.CreateSeTVR2008Record(ref sqlCon, ref sqlTransaction, journalDataSet, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, highCostDate, regulationPeriodSub, 0, (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount, 0m, 0m);
+                    // A null ATBUsageCount is passed as 0.
+                    result = rm.CreateSeTVR2008Record(ref sqlCon, ref sqlTransaction, journalDataSet, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, highCostDate, regulationPeriodSub, 0, Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount, 0m, 0m);
                 }
 
                 // A zero result from the record creator rolls back everything, including the claim
@@ -122,6 +122,10 @@ namespace OPUS.DataAccess.Dental
                 }
 
                 throw opusEx;
+            }
+            finally
+            {
+                sqlCon.Close();
             }
         }
 
@@ -167,6 +171,10 @@ namespace OPUS.DataAccess.Dental
                 }
 
                 throw opusEx;
+            }
+            finally
+            {
+                sqlCon.Close();
             }
         }
 
@@ -661,6 +669,7 @@ namespace OPUS.DataAccess.Dental
                 }
                 else if (ex.GetType() == typeof(OpusException))
                 {
+                    opusEx = (OpusException)ex;
                 }
                 else
                 {
