@@ -113,6 +113,13 @@ namespace OPUS.DataAccess.Dental
                 }
                 throw e;
             }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
+            }
         }
 
         /// <summary>
@@ -219,7 +226,7 @@ namespace OPUS.DataAccess.Dental
                                 dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
                                 " and ItemID = " + dvPreAssessmentItemResult[j]["ItemID"].ToString();
 
-                                if (dvSeClaimMessageTreatments.Count > 0 && OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                                if (dvSeClaimMessageTreatments.Count > 0)
                                 {
                                     dvSeClaimMessageTreatments[0]["SubmitResult"] = dvPreAssessmentItemResult[j]["ItemStatus"];
                                     dvSeClaimMessageTreatments[0]["SubmitResultComment"] = OPUS.General.Functions.NotDBNullString(dvPreAssessmentItemResult[j]["ReimbursementComment"]);
@@ -319,6 +326,13 @@ namespace OPUS.DataAccess.Dental
                 }
                 throw e;
             }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
+            }
         }
 
         public virtual DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
@@ -415,7 +429,7 @@ namespace OPUS.DataAccess.Dental
                             {
                                 dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
                                 " and ItemID = " + dvPreAssessmentItemResult[j]["ItemID"].ToString();
-                                if (dvSeClaimMessageTreatments.Count > 0 && OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                                if (dvSeClaimMessageTreatments.Count > 0)
                                 {
                                     dvSeClaimMessageTreatments[0]["SubmitResult"] = dvPreAssessmentItemResult[j]["ItemStatus"];
                                     dvSeClaimMessageTreatments[0]["SubmitResultComment"] = dvPreAssessmentItemResult[j]["ReimbursementComment"];
@@ -488,6 +502,9 @@ namespace OPUS.DataAccess.Dental
                     FileController fc = new FileController();
                     fc.SetTransactionContext(transaction);
                     fc.UpdateFileItemClaim(RequestId, int.Parse(dvSeClaimMessage[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    transaction.Commit();
+                    conn.Close();
+                    transaction = null;
                     handledFKResponseMessages.Add(RequestId);
                 }
             }
@@ -523,6 +540,13 @@ namespace OPUS.DataAccess.Dental
                     transaction.Rollback();
                 }
                 throw e;
+            }
+            finally
+            {
+                if (conn != null)
+                {
+                    conn.Close();
+                }
             }
         }
 
