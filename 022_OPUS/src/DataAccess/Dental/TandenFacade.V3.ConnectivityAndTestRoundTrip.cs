@@ -220,9 +220,7 @@ namespace OPUS.DataAccess.Dental
             for (int n = 0; n < PreAssess_DV.Count; n++)
             {
               SeClaimMessageTreatments_DV.RowFilter = "SEClaimMessage_ID = " + SeClaimMessages_DV[0]["SeClaimMessageID"].ToString() + " and ItemID = " + PreAssess_DV[n]["ItemID"].ToString();
-              // FKResponse was just set at line 112, so if the mapped status equals Ok, no
-              // per-item results are written for this message.
-              if (SeClaimMessageTreatments_DV.Count > 0 && Functions.NotDBNullInt(SeClaimMessages_DV[0]["FKResponse"]) != (int)FKResponseResultType.Ok)
+              if (SeClaimMessageTreatments_DV.Count > 0)
               {
                 SeClaimMessageTreatments_DV[0]["SubmitResult"] = PreAssess_DV[n]["ItemStatus"];
                 SeClaimMessageTreatments_DV[0]["SubmitResultComment"] = PreAssess_DV[n]["ReimbursementComment"] != DBNull.Value ? PreAssess_DV[n]["ReimbursementComment"] : "";
@@ -336,6 +334,9 @@ namespace OPUS.DataAccess.Dental
           // An attachment file item is registered for every matched attachment reply, whatever the
           // message status.
           fc.RegisterFKFileItemResponse(reqid, int.Parse(SeClaimMessages_DV[0]["SeClaimMessageID"].ToString()), (int)OPUS.Main.IntegrationSystemEnum.Tandlakarforbundet, (int)OPUS.Main.FKFileItemTypeEnum.RaintgenAttachment);
+          Trans.Commit();
+          myConnection.Close();
+          Trans = null;
           RequestIDs.Add(reqid);
         }
       }
@@ -369,6 +370,11 @@ namespace OPUS.DataAccess.Dental
         if (Trans != null)
           Trans.Rollback();
         throw ex;
+      }
+      finally
+      {
+        if (myConnection != null)
+          myConnection.Close();
       }
 
     }
