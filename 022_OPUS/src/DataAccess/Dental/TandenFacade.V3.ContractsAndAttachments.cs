@@ -229,8 +229,8 @@ namespace OPUS.DataAccess.Dental
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ClaimResponseType) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Claim;
-                           // Only claim responses can change the returned result; every other
-                           // stored type returns OK.
+                           // Only claim and error responses can change the returned result;
+                           // every other stored type returns OK.
                            response = GetSubmitClaimResponseType(getMessageResponseType1);
                        }//We have a claim
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
@@ -249,6 +249,7 @@ namespace OPUS.DataAccess.Dental
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorMessageType))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Error;
+                           response = GetSubmitClaimResponseType(getMessageResponseType1);
                        }//We have an error message which is not normal error message you get
 
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.TestRoundTripResponseType))
@@ -442,11 +443,12 @@ namespace OPUS.DataAccess.Dental
             if (ope != null)
                 throw ope;
 
+            SqlConnection t_conn = null;
             try
             {
                 // The contract is marked as submitted only after the service accepted it; the
-                // connection is passed by ref and not closed here.
-                SqlConnection t_conn = new SqlConnection(LoginInfo.ConnectionString);
+                // connection is passed by ref and closed once the try ends.
+                t_conn = new SqlConnection(LoginInfo.ConnectionString);
                 t_conn.Open();
                 fm.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref t_conn);
                 // The returned GUID is the request ID echoed by the service, used later to fetch
@@ -456,6 +458,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 throw ex;
+            }
+            finally
+            {
+                if (t_conn != null)
+                    t_conn.Close();
             }
         }
 
