@@ -154,7 +154,7 @@ namespace OPUS.DataAccess.Dental
 
                             dvClaimTreatments.RowFilter = "SEClaimMessage_ID = " + dvClaim[0]["SeClaimMessageID"].ToString() + " and ItemID = " + dvPreAssessmentClaimResult[j]["ItemID"].ToString();
 
-                            if (dvClaimTreatments.Count > 0 && Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != 1)
+                            if (dvClaimTreatments.Count > 0)
                             {
                                 dvClaimTreatments[0]["SubmitResult"] = dvPreAssessmentClaimResult[j]["ItemStatus"];
                                 dvClaimTreatments[0]["SubmitResultComment"] = Functions.NotDBNullString(dvPreAssessmentClaimResult[j]["ReimbursementComment"]);
@@ -312,6 +312,10 @@ namespace OPUS.DataAccess.Dental
                 if (transaction != null) transaction.Rollback();
                 throw ex;
 
+            }
+            finally
+            {
+                if (connection != null) connection.Close();
             };
 
 
