@@ -125,6 +125,13 @@ namespace OPUS.DataAccess.Dental
                     }
                     throw e;
                 }
+                finally
+                {
+                    if (conn != null)
+                    {
+                        conn.Close();
+                    }
+                }
             }
 
 
@@ -286,7 +293,7 @@ namespace OPUS.DataAccess.Dental
                             for (int j = 0; j < dvPreAssessmentTreatmentResponse.Count; j++)
                             {
                                 dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"] + " and ItemID = " + dvPreAssessmentTreatmentResponse[j]["ItemID"];
-                                if (dvFKITems.Count > 0 && Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                                if (dvFKITems.Count > 0)
                                 {
                                     dvFKITems[0]["SubmitResult"] = dvPreAssessmentTreatmentResponse[j]["ItemStatus"];
                                     dvFKITems[0]["SubmitResultComment"] += Functions.NotDBNullString(dvPreAssessmentTreatmentResponse[j]["ReimbursementComment"]);
@@ -400,6 +407,9 @@ namespace OPUS.DataAccess.Dental
                         var fileMan = new FileController();
                         fileMan.SetTransactionContext(trans);
                         fileMan.RegisterFKFileItemResponse(guid, int.Parse(dvFKMessages[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                        trans.Commit();
+                        conn.Close();
+                        trans = null;
                         list1.Add(guid);
                     }
                 }
@@ -433,6 +443,13 @@ namespace OPUS.DataAccess.Dental
                         trans.Rollback();
                     }
                     throw e;
+                }
+                finally
+                {
+                    if (conn != null)
+                    {
+                        conn.Close();
+                    }
                 }
             }
 
@@ -545,7 +562,7 @@ namespace OPUS.DataAccess.Dental
                             for (int j = 0; j < dvPreAssessmentTreatmentResponse.Count; j++)
                             {
                                 dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"] + " and ItemID = " + dvPreAssessmentTreatmentResponse[j]["ItemID"];
-                                if (dvFKITems.Count > 0 && Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                                if (dvFKITems.Count > 0)
                                 {
                                     dvFKITems[0]["SubmitResult"] = dvPreAssessmentTreatmentResponse[j]["ItemStatus"];
                                     dvFKITems[0]["SubmitResultComment"] += Functions.NotDBNullString(dvPreAssessmentTreatmentResponse[j]["ReimbursementComment"]);
@@ -698,6 +715,13 @@ namespace OPUS.DataAccess.Dental
                         trans.Rollback();
                     }
                     throw e;
+                }
+                finally
+                {
+                    if (conn != null)
+                    {
+                        conn.Close();
+                    }
                 }
             }
         }
