@@ -324,12 +324,9 @@ namespace OPUS.DataAccess.Dental
                                 dvOriginelTreatments.RowFilter = "SEClaimMessage_ID = " + dvOriginalMessages[0]["SeClaimMessageID"].ToString() + " and ItemID = " + dvPreassessmentItemResult[iCount]["ItemID"].ToString();
                                 if (dvOriginelTreatments.Count > 0)
                                 {
-                                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
-                                    {
-                                        dvOriginelTreatments[0]["SubmitResult"] = dvPreassessmentItemResult[iCount]["ItemStatus"];
-                                        DataRowView rowView = dvOriginelTreatments[0];
-                                        rowView["SubmitResultComment"] = rowView["SubmitResultComment"] + Functions.NotDBNullString(dvPreassessmentItemResult[iCount]["ReimbursementComment"]);
-                                    }
+                                    dvOriginelTreatments[0]["SubmitResult"] = dvPreassessmentItemResult[iCount]["ItemStatus"];
+                                    DataRowView rowView = dvOriginelTreatments[0];
+                                    rowView["SubmitResultComment"] = rowView["SubmitResultComment"] + Functions.NotDBNullString(dvPreassessmentItemResult[iCount]["ReimbursementComment"]);
                                 }
 
                             }
@@ -441,6 +438,9 @@ namespace OPUS.DataAccess.Dental
                     FileController fileController = new FileController();
                     fileController.SetTransactionContext(tran);
                     fileController.RegisterFKFileItemResponse(requestId, int.Parse(dvOriginalMessages[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    tran.Commit();
+                    conn.Close();
+                    tran = null;
         
                     idsHandled.Add(requestId);
                 }
@@ -473,6 +473,11 @@ namespace OPUS.DataAccess.Dental
                 if (tran != null)
                     tran.Rollback();
                 throw e;
+            }
+            finally
+            {
+                if (conn != null)
+                    conn.Close();
             }
         }
 
@@ -592,12 +597,9 @@ namespace OPUS.DataAccess.Dental
                                 dvOriginelTreatments.RowFilter = "SEClaimMessage_ID = " + dvOriginalMessages[0]["SeClaimMessageID"].ToString() + " and ItemID = " + dvPreassessmentItemResult[iCount]["ItemID"].ToString();
                                 if (dvOriginelTreatments.Count > 0)
                                 {
-                                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
-                                    {
-                                        dvOriginelTreatments[0]["SubmitResult"] = dvPreassessmentItemResult[iCount]["ItemStatus"];
-                                        DataRowView rowView = dvOriginelTreatments[0];
-                                        rowView["SubmitResultComment"] = rowView["SubmitResultComment"] + Functions.NotDBNullString(dvPreassessmentItemResult[iCount]["ReimbursementComment"]);
-                                    }
+                                    dvOriginelTreatments[0]["SubmitResult"] = dvPreassessmentItemResult[iCount]["ItemStatus"];
+                                    DataRowView rowView = dvOriginelTreatments[0];
+                                    rowView["SubmitResultComment"] = rowView["SubmitResultComment"] + Functions.NotDBNullString(dvPreassessmentItemResult[iCount]["ReimbursementComment"]);
                                 }
 
                             }
@@ -733,6 +735,11 @@ namespace OPUS.DataAccess.Dental
                 if(tran != null)
                     tran.Rollback();
                 throw e;
+            }
+            finally
+            {
+                if (conn != null)
+                    conn.Close();
             }
         }
     }
