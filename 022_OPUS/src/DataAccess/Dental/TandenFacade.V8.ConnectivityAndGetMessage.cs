@@ -437,7 +437,7 @@ namespace OPUS.DataAccess.Dental
                         {
                             dvClaimMessageTreatmentsMessages.RowFilter = "SEClaimMessage_ID = " + dvClaimMessages[0]["SeClaimMessageID"].ToString() + " and ItemID = " + dvPreAssessmentResponse[j]["ItemID"];
 
-                            if (dvClaimMessageTreatmentsMessages.Count > 0 && Functions.NotDBNullInt(dvClaimMessages[0]["FKResponse"]) != (int)OPUS.Main.FKResponseResultType.Ok)
+                            if (dvClaimMessageTreatmentsMessages.Count > 0)
                             {
                                 dvClaimMessageTreatmentsMessages[0]["SubmitResult"] = dvPreAssessmentResponse[j]["ItemStatus"];
                                 //The comment to the result of the reimbursement for the treatment. E.g. a text R (for the status Rejected) / RejectReason code / message.
@@ -548,6 +548,9 @@ namespace OPUS.DataAccess.Dental
                     FileController fileController = new FileController();
                     fileController.SetTransactionContext(transAction);
                     fileController.RegisterFKFileItemResponse(reqID, int.Parse(dvClaimMessages[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    transAction.Commit();
+                    connection.Close();
+                    transAction = null;
 
                     RequestList.Add(reqID);
                 }
@@ -584,6 +587,13 @@ namespace OPUS.DataAccess.Dental
                 }
                 throw ex;
 
+            }
+            finally
+            {
+                if (connection != null)
+                {
+                    connection.Close();
+                }
             }
         }
 	}
