@@ -332,6 +332,10 @@ namespace OPUS.DataAccess.Dental
 				if (trans != null) trans.Rollback();
 				throw e;
 			}
+			finally
+			{
+				if (sqlConn != null) sqlConn.Close();
+			}
 
 		}
 
@@ -427,7 +431,7 @@ namespace OPUS.DataAccess.Dental
 				resultsRow["ClaimID"] = claimResponse.claimid;
 				resultsRow["ReceivedTime"] = (DateTime)tmpClaimResponseSet.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
 
-				if (claimResponse.claimamount != "") resultsRow["ClaimAmount"] = decimal.Parse(claimResponse.claimamount);
+				if (!string.IsNullOrEmpty(claimResponse.claimamount)) resultsRow["ClaimAmount"] = decimal.Parse(claimResponse.claimamount);
 				else resultsRow["ClaimAmount"] = 0;
 
 				serializedClaimResponses.Tables["ClaimResponse"].Rows.Add(resultsRow);
@@ -575,6 +579,10 @@ namespace OPUS.DataAccess.Dental
                         // Rollback just in case something weird would happend
                         if (trans != null) trans.Rollback();
                         throw e;
+                    }
+                    finally
+                    {
+                        if (sqlConn != null) sqlConn.Close();
                     }
 				}
 
@@ -734,6 +742,10 @@ namespace OPUS.DataAccess.Dental
 				// Rollback just in case something weird would happend
 				if (trans != null) trans.Rollback();
 				throw e;
+			}
+			finally
+			{
+				if (sqlConn != null) sqlConn.Close();
 			}
 		}
 	}
