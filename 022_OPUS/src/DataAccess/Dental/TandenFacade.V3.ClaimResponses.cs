@@ -65,7 +65,7 @@ namespace OPUS.DataAccess.Dental
             drClaimResponse["ClaimID"] = response.claimid;
             drClaimResponse["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
             drClaimResponse["ClaimStatus"] = 1;
-            if (response.claimamount != "")
+            if (!string.IsNullOrEmpty(response.claimamount))
                 drClaimResponse["ClaimAmount"] = decimal.Parse(response.claimamount);
             else
                 drClaimResponse["ClaimAmount"] = 0;
@@ -384,6 +384,11 @@ namespace OPUS.DataAccess.Dental
 
                             throw e;
                         }
+                        finally
+                        {
+                            if (con != null)
+                                con.Close();
+                        }
                     }
                     else
                         return -1;
@@ -514,7 +519,7 @@ namespace OPUS.DataAccess.Dental
             DataRow drContractRes = null;
 
             dsRes.Tables["ContractResponse"].Columns.Add("RequestID", typeof(Guid));
-            dsRes.Tables["ContractResponse"].Columns.Add("ContractID", typeof(int));
+            dsRes.Tables["ContractResponse"].Columns.Add("ContractID", typeof(long));
             dsRes.Tables["ContractResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
             dsRes.Tables["ContractResponse"].Columns.Add("AtbUsageTotal", typeof(decimal));
             dsRes.Tables["ContractResponse"].Columns.Add("RfrID", typeof(Int64));
@@ -563,7 +568,7 @@ namespace OPUS.DataAccess.Dental
                     subscriptionresponse = (SubscriptionDentalCareNotificationResponse3Type)messageResponse.Item;
 
                     drContractRes["RequestID"] = new Guid(subscriptionresponse.requestid);
-                    drContractRes["contractID"] = int.Parse(subscriptionresponse.contractid);
+                    drContractRes["contractID"] = System.Int64.Parse(subscriptionresponse.contractid);
 
                     if (subscriptionresponse.totalreimbursementamount != null)
                         drContractRes["AtbUsageTotal"] = decimal.Parse(subscriptionresponse.totalreimbursementamount);
@@ -588,6 +593,7 @@ namespace OPUS.DataAccess.Dental
                         {
                             drContractRes = dsRes.Tables["CommentaryDetails"].NewRow();
 
+                            drContractRes["RequestID"] = new Guid(subscriptionresponse.requestid);
                             drContractRes["Id"] = subscriptionresponse.commentary[j].id;
                             drContractRes["Code"] = subscriptionresponse.commentary[j].code;
                             drContractRes["Commentary"] = subscriptionresponse.commentary[j].commentary;
