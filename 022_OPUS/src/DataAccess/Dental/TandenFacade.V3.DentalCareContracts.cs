@@ -26,8 +26,7 @@ namespace OPUS.DataAccess.Dental
 
 
         /// <summary>
-        /// Wraps the save in its own transaction. On failure it rolls back and returns the input
-        /// unchanged, without throwing.
+        /// Wraps the save in its own transaction. On failure it rolls back and throws the error.
         /// </summary>
         public DataSet SaveDentalCareContract_V3(DataSet dsToSave)
         {
@@ -50,7 +49,12 @@ namespace OPUS.DataAccess.Dental
             {
                 if (t != null)
                     t.Rollback();
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (t_conn != null)
+                    t_conn.Close();
             }
         }
 
@@ -189,8 +193,6 @@ namespace OPUS.DataAccess.Dental
                         ds.RejectChanges();
                 }
 
-                // Save errors are swallowed inside SaveDentalCareContract_V3, so the returned set
-                // may still hold unsaved changes.
                 if (ds.HasChanges())
                 {
                     SaveDentalCareContract_V3(ds);
@@ -267,6 +269,10 @@ namespace OPUS.DataAccess.Dental
             {
                 t.Rollback(); // scrap transaction
                 throw ex;
+            }
+            finally
+            {
+                t_conn.Close();
             }
         }
 
