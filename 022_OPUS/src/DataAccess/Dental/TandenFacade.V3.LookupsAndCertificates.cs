@@ -102,7 +102,7 @@ namespace OPUS.DataAccess.Dental
             XmlNode errorNode = null;
             
             // Kolla om det finns en FK error Node
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
@@ -153,7 +153,7 @@ namespace OPUS.DataAccess.Dental
         {
             XmlNode errorNode = null;
             // Kolla om det finns en FK error Node
-            for (int i = 0; i < errorResponse.Detail.ChildNodes.Count; i++)
+            for (int i = 0; errorResponse.Detail != null && i < errorResponse.Detail.ChildNodes.Count; i++)
             {
                 if (errorResponse.Detail.ChildNodes[i].Name == "FK.TV.ErrorResponse")
                 {
@@ -628,8 +628,7 @@ namespace OPUS.DataAccess.Dental
         {
             RecordModifier modifier = new RecordModifier();
             modifier.LoginInfo = LoginInfo;
-            // The connection is never closed or disposed here, so it stays open after commit,
-            // rollback or a throw.
+            // The connection is closed once the try ends, after commit, rollback or a throw.
             SqlConnection conn = new SqlConnection(LoginInfo.ConnectionString);
             conn.Open();
             SqlTransaction tran = conn.BeginTransaction();
@@ -654,6 +653,10 @@ namespace OPUS.DataAccess.Dental
                 // "throw ex" resets the stack trace to this line. "throw;" would keep the original
                 // one.
                 throw ex;
+            }
+            finally
+            {
+                conn.Close();
             }
         }
 
@@ -684,6 +687,10 @@ namespace OPUS.DataAccess.Dental
             {
                 tran.Rollback();
                 throw ex;
+            }
+            finally
+            {
+                conn.Close();
             }
         }
 
