@@ -247,11 +247,10 @@ namespace OPUS.DataAccess.Dental
                 }
 
                 DataSet contracts = GetDentalCareContractBypatientID_V3(int.Parse(dr["PatientActor_ID"].ToString()), DentalCareContractCreationType.FK);
-                // This loop scans every treatment row in the table, not only the children of the
-                // current row. One treatment marked "N", together with an existing FK care
-                // contract for the patient, is enough to set the disregard-subscription flag, and
-                // the loop stops at the first match.
-                foreach (DataRow treatmentRow in ds.Tables["SEClaimMessageTreatments"].Rows)
+                // This loop scans only the children of the current row. One treatment marked "N",
+                // together with an existing FK care contract for the patient, is enough to set the
+                // disregard-subscription flag, and the loop stops at the first match.
+                foreach (DataRow treatmentRow in dataRows)
                 {
                     if (contracts.Tables[0].Rows.Count > 0 && treatmentRow["Fordeling"].ToString() == "N")
                     {
@@ -361,6 +360,11 @@ namespace OPUS.DataAccess.Dental
                     }
 
                     throw Ex3;
+                }
+                finally
+                {
+                    if (sqlCon != null)
+                        sqlCon.Close();
                 }
 
             }
@@ -573,6 +577,11 @@ namespace OPUS.DataAccess.Dental
                                 trans.Rollback();
                             }
                             throw Ex3;
+                        }
+                        finally
+                        {
+                            if (sqlCon != null)
+                                sqlCon.Close();
                         }
                     }
 
