@@ -318,9 +318,10 @@ namespace OPUS.DataAccess.Dental
                 throw exception;
             }
 
+            SqlConnection cn = null;
             try
             {
-                SqlConnection cn = new SqlConnection(LoginInfo.ConnectionString);
+                cn = new SqlConnection(LoginInfo.ConnectionString);
                 cn.Open();
                 modifier.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref cn);
                 return new Guid(response.requestid);
@@ -328,6 +329,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception e)
             {
                 throw e;
+            }
+            finally
+            {
+                if (cn != null)
+                    cn.Close();
             }
 
         }
@@ -438,9 +444,10 @@ namespace OPUS.DataAccess.Dental
                 throw exception;
             }
 
+            SqlConnection cn = null;
             try
             {
-                SqlConnection cn = new SqlConnection(LoginInfo.ConnectionString);
+                cn = new SqlConnection(LoginInfo.ConnectionString);
                 cn.Open();
                 modifier.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref cn);
                 return new Guid(response.requestid);
@@ -448,6 +455,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception e)
             {
                 throw e;
+            }
+            finally
+            {
+                if (cn != null)
+                    cn.Close();
             }
 
         }
@@ -573,6 +585,7 @@ namespace OPUS.DataAccess.Dental
                         if (gmResponse.Item.GetType().Equals(typeof(ErrorMessageType)))
                         {
                             drMessages["ResponseType"] = (Int16)FKResoponseType.Error;
+                            retval = GetSubmitClaimResponseType(gmResponse);
                         }
                         if (gmResponse.Item.GetType().Equals(typeof(TestRoundTripResponseType)))
                         {
