@@ -194,9 +194,10 @@ namespace OPUS.DataAccess.Dental
 				* Save DentalCareContract on the system ....
 				* ++++++++++++++++++++++++++++++++++++++++++
 				* */
+			SqlConnection sqlConn = null;
 			try
 			{
-				SqlConnection sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
+				sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
 				sqlConn.Open();
 
 				// The contract is marked as submitted only after a non-error response.
@@ -211,6 +212,11 @@ namespace OPUS.DataAccess.Dental
 			catch (Exception ex)
 			{
 				throw ex;
+			}
+			finally
+			{
+				if (sqlConn != null)
+					sqlConn.Close();
 			}
 		}
 		#endregion CONTRACT TIMECHANGE
@@ -310,9 +316,10 @@ namespace OPUS.DataAccess.Dental
 
 
 			/* Save DentalCareContract on the system */
+			SqlConnection sqlConn = null;
 			try
 			{
-				SqlConnection sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
+				sqlConn = new SqlConnection(this.LoginInfo.ConnectionString);
 				sqlConn.Open();
 
 				
@@ -327,6 +334,11 @@ namespace OPUS.DataAccess.Dental
 			catch (Exception ex)
 			{
 				throw ex;
+			}
+			finally
+			{
+				if (sqlConn != null)
+					sqlConn.Close();
 			}
 		}
 
@@ -456,7 +468,7 @@ namespace OPUS.DataAccess.Dental
 		/// Save changes to dental care contract
 		/// </summary>
 		/// <param name="dsToSave">The dataset holding the changes.</param>
-		/// <returns>The saved dataset, or the unchanged input if saving failed.</returns>
+		/// <returns>The saved dataset. A failed save throws.</returns>
 		public DataSet SaveDentalCareContract_V6(DataSet dsToSave)
 		{
 			SqlTransaction sqlTransaction = null;
@@ -479,11 +491,15 @@ namespace OPUS.DataAccess.Dental
 			}
 			catch (Exception exp)
 			{
-				// On any failure the transaction is rolled back and the input dataset is returned
-				// as it was, so the caller receives no exception.
+				// On any failure the transaction is rolled back and the error is rethrown.
 				if (sqlTransaction != null)
 					sqlTransaction.Rollback();
-				return dsToSave;
+				throw;
+			}
+			finally
+			{
+				if (sqlConn != null)
+					sqlConn.Close();
 			}
 		}
 
@@ -727,8 +743,6 @@ namespace OPUS.DataAccess.Dental
 
 				if (ds.HasChanges())
 				{
-					// This overload does not throw on a save error; it rolls back and returns the
-					// unchanged input.
 					SaveDentalCareContract_V6(ds);
 				}
 
@@ -884,6 +898,10 @@ namespace OPUS.DataAccess.Dental
 			{
 				trans.Rollback();
 				throw ex;
+			}
+			finally
+			{
+				conn.Close();
 			}
 		}
 
