@@ -135,7 +135,14 @@ namespace OPUS.DataAccess.Dental
                 {
                     sqlTransaction.Rollback();
                 }
-                return dsToSave;
+                throw;
+            }
+            finally
+            {
+                if (sqlConn != null)
+                {
+                    sqlConn.Close();
+                }
             }
         }
         public DataSet SaveDentalCareContract_V7(DataSet dsToSave, ref SqlTransaction sqlTransaction, ref SqlConnection sqlConn)
@@ -389,6 +396,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
 				throw e;
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
         public int CountInvoiceByRequestID_V7(Guid requestID)
