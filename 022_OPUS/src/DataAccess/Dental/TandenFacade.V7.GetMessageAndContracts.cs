@@ -349,8 +349,8 @@ namespace OPUS.DataAccess.Dental
                         if (response.Item.GetType() == typeof(ClaimResponseType) || response.Item.GetType() == typeof(SubmitClaimResponse3Type) || response.Item.GetType() == typeof(SubmitClaimResponse4Type) || response.Item.GetType() == typeof(SubmitClaimResponse5Type))
                         {
                             responseRow["ResponseType"] = 3;
-                            // Only claim responses change the result. Every other stored type
-                            // reports OK, and an invalid empty requestid also stays OK.
+                            // Only claim and error responses change the result. Every other
+                            // stored type reports OK, and an invalid empty requestid also stays OK.
                             resultType = GetSubmitClaimResponseType(response);
                         }
 
@@ -372,6 +372,7 @@ namespace OPUS.DataAccess.Dental
                         if (response.Item.GetType() == typeof(ErrorMessageType))
                         {
                             responseRow["ResponseType"] = 6;
+                            resultType = GetSubmitClaimResponseType(response);
                         }
 
                         if (response.Item.GetType() == typeof(TestRoundTripResponseType))
@@ -604,10 +605,11 @@ namespace OPUS.DataAccess.Dental
 
             // The contract is marked submitted only after the service accepted it. A null or error
             // response has already thrown, so no rejected contract is marked.
+            System.Data.SqlClient.SqlConnection SqlC = null;
             try
             {
                 // Mark contract as submitted
-                System.Data.SqlClient.SqlConnection SqlC = new SqlConnection(LoginInfo.ConnectionString);
+                SqlC = new SqlConnection(LoginInfo.ConnectionString);
                 SqlC.Open();
                 modTandenObj.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref SqlC);
 
@@ -618,6 +620,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 throw ex;
+            }
+            finally
+            {
+                if (SqlC != null)
+                    SqlC.Close();
             }
         }
 
@@ -722,10 +729,11 @@ namespace OPUS.DataAccess.Dental
             if (opException != null)
                 throw opException;
 
+            System.Data.SqlClient.SqlConnection SqlC = null;
             try
             {
                 // Mark contract as submitted
-                System.Data.SqlClient.SqlConnection SqlC = new SqlConnection(LoginInfo.ConnectionString);
+                SqlC = new SqlConnection(LoginInfo.ConnectionString);
                 SqlC.Open();
                 // The modification reuses the submitted-contract save, so a change or cancellation
                 // is marked the same way as a first submission.
@@ -736,6 +744,11 @@ namespace OPUS.DataAccess.Dental
             catch (Exception ex)
             {
                 throw ex;
+            }
+            finally
+            {
+                if (SqlC != null)
+                    SqlC.Close();
             }
         }
     }
