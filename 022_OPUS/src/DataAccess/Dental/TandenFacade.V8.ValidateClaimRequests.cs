@@ -781,7 +781,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     string txtHighcoststatus = String.Empty;
                     DateTime startDate = new DateTime();
-                    if ((bool)ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"])
+                    if (Functions.NotDBNullBool(ds.Tables["SeClaimMessage"].Rows[0]["HighCostResetFlag"]))
                     {
                         // When HighCostResetFlag is set, the new period starts on the first
                         // treatment date at 00:01. A treatment on 2024-03-05 14:30 gives
@@ -799,10 +799,9 @@ namespace OPUS.DataAccess.Dental
                         atbAmount = claimAmount;
                     }
 
-                    // The direct casts require SeClaimMessageID and ATBUsageCount to be non-null
-                    // Int32 values. A null makes the cast throw, and the catch rolls everything
-                    // back.
-                    caseId = recordModifier.CreateSeTVR2008Record(ref sqlConn, ref sqlTransaction, journalDs, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, startDate, txtHighcoststatus, 0, (int)ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"], atbAmount, stbAmount, steAmount);
+                    // The direct cast requires SeClaimMessageID to be a non-null Int32 value. A null
+                    // ATBUsageCount is passed as 0.
+                    caseId = recordModifier.CreateSeTVR2008Record(ref sqlConn, ref sqlTransaction, journalDs, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, (int)ds.Tables["SeClaimMessage"].Rows[0]["SeClaimMessageID"], claimAmount, startDate, txtHighcoststatus, 0, Functions.NotDBNullInt(ds.Tables["SEClaimMessage"].Rows[0]["ATBUsageCount"]), atbAmount, stbAmount, steAmount);
                 }
                 
                 if (caseId != 0)
@@ -821,6 +820,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw this.GetOpusException(ex);
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
@@ -855,6 +858,10 @@ namespace OPUS.DataAccess.Dental
             {
                 sqlTransaction.Rollback();
                 throw this.GetOpusException(ex);
+            }
+            finally
+            {
+                sqlConn.Close();
             }
         }
 
