@@ -339,7 +339,8 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
                 // A reversal that is not accepted leaves the treatment values as they were before the call.
                 if (!accepted)
                 {
-                    NegateTreatmentValues(claim.Treatments);
+                    foreach (SjukraTreatment sjukraTreatment in claim.Treatments)
+                        NegateTreatmentValues(sjukraTreatment);
                 }
             }
 
@@ -561,10 +562,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
                     // For a reversal, a treatment of count 2 with compensation 5000 is sent as
                     // count -2 and compensation -5000, so the insurer can net it against the
                     // original claim.
-                    sjukraTreatment.RequestedCompensation = -1 * sjukraTreatment.RequestedCompensation;
-                    sjukraTreatment.Count = -1 * sjukraTreatment.Count;
-                    sjukraTreatment.SjukraReferencePrice = -1 * sjukraTreatment.SjukraReferencePrice;
-                    sjukraTreatment.TotalTreatmentPrice = -1 * sjukraTreatment.TotalTreatmentPrice;
+                    NegateTreatmentValues(sjukraTreatment);
                 }
 
                 gjaldlidafaersla gjaldaFaersla = new gjaldlidafaersla();
@@ -599,15 +597,12 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
             return requestTreatments.ToArray();
         }
 
-        private static void NegateTreatmentValues(IEnumerable<SjukraTreatment> treatments)
+        private static void NegateTreatmentValues(SjukraTreatment sjukraTreatment)
         {
-            foreach (SjukraTreatment sjukraTreatment in treatments)
-            {
-                sjukraTreatment.RequestedCompensation = -1 * sjukraTreatment.RequestedCompensation;
-                sjukraTreatment.Count = -1 * sjukraTreatment.Count;
-                sjukraTreatment.SjukraReferencePrice = -1 * sjukraTreatment.SjukraReferencePrice;
-                sjukraTreatment.TotalTreatmentPrice = -1 * sjukraTreatment.TotalTreatmentPrice;
-            }
+            sjukraTreatment.RequestedCompensation = -1 * sjukraTreatment.RequestedCompensation;
+            sjukraTreatment.Count = -1 * sjukraTreatment.Count;
+            sjukraTreatment.SjukraReferencePrice = -1 * sjukraTreatment.SjukraReferencePrice;
+            sjukraTreatment.TotalTreatmentPrice = -1 * sjukraTreatment.TotalTreatmentPrice;
         }
     }
 }
