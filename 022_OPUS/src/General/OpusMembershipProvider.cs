@@ -157,6 +157,7 @@ namespace OPUS.General
       // A null username throws NullReferenceException here, because nothing catches it in this
       // method.
       string key = username.ToLower();
+      lock (_passwordDictionary)
       if (_passwordDictionary.ContainsKey(key)) 
       {
         if (EncryptString(oldPassword) == _passwordDictionary[key])
@@ -209,6 +210,7 @@ namespace OPUS.General
 			  DateTime      lastLockedOutDate = DateTime.MinValue;
 
         // The duplicate check is case-insensitive, because GetUser matches on lower-cased names.
+        lock (_passwordDictionary)
         if (GetUser(username.ToLower(), false) == null) 
         {
           // The user is stored under the lower-cased name, so "Anna" and "anna" are one account
@@ -271,6 +273,7 @@ namespace OPUS.General
 		public override bool DeleteUser(string username, bool deleteAllRelatedData)
 		{
       bool delete = false;
+      lock (_passwordDictionary)
       if (GetUser(username.ToLower(), false) != null)
       {
         _membershipUserCollection.Remove(username.ToLower());
@@ -426,6 +429,7 @@ namespace OPUS.General
 
       // User password needs to be in _passwordDictionary to be changed
       string key = username.ToLower();
+      lock (_passwordDictionary)
       if (_passwordDictionary.ContainsKey(key))
       {
         _passwordDictionary[username.ToLower()] = EncryptString(resetPassword);
