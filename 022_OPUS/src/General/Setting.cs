@@ -234,8 +234,8 @@ namespace OPUS.General
           {
             // Stored through ToString, so the text must parse back with the same Convert call. A
             // DateTime or a Double round-trips only within the current culture, and a byte[] value
-            // becomes its type name, not hex.
-            this.DBValue = value.ToString();
+            // is stored as hex.
+            this.DBValue = (value is byte[]) ? BitConverter.ToString((byte[]) value).Replace("-", "") : value.ToString();
           }
           else
           {
@@ -298,7 +298,7 @@ namespace OPUS.General
       object obj = Value;
       if (obj != null)
       {
-        returnValue = ToByteArray(obj.ToString());
+        returnValue = (obj is byte[]) ? (byte[]) obj : ToByteArray(obj.ToString());
       }
       return returnValue;
     }
