@@ -50,8 +50,9 @@ namespace OPUS.General.Xml
                 int billId = 0;
 
                 // Sums "Hon" per FaktID across every "faktura" row, e.g. rows with Hon 300 and 200
-                // under FaktID 7 give a brutto of 500. The pass repeats for each invoice-list row,
-                // so a second list row adds the same fees again.
+                // under FaktID 7 give a brutto of 500. The sums are cleared before the pass for
+                // each invoice-list row.
+                bruttoList.Clear();
                 foreach (DataRow drBrutto in ds.Tables["faktura"].Rows)
                 {
                     float netto = (drBrutto["Hon"].ToString() != "" ? float.Parse(drBrutto["Hon"].ToString()) : 0f);
