@@ -138,9 +138,9 @@ namespace OPUS.General.Xml
         return;
       }
 
-      // Counts distinct treatment days over the whole table, not only this invoice's rows; two
+      // Counts distinct treatment days over this invoice's rows only; two
       // rows on the same day with different times count as one visit.
-      var numberOfPatientVistits = _dataset.Tables["faktura"].Select("BehDato IS NOT NULL").AsEnumerable().Select(row => row.Field<DateTime>("BehDato").Date).Distinct().ToList().Count();
+      var numberOfPatientVistits = _dataset.Tables["faktura"].Select("BehDato IS NOT NULL").AsEnumerable().Where(row => OpusConvertDBNull.NullToInt(row["No"]) == patientInvoiceNumber).Select(row => row.Field<DateTime>("BehDato").Date).Distinct().ToList().Count();
 
       invoice.InvoiceType = invoiceType;
       if (invoiceType == "FHB")
