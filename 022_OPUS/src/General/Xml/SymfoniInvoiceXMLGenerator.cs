@@ -558,17 +558,13 @@ namespace OPUS.General.Xml
         }
 
         /// <summary>
-        /// Kode of 0 or below returns before the Treatments container is created. addTreatments is
-        /// true only on an invoice's first row, so the container exists once per invoice, and only
-        /// if that first row passes this check.
+        /// The Treatments container is created before Kode is checked, and Kode of 0 or below then
+        /// returns. addTreatments is true only on an invoice's first row, so the container exists
+        /// once per invoice.
         /// </summary>
         private void InsertTreatments(DataRow drInvoice, DataSet newDs, int Invoice_Id, int Treatments_Id, bool addTreatments, SymfoniRowType rowType)
         {
             int treatmentCode = OpusConvertDBNull.NullToInt(drInvoice["Kode"]);
-            if (treatmentCode <= 0)
-            {
-                return;
-            }
 
             if (addTreatments)
             {
@@ -576,6 +572,11 @@ namespace OPUS.General.Xml
                 Treatments["Treatments_Id"] = Treatments_Id;
                 Treatments["Invoice_Id"] = Invoice_Id;
                 newDs.Tables["Treatments"].Rows.Add(Treatments);
+            }
+
+            if (treatmentCode <= 0)
+            {
+                return;
             }
 
             DataRow Treatment = newDs.Tables["Treatment"].NewRow();
@@ -827,7 +828,7 @@ namespace OPUS.General.Xml
 
         /// <summary>
         /// Converts each stored personal number to the employee's display name, listing each name
-        /// once. The lookup reads Rows[0] and throws if no employee matches.
+        /// once. If no employee matches, the stored personal number itself is listed.
         /// </summary>
         private List<string> HealthCareProvidersMissingHsaId()
         {
@@ -981,7 +982,12 @@ namespace OPUS.General.Xml
 
         private string GetHealthCareProvidersNameBySsn(string ssn)
         {
-            return EmployeeManagement.GetEmployeeBySSN(ssn).Tables["Employee"].Rows[0]["DisplayedName"].ToString();
+            DataTable employees = EmployeeManagement.GetEmployeeBySSN(ssn).Tables["Employee"];
+            if (employees == null || employees.Rows.Count == 0)
+            {
+                return ssn;
+            }
+            return employees.Rows[0]["DisplayedName"].ToString();
         }
 
         /// <summary>
