@@ -11,7 +11,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
     public class AsyncDelegateCommand : ICommand
     {
         private readonly Func<bool> _canExecute;
-        private readonly BackgroundWorker _worker = new BackgroundWorker();
+        private readonly BackgroundWorker _worker = new BackgroundWorker { WorkerSupportsCancellation = true };
 
         public AsyncDelegateCommand(Action action, Func<bool> canExecute = null, Action<object> completed = null, Action<Exception> error = null)
         {
@@ -53,8 +53,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
         }
 
         /// <summary>
-        /// Only sets the cancellation request; the action never checks it and
-        /// WorkerSupportsCancellation is not set, so the worker rejects the call.
+        /// Only sets the cancellation request; the action never checks it,
+        /// so a running action still runs to completion.
         /// </summary>
         public void Cancel()
         {
