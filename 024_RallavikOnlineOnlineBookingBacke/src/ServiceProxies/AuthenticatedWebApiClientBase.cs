@@ -28,8 +28,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
             }
             catch (UnauthorizedAccessException)
             {
-                // The renewal call goes through the overridden Get, so a refused renewal itself
-                // renews once more before failing; the retry below runs only after a new header is
+                // The renewal call goes through the base Get, so a refused renewal fails at once
+                // without renewing again; the retry below runs only after a new header is
                 // set.
                 RenewToken();
                 return base.Post<T, TOut>(path, dto);
@@ -176,7 +176,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
         /// </summary>
         private void RenewToken()
         {
-            var securityToken = Get<string>("authentication/backend/token/renew");
+            var securityToken = base.Get<string>("authentication/backend/token/renew");
             SetupAuthorizationToken(securityToken);
         }
     }
