@@ -44,8 +44,9 @@ namespace Rallavik.MessageService {
                 _logger.Info("Loading auto read systems.");
                 XDocument document = XDocument.Load(path);
                 foreach (XElement element in document.Descendants("targetSystem")) {
+                    try {
                     // A targetSystem element without a connString attribute throws here, and the
-                    // outer catch then drops every entry after it.
+                    // catch below skips only that entry.
                     string connString = element.Attribute("connString").Value.ToString().Trim();
                     if (!this.HasCredentials(connString)) {
                         // Appends the separator only when one is missing, so "Data Source=x"
@@ -74,6 +75,9 @@ namespace Rallavik.MessageService {
 
                         _logger.Info("Adding auto read system [" + MaskedPassword(connString) + "] to list of databases.");
                         AutoReadSystems.Add(connString);
+                    }
+                    } catch (Exception ex) {
+                        _logger.Error("Could not read auto read system entry: ", ex);
                     }
                 }
                 //If no systems are defined, inform.
