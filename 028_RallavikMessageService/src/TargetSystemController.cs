@@ -66,8 +66,10 @@ namespace Rallavik.MessageService
 
                 foreach (XElement targetSystemNode in XDocument.Load(targetSystemFile).Descendants("targetSystem"))
                 {
-                    // A targetSystem element without connString throws here, and the outer catch
-                    // then aborts the rest of the load.
+                    try
+                    {
+                    // A targetSystem element without connString throws here, and the catch
+                    // below skips only that entry.
                     var connectionStr = targetSystemNode.Attribute("connString").Value.ToString();
                     // This skips the unedited template entry.
                     if (connectionStr.Contains("Data Source=SERVER;Initial Catalog=DATABASE"))
@@ -102,6 +104,11 @@ namespace Rallavik.MessageService
                             _logger.Info("Registering...");
                             StoreRecipientIDs(validIds, connectionStr);
                         }
+                    }
+                    }
+                    catch (Exception ex)
+                    {
+                        _logger.Error("Could not read target system entry: ", ex);
                     }
                 }
 
@@ -441,7 +448,7 @@ namespace Rallavik.MessageService
         public string MaskedPassword(string connectionString)
         {
             SqlConnectionStringBuilder connectionBuilder = new SqlConnectionStringBuilder(connectionString);
-            if (connectionString.ToLower().Contains("password"))
+            if (!string.IsNullOrEmpty(connectionBuilder.Password))
             {
                 connectionBuilder.Password = "********";
             }
