@@ -1,3 +1,4 @@
+using System;
 using System.Globalization;
 using System.Text.RegularExpressions;
 using System.Windows.Controls;
@@ -19,7 +20,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Validation
             {
                 // Accepts an optional 00 or + country prefix, digits with optional hyphens or a
                 // closing parenthesis, and the group must repeat at least four times.
-                var regEx = new Regex(@"^((?:(?:(?:00|\+)([1-4]\d\d|[1-9]\d?))?[\-]?)?((?:\d{1,}\)?[\-]?){0,})(?:[\-]?[\-]?(\d+))){4,}$");
+                var regEx = new Regex(@"^((?:(?:(?:00|\+)([1-4]\d\d|[1-9]\d?))?[\-]?)?((?:\d{1,}\)?[\-]?){0,})(?:[\-]?[\-]?(\d+))){4,}$", RegexOptions.None, TimeSpan.FromSeconds(1));
                 // A value that is not a string becomes null, and IsMatch then throws, which the
                 // catch reports as invalid.
                 string telefonnr = value as string;
