@@ -462,11 +462,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 
         private void AddRemoveCertificateExecute(object obj)
         {
+            ActiveCertificate = null;
             CertificateSearchResultSelectedItem = obj as Certificate;
 
             // Selecting the certificate that is already added does nothing, avoiding a needless
-            // prompt.
-            if (ActiveCertificate.IsAddedToApplication)
+            // prompt; a failed lookup leaves ActiveCertificate cleared and does nothing too.
+            if (ActiveCertificate == null || ActiveCertificate.IsAddedToApplication)
             {
                 return;
             }
@@ -580,11 +581,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
         private void ActivateCommandExecute()
         {
             InProgress = true;
+            Certificate certificate = null;
             try
             {
                 // Uses the certificate marked as added to the application, not the one currently
                 // selected in the list.
-                var certificate = _certificateService.GetIsAddedToApplication();
+                certificate = _certificateService.GetIsAddedToApplication();
 
                 if (certificate == null)
                 {
@@ -624,13 +626,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
             {
                 _modalDialogService.ShowException(Resources.AccountActivateView_Dialog_UnableToRetrieveAccount + "\n\n" + ex.Message, DialogImage.Warning);
 
-                if (_modalDialogService.ShowMessage("Do you want to store the public key of this certificate so you can send it to Rallavik support and add it to your account?\n\n", "Export certificate", DialogButton.OKCancel, DialogImage.Question) == DialogResponse.OK)
+                if (certificate != null && _modalDialogService.ShowMessage("Do you want to store the public key of this certificate so you can send it to Rallavik support and add it to your account?\n\n", "Export certificate", DialogButton.OKCancel, DialogImage.Question) == DialogResponse.OK)
                 {
                     string path = _modalDialogService.SaveFileDialog("(*.rallavik.zip)|*.rallavik.zip");
 
-                    // Exports from the selected list item and the typed key; a cancelled save
+                    // Exports the certificate used for activation and the typed key; a cancelled save
                     // dialog yields a null path and nothing is written.
-                    SaveCertificate(path, CertificateSearchResultSelectedItem, ActivateAccountKey);
+                    SaveCertificate(path, certificate, ActivateAccountKey);
                 }
             }
             finally
