@@ -161,8 +161,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 
         private void RemoveExecute(object obj)
         {
-            // Setting the selected item loads ActiveCertificate; if that lookup fails
-            // ActiveCertificate keeps its previous value and that certificate is the one removed.
+            // Setting the selected item loads ActiveCertificate; it is cleared first, so if that
+            // lookup fails nothing is removed.
+            ActiveCertificate = null;
             SearchResultSelectedItem = obj as Certificate;
 
             if (ActiveCertificate != null)
@@ -217,6 +218,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
         {
             // A non-certificate argument makes this null, and the property check below then throws
             // before the try block.
+            ActiveCertificate = null;
             SearchResultSelectedItem = obj as Certificate;
 
             // Toggling the only online-registered certificate would leave none, and the user could
