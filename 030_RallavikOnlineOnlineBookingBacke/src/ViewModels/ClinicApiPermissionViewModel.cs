@@ -30,10 +30,10 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
         private readonly IDialogService _modalDialogService;
         private IEnumerable<DatabaseConnection> _connections;
         /// <summary>
-        /// Static, so the culture is read from the first database once per process and later loads
-        /// and reverts reuse that result.
+        /// Per instance, so the culture is read from the first database once per view model and
+        /// later loads and reverts reuse that result.
         /// </summary>
-        private static bool _isCultureSet = false;
+        private bool _isCultureSet = false;
         private bool _shouldRevertChanges;
         private List<string> _outdatedDatabases;
         private List<string> _databasesThatNotSupportFeature;
