@@ -247,19 +247,29 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 				Account = AccountViewModel.FromAccount( account );
 				// The three lookups below run in parallel off the UI thread and each sets only its
 				// own mode, so one slow or failing lookup leaves the others unaffected. Exceptions
-				// thrown inside these tasks are not caught by the catch block below, so a failed
-				// lookup leaves its mode at NotLoading.
+				// thrown inside these tasks are caught and logged within each task, and a failed
+				// lookup sets its mode to Error.
 				Task.Factory.StartNew( () =>
 				{
-					ActiveSubDomain = _accountRepository.GetSubDomain();
-					if( ActiveSubDomain != null )
-						SubdomainConfiguredMode = ConfiguredMode.Loaded;
-					else
-						SubdomainConfiguredMode = ConfiguredMode.None;
+					try
+					{
+						ActiveSubDomain = _accountRepository.GetSubDomain();
+						if( ActiveSubDomain != null )
+							SubdomainConfiguredMode = ConfiguredMode.Loaded;
+						else
+							SubdomainConfiguredMode = ConfiguredMode.None;
+					}
+					catch( Exception taskEx )
+					{
+						Logger.Error( taskEx, nameof( LoadAccount ) );
+						SubdomainConfiguredMode = ConfiguredMode.Error;
+					}
 				} );
 
 				Task.Factory.StartNew( () =>
 				{
+					try
+					{
 					NumberOfRallavikDtabases = _accountRepository.GetNumberOfRallavikDatabases();
 					// Only connections registered both locally and online count; for example,
 					// three connections with one registered in both places gives 1.
@@ -270,15 +280,29 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 						DatabaseConfiguredMode = ConfiguredMode.Loaded;
 					else
 						DatabaseConfiguredMode = ConfiguredMode.None;
+					}
+					catch( Exception taskEx )
+					{
+						Logger.Error( taskEx, nameof( LoadAccount ) );
+						DatabaseConfiguredMode = ConfiguredMode.Error;
+					}
 				} );
 
 				Task.Factory.StartNew( () =>
 				{
-					NumberOfCertificates = _accountRepository.GetNumberOfCertificates();
-					if( NumberOfCertificates > 0 )
-						CertificateConfiguredMode = ConfiguredMode.Loaded;
-					else
-						CertificateConfiguredMode = ConfiguredMode.None;
+					try
+					{
+						NumberOfCertificates = _accountRepository.GetNumberOfCertificates();
+						if( NumberOfCertificates > 0 )
+							CertificateConfiguredMode = ConfiguredMode.Loaded;
+						else
+							CertificateConfiguredMode = ConfiguredMode.None;
+					}
+					catch( Exception taskEx )
+					{
+						Logger.Error( taskEx, nameof( LoadAccount ) );
+						CertificateConfiguredMode = ConfiguredMode.Error;
+					}
 				} );
 			}
 			catch( Exception ex )
