@@ -512,6 +512,7 @@ namespace OPUS.UI.Main
 
                                 _dsPTLink.Tables[PayTerminalLink._name].Rows.Add(drNew);
                                 _opusGlobal.MainWebService.UpdatePayTerminalLink(_dsPTLink);
+                                LoadPayTerminalLink();
 
                                 DataRow drLogical = null;
                                 drLogical = _dsAvailablePT.Tables[PayTerminalLogical._name].Rows.Find((int)drNew[PayTerminalLink.PTLogicalID]);
@@ -2413,6 +2414,7 @@ namespace OPUS.UI.Main
                 }
 
             }
+            FillCboSignatureDevice(_currentActorID);
         }
 
         private void SaveSMS()
