@@ -725,9 +725,9 @@ namespace OPUS.UI.Main
                     if (answer == DialogResult.Yes)
                     {
                         Save(this, new EventArgs());
-                        // Returns OK even if Save failed, since Save reports errors itself instead
-                        // of throwing.
-                        return DialogResult.OK;
+                        // Save reports errors itself instead of throwing and clears dirty only on
+                        // success, so a record still dirty means the save did not go through.
+                        return dirty ? DialogResult.Cancel : DialogResult.OK;
                     }
                     else if (answer == DialogResult.No)
                     {
