@@ -2029,8 +2029,8 @@ namespace OPUS.UI.Main
                 diag = GetDiagnosis();
                 // The existing primary or secondary marking is kept, because GetDiagnosis works it
                 // out again from the other diagnoses in the entry.
-                diag.Diagnosis.Primarity = sectionContent.Diagnosis.Primarity;
-                sectionContent.Diagnosis = diag.Diagnosis;
+                diag.Diagnosis2.Primarity = sectionContent.Diagnosis2.Primarity;
+                sectionContent.Diagnosis2 = diag.Diagnosis2;
             }
 
             bool success = _eraController.EditDentalContentInEArchive(_statusId, sectionContent);
