@@ -680,8 +680,11 @@ namespace OPUS.UI.Main
                     // unsaved edits.
                     if (ValidateData())
                     {
+                        // SaveEnterprise clears dirty only when the whole save completes.
+                        dirty = true;
                         SaveEnterprise();
-                        return DialogResult.OK;
+                        if (!dirty)
+                            return DialogResult.OK;
                     }
 
                     return System.Windows.Forms.DialogResult.Cancel;
