@@ -139,7 +139,7 @@ namespace OPUS.UI.Main.ExternalService.LANVIVIO
                 p.Active = bool.Parse(data["Active"].ToString());
                 p.PatientId = int.Parse(data["PatientId"].ToString());
                 p.Adress1 = data["Address1"].ToString();
-                p.Adress2 = data["Address1"].ToString();
+                p.Adress2 = data["Address2"].ToString();
                 // The chained assignment writes the postal code into Sex as well; that value is
                 // replaced by the Sex line below.
                 p.PostalCode = p.Sex = data["PostalCode"].ToString();
