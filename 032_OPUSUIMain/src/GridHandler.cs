@@ -541,11 +541,10 @@ namespace OPUS.UI.Main
                  }
                 if (key == "Measurement_ID")
                 {
-                    // This branch works on the active cell's row, not on deleteCell, so it expects
-                    // the right-clicked row to be the active one. The display name is cleared
-                    // along with the ID.
-                    _recTextForm.RecordTextGrid.UltraGrid.ActiveCell.Row.Cells["Measurement_ID"].Value = DBNull.Value;
-                    _recTextForm.RecordTextGrid.UltraGrid.ActiveCell.Row.Cells["MeasurementName"].Value = null;
+                    // This branch works on the right-clicked row held in deleteCell. The display
+                    // name is cleared along with the ID.
+                    deleteCell.Row.Cells["Measurement_ID"].Value = DBNull.Value;
+                    deleteCell.Row.Cells["MeasurementName"].Value = null;
                     RecordTextGrid.UltraGrid.UpdateData();
                 }
                 if (key == "Bonding_GUID")
