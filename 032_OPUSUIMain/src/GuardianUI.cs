@@ -121,10 +121,12 @@ namespace OPUS.UI.Main
 
         private void AddNewGuardian(bool copyAddressDetails)
         {
+            AddNewGuardian();
+
             if (copyAddressDetails)
             {
-                // Only the first Patient row is copied. With no rows the form fields keep their
-                // current text and the phone control keeps its previous source.
+                // Only the first Patient row is copied. With no rows the form fields keep the new
+                // row's values and the phone control keeps its previous source.
                 DataSet ds = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(PatientDataSelection.Address, _patientID);
 
                 if (ds.Tables["Patient"].Rows.Count > 0)
@@ -133,18 +135,15 @@ namespace OPUS.UI.Main
                     this.frmGuardian.txtAddress2.Text = ds.Tables["Patient"].Rows[0]["Address2"].ToString();
                     this.frmGuardian.txtCity.Text = ds.Tables["Patient"].Rows[0]["City"].ToString();
                     this.frmGuardian.txtPostalCode.Text = ds.Tables["Patient"].Rows[0]["PostalCode"].ToString();
+                    bmActor.EndCurrentEdit();
 
-                    // The phone control is bound to the patient data here; the parameterless
-                    // AddNewGuardian refreshes it again after the new row exists.
+                    // The phone control is bound to the patient data here, after the new row
+                    // exists.
                     this.frmGuardian.opusPhone1.DataSource = ds;
                     this.frmGuardian.opusPhone1.DataMember = "Patient";
                     this.frmGuardian.opusPhone1.Refresh();
                 }
             }
-
-            // The text boxes are filled before the new row is added. They depend on that row's
-            // binding to carry the copied values.
-            AddNewGuardian();
         }
         
         public override void GetActor(int actorID)
@@ -252,9 +251,9 @@ namespace OPUS.UI.Main
                         // the record to correct it.
                         if (OKToSaveGuardian() == false) return DialogResult.Cancel;
                         SaveGuardian(this, new System.EventArgs());
-
-
-                        return DialogResult.OK;
+                        // SaveGuardian reports errors itself and clears dirty only on success, so a
+                        // record still dirty means the save did not go through.
+                        return dirty ? DialogResult.Cancel : DialogResult.OK;
                     }
                     else if (dr == DialogResult.No)
                     {
