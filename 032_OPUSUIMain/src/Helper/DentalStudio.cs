@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
+using System.Globalization;
 using OPUS.Global;
 using OPUS.UI.General;
 using OPUS.UI.Main.Properties;
@@ -30,7 +31,7 @@ namespace OPUS.UI.Main.Helper
                                              Argument(GetSex(sex)),
                                              Argument(patientId.ToString()),
                                              Argument("O"),
-                                             Argument(birthDate.ToString("dd/MM/yyyy"))
+                                             Argument(birthDate.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture))
                                          };
                 string arg = string.Join(" ", arguments);
                 Process.Start(program, arg);
