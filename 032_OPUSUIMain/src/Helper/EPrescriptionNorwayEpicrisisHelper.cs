@@ -38,10 +38,9 @@ namespace OPUS.UI.Main.Helper
             
             _fmUsername = OpusConvertDBNull.NullToString(ds.Tables["ExternalUser"].Rows[0]["Username"]);
             _fmPassword = OpusConvertDBNull.NullToString(ds.Tables["ExternalUser"].Rows[0]["Password"]);
-            // The direct bool cast runs before the null conversion, so a DBNull value throws here
-            // instead of becoming false.
-            _isPrescriber = OpusConvertDBNull.NullToBool((bool)ds.Tables["User"].Rows[0]["EprescriptionPrescriber"]);
-            _isAssistant = OpusConvertDBNull.NullToBool((bool)ds.Tables["User"].Rows[0]["EprescriptionAssistant"]);
+            // The raw column value goes to the null conversion, so a DBNull value becomes false.
+            _isPrescriber = OpusConvertDBNull.NullToBool(ds.Tables["User"].Rows[0]["EprescriptionPrescriber"]);
+            _isAssistant = OpusConvertDBNull.NullToBool(ds.Tables["User"].Rows[0]["EprescriptionAssistant"]);
 
             //Get HerId from the FM organization
             var fmHelper = new EPrescriptionNorwayFMHelper();
