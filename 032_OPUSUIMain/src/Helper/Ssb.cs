@@ -50,6 +50,10 @@ namespace OPUS.UI.Main.Helper
 
         private DataTable JsonStringToMunicipalityDataTable(string jsonString)
         {
+            if (string.IsNullOrEmpty(jsonString))
+            {
+                return null;
+            }
             dynamic jsonObject = JsonConvert.DeserializeObject(jsonString);
             dynamic codes = jsonObject["codes"];
 
@@ -150,7 +154,12 @@ namespace OPUS.UI.Main.Helper
         private DataRow GetDistrictRow(string area)
         {
             string municipalityCode = area.Substring(0, 4);
-            DataRow[] foundRows = GetDistricts(municipalityCode).Select("Code = " + area);
+            DataTable districts = GetDistricts(municipalityCode);
+            if (districts == null)
+            {
+                return null;
+            }
+            DataRow[] foundRows = districts.Select("Code = '" + area.Replace("'", "''") + "'");
             if (foundRows.Length == 1)
             {
                 return foundRows[0];
@@ -161,7 +170,7 @@ namespace OPUS.UI.Main.Helper
         private DataRow GetMunicipalityRow(string area)
         {
             string municipalityCode = area.Substring(0, 4);
-            DataRow[] foundRows = GetMunicipalities().Select("Code = " + municipalityCode);
+            DataRow[] foundRows = GetMunicipalities().Select("Code = '" + municipalityCode.Replace("'", "''") + "'");
             if (foundRows.Length == 1)
             {
                 return foundRows[0];
