@@ -94,10 +94,7 @@ namespace OPUS.UI.Main.Helper
                 return true;
             }
 
-            HttpWebRequest webRequest = sender as HttpWebRequest;
-            return webRequest != null
-                && !string.IsNullOrEmpty(_hostName)
-                && string.Equals(webRequest.RequestUri.Host, _hostName, StringComparison.OrdinalIgnoreCase);
+            return false;
         }
 
         private bool CreatePatient(Guid clientId)
