@@ -285,9 +285,8 @@ namespace OPUS.UI.Main {
                                     }
                                     // The first four characters of the personal number are read as
                                     // the birth year. A shorter or non-numeric value throws, which
-                                    // leaves the whole read loop and lands in the empty catch
-                                    // below; the records gathered so far are still saved, and the
-                                    // file is not renamed.
+                                    // leaves the whole read loop and lands in the catch below; no
+                                    // record from the file is saved, and the file is not renamed.
                                     c = System.Convert.ToInt32(_personalNo.Substring(0, 4));
 
                                     // do not handle persn (old persons no) before 1900 (shortage of db memory)
@@ -502,7 +501,10 @@ namespace OPUS.UI.Main {
                 }
                 //Rename importfile
                 File.Move(openFileDialog.FileName, openFileDialog.FileName + ".imported");
-            } catch { }
+            } catch (Exception ex) {
+                MessageBox.Show(ex.Message);
+                return false;
+            }
 
             // The count is taken before the insert, so it shows the rows read from this file. The
             // second figure in the message is the number of announcements the service returns
@@ -561,50 +563,50 @@ namespace OPUS.UI.Main {
                 try {
                     File.Copy(AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile, AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile + "to " + AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementFile, EventLogEntryType.Error, 9031);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile + "to " + AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementFile, EventLogEntryType.Error, 9031);
                     throw e;
                 }
                 try {
                     File.Copy(AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile, AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementLogFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile + "to " + AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementLogFile, EventLogEntryType.Error, 9032);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile + "to " + AnnouncementPath + CurrentDatabase + "\\" + s_date + AnnouncementLogFile, EventLogEntryType.Error, 9032);
                     throw e;
                 }
                 try {
                     File.Delete(AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile, EventLogEntryType.Error, 9033);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementFile, EventLogEntryType.Error, 9033);
                     throw e;
                 }
                 try {
                     File.Delete(AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile, EventLogEntryType.Error, 9034);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + CurrentDatabase + "\\" + AnnouncementLogFile, EventLogEntryType.Error, 9034);
                     throw e;
                 }
             } else {
                 try {
                     File.Copy(AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile, AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile + "to " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementFile, EventLogEntryType.Error, 9035);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile + "to " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementFile, EventLogEntryType.Error, 9035);
                     throw e;
                 }
                 try {
                     File.Copy(AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile, AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementLogFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile + "to " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementLogFile, EventLogEntryType.Error, 9036);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Copy from " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile + "to " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + s_date + AnnouncementLogFile, EventLogEntryType.Error, 9036);
                     throw e;
                 }
                 try {
                     File.Delete(AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile, EventLogEntryType.Error, 9037);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementFile, EventLogEntryType.Error, 9037);
                     throw e;
                 }
                 try {
                     File.Delete(AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile);
                 } catch (Exception e) {
-                    eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile, EventLogEntryType.Error, 9038);
+                    if (eventLog != null) eventLog.WriteEntry("Error in: DeleteAnnouncementFiles\n\nSystem error:" + e.Message + "\n\nAnnouncement: Delete file " + AnnouncementPath + "\\" + CurrentDatabase + "\\" + AnnouncementLogFile, EventLogEntryType.Error, 9038);
                     throw e;
                 }
             }
