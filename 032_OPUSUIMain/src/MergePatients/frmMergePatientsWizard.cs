@@ -154,17 +154,26 @@ namespace OPUS.UI.Main.MergePatients
                             Resources.frmMergePatientsWizard_JournalMovedTo,
                             Resources.frmMergePatientsWizard_JournalSetAsPrimary);
 
-                        // MergeIDs[i] is paired with secondaryIds[i], so the results must come
-                        // back in the same order and be at least as many.
-                        for (int i = 0; i < secondaryIds.Count; i++)
-                            SaveAuditMerge(secondaryIds, i, primaryId, mergeResult.MergeIDs[i], patientLabels);
-
-                        if (mergeResult.CancelledPendingSms.Count > 0)
+                        // The merge is committed at this point, so a failure in the follow-up
+                        // steps is reported and the wizard still moves on to the report.
+                        try
                         {
-                            progressForm.UpdateData(
-                                new ProgressEventArgs(0, 1, 0, "Merging Patients", "Rebuilding SMS reminders..."));
-                            Application.DoEvents();
-                            RebuildCancelledSmsReminders(primaryId, mergeResult.CancelledPendingSms);
+                            // MergeIDs[i] is paired with secondaryIds[i], so the results must come
+                            // back in the same order and be at least as many.
+                            for (int i = 0; i < secondaryIds.Count; i++)
+                                SaveAuditMerge(secondaryIds, i, primaryId, mergeResult.MergeIDs[i], patientLabels);
+
+                            if (mergeResult.CancelledPendingSms.Count > 0)
+                            {
+                                progressForm.UpdateData(
+                                    new ProgressEventArgs(0, 1, 0, "Merging Patients", "Rebuilding SMS reminders..."));
+                                Application.DoEvents();
+                                RebuildCancelledSmsReminders(primaryId, mergeResult.CancelledPendingSms);
+                            }
+                        }
+                        catch (Exception ex)
+                        {
+                            HandleError(ex);
                         }
                     }
                     finally
@@ -206,7 +215,7 @@ namespace OPUS.UI.Main.MergePatients
                     return;
                 }
 
-                // The page advances only after the merge and its follow-up steps succeed.
+                // The page advances only after the merge succeeds.
                 _pages[_currentPageIndex].Visible = false;
                 _currentPageIndex++;
                 _pages[_currentPageIndex].Visible = true;
