@@ -40,9 +40,9 @@ namespace OPUS.UI.Main
             }
 
             //Initial character (text), numerical and lastly text order
-            if (System.Text.RegularExpressions.Regex.IsMatch(strX, "^([a-z]{0,8}[0-9]{1,8})$") || System.Text.RegularExpressions.Regex.IsMatch(strX, "^[0-9]{1,8}([a-z,-]{0,8})"))
+            if (System.Text.RegularExpressions.Regex.IsMatch(strX, "^([a-z]{0,8}[0-9]{1,8})$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) || System.Text.RegularExpressions.Regex.IsMatch(strX, "^[0-9]{1,8}([a-z,-]{0,8})", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
             {
-                if (System.Text.RegularExpressions.Regex.IsMatch(strY, "^([a-z]{0,8}[0-9]{1,8})$") || System.Text.RegularExpressions.Regex.IsMatch(strY, "^[0-9]{1,8}([a-z,-]{0,8})"))
+                if (System.Text.RegularExpressions.Regex.IsMatch(strY, "^([a-z]{0,8}[0-9]{1,8})$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) || System.Text.RegularExpressions.Regex.IsMatch(strY, "^[0-9]{1,8}([a-z,-]{0,8})", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                 {
                     int numResult = compareInitialCharacterValue(strX, strY);
                     if (numResult == 0)
