@@ -198,10 +198,21 @@ namespace OPUS.UI.Main
 				{
 					// One service call per guardian. Unless exactly one person comes back, the
 					// guardian is skipped without a message.
-					Person[] persons = PRIVILIXServiceClient().GetPersons(new string[1]
+					PersonServiceClient personServiceClient = PRIVILIXServiceClient();
+					Person[] persons;
+					try
 					{
-						guardians[i].ToString()
-					});
+						persons = personServiceClient.GetPersons(new string[1]
+						{
+							guardians[i].ToString()
+						});
+						personServiceClient.Close();
+					}
+					catch
+					{
+						personServiceClient.Abort();
+						throw;
+					}
 					if (persons.Length != 1)
 					{
 						continue;
