@@ -47,10 +47,10 @@ namespace OPUS.UI.Main
                     string checkResult = "";
                     // CheckMobile takes the number by ref and may change it before it is stored.
                     // Numbers that fail are skipped without any report.
-                    if (smsService.CheckMobile(ref mobilephone, ref checkResult))
+                    if (smsService.CheckMobile(ref mobilephone, ref checkResult) && dr["PaymentLink"] != DBNull.Value)
                     {
-                        // PaymentLink is cast directly, so a DBNull link throws and stops the rest
-                        // of the batch.
+                        // Rows with a DBNull PaymentLink get no text, and the rest
+                        // of the batch goes on.
                         Data.Main.DataSMS dsms = smsService.SetupSMSPaymentInfo((int)dr["CustomerID"], mobilephone, employeeID, businessID, DateTime.Now, (string)dr["PaymentLink"]);
 
                         // The row set is fetched with booking id -1, and the new SMS row is then
@@ -86,7 +86,7 @@ namespace OPUS.UI.Main
                         mobilephone = OpusConvertDBNull.NullToString(dr["GuardianPhoneMobile"]);
 
                     string checkResult = "";
-                    if (smsService.CheckMobile(ref mobilephone, ref checkResult))
+                    if (smsService.CheckMobile(ref mobilephone, ref checkResult) && dr["PaymentLink"] != DBNull.Value)
                     {
                         Data.Main.DataSMS dsms = smsService.SetupSMSPaymentInfo((int)dr["CustomerID"], mobilephone, employeeID, businessID, DateTime.Now, (string)dr["PaymentLink"]);
 
