@@ -60,7 +60,7 @@ namespace OPUS.UI.Main
             foreach (char c in str.ToUpper()) {
 
                 if ((c >= 'A' && c <= 'Z') || c == ' ') {
-                    if (!bulletFound) {
+                    if (!(bulletFound && c == ' ')) {
                         result.Append(c.ToString());
                     }
 
