@@ -407,7 +407,7 @@ namespace OPUS.UI.Main
                     DataSet dataSet = new DataSet();
                     dataSet.Tables.Add(dataTable);
                     dataSet = oGlobal.MainWebService.SavePricesDynamic(dataSet);
-                    _priceListTables.AcceptChanges();
+                    _priceListTables.Tables["lnkPriceTreatmentCode"].AcceptChanges();
                 }
 
                 //Check Pricelist for changes
@@ -466,13 +466,13 @@ namespace OPUS.UI.Main
                     DataSet dataSet = new DataSet();
                     dataSet.Tables.Add(dataTable);
                     dataSet = OPUS.Global.OpusGlobal.Instance().MainWebService.SavePricesDynamic(dataSet);
-                    _priceListTables.AcceptChanges();
+                    _priceListTables.Tables["lnkPriceTreatmentCode"].AcceptChanges();
                     //Merge the returned dataset with the changes to get he same data that exist in the server DB
                     if (dataSet != null)
                     {
                         _priceListTables.Merge(dataSet, false);
                     }
-                    _priceListTables.AcceptChanges();
+                    _priceListTables.Tables["lnkPriceTreatmentCode"].AcceptChanges();
                 }
                 if (ds != null)
                 {
@@ -843,13 +843,13 @@ namespace OPUS.UI.Main
         {
             StringBuilder s = new StringBuilder();
             bool first = true;
-            s.Append("PriceGUID IN (");
             string escapedCriteria = criteria == null ? null : criteria.Replace("'", "''");
             //First get the specified treatmentcodes from DataTable TreatmentCode and store the rows in a DataRow object
             //That have the specified text in Fillname.
             DataRow[] rows = _priceListTables.Tables["TreatmentCode"].Select("FullName LIKE '%" + escapedCriteria + "%'");
             if (rows != null && rows.Length != 0)
             {
+                s.Append("PriceGUID IN (");
                 //Store the first treatmentcode selected in selText
                 selText = rows[0]["TreatmentCodeID"].ToString();
                 //Specify a RowFilter to get the relevent Rows in lnkPriceTreatmentCode DataTable
