@@ -1422,9 +1422,9 @@ namespace OPUS.UI.Main
             columns["TreatmentCodeView"].DataType = typeof(string);
             columns["TreatmentCodeView"].Style = ColumnStyle.EditButton;
             columns["ValidSurfacesView"].Style = ColumnStyle.EditButton;
-            // Groups cells are Disabled, so they cannot be typed into. Changes are made through
+            // Groups cells are NoEdit, so they cannot be typed into. Changes are made through
             // the group picker opened by the edit button or by the '/' and '*' keys.
-            columns["TreatmentCodeView"].CellActivation = Activation.Disabled;
+            columns["TreatmentCodeView"].CellActivation = Activation.NoEdit;
             columns["TreatmentCodeView"].Header.VisiblePosition = 0;
             columns["TreatmentCodeView"].Width = 0xc8;
             columns["ValidSurfacesView"].Header.VisiblePosition = 3;
