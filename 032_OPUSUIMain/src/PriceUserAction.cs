@@ -112,6 +112,7 @@ namespace OPUS.UI.Main
             {
                 _undoStack.Push(userAction);
             }
+            _redoStack.Clear();
         }
     }
 
@@ -286,7 +287,11 @@ namespace OPUS.UI.Main
         {
             // Code to redo a PriceListAction object goes here
             _priceListData.InsertItemArray(_newRow);
-            _priceListData.Save();
+            int[] newIDs = _priceListData.SaveAndGetNewIDs();
+            if (newIDs != null && newIDs.Length == 1)
+            {
+                _newRow[0] = newIDs[0];
+            }
         }
         #endregion
     }
