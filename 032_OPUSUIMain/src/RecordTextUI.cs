@@ -116,7 +116,7 @@ namespace OPUS.UI.Main
 
             frmRecordText.CmdClose.Click += new EventHandler(RecordTextForm_CmdClose_Click);
 
-            // Only active price lists are offered. CopyToDataTable throws if no price list is
+            // Only active price lists are offered. The list is empty if no price list is
             // active.
             var priceListQuery = from o in _recordTextData._recordTextTables.Tables["PriceList"].AsEnumerable()
                                  where o.Field<bool>("Active") == true
@@ -124,7 +124,7 @@ namespace OPUS.UI.Main
 
             frmRecordText.cmbPriceList.DisplayMember = "Name";
             frmRecordText.cmbPriceList.ValueMember = "PriceListGUID";
-            frmRecordText.cmbPriceList.DataSource = priceListQuery.CopyToDataTable();
+            frmRecordText.cmbPriceList.DataSource = priceListQuery.Any() ? priceListQuery.CopyToDataTable() : _recordTextData._recordTextTables.Tables["PriceList"].Clone();
             // _selectedPriceListGUID starts empty, so this initial SelectedValue matches nothing.
             frmRecordText.cmbPriceList.SelectedValue = _selectedPriceListGUID;
 
@@ -624,10 +624,21 @@ namespace OPUS.UI.Main
                 if (UserMessage.ShowQuestion(Resources.ResText_SaveChangesQuestion) == DialogResult.Yes)
                 {
                     _checkCells = true;
-                    RecTextData.SaveData();
-                    // _checkCells is set only around SaveData, so cell validation applies to this
-                    // user-initiated save only. If SaveData throws, the flag stays true.
-                    _checkCells = false;
+                    try
+                    {
+                        RecTextData.SaveData();
+                    }
+                    catch (Exception ex)
+                    {
+                        this.HandleError(ex);
+                        return;
+                    }
+                    finally
+                    {
+                        // _checkCells is set only around SaveData, so cell validation applies to this
+                        // user-initiated save only. The flag is cleared even if SaveData throws.
+                        _checkCells = false;
+                    }
                 }
             }
 
@@ -1032,15 +1043,16 @@ namespace OPUS.UI.Main
             retDS.Tables["RecordTextView"].Columns["RefPrice1"].ExtendedProperties.Add("Name", Resources.frmRecordTexts_Col_RefPrice);
 
             DataRow newRow = null, tmpRow = null, tmpInsuranceTypeRow = null;
-            for (int i = 0; i < frmRecordText.RecordTextGrid.UltraGrid.Rows.Count; i++)
+            UltraGridRow[] printRows = frmRecordText.RecordTextGrid.UltraGrid.Rows.GetFilteredInNonGroupByRows();
+            for (int i = 0; i < printRows.Length; i++)
             {
-                if (frmRecordText.RecordTextGrid.UltraGrid.Rows[i].IsDataRow && !frmRecordText.RecordTextGrid.UltraGrid.Rows[i].IsFilteredOut)
+                if (printRows[i].IsDataRow && !printRows[i].IsFilteredOut)
                 {
                     // ItemArray is copied by column position. This depends on the clone having the
                     // same column order as the source table, with the extra columns placed after
                     // it.
                     newRow = retDS.Tables["RecordTextView"].Rows.Add(
-                        ((DataRowView)frmRecordText.RecordTextGrid.UltraGrid.Rows[i].ListObject).Row.ItemArray);
+                        ((DataRowView)printRows[i].ListObject).Row.ItemArray);
 
                     if (newRow["Insurance_GUID"] != DBNull.Value)
                     {
@@ -1415,14 +1427,14 @@ namespace OPUS.UI.Main
         }
         /// <summary>
         /// Inserts a text for the group checked in the groups window. The lists are tried in a
-        /// fixed order, and the first list with a checked item wins. The item is taken from
-        /// SelectedIndex, not from the checked item, so the two are assumed to be the same entry.
+        /// fixed order, and the first list with a checked item wins. The item is taken from the
+        /// checked items of that list.
         /// </summary>
         void CmdOk_Click(object sender, EventArgs e)
         {
             if (_frmGroups.SurfaceRelatedListBox.CheckedItems.Count > 0)
             {
-                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.SurfaceRelatedListBox.Items[_frmGroups.SurfaceRelatedListBox.SelectedIndex];
+                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.SurfaceRelatedListBox.CheckedItems[0];
                 _recordTextData.InsertSurfaceRelated(tci.treatmentCodeID);
                 // Only surface-related inserts from the surface list set _fourRowsInserted here.
                 // Nothing in this method clears it.
@@ -1430,17 +1442,17 @@ namespace OPUS.UI.Main
             }
             else if (_frmGroups.NonSurfaceRelatedListBox.CheckedItems.Count > 0)
             {
-                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.NonSurfaceRelatedListBox.Items[_frmGroups.NonSurfaceRelatedListBox.SelectedIndex];
+                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.NonSurfaceRelatedListBox.CheckedItems[0];
                 _recordTextData.InsertNonSurfaceRelated(tci.treatmentCodeID);
             }
             else if (_frmGroups.OtherCategoryListBox.CheckedItems.Count > 0)
             {
-                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.OtherCategoryListBox.Items[_frmGroups.OtherCategoryListBox.SelectedIndex];
+                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.OtherCategoryListBox.CheckedItems[0];
                 _recordTextData.InsertNonSurfaceRelated(tci.treatmentCodeID);
             }
             else if (_frmGroups.OrthoCategoryListBox.CheckedItems.Count > 0)
             {
-                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.OrthoCategoryListBox.Items[_frmGroups.OrthoCategoryListBox.SelectedIndex];
+                TreatmentCodeItem tci = (TreatmentCodeItem)_frmGroups.OrthoCategoryListBox.CheckedItems[0];
                 if (_recordTextData.IsSurfaceRelated(tci.treatmentCodeID))
                 {
                     _recordTextData.InsertSurfaceRelated(tci.treatmentCodeID);
