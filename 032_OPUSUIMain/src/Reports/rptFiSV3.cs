@@ -236,9 +236,13 @@ namespace OPUS.UI.Main.Reports
 			// for example 45.5 becomes "45.50".
 			if (!dataRow.IsNull("TreatmentCost"))
                 label5.Text = ((double)dataRow["TreatmentCost"]).ToString("F");
+			else
+				label5.Text = "";
 
 			if (!dataRow.IsNull("Reimbursement"))
                 label7.Text = ((double)dataRow["Reimbursement"]).ToString("F");
+			else
+				label7.Text = "";
 		}
 
 		protected override void Dispose(bool disposing)
