@@ -160,12 +160,14 @@ namespace OPUS.UI.Main.Reports
             System.Data.DataTable currentDataSource = (System.Data.DataTable)this.DataSource;
             int dataSourceRowCount = currentDataSource.Rows.Count;
 
-            // Filler rows keep the designer text; only real rows get formatted amounts.
+            // Filler rows stay blank; only real rows get formatted amounts.
+            label5.Text = "";
+            label7.Text = "";
             if (_detailedRowNumber >= dataSourceRowCount)
                 return;
             System.Data.DataRow currentDataRow = currentDataSource.Rows[_detailedRowNumber];
             // Rewrites the bound amount with "F" so costs always show two decimals, e.g. 12.5
-            // becomes "12.50". A null cell leaves the label text unchanged.
+            // becomes "12.50". A null cell leaves the label blank.
             if (!currentDataRow.IsNull("TreatmentCost"))
                 label5.Text = ((double)currentDataRow["TreatmentCost"]).ToString("F");
             if (!currentDataRow.IsNull("Reimbursement"))
