@@ -194,14 +194,14 @@ namespace OPUS.UI.Main.Reports
                         }
 
                         //Set the checkboxes...
-                        if (permValue == 1 || permValue == 3 || permValue == 5 || permValue == 9 || permValue == 15 || permValue == 271) chkBoxRead.Checked = true;
+                        if (permValue == 1 || permValue == 3 || permValue == 5 || permValue == 7 || permValue == 9 || permValue == 11 || permValue == 13 || permValue == 15 || permValue == 271) chkBoxRead.Checked = true;
                         if (permValue == 256 || permValue == 271) chkBoxFull.Checked = true;
                         if (permValue == 32) chkBoxYes.Checked = true;
                         if (permValue == 64 || permValue == 192) chkOwn.Checked = true;
                         if (permValue == 128 || permValue == 192) chkAll.Checked = true;
-                        if (permValue == 2 || permValue == 3 || permValue == 6 || permValue == 10 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxCreate.Checked = true;
-                        if (permValue == 4 || permValue == 5 || permValue == 6 || permValue == 12 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxModify.Checked = true;
-                        if (permValue == 8 || permValue == 9 || permValue == 10 || permValue == 12 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxDelete.Checked = true;
+                        if (permValue == 2 || permValue == 3 || permValue == 6 || permValue == 7 || permValue == 10 || permValue == 11 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxCreate.Checked = true;
+                        if (permValue == 4 || permValue == 5 || permValue == 6 || permValue == 7 || permValue == 12 || permValue == 13 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxModify.Checked = true;
+                        if (permValue == 8 || permValue == 9 || permValue == 10 || permValue == 11 || permValue == 12 || permValue == 13 || permValue == 14 || permValue == 15 || permValue == 271) chkBoxDelete.Checked = true;
                     }
 
                     // The name box is added only after its check boxes, and it is added even when
