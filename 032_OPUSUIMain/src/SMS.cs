@@ -1686,10 +1686,9 @@ namespace OPUS.UI.Main
       {
         if (SendWhen == SMS_SendWhen.XHourBeforeStart)
         {
-          // For the remaining types with XHourBeforeStart, the schedule is 24 hours after the
-          // start, while the expiry is the start itself. The expiry therefore falls before the
-          // schedule.
-          dtmScheduled = activityStart.AddHours(24);
+          // For the remaining types with XHourBeforeStart, the schedule is the given hours before
+          // the start, while the expiry is the start itself.
+          dtmScheduled = activityStart.AddHours(Convert.ToDouble(decHours * -1));
 
           dtmExpire = activityStart;
           return;
@@ -2770,9 +2769,12 @@ namespace OPUS.UI.Main
 
         // A detected failure still returns true, so callers proceed after the warning. False comes
         // only from a blocked service or an exception.
-        if (Ok && displayInfoMessage)
+        if (Ok)
         {
-          UserMessage.ShowInformation(Resources.frmSMSSettings_msgServiceStateBlocked);
+          if (displayInfoMessage)
+          {
+            UserMessage.ShowInformation(Resources.frmSMSSettings_msgServiceStateBlocked);
+          }
         }
         else if (_failed)
         {
