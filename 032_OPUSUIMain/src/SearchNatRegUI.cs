@@ -480,7 +480,7 @@ namespace OPUS.UI.Main
             if (formSearch.gridSearch.BindingContext[formSearch.gridSearch.DataSource, formSearch.gridSearch.DataMember].Count !=
                 0)
             {
-                actorID = 0;
+                actorID = (int)formSearch.gridSearch[0, formSearch.gridSearch.CurrentCell.OwningRow.Index].Value;
                 SSN = "";
 
                 DataGridViewCell SSNCell;
@@ -891,6 +891,7 @@ namespace OPUS.UI.Main
         {
             formSearch.DialogResult = DialogResult.No;
             ActivateActor(sender, e);
+            formSearch.DialogResult = DialogResult.No;
             formSearch.Close();
         }
 
