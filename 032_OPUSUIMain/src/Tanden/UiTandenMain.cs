@@ -227,15 +227,15 @@ namespace OPUS.UI.Main.Tanden
             dr["RequestID"] = requestId;
             dr["MainContractMessage"] = 0;
             dr["Active"] = 1;
-            // CancelContract takes precedence here: when it is non-null, even false,
-            // ChangedEndDate is left unset on the message row.
-            if(cancelContract != null)
-            {
-                dr["CancelContract"] = cancelContract;
-            }
-            else if(changedEndDate != null)
+            // ChangedEndDate takes precedence here: when it is non-null,
+            // CancelContract is left unset on the message row.
+            if(changedEndDate != null)
             {
                 dr["ChangedEndDate"] = changedEndDate;
+            }
+            else if(cancelContract != null)
+            {
+                dr["CancelContract"] = cancelContract;
             }
 
             dt.Rows.Add(dr);
