@@ -176,7 +176,7 @@ namespace OPUS.UI.Main.TreatmentList
                                                                              where treatmentguid.Contains(table.Field<Guid>("TreatmentListGUID"))
                                                                              select table;
 
-            return new OpusDialogResult(DialogResult.OK, query.CopyToDataTable());
+            return new OpusDialogResult(DialogResult.OK, query.Any() ? query.CopyToDataTable() : DSTreatmentLists.Tables["TreatmentList"].Clone());
         }
 
         public override void Translate()
