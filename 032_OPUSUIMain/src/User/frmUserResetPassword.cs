@@ -71,6 +71,7 @@ namespace OPUS.UI.Main.User
                     else
                     {
                         this.DialogResult = System.Windows.Forms.DialogResult.Cancel;                        
+                        OPUS.UI.General.UserMessage.ShowInformation(OPUS.UI.Main.Properties.Resources.frmUser_ChangePasswordFailed);
                     }
                 }
            }
