@@ -148,9 +148,11 @@ namespace OPUS.UI.Main
         {
             if (_isNewService)
             {
-                // Undoing a new entry only unlocks the list. The fields keep the discarded values
-                // until another item is selected.
+                // Undoing a new entry unlocks the list and drops the provider links added for the
+                // discarded key. The fields keep the discarded values until another item is selected.
                 _isNewService = false;
+                foreach (DataRow link in _ds.Tables["lnkCustomerTbaServiceTypeEmployee"].Select("CustomerTbaServiceType_Guid = '" + _customerTbaServiceTypeID.ToString() + "'", "", DataViewRowState.Added))
+                    link.RejectChanges();
                 lstServices.Enabled = true;
                 btnUndo.Enabled = false;
                 btnSave.Enabled = false;
@@ -278,6 +280,11 @@ namespace OPUS.UI.Main
         /// </summary>
         private void chkHideInactiveServices_CheckedChanged(object sender, EventArgs e)
         {
+            // While a new service is being entered the reload waits until it is saved, so the
+            // unsaved entry is kept.
+            if (_isNewService)
+                return;
+
             // A reload rebinds the list, which can leave no item selected, so the first row is
             // selected explicitly.
             RefreshData(); 
