@@ -441,6 +441,7 @@ namespace OPUS.UI.Main
 					else
 					{
 						this._dataViewRoom.RowFilter = "";
+						this._officeId = 0;
 					}
 				}
 			}
