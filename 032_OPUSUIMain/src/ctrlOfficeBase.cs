@@ -196,6 +196,7 @@ namespace OPUS.UI.Main
 			catch (Exception ex)
 			{
 				HandleError(ex);
+				retval = false;
 			}
 
 			return retval;
@@ -253,6 +254,7 @@ namespace OPUS.UI.Main
 			// ctrlOfficeBase
 			// 
 			this.Name = "ctrlOfficeBase";
+			this.Validating += new System.ComponentModel.CancelEventHandler(this.ctrlOfficeBase_Validating);
 			this.Size = new System.Drawing.Size(362, 240);
 		}
 		#endregion Component Designer generated code		
