@@ -43,6 +43,7 @@ namespace OPUS.UI.Main
         {
             InitializeComponent();
             gridDuplicates.CellPainting += gridDuplicates_CellPainting;
+            gridDuplicates.Sorted += (s, e) => _lastLoadedRowIndex = -1;
             gridDuplicates.CellFormatting += gridDuplicates_CellFormatting;
             gridPatients.CellFormatting += gridPatients_CellFormatting;
             chkAddressProtection.CheckedChanged += chkAddressProtection_CheckedChanged;
@@ -285,7 +286,7 @@ namespace OPUS.UI.Main
         {  
             // A repeat click on the loaded row does nothing, so patients the user added or removed
             // are not overwritten by a reload. The index only means something for the current
-            // filter and data, so every rebind of gridDuplicates resets it to -1.
+            // filter, order and data, so every rebind or sort of gridDuplicates resets it to -1.
             if (e.RowIndex < 0 || e.RowIndex == _lastLoadedRowIndex)
                 return;
             DataRowView rowView = gridDuplicates.Rows[e.RowIndex].DataBoundItem as DataRowView;
@@ -426,6 +427,8 @@ namespace OPUS.UI.Main
             // index are reset.
             gridPatients.DataSource = null;
             _lastLoadedRowIndex = -1;
+            if (dt != null)
+                Init();
             UpdateWizardButtons();
         }
 
