@@ -350,7 +350,7 @@ namespace OPUS.UI.Main
                 return false;
 
             // Both DisplayedPersonalNo and PersonalNo must be non-blank, and PersonalNo must parse
-            // as an Int32. Text with separators, or a number above Int32.MaxValue, counts as no
+            // as an Int64. Text with separators, or a number above Int64.MaxValue, counts as no
             // SSN.
             string value = rowView["DisplayedPersonalNo"] as string;
             string pNo   = rowView["PersonalNo"]          as string;
@@ -358,8 +358,8 @@ namespace OPUS.UI.Main
             if (string.IsNullOrWhiteSpace(value) || string.IsNullOrWhiteSpace(pNo))
                 return false;
 
-            int x;
-            return Int32.TryParse(pNo, out x);
+            long x;
+            return Int64.TryParse(pNo, out x);
         }
 
         private void UpdateWizardButtons()
@@ -452,7 +452,8 @@ namespace OPUS.UI.Main
 
             // The active customer is switched first, so the journal view opened by the message
             // shows this actor.
-            OPUS.Global.OpusGlobal.Instance().ChangeActiveCustomer(this, actorId, false, false, false);
+            if (!OPUS.Global.OpusGlobal.Instance().ChangeActiveCustomer(this, actorId, false, false, false))
+                return;
             OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(
                 this,
                 new OPUS.BusinessLogic.EventArg.OpenView.OpenJournalEventArgs(),
