@@ -76,6 +76,35 @@ namespace OPUS.UI.Main
 
             if (lstCustomer.SelectedItems.Count > 0 && System.Windows.Forms.DialogResult.Yes == OPUS.UI.General.UserMessage.ShowQuestion(OPUS.UI.Main.Properties.Resources.frmChangeCustomerNo_msgStartAssignment))
             {
+                int BusinessID = 0;
+                if (!chkDoNotChange.Checked)
+                {
+                    System.Data.DataRow[] Rows = OPUS.Global.OpusGlobal.Instance().DSControlFiller.BusinessEmployee.Select("Employee_ID = " + cboProviderTo.SelectedValue);
+                    if ( Rows.Length == 1)
+                    {
+                        BusinessID = (int)Rows[0]["Business_ID"];
+
+                    }
+                    else if (Rows.Length > 1)
+                    {
+                        OPUS.Global.OpusEmployeeBusinessTeamEventArgs regBusinessArg = new OPUS.Global.OpusEmployeeBusinessTeamEventArgs((int)cboProviderTo.SelectedValue);
+                        if (OPUS.Global.OpusGlobal.Instance().DoActiveEmployeeLinkedToManyBusinesses(this, regBusinessArg))
+                        {
+                            BusinessID = regBusinessArg.BusinessID;
+                        }
+                        else
+                        {
+                            //Should not happen, but it is fail safe
+                            throw new Exception("DoActiveEmployeeLinkedToManyBusinesses can not be handled");
+                        }
+
+                    }
+                    else
+                    {
+                        throw new Exception("The employee is not conected to any business");
+                    }
+                }
+
                 int EmployeeID = 0;
                 Cursor.Current = Cursors.WaitCursor;
                 this.EnableDisableControls(false);
@@ -119,32 +148,6 @@ namespace OPUS.UI.Main
 
                 if (!chkDoNotChange.Checked)
                 {
-                    int BusinessID = 0;
-                    System.Data.DataRow[] Rows = OPUS.Global.OpusGlobal.Instance().DSControlFiller.BusinessEmployee.Select("Employee_ID = " + cboProviderTo.SelectedValue);
-                    if ( Rows.Length == 1)
-                    {
-                        BusinessID = (int)Rows[0]["Business_ID"];
-
-                    }
-                    else if (Rows.Length > 1)
-                    {
-                        OPUS.Global.OpusEmployeeBusinessTeamEventArgs regBusinessArg = new OPUS.Global.OpusEmployeeBusinessTeamEventArgs((int)cboProviderTo.SelectedValue);
-                        if (OPUS.Global.OpusGlobal.Instance().DoActiveEmployeeLinkedToManyBusinesses(this, regBusinessArg))
-                        {
-                            BusinessID = regBusinessArg.BusinessID;
-                        }
-                        else
-                        {
-                            //Should not happen, but it is fail safe
-                            throw new Exception("DoActiveEmployeeLinkedToManyBusinesses can not be handled");
-                        }
-
-                    }
-                    else
-                    {
-                        throw new Exception("The employee is not conected to any business");
-                    }
-
                     OPUS.Global.OpusGlobal.Instance().MainWebService.UpdateRegisteredProvider(CustomerIDList, BusinessID, (int)cboProvider.SelectedValue, BusinessID, (int)cboProviderTo.SelectedValue);
 
                 }
