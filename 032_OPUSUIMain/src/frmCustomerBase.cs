@@ -456,7 +456,10 @@ namespace OPUS.UI.Main
 		{
 			try
 			{
-				Protected_Click(sender, e);
+				if (sender == chkProtected)
+				{
+					Protected_Click(sender, e);
+				}
 			} 
 			catch (Exception ex)
 			{
