@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
 using System.Drawing;
 using System.Text;
@@ -154,9 +155,12 @@ namespace OPUS.UI.Main
 
                 _dsCNR = OpusGlobal.Instance().MainWebService.GetCustomerNoRange();
                 bool bFound = false;
+                HashSet<int> visited = new HashSet<int>();
+                visited.Add(iActiveEmployee);
 
                 // Follows the UseEmployee_ID chain from the active provider until it reaches a row
-                // with no redirect, a redirect to itself, or a negative one. For example, A→B with
+                // with no redirect, a redirect to itself, a negative one, or a redirect to a provider
+                // already passed in the chain. For example, A→B with
                 // B→null ends on B, and B's range is the one used.
                 while (!bFound)
                 {
@@ -182,6 +186,10 @@ namespace OPUS.UI.Main
                         lblRespRangeFrom.Text = "";
                         lblRespRangeTo.Text = "";
                     }
+                    else if (!visited.Add((int)dr[0]["UseEmployee_ID"]))
+                    {
+                        bFound = true;
+                    }
                     else
                     {
                         iEmployee = (int)dr[0]["UseEmployee_ID"];
@@ -198,8 +206,11 @@ namespace OPUS.UI.Main
                     
                     DataRow[] dr1 = _dsCNR.Tables["CustomerNoRange"].Select("Employee_ID = " + iUseEmployee);
                         
-                    lblRespRangeFrom.Text = dr1[0]["MinNo"].ToString();
-                    lblRespRangeTo.Text = dr1[0]["MaxNo"].ToString();
+                    if (dr1 != null && dr1.Length > 0)
+                    {
+                        lblRespRangeFrom.Text = dr1[0]["MinNo"].ToString();
+                        lblRespRangeTo.Text = dr1[0]["MaxNo"].ToString();
+                    }
 
                     // The active provider's row must exist here, because the loop only leaves
                     // iUseEmployee changed after reading that row.
