@@ -49,7 +49,7 @@ namespace OPUS.UI.Main
         {
             if (e.KeyCode == Keys.F1 && e.Modifiers == Keys.Control)
             {
-                _skipTodaysCode = true;
+                _skipTodaysCode = false;
             }
         }
 
