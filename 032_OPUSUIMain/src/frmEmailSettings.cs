@@ -257,6 +257,8 @@ namespace OPUS.UI.Main
                 // The service returns a dataset that replaces the local one. After this, only
                 // _dsSettings reflects the saved state.
                 _dsSettings = OpusGlobal.Instance().MainWebService.SaveBusinessEmailSettings(_dsSettings);
+                _bmSettings = this.BindingContext[_dsSettings, "EmailSetting"];
+                setDataBindings();
 
                 _dirty = false;
             }
@@ -290,8 +292,16 @@ namespace OPUS.UI.Main
 
                 if (res == DialogResult.Yes)
                 {
-                    Save();
-                    changesChecked = true;
+                    try
+                    {
+                        Save();
+                        changesChecked = true;
+                    }
+                    catch (Exception ex)
+                    {
+                        HandleError(ex);
+                        changesChecked = false;
+                    }
                 }
                 else if (res == DialogResult.No)
                 {
