@@ -79,6 +79,8 @@ namespace OPUS.UI.Main
         {
             if (OKToExit())
                 this.Close();
+            else
+                this.DialogResult = System.Windows.Forms.DialogResult.None;
         }
 
         /// <summary>
