@@ -231,7 +231,7 @@ namespace OPUS.UI.Main
                     txtTitle.Text.Trim() != _title ||
                     txtFirstName.Text.Trim() != _firstName ||
                     txtLastName.Text.Trim() != _lastName ||
-                    _workerGroupID != (int)cboGroup.SelectedValue ||
+                    (cboGroup.SelectedValue != null && _workerGroupID != (int)cboGroup.SelectedValue) ||
                     _class != txtClass.Text.Trim())
 				{
 					OpusGlobal global = OpusGlobal.Instance();
