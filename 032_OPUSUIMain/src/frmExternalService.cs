@@ -162,7 +162,7 @@ namespace OPUS.UI.Main {
             foreach (TabPage tabPage in tabPages) {
                 if ((ExternalServiceTypeID)tabPage.Tag != ExternalServiceTypeID.OpusFake_Tillitsrammeverket &&
                     !(((ExternalServiceTypeID)tabPage.Tag == ExternalServiceTypeID.ForskrivningsModul) && !_opusGlobal.App.Permission.HasAccess(Entity.Norge_Opus_Connect, Permission.Modify)) &&
-                    !(((ExternalServiceTypeID)tabPage.Tag == ExternalServiceTypeID.Dentalweb_Norge_Oversiktskort) && (_opusCountry != OpusCountry.Finland)) &&
+                    !(((ExternalServiceTypeID)tabPage.Tag == ExternalServiceTypeID.Dentalweb_Norge_Oversiktskort) && (_opusCountry != OpusCountry.Norway)) &&
                     !((BusinessLogic.Const.General.IsReleasePayEx && (ExternalServiceTypeID)tabPage.Tag == ExternalServiceTypeID.PayExMock)) &&
                     !(BusinessLogic.Const.General.UseFM == false && (ExternalServiceTypeID)tabPage.Tag == ExternalServiceTypeID.EreseptForskrivningsModul)) {
                     opusTabControlWS.Controls.Add(tabPage);
@@ -192,16 +192,20 @@ namespace OPUS.UI.Main {
             }
 
             if (dv.Table.DataSet.HasChanges()) {
-                ValidateBeforeSave();
-                _opusGlobal.MainWebService.UpdateExternalServicesToSource(dv.Table.DataSet);
-                // Decrypte
-                for (int i = 0; i < dv.Count; i++) {
-                    var dataEncrypt = dv[i];
+                try {
+                    ValidateBeforeSave();
+                    _opusGlobal.MainWebService.UpdateExternalServicesToSource(dv.Table.DataSet);
+                }
+                finally {
+                    // Decrypte
+                    for (int i = 0; i < dv.Count; i++) {
+                        var dataEncrypt = dv[i];
 
-                    if (_serviceWithEncryptedPassword.Contains((Guid)dataEncrypt["ExternalServiceGUID"])) {
-                        dataEncrypt["Password"] = Blowfish.Decrypt(_chryptoIDKey, Convert.ToString(dataEncrypt["Password"]));
+                        if (_serviceWithEncryptedPassword.Contains((Guid)dataEncrypt["ExternalServiceGUID"])) {
+                            dataEncrypt["Password"] = Blowfish.Decrypt(_chryptoIDKey, Convert.ToString(dataEncrypt["Password"]));
+                        }
+                        dv[i].EndEdit();
                     }
-                    dv[i].EndEdit();
                 }
 
             }
