@@ -427,8 +427,12 @@ namespace OPUS.UI.Main
 
             // The provider's Comment carries the display name and PasswordQuestion carries the
             // description. Empty or whitespace values show a placeholder instead. Clearing the
-            // list can leave SelectedItem null, and selectedMembershipUser is dereferenced without
-            // a check.
+            // list can leave SelectedItem null, in which case the detail boxes are left as they are.
+            if (selectedMembershipUser == null)
+            {
+                return;
+            }
+
             this.txtDisplayName.Text = string.IsNullOrWhiteSpace(selectedMembershipUser.Comment) ? "<Not specified in AD>" : selectedMembershipUser.Comment;
             this.txtBoxEmail.Text = string.IsNullOrWhiteSpace(selectedMembershipUser.Email) ? "<Not specified in AD>" : selectedMembershipUser.Email;
             this.tboDesc.Text = string.IsNullOrWhiteSpace(selectedMembershipUser.PasswordQuestion) ? "<No description specified in AD>" : selectedMembershipUser.PasswordQuestion;
@@ -529,7 +533,7 @@ namespace OPUS.UI.Main
             // 
             this.cmdOK.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
             this.cmdOK.BackColor = System.Drawing.Color.Transparent;
-            this.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK;
+            this.cmdOK.DialogResult = System.Windows.Forms.DialogResult.None;
             this.cmdOK.DockingControl = null;
             this.cmdOK.Location = new System.Drawing.Point(412, 649);
             this.cmdOK.Name = "cmdOK";
