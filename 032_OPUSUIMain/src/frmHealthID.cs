@@ -116,18 +116,25 @@ namespace OPUS.UI.Main
 
         private bool Validate(byte[] buffer)
         {
-            dynamic healthIDDynamic = JsonConvert.DeserializeObject<dynamic>(System.Text.Encoding.UTF8.GetString(buffer));
-            // Every field must be present: a missing key yields null and the .Value access throws
-            // instead of returning false, and invalid JSON throws from DeserializeObject before
-            // this check.
-            if (string.IsNullOrWhiteSpace(healthIDDynamic["clientName"].Value)
-                || string.IsNullOrWhiteSpace(healthIDDynamic["authority"].Value)
-                || string.IsNullOrWhiteSpace(healthIDDynamic["clientId"].Value)
-                || healthIDDynamic["scopes"].Count == 0)
+            try
+            {
+                dynamic healthIDDynamic = JsonConvert.DeserializeObject<dynamic>(System.Text.Encoding.UTF8.GetString(buffer));
+                // Every field must be present: a missing key yields null and the .Value access throws,
+                // and invalid JSON throws from DeserializeObject before this check; either is treated
+                // as invalid.
+                if (string.IsNullOrWhiteSpace(healthIDDynamic["clientName"].Value)
+                    || string.IsNullOrWhiteSpace(healthIDDynamic["authority"].Value)
+                    || string.IsNullOrWhiteSpace(healthIDDynamic["clientId"].Value)
+                    || healthIDDynamic["scopes"].Count == 0)
+                {
+                    return false;
+                }
+                return true;
+            }
+            catch
             {
                 return false;
             }
-            return true;
         }
 
         private void btnHelseID_Click(object sender, EventArgs e)
