@@ -92,6 +92,7 @@ namespace OPUS.UI.Main
                         var answer = ShowOldFileInfoMessage();
                         if (answer)
                         {   
+                            _importFromFolkeregister = false;
                             this.ReadMdbFile();
                         }
                         else
@@ -102,7 +103,6 @@ namespace OPUS.UI.Main
                     else
                     {
                         StreamReader sr = new StreamReader(openFileDialog1.FileName, Encoding.Default);
-                    }
 
                     if (System.IO.File.ReadLines(openFileDialog1.FileName, Encoding.Default).First().Length > 312)
                     {
@@ -114,6 +114,7 @@ namespace OPUS.UI.Main
                     }
 
                     ReadTextFile();
+                    }
                 }
                 catch (Exception)
                 {
