@@ -328,6 +328,9 @@ namespace OPUS.UI.Main
                         sqlConnectionSucceeded = IsDbOwner(sqlConnection);
                     }
 
+                    if (!sqlConnectionSucceeded)
+                        _lastConnectionString = "";
+
                     sqlConnection.Close();
                 }
                 else
