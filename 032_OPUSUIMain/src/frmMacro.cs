@@ -545,6 +545,18 @@ namespace OPUS.UI.Main
             }
             else
             {
+                foreach (DataSet ds in new DataSet[] { dsTreatments, dsTreatmentLists })
+                {
+                    if (ds == null || ds.Tables.Count == 0)
+                        continue;
+                    foreach (DataRow dr in ds.Tables[0].Rows)
+                    {
+                        if (dr.RowState != DataRowState.Deleted && dr["TreatmentMakro_GUID"].ToString() == Guid.Empty.ToString())
+                        {
+                            dr["TreatmentMakro_GUID"] = CurrentMacro.TreatmentMakroGUID;
+                        }
+                    }
+                }
                 MessageBox.Show(OPUS.UI.Main.Properties.Resources.frmMacro_Error_DuplicateItems,string.Empty,MessageBoxButtons.OK,MessageBoxIcon.Error);
             }
         }
@@ -615,17 +627,17 @@ namespace OPUS.UI.Main
             return iGroup;
         }
         /// <summary>
-        /// Removes the macro on the service side, then rebuilds the list without it. The copy array
-        /// is sized Count - 1 before the Remove call, so tm is expected to be in the bound list. If
-        /// it is not, CopyTo will not fit. The grids and header fields are then cleared to leave no
-        /// macro shown.
+        /// Removes the macro on the service side, then rebuilds the list without it. The macro is
+        /// removed from the bound list by its GUID, so it is found there even when tm is another
+        /// object for it, such as the one returned by a save. The grids and header fields are then
+        /// cleared to leave no macro shown.
         /// </summary>
         private void DeleteMacro(TreatmentMakro tm)
         {
             Macro.DeleteMacro(tm);           
             List<TreatmentMakro> dataSource = listMacro.DataSource as List<TreatmentMakro>;
-            TreatmentMakro[] newdataSource = new TreatmentMakro[dataSource.Count - 1];
-            dataSource.Remove(tm);
+            dataSource.RemoveAll(m => m.TreatmentMakroGUID == tm.TreatmentMakroGUID);
+            TreatmentMakro[] newdataSource = new TreatmentMakro[dataSource.Count];
             dataSource.CopyTo(newdataSource);
 
             gridTreatments.DataSource = null;
@@ -645,7 +657,12 @@ namespace OPUS.UI.Main
             RecordTextUI ui = new RecordTextUI(null, dsTreatments, CurrentMacro);
             var r = ui.ShowDialog(_parent);
             DataSet dsNewTreatments = r.Result1 as DataSet;
-            Selectmacro(CurrentMacro,dsNewTreatments);
+            if (dsNewTreatments != null && dsNewTreatments.Tables.Count > 0)
+            {
+                gridTreatments.DataSource = null;
+                gridTreatments.DataMember = dsNewTreatments.Tables[0].TableName;
+                gridTreatments.DataSource = dsNewTreatments;
+            }
         }
         /// <summary>
         /// Marks the selected rows Deleted in the bound DataSet. Nothing is removed from the
@@ -696,15 +713,16 @@ namespace OPUS.UI.Main
             foreach (DataGridViewCell r in gridTreatmentLists.SelectedCells)
             {
                 DataRowView drv = (DataRowView)r.OwningRow.DataBoundItem;
-                drv.Delete();
+                if (drv != null)
+                    drv.Delete();
             }
         }
         
         /// <summary>
-        /// Returns false only when validation fails: an empty or blank name, or no linked treatment
-        /// list. Exceptions thrown during the save are shown to the user, and the method still
-        /// returns true. Callers such as the close and switch paths therefore go on after a failed
-        /// save. New macros take the name here, while updates read it in SaveUpdatedMacro.
+        /// Returns false when validation fails (an empty or blank name, or no linked treatment
+        /// list), when the save throws, or when duplicate links stop it. Exceptions thrown during
+        /// the save are shown to the user. Callers such as the close and switch paths stop after a
+        /// failed save. New macros take the name here, while updates read it in SaveUpdatedMacro.
         /// </summary>
         private Boolean SaveCurrentMacro()
         {
@@ -731,10 +749,13 @@ namespace OPUS.UI.Main
                  {
                      SaveUpdatedMacro();
                  }
+                 if (GetNumberOfDuplicates() > 0)
+                     return false;
             }
             catch (Exception ex)
             {
                 UserMessage.ShowError(this,ex.Message);
+                return false;
             }
             _bChanged = false;
             return true;
@@ -754,8 +775,8 @@ namespace OPUS.UI.Main
         /// Works around an update problem for changed links. Each Modified change row is matched to
         /// grid rows by treatment code, and each matching grid row is deleted and then added back
         /// as a new row. The link is therefore saved as a delete plus an insert rather than an
-        /// update. Only grid rows whose column 1 value equals the change row's TreatmentCode_ID are
-        /// replaced, so every row sharing that code is recreated. Priority is reset to 0 on each
+        /// update. Only the grid row whose column 1 value and list GUID equal the change row's
+        /// TreatmentCode_ID and TreatmentList_GUID is replaced. Priority is reset to 0 on each
         /// recreated row.
         /// </summary>
         private void RemoveAddModifiedRows(DataSet dsLnkMacroTreatmentList)
@@ -779,7 +800,7 @@ namespace OPUS.UI.Main
                          // depend on the column order of the table returned for the link data.
                          int iTreatmentCode = Int32.Parse(dr[2].ToString());
 
-                        if(treatmentcode == iTreatmentCode)
+                        if(treatmentcode == iTreatmentCode && ((DataRowView)gr.DataBoundItem)["TreatmentList_GUID"].Equals(dr["TreatmentList_GUID"]))
                         {
                             // Delete row
                             DataRowView drv = (DataRowView)gr.Cells[1].OwningRow.DataBoundItem;
@@ -796,6 +817,7 @@ namespace OPUS.UI.Main
                             newrow["Listname"] = dr[4];
                             dsLnkMacroTreatmentList.Tables[0].Rows.Add(newrow);
                             newrow = null;
+                            break;
                         }
                     }
                 }
