@@ -557,7 +557,7 @@ namespace OPUS.UI.Main
             e.Layout.Bands[0].Columns["TreatmentCodeView"].Width = 200;
             e.Layout.Bands[0].Columns["TreatmentCodeView"].DataType = typeof(string);
             e.Layout.Bands[0].Columns["TreatmentCodeView"].Style = Infragistics.Win.UltraWinGrid.ColumnStyle.EditButton;
-            e.Layout.Bands[0].Columns["TreatmentCodeView"].CellActivation = Activation.Disabled;
+            e.Layout.Bands[0].Columns["TreatmentCodeView"].CellActivation = Activation.NoEdit;
             e.Layout.Bands[0].Columns["TreatmentCodeView"].Header.VisiblePosition = 0;
             e.Layout.Bands[0].Columns["OpusArticleType"].Hidden = true;
             e.Layout.Bands[0].Columns["TreatmentCodeView"].Header.Caption = Resources.frmMaterialGroupsHeader;
@@ -657,7 +657,7 @@ namespace OPUS.UI.Main
                 this.grdMaterial.PerformAction(UltraGridAction.ExitEditMode);
 
                 List<System.Guid> materialGuids = new List<Guid>();
-                // With no rows selected, bShouldSave stays false and the branch below runs.
+                // With no rows selected, bShouldSave stays false and nothing is saved or rejected.
                 if (this.grdMaterial.Selected.Rows.Count != 0)
                     {
                         if (UserMessage.ShowWarningQuestion(this, String.Format(Resources.frmMaterial_ConfirmDelete, this.grdMaterial.Selected.Rows.Count.ToString())) == DialogResult.Yes)
@@ -726,9 +726,12 @@ namespace OPUS.UI.Main
                     // only after the deletions are stored.
                     this.SaveData();
 
-                    ResetTreatmentMaterials(materialGuids);
+                    if (!this.bDirty)
+                    {
+                        ResetTreatmentMaterials(materialGuids);
+                    }
                 }
-                else
+                else if (materialGuids.Count > 0)
                 {
                     // RejectChanges undoes every pending change in materialDS. That includes edits
                     // made before this delete, not only the rows just removed.
