@@ -64,8 +64,8 @@ namespace OPUS.UI.Main
 		private void InitializeSettings()
 		{
 			// Fills the list with 48 half-hour slots covering one full day, from 02:00 through
-			// 01:30. The save path parses the selected item with the "HH:mm" pattern, so the item
-			// text format and that pattern go together.
+			// 01:30. The save path parses the selected item with the culture's short time pattern,
+			// so the item text format and that pattern go together.
 			var dt = Convert.ToDateTime("02:00");
 			for (var i = 0; i <= 47; i++)
 			{
@@ -376,7 +376,7 @@ namespace OPUS.UI.Main
 		/// </summary>
 		private void SaveServiceSettings()
 		{
-			var scheduledDateTime = DateTime.ParseExact(cboServiceTime.SelectedItem.ToString(), "HH:mm", null);
+			var scheduledDateTime = DateTime.ParseExact(cboServiceTime.SelectedItem.ToString(), System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortTimePattern, System.Globalization.CultureInfo.CurrentCulture);
 			var minAge = Convert.ToInt16(txtMinAge.Text);
 			var maxAge = Convert.ToInt16(txtMaxAge.Text);
             _opusGlobal.MainWebService.UpdatePRIVILIXService(chkAutomaticImport.Checked, (int)_scheduledDays ,
