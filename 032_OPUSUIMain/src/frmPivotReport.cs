@@ -347,7 +347,9 @@ namespace OPUS.UI.Main
       // once here and never overwritten on later saves.
       if (dr.RowState == DataRowState.Detached)
       {
-        dr["PIVOTGridReportGUID"] = Guid.NewGuid();
+        Guid newReportGUID = Guid.NewGuid();
+        dr["PIVOTGridReportGUID"] = newReportGUID;
+        _pivotControl.PIVOTGridReportGUID = newReportGUID;
         dr["CreationDate"] = DateTime.Now;
         dr["PIVOTGridReportSource_GUID"] = _pivotControl.PivotGridReportSource_GUID;
         // Ids that are not positive (the new-report path passes -1) stay unset, so the column
