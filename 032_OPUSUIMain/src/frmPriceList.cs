@@ -177,7 +177,7 @@ namespace OPUS.UI.Main {
 
         PermissionProvider.SetState(CmdDelete, true);
         PermissionProvider.SetEntity(CmdDelete, OPUS.Main.Entity._109_pricelist);
-        PermissionProvider.SetPermission(CmdDelete, OPUS.Main.Permission.Modify);
+        PermissionProvider.SetPermission(CmdDelete, OPUS.Main.Permission.Admin);
 
         PermissionProvider.SetState(_cmdNewPriceList, true);
         PermissionProvider.SetEntity(_cmdNewPriceList, OPUS.Main.Entity._109_pricelist);
