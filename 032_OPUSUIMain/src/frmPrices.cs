@@ -1042,6 +1042,7 @@ namespace OPUS.UI.Main
                         _priceUpdated = true;
                     }
 
+                    _priceUpdated = true;
                     SetSingleMode(false);
                     this.gridPrice_CellFormatting();
                 }
@@ -1099,6 +1100,7 @@ namespace OPUS.UI.Main
                 txtText.Text = Functions.NotDBNullString(dr["Description"]);
                 SetSurfaceCheckBoxes(ref dr);
                 SetCboVat(ref dr);
+                _loadingLocalData = true;
                 SetChkActive(ref dr);
                 SetCboPricegroup(ref dr);
             }
@@ -1123,6 +1125,7 @@ namespace OPUS.UI.Main
 
             OpusGlobal opusGlobal = OPUS.Global.OpusGlobal.Instance();
             opusGlobal.MainWebService.SavePriceViewDynamic(_dsPriceUpdates);
+            _dsPriceUpdates = null;
             SetSingleMode(false);
         }
 
@@ -1379,6 +1382,7 @@ namespace OPUS.UI.Main
 
                     SetSurfaceCheckBoxes(ref dr);
                     SetCboVat(ref dr);
+                    _loadingLocalData = true;
                     SetChkActive(ref dr);
                     SetCboPricegroup(ref dr);
                     break;
@@ -1578,6 +1582,11 @@ namespace OPUS.UI.Main
                 if (result == DialogResult.Yes)
                 {
                     QuickSave();
+                    if (DataSetHasChanges())
+                    {
+                        e.Cancel = true;
+                        return;
+                    }
                     _priceUpdated = true;
                     e.Cancel = false;
                 }
