@@ -110,12 +110,12 @@ namespace OPUS.UI.Main
             string locationCode = roomLocation[0]["Code"].ToString();
             string locationDescription = roomLocation[0]["Description"].ToString();
 
-            // This parsing expects the item text to be a two-digit hour, one separator and
-            // two-digit minutes, for example "09:10". It follows the format ToShortTimeString
-            // produced in FillCboTime.
+            // The item text is parsed with the current culture, the same culture whose short
+            // time format ToShortTimeString produced in FillCboTime.
             string sheduledTimeString = cboTime.Text;
-            double hours = Convert.ToDouble(sheduledTimeString.Substring(0,2));
-            double minutes = Convert.ToDouble(sheduledTimeString.Substring(3,2));
+            DateTime parsedTime = DateTime.Parse(sheduledTimeString);
+            double hours = parsedTime.Hour;
+            double minutes = parsedTime.Minute;
             // Only the date part of the picker is used. The time comes from cboTime alone.
             DateTime sheduledDateNoTime = dtpDate.Value.Date;
             DateTime sheduledDateTime = sheduledDateNoTime.AddHours(hours).AddMinutes(minutes);
@@ -136,7 +136,7 @@ namespace OPUS.UI.Main
         }
 
         /// <summary>
-        /// Shows only the first missing selection and stops there. The time is not checked here.
+        /// Shows only the first missing selection and stops there.
         /// </summary>
         private bool Validate()
         {
@@ -149,6 +149,13 @@ namespace OPUS.UI.Main
             if (cboModality.SelectedIndex == -1)
             {
                 UserMessage.ShowError(Properties.Resources.frmRadiographicRequest_MissingModalitySelection);
+                return false;
+            }
+
+            DateTime timeCheck;
+            if (!DateTime.TryParse(cboTime.Text, out timeCheck))
+            {
+                UserMessage.ShowError(Properties.Resources.frmRadiographicRequest_lblTime);
                 return false;
             }
 
