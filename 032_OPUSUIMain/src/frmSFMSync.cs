@@ -199,6 +199,9 @@ namespace OPUS.UI.Main
             dgvUser.DataSource = null;
             dgvBusiness.DataSource = null;
             dgvEmployee.DataSource = null;
+            dgvUserExisting.DataSource = null;
+            dgvBusinessExisting.DataSource = null;
+            dgvEmployeeExisting.DataSource = null;
             GetData();
             GetDataExisting();
             DisplayData();
