@@ -235,18 +235,17 @@ namespace OPUS.UI.Main
                         // A null SMSMode is shown as None; a value outside the known modes falls
                         // through to the default branch of ToString and shows an empty label.
                         OPUS.Main.SMS_Mode smsMode = row["SMSMode"] != DBNull.Value ? (OPUS.Main.SMS_Mode)row["SMSMode"] : OPUS.Main.SMS_Mode.None;
-                        // Unlike most fields here, IsInTestMode, PauseOnSat, PauseOnSun and
-                        // PauseAtNight are cast without a DBNull check, so a null in any of them
-                        // throws and SetControls reports it through HandleError, leaving the
-                        // remaining labels as Clear set them.
-                        bool isInTestMode = (bool)row["IsInTestMode"];
+                        // Like the other fields here, IsInTestMode, PauseOnSat, PauseOnSun and
+                        // PauseAtNight are checked for DBNull, and a null in any of them is
+                        // shown as No.
+                        bool isInTestMode = row["IsInTestMode"] != DBNull.Value ? (bool)row["IsInTestMode"] : false;
                         string computerName = row["ComputerName"] != DBNull.Value ? (string)row["ComputerName"] : null;
                         // PollingInterval is also stored as a short, so it is unboxed as short?
                         // before widening, for the same reason.
                         int? pollingInterval = row["PollingInterval"] != DBNull.Value ? (short?)row["PollingInterval"] : null;
-                        bool pauseOnSat = (bool)row["PauseOnSat"];
-                        bool pauseOnSun = (bool)row["PauseOnSun"];
-                        bool pauseAtNight = (bool)row["PauseAtNight"];
+                        bool pauseOnSat = row["PauseOnSat"] != DBNull.Value ? (bool)row["PauseOnSat"] : false;
+                        bool pauseOnSun = row["PauseOnSun"] != DBNull.Value ? (bool)row["PauseOnSun"] : false;
+                        bool pauseAtNight = row["PauseAtNight"] != DBNull.Value ? (bool)row["PauseAtNight"] : false;
 
                         string pauseFromTime = row["PauseFromTime"] != DBNull.Value ? (string)row["PauseFromTime"] : null;
                         string pauseToTime = row["PauseToTime"] != DBNull.Value ? (string)row["PauseToTime"] : null;
