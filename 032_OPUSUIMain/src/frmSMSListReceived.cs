@@ -529,7 +529,7 @@ namespace OPUS.UI.Main
                             string lastName = (dr["LastName"] != DBNull.Value ? (string)dr["LastName"] : "");
                             string firstName = (dr["FirstName"] != DBNull.Value ? (string)dr["FirstName"] : "");
 
-                            if ((patientNo == null) && (lastName == null) && (firstName == null))
+                            if ((patientNo == null) && string.IsNullOrEmpty(lastName) && string.IsNullOrEmpty(firstName))
                             {
                                 if (mobileNo.IndexOf("+") > -1)
                                 {
