@@ -128,6 +128,7 @@ namespace OPUS.UI.Main
         private bool _ssnSearchMode;
         private OPUS.General.GroupSetting _grpSetting;
         private bool _privilixSearch;
+        private bool _activating;
         
         public event EventHandler SearchCriteria_Changed;
         public event EventHandler TabIfMaxLength;
@@ -1828,14 +1829,20 @@ namespace OPUS.UI.Main
                     // The century mode and the deactivated default come from settings for person
                     // and patient searches only. Firm and technician searches keep what the
                     // designer set.
-                    SetYearCentury();
-                    setChkDeactives();
+                    if (!_activating)
+                    {
+                        SetYearCentury();
+                        setChkDeactives();
+                    }
                     break;
                 case OPUS.Data.Main.ActorType.Patient:
                 case OPUS.Data.Main.ActorType.Guardian:
                 default:
-                    SetYearCentury();
-                    setChkDeactives();
+                    if (!_activating)
+                    {
+                        SetYearCentury();
+                        setChkDeactives();
+                    }
                     SetCursorPatient();
                     break;
             }
@@ -2845,7 +2852,7 @@ namespace OPUS.UI.Main
 
             // In a Normal search the panel boxes are lined up under the grid columns, using the
             // widths of the CompanyName, Title and LastName columns.
-            if (searchType == OPUS.Global.SearchType.Normal)
+            if (searchType == OPUS.Global.SearchType.Normal && gridSearch.Columns.Contains("CompanyName") && gridSearch.Columns.Contains("Title") && gridSearch.Columns.Contains("LastName"))
             {
                 this.lblCompanyName.Visible = true;
                 this.txtCompanyName.Visible = true;
@@ -2975,7 +2982,15 @@ namespace OPUS.UI.Main
 
         private void frmSearch_Activated(System.Object sender, System.EventArgs e)
         {
-            SetCursor();
+            _activating = true;
+            try
+            {
+                SetCursor();
+            }
+            finally
+            {
+                _activating = false;
+            }
         }
 
         /// <summary>
@@ -3183,7 +3198,8 @@ namespace OPUS.UI.Main
             }
             else if (Global.OpusGlobal.Instance().Permission.HasAccess((Entity.UiPatient), Permission.ReadDistrict))
             {
-                if (OPUS.Global.OPUSPermission.IsDistrictConnectedToActiveUser(int.Parse(gridSearch[_colType.RespBusinessID, e.RowIndex].Value.ToString())))
+                int districtBid;
+                if (int.TryParse(gridSearch[_colType.RespBusinessID, e.RowIndex].Value.ToString(), out districtBid) && OPUS.Global.OPUSPermission.IsDistrictConnectedToActiveUser(districtBid))
                 {
                     hasAccess = true;
                 }
