@@ -1025,9 +1025,6 @@ namespace OPUS.UI.Main
 
         private void Delete()
         {
-            if (!TodaysCodeVerified())
-                return;
-
             var selectedRows = dgvEmailList.SelectedRows;
             if (selectedRows.Count == 0)
                 return;
@@ -1039,6 +1036,9 @@ namespace OPUS.UI.Main
                 Delete(emailId, true);
                 return;
             }
+
+            if (!TodaysCodeVerified())
+                return;
 
             // Add a confirm text
             string text = string.Format(_resDeleteMultipleEmails, selectedRows.Count);
@@ -1058,7 +1058,7 @@ namespace OPUS.UI.Main
                     bool deleted = Delete(emailId, false);
                     if (!deleted)
                     {
-                        // Stop if code is wrong
+                        // Stop if deletion failed
                         break;
                     }
                 }
@@ -1119,7 +1119,7 @@ namespace OPUS.UI.Main
                     }
                     if (dr == DialogResult.Yes)
                     {
-                        if (!TodaysCodeVerified())
+                        if (showWarning && !TodaysCodeVerified())
                             return false;
 
                         Cursor.Current = Cursors.WaitCursor;
