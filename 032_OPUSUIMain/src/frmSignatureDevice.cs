@@ -2,6 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Data;
 using System.Drawing;
+using System.Globalization;
 using System.Windows.Forms;
 
 using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Main;
@@ -257,10 +258,10 @@ namespace OPUS.UI.Main {
             // blank.
             int.TryParse(txtX.Text, out x);
             int.TryParse(txtY.Text, out y);
-            // Points are turned into commas before parsing, so the value only parses as intended
-            // when the current culture uses a comma as its decimal separator. If parsing fails,
+            // Commas are turned into points and parsed with the invariant culture, so either is
+            // read as the decimal separator whatever the current culture. If parsing fails,
             // TryParse sets inkWidth to 0, not 0.5.
-            float.TryParse(txtInkWidth.Text.Replace(".", ","), out inkWidth);
+            float.TryParse(txtInkWidth.Text.Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, out inkWidth);
             int.TryParse(txtInkColor.Text, out inkColor);
             int.TryParse(txtBackColor.Text, out backColor);
 
