@@ -159,7 +159,6 @@ namespace OPUS.UI.Main
             catch (Exception exc)
             {
                 UserMessage.ShowError(this, "Signature capture error:\nIs the Signature pad connected?\n\n" + exc.Message);
-                throw;
             }
         }
 
