@@ -3741,7 +3741,7 @@ namespace OPUS.UI.Main
                 string existingName = "";
                 // One PIN may hold the SFM admin role for only one person. If another user already
                 // has it, their name is shown and the box is unticked.
-                if (this._sfmController.IsSFMAdmin(this.ssnPIN.Text, out existingName))
+                if (this._sfmController != null && this._sfmController.IsSFMAdmin(this.ssnPIN.Text, out existingName))
                 {
                     UserMessage.ShowWarning(
                         string.Format(Properties.Resources.frmUser_WarningUserIsAlreadySMFAdmin, name, existingName, this.ssnPIN.Text));
@@ -3793,7 +3793,7 @@ namespace OPUS.UI.Main
 
                     string existingName = "";
                     // Test if user is already registred for SFM as assistant
-                    if (this._sfmController.IsSFMAssistant(this.ssnPIN.Text, out existingName))
+                    if (this._sfmController != null && this._sfmController.IsSFMAssistant(this.ssnPIN.Text, out existingName))
                     {
                         UserMessage.ShowWarning(
                             string.Format(Properties.Resources.frmUser_WarningUserIsAlreadySMFAssistant, name, existingName,
@@ -3803,7 +3803,7 @@ namespace OPUS.UI.Main
                     }
 
                     // Test if user is already registred for SFM as employee
-                    if (this._sfmController.IsSFMAssistantEmployee(this.ssnPIN.Text, out existingName))
+                    if (this._sfmController != null && this._sfmController.IsSFMAssistantEmployee(this.ssnPIN.Text, out existingName))
                     {
                         UserMessage.ShowWarning(
                             string.Format(Properties.Resources.frmUser_WarningUserIsAlreadySMFEmployee, name, existingName,
