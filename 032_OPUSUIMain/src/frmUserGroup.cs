@@ -350,10 +350,14 @@ namespace OPUS.UI.Main
 
         private void cmdSave_Click(object sender, EventArgs e)
         {
-            this.Save();
-            cmdPermissions.Enabled = true;
-            this.FillUserGroupList();
-            this.lstUserGroup_SelectedIndexChanged(sender, e);
+            if (this.Save())
+            {
+                cmdPermissions.Enabled = true;
+                Guid userGroupGUID = ((UserGroupDS.UserGroupRow)((DataRowView)_bindingManager.Current).Row).UserGroupGUID;
+                this.FillUserGroupList();
+                lstUserGroups.SelectedIndex = this.FindIndex(userGroupGUID);
+                this.lstUserGroup_SelectedIndexChanged(sender, e);
+            }
         }
 
         private void cmdDelete_Click(object sender, EventArgs e)
@@ -504,9 +508,12 @@ namespace OPUS.UI.Main
                 string filter = string.Format("UserGroupName = '{0}'", userGroupName.Replace("'", "''"));
                 UserGroupDS.UserGroupRow[] dataRows = (UserGroupDS.UserGroupRow[])dataTable.Select(filter);
                 UserGroupDS.UserGroupRow foundRow = null;
-                if (dataRows.Length != 0)
+                foreach (UserGroupDS.UserGroupRow row in dataRows)
                 {
-                    foundRow = dataRows[0];
+                    if (row.UserGroupGUID != currentRow.UserGroupGUID)
+                    {
+                        foundRow = row;
+                    }
                 }
                 if (userGroupName == "")
                 {
@@ -1067,6 +1074,10 @@ namespace OPUS.UI.Main
                                 }
                                 this._dsUserGroup.AcceptChanges();
                             }
+                        }
+                        else
+                        {
+                            ((DataRow)currentRow).Delete();
                         }
                         this.FillUserGroupList();
 
