@@ -222,7 +222,7 @@ namespace OPUS.UI.Main
 				{
 					DialogResult result = OPUS.UI.General.UserMessage.ShowWarningQuestionCancel(this, _resSaveChangesQuestion);
 					if (result == DialogResult.Yes) { Save(); }
-					else if (result == DialogResult.No) { Undo(false); }
+					else if (result == DialogResult.No) { Undo(true); }
 					else  { okToLeave = false; }
 				}
 			}
