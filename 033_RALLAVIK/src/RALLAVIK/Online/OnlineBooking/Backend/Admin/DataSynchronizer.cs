@@ -287,9 +287,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
                 foreach (var clinician in _onlineRallavikDatabase.Clinics.Where(cl => cl.ID == clinic.ID).SelectMany(c => c.Clinicians))
                 {
 
-                    // Only clinicians reported by the sync collection are visited, even on a
-                    // forced or 400th pass.
-                    if (synchronizationCollection.Contains(clinician.ID))
+                    // Clinicians reported by the sync collection are visited, and on a forced or
+                    // 400th pass every clinician is visited.
+                    if (synchronizationCollection.Contains(clinician.ID) || ForceResync || (_synchronizationCount % 400 == 0))
                     {
                         if ((_synchronizationCount % 400 != 0) && (synchronizationCollection.Count() == 0) && !ForceResync)
                             continue;
@@ -357,7 +357,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
                     onlineTimeSlots = _accountService.GetClinicianTimeSlots(clinician);
                     Logger.Info($"'clinician[{clinician.ID}] have {onlineTimeSlots.Count()} timeslots online.");
 
-                    _onlineTimeSlots.Add(clinician, new TimeSlot[0]);
+                    _onlineTimeSlots.Add(clinician, onlineTimeSlots);
                 }
                 var onlineTimeSlotArr = onlineTimeSlots as TimeSlot[] ?? onlineTimeSlots.ToArray();
                 if (clinicianInactive)
