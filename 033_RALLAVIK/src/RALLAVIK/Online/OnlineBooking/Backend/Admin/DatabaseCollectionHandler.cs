@@ -51,7 +51,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
                 Logger.Info($"Removing database from collection: {removedDatabaseID}");
                 // Each Remove raises CollectionChanged, which the scheduler answers with a full
                 // sync of scheduled databases.
-                _databases.Remove(_databases.First(d => d.OpusDatabaseID == removedDatabaseID));
+                _databases.Remove(_databases.First(d => (d.OpusDatabaseID ?? default(Guid)) == removedDatabaseID));
             }
 
             foreach (var databaseID in newDatabases) {
