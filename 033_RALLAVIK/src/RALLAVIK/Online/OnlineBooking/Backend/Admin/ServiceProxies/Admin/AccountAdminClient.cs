@@ -1,4 +1,5 @@
 using System;
+using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Security.Cryptography.X509Certificates;
@@ -30,25 +31,25 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies.Admin
 
         public Account[] Get(string password)
         {
-            return Get<Account[]>(string.Format("accountadmin?id={0}", password));
+            return Get<Account[]>(string.Format("accountadmin?id={0}", WebUtility.UrlEncode(password)));
         }
 
         public void DeactivateAccount(Account account, string password, string userName, string machineName)
         {
-            // The user name and host name are appended unencoded and identify who made the change.
-            var path = "accountadmin?id=" + password + "&hostname=" + machineName + "&userName=" + userName;
+            // The user name and host name are appended URL-encoded and identify who made the change.
+            var path = "accountadmin?id=" + WebUtility.UrlEncode(password) + "&hostname=" + WebUtility.UrlEncode(machineName) + "&userName=" + WebUtility.UrlEncode(userName);
             Put<Account>(path, account);
         }
 
         internal void ActivateApiKey(Account account, string password, string userName, string machineName)
         {
-            var path = "accountadmin?id=" + password + "&hostname=" + machineName + "&userName=" + userName;
+            var path = "accountadmin?id=" + WebUtility.UrlEncode(password) + "&hostname=" + WebUtility.UrlEncode(machineName) + "&userName=" + WebUtility.UrlEncode(userName);
             Put<Account>(path, account);
         }
 
         internal void DeactivateApiKey(Account account, string password, string userName, string machineName)
         {
-            var path = "accountadmin?id=" + password + "&hostname=" + machineName + "&userName=" + userName;
+            var path = "accountadmin?id=" + WebUtility.UrlEncode(password) + "&hostname=" + WebUtility.UrlEncode(machineName) + "&userName=" + WebUtility.UrlEncode(userName);
             Put<Account>(path, account);
         }
     }
