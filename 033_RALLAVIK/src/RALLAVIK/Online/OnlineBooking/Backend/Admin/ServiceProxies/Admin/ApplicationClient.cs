@@ -43,7 +43,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies.Admin
         {
             // Creation is sent as a PUT carrying the account, with the password and actor in the
             // query.
-            var path = "CreateAccount?id=" + password + "&hostname=" + machineName + "&userName=" + userName;
+            var path = "CreateAccount?id=" + Uri.EscapeDataString(password ?? string.Empty)
+                + "&hostname=" + Uri.EscapeDataString(machineName ?? string.Empty)
+                + "&userName=" + Uri.EscapeDataString(userName ?? string.Empty);
             Put<Account>(path, account);
         }
 
