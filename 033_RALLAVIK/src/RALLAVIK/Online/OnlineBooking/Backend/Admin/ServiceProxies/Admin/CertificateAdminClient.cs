@@ -30,17 +30,17 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies.Admin
 
         public CertificateAdminInfo[] Get(string password)
         {
-            return Get<CertificateAdminInfo[]>(string.Format("certificateadmin?id={0}", password));
+            return Get<CertificateAdminInfo[]>(string.Format("certificateadmin?id={0}", Uri.EscapeDataString(password ?? string.Empty)));
         }
 
         public void AddCertificateToAccount(string password, string accountNumber, PublicCertificate certificate, string userName, string machineName)
         {
             // The account number and actor details go in the query, and the certificate goes as
             // the JSON body.
-            var path = "certificateadmin?id=" + password +
-                       "&account=" + accountNumber.ToString() + 
-                       "&hostname=" + machineName +
-                       "&userName=" + userName;
+            var path = "certificateadmin?id=" + Uri.EscapeDataString(password ?? string.Empty) +
+                       "&account=" + Uri.EscapeDataString(accountNumber.ToString()) + 
+                       "&hostname=" + Uri.EscapeDataString(machineName ?? string.Empty) +
+                       "&userName=" + Uri.EscapeDataString(userName ?? string.Empty);
 
             Post<PublicCertificate>(path, certificate);
         }
