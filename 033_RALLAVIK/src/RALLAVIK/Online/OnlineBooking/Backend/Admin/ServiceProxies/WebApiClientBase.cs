@@ -412,13 +412,18 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies
         }
 
         /// <summary>
-        /// This renews through Get, which sends the current, rejected token. If that call itself
-        /// returns 401, Get renews once more before failing. A null token from the service would
+        /// This renews with a direct request, which sends the current, rejected token. If that call
+        /// itself returns 401, it fails without renewing again. A null token from the service would
         /// make SetupAuthorizationToken throw.
         /// </summary>
         private void RenewToken()
         {
-            var securityToken = Get<string>("authentication/backend/token/renew");
+            var response = Client.GetAsync("authentication/backend/token/renew").Result;
+            if (!response.IsSuccessStatusCode)
+            {
+                throw ReadStatusCode(response);
+            }
+            var securityToken = response.Content.ReadAsAsync<string>().Result;
             SetupAuthorizationToken(securityToken);
         }
 
