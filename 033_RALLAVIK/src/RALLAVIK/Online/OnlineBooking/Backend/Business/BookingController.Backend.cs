@@ -785,8 +785,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                         throw new ConflictException("Patient ID doesn't match booking patient ID!");
                     }
 
-                    // Convert.ToInt32 turns DBNull into 0.
-                    int originalBookingID = Convert.ToInt32(ds.Tables["Booking"].Rows[0]["OriginalBookingID"]);
+                    // A booking that was never moved has no OriginalBookingID; it is its own original.
+                    int originalBookingID = ds.Tables["Booking"].Rows[0]["OriginalBookingID"] as int? ?? bookingID;
 
                     var smsDac = new SMSDAC(this.ConnectionString);
                     smsDac.DeleteSmsByBookingID(bookingID, false);
@@ -924,15 +924,16 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                 {
                     using (var bookingDac = new BookingDAC(this.ConnectionString))
                     {
-                        return bookingDac
+                        Booking[] result = bookingDac
                             .GetBookingsForPatient(dy, dy.Tables[0].Rows[0]["ActorID"], selectionMode)
                             .Apply(x => x.Patient = patient)
                             .ToArray();
+                        tx.Complete();
+                        return result;
                     }
                 }
 
-                // When bookings are returned, Complete is never reached, so the read-only scope is
-                // disposed uncompleted.
+                // The read-only scope is completed on both paths.
                 tx.Complete();
             }
 
@@ -1195,7 +1196,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                         throw new CoreException("The specified rescheduler is not allowed to perform rescheduling");
                     }
 
-                    int originalBookingID = (int)originalBooking.Tables["Booking"].Rows[0]["OriginalBookingID"];
+                    // A booking that was never moved has no OriginalBookingID; it is its own original.
+                    int originalBookingID = originalBooking.Tables["Booking"].Rows[0]["OriginalBookingID"] as int? ?? bookingID;
                     // Moving the old booking to status 4 and creating the new one happen in the
                     // same transaction, so a failure later on rolls both back.
                     originalBooking.Tables["Booking"].Rows[0]["Status"] = 4;
