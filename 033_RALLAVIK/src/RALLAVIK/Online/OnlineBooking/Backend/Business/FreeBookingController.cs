@@ -146,6 +146,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                     RallavikDatabaseID = specification.RallavikDatabaseID,
                     ResourceId = timeSlot.Field<int>("ResourceID"),
                     ClinicianID = specification.ClinicianID.Value,
+                    TreatmentID = timeSlot.Field<int>("BookingModelID"),
                     AllowAllReschedule = timeSlot.Field<bool>("AllowAllReschedule"),
                 }));
 
