@@ -95,9 +95,10 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                 InsuranceCompany insuranceCompany;
                 EnsureOrganizationNumberExists(parameters, dbContext, out insuranceCompany);
                 var insuranceRepository = RepositoryFactory.CreateNTHFInsuranceRepository(dbContext);
-                // If several registrations share the company, only the first returned is checked
-                // and cancelled.
-                var insurance = insuranceRepository.GetInsuranceRegistration(patient.Id).Where(i => i.CompanyId == insuranceCompany.Id).FirstOrDefault();
+                // If several registrations share the company, one that has not yet ended is
+                // preferred; otherwise the first returned is checked.
+                var registrations = insuranceRepository.GetInsuranceRegistration(patient.Id).Where(i => i.CompanyId == insuranceCompany.Id).ToList();
+                var insurance = registrations.FirstOrDefault(i => !i.EndDate.HasValue || i.EndDate.Value.ToUniversalTime() >= DateTime.Now.ToUniversalTime()) ?? registrations.FirstOrDefault();
                 if (insurance == null)
                 {
                     throw new Infrastructure.Exceptions.ConflictException("Rejected - The Patient has no insurance with the specified insurance company.");
