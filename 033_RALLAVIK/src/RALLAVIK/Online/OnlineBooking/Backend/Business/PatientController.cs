@@ -65,10 +65,10 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             {
                 patientExits.DemandName = false;
                 patientExits.DemandAdress = false;
-                // Demands a mobile number only when one is already on file; an empty or null
-                // number means it is not demanded.
-                patientExits.DemandMobile = !string.IsNullOrEmpty(patient.MobilePhoneNumber);
-                patientExits.DemandEmail = !string.IsNullOrEmpty(patient.Email);
+                // Demands a mobile number only when none is on file; an empty or null
+                // number means it is demanded.
+                patientExits.DemandMobile = string.IsNullOrEmpty(patient.MobilePhoneNumber);
+                patientExits.DemandEmail = string.IsNullOrEmpty(patient.Email);
                 return patientExits;
             }
             return patientExits;
@@ -310,7 +310,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
 
                     if (patientToUpdate.Guardians != null)
                     {
-                        if (sendToGuardian1)
+                        if (sendToGuardian1 && patientToUpdate.Guardians.Any(g => g.GuardianType == GuardianType.Guardian))
                         {
                             var guardianSms = BookingSms.Clone(sms);
                             // Uses the first guardian of that type; the Any check above makes sure
@@ -321,7 +321,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                             guardianSms.Created = DateTime.Now;
                             smsRepo.Add(guardianSms);
                         }
-                        if (sendToGuardian2)
+                        if (sendToGuardian2 && patientToUpdate.Guardians.Any(g => g.GuardianType == GuardianType.AddtionalGuardian))
                         {
                             var guardian2Sms = BookingSms.Clone(sms);
                             var number = GetFullPhonenumber(patientToUpdate.Guardians.First(g => g.GuardianType == GuardianType.AddtionalGuardian).MobilePhoneNumber);
