@@ -71,14 +71,18 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                 {
                     x.Patient = patient;
                     // FirstOrDefault yields null when the prescribing clinic is not in the list,
-                    // and the next line then throws.
+                    // and the clinic is then left null.
                     x.PrescribingClinic = clinics.FirstOrDefault(c => c.ID == x.PrescribingClinicId);
-                    x.PrescribingClinic.RallavikDatabaseID = databaseId;
-                    // A prescriber id with no clinician gives the same failure when the clinic ID
-                    // is assigned.
+                    if (x.PrescribingClinic != null)
+                        x.PrescribingClinic.RallavikDatabaseID = databaseId;
+                    // A prescriber id with no clinician leaves the prescriber null.
                     x.Prescriber = clinicianDac.GetClinicianById(x.PrescriberId);
-                    x.Prescriber.ClinicID = x.PrescribingClinic.ID;
-                    x.Prescriber.RallavikDatabaseID = databaseId;
+                    if (x.Prescriber != null)
+                    {
+                        if (x.PrescribingClinic != null)
+                            x.Prescriber.ClinicID = x.PrescribingClinic.ID;
+                        x.Prescriber.RallavikDatabaseID = databaseId;
+                    }
                 });
 
                 // This returns the original enumerable, not the enriched list; the enrichment
