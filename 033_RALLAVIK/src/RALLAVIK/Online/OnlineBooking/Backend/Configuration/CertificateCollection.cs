@@ -11,7 +11,6 @@ namespace BELSAVEL.DesktopApplication.Configuration
         protected override ConfigurationElement CreateNewElement()
         {
             var element = new CertificateConfiguration();
-            BaseAdd(element);
             return element;
         }
 
