@@ -8,7 +8,6 @@ namespace BELSAVEL.DesktopApplication.Configuration
         protected override ConfigurationElement CreateNewElement()
         {
             var element = new DatabaseConfiguration();
-            BaseAdd(element);
             return element;
         }
 
