@@ -257,7 +257,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                 return setting;
             }
             // Every assignment below calls UpdateSetting, so one assignment opens, protects and
-            // saves the config file seven times.
+            // saves the config file eight times.
             set
             {
                 var setting = value;
@@ -266,8 +266,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                 SMTPServer = setting.SMTPServer.Trim();
                 SMTPUsername = setting.SMTPUsername.Trim();
                 SMTPPassword = setting.SMTPPassword;
-                // UseAuthentication is not copied back, so SMTPUseAuthentication keeps its earlier
-                // value.
+                SMTPUseAuthentication = setting.UseAuthentication;
                 SMTPPort = setting.SMTPPort;
                 SMTPUseSSL = setting.UseSSL;
                 EmailSendName = setting.Sendername.Trim();
