@@ -147,8 +147,9 @@ namespace OPUS.BusinessLogic.Controllers
             DataSet dt = null;
             DataSet journalDT = null;
 
-            // xmlCaseList is kept between calls on the same controller instance. When it is
-            // already set, it is reused rather than recreated.
+            // xmlCaseList is recreated on every call, so each payload holds only the current
+            // batch's cases.
+            xmlCaseList = null;
             if ((xmlCaseList == null))
             {
                 xmlCaseList = new Chilkat.Xml();
@@ -1186,11 +1187,11 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             }
             catch (FaultException)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             catch (Exception)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             finally
             {
@@ -1228,11 +1229,11 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             }
             catch (FaultException)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             catch (Exception)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             finally
             {
@@ -1266,11 +1267,11 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             }
             catch (FaultException)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             catch (Exception)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             finally
             {
@@ -1308,11 +1309,11 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             }
             catch (FaultException)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             catch (Exception)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             finally
             {
@@ -1346,11 +1347,11 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             }
             catch (FaultException)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             catch (Exception)
             {
-                uploadClient.Close();
+                uploadClient.Abort();
             }
             finally
             {
@@ -1399,6 +1400,8 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
             { return false; }
             
             string[] remitFileList = GetRemitFileList(Username, Password);
+            if (remitFileList == null)
+            { return false; }
             
             // Each file name comes from the service. It is written to the temp folder, overwriting
             // any file with the same name.
