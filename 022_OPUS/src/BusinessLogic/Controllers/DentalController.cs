@@ -89,9 +89,9 @@ namespace OPUS.BusinessLogic.Controllers
             }
             catch (Exception ex)
             {
-                // Exceptions are swallowed here. The caller cannot tell whether the update took
-                // place.
+                // Exceptions are written to the console and then passed on to the caller.
                 System.Console.WriteLine("Error in UpdateSeClaimMessage: " + ex.Message);
+                throw;
             }
         }
 
