@@ -49,17 +49,29 @@ namespace OPUS.BusinessLogic.Controllers
                     stream.Write(data, 0, data.Length);
 
                     data = new Byte[256];
-                    // Only a single read of at most 256 bytes is made. A longer or split
-                    // acknowledgement is judged on whatever part arrived first.
-                    Int32 bytes = stream.Read(data, 0, data.Length);
-                    string responseData = Encoding.Default.GetString(data, 0, bytes);
+                    // Read until the end byte of the framing protocol arrives or the server
+                    // closes the connection.
+                    var received = new MemoryStream();
+                    Int32 bytes;
+                    while ((bytes = stream.Read(data, 0, data.Length)) > 0)
+                    {
+                        received.Write(data, 0, bytes);
+                        if (Array.IndexOf(data, (byte)END_BYTE1, 0, bytes) >= 0)
+                        {
+                            break;
+                        }
+                    }
+                    string responseData = Encoding.Default.GetString(received.ToArray());
                     if (_isLogToFile)
                     {
                         LogToFile(responseData, true);
                     }
 
-                    // Any response without the mismatch text counts as received (1), including an
-                    // empty read.
+                    // Any non-empty response without the mismatch text counts as received (1).
+                    if (received.Length == 0)
+                    {
+                        return 2;
+                    }
                     if (responseData.Contains("Patient data mismatch"))
                     {
                         return 3;
