@@ -222,8 +222,8 @@ namespace OPUS.BusinessLogic.DA.ADO
         internal int GetAndSetInvoiceID(int busID)
         {
             StringBuilder sb = new StringBuilder();
-            sb.Append("SELECT InvoiceNo FROM BusinessActor WHERE ActorID=@BusinessID; \n");
-            sb.Append("UPDATE BusinessActor SET InvoiceNo = InvoiceNo+1 WHERE ActorID=@BusinessID; \n");
+            sb.Append("UPDATE BusinessActor SET InvoiceNo = InvoiceNo+1 \n");
+            sb.Append("OUTPUT deleted.InvoiceNo WHERE ActorID=@BusinessID; \n");
             List<SqlParameter> pars = new List<SqlParameter>();
             pars.Add(new SqlParameter("@BusinessID", busID));
 
