@@ -228,6 +228,8 @@ namespace OPUS.BusinessLogic.Entities
                                           Assessment = ResponseJudgment,
                                           InformationToPatient = InformationToPatient,
                                           Findings = Findings,
+                                          Cave = CAVE,
+                                          PreviousDisease = EarlierDiseases,
                                           Medications = Pharmaceuticals,
                                           TreatmentEndDate = ReportedEventEndDate,
                                           TreatmentStartDate = ReportedEventStartDate,
@@ -852,9 +854,6 @@ namespace OPUS.BusinessLogic.Entities
             if (_remittanceResponse.Reciever.IsService && TbaHelper.IsServiceHerId(_remittanceResponse.Reciever.ServiceHerIdNumber))
             {
                 RemittanceInfo.ReceiverIsService = true;
-                // The receiver branch also writes IsService, so the final value reflects the
-                // receiver, not the sender.
-                RemittanceInfo.IsService = true;
                 RemittanceInfo.ReciverInstName = "";
                 RemittanceInfo.ReciverInstNumber = "";
                 RemittanceInfo.ReciverDepartmentHerId = _remittanceResponse.Reciever.DepartmentHerId;
@@ -863,7 +862,7 @@ namespace OPUS.BusinessLogic.Entities
             }
             else
             {
-                RemittanceInfo.IsService = false;
+                RemittanceInfo.ReceiverIsService = false;
                 RemittanceInfo.ReciverInstName = _remittanceResponse.Reciever.OrganisationName;
                 RemittanceInfo.ReciverInstNumber = _remittanceResponse.Reciever.OrganisationNumber;
                 RemittanceInfo.ReceiverDepartmentActorID = _remittanceResponse.Reciever.DepartmentID.ToString();
@@ -935,6 +934,7 @@ namespace OPUS.BusinessLogic.Entities
         private void MapFromKIRemittanceResponseToRemittanceResponse()
         {
             Findings = _remittanceResponse.Findings;
+            ResponseJudgment = _remittanceResponse.Assessment;
             InformationToPatient = _remittanceResponse.InformationToPatient;
             EarlierDiseases = _remittanceResponse.PreviousDisease;
             CAVE = _remittanceResponse.Cave;
@@ -1294,7 +1294,7 @@ namespace OPUS.BusinessLogic.Entities
 
                 foreach (var p in from r in xml.Descendants("HCProf")
                                   where
-                                      r.Parent.Parent.Name == "RelServProvider"
+                                      r.Parent.Parent.Name == "PatRelHCP"
                                   select new { name = (string)r.Element("Name") ?? "", Id = (string)r.Element("Id") ?? "" })
                 {
                     RemittanceInfo.FastLegeName = p.name;
@@ -1479,14 +1479,14 @@ namespace OPUS.BusinessLogic.Entities
                                         EmployeeTypeID = c.Element("Inst").Element("HCPerson") != null ? c.Element("Inst").Element("HCPerson").Element("TypeId").Attribute("V").Value : string.Empty,
                                     };
 
-                // Copy recipients with an Inst need an institution TypeId. The person's id is
-                // stored as InstOrgNo, PersonHerId and PersonId.
+                // Copy recipients with an Inst need an institution TypeId. The institution id is
+                // stored as InstOrgNo and the person's id as PersonHerId and PersonId.
                 this.RemittanceInfo.CopyRecipients = new ObservableCollection<MessageRecipients>();
                foreach (var rec in recievers)
                {
                     var recipient = new MessageRecipients();
                     recipient.InstName = rec.EnterpriseName;
-                    recipient.InstOrgNo = rec.EmployeeID;
+                    recipient.InstOrgNo = rec.InstId;
                     recipient.InstTypeId = rec.EnterpriseTypeId;
                     recipient.DepartmentId = rec.BusinessID;
                     recipient.DepartmentName = rec.BusinessName;
