@@ -422,7 +422,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
 
         private static BasicHttpSecurity GenerateSecurityConfiguration() {
             var securityConfiguration = new BasicHttpSecurity() {
-                Mode = BasicHttpSecurityMode.TransportCredentialOnly,
+                Mode = BasicHttpSecurityMode.TransportWithMessageCredential,
                 Message = new BasicHttpMessageSecurity() {
                     ClientCredentialType = BasicHttpMessageCredentialType.UserName,
                 },
