@@ -91,7 +91,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
 
             // A zero count is forced up to 1, and Kode 28000 is always sent with a count of 1
             // whatever CodeX holds.
-            if (sjukraTreatment.Count == 0 || (short)treatmentRow["Kode"] == 28000)
+            if (sjukraTreatment.Count == 0 || (treatmentRow["Kode"] != DBNull.Value && (short)treatmentRow["Kode"] == 28000))
                 sjukraTreatment.Count = 1;
 
             // A surface string is built only when a tooth or jaw number exists; otherwise
@@ -99,8 +99,8 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
             if (null != sjukraTreatment.ToothNumber) {
                 if (sjukraTreatment.RootSurface) {
                     // This reads the raw ToothNumber column; if the number came from Jaw instead,
-                    // that column is null and the cast throws.
-                    sjukraTreatment.ToothSurface = ToothSurfaceAdapter.GetSurfaceString((int)treatmentRow["Surface"], (short)treatmentRow["ToothNumber"]).ToUpper().Replace(":", "");
+                    // the raw Jaw column is used.
+                    sjukraTreatment.ToothSurface = ToothSurfaceAdapter.GetSurfaceString((int)treatmentRow["Surface"], DBNull.Value != treatmentRow["ToothNumber"] ? (short)treatmentRow["ToothNumber"] : (short)treatmentRow["Jaw"]).ToUpper().Replace(":", "");
                 }
                 else {
                     short toothID = 0;
