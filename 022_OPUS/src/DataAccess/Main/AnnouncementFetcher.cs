@@ -85,13 +85,14 @@ namespace OPUS.DataAccess.Main
             short dag = Convert.ToInt16(ssn.Substring(0, 2));
             if (dag > 40)
                 dag = Convert.ToInt16(dag - 40);
-            DateTime bDate = new DateTime(int.Parse(ssn.Substring(4, 2)), int.Parse(ssn.Substring(2, 2)), dag);
+            int year = int.Parse(ssn.Substring(4, 2));
             // A two-digit year below the current one goes to the 2000s; any other value goes to
             // the 1900s. In 2025, "12" gives 2012, while "25" and "30" give 1925 and 1930.
-            if (bDate.Year < DateTime.Now.Year - 2000)
-                bDate = bDate.AddYears(2000);
+            if (year < DateTime.Now.Year - 2000)
+                year += 2000;
             else
-                bDate = bDate.AddYears(1900);
+                year += 1900;
+            DateTime bDate = new DateTime(year, int.Parse(ssn.Substring(2, 2)), dag);
 
            // Matches either the five-digit number on the derived birth date or the full number as
            // given. For "050312-12345", characters 8-12 give "12345".
@@ -1512,6 +1513,7 @@ IF NOT EXISTS(SELECT *
                 // Math.Min keeps Value within Maximum, because setting a ProgressBar value above
                 // Maximum throws.
                 progressBar1.Value = Math.Min(progressBar1.Maximum, progressBar1.Value + 1);
+                actPatRow = null;
                 try
                 {
                     // A personal-number change that arrives without a linked patient is matched
