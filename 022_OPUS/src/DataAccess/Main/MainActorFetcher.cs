@@ -126,8 +126,8 @@ namespace OPUS.DataAccess.Main {
 		object result = ExecuteSQLScalar(ref sqlCmd);
 
 		// Any non-string result, such as DBNull for a NULL column, gives an empty string; a
-		// missing row gives a null result, and GetType would then throw.
-		if (result.GetType() == typeof(string)) {
+		// missing row gives a null result, which also gives an empty string.
+		if (result != null && result.GetType() == typeof(string)) {
 			return result.ToString();
 		} else { 
 			return "";
