@@ -991,7 +991,7 @@ namespace OPUS.DataAccess.Main
 
             // Any booking that has at least one row in lnkBookingSMS is excluded, whatever the
             // type of the linked SMS.
-            query += " B.Business_ID = " + businessID.ToString() + " AND B.BookingID NOT IN (SELECT Booking_ID FROM lnkBookingSMS) AND B.Start >= @Date AND B.End <= @Date";
+            query += " B.Business_ID = " + businessID.ToString() + " AND B.BookingID NOT IN (SELECT Booking_ID FROM lnkBookingSMS) AND CAST(B.Start AS DATE) = CAST(@Date AS DATE)";
 
             this.SelectString = query;
 
