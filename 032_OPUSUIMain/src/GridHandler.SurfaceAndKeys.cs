@@ -23,7 +23,7 @@ namespace OPUS.UI.Main
 
             object obj = e.Element.GetContext();
 
-            if (obj.GetType() == typeof(Infragistics.Win.UltraWinGrid.ColumnHeader))
+            if (obj != null && obj.GetType() == typeof(Infragistics.Win.UltraWinGrid.ColumnHeader))
                 columnHeader = (Infragistics.Win.UltraWinGrid.ColumnHeader)obj;
  
         }
@@ -44,7 +44,9 @@ namespace OPUS.UI.Main
                     if (!_canFireCheckedEvent)
                         return;
 
-                    SurfacePickerTypes spTypes = (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag;
+                    SurfacePickerTypes spTypes = RecordTextGrid.UltraGrid.ActiveCell.Tag is SurfacePickerTypes
+                        ? (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag
+                        : (SurfacePickerTypes)0;
 
                     //From (spTypes == True) to (spTypes == False)
                     if (e.NewValue != CheckState.Checked)
