@@ -138,9 +138,9 @@ namespace OPUS.UI.Main
             e.Layout.Bands[0].Columns["ICD10CODE"].Header.VisiblePosition = 2;
             e.Layout.Bands[0].Columns["ICD10CODE"].Width = 40;
             e.Layout.Bands[0].Columns["ICD10CODE"].Header.Caption = "ICD10";
-            // Activation.Disabled combined with the EditButton style shows the code but keeps it
+            // Activation.ActivateOnly combined with the EditButton style shows the code but keeps it
             // from being typed into, so any change to it has to come through the button.
-            e.Layout.Bands[0].Columns["ICD10CODE"].CellActivation = Activation.Disabled;
+            e.Layout.Bands[0].Columns["ICD10CODE"].CellActivation = Activation.ActivateOnly;
             e.Layout.Bands[0].Columns["ICD10CODE"].Style = ColumnStyle.EditButton;
             e.Layout.Bands[0].Columns["Text"].Header.VisiblePosition = 3;
             if (useColor)
