@@ -232,8 +232,10 @@ namespace OPUS.UI.Main
             _canFireCheckedEvent = false;
             _frmSurfacePicker.SurfacePickerCheckedListBox.ClearSelected();
             // The Tag holds the flags written in HandleInitializeRow. A cell whose SurfaceIndex
-            // was DBNull has no Tag, so this unboxing would throw.
-            SurfacePickerTypes surf = (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag;
+            // was DBNull has no Tag and is treated as having no flags set.
+            SurfacePickerTypes surf = RecordTextGrid.UltraGrid.ActiveCell.Tag is SurfacePickerTypes
+                ? (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag
+                : (SurfacePickerTypes)0;
             // Flag One to Four map to list positions 0 to 3, so the list order must match the
             // enum.
             if ((surf & SurfacePickerTypes.One) != 0)
