@@ -224,8 +224,11 @@ namespace OPUS.UI.Main
             if (RecordTextGrid.UltraGrid.Rows.VisibleRowCount > 1)
             {
                 RecordTextGrid.UltraGrid.ActiveRow = _activeRow;
-                RecordTextGrid.UltraGrid.ActiveCell = RecordTextGrid.UltraGrid.
-                  ActiveRow.Cells["EventsView"];
+                if (RecordTextGrid.UltraGrid.ActiveRow != null)
+                {
+                    RecordTextGrid.UltraGrid.ActiveCell = RecordTextGrid.UltraGrid.
+                      ActiveRow.Cells["EventsView"];
+                }
             }
         }
 
