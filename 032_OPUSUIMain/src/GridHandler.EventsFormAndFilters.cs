@@ -161,6 +161,10 @@ namespace OPUS.UI.Main
             {
                 RecordTextGrid.UltraGrid.ActiveRow.Cells["ValidSurfacesView"].Activation = Activation.Disabled;
             }
+            else
+            {
+                RecordTextGrid.UltraGrid.ActiveRow.Cells["ValidSurfacesView"].Activation = Activation.ActivateOnly;
+            }
 
             // Treatment code 24200 is the only one that keeps Amount and Measurement editable; it
             // is handled again at the end of the try block.
