@@ -222,6 +222,7 @@ namespace OPUS.UI.Main
 			if (HasDNumber == true || HasHNumber == true || HasFHNumber == true || HasTestNumber == true || HasTestNumber65 == true)
 			{
 				frmMainActorBase.txtCompanyName.Focus();
+				frmMainActorBase.opusSSN.Leave -= frmMainActorBase.opusSSN_Leave;
 				frmMainActorBase.opusSSN.Leave += frmMainActorBase.opusSSN_Leave;
 			}
 
