@@ -268,7 +268,7 @@ namespace OPUS.UI.Main
                                 // This relies on the flag set when the field was left. The leave
                                 // path sets it true only if the user confirmed a coordination
                                 // number.
-                                if ((bool)((DataRowView)bmActor.Current)["HasSamordNumber"])
+                                if (((DataRowView)bmActor.Current)["HasSamordNumber"] != DBNull.Value && (bool)((DataRowView)bmActor.Current)["HasSamordNumber"])
                                 {
                                     ok = true;
                                 }
