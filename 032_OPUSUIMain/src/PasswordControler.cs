@@ -289,18 +289,20 @@ namespace OPUS.UI.Main
 				// entered last time.
 				if(changePasswordDialog.ShowDialog(ref  newPassword, ref confirmPassword, ref deletePassword) == System.Windows.Forms.DialogResult.OK)
 				{
+					string sentPassword = newPassword;
+					string sentConfirmPassword = confirmPassword;
 					if(deletePassword)
 					{
-						// Removal sends "-1" for both fields. The update below still runs
-						// afterwards with whatever was entered, and that later result decides the
-						// outcome.
-						_OpusGlobal.MainWebService.UpdatePWToSourceByID(actorId, opusPWType2.GetHashCode(), "-1", "-1");
+						// Removal sends "-1" for both fields instead of the entered values, and
+						// that result decides the outcome.
+						sentPassword = "-1";
+						sentConfirmPassword = "-1";
 					}
 						
 					// The enum's hash code is used as its numeric value to tell the service the
 					// source. 0 means rejected and the dialog is shown again, 1 means changed, and
 					// anything else ends the loop as not changed.
-					switch(_OpusGlobal.MainWebService.UpdatePWToSourceByID(actorId, opusPWType2.GetHashCode(), newPassword, confirmPassword))
+					switch(_OpusGlobal.MainWebService.UpdatePWToSourceByID(actorId, opusPWType2.GetHashCode(), sentPassword, sentConfirmPassword))
 					{
 						case 0:
 							UserMessage.ShowError(_dialogErrorMsg1);
