@@ -469,7 +469,7 @@ namespace OPUS.UI.Main
 					}
 					// Moves focus to the next box once two characters are typed, skipping one box
 					// without a tab stop; the loop stops before the last box, and a skip past the
-					// end would index outside the list.
+					// end selects nothing.
 					for (int i = 0; i < _tabOrderList.Length - 1; i++)
 					{
 						// The list must be filled by a SetFormat method first; an empty slot
@@ -480,7 +480,7 @@ namespace OPUS.UI.Main
 							{
 								_tabOrderList[(i + 1)].Select();
 							}
-							else
+							else if (i + 2 < _tabOrderList.Length)
 							{
 								_tabOrderList[(i + 2)].Select();
 							}
@@ -634,6 +634,7 @@ namespace OPUS.UI.Main
 					this.Width = 108;
 					txtSSNNo.Width = 34;
 					this.SetFormatIS();
+					SSNFormat = SSNType.MaskedPNo;
 					// Iceland shows the masked box instead of the separate fields.
 					mtxtSSN.Visible = true;
 					mtxtSSN.Width = 112;
@@ -827,7 +828,7 @@ namespace OPUS.UI.Main
 
 		private void txtSSNYear_TextChanged(object sender, EventArgs e)
 		{
-			if (_automaticCentury)
+			if (_automaticCentury && !_loadingComponentData)
 			{
 				AutoFillCentury(true);
 			}
@@ -922,7 +923,7 @@ namespace OPUS.UI.Main
 						{
 							// A date that fails validation clears the stored birth date rather
 							// than leaving the old value.
-							if (IsDateValid())
+							if (IsDateValid() && GetBirthDate() != DateTime.MinValue)
 							{
 								drCustomer["BirthDate"] = GetBirthDate();
 							}
@@ -1836,7 +1837,8 @@ namespace OPUS.UI.Main
 					sepIndex = ssn.IndexOfAny(sep);
 					int iLen = ssn.Length;
 					// The total length picks the layout: 6 ddMMyy, 8 ddMMyyyy, 11 ddMMyy plus five
-					// digits, 12 ddMMyy with separator, 13 ddMMyyyy plus five digits, 14 ddMMyyyy
+					// digits or a separator and four digits, 12 ddMMyy with separator, 13 ddMMyyyy
+					// plus five digits, 14 ddMMyyyy
 					// with separator. Other lengths give no date.
 					switch (iLen)
 					{
@@ -1876,7 +1878,7 @@ namespace OPUS.UI.Main
 							break;
 						case 11:
 							lYear4 = false;
-							if (sepIndex == -1)
+							if (sepIndex == -1 || sepIndex == 6)
 							{
 								bdStr = ssn.Substring(0, 6);
 								if (!DateTime.TryParseExact(
@@ -1888,7 +1890,7 @@ namespace OPUS.UI.Main
 								{
 									bd = DateTime.MinValue;
 								}
-								pNo = ssn.Substring(6);
+								pNo = ssn.Substring(sepIndex == -1 ? 6 : 7);
 							}
 							break;
 						case 12:
@@ -1974,6 +1976,8 @@ namespace OPUS.UI.Main
 
 					this.txtSSNCentury.Text = cent;
 					this.txtSSNYear.Text = year;
+					if (cent != "")
+						this.txtSSNCentury.Text = cent;
 					this.txtSSNMonth.Text = month;
 					this.txtSSNDay.Text = day;
 					this.txtSSNNo.Text = pNo;
@@ -2014,6 +2018,8 @@ namespace OPUS.UI.Main
 						//Testnummer
 						this.txtSSNCentury.Text = daysNum;
 						this.txtSSNYear.Text = mnthNum;
+						if (daysNum != "")
+							this.txtSSNCentury.Text = daysNum;
 						this.txtSSNMonth.Text = hNum;
 						this.txtSSNDay.Text = dNum;
 						this.txtSSNNo.Text = pNo;
@@ -2114,7 +2120,7 @@ namespace OPUS.UI.Main
 
 		private string GetDisplayedSSNSE()
 		{
-			return GetTextDefault();
+			return GetTextSE();
 		}
 
 		private string GetDisplayedSSNIS()
@@ -2138,7 +2144,7 @@ namespace OPUS.UI.Main
 
 		private string GetDisplayedSSNFI()
 		{
-			return GetTextDefault();
+			return GetTextFI();
 		}
 
 		public bool DNumberChecked
