@@ -511,7 +511,7 @@ namespace OPUS.UI.Main
                         {
                             if (_tabOrderList[i + 1].TabStop)
                                 _tabOrderList[i + 1].Select();
-                            else
+                            else if (i + 2 < _tabOrderList.Length)
                                 _tabOrderList[i + 2].Select();
                         }
                     }
@@ -680,8 +680,9 @@ namespace OPUS.UI.Main
                     Width = 108;
                     txtSSNNo.Width = 34;
                     SetFormatIS();
-                    // For Iceland, SSNFormat stays PersonalNo. Methods that branch on SSNFormat
-                    // read the hidden per-field boxes, while GetText reads mtxtSSN.
+                    // For Iceland, SSNFormat is MaskedPNo, so methods that branch on SSNFormat
+                    // read mtxtSSN, as GetText does.
+                    SSNFormat = SSNType.MaskedPNo;
                     mtxtSSN.Visible = true;
                     mtxtSSN.Width = 112;
                     txtSSNText.Visible = false;
