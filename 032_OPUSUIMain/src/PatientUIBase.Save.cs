@@ -563,11 +563,11 @@ namespace OPUS.UI.Main
 
                 return dResult;
             }
-            catch (DBConcurrencyException)
+            catch (DBConcurrencyException exConc)
             {
-                // On a concurrency conflict pending changes are accepted locally and the save is
-                // cancelled without a message.
-                _dsActor.AcceptChanges();
+                // On a concurrency conflict pending changes are kept, the error is shown and the
+                // save is cancelled.
+                base.HandleError(exConc);
                 return DialogResult.Cancel;
             }
             catch (SqlException exSql)
@@ -610,13 +610,13 @@ namespace OPUS.UI.Main
                             // A matched guardian flagged for removal yields an empty preview,
                             // which keeps the slot from being refilled from the existing row
                             // further down.
-                            firstGuardianInfo = Convert.ToBoolean(guardian["GuardianToRemove"])
+                            firstGuardianInfo = OpusConvertDBNull.NullToBool(guardian["GuardianToRemove"])
                                 ? new GuardianPreview()
                                 : GetGuardianDisplayInfoPRIVILIX(existingGuardian, guardian);
                         }
                         else
                         {
-                            secondGuardianInfo = Convert.ToBoolean(guardian["GuardianToRemove"])
+                            secondGuardianInfo = OpusConvertDBNull.NullToBool(guardian["GuardianToRemove"])
                                 ? new GuardianPreview()
                                 : GetGuardianDisplayInfoPRIVILIX(existingGuardian, guardian);
                         }
@@ -634,7 +634,7 @@ namespace OPUS.UI.Main
                 {
                     continue;
                 }
-                if (!Convert.ToBoolean(guardian["GuardianToRemove"]))
+                if (!OpusConvertDBNull.NullToBool(guardian["GuardianToRemove"]))
                 {
                     rowsWithoutExistingGuardian.Add(guardian);
                 }
