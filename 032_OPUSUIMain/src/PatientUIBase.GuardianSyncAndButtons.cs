@@ -64,8 +64,8 @@ namespace OPUS.UI.Main
                 }
 
                 // A row flagged GuardianToRemove that matches no existing guardian is dropped.
-                // Convert.ToBoolean turns DBNull into false, so a null flag counts as keep.
-                if (!Convert.ToBoolean(row["GuardianToRemove"]) && !SameBetweenOpusAndPRIVILIX.Keys.Contains(row))
+                // NullToBool turns DBNull into false, so a null flag counts as keep.
+                if (!OpusConvertDBNull.NullToBool(row["GuardianToRemove"]) && !SameBetweenOpusAndPRIVILIX.Keys.Contains(row))
                 {
                     newGuardiansFromPRIVILIX.Add(row);
                 }
@@ -877,8 +877,8 @@ namespace OPUS.UI.Main
 
         private void ManageCategoriesNew()
         {
-            // Group ids linked before the dialog opens, including rows marked deleted. A deleted
-            // row would throw when read here.
+            // Group ids linked before the dialog opens. Rows marked deleted are no longer linked
+            // and are skipped.
             List<int> oldConnectedTo = GetOldConnectedTo();
             var actorId = (int)((DataRowView)_bmActor.Current).Row["ActorID"];
 
@@ -934,6 +934,10 @@ namespace OPUS.UI.Main
             var oldConnectedTo = new List<int>();
             foreach (DataRow row in _dsActorGroups.Tables["lnkActorGroup"].Rows)
             {
+                if (row.RowState == DataRowState.Deleted)
+                {
+                    continue;
+                }
                 oldConnectedTo.Add((int)row["ActorGroupID"]);
             }
 
