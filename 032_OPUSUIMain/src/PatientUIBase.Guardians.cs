@@ -324,7 +324,8 @@ namespace OPUS.UI.Main
       newguardian.ShowDialog(ref ds); //because it is an existing patient
       // Billing and phone roles are assigned from the checkboxes before the result is merged into
       // dsActor.
-      UpdatePatientAfterNewGuardian(ref ds);
+      if (ds != null)
+        UpdatePatientAfterNewGuardian(ref ds);
       if (ds != null)
       {
         if (ds.Tables["Guardian"].Rows.Count == 0)
@@ -458,7 +459,8 @@ namespace OPUS.UI.Main
       GuardianUI newfriend = new GuardianUI(friendid, eGuardianType.Second, (int)((DataRowView)bmActor.Current)["ActorID"]);
       DataSet ds = new DataSet();
       newfriend.ShowDialog(ref ds); //because it is an existing patient
-      UpdatePatientAfterNewGuardian(ref ds);
+      if (ds != null)
+        UpdatePatientAfterNewGuardian(ref ds);
       if (ds != null)
       {
         if (ds.Tables["Guardian"].Rows.Count == 0)
