@@ -182,7 +182,7 @@ namespace OPUS.UI.Main
 			// openFileDialog
 			// 
 			this.openFileDialog.FileName = "openFileDialog1";
-			this.openFileDialog.Filter = "All files (*.*)|*.*\" ";
+			this.openFileDialog.Filter = "All files (*.*)|*.*";
 			// 
 			// chkUseEnterpriseSettings
 			// 
