@@ -102,9 +102,10 @@ namespace OPUS.UI.Main
                     txtEmail.Text = OPUS.General.Functions.NotDBNullString(dr["Email"]);
 
                     int econId = OPUS.General.Functions.NotDBNullInt(dr["EconomicResp_ID"]);
-                    // Zero means no economic responsible. The invoice boxes are only ever set to
-                    // true here, never cleared, so a tick from a previously picked date can remain
-                    // when this row names neither guardian.
+                    // Zero means no economic responsible. The invoice boxes are cleared first, so
+                    // a tick from a previously picked date never remains.
+                    chkInvoice1.Checked = false;
+                    chkInvoice2.Checked = false;
                     if (econId != 0)
                     {
                         if (econId == OPUS.General.Functions.NotDBNullInt(dr["Guardian1Actor_ID"]))
@@ -118,8 +119,10 @@ namespace OPUS.UI.Main
                     }
 
                     int showPhoneId = OPUS.General.Functions.NotDBNullInt(dr["ShowPhone_ID"]);
-                    // Same rule as the invoice boxes: only set, never cleared when the id matches
-                    // neither guardian.
+                    // Same rule as the invoice boxes: cleared first, then set for the matching
+                    // guardian.
+                    chkPhone1.Checked = false;
+                    chkPhone2.Checked = false;
                     if (showPhoneId != 0)
                     {
                         if (showPhoneId == OPUS.General.Functions.NotDBNullInt(dr["Guardian1Actor_ID"]))
