@@ -53,10 +53,10 @@ namespace OPUS.UI.Main
 					if (UserMessage.ShowWarningQuestionCancel("Personnummer ej korrekt. Är detta ett reservnummer?") == DialogResult.Yes)
 					{
 						returnValue = false;
-						// Index 11 is the sex digit of a 13-character number, so the text must be
-						// at least 12 characters long. The result stays false even after a reserve
+						// Index 11 is the sex digit of a 13-character number; shorter text uses the
+						// second-to-last character. The result stays false even after a reserve
 						// number is assigned.
-						opusSSN.setSSNNo(GetTempSSN(pSnr.Substring(11, 1)));
+						opusSSN.setSSNNo(GetTempSSN(pSnr.Substring(pSnr.Length >= 12 ? 11 : pSnr.Length - 2, 1)));
 					}
 					break;
 				case 3:
