@@ -57,7 +57,7 @@ namespace OPUS.UI.Main
                     // the full value.
                     if (_objReminder1.SMSScheduled.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder1.SMSScheduled.Date < System.DateTime.MaxValue)
+                        if (_objReminder1.SMSScheduled < System.DateTime.MaxValue)
                         {
                             SSScheduled.Value = _objReminder1.SMSScheduled.Date;
                             dtScheduled.Value = _objReminder1.SMSScheduled;
@@ -65,7 +65,7 @@ namespace OPUS.UI.Main
                     }
                     if (_objReminder1.SMSExpire.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder1.SMSExpire.Date < DateTime.MaxValue)
+                        if (_objReminder1.SMSExpire < DateTime.MaxValue)
                         {
                             SSExpire.Value = _objReminder1.SMSExpire.Date;
                             dtExpire.Value = _objReminder1.SMSExpire;
@@ -98,7 +98,7 @@ namespace OPUS.UI.Main
                     _objReminder2.SMSType = SMS_Type.SMS_Reminder2;
                     if (_objReminder2.SMSScheduled.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder2.SMSScheduled.Date < System.DateTime.MaxValue)
+                        if (_objReminder2.SMSScheduled < System.DateTime.MaxValue)
                         {
                             SSScheduled2.Value = _objReminder2.SMSScheduled.Date;
                             dtScheduled2.Value = _objReminder2.SMSScheduled;
@@ -106,7 +106,7 @@ namespace OPUS.UI.Main
                     }
                     if (_objReminder2.SMSExpire.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder2.SMSExpire.Date < DateTime.MaxValue)
+                        if (_objReminder2.SMSExpire < DateTime.MaxValue)
                         {
                             SSExpire2.Value = _objReminder2.SMSExpire.Date;
                             dtExpire2.Value = _objReminder2.SMSExpire;
@@ -136,7 +136,7 @@ namespace OPUS.UI.Main
                     _objReminder3.SMSType = SMS_Type.SMS_Reminder3;
                     if (_objReminder3.SMSScheduled.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder3.SMSScheduled.Date < System.DateTime.MaxValue)
+                        if (_objReminder3.SMSScheduled < System.DateTime.MaxValue)
                         {
                             SSScheduled3.Value = _objReminder3.SMSScheduled.Date;
                             dtScheduled3.Value = _objReminder3.SMSScheduled;
@@ -144,7 +144,7 @@ namespace OPUS.UI.Main
                     }
                     if (_objReminder3.SMSExpire.Date > System.DateTime.MinValue)
                     {
-                        if (_objReminder3.SMSExpire.Date < DateTime.MaxValue)
+                        if (_objReminder3.SMSExpire < DateTime.MaxValue)
                         {
                             SSExpire3.Value = _objReminder3.SMSExpire.Date;
                             dtExpire3.Value = _objReminder3.SMSExpire;
@@ -177,7 +177,7 @@ namespace OPUS.UI.Main
 
                 if (_objPostReminder.SMSScheduled.Date > System.DateTime.MinValue)
                 {
-                    if (_objPostReminder.SMSScheduled.Date < System.DateTime.MaxValue)
+                    if (_objPostReminder.SMSScheduled < System.DateTime.MaxValue)
                     {
                         SSScheduled4.Value = _objPostReminder.SMSScheduled.Date;
                         dtScheduled4.Value = _objPostReminder.SMSScheduled;
@@ -185,7 +185,7 @@ namespace OPUS.UI.Main
                 }
                 if (_objPostReminder.SMSExpire.Date > System.DateTime.MinValue)
                 {
-                    if (_objPostReminder.SMSExpire.Date < DateTime.MaxValue)
+                    if (_objPostReminder.SMSExpire < DateTime.MaxValue)
                     {
                         SSExpire4.Value = _objPostReminder.SMSExpire.Date;
                         dtExpire4.Value = _objPostReminder.SMSExpire;
@@ -244,12 +244,12 @@ namespace OPUS.UI.Main
                         lblScheduledTo2.Visible = false;
                         SSExpire2.Visible = false;
                         dtExpire2.Visible = false;
-                        // Positions are taken from the first panel's controls, so the panels are
-                        // expected to share the same layout.
-                        lblResult2.Top = lblReceived.Top;
-                        txtResult2.Top = lblResult.Top;
-                        lblReceived2.Top = lblScheduledTo.Top;
-                        txtReceived2.Top = lblReceived.Top;
+                        // Rows move up in the same order as in the first panel, using this
+                        // panel's own controls.
+                        lblResult2.Top = lblReceived2.Top;
+                        txtResult2.Top = lblResult2.Top;
+                        lblReceived2.Top = lblScheduledTo2.Top;
+                        txtReceived2.Top = lblReceived2.Top;
                         chk2.Enabled = false;
                         break;
                     case SMS_Type.SMS_Reminder3:
@@ -260,10 +260,10 @@ namespace OPUS.UI.Main
                         lblScheduledTo3.Visible = false;
                         SSExpire3.Visible = false;
                         dtExpire3.Visible = false;
-                        lblResult3.Top = lblReceived.Top;
-                        txtResult3.Top = lblResult.Top;
-                        lblReceived3.Top = lblScheduledTo.Top;
-                        txtReceived3.Top = lblReceived.Top;
+                        lblResult3.Top = lblReceived3.Top;
+                        txtResult3.Top = lblResult3.Top;
+                        lblReceived3.Top = lblScheduledTo3.Top;
+                        txtReceived3.Top = lblReceived3.Top;
                         chk3.Enabled = false;
                         break;
                     case SMS_Type.SMS_PostReminder:
@@ -274,10 +274,10 @@ namespace OPUS.UI.Main
                         lblScheduledTo4.Visible = false;
                         SSExpire4.Visible = false;
                         dtExpire4.Visible = false;
-                        lblResult4.Top = lblReceived.Top;
-                        txtResult4.Top = lblResult.Top;
-                        lblReceived4.Top = lblScheduledTo.Top;
-                        txtReceived4.Top = lblReceived.Top;
+                        lblResult4.Top = lblReceived4.Top;
+                        txtResult4.Top = lblResult4.Top;
+                        lblReceived4.Top = lblScheduledTo4.Top;
+                        txtReceived4.Top = lblReceived4.Top;
                         chk4.Enabled = false;
                         break;
                 }
