@@ -139,9 +139,7 @@ namespace OPUS.DataAccess.Dental
                             {
                                 treatment.RowFilter = "SEClaimMessage_ID = " + claim[0]["SeClaimMessageID"] +
                                                       " and ItemID = " + assessmentClaimItemResult[j]["ItemID"];
-                                if (treatment.Count > 0 &&
-                                    General.Functions.NotDBNullInt(claim[0]["FKResponse"]) !=
-                                    (int) Main.FKResponseResultType.Ok)
+                                if (treatment.Count > 0)
                                 {
                                     treatment[0]["SubmitResult"] = assessmentClaimItemResult[j]["ItemStatus"];
                                     treatment[0]["SubmitResultComment"] += General.Functions.NotDBNullString(
@@ -475,9 +473,7 @@ namespace OPUS.DataAccess.Dental
                             {
                                 treatment.RowFilter = "SEClaimMessage_ID = " + claim[0]["SeClaimMessageID"] +
                                                       " and ItemID = " + assessmentClaimItemResult[j]["ItemID"];
-                                if (treatment.Count > 0 &&
-                                    General.Functions.NotDBNullInt(claim[0]["FKResponse"]) !=
-                                    (int) Main.FKResponseResultType.Ok)
+                                if (treatment.Count > 0)
                                 {
                                     treatment[0]["SubmitResult"] = assessmentClaimItemResult[j]["ItemStatus"];
                                     treatment[0]["SubmitResultComment"] += General.Functions.NotDBNullString(
