@@ -50,12 +50,9 @@ namespace OPUS.BusinessLogic.Controllers
             {
                 DataTable businessSettings = _accessor.GetBusinessSettings(businessID);
                 double amount = _accessor.GetAmount(string.Join(",", journalIDs));
-                // CreateInvoiceRow numbers the invoice InvoiceNo + 1 of these settings.
-                int invoiceNumber = int.Parse(businessSettings.Rows[0]["InvoiceNo"].ToString()) + 1;
-
                 sqlTrans = Facade.Connection.StartTransaction();
                 connection = sqlTrans.Connection;
-                int faktID = _accessor.CreateInvoiceRow(employeeLicenseID, countyID, amount, businessSettings, sqlTrans);
+                int faktID = _accessor.CreateInvoiceRow(employeeLicenseID, countyID, amount, businessSettings, sqlTrans, out int invoiceNumber);
                 string text = string.Format(Properties.Resources.InvoiceController_CreateInvoice, invoiceNumber, amount.ToString(".00"));
                 _accessor.CreateInvoiceJournalRow(employeeLicenseID, countyID, amount, faktID, text, userID, businessSettings, sqlTrans);
                 _accessor.StalsaNixRowsInvoiced(journalIDs, faktID, sqlTrans);

@@ -639,11 +639,11 @@ namespace OPUS.BusinessLogic.DA.ADO
 
         /// <summary>
         /// Inserts an invoice and advances the business invoice counter in one statement batch, and
-        /// returns the new Betaling ID. The number is the stored InvoiceNo from businessSettings
-        /// plus one, so businessSettings must be freshly read. Example: InvoiceNo 41 gives invoice
-        /// number 42, and the column then holds 42.
+        /// returns the new Betaling ID. The number is the stored InvoiceNo plus one, taken as the
+        /// counter is advanced, so two invoices at once get two numbers. Example: InvoiceNo 41
+        /// gives invoice number 42, and the column then holds 42.
         /// </summary>
-        internal int CreateInvoiceRow(int employeeLicenseID, int countyID, double amount, DataTable businessSettings, System.Data.SqlClient.SqlTransaction sqlTrans, int invoiceType = 0)
+        internal int CreateInvoiceRow(int employeeLicenseID, int countyID, double amount, DataTable businessSettings, System.Data.SqlClient.SqlTransaction sqlTrans, out int invoiceNumber, int invoiceType = 0)
         {
             int busID = int.Parse(businessSettings.Rows[0]["BusinessLicenseID"].ToString());
             int daysDueBeforeReminder = int.Parse(businessSettings.Rows[0]["DaysToDue"].ToString());
@@ -654,9 +654,9 @@ namespace OPUS.BusinessLogic.DA.ADO
             int newInvoiceNumber = int.Parse(businessSettings.Rows[0]["InvoiceNo"].ToString()) + 1;
 
             const string sql = @"
+UPDATE BusinessActor SET @InvoiceNo = InvoiceNo = InvoiceNo + 1 WHERE BusinessLicenseID = @BLID;
 INSERT INTO Betaling (BID, RID, PID, Dato, Bel, RestBel, [No], [Type], PurreStatus, Forfall, NestePurring, OriginalDueDate)
 VALUES (@ELID, @BLID, @CountyID, GETDATE(), @Amount, @Amount, @InvoiceNo, @InvoiceType, 0, DATEADD(DAY, @DaysToDue, GETDATE()), DATEADD(DAY, @DaysDueToReminder1, GETDATE()), DATEADD(DAY, @DaysToDue, GETDATE()));
-UPDATE BusinessActor SET InvoiceNo = InvoiceNo + 1 WHERE BusinessLicenseID = @BLID;
 SELECT @@IDENTITY; ";
 
             List<SqlParameter> paramsList2 = new List<SqlParameter>();
@@ -664,14 +664,17 @@ SELECT @@IDENTITY; ";
             paramsList2.Add(new SqlParameter("@BLID", busID));
             paramsList2.Add(new SqlParameter("@CountyID", countyID));
             paramsList2.Add(new SqlParameter("@Amount", amount));
-            paramsList2.Add(new SqlParameter("@InvoiceNo", newInvoiceNumber));
+            SqlParameter invoiceNo = new SqlParameter("@InvoiceNo", newInvoiceNumber) { Direction = ParameterDirection.InputOutput };
+            paramsList2.Add(invoiceNo);
             paramsList2.Add(new SqlParameter("@InvoiceType", invoiceType));
             paramsList2.Add(new SqlParameter("@DaysToDue", daysDueBeforeReminder));
             paramsList2.Add(new SqlParameter("@DaysDueToReminder1", daysDueToReminder));
 
             // The returned ID comes from @@IDENTITY, which reports the last identity created in
             // the session, including any created by triggers.
-            return int.Parse(DatabaseFactory.ExecuteDataSet(sql, sqlTrans, paramsList2).Tables[0].Rows[0][0].ToString());
+            int faktID = int.Parse(DatabaseFactory.ExecuteDataSet(sql, sqlTrans, paramsList2).Tables[0].Rows[0][0].ToString());
+            invoiceNumber = (int)invoiceNo.Value;
+            return faktID;
         }
 
         /// <summary>
