@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Net.Mail;
 using System.Reflection;
 using System.Xml.Linq;
@@ -113,6 +114,19 @@ namespace OPUS.Core.Tests
             Assert.Equal("191212121212", (string)invoice.Element("Patient").Element("SocialSecurityNumber"));
             XElement treatment = Assert.Single(invoice.Element("Treatments").Elements());
             Assert.Equal("2", (string)treatment.Element("Quantity"));
+        }
+
+        [Fact]
+        public void EachInvoiceCountsOnlyItsOwnVisitDays()
+        {
+            var data = InvoiceData(7);
+            var second = data.Tables["faktura"].Rows[1];
+            second["No"] = 1002;
+            second["BehDato"] = second["Dato"] = new DateTime(2024, 3, 12);
+
+            XElement file = XElement.Parse(new MunterXmlGenerator(data).GenerateXml());
+
+            Assert.Equal(new[] { "1", "1" }, file.Element("Invoices").Elements().Select(i => (string)i.Element("NumberOfPatientVisits")));
         }
 
         [Fact]
