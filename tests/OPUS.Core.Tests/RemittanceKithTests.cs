@@ -74,6 +74,28 @@ namespace OPUS.Core.Tests
             Assert.Equal("Penicillin", (string)rprt.Element(ns + "Event").Element(ns + "InfItem").Element(ns + "Observation").Element(ns + "Description"));
             Assert.Equal("Ola Lege", (string)rprt.Element(ns + "Requester").Descendants(ns + "HCPerson").Single().Element(ns + "Name"));
         }
+
+        // A received discharge summary gives the patient's regular GP (not the referring treater) and each copy recipient's
+        // institution id (not its person's id).
+        [Fact]
+        public void Received_remittance_response_reads_its_GP_and_copy_recipients_institution()
+        {
+            var xml = "<Message xmlns=\"http://www.kith.no/xmlstds/epikrise/2006-09-23\"><Type V=\"E\" DN=\"Epikrise\" /><ServRprt>" +
+                      "<ServType V=\"N\" /><IssueDate V=\"2024-03-05T10:00:00\" /><Status V=\"F\" DN=\"Endelig\" />" +
+                      "<ServReq><ServType V=\"N\" /><IssueDate V=\"2024-03-01T09:00:00\" /><Id>42</Id></ServReq>" +
+                      "<Event><RelServProvider><Relation V=\"AHP\" /><HCP><HCProf><Name>Per Tannlege</Name></HCProf></HCP></RelServProvider></Event>" +
+                      "<Patient><Name>Kari Nordmann</Name><OffId>17058012345</OffId><TypeOffId V=\"FNR\" />" +
+                      "<PatRelHCP><Relation V=\"FLE\" /><HCP><HCProf><Name>Eva Fastlege</Name><Id>9144889</Id></HCProf></HCP></PatRelHCP></Patient>" +
+                      "<CopyDest><Role V=\"COP\" /><HCP><Inst><Name>Legesenter</Name><Id>974600953</Id><TypeId V=\"ENH\" />" +
+                      "<HCPerson><Name>Ola Lege</Name><Id>4713</Id><TypeId V=\"HER\" /></HCPerson></Inst></HCP></CopyDest>" +
+                      "</ServRprt></Message>";
+            var received = new RemittanceResponse(new ExternalMessage { MessageType = ExternalMessageTypesEnum.REMITTANCE_RESPONSE, MessageBase64 = Convert.ToBase64String(Encoding.UTF8.GetBytes(xml)) });
+
+            var info = received.GetDataFromXML();
+
+            Assert.Equal("Eva Fastlege", info.FastLegeName);
+            Assert.Equal("974600953", info.CopyRecipients.Single().InstOrgNo);
+        }
         [Fact]
         public void External_dialogue_note_with_attachment_builds_its_envelope()
         {
