@@ -162,8 +162,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
 
         private void RenewToken()
         {
-            // The renewal request is itself sent with the refused token.
-            var token = Get<string>("authentication/backend/token/renew");
+            // The renewal request is itself sent with the refused token, through the base Get, so a
+            // refused renewal fails at once without renewing again.
+            var token = base.Get<string>("authentication/backend/token/renew");
             SetupAuthorizationToken(token);
         }
     }
