@@ -204,7 +204,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                 var currentClinic = clinic;
                 foreach (var clinician in _onlineRallavikDatabase.Clinics.Where(cl => cl.ID == currentClinic.ID).SelectMany(c=>c.Clinicians))
                 {
-                    if (!clinicianSyncCollection.ContainsKey(clinician.ID))
+                    if (!clinicianSyncCollection.ContainsKey(clinician.ID) && _synchronizationCount % 400 != 0 && !ForceResync)
                         continue;
                     if (_synchronizationCount % 400 == 0 || clinicianSyncCollection.Count != 0 || ForceResync)
                     {
@@ -254,7 +254,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                     Logger.Info("Downloading timeslots for clinician " + clinician.Name + " with ID " + clinician.ID + " at clinic " + clinic.Name + " with ID " + clinic.ID + "...", "SyncClinicianTimeSlots");
                     newClinicianTimeSlots = _accountService.GetClinicianTimeSlots(clinician);
                     Logger.Info("Clinician " + clinician.Name + " with ID " + clinician.ID + " at clinic " + clinic.Name + " with ID " + clinic.ID + " have " + newClinicianTimeSlots.Length + " timeslots online.", "SyncClinicianTimeSlots");
-                    _onlineTimeSlots.Add(clinician, new TimeSlot[] { });
+                    _onlineTimeSlots.Add(clinician, newClinicianTimeSlots);
                 }
 
                 var lastSyncTime = GetLastSyncTime();
