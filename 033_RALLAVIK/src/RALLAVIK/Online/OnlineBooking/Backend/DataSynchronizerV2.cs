@@ -238,8 +238,8 @@ namespace Rallavik.Online.OnlineBooking.Backend
         }
 
         /// <summary>
-        /// Syncs timeslots only for clinicians the on-premise database reports as changed. Returns
-        /// early unless there are changes, a forced resync, or it is every 400th cycle.
+        /// Syncs timeslots for clinicians the on-premise database reports as changed, and for all
+        /// on a forced resync or every 400th cycle. Returns early unless one of these holds.
         /// </summary>
         private bool SyncTimeSlots()
         {
@@ -260,9 +260,11 @@ namespace Rallavik.Online.OnlineBooking.Backend
                     .Where(cl => cl.ID == clinic.ID)
                     .SelectMany(c => c.Clinicians))
                 {
-                    // A clinician not in the change set is skipped even during a forced resync,
-                    // because this check runs before the force flags are looked at.
-                    if (syncPairs.ContainsKey(clinician.ID) == false)
+                    // A clinician not in the change set is skipped, except during a forced resync
+                    // or on every 400th cycle.
+                    if (syncPairs.ContainsKey(clinician.ID) == false &&
+                        _synchronizationCount % 400 != 0 &&
+                        !ForceResync)
                         continue;
 
                     if (_synchronizationCount % 400 != 0 &&
@@ -357,9 +359,9 @@ namespace Rallavik.Online.OnlineBooking.Backend
                     Logger.Info(
                         $"Clinician {clinician.Name} with ID {clinician.ID} at clinic {clinic.Name} with ID {clinic.ID} have {onlineClinicianTimeSlots.Length} timeslots online.");
 
-                    // An empty placeholder goes into the cache right after download, so the
-                    // downloaded list is only used for this one comparison.
-                    _onlineTimeSlots.Add(clinician, new AvailableTimeslotBatch[0]);
+                    // The downloaded list goes into the cache, so a failed upload is compared
+                    // against it again on the next pass.
+                    _onlineTimeSlots.Add(clinician, onlineClinicianTimeSlots);
                 }
 
                 var lastSyncTime = GetLastSyncTime();
