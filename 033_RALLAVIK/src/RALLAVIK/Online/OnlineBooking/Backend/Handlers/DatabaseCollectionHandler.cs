@@ -64,9 +64,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Handlers
 			foreach (var removedDatabaseId in removedDatabaseIds)
 			{
 				Logger.InfoFormat("Removing database {0} from collection", removedDatabaseId.ToString(), "ApplyDatabaseConfigurationChanges");
-				// First throws if no service has this ID, as with an Empty entry whose service ID
-				// is null.
-				_databases.Remove(_databases.First(d => d.RallavikDatabaseID == removedDatabaseId));
+				// A service whose ID is null is listed under the empty ID, so it is matched as
+				// empty too.
+				_databases.Remove(_databases.First(d => (d.RallavikDatabaseID ?? Guid.Empty) == removedDatabaseId));
 			}
 
 			// Removed configurations come from the previous snapshot, so on the first run this
