@@ -37,9 +37,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
 
         public void CreateAccount(Account account, string password, string userName, string machineName)
         {
-            // Values are put into the query string unencoded, so characters such as '&' or '=' in
-            // them would split or change the parameters.
-            var uri = $"CreateAccount?id={password}&hostname={machineName}&userName={userName}";
+            // Values are escaped into the query string, so characters such as '&' or '=' in them
+            // stay part of their parameter.
+            var uri = $"CreateAccount?id={Uri.EscapeDataString(password ?? string.Empty)}" +
+                      $"&hostname={Uri.EscapeDataString(machineName ?? string.Empty)}" +
+                      $"&userName={Uri.EscapeDataString(userName ?? string.Empty)}";
             Put(uri, account);
         }
     }
