@@ -29,9 +29,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies.Admin
 
         public Subdomain[] Get(string password)
         {
-            // The password is placed unencoded in the query, so characters such as '&' would split
-            // it.
-            return Get<Subdomain[]>(string.Format("subdomainadmin?id={0}", password));
+            // The password is escaped into the query, so characters such as '&' stay part of it.
+            return Get<Subdomain[]>(string.Format("subdomainadmin?id={0}", Uri.EscapeDataString(password ?? string.Empty)));
         }
     }
 }
