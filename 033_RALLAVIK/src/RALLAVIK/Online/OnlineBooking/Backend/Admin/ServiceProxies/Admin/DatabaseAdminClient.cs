@@ -29,9 +29,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin.ServiceProxies.Admin
 
         public OpusDatabaseInformation[] Get(string password)
         {
-            // The password travels as the "id" query parameter without encoding, and so appears in
-            // request URLs.
-            return Get<OpusDatabaseInformation[]>(string.Format("databaseadmin?id={0}", password));
+            // The password travels escaped as the "id" query parameter, and so appears in request
+            // URLs.
+            return Get<OpusDatabaseInformation[]>(string.Format("databaseadmin?id={0}", Uri.EscapeDataString(password ?? string.Empty)));
         }
     }
 }
