@@ -12,7 +12,6 @@ namespace Rallavik.Backup
     protected override ConfigurationElement CreateNewElement()
     {
       var newElement = new BackupConfiguration();
-      BaseAdd(newElement);
       return newElement;
     }
 
