@@ -112,7 +112,7 @@ namespace OPUS.UI.Main
                             int birthYear;
                             // Lines whose personal number does not start with four digits, such as
                             // a header line, are skipped silently.
-                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
+                            if (buf[0].Trim().Length >= 4 && int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
                             {
                                 DataRow r = dsRead.Tables["Patient"].NewRow();
                                 r["PersonNr"] = buf[0];
@@ -167,7 +167,7 @@ namespace OPUS.UI.Main
                                 return false;
                             }
                             int birthYear;
-                            if (int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
+                            if (buf[0].Trim().Length >= 4 && int.TryParse(buf[0].Trim().Substring(0, 4), out birthYear))
                             {
                                 DataRow r = dsRead.Tables["Deceased"].NewRow();
                                 r["PersonNr"] = buf[0];
@@ -400,7 +400,7 @@ namespace OPUS.UI.Main
                         r["PostalCode"] = "";
                         r["City"] = "";
                         r["FirstName"] = dsPatient.Tables["Patient"].Rows[0]["FirstName"].ToString();
-                        r["LastName"] = "";
+                        r["LastName"] = dsPatient.Tables["Patient"].Rows[0]["LastName"].ToString();
                         r["PersonalNo"] = row["PersonNr"];
                         r["BirthDate"] = new DateTime(int.Parse(row["PersonNr"].ToString().Substring(0, 4)),
                                 int.Parse(row["PersonNr"].ToString().Substring(4, 2)), int.Parse(row["PersonNr"].ToString().Substring(6, 2)));
