@@ -181,15 +181,14 @@ namespace OPUS.UI.Main
             if (!userIsAdult) {
                 if (patientDataSet.Tables["Guardian"].Rows.Count > 0) {
                     // A guardian is shown only if it has a name and is not marked for removal.
-                    // Convert.ToBoolean throws if GuardianToRemove is DBNull.
                     if (!string.IsNullOrWhiteSpace(patientDataSet.Tables["Guardian"].Rows[0]["GuardianName"].ToString())
-                        && !Convert.ToBoolean(patientDataSet.Tables["Guardian"].Rows[0]["GuardianToRemove"])) {
+                        && !OpusConvertDBNull.NullToBool(patientDataSet.Tables["Guardian"].Rows[0]["GuardianToRemove"])) {
                         frmPatient.txtForesatt1.Text = patientDataSet.Tables["Guardian"].Rows[0]["GuardianName"].ToString();
                         guardian1Role = GetPrivilixParentRole(patientDataSet.Tables["Guardian"].Rows[0]);
                     }
                     if (patientDataSet.Tables["Guardian"].Rows.Count > 1
                         && !string.IsNullOrWhiteSpace(patientDataSet.Tables["Guardian"].Rows[1]["GuardianName"].ToString())
-                        && !Convert.ToBoolean(patientDataSet.Tables["Guardian"].Rows[1]["GuardianToRemove"])) {
+                        && !OpusConvertDBNull.NullToBool(patientDataSet.Tables["Guardian"].Rows[1]["GuardianToRemove"])) {
                         frmPatient.txtForesatt2.Text = patientDataSet.Tables["Guardian"].Rows[1]["GuardianName"].ToString();
                         guardian2Role = GetPrivilixParentRole(patientDataSet.Tables["Guardian"].Rows[1]);
                     }
@@ -475,11 +474,11 @@ namespace OPUS.UI.Main
         /// <summary>
         /// If the register marks the matched guardian for removal while the one on file is still
         /// active, this adds a deceased note and sets that guardian inactive in the database. An
-        /// already inactive guardian is left as it is and gets no note. Convert.ToBoolean throws if
-        /// GuardianToRemove is DBNull.
+        /// already inactive guardian is left as it is and gets no note. A DBNull GuardianToRemove
+        /// counts as not marked.
         /// </summary>
         private static void ProcessGuardianDeceased(DataSet privilixGuardianData, DataRow existingRow, int guardianType, List<string> updatedGuardians, int usedNewGuardianRow) {
-            bool guardianToRemove = Convert.ToBoolean(privilixGuardianData.Tables["Guardian"].Rows[usedNewGuardianRow]["GuardianToRemove"]);
+            bool guardianToRemove = OpusConvertDBNull.NullToBool(privilixGuardianData.Tables["Guardian"].Rows[usedNewGuardianRow]["GuardianToRemove"]);
             bool guardianIsActive = existingRow["Active"] != DBNull.Value && Convert.ToBoolean(existingRow["Active"]);
             if (guardianToRemove && guardianIsActive) {
                 var noteLabel = GetGuardianNoteLabel(guardianType, GetPrivilixParentRole(privilixGuardianData.Tables["Guardian"].Rows[usedNewGuardianRow]));
