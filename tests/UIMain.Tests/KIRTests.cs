@@ -79,5 +79,36 @@ namespace UIMain.Tests
                 OpusGlobal.Instance().LoginInfo = null;
             }
         }
+
+        // The adult file marks a protected person by the address text: a known patient whose stored record is not yet
+        // marked gets a manual notice that keeps the stored name and hides the address.
+        [Fact]
+        public void TheAdultFileGivesAManualNoticeForAProtectedPerson()
+        {
+            OpusGlobal.Instance().LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OPUS" };
+            OpusGlobal.Instance().MainWebService = new Register();
+            OpusGlobal.Instance().ActiveBusiness = new OPUS.Data.Main.Business();
+            try
+            {
+                using (var form = new frmKIR())
+                {
+                    var read = new dsKIR();
+                    read.Tables["Patient"].Rows.Add("194501011234", "Andersson, Anna", "Sekretessmarkering", "", "", DateTime.Today.ToString("yyyyMMdd"), "", "", "");
+                    const BindingFlags members = BindingFlags.Instance | BindingFlags.NonPublic;
+                    typeof(frmKIR).GetField("dsRead", members).SetValue(form, read);
+                    typeof(frmKIR).GetMethod("ProcessAdult", members).Invoke(form, null);
+                    DataTable notices = ((DataSet)typeof(frmKIR).GetField("dsAnn", members).GetValue(form)).Tables["Announcement"];
+                    DataRow notice = Assert.Single(notices.Rows.Cast<DataRow>());
+                    Assert.Equal("Andersson", notice["LastName"].ToString());
+                    Assert.Equal("Sekretessmarkering", notice["Address1"].ToString());
+                    Assert.Equal(2, Convert.ToInt32(notice["ProcessType"]));   // manual
+                }
+            }
+            finally
+            {
+                OpusGlobal.Instance().MainWebService = null;
+                OpusGlobal.Instance().LoginInfo = null;
+            }
+        }
     }
 }
