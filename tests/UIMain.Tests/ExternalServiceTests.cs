@@ -38,6 +38,48 @@ namespace UIMain.Tests
             }
         }
 
+        // A service whose password is stored encrypted, on a server that refuses the save.
+        private class RefusingServer : Services
+        {
+            public override DataSet GetExternalServices(ExternalServiceValidFor IsValidFor, int OwnerId)
+            {
+                DataSet ds = base.GetExternalServices(IsValidFor, OwnerId);
+                ds.Tables[0].Rows[1]["ExternalServiceGUID"] = new Guid("E1F2897D-78A7-4B93-852D-34E79EBCF344");
+                ds.Tables[0].Rows[1]["Password"] = "0123456789ABCDEF";   // one encrypted block
+                ds.AcceptChanges();
+                return ds;
+            }
+
+            public override DataSet UpdateExternalServicesToSource(DataSet DataSetToUpdate)
+            {
+                throw new System.Net.WebException("The server is not reachable");
+            }
+        }
+
+        // After a save that fails the password is readable again, so the next save encrypts it once and not twice.
+        [Fact]
+        public void AFailedSaveLeavesThePasswordReadable()
+        {
+            OpusGlobal.Instance().LoginInfo = new LoginInfo { DatabaseName = "OPUS" };
+            OpusGlobal.Instance().MainWebService = new RefusingServer();
+            try
+            {
+                using (var form = new frmExternalService(ExternalServiceValidFor.Database, -1))
+                {
+                    DataRow service = ((DataView)typeof(frmExternalService).GetField("dv", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form)).Table.Rows[1];
+                    service["Password"] = "changed";   // the user types a new password and saves
+                    MethodInfo save = typeof(frmExternalService).GetMethod("btnPanel_SaveButton_Click", BindingFlags.Instance | BindingFlags.NonPublic);
+                    Assert.Throws<TargetInvocationException>(() => save.Invoke(form, new object[] { form, EventArgs.Empty }));
+                    Assert.Equal("changed", service["Password"]);
+                }
+            }
+            finally
+            {
+                OpusGlobal.Instance().MainWebService = null;
+                OpusGlobal.Instance().LoginInfo = null;
+            }
+        }
+
         [Fact]
         public void OnlyTheServicesTheInstallIsLicensedForCanBeEdited()
         {
