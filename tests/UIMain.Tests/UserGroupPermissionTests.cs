@@ -1,9 +1,12 @@
 using System;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
+using DataDynamics.ActiveReports.Document;
 using OPUS.Data.Main;
 using OPUS.Main;
 using OPUS.UI.Main;
+using OPUS.UI.Main.Reports;
 using Xunit;
 
 namespace UIMain.Tests
@@ -39,6 +42,27 @@ namespace UIMain.Tests
                 Assert.Equal((short)(Permission.Read | Permission.FullControl | Permission.Create | Permission.Modify | Permission.Delete), saved.Permission);
                 Assert.Equal((short)Permission.View, ds.Permission[0].Permission);
             }
+        }
+
+        // Printing a user group's rights (rptGroupPermissions): an entity with read, create, modify and delete boxes that
+        // the group may read, create and modify prints those three boxes ticked and Delete unticked.
+        [Fact]
+        public void ThePrintedRightsTickEachGrantedBox()
+        {
+            PermissionDS ds = new PermissionDS();
+            ds.PermissionEntityGroup.Rows.Add(1, "Patient", 1, 1);
+            ds.PermissionType.Rows.Add(6, (int)(Permission.Read | Permission.Create | Permission.Modify | Permission.Delete), 0);
+            ds.PermissionEntity.Rows.Add(7, 6, 1, "Journal", "", (int)Permission.Read, 1);
+            ds.Permission.Rows.Add(1, 7, (short)(Permission.Read | Permission.Create | Permission.Modify), DBNull.Value, DBNull.Value, DBNull.Value, Guid.NewGuid());
+
+            rptGroupPermissions report = new rptGroupPermissions(ds, "Staff");
+            report.Run();
+
+            string[] texts = report.Document.Pages.Cast<Page>().SelectMany(p => p.Texts).Select(t => t.Text).ToArray();
+            Assert.Contains("[X] " + OPUS.UI.Main.Properties.Resources.ResText_checkRead, texts);
+            Assert.Contains("[X] " + OPUS.UI.Main.Properties.Resources.ResText_checkCreate, texts);
+            Assert.Contains("[X] " + OPUS.UI.Main.Properties.Resources.ResText_checkModify, texts);
+            Assert.Contains("[ ] " + OPUS.UI.General.Properties.Resources.cmdDelete_Text.Replace("&", ""), texts);
         }
     }
 }
