@@ -1415,25 +1415,6 @@ namespace OPUS.UI.Main
         {
             OpusGlobal _app = OpusGlobal.Instance();
 
-            // Check whether the user is allowed to delete first
-            string _instruction = String.Format("{0} {1}", UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage, _app.ActiveBusiness.BLID * 6);
-            // The daily code is today's OLE Automation date times (BLID * 6), and the prompt shows
-            // that multiplier. Today has no time part, so the date is a whole number of days. For
-            // example, with BLID 2 the prompt shows 12, and on a day whose OA date is 45000 the
-            // expected input is 540000.
-            double _code = System.DateTime.Today.ToOADate() * (_app.ActiveBusiness.BLID * 6);
-            string _input = UI.General.UserMessage.InputBox(this
-                                                            , UI.Main.Properties.Resources.frmPatientBase_Todays_code
-                                                            , _instruction, "", HorizontalAlignment.Left, 160);
-            double _inputCode;
-            // Empty or non-numeric input is rejected before the comparison. The parsed number must
-            // equal the code exactly.
-            if (_input.Length == 0 || !double.TryParse(_input, out _inputCode) || _code != _inputCode)
-            {
-                UI.General.UserMessage.ShowError(UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage_WrongCode);
-                return;
-            }
-
             DataGridViewSelectedRowCollection _rows = this.dgvSMSList.SelectedRows;
             if (_rows.Count != 0)
             {
@@ -1449,6 +1430,25 @@ namespace OPUS.UI.Main
                 }
                 else
                 {
+                    // Check whether the user is allowed to delete first
+                    string _instruction = String.Format("{0} {1}", UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage, _app.ActiveBusiness.BLID * 6);
+                    // The daily code is today's OLE Automation date times (BLID * 6), and the prompt shows
+                    // that multiplier. Today has no time part, so the date is a whole number of days. For
+                    // example, with BLID 2 the prompt shows 12, and on a day whose OA date is 45000 the
+                    // expected input is 540000.
+                    double _code = System.DateTime.Today.ToOADate() * (_app.ActiveBusiness.BLID * 6);
+                    string _input = UI.General.UserMessage.InputBox(this
+                                                                    , UI.Main.Properties.Resources.frmPatientBase_Todays_code
+                                                                    , _instruction, "", HorizontalAlignment.Left, 160);
+                    double _inputCode;
+                    // Empty or non-numeric input is rejected before the comparison. The parsed number must
+                    // equal the code exactly.
+                    if (_input.Length == 0 || !double.TryParse(_input, out _inputCode) || _code != _inputCode)
+                    {
+                        UI.General.UserMessage.ShowError(UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage_WrongCode);
+                        return;
+                    }
+
                     string _message = String.Format(this._resDeleteMultipleSMS, (int)_rows.Count);
                     if (UI.General.UserMessage.ShowWarningQuestion(this, _message) == DialogResult.Yes)
                     {
@@ -1550,16 +1550,21 @@ namespace OPUS.UI.Main
 
                     if (result == DialogResult.Yes)
                     {
-                        // Check whether the user is allowed to delete first
-                        string _instruction2 = String.Format("{0} {1}", UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage, _app.ActiveBusiness.BLID * 6);
-                        double _code2 = System.DateTime.Today.ToOADate() * (_app.ActiveBusiness.BLID * 6);
-                        string _input2 = UI.General.UserMessage.InputBox(this
-                                                                        , UI.Main.Properties.Resources.frmPatientBase_Todays_code
-                                                                        , _instruction2, "", System.Windows.Forms.HorizontalAlignment.Left, 160);
-                        if (_input2.Length == 0 || _code2 != double.Parse(_input2))
+                        // Only a single confirmed delete asks for the code here; a multiple delete
+                        // has asked for it once already.
+                        if (showWarning)
                         {
-                            UI.General.UserMessage.ShowError(UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage_WrongCode);
-                            return false;
+                            // Check whether the user is allowed to delete first
+                            string _instruction2 = String.Format("{0} {1}", UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage, _app.ActiveBusiness.BLID * 6);
+                            double _code2 = System.DateTime.Today.ToOADate() * (_app.ActiveBusiness.BLID * 6);
+                            string _input2 = UI.General.UserMessage.InputBox(this
+                                                                            , UI.Main.Properties.Resources.frmPatientBase_Todays_code
+                                                                            , _instruction2, "", System.Windows.Forms.HorizontalAlignment.Left, 160);
+                            if (_input2.Length == 0 || _code2 != double.Parse(_input2))
+                            {
+                                UI.General.UserMessage.ShowError(UI.Main.Properties.Resources.frmSMSListSent_DeleteMessage_WrongCode);
+                                return false;
+                            }
                         }
 
                         Cursor.Current = Cursors.WaitCursor;
