@@ -37,7 +37,7 @@ public class DentalStudio : IXrayApp
             _sex = "O";
         }
 
-        _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "dd/MM/yyyy");
+        _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "dd'/'MM'/'yyyy");
 
         var arguments = new List<string>
         {
