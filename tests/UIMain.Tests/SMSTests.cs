@@ -84,5 +84,22 @@ namespace UIMain.Tests
                 OpusGlobal.Instance().LoginInfo = null;
             }
         }
+
+        // A blocked SMS service is not ready also when no message is shown, as in the silent regeneration of reminders.
+        [Fact]
+        public void ABlockedServiceIsNotReadyWhenNothingIsShown()
+        {
+            OpusGlobal.Instance().LoginInfo = new OPUS.General.LoginInfo { DatabaseName = "OPUS" };
+            OpusGlobal.Instance().MainWebService = new Settings();
+            try
+            {
+                Assert.False(new SMS().IsServiceStateOK(1, false));
+            }
+            finally
+            {
+                OpusGlobal.Instance().MainWebService = null;
+                OpusGlobal.Instance().LoginInfo = null;
+            }
+        }
     }
 }
