@@ -18,12 +18,13 @@ for dll in tests/*/bin/$CONFIG/net48/*.Tests.dll; do
   [ -f "$dll" ] || continue
   name=$(basename "$dll" .dll)
   echo "== $name"
-  # Mono now and then hangs or aborts (libgdiplus freeing a font) unloading the test AppDomain after the last test, and an
-  # Xvfb started beside another one may fail to open its display: such a run is stopped or failed and run once more.
+  # Mono now and then hangs or aborts (libgdiplus freeing a font) unloading the test AppDomain after the last test, dies of
+  # an exception on a thread of its own (the file dialog's folder reader) before writing the results, and an Xvfb
+  # started beside another one may fail to open its display: such a run is stopped or failed and run once more.
   run() { xvfb-run -a timeout -k 10 300 mono "$XUNIT" "$dll" -noshadow -parallel none -nologo -xml "TestResults/$name.xml" 2>&1 | tee "TestResults/$name.log"; return ${PIPESTATUS[0]}; }
   run; rc=$?
-  if [ $rc -eq 124 ] || [ $rc -eq 134 ] || [ $rc -eq 137 ] || grep -q "Could not open display\|Xvfb failed to start" "TestResults/$name.log"; then
-    echo "== $name hung or found no display: run again"; run; rc=$?
+  if [ $rc -eq 124 ] || [ $rc -eq 134 ] || [ $rc -eq 137 ] || [ ! -f "TestResults/$name.xml" ] || grep -q "Could not open display\|Xvfb failed to start" "TestResults/$name.log"; then
+    echo "== $name hung, died or found no display: run again"; run; rc=$?
   fi
   [ $rc -eq 0 ] || status=1
 done
