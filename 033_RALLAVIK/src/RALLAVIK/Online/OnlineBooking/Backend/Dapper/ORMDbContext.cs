@@ -223,15 +223,33 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper
             }
             else
             {
-                // Starting a transaction needs the connection open; this method never opens it.
-                using (IDbTransaction transaction = this._connection.BeginTransaction())
-                {
-                    foreach (var entity in entities)
-                    {
-                        this._connection.Update(entity, transaction);
-                    }
+                // Starting a transaction needs the connection open; it is opened here if closed
+                // and closed again afterwards.
+                bool wasClosed = this._connection.State == ConnectionState.Closed;
 
-                    transaction.Commit();
+                if (wasClosed)
+                {
+                    this._connection.Open();
+                }
+
+                try
+                {
+                    using (IDbTransaction transaction = this._connection.BeginTransaction())
+                    {
+                        foreach (var entity in entities)
+                        {
+                            this._connection.Update(entity, transaction);
+                        }
+
+                        transaction.Commit();
+                    }
+                }
+                finally
+                {
+                    if (wasClosed)
+                    {
+                        this._connection.Close();
+                    }
                 }
             }
         }
@@ -266,14 +284,31 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper
             }
             else
             {
-                using (IDbTransaction transaction = this._connection.BeginTransaction())
-                {
-                    foreach (var entity in entities)
-                    {
-                        deleted &= this._connection.Delete(entity, transaction);
-                    }
+                bool wasClosed = this._connection.State == ConnectionState.Closed;
 
-                    transaction.Commit();
+                if (wasClosed)
+                {
+                    this._connection.Open();
+                }
+
+                try
+                {
+                    using (IDbTransaction transaction = this._connection.BeginTransaction())
+                    {
+                        foreach (var entity in entities)
+                        {
+                            deleted &= this._connection.Delete(entity, transaction);
+                        }
+
+                        transaction.Commit();
+                    }
+                }
+                finally
+                {
+                    if (wasClosed)
+                    {
+                        this._connection.Close();
+                    }
                 }
             }
 
