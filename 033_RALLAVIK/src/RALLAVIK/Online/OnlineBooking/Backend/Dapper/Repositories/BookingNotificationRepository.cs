@@ -282,7 +282,7 @@ WHERE BN.Id = @id";
 
                         return bookingNotification;
                     },
-                    "id",
+                    "Id,Address1,HomePhone,OrganizationNumber,Id,Id",
                     true)
                 .FirstOrDefault();
             }
