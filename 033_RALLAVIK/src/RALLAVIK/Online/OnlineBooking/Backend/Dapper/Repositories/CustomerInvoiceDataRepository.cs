@@ -28,7 +28,7 @@ SELECT customer.CustomerNo AS Number,
      patientMain.Fax AS Fax,
      patientMain.Mobile AS Mobile,
      patientMain.Work AS WorkPhone,
-	 patient.EconomicResp_ID AS EconomicResponsibleId
+	 patient.EconomicResp_ID AS EconomicResposnsibleId
 FROM MainActor patientMain
      INNER JOIN CustomerActor customer ON patientMain.ActorID = customer.ActorID
      LEFT JOIN PatientActor patient ON patientMain.ActorID = patient.ActorID
