@@ -60,7 +60,7 @@ INSERT INTO [dbo].[ExportedInvoiceBatch]
 SELECT TOP 1 
      ExportedInvoiceBatchGUID AS Id
     ,ExportedDate
-    ,User_ID
+    ,User_ID AS UserId
     ,FileFormat AS Format
     ,StatusBeforeExport
     ,Active
