@@ -220,9 +220,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
         /// </summary>
         public bool SetGuardianAccess(PersonalIdentification patientSSN, PersonalIdentification guardianSSN, bool hasAccess)
         {
-            // FindBySSN returns null for an unknown patient, and GetGuardianId then reads
-            // patient.Id from it.
+            // FindBySSN returns null for an unknown patient, and no row can be updated then.
             Patient patient = FindBySSN(patientSSN);
+            if (patient == null)
+            {
+                return false;
+            }
             int guardianId = GetGuardianId(guardianSSN, patient);
 
             int affectedRows = _context.Execute(
