@@ -176,7 +176,7 @@ VALUES      (Getdate(),
                 new SqlParameter { ParameterName = "@RecordID", Value = 0, IsNullable = false },
                 new SqlParameter { ParameterName = "@CodeID", Value = 0, IsNullable = false },
                 new SqlParameter { ParameterName = "@ClientID", Value = 0, IsNullable = false },
-                new SqlParameter("@ConsentURL", record.ConsentURL),
+                new SqlParameter("@ConsentURL", (object)record.ConsentURL ?? DBNull.Value),
                 new SqlParameter("@RecordStartDate", ToNullableDbDateTime(record.RecordStartDate)),
                 new SqlParameter("@RecordEndDate", ToNullableDbDateTime(record.RecordEndDate))
             };
