@@ -101,8 +101,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
                         changedClinicianIds.Add(value.ID);
                         value.WorkPeriodCount = v.WorkPeriodCount;
                     }
-                    // Only a newer stamp replaces the stored one; an older one is ignored.
-                    if (CompareByteArrays(value.HighestTimeStamp, v.HighestTimeStamp) == 1)
+                    // Only a newer stamp, or any stamp when none is stored, replaces the stored one;
+                    // an older one is ignored.
+                    bool storedEmpty = value.HighestTimeStamp != null && value.HighestTimeStamp.Length == 0
+                        && v.HighestTimeStamp != null && v.HighestTimeStamp.Length > 0;
+                    if (storedEmpty || CompareByteArrays(value.HighestTimeStamp, v.HighestTimeStamp) == 1)
                     {
                         changedClinicianIds.Add(value.ID);
                         value.HighestTimeStamp = v.HighestTimeStamp;
