@@ -122,11 +122,10 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
         /// <returns>Created SqlParameter</returns>
         private SqlParameter CreateSqlParameter(string parameterName, SqlDbType dbType, int size, string sourceColumn, object value)
         {
-            // A null value is sent as a missing parameter rather than DBNull, so null text
-            // properties can make the command fail.
+            // A null value is sent as DBNull, so null text properties are stored as NULL.
             return new SqlParameter(parameterName, dbType, size, sourceColumn)
                        {
-                           Value = value
+                           Value = value ?? DBNull.Value
                        };
         }
 
@@ -137,8 +136,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
         /// <returns>One string with given inputs</returns>
         private string ConcatStringList(List<string> pList)
         {
-            // Null and empty lists both store an empty string, which reads back as one empty
-            // entry, not as no entries.
+            // Null and empty lists both store an empty string, which reads back as no entries.
             if (pList == null || pList.Count == 0)
             {
                 return string.Empty;
@@ -166,7 +164,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
         /// <returns>Blowfish encrypted byte array</returns>
         private object EncryptPassword(string password)
         {
-            // Throws if the password is null; surrounding whitespace is never stored.
+            // A null password (no authentication) is stored as NULL; surrounding whitespace is
+            // never stored.
+            if (password == null)
+            {
+                return null;
+            }
+
             var sMTPPassword = password.Trim();
             sMTPPassword = Convert.ToString(Blowfish.Encrypt("BLOWFISH_KEY_PLACEHOLDER", sMTPPassword));
 
@@ -224,12 +228,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             if (!DBNull.Value.Equals(dataRow["BCC"]))
             {
                 // This assumes the entity has already created the BCC and CC lists.
-                emailSettings.BCC.AddRange(dataRow["BCC"].ToString().Split(";".ToCharArray()));
+                emailSettings.BCC.AddRange(dataRow["BCC"].ToString().Split(";".ToCharArray(), StringSplitOptions.RemoveEmptyEntries));
             }
 
             if (!DBNull.Value.Equals(dataRow["CC"]))
             {
-                emailSettings.CC.AddRange(dataRow["CC"].ToString().Split(";".ToCharArray()));
+                emailSettings.CC.AddRange(dataRow["CC"].ToString().Split(";".ToCharArray(), StringSplitOptions.RemoveEmptyEntries));
             }
 
             return emailSettings;
