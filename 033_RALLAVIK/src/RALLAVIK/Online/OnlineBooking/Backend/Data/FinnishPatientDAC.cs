@@ -77,7 +77,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             var parameters = CreateInsertGuardianInvariantParams(patient, ds);
 
             //Sex
-            parameters.Add(new SqlParameter("@Sex", GetGender(patient)));
+            parameters.Add(new SqlParameter("@Sex", new FinnishPersonalNumberValidation().GetSex(guardianPersonalNumber)));
 
             //Birthday
             parameters.Add(new SqlParameter("@BirthDate", birthDayGuardian));
