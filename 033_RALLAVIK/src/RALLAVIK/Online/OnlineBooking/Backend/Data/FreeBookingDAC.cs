@@ -232,7 +232,8 @@ BEGIN
           WHERE Employee_ID = @EmployeeID)
           AND BookingObject.STATUS = 1
           AND BaseBookingObject.Busy = 1
-          AND BookingObject.Start BETWEEN @StartDate AND @EndDate);
+          AND BookingObject.Start <= @EndDate
+          AND BookingObject.[End] > @StartDate);
 		  /* -- this part might be obsolete, because of ExcludeCategories query
     INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)
     (
@@ -463,7 +464,7 @@ BEGIN
            FROM @includeCategories AS t
                 --JOIN BookingModel AS bm ON (t.categoryId = bm.BookingCategory_GUID OR bm.BookingCategory_GUID IS NULL) --> view BookingModel replaced by tables BaseBookingObject and BokingModelObject
 				JOIN BaseBookingObject AS bbo ON (t.categoryId = bbo.BookingCategory_GUID OR bbo.BookingCategory_GUID IS NULL) 
-				JOIN BookingModelObject AS bmo ON t.preblockId = bmo.BookingModelID
+				JOIN BookingModelObject AS bmo ON bmo.BookingModelID = bbo.BaseBookingID
            WHERE(bmo.UseInCreateInWeb = 1
                  OR bmo.UseInChangeInWeb = 1
                  OR bmo.UseInCancelInWeb = 1
