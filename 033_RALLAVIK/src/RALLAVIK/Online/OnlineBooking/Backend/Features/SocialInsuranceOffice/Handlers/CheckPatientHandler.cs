@@ -116,8 +116,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.H
 
             if (existingSioPatient != null)
             {
-                // Existing rows are updated from the remote details as received, without copying
-                // the local id onto them.
+                // Existing rows are updated from the remote details, with the local id copied
+                // onto them.
+                response.SioPatientDetails.Id = patientId.Value;
                 _databaseService.UpdateSocialInsuranceOfficePatient(response.SioPatientDetails);
             }
             else
