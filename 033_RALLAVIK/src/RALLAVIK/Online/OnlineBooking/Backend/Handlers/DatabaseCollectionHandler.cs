@@ -147,13 +147,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Handlers
 			OnDatabaseConfigurationsAdded?.Invoke(addedConfigurations);
 		}
 		/// <summary>
-		/// Major and Build are compared separately. For example, with minimums 5 and 10, version
-		/// 6.0.3 is outdated because its Build is below 10.
+		/// Build is compared only when Major equals the minimum. For example, with minimums 5 and 10,
+		/// version 5.0.3 is outdated because its Build is below 10, while 6.0.3 is not.
 		/// </summary>
 		private bool IsDatabaseOutDated(Version databaseVersion)
 		{
 			return databaseVersion.Major < MinimumRallavikDatabaseVersion.MinimumMajorVersion
-					|| databaseVersion.Build < MinimumRallavikDatabaseVersion.MinimumServiceRunUpdate;
+					|| (databaseVersion.Major == MinimumRallavikDatabaseVersion.MinimumMajorVersion
+						&& databaseVersion.Build < MinimumRallavikDatabaseVersion.MinimumServiceRunUpdate);
 		}
 	}
 }
