@@ -148,7 +148,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Helpers
                         catch
                         {
                             // When every stop attempt fails, the process is killed and the service
-                            // removed, and no exception reaches the caller.
+                            // removed, and no exception reaches the caller, unless the service is
+                            // still running and does not accept stop commands.
+                            controller.Refresh();
+                            if (controller.Status != ServiceControllerStatus.Stopped && !controller.CanStop)
+                            {
+                                throw;
+                            }
+
                             CleanupServiceAndItsProcess(controller);
                         }
 
@@ -169,8 +176,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Helpers
             {
                 try
                 {
-                    _logger.Debug("Sending stop command to service", MethodBase.GetCurrentMethod().Name);
-                    controller.Stop();
+                    controller.Refresh();
+                    if (controller.Status != ServiceControllerStatus.StopPending)
+                    {
+                        _logger.Debug("Sending stop command to service", MethodBase.GetCurrentMethod().Name);
+                        controller.Stop();
+                    }
                     controller.WaitForStatus(ServiceControllerStatus.Stopped, ServiceStopTimeout);
                     isServiceStopped = true;
                 }
