@@ -9,15 +9,15 @@ using Rallavik.Online.OnlineBooking.Backend.ServiceProxies;
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {
     /// <summary>
-    /// Turns a booking notification into a FHIR appointment and uploads it through the shared
+    /// Turns a booking notification into a FHIR appointment and uploads it through the injected
     /// client.
     /// </summary>
     public class HelseNorgeBookingNotificationService : IHelseNorgeBookingNotificationService
     {
         /// <summary>
-        /// The field is static, so every construction replaces the client used by all instances.
+        /// The client injected into this instance.
         /// </summary>
-        private static HelseNorgeSynchronizeBookingsClient _helseNorgeSynchronizeBookingsClient;
+        private readonly HelseNorgeSynchronizeBookingsClient _helseNorgeSynchronizeBookingsClient;
 
         public HelseNorgeBookingNotificationService(HelseNorgeSynchronizeBookingsClient helseNorgeSynchronizeBookingsClient)
         {
