@@ -130,7 +130,7 @@ namespace Rallavik.Online.OnlineBooking.Validation
                 return (int)PersonalNumberValidationResult.Invalid;
 
             int uniqueNumber;
-            if(!int.TryParse(pPersonalNumber.ExtraDigits.Substring(1, 3), out uniqueNumber))
+            if(!int.TryParse(pPersonalNumber.ExtraDigits.Substring(0, 3), out uniqueNumber))
                 return (int)PersonalNumberValidationResult.Invalid;
 
             return uniqueNumber%2 == 0 ? (int)PersonalNumberValidationResult.IsFemale : (int)PersonalNumberValidationResult.IsMale;
@@ -248,21 +248,21 @@ namespace Rallavik.Online.OnlineBooking.Validation
                 return 0;
 
             int uniqueNumber;
-            if (!int.TryParse(pPersonalNumber.ExtraDigits.Substring(1, 3), out uniqueNumber))
+            if (!int.TryParse(pPersonalNumber.ExtraDigits.Substring(0, 3), out uniqueNumber))
                 return (int) PersonalNumberValidationResult.Invalid;
 
-            // Here parity is the reverse of the Finnish and Swedish classes: an even number gives
-            // male.
-            return uniqueNumber%2 == 0 ? (int) PersonalNumberValidationResult.IsMale : (int) PersonalNumberValidationResult.IsFemale;
+            // Here parity follows the Finnish and Swedish classes: an even number gives
+            // female.
+            return uniqueNumber%2 == 0 ? (int) PersonalNumberValidationResult.IsFemale : (int) PersonalNumberValidationResult.IsMale;
         }
 
         public override bool Validate(PersonalIdentification pPersonalNumber)
         {
             try
             {
-                // The format string "ddMMyyy" gives at least three year digits, so the result
-                // includes a dash that the string Validate regex does not accept.
-                return Validate(pPersonalNumber.BirthDate.ToString("ddMMyyy") + "-" + pPersonalNumber.ExtraDigits);
+                // The format string "ddMMyy" gives two year digits, followed directly by the
+                // extra digits, matching the digit-only string Validate regex.
+                return Validate(pPersonalNumber.BirthDate.ToString("ddMMyy") + pPersonalNumber.ExtraDigits);
             }
             catch (ArgumentOutOfRangeException pEx)
             {
@@ -293,15 +293,15 @@ namespace Rallavik.Online.OnlineBooking.Validation
             // Segments
             // (0[1-9]|1[0-9]|2[0-9]|3[0-1])+    - day
             // (0[1-9]|1[0-2])+ 				 - month 
-            // (1[8-9]|2[0-9]) 					 - 2 last digits in year
-            // (0[0-9]|1[0-9]|2[0-9]|3[0-9]...   - 5 digit serial number,
+            // \d{2} 					 - 2 last digits in year
+            // \d{5}                             - 5 digit serial number,
             //                                     odd=male
             //                                     even=female
 
 
             var format =
                 new Regex(
-                    "^(0[1-9]|1[0-9]|2[0-9]|3[0-1])+(0[1-9]|1[0-2])+(1[8-9]|2[0-9])+(0[0-9]|1[0-9]|2[0-9]|3[0-9]|4[0-9]|5[0-9]|6[0-9]|7[0-9]|8[0-9]|9[0-9])$");
+                    "^(0[1-9]|1[0-9]|2[0-9]|3[0-1])+(0[1-9]|1[0-2])+\\d{2}\\d{5}$");
 
             if (!format.IsMatch(pPersonalNumber))
                 return false;
