@@ -1090,7 +1090,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             // exist but none has a HER id, the result is empty.
             if (orgs == null || orgs.Count == 0)
             {
-                if (receiver.__HCP.__Inst.__TypeId.__V == "HER")
+                if (receiver.__HCP.__Inst.__TypeId != null && receiver.__HCP.__Inst.__TypeId.__V == "HER")
                 {
                     ids.Add(receiver.__HCP.__Inst.__Id);
                 }
@@ -1119,7 +1119,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             }
             if (orgs == null || orgs.Count == 0)
             {
-                if (sender.__HCP.__Inst.__TypeId.__V == "HER")
+                if (sender.__HCP.__Inst.__TypeId != null && sender.__HCP.__Inst.__TypeId.__V == "HER")
                 {
                     ids.Add(sender.__HCP.__Inst.__Id);
                 }
