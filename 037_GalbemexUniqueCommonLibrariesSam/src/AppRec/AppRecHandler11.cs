@@ -1186,7 +1186,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             if (_appRec.__Receiver is null)
                 return result;
 
-            DeptCollection deptCollection = _appRec.__Receiver.__HCP.__Inst.__DeptCollection;
+            DeptCollection deptCollection = _appRec.__Receiver.__HCP?.__Inst?.__DeptCollection;
 
             if (deptCollection is not null)
             {
@@ -1199,7 +1199,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             if (deptCollection is null || deptCollection.Count == 0)
             {
-                if (_appRec.__Receiver.__HCP.__Inst.__TypeId.__V == "HER")
+                if (_appRec.__Receiver.__HCP?.__Inst?.__TypeId?.__V == "HER")
                 {
                     result.Add(_appRec.__Receiver.__HCP.__Inst.__Id);
                 }
@@ -1217,7 +1217,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             if (_appRec.__Sender is null)
                 return result;
 
-            DeptCollection deptCollection = _appRec.__Sender.__HCP.__Inst.__DeptCollection;
+            DeptCollection deptCollection = _appRec.__Sender.__HCP?.__Inst?.__DeptCollection;
 
             if (deptCollection is not null)
             {
@@ -1230,7 +1230,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             if (deptCollection is null || deptCollection.Count == 0)
             {
-                if (_appRec.__Sender.__HCP.__Inst.__TypeId.__V == "HER")
+                if (_appRec.__Sender.__HCP?.__Inst?.__TypeId?.__V == "HER")
                 {
                     result.Add(_appRec.__Sender.__HCP.__Inst.__Id);
                 }
