@@ -72,6 +72,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             if (Inst != null)
             {
                 idList.Add(new HcpInfoId(Inst.Id, Inst.TypeId));
+                foreach (var additionalId in Inst.AdditionalIdList)
+                    idList.Add(additionalId);
 
                 // Depts and Persons start as empty lists in InstInfo, so these loops only throw if
                 // a caller sets them to null afterwards.
