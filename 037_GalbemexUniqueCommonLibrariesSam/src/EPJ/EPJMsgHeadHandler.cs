@@ -218,9 +218,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             if (currentNode == null)
                 return false;
 
-            // This reads __NodeCollection without a null check, so a child that has no collection
-            // of its own throws here.
-            numberOfChildren = currentNode.__NodeCollection.Count;
+            // A child that has no collection of its own counts as having no children.
+            numberOfChildren = currentNode.__NodeCollection?.Count ?? 0;
             komponentId = currentNode.__komponentID;
 
             if (currentNode.__informasjonskategoriSpecified)
