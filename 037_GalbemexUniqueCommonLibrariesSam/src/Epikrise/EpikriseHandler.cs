@@ -1364,6 +1364,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             IHCPParent target = GetTarget<IHCPParent>();
             HCP hcp = new HCP();
+            hcp.__MedSpecialty = GetCV(MessageCode.KithCode.code_8451_Fagomraade, medSpeciality);
             hcp.__PartyIdByRequester = partyIdByRequester;
             hcp.__PartyIdByServProv = partyIdByServProv;
             target.Hcp = hcp;
@@ -1855,12 +1856,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public virtual void AddEventLocationTarget(string role, DateTime? startDateTime, DateTime? endDateTime)
         {
             Event _event = GetTarget<Event>();
-            CollectionHelper.InitCollection<EventCollection>(ref _event.__EventCollection);
+            CollectionHelper.InitCollection<EventLocationCollection>(ref _event.__EventLocationCollection);
             EventLocation eventLocation = new EventLocation();
             eventLocation.__Role = GetCS(MessageCode.KithCode.code_8251_RolleTilLokalitet, role);
             eventLocation.__StartDateTime = GetTS(startDateTime);
             eventLocation.__EndDateTime = GetTS(endDateTime);
-            ((ArrayList)_event.__EventCollection).Add(eventLocation);
+            _event.__EventLocationCollection.Add(eventLocation);
             PushTarget(eventLocation);
         }
         #endregion
@@ -2410,6 +2411,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             Event _event = GetTarget<Event>();
             CodedComment codedComment = new CodedComment();
             codedComment.__Concept = GetCV(conceptKodeverk, concept);
+            CollectionHelper.InitCollection<CodedCommentCollection>(ref _event.__CodedCommentCollection);
             _event.__CodedCommentCollection.Add(codedComment);
             PushTarget(codedComment);
         }
