@@ -197,6 +197,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                 // ANY defers to namespace detection; if detection itself returned ANY this would
                 // recurse again.
                 case MessageType.ANY:
+                   if (AutoDetectMessageType(xmlMessage, verifySchema) == MessageType.MEDAXESS)
+                       return MedaxessHandler.Create(xmlMessage, verifySchema, out discardMessage);
                    return DeserializeMessageAutoDetect(xmlMessage, verifySchema);
                 default:
                     // Types without a case return null rather than throwing, and callers turn null
