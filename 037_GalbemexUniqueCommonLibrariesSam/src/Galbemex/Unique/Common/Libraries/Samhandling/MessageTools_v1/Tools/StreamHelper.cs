@@ -113,7 +113,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 
         public static Encoding GetXmlEncoding(string xml)
         {
-            Regex reg = new Regex(@"\<\?xml.*encoding=""(.*)"".*\?\>", RegexOptions.IgnoreCase);
+            Regex reg = new Regex(@"\<\?xml.*encoding=""([^""]*)"".*\?\>", RegexOptions.IgnoreCase);
             const int encodingPos = 70;
             // Searches only the first 70 characters, so a declaration placed later is ignored.
             int max = encodingPos < xml.Length ? encodingPos : xml.Length;
