@@ -1,4 +1,5 @@
 using System;
+using System.Globalization;
 using System.Text;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
@@ -197,8 +198,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
             bool isValid = true;
             long dummy;
             // An empty string parses as false but skips this branch, then fails the length check;
-            // a leading sign or spaces parse yet change nothing only if the length still matches.
-            if (!long.TryParse(value, out dummy) && value.Length != 0)
+            // only plain digits parse, so a leading sign or spaces are rejected.
+            if (!long.TryParse(value, NumberStyles.None, CultureInfo.InvariantCulture, out dummy) && value.Length != 0)
             {
                 isValid = false;
             }
@@ -259,9 +260,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 
         public static bool IsUrl(string url)
         {
-            // Relative or malformed input throws UriFormatException instead of returning false.
-            Uri uri = new Uri(url);
-            return uri.IsWellFormedOriginalString();
+            // Relative, malformed or null input returns false.
+            Uri uri;
+            return Uri.TryCreate(url, UriKind.Absolute, out uri) && uri.IsWellFormedOriginalString();
         }
 
         #region Helpers
