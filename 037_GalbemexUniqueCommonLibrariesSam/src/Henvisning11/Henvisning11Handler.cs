@@ -1068,6 +1068,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		{
 			IDeptCollectionParent parent = GetTarget<IDeptCollectionParent>();
 			Dept dept = new Dept();
+			dept.__Type = type == null ? null : new CS { __V = type };
 			dept.__Name = name;
 			dept.__Id = id;
 			dept.__TypeId = GetCS(MessageCode.KithCode.code_9051_IdTyperForOrganisatoriskeEnheter, typeId);
@@ -1453,9 +1454,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			else
 			{
 				consentStatus = GetCVValue(consentParent.Consent.__ConsentStatus);
-				// ConsentDate is read directly without looking at its Specified flag. When the
-				// flag is unset, the returned date is the default value.
-				consentDate = consentParent.Consent.__ConsentDate;
+				// ConsentDate is read only when its Specified flag is set. When the flag is unset,
+				// null is returned.
+				consentDate = consentParent.Consent.__ConsentDateSpecified ? consentParent.Consent.__ConsentDate : (DateTime?)null;
 				merknad = consentParent.Consent.__Merknad;
 			}
 		}
