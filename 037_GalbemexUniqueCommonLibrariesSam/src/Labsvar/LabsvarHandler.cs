@@ -1511,6 +1511,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 bool idFound = false;
                 var requester = servRep.__Requester;
+                if (requester.__HCP.inst == null)
+                {
+                    continue;
+                }
                 var dept = requester.__HCP.inst.DeptCollection;
                 //Get HER from dept
                 if (dept != null)
