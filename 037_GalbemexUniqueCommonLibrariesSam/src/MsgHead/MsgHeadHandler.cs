@@ -125,7 +125,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 SaveTargetStack(restorePoint);
                 TargetMsgInfo();
                 if (!TargetPatient())
+                {
+                    RestoreTargetStack(restorePoint);
                     return null;
+                }
                 GetPerson(out _, out _, out _, out DateTime? bDate, out _, out _);
 
                 // use fnr from MsgHead only if it is present
@@ -166,7 +169,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 SaveTargetStack(restorePoint);
                 TargetMsgInfo();
                 if (!TargetPatient())
+                {
+                    RestoreTargetStack(restorePoint);
                     return null;
+                }
 
                 // use fnr from MsgHead only if it is present
                 while (GetNextIdentWithKodeverk(out _, out _, out _)) { } // Jump to last ident
@@ -275,6 +281,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 name = null;
                 id = null;
                 typeId = null;
+                RestoreTargetStack(restorePoint);
                 return;
             }
             GetOrganisation(out name, out _);
@@ -292,12 +299,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 nameOrg = null;
                 nameDept = null;
+                RestoreTargetStack(restorePoint);
                 return;
             }
             GetOrganisation(out nameOrg, out _);
             if (!TargetOrganisation())
             {
                 nameDept = null;
+                RestoreTargetStack(restorePoint);
                 return;
             }
             GetOrganisation(out nameDept, out _);
@@ -352,6 +361,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 name = null;
                 id = null;
                 typeId = null;
+                RestoreTargetStack(restorePoint);
                 return;
             }
             GetOrganisation(out name, out _);
@@ -369,6 +379,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 nameOrg = null;
                 nameDept = null;
                 idDept = null;
+                RestoreTargetStack(restorePoint);
                 return;
             }
             GetOrganisation(out nameOrg, out _);
@@ -441,6 +452,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 name = null;
                 birthDate = null;
+                RestoreTargetStack(restorePoint);
                 return false;
             }
 
