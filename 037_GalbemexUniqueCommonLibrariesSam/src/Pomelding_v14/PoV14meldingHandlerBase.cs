@@ -2205,6 +2205,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			System.Collections.IEnumerator enumerator = parent.AnsvarligEnum;
 			Ansvarlig target = GetNext<Ansvarlig>(parent.AnsvarligCollection, ref enumerator);
 
+			if (target == null) { typeHendelse = null; merknad = null; return; }
+
 			if (target.__TidspunktForHendelseSpecified)
 			{
 				tidspunktForHendelse = target.__TidspunktForHendelse;
@@ -2767,6 +2769,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			Hjelpemiddelbeskrivelse target = new Hjelpemiddelbeskrivelse();
 
 			target.__Sekvensnummer = sekvensnummer;
+			if (hjelpemiddelkodeRTV != null)
+			{
+				CV hjelpemiddelkodeCV = new CV();
+				hjelpemiddelkodeCV.__V = hjelpemiddelkodeRTV;
+				target.__HjelpemiddelkodeRTV = hjelpemiddelkodeCV;
+			}
 			target.__BetegnelseHjelpemiddel = betegnelseHjelpemiddel;
 
 			parent.__Hjelpemiddelbeskrivelse = target;
