@@ -2718,6 +2718,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			// This method has no bool result to signal the end of the collection.
 			Ansvarlig ansvarlig = GetNext<Ansvarlig>(node.AnsvarligCollection, ref enumerator);
 
+			if (ansvarlig == null)
+			{
+				typeHendelse = null;
+				merknad = null;
+				return;
+			}
+
 			if (ansvarlig.__TidspunktForHendelseSpecified)
 				tidspunktForHendelse = ansvarlig.__TidspunktForHendelse;
 
@@ -3382,6 +3389,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			StatusHjelpemiddel status = GetTarget<StatusHjelpemiddel>();
 			Hjelpemiddelbeskrivelse hjelp = new Hjelpemiddelbeskrivelse();
 			hjelp.__Sekvensnummer = sekvensnummer;
+
+			if (hjelpemiddelkodeRTV != null)
+			{
+				CV kodeRTV = new CV();
+				kodeRTV.__V = hjelpemiddelkodeRTV;
+				hjelp.__HjelpemiddelkodeRTV = kodeRTV;
+			}
+
 			hjelp.__BetegnelseHjelpemiddel = betegnelseHjelpemiddel;
 
 			status.__Hjelpemiddelbeskrivelse = hjelp;
