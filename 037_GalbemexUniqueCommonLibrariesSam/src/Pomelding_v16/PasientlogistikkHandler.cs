@@ -78,7 +78,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		#region Message metadata
 		public override MessageType MessageType { get { return MessageType.PASIENTLOGISTIKK; } }
-		public override MessageVersion MessageVersion { get { return MessageVersion.v15; } }
+		public override MessageVersion MessageVersion { get { return MessageVersion.v16; } }
 		#endregion
 
 		#region IPasientlogistikk target
