@@ -386,9 +386,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 return false;
 
             sivilStatus = MessageHandlerTargetingBase.GetCSValue(t.__SivilStatus);
-            // This reads the raw value without checking BorAleneSpecified, so an unset flag may
-            // come back as false rather than null.
-            borAlene = t.__BorAlene;
+            // This reads the value only when BorAleneSpecified is set, so an unset flag comes
+            // back as null.
+            borAlene = t.__BorAleneSpecified ? (bool?)t.__BorAlene : null;
             sprak = MessageHandlerTargetingBase.GetCSValue(t.__Sprak);
 
             return true;
@@ -1998,11 +1998,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #region Overfring / OverfringIPLOS / OverfringIPLOS / OverfringMedisinskeOpplysninger / MedisinskfagligeOpplysninger / Sykepleierdokumentasjon / IverksatteTiltak
         
         /// <summary>
-        /// There is no step-out here, so each call pushes on top of the previous item. A null
+        /// This steps out of the previous item before advancing. A null
         /// result from GetNext goes to PushTarget, whose result is returned.
         /// </summary>
         public bool TargetNextIverksatteTiltak()
         {
+            StepOutIfCurrentTargetTypeOf<IverksatteTiltak>();
             var parent = GetTarget<Sykepleierdokumentasjon>();
             var enumeration = parent.IverksatteTiltakEnum;
 
@@ -2287,8 +2288,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             }
         }
         /// <summary>
-        /// The next Ansvarlig from the collection is read directly, with no check for the end of
-        /// the collection.
+        /// The next Ansvarlig from the collection is read directly. At the end of the collection
+        /// all outputs keep their defaults.
         /// </summary>
         public void GetNextAnsvarlig(out string typeHendelse, out DateTime? tidspunktForHendelse, out bool ekstern, out string merknad)
         {
@@ -2297,6 +2298,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var parent = GetTarget<IAnsvarligCollectionParent>();
             var enumeration = parent.AnsvarligEnum;
             var ansvarlig = GetNext<Ansvarlig>(parent.AnsvarligCollection, ref enumeration);
+            if (ansvarlig == null)
+            {
+                typeHendelse = null;
+                merknad = null;
+                return;
+            }
 
             if (ansvarlig.__TidspunktForHendelseSpecified)
             {
@@ -2492,10 +2499,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         /// <summary>
-        /// There is no step-out here, unlike the InfoAssistertKommunikasjon walk above.
+        /// This steps out of the previous item, like the InfoAssistertKommunikasjon walk above.
         /// </summary>
         public bool TargetNextAssistertKommunikasjon()
         {
+            StepOutIfCurrentTargetTypeOf<AssistertKommunikasjon>();
             var parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
             var enumeration = parent.AssistertKommunikasjonCollectionEnum;
 
@@ -2522,10 +2530,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 assistertKommunikasjon = GetTarget<AssistertKommunikasjon>();
             }
 
-            // An unspecified flag is reported as false, not null. A caller therefore cannot tell
-            // "not given" apart from "no" for hearing or vision loss.
-            horselsvikt = assistertKommunikasjon.__HorselsviktSpecified ? assistertKommunikasjon.__Horselsvikt : false;
-            synsvikt = assistertKommunikasjon.__SynsviktSpecified ? assistertKommunikasjon.__Synsvikt : false;
+            // An unspecified flag is reported as null, so a caller can tell "not given" apart
+            // from "no" for hearing or vision loss.
+            horselsvikt = assistertKommunikasjon.__HorselsviktSpecified ? (bool?)assistertKommunikasjon.__Horselsvikt : null;
+            synsvikt = assistertKommunikasjon.__SynsviktSpecified ? (bool?)assistertKommunikasjon.__Synsvikt : null;
 
             behovTolkSprak = MessageHandlerTargetingBase.GetCSValue(assistertKommunikasjon.__BehovTolkSprak);
             behovOpphortDato = MessageHandlerTargetingBase.GetTSValue(assistertKommunikasjon.__BehovOpphortDato);            
@@ -2623,13 +2631,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return TargetNext(parent.__ReservasjonOnskeCollection, ref enumeration);
         }
         /// <summary>
-        /// The dates are read without their Specified markers.
+        /// The proposal date is read without its Specified marker.
         /// </summary>
         public void GetReservasjonOnske(out string gjelder, out DateTime? framsattDato, out DateTime? trukketTilbakeDato, out string merknad)
         {
             var parent = GetTarget<ReservasjonOnske>();
             merknad = parent.__Merknad;
-            trukketTilbakeDato = parent.__TrukketTilbakeDato;
+            trukketTilbakeDato = parent.__TrukketTilbakeDatoSpecified ? (DateTime?)parent.__TrukketTilbakeDato : null;
             framsattDato = parent.__FramsattDato;
             gjelder = parent.__Gjelder;
         }
@@ -2796,10 +2804,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         /// <summary>
-        /// There is no step-out here, so successive calls stack targets.
+        /// This steps out of the previous StatusHjelpemiddel before advancing.
         /// </summary>
         public bool TargetNextStatusHjelpemiddel()
         {
+            StepOutIfCurrentTargetTypeOf<StatusHjelpemiddel>();
             var parent = GetTarget<OpplysningerOmHjelpemidler>();
             var enumeration = parent.StatusHjelpemiddelEnum;
             var statusHjelpemiddel = GetNext<StatusHjelpemiddel>(parent.__StatusHjelpemiddelCollection, ref enumeration);
