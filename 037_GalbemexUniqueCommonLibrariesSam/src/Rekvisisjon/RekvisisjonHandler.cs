@@ -1582,9 +1582,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		public void AddDeptTarget(string type, string name, string id, string typeId)
 		{
 			XmlClasses.IDeptCollectionParent instParent = GetTarget<XmlClasses.IDeptCollectionParent>();
-			// The Dept type is not set when a department is created; only name, id and id type are
-			// stored.
+			// The Dept type, when given, is stored together with name, id and id type.
 			XmlClasses.Dept dept = new XmlClasses.Dept();
+			if (type != null)
+			{
+				dept.__Type = new Kith.XmlClasses.CS();
+				dept.__Type.__V = type;
+			}
 			dept.__Name = name;
 			dept.__Id = id;
 			dept.__TypeId = GetCS(MessageCode.KithCode.code_8268_TypeIdentifikasjon, typeId);
@@ -2766,7 +2770,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             // Only the main INST id counts, and only when its type is HER. Additional ids are not
             // examined, so the list has at most one entry.
-            if (_message.__ServReq.Requester.Hcp.Inst.__TypeId.__V == "HER")
+            if (_message.__ServReq.Requester.Hcp.Inst != null && _message.__ServReq.Requester.Hcp.Inst.__TypeId != null && _message.__ServReq.Requester.Hcp.Inst.__TypeId.__V == "HER")
             {
                 idList.Add(_message.__ServReq.Requester.Hcp.Inst.__Id);
             }
@@ -2783,7 +2787,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             List<string> idList = new List<string>();
 
             // The HER check is the same as for the sender, applied to the service provider's INST.
-            if (_message.__ServReq.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
+            if (_message.__ServReq.ServProvider.Hcp.Inst != null && _message.__ServReq.ServProvider.Hcp.Inst.__TypeId != null && _message.__ServReq.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
             {
                 idList.Add(_message.__ServReq.ServProvider.Hcp.Inst.__Id);
             }
