@@ -433,8 +433,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// </summary>
         public void GetEtternavn(out string sokOperatorUtvidet, out string sokVerdi)
         {
-            // No null check on the name filter here, unlike the ident getters.
+            // Both outputs are null when no surname filter is set, as in the ident getters.
             UtvidetNavnSok t = PushSokRequest().__Etternavn;
+            if (t == null)
+            {
+                sokOperatorUtvidet = null;
+                sokVerdi = null;
+                return;
+            }
             // Returns the enum member name, so the text round-trips with the one given to
             // AddEtternavn.
             sokOperatorUtvidet = t.__SokOperator.ToString();
@@ -462,6 +468,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public void GetFornavn(out string sokOperatorUtvidet, out string sokVerdi)
         {
             UtvidetNavnSok t = PushSokRequest().__Fornavn;
+            if (t == null)
+            {
+                sokOperatorUtvidet = null;
+                sokVerdi = null;
+                return;
+            }
             sokOperatorUtvidet = t.__SokOperator.ToString();
             sokVerdi = t.__SokVerdi;
         }
@@ -487,6 +499,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public void GetMellomnavn(out string sokOperator, out string sokVerdi)
         {
             NavnSok t = PushSokRequest().__Mellomnavn;
+            if (t == null)
+            {
+                sokOperator = null;
+                sokVerdi = null;
+                return;
+            }
             sokOperator = t.__SokOperator.ToString();
             sokVerdi = t.__SokVerdi;
         }
@@ -511,6 +529,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public void GetPoststednavn(out string sokOperator, out string sokVerdi)
         {
             NavnSok t = PushSokRequest().__Poststednavn;
+            if (t == null)
+            {
+                sokOperator = null;
+                sokVerdi = null;
+                return;
+            }
             sokOperator = t.__SokOperator.ToString();
             sokVerdi = t.__SokVerdi;
         }
