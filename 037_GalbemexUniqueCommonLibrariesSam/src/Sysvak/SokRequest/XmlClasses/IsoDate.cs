@@ -41,8 +41,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// </remarks>
         public DateTime? ConvertToDateTime()
         {
-            if (string.IsNullOrEmpty(__YYYY) &&
-                string.IsNullOrEmpty(__MM) &&
+            if (!string.IsNullOrEmpty(__YYYY) &&
+                !string.IsNullOrEmpty(__MM) &&
                 !string.IsNullOrEmpty(__DD))
             {
                 int year;
@@ -54,8 +54,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 DateTime dtObj = new();
 
                 if (int.TryParse(__YYYY, out year) &&
-                    int.TryParse(__MM, out month) &&
-                    int.TryParse(__DD, out day))
+                    int.TryParse(__MM.TrimStart('-'), out month) &&
+                    int.TryParse(__DD.TrimStart('-'), out day))
                 {
                     dtObj = new DateTime(year, month, day);
                 }
