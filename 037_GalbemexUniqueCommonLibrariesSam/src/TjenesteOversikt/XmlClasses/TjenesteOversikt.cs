@@ -167,14 +167,14 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         #endregion Top Level Public Fields
 
         /// <summary>
-        /// Both dates start at the current local time rather than at default values, so a new
-        /// service carries today's date in both until the setters change them.
+        /// FraDato starts at the current local time rather than at a default value, so a new
+        /// service carries today's date in it until the setter changes it. TilDato starts as null.
         /// </summary>
         public Tjeneste() {
             this.__FraDato = System.DateTime.Now;
-            // Because of this default, TilDato is never null on a new instance, and setting it to
-            // null afterwards cannot clear it.
-            this.__TilDato = System.DateTime.Now;
+            // TilDato stays null on a new instance until a date is set; setting it to null
+            // afterwards cannot clear it.
+            this.__TilDato = null;
         }
 
         #region Public Properties
