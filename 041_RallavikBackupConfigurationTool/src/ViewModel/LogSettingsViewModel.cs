@@ -274,8 +274,7 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
                 {
                     if (Save())
                         OpenCloseView.OKCommand.Execute(null);
-                    else
-                        return;
+                    return;
                 }
             }
             OpenCloseView.CancelCommand.Execute(null);
@@ -287,6 +286,10 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
         /// </summary>
         private bool Changed()
         {
+            if (Handler.LogConfiguration.EmailNotification == null)
+                return EnableEmailAlerts || SenderAddress != null || ToAddress != null || SmtpServerName != null ||
+                       SmtpServerPort != 0 || UseSSL || UserName != null || Password != null;
+
             if ( SenderAddress != Handler.LogConfiguration.EmailNotification.SenderAddress ||
                   EnableEmailAlerts != Handler.LogConfiguration.EmailNotification.EnableEmailAlerts ||
                  ToAddress != Handler.LogConfiguration.EmailNotification.ToAddress ||
