@@ -62,6 +62,7 @@ public class PerformBackupViewModel : DialogViewModelBase
                 this.RaisePropertyChanged(nameof(this.BackupMode));
                 // CanSelectFileName depends on the mode as well as on IsBusy.
                 this.RaisePropertyChanged(nameof(this.CanSelectFileName));
+                this.RaisePropertyChanged(nameof(this.BackupEnabled));
             }
         }
     }
@@ -93,6 +94,7 @@ public class PerformBackupViewModel : DialogViewModelBase
         {
             _databaseCopyPath = value;
             this.RaisePropertyChanged(nameof(this.DatabaseCopyPath));
+            this.RaisePropertyChanged(nameof(this.BackupEnabled));
         }
     }
 
@@ -167,8 +169,8 @@ public class PerformBackupViewModel : DialogViewModelBase
             this.IsBusy = true;
 
             // The backup runs off the UI thread so the dialog and the progress timer stay
-            // responsive; a SqlException is swallowed here, leaving _success false so no success
-            // message appears and the dialog still closes.
+            // responsive; a SqlException is logged here, leaving _success false so an error
+            // message appears instead of the success message and the dialog still closes.
             var backupTask = Task.Factory.StartNew(() =>
             {
                 try
@@ -177,8 +179,9 @@ public class PerformBackupViewModel : DialogViewModelBase
                     _executor.Backup();
                     _success = true;
                 }
-                catch (SqlException)
+                catch (SqlException ex)
                 {
+                    Logger.Error("The backup failed.", ex);
                 }
             });
 
@@ -200,6 +203,11 @@ public class PerformBackupViewModel : DialogViewModelBase
             if (_success)
             {
                 _dialogService.ShowMessageBox(this, "The backup was successfully performed.", "Backup complete", MessageBoxButton.OK, MessageBoxImage.Information);
+            }
+            else if (this.OpenCloseView.DialogCloseResult != false)
+            {
+                // A run the user cancelled has closed the dialog already; no message then.
+                _dialogService.ShowMessageBox(this, "The backup failed. See the log for details.", "Backup failed", MessageBoxButton.OK, MessageBoxImage.Error);
             }
 
             // The dialog closes after any completed run, whether or not the backup succeeded.
