@@ -416,7 +416,7 @@ namespace OpusArrivalRegister
         public int RegArrived(long Id, string languageArrived )
         {
             // The arrival time is written only while BookingObject.PatientHasArrived is NULL, so
-            // calling again keeps the first arrival. Returns -1 once the update has been sent.
+            // calling again keeps the first arrival. Returns -1 once the update has succeeded.
             // Returns 0 when Id is below 1, the arrival is already set, no row exists, or the read
             // fails.
             bool emptyflag = false;
@@ -448,9 +448,8 @@ namespace OpusArrivalRegister
                   try
                   {
                       s = "UPDATE BookingObject SET BookingObject.PatientHasArrived ={fn Now()} WHERE BookingObject.BookingID =" + Id.ToString() + ";";
-                      // sqlNonQuery catches its own execution errors, so the catch below does not
-                      // receive SQL failures.
-                      sqlNonQuery(s);
+                      // Run directly, so execution errors reach the catch below.
+                      new SqlCommand(s, m_sqlConnection).ExecuteNonQuery();
                       retFlag = -1; // return -1 for success.
                   }
                   catch (Exception e)
@@ -540,8 +539,8 @@ namespace OpusArrivalRegister
 
          public string ApointmentREGTime(long ActorId, string languageAnd, int busID)
         {
-            // Lists registered arrival times in the same "HH:mm and HH:mm" form. A NULL arrival
-            // makes GetDateTime throw, and then "" is returned even if earlier rows were read.
+            // Lists registered arrival times in the same "HH:mm and HH:mm" form. Bookings with
+            // no arrival are skipped; an error returns "" even if earlier rows were read.
             // There is no ORDER BY, so the server decides which 4 rows are returned and in what
             // order.
             string[] t = new string[10];
@@ -555,20 +554,20 @@ namespace OpusArrivalRegister
 			if (busID >0)
 			{
 		            s = "SELECT Top 4 Booking.PatientHasArrived FROM Booking "
-                    + "WHERE Booking.Start > ({fn NOW()} - 0.5) And Booking.Start < ({fn NOW() }+ 0.5) And Booking.Status =1 "
+                    + "WHERE Booking.Start > ({fn NOW()} - 0.5) And Booking.Start < ({fn NOW() }+ 0.5) And Booking.Status =1 And Booking.PatientHasArrived IS NOT NULL "
 					+ "AND Booking.Actor_ID =" + ActorId.ToString() 
 					+ "AND Booking.Business_ID =" + busID.ToString() +";";
 		    }
 			else
 			{
 		        s = "SELECT Top 4 Booking.PatientHasArrived FROM Booking "
-                    + "WHERE Booking.Start > ({fn NOW()} - 0.5) And Booking.Start < ({fn NOW() }+ 0.5) And Booking.Status =1 "
+                    + "WHERE Booking.Start > ({fn NOW()} - 0.5) And Booking.Start < ({fn NOW() }+ 0.5) And Booking.Status =1 And Booking.PatientHasArrived IS NOT NULL "
 					+ "AND Booking.Actor_ID =" + ActorId.ToString() + ";";
 			}
 	
+			SqlDataReader data = null;
 			try
 			{
-				SqlDataReader data = null;
 			    SqlCommand command = new SqlCommand(s, m_sqlConnection);
 				data = command.ExecuteReader();
                 while (data.Read())
@@ -615,7 +614,7 @@ namespace OpusArrivalRegister
                }
             catch (Exception e)
             {
-
+                if (data != null) data.Close();
                 Console.WriteLine(e.ToString());
             }
 			if (t[0] != null)
