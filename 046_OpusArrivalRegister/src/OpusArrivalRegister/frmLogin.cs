@@ -153,8 +153,8 @@ namespace OpusArrivalRegister
 
                 if (cboServers.Items.Count > 0)
                 {
-                    // Uses an exact, case-insensitive match on the displayed name. Because the
-                    // list is sorted, index 0 is alphabetical, not the previous choice.
+                    // Uses an exact, case-insensitive match on the displayed name. Index 0 is
+                    // the first server in the list, not the previous choice.
                     int pos = cboServers.FindStringExact(serverName);
                     if (pos != -1)
                     {
@@ -200,6 +200,7 @@ namespace OpusArrivalRegister
                 var servers = SmoFunctions.GetServers();
                 if (servers != null && servers.Count > 0)
                 {
+                    comboBox.Sorted = false;
                     comboBox.DataSource = servers;
                     // Display and value member names must match the properties on the objects
                     // SmoFunctions.GetServers returns.
