@@ -79,7 +79,7 @@ namespace OpusArrivalRegister
                 // load. The picture box then stays empty.
                 try
                 {
-                    Bitmap bitmap = new Bitmap(new MemoryStream(ToByteArray(_groupSettings[5].ValueToString())));
+                    Bitmap bitmap = new Bitmap(new MemoryStream(_groupSettings[5].ValueToByte()));
                     imageBox.Image = ScaleImage(bitmap);
                 }
                 catch
@@ -489,10 +489,9 @@ namespace OpusArrivalRegister
                             }
                         }
                         imageBox.Image = bitmap;
-                        System.Text.Encoding ascii = System.Text.Encoding.ASCII;
-                        // The bytes are stored as an ASCII string. Initialize reads key 5 back as
-                        // a hex string.
-                        _groupSettings[5].Value = ascii.GetString(image);
+                        // Key 5 is a Byte[] setting: it takes the bytes themselves and stores
+                        // them as hex, which Initialize reads back.
+                        _groupSettings[5].Value = image;
 
                     }
                     catch (Exception ex)
