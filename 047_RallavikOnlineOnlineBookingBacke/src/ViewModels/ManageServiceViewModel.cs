@@ -236,11 +236,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
 
         private bool IsDatabaseOutDated(Version databaseVersion)
         {
-            // Fails when the major version or the build number is below its minimum. The build is
-            // compared even when the major is above the minimum, so a database whose major is
-            // higher but whose build is lower still counts as outdated.
+            // Fails when the major version is below its minimum, or when it equals the minimum and
+            // the build number is below the minimum build.
             return databaseVersion.Major < MinimumRallavikDatabaseVersion.MinimumMajorVersion
-                   || databaseVersion.Build < MinimumRallavikDatabaseVersion.MinimumServiceRunUpdate;
+                   || (databaseVersion.Major == MinimumRallavikDatabaseVersion.MinimumMajorVersion
+                       && databaseVersion.Build < MinimumRallavikDatabaseVersion.MinimumServiceRunUpdate);
         }
 
         private void SetLogFolderPermission()
