@@ -502,6 +502,8 @@ namespace Rallavik.SkaPa.Service
                 int journalIdToRunFrom = RunFromJournalRowRecordNumber;
                 DateTime dateTimeNow = DateTime.Now;
 
+                setInfoOnPatientsSent();
+
                 do
                 {
                     DataTableSkaPaData = DataAccess.GetPatientobservationer1Data(journalIdToRunFrom);
