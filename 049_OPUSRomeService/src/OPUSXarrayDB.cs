@@ -70,12 +70,13 @@ namespace OPUS.Rome.Service
         }
 		
 		/// <summary>
-		/// Always adds exactly one row whatever cRows is, and returns the new row's index. For
-		/// example, with 3 existing rows it returns 3.
+		/// Adds cRows rows (at least one) and returns the last new row's index. For
+		/// example, with 3 existing rows and cRows of 1 it returns 3.
 		/// </summary>
 		public virtual int AppendRows(int cRows)
         {
-			this._dataTable.Rows.Add(this._dataTable.NewRow());
+			for (int i = 0; i < Math.Max(cRows, 1); i++)
+				this._dataTable.Rows.Add(this._dataTable.NewRow());
 			return this._dataTable.Rows.Count -1;
         }
 		
