@@ -1383,6 +1383,10 @@ namespace Rallavik.EPrescription.Finnish
 
     private void NavigateTo(PageType page)
     {
+      if (!IsLoggedIn || _loginData.Confirm == null || !IsPatientOpened)
+      {
+        return;
+      }
       GetPageAddress.Request request = new GetPageAddress.Request(_loginData.Confirm.SessionId, _openPatientData.Data.PatientContextId, page, "ReturnToOpus");
       Response<GetPageAddress.Response> response = new GetPageAddress().Handle(request);
       if (response.IsSuccess)
