@@ -49,12 +49,16 @@ namespace DagsAvslut
         {
             bool fResult = false;
 
+            try
+            {
             if (OpenTerminal())
             {
                 CheckCulture();
 
                 frmMessageMaintenance loader = new frmMessageMaintenance();
                 loader.Show();
+                try
+                {
 
                 SettleRequest request = new SettleRequest();
                 request.SendReceipt = true;
@@ -68,12 +72,10 @@ namespace DagsAvslut
                     request.SalesLocationID = CustomerIDFromString(customerID);
                 }
 
-                SendRequest(request);
-
-                // The event is created only after SendRequest. A callback that runs before this
-                // line either finds the field null or finds one left over from a previous run, and
-                // that signal is lost.
+                // The event is created before SendRequest, so a callback that runs early finds it
+                // ready and its signal is kept.
                 _callbackSettleReady = new AutoResetEvent(false);
+                SendRequest(request);
 
                 // WaitOne() has no timeout, so this blocks until a DialogRequest with DialogId 139
                 // and DialogType 8 arrives. If the terminal never sends it, the settlement and the
@@ -83,10 +85,17 @@ namespace DagsAvslut
                     HandleSettleResponse();
                     fResult = true;
                 }
-
+                }
+                finally
+                {
                 loader.Close();
+                }
             }
+            }
+            finally
+            {
             CloseTerminal();
+            }
 
             return fResult;
         }
@@ -434,7 +443,7 @@ namespace DagsAvslut
 
                 var request = new GetSalesLocationsRequest();
                 SendRequest(request);
-                // As in Settle, the event is created after the request is sent. If the response
+                // Here the event is created after the request is sent. If the response
                 // arrives first, _callbackSalesLocations may be null in RequestCallback, or the
                 // signal may be lost, and the wait runs to its 10-second timeout.
                 _callbackSalesLocations = new AutoResetEvent(false);
