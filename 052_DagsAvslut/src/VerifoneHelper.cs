@@ -34,11 +34,15 @@ namespace DagsAvslut
                     if (ret != 0)//Error
                     {
                         DialogService.ShowError("Error calling startTransaction: " + GetErrorText(ret));
+                        _mainForm.EnableButtonStart(true);
+                        CloseTerminal();
                     }
                 }
                 catch (Exception ex)
                 {
                     DialogService.ShowError(String.Format(Resources.ReconciliationMessage_Exception, "Verifone") + ex.Message);
+                    _mainForm.EnableButtonStart(true);
+                    CloseTerminal();
                 }
             }
         }
