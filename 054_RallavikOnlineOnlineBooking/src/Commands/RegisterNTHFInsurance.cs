@@ -33,8 +33,9 @@ namespace Rallavik.Online.OnlineBooking.Commands
         }
 
         /// <summary>
-        /// Not marked as a data contract, unlike Command.
+        /// Marked as a data contract, like Command.
         /// </summary>
+        [DataContract]
         public sealed class Result : Response
         {
             public Result()
