@@ -28,6 +28,7 @@ namespace Rallavik.Online.OnlineBooking.Commands
             public NTHFConsentRevocation Parameters { get; set; }
         }
 
+        [DataContract]
         public sealed class Result : Response
         {
             public Result()
