@@ -17,9 +17,9 @@ namespace Rallavik.Online.OnlineBooking.Enums.FHIR
         Cancelled,
 
         /// <summary>
-        /// Serialized as "enteredInError", not the member name.
+        /// Serialized as "entered-in-error", not the member name.
         /// </summary>
-        [EnumMember(Value = "enteredInError")]
+        [EnumMember(Value = "entered-in-error")]
         EnteredInError
     }
 }
