@@ -37,7 +37,7 @@ namespace Rallavik.Online.OnlineBooking.Helpers
 
             // With no country the dialing code is empty and every number matches, so "+" is simply
             // prepended.
-            if (number.StartsWith(dialingCode))
+            if (number.StartsWith(dialingCode) && !(country == Country.Norway && number.Length == 8))
                 return "+" + number;
 
             // Norwegian numbers are always given the prefix. Leading zeros are dropped: 0701234567
