@@ -74,11 +74,11 @@ namespace Rallavik.Online.OnlineBooking.Model
             };
 
         /// <summary>
-        /// Includes ClinicSeqID, which Equals does not compare, so equal objects can hash
-        /// differently. A null Permission throws here.
+        /// Uses only the fields that Equals compares, so equal objects hash alike.
+        /// A null Permission throws here.
         /// </summary>
         public override int GetHashCode() =>
-            (((41 * 59 + ClinicId.GetHashCode()) * 59 + ClinicSeqID.GetHashCode()) * 59 + Permission.GetHashCode()) * 59 + IsGranted.GetHashCode();
+            ((41 * 59 + ClinicId.GetHashCode()) * 59 + Permission.GetHashCode()) * 59 + IsGranted.GetHashCode();
 
         public override bool Equals(object obj) =>
             obj is ClinicApiPermission permission
