@@ -35,7 +35,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         public byte[] RowVersion { get; set; }
 
         /// <summary>
-        /// TreatmentName is not copied, so a clone has a null name. RowVersion is the same array
+        /// TreatmentName is copied along with the other values. RowVersion is the same array
         /// reference, not a copy.
         /// </summary>
         public ClinicianTreatment Clone()
@@ -46,6 +46,7 @@ namespace Rallavik.Online.OnlineBooking.Model
                 ClinicID = ClinicID,
                 ClinicianID = ClinicianID,
                 TreatmentID = TreatmentID,
+                TreatmentName = TreatmentName,
                 RallavikDatabaseID = RallavikDatabaseID,
                 NextAvailableTimeslot = NextAvailableTimeslot,
                 RowVersion = RowVersion
@@ -54,7 +55,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         }
         #region Overrides
         /// <summary>
-        /// Also the source of GetHashCode, so changing this text changes hashes. It includes
+        /// Not used by GetHashCode. It includes
         /// ClinicID, which Equals ignores.
         /// </summary>
         public override string ToString()
@@ -84,12 +85,18 @@ namespace Rallavik.Online.OnlineBooking.Model
         }
 
         /// <summary>
-        /// Two objects that are equal but have different ClinicID values hash differently, because
-        /// ToString includes ClinicID.
+        /// Uses the same fields as Equals, so equal objects hash the same regardless of ClinicID.
         /// </summary>
         public override int GetHashCode()
         {
-            return ToString().GetHashCode();
+            unchecked
+            {
+                int hash = 17;
+                hash = hash * 31 + ClinicianID.GetHashCode();
+                hash = hash * 31 + TreatmentID.GetHashCode();
+                hash = hash * 31 + RallavikDatabaseID.GetHashCode();
+                return hash;
+            }
         }
         #endregion
     }
