@@ -48,9 +48,9 @@ namespace Rallavik.Online.OnlineBooking.Model
             // digits where possible.
             returnValue = returnValue.TrimEnd('-','+');
 
-            // The length check uses the raw input, not the cleaned string: a short raw value is
+            // The length check uses the cleaned string: a value whose cleaned form is short is
             // returned unmasked and uncleaned.
-            if (value.Length < 4)
+            if (returnValue.Length < 4)
             {
                 return value;
             }
