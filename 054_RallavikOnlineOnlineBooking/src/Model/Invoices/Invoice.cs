@@ -153,7 +153,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
         public decimal TotalSocialInsuranceShare => InvoicedItems.Sum(i => i.SocialInsuranceAmount);
 
         [Obsolete("This property depends on there being two distinct Vat rates. Since that may change, that is not nescessarily true.")]
-        public decimal Vat1 => InvoicedItems.Where(i => i.VatRate == HighVatRate).Sum(i => i.VAT);
+        public decimal Vat1 => InvoicedItems.Where(i => i.VatRate == LowVatRate).Sum(i => i.VAT);
 
         [Obsolete("This property depends on there being two distinct Vat rates. Since that may change, that is not nescessarily true.")]
         public decimal Vat2 => InvoicedItems.Where(i => i.VatRate == HighVatRate).Sum(i => i.VAT);
