@@ -194,7 +194,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
         /// <summary>
         /// Total cost including VAT for the patient to pay, based on Social Insurance
         /// </summary>
-        public decimal PatientShare => (Amount - SocialInsuranceAmount) + CalculateVat(Amount, VatRate);
+        public decimal PatientShare => (Amount - SocialInsuranceAmount) + CalculateVat(Amount, NullableVatRate);
 
         /// <summary>
         /// The patient's part before VAT. For example 100 with 60 insured gives 40.
