@@ -7,6 +7,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
     /// One instalment of a payment plan. The first six members are part of the data contract, while
     /// the balances are not.
     /// </summary>
+    [DataContract]
     public class PartialInvoice : IEntity<int>
     {
         [DataMember(Order = 0)]
