@@ -24,14 +24,17 @@ namespace Rallavik.Online.OnlineBooking.Model.Journal.RecordGroup
         public IJournalGroupStrategy Find(int recordCode)
         {
             IJournalGroupStrategy strategy;
-            // Each code is resolved once. Later calls return the same strategy instance.
-            if (_strategyLookup.TryGetValue(recordCode, out strategy))
+            lock (_strategyLookup)
             {
-                return strategy;
+                // Each code is resolved once. Later calls return the same strategy instance.
+                if (_strategyLookup.TryGetValue(recordCode, out strategy))
+                {
+                    return strategy;
+                }
+                IJournalGroupStrategy foundStretegy = GetStrategy(recordCode);
+                _strategyLookup.Add(recordCode, foundStretegy);
+                return foundStretegy;
             }
-            IJournalGroupStrategy foundStretegy = GetStrategy(recordCode);
-            _strategyLookup.Add(recordCode, foundStretegy);
-            return foundStretegy;
         }
 
         private IJournalGroupStrategy GetStrategy(int recordCode)
