@@ -51,7 +51,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         public string PersonalNumber { get; set; }
 
         /// <summary>
-        /// Anonymize below clears PersonalNumber but leaves SSN untouched.
+        /// Anonymize below clears PersonalNumber and SSN.
         /// </summary>
         [DataMember(Order = 14)]
         public string SSN { get; set; }
@@ -72,6 +72,7 @@ namespace Rallavik.Online.OnlineBooking.Model
             LastName = null;
             BirthDate = null;
             PersonalNumber = null;
+            SSN = null;
         }
     }
 }
