@@ -273,9 +273,10 @@ namespace Rallavik.Online.OnlineBooking.Model
 
         public bool OverlapsWithTimeSlot(TimeSlot timeslot)
         {
-            // Only tests whether either endpoint falls inside the slot; no clinic, clinician,
+            // Tests whether either endpoint falls inside the slot or the reservation covers it; no clinic, clinician,
             // database or resource fields are compared. Endpoint inclusivity depends on IsBetween.
-            return (Start.IsBetween(timeslot.Start, timeslot.End) || End.IsBetween(timeslot.Start, timeslot.End));
+            return (Start.IsBetween(timeslot.Start, timeslot.End) || End.IsBetween(timeslot.Start, timeslot.End)
+                || (Start < timeslot.Start && End > timeslot.End));
 
         }
     }
