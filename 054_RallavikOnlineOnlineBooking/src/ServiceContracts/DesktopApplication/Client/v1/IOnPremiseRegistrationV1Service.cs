@@ -17,8 +17,8 @@ namespace Rallavik.Online.OnlineBooking.ServiceContracts.DesktopApplication.Clie
         [OperationContract()]
         OnPremiseAddress Create(IEnumerable<System.Guid> pDatabaseIDs);
 
-        [WebInvoke(Method = "POST", RequestFormat = WebMessageFormat.Json, ResponseFormat = WebMessageFormat.Json)]
-        [OperationContract()]
+        [WebInvoke(Method = "POST", RequestFormat = WebMessageFormat.Json, ResponseFormat = WebMessageFormat.Json, BodyStyle = WebMessageBodyStyle.Wrapped)]
+        [OperationContract(Name = "CreateWithChannelType")]
         OnPremiseAddress Create(IEnumerable<System.Guid> pDatabaseIDs, ChannelType channelType);
 
         /// <summary>
