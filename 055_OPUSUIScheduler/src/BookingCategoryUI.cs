@@ -142,12 +142,12 @@ namespace OPUS.UI.Scheduler
             if (Changed())
             {
                 DialogResult result = UserMessage.ShowWarningQuestionCancel(this.frmBookingCategory, OPUS.UI.General.Properties.Resources.ResText_SaveChanges);
-                // Yes saves first and No throws the edits away; both return true so the caller
-                // goes ahead. Cancel returns false.
+                // Yes saves first and returns true only if nothing is left unsaved; No throws the
+                // edits away and returns true so the caller goes ahead. Cancel returns false.
                 if (result == DialogResult.Yes) //True - Save First
                 {
                     SaveBookingCategory();
-                    return true;
+                    return !Changed();
                 }
                 else if (result == DialogResult.No) //False
                 {
@@ -192,9 +192,8 @@ namespace OPUS.UI.Scheduler
         {
             try
             {
-                // The result of OKToContinue is ignored, so the current row is removed and saved
-                // even when the user chooses Cancel.
-                OKToContinue();
+                // When the user chooses Cancel, nothing is removed.
+                if (!OKToContinue()) return;
                 // Removing a row with Position -1 on an empty list is expected to throw;
                 // HandleError below catches it.
                 bmCategory.RemoveAt(bmCategory.Position);
@@ -298,8 +297,8 @@ namespace OPUS.UI.Scheduler
                 string cName = "";
                 // Only rows whose Colour maps to a known colour name are added to the list, so in
                 // that case list indexes may not line up with table rows. The SelectedIndexChanged
-                // handler assumes that they do.
-                if (OPUSConvert.GetKnownColor((int)dr["Colour"], out cName))
+                // handler finds the row by its GUID.
+                if (dr["Colour"] != System.DBNull.Value && OPUSConvert.GetKnownColor((int)dr["Colour"], out cName))
                 {
                     Color MyColor = new Color();
                     MyColor = Color.FromName(cName);
@@ -427,9 +426,21 @@ namespace OPUS.UI.Scheduler
 
         private void lstBookingCategory_SelectedIndexChanged(object sender, EventArgs e)
         {
-            // The list index is used directly as the binding position. This only works while the
-            // list items and the table rows have the same order and count.
-            if (this.bmCategory != null) this.bmCategory.Position = this.frmBookingCategory.lstBookingCategory.SelectedIndex;
+            // The binding position is found by matching the selected item's GUID to the row GUID.
+            if (this.bmCategory != null)
+            {
+                int index = this.frmBookingCategory.lstBookingCategory.SelectedIndex;
+                CboColourItemOpus item = this.frmBookingCategory.lstBookingCategory.SelectedItem as CboColourItemOpus;
+                if (item != null)
+                {
+                    System.Collections.IList rows = ((CurrencyManager)this.bmCategory).List;
+                    for (int i = 0; i < rows.Count; i++)
+                    {
+                        if (((DataRowView)rows[i]).Row["BookingCategoryGUID"].ToString() == item.GUID) { index = i; break; }
+                    }
+                }
+                this.bmCategory.Position = index;
+            }
         }
 
         private void cboColour_SelectedIndexChanged(object sender, EventArgs e)
