@@ -178,7 +178,10 @@ namespace OPUS.UI.Scheduler
 
             SavePlannerNote();
 
-            frmPlannerNote.Close();
+            if (!dsPlannerNote.HasChanges())
+            {
+                frmPlannerNote.Close();
+            }
         }
         private void SavePlannerNote()
         {
@@ -195,7 +198,7 @@ namespace OPUS.UI.Scheduler
                 {
                     frmPlannerNote.Validate();
                     // Only when every bound control passes the error provider is the change set
-                    // sent; on failure the changes stay pending and dirty is still cleared.
+                    // sent; on failure the changes stay pending and Save leaves the dialog open.
                     if (frmPlannerNote.ErrorProvider.Validate())
                     {
                         _dsChanges = OpusGlobal.Instance().SchedulerWebService.SavePlannerNoteDynamic(_dsChanges);
