@@ -209,10 +209,9 @@ namespace OPUS.UI.Scheduler.Reports
                                 artextbox.Border.LeftStyle = BorderLineStyle.Solid;
                                 artextbox.Border.RightStyle = BorderLineStyle.Solid;
                                 // With a grid, the text box is sized from the label height. Its
-                                // width uses the raw ColumnWidth value minus 0.5 rather than the
-                                // converted inch width set above.
+                                // width uses the converted inch width of the column label.
                                 artextbox.Height = arlabl.Height - 0.41F;
-                                artextbox.Width = list[i].ColumnWidth - 0.5F;      
+                                artextbox.Width = arlabl.Width;      
                             }
 
 							this.rptDetail.Controls.Add(artextbox);
