@@ -256,11 +256,15 @@ namespace OPUS.UI.Scheduler.Reports
                 artxtDescription.Text = _description + "\n" + _treatments;
             }
 
-            // The reminder text is only set when a date exists, so a row without one may keep the
-            // text set for an earlier row.
+            // The reminder text is set when a date exists and cleared otherwise, so a row without
+            // one does not keep the text set for an earlier row.
             if (_announced)
             {
                 artxtAnnounced.Text = _announcedDate.ToShortDateString();
+            }
+            else
+            {
+                artxtAnnounced.Text = "";
             }
 
             if (_patientPrintout)
