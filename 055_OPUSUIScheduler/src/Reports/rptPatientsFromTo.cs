@@ -1144,6 +1144,10 @@ namespace OPUS.UI.Scheduler.Reports
 				{
 					this.artxtEmployee.Text = employeerows[0]["DisplayedName"].ToString();
 				}
+				else
+				{
+					this.artxtEmployee.Text = "";
+				}
 
                 treatmentrows = row.GetChildRows("lnkBookingTreatment");
 				this.artxtcalculated.Text = calculateRowsValue(ref treatmentrows, "Amount").ToString();
