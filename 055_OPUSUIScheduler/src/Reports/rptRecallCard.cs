@@ -133,6 +133,12 @@ namespace OPUS.UI.Scheduler.Reports
                     this.arlblPhoneValue.Visible = false;
                 }
             }
+            this.artxtCustomerName.Top = 1.47F;
+            this.artxtCustomerName.Height = 0.4F;
+            this.artxtAddress1.Top = 1.87F;
+            this.artxtAddress2.Top = 2.07F;
+            this.artxtPostalCode.Top = 2.27F;
+            this.artxtCity.Top = 2.27F;
             // The address block is pulled up in 0.2 inch steps as parts are left out. The steps
             // add up: with no guardian line, a short name and no second address line, postal code
             // and city move up 0.6 inches.
