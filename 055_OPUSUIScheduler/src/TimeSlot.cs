@@ -45,9 +45,9 @@ namespace OPUS.UI.Scheduler
             : this()
         {
             _rowStart = start.Hour * 60 + start.Minute;
-            // Only the time of day of the end is used, so an end on a later day gives an end at or
-            // before the start and a zero or negative Duration.
-            this.RowEnd = end.Hour * 60 + end.Minute;
+            // The end counts whole days after the start date, so an end on a later day stays
+            // after the start and gives a positive Duration.
+            this.RowEnd = (int)(end.Date - start.Date).TotalDays * 1440 + end.Hour * 60 + end.Minute;
             this.Colour = colour;
             _date = start;
         }
