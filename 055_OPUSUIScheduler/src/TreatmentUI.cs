@@ -115,10 +115,18 @@ namespace OPUS.UI.Scheduler
 
         public void cmdOK_Click(object sender, EventArgs e)
         {
-            // An empty amount is stored as 0. Convert.ToDecimal parses with the current culture
-            // and throws FormatException on text that is not a number.
+            // An empty amount is stored as 0. The amount is parsed with the current culture; text
+            // that is not a number is reported and the dialog stays open.
+            decimal amount;
             if (frmTreatment.txtAmount.Text != "")
-                _treatment.Price = Convert.ToDecimal(frmTreatment.txtAmount.Text);
+            {
+                if (!decimal.TryParse(frmTreatment.txtAmount.Text, out amount))
+                {
+                    UserMessage.ShowWarning(frmTreatment, OPUS.UI.General.Properties.Resources.ErrorProvider_resNotValidNumericValue);
+                    return;
+                }
+                _treatment.Price = amount;
+            }
             else
                 _treatment.Price = 0;
             // The scheduler is notified before the dialog closes, so the treatment it receives
@@ -147,6 +155,10 @@ namespace OPUS.UI.Scheduler
                     previous = (byte)frmTreatment.cboSurface.SelectedItem;//sets all on 0 except is cboSurface.Count != 0
                 }
                 frmTreatment.cboSurface.Items.Clear();
+                frmTreatment.lblLow.Text = "";
+                frmTreatment.lblMiddle.Text = "";
+                frmTreatment.lblHigh.Text = "";
+                frmTreatment.lblOwn.Text = "";
                 DataRowView drPriceList = (DataRowView)frmTreatment.cboPriceList.SelectedItem;
                 if (drPriceList != null)
                 {
@@ -154,7 +166,7 @@ namespace OPUS.UI.Scheduler
                    // the whole child table, not only this list's rows, so the Select below does
                    // the filtering.
                    DataTable dtPrice = drPriceList.CreateChildView("Price").Table;//datatable: all Prices that are related to drPricelist on primary key(priceListGUID)
-                   DataRow[] rows = dtPrice.Select("TreatmentGUID = '" + _treatment.TreatmentGUID + "' AND PriceList_GUID = '" + ((int)frmTreatment.cboPriceList.SelectedValue).ToString() + "'");//choose all rows from all prices where the TreatmentGUID and PriceListGUID match
+                   DataRow[] rows = dtPrice.Select("TreatmentGUID = '" + _treatment.TreatmentGUID + "' AND PriceList_GUID = '" + frmTreatment.cboPriceList.SelectedValue.ToString() + "'");//choose all rows from all prices where the TreatmentGUID and PriceListGUID match
                     if (rows.Length != 0)
                     {
                         int selected = 0;
