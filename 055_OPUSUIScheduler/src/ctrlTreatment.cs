@@ -259,14 +259,15 @@ namespace OPUS.UI.Scheduler
                 DataGridView.HitTestInfo hit = gridTreatments.HitTest(e.X, e.Y);
                 // Clicks on headers or empty space below the rows give a negative index and start
                 // no drag.
-                if (hit.RowIndex < 0)
+                if (hit.RowIndex < 0 || gridTreatments.Rows[hit.RowIndex].IsNewRow)
                     return;
                 gridTreatments.Rows[hit.RowIndex].Selected = true;
-                gridTreatments.DoDragDrop(gridTreatments.Rows[hit.RowIndex], DragDropEffects.All);
-                // The row is removed only after DoDragDrop returns, whatever effect the drop
-                // reported, so a row dropped nowhere or refused is still lost; the drop target
-                // adds a copy, not this row object.
-                gridTreatments.Rows.RemoveAt(hit.RowIndex);
+                DragDropEffects dropEffect = gridTreatments.DoDragDrop(gridTreatments.Rows[hit.RowIndex], DragDropEffects.All);
+                // The row is removed only after DoDragDrop returns and only when the drop reported
+                // a move, so a row dropped nowhere or refused is kept; the drop target adds a copy,
+                // not this row object.
+                if (dropEffect == DragDropEffects.Move)
+                    gridTreatments.Rows.RemoveAt(hit.RowIndex);
             }
         }
 
