@@ -368,8 +368,8 @@ namespace OPUS.UI.Scheduler
 
         /// <summary>
         /// Keeps the last row, taken as the sum row, out of user sorting: when either compared row
-        /// is the last one, Handled is set without setting a SortResult, so the grid does not apply
-        /// its default comparison to that pair.
+        /// is the last one, Handled is set with a SortResult that places the sum row after the
+        /// other row in either sort direction.
         /// </summary>
         private void gridStatistics_SortCompare(object sender, DataGridViewSortCompareEventArgs e)
         {
@@ -382,6 +382,8 @@ namespace OPUS.UI.Scheduler
                  gridSum_RowIndex = ((DataGridView)sender).RowCount - 1;
                 if (e.RowIndex1 == gridSum_RowIndex || e.RowIndex2 == gridSum_RowIndex)
                 {
+                    int sumLast = ((DataGridView)sender).SortOrder == SortOrder.Descending ? -1 : 1;
+                    e.SortResult = e.RowIndex1 == gridSum_RowIndex ? (e.RowIndex2 == gridSum_RowIndex ? 0 : sumLast) : -sumLast;
                     e.Handled = true;
                 }
                 else
