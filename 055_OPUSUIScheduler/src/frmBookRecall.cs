@@ -145,10 +145,10 @@ namespace OPUS.UI.Scheduler
             }
 
             // If From lies past the clamped To, To becomes the end of From's month. The day count
-            // is capped at that month's length, so a 31-day count becomes 30 for a From in June.
+            // is set to that month's length, so a 31-day count becomes 30 for a From in June.
             if (DateTime.Compare(_dtmBookTo, _dtmBookFrom) <= 0)
             {
-                if (daysInMaxDate > DateTime.DaysInMonth(_dtmBookFrom.Year, _dtmBookFrom.Month))
+                if (daysInMaxDate != DateTime.DaysInMonth(_dtmBookFrom.Year, _dtmBookFrom.Month))
                 {
                     daysInMaxDate = System.DateTime.DaysInMonth(_dtmBookFrom.Year, _dtmBookFrom.Month);
                 }
@@ -166,24 +166,23 @@ namespace OPUS.UI.Scheduler
 
         private async void cmdOK_Click(object sender, System.EventArgs e)
         {
-            // Controls are disabled before the question so the range, length and category cannot
-            // change while the search runs.
-            DisableControlsInProgress();
-
             DialogResult doRecallInfo = UserMessage.ShowQuestion(Properties.Resources.frmBookRecall_msgDoRecall);
             if (doRecallInfo == DialogResult.Yes)
             {
+                // Controls are disabled once confirmed so the range, length and category cannot
+                // change while the search runs.
+                DisableControlsInProgress();
                 cts = new CancellationTokenSource();
 
                 UIScheduler opusUISch = new UIScheduler(_rectangleClient);
 
-                // Used when the length box is empty. int.Parse is outside the try, so non-numeric
-                // text is not caught here.
+                // Used when the length box is empty or does not hold a number.
                 int defaultBookingLength = 10;
+                int parsedLength;
 
-                if (txtLength.TextLength != 0)
+                if (txtLength.TextLength != 0 && int.TryParse(txtLength.Text, out parsedLength))
                 {
-                    defaultBookingLength = int.Parse(txtLength.Text);
+                    defaultBookingLength = parsedLength;
                 }
 
                 var colourItem = (CboColourItemOpus)cboBookingCategories.SelectedItem;
