@@ -408,7 +408,7 @@ namespace OPUS.UI.Scheduler
             else if (objUI.groupSettings[PlannerSettings.RespByWorkingHours].ValueToBool())
             {
 
-                if (_workinghours.Count > 0)
+                if (_workinghours != null && _workinghours.Count > 0)
                 {
                     string empIds = _objUI.GetEmployeesStringForWorkingHours(_workinghours, _booking);
                     // An empty string means no employee has working hours covering this booking,
