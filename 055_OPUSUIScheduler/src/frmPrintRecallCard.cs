@@ -2053,8 +2053,9 @@ namespace OPUS.UI.Scheduler
                     var temp = new Hashtable();
                     for (int j = 0; j < errors.Count; j++)
                     {
-                        // temp grows with each error, so later calls also reapply the current
-                        // message to bookings of earlier errors.
+                        // temp holds only the current error, so each message applies to its own
+                        // booking.
+                        temp.Clear();
                         temp.Add(j, errors[j].Item1);
                         AddEmailErrors(temp, errors[j].Item2);
                     }
