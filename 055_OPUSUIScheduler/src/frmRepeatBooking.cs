@@ -219,7 +219,7 @@ namespace OPUS.UI.Scheduler
                 this.maxRecur = Int32.MaxValue;
 
             if (this.opEndDate.Checked)
-                this.maxDate = this.dtpEnd.Value;
+                this.maxDate = this.dtpEnd.Value.Date.AddDays(1).AddTicks(-1);
             else
                 this.maxDate = DateTime.MaxValue;
 
@@ -230,6 +230,11 @@ namespace OPUS.UI.Scheduler
             DateTime tempDate = this.dtpStart.Value;
             while (tempDate.DayOfWeek != DayOfWeek.Monday)
                 tempDate = tempDate.AddDays(-1);
+
+            if (!(this.opusCheckBox1.Checked || this.opusCheckBox2.Checked || this.opusCheckBox3.Checked ||
+                  this.opusCheckBox4.Checked || this.opusCheckBox5.Checked || this.opusCheckBox6.Checked ||
+                  this.opusCheckBox7.Checked))
+                this.finished = true;
 
             while (!this.finished)
             {
