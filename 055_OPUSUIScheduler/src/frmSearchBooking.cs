@@ -214,9 +214,9 @@ namespace OPUS.UI.Scheduler
                 this.cmdSearchFreeNextTen.Text = 5 * (byte)this._objUI.timeUnit + " >";
                 this.cmdSearchFreePrevTen.Text = "< " + (5 * (byte)this._objUI.timeUnit);
             }
-            catch
+            catch (Exception ex)
             {
-                return;
+                this.HandleError(ex);
             }
             finally
             {
