@@ -623,8 +623,7 @@ namespace OPUS.UI.Scheduler
 		#region Grid
 
 		/// <summary>
-		/// This runs on each rebind. Only StatusText and DentalRecordCheckBox are guarded against
-		/// being added twice.
+		/// This runs on each rebind. The unbound columns are guarded against being added twice.
 		/// </summary>
 		private void gridList_InitializeLayout(object sender, Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs e)
 		{
@@ -668,7 +667,7 @@ namespace OPUS.UI.Scheduler
 			
 			// The reminder columns are unbound and exist only while SMS is on. Every other place
 			// that touches them checks the same state.
-			if (this._smsState == SMS_State.On)
+			if (this._smsState == SMS_State.On && e.Layout.Bands[0].Columns.IndexOf("Reminder1") < 0)
 			{
 				// Create some invisible columns
 				e.Layout.Bands[0].Columns.Add("Reminder1", "");
@@ -1061,11 +1060,13 @@ namespace OPUS.UI.Scheduler
 
 			foreach (UltraGridRow row in this.gridList.Selected.Rows)
 			{
+				if (row.Cells["CustomerNo"].Value == System.DBNull.Value)
+					continue;
 				int custNo = (int)row.Cells["CustomerNo"].Value;
 
 				foreach (DataRow rowB in this._dsSearchResult.Tables["Booking"].Rows)
 				{
-					if ((int)rowB["CustomerNo"] == custNo)
+					if (rowB["CustomerNo"] != System.DBNull.Value && (int)rowB["CustomerNo"] == custNo)
 					{
 						ActorID = (int)rowB["Actor_ID"];
 						patientDS.Tables["Patient"].Rows.Add(new object[] { ActorID});
@@ -1094,11 +1095,13 @@ namespace OPUS.UI.Scheduler
 
 			foreach (UltraGridRow row in this.gridList.Selected.Rows)
 			{
+				if (row.Cells["CustomerNo"].Value == System.DBNull.Value)
+					continue;
 				int custNo = (int)row.Cells["CustomerNo"].Value;
 
 				foreach (DataRow rowB in this._dsSearchResult.Tables["Booking"].Rows)
 				{
-					if ((int)rowB["CustomerNo"] == custNo)
+					if (rowB["CustomerNo"] != System.DBNull.Value && (int)rowB["CustomerNo"] == custNo)
 					{
 						ActorID = (int)rowB["Actor_ID"];
 						bookingID = (int)rowB["BookingID"];
