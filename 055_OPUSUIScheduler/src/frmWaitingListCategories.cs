@@ -86,7 +86,7 @@ namespace OPUS.UI.Scheduler
             lstBoxCategories.SelectedIndex = -1;
 
 
-            if (_bindingManager.Position != -1)
+            if (_bindingManager.Position != -1 && _bindingManager.Position < lstBoxCategories.Items.Count)
                 lstBoxCategories.SelectedIndex = _bindingManager.Position;
 
         }
@@ -388,12 +388,13 @@ namespace OPUS.UI.Scheduler
 
                     if (this.txtName.Text == "" || this.txtName.Text == "(Ny)")
                     {
-                        this.btnSave.Enabled = false;
+                        this.btnSave.Enabled = true;
                         UserMessage.ShowWarning(this, Properties.Resources.frmWaitingListCategories_WaitingListNewCategory);
                         this.txtName.Focus();
                         dsChanges = null;
 
-                        _schedulerUI.dsWaitinglistCategory.RejectChanges();
+                        Cursor.Current = Cursors.Default;
+                        return;
                     }
 
 
@@ -453,6 +454,7 @@ namespace OPUS.UI.Scheduler
                             }
 
                             catch (Exception) { 
+                                throw;
                             }
                         }
                     }
