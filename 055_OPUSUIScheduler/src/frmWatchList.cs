@@ -271,6 +271,7 @@ namespace OPUS.UI.Scheduler
             // Clearing the flag and the data source lets the appointment grid run its layout setup
             // again on the next row click.
             _initAppointments = false;
+            _ghostBookingID = 0;
             this.gridAppointments.DataSource = null;
             this.GetWaitingList();
         }
