@@ -41,6 +41,9 @@ namespace OPUS.Main
             System.Data.SqlClient.SqlTransaction trCtx = (new FileController()).UsingStreamingAccess() ?
                 Connection.StartTransactionIntegratedSecurity()
                 : Connection.StartTransaction();
+            System.Data.SqlClient.SqlConnection trConnection = trCtx.Connection;
+            try
+            {
 
             int dentalRecordID = InsertJournalRow(journalText);
            
@@ -84,6 +87,17 @@ namespace OPUS.Main
             #endregion
 
             trCtx.Commit();
+            }
+            catch
+            {
+                trCtx.Rollback();
+                throw;
+            }
+            finally
+            {
+                trCtx.Dispose();
+                trConnection.Dispose();
+            }
 
 
             OpusGlobal.Instance().DoRefreshDentalForms(null, false, false);
