@@ -495,11 +495,11 @@ namespace OPUS.Main.NavEgenandel
 
         private void BgWorker_Completed(object sender, RunWorkerCompletedEventArgs e)
         {
-            if (e.Cancelled)
+            if (e.Cancelled || e.Error != null)
             {
                 string message = "";
 
-                if (_cancelResult == 0)
+                if (_cancelResult == 0 && e.Error == null)
                     message = string.Format(Resources.OPUS_Helfo_FreeCardNoReply, _patientName);
                 else
                     message = string.Format(Resources.OPUS_Helfo_FreeCardErrorReply, _patientName);
