@@ -150,9 +150,11 @@ namespace OPUS.Main
                     x => x.Field<int>("Code")).ToList();
             // The external cave field is excluded here so the declaration's own cave is judged
             // separately from the external flag, which HasCave combines afterwards.
+            string caveFilter = "Health_ID = " + healthId +
+                    " AND PropValue = True AND PropCode <> " + CaveFromFmDbCode;
             var healthPropsRowCaveTrue =
-                _dsHealth.Tables["HealthProp"].Select("Health_ID = " + healthId + 
-                    " AND PropValue = True AND PropCode <> " + CaveFromFmDbCode);
+                _dsHealth.Tables["HealthProp"].Select(caveFilter)
+                    .Concat(_dsHealthLocked.Tables["HealthProp"].Select(caveFilter));
 
             foreach (DataRow dataRow in healthPropsRowCaveTrue)
             {
@@ -315,7 +317,7 @@ namespace OPUS.Main
             DataView healthCaveView = new DataView(_dsHealthLocked.Tables["Health"])
                                           {
                                               RowFilter =
-                                                  "Invalid = null OR Invalid = 0"
+                                                  "Invalid IS NULL OR Invalid = 0"
                                           };
 
             for (int i = 0; i < healthCaveView.Count; i++)
