@@ -99,9 +99,9 @@ namespace Rallavik.Service.Infrastructure.PayTerminals
             using var latestResult = await _client.SendAsync(latestRequest, HttpCompletionOption.ResponseHeadersRead, token);
             var latestResponse = await ParseLatestResponseAsync(latestResult, token);
 
-            // Every payment and refund uses this same fixed operation id, so status polling and
-            // abort always target it.
-            var operationId = Guid.Parse("c7cf96d6-be31-4f8e-8503-7d4991bfdcda");
+            // Each payment and refund gets its own operation id, so status polling and abort
+            // target only this transaction.
+            var operationId = Guid.NewGuid();
             HttpRequestMessage request;
             var paymentType = "";
             switch (transactionType)
@@ -122,9 +122,11 @@ namespace Rallavik.Service.Infrastructure.PayTerminals
 
             using var paymentResult = await ProcessPaymentAsync(request, paymentType, operationId, token);
             var currentResult = await ParseResponseAsync(paymentResult, token);
+            if (string.IsNullOrEmpty(currentResult))
+                currentResult = "{}";
 
             // Both parts are spliced in as raw JSON; an empty current result from an unexpected
-            // status code makes this string invalid JSON.
+            // status code is sent as an empty JSON object.
             return $"{{\"currentTransaction\":{currentResult},\"lastTransaction\":{latestResponse}}}";
         }
 
@@ -191,16 +193,23 @@ namespace Rallavik.Service.Infrastructure.PayTerminals
             }
             finally
             {
-                // The status request below also runs after an exception and could replace it if it
-                // throws.
+                // The status request below also runs after an exception; its own failure is only
+                // logged so it cannot replace the result or the original error.
                 ResilienceContextPool.Shared.Return(context);
 
                 // This status call runs whether polling succeeded or failed, with its own 10
                 // second limit.
                 using var confirmationCancellation = new CancellationTokenSource(TimeSpan.FromMilliseconds(10000));
-                await _client.SendAsync(TryCreateRequest(HttpMethod.Get, $"{paymentType}/{operationId}/status"),
-                    HttpCompletionOption.ResponseHeadersRead,
-                    confirmationCancellation.Token);
+                try
+                {
+                    await _client.SendAsync(TryCreateRequest(HttpMethod.Get, $"{paymentType}/{operationId}/status"),
+                        HttpCompletionOption.ResponseHeadersRead,
+                        confirmationCancellation.Token);
+                }
+                catch (Exception ex)
+                {
+                    Log.Information(ex, "Belrirex status confirmation failed");
+                }
             }
 
             return result;
