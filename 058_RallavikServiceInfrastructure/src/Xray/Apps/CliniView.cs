@@ -65,7 +65,7 @@ public class CliniView : IXrayApp
         }
 
         // ===== Parameters =====
-        string socialSecurityNumber = _patientSsn.Substring(2);
+        string socialSecurityNumber = _patientSsn?.Length >= 2 ? _patientSsn.Substring(2) : string.Empty;
         string patientId = socialSecurityNumber;
         if (_century)
         {
