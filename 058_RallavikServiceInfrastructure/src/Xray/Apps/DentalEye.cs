@@ -31,6 +31,7 @@ public class DentalEye : IXrayApp
         _zip = openXRayRequest.Patient.PostalCode;
         _homePhone = openXRayRequest.Patient.HomePhone;
         _workPhone = openXRayRequest.Patient.WorkPhone;
+        _mobilePhone = openXRayRequest.Patient.MobilePhone;
         _email = openXRayRequest.Patient.Email;
         _birthDate = openXRayRequest.Patient.BirthDate;
     }
