@@ -115,8 +115,7 @@ public class ImageBank : IXrayApp
         string[] splittedModifiedDate = _modifiedDate.Split(' ');
 
         StringBuilder data = new();
-        // The declared encoding is ISO-8859-1, but the file is written with File.WriteAllText's
-        // default encoding, so non-ASCII characters may not match the declaration.
+        // The declared encoding is ISO-8859-1, and the file is written with the same encoding.
         data.AppendLine("<?xml version=\"1.0\" encoding=\"ISO-8859-1\"?>");
         data.AppendLine("<CustomLink Version=\"1.3\">");
         data.AppendLine("<AppData>");
@@ -178,7 +177,7 @@ public class ImageBank : IXrayApp
         string value = data.ToString();
         // The file must be fully written before the program starts, since it reads the patient
         // data on launch; an existing file is overwritten.
-        File.WriteAllText(path, value);
+        File.WriteAllText(path, value, Encoding.Latin1);
 
         // The command is started without arguments; the program finds the data only through the
         // written file.
