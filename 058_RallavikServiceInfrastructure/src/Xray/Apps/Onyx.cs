@@ -38,8 +38,8 @@ public class Onyx : IXrayApp
         }
         var iniFile = new INIFile("Onyx.ini");
         var value = iniFile.IniReadValue(section, key);
-        var x = value.IndexOf('\0') - 1;
-        var path = value.Substring(0, x);
+        var x = value.IndexOf('\0');
+        var path = x >= 0 ? value.Substring(0, x) : value;
         if (mode == "v")
         {
             path += "OnyxView.exe";
@@ -51,8 +51,8 @@ public class Onyx : IXrayApp
         section = "Kommunikation";
         key = "PatDat";
         var onyxPatientPath = iniFile.IniReadValue(section, key);
-        x = onyxPatientPath.IndexOf('\0') - 1;
-        var filePath = onyxPatientPath.Substring(0, x);
+        x = onyxPatientPath.IndexOf('\0');
+        var filePath = x >= 0 ? onyxPatientPath.Substring(0, x) : onyxPatientPath;
 
         // Create the patient file for Onyx	
         _birthDate = _birthDate.ParseDateToSpecificFormat("dd.MM.yyyy");
