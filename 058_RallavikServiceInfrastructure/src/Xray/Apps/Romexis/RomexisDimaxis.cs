@@ -45,12 +45,12 @@ public class RomexisDimaxis : IXrayApp
             found = true;
             patientId = _patientSsn.Replace("-", "");
         }
-        else if (RomexisApi.SelectPatient(_patientSsn.Substring(2), ref imagesCount) == 0)
+        else if (_patientSsn.Length >= 2 && RomexisApi.SelectPatient(_patientSsn.Substring(2), ref imagesCount) == 0)
         {
             found = true;
             patientId = _patientSsn.Substring(2);
         }
-        else if (RomexisApi.SelectPatient(_patientSsn.Substring(2).Replace("-", ""), ref imagesCount) == 0)
+        else if (_patientSsn.Length >= 2 && RomexisApi.SelectPatient(_patientSsn.Substring(2).Replace("-", ""), ref imagesCount) == 0)
         {
             found = true;
             patientId = _patientSsn.Substring(2).Replace("-", "");
