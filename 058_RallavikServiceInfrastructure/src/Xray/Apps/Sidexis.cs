@@ -33,8 +33,9 @@ public class Sidexis : IXrayApp
     {
         _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "dd.MM.yyyy");
 
-        var date = DateTime.UtcNow.ToString("dd.MM.yyyy");
-        var time = DateTime.UtcNow.ToString("hh:mm:ss");
+        var now = DateTime.Now;
+        var date = now.ToString("dd.MM.yyyy");
+        var time = now.ToString("HH:mm:ss");
 
         var n = "N" + "\u0000" + XrayUtils.ReplaceSwedenNorwayLetters(_lastName) + "\u0000" +
                 XrayUtils.ReplaceSwedenNorwayLetters(_firstName) + "\u0000" + _birthDate + "\u0000" + _patientNumber +
