@@ -48,6 +48,10 @@ public class TriosClient : IXrayApp
             _lastName = value.Patient.LastName;
             _firstName = value.Patient.FirstName;
             _birthDate = DateTime.ParseExact(value.Patient.BirthDate, "yyMMdd", new CultureInfo("en-US"));
+            if (_birthDate > DateTime.Today)
+            {
+                _birthDate = _birthDate.AddYears(-100);
+            }
         }
     }
 
