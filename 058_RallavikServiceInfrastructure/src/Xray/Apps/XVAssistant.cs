@@ -32,7 +32,7 @@ public class XVAssistant : IXrayApp
             s = "b";
         }
 
-        var arguments = $" /{s}\"{_lastName}, {_firstName}::{_patientSsn.Substring(2)}::{_patientNumber}\"";
+        var arguments = $" /{s}\"{_lastName}, {_firstName}::{(_patientSsn?.Length >= 2 ? _patientSsn.Substring(2) : string.Empty)}::{_patientNumber}\"";
 
         XrayUtils.StartProcess(_path, arguments, false, ProcessWindowStyle.Normal);
     }
