@@ -87,7 +87,7 @@ public class OnepixXRay : IXRay
 
                     if (!string.IsNullOrEmpty(onepixImage.ImageType) && onepixImage.LoadImageData())
                     {
-                        var image = System.Drawing.Image.FromFile(onepixImage.ImageFileName + ".jpeg");
+                        using var image = System.Drawing.Image.FromFile(onepixImage.ImageFileName + ".jpeg");
                         var imageString = ImageToBase64(image, ImageFormat.Jpeg);
 
                         xraySerie.Images.Add(new XRayImage
