@@ -169,7 +169,7 @@ public class RomexisXRay : IXRay
 
     private static string GetImage(XRayImage image, string filePath)
     {
-        var result = PmbImage.DxGetImageByID(int.Parse(image.Id), 1, 0, 1, Encoding.UTF8.GetBytes(filePath));
+        var result = PmbImage.DxGetImageByID(int.Parse(image.Id), 1, 0, 1, Encoding.UTF8.GetBytes(filePath + "\0"));
 
         if (result != 0)
         {
