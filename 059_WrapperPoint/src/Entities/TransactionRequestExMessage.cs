@@ -46,7 +46,7 @@ namespace WrapperPoint.Entities
         public string AmountCashback
         {
             get { return amountCashback; }
-            set { amountCashback = value.PadRight(12, '0'); }
+            set { amountCashback = value.PadLeft(12, '0'); }
         }
         public string TransactionID 
         {
