@@ -68,7 +68,7 @@ namespace PayTerminals.Tests
             Assert.Equal("ABCD", status.ExtraInfo2);
 
             string result = "4" + "0" + "1" + "2" + "3" + "07" + "4321XXXXXXXXXXX1234" + new string('A', 32) + new string('T', 16)
-                + new string('V', 10) + "SSSS" + "00042" + "FILING000001" + "260101120000" + "0001234" + "00000" + "978" + "123" + "4" + "1" + "0";
+                + new string('V', 10) + "SSSS" + "00042" + "FILING000001" + "260101120000" + "0001234" + "978" + "00000" + "123" + "4" + "1" + "0";
             var res = new TransactionResultMessage(result);
             Assert.Equal("4", res.MessageID);
             Assert.Equal("4321XXXXXXXXXXX1234", res.CardNumber);

@@ -28,7 +28,7 @@ namespace WrapperPoint.Entities
             FilingCode = message.Substring(93, 12);
             DateAndTimeOfTransaction = message.Substring(105, 12);
             Amount = message.Substring(117, 7);
-            Currency = message.Substring(129, 3);
+            Currency = message.Substring(124, 3);
             ReaderSerialNumber = message.Substring(127, 9);
             PrintPayeeReceipt = message.Substring(136, 1);
             Flags = message.Substring(137, 1);
