@@ -14,6 +14,7 @@ namespace WrapperPoint.Entities
             MessageID = message.Substring(0, 1);
             TransactionPhase = message.Substring(1, 1);
             ResultCode = message.Substring(2, 4);
+            ExtraInfo = message.Substring(6, 20);
             ExtraInfo2 = message.Substring(26, 4);
             RFU = message.Substring(30, 2);
         }
