@@ -76,7 +76,7 @@ namespace Rallavik.PersonService.Commands
             DPoP = (string)request.GetDpop(baseUri, nonceResponse.DPoPNonce);
             string nonceClientAssertion = (string)request.GetJwt();
 
-            // Unlike the first request, this one sends no scope parameter.
+            // Like the first request, this one sends the scope parameter.
             var nonceRestReqest = new RestRequest(Method.POST);
             nonceRestReqest.RequestFormat = DataFormat.Json;
             nonceRestReqest.AddHeader("cache-control", "no-cache");
@@ -84,6 +84,7 @@ namespace Rallavik.PersonService.Commands
             nonceRestReqest.AddHeader("content-Type", "application/x-www-form-urlencoded");
             nonceRestReqest.AddParameter("client_id", clientId);
             nonceRestReqest.AddParameter("grant_type", "client_credentials");
+            nonceRestReqest.AddParameter("scope", scopes);
             nonceRestReqest.AddParameter("client_assertion_type", "urn:ietf:params:oauth:client-assertion-type:jwt-bearer");
             nonceRestReqest.AddParameter("client_assertion", nonceClientAssertion);
 
