@@ -41,7 +41,7 @@ namespace Rallavik.PersonService.Commands
 
                 foreach (var word in build.Split('-'))
                 {
-                    words.Add(CaseConversion(word));
+                    words.Add(String.IsNullOrEmpty(word) ? word : Char.ToUpper(word[0]).ToString() + word.Substring(1));
                 }
 
                 // The first pass lowered everything after each word's first letter, so this second
