@@ -45,7 +45,7 @@ namespace Rallavik.PersonService.Commands
 
                 foreach (var value in fullName.Split('-'))
                 {
-                    values.Add(CaseConversion(value));
+                    values.Add(string.IsNullOrEmpty(value) ? string.Empty : $"{Char.ToUpper(value[0])}{value.Substring(1)}");
                 }
 
                 fullName = string.Join("-", values);
