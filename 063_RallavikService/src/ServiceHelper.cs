@@ -76,8 +76,8 @@ namespace Rallavik.Service
                 }
                 catch (Exception e)
                 {
-                    // After a successful rollback the install failure is logged but not rethrown,
-                    // so the caller is not told of it.
+                    // After a successful rollback the install failure is logged and rethrown,
+                    // so the caller is told of it.
                     try
                     {
                         Logger.ErrorFormat("Installation of the service {0} failed. The reported failure reason is: {1}.", _serviceName, e);
@@ -89,6 +89,7 @@ namespace Rallavik.Service
                         // Rethrows the rollback error, not the first install error.
                         throw;
                     }
+                    throw;
                 }
             }
 
@@ -180,8 +181,9 @@ namespace Rallavik.Service
                 catch (Exception ex)
                 {
 
-                    // Uninstall failures are logged and not rethrown.
+                    // Uninstall failures are logged and rethrown.
                     Logger.ErrorFormat("Uninstallation of the service {0} failed. The reported failure reason is: {1}.", _serviceName, ex);
+                    throw;
                 }
             }
         }
