@@ -33,13 +33,14 @@ namespace Rallavik.Service
 					{
 						try
 						{
-							// Composition errors go only to the console, where a service has no
-							// visible output, and then Factories may be null.
+							// Composition errors are rethrown so the handler below logs them
+							// instead of returning null Factories.
 							container.ComposeParts(this);
 						}
 						catch (CompositionException compositionException)
 						{
-						    Console.WriteLine(compositionException.ToString());
+						    Logger.ErrorFormat("Composition of Task factories failed. Exception was:\r\n\r\n{0}", compositionException);
+						    throw;
 						}
 					}
 				}
