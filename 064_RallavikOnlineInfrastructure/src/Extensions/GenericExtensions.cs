@@ -120,9 +120,12 @@ namespace Rallavik.Online.Infrastructure.Extensions {
             if (value is T result) return result;
 
             var type = typeof(T);
-            if (!CachedTypeConverters.TryGetValue(type, out var converter)) {
-                converter = TypeDescriptor.GetConverter(type);
-                CachedTypeConverters.Add(type, converter);
+            TypeConverter converter;
+            lock (CachedTypeConverters) {
+                if (!CachedTypeConverters.TryGetValue(type, out converter)) {
+                    converter = TypeDescriptor.GetConverter(type);
+                    CachedTypeConverters.Add(type, converter);
+                }
             }
 
             // Parsing uses the invariant culture, so "1.5" converts the same way under any current
