@@ -16,12 +16,13 @@ namespace Rallavik.Online.Infrastructure.Extensions
             var response = new HttpResponseMessage();
             try
             {
-                // If the send is cancelled or times out, the caller gets the new
-                // HttpResponseMessage created above instead of an exception.
+                // If the send is cancelled or times out, the exception is passed
+                // on to the caller.
                 response = await client.SendAsync(request);
             }
             catch (TaskCanceledException)
             {
+                throw;
             }
 
             return response;
@@ -46,6 +47,7 @@ namespace Rallavik.Online.Infrastructure.Extensions
             }
             catch (TaskCanceledException)
             {
+                throw;
             }
 
             return response;
