@@ -12,12 +12,16 @@ namespace Rallavik.Online.Infrastructure.Extensions {
 
             // The action runs to completion on the caller's thread here. The ValueTask handed on
             // is already finished.
-            ValueTask WrapWithValueTask(Action a) {
-                a();
-                return default;
+            ValueTask WrapWithValueTask(Action a, Action<Exception> handler) {
+                try {
+                    a();
+                    return default;
+                } catch (Exception e) when (handler != null) {
+                    return new ValueTask(Task.FromException(e));
+                }
             }
 
-            WrapWithValueTask(action).SafeFireAndForget(onException, continueOnCapturedContext);
+            WrapWithValueTask(action, onException).SafeFireAndForget(onException, continueOnCapturedContext);
         }
 
         public static void SafeFireAndForget(in Action action1,
