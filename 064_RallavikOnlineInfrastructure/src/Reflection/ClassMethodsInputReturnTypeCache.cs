@@ -19,9 +19,12 @@ public class ClassMethodsInputReturnTypeCache<TClass> where TClass : class
         var typeMethods = typeof(TClass).GetMethods(bindingFlags).Where(methodPredicate);
         foreach (var typeMethod in typeMethods)
         {
-            // A method without parameters makes FirstOrDefault return null, and reading
-            // ParameterType then throws.
-            var inputType = typeMethod.GetParameters().FirstOrDefault().ParameterType;
+            // A method without parameters has no input type and is skipped.
+            var inputType = typeMethod.GetParameters().FirstOrDefault()?.ParameterType;
+            if (inputType == null)
+            {
+                continue;
+            }
             var outputType = typeMethod.ReturnType;
             // Add throws if two methods share the same first parameter type.
             InputReturnTypesCache.Add(inputType, outputType);
