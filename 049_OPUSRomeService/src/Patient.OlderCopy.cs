@@ -1330,6 +1330,11 @@ namespace OPUS.Rome.Service
                 // Guardian 2 is checked first, so if both guardian IDs equal the economic
                 // responsible ID the result is 2; 0 means neither guardian pays. The cast requires
                 // the actor to be a Patient, otherwise it throws InvalidCastException.
+                if (((OPUS.Data.Main.Patient)this.Actor).EconomicResp_ID == 0)
+                {
+                    return 0;
+                }
+
                 if (((OPUS.Data.Main.Patient)this.Actor).EconomicResp_ID == ((OPUS.Data.Main.Patient)this.Actor).Guardian2ActorID)
                 {
                     return 2;
