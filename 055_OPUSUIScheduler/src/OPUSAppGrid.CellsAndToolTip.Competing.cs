@@ -487,7 +487,7 @@ namespace OPUS.UI.Scheduler
                 //  Correct Cell out of range of rows
                 if (_newCell.FiveMinRow < _minRow - 1)
                 {
-                    _newCell.Row = _minRow * (int)_newCell.TimeUnit;
+                    _newCell.Row = _minRow / (int)_newCell.TimeUnit;
                 }
 
                 if (_newCell.FiveMinRow >= _maxRow)
