@@ -270,8 +270,10 @@ namespace OPUS.UI.Scheduler
                 Bitmap imgBackgroundGreen = new Bitmap(this.GetType(), "SchedulerControl.Images.BGGreen.bmp");
                 TextureBrush tb = new TextureBrush(imgBackgroundGreen);
                 
-                TextureBrush tbYellow = new TextureBrush(new Bitmap(this.GetType(), "SchedulerControl.Images.BGYellow.bmp"));
-                TextureBrush tbGrey = new TextureBrush(new Bitmap(this.GetType(), "SchedulerControl.Images.BGGrey.bmp"));
+                Bitmap imgBackgroundYellow = new Bitmap(this.GetType(), "SchedulerControl.Images.BGYellow.bmp");
+                TextureBrush tbYellow = new TextureBrush(imgBackgroundYellow);
+                Bitmap imgBackgroundGrey = new Bitmap(this.GetType(), "SchedulerControl.Images.BGGrey.bmp");
+                TextureBrush tbGrey = new TextureBrush(imgBackgroundGrey);
                 
                 // In working-hour mode the whole column gets the lighter tint. Otherwise the
                 // darker tint covers everything and working hours are cut back to white or pink
@@ -403,6 +405,10 @@ namespace OPUS.UI.Scheduler
                 pColumnLinenPen.Dispose();
                 imgBackgroundGreen.Dispose();
                 tb.Dispose();
+                imgBackgroundYellow.Dispose();
+                tbYellow.Dispose();
+                imgBackgroundGrey.Dispose();
+                tbGrey.Dispose();
             }
             catch (Exception error)
             {
