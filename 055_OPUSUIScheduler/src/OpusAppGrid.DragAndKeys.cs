@@ -42,7 +42,8 @@ namespace OPUS.UI.Scheduler
 			else if (dropEffect==DragDropEffects.Copy)
 			{
 				// Drag operation was copying
-				_dragSourceTimeSlot.Style=eDrawingStyle.dsSolid;
+				if (_dragSourceTimeSlot != null)
+					_dragSourceTimeSlot.Style=eDrawingStyle.dsSolid;
 
 				//alter fields inside the bookings identifying this as a new booking
 				_dragTimeSlot.ID=0;				
