@@ -155,9 +155,9 @@ namespace OPUS.UI.Scheduler
                             }
                             // Both cursors are disposed here, after DoDragDrop has returned,
                             // because OnGiveFeedback keeps using them until then.
-                            if (MyNormalCursor != null)
+                            if (MyNormalCursor != null && MyNormalCursor != Cursors.Default)
                                 MyNormalCursor.Dispose();
-                            if (MyCopyCursor != null)
+                            if (MyCopyCursor != null && MyCopyCursor != Cursors.Default)
                                 MyCopyCursor.Dispose();
                             #endregion
                         }
@@ -532,9 +532,9 @@ namespace OPUS.UI.Scheduler
                 drgevent.Effect = DragDropEffects.None;
                 if (DoScroll(p.X, p.Y))
                 {
-                    // While scrolling, the target is pinned to the top row of the column area, so
-                    // a cell is still resolved.
-                    p.Y = _rectColumnArea.Y;
+                    // While scrolling, the target is pinned to the nearest edge row of the column
+                    // area, so a cell is still resolved.
+                    p.Y = p.Y < _rectColumnArea.Y ? _rectColumnArea.Y : _rectColumnArea.Bottom - 1;
                     drgevent.Effect = DragDropEffects.Scroll;
                 }
                 else
