@@ -224,7 +224,7 @@ namespace OPUS.UI.Scheduler
 				// Bounds are compared in five-minute rows and converted back by TimeUnit.
 				if(_newCell.FiveMinRow < _minRow-1)
 				{
-					_newCell.Row = (_minRow*(int)_newCell.TimeUnit);
+					_newCell.Row = (_minRow/(int)_newCell.TimeUnit);
 				}
 
 				if(_newCell.FiveMinRow >= _maxRow)
@@ -614,7 +614,7 @@ namespace OPUS.UI.Scheduler
 						if(!tmpTimeSlots.Contains(_timeSlot))
 							tmpTimeSlots.Add(_timeSlot);
 					}
-					else if (_timeSlot.EndTime > _selStartCell.Time && _timeSlot.EndTime < _selEndCell.Time)
+					else if (_timeSlot.EndTime > _selStartCell.Time && _timeSlot.EndTime <= _selEndCell.Time)
 					{
 						if(!tmpTimeSlots.Contains(_timeSlot))
 							tmpTimeSlots.Add(_timeSlot);
