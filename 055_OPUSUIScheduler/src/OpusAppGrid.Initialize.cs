@@ -262,7 +262,7 @@ namespace OPUS.UI.Scheduler
                             }
                             else //Special Resource -> Add PreBlocks just for the right resource
                             // Resource ID = 0 - no Resource assigned for Prblock
-                            if (ts.Resource.ID != 0 && ts.Resource.ID == col.Resource.ID)
+                            if (ts.Resource != null && ts.Resource.ID != 0 && ts.Resource.ID == col.Resource.ID)
                             {
                                 _isSpecialResource = true; //breaks loop
                                 col.PreBlocks.Add(ts, false);
