@@ -253,7 +253,7 @@ namespace OPUS.UI.Scheduler
                             {
                                 // A pre-block lands in at most one resource column: the first
                                 // whose date and resource ID match.
-                                if (preBlock.Resource.ID != 0 && preBlock.Resource.ID == column.Resource.ID)
+                                if (preBlock.Resource != null && preBlock.Resource.ID != 0 && preBlock.Resource.ID == column.Resource.ID)
                                 {
                                     stopResource = true;
                                     column.PreBlocks.Add(preBlock, false);
