@@ -481,10 +481,9 @@ namespace OPUS.UI.Scheduler
                     {
                         if (_appGrid.ObjUI.drPlanner.ShowWeekday != 0)
                         {
-                            // The flag for a day is 2^(DayOfWeek - 1), so Monday is 1, Tuesday is
-                            // 2 and Saturday is 32. For Sunday the exponent is -1 and the int cast
-                            // of 0.5 gives 0, so the Sunday test never matches the mask here.
-                            for (; ((int)Math.Pow(2, ((int)startDate.DayOfWeek - 1)) & _appGrid.ObjUI.drPlanner.ShowWeekday) == 0; startDate = startDate.AddDays(-1))
+                            // The flag for a day is its OpusWeekDay value, the same flag that
+                            // IniPlannerDates tests against the mask, Sunday included.
+                            for (; ((int)UIScheduler.GetWeekDay(startDate.DayOfWeek) & _appGrid.ObjUI.drPlanner.ShowWeekday) == 0; startDate = startDate.AddDays(-1))
                             {
                                 if (startDate.DayOfWeek == DayOfWeek.Sunday)
                                 {
