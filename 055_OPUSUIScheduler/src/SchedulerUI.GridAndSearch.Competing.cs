@@ -806,7 +806,7 @@ namespace OPUS.UI.Scheduler
                 }
 				else
 				{
-					ds = objUI.GetDataForSearchFreeBooking(MarkedStartTime, MarkedStartTime.AddDays(14), -1, e.Employees, e.Resources);
+					ds = objUI.GetDataForSearchFreeBooking(MarkedStartTime.AddDays(-14), MarkedStartTime, -1, e.Employees, e.Resources);
 				}
 
 				// A backward search scans from SearchStartDate up to the start time. The forward
