@@ -706,12 +706,12 @@ namespace OPUS.UI.Scheduler
 								"", c.Hour, c.Minute, duration, "", _appGrid.Columns[c.Col].Resource, isEmployee, null);
 						}
 
-						// The booking is dereferenced here before the null check that follows.
-						if (this.frmScheduler.SchedulerView == OPUS.Main.eSchedulerView.WorkSchedule)
+						// The booking is dereferenced here only when it is not null.
+						if (booking != null && this.frmScheduler.SchedulerView == OPUS.Main.eSchedulerView.WorkSchedule)
 						{
 							booking.CreatedInWorkScheduleMode = true;
 						}
-						else
+						else if (booking != null)
 						{
 							booking.CreatedInWorkScheduleMode = false;
 						}
