@@ -506,13 +506,13 @@ namespace OPUS.UI.Scheduler
                     {
                         var wh = (WorkingHour)ts;
                         // Only working hours with a positive ID, meaning stored ones, are moved.
-                        // Each one gets the day, hour, minute and resource of the selection start
-                        // cell.
+                        // Each one gets the day and resource of the selection start cell and
+                        // keeps its own hour and minute.
                         if (wh.ID > 0)
                         {
                             var destinationDate = _appGrid.Columns[_appGrid.SelStartCell.Col].Date;
 
-                            wh.Date = new DateTime(destinationDate.Year, destinationDate.Month, destinationDate.Day, _appGrid.SelStartCell.Hour, _appGrid.SelStartCell.Minute, 0);
+                            wh.Date = new DateTime(destinationDate.Year, destinationDate.Month, destinationDate.Day, wh.Date.Hour, wh.Date.Minute, 0);
                             wh.Resource = _appGrid.Columns[_appGrid.SelStartCell.Col].Resource;
                             workingHoursToPersist.Add(wh);
                         }
