@@ -757,9 +757,8 @@ namespace OPUS.UI.Scheduler
 				}
 				else
 				{
-					// With no cache, even a backward search fetches the 14 days after searchDate,
-					// not before it.
-					dsFreeSearch = objUI.GetDataForSearchFreeBooking(searchDate, searchDate.AddDays(14), -1, e.Employees, e.Resources);
+					// With no cache, a backward search fetches the 14 days before searchDate.
+					dsFreeSearch = objUI.GetDataForSearchFreeBooking(searchDate.AddDays(-14), searchDate, -1, e.Employees, e.Resources);
 				}
 				foundBooking = objUI.SearchFreeBlock(frmScheduler, searchFW, objUI.SearchStartDate, searchDate, duration, e.Employees, e.Resources, e.LoopCounter, e.Recall, e.Pride, dsFreeSearch, false, e.Businesses, "", "",false);
 			}
