@@ -280,7 +280,7 @@ namespace OPUS.UI.Scheduler {
 					if (parentDR["Pride"] != System.DBNull.Value) {
 						sPride = " ";
 					}
-					switch ((ePride)Convert.ToInt32(dr["Pride"])) {
+					switch (dr["Pride"] == System.DBNull.Value ? ePride.None : (ePride)Convert.ToInt32(dr["Pride"])) {
 						case ePride.Dentist: {
 								sPride += "/";
 								break;
@@ -544,7 +544,7 @@ namespace OPUS.UI.Scheduler {
 						// where the previous one ended.
 						DateTime periodStart = new DateTime(book.Date.Year, book.Date.Month, book.Date.Day, book.StartHour, book.StartMinute, 0);
 
-						foreach (DataRow dr in dv.Table.Rows) {
+						foreach (DataRow dr in dv.ToTable().Rows) {
 							System.Drawing.Color pColour = objUI.defaultColour;
 
 							ePride pride = ePride.None;
@@ -575,7 +575,7 @@ namespace OPUS.UI.Scheduler {
 
 							book.Periods.Add(period);
 
-							// Periods are laid end to end in the row order of the table. For
+							// Periods are laid end to end in PeriodStart order. For
 							// example, a 10:00 start with durations 15 and 30 gives periods at
 							// 10:00 and 10:15, ending at 10:45.
 							periodStart = periodStart.AddMinutes(period.Duration);
