@@ -52,12 +52,13 @@ namespace OPUS.UI.Scheduler
                         {
                             bool loop = true;
                             DateTime runDate = new DateTime(searchFromDate.Year, searchFromDate.Month, searchFromDate.Day, ts.Date.Hour, ts.Date.Minute, ts.Date.Second);
+                            DateTime windowEnd = runDate.AddMinutes(ts.Duration);
                             while (loop)
                             {
                                 loop = false;
                                 try
                                 {
-                                    _btsFree = SearchFreeBlock(parentForm, 1, runDate, runDate.AddMinutes(ts.Duration), _duration, _employee, _resource, 0, true, _strPride, dsDataForSearchFreeBooking, true, businesses, _recallGUID, _bookingCategoryGUID, recallOtherEmployee);
+                                    _btsFree = SearchFreeBlock(parentForm, 1, runDate, windowEnd, _duration, _employee, _resource, 0, true, _strPride, dsDataForSearchFreeBooking, true, businesses, _recallGUID, _bookingCategoryGUID, recallOtherEmployee);
                                 }
                                 catch
                                 {
