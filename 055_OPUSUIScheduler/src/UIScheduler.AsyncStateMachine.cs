@@ -48,7 +48,7 @@ namespace OPUS.UI.Scheduler
                         ea.dsDataForSearchFreeBooking, ea._minimumMinutes,
                         ea._maxRecalls, ea._maxOverrideRecalls, ea._countRecalls, ea._lastRecallDateSet,
                      ea.dz._patientRecallDesires,
-                        drP["RecallBusinessID"].ToString(), drP["Recall_GUID"].ToString(), drP["BookingCategory_GUID"].ToString(), ea.recallOtherEmployee);
+                        drP["RecallBusinessID"].ToString(), drP["RecallGUID"].ToString(), drP["BookingCategory_GUID"].ToString(), ea.recallOtherEmployee);
             }
 
             /// <summary>
@@ -61,7 +61,7 @@ namespace OPUS.UI.Scheduler
                    ea._resource, _strPride, ea.dsDataForSearchFreeBooking, ea._minimumMinutes,
                    ea._maxRecalls, ea._maxOverrideRecalls, ea._countRecalls, ea._lastRecallDateSet,
                      ea.dz._patientRecallDesires,
-                   ((Actor)OPUS.Global.OpusGlobal.Instance().ActiveBusiness).ActorID.ToString(), drP["Recall_GUID"].ToString(), drP["BookingCategory_GUID"].ToString(), false));
+                   ((Actor)OPUS.Global.OpusGlobal.Instance().ActiveBusiness).ActorID.ToString(), drP["RecallGUID"].ToString(), drP["BookingCategory_GUID"].ToString(), false));
             }
         }
 
