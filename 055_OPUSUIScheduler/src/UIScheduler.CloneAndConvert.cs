@@ -673,7 +673,7 @@ namespace OPUS.UI.Scheduler
 						newPreblock.Colour = Color.FromArgb((int)drPreblock["Colour"]);
 					// Preblocks with ValidFor 2 always go to the Personal column. All others are
 					// placed by resource.
-					if ((byte)drPreblock["ValidFor"] == (byte)2)
+					if (validFor == (short)2)
 					{
 						newPreblock.Resource = resources["Personal"];
 					}
