@@ -752,7 +752,8 @@ namespace OPUS.UI.Scheduler
                             // The IDs given here are provisional. They are set again when the
                             // pieces are added below.
                             fSS.ID = tsEmployee.MaxID + 1;
-                            addSS.Add(fSS);
+                            if (tmpDur > 0)
+                                addSS.Add(fSS);
 
                             // Right piece: from periodEnd to the slot end, added only when the
                             // slot runs past the booked span. For example, slot 08:00–12:00 with
