@@ -344,7 +344,7 @@ namespace OPUS.UI.Scheduler
                         }
                         else
                         {
-                            drRecordRow = dr[0];
+                            drRecordRow = dr.Length > 0 ? dr[0] : dsBooking.Tables["Record"].NewRow();
                         }
 
                         // Only a record with status "P" is deleted when its item is marked for
@@ -810,6 +810,7 @@ namespace OPUS.UI.Scheduler
                     else
                     {
                         displayToDate = fetchedData.EndDate;
+                        endDate = displayToDate;
                     }
                 }
                 else if (displayToDate > fetchedData.EndDate)
