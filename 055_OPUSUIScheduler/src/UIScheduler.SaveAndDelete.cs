@@ -566,7 +566,8 @@ namespace OPUS.UI.Scheduler
                         if (dRows.Length == 0)  // not already fetched
                         {
                             GetResourceConcatString();
-                            dsWorkingHour = OpusGlobal.Instance().SchedulerWebService.GetWorkPeriodDynamicByID(WorkPeriodDataSelection.WORKPERIOD, workingHour.ID);
+                            DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetWorkPeriodDynamicByID(WorkPeriodDataSelection.WORKPERIOD, workingHour.ID);
+                            dsWorkingHour.Merge(ds);
                             dRows = dsWorkingHour.Tables["WorkPeriod"].Select("WorkPeriodID = " + workingHour.ID.ToString());
                         }
 
