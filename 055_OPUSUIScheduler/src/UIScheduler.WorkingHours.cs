@@ -269,7 +269,7 @@ namespace OPUS.UI.Scheduler
             // midnight. For example, created at 14:30 on the 10th with 14 days to due, the due
             // date is the 24th at 00:00.
             DateTime dt = DateTime.Now.AddSeconds(2);
-            DateTime nextReminder = dt.AddDays(daysDueToReminder1).Date;
+            DateTime nextReminder = dt.AddDays(daysToDue + daysDueToReminder1).Date;
             DateTime dueDate = dt.AddDays(daysToDue).Date;
 
             // ok, fakta er på plass, da kan vi insert'e ny faktura
