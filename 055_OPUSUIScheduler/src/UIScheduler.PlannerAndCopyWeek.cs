@@ -343,6 +343,15 @@ namespace OPUS.UI.Scheduler
 
     #endregion
 
+    private static int SourceOpusWeek(TimeSlot slot)
+    {
+      if (slot is WorkingHour)
+      {
+        return ((WorkingHour)slot).OpusWeek;
+      }
+      return (int)slot.Date.Subtract(new DateTime(1990, 1, 1)).TotalDays / 7;
+    }
+
     internal bool CopyWeek(Form parentForm, UIScheduler _objUI, ArrayList timeSlotsToCopy, bool endByDate, DateTime startDate, DateTime endDate, int occurrences, int recurWeek, bool allBusiness)
     {
       OpusGlobal opus = OpusGlobal.Instance();
@@ -373,8 +382,8 @@ namespace OPUS.UI.Scheduler
 
       // Finds the index of the first WorkingHour in the list. Its OpusWeek becomes the source week
       // of the batch and the week that is never overwritten. With an empty list, i is set to -1
-      // and nothing is copied. A non-empty list with no WorkingHour runs i past the end, and the
-      // indexer then throws.
+      // and nothing is copied. A non-empty list with no WorkingHour uses the first entry, whose
+      // source week is the week number of its date.
       while (!finished)
       {
         if (timeSlotsToCopy.Count > 0)
@@ -383,9 +392,14 @@ namespace OPUS.UI.Scheduler
           {
             finished = true;
           }
-          else
+          else if (i + 1 < timeSlotsToCopy.Count)
           {
             i++;
+          }
+          else
+          {
+            finished = true;
+            i = 0;
           }
         }
         else
@@ -415,7 +429,7 @@ namespace OPUS.UI.Scheduler
         DataRow dr = _objUI._dsWorkPeriod.Tables["SchemaBatch"].NewRow(); //Lagre i sporing av lagret periode
         dr["User_ID"] = OpusGlobal.Instance().ActiveUser.UserID;
         dr["Created"] = DateTime.Now;
-        dr["OriginalOpusWeek"] = ((WorkingHour)timeSlotsToCopy[i]).OpusWeek;
+        dr["OriginalOpusWeek"] = SourceOpusWeek((TimeSlot)timeSlotsToCopy[i]);
         _objUI._dsWorkPeriod.Tables["SchemaBatch"].Rows.Add(dr);
 
         while (notFinished)
@@ -423,7 +437,7 @@ namespace OPUS.UI.Scheduler
           if (endByDate)
           {
             //If endDate is earlier than currentDate - finished
-            if (DateTime.Compare(startTime, endDate) >= 0)
+            if (DateTime.Compare(startTime.AddDays(((int)startDate.DayOfWeek + 6) % 7), endDate) > 0)
             {
               notFinished = false;
             }
@@ -444,7 +458,7 @@ namespace OPUS.UI.Scheduler
             int currentWeek = (int)weekTest.TotalDays / 7;
             // The source week is skipped and is not counted as an occurrence. This keeps a copy
             // from being written on top of its own original.
-            if (currentWeek != ((WorkingHour)timeSlotsToCopy[i]).OpusWeek)
+            if (currentWeek != SourceOpusWeek((TimeSlot)timeSlotsToCopy[i]))
             {
               foreach (TimeSlot rim in timeSlotsToCopy)
               {
