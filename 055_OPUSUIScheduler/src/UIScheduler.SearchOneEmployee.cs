@@ -703,7 +703,7 @@ namespace OPUS.UI.Scheduler
                                         for (int k = 0; k < timepSlots.Count; k++)
                                         {
                                             object[,] pslot1 = (object[,])timepSlots[k];
-                                            pslot[0, 2] = null;
+                                            pslot1[0, 2] = null;
                                         }
                                         break;
                                     }
@@ -770,7 +770,7 @@ namespace OPUS.UI.Scheduler
                                         for (int k = 0; k < timepSlots.Count; k++)
                                         {
                                             object[,] pslot1 = (object[,])timepSlots[k];
-                                            pslot[0, 2] = null;
+                                            pslot1[0, 2] = null;
                                         }
                                         break;
                                     }
