@@ -75,7 +75,7 @@ namespace OPUS.UI.Scheduler
                     ea._lastRecallDateSet,
                     ea.dz._patientRecallDesires,
                     drP["RecallBusinessID"].ToString(),
-                    drP["Recall_GUID"].ToString(),
+                    drP["RecallGUID"].ToString(),
                     drP["BookingCategory_GUID"].ToString(),
                     ea.recallOtherEmployee);
             }
@@ -100,7 +100,7 @@ namespace OPUS.UI.Scheduler
                     ea._lastRecallDateSet,
                     ea.dz._patientRecallDesires,
                     ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID.ToString(),
-                    drP["Recall_GUID"].ToString(),
+                    drP["RecallGUID"].ToString(),
                     drP["BookingCategory_GUID"].ToString(),
                     false);
             }
