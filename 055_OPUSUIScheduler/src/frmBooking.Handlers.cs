@@ -32,7 +32,7 @@ namespace OPUS.UI.Scheduler
                 int timeInc = 5 * (int)objUI.timeUnit;
                 // Walks the booking in steps of timeInc rows; for example a time unit of 3 gives
                 // steps of 15, and 09:00 to 10:00 makes four passes of 15 minutes each.
-                for (int row = _booking.RowStart; row <= _booking.RowEnd; row += timeInc)
+                for (int row = _booking.RowStart; row < _booking.RowEnd; row += timeInc)
                 {
                     // Converts the row offset into a grid cell index; the divisor is the grid's
                     // row time times five minutes per unit.
@@ -342,9 +342,9 @@ namespace OPUS.UI.Scheduler
                                 }
                             }
 
-                            // With no saved rows, the message is new; smsID is still 0 here, so
-                            // UpdateSMS gets an ID of 0.
-                            if (_dsSMS.Tables["SMS"].Rows.Count == 0)
+                            // With no matching saved row, the message is new; smsID is still 0
+                            // here, so UpdateSMS gets an ID of 0.
+                            if (smsID == 0)
                             {
                                 sms.SMSID = smsID;
                                 _objSMS.UpdateSMS(_dsSMS.Clone(), sms);
