@@ -537,8 +537,8 @@ namespace OPUS.UI.Scheduler
                     // Treatments
                     Color treatmentColour = Color.White;
                     decimal cost = 0;
-                    // Treatments are appended to the booking's current list, which is not cleared
-                    // here.
+                    // The booking's current treatments are replaced by those of the ghost booking.
+                    _booking.Treatments.Clear();
                     foreach (DataRow row in ds.Tables["lnkBookingTreatment"].Rows)
                     {
                         decimal price = 0;
