@@ -526,11 +526,10 @@ namespace OPUS.UI.Scheduler
                             {
                                 if (workingHour.Resource == _booking.Resource)
                                 {
-                                    // The cast assumes an employee is selected. A null
-                                    // SelectedValue throws, and the error goes to HandleError. A
+                                    // Only a selected employee can match. A
                                     // non-specific working hour for this employee on this day lets
                                     // the user pick the business.
-                                    if ((workingHour.Date.Date == _booking.Date.Date) && (workingHour.RespEmployeeID == (int)cboEmployee.SelectedValue) && (workingHour.BusinessID == 0))
+                                    if ((workingHour.Date.Date == _booking.Date.Date) && cboEmployee.SelectedValue != null && (workingHour.RespEmployeeID == (int)cboEmployee.SelectedValue) && (workingHour.BusinessID == 0))
                                     {
                                         cboBusiness.Enabled = true;
                                     }
@@ -550,13 +549,15 @@ namespace OPUS.UI.Scheduler
                                     businessIDs = businessIDs + sep + dr["Business_ID"];
                                     sep = ", ";
                                 }
-                                // An employee with no business links produces "ActorID IN ()".
-                                // Select throws on that, and HandleError reports it.
-                                cboBusiness.DataSource = gl.DSControlFiller.Business.Select("ActorID IN (" + businessIDs + ")");
+                                // If the employee has no business links, the business combo
+                                // keeps its previous data source.
+                                if (businessIDs != "")
+                                    cboBusiness.DataSource = gl.DSControlFiller.Business.Select("ActorID IN (" + businessIDs + ")");
                                 cboBusiness.DisplayMember = "CompanyName";
                                 cboBusiness.ValueMember = "ActorID";
                                 _loadingData = false;
                                 //  we want to have the right business shown:
+                                if (businessIDs != "")
                                 foreach (DSControlFiller.BusinessRow drq in gl.DSControlFiller.Business.Select("ActorID IN (" + businessIDs + ")"))
                                 {
                                     if (drq.ActorID == _booking.BusinessID)
