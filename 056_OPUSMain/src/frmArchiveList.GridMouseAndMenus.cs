@@ -179,7 +179,7 @@ namespace OPUS.Main {
                                     grid.Rows.CopyTo(rows, 0);
                                     foreach (Infragistics.Win.UltraWinGrid.UltraGridRow selRow in rows) {
                                         if (selRow.Selected) {
-                                            recallGUID = selRow.Cells["RecallGUID"].Value.ToString();
+                                            recallGUID = grid.DisplayLayout.Bands[0].Columns.Exists("RecallGUID") ? selRow.Cells["RecallGUID"].Value.ToString() : "";
 
                                             if (recallGUID != "")
                                                 drPatient = _dsSearchResult.Tables["Patient"].Select("RecallGUID = '" + recallGUID + "'");
@@ -268,7 +268,9 @@ namespace OPUS.Main {
 
                                 // The booking model is loaded only for recall rows that name one.
                                 // Its description and settings are passed on to the new booking.
-                                if (row.Cells["RecallGUID"].Value != DBNull.Value &&
+                                if (grid.DisplayLayout.Bands[0].Columns.Exists("RecallGUID") &&
+                                grid.DisplayLayout.Bands[0].Columns.Exists("BookingModel_ID") &&
+                                row.Cells["RecallGUID"].Value != DBNull.Value &&
                                 row.Cells["BookingModel_ID"].Value != DBNull.Value) {
                                     DataSet ds =
                                         OpusGlobal.Instance().SchedulerWebService.GetBookingModelDynamicByID(
@@ -301,7 +303,7 @@ namespace OPUS.Main {
                                 if (data.Length > 0) patient = new Patient(data[0]);
 
                                 string recallGuid = "";
-                                if (row.Cells["RecallGUID"].Value != DBNull.Value)
+                                if (grid.DisplayLayout.Bands[0].Columns.Exists("RecallGUID") && row.Cells["RecallGUID"].Value != DBNull.Value)
                                     recallGuid = row.Cells["RecallGUID"].Value.ToString();
 
                                 Resource resource = new Resource();
