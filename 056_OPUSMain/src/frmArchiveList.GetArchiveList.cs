@@ -49,7 +49,7 @@ namespace OPUS.Main
                 {
                     DataColumn dc = new DataColumn();
                     dc.ColumnName = column.Header.Caption;
-                    dc.DataType = column.DataType;
+                    dc.DataType = column.DataType == typeof(bool) ? typeof(string) : column.DataType;
                     dc.ReadOnly = true;
                     dtTemp.Columns.Add(dc);
                 }
@@ -63,8 +63,8 @@ namespace OPUS.Main
                     if (!cell.Column.Hidden)
                     {
                         // The raw value is written first so non-boolean cells keep their type;
-                        // boolean text is then overwritten below, which only fits because the
-                        // column type was copied from the grid column.
+                        // boolean text is then overwritten below, which only fits because boolean
+                        // grid columns are copied as text columns.
                         dr[cell.Column.Header.Caption] = cell.Value;
 
                         if (cell.Value != null)
