@@ -315,7 +315,7 @@ namespace OPUS.Main
 				if (chkLevel.Checked)
 				{
 					string tmpString = "";
-					if (queueAndLevelFilter.Length > 0)
+					if (queueAndLevelFilter.Length > 0 && (cboCheckedLevel.GetItemChecked(0) || !cboCheckedLevel.GetItemChecked(1)))
 					{
 						queueAndLevelFilter += " AND ";
 					}
