@@ -281,11 +281,10 @@ namespace OPUS.Main {
                     for (int count = 0; (count
                                 <= (gridList.Rows.Count - 1)); count = (count + 1)) {
                         if (gridList.Rows[count].Selected) {
-                            // Rows are matched to _dsSearchResult by position: grid row N is taken
-                            // to be table row N. If the grid is sorted or filtered differently
-                            // from the stored result, the wrong patients are copied, so the grid
-                            // must stay bound to this same table in the same order.
-                            ds.Tables[0].ImportRow(_dsSearchResult.Tables[0].Rows[count]);
+                            // Each selected grid row is mapped to its own bound data row, so
+                            // sorting or filtering the grid does not change which patients are
+                            // copied.
+                            ds.Tables[0].ImportRow(((DataRowView)gridList.Rows[count].ListObject).Row);
                         }
                     }
                     // Clone never returns null, so this return is never taken; the row-count check
