@@ -650,8 +650,10 @@ namespace OPUS.Main
         {
             try
             {
-                // cmdNBRecall is never hidden or cleared here, so when the patient has no recall
-                // the text from the previous patient stays as it was unless the caller resets it.
+                // cmdNBRecall is cleared and hidden first, so it only shows when the active patient
+                // has recall text.
+                cmdNBRecall.Text = "";
+                cmdNBRecall.Visible = false;
                 if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
                 {
                     string strRecall = "";
@@ -660,7 +662,7 @@ namespace OPUS.Main
                     DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetRecallByPatientID(((Patient)_objGlobal.ActiveCustomer).ActorID);
                     // The data set is expected to contain both a "Recall" and a "RecallSetting"
                     // table. If either is missing, the exception goes to HandleError and the
-                    // button is left unchanged.
+                    // button stays hidden.
                     if (ds.Tables["Recall"].Rows.Count != 0)
                     {
                         foreach (DataRow drResptRow in ds.Tables["Recall"].Rows)
