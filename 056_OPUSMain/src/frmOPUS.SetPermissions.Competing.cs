@@ -253,7 +253,7 @@ namespace OPUS.Main
             //rapporter
             permissionProvider.SetEntity(this.mnuShowReports, OPUS.Permissions.Entity.REPORTTEXTEDIT);
             permissionProvider.SetPermission(this.mnuShowReports, OPUS.Permissions.Permission.SUPERUSER);
-            permissionProvider.SetState(this.mnuReportTexts, true);
+            permissionProvider.SetState(this.mnuShowReports, true);
 
             // Receipts and invoices get an area but no required level here.
             permissionProvider.SetEntity(this.mnuRecieptsInvoices, OPUS.Permissions.Entity.RECEIPT);
