@@ -514,6 +514,8 @@ namespace OPUS.Main
     {
       try
       {
+        cmdNBRecall.Text = "";
+        cmdNBRecall.Visible = false;
         if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
         {
           var recallInformation = "";
