@@ -193,6 +193,7 @@ namespace OPUS.Main
 
             permissionProvider.SetEntity(mnuShowReports, Entity.ShowReports);
             permissionProvider.SetPermission(mnuShowReports, Permission.View);
+            permissionProvider.SetState(mnuShowReports, true);
             permissionProvider.SetState(mnuReportTexts, true);
             permissionProvider.SetEntity(mnuRecieptsInvoices, Entity.FormReceipt);
             permissionProvider.SetState(mnuRecieptsInvoices, true);
