@@ -287,7 +287,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                         _onlineTimeSlots.Remove(clinician);
 
                     var onpremiseClinicianTimeSlots = tempTimeSlots1 as TimeSlot[] ?? tempTimeSlots1.ToArray();
-                    _onlineTimeSlots[clinician] = onpremiseClinicianTimeSlots;
+                    _onlineTimeSlots[clinician] = previousClinicianTimeSlots;
                     compareResult = TimeSlotDiff.Compare(_rallavikDatabaseID, previousClinicianTimeSlots, onpremiseClinicianTimeSlots, DateTime.Now);
                 }
 
