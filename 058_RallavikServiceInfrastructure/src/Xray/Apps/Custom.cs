@@ -172,7 +172,7 @@ public class Custom : IXrayApp
             xmlPath = (xmlPath.EndsWith('\\') ? (xmlPath + "RallavikData.xml") : (xmlPath + "\\RallavikData.xml"));
         }
         string contents = stringBuilder.ToString();
-        File.WriteAllText(xmlPath, contents);
+        File.WriteAllText(xmlPath, contents, Encoding.GetEncoding("ISO-8859-1"));
         XrayUtils.StartProcess(_path, "", useShellExecute: true, ProcessWindowStyle.Normal);
     }
 }
