@@ -198,7 +198,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
 
         /// <summary>
         /// Returns true without writing anything when the guardian already has the requested
-        /// access; throws when the pair does not exist.
+        /// access; returns false for an unknown patient and throws when the pair does not exist.
         /// </summary>
         public bool SetGuardianAccess(PersonalIdentification guardianSSN, PersonalIdentification patientSSN, bool hasAccess)
         {
@@ -213,6 +213,10 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                 var guardianRepo = RepositoryFactory.CreateGuardianRepository(context);
 
                 var patient = patientRepo.FindBySSN(patientSSN);
+                if (patient == null)
+                {
+                    return false;
+                }
                 patient.Guardians = guardianRepo.GetGuardiansForPatient(patient);
                 // Deferred query: it is evaluated lazily, so the Any check and the loop both see
                 // the flags before they are flipped.
