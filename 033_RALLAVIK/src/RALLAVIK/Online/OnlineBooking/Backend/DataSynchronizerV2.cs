@@ -400,7 +400,7 @@ namespace Rallavik.Online.OnlineBooking.Backend
                     // Avoids copying again when the service already returned an array.
                     var newOnlineClinicianTimeSlots = currentClinicianRallavikDentalTimeslots as AvailableTimeslotBatch[] ??
                                                       currentClinicianRallavikDentalTimeslots.ToArray();
-                    _onlineTimeSlots[clinician] = newOnlineClinicianTimeSlots;
+                    _onlineTimeSlots[clinician] = currentClinicianOnlineTimeSlots;
 
                     timeslotDiff = TimeSlotDiffV2.Compare(_rallavikDatabaseID,
                         currentClinicianOnlineTimeSlots,
