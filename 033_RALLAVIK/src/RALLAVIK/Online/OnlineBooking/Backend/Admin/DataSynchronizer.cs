@@ -388,9 +388,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
                     }
 
                     var localTimeSlotArr = localTimeSlots as TimeSlot[] ?? localTimeSlots.ToArray();
-                    // The cache is overwritten with the local slots before the diff is taken. The
-                    // diff itself still uses the online slots read above.
-                    _onlineTimeSlots[clinician] = localTimeSlotArr;
+                    // The cache keeps the online slots until an upload succeeds, so a failed upload
+                    // is compared again on the next pass.
+                    _onlineTimeSlots[clinician] = onlineTimeSlotArr;
 
                     timeSlotDiff = TimeSlotDiff.Compare(_rallavikDatabaseID, onlineTimeSlotArr, localTimeSlotArr, DateTime.Now);
                 }
