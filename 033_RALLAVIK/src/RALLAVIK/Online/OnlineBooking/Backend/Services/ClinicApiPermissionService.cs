@@ -99,10 +99,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         {
             var databaseCompatibilityDac = new DatabaseCompatibilityDAC(_connectionString);
             databaseVersion = databaseCompatibilityDac.GetDatabaseVersion();
-            // An update is needed if the major version is below the minimum, or if the build
-            // number alone is below the configuration update build, whatever the major version.
+            // An update is needed if the major version is below the minimum, or if it is the
+            // minimum and the build number is below the configuration update build.
             return databaseVersion.Major < MinimumRallavikDatabaseVersion.MinimumMajorVersion || 
-                   databaseVersion.Build < MinimumRallavikDatabaseVersion.ClinicApiConfigurationUpdate;
+                   (databaseVersion.Major == MinimumRallavikDatabaseVersion.MinimumMajorVersion &&
+                    databaseVersion.Build < MinimumRallavikDatabaseVersion.ClinicApiConfigurationUpdate);
         }
     }
 }
