@@ -69,10 +69,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
         {
             DatabaseCompatibilityDAC dac = new DatabaseCompatibilityDAC(_connectionString);
             System.Version version = dac.GetDatabaseVersion();
-            // An update is needed when the major version is below the minimum, or when the build
-            // number is below the one that added clinic API configuration.
+            // An update is needed when the major version is below the minimum, or when it is the
+            // minimum and the build number is below the one that added clinic API configuration.
             return version.Major < MinimumRallavikDatabaseVersion.MinimumMajorVersion
-                || version.Build < MinimumRallavikDatabaseVersion.ClinicApiConfigurationUpdate;
+                || (version.Major == MinimumRallavikDatabaseVersion.MinimumMajorVersion
+                    && version.Build < MinimumRallavikDatabaseVersion.ClinicApiConfigurationUpdate);
         }
     }
 }
