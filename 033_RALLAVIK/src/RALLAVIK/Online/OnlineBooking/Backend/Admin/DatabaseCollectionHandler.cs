@@ -111,10 +111,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
        
         private bool IsDatabaseOutDated(Version databaseVersion)
         {
-            // Outdated if either the major version or the build part is below its minimum; the two
-            // parts are checked on their own, not as one ordered version.
+            // Outdated if the major version is below its minimum, or if it is the minimum and the
+            // build part is below its minimum.
             return databaseVersion.Major < MinimumOpusDatabaseVersion.MinimumMajorVersion ||
-                   databaseVersion.Build < MinimumOpusDatabaseVersion.MinimumServiceRunUpdate;
+                   (databaseVersion.Major == MinimumOpusDatabaseVersion.MinimumMajorVersion &&
+                    databaseVersion.Build < MinimumOpusDatabaseVersion.MinimumServiceRunUpdate);
         }
     }
 }
