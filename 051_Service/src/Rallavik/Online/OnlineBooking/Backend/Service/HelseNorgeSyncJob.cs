@@ -26,7 +26,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Service
             public const string HelseNorgeClientKeyName = "HelseNorgeClient";
         }
 
-        private static HelseNorgeBookingNotificationService _helseNorgeBookingNotificationService;
+        private HelseNorgeBookingNotificationService _helseNorgeBookingNotificationService;
         private readonly ILog _logger = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType);
 
         public async Task Execute(IJobExecutionContext context)
