@@ -1068,13 +1068,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             List<string> ids = new List<string>();
             // This reads the message directly without using the target stack. A sender or receiver
-            // without HCP or Inst causes a NullReferenceException.
+            // without HCP or Inst gives an empty list.
             Receiver receiver = _appRec.__Receiver;
             if (receiver == null)
             {
                 return ids;
             }
-            var orgs = receiver.__HCP.__Inst.__DeptCollection;
+            var orgs = receiver.__HCP?.__Inst?.__DeptCollection;
             if (orgs != null)
             {
                 foreach (Dept org in orgs)
@@ -1090,7 +1090,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             // exist but none has a HER id, the result is empty.
             if (orgs == null || orgs.Count == 0)
             {
-                if (receiver.__HCP.__Inst.__TypeId != null && receiver.__HCP.__Inst.__TypeId.__V == "HER")
+                if (receiver.__HCP?.__Inst?.__TypeId != null && receiver.__HCP.__Inst.__TypeId.__V == "HER")
                 {
                     ids.Add(receiver.__HCP.__Inst.__Id);
                 }
@@ -1106,7 +1106,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 return ids;
             }
-            var orgs = sender.__HCP.__Inst.__DeptCollection;
+            var orgs = sender.__HCP?.__Inst?.__DeptCollection;
             if (orgs != null)
             {
                 foreach (Dept org in orgs)
@@ -1119,7 +1119,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             }
             if (orgs == null || orgs.Count == 0)
             {
-                if (sender.__HCP.__Inst.__TypeId != null && sender.__HCP.__Inst.__TypeId.__V == "HER")
+                if (sender.__HCP?.__Inst?.__TypeId != null && sender.__HCP.__Inst.__TypeId.__V == "HER")
                 {
                     ids.Add(sender.__HCP.__Inst.__Id);
                 }
