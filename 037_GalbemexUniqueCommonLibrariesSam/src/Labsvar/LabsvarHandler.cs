@@ -1474,8 +1474,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             {
                 bool idFound = false;
                 var servProv = servRep.__ServProvider;
-                // Every ServReport is scanned. The ServProvider is expected to have an HCP with an
-                // Inst.
+                // Every ServReport is scanned. A ServProvider whose HCP has no Inst gives no id.
+                if (servProv.__HCP.inst == null)
+                {
+                    continue;
+                }
                 var dept = servProv.__HCP.inst.DeptCollection;
                 //Get HER from dept
                 if (dept != null)
@@ -1491,7 +1494,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                     }
                 }
                 // The institution's own HER id is used only when no department supplied one.
-                if (!idFound && servProv.__HCP.inst.__TypeId.__V == "HER")
+                if (!idFound && servProv.__HCP.inst.__TypeId != null && servProv.__HCP.inst.__TypeId.__V == "HER")
                 {
                     retval.Add(servProv.__HCP.inst.__Id);
                 }
@@ -1541,7 +1544,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                         }
                     }
                 }
-                if (!idFound && requester.__HCP.inst.__TypeId.__V == "HER")
+                if (!idFound && requester.__HCP.inst.__TypeId != null && requester.__HCP.inst.__TypeId.__V == "HER")
                 {
                     retval.Add(requester.__HCP.inst.__Id);
                 }
