@@ -1446,6 +1446,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             IDeptCollectionParent target = GetTarget<IDeptCollectionParent>();
             Dept inst = new Dept();
+            inst.__Type = type == null ? null : new CS { __V = type };
             inst.__Name = name;
             inst.__Id = id;
             inst.__TypeId = GetCS(MessageCode.KithCode.code_8268_TypeIdentifikasjon, typeId);
@@ -2909,7 +2910,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public List<string> GetSenderIdList()
         {
             List<string> senderId = new List<string>();
-            if (_epikrise.__ServRprt.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
+            if (_epikrise.__ServRprt.ServProvider.Hcp.Inst != null && _epikrise.__ServRprt.ServProvider.Hcp.Inst.__TypeId != null && _epikrise.__ServRprt.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
             {
                 senderId.Add(_epikrise.__ServRprt.ServProvider.Hcp.Inst.__Id);
             }
@@ -2922,7 +2923,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public List<string> GetReceiverIdList()
         {
             List<string> receiverId = new List<string>();
-            if (_epikrise.__ServRprt.Requester.Hcp.Inst.__TypeId.__V == "HER")
+            if (_epikrise.__ServRprt.Requester.Hcp.Inst != null && _epikrise.__ServRprt.Requester.Hcp.Inst.__TypeId != null && _epikrise.__ServRprt.Requester.Hcp.Inst.__TypeId.__V == "HER")
             {
                 receiverId.Add(_epikrise.__ServRprt.Requester.Hcp.Inst.__Id);
             }
