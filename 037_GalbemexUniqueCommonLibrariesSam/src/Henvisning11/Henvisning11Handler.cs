@@ -2488,8 +2488,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			var idList = new List<string>();
 			// Only the institution's primary id counts, and only when its type is "HER".
 			// Additional ids are not looked at. A provider without an institution or id type
-			// throws NullReferenceException.
-			if (_henvisning.__ServReq.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
+			// gives an empty list.
+			if (_henvisning.__ServReq.ServProvider.Hcp.Inst != null && _henvisning.__ServReq.ServProvider.Hcp.Inst.__TypeId != null && _henvisning.__ServReq.ServProvider.Hcp.Inst.__TypeId.__V == "HER")
 			{
 				idList.Add(_henvisning.__ServReq.ServProvider.Hcp.Inst.__Id);
 			}
@@ -2502,7 +2502,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			var idList = new List<string>();
 			// Same rule for the requester: the list holds at most one id, the institution's
 			// primary "HER" id.
-			if (_henvisning.__ServReq.Requester.Hcp.Inst.__TypeId.__V == "HER")
+			if (_henvisning.__ServReq.Requester.Hcp.Inst != null && _henvisning.__ServReq.Requester.Hcp.Inst.__TypeId != null && _henvisning.__ServReq.Requester.Hcp.Inst.__TypeId.__V == "HER")
 			{
 				idList.Add(_henvisning.__ServReq.Requester.Hcp.Inst.__Id);
 			}
