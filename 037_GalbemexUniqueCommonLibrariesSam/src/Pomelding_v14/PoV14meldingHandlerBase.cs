@@ -283,9 +283,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			if (target == null) { sprak = null; borAlene = null; sivilStatus = null; return false; }
 
 			sivilStatus = GetCSValue(target.__SivilStatus);
-			// Read without checking the Specified flag, so an omitted element comes back as the
-			// property's default value.
-			borAlene = target.__BorAlene;
+			// Read only when the Specified flag is set, so an omitted element comes back as null.
+			borAlene = target.__BorAleneSpecified ? (bool?)target.__BorAlene : null;
 			sprak = GetCSValue(target.__Sprak);
 
 			return true;
@@ -1868,9 +1867,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		// -----------------------
 		public bool TargetNextIverksatteTiltak()
 		{
-			// There is no step out here. The current target must already be
-			// Sykepleierdokumentasjon, so the previous measure must be popped by the caller before
-			// the next call.
+			// Steps out of the previous measure so the Sykepleierdokumentasjon is back on top.
+			StepOutIfCurrentTargetTypeOf<IverksatteTiltak>();
 			Sykepleierdokumentasjon target = GetTarget<Sykepleierdokumentasjon>();
 
 			System.Collections.IEnumerator enumerator = target.IverksatteTiltakEnum;
@@ -2403,6 +2401,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		public bool TargetNextAssistertKommunikasjon()
 		{
+			StepOutIfCurrentTargetTypeOf<AssistertKommunikasjon>();
 			IAssistertKommunikasjonCollectionParent parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
 
 			System.Collections.IEnumerator enumerator = parent.AssistertKommunikasjonCollectionEnum;
@@ -2427,9 +2426,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 				target = GetTarget<AssistertKommunikasjon>();
 			}
 
-			// Unflagged impairments read as false, not null, although the outputs are nullable.
-			horselsvikt = target.__HorselsviktSpecified ? target.__Horselsvikt : false;
-			synsvikt = target.__SynsviktSpecified ? target.__Synsvikt : false;
+			// Unflagged impairments read as null.
+			horselsvikt = target.__HorselsviktSpecified ? (bool?)target.__Horselsvikt : null;
+			synsvikt = target.__SynsviktSpecified ? (bool?)target.__Synsvikt : null;
 			behovTolkSprak = GetCSValue(target.__BehovTolkSprak);
 			behovOpphortDato = GetTSValue(target.__BehovOpphortDato);
 			merknad = target.__Merknad;
@@ -2526,8 +2525,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			ReservasjonOnske target = GetTarget<ReservasjonOnske>();
 
 			merknad = target.__Merknad;
-			// The dates are read without their Specified flags.
-			trukketTilbakeDato = target.__TrukketTilbakeDato;
+			// The proposal date is read without its Specified flag.
+			trukketTilbakeDato = target.__TrukketTilbakeDatoSpecified ? (DateTime?)target.__TrukketTilbakeDato : null;
 			framsattDato = target.__FramsattDato;
 			gjelder = target.__Gjelder;
 		}
@@ -2718,13 +2717,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 		public bool TargetNextStatusHjelpemiddel()
 		{
+			StepOutIfCurrentTargetTypeOf<StatusHjelpemiddel>();
 			OpplysningerOmHjelpemidler target = GetTarget<OpplysningerOmHjelpemidler>();
 
 			System.Collections.IEnumerator enumerator = target.StatusHjelpemiddelEnum;
 			StatusHjelpemiddel statusHjelpemiddel = GetNext<StatusHjelpemiddel>(target.__StatusHjelpemiddelCollection, ref enumerator);
 
-			// No step out here: the caller must pop the previous status before calling again, so
-			// that OpplysningerOmHjelpemidler is on top.
 			return PushTarget(statusHjelpemiddel);
 		}
 
