@@ -377,9 +377,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 				return false;
 
 			sivilStatus = GetCSValue(pasient.__SivilStatus);
-			// __BorAlene is read without checking __BorAleneSpecified, so an absent element reads
-			// as false rather than null.
-			borAlene = pasient.__BorAlene;
+			// __BorAlene is read only when __BorAleneSpecified is set, so an absent element reads
+			// as null.
+			borAlene = pasient.__BorAleneSpecified ? (bool?)pasient.__BorAlene : null;
 			sprak = GetCSValue(pasient.__Sprak);
 
 			return true;
@@ -2345,13 +2345,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// <returns></returns>
 		public bool TargetNextIverksatteTiltak()
 		{
+			StepOutIfCurrentTargetTypeOf<IverksatteTiltak>();
 			Sykepleierdokumentasjon parent = GetTarget<Sykepleierdokumentasjon>();
 			IEnumerator enumerator = parent.IverksatteTiltakEnum;
 
 			IverksatteTiltak iverk = GetNext<IverksatteTiltak>(parent.__IverksatteTiltakCollection, ref enumerator);
 
-			// There is no step-out first, unlike the TargetNext* methods. Calling this again while
-			// an IverksatteTiltak is targeted looks for the collection on that child instead.
 			return PushTarget(iverk);
 		}
 
@@ -2948,6 +2947,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// <returns>false hvis den ikke finnes</returns>
 		public bool TargetNextAssistertKommunikasjon()
 		{
+			StepOutIfCurrentTargetTypeOf<AssistertKommunikasjon>();
 			IAssistertKommunikasjonCollectionParent parent = GetTarget<IAssistertKommunikasjonCollectionParent>();
 			IEnumerator enumerator = parent.AssistertKommunikasjonCollectionEnum;
 
@@ -2977,10 +2977,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			if (assitert == null)
 				assitert = GetTarget<AssistertKommunikasjon>();
 			
-			// An unspecified impairment flag is reported as false, not null, even though the out
-			// type is nullable.
-			horselsvikt = (assitert.__HorselsviktSpecified ? assitert.__Horselsvikt : false);
-			synsvikt = (assitert.__SynsviktSpecified ? assitert.__Synsvikt : false);
+			// An unspecified impairment flag is reported as null.
+			horselsvikt = (assitert.__HorselsviktSpecified ? assitert.__Horselsvikt : null);
+			synsvikt = (assitert.__SynsviktSpecified ? assitert.__Synsvikt : null);
 			behovTolkSprak = GetCSValue(assitert.__BehovTolkSprak);
 			// The date is stored as a TS value, so reading and writing go through GetTSValue and
 			// GetTS and not through a raw DateTime.
@@ -3101,8 +3100,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		{
 			ReservasjonOnske onske = GetTarget<ReservasjonOnske>();
 			merknad = onske.__Merknad;
-			// The dates are read without their Specified flags.
-			trukketTilbakeDato = onske.__TrukketTilbakeDato;
+			// The proposal date is read without its Specified flag.
+			trukketTilbakeDato = onske.__TrukketTilbakeDatoSpecified ? (DateTime?)onske.__TrukketTilbakeDato : null;
 			framsattDato = onske.__FramsattDato;
 			gjelder = onske.__Gjelder;
 		}
@@ -3327,14 +3326,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		/// <returns></returns>
 		public bool TargetNextStatusHjelpemiddel()
 		{
+			StepOutIfCurrentTargetTypeOf<StatusHjelpemiddel>();
 			OpplysningerOmHjelpemidler opp = GetTarget<OpplysningerOmHjelpemidler>();
 			IEnumerator enumerator = opp.StatusHjelpemiddelEnum;
 
 			StatusHjelpemiddel status =
 				GetNext<StatusHjelpemiddel>(opp.__StatusHjelpemiddelCollection, ref enumerator);
 
-			// No step-out here, so this expects OpplysningerOmHjelpemidler as the current target
-			// on each call.
 			return PushTarget(status);
 		}
 
