@@ -2853,6 +2853,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var parent = GetTarget<StatusHjelpemiddel>();
             var hjelpemiddelbeskrivelse = new Hjelpemiddelbeskrivelse();
             hjelpemiddelbeskrivelse.__Sekvensnummer = sekvensnummer;
+            hjelpemiddelbeskrivelse.__HjelpemiddelkodeRTV = hjelpemiddelkodeRTV == null ? null : new CV { __V = hjelpemiddelkodeRTV };
             hjelpemiddelbeskrivelse.__BetegnelseHjelpemiddel = betegnelseHjelpemiddel;
             parent.__Hjelpemiddelbeskrivelse = hjelpemiddelbeskrivelse;
         }
