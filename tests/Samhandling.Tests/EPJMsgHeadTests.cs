@@ -34,6 +34,18 @@ namespace Samhandling.Tests
         }
 
         [Fact]
+        public void Documents_of_the_extract_are_walked_with_their_child_counts()
+        {
+            var msg = new EPJMsgHeadHandler();
+            string id = msg.AddTopLevelDocument(new EPJTilleggsinfoHandler());
+
+            msg.TargetTopLevelDocumentNode();
+            Assert.True(msg.GetNextDocumentNode(out _, out _, out _, out var komponentId, out var children));
+            Assert.Equal((id, 0), (komponentId, children));
+            Assert.False(msg.GetNextDocumentNode(out _, out _, out _, out _, out _));
+        }
+
+        [Fact]
         public void Organisation_keeps_each_ident_added_to_it()
         {
             // As cls_HELFO and KITHXmlHelper build the sender: the organisation number, then another ident.
