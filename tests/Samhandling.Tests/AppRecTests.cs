@@ -48,5 +48,14 @@ namespace Samhandling.Tests
             Assert.Equal(AppRecCommon.Status.Ok, receipt.GetStatus(out var error));
             Assert.Null(error);
         }
+
+        [Fact]
+        public void Receipt_whose_institutions_have_no_id_type_gives_no_HER_ids()
+        {
+            var receipt = Assert.IsType<AppRecHandler>(AppRecCommon.CreateHandler(Receipt("1", ""), false));
+
+            Assert.Empty(receipt.GetReceiverIdList());
+            Assert.Empty(receipt.GetSenderIdList());
+        }
     }
 }
