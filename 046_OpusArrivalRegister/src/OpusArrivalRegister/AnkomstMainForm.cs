@@ -74,7 +74,7 @@ namespace OpusArrivalRegister
             exitCode = sqlService.groupSettings[4].ValueToString().Trim();
             try
             {
-                picture.Image = new Bitmap(new MemoryStream(frmSettings.ToByteArray(sqlService.groupSettings[5].ValueToString())));
+                picture.Image = new Bitmap(new MemoryStream(sqlService.groupSettings[5].ValueToByte()));
             }
             catch
             {
