@@ -955,15 +955,19 @@ namespace OPUS.Rome.Service
 
         /// <summary>
         /// Guardian 2 is checked first, so when both guardian IDs equal EconomicResp_ID the answer
-        /// is 2. With no economic responsible (0) and an empty Guardian2ActorID (0), the result is
-        /// also 2. This is a hard cast, so a non-patient record throws InvalidCastException here
-        /// instead of falling back.
+        /// is 2. With no economic responsible (0) the result is 0. This is a hard cast, so a
+        /// non-patient record throws InvalidCastException here instead of falling back.
         /// </summary>
         public int ForesattEconomic
         {
             get
             {
                 OPUS.Data.Main.Patient p = (OPUS.Data.Main.Patient)Actor;
+
+                if (p.EconomicResp_ID == 0)
+                {
+                    return 0;
+                }
 
                 if (p.EconomicResp_ID == p.Guardian2ActorID)
                 {
