@@ -437,16 +437,17 @@ namespace DagsAvslut
         public List<StringMap> GetSalesLocations(string ipAddressOrComPort)
         {
             List<StringMap> result = new List<StringMap>();
+            try
+            {
             if (OpenTerminal(ipAddressOrComPort, false))
             {
                 CheckCulture();
 
                 var request = new GetSalesLocationsRequest();
-                SendRequest(request);
-                // Here the event is created after the request is sent. If the response
-                // arrives first, _callbackSalesLocations may be null in RequestCallback, or the
-                // signal may be lost, and the wait runs to its 10-second timeout.
+                // As in Settle, the event is created before the request is sent, so a response
+                // that arrives early finds it ready.
                 _callbackSalesLocations = new AutoResetEvent(false);
+                SendRequest(request);
                 _callbackSalesLocations.WaitOne(10000);
                 // _salesLocations is never cleared between calls, so after a timeout a list from
                 // an earlier call can be returned here.
@@ -459,7 +460,11 @@ namespace DagsAvslut
             {
                 result = null;
             }
+            }
+            finally
+            {
             CloseTerminal();
+            }
 
             return result;
         }
