@@ -24,6 +24,7 @@ namespace Rallavik.Online.OnlineBooking.Commands
             public NTHFCancelParameters Parameters { get; set; }
         }
 
+        [DataContract]
         public sealed class Result : Response
         {
         }
