@@ -54,7 +54,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 				foreach ( MethodInfo methodInfo in methods )
 				{
 					// Get Input and return type of CQRS message
-					Type inputType = methodInfo.GetParameters().FirstOrDefault().ParameterType;
+					Type inputType = methodInfo.GetParameters().FirstOrDefault()?.ParameterType;
+					if ( inputType == null )
+					{
+						continue;
+					}
 					Type returnType = methodInfo.ReturnType;
 					InputReturnTypesCache.Add( inputType, returnType );
 				}
