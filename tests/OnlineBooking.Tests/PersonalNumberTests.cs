@@ -2,6 +2,7 @@ using System;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Specifications;
 using Rallavik.Online.OnlineBooking.TenantCountries;
+using Rallavik.Online.OnlineBooking.Validation;
 using Xunit;
 
 namespace OnlineBooking.Tests
@@ -42,6 +43,19 @@ namespace OnlineBooking.Tests
 
             Assert.Equal(new DateTime(2052, 10, 13), id.BirthDate);
             Assert.Equal("308T", id.ExtraDigits);
+        }
+
+        [Theory]
+        [InlineData("nb-NO", "01019012345", (int)PersonalNumberValidationResult.IsMale)]
+        [InlineData("nb-NO", "01019012245", (int)PersonalNumberValidationResult.IsFemale)]
+        [InlineData("fi-FI", "010190-124N", (int)PersonalNumberValidationResult.IsFemale)]
+        public void A_Norwegian_or_Finnish_patient_number_is_valid_and_gives_the_sex_of_its_individual_number(string culture, string number, int sex)
+        {
+            var validator = PersonalValidatorFactory.GetValidator(culture);
+            var id = PersonalIdentification.Parse(number, culture);
+
+            Assert.True(validator.Validate(id));
+            Assert.Equal(sex, ((PersonalNumberValidation)validator).GetSex(id));
         }
 
         [Fact]
