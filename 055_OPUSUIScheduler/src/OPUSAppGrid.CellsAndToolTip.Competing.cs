@@ -857,7 +857,7 @@ namespace OPUS.UI.Scheduler
                         if (!objTimeSlots.Contains(bok))
                             objTimeSlots.Add(bok);
                     }
-                    else if (bok.EndTime > _selStartCell.Time && bok.EndTime < _selEndCell.Time)
+                    else if (bok.EndTime > _selStartCell.Time && bok.EndTime <= _selEndCell.Time)
                     {
                         if (!objTimeSlots.Contains(bok))
                             objTimeSlots.Add(bok);
