@@ -754,10 +754,10 @@ namespace OPUS.UI.Scheduler
                                 }
 								// The cursors are disposed only after DoDragDrop returns, because
 								// OnGiveFeedback uses them during the drag.
-								if (MyNormalCursor != null)
+								if (MyNormalCursor != null && MyNormalCursor != Cursors.Default)
 									MyNormalCursor.Dispose();
 
-								if (MyCopyCursor != null)
+								if (MyCopyCursor != null && MyCopyCursor != Cursors.Default)
 									MyCopyCursor.Dispose();
 				}
 				else
@@ -922,10 +922,11 @@ namespace OPUS.UI.Scheduler
 				drgevent.Effect=DragDropEffects.None;
 
 				// Outside the column area only the auto-scroll band keeps the drag live. The point
-				// is snapped to the area's top so the hit cell is the first visible row.
+				// is snapped to the nearest edge of the area so the hit cell is the first or last
+				// visible row.
 				if (DoScroll(gridPoint.X, gridPoint.Y))
 				{
-					gridPoint.Y=_rectColumnArea.Y;
+					gridPoint.Y=gridPoint.Y < _rectColumnArea.Y ? _rectColumnArea.Y : _rectColumnArea.Bottom - 1;
 					drgevent.Effect=DragDropEffects.Scroll;
 				}
 				else
