@@ -343,7 +343,8 @@ namespace OPUS.UI.Scheduler
             }
             else if (dropEffect == DragDropEffects.Copy)
             {
-                _dragSourceTimeSlot.Style = eDrawingStyle.dsSolid;
+                if (_dragSourceTimeSlot != null)
+                    _dragSourceTimeSlot.Style = eDrawingStyle.dsSolid;
                 // ID 0 on the copy and on each of its periods marks them as new records. Without
                 // this, the copy would share IDs with the source.
                 _dragTimeSlot.ID = 0;
