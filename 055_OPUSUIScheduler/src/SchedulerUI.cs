@@ -311,17 +311,15 @@ namespace OPUS.UI.Scheduler
                     // so a planner row must be loaded before any negative day move.
                     if (_appGrid.ObjUI.drPlanner.ShowWhenEmpWorks == false && (OpusWeekDay)_appGrid.ObjUI.drPlanner.ShowWeekDay != OpusWeekDay.None)
                     {
-                        // The test uses bit (DayOfWeek - 1) of ShowWeekday. Monday gives 2^0 = 1
-                        // and Friday gives 2^4 = 16. Sunday gives 2^-1 = 0.5, which the int cast
-                        // turns into 0, so Sunday never passes this test. Example: mask 31
-                        // starting from Monday with moveNo -1 steps to Sunday (0, and 31 is not
-                        // above 64), then Saturday (32 & 31 = 0), then stops on Friday (16 & 31 =
-                        // 16).
-                        while ((((int)Math.Pow(2, (int)((int)startDate.DayOfWeek - 1))) & (int)_appGrid.ObjUI.drPlanner.ShowWeekDay) == 0)
+                        // The test uses the day's OpusWeekDay flag, the same flag that
+                        // IniPlannerDates tests against ShowWeekday: Monday is 1, Friday 16 and
+                        // Sunday 64. Example: mask 31 starting from Monday with moveNo -1 steps to
+                        // Sunday (64 & 31 = 0), then Saturday (32 & 31 = 0), then stops on Friday
+                        // (16 & 31 = 16).
+                        while ((((int)UIScheduler.GetWeekDay(startDate.DayOfWeek)) & (int)_appGrid.ObjUI.drPlanner.ShowWeekDay) == 0)
                         {
-                            // Sunday can only be kept through this check, and only when
-                            // ShowWeekday is above 64, meaning a flag above the Saturday bit is
-                            // set.
+                            // A Sunday that fails the test is still kept when ShowWeekday is
+                            // above 64.
                             if (startDate.DayOfWeek == DayOfWeek.Sunday && _appGrid.ObjUI.drPlanner.ShowWeekDay > 64)
                                 break;
                             startDate = startDate.AddDays(-1);
