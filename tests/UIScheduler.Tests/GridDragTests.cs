@@ -69,5 +69,46 @@ namespace UIScheduler.Tests
             Assert.Equal(day.AddDays(1), dropped.DroppedTimeSlot.Date.Date);
             Assert.Same(chair, dropped.DroppedTimeSlot.Resource);
         }
+
+        // A booking dragged into the grid from outside it (OnDragEnter: it has no source slot in the grid) and dropped
+        // with Ctrl held is handed to the book as a copy, in the column it was dropped on.
+        [Fact]
+        public void ABookingDraggedInAndDroppedWithCtrlIsHandedOnAsACopy()
+        {
+            DateTime day = new DateTime(2026, 3, 4);
+            OpusAppGrid grid = new OpusAppGrid();
+            grid.Size = new Size(600, 400);
+            Resource chair = new Resource(7, "Chair", "Chair 1", "", "");
+            Resources resources = new Resources();
+            resources.Add("7", chair);
+            Dates dates = new Dates();
+            dates.Add(new DateToDisplay(day));
+            dates.Add(new DateToDisplay(day.AddDays(1)));
+            grid.Resources = resources;
+            grid.Dates = dates;
+            grid.SwitchTimeSlotView();
+
+            Booking booking = new Booking(null, null, 12, 5, 1, 9, 0, 30, "", "", "", "", Color.White, true, "");
+            booking.Date = day.AddHours(9);
+            booking.Resource = chair;
+            Rectangle area = (Rectangle)typeof(OpusAppGrid).GetField("_rectColumnArea", Any).GetValue(grid);
+            Rectangle column = (Rectangle)grid.Columns[1].GetType().GetProperty("Rect", Any).GetValue(grid.Columns[1]);
+            Point screen = grid.PointToScreen(new Point(column.X + 5, area.Y + area.Height / 2));
+            var drag = new DragEventArgs(new DataObject(booking), 8, screen.X, screen.Y, DragDropEffects.Move | DragDropEffects.Copy, DragDropEffects.None);
+            typeof(OpusAppGrid).GetMethod("OnDragEnter", Any).Invoke(grid, new object[] { drag });
+            typeof(OpusAppGrid).GetMethod("OnDragOver", Any).Invoke(grid, new object[] { drag });
+            Assert.Equal(DragDropEffects.Copy, drag.Effect);
+
+            int[] shown = NewBookingTests.AnswerMessages();
+            OpusAppDropEventArgs dropped = null;
+            grid.TimeSlotDragCompleted += (s, e) => dropped = e;
+            typeof(OpusAppGrid).GetMethod("OnDragDrop", Any).Invoke(grid, new object[] { drag });
+            Assert.NotNull(dropped);
+            Assert.Equal(DragDropEffects.Copy, dropped.DragDropEffects);
+            Assert.Equal(0, dropped.DroppedTimeSlot.ID);
+            Assert.True(grid.Columns[1].Timeslots.Contains(dropped.DroppedTimeSlot));
+            Assert.Equal(day.AddDays(1), dropped.DroppedTimeSlot.Date.Date);
+            Assert.Equal(0, shown[0]);
+        }
     }
 }
