@@ -50,7 +50,7 @@ namespace UIScheduler.Tests
             return ds;
         }
 
-        static DateTime? Search(TimeSlots recalls, int minimumMinutes, int maxRecalls)
+        static DateTime? Search(TimeSlots recalls, int minimumMinutes, int maxRecalls, TimeSlots desires = null)
         {
             // The search booking's provider number comes from the control lists, here empty (they come from the server).
             OPUS.Global.OpusGlobal.Instance().DSControlFiller = new OPUS.Data.Main.DSControlFiller();
@@ -58,7 +58,7 @@ namespace UIScheduler.Tests
             typeof(OPUS.UI.Scheduler.UIScheduler).GetField("recalls", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(ui, recalls);
             MethodInfo m = typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("SearchFreeBlockWithConditions", BindingFlags.Instance | BindingFlags.NonPublic);
             var found = (Booking)m.Invoke(ui, new object[] { null, Day.AddSeconds(1), Day.AddDays(1).AddHours(23).AddMinutes(59), 30,
-                Employee.ToString(), Resource.ToString(), "", SearchData(), minimumMinutes, maxRecalls, 0, 0, new DateTime(), null,
+                Employee.ToString(), Resource.ToString(), "", SearchData(), minimumMinutes, maxRecalls, 0, 0, new DateTime(), desires,
                 Business.ToString(), "", "", false });
             return found == null ? (DateTime?)null : found.Date;
         }
@@ -77,6 +77,32 @@ namespace UIScheduler.Tests
             placed.Add(recall);
             Assert.Equal(Day.AddHours(9).AddMinutes(45), Search(placed, 15, 0));
             Assert.Equal(Day.AddDays(1).AddHours(8), Search(placed, 0, 1));
+        }
+
+        // A patient who wishes Wednesdays 09:00 to 10:00 (the recall setup's time desires, as BookRecallAsync converts
+        // them): a recall already placed at 09:00 with 15 recall minutes leaves no half hour inside the wish, so the
+        // search finds none rather than a half hour that ends after 10:00.
+        [Fact]
+        public void RecallTimeStaysInsideThePatientsWish()
+        {
+            DataSet setup = new DataSet();
+            DataTable wish = setup.Tables.Add("RecallTimeDesires");
+            wish.Columns.Add("DayIndex", typeof(int));
+            wish.Columns.Add("StartTime", typeof(DateTime));
+            wish.Columns.Add("EndTime", typeof(DateTime));
+            // The day of the month of the wish's times is its weekday (DayOfWeek): 3 is Wednesday, as Day is.
+            wish.Rows.Add(3, new DateTime(1900, 1, 3, 9, 0, 0), new DateTime(1900, 1, 3, 10, 0, 0));
+            var ui = (OPUS.UI.Scheduler.UIScheduler)FormatterServices.GetUninitializedObject(typeof(OPUS.UI.Scheduler.UIScheduler));
+            TimeSlots desires = (TimeSlots)typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("ConvertDataToRecallTimeDesiresTimeSlots", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(ui, new object[] { setup });
+
+            Assert.Equal(Day.AddHours(9), Search(new TimeSlots(), 0, 0, desires));
+
+            TimeSlots placed = new TimeSlots();
+            Booking recall = new Booking(null, null, -1, Employee, 0, 9, 0, 30, "", "", "", "", Color.White, true, Employee.ToString());
+            recall.Date = Day.AddHours(9);
+            recall.Periods.Add(new Period(-1, recall, 9, 0, 30, ePosition.pos1, "", Color.White, ePride.Dentist) { EmployeeID = Employee });
+            placed.Add(recall);
+            Assert.Null(Search(placed, 15, 0, desires));
         }
     }
 }
