@@ -436,7 +436,8 @@ namespace OPUS.BusinessLogic.Controllers
             List<int> genCaveFields = _dsHealth.Tables["HealthField"].AsEnumerable().Where(x => x.Field<bool>("GenCave")).Select(x => x.Field<int>("Code")).ToList();
             // PropValue = True leaves out unchecked fields. The service's own field is left out so
             // the cave cannot count itself.
-            DataRow[] rows = _dsHealth.Tables["HealthProp"].Select("Health_ID = " + healthId.ToString() + " AND PropValue = True AND PropCode <> " + CaveFromFmDbCode.ToString());
+            string caveFilter = "Health_ID = " + healthId.ToString() + " AND PropValue = True AND PropCode <> " + CaveFromFmDbCode.ToString();
+            DataRow[] rows = _dsHealth.Tables["HealthProp"].Select(caveFilter).Concat(_dsHealthLocked.Tables["HealthProp"].Select(caveFilter)).ToArray();
 
             for (int i = 0; i < rows.Length; i++)
             {
@@ -459,7 +460,7 @@ namespace OPUS.BusinessLogic.Controllers
         {
             DataRowView selectedRow = null;
             DataView dv = new DataView(_dsHealthLocked.Tables["Health"]);
-            dv.RowFilter = "Invalid = null OR Invalid = 0";
+            dv.RowFilter = "Invalid IS NULL OR Invalid = 0";
 
             for (int i = 0; i < dv.Count; i++)
             {
