@@ -155,7 +155,7 @@ namespace OPUS.UI.Dental.Health
 
             // Declarations that were deleted (Invalid) are left out, so a new one never copies a
             // deleted one.
-            dvHealth.RowFilter = "Invalid = null OR Invalid = 0";
+            dvHealth.RowFilter = "Invalid IS NULL OR Invalid = 0";
 
             for (int i = 0; i < dvHealth.Count; i++)
             {
