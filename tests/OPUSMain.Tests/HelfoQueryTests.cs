@@ -1,5 +1,12 @@
+using System;
+using System.Diagnostics;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Enums;
+using OPUS.Main.NavEgenandel;
+using OPUS.UI.General;
 using Xunit;
 
 namespace OPUSMain.Tests
@@ -15,6 +22,30 @@ namespace OPUSMain.Tests
         public void ReplyGivesTheCardStatus(string xml, EgenandelSvarStatus status)
         {
             Assert.Equal(status, new HelfoController().GetEgenandelSvarStatus(xml));
+        }
+
+        // After the query is sent, the wait for HELFO's answer reads the message store; when that read fails (here it stops
+        // at the connection), the user is told that no answer came and the HELFO button is enabled again.
+        [Fact]
+        public void FailedReplyCheckTellsTheUserAndFreesTheButton()
+        {
+            SynchronizationContext.SetSynchronizationContext(new WindowsFormsSynchronizationContext());
+            var button = new OpusButton { Enabled = false };
+            var handler = new NavEgenandelHandler();
+            typeof(NavEgenandelHandler).GetField("_helfoButton", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(handler, button);
+            string seen = MenuOpenerTests.Dialogs(null, () =>
+            {
+                typeof(NavEgenandelHandler).GetMethod("WaitForReply", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(handler, null);
+                var waited = Stopwatch.StartNew();
+                while (!button.Enabled && waited.Elapsed < TimeSpan.FromSeconds(30))
+                {
+                    Application.DoEvents();
+                    Thread.Sleep(50);
+                }
+            });
+            Assert.True(button.Enabled);
+            Assert.Contains("OPUS_Helfo_FreeCardErrorReply", seen);
+            button.Dispose();
         }
     }
 }
