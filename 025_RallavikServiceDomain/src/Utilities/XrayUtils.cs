@@ -89,9 +89,10 @@ public static class XrayUtils
 
     public static string ParseDateToSpecificFormat(this string strDate, string format)
     {
-        // Input must be exactly six digits in yyMMdd form or ParseExact throws; the two-digit year
-        // is resolved by the en-US calendar rules.
-        return DateTime.ParseExact(strDate, "yyMMdd", new System.Globalization.CultureInfo("en-US")).ToString(format);
+        // Input must be exactly six digits in yyMMdd form or ParseExact throws; a two-digit year
+        // that the en-US calendar rules put in the future belongs to the century before.
+        var date = DateTime.ParseExact(strDate, "yyMMdd", new System.Globalization.CultureInfo("en-US"));
+        return (date > DateTime.Today ? date.AddYears(-100) : date).ToString(format);
     }
 
     /// <summary>
