@@ -111,9 +111,10 @@ public class Custom : IXrayApp
         {
             uniqueId = "SSN";
         }
-        string date = DateTime.UtcNow.ToString("dd.MM.yyyy");
-        string time = DateTime.UtcNow.ToString("hh:mm:ss");
-        _birthDate = DateTime.ParseExact(_birthDate, "yyMMdd", new CultureInfo("en-US")).ToString("yyyy-MM-dd");
+        DateTime now = DateTime.Now;
+        string date = now.ToString("dd.MM.yyyy");
+        string time = now.ToString("HH:mm:ss");
+        _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "yyyy-MM-dd");
         string[] employeeNameParts = _employee.Split(' ');
         string[] modifiedDateParts = _modifiedDate.Split(' ');
         StringBuilder stringBuilder = new StringBuilder();
