@@ -100,10 +100,10 @@ public class ImageBank : IXrayApp
         else
             xraySoftwareId = "PatID";
 
-        // Date and time are taken from UTC, not local time, and from two separate clock reads, so
-        // they can straddle midnight.
-        string workStationDate = DateTime.UtcNow.ToString("dd.MM.yyyy");
-        string workStationTime = DateTime.UtcNow.ToString("HH:mm:ss");
+        // Date and time are the workstation's local time, from one clock read.
+        DateTime now = DateTime.Now;
+        string workStationDate = now.ToString("dd.MM.yyyy");
+        string workStationTime = now.ToString("HH:mm:ss");
         // The field is overwritten with the reformatted birth date, so calling Start again
         // reformats an already formatted value.
         _birthDate = _birthDate.ParseDateToSpecificFormat("yyyy-MM-dd");
