@@ -62,15 +62,15 @@ public class RomexisDimaxis : IXrayApp
         }
 
         _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "yyyyMMdd");
-        var birthDate = System.Text.Encoding.ASCII.GetBytes(_birthDate);
+        var birthDate = System.Text.Encoding.ASCII.GetBytes(_birthDate + "\0");
 
         if (found)
         {
-            RomexisApi.UpdatePatient(System.Text.Encoding.ASCII.GetBytes(patientId), _lastName, _firstName, birthDate, _employee, _gender);
+            RomexisApi.UpdatePatient(System.Text.Encoding.ASCII.GetBytes(patientId + "\0"), _lastName, _firstName, birthDate, _employee, _gender);
         }
         else
         {
-            RomexisApi.CreatePatient(System.Text.Encoding.ASCII.GetBytes(_patientSsn), _lastName, _firstName, birthDate, _employee, _gender);
+            RomexisApi.CreatePatient(System.Text.Encoding.ASCII.GetBytes(_patientSsn + "\0"), _lastName, _firstName, birthDate, _employee, _gender);
         }
 
         switch (_startMode)
