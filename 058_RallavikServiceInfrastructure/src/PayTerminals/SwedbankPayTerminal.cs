@@ -205,8 +205,16 @@ public class SwedbankPayTerminal : IPayTerminalSettings, IPayTerminalConnection,
         }
         finally
         {
-            // Logout always runs, also after an abort, to free the terminal for the next session.
-            await LogOutAsync(token);
+            // Logout always runs, also after an abort, to free the terminal for the next session;
+            // its own failure is only logged so it cannot replace the result or the original error.
+            try
+            {
+                await LogOutAsync(token);
+            }
+            catch (Exception ex)
+            {
+                Log.Information(ex, "Swedbank logout failed.");
+            }
         }
 
         // Both values are already JSON, so they are embedded raw; latestResponse is "{}" when no
