@@ -75,8 +75,8 @@ namespace Rallavik.Backup
             }
             catch (Exception installingException)
             {
-                // An install failure is logged and rolled back but not rethrown, so the caller
-                // sees success unless the rollback itself fails.
+                // An install failure is logged, rolled back and rethrown, so the caller is told
+                // of it.
                 try
                 {
                     Logger.ErrorFormat("Installation of the service {0} failed. The reported failure reason is: {1}.",_serviceName, installingException);
@@ -89,6 +89,7 @@ namespace Rallavik.Backup
                     // survives only in the log.
                     throw;
                 }
+                throw;
             }
         }
 
@@ -196,10 +197,9 @@ namespace Rallavik.Backup
             }
             catch (Exception exception)
             {
-                // Uninstall failures are logged and swallowed; callers cannot tell from this
-                // method whether it worked.
+                // Uninstall failures are logged and rethrown.
                 Logger.ErrorFormat("Uninstallation of the service {0} failed. The reported failure reason is: {1}.", _serviceName, exception);
-
+                throw;
             }
         }
     }
