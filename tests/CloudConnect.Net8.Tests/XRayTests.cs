@@ -47,6 +47,27 @@ public class XRayTests : IDisposable
     }
 
     [Fact]
+    public void StartXray_CliniView_AnonymousPatientWithoutSsn_WritesIniByPatientNumberAndStartsProgram()
+    {
+        // The ini file goes to "<Folder>\CliniView.ini"; here that is one file of this test's folder.
+        var transferFolder = Path.Combine(_dir, "transfer");
+        var patient = Patient();
+        patient.SSN = null;
+        var request = new OpenXRayRequest
+        {
+            XRaySettings = new XRaySettingsDto { Name = "CliniView", Command = "/bin/true", Folder = transferFolder, TypeOfPatientId = "PatientNumber" },
+            Patient = patient,
+        };
+
+        var result = StartCommand(request).Send();
+
+        Assert.True(result.Success);
+        var ini = File.ReadAllText(transferFolder + "\\CliniView.ini");
+        Assert.Contains("PATID=4711\n", ini);
+        Assert.Contains("PATSOCSEC=\n", ini);
+    }
+
+    [Fact]
     public void StartXray_UnknownProgram_IsReportedAsNotWorking()
     {
         var request = new OpenXRayRequest
