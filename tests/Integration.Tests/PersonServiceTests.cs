@@ -44,5 +44,13 @@ namespace Integration.Tests
             Assert.Equal("", ola.Address1);
             Assert.Equal(0, ola.ParentalResponsibilityType);
         }
+
+        [Fact]
+        public void AHyphenatedFirstNameFollowedByAnotherName_KeepsEveryNameCapitalised()
+        {
+            var response = Read("{\"results\":[{\"nin\":\"01017012345\",\"name\":{\"givenName\":\"ANNE-marie KRISTIN\",\"familyName\":\"NORDMANN\"}}]}");
+
+            Assert.Equal("Anne-Marie Kristin", response.Persons[0].FirstName);
+        }
     }
 }
