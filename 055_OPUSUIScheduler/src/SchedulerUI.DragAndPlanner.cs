@@ -371,9 +371,9 @@ namespace OPUS.UI.Scheduler
                                                 objectSMS.UpdateSMS(originalToken.Clone(), newDataSMS);
                                         }
                                     }
-                                    // When the old booking had no SMS rows, each new reminder is
-                                    // written with ID 0 and marked clean afterwards.
-                                    if (originalToken.Tables["SMS"].Rows.Count == 0)
+                                    // When the old booking had no saved reminder of this type, the
+                                    // new reminder is written with ID 0 and marked clean afterwards.
+                                    if (intTempSMSID == 0)
                                     {
                                         newDataSMS.SMSID = intTempSMSID;
                                         objectSMS.UpdateSMS(originalToken.Clone(), newDataSMS);
