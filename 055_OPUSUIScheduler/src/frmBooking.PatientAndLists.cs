@@ -730,7 +730,7 @@ namespace OPUS.UI.Scheduler
                 }
                 else
                 {
-                    ds = objUI.GetDataForSearchFreeBooking(startTime, startTime.AddDays(14), -1, _booking.RespEmployeeID.ToString(), GetResources());
+                    ds = objUI.GetDataForSearchFreeBooking(startTime.AddDays(-14), startTime, -1, _booking.RespEmployeeID.ToString(), GetResources());
                 }
                 nextFreeTime = objUI.SearchFreeBlock(this, direction, objUI.SearchStartDate, startTime, duration, _booking.RespEmployeeID.ToString(),
                     GetResources(), 0, false, pride, ds, false, businessID.ToString());
