@@ -16,6 +16,7 @@ namespace Rallavik.Online.Infrastructure.Utils.Identity
         {
             if (obj == null) return false;
             if (ReferenceEquals(this, obj)) return true;
+            if (!(obj is T)) return false;
             return Equals((T)obj);
         }
 
