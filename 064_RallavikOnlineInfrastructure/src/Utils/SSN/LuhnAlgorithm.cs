@@ -15,6 +15,7 @@ namespace Rallavik.Online.Infrastructure.Utils.SSN
             for (var i = digits.Length - 1; i >= 0; i--)
             {
                 var nextDigit = digits[i] - '0';
+                if (nextDigit < 0 || nextDigit > 9) return false;
                 // Flips before use, so the rightmost digit is not doubled.
                 shouldMultiply = !shouldMultiply;
                 sum += shouldMultiply ? MultipliersLookup[nextDigit] : nextDigit;
