@@ -5,7 +5,6 @@ namespace Rallavik.Kpr {
 	public class KprEnvironmentSettingCollection : ConfigurationElementCollection {
 		protected override ConfigurationElement CreateNewElement() {
 			var element = new KprEnvironmentSetting();
-			BaseAdd(element);
 			return element;
 		}
 		
