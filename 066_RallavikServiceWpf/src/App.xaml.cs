@@ -203,6 +203,7 @@ public partial class App : Application
         catch (Exception ex)
         {
             Log.Error(@"Exception:" + ex.Message + @", " + ex.StackTrace);
+            Shutdown();
         }
     }
 
