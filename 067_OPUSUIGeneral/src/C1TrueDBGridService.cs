@@ -28,9 +28,9 @@ namespace OPUS.UI.General
             System.Windows.Forms.SaveFileDialog saveFileDialog1 = new System.Windows.Forms.SaveFileDialog();
             saveFileDialog1.FileName = "";
             saveFileDialog1.Filter = "Excel .xls|*.xls|html |*.htm|PDF |*.pdf";
-            // The dialog result is not checked, so a cancelled dialog still reaches the export
-            // with whatever FileName holds.
-            saveFileDialog1.ShowDialog();
+            // A cancelled dialog ends the method without exporting.
+            if (saveFileDialog1.ShowDialog() != System.Windows.Forms.DialogResult.OK)
+                return;
             // FilterIndex is 1-based and matches the order of the three filter entries, so
             // reordering the filter string changes which export runs.
             switch (saveFileDialog1.FilterIndex)
