@@ -321,8 +321,8 @@ namespace OPUS.UI.General
                     // ...", "-->" sits at index 3, so endTypeIdx is 7. "  at" is found after the
                     // line break, and subtracting 2 drops the "\r\n". The result is "B: msg".
                     endTypeIdx = _ex.Message.IndexOf("-->",0) + 4;
-                    endIdx = _ex.Message.IndexOf("  at",endTypeIdx) - 2;
-                    if (endTypeIdx > 0)
+                    endIdx = endTypeIdx > 3 ? _ex.Message.IndexOf("  at",endTypeIdx) - 2 : -1;
+                    if (endTypeIdx > 3)
                         if (endIdx > 0)
                             strErrorMessage = _ex.Message.Substring(endTypeIdx, endIdx - endTypeIdx);
                         else
