@@ -418,8 +418,9 @@ namespace OPUS.UI.General
         /// </summary>
         public static void LoadCboTreatmentCodeType(ref OpusComboBox cbo, bool useNone)
         {
-            // Items is cleared without resetting DataSource first, and DataSource is then replaced
+            // DataSource is reset before Items is cleared, and DataSource is then replaced
             // by a new list below.
+            cbo.DataSource = null;
             cbo.Items.Clear();
             cbo.Text = "";
 
@@ -1053,18 +1054,16 @@ namespace OPUS.UI.General
                     {
                         case SettingType.EmployeeQuickPlanBookingModelList:
                         case SettingType.OfficeQuickPlanBookingModelList:
-                            // The direct string cast throws if the setting comes back as DBNull or
-                            // as a non-string. The exception is swallowed, and the combo keeps
-                            // only the None item.
-                            currentGUID = (string)setting.GetSetting(settingGroupcode, 1, settingType);
+                            // A setting that comes back as null or DBNull becomes an empty string,
+                            // which matches no item.
+                            currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1, settingType));
                             break;
                         case SettingType.BusinessQuickPlanBookingModelList:
-                            currentGUID = (string)setting.GetSetting(settingGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType);
+                            currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType));
                             break;
                         default:
-                            // ToString() on a null setting result throws a NullReferenceException,
-                            // which is swallowed by the catch.
-                            currentGUID = setting.GetSetting(settingGroupcode, 1).ToString();
+                            // A null setting result becomes an empty string.
+                            currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1));
                             break;
                     }
                 }
@@ -1133,13 +1132,13 @@ namespace OPUS.UI.General
                     {
                         case SettingType.EmployeeQuickPlanPreblockModelList:
                         case SettingType.OfficeQuickPlanPreblockModelList:
-                            currentGUID = (string)setting.GetSetting(PreblockmodellistGroupcode, 1, settingType);
+                            currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1, settingType));
                             break;
                         case SettingType.BusinessQuickPlanPreblockModelList:
-                            currentGUID = (string)setting.GetSetting(PreblockmodellistGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType);
+                            currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType));
                             break;
                         default:
-                            currentGUID = setting.GetSetting(PreblockmodellistGroupcode, 1).ToString();
+                            currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1));
                             break;
                     }
                 }
