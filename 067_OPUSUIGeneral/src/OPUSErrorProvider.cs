@@ -229,8 +229,8 @@ namespace OPUS.UI.General
 
 		/// <summary>
 		/// Checks run in order, and each stops the chain on failure, so only the first error is
-		/// shown. Each passing step clears the error, letting later steps set their own. The casts
-		/// below expect MinSize, MaxSize and AllowEmpty entries to exist for the control.
+		/// shown. Each passing step clears the error, letting later steps set their own. Missing
+		/// MinSize, MaxSize and AllowEmpty entries take the same defaults as their getters.
 		/// </summary>
 		private void ValidateItem(Control control)
 		{
@@ -256,10 +256,11 @@ namespace OPUS.UI.General
 
 		private bool AllowEmpty(Control control)
 		{
-			// An allowed empty field stops the chain without setting or clearing an error, so the
+			// An allowed empty field clears any error and stops the chain, so the
 			// size checks never run on it.
-			if ((bool)allowEmptyHT[control] && control.Text.Trim().Length == 0)
+			if (GetAllowEmpty(control) && control.Text.Trim().Length == 0)
 			{
+				SetError(control,"");
 				return false;
 			}
 			
@@ -275,7 +276,7 @@ namespace OPUS.UI.General
 		
 		private bool MinSize(Control control)
 		{
-			int minsize = (int)minSizeHT[control];
+			int minsize = GetMinSize(control);
 			FieldType fieldType = (FieldType)fieldTypeHT[control];
 			if (fieldType==FieldType.General)
 				return true;
@@ -308,7 +309,7 @@ namespace OPUS.UI.General
 
 		private bool MaxSize(Control control)
 		{
-			int maxsize = (int)maxSizeHT[control];
+			int maxsize = GetMaxSize(control);
 			FieldType fieldType = (FieldType)fieldTypeHT[control];
 			if (fieldType==FieldType.General)
 				return true;
