@@ -6,7 +6,7 @@ namespace OPUS.UI.General {
 	[ToolboxBitmap (typeof(DateTimePicker))]	// specifies which bitmap to be used on the toolbox
 	public class OpusOnlyTimePicker : DateTimePicker {
 		public OpusOnlyTimePicker() {
-			this.Format = DateTimePickerFormat.Short;
+			this.Format = DateTimePickerFormat.Time;
 			base.ShowUpDown = false;
 			}
 		[DefaultValue(false)]
