@@ -15,8 +15,8 @@ namespace OPUS.UI.General
 	/// button or menu item, and enables or disables them from the user's access rights.
 	/// </summary>
 	[
-	ProvideProperty("Permission", typeof(Control)) ,
-	ProvideProperty("Entity", typeof(Control))
+	ProvideProperty("Permission", typeof(Component)) ,
+	ProvideProperty("Entity", typeof(Component))
 	]
 	public class PermissionProvider : System.ComponentModel.Component, IExtenderProvider
 	{
