@@ -386,8 +386,8 @@ namespace OPUS.UI.General
                     editfield = new ToolStripMenuItem();
                     removefield = new ToolStripMenuItem();
 
-                    editfield.Text = pivotGridControl1.Fields[i].FieldName + "xxx";
-                    removefield.Text = pivotGridControl1.Fields[i].FieldName + "xxx";
+                    editfield.Text = pivotGridControl1.Fields[i].FieldName;
+                    removefield.Text = pivotGridControl1.Fields[i].FieldName;
 
                     removefield.Click += new EventHandler(menuItemRemoveField_Click);
                     editfield.Click += new EventHandler(menuItemEditField_Click);
@@ -1258,6 +1258,11 @@ namespace OPUS.UI.General
         {
             this.pivotGridControl1.BeginUpdate();
 
+            DefaultBoolean oldPrintColumnHeaders = this.pivotGridControl1.OptionsPrint.PrintColumnHeaders;
+            DefaultBoolean oldPrintDataHeaders = this.pivotGridControl1.OptionsPrint.PrintDataHeaders;
+            DefaultBoolean oldPrintFilterHeaders = this.pivotGridControl1.OptionsPrint.PrintFilterHeaders;
+            bool oldShowGrandTotalsForSingleValues = this.pivotGridControl1.OptionsView.ShowGrandTotalsForSingleValues;
+
             this.pivotGridControl1.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False;
             this.pivotGridControl1.OptionsPrint.PrintDataHeaders = DefaultBoolean.False;
             this.pivotGridControl1.OptionsPrint.PrintFilterHeaders = DefaultBoolean.False;
@@ -1296,6 +1301,11 @@ namespace OPUS.UI.General
             {
                 //Remove the export header field
                 this.pivotGridControl1.Fields.Remove(pf);
+
+                this.pivotGridControl1.OptionsPrint.PrintColumnHeaders = oldPrintColumnHeaders;
+                this.pivotGridControl1.OptionsPrint.PrintDataHeaders = oldPrintDataHeaders;
+                this.pivotGridControl1.OptionsPrint.PrintFilterHeaders = oldPrintFilterHeaders;
+                this.pivotGridControl1.OptionsView.ShowGrandTotalsForSingleValues = oldShowGrandTotalsForSingleValues;
             }
         }
 
