@@ -1122,9 +1122,9 @@ namespace OPUS.UI.General
             
             // The stored paper source is an index into the printer's current tray list; an index
             // at or past the end means the saved setting does not fit this printer, so printing
-            // stops with an error instead of picking a wrong tray. With no trays reported, any
-            // stored index, including 0, fails here.
-            if (ps.PaperSource >= ar.Document.Printer.PrinterSettings.PaperSources.Count)
+            // stops with an error instead of picking a wrong tray. With no trays reported, the
+            // check and the tray choice are skipped.
+            if (usePaperSources && ps.PaperSource >= ar.Document.Printer.PrinterSettings.PaperSources.Count)
             {
                 UserMessage.ShowError(string.Format(Resources.ResText_PrinterPaperSourceNotFound.Replace(@"\n", "\n"), ps.PrinterName));
                 return false;
