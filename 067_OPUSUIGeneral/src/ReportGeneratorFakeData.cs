@@ -102,8 +102,16 @@ namespace OPUS.UI.General
                 dataTableToUse = CreateDataTable_Appointment();
                 if (dataTableToUse != null)
                     dataSet.Tables.Add(dataTableToUse);
+                // Create DentalRecord table.
+                dataTableToUse = CreateDataTable_DentalRecord();
+                if (dataTableToUse != null)
+                    dataSet.Tables.Add(dataTableToUse);
+                // Create Treatment table.
+                dataTableToUse = CreateDataTable_Treatment();
+                if (dataTableToUse != null)
+                    dataSet.Tables.Add(dataTableToUse);
 
-                // Only the Patient, Medicin, Employee and Appointment tables are added here. Later
+                // All six tables are added here. Later
                 // steps look up every table by name and skip any that is not in the set.
                 return dataSet;
             }
