@@ -51,8 +51,8 @@ namespace OPUS.UI.General.Reports
         /// Collapses the input rows into one output row per date or per ActorID, adding each row's
         /// Inbet into the columns picked by Kode, Type, RecordKode and JKode. Only consecutive rows
         /// with the same key are merged, so the input must already be sorted by that key. A key
-        /// that shows up again later starts a second row. Row 0 is read before the loop, so an
-        /// empty input table throws.
+        /// that shows up again later starts a second row. An empty input table gives a report
+        /// with no rows.
         /// </summary>
         private void FillDataSource(System.Data.DataSet ds)
         {
@@ -61,6 +61,13 @@ namespace OPUS.UI.General.Reports
 
             double amountValue = 0;
             double dcValue = 0;
+
+            if (ds.Tables[0].Rows.Count == 0)
+            {
+                this.DataSource = sourceDS;
+                this.DataMember = "Table";
+                return;
+            }
 
 
             // The first group row is created before the loop and added only when the key changes
@@ -176,9 +183,8 @@ namespace OPUS.UI.General.Reports
                         string str8 = dr["Insurance"].ToString().Replace(" ", "");
                         dr["Insurance"] = String.Format("{0:## ### ##0.00}",
                             double.Parse(str8) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
-                        // amountValue here is whatever the Kode switch above left in it, not this
-                        // row's Inbet, unless that switch ran for this row.
-                        dr["Loss"] = String.Format("{0:## ### ##0.00}", double.Parse(dr["Loss"].ToString().Replace(" ", "")) - amountValue);
+                        // Loss is reduced by this row's Inbet.
+                        dr["Loss"] = String.Format("{0:## ### ##0.00}", double.Parse(dr["Loss"].ToString().Replace(" ", "")) - double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         break;
                     case 5:
                         string str9 = dr["Loss"].ToString().Replace(" ", "");
@@ -194,11 +200,11 @@ namespace OPUS.UI.General.Reports
 
                 // A RecordKode from 10000 to 29999 with a nonzero TechnicanAmount adds that amount
                 // to Technical. 27500 and 29397 are excluded here, and the JKode switch below
-                // handles those two codes through Inbet. TechnicanAmount must parse as an int for
-                // the test and as a double for the sum.
+                // handles those two codes through Inbet. TechnicanAmount is parsed as a double for
+                // both the test and the sum.
                 int rcode = Int32.Parse(dtRow["RecordKode"].ToString());
                 if (rcode > 9999 && rcode < 30000 && !String.IsNullOrEmpty(dtRow["TechnicanAmount"].ToString())
-                    && rcode != 27500 && rcode != 29397 && rcode > 0 && Int32.Parse(dtRow["TechnicanAmount"].ToString()) != 0)
+                    && rcode != 27500 && rcode != 29397 && rcode > 0 && double.Parse(dtRow["TechnicanAmount"].ToString().Replace(" ", "")) != 0)
                 {
                     string str = dr["Technical"].ToString().Replace(" ", "");
                     dr["Technical"] = String.Format("{0:## ### ##0.00}",
@@ -232,7 +238,7 @@ namespace OPUS.UI.General.Reports
 
                 }
 
-                // Only the final else-if has an effect on the output.
+                // None of these branches has an effect on the output.
                 if (!String.IsNullOrEmpty(dtRow["HealthGroup"].ToString()))
                 {
                 }
@@ -251,11 +257,10 @@ namespace OPUS.UI.General.Reports
                 }
                 else if ((int)dtRow["CustomerNo"] < 0)
                 {
-                    // This exits the whole foreach, not only this row. It happens when HealthGroup
-                    // is empty, BirthDate is DBNull and CustomerNo is negative. Input rows after
-                    // that point are ignored, but the group row in progress, including this row's
-                    // amounts, is still added below.
-                    break;
+                    // This moves on to the next input row. It happens when HealthGroup is empty,
+                    // BirthDate is DBNull and CustomerNo is negative. This row's amounts have
+                    // already been added to the group row in progress.
+                    continue;
                 }
             }
 
