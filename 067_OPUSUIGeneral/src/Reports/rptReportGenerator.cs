@@ -100,8 +100,11 @@ namespace OPUS.UI.General.Reports
             _alternateValue = false;
 
             // Both steps read the table chosen above, so they must run after _mainTable is set.
-            this.setVisibleindex();
-            this.groupColumns();
+            if (_mainTable.Trim() != "")
+            {
+                this.setVisibleindex();
+                this.groupColumns();
+            }
         }
 
         private void setVisibleindex()
