@@ -114,7 +114,7 @@ namespace OPUS.UI.General
         // Laggar till en ny meny-item pa angiven position i systemet
         public bool InsertMenu(int pos, ItemFlags itemflags, int id, string item)
         {
-            return InsertMenu(_systemMenuHandle, pos, (int)itemflags, id, item) == 0;
+            return InsertMenu(_systemMenuHandle, pos, (int)itemflags, id, item) != 0;
         }
 
         // Kallar pa EnableMenuitem med angivet värde
@@ -148,7 +148,7 @@ namespace OPUS.UI.General
         // Ny meny i so ingard i en systemmeny 
         public bool AppendMenu(int id, string item, ItemFlags itemflags)
         {
-            return AppendMenu(_systemMenuHandle, (int)itemflags, id, item) == 0;
+            return AppendMenu(_systemMenuHandle, (int)itemflags, id, item) != 0;
         }
 
         // Aterstall systemmenyn till original
