@@ -15,6 +15,6 @@ namespace OPUS.UI.General.Wizard
 		Next	= 0x0002,
 		Finish	= 0x0004,
 		Cancel	= 0x0008,
-		DisabledFinish  = 0x0016
+		DisabledFinish  = 0x0010
 	}
 }
