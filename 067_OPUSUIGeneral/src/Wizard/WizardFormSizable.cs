@@ -218,8 +218,8 @@ namespace OPUS.UI.General.Wizard
                 wp.Dock = DockStyle.Fill;
                 this._pages.Add(wp);
 
-                // Because the index is already 0, ActivatePage(0) in OnLoad treats page 0 as the
-                // old page too. It calls OnKillActive on that page before OnSetActive.
+                // OnLoad resets the index to -1 before ActivatePage(0), so no page is treated as
+                // the old page on first activation.
                 if (this._selectedIndex == -1)
                 {
                     this._selectedIndex = 0;
@@ -235,6 +235,7 @@ namespace OPUS.UI.General.Wizard
              if (this._pages.Count > 0)
             {
                 // With no pages nothing is activated, and the Back and Next handlers do nothing.
+                this._selectedIndex = -1;
                 this.ActivatePage(0);
             }
         }
