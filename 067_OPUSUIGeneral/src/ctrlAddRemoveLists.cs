@@ -870,10 +870,12 @@ namespace OPUS.UI.General {
         }
 
         DataRow[] parentDataRows = null;
-        // Decides whether a removed item goes back to the not-chosen list. Here the base value is
-        // always compared as a quoted string.
+        // Decides whether a removed item goes back to the not-chosen list. As in LoadValues, an
+        // int value of -1 selects rows whose base column is null.
         if (this._parentBaseColumn != "" && this._parentBaseValue != null) {
-          string filter = string.Format("{0} = '{1}'", this._parentBaseColumn, this._parentBaseValue.ToString().Replace("'", "''"));
+          string filter = (this._parentBaseValue is int && (int)this._parentBaseValue == -1)
+            ? string.Format("{0} is null", this._parentBaseColumn)
+            : string.Format("{0} = '{1}'", this._parentBaseColumn, this._parentBaseValue.ToString().Replace("'", "''"));
           parentDataRows = this._parentDataTable.Select(filter);
         }
         else {
