@@ -154,7 +154,10 @@ namespace OPUS.UI.General
 				comboSize.Items.Add(paper.PaperName);
 
 			// The stored value is an index into the printer's paper-size list, not a size code.
-			comboSize.SelectedIndex = _settings.PaperSize;
+			if (_settings.PaperSize >= comboSize.Items.Count)
+				comboSize.SelectedIndex = comboSize.Items.Count > 0 ? 0 : -1;
+			else
+				comboSize.SelectedIndex = _settings.PaperSize;
 		}
 
 
