@@ -32,12 +32,12 @@ namespace OPUS.UI.General
 		private bool _blinkingCaptionEnabled;
 		private System.Timers.Timer _blinkingCaptionTimer;
 		/// <summary>
-		/// These three fields are static, so one caption text and one on/off phase are shared by
-		/// every frmBase instance.
+		/// These three fields belong to each frmBase instance, so every form keeps its own
+		/// caption text and on/off phase.
 		/// </summary>
-		private static bool _blinkingCaptionUpdating = false;
-		private static bool _blinkingCaptionVisible = false;
-		private static string _blinkingCaptionText = "";
+		private bool _blinkingCaptionUpdating = false;
+		private bool _blinkingCaptionVisible = false;
+		private string _blinkingCaptionText = "";
 
 		private readonly GUISettings _GuiSettings = new GUISettings();
 
@@ -78,6 +78,11 @@ namespace OPUS.UI.General
 				_blinkingCaptionEnabled = value;
 				if (_blinkingCaptionTimer != null)
 					_blinkingCaptionTimer.Enabled = value;
+				if (!value && _blinkingCaptionVisible)
+				{
+					_blinkingCaptionVisible = false;
+					base.Text = _blinkingCaptionText;
+				}
 			}
 		}
 
@@ -229,8 +234,8 @@ namespace OPUS.UI.General
 			_blinkingCaptionTimer.Interval = 1000;
 			_blinkingCaptionTimer.AutoReset = true;
 			_blinkingCaptionTimer.Elapsed += new System.Timers.ElapsedEventHandler(SetCaption);
-			// Elapsed is marshalled onto this form's UI thread. SetCaption, being static, also
-			// uses this to find the form.
+			// Elapsed is marshalled onto this form's UI thread. SetCaption also uses this to find
+			// the form.
 			_blinkingCaptionTimer.SynchronizingObject = this;
 			_blinkingCaptionTimer.Enabled = _blinkingCaptionEnabled;
 		}
@@ -238,14 +243,14 @@ namespace OPUS.UI.General
 		/// <summary>
 		/// Set caption.
 		/// </summary>
-		private static void SetCaption(object sender, System.Timers.ElapsedEventArgs e)
+		private void SetCaption(object sender, System.Timers.ElapsedEventArgs e)
 		{
 			// The flag stops the Text setter from saving the blank or restored caption as the real
 			// one.
 			_blinkingCaptionUpdating = true;
 			try
 			{
-				// The form comes from the timer, because a static handler has no instance.
+				// The form comes from the timer.
 				Form form = (Form)((System.Timers.Timer)sender).SynchronizingObject;
 				if (_blinkingCaptionVisible)
 					form.Text = _blinkingCaptionText;
