@@ -243,6 +243,7 @@ namespace OPUS.UI.General
 					// The page is switched to pixel units to match the printer graphics page unit
 					// set before the loop, so Width and Height are in the same units.
 					currentPage.Units = DataDynamics.ActiveReports.Document.Units.Pixel;
+					pageDimensions.Location = PointF.Empty;
 					pageDimensions.Width = currentPage.Width;
 					pageDimensions.Height = currentPage.Height;
 
