@@ -1224,7 +1224,7 @@ namespace OPUS.UI.General
                 e.Layout.Override.RowSizing = RowSizing.AutoFree;
                 e.Layout.Override.AllowColSizing = AllowColSizing.Free;
                 e.Layout.MaxRowScrollRegions = 1;
-                e.Layout.ViewStyle = ViewStyle.SingleBand;
+                e.Layout.ViewStyle = ViewStyle.MultiBand;
             }
             catch (Exception ex)
             {
