@@ -393,7 +393,7 @@ namespace OPUS.UI.DBManager
                 }
 
                 // Check/create folder
-                if (CheckAndCreateFolder(dataBaseFolder, ref folderCreated))
+                if (!_localHost || CheckAndCreateFolder(dataBaseFolder, ref folderCreated))
                 {
                     // Check database name
                     if (CheckDatabaseName(database))
