@@ -16,7 +16,7 @@ namespace WrapperVerifone
         #region Variables
         private PAYPOINTAPILib.paypoint _terminal;
         private CultureInfo _currentUICultureInfo;
-        private bool _transactionApproved = true;
+        private bool _transactionApproved = false;
         private double _reversalAmount;
         private OPUS.PayTerminals.frmPayTerminal _progressWindow;
         private TerminalConfig previousConfig;
@@ -502,6 +502,7 @@ namespace WrapperVerifone
             LastErrorCode = 0;
             LastErrorDescription = "";
             LastErrorText = "";
+            _transactionApproved = false;
 
             // Every field is reset before a transaction, so a failed attempt cannot leave the
             // previous sale's receipt or codes behind.
