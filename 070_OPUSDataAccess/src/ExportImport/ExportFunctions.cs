@@ -724,11 +724,11 @@ namespace OPUS.DataAccess.ExportImport
                     addIntToList(ref BIDList, (int)ds.Tables["kjoDiverse"].Rows[i]["BID"]);
                 }
             }
-            for (int i = 0; i < ds.Tables["kjoDiverse"].Rows.Count; i++)
+            for (int i = 0; i < ds.Tables["kjoEval"].Rows.Count; i++)
             {
-                if (ds.Tables["kjoDiverse"].Rows[i]["BID"] != DBNull.Value)
+                if (ds.Tables["kjoEval"].Rows[i]["BID"] != DBNull.Value)
                 {
-                    addIntToList(ref BIDList, (int)ds.Tables["kjoDiverse"].Rows[i]["BID"]);
+                    addIntToList(ref BIDList, (int)ds.Tables["kjoEval"].Rows[i]["BID"]);
                 }
             }
             for (int i = 0; i < ds.Tables["kjoFunksjon"].Rows.Count; i++)
@@ -827,11 +827,11 @@ namespace OPUS.DataAccess.ExportImport
                     addIntToList(ref RIDList, (int)ds.Tables["kjoDiverse"].Rows[i]["RID"]);
                 }
             }
-            for (int i = 0; i < ds.Tables["kjoDiverse"].Rows.Count; i++)
+            for (int i = 0; i < ds.Tables["kjoEval"].Rows.Count; i++)
             {
-                if (ds.Tables["kjoDiverse"].Rows[i]["RID"] != DBNull.Value)
+                if (ds.Tables["kjoEval"].Rows[i]["RID"] != DBNull.Value)
                 {
-                    addIntToList(ref RIDList, (int)ds.Tables["kjoDiverse"].Rows[i]["RID"]);
+                    addIntToList(ref RIDList, (int)ds.Tables["kjoEval"].Rows[i]["RID"]);
                 }
             }
             for (int i = 0; i < ds.Tables["kjoFunksjon"].Rows.Count; i++)
