@@ -111,6 +111,7 @@ namespace OPUS.DataAccess.ExportImport
                 ImportKjoRontgen();
                 ImportNoNav0807();
                 ImportNoNav08072019();
+                ImportHenvisning();
             }
             if (bookingData)
             {
@@ -740,7 +741,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
                 
                 // Customers are flagged as duplicates by birth date and personal number against
                 // the Customer table. Both values must be non-null for the flag to apply.
-                _objMSSQLDM.ExecuteSQL("UPDATE CustomerImport SET ErrorCode = 6 WHERE NOT BirthDate IS NULL AND NOT PersonalNo IS NULL AND ActorID IN (SELECT C2.actorID FROM Customer AS C JOIN CustomerImport AS C2 ON C.BirthDate=C2.BirthDate AND C.PersonalNo = C2.PersonalNo) ");	
+                _objMSSQLDM.ExecuteSQL("UPDATE CustomerImport SET ErrorCode = 6 WHERE NOT BirthDate IS NULL AND NOT PersonalNo IS NULL AND OldActorID IN (SELECT C2.OldActorID FROM Customer AS C JOIN CustomerImport AS C2 ON C.BirthDate=C2.BirthDate AND C.PersonalNo = C2.PersonalNo) ");	
                 
                 _objMSSQLDM.ExecuteSQL("DROP TABLE CustomerImportLog");
                 _objMSSQLDM.ExecuteSQL("SELECT * INTO dbo.CustomerImportLog FROM CustomerImport WHERE ErrorCode > 0");
@@ -977,13 +978,14 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             {
                 _importError = true;
                 HandleError(ex);
+                return;
             }
             finally
             {
                 DropColumn("JournalImport", "Import");
             }
             // These two steps run outside the try block. Any exception from the hook or the insert
-            // goes to the caller, and they also run after an error has been caught above.
+            // goes to the caller. They are skipped when an error has been caught above.
             SP_After("Journal");
             // Only rows with a resolved patient are inserted. No OldActorID is stored, so these
             // rows cannot be traced back afterwards.
@@ -2536,7 +2538,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             {
                 for (int i = 0; i < ds.Tables[tableName].Rows.Count; i++)
                 {
-                    ds.Tables[tableName].Rows[i][columnActorID] = findNewActorID(ref ds, "Booking", (int)ds.Tables[tableName].Rows[i]["oldBookingID"]);
+                    ds.Tables[tableName].Rows[i][columnActorID] = findNewID(ref ds, "Booking", (int)ds.Tables[tableName].Rows[i]["oldBookingID"]);
                     ds.Tables[tableName].Rows[i].AcceptChanges();
                 }
             }
@@ -2604,7 +2606,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
                     return int.Parse(ds.Tables[table].Rows[i][newIDName].ToString());
                 }
             }
-            return ActorId;
+            return 0;
         }
         private int findNewID(ref DataSet ds, string table, int OldID)
         {
