@@ -109,7 +109,7 @@ namespace OPUS.DataAccess
 
 
             strInsert = "";
-            strInsert += "INSERT INTO Impression (PatientID,ImpressionTrayLower ,ImpressionTrayUpper)\n";
+            strInsert += "INSERT INTO Impression (PatientID,ImpressionTrayUpper ,ImpressionTrayLower)\n";
             // The select lists AvtrykkOver before AvtrykkUnder. The values go into the insert
             // columns by position, so the order of the select list sets which tray column each one
             // lands in.
@@ -612,8 +612,8 @@ namespace OPUS.DataAccess
                 SQL += "SELECT * from syscolumns ";
                 SQL += "WHERE id=object_id('WorkerTableOld') AND name='AuthorizationID'";
                 SQL += ")";
-                SQL += "Update EmployeeActor SET ProviderID = AuthorizationID ";
-                SQL += " From WorkerTableOld as WTO, EmployeeActor WHERE EmployeeActor.ActorID = WTO.IDArkiv ";
+                SQL += "EXEC('Update EmployeeActor SET ProviderID = AuthorizationID ";
+                SQL += " From WorkerTableOld as WTO, EmployeeActor WHERE EmployeeActor.ActorID = WTO.IDArkiv ')";
 
                 SqlCommand updateCommand2 = new SqlCommand(SQL, myConnection, Trans);
                 updateCommand2.CommandTimeout = 0;
