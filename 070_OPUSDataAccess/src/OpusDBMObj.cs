@@ -291,8 +291,10 @@ namespace OPUS.DataAccess
 		internal Field(string name, FieldType type, bool allowNull, bool isIdentity, bool isRowGUID, OpusAppVer appVer, short modifiedVer, string description) : this(name)
 		{
 			_type = type;
-			// Only the type and the row GUID flag are applied here; allowNull and isIdentity are
-			// accepted but left at their defaults, nullable and not identity.
+			// Identity is applied before the row GUID flag, which clears it for a
+			// uniqueidentifier column.
+			_allowNull = allowNull;
+			IsIdentity = isIdentity;
 			IsRowGUID = isRowGUID;
 			AppVer = appVer;
 			ModifiedVer = modifiedVer;
