@@ -349,7 +349,7 @@ namespace OPUS.UI.General
             _bindingManager.EndCurrentEdit();
             DataRowView drvItem = (DataRowView) _bindingManager.Current;
             TreeNode node = SelectedNode;
-            int index = GetDepth(node);
+            int index = (node != null) ? GetDepth(node) : _bindingManagers.IndexOf(_bindingManager);
             
             // if node is null then create the node
             if (node == null)
@@ -603,7 +603,7 @@ namespace OPUS.UI.General
 					
 				// The hovered node is selected only when it is a valid drop parent, which marks
 				// the drop target.
-				if (GetDepth(nodeDragged) == (GetDepth(nodeAt) + 1))
+				if (nodeDragged != null && GetDepth(nodeDragged) == (GetDepth(nodeAt) + 1))
 				{	
 					SelectedNode = nodeAt;
 				}
