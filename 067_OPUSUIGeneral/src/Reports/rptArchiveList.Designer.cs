@@ -2106,6 +2106,7 @@ namespace OPUS.UI.General.Reports
             this.txtBirthDate.Style = "white-space: nowrap";
             this.txtBirthDate.Text = null;
             this.txtBirthDate.Top = 0F;
+            this.txtBirthDate.Visible = false;
             this.txtBirthDate.Width = 1F;
             // 
             // txtDisplayedPersonalNo
