@@ -307,6 +307,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             // Both inserts run inside one transaction so that a BaseBookingObject row and its
             // BookingObject row are committed together.
+            _commandLine += "SET XACT_ABORT ON; \n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             _commandLine += "INSERT INTO BaseBookingObject\n";
@@ -386,10 +387,11 @@ namespace OPUS.DataAccess
             _commandLine += "\tSET Business_ID = @Business_ID, BookingDuration_ID = @BookingDuration_ID, Meeting_ID = @Meeting_ID, \n";
             _commandLine += "\tBookingCategory_GUID = @BookingCategory_GUID,  RevDate = @RevDate, Duration = @Duration, AllDayEvent = @AllDayEvent, \n";
             _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
-            // The timestamp check applies only to BaseBookingObject. When it does not match, that
+            // The timestamp check is made on BaseBookingObject. When it does not match, that
             // update touches no rows, and the row count reported with NOCOUNT OFF shows it.
             _commandLine += "\tWHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingObject\n";
             _commandLine += "\tSET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID,\n";
             _commandLine += "\tResource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called,\n";
@@ -461,6 +463,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON; \n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             _commandLine += "INSERT INTO BaseBookingObject\n";
@@ -544,6 +547,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON; \n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             _commandLine += "INSERT INTO BaseBookingObject\n";
