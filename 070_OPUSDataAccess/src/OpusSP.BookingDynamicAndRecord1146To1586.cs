@@ -113,39 +113,46 @@ namespace OPUS.DataAccess
             // the flags it passed rather than by name.
             _commandLine += "\tif (@Period  = 1)\t\n";
             _commandLine += "\t\tSET @Select = 'SELECT Period.PeriodID, Period.Booking_ID, Period.Employee_ID, Period.PeriodStart, Period.PeriodEnd, Period.PeriodDuration, Period.Pride, EA.Colour, Booking.TS_Booking FROM (Period INNER JOIN Booking ON Booking_ID = BookingID) LEFT JOIN EmployeeActor AS EA ON EA.ActorID = Period.Employee_ID '\n";
-            // Only the single statement after each IF is conditional; the SET and EXEC below it
-            // run regardless, reusing the previous @Select or a null one (a null string makes
-            // sp_executesql do nothing).
+            // Only the SET above is conditional; the SET and EXEC below it run regardless, but
+            // with the flag off @Select is still null (a null string makes sp_executesql do
+            // nothing).
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
             _commandLine += "\t\t\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Resource  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             // Resource_ID is unqualified in @ResourceMatch, so every SELECT that reuses @Where
             // must join Booking and have no other Resource_ID column in scope.
             _commandLine += "\t\tSET @Select = 'SELECT BookingID, ResourceID, TS_Resource, Office_ID, Room_ID, ResourceName, Resource.[Description] FROM Resource INNER JOIN Booking ON Resource_ID = ResourceID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tif (@Employee  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             // EmployeeNo is left-padded to three digits, e.g. 7 becomes '007'; a number over 999
             // keeps only its last three digits.
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  ActorID, RIGHT(''000'' + Convert(varchar, EmployeeNo), 3) as EmployeeNo FROM Booking  LEFT JOIN EmployeeActor AS EA ON EA.ActorID = RespEmployee_ID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Patient  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  MA.ActorID, ActorType, CustomerNo, FirstName, LastName, BirthDate, PersonalNo, DisplayedName FROM MainActor as MA INNER JOIN CustomerActor AS CA ON MA.ActorID = CA.ActorID INNER JOIN Booking ON Actor_ID = MA.ActorID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\n";
             _commandLine += "\tif (@User = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  UserID, ShortName FROM [User] INNER JOIN Booking ON RegByUser_ID = UserID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\t\n";
-            // BEGIN/END makes both treatment queries conditional, unlike the single-line blocks
-            // above.
+            // BEGIN/END makes both treatment queries conditional.
             _commandLine += "\tif (@Treatment = 1)\t\n";
             _commandLine += "\tBEGIN\n";
             // An empty treatment name is replaced by the first 20 characters of its text; a null
@@ -172,12 +179,13 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\tEND\n";
             _commandLine += "\tif (@BookingHistory = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingHistory.*, BookingID FROM BookingHistory INNER JOIN Booking ON Booking.BookingID = BookingHistory.NewBooking_ID  '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
             _commandLine += "\n";
-            // Only the first statement after the flag is guarded, so the history query and its
-            // EXEC already ran above; the SMS block is wrapped in BEGIN/END and is fully
+            _commandLine += "\tEND\n";
+            // The history block and the SMS block are wrapped in BEGIN/END and are fully
             // conditional.
             _commandLine += "\t\t\tif (@SMS = 1)\t\n";
             _commandLine += "\tBEGIN\t\n";
@@ -262,9 +270,10 @@ namespace OPUS.DataAccess
             _commandLine += "\tFROM [User] INNER JOIN Booking ON UserID = RegByUser_ID\n";
             _commandLine += "\tWHERE BookingID = @BookingID\n";
             _commandLine += "\n";
-            // Without BEGIN/END only the first treatment SELECT depends on the flag; the
-            // record-linked SELECT below runs on every call.
+            // BEGIN/END makes both treatment SELECTs, including the record-linked one, depend on
+            // the flag.
             _commandLine += "if (@Treatment = 1)\t\n";
+            _commandLine += "BEGIN\n";
             _commandLine += "\tSELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID, lnkBookingTreatment.InsurancePriceList_GUID, IsMain, CASE Treatment.Name WHEN '' THEN SUBSTRING(ISNULL(Treatment.Text, '                    '), 1, 20) ELSE Treatment.Name END AS [Name], [Text], PrintoutText, PriceRateType, lnkBookingTreatment.PriceList_GUID, DentalRecord_ID, OldRecord_ID, lnkBookingTreatment.Amount, ItemCodeGroup.ColourInScheduler,  Treatment.TreatmentCode_ID,  ItemCode.ItemCodeGroup_ID\n";
             _commandLine += "\tFROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
             _commandLine += "\tINNER JOIN Treatment ON Treatment.TreatmentGUID = lnkBookingTreatment.Treatment_GUID \n";
@@ -278,6 +287,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tFROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
             _commandLine += "\tINNER JOIN Journal ON lnkBookingTreatment.DentalRecord_ID = Journal.ID \n";
             _commandLine += "\tWHERE BookingID = @BookingID \n";
+            _commandLine += "END\n";
             _commandLine += "\n";
             _commandLine += "\n";
             _commandLine += "if (@BookingHistory = 1)\t\n";
