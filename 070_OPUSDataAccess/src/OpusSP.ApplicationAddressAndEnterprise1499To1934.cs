@@ -183,17 +183,19 @@ namespace OPUS.DataAccess {
 			// NOCOUNT is OFF, so row counts for each DELETE are reported back to the caller.
 			_commandLine +="SET NOCOUNT OFF; \n";
 			_commandLine +="\n";
-			// Address, Phone and EnterpriseActor rows are deleted by ID alone, before the
-			// MainActor row is removed.
+			// Address, Phone and EnterpriseActor rows are deleted by ID, only while the MainActor
+			// timestamp still matches, before the MainActor row is removed.
+			_commandLine +="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
 			_commandLine +="DELETE FROM Address WHERE Actor_ID = @EnterpriseID\n";
 			_commandLine +="\t\n";
 			_commandLine +="DELETE FROM Phone WHERE Actor_ID = @EnterpriseID\n";
 			_commandLine +="\n";
 			_commandLine +="DELETE FROM EnterpriseActor WHERE ActorID = @EnterpriseID\n";
 			_commandLine +="\n";
-			// Only this statement checks @TS_Enterprise; when the timestamp no longer matches, no
+			// This statement also checks @TS_Enterprise; when the timestamp no longer matches, no
 			// MainActor row is deleted.
 			_commandLine +="DELETE FROM MainActor WHERE ActorID = @EnterpriseID  AND TS_MainActor = @TS_Enterprise\n";
+			_commandLine +="end\n";
 			sp.CommandLine = _commandLine ;    
 			return sp;
 		}
@@ -260,9 +262,9 @@ namespace OPUS.DataAccess {
 			_commandLine +="if (@RevDate is null)  set @RevDate = getDate()\n";
 			// All writes from here to Commit tran run in one transaction.
 			_commandLine +="BEGIN TRAN\n";
-			// MainActor is updated only when both the ID and the row timestamp @TS_Enterprise
-			// still match.
-			_commandLine +="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+			// MainActor and the related rows are written only when both the ID and the row
+			// timestamp @TS_Enterprise still match.
+			_commandLine +="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
 			_commandLine +="\t\tUPDATE    MainActor \n";
 			// @EnterpriseName is stored in the MainActor column CompanyName.
 			_commandLine +="\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber\n";
@@ -371,6 +373,7 @@ namespace OPUS.DataAccess {
 			_commandLine +="\t\tend\n";
 			_commandLine +="\t\tend\n";
 			_commandLine +="\n";
+			_commandLine +="end\n";
 			_commandLine +="Commit tran\n";
 			// After the commit, the procedure returns whatever SelectEnterpriseByID yields for the
 			// same ID as its final result set.
