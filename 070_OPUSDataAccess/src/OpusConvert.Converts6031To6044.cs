@@ -329,6 +329,7 @@ namespace OPUS.DataAccess
                 strSQL += "From CompanyTableOld as CTO, MainActor,Enterprise\n";
                 strSQL += "WHERE\n";
                 strSQL += "CTO.NAVN = Enterprise.Companyname AND\n";
+                strSQL += "BusinessActor.ActorID = CTO.IDARKIV AND\n";
                 strSQL += "MainActor.ActorID = CTO.IDARKIV AND\n";
                 strSQL += "MainActor.ActorID IN (SELECT IDArkiv FROM CompanyTableOld WHERE NOT IDArkiv IS NULL)\n";
                 strSQL += " AND NOT Navn is null\n";
@@ -640,6 +641,7 @@ namespace OPUS.DataAccess
             supp.SpecialFunctionSetPermissionGroupDefault();
             if (data.Tables.Contains("Table"))
             {
+                string strSMSCase = "";
                 //Legger til ny bruker for hver Login
                 foreach (DataRow dataRow in data.Tables["Table"].Rows)
                 {
@@ -662,8 +664,7 @@ namespace OPUS.DataAccess
                     int iUserID = UM.InsertUser(iExternalUserID, dataRow["Employee_ID"], dataRow["Name"], dataRow["Username"], dataRow["Username"], System.DBNull.Value, System.DBNull.Value, true, System.DBNull.Value);
 
                     //Oppdater SMS.UID med den nye UserID
-                    strSQL = "Update SMS set UID = " + iUserID.ToString() + " where UID = " + dataRow["Logins_ID"].ToString();
-                    MSSQLDM.ExecuteSQL(strSQL, ref iError, ref strErrMsg, 0);
+                    strSMSCase += " WHEN " + dataRow["Logins_ID"].ToString() + " THEN " + iUserID.ToString();
 
                     //Knytter brukeren til aktuelle tilgangsgrupper
                     Guid UserGroupID;
@@ -700,6 +701,11 @@ namespace OPUS.DataAccess
                         strSQL += "VALUES(" + iUserID.ToString() + ",'" + UserGroupID.ToString() + "')";
                         MSSQLDM.ExecuteSQL(strSQL, ref iError, ref strErrMsg, 0);
                     }
+                }
+                if (strSMSCase != "")
+                {
+                    strSQL = "Update SMS set UID = CASE UID" + strSMSCase + " ELSE UID END";
+                    MSSQLDM.ExecuteSQL(strSQL, ref iError, ref strErrMsg, 0);
                 }
             }
         }
