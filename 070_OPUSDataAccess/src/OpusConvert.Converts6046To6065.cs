@@ -254,9 +254,9 @@ namespace OPUS.DataAccess
                             strSQLCmd = "INSERT INTO [Period]( [Booking_ID], [Employee_ID], [PeriodStart], [PeriodEnd], [PeriodDuration], [Pride])\n";
                             strSQLCmd += "Select \n";
                             strSQLCmd += "BookingID,RespEmployee_ID,[Start] ,[End] ,Duration,1 as Pride\n";
-                            strSQLCmd += "From Booking WHERE (not Description like '%' + CHAR(10) + '·%'\n";
+                            strSQLCmd += "From Booking WHERE ((not Description like '%' + CHAR(10) + '·%'\n";
                             strSQLCmd += "AND  not Description like '%' + CHAR(10) + '*%' AND  not Description like '%' + CHAR(10) + '+%' \n";
-                            strSQLCmd += "AND not Description like '·%'AND  not Description like '*%' AND  not Description like '+%') OR  Description is NULL \n";
+                            strSQLCmd += "AND not Description like '·%'AND  not Description like '*%' AND  not Description like '+%') OR  Description is NULL) \n";
                             strSQLCmd += "AND BookingID Between " + (chunk * intChuncksize + 1) + " AND " + ((chunk + 1) * intChuncksize) + "\n";
 
                             var dbPeriodUpdate = new SqlCommand(strSQLCmd, Dbcon, SqlTrans)
@@ -269,9 +269,9 @@ namespace OPUS.DataAccess
                             //Handle description
                             strSQLCmd = "Select \n";
                             strSQLCmd += "BookingID,RespEmployee_ID,Start,[End],Duration, Description\n";
-                            strSQLCmd += "From Booking WHERE Description like '%' + CHAR(10) + '·%'\n";
+                            strSQLCmd += "From Booking WHERE (Description like '%' + CHAR(10) + '·%'\n";
                             strSQLCmd += "OR  Description like '%' + CHAR(10) + '*%' OR Description like '%' + CHAR(10) + '+%'";
-                            strSQLCmd += " OR Description like '·%' OR Description like '*%' OR Description like '+%' \n";
+                            strSQLCmd += " OR Description like '·%' OR Description like '*%' OR Description like '+%') \n";
                             strSQLCmd += " AND BookingID Between " + (chunk * intChuncksize + 1) + " AND " + ((chunk + 1) * intChuncksize) + " ORDER BY RespEmployee_ID \n";
 
                             var dsBooking = MSSQLDM.ExecuteSQLAdapter(strSQLCmd, ref intRecordsAffected, ref strMessage, "", Dbcon, SqlTrans);
@@ -336,10 +336,11 @@ namespace OPUS.DataAccess
                                     var intCurrentTotalDuration = 0;
                                     // Each pass consumes one newline and the mark character that
                                     // follows it. The loop ends when the text is used up or the
-                                    // added slots exceed the booking's Duration.
-                                    while (strPeriodCode.Length != 0 && intCurrentTotalDuration <= (int)row["Duration"])
+                                    // added slots exceed the booking's Duration, once any pending
+                                    // period is written.
+                                    while (intPeriodDuration > 0 || (strPeriodCode.Length != 0 && intCurrentTotalDuration <= (int)row["Duration"]))
                                     {
-                                        var intPauseMarkOccurs = strPeriodCode.IndexOf("\n", 0);
+                                        var intPauseMarkOccurs = intCurrentTotalDuration > (int)row["Duration"] ? -1 : strPeriodCode.IndexOf("\n", 0);
                                         var strPauseMark = "";
                                         if (intPauseMarkOccurs != -1)
                                         {
