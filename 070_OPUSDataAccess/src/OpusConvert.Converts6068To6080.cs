@@ -179,7 +179,7 @@ namespace OPUS.DataAccess
 						// Booking Status is copied as GhostType, so Status 2 becomes ghost type 2
 						// and Status 3 becomes ghost type 3. Those are the types filtered on at
 						// lines 102 and 174.
-						strSQL += ", " + drTemp["Actor_ID"]?.ToString() + "," + drTemp["RespEmployee_ID"]?.ToString() + "," + drTemp["Status"]?.ToString() + ", 0)";
+						strSQL += ", " + drTemp["Actor_ID"]?.ToString() + "," + (drTemp["RespEmployee_ID"] == System.DBNull.Value ? "null" : drTemp["RespEmployee_ID"].ToString()) + "," + drTemp["Status"]?.ToString() + ", 0)";
 						sqlCommand.CommandText  = strSQL;
 						sqlCommand.ExecuteNonQuery();
 					}
