@@ -46,14 +46,13 @@ namespace OPUS.DataAccess
                         // with week 1 of the next year and must not be counted twice.
                         totalNumWeeks = totalNumWeeks + numWeeksYear - 1;
 
-                        // When the year before schemeDay ends mid-week, the weeks of schemeDay's
-                        // own year are added here. Their first week overlaps the last counted
-                        // week, so one is subtracted. If 31 December is a Sunday, the weeks of the
-                        // target year are never added, so the count covers only the years before
-                        // it.
-                        if (new DateTime(tmpStartYear, 12, 31).DayOfWeek != DayOfWeek.Sunday && tmpStartYear + 1 == schemeDay.Year)
+                        // The weeks of schemeDay's own year are added here. When the year before
+                        // schemeDay ends mid-week, their first week overlaps the last counted
+                        // week, so one is subtracted. If 31 December is a Sunday, there is no
+                        // overlap and all of them are added.
+                        if (tmpStartYear + 1 == schemeDay.Year)
                         {
-                            totalNumWeeks = totalNumWeeks + toWeek - 1;
+                            totalNumWeeks = totalNumWeeks + toWeek - (new DateTime(tmpStartYear, 12, 31).DayOfWeek != DayOfWeek.Sunday ? 1 : 0);
                         }
                     }
                     weekIndex = totalNumWeeks;
