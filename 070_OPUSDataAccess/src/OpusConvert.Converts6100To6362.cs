@@ -671,7 +671,7 @@ namespace OPUS.DataAccess
         }
 
         /// <summary>
-        /// This step runs the same statements as 6360, under a later build number.
+        /// This step runs the statements of 6360 under a later build number, copying only non-null RefHon.
         /// </summary>
         [OpusDB("Convert6361_RefHonToTechnicianAmount", 6361, OpusAppVer.Opus60, 1384, OPUS.Main.OpusBuild.General)]
         public void Convert6361_RefHonToTechnicianAmount()
@@ -682,7 +682,7 @@ namespace OPUS.DataAccess
             trans = sqlMasterConnection.BeginTransaction();
             try
             {
-                SqlCommand cmd = new SqlCommand("Update Journal set TechnicanAmount = RefHon WHERE Kode in (25500, 27500)",
+                SqlCommand cmd = new SqlCommand("Update Journal set TechnicanAmount = RefHon WHERE NOT RefHon is null AND Kode in (25500, 27500)",
                                                 sqlMasterConnection, trans);
                 cmd.CommandTimeout = 0;
                 cmd.CommandType = CommandType.Text;
