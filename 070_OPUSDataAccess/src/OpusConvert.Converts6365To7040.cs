@@ -442,7 +442,7 @@ namespace OPUS.DataAccess
                 // A booking in status 4 goes back to status 1 only when no active booking points
                 // to it through OriginalBookingID, and only for the listed categories.
                 Cmd = new SqlCommand("UPDATE Booking SET Status = 1\n" +
-                    "WHERE Status = 4 AND NOT BookingID IN (SELECT OriginalBookingID FROM Booking WHERE STATUS = 1) AND BookingCategory_GUID IN (\n" +
+                    "WHERE Status = 4 AND NOT BookingID IN (SELECT OriginalBookingID FROM Booking WHERE STATUS = 1 AND OriginalBookingID IS NOT NULL) AND BookingCategory_GUID IN (\n" +
                     "'D8F1E875-6683-4A2A-A81E-53420E82672A',\n" +
                     "'AFD78107-28E5-4FCD-B632-364B0F028C05',\n" +
                     "'974FCAD6-815A-458F-952E-75CDC89294EB',\n" +
