@@ -249,13 +249,13 @@ namespace OPUS.DataAccess
 
                             int intTot = 0;
 
-                            while (strPString.Length != 0)
+                            while (strPString.Length != 0 || intWDuration > 0)
                             {
                                 // Stops once the accumulated minutes pass the booking's Duration,
                                 // so extra description lines cannot push periods far beyond the
-                                // booking.
+                                // booking; the pending period is still written below.
                                 if (intTot > (int)drPeriod["Duration"])
-                                    break;
+                                    strPString = "";
 
                                 int intPPos = strPString.IndexOf("\n", 0);
                                 string NextSign = "";
