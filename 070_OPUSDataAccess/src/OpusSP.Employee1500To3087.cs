@@ -204,10 +204,9 @@ COMMIT TRAN
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // The IF has no BEGIN/END, so the timestamp match gates only this MainActor UPDATE.
-            // The EmployeeActor, Address and Phone statements below run even when @TS_Employee no
-            // longer matches the stored TS_MainActor.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The timestamp match gates the MainActor, EmployeeActor, Address and Phone statements
+            // below. None of them run when @TS_Employee no longer matches the stored TS_MainActor.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -305,6 +304,7 @@ COMMIT TRAN
             _commandLine += "\n";
             _commandLine += "		\n";
             _commandLine += "	\n";
+            _commandLine += "	end\n";
             // The commit comes before SelectEmployeeByID, so the returned row reflects committed
             // data and the select runs outside the transaction.
             _commandLine += "	Commit tran\n";
@@ -375,9 +375,9 @@ COMMIT TRAN
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // The IF has no BEGIN/END, so the timestamp match gates only the MainActor UPDATE. The
-            // EmployeeActor and Address statements below still run on a stale @TS_Employee.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The timestamp match gates the MainActor, EmployeeActor and Address statements below.
+            // None of them run on a stale @TS_Employee.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -395,6 +395,7 @@ COMMIT TRAN
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 
@@ -466,10 +467,9 @@ COMMIT TRAN
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // The IF has no BEGIN/END, so the timestamp match gates only the MainActor UPDATE. The
-            // EmployeeActor and Address statements below still run when the row version has
-            // changed since the caller read it.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The timestamp match gates the MainActor, EmployeeActor and Address statements below.
+            // None of them run when the row version has changed since the caller read it.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -487,6 +487,7 @@ COMMIT TRAN
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             // The commit precedes SelectEmployeeByID, so the select reads committed data outside
             // the transaction.
             _commandLine += "	Commit tran\n";
