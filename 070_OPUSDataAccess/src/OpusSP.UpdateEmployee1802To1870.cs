@@ -91,11 +91,10 @@ namespace OPUS.DataAccess
             // The MainActor, EmployeeActor and Address changes commit together at the Commit
             // below.
             _commandLine += "	BEGIN TRAN\n";
-            // This IF has no BEGIN...END, so the timestamp match guards only the MainActor UPDATE
-            // directly below it. The EmployeeActor update and the address step run even when the
-            // timestamp no longer matches. Wrap the statements in a block if they must share the
-            // guard.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // This IF opens a BEGIN...END block, so the timestamp match guards the MainActor,
+            // EmployeeActor and address steps together. None of them run when the timestamp no
+            // longer matches.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -121,6 +120,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             // This runs after the commit, so the caller receives the employee as stored, from
             // SelectEmployeeByID. It runs whether or not the guarded update took effect. Callers
@@ -203,9 +203,9 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // As before, only the MainActor UPDATE is conditional on the timestamp. The
-            // EmployeeActor and address steps run regardless.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // As before, the MainActor UPDATE, the EmployeeActor update and the address steps are
+            // all conditional on the timestamp.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // This fragment has no trailing newline, so the WHERE fragment that follows lands on
@@ -227,6 +227,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             // This returns the stored employee after the commit, whatever the timestamp check
             // decided.
@@ -307,8 +308,8 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // Only the MainActor UPDATE is guarded by the timestamp match.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The MainActor, EmployeeActor and address steps are all guarded by the timestamp match.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // There is no trailing newline here either, so the WHERE fragment relies on its
@@ -328,6 +329,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             // This returns the stored employee after the commit, whatever the timestamp check
             // decided.
@@ -410,9 +412,9 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // Only the MainActor UPDATE is guarded by the timestamp match. The EmployeeActor
-            // update, including WorkPeriodNoBusiness, runs even on a mismatch.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The MainActor, EmployeeActor and address steps are all guarded by the timestamp
+            // match. None of them run on a mismatch.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // There is no trailing newline, so the WHERE fragment relies on its leading tabs for
@@ -435,6 +437,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             // This returns the stored employee after the commit, whatever the timestamp check
             // decided.
