@@ -102,9 +102,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tif (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "\tBEGIN TRAN\n";
-            // This IF has no BEGIN/END, so it governs only the MainActor UPDATE. The EmployeeActor
-            // update and the Address step below run whether or not the timestamp matched.
-            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // This IF opens a BEGIN/END block, so it governs the MainActor UPDATE, the EmployeeActor
+            // update and the Address step below; none of them runs unless the timestamp matched.
+            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "\t\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // This piece has no trailing newline. The tabs at the start of the next piece are the
@@ -128,6 +128,7 @@ namespace OPUS.DataAccess
             _commandLine += "\telse if (@Address1 is not null OR @Address2 is not null OR @PostalCode is not null OR @City is not null) begin\n";
             // A new row always gets Priority 1 and an empty Name.
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
+            _commandLine += "\tend\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
             // The commit comes before the select, so the returned row shows the saved state. That
@@ -219,9 +220,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tif (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "\tBEGIN TRAN\n";
-            // As in the earlier version, the timestamp check protects only the MainActor UPDATE
-            // that follows.
-            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // As in the earlier version, the timestamp check protects the MainActor UPDATE and
+            // every step after it up to the commit.
+            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "\t\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // The tabs at the start of the next piece keep "@HasDNumber" and "WHERE" apart.
@@ -240,6 +241,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "\tend\n";
             // The caller reads the updated row and its new timestamp only after this commit.
             _commandLine += "\tCommit tran\n";
             _commandLine += "\tExec SelectEmployeeByID @EmployeeID\n";
@@ -329,8 +331,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tif (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "\tBEGIN TRAN\n";
-            // As before, only the next statement depends on this timestamp match.
-            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // As before, every step up to the commit depends on this timestamp match.
+            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "\t\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // This is the same concatenation as in earlier versions; the tabs on the next piece
@@ -353,6 +355,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "\tend\n";
             _commandLine += "\tCommit tran\n";
             _commandLine += "\tExec SelectEmployeeByID @EmployeeID\n";
             sproc.CommandLine = _commandLine;
@@ -442,9 +445,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tif (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "\tBEGIN TRAN\n";
-            // Only the MainActor UPDATE depends on this check. The revenue figure on EmployeeActor
-            // is saved even if the timestamp does not match.
-            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // Every step up to the commit depends on this check. The revenue figure on EmployeeActor
+            // is saved only if the timestamp matches.
+            _commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "\t\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // The next piece begins with tabs, which keep "@HasDNumber" and "WHERE" apart in the
@@ -467,6 +470,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "\tend\n";
             _commandLine += "\tCommit tran\n";
             // The caller reads the saved row, including its new timestamp, after the commit.
             _commandLine += "\tExec SelectEmployeeByID @EmployeeID\n";
