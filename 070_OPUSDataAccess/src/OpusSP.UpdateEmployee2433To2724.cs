@@ -94,9 +94,9 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // The row is updated only when both the ID and the timestamp the caller read still
-            // match. With a stale timestamp, MainActor keeps its current values.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // The rows are updated only when both the ID and the timestamp the caller read still
+            // match. With a stale timestamp, MainActor, EmployeeActor and Address keep their current values.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) BEGIN\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             // This fragment ends without a newline. The next fragment begins with tabs, which
@@ -121,6 +121,7 @@ namespace OPUS.DataAccess
             // address created through this procedure.
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
+            _commandLine += "	END\n";
             _commandLine += "\n";
             // The employee is re-read after the commit, so the result set reflects the saved
             // state, including the new timestamp the caller needs for its next save.
@@ -208,7 +209,7 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) BEGIN\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet\n";
             _commandLine += "       , HasDNumber = @HasDNumber ";
@@ -227,6 +228,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	END\n";
             _commandLine += "	Commit tran\n";
             _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 
@@ -312,7 +314,7 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) BEGIN\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet \n";
             _commandLine += "       , HasDNumber = @HasDNumber ";
@@ -331,6 +333,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	END\n";
             _commandLine += "	Commit tran\n";
             _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 
@@ -418,8 +421,8 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
             // This is the same concurrency check as in the earlier versions. A stale @TS_Employee
-            // leaves MainActor unchanged.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // leaves MainActor, EmployeeActor and Address unchanged.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) BEGIN\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo, Specialist = @Specialist, Country = @Country, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtranet=@EmailExtranet \n";
             _commandLine += "       , HasDNumber = @HasDNumber ";
@@ -436,6 +439,7 @@ namespace OPUS.DataAccess
             _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
             _commandLine += "	end\n";
             _commandLine += "\n";
+            _commandLine += "	END\n";
             _commandLine += "	Commit tran\n";
             // This returns the saved employee to the caller as the procedure's final result set.
             _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
