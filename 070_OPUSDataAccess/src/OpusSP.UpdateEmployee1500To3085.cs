@@ -95,11 +95,11 @@ namespace OPUS.DataAccess
                _commandLine = _commandLine + "\tif (@RevDate is null)  set @RevDate = getDate()\n";
                _commandLine = _commandLine + "\n";
                _commandLine = _commandLine + "\tBEGIN TRAN\n";
-               // The timestamp comparison applies only to the single UPDATE on the next line,
-               // because no BEGIN/END follows it. If @TS_Employee no longer matches, MainActor is
-               // left as it is. The EmployeeActor and Address statements below still run either
-               // way.
+               // The timestamp comparison guards the BEGIN/END block that follows it, which holds
+               // the MainActor, EmployeeActor and Address statements. If @TS_Employee no longer
+               // matches, none of them run.
                _commandLine = _commandLine + "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+               _commandLine = _commandLine + "\tbegin\n";
                _commandLine = _commandLine + "\t\tUPDATE    MainActor \n";
                // The continuation strings carry no newline. The trailing space after @HasDNumber
                // is the only thing that separates it from WHERE, so it must stay when this text is
@@ -126,6 +126,7 @@ namespace OPUS.DataAccess
                _commandLine = _commandLine + "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
                _commandLine = _commandLine + "\tend\n";
                _commandLine = _commandLine + "\n";
+               _commandLine = _commandLine + "\tend\n";
                // The commit comes before the select, so the returned employee row reflects the
                // saved state.
                _commandLine = _commandLine + "\tCommit tran\n";
@@ -215,9 +216,10 @@ namespace OPUS.DataAccess
                _commandLine = _commandLine + "\tif (@RevDate is null)  set @RevDate = getDate()\n";
                _commandLine = _commandLine + "\n";
                _commandLine = _commandLine + "\tBEGIN TRAN\n";
-               // As in UpdateEmployee2990, the timestamp check guards only the MainActor UPDATE.
-               // The EmployeeActor and Address statements run regardless of the result.
+               // As in UpdateEmployee2990, the timestamp check guards the whole BEGIN/END block.
+               // The EmployeeActor and Address statements run only when it matches.
                _commandLine = _commandLine + "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+               _commandLine = _commandLine + "\tbegin\n";
                _commandLine = _commandLine + "\t\tUPDATE    MainActor \n";
                // The trailing space before the WHERE continuation is the only separator, since
                // that continuation has no newline.
@@ -240,6 +242,7 @@ namespace OPUS.DataAccess
                _commandLine = _commandLine + "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\n";
                _commandLine = _commandLine + "\tend\n";
                _commandLine = _commandLine + "\n";
+               _commandLine = _commandLine + "\tend\n";
                _commandLine = _commandLine + "\tCommit tran\n";
                // The select runs after the commit, so callers see the stored row.
                _commandLine = _commandLine + "\tExec SelectEmployeeByID @EmployeeID\n";
@@ -323,7 +326,7 @@ namespace OPUS.DataAccess
           // result.
           _commandLine = _commandLine + "\tSET NOCOUNT OFF;\n";
           _commandLine = _commandLine + "\tBEGIN TRAN\n";
-          // Unlike UpdateEmployee, here the begin on the next line and the end on line 363 make
+          // As in UpdateEmployee, the begin on the next line and the end on line 363 make
           // the timestamp check cover every update below. If @ts_Patient does not match, no table
           // is touched, but the commit and the select still run.
           _commandLine = _commandLine + "\tif EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)\n";
