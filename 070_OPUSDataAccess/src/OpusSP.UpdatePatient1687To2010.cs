@@ -84,6 +84,7 @@ namespace OPUS.DataAccess
 			// With NOCOUNT OFF, each UPDATE and INSERT sends its rows-affected count to the client
 			// ahead of the result set from SelectPatientByID.
 			_commandLine +="	SET NOCOUNT OFF;\n";
+			_commandLine +="	SET XACT_ABORT ON;\n";
 			_commandLine +="	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
 			// All table changes sit inside one transaction, so MainActor, CustomerActor,
 			// PatientActor and Address are committed together.
@@ -217,6 +218,7 @@ namespace OPUS.DataAccess
 			_commandLine +="AS\n";
 			_commandLine +="	SET NOCOUNT OFF;\n";
 			_commandLine +="	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
+			_commandLine +="	SET XACT_ABORT ON\n";
 			_commandLine +="	BEGIN TRAN\n";
 			_commandLine +="	if EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)\n";
 			_commandLine +="	begin\n";
@@ -329,6 +331,7 @@ namespace OPUS.DataAccess
 			_commandLine +="AS\n";
 			_commandLine +="	SET NOCOUNT OFF;\n";
 			_commandLine +="	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
+			_commandLine +="	SET XACT_ABORT ON\n";
 			_commandLine +="	BEGIN TRAN\n";
 			_commandLine +="	if EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)\n";
 			_commandLine +="	begin\n";
