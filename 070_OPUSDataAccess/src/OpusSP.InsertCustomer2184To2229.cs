@@ -86,6 +86,7 @@ namespace OPUS.DataAccess
             // The transaction spans every insert below, so a customer is committed as one unit:
             // the MainActor row, the CustomerActor row, the optional address and the optional
             // county settings together. The number lookup just below also runs inside it.
+            sc.Append("    SET XACT_ABORT ON \n");
             sc.Append("    BEGIN TRAN \n");
             sc.Append(" \n");
             sc.Append("    DECLARE @ActorID INT \n");
@@ -341,6 +342,7 @@ namespace OPUS.DataAccess
             // Same row-count behaviour as the earlier version. Any extra result from the new
             // column arrives before the final customer select.
             sc.Append("    SET NOCOUNT OFF \n");
+            sc.Append("    SET XACT_ABORT ON \n");
             sc.Append("    BEGIN TRAN \n");
             sc.Append(" \n");
             sc.Append("    DECLARE @ActorID INT \n");
