@@ -90,6 +90,7 @@ namespace OPUS.DataAccess
             CreateScript.Append("    SET NOCOUNT OFF \n");
             // All the inserts below run inside one transaction. The MainActor, CustomerActor,
             // Address and CountyActor rows for a customer are committed together at COMMIT TRAN.
+            CreateScript.Append("    SET XACT_ABORT ON \n");
             CreateScript.Append("    BEGIN TRAN \n");
             CreateScript.Append(" \n");
             CreateScript.Append("    DECLARE @ActorID INT \n");
@@ -351,6 +352,7 @@ namespace OPUS.DataAccess
             CreateScript.Append("                                     @CareModel                    VARCHAR(100) = NULL) \n");
             CreateScript.Append("AS \n");
             CreateScript.Append("    SET NOCOUNT OFF \n");
+            CreateScript.Append("    SET XACT_ABORT ON \n");
             CreateScript.Append("    BEGIN TRAN \n");
             CreateScript.Append(" \n");
             CreateScript.Append("    DECLARE @ActorID INT \n");
