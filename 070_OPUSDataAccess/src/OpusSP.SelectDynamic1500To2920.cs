@@ -90,6 +90,9 @@ namespace OPUS.DataAccess
             // so they commit together at COMMIT TRAN.
             sb.Append("    BEGIN TRAN \n");
             sb.Append(" \n");
+            sb.Append("    DECLARE @TSMatch BIT \n");
+            sb.Append("    SET @TSMatch = 0 \n");
+            sb.Append(" \n");
             // This check is what makes the update optimistic. The MainActor, CustomerActor and
             // Address writes run only if the row still carries the timestamp the caller read. If
             // another writer changed it first, none of these writes happen, no error is raised,
@@ -99,6 +102,7 @@ namespace OPUS.DataAccess
             sb.Append("               WHERE  ActorID = @ActorID \n");
             sb.Append("                      AND TS_MainActor = @TS_MainActor) \n");
             sb.Append("      BEGIN \n");
+            sb.Append("          SET @TSMatch = 1 \n");
             // A NULL customer number is filled by Selectnewcustomerno before CustomerActor is
             // updated, so the update below writes the generated number rather than NULL. The -9
             // and the responsible employee are passed through to that procedure as they stand.
@@ -196,10 +200,10 @@ namespace OPUS.DataAccess
             sb.Append("            END \n");
             sb.Append("      END \n");
             sb.Append(" \n");
-            // The county block sits outside the timestamp check, so it runs even when the customer
-            // update above was skipped. It applies only to actors whose MainActor row has
+            // The county block sits outside the timestamp check but runs only when that check
+            // passed, so it is skipped along with the customer update. It applies only to actors whose MainActor row has
             // ActorType -7; for any other actor the county parameters are ignored.
-            sb.Append("    IF EXISTS(SELECT ActorID \n");
+            sb.Append("    IF @TSMatch = 1 AND EXISTS(SELECT ActorID \n");
             sb.Append("              FROM   [MainActor] \n");
             sb.Append("              WHERE  ActorID = @ActorID \n");
             sb.Append("                     AND ActorType = -7) \n");
