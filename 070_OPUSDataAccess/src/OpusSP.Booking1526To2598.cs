@@ -212,8 +212,8 @@ namespace OPUS.DataAccess
 		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus60, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1679)]
 		public SP UpdateBooking1679()
 		{
-			// The from and to releases here pair Opus60 and Opus62 around build 1526.
-			SP sp = new SP("UpdateBooking", OpusAppVer.Opus60, 1526, "",	OpusAppVer.Opus62, 1526);	// "field" att den upgraderade till
+			// The from and to releases here are Opus60 build 1526 and Opus62 build 1679.
+			SP sp = new SP("UpdateBooking", OpusAppVer.Opus60, 1526, "",	OpusAppVer.Opus62, 1679);	// "field" att den upgraderade till
 			this._commandLine = "";
 
 			this._commandLine += " CREATE PROCEDURE dbo.UpdateBooking\n";
@@ -299,7 +299,7 @@ namespace OPUS.DataAccess
 		public SP UpdateBooking1945()
 		{
 			// This version adds SMSReminder to the parameters and to the BookingObject update.
-			SP sp = new SP("UpdateBooking", OpusAppVer.Opus60, 1679, "",	OpusAppVer.Opus71, 1945);	// "field" att den upgraderade till
+			SP sp = new SP("UpdateBooking", OpusAppVer.Opus62, 1679, "",	OpusAppVer.Opus71, 1945);	// "field" att den upgraderade till
 			this._commandLine = "";
 
 			this._commandLine += " CREATE PROCEDURE dbo.UpdateBooking\n";
@@ -523,6 +523,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "	WHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking\n";
 			this._commandLine += "\n";
 
+			this._commandLine += "IF @@ROWCOUNT > 0\n";
 			this._commandLine += "UPDATE BookingObject\n";
 			this._commandLine += "	SET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID,\n";
 			this._commandLine += "	Resource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called,\n";
