@@ -109,12 +109,12 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\t@Fylke,\n";
 			_commandLine += "\t\t@OrthoRefund, @School_ID, @Class,@ClassDate)\n";
 			_commandLine += "\tend\n";
-			// In this version the patient is selected before MainActor.HasDNumber is written, so
-			// the returned row is read before that flag is set.
-			_commandLine += "\tExec SelectPatientByID @PatientID\n";
             // HasDNumber is stored on MainActor, not on NoPatientActor. It is written on both the
             // update and the insert path.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @PatientID";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @PatientID\n";
+			// MainActor.HasDNumber is written before the patient is selected, so the returned row
+			// already holds that flag.
+			_commandLine += "\tExec SelectPatientByID @PatientID\n";
 			_commandLine += "\tRETURN\n";
 	
 
@@ -505,10 +505,10 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\tPatientClass, CountryCode, HealthGroup, School_ID, Class, FreePrescriptionCardDateEnd, GreenCard, CertificateNr, PreliminaryAssessmentNr, SpecialCondition, LastSubscriptionRisk)   \n";
 			_commandLine += "\tVALUES(@ActorID, @SpecialDisease, @SubscriptionID, @FreePrescriptionCardNo, @FreePrescriptionCardDate, \n";
 			_commandLine += "\t\t@PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr, @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk)   \n";
-			_commandLine += "Exec SelectPatientByID @ActorID  \n";
-            // Runs after SelectPatientByID, so the row returned to the caller is read before
-            // HasSamordNumber is set.
+            // Runs before SelectPatientByID, so the row returned to the caller already holds
+            // HasSamordNumber.
             _commandLine += "   UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID \n";
+			_commandLine += "Exec SelectPatientByID @ActorID  \n";
             _commandLine += "RETURN\n";
 
             sp.CommandLine = _commandLine;
@@ -551,10 +551,10 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\tPatientClass, CountryCode, HealthGroup, School_ID, Class, FreePrescriptionCardDateEnd, GreenCard, CertificateNr, PreliminaryAssessmentNr, SpecialCondition, LastSubscriptionRisk)\n";
 			_commandLine += "\tVALUES(@ActorID, @SpecialDisease, @SubscriptionID, @FreePrescriptionCardNo, @FreePrescriptionCardDate, \n";
 			_commandLine += "\t\t@PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr, @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk)   \n";
-			_commandLine += "Exec SelectPatientByID @ActorID  \n";
-            // As in InsertPatientSe1869, the MainActor flag is written after the patient row has
-            // been selected.
+            // As in InsertPatientSe1869, the MainActor flag is written before the patient row is
+            // selected.
             _commandLine += "   UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID\n";
+			_commandLine += "Exec SelectPatientByID @ActorID  \n";
             _commandLine += "RETURN\n";
             
             sp.CommandLine = _commandLine;
