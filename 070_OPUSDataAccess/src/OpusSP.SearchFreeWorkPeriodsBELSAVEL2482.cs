@@ -131,7 +131,8 @@ AS
               AND BaseBookingObject.Busy = 1 
               AND (Period.PeriodStart BETWEEN @StartDate AND @EndDate 
 			  --)) 
-			  OR Period.PeriodEnd BETWEEN @StartDate AND @EndDate) 
+			  OR Period.PeriodEnd BETWEEN @StartDate AND @EndDate
+			  OR @StartDate BETWEEN Period.PeriodStart AND Period.PeriodEnd) 
 			  ) 
    
       DECLARE @SearchBookings TABLE 
@@ -148,8 +149,8 @@ AS
                   (PeriodStart, 
                    PeriodEnd, 
                    Resource_ID) 
-      (SELECT Booking.Start       AS PeriodStart, 
-              Booking.[End]       AS PeriodEnd, 
+      (SELECT (CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END) AS PeriodStart, 
+              (CASE WHEN Booking.[End] < @EndDate THEN Booking.[End] ELSE @EndDate END) AS PeriodEnd, 
               Booking.Resource_ID AS Resource_ID 
        FROM   Booking 
        WHERE  ( Booking.Resource_ID IN (SELECT Resource_ID 
@@ -157,7 +158,8 @@ AS
                                         WHERE  Employee_ID = @EmployeeID) ) 
               AND Booking.STATUS = 1 
               AND Booking.Busy = 1 
-              AND ((Booking.Start BETWEEN @StartDate AND @EndDate))) 
+              AND ((Booking.Start BETWEEN @StartDate AND @EndDate) 
+                   OR (Booking.Start < @StartDate AND Booking.[End] > @StartDate))) 
    
       INSERT INTO @SearchBookings 
                   (PeriodStart, 
