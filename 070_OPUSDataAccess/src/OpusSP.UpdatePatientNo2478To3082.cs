@@ -93,13 +93,12 @@ namespace OPUS.DataAccess
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription, \n";
             _commandLine += "		@HasCitizenship, @CitizenshipFrom, @CitizenshipTo, @HasResidencePermit, @ResidencePermitType, @ResidencePermitFrom, @ResidencePermitTo, @ParentalResponsibilityType ) \n";
-            // SelectPatientByID runs before the MainActor update on the next line. Any MainActor
-            // values it returns are the ones stored before this call; UpdatePatientNo runs its
-            // select after that update.
-            _commandLine += "Exec SelectPatientByID @PatientID  \n";
+            // The MainActor update runs before SelectPatientByID on the next line, so the MainActor
+            // values it returns are the ones stored by this call, as in UpdatePatientNo.
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID \n";
             // This is the last statement and needs no trailing newline. If text is appended after
             // it, a line break must be added first or the statements run together.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID";
+            _commandLine += "Exec SelectPatientByID @PatientID";
             result.CommandLine = _commandLine;
             return result; 
         }
