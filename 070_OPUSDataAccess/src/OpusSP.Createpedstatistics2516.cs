@@ -273,7 +273,8 @@ namespace OPUS.DataAccess
             sb.Append("          BEGIN \n");
             // Visits are sorted by listing status. While listed, visits on or after the start date
             // are "listed" and earlier ones are "not listed". When unlisted this year, visits
-            // between start and end are "listed" and visits from the end date on are "not listed".
+            // between start and end are "listed" and earlier visits and visits from the end date
+            // on are "not listed".
             // When nothing is known, every visit is "not listed". Style 112 writes dates as
             // yyyymmdd.
             sb.Append("              IF @Listed = 1 \n");
@@ -299,7 +300,7 @@ namespace OPUS.DataAccess
             sb.Append("                    END \n");
             sb.Append("                  ELSE \n");
             sb.Append("                    IF @Listed = 0 \n");
-            sb.Append("                       AND @BehDato >= @ListedEndDate \n");
+            sb.Append("                       AND ( @BehDato >= @ListedEndDate OR @BehDato < Cast(@ListedStartDate AS DATE) ) \n");
             sb.Append("                      BEGIN \n");
             sb.Append("                          SET @ExaminedDatesNotListed= @ExaminedDatesNotListed + @CommaNotListed + CONVERT(VARCHAR(200), @BehDato, 112) \n");
             sb.Append("                          SET @CommaNotListed = ';' \n");
@@ -426,11 +427,11 @@ namespace OPUS.DataAccess
             sb.Append("                                 [RegDeceased]  \n");
             sb.Append("                      )  \n");
             sb.Append("                      VALUES (' + CONVERT(VARCHAR, @ActorID) + ',  \n");
-            sb.Append("                                   ' + CONVERT(VARCHAR, @CustomerNo) + ',  \n");
-            sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedName), '''', '''''') + ''',  \n");
-            sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedPersonalNo), '''', '''''') + ''',  \n");
+            sb.Append("                                   ' + ISNULL(CONVERT(VARCHAR, @CustomerNo), 'NULL') + ',  \n");
+            sb.Append("                                   ' + ISNULL('''' + REPLACE(CONVERT(VARCHAR(120), @DisplayedName), '''', '''''') + '''', 'NULL') + ',  \n");
+            sb.Append("                                   ' + ISNULL('''' + REPLACE(CONVERT(VARCHAR(20), @DisplayedPersonalNo), '''', '''''') + '''', 'NULL') + ',  \n");
             sb.Append("                                   ' + CONVERT(CHAR, @MandatoryAge) + ',   \n");
-            sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @ActorGroups), '''', '''''') + ''',   \n");
+            sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR(200), @ActorGroups), '''', '''''') + ''',   \n");
             sb.Append("                                   ' + CONVERT(CHAR, @CatchmentareaBeginningOfYear) + ',   \n");
             sb.Append("                                   ' + CONVERT(CHAR, @CatchmentareaEndOfYear) + ', ' \n");
             // Nullable values are appended one by one through CASE. Concatenating a NULL would
