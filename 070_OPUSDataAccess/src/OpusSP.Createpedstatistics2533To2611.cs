@@ -301,7 +301,8 @@ namespace OPUS.DataAccess
             strBuffer.Append("          BEGIN \n");
             // This splits examinations by whether the child was listed on that date. While listed,
             // dates from the start date on count as listed and earlier dates do not. When
-            // unlisted, dates in [start, end) count as listed and dates from the end on do not.
+            // unlisted, dates in [start, end) count as listed and earlier dates and dates from the
+            // end on do not.
             // When the status is unknown, every date counts as not listed.
             strBuffer.Append("              IF @Listed = 1 \n");
             strBuffer.Append("                 AND @BehDato >= Cast(@ListedStartDate AS DATE) \n");
@@ -326,7 +327,7 @@ namespace OPUS.DataAccess
             strBuffer.Append("                    END \n");
             strBuffer.Append("                  ELSE \n");
             strBuffer.Append("                    IF @Listed = 0 \n");
-            strBuffer.Append("                       AND @BehDato >= @ListedEndDate \n");
+            strBuffer.Append("                       AND ( @BehDato >= @ListedEndDate OR @BehDato < Cast(@ListedStartDate AS DATE) ) \n");
             strBuffer.Append("                      BEGIN \n");
             strBuffer.Append("                          SET @ExaminedDatesNotListed= @ExaminedDatesNotListed + @CommaNotListed + CONVERT(VARCHAR(200), @BehDato, 112) \n");
             strBuffer.Append("                          SET @CommaNotListed = ';' \n");
@@ -452,13 +453,13 @@ namespace OPUS.DataAccess
             strBuffer.Append("                                 [RegDeceased]  \n");
             strBuffer.Append("                      )  \n");
             strBuffer.Append("                      VALUES (' + CONVERT(VARCHAR, @ActorID) + ',  \n");
-            strBuffer.Append("                                   ' + CONVERT(VARCHAR, @CustomerNo) + ',  \n");
+            strBuffer.Append("                                   ' + COALESCE(CONVERT(VARCHAR, @CustomerNo), 'NULL') + ',  \n");
             // Single quotes inside names, personal numbers, group names and recall tags are
             // doubled, so the value stays inside its quoted literal.
-            strBuffer.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedName), '''', '''''') + ''',  \n");
-            strBuffer.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedPersonalNo), '''', '''''') + ''',  \n");
+            strBuffer.Append("                                   ' + COALESCE('''' + REPLACE(CONVERT(VARCHAR(120), @DisplayedName), '''', '''''') + '''', 'NULL') + ',  \n");
+            strBuffer.Append("                                   ' + COALESCE('''' + REPLACE(CONVERT(VARCHAR, @DisplayedPersonalNo), '''', '''''') + '''', 'NULL') + ',  \n");
             strBuffer.Append("                                   ' + CONVERT(CHAR, @MandatoryAge) + ',   \n");
-            strBuffer.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @ActorGroups), '''', '''''') + ''',   \n");
+            strBuffer.Append("                                   ''' + REPLACE(CONVERT(VARCHAR(200), @ActorGroups), '''', '''''') + ''',   \n");
             strBuffer.Append("                                   ' + CONVERT(CHAR, @CatchmentareaBeginningOfYear) + ',   \n");
             strBuffer.Append("                                   ' + CONVERT(CHAR, @CatchmentareaEndOfYear) + ', ' \n");
             strBuffer.Append("        SET @sql = (SELECT CASE \n");
