@@ -249,6 +249,8 @@ namespace OPUS.DataAccess
             // The link deletes and the treatment delete run in one transaction.
             _commandLine += @"BEGIN TRAN" + "\n";
             _commandLine += @"" + "\n";
+            _commandLine += @"IF EXISTS (SELECT 1 FROM Treatment WHERE TreatmentGUID = @TreatmentGUID AND TS_Treatment = @TS_Treatment)" + "\n";
+            _commandLine += @"BEGIN" + "\n";
             // The link rows in lnkTreatmentList and lnkBookingTreatment are deleted before the
             // Treatment row they point at. Running these steps in the other order could be refused
             // if those tables reference Treatment.
@@ -256,9 +258,10 @@ namespace OPUS.DataAccess
             _commandLine += @"" + "\n";
             _commandLine += @"DELETE FROM lnkBookingTreatment WHERE Treatment_GUID = @TreatmentGUID " + "\n";
             _commandLine += @"" + "\n";
-            // Only the Treatment row is checked against the timestamp. The link deletes above
-            // match on the GUID alone.
+            // The link deletes above match on the GUID alone and run only when the Treatment
+            // row's timestamp matches.
             _commandLine += @"DELETE FROM Treatment WHERE TreatmentGUID = @TreatmentGUID AND TS_Treatment = @TS_Treatment; " + "\n";
+            _commandLine += @"END" + "\n";
             _commandLine += @"" + "\n";
             _commandLine += @"COMMIT TRAN" + "\n";
             spDeleteRecordTextView.CommandLine = _commandLine;
