@@ -149,7 +149,7 @@ namespace OPUS.DataAccess
       // long, measured in minutes of the day. Example: 09:30 to 10:15 gives 615 - 570 = 45
       // minutes, which passes for a duration of 45 but not 60. A gap that crosses midnight is
       // taken by the day check above regardless of its length.
-      _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\t\t\tEND\t\n";
@@ -178,7 +178,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@CursorEmployeeID, @SearchFromDate, @CursorBlockDate)\n";
       _commandLine += "\t\t\t\t\tEND\n";
-      _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @SearchFromDate, @CursorBlockDate) = 0 AND (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@CursorEmployeeID, @SearchFromDate, @CursorBlockDate)\n";
       _commandLine += "\t\t\t\t\tEND\n";
@@ -217,7 +217,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\tEND\n";
-      _commandLine += "\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\tEND\t\n";
@@ -286,7 +286,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\tAND Booking_ID <> @ExcludeBookingID)\n";
       _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
       // This restricts the rows to resources linked to the current staff member.
-      _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+      _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
       _commandLine += "\t\tUNION\n";
       _commandLine += "\t\tSELECT lnkEmployeeResource.Resource_ID, PeriodEnd AS BlockDate, 2 AS Type, PeriodID \n";
       _commandLine += "\t\tFROM lnkEmployeeResource LEFT JOIN (Period LEFT JOIN Booking ON Booking.BookingID = Period.Booking_ID\n";
@@ -295,7 +295,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\tAND Booking.Status = 1\n";
       _commandLine += "\t\tAND Booking_ID <> @ExcludeBookingID)\n";
       _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-      _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+      _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
       _commandLine += "\t\tORDER BY lnkEmployeeResource.Resource_ID, BlockDate ASC\n";
       _commandLine += "\tEND\n";
       _commandLine += "\tELSE\n";
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\tOR @SearchFromDate BETWEEN PeriodStart AND PeriodEnd)\n";
       _commandLine += "\t\tAND Booking.Status = 1)\n";
       _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-      _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+      _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
       _commandLine += "\t\tUNION\n";
       _commandLine += "\t\tSELECT lnkEmployeeResource.Resource_ID, PeriodEnd AS BlockDate, 2 AS Type, PeriodID \n";
       _commandLine += "\t\tFROM lnkEmployeeResource LEFT JOIN (Period LEFT JOIN Booking ON Booking.BookingID = Period.Booking_ID\n";
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\tOR @SearchFromDate BETWEEN PeriodStart AND PeriodEnd)\n";
       _commandLine += "\t\tAND Booking.Status = 1)\n";
       _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-      _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+      _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
       _commandLine += "\t\tORDER BY lnkEmployeeResource.Resource_ID, BlockDate ASC\n";
       _commandLine += "\tEND\n";
       _commandLine += "\n";
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\t\t\tEND\t\n";
-      _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\t\t\tEND\t\n";
@@ -373,7 +373,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@CursorResourceID, @SearchFromDate, @CursorBlockDate)\n";
       _commandLine += "\t\t\t\t\tEND\n";
-      _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @SearchFromDate, @CursorBlockDate) = 0 AND (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@CursorResourceID, @SearchFromDate, @CursorBlockDate)\n";
       _commandLine += "\t\t\t\t\tEND\n";
@@ -407,7 +407,7 @@ namespace OPUS.DataAccess
       _commandLine += "\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\tEND\t\n";
-      _commandLine += "\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+      _commandLine += "\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
       _commandLine += "\t\t\tBEGIN\n";
       _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
       _commandLine += "\t\t\tEND\t\n";
