@@ -35,6 +35,7 @@ namespace OPUS.DataAccess
 			_commandLine += "DECLARE @Match bit\n";
 			_commandLine += "DECLARE @UseEmployee_ID int\n";
 			_commandLine += "DECLARE @Loop bit\n";
+			_commandLine += "DECLARE @Passes int\n";
 
 			_commandLine += "DECLARE @CustomerExist int\n";
 			_commandLine += "DECLARE @OrderNumber int\n";
@@ -103,12 +104,14 @@ namespace OPUS.DataAccess
 			// held.
 			_commandLine += "\t\tSET @Match = 0\t-- Local looping only, kollar om @Employee_ID = NULL eller saknas i tabellen NumberHolder\n";
 			_commandLine += "\n";
-			_commandLine += "\t\tWHILE (@Match = 0)\n";
+			_commandLine += "\t\tSET @Passes = (SELECT COUNT(*) FROM NumberHolder WHERE Type = 1)\n";
+			_commandLine += "\t\tWHILE (@Match = 0 AND @Passes >= 0)\n";
 			_commandLine += "\t\t\tBEGIN\n";
 			_commandLine += "\n";
 			// The cursor is re-opened on each pass because @Employee_ID may have been replaced by
 			// a linked provider's ID. A chain of links is followed one step per pass, and a cycle
-			// of links (A uses B, B uses A) never sets @Match and never ends.
+			// of links (A uses B, B uses A) ends after as many passes as there are rows, with @Match = 0.
+			_commandLine += "\t\t\t\tSET @Passes = @Passes - 1\n";
 			_commandLine += "\t\t\t\tSET @Employee_cursor = CURSOR LOCAL SCROLL FOR\n";
 			_commandLine += "\t\t\t\tSELECT MinNo, MaxNo, UseEmployee_ID FROM NumberHolder WHERE Type = 1 AND Employee_ID = @Employee_ID\n";
 			_commandLine += "\t\t\t\tOPEN @Employee_cursor\n";
@@ -292,6 +295,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\tOPEN @Patient_cursor\n";
 			_commandLine += "\n";
 			_commandLine += "\t\t--Get the first one in the sorted list\n";
+			_commandLine += "\t\tSET @CustomerNo = NULL\n";
 			_commandLine += "\t\tFETCH NEXT FROM @Patient_cursor INTO @CustomerNo, @CustomerExist, @OrderNumber\n";
 			_commandLine += "\n";
 			// If no row was fetched, FETCH leaves both variables at their earlier values. The
@@ -463,6 +467,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "--DECLARE @CustomerNo int\n";
 			_commandLine += "--Declare @ActorID int \n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			// The number is requested inside the transaction, so the lookup and the inserts below
 			// run in one unit of work.
