@@ -76,9 +76,9 @@ VALUES(@PatientID, @NSBStatus, @NSBRullenr, @MarriedTo, @MarriedDate, @NTH, @Spe
     @HealthGroup, @NoThanksToTreatment, @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers, @PRIVILIXImport,
     @ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription,
     @HasCitizenship, @CitizenshipFrom, @CitizenshipTo, @HasResidencePermit, @ResidencePermitType, @ResidencePermitFrom, @ResidencePermitTo, @ParentalResponsibilityType, @ReservedFromDataExport)
-Exec SelectPatientByID @PatientID
-
 UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID
+
+Exec SelectPatientByID @PatientID
 ";
 			// CommandLine holds the full CREATE PROCEDURE text that the installer executes.
 			sp.CommandLine = commandLine;
@@ -520,6 +520,9 @@ CREATE PROCEDURE dbo.UpdatePatientNo(
 			cmdBuilder.Append( "          @PreliminaryAssessmentNr, \n" );
 			cmdBuilder.Append( "          @SpecialCondition, \n" );
 			cmdBuilder.Append( "          @LastSubscriptionRisk, \n" );
+			cmdBuilder.Append( "          @PostalCode, \n" );
+			cmdBuilder.Append( "          @BirthDate, \n" );
+			cmdBuilder.Append( "          @HasSamordNumber, \n" );
 			cmdBuilder.Append( "          @CareModel, \n" );
 			cmdBuilder.Append( "          @STBPatientGroup_ID, \n" );
 			cmdBuilder.Append( "          @NotSendToSkaPa \n" );
