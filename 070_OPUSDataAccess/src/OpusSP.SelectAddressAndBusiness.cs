@@ -29,10 +29,10 @@ namespace OPUS.DataAccess
             _commandLine += "Declare @RegSettingID int \n";
             _commandLine += "if (@SettingType = 1) /* Application */ \n";
             _commandLine += "	BEGIN		 \n";
-            // The application layer matches on Setting_ID alone, so any existing row for that
-            // setting, whatever owner columns it carries, is overwritten. If several rows match,
+            // The application layer matches only rows for that setting that carry no owner
+            // column, so owner-specific rows are left alone. If several rows match,
             // the variable keeps the value from the last row read, and only that row is updated.
-            _commandLine += "		Select @RegSettingID = RegSettingID from RegSetting where  Setting_ID = @SettingID \n";
+            _commandLine += "		Select @RegSettingID = RegSettingID from RegSetting where  Setting_ID = @SettingID AND [User_ID] is null AND Employee_ID is null AND Team_ID is null AND Business_ID is null AND Enterprise_ID is null AND Computer_ID is null AND Room_ID is null AND Office_ID is null \n";
             _commandLine += "		IF (not @RegSettingID is null) \n";
             // Each branch follows the same look-up-then-update-or-insert pattern. The look-up and
             // write are separate statements with no lock or transaction, so two concurrent calls
