@@ -186,7 +186,7 @@ namespace OPUS.DataAccess
 			// The concurrency check uses the MainActor timestamp passed in as @TS_Employee, not a
 			// timestamp of the EmployeeActor row.
 			strCreate +=
-				"\r\n    if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\r\n";
+				"\r\n    if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\r\n    begin\r\n";
 			strCreate +=
 				"		UPDATE    MainActor \r\n" +
 				"		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName " +
@@ -213,6 +213,7 @@ namespace OPUS.DataAccess
 				"		end\r\n" +
 				"	else if (@Address1 is not null OR @Address2 is not null OR @PostalCode is not null OR @City is not null) begin\r\n" +
 				"	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EmployeeID)\r\n" +
+				"	end\r\n" +
 				"	end\r\n" +
 				"\r\n	Commit tran\r\n	Exec SelectEmployeeByID @EmployeeID\r\n";
 
@@ -535,15 +536,16 @@ namespace OPUS.DataAccess
 			_commandLine += "SET NOCOUNT OFF; \n";
 			_commandLine += "\n";
 			// The address and EnterpriseActor rows are removed before the MainActor row, in that
-			// order. These two deletes are not timestamp-guarded; only the final MainActor delete
-			// checks @TS_Enterprise.
+			// order. All three deletes run only when the MainActor row still carries @TS_Enterprise.
+			_commandLine += "IF EXISTS (SELECT ActorID FROM MainActor WHERE ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+			_commandLine += "BEGIN\n";
 			_commandLine += "DELETE FROM Address WHERE Actor_ID = @EnterpriseID\n";
 			_commandLine += "	\n";
 			_commandLine += "DELETE FROM EnterpriseActor WHERE ActorID = @EnterpriseID\n";
 			_commandLine += "\n";
-			// A stale @TS_Enterprise leaves the MainActor row in place, but the two deletes above
-			// have already run.
+			// A stale @TS_Enterprise leaves the MainActor row and the rows above in place.
 			_commandLine += "DELETE FROM MainActor WHERE ActorID = @EnterpriseID  AND TS_MainActor = @TS_Enterprise\n";
+			_commandLine += "END\n";
 
 			SP sp = new SP("DeleteEnterprise", OpusAppVer.Opus62, 1500, "");
 			sp.CommandLine = _commandLine;
