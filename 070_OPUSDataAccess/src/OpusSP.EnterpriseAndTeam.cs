@@ -22,8 +22,7 @@ namespace OPUS.DataAccess
             SP spMainActor = new SP("UpdateEnterprise", OpusAppVer.Opus71, 3059);
             // The update runs only when the row still carries @TS_Enterprise, so a stale timestamp
             // changes nothing, yet the transaction still commits and the current row is returned.
-            // Only the MainActor UPDATE is guarded by the IF; the statements after it run whether
-            // or not the timestamp matched.
+            // The IF guards the MainActor UPDATE and every statement after it up to the commit.
             string ComString = @"
 CREATE PROCEDURE dbo.UpdateEnterprise
 (
@@ -92,7 +91,7 @@ AS
 SET NOCOUNT OFF; 
 if (@RevDate is null)  set @RevDate = getDate()
 BEGIN TRAN
-if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)
+if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin
 		UPDATE    MainActor 
 		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile
 		WHERE     ActorID = @EnterpriseID
@@ -117,6 +116,7 @@ if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND
 		insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)
 		end
 
+end
 Commit tran
 exec SelectEnterpriseByID @EnterpriseID";
 
