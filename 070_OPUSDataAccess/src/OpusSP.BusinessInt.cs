@@ -174,7 +174,7 @@ namespace OPUS.DataAccess
             _commandLine+="\t\tSET @strWHERE = N'  WHERE  ' \n";
             _commandLine+="\telse\n";
             _commandLine+="\t\tSET @strWHERE = @strWHERE + N'  AND ' \n";
-            _commandLine+="\tSET @strWHERE = @strWHERE + N' (D.RegQuitted IS NULL OR D.RegMoved IS NULL)'\n";
+            _commandLine+="\tSET @strWHERE = @strWHERE + N' (D.RegQuitted IS NULL AND D.RegMoved IS NULL)'\n";
             _commandLine+="\tif (@DentalPatient = 0)\n";
             _commandLine+="\t\tSET @strFROM = @strFROM + N'  LEFT JOIN DentalPatient AS D ON ActorID = D.Actor_ID' \n";
             _commandLine+="\tSET @DentalPatient = 1\t\n";
