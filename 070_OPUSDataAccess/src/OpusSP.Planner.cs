@@ -725,8 +725,9 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\n";
             // The transaction holds the Price insert and the Prices insert together, so a price
-            // entry is not committed without its price row. There is no error handling here,
-            // though, so a failed statement does not by itself roll back what came before.
+            // entry is not committed without its price row. XACT_ABORT makes a failed statement
+            // roll back the whole transaction, including what came before.
+            _commandLine += "SET XACT_ABORT ON;\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             // The Price row is created only the first time its GUID is seen. On later calls with
