@@ -258,7 +258,7 @@ _commandLine +=
 "AS\n" +
 "SET NOCOUNT OFF;\n" +
 "\n" +
-"DELETE FROM [Prices] WHERE PriceList_GUID = @PriceListGUID\n" +
+"DELETE FROM [Prices] WHERE PriceList_GUID = @PriceListGUID AND EXISTS (SELECT * FROM [PriceList] WHERE (PriceListGUID = @PriceListGUID) AND (TS_PriceList = @TS_PriceList))\n" +
 "\n" +
 "DELETE FROM [PriceList] WHERE (PriceListGUID = @PriceListGUID)  AND (TS_PriceList = @TS_PriceList)\n" ;
 			iSP.CommandLine = _commandLine;
@@ -439,7 +439,8 @@ _commandLine +=
 		{
 			SP iSP = new SP("DeletePriceListView",OpusAppVer.Opus60, (short)1259); 
 			_commandLine = "";
-// @@error is read only after the last statement, so it reflects the final DELETE alone.
+// @@error is collected after every statement; the transaction is rolled back on any error or when
+// the final DELETE removes no row.
 _commandLine += 
 " CREATE PROCEDURE [dbo].[DeletePriceListView]\n" +
 "(\n" +
@@ -451,16 +452,21 @@ _commandLine +=
 "AS\n" +
 "SET NOCOUNT OFF;\n" +
 "BEGIN TRAN\n" +
+"DECLARE @err int, @rc int\n" +
 "\n" +
 "DELETE FROM Prices WHERE (Price_GUID = @PriceGUID)-- AND (TS_Prices = @TS_Prices);\n" +
+"SET @err = @@error\n" +
 "\n" +
 "DELETE FROM lnkPriceTreatmentCode WHERE (Price_GUID = @PriceGUID); \n" +
+"SET @err = @err + @@error\n" +
 "\n" +
 "UPDATE Treatment SET Price_GUID = null WHERE (Price_GUID = @PriceGUID);\n" +
+"SET @err = @err + @@error\n" +
 "\n" +
 "DELETE FROM Price WHERE (PriceGUID = @PriceGUID) AND (TS_Price = @TS_Price);\n" +
+"SELECT @err = @err + @@error, @rc = @@rowcount\n" +
 "\n" +
-"if(@@error <> 0) begin\n" +
+"if(@err <> 0 OR @rc = 0) begin\n" +
 "	rollback\n" +
 "end else begin\n" +
 "	COMMIT TRAN\n" +
