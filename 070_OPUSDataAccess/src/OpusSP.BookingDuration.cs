@@ -118,7 +118,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "\n";
 			_commandLine += "DELETE FROM BookingDuration\n";
-			_commandLine += "WHERE BookingDurationID = @BookingDurationID\n";
+			_commandLine += "WHERE BookingDurationID = @BookingDurationID AND TS_BookingDuration = @TS_BookingDuration\n";
 
 			sp.CommandLine = _commandLine;
 			return sp;
@@ -222,6 +222,7 @@ namespace OPUS.DataAccess
 			_commandLine += "	WHERE BookingID = @BookingID\n";
 			_commandLine += "\n";
 			_commandLine += "if (@Treatment = 1)	\n";
+			_commandLine += "begin\n";
 			// When Treatment.Name is empty, the first 20 characters of Text are shown instead.
 			// When Text is null, 20 spaces are shown.
 			_commandLine += "	SELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID, lnkBookingTreatment.InsurancePriceList_GUID, IsMain, CASE Treatment.Name WHEN '' THEN SUBSTRING(ISNULL(Treatment.Text, '                    '), 1, 20) ELSE Treatment.Name END AS [Name], [Text], PrintoutText, PriceRateType, lnkBookingTreatment.PriceList_GUID, DentalRecord_ID, OldRecord_ID, lnkBookingTreatment.Amount, ItemCodeGroup.ColourInScheduler,  Treatment.TreatmentCode_ID,  ItemCode.ItemCodeGroup_ID\n";
@@ -233,26 +234,28 @@ namespace OPUS.DataAccess
 			_commandLine += "	WHERE BookingID = @BookingID\n";
 			_commandLine += "\n";
 			_commandLine += "	\n";
-			// An IF without BEGIN/END governs only the next statement. This second treatment query
-			// therefore runs on every call, whatever the value of @Treatment, and adds a result
-			// set each time.
+			// This second treatment query is inside the same BEGIN/END as the first, so it runs
+			// only when @Treatment is 1.
 			_commandLine += "	SELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID,  lnkBookingTreatment.InsurancePriceList_GUID, lnkBookingTreatment.PriceList_GUID, lnkBookingTreatment.Amount, Journal.ID As RecordID, Journal.PID AS CustomerID, Journal.BID AS EmployeeLicenseID, Journal.RID AS BusinessLicenseID, Journal.User_ID, Journal.Status, Journal.Takst AS PriceRate \n";
 			_commandLine += "	FROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
 			_commandLine += "	INNER JOIN Journal ON lnkBookingTreatment.DentalRecord_ID = Journal.ID \n";
 			_commandLine += "	WHERE BookingID = @BookingID \n";
+			_commandLine += "end\n";
 			_commandLine += "\n";
 			_commandLine += "\n";
 			_commandLine += "if (@BookingHistory = 1)	\n";
+			_commandLine += "begin\n";
 			_commandLine += "	SELECT BookingHistory.*\n";
 			// These are the history rows in which this booking is the old booking.
 			_commandLine += "	FROM BookingHistory  INNER JOIN Booking ON Booking.BookingID = BookingHistory.OldBooking_ID \n";
 			_commandLine += "	WHERE BookingID = @BookingID	\n";
 			_commandLine += "\n";
-			// As with the treatments, only the first history SELECT belongs to the IF. This one,
-			// for rows where the booking is the new booking, always runs.
+			// As with the treatments, both history SELECTs belong to the IF. This one returns the
+			// rows where the booking is the new booking.
 			_commandLine += "	SELECT BookingHistory.*\n";
 			_commandLine += "	FROM BookingHistory  INNER JOIN Booking ON Booking.BookingID = BookingHistory.NewBooking_ID \n";
 			_commandLine += "	WHERE BookingID = @BookingID	\n";
+			_commandLine += "end\n";
 			_commandLine += "\n";
 			_commandLine += "	\n";
 			_commandLine += "if (@SMS = 1)	\n";
