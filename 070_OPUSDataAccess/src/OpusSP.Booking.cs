@@ -349,6 +349,7 @@ namespace OPUS.DataAccess
             // changed since it was read is left as it is.
             _commandLine += "	WHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking" + "\n";
             _commandLine += "" + "\n";
+            _commandLine += "IF @@ROWCOUNT > 0" + "\n";
             _commandLine += "UPDATE BookingObject" + "\n";
             _commandLine += "	SET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID," + "\n";
             _commandLine += "	Resource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called," + "\n";
@@ -388,6 +389,11 @@ namespace OPUS.DataAccess
             _commandLine += "" + "\n";
             // Relinking the history and deleting the booking happen in one transaction.
             _commandLine += "BEGIN TRAN" + "\n";
+            _commandLine += "if not exists(select BaseBookingID from BaseBookingObject with (updlock, holdlock) where BaseBookingID = @BookingID And TS_Booking = @TS_Booking)" + "\n";
+            _commandLine += "begin" + "\n";
+            _commandLine += "	ROLLBACK TRAN" + "\n";
+            _commandLine += "	RETURN" + "\n";
+            _commandLine += "end" + "\n";
             _commandLine += "" + "\n";
             _commandLine += "--Kontrollera om äldre bookinghistory finns " + "\n";
             _commandLine += "--(alltid föregående bookinghistory som tas bort [NewBooking_ID = @BookingID]" + "\n";
@@ -414,7 +420,7 @@ namespace OPUS.DataAccess
             _commandLine += "else if exists(select BookingHistoryID from BookingHistory where OldBooking_ID = @BookingID)" + "\n";
             _commandLine += "begin " + "\n";
             _commandLine += "	if (@BookingHistoryNewBookingID <> 0)" + "\n";
-            _commandLine += "		update BookingHistory set NewBooking_ID = @BookingHistoryNewBookingID where NewBooking_ID = @BookingID" + "\n";
+            _commandLine += "		update BookingHistory set OldBooking_ID = @BookingHistoryNewBookingID where OldBooking_ID = @BookingID" + "\n";
             _commandLine += "	else" + "\n";
             _commandLine += "		DELETE BookingHistory WHERE OldBooking_ID = @BookingID" + "\n";
             _commandLine += "end" + "\n";
