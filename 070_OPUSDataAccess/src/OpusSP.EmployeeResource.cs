@@ -605,6 +605,8 @@ namespace OPUS.DataAccess
             // The link rows in lnkTreatmentList, lnkBookingTreatment and
             // lnkTreatmentMakroTreatment are removed before the Treatment row, so no link row is
             // left pointing at a deleted treatment. All four deletes run inside one transaction.
+            _commandLine += "IF EXISTS (SELECT * FROM Treatment WHERE TreatmentGUID = @TreatmentGUID AND TS_Treatment = @TS_Treatment)\n";
+            _commandLine += "BEGIN\n";
             _commandLine += "DELETE FROM lnkTreatmentList WHERE Treatment_GUID = @TreatmentGUID \n";
             _commandLine += "\n";
             _commandLine += "DELETE FROM lnkBookingTreatment WHERE Treatment_GUID = @TreatmentGUID \n";
@@ -614,6 +616,7 @@ namespace OPUS.DataAccess
             // The Treatment row is removed only when the timestamp still matches. With a stale
             // timestamp this statement affects zero rows.
             _commandLine += "DELETE FROM Treatment WHERE TreatmentGUID = @TreatmentGUID AND TS_Treatment = @TS_Treatment; \n";
+            _commandLine += "END\n";
             _commandLine += "\n";
             _commandLine += "COMMIT TRAN\n";
 
