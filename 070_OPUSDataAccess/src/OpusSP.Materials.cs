@@ -174,12 +174,12 @@ namespace OPUS.DataAccess
             this._commandLine += "				CASE WHEN " + temp1 + ".Insurance_GUID is null THEN 0 ELSE 1 END AS Active " + "\n";
             this._commandLine += "		FROM		Insurance left join \n";
             this._commandLine += "				" + temp1 + " on " + "\n";
-            // The insurance rate rows are joined on the chosen price list and on the treatment
-            // date, so an insurance with no matching rate row still appears and only its Active
-            // column drops to 0.
+            // The insurance rate rows are joined on the chosen price list and, for InsuranceRatesNo,
+            // on the treatment date, so an insurance with no matching rate row still appears and
+            // only its Active column drops to 0.
             this._commandLine += "				" + temp1 + ".Insurance_GUID = Insurance.InsuranceGUID AND PriceList_GUID = @InsuranceList_GUID " + "\n";
             this._commandLine += "		        AND (NOT Insurance.InsuranceCode IN('50110','50115','50120','50130')) " + "\n";
-            this._commandLine += "				AND (InsuranceRatesNo.TilDato >= CAST(@BehDato AS DATE) OR InsuranceRatesNo.TilDato IS NULL) AND (InsuranceRatesNo.FraDato <= CAST(@BehDato AS DATE)) " + "\n";
+            this._commandLine += (temp1 == "InsuranceRatesNo" ? "				AND (InsuranceRatesNo.TilDato >= CAST(@BehDato AS DATE) OR InsuranceRatesNo.TilDato IS NULL) AND (InsuranceRatesNo.FraDato <= CAST(@BehDato AS DATE)) " : "") + "\n";
             this._commandLine += "" + temp3 + "\n";
             this._commandLine += "\n";
             this._commandLine += "		SELECT * FROM PriceList WHERE [Type] = 1;\n";
@@ -510,9 +510,9 @@ namespace OPUS.DataAccess
             this._commandLine += ")\n";
             this._commandLine += "AS\n";
             this._commandLine += "delete from lnkMaterialTreatmentCode where MaterialRegister_GUID = @MaterialRegisterGUID \n";
+            this._commandLine += "	and exists (select 1 from MaterialRegister where MaterialRegisterGUID = @MaterialRegisterGUID and TS_Material = @TS_Material) \n";
             // The article row is removed only when the timestamp still matches the caller's copy;
-            // if another change happened in between, no row is deleted, although the links above
-            // are already gone.
+            // if another change happened in between, no row is deleted and the links above stay.
             this._commandLine += "delete from MaterialRegister where MaterialRegisterGUID = @MaterialRegisterGUID and TS_Material = @TS_Material\n";
 
 
