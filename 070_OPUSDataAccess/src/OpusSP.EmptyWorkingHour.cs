@@ -48,9 +48,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tEND AS PeriodEnd,NULL as PRIDE\n";
             _commandLine += "\tFROM #EmptyBlocksResource inner JOIN WorkPeriod\n";
             // Four overlap cases: resource block inside the work period, block starting inside it,
-            // block ending inside it, and block covering it. Only this AcceptRecall branch has the
-            // fourth case, so a block that fully covers a work period is matched here but not in
-            // the else branch.
+            // block ending inside it, and block covering it. The else branch uses the same four
+            // cases.
             _commandLine += "\tON ((#EmptyBlocksResource.PeriodStart >= WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEND <= WorkPeriod.PeriodEND)\n";
             _commandLine += "\tOR (#EmptyBlocksResource.PeriodStart > WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodStart < WorkPeriod.PeriodEND)\n";
             _commandLine += "\tOR (#EmptyBlocksResource.PeriodEnd > WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEnd < WorkPeriod.PeriodEND)\n";
@@ -78,7 +77,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tFROM #EmptyBlocksResource inner JOIN WorkPeriod\n";
             _commandLine += "\tON ((#EmptyBlocksResource.PeriodStart >= WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEND <= WorkPeriod.PeriodEND)\n";
             _commandLine += "\tOR (#EmptyBlocksResource.PeriodStart > WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodStart < WorkPeriod.PeriodEND)\n";
-            _commandLine += "\tOR (#EmptyBlocksResource.PeriodEnd > WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEnd < WorkPeriod.PeriodEND))\n";
+            _commandLine += "\tOR (#EmptyBlocksResource.PeriodEnd > WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEnd < WorkPeriod.PeriodEND)\n";
+            _commandLine += "\tOR (#EmptyBlocksResource.PeriodStart <= WorkPeriod.PeriodStart AND #EmptyBlocksResource.PeriodEnd >= WorkPeriod.PeriodEND))\n";
             _commandLine += "\tAND #EmptyBlocksResource.Resource_ID = WorkPeriod.Resource_ID\n";
             _commandLine += "\tWHERE WorkPeriod.PeriodStart Between @StartDate and @EndDate AND WorkPeriod.STATUS = 1\n";
             _commandLine += "\tAND ((WorkPeriod.Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
@@ -283,10 +283,12 @@ namespace OPUS.DataAccess
             // anything concatenated with it.
             _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetFromDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetFromDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetFromDate) as varchar(4)) + ' 00:00:00'\n";
             _commandLine += "\n";
-            // With an empty @Resources, @Where is never set and stays NULL; concatenating NULL
-            // makes @Where, and later @SelectWorkDayList, NULL as well.
+            // With an empty @Resources, @Where keeps only work periods without a resource, as the
+            // PrePeriodStart subquery below does.
             _commandLine += "if (@Resources <> '')\n";
             _commandLine += "\tSET @Where = '  (Resource_ID IN (SELECT IntValue FROM dbo.GetArrayList(@Resources)) OR Resource_ID IS NULL ) '\n";
+            _commandLine += "else\n";
+            _commandLine += "\tSET @Where = '  (Resource_ID IS NULL) '\n";
             _commandLine += "\n";
             _commandLine += "if (not @GetFromDate is null)\n";
             _commandLine += "\tSET @Where = @Where + ' AND PeriodStart >= '  + '''' + @FromDateText + ''''\n";
@@ -308,7 +310,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tSET @Select = @Select + N' ORDER BY PeriodStart) as WP WHERE WP.YEAR = DATEPART(year, WorkPeriod.PeriodStart) AND WP.DAYOFYEAR = DATEPART(dayofyear, WorkPeriod.PeriodStart) AND' \n";
             _commandLine += "END\n";
             _commandLine += "else\n";
-            _commandLine += "\tSET @Select = @Select + N' WHERE Status = 1'\n";
+            _commandLine += "\tSET @Select = @Select + N' WHERE Status = 1 AND'\n";
             _commandLine += "\n";
             _commandLine += "SET @SelectWorkDayList =  @Select + @Where + @OrderBy\n";
             _commandLine += "\n";
