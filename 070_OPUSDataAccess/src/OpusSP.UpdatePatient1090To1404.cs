@@ -95,6 +95,7 @@ namespace OPUS.DataAccess
             _commandLine += "	SET NOCOUNT OFF;"+"\n";
             // All table writes run in one transaction, so the actor rows, address and phones
             // change together.
+            _commandLine += "	SET XACT_ABORT ON;"+"\n";
             _commandLine += "	BEGIN TRAN"+"\n";
             // This is the concurrency check. When it fails, the block is skipped, the empty
             // transaction still commits, and the caller only sees the unchanged row returned at
@@ -293,6 +294,7 @@ namespace OPUS.DataAccess
             _commandLine += ")"+"\n";
             _commandLine += "AS"+"\n";
             _commandLine += "	SET NOCOUNT OFF;"+"\n";
+            _commandLine += "	SET XACT_ABORT ON"+"\n";
             _commandLine += "	BEGIN TRAN"+"\n";
             // The same stamp check guards all writes below.
             _commandLine += "	if EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)"+"\n";
