@@ -384,9 +384,9 @@ namespace OPUS.DataAccess
             _commandLine +="\n";
             // Positional arguments follow InsertWorkPeriod's order: created, Locked = 0, start,
             // end, Duration = 240, AcceptRecall = 1, Status = 1, Generated_ID = batch, Business_ID
-            // = null. Deleted_ID is not passed here.
-            _commandLine +="			EXEC InsertWorkPeriod @Employee_ID, @Resource_ID, @CurrentDate, 0, @StartDate1 , @EndDate1, 240, 1, 1, @SchemaBatchID, null\n";
-            _commandLine +="			EXEC InsertWorkPeriod @Employee_ID, @Resource_ID, @CurrentDate, 0, @StartDate2, @EndDate2, 240, 1, 1, @SchemaBatchID, null\n";
+            // = null, Deleted_ID = null.
+            _commandLine +="			EXEC InsertWorkPeriod @Employee_ID, @Resource_ID, @CurrentDate, 0, @StartDate1 , @EndDate1, 240, 1, 1, @SchemaBatchID, null, null\n";
+            _commandLine +="			EXEC InsertWorkPeriod @Employee_ID, @Resource_ID, @CurrentDate, 0, @StartDate2, @EndDate2, 240, 1, 1, @SchemaBatchID, null, null\n";
             _commandLine +="		END\n";
             // The one-day step is the only thing that ends the loop.
             _commandLine +="		SET @Date = DATEADD(dd, 1, @Date)\n";
