@@ -557,7 +557,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\tAS\n";
             _commandLine += "\tSET NOCOUNT ON\n";
-            _commandLine += "\tDECLARE @recallSettingGUID int\n";
+            _commandLine += "\tDECLARE @recallSettingGUID uniqueidentifier\n";
             _commandLine += "\n";
             _commandLine += "\tSELECT c.ActorID, c.FirstName, c.LastName\n";
             _commandLine += "\tFROM Patient c\n";
@@ -567,17 +567,16 @@ namespace OPUS.DataAccess
             _commandLine += "\tWHERE Patient_ID = @patientID AND NextRecall BETWEEN @startDate AND @endDate;\n";
             _commandLine += "\t\t\n";
             // The subquery must yield at most one RecallSetting row for the patient, or the
-            // assignment raises an error. No row leaves the variable NULL, and concatenating NULL
-            // in the later filter gives NULL, so that select returns no rows.
+            // assignment raises an error. No row leaves the variable NULL, and comparing with NULL
+            // in the later filter matches nothing, so that select returns no rows.
             _commandLine += "\tSET @recallSettingGUID = cast((select RecallSettingGUID from RecallSetting where Patient_ID = @patientID) AS VARCHAR(50));\n";
             _commandLine += "\t\t\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tSELECT * FROM RecallSetting  \n";
             _commandLine += "\tWHERE Patient_ID = @patientID;\n";
             _commandLine += "\t\t\n";
-            // The doubled quotes are SQL string escapes inside a string literal, so the filter
-            // compares RecallSetting_GUID with text that has quote characters around the value.
-            _commandLine += "\tSELECT * FROM RecallTimeDesires WHERE RecallSetting_GUID = ''''' + @recallSettingGUID + ''''';\n";
+            // The filter compares RecallSetting_GUID with the variable holding the setting's GUID.
+            _commandLine += "\tSELECT * FROM RecallTimeDesires WHERE RecallSetting_GUID = @recallSettingGUID;\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tSELECT * FROM lnkRecallPatient where Patient_ID1 = @patientID OR Patient_ID2 = @patientID;\n";
             _commandLine += "\t\t\n";
@@ -622,6 +621,7 @@ namespace OPUS.DataAccess
             // employee, patient is used, in every branch below.
             _commandLine += "IF(@Business > 0 OR @Employee > 0 OR @Patient > 0)\n";
             _commandLine += "BEGIN\n";
+            _commandLine += "\tBEGIN TRAN\n";
             _commandLine += "\tSET @Found = 0\n";
             _commandLine += "\n";
             // Each pass either finds a free number or refills the pool, so the next pass normally
@@ -634,15 +634,15 @@ namespace OPUS.DataAccess
             // A number counts as free for a kind only if no row of that kind already holds it and
             // its in-use flag for that kind is clear. So one OPUSID row can be handed out once as
             // a business number, once as an employee number and once as a patient number.
-            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WHERE OPUSID NOT IN (SELECT BusinessOPUSID FROM BusinessInt WHERE NOT BusinessOPUSID IS NULL) AND BusinessIDInUse = 0)\n";
+            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WITH (UPDLOCK, HOLDLOCK) WHERE OPUSID NOT IN (SELECT BusinessOPUSID FROM BusinessInt WHERE NOT BusinessOPUSID IS NULL) AND BusinessIDInUse = 0)\n";
             _commandLine += "\t\tEND\n";
             _commandLine += "\t\tELSE IF(@Employee > 0)\n";
             _commandLine += "\t\tBEGIN\n";
-            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WHERE OPUSID NOT IN (SELECT EmployeeOPUSID FROM EmployeeInt WHERE NOT EmployeeOPUSID IS NULL) AND EmployeeIDInUse = 0)\n";
+            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WITH (UPDLOCK, HOLDLOCK) WHERE OPUSID NOT IN (SELECT EmployeeOPUSID FROM EmployeeInt WHERE NOT EmployeeOPUSID IS NULL) AND EmployeeIDInUse = 0)\n";
             _commandLine += "\t\tEND\n";
             _commandLine += "\t\tELSE IF(@Patient > 0)\n";
             _commandLine += "\t\tBEGIN\n";
-            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WHERE OPUSID NOT IN (SELECT CustomerNo FROM Patient WHERE NOT CustomerNo IS NULL) AND PatientIDInUse = 0)\n";
+            _commandLine += "\t\t\tSET @OPUSID = (SELECT TOP 1 OPUSID FROM OPUSID WITH (UPDLOCK, HOLDLOCK) WHERE OPUSID NOT IN (SELECT CustomerNo FROM Patient WHERE NOT CustomerNo IS NULL) AND PatientIDInUse = 0)\n";
             _commandLine += "\t\tEND\n";
             _commandLine += "\t\n";
             _commandLine += "\t\tIF(NOT @OPUSID IS NULL)\n";
@@ -683,7 +683,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tEND\n";
             // The chosen number is returned before its in-use flag is set. The flag is what stops
             // the next call from picking the same number while no business, employee or patient
-            // row holds it yet.
+            // row holds it yet. The transaction and row locks make a concurrent call wait until
+            // the flag is set.
             _commandLine += "\tSELECT @OPUSID AS OPUSID\n";
             _commandLine += "\tIF(@Business > 0)\n";
             _commandLine += "\tBEGIN\n";
@@ -697,6 +698,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tUPDATE OPUSID SET PatientIDInUse = 1 WHERE OPUSID = @OPUSID\n";
             _commandLine += "\tEND\n";
+            _commandLine += "\tCOMMIT TRAN\n";
             _commandLine += "END\n";
             _commandLine += "ELSE\n";
             _commandLine += "\tSELECT NULL AS OPUSID\n";
