@@ -314,6 +314,7 @@ namespace OPUS.DataAccess
 "\r\n)\r\n" +
 "AS\r\n" +
 "    SET NOCOUNT OFF\r\n" +
+"    SET XACT_ABORT ON\r\n" +
 "\r\n" +
 "    DECLARE @ActorID int\r\n" +
 "\r\n" +
