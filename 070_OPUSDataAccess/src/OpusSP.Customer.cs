@@ -193,6 +193,7 @@ namespace OPUS.DataAccess
 			// NOCOUNT is OFF, unlike the select procedures, so row-count messages for each
 			// statement reach the client ahead of the Selectcustomer result.
 			myString.Append("    SET NOCOUNT OFF \n");
+			myString.Append("    SET XACT_ABORT ON \n");
 			myString.Append("    BEGIN TRAN \n");
 			myString.Append(" \n");
 			myString.Append("    DECLARE @ActorID INT \n");
@@ -366,8 +367,8 @@ namespace OPUS.DataAccess
 			myString.Append("      END \n");
 			myString.Append(" \n");
 			// COMMIT comes before the final select, so the caller's result set is read outside the
-			// transaction. There is no error handling between BEGIN TRAN and COMMIT, so a failing
-			// statement does not roll back the rows already inserted here.
+			// transaction. XACT_ABORT is ON, so a failing statement between BEGIN TRAN and COMMIT
+			// rolls back the rows already inserted here.
 			myString.Append("    COMMIT TRAN \n");
 			myString.Append(" \n");
 			// Returns the stored customer, not the parameters as passed, so defaults such as
@@ -553,11 +554,10 @@ namespace OPUS.DataAccess
 			myString.Append("                             @AddressDiffer, \n");
 			myString.Append("                             @ActorID) \n");
 			myString.Append("            END \n");
-			myString.Append("      END \n");
 			myString.Append(" \n");
-			// This county block sits outside the timestamp check, so CountyActor is written for
-			// any actor whose stored ActorType is -7, even when the concurrency check above failed
-			// and nothing else was changed.
+			// This county block sits inside the timestamp check, so CountyActor is written only
+			// for an actor whose stored ActorType is -7 and only when the concurrency check above
+			// succeeded.
 			myString.Append("    IF EXISTS(SELECT ActorID \n");
 			myString.Append("              FROM   [MainActor] \n");
 			myString.Append("              WHERE  ActorID = @ActorID \n");
@@ -624,6 +624,7 @@ namespace OPUS.DataAccess
 			myString.Append("                             @DemandSpecialCondition, \n");
 			myString.Append("                             @CareModel) \n");
 			myString.Append("            END \n");
+			myString.Append("      END \n");
 			myString.Append("      END \n");
 			myString.Append(" \n");
 			myString.Append("    COMMIT TRAN \n");
