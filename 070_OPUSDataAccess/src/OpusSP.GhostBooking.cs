@@ -381,6 +381,7 @@ namespace OPUS.DataAccess
             _commandLineStringBuilder.Append("  IF ( @RevDate IS NULL ) \n");
             _commandLineStringBuilder.Append("    SET @RevDate = Getdate() \n");
             _commandLineStringBuilder.Append(" \n");
+            _commandLineStringBuilder.Append("  SET XACT_ABORT ON \n");
             _commandLineStringBuilder.Append("  BEGIN TRAN \n");
             _commandLineStringBuilder.Append(" \n");
             // The SQL comment here says, in Swedish, that when no timestamp is sent there is no
