@@ -70,7 +70,8 @@ _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tB
 _commandLine += "\tWaitinglistCategory_GUID = @WaitinglistCategory_GUID, Difficulty = @Difficulty\n";
 _commandLine += "\tWHERE BaseBookingID = @GhostBookingID AND TS_Booking = @TS_Booking\n";
 _commandLine += "\n";
-// This update is keyed on the ID alone, without the timestamp check.
+// This update runs only when the base update matched, and is keyed on the ID alone.
+_commandLine += "IF @@ROWCOUNT > 0\n";
 _commandLine += "UPDATE GhostBookingObject\n";
 _commandLine += "\tSET OriginalBooking_ID = @OriginalBooking_ID, RespEmployee_ID = @RespEmployee_ID, GhostType = @GhostType, \n";
 _commandLine += "\tShortNotice = @ShortNotice, Priority = @Priority, Notes = @Notes\n";
@@ -376,10 +377,10 @@ _commandLine += "BEGIN\n";
 // This keeps preblocks for a listed employee whose resource is listed or absent, plus preblocks
 // for a listed resource that have no employee. The parentheses group the AND inside the first
 // branch.
-_commandLine += "\tSET @Where = ' WHERE ((CHARINDEX('','' + CAST(Preblock.Resource_ID as varchar(12)) + '','', @ResourceList) > 0 OR Preblock.Resource_ID IS NULL ) '\n";
+_commandLine += "\tSET @Where = ' WHERE (((CHARINDEX('','' + CAST(Preblock.Resource_ID as varchar(12)) + '','', @ResourceList) > 0 OR Preblock.Resource_ID IS NULL ) '\n";
 _commandLine += "\t--SET @Where = @Where + '  AND WorkPeriod.Employee_ID = ' + CAST(@EmployeeID as varchar(25))\n";
 _commandLine += "\tSET @Where = @Where + '  AND CHARINDEX('','' + CAST(Preblock.Employee_ID as varchar(12)) + '','', @EmployeeList) > 0)'\n";
-_commandLine += "\tSET @Where = @Where + ' OR ((CHARINDEX('','' + CAST(Preblock.Resource_ID as varchar(12)) + '','', @ResourceList) > 0 AND Preblock.Employee_ID IS NULL))'\n";
+_commandLine += "\tSET @Where = @Where + ' OR ((CHARINDEX('','' + CAST(Preblock.Resource_ID as varchar(12)) + '','', @ResourceList) > 0 AND Preblock.Employee_ID IS NULL)))'\n";
 _commandLine += "END\n";
 _commandLine += "else\n";
 _commandLine += "BEGIN\n";
@@ -397,7 +398,7 @@ _commandLine += "else if (not @GetFromDate is null)\n";
 _commandLine += "\tSET @Where = @Where + ' AND Preblock.Start >= '  + '''' + @FromDateText + ''''\n";
 _commandLine += "\t\n";
 _commandLine += "else if ( not @GetToDate is null)\n";
-_commandLine += "\tSET @Where = @Where + ' AND Preblock.End <=  ' + '''' + @ToDateText + ''''\n";
+_commandLine += "\tSET @Where = @Where + ' AND Preblock.[End] <=  ' + '''' + @ToDateText + ''''\n";
 _commandLine += "\n";
 _commandLine += "--else\n";
 _commandLine += "\t--Nothing else\n";
