@@ -283,8 +283,8 @@ namespace OPUS.DataAccess
 			sb.Append("          BEGIN ").Append('\n');
 			// Each examination is sorted by listing state. Listed (1): on or after the listing
 			// start counts as listed, earlier counts as not listed. Unlisted (0): from the start
-			// up to, but not including, the end date counts as listed, and from the end date on
-			// counts as not listed. Unknown (NULL): always not listed.
+			// up to, but not including, the end date counts as listed, and earlier or from the end
+			// date on counts as not listed. Unknown (NULL): always not listed.
 			sb.Append("              IF @Listed = 1 ").Append('\n');
 			sb.Append("                 AND @BehDato >= Cast(@ListedStartDate AS DATE) ").Append('\n');
 			sb.Append("                BEGIN ").Append('\n');
@@ -310,7 +310,7 @@ namespace OPUS.DataAccess
 			sb.Append("                    END ").Append('\n');
 			sb.Append("                  ELSE ").Append('\n');
 			sb.Append("                    IF @Listed = 0 ").Append('\n');
-			sb.Append("                       AND @BehDato >= @ListedEndDate ").Append('\n');
+			sb.Append("                       AND ( @BehDato >= @ListedEndDate OR @BehDato < Cast(@ListedStartDate AS DATE) ) ").Append('\n');
 			sb.Append("                      BEGIN ").Append('\n');
 			sb.Append("                          SET @ExaminedDatesNotListed= @ExaminedDatesNotListed + @CommaNotListed + CONVERT(VARCHAR(200), @BehDato, 112) ").Append('\n');
 			sb.Append("                          SET @CommaNotListed = ';' ").Append('\n');
@@ -445,10 +445,10 @@ namespace OPUS.DataAccess
 			sb.Append("                                   ' + CONVERT(VARCHAR, @CustomerNo) + ',  ").Append('\n');
 			// Single quotes in text values are doubled so that a name such as O'Neil stays inside
 			// its string literal in the generated statement.
-			sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedName), '''', '''''') + ''',  ").Append('\n');
+			sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR(120), @DisplayedName), '''', '''''') + ''',  ").Append('\n');
 			sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @DisplayedPersonalNo), '''', '''''') + ''',  ").Append('\n');
 			sb.Append("                                   ' + CONVERT(CHAR, @MandatoryAge) + ',   ").Append('\n');
-			sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR, @ActorGroups), '''', '''''') + ''',   ").Append('\n');
+			sb.Append("                                   ''' + REPLACE(CONVERT(VARCHAR(200), @ActorGroups), '''', '''''') + ''',   ").Append('\n');
 			sb.Append("                                   ' + CONVERT(CHAR, @CatchmentareaBeginningOfYear) + ',   ").Append('\n');
 			sb.Append("                                   ' + CONVERT(CHAR, @CatchmentareaEndOfYear) + ', ' ").Append('\n');
 			// Each nullable value is added either as the NULL keyword or as its value followed by
