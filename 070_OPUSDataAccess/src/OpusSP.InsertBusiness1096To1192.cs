@@ -88,8 +88,9 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			// MainActor, BusinessActor, EconomySettingActor, Address and Phone rows are written in
-			// one transaction. There is no TRY/CATCH or XACT_ABORT, so whether a failed statement
-			// rolls back the earlier inserts depends on the kind of error.
+			// one transaction. There is no TRY/CATCH, but XACT_ABORT is ON, so any failed statement
+			// rolls back the earlier inserts.
+			_commandLine += "SET XACT_ABORT ON; \n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "Declare @ActorID int\n";
 			_commandLine += "INSERT INTO MainActor\n";
@@ -229,6 +230,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON; \n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
@@ -346,6 +348,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON; \n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
