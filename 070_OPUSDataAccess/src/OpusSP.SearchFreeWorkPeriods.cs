@@ -394,6 +394,18 @@ namespace OPUS.DataAccess
             cmdLine.Append("       WHERE  FET.Resource_ID = FRT.Resource_ID \n");
             cmdLine.Append("              AND FET.EndDate BETWEEN FRT.StartDate AND FRT.EndDate \n");
             cmdLine.Append("              AND FET.StartDate < FRT.StartDate \n");
+            cmdLine.Append("              AND FET.EndDate <> FRT.StartDate \n");
+            cmdLine.Append("       UNION \n");
+            cmdLine.Append("       SELECT FET.Employee_ID, \n");
+            cmdLine.Append("              FET.Business_ID, \n");
+            cmdLine.Append("              FET.Resource_ID, \n");
+            cmdLine.Append("              FRT.StartDate, \n");
+            cmdLine.Append("              FRT.EndDate \n");
+            cmdLine.Append("       FROM   #FreeEmployeeTimeInWP FET, \n");
+            cmdLine.Append("              #FreeResourceTime FRT \n");
+            cmdLine.Append("       WHERE  FET.Resource_ID = FRT.Resource_ID \n");
+            cmdLine.Append("              AND FRT.StartDate BETWEEN FET.StartDate AND FET.EndDate \n");
+            cmdLine.Append("              AND FRT.EndDate BETWEEN FET.StartDate AND FET.EndDate \n");
             cmdLine.Append("              AND FRT.StartDate <> FRT.EndDate) \n");
             cmdLine.Append(" \n");
             // First result set: the free slots in start order. Callers read the preblocks as the
