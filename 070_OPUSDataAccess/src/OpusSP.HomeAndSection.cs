@@ -42,6 +42,7 @@ namespace OPUS.DataAccess
             sql.Append("                                     @Active        BIT) \n");
             sql.Append("AS \n");
             sql.Append("    SET NOCOUNT OFF \n");
+            sql.Append("    SET XACT_ABORT ON \n");
             sql.Append(" \n");
             // The transaction opens before the customer number is fetched, so the number, the
             // MainActor row, the CustomerActor row and the Address row belong to one unit.
@@ -239,6 +240,7 @@ namespace OPUS.DataAccess
             sql.Append("                                        @Active        BIT) \n");
             sql.Append("AS \n");
             sql.Append("    SET NOCOUNT OFF \n");
+            sql.Append("    SET XACT_ABORT ON \n");
             sql.Append(" \n");
             // Inserts happen only when @Home_ID refers to a MainActor row whose ActorType is -14.
             // For any other value the procedure does nothing and returns no result set.
