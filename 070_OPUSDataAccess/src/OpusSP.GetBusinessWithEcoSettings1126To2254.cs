@@ -288,7 +288,7 @@ namespace OPUS.DataAccess
             // Everything between BEGIN TRAN and Commit tran is committed together.
             _commandLine +=   "BEGIN TRAN\n";
             // The EXISTS test compares both the ID and the timestamp.
-            _commandLine +=   "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+            _commandLine +=   "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
             _commandLine +=   "\t\tUPDATE    MainActor \n";
             _commandLine +=   "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber\n";
             _commandLine +=   "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -386,6 +386,7 @@ namespace OPUS.DataAccess
             _commandLine +=   "\t\tend\n";
             _commandLine +=   "\t\tend\n";
             _commandLine +=   "\n";
+            _commandLine +=   "\tend\n";
             // The commit comes before the read below, so the reread sees the committed data.
             _commandLine +=   "Commit tran\n";
             // After the commit, the procedure ends by running SelectEnterpriseByID for the same
