@@ -166,12 +166,12 @@ namespace OPUS.DataAccess
             _commandLine += "DELETE FROM lnkPriceTreatmentCode WHERE (Price_GUID = @PriceGUID); \n";
             _commandLine += "\n";
             // Only this delete checks a timestamp. If TS_Price no longer matches, no Price row is
-            // removed and no error is raised, so the branch below still commits the two earlier
-            // deletes.
+            // removed and no error is raised, so the branch below also checks the row count and
+            // rolls back the two earlier deletes.
             _commandLine += "DELETE FROM Price WHERE (PriceGUID = @PriceGUID) AND (TS_Price = @TS_Price);\n";
             _commandLine += "\n";
-            // @@error reflects only the statement directly before it, which is the Price delete.
-            _commandLine += "if(@@error <> 0) begin\n";
+            // @@error and @@rowcount reflect only the statement directly before them, which is the Price delete.
+            _commandLine += "if(@@error <> 0 OR @@rowcount = 0) begin\n";
             _commandLine += "\trollback\n";
             _commandLine += "end else begin\n";
             _commandLine += "\tCOMMIT TRAN\n";
