@@ -399,6 +399,7 @@ namespace OPUS.DataAccess
             _commandLine += ")\n";
             _commandLine += "AS\n";
             _commandLine += "SET NOCOUNT OFF;\n";
+            _commandLine += "SET XACT_ABORT ON;\n";
             _commandLine += "\n";
             _commandLine += "\n";
             // The MainActor, CustomerActor, Address and Phone inserts share one transaction so a
