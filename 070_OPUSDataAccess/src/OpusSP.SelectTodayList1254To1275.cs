@@ -45,11 +45,11 @@ namespace OPUS.DataAccess
 			_commandLine +=  "DECLARE @SelectTodayList nvarchar(2000)\n";
 			_commandLine +=  "DECLARE @OrderByPeriod varchar(1000)\n";
 			_commandLine +=  "\n";
-			// This builds the day's bounds as text from unpadded parts; for example, month 3 and
-			// day 7 give '-3-7 00:00:00' and '-3-7 23:59:59'. If @GetDate is NULL, DatePart yields
+			// This builds the day's bounds as text in the yyyymmdd form; for example, 7 March
+			// gives 'yyyy0307 00:00:00' and 'yyyy0307 23:59:59'. If @GetDate is NULL, CONVERT yields
 			// NULL, so both texts and the final statement become NULL.
-			_commandLine +=  "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-			_commandLine +=  "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+			_commandLine +=  "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+			_commandLine +=  "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
 			_commandLine +=  "\n";
 			// The X-ray branch adds the three X-ray date columns and joins Patient. Callers get a
 			// different column count depending on @xrayInfo.
@@ -134,10 +134,10 @@ namespace OPUS.DataAccess
 			_commandLine +=  "DECLARE @SelectTodayList nvarchar(2000)\n";
 			_commandLine +=  "DECLARE @OrderByPeriod varchar(1000)\n";
 			_commandLine +=  "\n";
-			// The same unpadded day bounds are used as before. A NULL @GetDate still turns the
+			// The day bounds are built in the same yyyymmdd form. A NULL @GetDate still turns the
 			// whole statement NULL.
-			_commandLine +=  "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-			_commandLine +=  "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+			_commandLine +=  "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+			_commandLine +=  "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
 			_commandLine +=  "\n";
 			_commandLine +=  "IF(@xrayInfo = 1)\n";
 			_commandLine +=  "begin\n";
@@ -213,10 +213,10 @@ namespace OPUS.DataAccess
 			_commandLine +=  "DECLARE @SelectTodayList nvarchar(2000)\n";
 			_commandLine +=  "DECLARE @OrderByPeriod varchar(1000)\n";
 			_commandLine +=  "\n";
-			// The day bounds are built as text the same way, for example '-3-7 00:00:00' to '-3-7
-			// 23:59:59' for month 3, day 7.
-			_commandLine +=  "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-			_commandLine +=  "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+			// The day bounds are built as text the same way, for example 'yyyy0307 00:00:00' to
+			// 'yyyy0307 23:59:59' for month 3, day 7.
+			_commandLine +=  "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+			_commandLine +=  "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
 			_commandLine +=  "\n";
 			_commandLine +=  "IF(@xrayInfo = 1)\n";
 			_commandLine +=  "begin\n";
@@ -294,8 +294,8 @@ namespace OPUS.DataAccess
 			_commandLine +=  "\n";
 			// The day bounds are still text; DATO is compared against them inside the quoted
 			// dynamic SQL.
-			_commandLine +=  "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-			_commandLine +=  "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+			_commandLine +=  "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+			_commandLine +=  "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
 			_commandLine +=  "\n";
 			_commandLine +=  "IF(@xrayInfo = 1)\n";
 			_commandLine +=  "begin\n";
