@@ -318,7 +318,7 @@ namespace OPUS.DataAccess
             sb.Append("          SET @SelectSMSList = @SelectSMSList + ' AND BO.Resource_ID  IN  (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) ' \n");
             // For the resource-type selection, the next appointment is matched against the
             // resources of that type.
-            sb.Append("          SET @SelectNextAppointment = ', (SELECT MIN(NB.Start) FROM Booking AS NB WHERE NB.Actor_ID = B.Actor_ID AND Start >= ''' + @FromNextDay + ''' AND NB.Resource_ID = (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) AND NB.Status IN (1,2)) AS NextAppointment ' \n");
+            sb.Append("          SET @SelectNextAppointment = ', (SELECT MIN(NB.Start) FROM Booking AS NB WHERE NB.Actor_ID = B.Actor_ID AND Start >= ''' + @FromNextDay + ''' AND NB.Resource_ID IN (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) AND NB.Status IN (1,2)) AS NextAppointment ' \n");
             sb.Append("      END \n");
             sb.Append(" \n");
             sb.Append("  SET @OrderBy = N' ORDER BY B.Start, B.Status, B.RespEmployee_ID, B.Resource_ID, C.LastName, C.FirstName, C.CustomerNo' \n");
