@@ -107,9 +107,9 @@ namespace OPUS.DataAccess
             cmd.Append("    BEGIN \n");
             cmd.Append("        SET @Where = ' WHERE B.Start BETWEEN ' + '''' + @FromDateText + '''' + ' AND ' + '''' + @ToDateText + ''' AND Not B.Actor_ID is null AND B.Status IN (1, 2) AND B.Resource_ID  IN  (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) ' \n");
             cmd.Append("        SET @SelectSMSList = @SelectSMSList + ' AND BO.Resource_ID  IN  (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) ' \n");
-            // This subquery uses "=" where the WHERE clause uses IN. It errors at run time if the
-            // resource type owns more than one resource.
-            cmd.Append("        SET @SelectNextAppointment = ', (SELECT MIN(NB.Start) FROM Booking AS NB WHERE NB.Actor_ID = B.Actor_ID AND Start >= ''' + @FromNextDay + ''' AND NB.Resource_ID = (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) AND NB.Status IN (1,2)) AS NextAppointment ' \n");
+            // This subquery uses IN, like the WHERE clause, so a resource type may own several
+            // resources.
+            cmd.Append("        SET @SelectNextAppointment = ', (SELECT MIN(NB.Start) FROM Booking AS NB WHERE NB.Actor_ID = B.Actor_ID AND Start >= ''' + @FromNextDay + ''' AND NB.Resource_ID IN (SELECT ResourceID FROM Resource WHERE ResourceTypeID = ' + CONVERT(VARCHAR(15), @ActorID) + ' ) AND NB.Status IN (1,2)) AS NextAppointment ' \n");
             cmd.Append("    END \n");
             cmd.Append(" \n");
             cmd.Append("  SET @OrderBy = N' ORDER BY B.Start, B.Status, B.RespEmployee_ID, B.Resource_ID, C.LastName, C.FirstName, C.CustomerNo' \n");
@@ -221,13 +221,13 @@ namespace OPUS.DataAccess
             // when that event lies after @StartDate.
             _commandLine += "\t\t\tif(@TempEmployeeID <> @CursorEmployeeID)\n";
             _commandLine += "\t\t\tBEGIN\n";
-            _commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
-            _commandLine += "\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tif(NOT @TempDate IS NULL)\n";
             // #EmptyBlocksEmployee is not created here. The caller must create it before running
             // the procedure, and it receives every free block.
             _commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
             _commandLine += "\t\t\t\tSET @TempDate = NULL\n";
+            _commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
+            _commandLine += "\t\t\t\tBEGIN\n";
             _commandLine += "\n";
             _commandLine += "\t\t\t\tif(@CursorBlockDate IS NULL)\n";
             _commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@CursorEmployeeID, @StartDate, @EndDate)\n";
