@@ -163,7 +163,7 @@ namespace OPUS.DataAccess
             // DATEDIFF found no day boundary, so both values are on the same calendar date.
             // Example: 09:30 to 11:00 is 660 - 570 = 90 minutes, which is then compared with
             // @SearchDuration.
-            _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\t\t\tEND\t\n";
@@ -188,7 +188,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@CursorEmployeeID, @SearchFromDate, @CursorBlockDate)\n";
             _commandLine += "\t\t\t\t\tEND\n";
-            _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @SearchFromDate, @CursorBlockDate) = 0 AND (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@CursorEmployeeID, @SearchFromDate, @CursorBlockDate)\n";
             _commandLine += "\t\t\t\t\tEND\n";
@@ -228,7 +228,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\tEND\n";
-            _commandLine += "\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocks VALUES(@TempEmployeeID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\tEND\t\n";
@@ -282,8 +282,8 @@ namespace OPUS.DataAccess
             // because it is deallocated at 363 before the next FETCH.
             _commandLine += "\t\tDECLARE Period_cursor CURSOR FOR\n";
             _commandLine += "\t\tSELECT lnkEmployeeResource.Resource_ID, PeriodStart AS BlockDate, 1 AS Type, PeriodID \n";
-            // Bookings are joined by resource, and the employee filter sits in the outer ON
-            // clause. The LEFT JOIN therefore keeps every resource link row: resources without
+            // Bookings are joined by resource, and the employee filter sits in the WHERE
+            // clause. The LEFT JOIN therefore keeps every resource link row of the employee: resources without
             // bookings in the window get a NULL date and count as free for the whole block.
             _commandLine += "\t\tFROM lnkEmployeeResource LEFT JOIN (Period LEFT JOIN Booking ON Booking.BookingID = Period.Booking_ID\n";
             _commandLine += "\t\tAND (PeriodStart BETWEEN @SearchFromDate AND @SearchToDate\n";
@@ -293,7 +293,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tAND Booking.Status = 1\n";
             _commandLine += "\t\tAND Booking_ID <> @ExcludeBookingID)\n";
             _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-            _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+            _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
             _commandLine += "\t\tUNION\n";
             _commandLine += "\t\tSELECT lnkEmployeeResource.Resource_ID, PeriodEnd AS BlockDate, 2 AS Type, PeriodID \n";
             _commandLine += "\t\tFROM lnkEmployeeResource LEFT JOIN (Period LEFT JOIN Booking ON Booking.BookingID = Period.Booking_ID\n";
@@ -302,7 +302,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tAND Booking.Status = 1\n";
             _commandLine += "\t\tAND Booking_ID <> @ExcludeBookingID)\n";
             _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-            _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+            _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
             _commandLine += "\t\tORDER BY lnkEmployeeResource.Resource_ID, BlockDate ASC\n";
             _commandLine += "\tEND\n";
             _commandLine += "\tELSE\n";
@@ -314,7 +314,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tOR @SearchFromDate BETWEEN PeriodStart AND PeriodEnd)\n";
             _commandLine += "\t\tAND Booking.Status = 1)\n";
             _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-            _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+            _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
             _commandLine += "\t\tUNION\n";
             _commandLine += "\t\tSELECT lnkEmployeeResource.Resource_ID, PeriodEnd AS BlockDate, 2 AS Type, PeriodID \n";
             _commandLine += "\t\tFROM lnkEmployeeResource LEFT JOIN (Period LEFT JOIN Booking ON Booking.BookingID = Period.Booking_ID\n";
@@ -322,7 +322,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tOR @SearchFromDate BETWEEN PeriodStart AND PeriodEnd)\n";
             _commandLine += "\t\tAND Booking.Status = 1)\n";
             _commandLine += "\t\tON lnkEmployeeResource.Resource_ID = Booking.Resource_ID\n";
-            _commandLine += "\t\tAND lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
+            _commandLine += "\t\tWHERE lnkEmployeeResource.Employee_ID = @CursorEmployeeID\n";
             _commandLine += "\t\tORDER BY lnkEmployeeResource.Resource_ID, BlockDate ASC\n";
             _commandLine += "\tEND\n";
             _commandLine += "\n";
@@ -354,7 +354,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\t\t\tEND\t\n";
-            _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\t\t\tEND\t\n";
@@ -378,7 +378,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@CursorResourceID, @SearchFromDate, @CursorBlockDate)\n";
             _commandLine += "\t\t\t\t\tEND\n";
-            _commandLine += "\t\t\t\t\telse if (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\t\t\telse if DATEDIFF(day, @SearchFromDate, @CursorBlockDate) = 0 AND (((DATEPART(hh, @CursorBlockDate) * 60) + DATEPART(n, @CursorBlockDate)) - ((DATEPART(hh, @SearchFromDate) * 60) + DATEPART(n, @SearchFromDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@CursorResourceID, @SearchFromDate, @CursorBlockDate)\n";
             _commandLine += "\t\t\t\t\tEND\n";
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\tEND\t\n";
-            _commandLine += "\t\t\telse if (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
+            _commandLine += "\t\t\telse if DATEDIFF(day, @TempDate, @SearchToDate) = 0 AND (((DATEPART(hh, @SearchToDate) * 60) + DATEPART(n, @SearchToDate)) - ((DATEPART(hh, @TempDate) * 60) + DATEPART(n, @TempDate))) >= @SearchDuration\n";
             _commandLine += "\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tINSERT INTO #EmptyBlocksResource VALUES(@TempResourceID, @TempDate, @SearchToDate)\n";
             _commandLine += "\t\t\tEND\t\n";
