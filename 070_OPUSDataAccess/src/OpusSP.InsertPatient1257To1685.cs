@@ -82,6 +82,7 @@ namespace OPUS.DataAccess
       _commandLine = _commandLine + "--Declare @ActorID int \n";
       // Everything from here to COMMIT runs in one transaction. Main, customer, patient, address
       // and phone rows are therefore committed together.
+      _commandLine = _commandLine + "SET XACT_ABORT ON;\n";
       _commandLine = _commandLine + "BEGIN TRAN\n";
       _commandLine = _commandLine + "if(@SetCustomerNo > 0)\n";
       _commandLine = _commandLine + "BEGIN\n";
@@ -232,6 +233,7 @@ namespace OPUS.DataAccess
       _commandLine = _commandLine + "\n";
       _commandLine = _commandLine + "--DECLARE @CustomerNo int\n";
       _commandLine = _commandLine + "--Declare @ActorID int \n";
+      _commandLine = _commandLine + "SET XACT_ABORT ON\n";
       _commandLine = _commandLine + "BEGIN TRAN\n";
       _commandLine = _commandLine + "if(@SetCustomerNo > 0)\n";
       _commandLine = _commandLine + "BEGIN\n";
@@ -372,6 +374,7 @@ namespace OPUS.DataAccess
       _commandLine = _commandLine + "\n";
       _commandLine = _commandLine + "--DECLARE @CustomerNo int\n";
       _commandLine = _commandLine + "--Declare @ActorID int \n";
+      _commandLine = _commandLine + "SET XACT_ABORT ON\n";
       _commandLine = _commandLine + "BEGIN TRAN\n";
       _commandLine = _commandLine + "if(@SetCustomerNo > 0)\n";
       _commandLine = _commandLine + "BEGIN\n";
