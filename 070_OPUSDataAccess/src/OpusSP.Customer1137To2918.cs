@@ -84,6 +84,7 @@ namespace OPUS.DataAccess
 + "\n"
 + "--DECLARE @CustomerNo int\n"
 + "--Declare @ActorID int \n"
++ "SET XACT_ABORT ON\n"
 + "BEGIN TRAN\n"
 + "if(@SetCustomerNo > 0)\n"
 + "BEGIN\n"
@@ -163,7 +164,7 @@ namespace OPUS.DataAccess
     {
       // Unlike InsertPatient, this script has no switch for the customer number.
       // SelectNewCustomerNo is called, with -9, only when @CustomerNo arrives null.
-      SP sp = new SP("InsertCustomer", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1136);
+      SP sp = new SP("InsertCustomer", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1137);
       // Here an Address row needs Address1, PostalCode or City to be non-null. Address2 alone is
       // not enough, which differs from InsertPatient.
       _commandLine = ""
@@ -211,6 +212,7 @@ namespace OPUS.DataAccess
 + "SET NOCOUNT OFF;\n"
 + "\n"
 + "\n"
++ "SET XACT_ABORT ON\n"
 + "BEGIN TRAN\n"
 + "\n"
 + "	DECLARE @ActorID int\n"
@@ -262,7 +264,7 @@ namespace OPUS.DataAccess
     {
       // The SP constructor's range must match the attribute above, as for every definition in this
       // class.
-      SP sp = new SP("UpdateCustomer", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1136);
+      SP sp = new SP("UpdateCustomer", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1137);
       // The updates run only when the row's TS_MainActor still equals the caller's @TS_MainActor.
       // If another edit has changed the timestamp, nothing is written. The transaction is still
       // committed and SelectCustomer still returns the current row, so the caller must compare
