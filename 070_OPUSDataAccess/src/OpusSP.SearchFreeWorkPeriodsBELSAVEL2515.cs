@@ -101,7 +101,9 @@ s.CommandLine = @"CREATE PROCEDURE [dbo].[SearchFreeWorkPeriodsBELSAVEL](	@Start
 			AND 
 			(Period.PeriodStart BETWEEN @StartDate AND @EndDate --)) 
 			OR 
-			Period.PeriodEnd BETWEEN @StartDate AND @EndDate)
+			Period.PeriodEnd BETWEEN @StartDate AND @EndDate
+			OR
+			@StartDate BETWEEN Period.PeriodStart AND Period.PeriodEnd)
 			)
 			;
 	
@@ -116,7 +118,7 @@ s.CommandLine = @"CREATE PROCEDURE [dbo].[SearchFreeWorkPeriodsBELSAVEL](	@Start
 		--Alla bokningar som ligger på behandlarens resurser							
 		INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)	
 		(
-		SELECT  Booking.Start AS PeriodStart,
+		SELECT  CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END AS PeriodStart,
 				Booking.[End] AS PeriodEnd,
 				Booking.Resource_ID AS Resource_ID
 				FROM Booking
@@ -126,7 +128,7 @@ s.CommandLine = @"CREATE PROCEDURE [dbo].[SearchFreeWorkPeriodsBELSAVEL](	@Start
 											)
 				AND Booking.STATUS = 1 
 				AND Booking.Busy = 1 
-				AND Booking.Start BETWEEN @StartDate AND @EndDate
+				AND Booking.Start <= @EndDate AND Booking.[End] >= @StartDate
 		);
 		
 		INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)		
@@ -314,6 +316,7 @@ DECLARE @BELSAVELTimeSlots TABLE
 			WHERE Preblock_Id IN (SELECT DISTINCT PreblockID FROM @BELSAVELTimeSlots)
 				AND lnk.AllowItem = 1
 				AND bc.DemandCustomer = 1
+				AND bm.BookingModelID IN (SELECT * FROM @BookingModels)
 				AND (bm.UseInCreateInWeb = 1 OR bm.UseInChangeInWeb = 1 OR bm.UseInCancelInWeb = 1); 
 			
 			DECLARE @excludeCategories TABLE(preblockId INT, bookingCategoryId UNIQUEIDENTIFIER);
