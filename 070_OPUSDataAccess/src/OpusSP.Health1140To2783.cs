@@ -41,6 +41,7 @@ namespace OPUS.DataAccess
 			_commandLine += "DECLARE @UseEmployee_ID int\n";
 			_commandLine += "DECLARE @NoLimits bit\n";
 			_commandLine += "DECLARE @Loop bit\n";
+			_commandLine += "DECLARE @Passes int\n";
 			_commandLine += "\n";
 			// Actor types 1 and 2 get positive numbers from 1 upward, limited by the NumberHolder
 			// row of type 1 for the employee. Every other actor type gets negative numbers from -1
@@ -56,10 +57,12 @@ namespace OPUS.DataAccess
 			_commandLine += "	SET @Match = 0\n";
 			// Follows the UseEmployee_ID redirect chain from one NumberHolder row to the next. The
 			// loop ends when a row has no redirect, when a row points to itself, or when no row
-			// exists for the current employee (no limits). A cycle of two or more employees never
-			// ends.
-			_commandLine += "	WHILE (@Match = 0 AND @NoLimits = 0)\n";
+			// exists for the current employee (no limits). A cycle of two or more employees ends
+			// after as many passes as there are rows, with @Match = 0.
+			_commandLine += "	SET @Passes = (SELECT COUNT(*) FROM NumberHolder WHERE Type = 1)\n";
+			_commandLine += "	WHILE (@Match = 0 AND @NoLimits = 0 AND @Passes >= 0)\n";
 			_commandLine += "	BEGIN\n";
+			_commandLine += "		SET @Passes = @Passes - 1\n";
 			_commandLine += "		SET @Employee_cursor = CURSOR LOCAL SCROLL FOR\n";
 			_commandLine += "		SELECT LastNo, MinNo, MaxNo, UseEmployee_ID FROM NumberHolder WHERE Type = 1 AND Employee_ID = @Employee_ID\n";
 			_commandLine += "		OPEN @Employee_cursor\n";
@@ -155,9 +158,10 @@ namespace OPUS.DataAccess
 			_commandLine += "			--if(@NoLimits = 0)\n";
 			_commandLine += "			--	SET @Loop = 0\n";
 			_commandLine += "			--else\n";
-			// Any empty pass ends the loop, so a moved window is only searched when @Loop is still
-			// 1. As written, an empty fetch sets @Loop to 0 before the window moves.
-			_commandLine += "			SET @Loop = 0		\n";
+			// An empty pass ends the loop unless the range is unlimited and the current window is
+			// fully used, so that the moved window is searched next.
+			_commandLine += "			if(@NoLimits = 0 OR NOT EXISTS(SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min AND @Max))\n";
+			_commandLine += "				SET @Loop = 0		\n";
 			_commandLine += "		END\n";
 			_commandLine += "			\n";
 			_commandLine += "\n";
@@ -274,9 +278,9 @@ namespace OPUS.DataAccess
 			_commandLine +="IF(@GetLocked = 1)\n";
 			// The statement is built as text so that all four selects run in one EXEC scope.
 			// #tempHealth only exists inside that scope and is dropped when EXEC returns.
-			_commandLine +="    SET @selectString = 'SELECT  * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(5), @PatientID) + @invalidString +' AND (not SignDate is null OR DATEDIFF(day,  RegDate,  GetDate()) > 1)  order by HealthID DESC'\n";
+			_commandLine +="    SET @selectString = 'SELECT  * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(11), @PatientID) + @invalidString +' AND (not SignDate is null OR DATEDIFF(day,  RegDate,  GetDate()) > 1)  order by HealthID DESC'\n";
 			_commandLine +="ELSE\n";
-			_commandLine +="    SET @selectString = 'SELECT * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(5), @PatientID) + @invalidString + ' AND SignDate is null AND DATEDIFF(day, RegDate,  GetDate()) = 0  order by HealthID DESC'\n";
+			_commandLine +="    SET @selectString = 'SELECT * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(11), @PatientID) + @invalidString + ' AND SignDate is null AND DATEDIFF(day, RegDate,  GetDate()) = 0  order by HealthID DESC'\n";
 			_commandLine +="\n";
 			_commandLine +="SET @selectString = @selectString + '  SELECT * FROM #tempHealth '\n";
 			_commandLine +="\n";
@@ -332,9 +336,9 @@ namespace OPUS.DataAccess
 			_commandLine +="IF(@GetLocked = 1)\n";
 			// A record becomes locked once it is signed or once the calendar day after RegDate is
 			// reached. This closes the one-day gap in the earlier version.
-			_commandLine +="    SET @selectString = 'SELECT  * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(5), @PatientID) + @invalidString +' AND (not SignDate is null OR DATEDIFF(day,  RegDate,  GetDate()) > 0)  order by HealthID DESC'\n";
+			_commandLine +="    SET @selectString = 'SELECT  * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(11), @PatientID) + @invalidString +' AND (not SignDate is null OR DATEDIFF(day,  RegDate,  GetDate()) > 0)  order by HealthID DESC'\n";
 			_commandLine +="ELSE\n";
-			_commandLine +="    SET @selectString = 'SELECT * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(5), @PatientID) + @invalidString + ' AND SignDate is null AND DATEDIFF(day, RegDate,  GetDate()) = 0  order by HealthID DESC'\n";
+			_commandLine +="    SET @selectString = 'SELECT * into #tempHealth FROM Health  WHERE Patient_ID = ' +  CONVERT(VarChar(11), @PatientID) + @invalidString + ' AND SignDate is null AND DATEDIFF(day, RegDate,  GetDate()) = 0  order by HealthID DESC'\n";
 			_commandLine +="\n";
 			_commandLine +="SET @selectString = @selectString + '  SELECT * FROM #tempHealth '\n";
 			_commandLine +="\n";
