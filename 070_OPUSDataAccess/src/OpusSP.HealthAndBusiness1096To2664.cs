@@ -193,10 +193,10 @@ namespace OPUS.DataAccess
             // BusinessActor, EconomySettingActor, Address and four Phone types for the same actor.
             _commandLine += "BEGIN TRAN\n";
             // In T-SQL, an IF without BEGIN/END governs only the next single statement. The
-            // timestamp test therefore guards only the MainActor UPDATE. The BusinessActor update
-            // and the blocks after it run whether or not the timestamp matched.
+            // timestamp test therefore opens a BEGIN/END block that closes just before the commit,
+            // so nothing is written when the timestamp does not match.
             _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
-            _commandLine += "\t\t\n";
+            _commandLine += "\t\tbegin\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
             _commandLine += "\tWHERE     ActorID = @BusinessID\n";
@@ -204,7 +204,8 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
 
             _commandLine += "\tUPDATE BusinessActor\n";
-            // This statement sits outside the timestamp condition, so it executes on every call.
+            // This statement sits inside the timestamp condition, so it executes only when the
+            // timestamp matches.
             _commandLine += "\t\tSET\t BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, EmailSender = @EmailSender, EmailSmtpSender = @EmailSmtpSender, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings\n";
             _commandLine += "\tWHERE   ActorID = @BusinessID\n";
 
@@ -320,6 +321,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tend\n";
 
             _commandLine += "\n";
+            _commandLine += "end\n";
             // The commit ends the transaction before the result set is produced. The final query
             // is therefore not part of the transaction.
             _commandLine += "Commit tran\n";
@@ -418,10 +420,10 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
-            // As in the earlier version, the timestamp test guards only the MainActor UPDATE that
-            // follows it.
+            // As in the earlier version, the timestamp test guards a BEGIN/END block that closes
+            // just before the commit.
             _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
-            _commandLine += "\t\t\n";
+            _commandLine += "\t\tbegin\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
             _commandLine += "\tWHERE     ActorID = @BusinessID\n";
@@ -429,8 +431,8 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
 
             _commandLine += "\tUPDATE BusinessActor\n";
-            // CostCenter, SupplierNo and ClinicNo are written here on every call, even when they
-            // are null.
+            // CostCenter, SupplierNo and ClinicNo are written here whenever the timestamp matches,
+            // even when they are null.
             _commandLine += "\t\tSET\t BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, EmailSender = @EmailSender, EmailSmtpSender = @EmailSmtpSender, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo\n";
             _commandLine += "\tWHERE   ActorID = @BusinessID\n";
 
@@ -533,6 +535,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tend\n";
 
             _commandLine += "\n";
+            _commandLine += "end\n";
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
             // The result set is chosen by the same flag as in the previous version, after the
