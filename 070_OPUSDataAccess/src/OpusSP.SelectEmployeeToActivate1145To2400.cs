@@ -90,11 +90,11 @@ namespace OPUS.DataAccess
             // current date and time.
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
-            // This IF guards only the single UPDATE MainActor statement that follows it. The
-            // BusinessActor, economy, address and phone steps below run whatever the timestamp
-            // check finds, all inside the same transaction.
+            // This IF opens a BEGIN/END block that closes just before the commit, so the MainActor,
+            // BusinessActor, economy, address and phone steps below run only when the timestamp
+            // matches, all inside the same transaction.
             _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
-            _commandLine += "\t\t\n";
+            _commandLine += "\t\tbegin\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
             _commandLine += "\tWHERE     ActorID = @BusinessID\n";
@@ -206,6 +206,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tend\n";
             _commandLine += "\t\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             // The commit comes before the final select, so the returned result set is produced
             // outside the transaction.
             _commandLine += "Commit tran\n";
