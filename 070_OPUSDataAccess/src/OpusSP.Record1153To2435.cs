@@ -285,7 +285,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF\n";
             _commandLine += "\n";
             _commandLine += "UPDATE Journal\n";
-            _commandLine += "SET BID = @BID, RID = RID, PID = @PID, Kode = @Kode, Tekst = @Tekst, Fakturert = @Fakturert,\n";
+            _commandLine += "SET BID = @BID, RID = @RID, PID = @PID, Kode = @Kode, Tekst = @Tekst, Fakturert = @Fakturert,\n";
             _commandLine += "Status = @Status, Hon = @Hon, Takst = @Takst, UtskTekst = @UtskTekst, TakstID = @TakstID,\n";
             _commandLine += "[User_ID] = @User_ID, InternalCode = @InternalCode, PriceCode = @PriceCode, PriceList_GUID = @PriceList_GUID, Price_GUID = @Price_GUID\n";
             _commandLine += "WHERE [ID] = @ID\n";
@@ -347,7 +347,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF\n";
             _commandLine += "\n";
             _commandLine += "UPDATE Journal\n";
-            _commandLine += "SET BID = @BID, RID = RID, PID = @PID, Kode = @Kode, Tekst = @Tekst, Fakturert = @Fakturert,\n";
+            _commandLine += "SET BID = @BID, RID = @RID, PID = @PID, Kode = @Kode, Tekst = @Tekst, Fakturert = @Fakturert,\n";
             _commandLine += "Status = @Status, Hon = @Hon, Takst = @Takst, UtskTekst = @UtskTekst, TakstID = @TakstID,\n";
             _commandLine += "[User_ID] = @User_ID, InternalCode = @InternalCode, PriceCode = @PriceCode, PriceList_GUID = @PriceList_GUID, Price_GUID = @Price_GUID,\n";
             _commandLine += "TVR99 = @TVR99, FKHon = @FKHon, FKHon2 = @FKHon2, Fordeling = @Fordeling, Garanti = @Garanti, AID = @AID, ForhojdErs = @ForhojdErs, AHon = @AHon, CodeX = @CodeX\n";
