@@ -36,11 +36,11 @@ namespace OPUS.DataAccess
 			_commandLine += "DECLARE @FromDateText DateTime\n";
 			_commandLine += "DECLARE @ghostBookingId int \n";
 			_commandLine += "DECLARE @rowcount int \n";
-			// This builds today's date at midnight as text, for example 2024-3-7 00:00:00, and
-			// implicitly converts it back to DateTime. The appointments block then includes
+			// This builds today's date at midnight as a DateTime, with no text conversion, so the
+			// session date format has no effect. The appointments block then includes
 			// bookings from earlier today, while BookingDate below compares against the current
 			// time.
-			_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			_commandLine += "SET @FromDateText = DATEADD(dd, DATEDIFF(dd, 0, GetDate()), 0)\n";
 			// BookingDate is the patient's next booking with Status 1 that starts from now onward.
 			// It is NULL when there is none.
 			_commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
@@ -196,24 +196,19 @@ namespace OPUS.DataAccess
 			// bookings share one OriginalBooking_ID. The id is read into @ghostBookingId, which
 			// here holds a history id.
 			_commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-			_commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-			_commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-			_commandLine += "FROM BookingHistory  \n";
-			_commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-			_commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-			_commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-			_commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-			_commandLine += "AND Type IN (3, 4, 5)		 \n";
-			_commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-			_commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+			_commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+			_commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+			_commandLine += "FROM #TEMP_BOOKING  \n";
+			_commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+			_commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
 			_commandLine += "open duplicate_cursor  \n";
 			_commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
 			_commandLine += "while @@FETCH_STATUS = 0 \n";
 			_commandLine += "BEGIN  \n";
 			_commandLine += "SET ROWCOUNT @rowcount \n";
 			// The delete matches on BookingHistoryID, so each repeated history row is cut down to
-			// one copy. Rows removed in the first pass are not in the table any more, but this
-			// cursor's counts come from the base tables.
+			// one copy. Rows removed in the first pass are not in the table any more, and this
+			// cursor's counts come from that table.
 			_commandLine += "DELETE FROM #TEMP_BOOKING WHERE #TEMP_BOOKING.BookingHistoryID = @ghostBookingId  \n";
 			_commandLine += "SET ROWCOUNT 0 \n";
 			_commandLine += "FETCH NEXT FROM duplicate_cursor INTO @ghostBookingId, @rowcount \n";
