@@ -198,18 +198,13 @@ namespace OPUS.DataAccess
 		// this declaration or the declare fails. This second pass keys on BookingHistoryID, and
 		// the ID is fetched into @ghostBookingId even though it is not a ghost booking ID.
 		_commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-		_commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-		_commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-		_commandLine += "FROM BookingHistory  \n";
-		_commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-		_commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-		_commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-		_commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-		_commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-		// The grouping matches the one above, so each history ID that appears more than once in
-		// #TEMP_BOOKING is thinned to one row.
-		_commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-		_commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+		_commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+		_commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+		_commandLine += "FROM #TEMP_BOOKING  \n";
+		// The counts are taken from #TEMP_BOOKING itself, so each history ID that appears more
+		// than once in #TEMP_BOOKING is thinned to one row.
+		_commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+		_commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
 		_commandLine += "open duplicate_cursor  \n";
 		_commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
 		_commandLine += "while @@FETCH_STATUS = 0 \n";
