@@ -46,9 +46,9 @@ namespace OPUS.DataAccess
 			_commandLine +="DECLARE @FromDateText DateTime\n";
 			_commandLine +="DECLARE @ghostBookingId int \n";
 			_commandLine +="DECLARE @rowcount int \n";
-			// This builds midnight of today from the date parts and converts it to DateTime.
+			// This builds midnight of today from today's date as yyyymmdd text and converts it to DateTime.
 			// Appointments that started earlier today are therefore still counted as upcoming.
-			_commandLine +="SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			_commandLine +="SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			_commandLine +="\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n";
 			_commandLine +="   (SELECT TOP 1 CodeX FROM Journal WHERE Kode = 3100 AND (RefTBID = GhostBookingID OR RefTBID = OriginalBooking_ID)) AS AbsentCodeX, '' AS PhoneContact, \n";
 			_commandLine +="   Booking.AnnouncedDidNotTurnedUp, ISNULL(GhostBooking.Hidden, 0) AS HiddenRow, \n";
