@@ -392,32 +392,42 @@ namespace OPUS.DataAccess
             // Each optional query reuses the same @Where so that its rows refer to the same
             // bookings. The dynamic text must therefore join Booking under that name.
             _commandLine += "\tif (@Period  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT Period.PeriodID, Period.Booking_ID, Period.Employee_ID, Period.PeriodStart, Period.PeriodEnd, Period.PeriodDuration, Period.Pride, EA.Colour, Booking.TS_Booking FROM (Period INNER JOIN Booking ON Booking_ID = BookingID) LEFT JOIN EmployeeActor AS EA ON EA.ActorID = Period.Employee_ID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             // sp_executesql requires an nvarchar statement, which is why @SelectBooking is
             // nvarchar while its parts are varchar.
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Resource  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID, ResourceID, TS_Resource, Office_ID, Room_ID, ResourceName, Resource.[Description] FROM Resource INNER JOIN Booking ON Resource_ID = ResourceID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tif (@Employee  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  ActorID, RIGHT(''000'' + Convert(varchar, EmployeeNo), 3) as EmployeeNo FROM Booking  LEFT JOIN EmployeeActor AS EA ON EA.ActorID = RespEmployee_ID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Patient  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  MA.ActorID, ActorType, CustomerNo, FirstName, LastName, BirthDate, DisplayedPersonalNo, PersonalNo, DisplayedName FROM MainActor as MA INNER JOIN CustomerActor AS CA ON MA.ActorID = CA.ActorID INNER JOIN Booking ON Actor_ID = MA.ActorID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\n";
             _commandLine += "\tif (@User = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  UserID, ShortName FROM [User] INNER JOIN Booking ON RegByUser_ID = UserID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\t\n";
             _commandLine += "\tif (@Treatment = 1)\t\n";
             _commandLine += "\tBEGIN\n";
@@ -442,9 +452,11 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\tEND\n";
             _commandLine += "\tif (@BookingHistory = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingHistory.*, BookingID FROM BookingHistory INNER JOIN Booking ON Booking.BookingID = BookingHistory.NewBooking_ID  '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\n";
             _commandLine += "\t\t\tif (@SMS = 1)\t\n";
             _commandLine += "\tBEGIN\t\n";
