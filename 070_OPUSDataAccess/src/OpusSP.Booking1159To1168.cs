@@ -368,10 +368,9 @@ namespace OPUS.DataAccess
             _commandLine += "			--Start i intevallet för resurs eller end i intervallet för resurs\n";
             _commandLine += "			--if ((DATEDIFF(n, @CursorRStart, @CursorREnd) > 0) )\n";
             _commandLine += "			--BEGIN\n";
-            // A match needs the work period's start to fall in [RStart, REnd) or its end to fall
-            // in (RStart, REnd]. A work period that starts before the block and ends after it
-            // meets neither test.
-            _commandLine += "			if ((DATEDIFF(n, @CursorEStart, @CursorRStart) <= 0) AND DATEDIFF(n, @CursorEStart, @CursorREnd) > 0) OR (DATEDIFF(n, @CursorEEnd, @CursorRStart) < 0 AND  DATEDIFF(n, @CursorEEnd, @CursorREnd) >= 0)\n";
+            // A match needs the work period's start to fall in [RStart, REnd), its end to fall
+            // in (RStart, REnd], or the work period to start before the block and end after it.
+            _commandLine += "			if ((DATEDIFF(n, @CursorEStart, @CursorRStart) <= 0) AND DATEDIFF(n, @CursorEStart, @CursorREnd) > 0) OR (DATEDIFF(n, @CursorEEnd, @CursorRStart) < 0 AND  DATEDIFF(n, @CursorEEnd, @CursorREnd) >= 0) OR (DATEDIFF(n, @CursorEStart, @CursorRStart) > 0 AND DATEDIFF(n, @CursorEEnd, @CursorREnd) < 0)\n";
             _commandLine += "			BEGIN\n";
             _commandLine += "				--INSERT INTO #EmptyBlocksWorkingHour (Resource_ID, Employee_ID, PeriodStart, PeriodEnd) VALUES(1, @CursorEEmployeeID, @CursorEStart, @CursorEEnd)\n";
             // The inserted interval is clipped to the overlap. For example, a resource block of
