@@ -319,11 +319,10 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ToDateText varchar(25)\n";
             _commandLine += "DECLARE @Select varchar(3000)\n";
             _commandLine += "DECLARE @OrderBy varchar(50)\n";
-            _commandLine += "DECLARE @Where varchar(500)\n";
-            // @SelectBookingList holds 1000 characters, while @Select alone is about 500. Long ID
-            // lists can overflow @Where (500) or this total, and the text is then cut off
-            // silently.
-            _commandLine += "DECLARE @SelectBookingList nvarchar(1000)\n";
+            _commandLine += "DECLARE @Where varchar(max)\n";
+            // @Where and @SelectBookingList are declared with max length, so long ID lists are
+            // not cut off.
+            _commandLine += "DECLARE @SelectBookingList nvarchar(max)\n";
             _commandLine += "\n";
             // Rejects any list holding a character other than a digit, comma or space, because
             // both lists are pasted straight into the dynamic WHERE text below. An empty string
