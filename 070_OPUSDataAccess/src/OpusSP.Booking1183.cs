@@ -66,6 +66,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "\n";
 			// Both inserts run in one transaction so that a BaseBookingObject row is committed
 			// together with its BookingObject row.
+			this._commandLine += "SET XACT_ABORT ON\n";
 			this._commandLine += "BEGIN TRAN\n";
 			this._commandLine += "\n";
 			this._commandLine += "INSERT INTO BaseBookingObject\n";
