@@ -167,7 +167,7 @@ namespace OPUS.DataAccess
             _commandLine += "DROP TABLE #EmptyBlocksWorkingHour\n";
             _commandLine += "DROP TABLE #EmptyBlocksEmployee\n";
             _commandLine += "\n";
-            _commandLine += "SELECT * FROM Preblock WHERE Expired = 0 AND[Start] Between @StartDate and @EndDate  OR [End] Between @StartDate and @EndDate AND  Resource_ID IN( SELECT * FROM dbo.GetArrayList(@Resource_ID)) AND Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID))\n";
+            _commandLine += "SELECT * FROM Preblock WHERE Expired = 0 AND ([Start] Between @StartDate and @EndDate  OR [End] Between @StartDate and @EndDate) AND  Resource_ID IN( SELECT * FROM dbo.GetArrayList(@Resource_ID)) AND Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID))\n";
             _commandLine += "\n";
             // Style 111 gives a yyyy/mm/dd text, so ORDER BY on the text also sorts by date.
             _commandLine += "Select  CONVERT (varchar, PeriodStart, 111) AS TheDate\n";
@@ -282,32 +282,42 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Period  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT Period.PeriodID, Period.Booking_ID, Period.Employee_ID, Period.PeriodStart, Period.PeriodEnd, Period.PeriodDuration, Period.Pride, Booking.TS_Booking FROM (Period INNER JOIN Booking ON Booking_ID = BookingID)  '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Resource  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID, ResourceID, TS_Resource, Office_ID, Room_ID, ResourceName, Resource.[Description] FROM Resource INNER JOIN Booking ON Resource_ID = ResourceID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tif (@Employee  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             // EmployeeNo is padded to three digits, so 7 becomes "007". The LEFT JOIN keeps
             // bookings whose responsible employee has no EmployeeActor row.
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  ActorID, RIGHT(''000'' + Convert(varchar, EmployeeNo), 3) as EmployeeNo FROM Booking  LEFT JOIN EmployeeActor AS EA ON EA.ActorID = RespEmployee_ID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\n";
             _commandLine += "\tif (@Patient  = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  MA.ActorID, ActorType, CustomerNo, FirstName, LastName, BirthDate, DisplayedPersonalNo, PersonalNo, DisplayedName FROM MainActor as MA INNER JOIN CustomerActor AS CA ON MA.ActorID = CA.ActorID INNER JOIN Booking ON Actor_ID = MA.ActorID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\n";
             _commandLine += "\tif (@User = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingID,  UserID, ShortName FROM [User] INNER JOIN Booking ON RegByUser_ID = UserID '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\t\t\t\n";
             _commandLine += "\tif (@Treatment = 1)\t\n";
             _commandLine += "\tBEGIN\n";
@@ -334,9 +344,11 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "\tEND\n";
             _commandLine += "\tif (@BookingHistory = 1)\t\n";
+            _commandLine += "\tBEGIN\n";
             _commandLine += "\t\tSET @Select = 'SELECT BookingHistory.*, BookingID FROM BookingHistory INNER JOIN Booking ON Booking.BookingID = BookingHistory.NewBooking_ID  '\n";
             _commandLine += "\t\tSET @SelectBooking = @Select + @Where\n";
             _commandLine += "\t\tEXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID\n";
+            _commandLine += "\tEND\n";
             _commandLine += "\n";
             _commandLine += "\t\t\tif (@SMS = 1)\t\n";
             _commandLine += "\tBEGIN\t\n";
