@@ -54,8 +54,8 @@ namespace OPUS.DataAccess
             sp.CommandLine += "                   PeriodEnd, \n";
             sp.CommandLine += "                   Employee_ID) \n";
             // Only periods on active (STATUS = 1), busy bookings block the employee. The range
-            // test looks only at PeriodStart, so a period that starts before @StartDate is not
-            // included even if it runs into the range.
+            // test keeps every period that overlaps the range, including one that starts before
+            // @StartDate and runs into the range.
             sp.CommandLine += "      (SELECT dbo.Period.PeriodStart, \n";
             sp.CommandLine += "              dbo.Period.PeriodEnd, \n";
             sp.CommandLine += "              dbo.Period.Employee_ID \n";
@@ -68,7 +68,8 @@ namespace OPUS.DataAccess
             sp.CommandLine += "                                     FROM   Getarraylist(@EmployeeIDs)) \n";
             sp.CommandLine += "              AND BookingObject.STATUS = 1 \n";
             sp.CommandLine += "              AND BaseBookingObject.Busy = 1 \n";
-            sp.CommandLine += "              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) \n";
+            sp.CommandLine += "              AND period.PeriodStart <= @EndDate \n";
+            sp.CommandLine += "              AND period.PeriodEnd > @StartDate) \n";
             sp.CommandLine += " \n";
             sp.CommandLine += "      DECLARE @SearchBookings TABLE \n";
             sp.CommandLine += "        ( \n";
@@ -83,7 +84,7 @@ namespace OPUS.DataAccess
             sp.CommandLine += "                   PeriodEnd, \n";
             sp.CommandLine += "                   Resource_ID) \n";
             // These are the busy, active bookings on any resource linked to the requested
-            // employees. As above, only the booking start is tested against the range.
+            // employees. Only the booking start is tested against the range.
             sp.CommandLine += "      (SELECT Booking.Start       AS PeriodStart, \n";
             sp.CommandLine += "              Booking.[End]       AS PeriodEnd, \n";
             sp.CommandLine += "              Booking.Resource_ID AS Resource_ID \n";
@@ -180,14 +181,15 @@ namespace OPUS.DataAccess
             sp.CommandLine += "                          WHERE  theStart.Employee_ID = After.Employee_ID \n";
             sp.CommandLine += "                                 AND After.PeriodStart <= theStart.PeriodEnd \n";
             sp.CommandLine += "                                 AND After.PeriodEnd > theStart.PeriodEnd) \n";
-            // Unlike the resource version, this adds a leading gap for each employee, from
-            // @StartDate up to their first busy period.
+            // Unlike the resource version, this adds a leading gap for each employee whose first
+            // busy period starts after @StartDate, from @StartDate up to that period.
             sp.CommandLine += "       UNION \n";
             sp.CommandLine += "       SELECT Employee_ID, \n";
             sp.CommandLine += "              @StartDate, \n";
             sp.CommandLine += "              Min(PeriodStart) \n";
             sp.CommandLine += "       FROM   @BookingPeriod \n";
-            sp.CommandLine += "       GROUP  BY Employee_ID) \n";
+            sp.CommandLine += "       GROUP  BY Employee_ID \n";
+            sp.CommandLine += "       HAVING @StartDate < Min(PeriodStart)) \n";
             sp.CommandLine += " \n";
             sp.CommandLine += "      UPDATE @FreeEmployeeTime \n";
             sp.CommandLine += "      SET    EndDate = @EndDate \n";
