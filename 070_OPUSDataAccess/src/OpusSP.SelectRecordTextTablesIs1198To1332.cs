@@ -157,10 +157,10 @@ namespace OPUS.DataAccess
         public SP SelectRecordTextTablesIs1198()
         {
 
-            // The first constructor argument here reads "SelectRecordTextTablesIs", while the
-            // attribute and the CREATE PROCEDURE text both use "SelectRecordTextTables".
+            // The first constructor argument here reads "SelectRecordTextTables", the same name
+            // that the attribute and the CREATE PROCEDURE text both use.
             SP sp = new SP(
-                  "SelectRecordTextTablesIs"
+                  "SelectRecordTextTables"
                 , OpusAppVer.Opus60, 1189
                 , ""
                 , OpusAppVer.Opus60, 1198
