@@ -424,13 +424,14 @@ namespace OPUS.DataAccess
             // This is the same join-level exclusion as in the previous range. The listed codes
             // still appear, with Active 0.
             _commandLine += "		        AND (NOT Insurance.InsuranceCode IN('50110','50115','50120','50130')) " + "\n";
-            // The rate row must also be valid on @BehDato for the insurance to count as active. A
+            // For InsuranceRatesNo, the rate row must also be valid on @BehDato for the insurance
+            // to count as active. A
             // null TilDato means the rate has no end date. FraDato has no null branch, so a rate
             // row with a null FraDato never matches. @BehDato is a varchar(10) cast to DATE, so a
             // yyyy-mm-dd text fits, and text that cannot be converted makes the procedure fail.
             // Because this test sits in the ON clause, an insurance with no valid rate on that day
             // still returns a row, with Active 0 and null rate columns.
-            _commandLine += "				AND (InsuranceRatesNo.TilDato >= CAST(@BehDato AS DATE) OR InsuranceRatesNo.TilDato IS NULL) AND (InsuranceRatesNo.FraDato <= CAST(@BehDato AS DATE)) " + "\n";
+            _commandLine += (tableName == "InsuranceRatesNo" ? "				AND (InsuranceRatesNo.TilDato >= CAST(@BehDato AS DATE) OR InsuranceRatesNo.TilDato IS NULL) AND (InsuranceRatesNo.FraDato <= CAST(@BehDato AS DATE)) " : "") + "\n";
             _commandLine += customOrder + "\n";
             _commandLine += "\n";
             _commandLine += "		SELECT * FROM PriceList WHERE [Type] = 1;\n";
