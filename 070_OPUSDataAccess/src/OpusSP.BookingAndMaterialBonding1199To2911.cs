@@ -76,6 +76,7 @@ namespace OPUS.DataAccess
             "	WHERE BookingID = @BookingID\n" +
             "\n" +
             "if (@Treatment = 1)	\n" +
+            "BEGIN\n" +
             "	SELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID, lnkBookingTreatment.InsurancePriceList_GUID, IsMain, CASE Treatment.Name WHEN '' THEN SUBSTRING(ISNULL(Treatment.Text, '                    '), 1, 20) ELSE Treatment.Name END AS [Name], [Text], PrintoutText, PriceRateType, lnkBookingTreatment.PriceList_GUID, DentalRecord_ID, OldRecord_ID, lnkBookingTreatment.Amount, ItemCodeGroup.ColourInScheduler,  Treatment.TreatmentCode_ID,  ItemCode.ItemCodeGroup_ID\n" +
             "	FROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n" +
             "	INNER JOIN Treatment ON Treatment.TreatmentGUID = lnkBookingTreatment.Treatment_GUID \n" +
@@ -89,6 +90,7 @@ namespace OPUS.DataAccess
             "	FROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n" +
             "	INNER JOIN Journal ON lnkBookingTreatment.DentalRecord_ID = Journal.ID \n" +
             "	WHERE BookingID = @BookingID \n" +
+            "END\n" +
             "\n" +
             "\n" +
             "if (@BookingHistory = 1)	\n" +
