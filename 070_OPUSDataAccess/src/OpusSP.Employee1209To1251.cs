@@ -136,8 +136,8 @@ namespace OPUS.DataAccess {
             // A work period counts when its start falls in the block [RStart, REnd) or its end
             // falls in (RStart, REnd], measured in whole minutes. Example: block 08:00–12:00, work
             // 11:00–13:00 qualifies by its start. A work period that starts before the block and
-            // ends after it fails both tests and is not inserted.
-            _commandLine += "\t\t\tif ((DATEDIFF(n, @CursorEStart, @CursorRStart) <= 0) AND DATEDIFF(n, @CursorEStart, @CursorREnd) > 0) OR (DATEDIFF(n, @CursorEEnd, @CursorRStart) < 0 AND  DATEDIFF(n, @CursorEEnd, @CursorREnd) >= 0)\n";
+            // ends after it covers the block and is also inserted.
+            _commandLine += "\t\t\tif ((DATEDIFF(n, @CursorEStart, @CursorRStart) <= 0) AND DATEDIFF(n, @CursorEStart, @CursorREnd) > 0) OR (DATEDIFF(n, @CursorEEnd, @CursorRStart) < 0 AND  DATEDIFF(n, @CursorEEnd, @CursorREnd) >= 0) OR (DATEDIFF(n, @CursorEStart, @CursorRStart) > 0 AND DATEDIFF(n, @CursorEEnd, @CursorREnd) < 0)\n";
             _commandLine += "\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\t--INSERT INTO #EmptyBlocksWorkingHour (Resource_ID, Employee_ID, PeriodStart, PeriodEnd) VALUES(1, @CursorEEmployeeID, @CursorEStart, @CursorEEnd)\n";
             // The two IFs clip the work period to the overlap with the block. Example: block
