@@ -148,10 +148,10 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            // IF without BEGIN governs a single statement. The timestamp match therefore decides
-            // only whether the MainActor UPDATE runs. The EmployeeActor update, the address upkeep
-            // and the phone upkeep below run whether or not it matched.
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            // IF with BEGIN governs the whole block up to the END before the commit. The timestamp
+            // match therefore decides whether the MainActor UPDATE, the EmployeeActor update, the
+            // address upkeep and the phone upkeep below run.
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -243,6 +243,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "		\n";
             _commandLine += "	\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             // After the commit, the procedure returns the employee as re-read by
             // SelectEmployeeByID, so the caller gets the stored values, including the new
@@ -315,7 +316,7 @@ namespace OPUS.DataAccess
             _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
             _commandLine += "	BEGIN TRAN\n";
-            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+            _commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
             _commandLine += "		UPDATE    MainActor \n";
             _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo\n";
             _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -402,6 +403,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "		\n";
             _commandLine += "	\n";
+            _commandLine += "	end\n";
             _commandLine += "	Commit tran\n";
             _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
             mySP.CommandLine = _commandLine;
@@ -498,10 +500,13 @@ namespace OPUS.DataAccess
            // becomes ',1,3,' and matches '%,3,%' but not '%,13,%'. Rows with a null Resource_ID
            // always pass.
            _commandLine += "	SET @Where = '  (('','' + REPLACE(@Resources, '' '', '''') + '','') LIKE (''%,'' + CAST(Resource_ID as varchar(25)) + '',%'') OR Resource_ID IS NULL ) '\n";
+           _commandLine += "else\n";
+           _commandLine += "	SET @Where = '  (Resource_ID IS NULL) '\n";
            _commandLine += "\n";
            _commandLine += "if (not @GetFromDate is null)\n";
            // The date condition starts with AND, so it relies on @Where already holding the
-           // resource condition.
+           // resource condition, which keeps only periods without a resource when @Resources is
+           // empty.
            _commandLine += "	SET @Where = @Where + ' AND PeriodStart >= '  + '''' + @FromDateText + ''''\n";
            _commandLine += "	\n";
            // The employee condition is always appended with a leading AND. An EmployeeID of 0, the
