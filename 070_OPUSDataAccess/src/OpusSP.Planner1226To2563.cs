@@ -63,7 +63,7 @@ _commandLine += "	order by FullName\n";
         [OpusDB("SelectPlannerByID", 1580, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1228)]
         public SP SelectPlannerByID1228()
         {
-            SP SPDef = new SP("SelectPlannerByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1128);
+            SP SPDef = new SP("SelectPlannerByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1228);
 
 			_commandLine = "";_commandLine += "CREATE PROCEDURE dbo.SelectPlannerByID \n";
 // @PlannerID defaults to 0. Called without an argument, the procedure returns only a planner whose
