@@ -26,7 +26,7 @@ namespace OPUS.DataAccess
                     OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2153)
             {
                 CommandLine = 
-                    @"CREATE PROCEDURE[dbo].[Searchfreeworkperiodsitb] (@StartDate       DATETIME, 
+                    @"CREATE PROCEDURE[dbo].[SearchFreeWorkPeriodsBELSAVEL] (@StartDate       DATETIME, 
                                                   @EndDate         DATETIME, 
                                                   @Weekdays        VARCHAR(MAX), 
                                                   @EmployeeIDs     VARCHAR(MAX), 
@@ -141,7 +141,7 @@ AS
                                      FROM   @EmployeeIdTable) 
               AND BookingObject.STATUS = 1 
               AND BaseBookingObject.Busy = 1 
-              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) 
+              AND period.PeriodStart <= @EndDate AND period.PeriodEnd > @StartDate) 
  
       DECLARE @SearchBookings TABLE 
         ( 
@@ -165,7 +165,7 @@ AS
                                                                FROM   @EmployeeIdTable)) ) 
               AND Booking.STATUS = 1 
               AND Booking.Busy = 1 
-              AND Booking.Start BETWEEN @StartDate AND @EndDate) 
+              AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate) 
  
       DECLARE @FreeResourceTime TABLE 
         ( 
@@ -392,9 +392,9 @@ AS
                 OR ( WP.PeriodStart BETWEEN FET.StartDate AND FET.EndDate ) 
                 OR ( WP.PeriodEnd BETWEEN FET.StartDate AND FET.EndDate ) ) 
  
-      --Remove free times with length 0    
+      --Remove free times with length 0 or less    
       DELETE FROM @AllFreeTimes 
-      WHERE  PeriodEnd = PeriodStart 
+      WHERE  PeriodEnd <= PeriodStart 
  
       DECLARE @BELSAVELTimeSlots TABLE 
         ( 
