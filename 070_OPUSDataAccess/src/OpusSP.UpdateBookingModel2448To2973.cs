@@ -76,6 +76,7 @@ namespace OPUS.DataAccess
             // another writer has changed the row since, this UPDATE touches zero rows.
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             // The column is spelled UseInSchedular while the parameter is UseInScheduler. Keep the
             // column spelling as it is, because it has to match the table.
@@ -139,6 +140,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             // ChangeInWebLimit is written only to BookingModelObject. The base-object UPDATE is
             // the same as in the previous version.
@@ -204,6 +206,7 @@ namespace OPUS.DataAccess
             commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
             commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             commandLine += "\n";
+            commandLine += "IF @@ROWCOUNT > 0\n";
             commandLine += "UPDATE BookingModelObject\n";
             commandLine += "\tSET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, ChangeInWebLimit = @ChangeInWebLimit, Priority = @Priority\n";
             commandLine += "\tWHERE BookingModelID = @BookingModelID\n";
@@ -264,6 +267,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             _commandLine += "\tSET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, ChangeInWebLimit = @ChangeInWebLimit, OnlineDescription = @OnlineDescription, Priority = @Priority\n";
             _commandLine += "\tWHERE BookingModelID = @BookingModelID\n";
@@ -324,6 +328,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             _commandLine += "\tSET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, ChangeInWebLimit = @ChangeInWebLimit, OnlineDescription = @OnlineDescription, Priority = @Priority\n";
             _commandLine += "\tWHERE BookingModelID = @BookingModelID\n";
@@ -385,6 +390,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tIsRecurring = @IsRecurring, [Description] = @Description, \tBookingCode = @BookingCode, Busy = @Busy, Private = @Private\n";
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             _commandLine += "\tSET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, ChangeInWebLimit = @ChangeInWebLimit, OnlineDescription = @OnlineDescription, Priority = @Priority\n";
             _commandLine += "\tWHERE BookingModelID = @BookingModelID\n";
