@@ -109,6 +109,10 @@ namespace OPUS.UI.General {
 		public Control DockingControl {
 			get { return _dockingControl; }
 			set {
+				if (_dockingControl != null) {
+					_dockingControl.LocationChanged -= new EventHandler(_dockingControl_LocationChanged);
+					_dockingControl.Resize -= new EventHandler(_dockingControl_Resize);
+				}
 				_dockingControl = value;
 				if (value != null) {
 					_dockingControl.LocationChanged += new EventHandler(_dockingControl_LocationChanged);
