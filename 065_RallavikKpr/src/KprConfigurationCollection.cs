@@ -8,9 +8,6 @@ namespace Rallavik.Kpr {
 	public class KprConfigurationCollection : ConfigurationElementCollection {
 		protected override ConfigurationElement CreateNewElement() {
 			var config = new KprConfiguration();
-			// The element is added as soon as it is created, before the configuration system fills
-			// in its properties.
-			BaseAdd(config);
 			return config;
 		}
 
