@@ -102,6 +102,25 @@ namespace DataAccess.Tests
             Assert.Equal(new[] { 21, 22, 23 }, (List<int>)args[2]);
         }
 
+        // An evaluation row (kjoEval) brings its employee license and business into the export,
+        // like the rows of the other kjo tables.
+        [Fact]
+        public void Export_CollectsTheEmployeeAndBusinessOfAnEvaluationRow()
+        {
+            DSData ds = FilledExport();
+            Merge(ds, "kjoEval", new[] { "ID", "PID", "BID", "RID" },
+                new[] { typeof(int), typeof(int), typeof(int), typeof(int) },
+                new object[] { 1, 7, 14, 24, "x" });
+            object[] args = { ds, null, null };
+
+            Call(new ExportFunctions(null), "findAllEmployees", args);
+            Assert.Contains(14, (List<int>)args[2]);
+
+            args = new object[] { ds, null, null };
+            Call(new ExportFunctions(null), "findAllBusinesses", args);
+            Assert.Contains(24, (List<int>)args[2]);
+        }
+
         [Fact]
         public void Export_CollectsTheCustomersOfThePatientCodes()
         {
