@@ -157,6 +157,35 @@ namespace DataAccess.Tests
             Assert.Equal(501, bookings.Rows[1]["Actor_ID"]);
         }
 
+        // Periods follow their booking to its new ID, and a row whose patient is not in the
+        // import gets no patient rather than the ID of another.
+        [Fact]
+        public void Import_PointsPeriodsAtTheirNewBooking_AndAnUnknownPatientAtNone()
+        {
+            DataSet ds = new DataSet();
+            DataTable patients = ds.Tables.Add("PatientImport");
+            patients.Columns.Add("ActorID", typeof(int));
+            patients.Columns.Add("OldPatientActorID", typeof(int));
+            patients.Rows.Add(501, 7);
+            DataTable bookings = ds.Tables.Add("Booking");
+            bookings.Columns.Add("BookingID", typeof(int));
+            bookings.Columns.Add("OldBookingID", typeof(int));
+            bookings.Columns.Add("Actor_ID", typeof(int));
+            bookings.Columns.Add("OldPatientActorID", typeof(int));
+            bookings.Rows.Add(601, 1, 0, 8);
+            DataTable periods = ds.Tables.Add("Period");
+            periods.Columns.Add("Booking_ID", typeof(int));
+            periods.Columns.Add("OldBookingID", typeof(int));
+            periods.Rows.Add(0, 1);
+            ImportFunctions import = new ImportFunctions(null);
+
+            Call(import, "updatePatientActorID", ds, "Booking", "Actor_ID");
+            Call(import, "updateBookingID", ds, "Period", "Booking_ID");
+
+            Assert.Equal(0, bookings.Rows[0]["Actor_ID"]);
+            Assert.Equal(601, periods.Rows[0]["Booking_ID"]);
+        }
+
         [Fact]
         public void Patient_ExportedToAFile_ReadsBackIntoDSData_AndItsImportGoesToTheServer()
         {
