@@ -17,6 +17,7 @@ namespace OnlineBooking.Tests
         [InlineData("198112189876", true)]
         [InlineData("811218-9876", true)]
         [InlineData("19811218-9877", false)]
+        [InlineData("19811218-98T6", false)]
         public void A_normal_number_must_pass_the_Luhn_check(string number, bool valid)
         {
             var id = PersonalIdentification.Parse(number, "sv-SE");
