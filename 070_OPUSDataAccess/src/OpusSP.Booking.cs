@@ -116,28 +116,36 @@ namespace OPUS.DataAccess
             _commandLine += "		" + "\n";
             _commandLine += "	" + "\n";
             _commandLine += "	if (@Resource  = 1)	" + "\n";
+            _commandLine += "	BEGIN" + "\n";
             _commandLine += "		SET @Select = 'SELECT BookingID, ResourceID, TS_Resource, Room_ID, ResourceName, Resource.[Description] FROM Resource INNER JOIN Booking ON Resource_ID = ResourceID '" + "\n";
             _commandLine += "		SET @SelectBooking = @Select + @Where" + "\n";
             _commandLine += "		EXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID" + "\n";
+            _commandLine += "	END" + "\n";
             _commandLine += "		" + "\n";
             _commandLine += "	if (@Employee  = 1)	" + "\n";
+            _commandLine += "	BEGIN" + "\n";
             // Employee numbers are left-padded to four digits, so 7 becomes '0007'. Longer numbers
             // keep only their last four digits, so 12345 becomes '2345'.
             _commandLine += "		SET @Select = 'SELECT BookingID,  ActorID, RIGHT(''0000'' + Convert(varchar, EmployeeNo), 4) as EmployeeNo FROM Booking  LEFT JOIN EmployeeActor AS EA ON EA.ActorID = RespEmployee_ID '" + "\n";
             _commandLine += "		SET @SelectBooking = @Select + @Where" + "\n";
             _commandLine += "		EXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID" + "\n";
+            _commandLine += "	END" + "\n";
             _commandLine += "	" + "\n";
             _commandLine += "	if (@Patient  = 1)	" + "\n";
+            _commandLine += "	BEGIN" + "\n";
             // Only bookings that have a customer actor give a row here, because of the inner
             // joins.
             _commandLine += "		SET @Select = 'SELECT BookingID,  MA.ActorID, ActorType, CustomerNo, FirstName, LastName, BirthDate, DisplayedPersonalNo, PersonalNo, DisplayedName FROM MainActor as MA INNER JOIN CustomerActor AS CA ON MA.ActorID = CA.ActorID INNER JOIN Booking ON Actor_ID = MA.ActorID '" + "\n";
             _commandLine += "		SET @SelectBooking = @Select + @Where" + "\n";
             _commandLine += "		EXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID" + "\n";
+            _commandLine += "	END" + "\n";
             _commandLine += "" + "\n";
             _commandLine += "	if (@User = 1)	" + "\n";
+            _commandLine += "	BEGIN" + "\n";
             _commandLine += "		SET @Select = 'SELECT BookingID,  UserID, ShortName FROM [User] INNER JOIN Booking ON RegByUser_ID = UserID '" + "\n";
             _commandLine += "		SET @SelectBooking = @Select + @Where" + "\n";
             _commandLine += "		EXEC sp_executesql @SelectBooking, @Params, @Resources, @EmployeeID" + "\n";
+            _commandLine += "	END" + "\n";
             _commandLine += "			" + "\n";
             // When treatments are requested, two result sets are returned: the treatment details,
             // and then the journal rows linked through DentalRecord_ID.
@@ -257,6 +265,7 @@ namespace OPUS.DataAccess
             _commandLine += "" + "\n";
             // Both tables are written in one transaction, so a booking never has its base row
             // without its detail row.
+            _commandLine += "SET XACT_ABORT ON; " + "\n";
             _commandLine += "BEGIN TRAN" + "\n";
             _commandLine += "" + "\n";
             _commandLine += "INSERT INTO BaseBookingObject" + "\n";
