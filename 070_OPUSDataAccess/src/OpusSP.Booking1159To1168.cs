@@ -89,6 +89,7 @@ namespace OPUS.DataAccess
             _commandLine += "	WHERE BookingID = @BookingID\n";
             _commandLine += "\n";
             _commandLine += "if (@Treatment = 1)	\n";
+            _commandLine += "BEGIN\n";
             // An empty Treatment.Name falls back to the first 20 characters of Text. A null Text
             // becomes 20 spaces, so [Name] is never null from that branch.
             _commandLine += "	SELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID, lnkBookingTreatment.InsurancePriceList_GUID, IsMain, CASE Treatment.Name WHEN '' THEN SUBSTRING(ISNULL(Treatment.Text, '                    '), 1, 20) ELSE Treatment.Name END AS [Name], [Text], PrintoutText, PriceRateType, lnkBookingTreatment.PriceList_GUID, DentalRecord_ID, OldRecord_ID, lnkBookingTreatment.Amount, ItemCodeGroup.ColourInScheduler,  Treatment.TreatmentCode_ID,  ItemCode.ItemCodeGroup_ID\n";
@@ -102,14 +103,14 @@ namespace OPUS.DataAccess
             _commandLine += "	WHERE BookingID = @BookingID\n";
             _commandLine += "\n";
             _commandLine += "	\n";
-            // Without BEGIN and END, the IF above governs only the previous SELECT. This Journal
-            // result set is therefore returned whatever @Treatment is, and callers have to count
-            // it in the table sequence.
+            // This Journal result set is inside the same BEGIN/END, so it is returned only when
+            // @Treatment is 1.
             _commandLine += "	SELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID,  lnkBookingTreatment.InsurancePriceList_GUID, lnkBookingTreatment.PriceList_GUID, lnkBookingTreatment.Amount, Journal.ID As RecordID, Journal.PID AS CustomerID, Journal.BID AS EmployeeLicenseID, Journal.RID AS BusinessLicenseID, Journal.User_ID, Journal.Status, Journal.Takst AS PriceRate \n";
             _commandLine += "	FROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
             // Only treatment links with a DentalRecord_ID that matches a Journal row appear here.
             _commandLine += "	INNER JOIN Journal ON lnkBookingTreatment.DentalRecord_ID = Journal.ID \n";
             _commandLine += "	WHERE BookingID = @BookingID \n";
+            _commandLine += "END\n";
             _commandLine += "\n";
             _commandLine += "\n";
             _commandLine += "if (@BookingHistory = 1)	\n";
