@@ -217,6 +217,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\tWHERE BookingID = @BookingID\n";
 			_commandLine += "\n";
 			_commandLine += "if (@Treatment = 1)\t\n";
+			_commandLine += "BEGIN\n";
 			_commandLine += "\tSELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID, lnkBookingTreatment.InsurancePriceList_GUID, IsMain, CASE Treatment.Name WHEN '' THEN SUBSTRING(ISNULL(Treatment.Text, '                    '), 1, 20) ELSE Treatment.Name END AS [Name], [Text], PrintoutText, PriceRateType, lnkBookingTreatment.PriceList_GUID, DentalRecord_ID, OldRecord_ID, lnkBookingTreatment.Amount, ItemCodeGroup.ColourInScheduler,  Treatment.TreatmentCode_ID,  ItemCode.ItemCodeGroup_ID\n";
 			_commandLine += "\tFROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
 			_commandLine += "\tINNER JOIN Treatment ON Treatment.TreatmentGUID = lnkBookingTreatment.Treatment_GUID \n";
@@ -226,26 +227,28 @@ namespace OPUS.DataAccess
 			_commandLine += "\tWHERE BookingID = @BookingID\n";
 			_commandLine += "\n";
 			_commandLine += "\t\n";
-			// This statement is outside the @Treatment IF, so this dental record set is always
-			// returned, whatever the flags are.
+			// This statement is inside the same BEGIN/END, so this dental record set is returned
+			// only when @Treatment is 1.
 			_commandLine += "\tSELECT lnkBookingTreatmentID, Booking_ID, lnkBookingTreatment.Treatment_GUID,  lnkBookingTreatment.InsurancePriceList_GUID, lnkBookingTreatment.PriceList_GUID, lnkBookingTreatment.Amount, Journal.ID As RecordID, Journal.PID AS CustomerID, Journal.BID AS EmployeeLicenseID, Journal.RID AS BusinessLicenseID, Journal.User_ID, Journal.Status, Journal.Takst AS PriceRate \n";
 			_commandLine += "\tFROM lnkBookingTreatment  INNER JOIN Booking ON Booking.BookingID = lnkBookingTreatment.Booking_ID \n";
 			_commandLine += "\tINNER JOIN Journal ON lnkBookingTreatment.DentalRecord_ID = Journal.ID \n";
 			_commandLine += "\tWHERE BookingID = @BookingID \n";
+			_commandLine += "END\n";
 			_commandLine += "\n";
 			_commandLine += "\n";
-			// Only the first history query depends on the flag. It finds history where this
+			// Both history queries depend on the flag. The first finds history where this
 			// booking is the old booking.
 			_commandLine += "if (@BookingHistory = 1)\t\n";
+			_commandLine += "BEGIN\n";
 			_commandLine += "\tSELECT BookingHistory.*\n";
 			_commandLine += "\tFROM BookingHistory  INNER JOIN Booking ON Booking.BookingID = BookingHistory.OldBooking_ID \n";
 			_commandLine += "\tWHERE BookingID = @BookingID\t\n";
 			_commandLine += "\n";
-			// This query is outside the IF and always runs. It finds history where this booking is
-			// the new booking.
+			// This query finds history where this booking is the new booking.
 			_commandLine += "\tSELECT BookingHistory.*\n";
 			_commandLine += "\tFROM BookingHistory  INNER JOIN Booking ON Booking.BookingID = BookingHistory.NewBooking_ID \n";
 			_commandLine += "\tWHERE BookingID = @BookingID\t\n";
+			_commandLine += "END\n";
 			_commandLine += "\n";
 			_commandLine += "\t\n";
 			_commandLine += "if (@SMS = 1)\t\n";
