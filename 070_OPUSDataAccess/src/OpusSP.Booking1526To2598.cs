@@ -75,6 +75,7 @@ namespace OPUS.DataAccess
 
 			// Both inserts run in one transaction, so a booking is never meant to exist in
 			// BaseBookingObject without its matching BookingObject row.
+			this._commandLine += "SET XACT_ABORT ON; \n";
 			this._commandLine += "BEGIN TRAN\n";
 			this._commandLine += "\n";
 
@@ -175,6 +176,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			this._commandLine += "\n";
 
+			this._commandLine += "SET XACT_ABORT ON; \n";
 			this._commandLine += "BEGIN TRAN\n";
 			this._commandLine += "\n";
 
@@ -274,6 +276,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "	WHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking\n";
 			this._commandLine += "\n";
 
+			this._commandLine += "IF @@ROWCOUNT > 0\n";
 			this._commandLine += "UPDATE BookingObject\n";
 			this._commandLine += "	SET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID,\n";
 			this._commandLine += "	Resource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called,\n";
@@ -356,6 +359,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "	WHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking\n";
 			this._commandLine += "\n";
 
+			this._commandLine += "IF @@ROWCOUNT > 0\n";
 			this._commandLine += "UPDATE BookingObject\n";
 			this._commandLine += "	SET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID,\n";
 			this._commandLine += "	Resource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called,\n";
@@ -439,6 +443,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "	WHERE BaseBookingID = @BookingID AND TS_Booking = @TS_Booking\n";
 			this._commandLine += "\n";
 
+			this._commandLine += "IF @@ROWCOUNT > 0\n";
 			this._commandLine += "UPDATE BookingObject\n";
 			this._commandLine += "	SET Actor_ID = @Actor_ID, RespEmployee_ID = @RespEmployee_ID, Recall_GUID = @Recall_GUID, RecallBatch_GUID = @RecallBatch_GUID,\n";
 			this._commandLine += "	Resource_ID = @Resource_ID, [Start] = @Start, [End] = @End, Status = @Status, SetToBeCalled = @SetToBeCalled, Called = @Called,\n";
