@@ -86,11 +86,10 @@ namespace OPUS.DataAccess
                 // All the table writes sit between BEGIN TRAN and Commit tran, so the commit makes
                 // them visible together.
                 _commandLine += "BEGIN TRAN\n";
-                // The IF guards only the single UPDATE that follows it. When @TS_Enterprise no
-                // longer matches the stored TS_MainActor, the MainActor row is skipped without
-                // raising an error. The statements after it still run, and the procedure still
-                // returns the record.
-                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+                // The IF guards the MainActor UPDATE and every statement after it up to the
+                // commit. When @TS_Enterprise no longer matches the stored TS_MainActor, they are
+                // all skipped without raising an error, and the procedure still returns the record.
+                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
                 _commandLine += "\t\tUPDATE    MainActor \n";
                 // Every listed column is overwritten on a match, so a caller that passes null for
                 // a field erases the stored value. CompanyName takes the value of @EnterpriseName.
@@ -133,6 +132,7 @@ namespace OPUS.DataAccess
                 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
                 _commandLine += "\t\tend\n";
                 _commandLine += "\n";
+                _commandLine += "end\n";
                 _commandLine += "Commit tran\n";
                 // The select runs after the commit, so the caller gets back the stored state of
                 // the record. That includes a fresh TS_MainActor to use in the next update.
@@ -208,9 +208,9 @@ namespace OPUS.DataAccess
                 _commandLine += "SET NOCOUNT OFF; \n";
                 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
                 _commandLine += "BEGIN TRAN\n";
-                // The same concurrency rule applies here: only the MainActor update depends on the
-                // timestamp match.
-                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+                // The same concurrency rule applies here: every write up to the commit depends on
+                // the timestamp match.
+                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
                 _commandLine += "\t\tUPDATE    MainActor \n";
                 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
                 _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -239,6 +239,7 @@ namespace OPUS.DataAccess
                 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
                 _commandLine += "\t\tend\n";
                 _commandLine += "\n";
+                _commandLine += "end\n";
                 _commandLine += "Commit tran\n";
                 _commandLine += "exec SelectEnterpriseByID @EnterpriseID\n";
                 sp.CommandLine = _commandLine;
@@ -317,9 +318,9 @@ namespace OPUS.DataAccess
                 _commandLine += "SET NOCOUNT OFF; \n";
                 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
                 _commandLine += "BEGIN TRAN\n";
-                // Only the MainActor update depends on the timestamp match; the EnterpriseActor,
-                // EconomySettingActor and Address writes below run regardless.
-                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+                // The MainActor update and the EnterpriseActor, EconomySettingActor and Address
+                // writes below all depend on the timestamp match.
+                _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
                 _commandLine += "\t\tUPDATE    MainActor \n";
                 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
                 _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -348,6 +349,7 @@ namespace OPUS.DataAccess
                 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
                 _commandLine += "\t\tend\n";
                 _commandLine += "\n";
+                _commandLine += "end\n";
                 _commandLine += "Commit tran\n";
                 // The result comes from SelectEnterpriseByID, so its columns depend on that
                 // procedure's own version rather than on this script.
