@@ -92,11 +92,10 @@ _commandLine += "SET NOCOUNT OFF; \n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 // The MainActor, EnterpriseActor, EconomySettingActor and Address writes commit together.
 _commandLine += "BEGIN TRAN\n";
-// Without BEGIN and END this check covers only the MainActor update beneath it. The
-// EnterpriseActor, EconomySettingActor and Address statements run whether or not @TS_Enterprise
-// matches the stored TS_MainActor. So a stale timestamp skips the name and contact fields but
-// still writes the billing, export and address fields.
-_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+// This check covers the MainActor update and the EnterpriseActor, EconomySettingActor and
+// Address statements up to the commit, so a @TS_Enterprise that no longer matches the stored
+// TS_MainActor writes none of them.
+_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
 _commandLine += "\t\tUPDATE    MainActor \n";
 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
 _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -131,6 +130,7 @@ _commandLine += "\t\telse if (@Address1 is not null OR @Address2 is not null OR 
 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
 _commandLine += "\t\tend\n";
 _commandLine += "\n";
+_commandLine += "end\n";
 _commandLine += "Commit tran\n";
 // This runs after the commit, and also when the timestamp check failed. The caller therefore
 // receives the record as stored, not as submitted, and should compare it to detect a skipped
@@ -213,7 +213,7 @@ _commandLine += "AS \n";
 _commandLine += "SET NOCOUNT OFF; \n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 _commandLine += "BEGIN TRAN\n";
-_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
 _commandLine += "\t\tUPDATE    MainActor \n";
 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
 _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -238,6 +238,7 @@ _commandLine += "\t\telse if (@Address1 is not null OR @Address2 is not null OR 
 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
 _commandLine += "\t\tend\n";
 _commandLine += "\n";
+_commandLine += "end\n";
 _commandLine += "Commit tran\n";
 _commandLine += "exec SelectEnterpriseByID @EnterpriseID\n";
 
@@ -319,7 +320,7 @@ _commandLine += "AS \n";
 _commandLine += "SET NOCOUNT OFF; \n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 _commandLine += "BEGIN TRAN\n";
-_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
 _commandLine += "\t\tUPDATE    MainActor \n";
 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
 _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -344,6 +345,7 @@ _commandLine += "\t\telse if (@Address1 is not null OR @Address2 is not null OR 
 _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
 _commandLine += "\t\tend\n";
 _commandLine += "\n";
+_commandLine += "end\n";
 _commandLine += "Commit tran\n";
 _commandLine += "exec SelectEnterpriseByID @EnterpriseID\n";
 
