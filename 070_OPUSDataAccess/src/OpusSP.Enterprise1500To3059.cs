@@ -91,11 +91,10 @@ namespace OPUS.DataAccess
             // The MainActor, EnterpriseActor, EconomySettingActor and Address writes are committed
             // together.
             _commandLine += "BEGIN TRAN\n";
-            // Only the MainActor update waits on this check. A timestamp that no longer matches
-            // skips that update alone, and the EnterpriseActor, EconomySettingActor and Address
-            // blocks below still run, because a T-SQL if without begin/end governs just the next
-            // statement.
-            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise)\n";
+            // The MainActor update and the EnterpriseActor, EconomySettingActor and Address
+            // blocks below, up to the commit, wait on this check. A timestamp that no longer
+            // matches skips them all.
+            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EnterpriseID AND TS_MainActor = @TS_Enterprise) begin\n";
             _commandLine += "\t\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @EnterpriseName, OrgNo = @OrgNo, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile\n";
             _commandLine += "\t\tWHERE     ActorID = @EnterpriseID\n";
@@ -137,6 +136,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @EnterpriseID)\n";
             _commandLine += "\t\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             _commandLine += "Commit tran\n";
             // The procedure ends by returning the enterprise as SelectEnterpriseByID reads it, so
             // the caller gets the saved row and a fresh timestamp in one round trip.
