@@ -1,5 +1,9 @@
+using System;
 using System.Collections.Generic;
+using System.Data;
+using System.Globalization;
 using System.Linq;
+using System.Threading;
 using System.Data.SqlClient;
 using System.Reflection;
 using OPUS.General;
@@ -110,6 +114,30 @@ namespace DataAccess.Tests
             var ex = Assert.Throws<OpusException>(() => dm.RunConvert((short)6375));
 
             Assert.Equal("Convert6375_Update0AmountPaymentResponse", ex.Message);
+        }
+
+        [Fact]
+        public void SchemeWeekIndex_AcrossAYearEndingOnSunday_CountsTheWeeksOfTheNewYear()
+        {
+            // The working-hours conversion picks a scheme's week row by the week count from its
+            // start: 2017 ends on a Sunday, so the week of 8 January 2018 is the scheme's third.
+            DataTable schemes = new DataTable();
+            schemes.Columns.Add("SchemeType", typeof(short));
+            schemes.Columns.Add("StartDate", typeof(DateTime));
+            schemes.Columns.Add("WeekType", typeof(short));
+            DataRow scheme = schemes.Rows.Add((short)1, new DateTime(2017, 12, 25), (short)4);
+            OpusConvert convert = new OpusConvert(new MSSQLDM(), new LoginInfo());
+            MethodInfo weekIndex = typeof(OpusConvert).GetMethod("GetWeekIndex", BindingFlags.NonPublic | BindingFlags.Instance);
+            CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture;
+            try
+            {
+                Assert.Equal((short)3, weekIndex.Invoke(convert, new object[] { scheme, new DateTime(2018, 1, 8) }));
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = culture;
+            }
         }
     }
 }
