@@ -68,10 +68,10 @@ _commandLine += "	SET NOCOUNT OFF; \n";
 _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
 _commandLine += "\n";
 _commandLine += "	BEGIN TRAN\n";
-// The timestamp check applies only to the MainActor UPDATE straight after it. The EmployeeActor,
-// Address and Phone statements run whether or not the timestamp matched. If the timestamp is
-// stale, MainActor keeps its old values and no error is raised.
-_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+// The timestamp check applies to the MainActor UPDATE and to the EmployeeActor, Address and Phone
+// statements after it, up to the end before the commit. If the timestamp is stale, none of them
+// run and no error is raised.
+_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
 _commandLine += "		UPDATE    MainActor \n";
 _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate,Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo\n";
 _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -170,6 +170,7 @@ _commandLine += "		end\n";
 _commandLine += "\n";
 _commandLine += "		\n";
 _commandLine += "	\n";
+_commandLine += "	end\n";
 // No statement in the transaction checks for errors before this commit.
 _commandLine += "	Commit tran\n";
 // After the commit, the saved employee comes back from SelectEmployeeByID as the last result set.
@@ -238,7 +239,7 @@ _commandLine += "	SET NOCOUNT OFF; \n";
 _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
 _commandLine += "\n";
 _commandLine += "	BEGIN TRAN\n";
-_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
 _commandLine += "		UPDATE    MainActor \n";
 // AccountNumber and AccountType are saved only when the timestamp check above passes, like the
 // other MainActor fields.
@@ -326,6 +327,7 @@ _commandLine += "		end\n";
 _commandLine += "\n";
 _commandLine += "		\n";
 _commandLine += "	\n";
+_commandLine += "	end\n";
 _commandLine += "	Commit tran\n";
 _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 
@@ -391,7 +393,7 @@ _commandLine += "	SET NOCOUNT OFF; \n";
 _commandLine += "	if (@RevDate is null)  set @RevDate = getDate()\n";
 _commandLine += "\n";
 _commandLine += "	BEGIN TRAN\n";
-_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
 _commandLine += "		UPDATE    MainActor \n";
 _commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo\n";
 _commandLine += "		WHERE     ActorID = @EmployeeID\n";
@@ -480,6 +482,7 @@ _commandLine += "		end\n";
 _commandLine += "\n";
 _commandLine += "		\n";
 _commandLine += "	\n";
+_commandLine += "	end\n";
 _commandLine += "	Commit tran\n";
 _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 
