@@ -72,6 +72,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "\n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "\tDeclare @ActorID int \n";
 			_commandLine += "\n";
@@ -182,6 +183,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "\n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "\tDeclare @ActorID int \n";
 			_commandLine += "\n";
@@ -286,10 +288,10 @@ namespace OPUS.DataAccess
 			_commandLine += "\tif (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "\n";
 			_commandLine += "\tBEGIN TRAN\n";
-			// The MainActor update runs only when a MainActor row with this ID still carries the
-			// timestamp the caller sent. If the row was changed since it was read, its timestamp
-			// no longer matches and MainActor is left as it was.
-			_commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+			// The MainActor update and every step after it up to the commit run only when a
+			// MainActor row with this ID still carries the timestamp the caller sent. If the row
+			// was changed since it was read, its timestamp no longer matches and nothing is written.
+			_commandLine += "   \tif EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
 			_commandLine += "\t\tUPDATE    MainActor \n";
 			_commandLine +=
 				"\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, FirstName = @FirstName, LastName = @LastName ,BirthDate = @BirthDate, AccountNumber = @AccountNumber, AccountType = @AccountType, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, CompanyName = @CompanyName, OrgNo = @OrgNo\n";
@@ -401,6 +403,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "\t\t\n";
 			_commandLine += "\t\n";
+			_commandLine += "\tend\n";
 			_commandLine += "\tCommit tran\n";
 			// Unlike InsertEmployee, the final select runs after the commit, outside the
 			// transaction. It still returns the employee record as the result set.
