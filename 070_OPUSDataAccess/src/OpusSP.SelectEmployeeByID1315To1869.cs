@@ -83,9 +83,9 @@ namespace OPUS.DataAccess
 			// The actor, employee, address and phone changes sit in one transaction and are
 			// committed together.
 			_commandLine += "	BEGIN TRAN\n";
-			// The MainActor update runs only when the row still carries the timestamp the caller
-			// read, so a stale edit does not overwrite newer MainActor data.
-			_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee)\n";
+			// The MainActor update and every step after it up to the commit run only when the row
+			// still carries the timestamp the caller read, so a stale edit overwrites no newer data.
+			_commandLine += "   	if EXISTS (Select  TS_MainActor from MainActor where ActorID = @EmployeeID AND TS_MainActor = @TS_Employee) begin\n";
 			_commandLine += "		UPDATE    MainActor \n";
 			// Specialist is stored on MainActor, while the licence, colour, recall and scheduling
 			// fields go to EmployeeActor in the next statement.
@@ -186,6 +186,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "		\n";
 			_commandLine += "	\n";
+			_commandLine += "	end\n";
 			_commandLine += "	Commit tran\n";
 			// This runs after the commit, so the caller receives the saved row, including its new
 			// TS_MainActor timestamp, for its next update. SelectEmployeeByID must exist when this
