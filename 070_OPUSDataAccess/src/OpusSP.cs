@@ -124,6 +124,7 @@ namespace OPUS.DataAccess
             _commandLine +="if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine +="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine +="\n";
+            _commandLine +="SET XACT_ABORT ON\n";
             _commandLine +="BEGIN TRAN\n";
             _commandLine +="	Declare @ActorID int \n";
             _commandLine +="\n";
@@ -228,6 +229,7 @@ namespace OPUS.DataAccess
             _commandLine +="if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine +="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine +="\n";
+            _commandLine +="SET XACT_ABORT ON\n";
             _commandLine +="BEGIN TRAN\n";
             _commandLine +="	Declare @ActorID int \n";
             _commandLine +="\n";
@@ -314,6 +316,7 @@ namespace OPUS.DataAccess
             _commandLine +="if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine +="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine +="\n";
+            _commandLine +="SET XACT_ABORT ON\n";
             _commandLine +="BEGIN TRAN\n";
             _commandLine +="	Declare @ActorID int \n";
             _commandLine +="\n";
