@@ -84,6 +84,7 @@ namespace OPUS.DataAccess
             this._commandLine += "\n";
             // The inserts and the final select run inside one transaction, so the MainActor,
             // EmployeeActor and Address rows are committed together.
+            this._commandLine += "SET XACT_ABORT ON\n";
             this._commandLine += "BEGIN TRAN\n";
             this._commandLine += "	Declare @ActorID int \n";
             this._commandLine += "\n";
@@ -188,6 +189,7 @@ namespace OPUS.DataAccess
             this._commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             this._commandLine += "\n";
             // All inserts and the select are committed as one unit.
+            this._commandLine += "SET XACT_ABORT ON\n";
             this._commandLine += "BEGIN TRAN\n";
             this._commandLine += "	Declare @ActorID int \n";
             this._commandLine += "\n";
@@ -285,6 +287,7 @@ namespace OPUS.DataAccess
             this._commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             this._commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             this._commandLine += "\n";
+            this._commandLine += "SET XACT_ABORT ON\n";
             this._commandLine += "BEGIN TRAN\n";
             this._commandLine += "	Declare @ActorID int \n";
             this._commandLine += "\n";
@@ -389,6 +392,7 @@ namespace OPUS.DataAccess
             this._commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             this._commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             this._commandLine += "\n";
+            this._commandLine += "SET XACT_ABORT ON\n";
             this._commandLine += "BEGIN TRAN\n";
             this._commandLine += "	Declare @ActorID int \n";
             this._commandLine += "\n";
@@ -486,6 +490,7 @@ namespace OPUS.DataAccess
             // WorkPeriodNoBusiness from this procedure.
             this._commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
             this._commandLine += "\n";
+            this._commandLine += "SET XACT_ABORT ON\n";
             this._commandLine += "BEGIN TRAN\n";
             this._commandLine += "	Declare @ActorID int \n";
             this._commandLine += "\n";
