@@ -85,6 +85,7 @@ namespace OPUS.DataAccess
 			_commandLine += ""+"\n";
 			// All inserts and the final update run in one transaction, so the MainActor,
 			// EmployeeActor and Address rows for one employee are committed together.
+			_commandLine += "SET XACT_ABORT ON"+"\n";
 			_commandLine += "BEGIN TRAN"+"\n";
 			_commandLine += "	Declare @ActorID int "+"\n";
 			_commandLine += ""+"\n";
@@ -202,6 +203,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
 			_commandLine += ""+"\n";
 			// Every write for one employee is part of a single transaction.
+			_commandLine += "SET XACT_ABORT ON"+"\n";
 			_commandLine += "BEGIN TRAN"+"\n";
 			_commandLine += "	Declare @ActorID int "+"\n";
 			_commandLine += ""+"\n";
@@ -311,6 +313,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
 			_commandLine += ""+"\n";
 			// All writes are in one transaction.
+			_commandLine += "SET XACT_ABORT ON"+"\n";
 			_commandLine += "BEGIN TRAN"+"\n";
 			_commandLine += "	Declare @ActorID int "+"\n";
 			_commandLine += ""+"\n";
@@ -419,6 +422,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
 			_commandLine += ""+"\n";
 			// All writes are in one transaction.
+			_commandLine += "SET XACT_ABORT ON"+"\n";
 			_commandLine += "BEGIN TRAN"+"\n";
 			_commandLine += "	Declare @ActorID int "+"\n";
 			_commandLine += ""+"\n";
