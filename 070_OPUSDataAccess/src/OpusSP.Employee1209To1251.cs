@@ -235,8 +235,9 @@ namespace OPUS.DataAccess {
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
-            // Every insert and the final select run in one transaction. A failing insert may leave
-            // the transaction open, because nothing here checks for errors or rolls back.
+            // Every insert and the final select run in one transaction. XACT_ABORT is ON, so a
+            // failing insert rolls back the whole transaction.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
@@ -343,6 +344,7 @@ namespace OPUS.DataAccess {
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
