@@ -95,6 +95,7 @@ namespace OPUS.DataAccess
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			// Every insert from MainActor through the phones runs inside one transaction, and the
 			// commit happens only after the last phone insert.
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "Declare @ActorID int\n";
 			_commandLine += "INSERT INTO MainActor\n";
