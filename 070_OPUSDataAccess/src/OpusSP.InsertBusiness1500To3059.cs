@@ -220,6 +220,7 @@ namespace OPUS.DataAccess
 		_commandLine += "SET NOCOUNT OFF; \n";
 		_commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 		_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+		_commandLine += "SET XACT_ABORT ON\n";
 		_commandLine += "BEGIN TRAN\n";
 		_commandLine += "Declare @ActorID int\n";
 		_commandLine += "INSERT INTO MainActor\n";
@@ -350,6 +351,7 @@ namespace OPUS.DataAccess
 		_commandLine += "SET NOCOUNT OFF; \n";
 		_commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 		_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+		_commandLine += "SET XACT_ABORT ON\n";
 		_commandLine += "BEGIN TRAN\n";
 		_commandLine += "Declare @ActorID int\n";
 		_commandLine += "INSERT INTO MainActor\n";
