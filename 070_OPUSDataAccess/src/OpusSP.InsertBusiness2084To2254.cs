@@ -113,6 +113,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // The MainActor, BusinessActor, EconomySettingActor and Address inserts share this one
             // transaction, so the business is stored as one unit.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
@@ -257,6 +258,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
@@ -384,6 +386,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
