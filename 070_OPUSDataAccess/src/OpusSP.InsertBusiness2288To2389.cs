@@ -110,6 +110,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // The three or four inserts run inside one transaction, so a business is committed
             // only together with its detail rows.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
@@ -261,6 +262,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
@@ -388,6 +390,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
