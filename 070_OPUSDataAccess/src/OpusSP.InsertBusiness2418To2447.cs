@@ -121,6 +121,7 @@ namespace OPUS.DataAccess
         _commandLine = _commandLine + "if (@RevDate is null)  set @RevDate = getDate()" + "\n";
         // The four inserts run in one transaction, so the business, its economy settings and its
         // address are committed together by the COMMIT below.
+        _commandLine = _commandLine + "SET XACT_ABORT ON" + "\n";
         _commandLine = _commandLine + "BEGIN TRAN" + "\n";
         _commandLine = _commandLine + "Declare @ActorID int" + "\n";
         _commandLine = _commandLine + "INSERT INTO MainActor" + "\n";
@@ -272,6 +273,7 @@ namespace OPUS.DataAccess
         // smalldatetime, when the caller leaves them null.
         _commandLine = _commandLine + "if (@RegDate is null)  set @RegDate = getDate()" + "\n";
         _commandLine = _commandLine + "if (@RevDate is null)  set @RevDate = getDate()" + "\n";
+        _commandLine = _commandLine + "SET XACT_ABORT ON" + "\n";
         _commandLine = _commandLine + "BEGIN TRAN" + "\n";
         _commandLine = _commandLine + "Declare @ActorID int" + "\n";
         _commandLine = _commandLine + "INSERT INTO MainActor" + "\n";
@@ -422,6 +424,7 @@ namespace OPUS.DataAccess
         // the transaction starts.
         _commandLine = _commandLine + "if (@RegDate is null)  set @RegDate = getDate()" + "\n";
         _commandLine = _commandLine + "if (@RevDate is null)  set @RevDate = getDate()" + "\n";
+        _commandLine = _commandLine + "SET XACT_ABORT ON" + "\n";
         _commandLine = _commandLine + "BEGIN TRAN" + "\n";
         _commandLine = _commandLine + "Declare @ActorID int" + "\n";
         _commandLine = _commandLine + "INSERT INTO MainActor" + "\n";
