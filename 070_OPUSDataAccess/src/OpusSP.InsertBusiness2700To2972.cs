@@ -127,6 +127,7 @@ namespace OPUS.DataAccess
             // From here until the commit, the MainActor, BusinessActor, EconomySettingActor and
             // optional Address rows are written as one unit. Every one of them depends on @ActorID
             // from the first insert.
+            _commandLine += "SET XACT_ABORT ON" + "\n";
             _commandLine += "BEGIN TRAN" + "\n";
             _commandLine += "Declare @ActorID int" + "\n";
             // MainActor is written first because every later row in this procedure points at the
@@ -288,6 +289,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; " + "\n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()" + "\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()" + "\n";
+            _commandLine += "SET XACT_ABORT ON" + "\n";
             _commandLine += "BEGIN TRAN" + "\n";
             _commandLine += "Declare @ActorID int" + "\n";
             _commandLine += "INSERT INTO MainActor" + "\n";
@@ -425,6 +427,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; " + "\n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()" + "\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()" + "\n";
+            _commandLine += "SET XACT_ABORT ON" + "\n";
             _commandLine += "BEGIN TRAN" + "\n";
             _commandLine += "Declare @ActorID int" + "\n";
             _commandLine += "INSERT INTO MainActor" + "\n";
