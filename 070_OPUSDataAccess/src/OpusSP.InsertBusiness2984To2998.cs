@@ -123,6 +123,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // MainActor, BusinessActor, EconomySettingActor and the optional Address row are
             // committed together, so they appear as a single unit.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             // MainActor is inserted first because it produces the identity that the three later
@@ -275,6 +276,7 @@ namespace OPUS.DataAccess
             // is smalldatetime, the stored value is rounded to the minute.
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "INSERT INTO MainActor\n";
