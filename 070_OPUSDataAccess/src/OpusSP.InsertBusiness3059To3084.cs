@@ -131,6 +131,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			// All three inserts, and the optional address insert, run between BEGIN TRAN and
 			// COMMIT TRAN. The select of the new business happens only after the commit.
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "Declare @ActorID int\n";
 			_commandLine += "INSERT INTO MainActor\n";
@@ -293,6 +294,7 @@ AS
 SET NOCOUNT OFF; 
 if (@RegDate is null)  set @RegDate = getDate()
 if (@RevDate is null)  set @RevDate = getDate()
+SET XACT_ABORT ON
 BEGIN TRAN
 Declare @ActorID int
 INSERT INTO MainActor
@@ -437,6 +439,7 @@ AS
 SET NOCOUNT OFF; 
 if (@RegDate is null)  set @RegDate = getDate()
 if (@RevDate is null)  set @RevDate = getDate()
+SET XACT_ABORT ON
 BEGIN TRAN
 Declare @ActorID int
 INSERT INTO MainActor
