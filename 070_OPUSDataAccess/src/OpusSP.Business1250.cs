@@ -106,6 +106,7 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "if (@RevDate is null)  set @RevDate = getDate()\n";
             // All inserts share one transaction, so the MainActor row and its dependent rows are
             // committed together at COMMIT TRAN.
+            this._commandLine = this._commandLine + "SET XACT_ABORT ON\n";
             this._commandLine = this._commandLine + "BEGIN TRAN\n";
             this._commandLine = this._commandLine + "Declare @ActorID int\n";
             this._commandLine = this._commandLine + "INSERT INTO MainActor\n";
@@ -252,8 +253,8 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "BEGIN TRAN\n";
             // The row is touched only when the caller's timestamp still matches the stored
             // TS_MainActor value. If another session has saved the business since the caller read
-            // it, the timestamp differs and the MainActor row keeps its current values.
-            this._commandLine = this._commandLine + "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // it, the timestamp differs and nothing up to the commit is written.
+            this._commandLine = this._commandLine + "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             this._commandLine = this._commandLine + "\t\t\n";
             this._commandLine = this._commandLine + "\tUPDATE    MainActor \n";
             this._commandLine = this._commandLine + "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
@@ -364,6 +365,7 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "\t\tend\n";
             this._commandLine = this._commandLine + "\t\tend\n";
             this._commandLine = this._commandLine + "\n";
+            this._commandLine = this._commandLine + "end\n";
             // The commit closes the transaction opened before the timestamp check.
             this._commandLine = this._commandLine + "Commit tran\n";
             this._commandLine = this._commandLine + "\n";
