@@ -199,6 +199,7 @@ namespace OPUS.DataAccess
                _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
                // The MainActor, BusinessActor, EconomySettingActor, Address and Phone inserts
                // share one transaction, so the business is stored as a single unit.
+               _commandLine += "SET XACT_ABORT ON\n";
                _commandLine += "BEGIN TRAN\n";
                _commandLine += "Declare @ActorID int\n";
                // @BusinessName is stored as the actor's CompanyName. ActorType and CreationType
@@ -334,8 +335,9 @@ namespace OPUS.DataAccess
                _commandLine += "BEGIN TRAN\n";
                // The MainActor update runs only when the caller's @TS_Business still matches the
                // stored TS_MainActor row version. A stale timestamp from a concurrent edit leaves
-               // MainActor unchanged instead of overwriting the other writer's values.
-               _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+               // MainActor and every later step up to the commit unchanged instead of overwriting
+               // the other writer's values.
+               _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
                _commandLine += "\t\t\n";
                _commandLine += "\tUPDATE    MainActor \n";
                _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
@@ -446,6 +448,7 @@ namespace OPUS.DataAccess
                _commandLine += "\t\tend\n";
                _commandLine += "\t\tend\n";
                _commandLine += "\n";
+               _commandLine += "end\n";
                // The commit comes before the final select, so the returned record reflects the
                // committed state of the business.
                _commandLine += "Commit tran\n";
