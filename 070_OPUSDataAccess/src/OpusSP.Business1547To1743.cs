@@ -96,8 +96,9 @@ _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 // select runs after the commit.
 _commandLine += "BEGIN TRAN\n";
 // The row-version check compares the caller's timestamp with the stored one, so a save based on a
-// stale read leaves MainActor unchanged instead of overwriting a newer edit.
-_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+// stale read leaves MainActor and the rows written after it unchanged instead of overwriting a
+// newer edit.
+_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
 _commandLine += "\t\t\n";
 _commandLine += "\tUPDATE    MainActor \n";
 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile \n";
@@ -135,6 +136,7 @@ _commandLine += "\telse if (@Address1 is not null OR @Address2 is not null OR @P
 _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 _commandLine += "\tend\n";
 _commandLine += "\n";
+_commandLine += "end\n";
 _commandLine += "Commit tran\n";
 _commandLine += "\n";
 // The result set returned depends on the same flag that controls the eco write. Callers that save
@@ -233,6 +235,7 @@ _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 // The four inserts share one transaction, so a business is committed only once its MainActor,
 // BusinessActor and EconomySettingActor rows are all written.
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "Declare @ActorID int\n";
 _commandLine += "INSERT INTO MainActor\n";
@@ -352,6 +355,7 @@ _commandLine += "AS \n";
 _commandLine += "SET NOCOUNT OFF; \n";
 _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "Declare @ActorID int\n";
 _commandLine += "INSERT INTO MainActor\n";
