@@ -96,12 +96,12 @@ namespace OPUS.DataAccess {
       // A null @RevDate is replaced by the server's current time before any row is written.
       _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
       _commandLine += "BEGIN TRAN\n";
-      // The timestamp check guards only the MainActor update; every later step runs whether or not
-      // the row version matched, so a stale @TS_Business still changes BusinessActor, economy
-      // settings, address and phones.
-      _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+      // The timestamp check guards the MainActor update and every later step up to the commit, so
+      // a stale @TS_Business changes neither MainActor nor BusinessActor, economy settings, address
+      // or phones.
+      _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
       _commandLine += "\t\t\n";
-      // With no begin/end after the if, only this single UPDATE statement is conditional on the
+      // The begin after the if makes this UPDATE and the steps after it conditional on the
       // timestamp match.
       _commandLine += "\tUPDATE    MainActor \n";
       _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber \n";
@@ -218,6 +218,7 @@ namespace OPUS.DataAccess {
       _commandLine += "\n";
 
 
+      _commandLine += "end\n";
       // The result sets are returned after the commit, so the caller reads the saved state.
       _commandLine += "Commit tran\n";
       _commandLine += "\n";
