@@ -113,15 +113,14 @@ namespace OPUS.DataAccess
             // depends on the session's XACT_ABORT setting.
             _commandLine += "BEGIN TRAN\n";
 
-            // T-SQL IF governs only the next single statement, so this optimistic-concurrency
-            // check gates just the MainActor UPDATE. The BusinessActor, EconomySettingActor and
-            // Address steps below run whether or not the timestamp matched.
-            _commandLine += "if EXISTS (Select " + " TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // The begin after this optimistic-concurrency check opens a block that ends before the
+            // commit, so the MainActor UPDATE and the BusinessActor, EconomySettingActor and
+            // Address steps below run only when the timestamp matched.
+            _commandLine += "if EXISTS (Select " + " TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tUPDATE    MainActor \n";
-            // When @TS_Business does not match, this UPDATE is skipped without raising an error,
-            // so a stale caller's name, contact and phone changes are dropped while the later
-            // steps still apply. The phone numbers are written straight into MainActor columns
+            // When @TS_Business does not match, this UPDATE and the later steps are skipped
+            // without raising an error. The phone numbers are written straight into MainActor columns
             // here rather than into Phone rows.
             _commandLine += "\t\tSET " + " Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile \n";
             _commandLine += "\tWHERE     ActorID = @BusinessID\n";
@@ -167,6 +166,7 @@ namespace OPUS.DataAccess
 
 
             _commandLine += "\n";
+            _commandLine += "end\n";
             // The result sets are read after the commit, so the caller sees the committed state
             // rather than data from the open transaction.
             _commandLine += "Commit tran\n";
@@ -319,7 +319,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null) " + " set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
 
-            _commandLine += "if EXISTS (Select " + " TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            _commandLine += "if EXISTS (Select " + " TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tUPDATE    MainActor \n";
             // Unlike the later builder, Home, Work, Fax and Mobile are not set on MainActor here;
@@ -431,6 +431,7 @@ namespace OPUS.DataAccess
             _commandLine += "\t\tend\n";
             _commandLine += "\n";
 
+            _commandLine += "end\n";
             // As in the later builder, the commit comes before the result-returning exec. Any
             // change to the result procedures must keep their names and the @BusinessID argument.
             _commandLine += "Commit tran\n";
