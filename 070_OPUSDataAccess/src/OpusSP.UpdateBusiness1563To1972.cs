@@ -111,16 +111,16 @@ namespace OPUS.DataAccess
 			// keeps only whole minutes.
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "BEGIN TRAN\n";
-			// This is the optimistic-concurrency check. The IF covers only the single statement
-			// that follows it, so only the MainActor UPDATE is skipped when @TS_Business no longer
-			// matches. The BusinessActor, economy settings and address writes below still run.
-			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+			// This is the optimistic-concurrency check. The IF opens a block that ends before the
+			// commit, so when @TS_Business no longer matches, the MainActor UPDATE and the
+			// BusinessActor, economy settings and address writes below are all skipped.
+			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
 			_commandLine += "		\n";
 			_commandLine += "	UPDATE    MainActor \n";
 			_commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile \n";
 			_commandLine += "	WHERE     ActorID = @BusinessID\n";
 			_commandLine += "\n";
-			// This runs whether or not the timestamp matched.
+			// This runs only when the timestamp matched.
 			_commandLine += "	UPDATE BusinessActor\n";
 			_commandLine += "		SET	 ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID,  CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode  \n";
 			_commandLine += "	WHERE   ActorID = @BusinessID\n";
@@ -154,6 +154,7 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 			_commandLine += "	end\n";
 			_commandLine += "\n";
+			_commandLine += "end\n";
 			_commandLine += "Commit tran\n";
 			_commandLine += "\n";
 			// The shape of the returned result set depends on the flag. GetBusinessWithEcoSettings
@@ -267,9 +268,9 @@ namespace OPUS.DataAccess
 			_commandLine += "SET NOCOUNT OFF; \n";
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "BEGIN TRAN\n";
-			// Only the MainActor UPDATE, including EmailExtraNet, depends on the timestamp match.
-			// The statements after it run regardless.
-			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+			// The MainActor UPDATE, including EmailExtraNet, and the statements after it up to the
+			// commit depend on the timestamp match.
+			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
 			_commandLine += "		\n";
 			_commandLine += "	UPDATE    MainActor \n";
 			_commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -301,6 +302,7 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 			_commandLine += "	end\n";
 			_commandLine += "\n";
+			_commandLine += "end\n";
 			_commandLine += "Commit tran\n";
 			_commandLine += "\n";
 			// The result set returned depends on @UpdateEcoSettings, as in the other versions.
@@ -398,9 +400,9 @@ namespace OPUS.DataAccess
 			_commandLine += "SET NOCOUNT OFF; \n";
 			_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine += "BEGIN TRAN\n";
-			// Only the MainActor UPDATE depends on the timestamp match. The later writes run
-			// regardless.
-			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+			// The MainActor UPDATE and the later writes up to the commit depend on the timestamp
+			// match.
+			_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
 			_commandLine += "		\n";
 			_commandLine += "	UPDATE    MainActor \n";
 			_commandLine += "		SET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile \n";
@@ -431,6 +433,7 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 			_commandLine += "	end\n";
 			_commandLine += "\n";
+			_commandLine += "end\n";
 			_commandLine += "Commit tran\n";
 			_commandLine += "\n";
 			// The result set returned depends on @UpdateEcoSettings, as in the later versions.
