@@ -111,10 +111,10 @@ namespace OPUS.DataAccess
             // Every write up to the commit happens in one transaction, so an error part way
             // through does not leave the tables half updated by this call.
             _commandLine += "BEGIN TRAN\n";
-            // With no BEGIN/END, this check covers only the MainActor UPDATE that follows. If the
-            // timestamp does not match, MainActor keeps its values, but the BusinessActor, economy
-            // and address steps below still run.
-            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // The begin after this check opens a block that ends before the commit. If the
+            // timestamp does not match, MainActor keeps its values, and the BusinessActor, economy
+            // and address steps below do not run either.
+            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -155,6 +155,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             // The record is read back after the commit, so the returned row shows the saved
             // values.
             _commandLine += "Commit tran\n";
@@ -263,9 +264,9 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
-            // As in the earlier version, this timestamp check covers only the MainActor UPDATE.
-            // The later steps run whether or not the row version matched.
-            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // As in the earlier version, this timestamp check covers the MainActor UPDATE and the
+            // later steps up to the commit.
+            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -299,6 +300,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
             // Chooses which record view is returned, after the commit, using the same flag as the
