@@ -115,10 +115,10 @@ _commandLine += "SET NOCOUNT OFF; \n";
 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 // The actor, business, economy and address writes commit together or not at all.
 _commandLine += "BEGIN TRAN\n";
-// With no BEGIN/END, this timestamp test governs only the single UPDATE MainActor that follows.
-// The BusinessActor, economy and address steps run whether or not it matches. A mismatch raises no
-// error.
-_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+// The begin after this timestamp test opens a block that ends before the commit, so the UPDATE
+// MainActor and the BusinessActor, economy and address steps run only when it matches. A mismatch
+// raises no error.
+_commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
 _commandLine += "\t\t\n";
 _commandLine += "\tUPDATE    MainActor \n";
 _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -162,6 +162,7 @@ _commandLine += "\telse if (@Address1 is not null OR @Address2 is not null OR @P
 _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 _commandLine += "\tend\n";
 _commandLine += "\n";
+_commandLine += "end\n";
 // The result is read after the commit, so it shows the saved state, including any new timestamp.
 _commandLine += "Commit tran\n";
 _commandLine += "\n";
@@ -273,9 +274,9 @@ _commandLine += "     exec SelectBusinessByID @BusinessID\n";
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
-            // As in the earlier version, only the MainActor UPDATE depends on this timestamp test.
-            // Every other step still runs on a mismatch.
-            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // As in the earlier version, the MainActor UPDATE and every other step up to the commit
+            // depend on this timestamp test.
+            _commandLine += "if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine += "\t\t\n";
             _commandLine += "\tUPDATE    MainActor \n";
             _commandLine += "\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -311,6 +312,7 @@ _commandLine += "     exec SelectBusinessByID @BusinessID\n";
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
             // The returned shape depends on the flag. The caller must read the eco-settings shape
