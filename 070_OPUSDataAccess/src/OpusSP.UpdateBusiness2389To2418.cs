@@ -119,10 +119,10 @@ namespace OPUS.DataAccess
             // transaction, so every table gets the same value.
             _commandLine+="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine+="BEGIN TRAN\n";
-            // The IF has no BEGIN/END, so only the MainActor UPDATE depends on the timestamp
-            // match. The BusinessActor, economy and address statements after it run whether or not
-            // the match succeeds.
-            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // The IF opens a BEGIN/END block that ends before the commit, so the MainActor UPDATE
+            // and the BusinessActor, economy and address statements after it depend on the
+            // timestamp match.
+            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine+="\t\t\n";
             _commandLine+="\tUPDATE    MainActor \n";
             _commandLine+="\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -167,6 +167,7 @@ namespace OPUS.DataAccess
             _commandLine+="\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine+="\tend\n";
             _commandLine+="\n";
+            _commandLine+="end\n";
             // The commit comes before the result select, so the returned business already shows
             // the changes.
             _commandLine+="Commit tran\n";
@@ -199,7 +200,8 @@ namespace OPUS.DataAccess
             _commandLine+="(\n";
             _commandLine+="@BusinessID [int],\n";
             _commandLine+="@BusinessLicenseID int,\n";
-            // This row version guards only the MainActor update, as in the earlier version.
+            // This row version guards the MainActor update and the steps after it, as in the
+            // earlier version.
             _commandLine+="@TS_Business timestamp, \n";
             _commandLine+="@RespEmployee_ID [int],\n";
             _commandLine+="@Enterprise_ID [int],\n";
@@ -286,9 +288,9 @@ namespace OPUS.DataAccess
             // starts.
             _commandLine+="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine+="BEGIN TRAN\n";
-            // As before, only the MainActor UPDATE depends on the timestamp match. The remaining
-            // statements run regardless.
-            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // As before, the MainActor UPDATE and the remaining statements up to the commit depend
+            // on the timestamp match.
+            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine+="\t\t\n";
             _commandLine+="\tUPDATE    MainActor \n";
             _commandLine+="\t\tSET  Notes = @Notes,Active = @Active,RevDate = @RevDate, CompanyName = @BusinessName,OrgNo = @OrgNo, FirstName = @FirstName, LastName = @LastName, Title = @Title, Initials = @Initials, PersonalNo = @PersonalNo, Sex = @Sex, Profession = @Profession, Email = @Email, BirthDate = @BirthDate, AccountType = @AccountType, AccountNumber = @AccountNumber, Home = @Home, Work = @Work, Fax = @Fax, Mobile = @Mobile, EmailExtraNet = @EmailExtraNet \n";
@@ -328,6 +330,7 @@ namespace OPUS.DataAccess
             _commandLine+="\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine+="\tend\n";
             _commandLine+="\n";
+            _commandLine+="end\n";
             // The commit is placed before the result select so the caller receives committed data.
             _commandLine+="Commit tran\n";
             _commandLine+="\n";
