@@ -127,10 +127,10 @@ namespace OPUS.DataAccess
             // to the minute by smalldatetime.
             _commandLine+="if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine+="BEGIN TRAN\n";
-            // The timestamp check is for optimistic concurrency. Without BEGIN/END it governs only
-            // the MainActor update that follows. The BusinessActor, economy and address statements
-            // below run whether or not the timestamp matched.
-            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
+            // The timestamp check is for optimistic concurrency. Its begin opens a block that ends
+            // before the commit, so the MainActor update and the BusinessActor, economy and address
+            // statements below run only when the timestamp matched.
+            _commandLine+="if EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business) begin\n";
             _commandLine+="\t\t\n";
             _commandLine+="\tUPDATE    MainActor \n";
             // Every listed column is overwritten. A null argument clears the stored value rather
@@ -178,6 +178,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "end\n";
             // The result set is produced after the commit, so the returned record reflects the
             // saved data.
             _commandLine += "Commit tran\n";
@@ -309,9 +310,8 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
             
-            // Here BEGIN/END puts both the MainActor update and the AccountingSystem update under
-            // the timestamp check. BusinessActor, economy and address changes below still run
-            // whether or not it matched.
+            // Here BEGIN/END puts the MainActor update, the AccountingSystem update and the
+            // BusinessActor, economy and address changes below under the timestamp check.
             _commandLine += "IF EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
             _commandLine += "BEGIN \n";
             _commandLine += "\tUPDATE MainActor \n";
@@ -322,9 +322,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tUPDATE AccountingSystem \n";
             _commandLine += "   SET CompanyName = @BusinessName \n";
             _commandLine += "\tWHERE Accounting_ID = @BusinessLicenseID; \n";
-            _commandLine += "END \n";
 
-            // This statement runs outside the timestamp block.
+            // This statement runs inside the timestamp block.
             _commandLine += "\tUPDATE BusinessActor\n";
             _commandLine += "\t\tSET\t ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID,  CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode, ";
             // The fragments are joined without newlines, so the separating commas and spaces must
@@ -362,6 +361,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "END \n";
             // All the changes above commit together. The record is read back afterwards.
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
