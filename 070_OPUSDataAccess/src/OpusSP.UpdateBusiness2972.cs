@@ -116,9 +116,9 @@ namespace OPUS.DataAccess
 			_commandLine +=  "SET NOCOUNT OFF; \n";
 			_commandLine +=  "if (@RevDate is null)  set @RevDate = getDate()\n";
 			_commandLine +=  "BEGIN TRAN\n";
-			// Concurrency check: MainActor and AccountingSystem are written only when the caller's
-			// timestamp still matches the stored row. On a mismatch both updates are skipped and
-			// no error is raised.
+			// Concurrency check: MainActor, AccountingSystem and the rows written after them are
+			// written only when the caller's timestamp still matches the stored row. On a mismatch
+			// all these writes are skipped and no error is raised.
 			_commandLine +=  "IF EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
 			_commandLine +=  "BEGIN \n";
 			_commandLine +=  "	UPDATE MainActor \n";
@@ -127,9 +127,7 @@ namespace OPUS.DataAccess
 			_commandLine +=  "	UPDATE AccountingSystem \n";
 			_commandLine +=  "   SET CompanyName = @BusinessName \n";
 			_commandLine +=  "	WHERE Accounting_ID = @BusinessLicenseID; \n";
-			_commandLine +=  "END \n";
-			// This update sits outside the timestamp block. It runs whether or not the timestamp
-			// matched.
+			// This update sits inside the timestamp block. It runs only when the timestamp matched.
 			_commandLine +=  "	UPDATE BusinessActor\n";
 			// The trailing spaces in these pieces keep the column lists apart, because they are
 			// joined without newlines.
@@ -167,6 +165,7 @@ namespace OPUS.DataAccess
 			_commandLine +=  "	insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
 			_commandLine +=  "	end\n";
 			_commandLine +=  "\n";
+			_commandLine +=  "END \n";
 			// The transaction is committed before the result is read, so the returned record shows
 			// the saved state.
 			_commandLine +=  "Commit tran\n";
