@@ -25,8 +25,8 @@ namespace OPUS.DataAccess
             _commandLine += "@BusinessID [int],\n";
             _commandLine += "@BusinessLicenseID int,\n";
             // The caller passes back the MainActor row's timestamp value. It is compared with
-            // TS_MainActor below, and the MainActor and AccountingSystem changes happen only when
-            // it still matches.
+            // TS_MainActor below, and the MainActor, AccountingSystem and later changes happen only
+            // when it still matches.
             _commandLine += "@TS_Business timestamp, \n";
             _commandLine += "@RespEmployee_ID [int],\n";
             _commandLine += "@Enterprise_ID [int],\n";
@@ -126,9 +126,9 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // Everything up to Commit runs in one transaction, and the result query runs after it.
             _commandLine += "BEGIN TRAN\n";
-            // This timestamp test guards only the MainActor and AccountingSystem updates up to
-            // END. If the timestamp does not match, those two are skipped, no error is raised, and
-            // the statements after END still run.
+            // This timestamp test guards the MainActor and AccountingSystem updates and every
+            // statement after them up to END. If the timestamp does not match, they are all
+            // skipped and no error is raised.
             _commandLine += "IF EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
             _commandLine += "BEGIN \n";
             _commandLine += "\tUPDATE MainActor \n";
@@ -139,9 +139,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tUPDATE AccountingSystem \n";
             _commandLine += "   SET CompanyName = @BusinessName \n";
             _commandLine += "\tWHERE Accounting_ID = @BusinessLicenseID; \n";
-            _commandLine += "END \n";
-            // This update sits outside the timestamp block. It runs on every call, whether or not
-            // @TS_Business matched.
+            // This update sits inside the timestamp block. It runs only when @TS_Business matched.
             _commandLine += "\tUPDATE BusinessActor\n";
             // Each fragment ends in a comma and a space with no newline. The next two appends
             // continue the same SET list, so every fragment except the last must keep its trailing
@@ -189,6 +187,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "END \n";
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
             // The shape of the returned result depends on the flag. A value of 1 returns the
@@ -309,8 +308,8 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // Everything up to Commit runs in one transaction, as in the previous script.
             _commandLine += "BEGIN TRAN\n";
-            // The timestamp match again guards only the MainActor and AccountingSystem updates.
-            // The BusinessActor update, including SFM, runs regardless.
+            // The timestamp match again guards the MainActor and AccountingSystem updates and the
+            // BusinessActor update, including SFM, with the steps after it.
             _commandLine += "IF EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
             _commandLine += "BEGIN \n";
             _commandLine += "\tUPDATE MainActor \n";
@@ -319,7 +318,6 @@ namespace OPUS.DataAccess
             _commandLine += "\tUPDATE AccountingSystem \n";
             _commandLine += "   SET CompanyName = @BusinessName \n";
             _commandLine += "\tWHERE Accounting_ID = @BusinessLicenseID; \n";
-            _commandLine += "END \n";
             _commandLine += "\tUPDATE BusinessActor\n";
             _commandLine += "\t\tSET\t ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID,  CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode, ";
             _commandLine += "       NorwegianRegisteredCompany = @NorwegianRegisteredCompany, UseCompanySpecificReportTexts = @UseCompanySpecificReportTexts, MunterClinicId = @MunterClinicId, ";
@@ -354,6 +352,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "END \n";
             _commandLine += "Commit tran\n";
             _commandLine += "\n";
             // As before, a flag of 1 returns the business with its economy settings. Any other
