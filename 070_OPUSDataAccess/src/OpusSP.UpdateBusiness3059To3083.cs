@@ -136,9 +136,10 @@ namespace OPUS.DataAccess
             // default must be a constant and cannot call getDate().
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "BEGIN TRAN\n";
-            // This is an optimistic concurrency check. MainActor and AccountingSystem are written
-            // only when the caller's timestamp still matches the stored row. If another save
-            // happened in between, both updates are silently skipped and no error is raised.
+            // This is an optimistic concurrency check. MainActor, AccountingSystem and the rows
+            // after them are written only when the caller's timestamp still matches the stored row.
+            // If another save happened in between, all these writes are silently skipped and no
+            // error is raised.
             _commandLine += "IF EXISTS (Select  TS_MainActor from MainActor where ActorID = @BusinessID AND TS_MainActor = @TS_Business)\n";
             _commandLine += "BEGIN \n";
             _commandLine += "\tUPDATE MainActor \n";
@@ -147,9 +148,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tUPDATE AccountingSystem \n";
             _commandLine += "   SET CompanyName = @BusinessName \n";
             _commandLine += "\tWHERE Accounting_ID = @BusinessLicenseID; \n";
-            _commandLine += "END \n";
-            // This update sits after the END of the timestamp block. It therefore runs whether or
-            // not the timestamp matched, and every column listed is overwritten with the supplied
+            // This update sits inside the timestamp block. It therefore runs only when the
+            // timestamp matched, and every column listed is overwritten with the supplied
             // values, including nulls.
             _commandLine += "\tUPDATE BusinessActor\n";
             _commandLine += "\t\tSET\t ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID,  CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode, ";
@@ -188,6 +188,7 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
+            _commandLine += "END \n";
             // The commit comes before the result is read, so the returned record reflects the
             // saved state. The transaction has no error handling, so a failing statement does not
             // by itself roll back earlier ones.
@@ -334,7 +335,6 @@ BEGIN
     UPDATE AccountingSystem 
    SET CompanyName = @BusinessName 
     WHERE Accounting_ID = @BusinessLicenseID; 
-END 
     UPDATE BusinessActor
         SET  ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID, CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode,
         NorwegianRegisteredCompany = @NorwegianRegisteredCompany, UseCompanySpecificReportTexts = @UseCompanySpecificReportTexts, MunterClinicId = @MunterClinicId,
@@ -360,6 +360,7 @@ if exists (select Actor_ID from Address where Actor_ID = @BusinessID) begin
     insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)
     end
 
+END 
 Commit tran
 
 IF @updateEcoSettings = 1
