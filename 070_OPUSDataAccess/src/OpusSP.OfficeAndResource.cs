@@ -125,7 +125,6 @@ BEGIN
     UPDATE AccountingSystem 
    SET CompanyName = @BusinessName 
     WHERE Accounting_ID = @BusinessLicenseID; 
-END 
     UPDATE BusinessActor
         SET  ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID, CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode,
         NorwegianRegisteredCompany = @NorwegianRegisteredCompany, UseCompanySpecificReportTexts = @UseCompanySpecificReportTexts, MunterClinicId = @MunterClinicId,
@@ -151,6 +150,7 @@ if exists (select Actor_ID from Address where Actor_ID = @BusinessID) begin
     insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)
     end
 
+END 
 Commit tran
 
 IF @updateEcoSettings = 1
