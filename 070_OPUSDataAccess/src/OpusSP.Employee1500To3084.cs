@@ -136,7 +136,6 @@ BEGIN
     UPDATE AccountingSystem 
    SET CompanyName = @BusinessName 
     WHERE Accounting_ID = @BusinessLicenseID; 
-END 
     UPDATE BusinessActor
         SET  ActiveLicense = @ActiveLicense, BusinessLicenseID = @BusinessLicenseID, RespEmployee_ID = @RespEmployee_ID, Enterprise_ID = @Enterprise_ID, RegistratedCompany = @RegistratedCompany, UseOCR = @UseOCR, OCRID = @OCRID, PaymReceiver = @PaymReceiver, InvoiceType = @InvoiceType, InvoiceExtCheck = @InvoiceExtCheck, UseEnterpriseEcoSettings = @UseEnterpriseEcoSettings, CostCenter = @CostCenter, ResponsibilityNo = @ResponsibilityNo, SupplierNo = @SupplierNo, ClinicNo = @ClinicNo, CATType = @CATType, CATShopID = @CATShopID, CATTermID = @CATTermID, IBANNr = @IBANNr, BICCode = @BICCode,
         NorwegianRegisteredCompany = @NorwegianRegisteredCompany, UseCompanySpecificReportTexts = @UseCompanySpecificReportTexts, MunterClinicId = @MunterClinicId,
@@ -162,6 +161,7 @@ if exists (select Actor_ID from Address where Actor_ID = @BusinessID) begin
     insert into Address(Priority, Name,Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @BusinessID)
     end
 
+END 
 Commit tran
 
 IF @updateEcoSettings = 1
@@ -357,6 +357,7 @@ ELSE
             _commandLine += "\n";
             // The MainActor, EmployeeActor, Address and Phone inserts sit inside one transaction,
             // so a committed employee never has only part of its rows.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
@@ -469,6 +470,7 @@ ELSE
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
