@@ -70,6 +70,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
@@ -158,6 +159,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
@@ -247,6 +249,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
@@ -337,6 +340,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             _commandLine += "if (@WorkPeriodNoBusiness is null)  set @WorkPeriodNoBusiness = 0\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\tDeclare @ActorID int \n";
             _commandLine += "\n";
