@@ -209,12 +209,14 @@ namespace OPUS.DataAccess
             // 00:00:00', which drops the time of day from @GetFromDate.
             _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetFromDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetFromDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetFromDate) as varchar(4)) + ' 00:00:00'\n";
             _commandLine += "\n";
-            // @Where is only initialised when @Resources is not empty. In T-SQL, concatenating a
-            // string with NULL gives NULL under the default CONCAT_NULL_YIELDS_NULL setting, so
-            // with an empty @Resources the whole statement becomes NULL. Every appended clause
-            // also starts with AND, so this resource condition must stay first.
+            // @Where starts as the resource condition, or as work periods without a resource when
+            // @Resources is empty, as the PrePeriodStart subquery below reads them. Every appended
+            // clause starts with AND, so this condition must
+            // stay first.
             _commandLine += "if (@Resources <> '')\n";
             _commandLine += "	SET @Where = '  (Resource_ID IN (SELECT Resource_ID FROM #Resources) OR Resource_ID IS NULL ) '\n";
+            _commandLine += "else\n";
+            _commandLine += "	SET @Where = '  (Resource_ID IS NULL) '\n";
             _commandLine += "\n";
             _commandLine += "if (not @GetFromDate is null)\n";
             _commandLine += "	SET @Where = @Where + ' AND PeriodStart >= '  + '''' + @FromDateText + ''''\n";
