@@ -94,6 +94,9 @@ namespace OPUS.DataAccess
                 "          @PreliminaryAssessmentNr, \n" +
                 "          @SpecialCondition, \n" +
                 "          @LastSubscriptionRisk, \n" +
+                "          @PostalCode, \n" +
+                "          @BirthDate, \n" +
+                "          @HasSamordNumber, \n" +
                 "          @CareModel, \n" +
                 "          @STBPatientGroup_ID, \n" +
                 "          @NotSendToSkaPa \n" +
