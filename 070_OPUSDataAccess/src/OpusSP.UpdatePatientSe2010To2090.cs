@@ -92,7 +92,10 @@ using OPUS.DataAccess;
         s.Append("          @CertificateNr, \n");
         s.Append("          @PreliminaryAssessmentNr, \n");
         s.Append("          @SpecialCondition, \n");
-        s.Append("          @LastSubscriptionRisk \n");
+        s.Append("          @LastSubscriptionRisk, \n");
+        s.Append("          @PostalCode, \n");
+        s.Append("          @BirthDate, \n");
+        s.Append("          @HasSamordNumber \n");
         s.Append("    END \n");
         s.Append(" \n");
         // The branch is chosen by whether @PostalCode appears among AnnouncementArea.Area. If it
@@ -275,8 +278,11 @@ using OPUS.DataAccess;
         s.Append("          @PreliminaryAssessmentNr, \n");
         s.Append("          @SpecialCondition, \n");
         s.Append("          @LastSubscriptionRisk, \n");
+        s.Append("          @PostalCode, \n");
+        s.Append("          @BirthDate, \n");
+        s.Append("          @HasSamordNumber, \n");
         // The positional argument list grows here in step with Insertpatientse, which at this
-        // build must accept CareModel as its seventeenth parameter.
+        // build must accept CareModel as its twentieth parameter.
         s.Append("          @CareModel \n");
         s.Append("    END \n");
         s.Append(" \n");
@@ -429,8 +435,11 @@ using OPUS.DataAccess;
         s.Append("          @PreliminaryAssessmentNr, \n");
         s.Append("          @SpecialCondition, \n");
         s.Append("          @LastSubscriptionRisk, \n");
+        s.Append("          @PostalCode, \n");
+        s.Append("          @BirthDate, \n");
+        s.Append("          @HasSamordNumber, \n");
         s.Append("          @CareModel, \n");
-        // Insertpatientse must take STBPatientGroup_ID as its eighteenth positional parameter at
+        // Insertpatientse must take STBPatientGroup_ID as its twenty-first positional parameter at
         // this build.
         s.Append("          @STBPatientGroup_ID \n");
         s.Append("    END \n");
