@@ -239,8 +239,8 @@ namespace OPUS.DataAccess
             _commandLine += "	@PreliminaryAssessmentNr varchar(200),\n";
             _commandLine += "	@SpecialCondition varchar(50), \n";
             _commandLine += "	@LastSubscriptionRisk smallint, \n";
-            // This flag is not stored in SePatientActor. It is written to MainActor after the
-            // patient record has been selected.
+            // This flag is not stored in SePatientActor. It is written to MainActor before the
+            // patient record is selected.
             _commandLine += "	@HasSamordNumber bit \n";
             _commandLine += "\n";
             _commandLine += ")\n";
@@ -271,14 +271,14 @@ namespace OPUS.DataAccess
             _commandLine += "	\n";
             _commandLine += "	else begin\n";
             _commandLine += "		Exec InsertPatientSe @ActorID, @SpecialDisease, @SubscriptionID, @FreePrescriptionCardNo,\n";
-            _commandLine += "			@FreePrescriptionCardDate, @PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr , @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk\n";
+            _commandLine += "			@FreePrescriptionCardDate, @PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr , @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk, @HasSamordNumber\n";
             _commandLine += "\n";
             _commandLine += "	end\n";
-            _commandLine += "	Exec SelectPatientByID @ActorID\n";
-            // This update runs after SelectPatientByID, so the result set returned to the caller
-            // is produced before HasSamordNumber changes. The update runs on both the update path
+            // This update runs before SelectPatientByID, so the result set returned to the caller
+            // already holds the new HasSamordNumber. The update runs on both the update path
             // and the insert path.
             _commandLine += " UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID\n";
+            _commandLine += "	Exec SelectPatientByID @ActorID\n";
             _commandLine += "	RETURN\n";
             lSP.CommandLine = _commandLine;
             return lSP;
@@ -339,11 +339,11 @@ namespace OPUS.DataAccess
             _commandLine += "	\n";
             _commandLine += "	else begin\n";
             _commandLine += "		Exec InsertPatientSe @ActorID, @SpecialDisease, @SubscriptionID, @FreePrescriptionCardNo,\n";
-            _commandLine += "			@FreePrescriptionCardDate, @PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr , @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk\n";
+            _commandLine += "			@FreePrescriptionCardDate, @PatientClass, @CountryCode, @HealthGroup, @School_ID, @Class, @FreePrescriptionCardDateEnd, @GreenCard, @CertificateNr , @PreliminaryAssessmentNr, @SpecialCondition, @LastSubscriptionRisk, @HasSamordNumber\n";
             _commandLine += "\n";
             _commandLine += "	end\n";
-            _commandLine += "	Exec SelectPatientByID @ActorID\n";
             _commandLine += " UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID\n";
+            _commandLine += "	Exec SelectPatientByID @ActorID\n";
             _commandLine += "	RETURN\n";
             lSP.CommandLine = _commandLine;
             return lSP;
@@ -423,7 +423,9 @@ namespace OPUS.DataAccess
             oSQL.Append("          @CertificateNr, \n");
             oSQL.Append("          @PreliminaryAssessmentNr, \n");
             oSQL.Append("          @SpecialCondition, \n");
-            oSQL.Append("          @LastSubscriptionRisk \n");
+            oSQL.Append("          @LastSubscriptionRisk, \n");
+            oSQL.Append("          @PostalCode, \n");
+            oSQL.Append("          @BirthDate \n");
             oSQL.Append("    END \n");
             oSQL.Append(" \n");
             // The paediatric registration runs after the patient row is saved, so the row exists
