@@ -429,6 +429,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF;\n";
             _commandLine += "\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             _commandLine += "\tDECLARE @ActorID int\n";
@@ -550,6 +551,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF;\n";
             _commandLine += "\n";
             _commandLine += "\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             _commandLine += "\tDECLARE @ActorID int\n";
