@@ -62,6 +62,7 @@ _commandLine += "AS\n";
 _commandLine += "SET NOCOUNT OFF;\n";
 _commandLine += "\n";
 _commandLine += "\n";
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "\n";
 _commandLine += "	DECLARE @ActorID int\n";
@@ -101,8 +102,8 @@ _commandLine += "	if (@Address1 is not null OR @Address2 is not null OR @PostalC
 _commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
 _commandLine += "	end\n";
 _commandLine += "\n";
-// The transaction has no error handling, so whether a failed insert rolls the earlier rows back
-// depends on the session's XACT_ABORT setting and the severity of the error.
+// XACT_ABORT is ON, so a failed insert rolls the earlier rows back instead of reaching the
+// commit.
 _commandLine += "COMMIT TRAN\n";
 _commandLine += "\n";
 // The new customer is read back after the commit, so callers get the stored row with its generated
@@ -165,6 +166,7 @@ _commandLine += "AS\n";
 _commandLine += "SET NOCOUNT OFF;\n";
 _commandLine += "\n";
 _commandLine += "\n";
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "\n";
 _commandLine += "	DECLARE @ActorID int\n";
@@ -253,6 +255,7 @@ _commandLine += "AS\n";
 _commandLine += "SET NOCOUNT OFF;\n";
 _commandLine += "\n";
 _commandLine += "\n";
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "\n";
 _commandLine += "	DECLARE @ActorID int\n";
@@ -343,6 +346,7 @@ _commandLine += "AS\n";
 _commandLine += "SET NOCOUNT OFF;\n";
 _commandLine += "\n";
 _commandLine += "\n";
+_commandLine += "SET XACT_ABORT ON\n";
 _commandLine += "BEGIN TRAN\n";
 _commandLine += "\n";
 _commandLine += "	DECLARE @ActorID int\n";
