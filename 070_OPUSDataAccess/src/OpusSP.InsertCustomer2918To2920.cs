@@ -89,6 +89,7 @@ namespace OPUS.DataAccess {
       content.Append("    SET NOCOUNT OFF \n");
       // Every insert from MainActor through CountyActor runs between this BEGIN TRAN and the
       // COMMIT near the end. Any new insert belongs inside that span as well.
+      content.Append("    SET XACT_ABORT ON \n");
       content.Append("    BEGIN TRAN \n");
       content.Append(" \n");
       content.Append("    DECLARE @ActorID INT \n");
@@ -353,6 +354,7 @@ namespace OPUS.DataAccess {
       content.Append("    SET NOCOUNT OFF \n");
       // The actor, customer, address and county rows are written in one transaction, which is
       // committed before the row is selected back.
+      content.Append("    SET XACT_ABORT ON \n");
       content.Append("    BEGIN TRAN \n");
       content.Append(" \n");
       content.Append("    DECLARE @ActorID INT \n");
