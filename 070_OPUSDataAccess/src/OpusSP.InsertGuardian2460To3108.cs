@@ -75,6 +75,7 @@ namespace OPUS.DataAccess
         _commandLine += "	\n";
         // The MainActor, GuardianActor, lnkPatientGuardian and Address inserts are committed
         // together. The final select runs after the commit.
+        _commandLine += "	SET XACT_ABORT ON\n";
         _commandLine += "	BEGIN TRAN\n";
                         _commandLine += "INSERT INTO MainActor\n";
                         // The column list and the VALUES list are matched by position. A column
@@ -172,6 +173,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes, Home, Work, Fax, Mobile)\n";
@@ -254,6 +256,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes, Home, Work, Fax, Mobile";
@@ -343,6 +346,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes, Home, Work, Fax, Mobile";
@@ -431,6 +435,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes, Home, Work, Fax, Mobile";
