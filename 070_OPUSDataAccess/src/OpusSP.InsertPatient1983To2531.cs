@@ -86,6 +86,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "--DECLARE @CustomerNo int\n";
 			_commandLine += "--Declare @ActorID int \n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "if(@SetCustomerNo > 0)\n";
 			_commandLine += "BEGIN\n";
@@ -136,8 +137,8 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "--Exec SelectPatientByID @PatientID\n";
 			// The inserts are in one transaction, so none of the actor rows is kept on its own if
-			// the commit is reached. No error handling is shown, so an error inside the batch does
-			// not by itself roll back rows that were already inserted.
+			// the commit is reached. XACT_ABORT is ON, so an error inside the batch rolls back the
+			// rows that were already inserted.
 			_commandLine += "COMMIT TRAN\n";
 			_commandLine += "\n";
 			_commandLine += "--set @PatientID = @PatientID\n";
@@ -228,6 +229,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "--DECLARE @CustomerNo int\n";
 			_commandLine += "--Declare @ActorID int \n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "if(@SetCustomerNo > 0)\n";
 			_commandLine += "BEGIN\n";
@@ -352,6 +354,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "--DECLARE @CustomerNo int\n";
 			_commandLine += "--Declare @ActorID int \n";
+			_commandLine += "SET XACT_ABORT ON\n";
 			_commandLine += "BEGIN TRAN\n";
 			_commandLine += "if(@SetCustomerNo > 0)\n";
 			_commandLine += "BEGIN\n";
