@@ -99,6 +99,7 @@ namespace OPUS.DataAccess
             // Every insert from here to COMMIT belongs to one transaction. The MainActor,
             // CustomerActor, PatientActor, Address and Phone rows for a patient are committed
             // together.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             // The new customer number is taken inside the transaction and before any row is
             // written. That way CustomerActor receives it in the same unit of work.
@@ -263,6 +264,7 @@ namespace OPUS.DataAccess
             _commandLine += "--DECLARE @CustomerNo int\n";
             _commandLine += "--Declare @ActorID int \n";
             // All patient rows are written in one transaction, as in InsertPatient1500.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "if(@SetCustomerNo > 0)\n";
             _commandLine += "BEGIN\n";
@@ -371,6 +373,7 @@ namespace OPUS.DataAccess
             // returned through SelectGuardianByID.
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes)\n";
@@ -462,6 +465,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             // In this script the four phone numbers are stored as Home, Work, Fax and Mobile
@@ -538,6 +542,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @ActorID int\n";
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
             _commandLine += "	\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "INSERT INTO MainActor\n";
             // Phone numbers are again written to MainActor columns rather than to Phone rows.
