@@ -44,6 +44,7 @@ namespace OPUS.DataAccess
       _commandLine += "\n";
       _commandLine += "DECLARE @ActorID int\n";
       _commandLine += "	\n";
+      _commandLine += "	SET XACT_ABORT ON\n";
       _commandLine += "	BEGIN TRAN\n";
       _commandLine += "INSERT INTO MainActor\n";
       _commandLine += "                      (ActorType, RegDate, RevDate,Active,CreationType, Email, FirstName, LastName, Sex, CompanyName, OrgNo, Title, Initials, BirthDate, PersonalNo, Profession, Notes)\n";
