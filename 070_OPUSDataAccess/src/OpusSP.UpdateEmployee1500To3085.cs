@@ -325,6 +325,7 @@ namespace OPUS.DataAccess
           // Row counts from every statement reach the client ahead of the SelectPatientByID
           // result.
           _commandLine = _commandLine + "\tSET NOCOUNT OFF;\n";
+          _commandLine = _commandLine + "\tSET XACT_ABORT ON\n";
           _commandLine = _commandLine + "\tBEGIN TRAN\n";
           // As in UpdateEmployee, the begin on the next line and the end on line 363 make
           // the timestamp check cover every update below. If @ts_Patient does not match, no table
