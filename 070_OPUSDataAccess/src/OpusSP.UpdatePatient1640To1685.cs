@@ -94,6 +94,7 @@ namespace OPUS.DataAccess
             _commandLine += ")\n";
             _commandLine += "AS\n";
             _commandLine += "	SET NOCOUNT OFF;\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             // This is the optimistic concurrency check. The row is written only when the caller's
             // @ts_Patient still equals TS_MainActor. On a mismatch the whole block is skipped with
@@ -302,6 +303,7 @@ namespace OPUS.DataAccess
             _commandLine += ")\n";
             _commandLine += "AS\n";
             _commandLine += "	SET NOCOUNT OFF;\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "	if EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)\n";
             _commandLine += "	begin\n";
@@ -428,6 +430,7 @@ namespace OPUS.DataAccess
             // This holds MainActor.DisplayedPersonalNo so that it can be copied into the history
             // row.
             _commandLine += "	DECLARE @DisplayedPersonalNumber as varchar(40)\n";
+            _commandLine += "	SET XACT_ABORT ON\n";
             _commandLine += "	BEGIN TRAN\n";
             _commandLine += "	if EXISTS (Select  TS_MainActor from MainActor where ActorID =  @PatientID AND TS_MainActor = @ts_Patient)\n";
             _commandLine += "	begin\n";
