@@ -93,6 +93,7 @@ namespace OPUS.DataAccess
             // touched no rows when the timestamp check fails.
             _commandLine += "\tSET NOCOUNT OFF;\n";
             _commandLine += "\tDECLARE @DisplayedPersonalNumber as varchar(40)\n";
+            _commandLine += "\tSET XACT_ABORT ON\n";
             _commandLine += "\tBEGIN TRAN\n";
             // The timestamp check covers only the MainActor row. If it does not match, every
             // update and insert is skipped, yet the transaction still commits and the patient is
@@ -232,6 +233,7 @@ namespace OPUS.DataAccess
             _commandLine += "AS\n";
             _commandLine += "\tSET NOCOUNT OFF;\n";
             _commandLine += "\tDECLARE @DisplayedPersonalNumber as varchar(40)\n";
+            _commandLine += "\tSET XACT_ABORT ON\n";
             _commandLine += "\tBEGIN TRAN\n";
             // The same timestamp rule applies. On a mismatch nothing is written, the work is
             // committed and the stored patient is returned.
@@ -361,6 +363,7 @@ namespace OPUS.DataAccess
             _commandLine += "AS\n";
             _commandLine += "\tSET NOCOUNT OFF;\n";
             _commandLine += "\tDECLARE @DisplayedPersonalNumber as varchar(40)\n";
+            _commandLine += "\tSET XACT_ABORT ON\n";
             _commandLine += "\tBEGIN TRAN\n";
             // Only the MainActor timestamp is compared. Changes made by others to CustomerActor or
             // PatientActor alone do not trigger the conflict path.
