@@ -449,6 +449,7 @@ namespace OPUS.DataAccess
             _commandLine +="\n";
             _commandLine +="--DECLARE @CustomerNo int\n";
             _commandLine +="--Declare @ActorID int \n";
+            _commandLine +="SET XACT_ABORT ON\n";
             _commandLine +="BEGIN TRAN\n";
             // The incoming @CustomerNo is used only when @SetCustomerNo is 0. The default of 1
             // means callers who leave out the flag get a number from SelectNewCustomerNo, and any
