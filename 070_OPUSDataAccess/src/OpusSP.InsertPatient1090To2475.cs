@@ -75,6 +75,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "--DECLARE @CustomerNo int\n";
             _commandLine += "--Declare @ActorID int \n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "--if(@SetCustomerNo > 0)\n";
             _commandLine += "--BEGIN\n";
@@ -282,12 +283,12 @@ namespace OPUS.DataAccess
             _commandLine += "\tVALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "\t\t  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "\t\t@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @School_ID, @Class,@ClassDate)   \n";
-            // The patient row set is selected before the UPDATE below runs. The result the caller
-            // gets therefore still shows the HasDNumber value MainActor had before this call.
-            _commandLine += "Exec SelectPatientByID @PatientID  \n";
+            // The UPDATE below runs before the patient row set is selected, so the result the
+            // caller gets already shows the HasDNumber value of this call.
             // The UPDATE matches on ActorId, so only the MainActor row created by InsertPatient is
-            // touched. It has no trailing newline because it is the last statement in the script.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @PatientID";
+            // touched.
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @PatientID \n";
+            _commandLine += "Exec SelectPatientByID @PatientID  \n";
             SP.CommandLine = _commandLine;
             return SP;
         }
@@ -332,10 +333,10 @@ namespace OPUS.DataAccess
             _commandLine += "\tVALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "\t\t  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "\t\t@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @School_ID, @Class,@ClassDate)   \n";
-            _commandLine += "Exec SelectPatientByID @PatientID  \n";
             // All four flags are written together, so a null argument clears the stored value
             // instead of leaving it unchanged.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
+            _commandLine += "Exec SelectPatientByID @PatientID  \n";
             SP.CommandLine = _commandLine;
             return SP;
         }
@@ -379,8 +380,8 @@ namespace OPUS.DataAccess
             _commandLine += "\tVALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "\t\t  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "\t\t@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class,@ClassDate)   \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
             SP.CommandLine = _commandLine;
             return SP;
         }
