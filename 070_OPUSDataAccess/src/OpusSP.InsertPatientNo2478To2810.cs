@@ -75,13 +75,12 @@ namespace OPUS.DataAccess
             _commandLine += "	VALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "		  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers)   \n";
-            // SelectPatientByID runs before the MainActor UPDATE. The result set it returns is
-            // produced before that update happens, so moving this line changes what the caller
-            // reads.
-            _commandLine += "Exec SelectPatientByID @PatientID  \n";
+            // SelectPatientByID runs after the MainActor UPDATE, so the result set it returns
+            // already holds the flags of this call.
             // If no MainActor row has ActorId = @PatientID, this UPDATE changes nothing and raises
             // no error.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
+            _commandLine += "Exec SelectPatientByID @PatientID  \n";
 			insertPatientNo2478.CommandLine = _commandLine;
 			/*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -145,8 +144,8 @@ namespace OPUS.DataAccess
             _commandLine += "	VALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "		  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport)   \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
 			insertPatientNo2490.CommandLine = _commandLine;
 			/*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -209,8 +208,8 @@ namespace OPUS.DataAccess
             _commandLine += "	VALUES(@PatientID,   @NSBStatus,   @NSBRullenr,   @MarriedTo,   @MarriedDate,   @NTH,   @SpecialDecease,  \n";
             _commandLine += "		  @FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport)   \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
 			insertPatientNo2546.CommandLine = _commandLine;
 			/*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -278,8 +277,8 @@ namespace OPUS.DataAccess
             _commandLine += "		@FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
 			insertPatientNo2554.CommandLine = _commandLine;
 			/*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -340,8 +339,8 @@ namespace OPUS.DataAccess
             _commandLine += "		@FreePrescriptionCardDate,   @HandleInsurance,  @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
 			insertPatientNo2742.CommandLine = _commandLine;
 			// This version returns the SP without any further changes. Its upgrade range and its
 			// text alone define it.
@@ -408,8 +407,8 @@ namespace OPUS.DataAccess
             _commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
             insertPatientNo2758.CommandLine = _commandLine;
             /*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -473,8 +472,8 @@ namespace OPUS.DataAccess
             _commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID \n";
             _commandLine += "Exec SelectPatientByID @PatientID  \n";
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber WHERE ActorId = @PatientID";
             insertPatientNo2795.CommandLine = _commandLine;
             /*
 				CommandLine can be written inside the function or the CommandLine property can be used.
@@ -542,11 +541,11 @@ namespace OPUS.DataAccess
             _commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
             _commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
             _commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
-            _commandLine += "Exec SelectPatientByID @PatientID  \n";
             // HasTestNumber is written to MainActor together with the identity-number flags for
-            // the same ActorId. As before, this happens after SelectPatientByID has returned its
+            // the same ActorId. As before, this happens before SelectPatientByID returns its
             // result set.
-            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber WHERE ActorId = @PatientID";
+            _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber WHERE ActorId = @PatientID \n";
+            _commandLine += "Exec SelectPatientByID @PatientID  \n";
             insertPatientNo2810.CommandLine = _commandLine;
             /*
 				CommandLine can be written inside the function or the CommandLine property can be used.
