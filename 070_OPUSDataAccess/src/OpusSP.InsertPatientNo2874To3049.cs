@@ -78,15 +78,14 @@ namespace OPUS.DataAccess
 			this._commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
 			this._commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
 			this._commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
-			// SelectPatientByID runs after the NoPatientActor row exists but before the MainActor
-			// UPDATE below. Its result set therefore shows the MainActor flags as they were before
-			// this call, and moving this line changes what the caller reads.
-			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
+			// SelectPatientByID runs after the NoPatientActor row exists and after the MainActor
+			// UPDATE below, so its result set shows the MainActor flags of this call.
 			// HasDNumber, HasHNumber, HasFHNumber, FHNumber and HasTestNumber are stored on
 			// MainActor, not NoPatientActor. They take effect only if a MainActor row with ActorId
 			// = @PatientID already exists; otherwise the UPDATE touches zero rows and does not
 			// fail.
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber WHERE ActorId = @PatientID";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber WHERE ActorId = @PatientID \n";
+			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
@@ -153,10 +152,10 @@ namespace OPUS.DataAccess
 			this._commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
 			this._commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
 			this._commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
-			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			// HasTestNumber65 is written only to MainActor, in the same UPDATE as the other number
 			// flags.
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65 WHERE ActorId = @PatientID";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65 WHERE ActorId = @PatientID \n";
+			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
@@ -221,10 +220,10 @@ namespace OPUS.DataAccess
 			this._commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
 			this._commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
 			this._commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
-			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			// AddressProtection is set on MainActor, so with no matching MainActor row the value
 			// is dropped along with the other flags.
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID \n";
+			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
@@ -289,8 +288,8 @@ namespace OPUS.DataAccess
 			this._commandLine += "		@FreePrescriptionCardDate, @FreeCardCheckDate, @HandleInsurance, @MunicipalityName,   \n";
 			this._commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
 			this._commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription) \n";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID \n";
 			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
@@ -370,8 +369,8 @@ namespace OPUS.DataAccess
 			// Matches the column order of the line above one for one: HasCitizenship through
 			// ResidencePermitTo.
 			this._commandLine += "		@HasCitizenship, @CitizenshipFrom, @CitizenshipTo, @HasResidencePermit, @ResidencePermitType, @ResidencePermitFrom, @ResidencePermitTo ) \n";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID \n";
 			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
@@ -447,10 +446,10 @@ namespace OPUS.DataAccess
 			this._commandLine += "		@HealthGroup,   @NoThanksToTreatment,  @Fylke, @OrthoRefund, @CountryCode, @School_ID, @Class, @ClassDate, @AcceptsSMSSalesOffers,@PRIVILIXImport, \n";
 			this._commandLine += "		@ImportedFromPRIVILIX, @SchoolDistrictArea, @SchoolDistrictDescription, \n";
 			this._commandLine += "		@HasCitizenship, @CitizenshipFrom, @CitizenshipTo, @HasResidencePermit, @ResidencePermitType, @ResidencePermitFrom, @ResidencePermitTo ) \n";
-			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			// The UPDATE is the same as in build 2987. Only the NoPatientActor insert and the
 			// parameter list change between these later versions.
-			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID";
+			this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNumber = @HasFHNumber, FHNumber = @FHNumber, HasTestNumber = @HasTestNumber, HasTestNumber65 = @HasTestNumber65, AddressProtection = @AddressProtection WHERE ActorId = @PatientID \n";
+			this._commandLine += "Exec SelectPatientByID @PatientID  \n";
 			
 			sp.CommandLine = this._commandLine;
 			return sp;
