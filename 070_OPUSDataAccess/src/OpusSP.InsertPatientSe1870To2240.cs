@@ -216,13 +216,11 @@ namespace OPUS.DataAccess {
 			cmd.Append("                       0) \n");
 			cmd.Append("      END \n");
 			cmd.Append(" \n");
-			// In this version the patient is selected before the MainActor flag is updated. The
-			// returned row is read before @HasSamordNumber has been written.
-			cmd.Append("  EXEC Selectpatientbyid @ActorID \n");
+			// The MainActor flag is updated before the patient is selected, so the returned row
+			// already holds @HasSamordNumber.
 			cmd.Append(" \n");
-			// No newline follows this statement, so the separating spaces at the start of the next
-			// Append are what keep RETURN apart from @ActorID.
-			cmd.Append("   UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID");
+			cmd.Append("   UPDATE MainActor SET HasSamordNumber = @HasSamordNumber WHERE ActorId = @ActorID \n");
+			cmd.Append("  EXEC Selectpatientbyid @ActorID \n");
 			cmd.Append("  RETURN ");
 			sp.CommandLine=cmd.ToString();
 			return sp;
