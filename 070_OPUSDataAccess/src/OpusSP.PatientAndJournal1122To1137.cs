@@ -206,7 +206,7 @@ namespace OPUS.DataAccess
         [OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
         public SP SelectNewCustomerNo1137()
         {
-            SP mySP = new SP("SelectNewCustomerNo", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1136);
+            SP mySP = new SP("SelectNewCustomerNo", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1137);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectNewCustomerNo\n";
@@ -298,7 +298,7 @@ namespace OPUS.DataAccess
         [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1105, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
         public SP InsertPatient1137()
         {
-            SP mySP = new SP("InsertPatient", OpusAppVer.Opus60, 1105, "", OpusAppVer.Opus60, 1136);
+            SP mySP = new SP("InsertPatient", OpusAppVer.Opus60, 1105, "", OpusAppVer.Opus60, 1137);
 
             _commandLine = "";
             _commandLine += "    CREATE PROCEDURE dbo.InsertPatient\n";
@@ -362,6 +362,7 @@ namespace OPUS.DataAccess
             _commandLine += "--Declare @ActorID int \n";
             // Number allocation and all inserts run in one transaction, so the number is only
             // committed together with the patient rows.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             // Actor type 1 is passed, so a generated number is positive. A non-zero @CustomerNo
             // from the caller is kept even when @SetCustomerNo is 1. When @SetCustomerNo is 0,
