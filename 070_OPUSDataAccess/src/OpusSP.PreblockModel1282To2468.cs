@@ -240,6 +240,7 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "DECLARE @UseEmployee_ID int\n";
             this._commandLine = this._commandLine + "DECLARE @NoLimits bit\n";
             this._commandLine = this._commandLine + "DECLARE @Loop bit\n";
+            this._commandLine = this._commandLine + "DECLARE @Passes int\n";
             this._commandLine = this._commandLine + "\n";
             // Actor types 1 and 2 search positive numbers, starting from the default range 1..1000
             // with step +1. Every other actor type searches negative numbers instead.
@@ -256,8 +257,10 @@ namespace OPUS.DataAccess
             // UseEmployee_ID points to another provider, @Employee_ID is replaced and the lookup
             // repeats, so a provider can borrow another provider's number range. The loop ends on
             // a match, or when no row exists, which sets @NoLimits.
-            this._commandLine = this._commandLine + "\tWHILE (@Match = 0 AND @NoLimits = 0)\n";
+            this._commandLine = this._commandLine + "\tSET @Passes = (SELECT COUNT(*) FROM NumberHolder WHERE Type = 1)\n";
+            this._commandLine = this._commandLine + "\tWHILE (@Match = 0 AND @NoLimits = 0 AND @Passes >= 0)\n";
             this._commandLine = this._commandLine + "\tBEGIN\n";
+            this._commandLine = this._commandLine + "\t\tSET @Passes = @Passes - 1\n";
             this._commandLine = this._commandLine + "\t\tSET @Employee_cursor = CURSOR LOCAL SCROLL FOR\n";
             // Only Type = 1 rows are read. The first fetched row supplies LastNo, MinNo, MaxNo and
             // the redirect target, and any further rows for the same provider are ignored.
@@ -353,13 +356,14 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "\t\t--Get the first one in the sorted list\n";
             this._commandLine = this._commandLine + "\t\tFETCH NEXT FROM @Patient_cursor INTO @CustomerNo\n";
             // An empty fetch leaves @CustomerNo unchanged and clears @Loop, so the loop ends after
-            // this pass.
+            // this pass, unless the range is unlimited and the current window is fully used.
             this._commandLine = this._commandLine + "\t\tif(@@FETCH_STATUS <> 0)\n";
             this._commandLine = this._commandLine + "\t\tBEGIN\n";
             this._commandLine = this._commandLine + "\t\t\t--if(@NoLimits = 0)\n";
             this._commandLine = this._commandLine + "\t\t\t--\tSET @Loop = 0\n";
             this._commandLine = this._commandLine + "\t\t\t--else\n";
-            this._commandLine = this._commandLine + "\t\t\tSET @Loop = 0\t\t\n";
+            this._commandLine = this._commandLine + "\t\t\tif(@NoLimits = 0 OR NOT EXISTS(SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min AND @Max))\n";
+            this._commandLine = this._commandLine + "\t\t\t\tSET @Loop = 0\t\t\n";
             this._commandLine = this._commandLine + "\t\tEND\n";
             this._commandLine = this._commandLine + "\t\t\t\n";
             this._commandLine = this._commandLine + "\n";
