@@ -299,6 +299,7 @@ namespace OPUS.DataAccess
 			_commandLine += "DECLARE @UseEmployee_ID int\n";
 			_commandLine += "DECLARE @NoLimits bit\n";
 			_commandLine += "DECLARE @Loop bit\n";
+			_commandLine += "DECLARE @Passes int\n";
 			_commandLine += "DECLARE @CustomerExist int\n";
 			_commandLine += "DECLARE @OrderNumber int\n";
 			_commandLine += "\n";
@@ -316,8 +317,10 @@ namespace OPUS.DataAccess
 			// This loop follows UseEmployee_ID redirections until it reaches a holder that points
 			// to itself or has no redirection. If an employee has no Type 1 holder, @NoLimits is
 			// set and the loop ends.
-			_commandLine += "	WHILE (@Match = 0 AND @NoLimits = 0)\n";
+			_commandLine += "	SET @Passes = (SELECT COUNT(*) FROM NumberHolder WHERE Type = 1)\n";
+			_commandLine += "	WHILE (@Match = 0 AND @NoLimits = 0 AND @Passes >= 0)\n";
 			_commandLine += "	BEGIN\n";
+			_commandLine += "		SET @Passes = @Passes - 1\n";
 			_commandLine += "		SET @Employee_cursor = CURSOR LOCAL SCROLL FOR\n";
 			_commandLine += "		SELECT LastNo, MinNo, MaxNo, UseEmployee_ID FROM NumberHolder WHERE Type = 1 AND Employee_ID = @Employee_ID\n";
 			_commandLine += "		OPEN @Employee_cursor\n";
@@ -334,7 +337,7 @@ namespace OPUS.DataAccess
 			_commandLine += "					SET @Match = 1\n";
 			_commandLine += "				else\n";
 			// The lookup repeats for the employee named in UseEmployee_ID. Two holders that point
-			// at each other keep this loop running.
+			// at each other end this loop after as many passes as there are rows.
 			_commandLine += "					SET @Employee_ID = @UseEmployee_ID\n";
 			_commandLine += "			END\n";
 			_commandLine += "		END\n";
@@ -426,7 +429,7 @@ namespace OPUS.DataAccess
 			_commandLine += "				SET @CustomerNo = @Min\n";
 			_commandLine += "				\n";
 			_commandLine += "			END\n";
-			_commandLine += "			else\n";
+			_commandLine += "			else if(@NoLimits = 0 OR NOT EXISTS(SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min AND @Max))\n";
 			_commandLine += "				SET @Loop = 0\n";
 			_commandLine += "			\n";
 			_commandLine += "		END\n";
