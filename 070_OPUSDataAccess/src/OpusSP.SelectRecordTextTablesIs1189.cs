@@ -12,9 +12,8 @@ namespace OPUS.DataAccess
 		[OpusDB("SelectRecordTextTables", (Int16) 2200, OpusAppVer.Opus60, (Int16) 0, (OpusBuild)64, OpusAppVer.Opus60, (Int16) 1189)]			
 		public SP SelectRecordTextTablesIs1189()
 		{		
-			// The record name given here differs from the procedure name created by the script
-			// below. Anything looking procedures up by name sees this value.
-			SP SPrec = new SP("SelectRecordTextTablesIs", OpusAppVer.Opus60, (Int16) 0, ""  ,  OpusAppVer.Opus60 , (Int16) 1189 );         			
+			// The record name given here is the procedure name created by the script below.
+			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (Int16) 0, ""  ,  OpusAppVer.Opus60 , (Int16) 1189 );         			
 			_commandLine = "";        							
         			
 						
