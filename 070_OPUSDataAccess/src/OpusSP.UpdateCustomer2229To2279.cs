@@ -196,10 +196,9 @@ namespace OPUS.DataAccess
             s.Append("                             @AddressDiffer, \n");
             s.Append("                             @ActorID) \n");
             s.Append("            END \n");
-            s.Append("      END \n");
             s.Append(" \n");
-            // The county payer block sits outside the timestamp check above. It runs whenever the
-            // actor exists with ActorType -7, whether or not the customer update went through.
+            // The county payer block sits inside the timestamp check above. It runs only when the
+            // customer update went through and the actor has ActorType -7.
             s.Append("    IF EXISTS(SELECT ActorID \n");
             s.Append("              FROM   [MainActor] \n");
             s.Append("              WHERE  ActorID = @ActorID \n");
@@ -261,6 +260,7 @@ namespace OPUS.DataAccess
             s.Append("                             @PeriodStart, \n");
             s.Append("                             @InvoiceExportID) \n");
             s.Append("            END \n");
+            s.Append("      END \n");
             s.Append("      END \n");
             s.Append(" \n");
             // The commit happens before the select, so the returned customer reflects the saved
@@ -352,7 +352,7 @@ namespace OPUS.DataAccess
             s.Append("    BEGIN TRAN \n");
             s.Append(" \n");
             // The timestamp check works the same as in the earlier version. On a mismatch, the
-            // customer, CustomerActor and address changes are skipped without an error.
+            // customer, CustomerActor, address and county changes are skipped without an error.
             s.Append("    IF EXISTS (SELECT TS_MainActor \n");
             s.Append("               FROM   MainActor \n");
             s.Append("               WHERE  ActorID = @ActorID \n");
@@ -447,10 +447,9 @@ namespace OPUS.DataAccess
             s.Append("                             @AddressDiffer, \n");
             s.Append("                             @ActorID) \n");
             s.Append("            END \n");
-            s.Append("      END \n");
             s.Append(" \n");
-            // The county block still runs independently of the timestamp check, whenever the actor
-            // has ActorType -7.
+            // The county block still runs inside the timestamp check, whenever the actor has
+            // ActorType -7.
             s.Append("    IF EXISTS(SELECT ActorID \n");
             s.Append("              FROM   [MainActor] \n");
             s.Append("              WHERE  ActorID = @ActorID \n");
@@ -515,6 +514,7 @@ namespace OPUS.DataAccess
             // It pairs with the DemandSpecialCondition column, which is the last one listed above.
             s.Append("                             @DemandSpecialCondition) \n");
             s.Append("            END \n");
+            s.Append("      END \n");
             s.Append("      END \n");
             s.Append(" \n");
             // A single commit covers both the customer and the county changes.
