@@ -208,7 +208,6 @@ namespace OPUS.DataAccess
 			str.Append("                             @AddressDiffer, \n");
 			str.Append("                             @ActorID) \n");
 			str.Append("            END \n");
-			str.Append("      END \n");
 			str.Append(" \n");
 
 			// The county settings block is keyed on ActorType = -7. For any other actor type, the
@@ -279,6 +278,7 @@ namespace OPUS.DataAccess
 			str.Append("                             @DemandSpecialCondition, \n");
 			str.Append("                             @CareModel) \n");
 			str.Append("            END \n");
+			str.Append("      END \n");
 			str.Append("      END \n");
 			str.Append(" \n");
 
@@ -374,7 +374,7 @@ namespace OPUS.DataAccess
 			str.Append(" \n");
 
 			// The same optimistic concurrency check applies here. A timestamp that no longer
-			// matches skips the MainActor, CustomerActor and Address writes.
+			// matches skips the MainActor, CustomerActor, Address and CountyActor writes.
 			str.Append("    IF EXISTS (SELECT TS_MainActor \n");
 			str.Append("               FROM   MainActor \n");
 			str.Append("               WHERE  ActorID = @ActorID \n");
@@ -475,7 +475,6 @@ namespace OPUS.DataAccess
 			str.Append("                             @AddressDiffer, \n");
 			str.Append("                             @ActorID) \n");
 			str.Append("            END \n");
-			str.Append("      END \n");
 			str.Append(" \n");
 
 			// County fees and certificate settings are only stored for actors with ActorType = -7.
@@ -541,6 +540,7 @@ namespace OPUS.DataAccess
 			str.Append("                             @DemandSpecialCondition, \n");
 			str.Append("                             @CareModel) \n");
 			str.Append("            END \n");
+			str.Append("      END \n");
 			str.Append("      END \n");
 			str.Append(" \n");
 
