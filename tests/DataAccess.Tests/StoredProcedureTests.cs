@@ -40,6 +40,15 @@ namespace DataAccess.Tests
             Assert.Contains("CREATE PROCEDURE dbo.InsertRecall", recall.CommandLine);
         }
 
+        // An Icelandic database below build 1198 gets SelectRecordTextTables from the Iceland texts; they are filed
+        // under the procedure they create, the name the upgrade drops and looks them up by.
+        [Fact]
+        public void IcelandRecordTextTables_AreFiledUnderTheProcedureTheyCreate()
+        {
+            foreach (short dbVer in new short[] { 1100, 1190 })
+                Assert.Equal("SelectRecordTextTables", new OpusSP(new DB(OpusAppVer.Opus60, dbVer, OpusBuild.Iceland)).AddSP("SelectRecordTextTables").Name);
+        }
+
         // A user's login (032 frmUser's save, frmLogin's new expiry date: 009 UpdatePermissionUser) goes to these
         // procedures with every column they declare: user name, display name, directory SID, password expiry (and
         // so the password history); it went as a password alone.
