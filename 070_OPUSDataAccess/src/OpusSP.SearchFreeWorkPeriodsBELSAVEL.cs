@@ -43,8 +43,7 @@ namespace OPUS.DataAccess
             // clip them to live preblocks of type 7, then pair each slot with the booking models
             // its preblock allows. In the busy-period step, each period is clipped to [@StartDate,
             // @EndDate]. For example, a period of 07:00-09:30 in a window that opens at 08:00 is
-            // stored as 08:00-09:30. Only periods whose start or end falls inside the window are
-            // taken.
+            // stored as 08:00-09:30. Every period that overlaps the window is taken.
             String commandLine = "CREATE PROCEDURE [dbo].[SearchFreeWorkPeriodsBELSAVEL] (@StartDate        DATETIME, \n"+
 "                                                   @EndDate         DATETIME, \n"+
 "                                                   @Weekdays        VARCHAR(MAX), \n"+
@@ -140,10 +139,11 @@ namespace OPUS.DataAccess
 "          AND (Period.PeriodStart BETWEEN @StartDate AND @EndDate \n"+
 "\t\t\t  --)) \n"+
 "               OR Period.PeriodEnd BETWEEN @StartDate AND @EndDate\n"+
+"               OR @StartDate BETWEEN Period.PeriodStart AND Period.PeriodEnd\n"+
 "              ));\n";
 
 // Busy time for each resource goes into @SearchBookings. It holds the employee's own active busy
-// bookings that start in the window, plus every clipped period, repeated once for each resource
+// bookings that overlap the window, plus every clipped period, repeated once for each resource
 // linked to the employee. Two intervals can be identical, so Uniqueifier keeps the clustered key
 // unique when they are.
 commandLine +="    DECLARE @SearchBookings TABLE\n"+
@@ -155,7 +155,7 @@ commandLine +="    DECLARE @SearchBookings TABLE\n"+
 "      --List all bookings for the employee during the time period         \n"+
 "    INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)\n"+
 "    (\n"+
-"    SELECT Booking.Start AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID\n"+
+"    SELECT CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID\n"+
 "    FROM Booking\n"+
 "    WHERE Booking.Resource_ID IN(\n"+
 "          SELECT Resource_ID\n"+
@@ -163,7 +163,7 @@ commandLine +="    DECLARE @SearchBookings TABLE\n"+
 "          WHERE Employee_ID = @EmployeeID)\n"+
 "          AND Booking.STATUS = 1\n"+
 "          AND Booking.Busy = 1\n"+
-"          AND Booking.Start BETWEEN @StartDate AND @EndDate);\n"+
+"          AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate);\n"+
 "    INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)\n"+
 "    (\n"+
 "    SELECT bookingPeriod.PeriodStart, bookingPeriod.PeriodEnd, lnk.Resource_ID\n"+
