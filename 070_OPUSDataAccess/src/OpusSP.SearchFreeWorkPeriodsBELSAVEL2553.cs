@@ -130,6 +130,7 @@ AS
           AND (Period.PeriodStart BETWEEN @StartDate AND @EndDate 
 			  --)) 
                OR Period.PeriodEnd BETWEEN @StartDate AND @EndDate
+               OR @StartDate BETWEEN Period.PeriodStart AND Period.PeriodEnd
               ));
     DECLARE @SearchBookings TABLE
                                  (
@@ -140,7 +141,7 @@ AS
       --Alla bokningar som ligger på behandlarens resurser         
     INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)
     (
-    SELECT Booking.Start AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID
+    SELECT CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID
     FROM Booking
     WHERE Booking.Resource_ID IN(
           SELECT Resource_ID
@@ -148,7 +149,7 @@ AS
           WHERE Employee_ID = @EmployeeID)
           AND Booking.STATUS = 1
           AND Booking.Busy = 1
-          AND Booking.Start BETWEEN @StartDate AND @EndDate);
+          AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate);
     INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)
     (
     SELECT bookingPeriod.PeriodStart, bookingPeriod.PeriodEnd, lnk.Resource_ID
