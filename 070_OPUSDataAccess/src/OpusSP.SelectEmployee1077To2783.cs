@@ -125,6 +125,7 @@ AS
           AND (Period.PeriodStart BETWEEN @StartDate AND @EndDate 
 			  --)) 
                OR Period.PeriodEnd BETWEEN @StartDate AND @EndDate
+               OR @StartDate BETWEEN Period.PeriodStart AND Period.PeriodEnd
               ));
     DECLARE @SearchBookings TABLE
                                  (
@@ -135,7 +136,7 @@ AS
       --List all bookings for the employee during the time period         
     INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)
     (
-    SELECT Booking.Start AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID
+    SELECT CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END AS PeriodStart, Booking.[End] AS PeriodEnd, Booking.Resource_ID AS Resource_ID
     FROM Booking
     WHERE Booking.Resource_ID IN(
           SELECT Resource_ID
@@ -143,7 +144,7 @@ AS
           WHERE Employee_ID = @EmployeeID)
           AND Booking.STATUS = 1
           AND Booking.Busy = 1
-          AND Booking.Start BETWEEN @StartDate AND @EndDate);
+          AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate);
     INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)
     (
     SELECT bookingPeriod.PeriodStart, bookingPeriod.PeriodEnd, lnk.Resource_ID
