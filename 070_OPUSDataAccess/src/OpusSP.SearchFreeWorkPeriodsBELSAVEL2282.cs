@@ -117,14 +117,13 @@ namespace OPUS.DataAccess
             cl.Append("        ) \n");
             cl.Append(" \n");
             cl.Append("      --Alla perioder som ligger på behandlaren.        \n");
-            // Busy periods of the employee whose start falls in the range. Only the start is
-            // tested, so a period that begins before @StartDate and runs into the range is not
-            // picked up here.
+            // Busy periods of the employee that overlap the range, including one that begins
+            // before @StartDate and runs into the range; its start is cut to @StartDate.
             cl.Append("      INSERT INTO @BookingPeriod \n");
             cl.Append("                  (PeriodStart, \n");
             cl.Append("                   PeriodEnd, \n");
             cl.Append("                   Employee_ID) \n");
-            cl.Append("      (SELECT dbo.BookingObject.Start, \n");
+            cl.Append("      (SELECT (CASE WHEN dbo.BookingObject.Start > @StartDate THEN dbo.BookingObject.Start ELSE @StartDate END), \n");
             cl.Append("              dbo.BookingObject.[End], \n");
             cl.Append("              @EmployeeID \n");
             cl.Append("       FROM   dbo.Period \n");
@@ -135,7 +134,7 @@ namespace OPUS.DataAccess
             cl.Append("       WHERE  ( period.Employee_ID = @EmployeeID ) \n");
             cl.Append("              AND BookingObject.STATUS = 1 \n");
             cl.Append("              AND BaseBookingObject.Busy = 1 \n");
-            cl.Append("              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) \n");
+            cl.Append("              AND period.PeriodStart <= @EndDate AND period.PeriodEnd > @StartDate) \n");
             cl.Append(" \n");
             cl.Append("      DECLARE @SearchBookings TABLE \n");
             cl.Append("        ( \n");
@@ -153,7 +152,7 @@ namespace OPUS.DataAccess
             cl.Append("                  (PeriodStart, \n");
             cl.Append("                   PeriodEnd, \n");
             cl.Append("                   Resource_ID) \n");
-            cl.Append("      (SELECT Booking.Start       AS PeriodStart, \n");
+            cl.Append("      (SELECT (CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END) AS PeriodStart, \n");
             cl.Append("              Booking.[End]       AS PeriodEnd, \n");
             cl.Append("              Booking.Resource_ID AS Resource_ID \n");
             cl.Append("       FROM   Booking \n");
@@ -162,7 +161,7 @@ namespace OPUS.DataAccess
             cl.Append("                                        WHERE  Employee_ID = @EmployeeID) ) \n");
             cl.Append("              AND Booking.STATUS = 1 \n");
             cl.Append("              AND Booking.Busy = 1 \n");
-            cl.Append("              AND Booking.Start BETWEEN @StartDate AND @EndDate) \n");
+            cl.Append("              AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate) \n");
             cl.Append(" \n");
             // Each employee period is copied once for every resource linked to the employee. The
             // resource calendars then also treat the employee's own busy periods as occupied.
