@@ -96,7 +96,7 @@ AS
                   (PeriodStart, 
                    PeriodEnd, 
                    Employee_ID) 
-      (SELECT dbo.BookingObject.Start, 
+      (SELECT (CASE WHEN dbo.BookingObject.Start > @StartDate THEN dbo.BookingObject.Start ELSE @StartDate END), 
               dbo.BookingObject.[End], 
               @EmployeeID 
        FROM   dbo.Period 
@@ -107,7 +107,7 @@ AS
        WHERE  ( period.Employee_ID = @EmployeeID ) 
               AND BookingObject.STATUS = 1 
               AND BaseBookingObject.Busy = 1 
-              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) 
+              AND period.PeriodStart <= @EndDate AND period.PeriodEnd > @StartDate) 
  
       DECLARE @SearchBookings TABLE 
         ( 
@@ -123,7 +123,7 @@ AS
                   (PeriodStart, 
                    PeriodEnd, 
                    Resource_ID) 
-      (SELECT Booking.Start       AS PeriodStart, 
+      (SELECT (CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END) AS PeriodStart, 
               Booking.[End]       AS PeriodEnd, 
               Booking.Resource_ID AS Resource_ID 
        FROM   Booking 
@@ -132,7 +132,7 @@ AS
                                         WHERE  Employee_ID = @EmployeeID) ) 
               AND Booking.STATUS = 1 
               AND Booking.Busy = 1 
-              AND Booking.Start BETWEEN @StartDate AND @EndDate) 
+              AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate) 
  
       INSERT INTO @SearchBookings 
                   (PeriodStart, 
