@@ -108,7 +108,7 @@ AS
                   (PeriodStart, 
                    PeriodEnd, 
                    Employee_ID) 
-      (SELECT Period.PeriodStart, 
+      (SELECT (CASE WHEN Period.PeriodStart > @StartDate THEN Period.PeriodStart ELSE @StartDate END), 
               Period.PeriodEnd, 
               @EmployeeID 
        FROM   dbo.Period 
@@ -119,7 +119,7 @@ AS
        WHERE  ( period.Employee_ID = @EmployeeID ) 
               AND BookingObject.STATUS = 1 
               AND BaseBookingObject.Busy = 1 
-              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) 
+              AND period.PeriodStart <= @EndDate AND period.PeriodEnd > @StartDate) 
  
       DECLARE @SearchBookings TABLE 
         ( 
@@ -135,7 +135,7 @@ AS
                   (PeriodStart, 
                    PeriodEnd, 
                    Resource_ID) 
-      (SELECT Booking.Start       AS PeriodStart, 
+      (SELECT (CASE WHEN Booking.Start > @StartDate THEN Booking.Start ELSE @StartDate END) AS PeriodStart, 
               Booking.[End]       AS PeriodEnd, 
               Booking.Resource_ID AS Resource_ID 
        FROM   Booking 
@@ -144,7 +144,7 @@ AS
                                         WHERE  Employee_ID = @EmployeeID) ) 
               AND Booking.STATUS = 1 
               AND Booking.Busy = 1 
-              AND Booking.Start BETWEEN @StartDate AND @EndDate) 
+              AND Booking.Start <= @EndDate AND Booking.[End] > @StartDate) 
  
       INSERT INTO @SearchBookings 
                   (PeriodStart, 
