@@ -30,7 +30,7 @@ namespace OPUS.DataAccess
         {
             return new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2153, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, 2187)
             {
-            CommandLine = @"CREATE PROCEDURE[dbo].[Searchfreeworkperiodsitb] (@StartDate       DATETIME, 
+            CommandLine = @"CREATE PROCEDURE[dbo].[SearchFreeWorkPeriodsBELSAVEL] (@StartDate       DATETIME, 
                                                  @EndDate         DATETIME, 
                                                  @Weekdays        VARCHAR(MAX), 
                                                  @EmployeeID      INT, 
@@ -120,7 +120,7 @@ AS
        WHERE  period.Employee_ID = @EmployeeID 
               AND BookingObject.STATUS = 1 
               AND BaseBookingObject.Busy = 1 
-              AND period.PeriodStart BETWEEN @StartDate AND @EndDate) 
+              AND period.PeriodStart <= @EndDate AND period.PeriodEnd > @StartDate) 
  
       DECLARE @SearchBookings TABLE 
         ( 
@@ -366,9 +366,9 @@ AS
                 OR ( WP.PeriodStart BETWEEN FET.StartDate AND FET.EndDate ) 
                 OR ( WP.PeriodEnd BETWEEN FET.StartDate AND FET.EndDate ) ) 
  
-      --Remove free times with length 0     
+      --Remove free times with length 0 or less     
       DELETE FROM @AllFreeTimes 
-      WHERE  PeriodEnd = PeriodStart 
+      WHERE  PeriodEnd <= PeriodStart 
  
       DECLARE @BELSAVELTimeSlots TABLE 
         ( 
