@@ -139,6 +139,9 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF;\n";
             _commandLine += "\n";
             _commandLine += "\n";
+            // XACT_ABORT makes a failed statement roll back the whole transaction, so a Price row
+            // is not committed without its Prices row.
+            _commandLine += "SET XACT_ABORT ON;\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "\n";
             // Price and its Prices row are written in one transaction, and Prices refers to Price
