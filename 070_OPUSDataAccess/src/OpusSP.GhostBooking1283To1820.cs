@@ -66,12 +66,12 @@ public SP SelectPreblockDynamic1283()
   // employee.
   _commandLine += "if (@Resources <> '')\n";
   _commandLine += "BEGIN\n";
-  // The opening parenthesis here is closed at the end of the employee clause two statements below,
-  // so the two lines must change together.
-  _commandLine += "\tSET @Where = ' WHERE ((Preblock.Resource_ID IN ('  +  @Resources + ') OR Preblock.Resource_ID IS NULL ) '\n";
+  // The opening parentheses here are closed at the end of the employee clause and of the OR clause
+  // below, so the three lines must change together.
+  _commandLine += "\tSET @Where = ' WHERE (((Preblock.Resource_ID IN ('  +  @Resources + ') OR Preblock.Resource_ID IS NULL ) '\n";
   _commandLine += "\t--SET @Where = @Where + '  AND WorkPeriod.Employee_ID = ' + CAST(@EmployeeID as varchar(25))\n";
   _commandLine += "\tSET @Where = @Where + '  AND Preblock.Employee_ID IN( ' + CAST(@EmployeeID as varchar(500)) +'))'\n";
-  _commandLine += "\tSET @Where = @Where + ' OR ((Preblock.Resource_ID IN ('  +  @Resources + ') AND Preblock.Employee_ID IS NULL))'\n";
+  _commandLine += "\tSET @Where = @Where + ' OR ((Preblock.Resource_ID IN ('  +  @Resources + ') AND Preblock.Employee_ID IS NULL)))'\n";
   _commandLine += "END\n";
   _commandLine += "else\n";
   _commandLine += "BEGIN\n";
@@ -88,7 +88,7 @@ public SP SelectPreblockDynamic1283()
   _commandLine += "\tSET @Where = @Where + ' AND Preblock.Start >= '  + '''' + @FromDateText + ''''\n";
   _commandLine += "\t\n";
   _commandLine += "else if ( not @GetToDate is null)\n";
-  _commandLine += "\tSET @Where = @Where + ' AND Preblock.End <=  ' + '''' + @ToDateText + ''''\n";
+  _commandLine += "\tSET @Where = @Where + ' AND Preblock.[End] <=  ' + '''' + @ToDateText + ''''\n";
   _commandLine += "\n";
   _commandLine += "--else\n";
   _commandLine += "\t--Nothing else\n";
