@@ -233,11 +233,11 @@ public SP UpdateGhostBooking1820()
 	// the row after the caller read it, zero rows are updated.
 	_commandLine += "\tWHERE BaseBookingID = @GhostBookingID AND TS_Booking = @TS_Booking\n";
 	_commandLine += "\n";
+	_commandLine += "IF @@ROWCOUNT > 0\n";
 	_commandLine += "UPDATE GhostBookingObject\n";
 	_commandLine += "\tSET OriginalBooking_ID = @OriginalBooking_ID, RespEmployee_ID = @RespEmployee_ID, GhostType = @GhostType, \n";
 	_commandLine += "\tShortNotice = @ShortNotice, Priority = @Priority, Notes = @Notes\n";
-	// This update is keyed only on the ID and has no timestamp condition, unlike the
-	// BaseBookingObject update above.
+	// This update runs only when the base update matched, and is keyed on the ID alone.
 	_commandLine += "\tWHERE GhostBookingID = @GhostBookingID\n";
 	_commandLine += "\n";
 	_commandLine += "COMMIT TRAN\n";
@@ -298,6 +298,7 @@ public SP UpdateGhostBooking2598()
 	_commandLine += "\tWaitinglistCategory_GUID = @WaitinglistCategory_GUID, Difficulty = @Difficulty\n";
 	_commandLine += "\tWHERE BaseBookingID = @GhostBookingID AND TS_Booking = @TS_Booking\n";
 	_commandLine += "\n";
+	_commandLine += "IF @@ROWCOUNT > 0\n";
 	_commandLine += "UPDATE GhostBookingObject\n";
 	_commandLine += "\tSET OriginalBooking_ID = @OriginalBooking_ID, RespEmployee_ID = @RespEmployee_ID, GhostType = @GhostType, \n";
 	_commandLine += "\tShortNotice = @ShortNotice, Priority = @Priority, Notes = @Notes\n";
