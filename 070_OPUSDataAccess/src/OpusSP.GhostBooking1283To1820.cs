@@ -163,7 +163,7 @@ public SP SelectGhostBookingDynamic1288()
   _commandLine += "DECLARE @FromDateText DateTime\n";
   // This is midnight at the start of today. It is used below so that appointments earlier today
   // still count.
-  _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+  _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
   // BookingDate is the patient's next booking with Status 1 that starts from now on, or null if
   // there is none.
   _commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
@@ -360,6 +360,7 @@ public SP InsertGhostBooking1288()
   _commandLine += "\n";
   // The base row and the waiting-list row are written in one transaction, so neither is left
   // without the other.
+  _commandLine += "SET XACT_ABORT ON\n";
   _commandLine += "BEGIN TRAN\n";
   _commandLine += "\n";
   _commandLine += "INSERT INTO BaseBookingObject\n";
@@ -433,6 +434,7 @@ public SP InsertGhostBooking1820()
   _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
   _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
   _commandLine += "\n";
+  _commandLine += "SET XACT_ABORT ON\n";
   _commandLine += "BEGIN TRAN\n";
   _commandLine += "\n";
   _commandLine += "INSERT INTO BaseBookingObject\n";
