@@ -48,6 +48,7 @@ public SP InsertGhostBooking2598()
 	sb.Append("  IF ( @RevDate IS NULL ) \n");
 	sb.Append("    SET @RevDate = Getdate() \n");
 	sb.Append(" \n");
+	sb.Append("  SET XACT_ABORT ON \n");
 	sb.Append("  BEGIN TRAN \n");
 	sb.Append(" \n");
 	sb.Append("  IF ( @TS_Booking IS NULL ) --Inget timestamp är inskickat och det finns ingen anledning att kontrollera \n");
@@ -406,11 +407,11 @@ public SP SelectEmptyEmployee1290()
 	// but only if that boundary lies after @StartDate.
 	_commandLine += "\t\t\tif(@TempEmployeeID <> @CursorEmployeeID)\n";
 	_commandLine += "\t\t\tBEGIN\n";
-	_commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
-	_commandLine += "\t\t\t\tBEGIN\n";
 	_commandLine += "\t\t\t\tif(NOT @TempDate IS NULL)\n";
 	_commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
 	_commandLine += "\t\t\t\tSET @TempDate = NULL\n";
+	_commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
+	_commandLine += "\t\t\t\tBEGIN\n";
 	_commandLine += "\n";
 	_commandLine += "\t\t\t\tif(@CursorBlockDate IS NULL)\n";
 	_commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@CursorEmployeeID, @StartDate, @EndDate)\n";
