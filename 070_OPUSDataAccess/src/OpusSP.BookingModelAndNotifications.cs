@@ -261,6 +261,7 @@ namespace OPUS.DataAccess
             // stale read changes no base row.
             _commandLine += "\tWHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking\n";
             _commandLine += "\n";
+            _commandLine += "IF @@ROWCOUNT > 0\n";
             _commandLine += "UPDATE BookingModelObject\n";
             _commandLine += "\tSET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, ChangeInWebLimit = @ChangeInWebLimit, OnlineDescription = @OnlineDescription, Priority = @Priority, AutoInvoice = @AutoInvoice \n";
             _commandLine += "\tWHERE BookingModelID = @BookingModelID\n";
