@@ -300,6 +300,7 @@ UPDATE BaseBookingObject
 	IsRecurring = @IsRecurring, [Description] = @Description, 	BookingCode = @BookingCode, Busy = @Busy, Private = @Private
 	WHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking
 
+IF @@ROWCOUNT > 0
 UPDATE BookingModelObject
 	SET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall 
 	WHERE BookingModelID = @BookingModelID
@@ -367,6 +368,7 @@ UPDATE BaseBookingObject
 	IsRecurring = @IsRecurring, [Description] = @Description, 	BookingCode = @BookingCode, Busy = @Busy, Private = @Private
 	WHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking
 
+IF @@ROWCOUNT > 0
 UPDATE BookingModelObject
 	SET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall 
 	WHERE BookingModelID = @BookingModelID
@@ -435,6 +437,7 @@ UPDATE BaseBookingObject
 	IsRecurring = @IsRecurring, [Description] = @Description, 	BookingCode = @BookingCode, Busy = @Busy, Private = @Private
 	WHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking
 
+IF @@ROWCOUNT > 0
 UPDATE BookingModelObject
 	SET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb 
 	WHERE BookingModelID = @BookingModelID
@@ -504,6 +507,7 @@ UPDATE BaseBookingObject
 	IsRecurring = @IsRecurring, [Description] = @Description, 	BookingCode = @BookingCode, Busy = @Busy, Private = @Private
 	WHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking
 
+IF @@ROWCOUNT > 0
 UPDATE BookingModelObject
 	SET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, Priority = @Priority
 	WHERE BookingModelID = @BookingModelID
@@ -574,6 +578,7 @@ UPDATE BaseBookingObject
 	IsRecurring = @IsRecurring, [Description] = @Description, 	BookingCode = @BookingCode, Busy = @Busy, Private = @Private
 	WHERE BaseBookingID = @BookingModelID AND TS_Booking = @TS_Booking
 
+IF @@ROWCOUNT > 0
 UPDATE BookingModelObject
 	SET Organization_ID = @Organization_ID, BookingModelName = @BookingModelName, UseInSchedular = @UseInScheduler, UseInRecall = @UseInRecall, SetToBeCalled = @SetToBeCalled, MoveNextRecall = @MoveNextRecall, UseInCreateInWeb = @UseInCreateInWeb, UseInChangeInWeb = @UseInChangeInWeb, UseInCancelInWeb = @UseInCancelInWeb, Priority = @Priority, User_ID = @User_ID
 	WHERE BookingModelID = @BookingModelID
