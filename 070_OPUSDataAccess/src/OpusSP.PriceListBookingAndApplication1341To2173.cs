@@ -226,6 +226,11 @@ namespace OPUS.DataAccess
 			_commandLine += "AS\n";
 			_commandLine += "\n";
 			_commandLine += "BEGIN TRAN\n";
+			_commandLine += "if not exists(select BaseBookingID from BaseBookingObject with (updlock, holdlock) where BaseBookingID = @BookingID And TS_Booking = @TS_Booking)\n";
+			_commandLine += "begin\n";
+			_commandLine += "	ROLLBACK TRAN\n";
+			_commandLine += "	RETURN\n";
+			_commandLine += "end\n";
 			_commandLine += "\n";
 			_commandLine += "--Kontrollera om äldre bookinghistory finns \n";
 			_commandLine += "--(alltid föregående bookinghistory som tas bort [NewBooking_ID = @BookingID]\n";
@@ -262,8 +267,8 @@ namespace OPUS.DataAccess
 			_commandLine += "\n";
 			_commandLine += "DELETE FROM BaseBookingObject\n";
 			// The base row is deleted only when @TS_Booking equals its stored timestamp. If
-			// another change has altered the row, this deletes nothing and the transaction still
-			// commits.
+			// another change has altered the row, the check after BEGIN TRAN has already rolled
+			// back and left, so nothing is deleted.
 			_commandLine += "WHERE BaseBookingID = @BookingID And TS_Booking = @TS_Booking\n";
 			_commandLine += "\n";
 			_commandLine += "COMMIT TRAN\n";
