@@ -401,12 +401,16 @@ namespace OPUS.DataAccess
             _com.Append("    SET NOCOUNT OFF \n");
             _com.Append("    BEGIN TRAN \n");
             _com.Append(" \n");
+            _com.Append("    DECLARE @TSMatch BIT \n");
+            _com.Append("    SET @TSMatch = 0 \n");
+            _com.Append(" \n");
             // The checks and writes in this first block behave the same as in build 2009.
             _com.Append("    IF EXISTS (SELECT TS_MainActor \n");
             _com.Append("               FROM   MainActor \n");
             _com.Append("               WHERE  ActorID = @ActorID \n");
             _com.Append("                      AND TS_MainActor = @TS_MainActor) \n");
             _com.Append("      BEGIN \n");
+            _com.Append("          SET @TSMatch = 1 \n");
             _com.Append("          IF ( @CustomerNo IS NULL ) \n");
             _com.Append("            BEGIN \n");
             _com.Append("                EXEC Selectnewcustomerno \n");
@@ -494,10 +498,10 @@ namespace OPUS.DataAccess
             _com.Append("            END \n");
             _com.Append("      END \n");
             _com.Append(" \n");
-            // This second block is outside the timestamp check above. It looks up the actor type
-            // from the stored row, not from a parameter. Only actors whose ActorType is -7 get a
-            // CountyActor row.
-            _com.Append("    IF EXISTS(SELECT ActorID \n");
+            // This second block is outside the timestamp check above but runs only when that check
+            // passed. It looks up the actor type from the stored row, not from a parameter. Only
+            // actors whose ActorType is -7 get a CountyActor row.
+            _com.Append("    IF @TSMatch = 1 AND EXISTS(SELECT ActorID \n");
             _com.Append("              FROM   [MainActor] \n");
             _com.Append("              WHERE  ActorID = @ActorID \n");
             _com.Append("                     AND ActorType = -7) \n");
