@@ -263,13 +263,13 @@ namespace OPUS.DataAccess
       sb.Append("  DECLARE @SelectSMSList NVARCHAR(1000) \n");
       sb.Append("  DECLARE @OrderByPeriod VARCHAR(1000) \n");
 	  sb.Append(" \n");
-      // The day bounds are built as text in year-month-day form without zero padding, e.g. 5 March
-      // 2024 gives '2024-3-5 00:00:00' and '2024-3-5 23:59:59', and are spliced into the dynamic
+      // The day bounds are built as text in the yyyymmdd form, e.g. 5 March 2024 gives
+      // '20240305 00:00:00' and '20240305 23:59:59', and are spliced into the dynamic
       // SQL as quoted literals. A NULL @GetDate makes both texts NULL and so the whole statement
       // NULL.
-      sb.Append("  SET @FromDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 00:00:00' \n");
-      sb.Append("  SET @ToDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 23:59:59' \n");
-	  sb.Append("  SET @FromNextDay = Cast(Datepart(yyyy, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @NextDay) AS VARCHAR(4)) + ' 00:00:00' \n");
+      sb.Append("  SET @FromDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 00:00:00' \n");
+      sb.Append("  SET @ToDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 23:59:59' \n");
+	  sb.Append("  SET @FromNextDay = CONVERT(VARCHAR(8), @NextDay, 112) + ' 00:00:00' \n");
       sb.Append(" \n");
       sb.Append("  IF( @xrayInfo = 1 ) \n");
       sb.Append("    BEGIN \n");
