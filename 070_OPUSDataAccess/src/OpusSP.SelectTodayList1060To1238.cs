@@ -308,11 +308,11 @@ namespace OPUS.DataAccess
       _commandLine += "DECLARE @SelectTodayList nvarchar(2000)\n";
       _commandLine += "DECLARE @OrderByPeriod varchar(1000)\n";
       _commandLine += "\n";
-      // The bounds are built as text in the form year-month-day without zero padding, so month 3,
-      // day 5 gives 'yyyy-3-5 00:00:00'. The upper bound is the last whole second of the day, and
+      // The bounds are built as text in the yyyymmdd form, so month 3, day 5 gives
+      // 'yyyy0305 00:00:00'. The upper bound is the last whole second of the day, and
       // both bounds cover the single day of @GetDate.
-      _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-      _commandLine += "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+      _commandLine += "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+      _commandLine += "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
       _commandLine += "\n";
       // Inside these literals '''' yields one quote character, so the date texts reach the dynamic
       // query as quoted strings. DentalRecord counts the patient's Journal rows for the same day,
@@ -365,8 +365,8 @@ namespace OPUS.DataAccess
       _commandLine += "DECLARE @SelectTodayList nvarchar(2000)\n";
       _commandLine += "DECLARE @OrderByPeriod varchar(1000)\n";
       _commandLine += "\n";
-      _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-      _commandLine += "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+      _commandLine += "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+      _commandLine += "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
       _commandLine += "\n";
       // This version counts a Journal row from the booking's start time to the end of the day. It
       // also counts any row from that same day once PatientHasArrived is set.
@@ -420,8 +420,8 @@ namespace OPUS.DataAccess
       _commandLine += "DECLARE @SelectTodayList nvarchar(2000)\n";
       _commandLine += "DECLARE @OrderByPeriod varchar(1000)\n";
       _commandLine += "\n";
-      _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
-      _commandLine += "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+      _commandLine += "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
+      _commandLine += "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
       _commandLine += "\n";
       // The patient and employee names now come from the stored DisplayedName columns instead of
       // being built from name parts. Patients are joined from Customer in this version.
