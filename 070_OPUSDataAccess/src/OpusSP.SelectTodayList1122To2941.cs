@@ -40,17 +40,16 @@ namespace OPUS.DataAccess
             cmd.Append("  DECLARE @SelectSMSList NVARCHAR(1000) \n");
             cmd.Append("  DECLARE @OrderByPeriod VARCHAR(1000) \n");
             cmd.Append(" \n");
-            // Builds 'yyyy-m-d 00:00:00' text from the parts of @GetDate, without zero padding.
-            // For example, 2024-03-05 gives '2024-3-5 00:00:00'. The text is later spliced as a
-            // literal into dynamic SQL, so the day bounds depend on how the server parses that
-            // format.
-            cmd.Append("  SET @FromDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 00:00:00' \n");
+            // Builds 'yyyymmdd 00:00:00' text from @GetDate. For example, 2024-03-05 gives
+            // '20240305 00:00:00'. The text is later spliced as a literal into dynamic SQL, and
+            // the server reads that form the same way whatever the session date format.
+            cmd.Append("  SET @FromDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 00:00:00' \n");
             // With BETWEEN, the upper bound 23:59:59 covers the whole day to the second. A Start
             // time after 23:59:59 but before midnight falls outside the range.
-            cmd.Append("  SET @ToDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 23:59:59' \n");
+            cmd.Append("  SET @ToDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 23:59:59' \n");
             // The next appointment is searched from midnight of the following day, so later
             // bookings on the same day are not counted as "next".
-            cmd.Append("  SET @FromNextDay = Cast(Datepart(yyyy, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @NextDay) AS VARCHAR(4)) + ' 00:00:00' \n");
+            cmd.Append("  SET @FromNextDay = CONVERT(VARCHAR(8), @NextDay, 112) + ' 00:00:00' \n");
             cmd.Append(" \n");
             cmd.Append("  IF( @xrayInfo = 1 ) \n");
             cmd.Append("    BEGIN \n");
