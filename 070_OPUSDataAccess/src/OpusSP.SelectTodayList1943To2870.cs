@@ -53,14 +53,14 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @SelectSMSList nvarchar(1000)\n";
             _commandLine += "DECLARE @OrderByPeriod varchar(1000)\n";
             _commandLine += "\n";
-            // DatePart gives numbers without leading zeros, so year 2013, month 3, day 7 becomes
-            // '2013-3-7 00:00:00'. If @GetDate is left at its null default, both texts are null.
+            // Style 112 gives yyyymmdd, so year 2013, month 3, day 7 becomes '20130307 00:00:00'.
+            // If @GetDate is left at its null default, both texts are null.
             // Under the default null concatenation rule, every statement built from them is then
             // null as well.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), @GetDate, 112) + ' 00:00:00'\n";
             // With 23:59:59 as the inclusive upper bound of BETWEEN, the filter covers one
             // calendar day.
-            _commandLine += "SET @ToDateText = CAST(DatePart(yyyy, @GetDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetDate) as varchar(4)) + ' 23:59:59'\n";
+            _commandLine += "SET @ToDateText = CONVERT(varchar(8), @GetDate, 112) + ' 23:59:59'\n";
             _commandLine += "\n";
 
 			// Both branches produce the same leading columns. The X-ray branch only appends
@@ -176,8 +176,8 @@ namespace OPUS.DataAccess
             sb.Append("  DECLARE @SelectSMSList NVARCHAR(1000) \n");
             sb.Append("  DECLARE @OrderByPeriod VARCHAR(1000) \n");
             sb.Append(" \n");
-            sb.Append("  SET @FromDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 00:00:00' \n");
-            sb.Append("  SET @ToDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 23:59:59' \n");
+            sb.Append("  SET @FromDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 00:00:00' \n");
+            sb.Append("  SET @ToDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 23:59:59' \n");
             sb.Append(" \n");
             sb.Append("  IF( @xrayInfo = 1 ) \n");
             sb.Append("    BEGIN \n");
@@ -274,9 +274,9 @@ namespace OPUS.DataAccess
             sb.Append("  DECLARE @SelectSMSList NVARCHAR(1000) \n");
             sb.Append("  DECLARE @OrderByPeriod VARCHAR(1000) \n");
             sb.Append(" \n");
-            sb.Append("  SET @FromDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 00:00:00' \n");
-            sb.Append("  SET @ToDateText = Cast(Datepart(yyyy, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @GetDate) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @GetDate) AS VARCHAR(4)) + ' 23:59:59' \n");
-            sb.Append("  SET @FromNextDay = Cast(Datepart(yyyy, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(m, @NextDay) AS VARCHAR(4)) + '-' + Cast(Datepart(d, @NextDay) AS VARCHAR(4)) + ' 00:00:00' \n");
+            sb.Append("  SET @FromDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 00:00:00' \n");
+            sb.Append("  SET @ToDateText = CONVERT(VARCHAR(8), @GetDate, 112) + ' 23:59:59' \n");
+            sb.Append("  SET @FromNextDay = CONVERT(VARCHAR(8), @NextDay, 112) + ' 00:00:00' \n");
             sb.Append(" \n");
             sb.Append("  IF( @xrayInfo = 1 ) \n");
             sb.Append("    BEGIN \n");
