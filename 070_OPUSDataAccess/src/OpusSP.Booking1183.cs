@@ -126,10 +126,10 @@ namespace OPUS.DataAccess
 			this._commandLine += "SET NOCOUNT ON; \n";
 			this._commandLine += "\n";
 			this._commandLine += "DECLARE @FromDateText DateTime\n";
-			// This builds midnight of today from the year, month and day parts. Month and day are
-			// not zero-padded, and the string is implicitly converted to DateTime. It is used only
+			// This builds midnight of today as yyyymmdd text, which is implicitly converted to
+			// DateTime whatever the session date format. It is used only
 			// to drop appointments that started before today.
-			this._commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			this._commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			this._commandLine += "\n";
 			// BookingOriginalID falls back to the booking's own ID when it has no original. It is
 			// null when no Booking row matches OriginalBooking_ID.
