@@ -267,7 +267,7 @@ namespace OPUS.DataAccess
             "SET NOCOUNT ON; \n" +
             "\n" +
             "DECLARE @FromDateText DateTime\n" +
-            "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n" +
+            "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n" +
             "\n" +
             "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n" +
             "	Customer.CustomerNo, Customer.DisplayedPersonalNo, Customer.LastName, Customer.FirstName, Customer.[Home], Customer.[Work], Customer.Mobile,  \n" +
