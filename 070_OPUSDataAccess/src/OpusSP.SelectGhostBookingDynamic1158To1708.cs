@@ -39,10 +39,10 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT ON; \n";
             _commandLine += "\n";
             _commandLine += "DECLARE @FromDateText DateTime\n";
-            // The date is rebuilt from year, month and day and cast back to DateTime, which cuts
+            // The date is rebuilt as yyyymmdd text and cast back to DateTime, which cuts
             // off the time of day; for example 14:35 on 3 March of a given year becomes that day
             // at 00:00:00, so appointments that started earlier today still count as upcoming.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             _commandLine += "\n";
             // BookingOriginalID falls back to the BookingID of the linked booking when
             // OriginalBookingID is null, so it holds the first booking in the chain; it is null
@@ -164,7 +164,7 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @FromDateText DateTime\n";
             // As in the earlier version, this sets @FromDateText to midnight today, so the
             // appointments result set includes every booking that starts today.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             // BookingDate is the earliest booking with Status 1 for the same patient that starts
             // at or after the current time, or null if there is none; it is compared with
             // GetDate(), not with midnight, so bookings earlier today are left out.
