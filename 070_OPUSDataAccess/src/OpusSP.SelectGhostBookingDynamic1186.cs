@@ -36,10 +36,10 @@ namespace OPUS.DataAccess
 			_commandLine += "SET NOCOUNT ON; \n"; 
 			_commandLine += "\n"; 
 			_commandLine += "DECLARE @FromDateText DateTime\n"; 
-			// Builds today's date at midnight by joining the parts as text. Month and day are not
-			// zero-padded, and time of day is dropped, so appointments from earlier today are
+			// Builds today's date at midnight as yyyymmdd text. The time of day is dropped, so
+			// appointments from earlier today are
 			// still included.
-			_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n"; 
+			_commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n"; 
 			_commandLine += "\n"; 
 			_commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n"; 
 			_commandLine += "	Customer.CustomerNo, Customer.DisplayedPersonalNo, Customer.LastName, Customer.FirstName, Customer.[Home], Customer.[Work], Customer.Mobile,  \n"; 
