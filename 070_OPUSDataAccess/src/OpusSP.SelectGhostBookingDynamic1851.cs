@@ -38,10 +38,10 @@ namespace OPUS.DataAccess
 		_commandLine += "DECLARE @FromDateText DateTime\n";
 		_commandLine += "DECLARE @ghostBookingId int \n";
 		_commandLine += "DECLARE @rowcount int \n";
-		// Builds a 'yyyy-m-d 00:00:00' string for today's midnight, which is then implicitly
+		// Builds a 'yyyymmdd 00:00:00' string for today's midnight, which is then implicitly
 		// converted to DateTime; this removes the time so that appointments from earlier today are
 		// still included.
-		_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+		_commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 		// The nearest future active booking of the patient; it is NULL when the patient has none.
 		_commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
 		_commandLine += "\tCustomer.CustomerNo, Customer.DisplayedPersonalNo, Customer.DisplayedName, Customer.LastName, Customer.FirstName, Customer.[Home], Customer.[Work], Customer.Mobile,  \n";
