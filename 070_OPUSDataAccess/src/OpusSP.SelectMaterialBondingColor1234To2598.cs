@@ -46,10 +46,10 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT ON; \n";
             _commandLine += "\n";
             _commandLine += "DECLARE @FromDateText DateTime\n";
-            // Builds today's date at midnight from its year, month and day parts joined by dashes,
+            // Builds today's date at midnight from its yyyymmdd text,
             // so the appointment set below keeps bookings that started earlier today instead of
             // only those after the current time.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             _commandLine += "\n";
             _commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n";
             _commandLine += "	Customer.CustomerNo, Customer.DisplayedPersonalNo, Customer.LastName, Customer.FirstName, Customer.[Home], Customer.[Work], Customer.Mobile,  \n";
