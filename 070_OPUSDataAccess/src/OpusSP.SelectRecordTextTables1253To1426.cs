@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
             // Assigning the built text to a DateTime variable converts it, which gives midnight of
             // the current day. Later, appointments are compared against that midnight, while
             // BookingDate is compared against the current time.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			// BookingDate is the patient's next booking with Status = 1 that starts at or after
 			// now, or NULL if there is none.
 			_commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
