@@ -37,11 +37,11 @@ namespace OPUS.DataAccess {
       _commandLine += "DECLARE @FromDateText DateTime\n";
       _commandLine += "DECLARE @ghostBookingId int \n";
       _commandLine += "DECLARE @rowcount int \n";
-      // Builds today's date at midnight from its parts. Month and day are not zero padded, so a
-      // day of 3 in month 5 gives "yyyy-5-3 00:00:00", which relies on SQL Server's implicit
-      // string-to-DateTime conversion. Appointments compare against this, so any appointment
+      // Builds today's date at midnight as yyyymmdd text, e.g. "yyyy0503 00:00:00" for 3 May,
+      // which converts to DateTime whatever the session date format. Appointments compare
+      // against this, so any appointment
       // earlier today is still included.
-      _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+      _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
       _commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n";
       // Journal code 3100 entries may be attached either to the ghost booking or to its original
       // booking, so both IDs are checked.
@@ -197,18 +197,13 @@ namespace OPUS.DataAccess {
       // The second pass removes repeated BookingHistoryID values. It reuses @ghostBookingId to
       // hold a history ID.
       _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-      _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-      _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-      _commandLine += "FROM BookingHistory  \n";
-      _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-      _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-      _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-      _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-      _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
+      _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+      _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+      _commandLine += "FROM #TEMP_BOOKING  \n";
       // The grouping is on the history ID itself, so Num counts how many copies of one history row
-      // the joins produced.
-      _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-      _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+      // are left in #TEMP_BOOKING after the first pass.
+      _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+      _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
       _commandLine += "open duplicate_cursor  \n";
       _commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
       _commandLine += "while @@FETCH_STATUS = 0 \n";
