@@ -31,9 +31,9 @@ namespace OPUS.DataAccess {
 			_commandLine += "DECLARE @FromDateText DateTime\n";
 			_commandLine += "DECLARE @ghostBookingId int \n";
 			_commandLine += "DECLARE @rowcount int \n";
-			// Builds today's date at midnight from year, month and day text, so the appointment
+			// Builds today's date at midnight from its yyyymmdd text, so the appointment
 			// list starts at the beginning of today rather than at the current time.
-			_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			_commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			// BookingDate is the patient's next booking with Status 1 that starts at or after the
 			// current moment, taken from the live clock rather than from @FromDateText.
 			_commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
@@ -188,16 +188,11 @@ namespace OPUS.DataAccess {
 			// second pass groups by BookingHistoryID, not by ghost booking, so one history row
 			// reached through several ghost bookings is reduced to a single copy.
 			_commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-			_commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-			_commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-			_commandLine += "FROM BookingHistory  \n";
-			_commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-			_commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-			_commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-			_commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-			_commandLine += "AND Type IN (3, 4, 5)		 \n";
-			_commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-			_commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+			_commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+			_commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+			_commandLine += "FROM #TEMP_BOOKING  \n";
+			_commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+			_commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
 			_commandLine += "open duplicate_cursor  \n";
 			// @ghostBookingId holds a BookingHistoryID in this loop, and line 173 compares it
 			// against that column.
