@@ -44,11 +44,11 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @FromDateText DateTime\n";
             _commandLine += "DECLARE @ghostBookingId int \n";
             _commandLine += "DECLARE @rowcount int \n";
-            // This builds today's date at midnight from its year, month and day parts, which
+            // This builds today's date at midnight from its yyyymmdd text, which
             // converts implicitly to DateTime. Appointments from earlier today are therefore still
             // included. The BookingDate column above compares against GetDate() instead, so it
             // counts only from the current moment.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             _commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
             _commandLine += "\tCustomer.CustomerNo, Customer.DisplayedPersonalNo, Customer.DisplayedName, Customer.LastName, Customer.FirstName, Customer.[Home], Customer.[Work], Customer.Mobile,  \n";
             // The employee number is left-padded with zeros to four digits before the name, so 7
@@ -203,16 +203,11 @@ namespace OPUS.DataAccess
             // deallocated just above. This pass collapses repeated BookingHistoryID rows that
             // remain after the per-booking pass.
             _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-            _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-            _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-            _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-            _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-            _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-            _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-            _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+            _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+            _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
             _commandLine += "open duplicate_cursor  \n";
             // @ghostBookingId is reused here to hold a BookingHistoryID, not a waiting-list
             // booking id.
