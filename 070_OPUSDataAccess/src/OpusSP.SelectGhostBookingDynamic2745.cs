@@ -38,9 +38,9 @@ namespace OPUS.DataAccess
 			_commandLine += "DECLARE @FromDateText DateTime\n";
 			_commandLine += "DECLARE @ghostBookingId int \n";
 			_commandLine += "DECLARE @rowcount int \n";
-			// This builds midnight of today from the year, month and day parts. Appointments below
+			// This builds midnight of today from its yyyymmdd text. Appointments below
 			// are then counted from the start of today, while BookingDate uses the current time.
-			_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			_commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			// BookingDate is the next Status 1 booking from now for the patient. It is NULL when
 			// there is none.
 			_commandLine += "	SELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID,  Booking.AnnouncedDidNotTurnedUp, (SELECT TOP 1 [Start] FROM Booking WHERE Status = 1 AND Actor_ID = Customer.ActorID AND [Start] >= GetDate() ORDER BY [Start]) AS BookingDate , \n";
@@ -193,16 +193,11 @@ namespace OPUS.DataAccess
             // This reuses the cursor name. That only works because the previous cursor with this
             // name was deallocated just above.
             _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-	        _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-	        _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-	        _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-	        _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-	        _commandLine += "AND Type IN (3, 4, 5)		 \n";
-	        _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-	        _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+	        _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+	        _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
 	        _commandLine += "open duplicate_cursor  \n";
             _commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
             _commandLine += "while @@FETCH_STATUS = 0 \n";
