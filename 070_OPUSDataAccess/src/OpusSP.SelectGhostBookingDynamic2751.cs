@@ -50,7 +50,7 @@ namespace OPUS.DataAccess
             // Builds today's date at 00:00:00 as text, which converts implicitly to DateTime.
             // Comparing [Start] against it includes appointments earlier today. BookingDate at
             // line 54 uses GetDate() instead, so it only sees bookings from the current time on.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             // All later sections select from #GHOSTEN, so every optional result set is limited to
             // exactly the ghost bookings chosen by these filters.
             _commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n";
@@ -224,16 +224,11 @@ namespace OPUS.DataAccess
             // This second pass dedupes per BookingHistoryID instead of per ghost booking. A
             // history row can appear several times when more than one ghost booking shares the
             // same original booking. @ghostBookingId is reused to hold the history ID.
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-            _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-            _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-            _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-            _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-            _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-            _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-            _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+            _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+            _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
             _commandLine += "open duplicate_cursor  \n";
             _commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
             _commandLine += "while @@FETCH_STATUS = 0 \n";
