@@ -42,10 +42,9 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @FromDateText DateTime\n";
             _commandLine += "DECLARE @ghostBookingId int \n";
             _commandLine += "DECLARE @rowcount int \n";
-            // This builds midnight of today as text, e.g. year Y, month 3, day 7 gives 'Y-3-7
-            // 00:00:00'. Month and day are not zero-padded, and the text is implicitly converted
-            // when assigned to the DateTime.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            // This builds midnight of today as text, e.g. year Y, month 3, day 7 gives 'Y0307
+            // 00:00:00', and the text is implicitly converted when assigned to the DateTime.
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             // Ghost bookings that pass the filters are collected once into #GHOSTEN, and every
             // optional block below restricts itself to the IDs in that table.
             _commandLine += "\tSELECT GhostBooking.*, Booking.OriginalBookingID AS BookingOriginalID, \n";
@@ -208,16 +207,11 @@ namespace OPUS.DataAccess
             // The second pass groups by BookingHistoryID and trims repeats of the same history
             // row. It runs after the first pass has already reduced the table.
             _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-            _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-            _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-            _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-            _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-            _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-            _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-            _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+            _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+            _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
             _commandLine += "open duplicate_cursor  \n";
             // @ghostBookingId is reused here to hold a BookingHistoryID, and the DELETE below
             // compares it with that column.
