@@ -210,16 +210,11 @@ namespace OPUS.DataAccess
 			// The cursor name can be declared again only because the previous cursor was
 			// deallocated just above. @ghostBookingId is reused here to hold a BookingHistoryID.
 			_commandLine +="declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-			_commandLine +="SELECT BookingHistory.BookingHistoryID, \n";
-			_commandLine +="COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-			_commandLine +="FROM BookingHistory  \n";
-			_commandLine +="LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-			_commandLine +="LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-			_commandLine +="INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-			_commandLine +="WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-			_commandLine +="AND Type IN (3, 4, 5)\t\t \n";
-			_commandLine +="GROUP BY BookingHistory.BookingHistoryID \n";
-			_commandLine +="HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+			_commandLine +="SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+			_commandLine +="COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+			_commandLine +="FROM #TEMP_BOOKING  \n";
+			_commandLine +="GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+			_commandLine +="HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
 			_commandLine +="open duplicate_cursor  \n";
 			_commandLine +="fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
 			_commandLine +="while @@FETCH_STATUS = 0 \n";
