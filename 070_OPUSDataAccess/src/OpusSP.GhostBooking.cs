@@ -68,10 +68,10 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @FromDateText DateTime\n"; 
             _commandLine += "DECLARE @ghostBookingId int \n";
             _commandLine += "DECLARE @rowcount int \n";
-            // Builds today's date at midnight from year, month and day parts. A call at 14:30
+            // Builds today's date at midnight from its yyyymmdd text. A call at 14:30
             // gives 00:00 of the same day, so the appointment filter below also includes bookings
             // earlier today that have already started.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             // This first result set is always returned, and its rows are also stored in #GHOSTEN.
             // Every later block filters by the GhostBookingID values in that temp table, so the
             // base filter is applied only once.
@@ -249,16 +249,11 @@ namespace OPUS.DataAccess
             // row that the joins produced when several ghost bookings share one original booking.
             // @ghostBookingId holds a history id in this loop.
             _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-            _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-            _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-            _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-            _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-            _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-            _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-            _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+            _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+            _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
             _commandLine += "open duplicate_cursor  \n";
             _commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
             _commandLine += "while @@FETCH_STATUS = 0 \n";
