@@ -45,11 +45,11 @@ namespace OPUS.DataAccess
             _commandLine += "DECLARE @FromDateText DateTime\n";
             _commandLine += "DECLARE @ghostBookingId int \n";
             _commandLine += "DECLARE @rowcount int \n";
-            // Builds today's date at midnight from its year, month and day parts, giving text
-            // shaped like 'yyyy-m-d 00:00:00'. The implicit cast back into a DateTime drops the
+            // Builds today's date at midnight as text shaped like 'yyyymmdd 00:00:00'. The
+            // implicit cast back into a DateTime drops the
             // time of day. The appointments block compares against it so that bookings earlier
             // today still count.
-            _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+            _commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
             // The result goes into #GHOSTEN. Every optional block below restricts itself to the
             // GhostBookingIDs in this one filtered set, so all result tables describe the same
             // bookings.
@@ -226,16 +226,11 @@ namespace OPUS.DataAccess
             // A second pass groups by BookingHistoryID and trims repeated history rows by the same
             // count-minus-one rule. It reuses @ghostBookingId to hold the BookingHistoryID.
             _commandLine += "declare duplicate_cursor CURSOR FAST_FORWARD FOR \n";
-            _commandLine += "SELECT BookingHistory.BookingHistoryID, \n";
-            _commandLine += "COUNT(BookingHistory.BookingHistoryID) -1 AS Num \n";
-            _commandLine += "FROM BookingHistory  \n";
-            _commandLine += "LEFT JOIN GhostBooking ON GhostBooking.OriginalBooking_ID = BookingHistory.OldBooking_ID \n";
-            _commandLine += "LEFT JOIN Customer ON GhostBooking.Actor_ID = Customer.ActorID \n";
-            _commandLine += "INNER JOIN BaseBookingObject ON GhostBooking.OriginalBooking_ID = BaseBookingObject.BaseBookingID  \n";
-            _commandLine += "WHERE GhostBookingID IN (Select GhostBookingID from #GHOSTEN) \n";
-            _commandLine += "AND Type IN (3, 4, 5)\t\t \n";
-            _commandLine += "GROUP BY BookingHistory.BookingHistoryID \n";
-            _commandLine += "HAVING ( COUNT(BookingHistory.BookingHistoryID) > 1 ) \n";
+            _commandLine += "SELECT #TEMP_BOOKING.BookingHistoryID, \n";
+            _commandLine += "COUNT(#TEMP_BOOKING.BookingHistoryID) -1 AS Num \n";
+            _commandLine += "FROM #TEMP_BOOKING  \n";
+            _commandLine += "GROUP BY #TEMP_BOOKING.BookingHistoryID \n";
+            _commandLine += "HAVING ( COUNT(#TEMP_BOOKING.BookingHistoryID) > 1 ) \n";
             _commandLine += "open duplicate_cursor  \n";
             _commandLine += "fetch next from duplicate_cursor INTO @ghostBookingId, @rowcount \n";
             _commandLine += "while @@FETCH_STATUS = 0 \n";
