@@ -38,10 +38,9 @@ namespace OPUS.DataAccess
 			_commandLine += "SET NOCOUNT ON; \n";
 			_commandLine += "\n";
 			_commandLine += "DECLARE @FromDateText DateTime\n";
-			// This builds midnight of today as text and converts it implicitly to DateTime. Month
-			// and day are not zero-padded, so month 3 and day 5 come out as "-3-5", and the
-			// conversion relies on the server accepting that year-month-day form.
-			_commandLine += "SET @FromDateText = CAST(DatePart(yyyy, GetDate()) as varchar(4)) + '-' + CAST(DatePart(m, GetDate()) as varchar(4)) +  '-' + CAST(DatePart(d, GetDate()) as varchar(4)) + ' 00:00:00'\n";
+			// This builds midnight of today as yyyymmdd text and converts it implicitly to
+			// DateTime; that form is read the same way whatever the session date format.
+			_commandLine += "SET @FromDateText = CONVERT(varchar(8), GetDate(), 112) + ' 00:00:00'\n";
 			// BookingDate is the patient's earliest booking with Status 1 that starts at or after
 			// the current moment. It is NULL when the patient has no such booking or has no
 			// Customer row.
