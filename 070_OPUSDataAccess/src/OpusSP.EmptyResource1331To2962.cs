@@ -188,13 +188,13 @@ namespace OPUS.DataAccess
 			// that point lies after @StartDate.
 			this._commandLine += "\t\t\tif(@TempEmployeeID <> @CursorEmployeeID)\n";
 			this._commandLine += "\t\t\tBEGIN\n";
-			this._commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
-			this._commandLine += "\t\t\t\tBEGIN\n";
 			this._commandLine += "\t\t\t\tif(NOT @TempDate IS NULL)\n";
 			// Writes into #EmptyBlocksEmployee, which this procedure never creates, so the calling
 			// batch must create it first.
 			this._commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
 			this._commandLine += "\t\t\t\tSET @TempDate = NULL\n";
+			this._commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
+			this._commandLine += "\t\t\t\tBEGIN\n";
 			this._commandLine += "\n";
 			this._commandLine += "\t\t\t\tif(@CursorBlockDate IS NULL)\n";
 			this._commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@CursorEmployeeID, @StartDate, @EndDate)\n";
