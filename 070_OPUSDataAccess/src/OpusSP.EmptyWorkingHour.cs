@@ -169,11 +169,11 @@ namespace OPUS.DataAccess
             // date lies after @StartDate.
             _commandLine += "\t\t\tif(@TempEmployeeID <> @CursorEmployeeID)\n";
             _commandLine += "\t\t\tBEGIN\n";
-            _commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
-            _commandLine += "\t\t\t\tBEGIN\n";
             _commandLine += "\t\t\t\tif(NOT @TempDate IS NULL)\n";
             _commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
             _commandLine += "\t\t\t\tSET @TempDate = NULL\n";
+            _commandLine += "\t\t\t\tif ((DATEDIFF(n, @StartDate, @CursorBlockDate) > 0) )\n";
+            _commandLine += "\t\t\t\tBEGIN\n";
             _commandLine += "\n";
             _commandLine += "\t\t\t\tif(@CursorBlockDate IS NULL)\n";
             _commandLine += "\t\t\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@CursorEmployeeID, @StartDate, @EndDate)\n";
