@@ -239,8 +239,8 @@ namespace OPUS.UI.General.Wizard
 
                 if (this.m_selectedIndex == -1)
                 {
-                    // Because the index is already 0, the first ActivatePage(0) from OnLoad calls
-                    // OnKillActive on page 0 before its OnSetActive.
+                    // OnLoad resets the index to -1 before ActivatePage(0), so no page is treated
+                    // as the old page on first activation.
                     this.m_selectedIndex = 0;
                 }
             }
@@ -253,6 +253,7 @@ namespace OPUS.UI.General.Wizard
             // Activate the first page.
             if (this.m_pages.Count > 0)
             {
+                this.m_selectedIndex = -1;
                 this.ActivatePage(0);
             }
         }
