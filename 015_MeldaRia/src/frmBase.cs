@@ -24,12 +24,12 @@ namespace MeldaRia
 
         #region BlinkingCaption
         /// <summary>
-        /// These three fields are static, so every instance shares one blink state and one saved
-        /// caption text.
+        /// These three fields belong to each instance, so every form keeps its own blink state and
+        /// saved caption text.
         /// </summary>
-        private static bool _blinkingCaptionUpdating = false;
-        private static bool _blinkingCaptionVisible = false;
-        private static string _blinkingCaptionText = "";
+        private bool _blinkingCaptionUpdating = false;
+        private bool _blinkingCaptionVisible = false;
+        private string _blinkingCaptionText = "";
         private bool _blinkingCaptionEnabled = false;
         private System.Timers.Timer _blinkingCaptionTimer = null;
 
@@ -51,6 +51,11 @@ namespace MeldaRia
                 if (_blinkingCaptionTimer != null)
                 {
                     _blinkingCaptionTimer.Enabled = value;
+                }
+                if (!value && _blinkingCaptionVisible)
+                {
+                    _blinkingCaptionVisible = false;
+                    base.Text = _blinkingCaptionText;
                 }
             }
         }
@@ -144,7 +149,7 @@ namespace MeldaRia
             _blinkingCaptionTimer.Enabled = _blinkingCaptionEnabled;
         }
 
-        private static void SetCaption(object sender, ElapsedEventArgs e)
+        private void SetCaption(object sender, ElapsedEventArgs e)
         {
             _blinkingCaptionUpdating = true;
             try
