@@ -145,9 +145,7 @@ namespace OPUS.DataAccess
 				{ 
 					if (_dtIndex.ContainsKey(dtName)) 
 					{ 
-						// The stored value is unboxed as int, but Add(PredefinedDataTable) stores
-						// a short OrderNum, so the cast throws InvalidCastException for those
-						// entries.
+						// The stored value is unboxed as int; both Add overloads store int keys.
 						return (DataTable)_dtList[(int)_dtIndex[dtName]]; 
 					} 
 					else 
@@ -190,8 +188,8 @@ namespace OPUS.DataAccess
 			
 			if (dt.DataTable != null) 
 			{ 
-				_dtList.Add(dt.OrderNum, dt.DataTable); 
-				_dtIndex.Add(dt.DataTable.TableName, dt.OrderNum); 
+				_dtList.Add((int)dt.OrderNum, dt.DataTable); 
+				_dtIndex.Add(dt.DataTable.TableName, (int)dt.OrderNum); 
 			} 
 		} 
 		
