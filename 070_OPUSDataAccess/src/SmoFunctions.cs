@@ -187,6 +187,7 @@ namespace OPUS.DataAccess
                             restoreActionType = RestoreActionType.Files;
                             break;
                         case BackupType.Database:
+                        case (BackupType)5: // differential database backup code in the header
                             restoreActionType = RestoreActionType.Database;
                             break;
                         case BackupType.Log:
@@ -1727,9 +1728,9 @@ namespace OPUS.DataAccess
                             short position = (short)row["Position"];
                             string backupName = row["BackupName"] != DBNull.Value ? (string)row["BackupName"] : "";
                             // The numeric header code is cast straight to BackupType, so 1 maps to
-                            // Database and 2 to Log. Any other code, such as a differential, gets
-                            // a value outside the named members and is treated as Files when
-                            // restored.
+                            // Database and 2 to Log. Any other code gets a value outside the named
+                            // members; a differential database set (5) is restored as Database,
+                            // and other codes are treated as Files when restored.
                             BackupType bt = row["BackupType"] != DBNull.Value ? (BackupType)row["BackupType"] : BackupType.None;
                             DateTime backupDate = row["BackupFinishDate"] != DBNull.Value ? (DateTime)row["BackupFinishDate"] : DateTime.MinValue;
                             // Database names are lowercased here, which is why the later rename
@@ -1948,12 +1949,12 @@ namespace OPUS.DataAccess
                         foreach ( LogFile logFile in database.LogFiles)
                         {
                             // The log is shrunk to its used space plus 1000, with UsedSpace in KB
-                            // and Shrink taking MB. For example, 2048 KB used asks for 3048 MB,
-                            // and a file already smaller than that target is not grown by a
-                            // shrink.
+                            // and Shrink taking MB, so the KB total is rounded up to MB. For
+                            // example, 2048 KB used asks for 3 MB, and a file already smaller
+                            // than that target is not grown by a shrink.
                             int size = (int) logFile.UsedSpace;
                             size += 1000;
-                            logFile.Shrink(size, ShrinkMethod.Default);
+                            logFile.Shrink((size + 1023) / 1024, ShrinkMethod.Default);
                         }
 
                         database.LogFiles.Refresh(true);
