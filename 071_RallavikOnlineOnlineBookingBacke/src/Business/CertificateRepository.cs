@@ -342,7 +342,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
               
                 // Deletes online first. If that throws, configuration and the flag stay unchanged.
                 _accountService.DeleteCertificate(pCertificate.PublicCertificate);
-                RemoveFromConfig(pCertificate);
+                if (pCertificate.PrivateCertificate != null)
+                    RemoveFromConfig(pCertificate);
                 pCertificate.IsRegisteredOnline = false;
                 
             }
