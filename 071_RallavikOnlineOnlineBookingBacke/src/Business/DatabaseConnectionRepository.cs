@@ -127,6 +127,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
                         ServerName = dbConfig.ServerName, 
                         User = dbConfig.Username, 
                         Password = dbConfig.Password,
+                        RegisteredOnline = dbConfig.RegisteredOnline,
                         RegisteredLocally = true
                     };
                 
@@ -282,6 +283,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             {
                 
                 _accountService.DeleteDatabase(pDatabaseconnection.Id);
+                // Searches read the saved online flag back, so it is cleared in configuration too.
+                var result = pDatabaseconnection.RegisteredLocally ? GetLocalCopyById(pDatabaseconnection.Id) : null;
+                if (result != null)
+                {
+                    result.RegisteredOnline = false;
+                    SaveToConfig(result);
+                }
             }
             catch (Exception)
             {
