@@ -42,9 +42,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
 
             try
             {
-                // A failure here is only logged, which leaves _account and _mediaController null;
-                // Create, GetMedia and GetAddressToProfilePicture then throw
-                // NullReferenceException.
+                // A failure here is logged and passed on to the caller, so no repository is
+                // created without an account and media controller.
                 _account = GetAccount();
                 if (_account != null)
                     _mediaController = new MediaController(_account.AccountID);
@@ -52,6 +51,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             catch (Exception e)
             {
                 Console.WriteLine(e.Message);
+                throw;
             }
         }
         /// <summary>
