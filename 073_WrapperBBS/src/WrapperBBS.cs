@@ -52,7 +52,7 @@ namespace WrapperBBS
         /// </summary>
         public opusPayTerminalResult CheckPayTerminal()
         {
-            // A COMException is swallowed, so Status keeps whatever value it had before this call.
+            // A COMException is reported as Failure.
             try
             {
                 // Open returns 1 on success; the port is closed again straight away because this
@@ -71,6 +71,7 @@ namespace WrapperBBS
             catch (COMException e)
             {
                 int id = e.ErrorCode;
+                Status = opusPayTerminalResult.Failure;
             }
             return Status;
         }
@@ -153,6 +154,7 @@ namespace WrapperBBS
             catch (COMException e)
             {
                 int id = e.ErrorCode;
+                Status = opusPayTerminalResult.Failure;
             }
             return Status;
 
@@ -224,6 +226,7 @@ namespace WrapperBBS
             catch (COMException e)
             {
                 int id = e.ErrorCode;
+                Status = opusPayTerminalResult.Failure;
             }
             return Status;
         }
