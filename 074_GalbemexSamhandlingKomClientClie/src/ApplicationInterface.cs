@@ -110,6 +110,7 @@ namespace Galbemex.Samhandling.KomClient.ClientCore {
             _config.ProxyPort = proxyPort;
             _config.ProxyUsername = proxyUsername;
             _config.ProxyPassword = proxyPassword;
+            _remoteServer = null;
         }
 
         public int GetClientVersion()
