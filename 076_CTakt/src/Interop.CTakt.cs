@@ -109,6 +109,19 @@ namespace CTakt {
             m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objectWithEvents;
         }
         public void Dispose() {
+            lock (this) {
+                if (m_ConnectionPoint == null) {
+                    return;
+                }
+                int len = m_aEventSinkHelpers.Count;
+                for (int i = 0; (i < len); i++) {
+                    __BCTakt_SinkHelper helper = ((__BCTakt_SinkHelper)(m_aEventSinkHelpers[i]));
+                    m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                }
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                m_ConnectionPoint = null;
+                m_aEventSinkHelpers = null;
+            }
         }
     }
 }
