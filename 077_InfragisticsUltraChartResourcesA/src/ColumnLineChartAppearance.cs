@@ -49,7 +49,7 @@ namespace Infragistics.UltraChart.Resources.Appearance
         /// </summary>
         [LocalizedDescription("Win_SR_17")]
         [NotifyParentProperty(true)]
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         [TypeConverter(typeof(ExpandableObjectConverter))]
         [LocalizedCategory("Win_SR_1")]
         [global::System.Web.UI.PersistenceMode(global::System.Web.UI.PersistenceMode.InnerProperty)]
