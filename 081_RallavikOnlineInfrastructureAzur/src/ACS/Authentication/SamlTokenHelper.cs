@@ -46,6 +46,7 @@ namespace Rallavik.Online.Infrastructure.Azure.ACS.Authentication
             using (XmlWriter writer = XmlWriter.Create(sb, pSettings))
             {
                 new Saml2SecurityTokenHandler().WriteToken(writer, token);
+                writer.Flush();
                 return sb.ToString();
             }
         }
