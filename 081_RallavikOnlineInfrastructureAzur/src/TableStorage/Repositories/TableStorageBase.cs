@@ -163,9 +163,8 @@ namespace Rallavik.Online.Infrastructure.Azure.TableStorage.Repositories
 	                throw new Exceptions.NotFoundException("Could not find entity");
 	            }
 
-	            // This assumes ExtendedErrorInformation is present. If it is null, building the
-	            // message throws a NullReferenceException instead.
-	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation.ErrorMessage);
+	            // When ExtendedErrorInformation is absent, the exception message is used instead.
+	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation != null ? ex.RequestInformation.ExtendedErrorInformation.ErrorMessage : ex.Message);
 	            Trace.TraceError(msg);
 	            throw new Exceptions.CoreException(msg, ex);
 	        }
@@ -188,7 +187,7 @@ namespace Rallavik.Online.Infrastructure.Azure.TableStorage.Repositories
 	                throw new Exceptions.NotFoundException("Could not find entity");
 	            }
 
-	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation.ErrorMessage);
+	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation != null ? ex.RequestInformation.ExtendedErrorInformation.ErrorMessage : ex.Message);
 	            Trace.TraceError(msg);
 	            throw new Exceptions.CoreException(msg, ex);
 	        }
@@ -212,7 +211,7 @@ namespace Rallavik.Online.Infrastructure.Azure.TableStorage.Repositories
                     return new List<T>();
 	            }
 
-	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation.ErrorMessage);
+	            string msg = String.Format("TableStorageRepository: Error trying to {0}. Reason: {1} {2}", action, ex.RequestInformation.HttpStatusMessage, ex.RequestInformation.ExtendedErrorInformation != null ? ex.RequestInformation.ExtendedErrorInformation.ErrorMessage : ex.Message);
 	            Trace.TraceError(msg);
 	            throw new Exceptions.CoreException(msg, ex);
 	        }
