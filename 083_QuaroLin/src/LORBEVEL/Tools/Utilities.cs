@@ -34,7 +34,7 @@ namespace LORBEVEL.Tools
 
         public static string TimeStampWithOffset()
         {
-            return DateTimeOffset.Now.ToString("s", System.Globalization.CultureInfo.CurrentCulture) + "+" + DateTimeOffset.Now.Offset.ToString().Substring(0, 5);
+            return DateTimeOffset.Now.ToString("yyyy'-'MM'-'dd'T'HH':'mm':'sszzz", System.Globalization.CultureInfo.InvariantCulture);
         }
     }
 }
