@@ -83,10 +83,10 @@ namespace QuaroLin
                 listener = setupListener();                
                 thread = new Thread(Run);
                 thread.Start();
-                while ((thread.ThreadState == ThreadState.Running) && (!listener.IsListening))
+                while (thread.IsAlive && (!listener.IsListening))
                     Thread.Sleep(50);
             }
-            if (thread.ThreadState == ThreadState.Running)
+            if (thread.IsAlive)
                 return true;
             else
                 return false;
@@ -225,9 +225,18 @@ namespace QuaroLin
                         {
                             logger.Debug(string.Format("{0} RX: {1}", ctx.Request.RemoteEndPoint.Port, xmlDoc.OuterXml));
                         }                        
-                        var myPOI = xmlDoc.SelectSingleNode("/SaleToPOIRequest/MessageHeader/@POIID", xmlnsManager).Value;
+                        var poiNode = xmlDoc.SelectSingleNode("/SaleToPOIRequest/MessageHeader/@POIID", xmlnsManager);
+                        var myPOI = poiNode != null ? poiNode.Value : string.Empty;
                         if (!Terminals.ContainsKey(myPOI))
+                        {
+                            if (Terminals.Count == 0)
+                            {
+                                logger.Error("No terminal registered for incoming request.");
+                                ctx.Response.StatusCode = (int)HttpStatusCode.ServiceUnavailable;
+                                return;
+                            }
                             myPOI = Terminals.First().Key;
+                        }
                         if (isResponseExpected(xmlDoc))
                         {
                             param.ResponseRequired = true;
