@@ -41,17 +41,18 @@ namespace QuaroLin
             if (this.Q.TryDequeue(out HttpWorkerParameters parameters))
             {
                 this.WorkerParameters = parameters;
-                // Parsing and header lookup run before the try, so malformed XML or a missing
-                // MessageHeader is not caught by the handler below.
-                XDocument request = XDocument.Parse(Encoding.UTF8.GetString(this.WorkerParameters.RequestMessage.Payload));
-                LogManager.GetCurrentClassLogger().Debug($"{this.WorkerParameters.WaitHandle} RX: {request.Root}");
-                XAttribute aMessageCategory = request
-                    .Root
-                    .XPathSelectElement("./MessageHeader")
-                    .Attribute("MessageCategory");
-
+                // Parsing and header lookup run inside the try, so malformed XML or a missing
+                // MessageHeader is caught by the handler below.
+                XDocument request = null;
                 try
                 {
+                    request = XDocument.Parse(Encoding.UTF8.GetString(this.WorkerParameters.RequestMessage.Payload));
+                    LogManager.GetCurrentClassLogger().Debug($"{this.WorkerParameters.WaitHandle} RX: {request.Root}");
+                    XAttribute aMessageCategory = request
+                        .Root
+                        .XPathSelectElement("./MessageHeader")
+                        .Attribute("MessageCategory");
+
                     switch (aMessageCategory.Value)
                     {
                         case "Event":
