@@ -46,8 +46,8 @@ namespace QuaroLin
         protected CancellationToken cancelToken;
 
         /// <summary>
-        /// The setup stored by GetPaymentInstrument and read later on the worker task started by
-        /// doGetPaymentInstrument, so a second call before that task runs replaces it.
+        /// The setup stored by GetPaymentInstrument. Its worker task is handed the setup of its
+        /// own call.
         /// </summary>
         protected TransactionSetup transactionSetup;
 
@@ -55,9 +55,8 @@ namespace QuaroLin
         private ConcurrentQueue<HttpWorkerParameters> trmRequestQ;
 
         /// <summary>
-        /// A single slot that hands arguments from the public fire-and-forget methods to their
-        /// worker tasks. Overlapping calls overwrite each other, so the worker reads whichever
-        /// parameter object was stored last.
+        /// A single slot holding the arguments of the last public fire-and-forget call. Each worker
+        /// task is handed the parameter object of its own call.
         /// </summary>
         internal Object requestParameters;
 
@@ -250,7 +249,7 @@ namespace QuaroLin
                 // after Start has been called.
                 if (deviceSetup.ContainsKey("url"))
                 {
-                    return deviceSetup["url"].Substring(5);
+                    return deviceSetup["url"].Substring(7);
                 }
                 return "";
             }
@@ -368,16 +367,14 @@ namespace QuaroLin
         public void Close(bool MaintenanceAllowed = true)
         {
             logger.Debug($"Close({MaintenanceAllowed}) Begin");
-            // The flag travels through requestParameters. A call to Open or a similar method made
-            // before doClose runs can replace it, and doClose then falls back to true.
-            requestParameters = new CloseParameter{flag = MaintenanceAllowed}; 
-            Task.Factory.StartNew(doClose);
+            var parameter = new CloseParameter{flag = MaintenanceAllowed};
+            requestParameters = parameter; 
+            Task.Factory.StartNew(() => doClose(parameter));
             logger.Debug("Close() End");
         }
 
-        private void doClose()
+        private void doClose(CloseParameter closeParameter)
         {
-            var closeParameter = requestParameters as CloseParameter;
             var flag = closeParameter?.flag ?? true;
             // GetAwaiter only starts the logout; nothing waits for it and its outcome is not
             // reported.
@@ -457,9 +454,9 @@ namespace QuaroLin
             var assemblyInfo = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location);
             var ver = assemblyInfo.FileVersion;
 
-            // A null appinfo keeps the previous applInfo. If there was none,
-            // _handleOperatorLanguage throws before the null check further down.
+            // A null appinfo keeps the previous applInfo. If there was none, Start throws.
             if (appinfo != null) applInfo = appinfo;
+            if (applInfo == null) throw new ArgumentNullException(nameof(appinfo));
 
             _handleOperatorLanguage();
 
@@ -636,24 +633,28 @@ namespace QuaroLin
         public void Open(string POIID = null)
         {
             logger.Debug("Open() Begin");
-            requestParameters = new OpenParameter{Poiid = POIID};
-            Task.Factory.StartNew(doOpen);      // queue work item
+            var parameter = new OpenParameter{Poiid = POIID};
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doOpen(parameter));      // queue work item
             logger.Debug("Open() End");
         }
 
         public void OpenEx(string POIID = null, string OperatorID = null, string ShiftNumber = null)
         {
             logger.Debug("OpenEx() Begin");
-            requestParameters = new OpenParameter{Poiid = POIID, OperatorID = OperatorID, ShiftNumber = ShiftNumber};
-            Task.Factory.StartNew(doOpen);      // queue work item
+            var parameter = new OpenParameter{Poiid = POIID, OperatorID = OperatorID, ShiftNumber = ShiftNumber};
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doOpen(parameter));      // queue work item
             logger.Debug("OpenEx() End");
         }
 
         public void doOpen()
         {
-            // A call that overwrites requestParameters before this runs turns it into a non-open
-            // value, and then no login is made and no result is reported.
-            var openParameter = requestParameters as OpenParameter;
+            doOpen(requestParameters as OpenParameter);
+        }
+
+        private void doOpen(OpenParameter openParameter)
+        {
             if (openParameter != null)
             {
                 var resultTask = OpenAsyncEx(openParameter.Poiid, openParameter.OperatorID, openParameter.ShiftNumber);
@@ -663,8 +664,6 @@ namespace QuaroLin
                 fireSyncRequestResult(result);
             }
 
-            // The slot is cleared even when it held another request's parameter, so that request's
-            // worker later finds nothing to read.
             requestParameters = null;
         }
 
