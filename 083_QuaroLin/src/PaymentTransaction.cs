@@ -366,6 +366,8 @@ namespace QuaroLin
             // Wait a second to give the receipt PrintRequestEvent a chance to handle the MerchantReceiptData
             await FW4.Delay(1000);
 
+            this.confirmationResponded = false;
+
             // Confirmation calls Set on this handle, so it must exist before the confirmation
             // request is raised on the next line.
             waitHandle = new ManualResetEvent(false);
