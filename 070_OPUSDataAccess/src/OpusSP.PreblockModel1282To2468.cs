@@ -339,9 +339,9 @@ namespace OPUS.DataAccess
             this._commandLine = this._commandLine + "\t\t\tFROM CustomerActor\n";
             this._commandLine = this._commandLine + "\t\t\tWHERE ISNULL(CustomerNo, @StartNo) - @Correct\n";
             this._commandLine = this._commandLine + "\t\t\tNOT IN (SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min  AND @Max)\n";
-            // The range check on this branch subtracts a literal 1, not @Correct. The window test
-            // here therefore differs from the selected value whenever the step is -1.
-            this._commandLine = this._commandLine + "\t\t\tAND ISNULL(CustomerNo, @StartNo) - 1 BETWEEN @Min AND @Max\n";
+            // The range check on this branch subtracts @Correct, so the window test matches the
+            // selected value for either step.
+            this._commandLine = this._commandLine + "\t\t\tAND ISNULL(CustomerNo, @StartNo) - @Correct BETWEEN @Min AND @Max\n";
             this._commandLine = this._commandLine + "\t\t\tUNION\n";
             this._commandLine = this._commandLine + "\t\t\tSELECT  ISNULL(CustomerNo, @StartNo) + @Correct as NewNumber\n";
             this._commandLine = this._commandLine + "\t\t\tFROM CustomerActor\n";
