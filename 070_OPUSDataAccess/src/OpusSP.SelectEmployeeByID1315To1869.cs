@@ -269,7 +269,7 @@ namespace OPUS.DataAccess
 		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1398, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1434)]
 		public SP SelectEmployeeByID1434()
 		{
-			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1398, "", OpusAppVer.Opus60, 1334);
+			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1398, "", OpusAppVer.Opus60, 1434);
 
 			_commandLine = "";
 
