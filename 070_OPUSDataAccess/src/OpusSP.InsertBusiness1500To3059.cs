@@ -102,6 +102,7 @@ namespace OPUS.DataAccess
 		_commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
 		// MainActor, EnterpriseActor, EconomySettingActor and Address are written inside one
 		// transaction, so the enterprise is committed with all of its parts.
+		_commandLine += "SET XACT_ABORT ON\n";
 		_commandLine += "BEGIN TRAN\n";
 		_commandLine += "Declare @ActorID int\n";
 		_commandLine += "\n";
