@@ -400,7 +400,6 @@ namespace OPUS.DataAccess
 				    _commandLine += "EXEC sp_executesql @SelectWorkPeriodList\n";
 				    _commandLine += "\n";
 				    _commandLine += "RETURN\n";
-				    _commandLine  = "";
 				    o_sp.CommandLine = _commandLine;
 				    return o_sp;
 		    }
