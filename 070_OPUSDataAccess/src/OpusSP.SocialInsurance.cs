@@ -29,6 +29,7 @@ _commandLine += "SET NOCOUNT ON\n";
 // Writes both link columns in one statement.
 _commandLine += "update lnkActorGroup set Actor_ID = @ActorID,  \n";
 _commandLine += "ActorGroup_ID = @ActorGroupID\n";
+_commandLine += "where Actor_ID = @ActorID\n";
 _commandLine += "\t\n";
 _commandLine += "RETURN\n";
     mySP.CommandLine =     _commandLine;
