@@ -191,7 +191,7 @@ namespace OPUS.DataAccess
 			_commandLine += "SELECT \n";
 			_commandLine += "	[User_ID],\n";
 			_commandLine += "	[UserGroup_GUID] \n";
-			_commandLine += "FROM [lnkUserGroupUser]\n";
+			_commandLine += "FROM [lnkUserUserGroup]\n";
 			_commandLine += "WHERE \n";
 			_commandLine += "	[User_ID] = @UserID\n";
 
