@@ -24,7 +24,7 @@ namespace OPUS.DataAccess {
 
       // Key column. It is declared with both boolean flags false, unlike the nullable columns that
       // follow.
-      table.Fields.Add("ID ", FieldType.opInt, false, false, OpusAppVer.Opus62, objVer, "");
+      table.Fields.Add("ID", FieldType.opInt, false, false, OpusAppVer.Opus62, objVer, "");
       table.Fields.Add("RID", FieldType.opInt, true, OpusAppVer.Opus62, objVer, "");
       table.Fields.Add("PID", FieldType.opInt, true, OpusAppVer.Opus62, objVer, "");
       table.Fields.Add("BID", FieldType.opInt, true, OpusAppVer.Opus62, objVer, "");
