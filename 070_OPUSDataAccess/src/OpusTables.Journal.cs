@@ -271,7 +271,7 @@ namespace OPUS.DataAccess
             tJrLocked.Fields.Add("Refusjon", FieldType.opSmallInt, true, OpusAppVer.Opus62, Since, "Journal::Refusion from locked dental record.");
             tJrLocked.Fields.Add("ForhojdErs", FieldType.opBit, false, OpusAppVer.Opus62, Since, "Journal::ForhojdErs from locked dental record.");
             tJrLocked.Fields["ForhojdErs"].Default = "0";
-            tJrLocked.Fields.Add("UtskTekst", FieldType.opVarchar, 80, true, OpusAppVer.Opus62, Since, "Journal::UtskTekst from locked dental record.");
+            tJrLocked.Fields.Add("UtskTekst", FieldType.opVarchar, 300, true, OpusAppVer.Opus62, Since, "Journal::UtskTekst from locked dental record.");
             tJrLocked.Fields.Add("RotFlate", FieldType.opInt, true, OpusAppVer.Opus62, Since, "Journal::RotFlate from locked dental record.");
             tJrLocked.Fields.Add("TakstIDText", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, Since, "Journal::TakstIDText from locked dental record.");
             tJrLocked.Fields.Add("TakstIDRef", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, Since, "Journal::TakstIDRef from locked dental record.");
