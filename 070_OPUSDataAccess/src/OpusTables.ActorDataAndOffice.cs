@@ -99,7 +99,7 @@ namespace OPUS.DataAccess
       objTable.ForeignKeys.Add("FK_PatientActor_County_ID", "County_ID", "CountyActor", "ActorID", OpusAppVer.Opus71, 2009);
       objTable.ForeignKeys.Add("FK_PatientActor_Home_ID", "Home_ID", "CustomerActor", "ActorID", OpusAppVer.Opus71, 2009);
       objTable.ForeignKeys.Add("FK_PatientActor_Section_ID", "Section_ID", "MainActor", "ActorID", OpusAppVer.Opus71, 2009);
-      objTable.CheckConstraints.Add("CHK_PatientActor_NBHealth", "NBHealth = 0", OpusAppVer.Opus60, iCurTable);
+      objTable.CheckConstraints.Add("CHK_PatientActor_NBHealth", "NBHealth IN (0, 1)", OpusAppVer.Opus60, iCurTable);
       return objTable;
     }
 
