@@ -355,8 +355,9 @@ namespace OPUS.DataAccess
                 }
                 catch
                 { }
-                // Payments that have a row in lnkBetalingEDI get Type 50. lnkBetalingEDI is only
-                // created after this statement, so that table must already exist at this point.
+                // Payments that have a row in lnkBetalingEDI get Type 50. lnkBetalingEDI is
+                // created first when it is missing.
+                if (!DM.ObjectExist(ObjectType.Table, "lnkBetalingEDI", "lnkBetalingEDI")) { DM.CreateTable("lnkBetalingEDI"); }
                 MSSQLDM.ExecuteSQL("UPDATE Betaling SET Type = 50 WHERE (ID IN (SELECT BetalingID FROM lnkBetalingEDI WHERE (BetalingID = Betaling.ID)))"); 
             }
             
