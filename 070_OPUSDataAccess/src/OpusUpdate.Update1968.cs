@@ -44,6 +44,7 @@ namespace OPUS.DataAccess
             insertGhostBookingSP.Append("AS \n");
             // Row counts stay on, so callers that check the number of affected rows still get it.
             insertGhostBookingSP.Append("  SET NOCOUNT OFF \n");
+            insertGhostBookingSP.Append("  SET XACT_ABORT ON \n");
             insertGhostBookingSP.Append("  DECLARE @ID AS INT \n");
             insertGhostBookingSP.Append(" \n");
             insertGhostBookingSP.Append("  IF ( @RegDate IS NULL ) \n");
@@ -155,9 +156,8 @@ namespace OPUS.DataAccess
             // one.
             insertGhostBookingSP.Append("                 AND TS_Booking = @TS_Booking ) \n");
             insertGhostBookingSP.Append(" \n");
-            // If no row was inserted, @ID keeps whatever identity the session produced last, which
-            // may be NULL.
-            insertGhostBookingSP.Append("        SET @ID = @@IDENTITY \n");
+            // If no row was inserted, @ID stays NULL.
+            insertGhostBookingSP.Append("        SET @ID = CASE WHEN @@ROWCOUNT > 0 THEN @@IDENTITY END \n");
             insertGhostBookingSP.Append(" \n");
             insertGhostBookingSP.Append("        INSERT INTO GhostBookingObject \n");
             insertGhostBookingSP.Append("                    (GhostBookingID, \n");
