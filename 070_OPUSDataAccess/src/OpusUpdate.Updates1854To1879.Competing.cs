@@ -52,7 +52,7 @@ namespace OPUS.DataAccess
                 DM.DeleteSP("SelectPlannerNoteDynamic");
             }
 
-            if (DM.ObjectExist(ObjectType.StoredProcedure, "SelectPlannerNoteList", "SelectPlannerNoteDynamic"))
+            if (DM.ObjectExist(ObjectType.StoredProcedure, "SelectPlannerNoteList", "SelectPlannerNoteList"))
             {
                 DM.DeleteSP("SelectPlannerNoteList");
             }
@@ -149,13 +149,26 @@ namespace OPUS.DataAccess
             SQL.Append(" \n");
             SQL.Append("              WHILE( @@FETCH_STATUS = 0 ) \n");
             SQL.Append("                BEGIN \n");
-            // Sets value 1 only on a HealthProp row that already exists for @MinCode. No row is
-            // inserted, so a patient without such a row keeps no value from the duplicate.
+            // Sets value 1 on the HealthProp row for @MinCode; when there is none, one duplicate
+            // row with value 1 is moved to @MinCode instead. No row is inserted.
             SQL.Append("                    --sätt värdet på första raden \n");
+            SQL.Append("                    IF EXISTS (SELECT * \n");
+            SQL.Append("                               FROM   HealthProp \n");
+            SQL.Append("                               WHERE  Health_ID = @HealthID \n");
+            SQL.Append("                                      AND PropCode = @MinCode) \n");
             SQL.Append("                    UPDATE HealthProp \n");
             SQL.Append("                    SET    PropValue = 1 \n");
             SQL.Append("                    WHERE  Health_ID = @HealthID \n");
             SQL.Append("                           AND PropCode = @MinCode \n");
+            SQL.Append("                    ELSE \n");
+            SQL.Append("                    UPDATE TOP (1) HealthProp \n");
+            SQL.Append("                    SET    PropCode = @MinCode \n");
+            SQL.Append("                    WHERE  Health_ID = @HealthID \n");
+            SQL.Append("                           AND PropCode > @MinCode \n");
+            SQL.Append("                           AND PropCode IN (SELECT Code \n");
+            SQL.Append("                                            FROM   HealthField \n");
+            SQL.Append("                                            WHERE  FieldName = @FieldName) \n");
+            SQL.Append("                           AND PropValue = 1 \n");
             SQL.Append(" \n");
             SQL.Append("                    FETCH C2 INTO @HealthID \n");
             SQL.Append("                END \n");
@@ -207,12 +220,10 @@ namespace OPUS.DataAccess
             SQL.Append("  DEALLOCATE C1 \n");
             SQL.Append(" \n");
             SQL.Append("  RETURN \n");
-            SQL.Append(" \n");
-            SQL.Append("  EXEC Tempprocedure \n");
-            SQL.Append(" \n");
-            SQL.Append("  DROP PROCEDURE Tempprocedure ");
 
             MSSQLDM.ExecuteSQL(SQL.ToString());
+            MSSQLDM.ExecuteSQL("EXEC Tempprocedure");
+            MSSQLDM.ExecuteSQL("DROP PROCEDURE Tempprocedure");
         }
 
         [OpusDB(1860, OpusAppVer.Opus70, 1860, OPUS.Main.OpusBuild.General)]
