@@ -200,7 +200,7 @@ namespace OPUS.DataAccess
                 DM.DeleteSP("SelectPlannerNoteDynamic");
             }
 
-            if (DM.ObjectExist(ObjectType.StoredProcedure, "SelectPlannerNoteList", "SelectPlannerNoteDynamic"))
+            if (DM.ObjectExist(ObjectType.StoredProcedure, "SelectPlannerNoteList", "SelectPlannerNoteList"))
             {
                 DM.DeleteSP("SelectPlannerNoteList");
             }
@@ -299,12 +299,26 @@ namespace OPUS.DataAccess
             sbSQL.Append("              WHILE( @@FETCH_STATUS = 0 ) \n");
             sbSQL.Append("                BEGIN \n");
             sbSQL.Append("                    --sätt värdet på första raden \n");
-            // Carries the checked value over to the row with the lowest code, so no tick is lost
-            // when the duplicates are deleted below.
+            // Carries the checked value over to the row with the lowest code, or moves one checked
+            // duplicate row there when that code has no row, so no tick is lost when the duplicates
+            // are deleted below.
+            sbSQL.Append("                    IF EXISTS (SELECT * \n");
+            sbSQL.Append("                               FROM   HealthProp \n");
+            sbSQL.Append("                               WHERE  Health_ID = @HealthID \n");
+            sbSQL.Append("                                      AND PropCode = @MinCode) \n");
             sbSQL.Append("                    UPDATE HealthProp \n");
             sbSQL.Append("                    SET    PropValue = 1 \n");
             sbSQL.Append("                    WHERE  Health_ID = @HealthID \n");
             sbSQL.Append("                           AND PropCode = @MinCode \n");
+            sbSQL.Append("                    ELSE \n");
+            sbSQL.Append("                    UPDATE TOP (1) HealthProp \n");
+            sbSQL.Append("                    SET    PropCode = @MinCode \n");
+            sbSQL.Append("                    WHERE  Health_ID = @HealthID \n");
+            sbSQL.Append("                           AND PropCode > @MinCode \n");
+            sbSQL.Append("                           AND PropCode IN (SELECT Code \n");
+            sbSQL.Append("                                            FROM   HealthField \n");
+            sbSQL.Append("                                            WHERE  FieldName = @FieldName) \n");
+            sbSQL.Append("                           AND PropValue = 1 \n");
             sbSQL.Append(" \n");
             sbSQL.Append("                    FETCH C2 INTO @HealthID \n");
             sbSQL.Append("                END \n");
@@ -359,12 +373,10 @@ namespace OPUS.DataAccess
             sbSQL.Append("  DEALLOCATE C1 \n");
             sbSQL.Append(" \n");
             sbSQL.Append("  RETURN \n");
-            sbSQL.Append(" \n");
-            sbSQL.Append("  EXEC Tempprocedure \n");
-            sbSQL.Append(" \n");
-            sbSQL.Append("  DROP PROCEDURE Tempprocedure ");
 
             MSSQLDM.ExecuteSQL(sbSQL.ToString());
+            MSSQLDM.ExecuteSQL("EXEC Tempprocedure ");
+            MSSQLDM.ExecuteSQL("DROP PROCEDURE Tempprocedure ");
         }
         
 
