@@ -126,6 +126,7 @@ namespace OPUS.DataAccess
             sql1.Append("AS \n");
             // NOCOUNT is OFF so the caller still receives row counts from the inserts.
             sql1.Append("  SET NOCOUNT OFF \n");
+            sql1.Append("  SET XACT_ABORT ON \n");
             sql1.Append("  DECLARE @ID AS INT \n");
             sql1.Append(" \n");
             sql1.Append("  IF ( @RegDate IS NULL ) \n");
@@ -228,7 +229,7 @@ namespace OPUS.DataAccess
             sql1.Append("        WHERE  ( BookingID = @OriginalBooking_ID \n");
             sql1.Append("                 AND TS_Booking = @TS_Booking ) \n");
             sql1.Append(" \n");
-            sql1.Append("        SET @ID = @@IDENTITY \n");
+            sql1.Append("        SET @ID = CASE WHEN @@ROWCOUNT > 0 THEN @@IDENTITY END \n");
             sql1.Append(" \n");
             sql1.Append("        INSERT INTO GhostBookingObject \n");
             sql1.Append("                    (GhostBookingID, \n");
@@ -592,6 +593,7 @@ namespace OPUS.DataAccess
             // result is cut back to 300 characters because the inserted CR can push a full
             // description past the VARCHAR(300) column.
             StringBuilder sqlA = new StringBuilder();
+            sqlA.Append("IF COL_LENGTH('BaseBookingObject', 'OldDescription') IS NULL \nBEGIN \n");
             sqlA.Append("UPDATE BaseBookingObject \n");
             sqlA.Append("SET    Description = Substring(Replace(Description, Char(10) + '·', Char(13) + Char(10) + '·'), 1, 300);");
 
@@ -620,12 +622,14 @@ namespace OPUS.DataAccess
             sqlA.Append("SET    Description = Substring(Description, 0, Len(Description)) \n");
             sqlA.Append("WHERE  Ascii(Substring(Description, Len(Description), 1)) = 10 \n");
             sqlA.Append("       AND NOT Ascii(Substring(Description, Len(Description) - 1, 1)) = 13 ");
+            sqlA.Append(" \nEND ");
 
             #endregion
 
             // The column is added in a batch of its own. SQL Server compiles a whole batch before
             // running it, so an UPDATE naming OldDescription in the same batch would fail.
             StringBuilder sqlB = new StringBuilder();
+            sqlB.Append("IF COL_LENGTH('BaseBookingObject', 'OldDescription') IS NULL \n");
             sqlB.Append("ALTER TABLE BaseBookingObject \n");
             sqlB.Append("  ADD OldDescription VARCHAR(300)");
 
@@ -633,6 +637,7 @@ namespace OPUS.DataAccess
             // the encryption below, or the copy would hold the uncleaned or encrypted text.
             StringBuilder sqlC = new StringBuilder();
             sqlC.Append(" \n");
+            sqlC.Append("IF NOT EXISTS (SELECT * FROM BaseBookingObject WHERE OldDescription IS NOT NULL) \n");
             sqlC.Append("UPDATE BaseBookingObject \n");
             sqlC.Append("SET    OldDescription = Description");
 
@@ -642,7 +647,8 @@ namespace OPUS.DataAccess
             StringBuilder sqlD = new StringBuilder();
             sqlD.Append(" \n");
             sqlD.Append("UPDATE BaseBookingObject \n");
-            sqlD.Append("SET    Description = dbo.Encryptstring(Description, '" + SqlLiteral(loginInfo.DbPassword) + "') ");
+            sqlD.Append("SET    Description = dbo.Encryptstring(Description, '" + SqlLiteral(loginInfo.DbPassword) + "') \n");
+            sqlD.Append("WHERE  Description = OldDescription OR Description IS NULL ");
 
             // Order matters: clean up, add the column, copy, then encrypt. Running the copy after
             // the encryption would keep only ciphertext in OldDescription.
