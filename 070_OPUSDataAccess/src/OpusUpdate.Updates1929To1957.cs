@@ -75,8 +75,9 @@ namespace OPUS.DataAccess
             sb.Append("                SELECT Health_ID \n");
             sb.Append("                FROM   HealthProp \n");
             // Only answers stored under the duplicate codes (above @MinCode) and set to 1 are
-            // carried over. The UPDATE only changes an answer row that already exists under
-            // @MinCode for that health record; no new row is inserted.
+            // carried over. The UPDATE changes the answer row under @MinCode for that health
+            // record; when there is none, one duplicate answer row is moved to @MinCode instead.
+            // No new row is inserted.
             sb.Append("                WHERE  PropCode > @MinCode \n");
             sb.Append("                       AND PropCode IN (SELECT Code \n");
             sb.Append("                                        FROM   HealthField \n");
@@ -91,10 +92,23 @@ namespace OPUS.DataAccess
             sb.Append("              WHILE( @@FETCH_STATUS = 0 ) \n");
             sb.Append("                BEGIN \n");
             sb.Append("                    --sätt värdet på första raden \n");
+            sb.Append("                    IF EXISTS (SELECT * \n");
+            sb.Append("                               FROM   HealthProp \n");
+            sb.Append("                               WHERE  Health_ID = @HealthID \n");
+            sb.Append("                                      AND PropCode = @MinCode) \n");
             sb.Append("                    UPDATE HealthProp \n");
             sb.Append("                    SET    PropValue = 1 \n");
             sb.Append("                    WHERE  Health_ID = @HealthID \n");
             sb.Append("                           AND PropCode = @MinCode \n");
+            sb.Append("                    ELSE \n");
+            sb.Append("                    UPDATE TOP (1) HealthProp \n");
+            sb.Append("                    SET    PropCode = @MinCode \n");
+            sb.Append("                    WHERE  Health_ID = @HealthID \n");
+            sb.Append("                           AND PropCode > @MinCode \n");
+            sb.Append("                           AND PropCode IN (SELECT Code \n");
+            sb.Append("                                            FROM   HealthField \n");
+            sb.Append("                                            WHERE  FieldName = @FieldName) \n");
+            sb.Append("                           AND PropValue = 1 \n");
             sb.Append(" \n");
             sb.Append("                    FETCH C2 INTO @HealthID \n");
             sb.Append("                END \n");
