@@ -80,6 +80,7 @@ namespace OPUS.DataAccess {
 
             // Formats the description
             StringBuilder formatDescrSQL = new StringBuilder();
+            formatDescrSQL.Append("IF COL_LENGTH('BaseBookingObject', 'OldDescription') IS NULL \nBEGIN \n");
             formatDescrSQL.Append("UPDATE BaseBookingObject \n"                                     );
             // Inserting CR before each LF that precedes a bullet adds one character per match.
             // Substring(..., 1, 300) then cuts the result back to 300 characters, the width of
@@ -105,10 +106,12 @@ namespace OPUS.DataAccess {
             formatDescrSQL.Append("SET    Description = Substring(Description, 0, Len(Description)) \n" );
             formatDescrSQL.Append("WHERE  Ascii(Substring(Description, Len(Description), 1)) = 10 \n" );
             formatDescrSQL.Append("       AND NOT Ascii(Substring(Description, Len(Description) - 1, 1)) = 13 ");
+            formatDescrSQL.Append(" \nEND ");
             
 
             // Adds a table field for the old description
             StringBuilder alterTableSQL = new StringBuilder();
+            alterTableSQL.Append("IF COL_LENGTH('BaseBookingObject', 'OldDescription') IS NULL \n");
             alterTableSQL.Append("ALTER TABLE BaseBookingObject \n"   );
             // The width matches the 300-character limit applied in the formatting step, so copied
             // descriptions fit.
@@ -117,6 +120,7 @@ namespace OPUS.DataAccess {
             // Updates the new created table field with values from the old table field
             StringBuilder updateTableSQL = new StringBuilder();
             updateTableSQL.Append(" \n"                    );
+            updateTableSQL.Append("IF NOT EXISTS (SELECT * FROM BaseBookingObject WHERE OldDescription IS NOT NULL) \n");
             updateTableSQL.Append("UPDATE BaseBookingObject \n" );
             updateTableSQL.Append("SET    OldDescription = Description" );
             
@@ -126,7 +130,8 @@ namespace OPUS.DataAccess {
             updateTableEncryptedSQL.Append("UPDATE BaseBookingObject \n"                                );
             // Every existing description is encrypted with the database password. This is the same
             // password the trigger uses to decrypt newly inserted rows.
-            updateTableEncryptedSQL.Append("SET    Description = dbo.Encryptstring(Description, '" + dbPassword + "') " );
+            updateTableEncryptedSQL.Append("SET    Description = dbo.Encryptstring(Description, '" + dbPassword + "') \n" );
+            updateTableEncryptedSQL.Append("WHERE  Description = OldDescription OR Description IS NULL " );
 
 
             #endregion
