@@ -993,11 +993,11 @@ namespace OPUS.DataAccess
             // the rates this lookup reads are already in place.
             sbsql.Append("UPDATE Treatment \n");
             sbsql.Append("SET Insurance_GUID = \n");
-            sbsql.Append("(SELECT InsuranceRatesNo.Insurance_GUID \n");
+            sbsql.Append("(SELECT TOP (1) InsuranceRatesNo.Insurance_GUID \n");
             sbsql.Append("FROM InsuranceRatesNo INNER JOIN \n");
             sbsql.Append("Insurance ON InsuranceRatesNo.Insurance_GUID = Insurance.InsuranceGUID \n");
             // The outer subquery returns a single value. If more than one rate in this price list
-            // shares the code, SQL Server raises an error and the update fails. If none matches,
+            // shares the code, TOP (1) takes the first one found. If none matches,
             // Insurance_GUID is set to NULL.
             sbsql.Append("WHERE (InsuranceRatesNo.PriceList_GUID = 'ddd10e29-9649-421c-8d04-9675613738bd') AND (Insurance.InsuranceCode = \n");
             // TOP (1) takes the code from the first rate row found for the treatment's current
