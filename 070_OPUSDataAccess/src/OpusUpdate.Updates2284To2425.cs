@@ -302,9 +302,8 @@ namespace OPUS.DataAccess
                     // of businesses whose BusinessLicenseID equals its Accounting_ID.
                     sbSQL.AppendLine("	                WHERE A.AccountintSystemID = AccountingSystem.AccountintSystemID) ");
                     sbSQL.AppendLine("       THEN 1");
-                    // Both branches yield 1, so every AccountingSystem row ends up with
-                    // UseDailyCashRecord = 1 whatever the EXISTS test finds.
-                    sbSQL.AppendLine("       ELSE 1");
+                    // Rows with such transactions get UseDailyCashRecord = 1, all others get 0.
+                    sbSQL.AppendLine("       ELSE 0");
                     sbSQL.AppendLine("    END");
                     MSSQLDM.ExecuteSQL(sbSQL.ToString());
                 }
