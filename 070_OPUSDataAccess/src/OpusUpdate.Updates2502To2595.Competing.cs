@@ -460,6 +460,7 @@ namespace OPUS.DataAccess
 
             // Sync old data
             MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET EnableFullSync = AutoResync");
+            MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET FullSyncDate = AutoResyncDate");
             // This runs after EnableFullSync has been copied from AutoResync. For rows with
             // ImportNewPatients = 1 it clears FullSyncDate, so those rows start without a
             // full-sync date whatever AutoResync held.
