@@ -32,9 +32,9 @@ namespace OPUS.DataAccess
         public void Update2597()
         {
             // PermissionEntity.DefaultPermission
-            MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET DefaultPermission = DefaultPermission - 256 WHERE PermissionEntityID = 14 AND DefaultPermission >= 256");
+            MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET DefaultPermission = DefaultPermission - 256 WHERE PermissionEntityID = 14 AND (DefaultPermission & 256) = 256");
             // Permission.Permission
-            MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = Permission - 256 WHERE PermissionEntity_ID = 14 AND Permission >= 256");
+            MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = Permission - 256 WHERE PermissionEntity_ID = 14 AND (Permission & 256) = 256");
         }
 
         [OpusDB(2598, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General)]
