@@ -286,7 +286,7 @@ namespace OPUS.DataAccess
             // type 9 with an empty AuthorizationURL are filled, so a second run changes nothing.
             string sql = "\r\nIF (SELECT COUNT(*) FROM RegExternalService WHERE ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082' AND URL2 IS NOT NULL) <> 0" +
                 "\r\nBEGIN" +
-                "\r\n\tUPDATE Certificate SET AuthorizationURL = (SELECT TOP 1 URL2 FROM RegExternalService R INNER JOIN Certificate C ON R.Certificate_GUID = C.CertificateGUID AND R.Certificate_GUID IS NOT NULL AND R.ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082') WHERE CertificateType = 9 AND AuthorizationURL IS NULL;" +
+                "\r\n\tUPDATE Certificate SET AuthorizationURL = (SELECT TOP 1 R.URL2 FROM RegExternalService R WHERE R.Certificate_GUID = Certificate.CertificateGUID AND R.Certificate_GUID IS NOT NULL AND R.ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082') WHERE CertificateType = 9 AND AuthorizationURL IS NULL;" +
                 "\r\n\tUPDATE RegExternalService SET URL2 = NULL WHERE ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082';" +
                 "\r\nEND";
 
