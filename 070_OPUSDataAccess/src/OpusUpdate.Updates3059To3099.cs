@@ -538,7 +538,7 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
         #region Classic OPUS 2.27 SE III
 
         /// <summary>
-        /// The classic steps call CreateField and CreateTable without checking whether the object
+        /// Most classic steps call CreateField and CreateTable without checking whether the object
         /// exists, so they depend on the step number being applied only once.
         /// </summary>
         [OpusDB(226, OpusAppVer.Opus51, 226)]
@@ -666,7 +666,10 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
         [OpusDB(241, OpusAppVer.Opus51, 241)]
         public void UpdateClassic_241()
         {
-            DM.CreateField("TimeAvtale", "VarsletIkkeMott");
+            if (DM.ObjectExist(ObjectType.Column, "TimeAvtale", "VarsletIkkeMott") == false)
+            {
+                DM.CreateField("TimeAvtale", "VarsletIkkeMott");
+            }
         }
 
         [OpusDB(242, OpusAppVer.Opus51, 242)]
