@@ -279,8 +279,9 @@ namespace OPUS.DataAccess
         public void Update1588()
         {
             // Where Update1583 already added TestMode, this guard makes the step do nothing.
-            // Unlike Update1583, it does not first check that the table exists.
-            if (!DM.ObjectExist(ObjectType.Column, "RegExternalService", "TestMode"))
+            // Like Update1583, it first checks that the table exists.
+            if (DM.ObjectExist(ObjectType.Table, "RegExternalService", "RegExternalService")
+                && !DM.ObjectExist(ObjectType.Column, "RegExternalService", "TestMode"))
                 DM.CreateField("RegExternalService", "TestMode");
         }
 
