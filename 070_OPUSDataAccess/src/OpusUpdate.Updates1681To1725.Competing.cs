@@ -366,7 +366,8 @@ namespace OPUS.DataAccess
 
          //Sätt alla behörigheterna för alla admins - 32
          this.MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = 32 " +
-             "WHERE PermissionEntity_ID = " + Entity.PermissionOrderDesign.GetHashCode());
+             "WHERE PermissionEntity_ID = " + Entity.PermissionOrderDesign.GetHashCode() +
+             " AND UserGroup_GUID = '{43E89BBA-F6A5-483F-9C7B-786CF4F7FCEC}'");
       }
       #endregion
 
