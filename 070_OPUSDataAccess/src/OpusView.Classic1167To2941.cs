@@ -210,9 +210,9 @@ namespace OPUS.DataAccess
             _commandLine += "                      AS FriKNrDato, NULL AS MappeID, NULL AS Sikringstype1, NULL AS Sikringstype2, NULL AS Specialist, \n";
             _commandLine += "                      0 AS SendTodanmark, NULL AS Country, NULL AS WaitingListNote,NULL AS HandleInsurance, \n";
             _commandLine += "\n";
-            // Only the last four characters of PersonalNo are exposed. Example: an 11-character
-            // number yields its final 4, and a value shorter than 4 characters is returned whole.
-            _commandLine += "\t\tRIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 4) AS PersNr, \n";
+            // Only the last five characters of PersonalNo are exposed. Example: an 11-character
+            // number yields its final 5, and a value shorter than 5 characters is returned whole.
+            _commandLine += "\t\tRIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 5) AS PersNr, \n";
             _commandLine += "\t\t Patient.Address1 AS Adr1,  Patient.Address2 AS Adr2, NULL AS Adr3,  Patient.PostalCode AS Postnr, NULL AS Kommune, NULL AS CountryCode,\n";
             _commandLine += "\t\tAnaesthesiaWanted AS OnskerAnestesi,\n";
             _commandLine += "\t\tBoxNo AS Eskenr,\n";
@@ -238,11 +238,11 @@ namespace OPUS.DataAccess
             // change all of them together or the name, phone and address columns will refer to
             // different people.
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then isnull(g2.FirstName+' ','')+isnull(g2.LastName,'') else isnull(g1.FirstName+' ','')+isnull(g1.LastName,'') end as Foresatt1,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g2.Home else g1.[Work] end as F1TlfPrivat,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g2.Home else g1.[Work] end as F1TlfArbeid,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g2.Home else g1.Home end as F1TlfPrivat,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g2.[Work] else g1.[Work] end as F1TlfArbeid,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then isnull(g1.FirstName+' ','')+isnull(g1.LastName,'') else isnull(g2.FirstName+' ','')+isnull(g2.LastName,'') end as Foresatt2,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.Home else g2.[Work] end as F2TlfPrivat,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.Home else g2.[Work] end as F2TlfArbeid,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.Home else g2.Home end as F2TlfPrivat,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.[Work] else g2.[Work] end as F2TlfArbeid,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.Address1 else g2.Address1 end as F2Adr1,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.PostalCode else g2.PostalCode end as F2Postnr\n";
             _commandLine += "--****************************************************************************************************************************\n";
@@ -355,8 +355,8 @@ namespace OPUS.DataAccess
             _commandLine += "                      AS FriKNrDato, NULL AS MappeID, NULL AS Sikringstype1, NULL AS Sikringstype2, NULL AS Specialist, \n";
             _commandLine += "                      0 AS SendTodanmark, NULL AS Country, NULL AS WaitingListNote,NULL AS HandleInsurance, \n";
             _commandLine += "\n";
-            // This is the same last-four-characters rule as in version 1167.
-            _commandLine += "\t\tRIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 4) AS PersNr, \n";
+            // This is the same last-five-characters rule as in version 1167.
+            _commandLine += "\t\tRIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 5) AS PersNr, \n";
             _commandLine += "\t\t Patient.Address1 AS Adr1,  Patient.Address2 AS Adr2, NULL AS Adr3,  Patient.PostalCode AS Postnr, NULL AS Kommune, NULL AS CountryCode,\n";
             _commandLine += "\t\tAnaesthesiaWanted AS OnskerAnestesi,\n";
             // BoxNo and Protected are cast to varchar(5) and bit, matching the types the firm view
@@ -376,11 +376,11 @@ namespace OPUS.DataAccess
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then isnull(g2.FirstName+' ','')+isnull(g2.LastName,'') else isnull(g1.FirstName+' ','')+isnull(g1.LastName,'') end as Foresatt1,\n";
             // The phone columns of both guardians are cast to varchar(30) here as well, so every
             // phone column in this view has one type.
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then  CAST(g2.Home as varchar(30))  else  CAST(g1.[Work] as varchar(30)) end as F1TlfPrivat,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g2.Home as varchar(30)) else CAST(g1.[Work] as varchar(30))  end as F1TlfArbeid,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then  CAST(g2.Home as varchar(30))  else  CAST(g1.Home as varchar(30)) end as F1TlfPrivat,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g2.[Work] as varchar(30)) else CAST(g1.[Work] as varchar(30))  end as F1TlfArbeid,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then isnull(g1.FirstName+' ','')+isnull(g1.LastName,'') else isnull(g2.FirstName+' ','')+isnull(g2.LastName,'') end as Foresatt2,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g1.Home as varchar(30)) else CAST(g2.[Work] as varchar(30))  end as F2TlfPrivat,\n";
-            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g1.Home as varchar(30))  else CAST(g2.[Work] as varchar(30))  end as F2TlfArbeid,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g1.Home as varchar(30)) else CAST(g2.Home as varchar(30))  end as F2TlfPrivat,\n";
+            _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then CAST(g1.[Work] as varchar(30))  else CAST(g2.[Work] as varchar(30))  end as F2TlfArbeid,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.Address1 else g2.Address1 end as F2Adr1,\n";
             _commandLine += "case when isnull(EconomicResp_ID, 0) <> 0 and EconomicResp_ID = g1.Actorid then g1.PostalCode else g2.PostalCode end as F2Postnr\n";
             _commandLine += "--****************************************************************************************************************************\n";
@@ -433,7 +433,7 @@ namespace OPUS.DataAccess
             _commandLine += "                      AS Sikringstype1, NULL AS Sikringstype2, NULL AS Specialist, NULL AS SendTodanmark, NULL AS Country, NULL \n";
             _commandLine += "                      AS WaitingListNote, NULL AS HandleInsurance,\n";
             _commandLine += "\n";
-            // PersNr is a typed NULL for businesses, while patients expose the last four
+            // PersNr is a typed NULL for businesses, while patients expose the last five
             // characters of PersonalNo.
             _commandLine += "\t\tCAST(NULL as nvarchar(15)) AS PersNr, \n";
             _commandLine += "\t\t Address1 AS Adr1, Address2 AS Adr2, NULL AS Adr3, PostalCode AS Postnr, NULL AS Kommune, NULL AS CountryCode,\n";
