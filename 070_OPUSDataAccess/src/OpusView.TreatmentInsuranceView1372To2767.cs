@@ -416,10 +416,10 @@ namespace OPUS.DataAccess
 
             if (insuranceTable != "")
             {
-                leftjoinInsurance = " left OUTER join " + insuranceTable + " as InsuranceRates on RecordTextView.Insurance_GUID = InsuranceRates.Insurance_GUID \n";
+                leftjoinInsurance = " left OUTER join " + insuranceTable + " as InsuranceRates on RecordTextView.Insurance2_GUID = InsuranceRates.Insurance_GUID \n";
                 leftjoinInsurance += "left join Pricelist PLI on InsuranceRates.PriceList_GUID = PLI.PriceListGUID\n";
-                // In this definition the Insurance table is matched on Insurance2_GUID, while the
-                // rates join above uses Insurance_GUID.
+                // In this definition the Insurance table is matched on Insurance2_GUID, as is the
+                // rates join above.
                 leftjoinInsurance += "left join Insurance on InsuranceGUID = RecordTextView.Insurance2_GUID\n";
             }
 
