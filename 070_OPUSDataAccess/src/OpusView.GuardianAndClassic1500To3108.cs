@@ -90,7 +90,7 @@ namespace OPUS.DataAccess
             _commandLine += "                     , Email AS EMail1, BirthDate AS FDato, RegDate AS RegDato, \n";
             _commandLine += "                      RevDate AS SisteEndring, \n";
             _commandLine += "                      Notes AS DivNotat, 0 AS P, 0 AS H, 0 AS PasientDod, 0 AS PasientSluttet, CASE SEX WHEN 1 THEN 1 ELSE 0 END AS Mann, \n";
-            _commandLine += "                      CASE SEX WHEN 1 THEN 1 ELSE 0 END AS Kvinne, 0 \n";
+            _commandLine += "                      CASE SEX WHEN 2 THEN 1 ELSE 0 END AS Kvinne, 0 \n";
             _commandLine += "                      AS RecBegrensning, NULL AS KretsID, CAST(NULL as nvarchar(3)) AS Gruppe, CAST(NULL as nvarchar(3)) AS Klasse, NULL AS KlasseDato, NULL AS NSBStatus, NULL \n";
             _commandLine += "                      AS NSBRullenr, NULL AS Ektefelle, NULL AS EktefelleFDato, MainActor.AccountNumber AS Konto, 0 AS NTH, CAST(NULL as nvarchar(4)) AS FKNr, \n";
             _commandLine += "                      0 AS SpesPas, NULL AS Refusjon, 0 AS Aktiv, 0 AS Retensjon, 0 AS JType, NULL AS AktivDato, NULL \n";
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
             _commandLine += "                      Email AS EMail1, BirthDate AS FDato, RegDate AS RegDato, \n";
             _commandLine += "                      RevDate AS SisteEndring, \n";
             _commandLine += "                      Notes AS DivNotat, 0 AS P, 0 AS H, 0 AS PasientDod, 0 AS PasientSluttet, CASE SEX WHEN 1 THEN 1 ELSE 0 END AS Mann, \n";
-            _commandLine += "                      CASE SEX WHEN 1 THEN 1 ELSE 0 END AS Kvinne, 0 \n";
+            _commandLine += "                      CASE SEX WHEN 2 THEN 1 ELSE 0 END AS Kvinne, 0 \n";
             _commandLine += "                      AS RecBegrensning, NULL AS KretsID, CAST(NULL as nvarchar(3)) AS Gruppe, CAST(NULL as nvarchar(3)) AS Klasse, NULL AS KlasseDato, NULL AS NSBStatus, NULL \n";
             _commandLine += "                      AS NSBRullenr, NULL AS Ektefelle, NULL AS EktefelleFDato, MainActor.AccountNumber AS Konto, 0 AS NTH, CAST(NULL as nvarchar(4)) AS FKNr, \n";
             _commandLine += "                      0 AS SpesPas, NULL AS Refusjon, 0 AS Aktiv, 0 AS Retensjon, 0 AS JType, NULL AS AktivDato, NULL \n";
