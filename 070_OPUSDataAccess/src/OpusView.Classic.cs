@@ -109,9 +109,9 @@ namespace OPUS.DataAccess
 			_commandLine += "                      AS FriKNrDato, NULL AS MappeID, NULL AS Sikringstype1, NULL AS Sikringstype2, NULL AS Specialist, \n";
 			_commandLine += "                      0 AS SendTodanmark, NULL AS Country, NULL AS WaitingListNote,NULL AS HandleInsurance, \n";
 			_commandLine += "\n";
-			// Only the last four characters of PersonalNo are kept. A value of '12345678901' gives
-			// '8901'.
-			_commandLine += "		RIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 4) AS PersNr, \n";
+			// Only the last five characters of PersonalNo are kept. A value of '12345678901' gives
+			// '78901'.
+			_commandLine += "		RIGHT(CAST(Patient.PersonalNo as nvarchar(15)), 5) AS PersNr, \n";
             _commandLine += "		 Patient.Address1 AS Adr1,  Patient.Address2 AS Adr2, NULL AS Adr3,  Patient.PostalCode AS Postnr, NULL AS Kommune, NULL AS CountryCode,\n";
 			_commandLine += "		AnaesthesiaWanted AS OnskerAnestesi,\n";
             _commandLine += "		CAST(BoxNo as varchar(5)) AS Eskenr,\n";
