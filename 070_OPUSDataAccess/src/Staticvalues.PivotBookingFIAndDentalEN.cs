@@ -462,28 +462,27 @@ namespace OPUS.DataAccess
             xml.Append("    <Width>170</Width> \n");
             xml.Append("  </ColumnParam> \n");
             xml.Append("  <ColumnParam DataField=\"PatientRegDate\"> \n");
-            // The four patient registration dates below use an element spelled Datatype. Because
-            // XML names are case-sensitive, a reader that looks for DataType treats Datatype as a
-            // different element.
-            xml.Append("    <Datatype>Date</Datatype> \n");
+            // The four patient registration dates below use the DataType element, like the typed
+            // entries above.
+            xml.Append("    <DataType>Date</DataType> \n");
             xml.Append("    <CaptionName>Patient, reg.date</CaptionName> \n");
             xml.Append("    <HeaderToolTip>Date when patient was registered in Opus</HeaderToolTip> \n");
             xml.Append("    <Width>170</Width> \n");
             xml.Append("  </ColumnParam> \n");
             xml.Append("  <ColumnParam DataField=\"PatientRegDeceasedDate\"> \n");
-            xml.Append("    <Datatype>Date</Datatype> \n");
+            xml.Append("    <DataType>Date</DataType> \n");
             xml.Append("    <CaptionName>Patient, reg.date deceased</CaptionName> \n");
             xml.Append("    <HeaderToolTip>Date when patient was marked Deceased in reg.card</HeaderToolTip> \n");
             xml.Append("    <Width>170</Width> \n");
             xml.Append("  </ColumnParam> \n");
             xml.Append("  <ColumnParam DataField=\"PatientRegMovedDate\"> \n");
-            xml.Append("    <Datatype>Date</Datatype> \n");
+            xml.Append("    <DataType>Date</DataType> \n");
             xml.Append("    <CaptionName>Patient, reg.date moved</CaptionName> \n");
             xml.Append("    <HeaderToolTip>Date when patient was marked Moved in reg.card</HeaderToolTip> \n");
             xml.Append("    <Width>170</Width> \n");
             xml.Append("  </ColumnParam> \n");
             xml.Append("  <ColumnParam DataField=\"PatientRegQuittedDate\"> \n");
-            xml.Append("    <Datatype>Date</Datatype> \n");
+            xml.Append("    <DataType>Date</DataType> \n");
             xml.Append("    <CaptionName>Patient, reg.date quitted</CaptionName> \n");
             xml.Append("    <HeaderToolTip>Date when patient was marked Quitted in reg.card</HeaderToolTip> \n");
             xml.Append("    <Width>170</Width> \n");
