@@ -26,11 +26,9 @@ namespace Rallavik.Online.Infrastructure.Azure.ServiceBus
         private ServiceHost _host;
         private readonly IServiceBusAuthenticationService _serviceBusAuthenticationService;
         /// <summary>
-        /// Static, so one timer is shared by all instances of the same generic type. Its callback
-        /// is bound to whichever instance first created it, and only that instance's host is
-        /// refreshed.
+        /// One timer per instance. Its callback refreshes this instance's host.
         /// </summary>
-        private static Timer _tokenRefreshTimer;
+        private Timer _tokenRefreshTimer;
         /// <summary>
         /// Creating the timer starts it at once with the configured due time and period.
         /// </summary>
