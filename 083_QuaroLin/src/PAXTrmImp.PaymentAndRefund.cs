@@ -53,9 +53,10 @@ namespace QuaroLin
         {
             // PaymentAsync runs handleAmount again with these same values. The transaction object
             // is updated, not replaced.
-            var result = PaymentAsync(CurrentTransaction.Amount,
-                                      CurrentTransaction.CashbackAmount,
-                                            CurrentTransaction.Currency).Result;
+            var result = PaymentAsync(new TransactionSetup { Amount = CurrentTransaction.Amount,
+                                      CashBack = CurrentTransaction.CashbackAmount,
+                                            Currency = CurrentTransaction.Currency,
+                                            type = CurrentTransaction.PaymentType }).Result;
 
             if (CallbackInterface != null)
                 fireSyncRequestResult(result);
