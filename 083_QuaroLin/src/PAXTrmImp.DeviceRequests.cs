@@ -22,18 +22,25 @@ namespace QuaroLin
 
         public void RequestCustomerConfirmation(string message)
         {
-            requestParameters = new RequestConfirmationParameter(message);
-            Task.Factory.StartNew(doRequestCustomerConfirmation); 
+            var parameter = new RequestConfirmationParameter(message);
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doRequestCustomerConfirmation(parameter)); 
         }
 
         /// <summary>Initiates the confirmation request on a worker Thread.</summary>
-        private async void doRequestCustomerConfirmation()
+        private async Task doRequestCustomerConfirmation(RequestConfirmationParameter parameter)
         {
-            RequestConfirmationParameter parameter = requestParameters as RequestConfirmationParameter;
             if (parameter != null)
             {
-                var result = await RequestCustomerConfirmationAsync(parameter.Message);
-                if (CallbackInterface != null) fireSyncRequestResult(result);
+                try
+                {
+                    var result = await RequestCustomerConfirmationAsync(parameter.Message);
+                    if (CallbackInterface != null) fireSyncRequestResult(result);
+                }
+                catch (Exception e)
+                {
+                    logger.Debug($"Exception occurred while requesting customer confirmation: {e.Message}");
+                }
             }
         }
         /// <summary>Initiates a confirmation request to the user.</summary>
@@ -66,13 +73,13 @@ namespace QuaroLin
         /// <summary>Initiates the Digit String request on a worker Thread.</summary>
         public void RequestCustomerDigitString(string message)
         {
-            requestParameters = new RequestConfirmationParameter(message);
-            Task.Factory.StartNew(doRequestCustomerDigitString); 
+            var parameter = new RequestConfirmationParameter(message);
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doRequestCustomerDigitString(parameter)); 
         }
 
-        private void doRequestCustomerDigitString()
+        private void doRequestCustomerDigitString(RequestConfirmationParameter parameter)
         {
-            RequestConfirmationParameter parameter = requestParameters as RequestConfirmationParameter;
             if (parameter != null)
             {
                 var result = RequestCustomerDigitStringAsync(parameter.Message).Result;
@@ -113,15 +120,13 @@ namespace QuaroLin
         /// <summary>Initiates the Display Request on a worker Thread.</summary>
         public void RequestToDisplay(string message)
         {
-            requestParameters = new RequestConfirmationParameter(message);
-            Task.Factory.StartNew(doRequestToDisplay);
+            var parameter = new RequestConfirmationParameter(message);
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doRequestToDisplay(parameter));
         }
 
-        private void doRequestToDisplay()
+        private void doRequestToDisplay(RequestConfirmationParameter parameter)
         {
-            RequestConfirmationParameter parameter = requestParameters as RequestConfirmationParameter;
-            // parameter is null if another request overwrote the slot first, and then this throws
-            // on the pool thread.
             var task                               = RequestToDisplayAsync(parameter.Message);
             NexoRequestResult result = task.Result;
             if (CallbackInterface != null) fireSyncRequestResult(result);
@@ -167,13 +172,13 @@ namespace QuaroLin
         /// <summary>Initiates the Print Request on a worker Thread.</summary>
         public void RequestToPrint(List<OutputText> outputTexts)
         {
-            requestParameters = new RequestToPrintParameter(outputTexts);
-            Task.Factory.StartNew(doRequestToPrint); 
+            var parameter = new RequestToPrintParameter(outputTexts);
+            requestParameters = parameter;
+            Task.Factory.StartNew(() => doRequestToPrint(parameter)); 
         }
 
-        private void doRequestToPrint()
+        private void doRequestToPrint(RequestToPrintParameter parameter)
         {
-            RequestToPrintParameter parameter = requestParameters as RequestToPrintParameter;
             NexoRequestResult result = RequestToPrintAsync(parameter.PrintData).Result;
             if (CallbackInterface != null) fireSyncRequestResult(result);
         }
