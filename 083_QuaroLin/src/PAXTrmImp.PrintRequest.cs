@@ -19,9 +19,9 @@ namespace QuaroLin
         
             if (dlg.isNull()) dlg.altDel = new EventCallbackHandler(CallbackInterface.EventCallback);
 
-            // A print request ends the current transaction on this side. The next operation builds
+            // A print request for an ended transaction ends the current transaction on this side. The next operation builds
             // a new one.
-            if (CurrentTransaction != null)
+            if (CurrentTransaction != null && prHandler.TxnEnded)
             {
                 CurrentTransaction = null;
             }
