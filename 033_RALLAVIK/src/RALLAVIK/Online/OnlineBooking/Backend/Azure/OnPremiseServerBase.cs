@@ -29,10 +29,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Azure
 
         private static readonly TimeSpan ConnectionTimeout = TimeSpan.FromMinutes(1);
         /// <summary>
-        /// Static, so every instance of the same generic type shares one refresh timer, and it
-        /// keeps calling back into the instance that first created it.
+        /// One timer per instance. Its callback refreshes this instance's host.
         /// </summary>
-        private static Timer _tokenRefreshTimer;
+        private Timer _tokenRefreshTimer;
 
         /// <summary>
         /// Created lazily on first use; the Change calls below either start or suspend it.
