@@ -294,6 +294,12 @@ namespace OPUS.DataAccess
             _commandLine += "AS\n";
             _commandLine += "\n";
             _commandLine += "BEGIN TRAN\n";
+            // A stale timestamp rolls back and returns before anything is detached or deleted.
+            _commandLine += "if not exists(select BaseBookingID from BaseBookingObject with (updlock, holdlock) where BaseBookingID = @BookingModelID And TS_Booking = @TS_Booking)\n";
+            _commandLine += "begin\n";
+            _commandLine += "\tROLLBACK TRAN\n";
+            _commandLine += "\tRETURN\n";
+            _commandLine += "end\n";
             _commandLine += "\n";
             // Recalls pointing at the model are detached first, so the model rows can be removed
             // without leaving recalls that refer to them.
