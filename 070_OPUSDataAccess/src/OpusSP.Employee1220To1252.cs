@@ -519,12 +519,13 @@ namespace OPUS.DataAccess
            _commandLine += "if(@NoOfDays <> 0)\n";
            _commandLine += "BEGIN\n";
            // When @NoOfDays is not zero, a derived table limits the result to that many
-           // OPUSWEEK/DAY groups, filtered by the same @Where, and joins back on week and day. The
-           // count is cast to varchar(3), so it must stay between -99 and 999.
+           // OPUSWEEK/DAY groups, filtered by the same @Where, in the order of their first
+           // PeriodStart, and joins back on week and day. The count is cast to varchar(3), so it
+           // must stay between -99 and 999.
            _commandLine += "	SET @Select = @Select + N' , (Select TOP  '  + CAST(@NoOfDays as varchar(3)) + ' OPUSWEEK,DAY from WORKPERIOD WHERE ' + @Where\n";
            // The trailing AND joins the outer filter, which is @Where applied a second time to the
            // outer WorkPeriod rows.
-           _commandLine += "	SET @Select = @Select + N' GROUP BY OPUSWEEK,DAY) as WP WHERE WP.DAY = WorkPeriod.DAY AND WP.OPUSWEEK = WorkPeriod.OPUSWEEK AND '\n";
+           _commandLine += "	SET @Select = @Select + N' GROUP BY OPUSWEEK,DAY ORDER BY MIN(PeriodStart)) as WP WHERE WP.DAY = WorkPeriod.DAY AND WP.OPUSWEEK = WorkPeriod.OPUSWEEK AND '\n";
            _commandLine += "END\n";
            _commandLine += "else\n";
            _commandLine += "	SET @Select = @Select + N' WHERE '\n";
