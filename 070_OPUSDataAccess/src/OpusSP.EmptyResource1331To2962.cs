@@ -131,21 +131,22 @@ namespace OPUS.DataAccess
 			this._commandLine += "\n";
 			// Type 1 is a booking end plus @MinimumMinutes, where free time can start. Type 2 is a
 			// booking start minus @MinimumMinutes, where free time must stop. For example, a 10:00
-			// to 11:00 booking with 15 minutes gives 11:15 and 09:45. UNION also removes duplicate
-			// rows that have the same type, time and employee.
+			// to 11:00 booking with 15 minutes gives 11:15 and 09:45. UNION ALL keeps rows that
+			// have the same type, time and employee, so the counts below stay balanced. A booking
+			// qualifies if any part of it overlaps the period, also one that covers the whole period.
 			this._commandLine += "Select 1 AS Type,  DATEADD ( mi , @MinimumMinutes, PeriodEnd )  as PDATE ,Employee_ID\n";
 			this._commandLine += "from ViewBookingPeriod\n";
-			this._commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+			this._commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
 			this._commandLine += "AND STATUS = 1\n";
 			// @_employeeID 1 limits the search to the ids listed in @Employee_ID. 0 takes every
 			// employee with a booking in the period.
 			this._commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
 			this._commandLine += "\n";
-			this._commandLine += "UNION\n";
+			this._commandLine += "UNION ALL\n";
 			this._commandLine += "\n";
 			this._commandLine += "Select 2 AS Type, DATEADD ( mi , (@MinimumMinutes * -1), PeriodStart ) as PDATE , Employee_ID\n";
 			this._commandLine += "from ViewBookingPeriod\n";
-			this._commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+			this._commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
 			this._commandLine += "AND STATUS = 1\n";
 			this._commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
 			this._commandLine += "\n";
@@ -224,10 +225,10 @@ namespace OPUS.DataAccess
 			// After the last row, a gap still open for the last employee is closed at @EndDate.
 			this._commandLine += "\t\tif(NOT @TempDate IS NULL)\n";
 			this._commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
+			this._commandLine += "\t\telse if ((DATEDIFF(n, @EndDate, @CursorBlockDate) < 0) )\n";
+			this._commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @CursorBlockDate, @EndDate)\n";
 			this._commandLine += "\t\t\n";
 			this._commandLine += "\t\tSET @TempDate = NULL\n";
-			this._commandLine += "\t\t\tif ((DATEDIFF(n, @EndDate, @CursorBlockDate) < 0) )\n";
-			this._commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @CursorBlockDate, @EndDate)\n";
 			this._commandLine += "\tEND\t\n";
 			this._commandLine += "\tCLOSE _cursor\n";
 			this._commandLine += "\tDEALLOCATE _cursor\n";
@@ -384,8 +385,8 @@ namespace OPUS.DataAccess
 			_commandLine += "INSERT INTO #EmptyBlocksResource\n";
 			_commandLine += "Select CAST(NULL as int) as Employee_ID  ,Resource_ID,PDATE as PeriodStart, \n";
 			// Each remaining Type 1 point starts a free block. The block ends at the earliest Type
-			// 2 point at or after it.
-			_commandLine += "(Select Top 1 PDATE  from #ResPeriod1 as AA where AA.PDATE >= #ResPeriod1.PDATE AND AA.[TYPE] = 2 order by AA.PDATE) \n";
+			// 2 point of the same resource at or after it.
+			_commandLine += "(Select Top 1 PDATE  from #ResPeriod1 as AA where AA.PDATE >= #ResPeriod1.PDATE AND AA.[TYPE] = 2 AND AA.Resource_ID = #ResPeriod1.Resource_ID order by AA.PDATE) \n";
 			_commandLine += "AS PeriodEnd,NULL\n";
 			_commandLine += "from #ResPeriod1 \n";
 			_commandLine += "where #ResPeriod1.[TYPE] = 1\n";
@@ -481,6 +482,7 @@ namespace OPUS.DataAccess
 			this._commandLine += "\t\tBEGIN\n";
 			this._commandLine += "\t\tSET @PrevCursorType = 0\n";
 			this._commandLine += "\t\tSET @noOfRowsToDelete = 0\n";
+			this._commandLine += "\t\tSET @PrevResID = @CursorResourceID\n";
 			this._commandLine += "\t\tEND\n";
 			this._commandLine += "\t\t\tif(@CursorType = @PrevCursorType)\n";
 			this._commandLine += "\t\t\tBEGIN\n";
