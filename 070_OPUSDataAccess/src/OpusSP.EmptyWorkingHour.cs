@@ -113,10 +113,11 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             // For bookings with a Recall_GUID the end is pushed later by @MinimumMinutes and the
             // start below pulled earlier, so recall bookings reserve a margin on both sides; with
-            // the default 0 nothing moves.
+            // the default 0 nothing moves. A booking qualifies if any part of it overlaps the
+            // period, also one that covers the whole period.
             _commandLine += "Select 1 AS Type,  CASE WHEN Recall_GUID IS NULL THEN PeriodEnd ELSE DATEADD ( mi , @MinimumMinutes, PeriodEnd ) END as PDATE  ,Employee_ID\n";
             _commandLine += "from ViewBookingPeriod\n";
-            _commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+            _commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
             _commandLine += "AND STATUS = 1\n";
             _commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
             _commandLine += "\n";
@@ -124,7 +125,7 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "Select 2 AS Type,  CASE WHEN Recall_GUID IS NULL THEN PeriodStart ELSE DATEADD ( mi , (@MinimumMinutes * -1), PeriodStart ) END as PDATE , Employee_ID\n";
             _commandLine += "from ViewBookingPeriod\n";
-            _commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+            _commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
             _commandLine += "AND STATUS = 1\n";
             _commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
             _commandLine += "\n";
@@ -202,14 +203,14 @@ namespace OPUS.DataAccess
             _commandLine += "\t\t\tFETCH NEXT FROM _cursor INTO @CursorType, @CursorBlockDate, @CursorEmployeeID\n";
             _commandLine += "\t\tEND  /* While end (@@FETCH_STATUS = 0)  */\n";
             // After the last row, an open gap for the final employee is closed at @EndDate.
+            // Without an open gap, a trailing block runs from the last fetched date to @EndDate
+            // when that date is before @EndDate.
             _commandLine += "\t\tif(NOT @TempDate IS NULL)\n";
             _commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @TempDate, @EndDate)\n";
+            _commandLine += "\t\telse if ((DATEDIFF(n, @EndDate, @CursorBlockDate) < 0) )\n";
+            _commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @CursorBlockDate, @EndDate)\n";
             _commandLine += "\t\t\n";
             _commandLine += "\t\tSET @TempDate = NULL\n";
-            // Adds a trailing block from the last fetched date to @EndDate when that date is
-            // before @EndDate; this can overlap the block inserted just above.
-            _commandLine += "\t\t\tif ((DATEDIFF(n, @EndDate, @CursorBlockDate) < 0) )\n";
-            _commandLine += "\t\t\tINSERT INTO #EmptyBlocksEmployee (Employee_ID, PeriodStart, PeriodEnd) VALUES(@TempEmployeeID, @CursorBlockDate, @EndDate)\n";
             _commandLine += "\tEND\t\n";
             _commandLine += "\tCLOSE _cursor\n";
             _commandLine += "\tDEALLOCATE _cursor\n";
@@ -279,8 +280,8 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "SET @OrderBy = N' ORDER BY PeriodStart '\n";
             // Cuts @GetFromDate to midnight as text in year-month-day form, e.g. 2011-3-7 14:25
-            // becomes '2011-3-7 00:00:00'. If @GetFromDate is NULL the text is NULL and so is
-            // anything concatenated with it.
+            // becomes '2011-3-7 00:00:00'. If @GetFromDate is NULL the text is NULL, and the
+            // PrePeriodStart subquery below compares with NULL instead.
             _commandLine += "SET @FromDateText = CAST(DatePart(yyyy, @GetFromDate) as varchar(4)) + '-' + CAST(DatePart(m, @GetFromDate) as varchar(4)) +  '-' + CAST(DatePart(d, @GetFromDate) as varchar(4)) + ' 00:00:00'\n";
             _commandLine += "\n";
             // With an empty @Resources, @Where keeps only work periods without a resource, as the
@@ -296,8 +297,9 @@ namespace OPUS.DataAccess
             _commandLine += "SET @Where = @Where + '    AND Status = 1 AND Duration > 0 AND WorkPeriod.Employee_ID = ' + CAST(@EmployeeID as varchar(25))\n";
             _commandLine += "\n";
             // PrePeriodStart is the latest work period start before the from-date for the same
-            // employee and resources, giving the caller the preceding working day.
-            _commandLine += "SET @Select = N' SELECT DISTINCT PeriodStart, (SELECT TOP 1 PeriodStart FROM WorkPeriod WHERE  Status = 1 AND Duration > 0  AND  (Resource_ID IN (SELECT IntValue FROM dbo.GetArrayList(@Resources)) OR Resource_ID IS NULL )   AND PeriodStart < '  + '''' + @FromDateText + '''' + '  AND WorkPeriod.Employee_ID = ' + + CAST(@EmployeeID as varchar(25)) + ' ORDER BY PeriodStart DESC ) AS PrePeriodStart FROM WorkPeriod '\n";
+            // employee and resources, giving the caller the preceding working day; without a
+            // from-date it is NULL.
+            _commandLine += "SET @Select = N' SELECT DISTINCT PeriodStart, (SELECT TOP 1 PeriodStart FROM WorkPeriod WHERE  Status = 1 AND Duration > 0  AND  (Resource_ID IN (SELECT IntValue FROM dbo.GetArrayList(@Resources)) OR Resource_ID IS NULL )   AND PeriodStart < '  + ISNULL('''' + @FromDateText + '''', 'NULL') + '  AND WorkPeriod.Employee_ID = ' + + CAST(@EmployeeID as varchar(25)) + ' ORDER BY PeriodStart DESC ) AS PrePeriodStart FROM WorkPeriod '\n";
             _commandLine += "\n";
             // With @NoOfDays set, a derived table WP picks the first N work periods from the
             // from-date, and the outer query keeps only rows on the same year and day-of-year, so
