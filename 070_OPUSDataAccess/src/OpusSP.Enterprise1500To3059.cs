@@ -212,6 +212,7 @@ namespace OPUS.DataAccess
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
             // MainActor and all its child rows are committed as one unit.
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "\n";
@@ -327,6 +328,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "\n";
@@ -428,6 +430,7 @@ namespace OPUS.DataAccess
             _commandLine += "SET NOCOUNT OFF; \n";
             _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
             _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+            _commandLine += "SET XACT_ABORT ON\n";
             _commandLine += "BEGIN TRAN\n";
             _commandLine += "Declare @ActorID int\n";
             _commandLine += "\n";
