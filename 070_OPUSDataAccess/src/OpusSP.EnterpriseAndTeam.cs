@@ -205,6 +205,7 @@ AS
 SET NOCOUNT OFF; 
 if (@RegDate is null)  set @RegDate = getDate()
 if (@RevDate is null)  set @RevDate = getDate()
+SET XACT_ABORT ON
 BEGIN TRAN
 Declare @ActorID int
 
