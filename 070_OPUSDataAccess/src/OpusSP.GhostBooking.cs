@@ -483,7 +483,8 @@ namespace OPUS.DataAccess
             _commandLineStringBuilder.Append("        WHERE  ( BookingID = @OriginalBooking_ID \n");
             _commandLineStringBuilder.Append("                 AND TS_Booking = @TS_Booking ) \n");
             _commandLineStringBuilder.Append(" \n");
-            _commandLineStringBuilder.Append("        SET @ID = @@IDENTITY \n");
+            // If no row was inserted, @ID stays NULL.
+            _commandLineStringBuilder.Append("        SET @ID = CASE WHEN @@ROWCOUNT > 0 THEN @@IDENTITY END \n");
             _commandLineStringBuilder.Append(" \n");
             _commandLineStringBuilder.Append("        INSERT INTO GhostBookingObject \n");
             _commandLineStringBuilder.Append("                    (GhostBookingID, \n");
