@@ -43,10 +43,10 @@ public SP SelectPreblockDynamic1283()
   _commandLine += "\n";
   _commandLine += "*/ \n";
   _commandLine += "SET NOCOUNT ON; \n";
-  _commandLine += "DECLARE @Select nvarchar(1000)\n";
+  _commandLine += "DECLARE @Select nvarchar(4000)\n";
   _commandLine += "DECLARE @FromDateText varchar(25)\n";
   _commandLine += "DECLARE @ToDateText varchar(25)\n";
-  _commandLine += "DECLARE @Where varchar(500)\n";
+  _commandLine += "DECLARE @Where varchar(2000)\n";
   _commandLine += "\n";
   // This builds a text date for the whole day. For example, 2015-07-20 14:30 gives '2015-7-20
   // 00:00:00' here and '2015-7-20 23:59:59' for the end date, so the end day is fully included.
@@ -449,7 +449,8 @@ public SP InsertGhostBooking1820()
   // values from.
   _commandLine += "FROM Booking WHERE (BookingID = @OriginalBooking_ID AND TS_Booking = @TS_Booking) OR (@OriginalBooking_ID is null AND @TS_Booking is null)\n";
   _commandLine += "\n";
-  _commandLine += "SET @ID = @@Identity\n";
+  // If no row was inserted, @ID stays NULL.
+  _commandLine += "SET @ID = CASE WHEN @@ROWCOUNT > 0 THEN @@Identity END\n";
   _commandLine += "\n";
   _commandLine += "INSERT INTO GhostBookingObject (GhostBookingID, OriginalBooking_ID, Actor_ID, RespEmployee_ID, GhostType, ShortNotice, Priority, Notes)\n";
   _commandLine += "--VALUES(@ID, @OriginalBooking_ID, @Actor_ID, @RespEmployee_ID, @GhostType, @ShortNotice, @Priority, @Notes)\n";
