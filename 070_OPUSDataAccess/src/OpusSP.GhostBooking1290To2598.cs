@@ -150,7 +150,8 @@ public SP InsertGhostBooking2598()
 	sb.Append("        WHERE  ( BookingID = @OriginalBooking_ID \n");
 	sb.Append("                 AND TS_Booking = @TS_Booking ) \n");
 	sb.Append(" \n");
-	sb.Append("        SET @ID = @@IDENTITY \n");
+	// If no row was inserted, @ID stays NULL.
+	sb.Append("        SET @ID = CASE WHEN @@ROWCOUNT > 0 THEN @@IDENTITY END \n");
 	sb.Append(" \n");
 	sb.Append("        INSERT INTO GhostBookingObject \n");
 	sb.Append("                    (GhostBookingID, \n");
@@ -348,17 +349,17 @@ public SP SelectEmptyEmployee1290()
 	// at 10:15.
 	_commandLine += "Select 1 AS Type,  DATEADD ( mi , @MinimumMinutes, PeriodEnd )  as PDATE ,Employee_ID\n";
 	_commandLine += "from ViewBookingPeriod\n";
-	// A booking qualifies if either its start or its end falls inside the period. A booking that
-	// covers the whole period with both ends outside it is not picked up.
-	_commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+	// A booking qualifies if any part of it overlaps the period, including a booking that
+	// covers the whole period with both ends outside it.
+	_commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
 	_commandLine += "AND STATUS = 1\n";
 	_commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
 	_commandLine += "\n";
-	_commandLine += "UNION\n";
+	_commandLine += "UNION ALL\n";
 	_commandLine += "\n";
 	_commandLine += "Select 2 AS Type, DATEADD ( mi , (@MinimumMinutes * -1), PeriodStart ) as PDATE , Employee_ID\n";
 	_commandLine += "from ViewBookingPeriod\n";
-	_commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+	_commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
 	_commandLine += "AND STATUS = 1\n";
 	_commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
 	_commandLine += "\n";
