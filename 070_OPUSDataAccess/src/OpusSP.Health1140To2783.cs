@@ -134,10 +134,8 @@ namespace OPUS.DataAccess
 			_commandLine += "			FROM CustomerActor\n";
 			_commandLine += "			WHERE ISNULL(CustomerNo, @StartNo) - @Correct\n";
 			_commandLine += "			NOT IN (SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min  AND @Max)\n";
-			// Here the offset is a fixed 1 instead of @Correct. The result is the same for
-			// patients, but for other actor types the range test checks a value two away from the
-			// proposed one.
-			_commandLine += "			AND ISNULL(CustomerNo, @StartNo) - 1 BETWEEN @Min AND @Max\n";
+			// The range test subtracts @Correct too, so it checks the proposed value.
+			_commandLine += "			AND ISNULL(CustomerNo, @StartNo) - @Correct BETWEEN @Min AND @Max\n";
 			_commandLine += "			UNION\n";
 			// The second branch proposes the number just above each existing number. A NULL
 			// CustomerNo counts as 0, so it yields +1 or -1.
