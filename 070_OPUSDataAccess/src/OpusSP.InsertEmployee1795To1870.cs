@@ -309,13 +309,12 @@ namespace OPUS.DataAccess
             this._commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             this._commandLine += "	end\n";
             this._commandLine += "\n";
-            // This select runs before the HasDNumber update below, so the returned record shows
-            // the column as it was after the insert.
-            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
-            // HasDNumber is set on the row just inserted, identified by @ActorID. The string has
-            // no trailing newline, so the next line must supply it before COMMIT.
+            // HasDNumber is set on the row just inserted, identified by @ActorID, before the select
+            // below, so the returned record shows it. The string has no trailing newline, so the
+            // next line must supply it.
             this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             this._commandLine += "\n";
+            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
             this._commandLine += "COMMIT TRAN\n";
             DBSP.CommandLine = this._commandLine;
 
@@ -408,12 +407,11 @@ namespace OPUS.DataAccess
             this._commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             this._commandLine += "	end\n";
             this._commandLine += "\n";
-            // The select runs before the HasDNumber update, as in the previous step.
-            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
-            // This string has no trailing newline, so the next line must supply the separator
-            // before COMMIT.
+            // The HasDNumber update runs before the select, as in the previous step. This string has
+            // no trailing newline, so the next line must supply the separator.
             this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             this._commandLine += "\n";
+            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
             this._commandLine += "COMMIT TRAN\n";
             DBSP.CommandLine = this._commandLine;
 
@@ -513,12 +511,11 @@ namespace OPUS.DataAccess
             this._commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             this._commandLine += "	end\n";
             this._commandLine += "\n";
-            // The returned record is read before the HasDNumber update below runs.
-            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
-            // This string has no trailing newline, so the following line must supply it before
-            // COMMIT.
+            // The HasDNumber update runs before the returned record is read. This string has no
+            // trailing newline, so the following line must supply it.
             this._commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             this._commandLine += "\n";
+            this._commandLine += "	Exec SelectEmployeeByID @ActorID\n";
             this._commandLine += "COMMIT TRAN\n";
             DBSP.CommandLine = this._commandLine;
 
