@@ -86,9 +86,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
-            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             _commandLine += "\n";
+            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "COMMIT TRAN\n";
 
             e.CommandLine = _commandLine;
@@ -175,9 +175,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
-            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             _commandLine += "\n";
+            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "COMMIT TRAN\n";
 
             e.CommandLine = _commandLine;
@@ -265,9 +265,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
-            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             _commandLine += "\n";
+            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "COMMIT TRAN\n";
 
             e.CommandLine = _commandLine;
@@ -356,9 +356,9 @@ namespace OPUS.DataAccess
             _commandLine += "\tinsert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)\n";
             _commandLine += "\tend\n";
             _commandLine += "\n";
-            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
             _commandLine += "\n";
+            _commandLine += "\tExec SelectEmployeeByID @ActorID\n";
             _commandLine += "COMMIT TRAN\n";
 
             e.CommandLine = _commandLine;
