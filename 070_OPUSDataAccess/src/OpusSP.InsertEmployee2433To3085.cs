@@ -109,15 +109,14 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)"+"\n";
 			_commandLine += "	end"+"\n";
 			_commandLine += ""+"\n";
-			// This returns the new employee to the caller as the procedure's result set. It runs
-			// before HasDNumber is written below.
-			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			// HasDNumber is not in the MainActor insert above; it is set by this separate update
 			// on the new row.
 			_commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
-			// This supplies the line break that the UPDATE string above leaves off, so COMMIT
-			// starts on its own line.
+			// This supplies the line break that the UPDATE string above leaves off.
 			_commandLine += ""+"\n";
+			// This returns the new employee to the caller as the procedure's result set. It runs
+			// after HasDNumber is written above.
+			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "COMMIT TRAN"+"\n";
 			SP.CommandLine = _commandLine;
 
@@ -224,11 +223,11 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)"+"\n";
 			_commandLine += "	end"+"\n";
 			_commandLine += ""+"\n";
-			// The employee is selected and returned before HasDNumber is updated.
-			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
 			// This adds the line break that the UPDATE string lacks.
 			_commandLine += ""+"\n";
+			// The employee is selected and returned after HasDNumber is updated.
+			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "COMMIT TRAN"+"\n";
 			SP.CommandLine = _commandLine;
 
@@ -333,11 +332,11 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)"+"\n";
 			_commandLine += "	end"+"\n";
 			_commandLine += ""+"\n";
-			// The result set is produced before HasDNumber is written.
-			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
 			// This adds the line break that the UPDATE string lacks.
 			_commandLine += ""+"\n";
+			// The result set is produced after HasDNumber is written.
+			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "COMMIT TRAN"+"\n";
 			SP.CommandLine = _commandLine;
 
@@ -450,11 +449,11 @@ namespace OPUS.DataAccess
 			_commandLine += "	insert into Address(Priority, Name, Address1, Address2, PostalCode, City, MunicipalityCode, AddressDiffer, Actor_ID) values(1, N'', @Address1, @Address2, @PostalCode, @City, @MunicipalityCode, @AddressDiffer, @ActorID)"+"\n";
 			_commandLine += "	end"+"\n";
 			_commandLine += ""+"\n";
-			// This returns the new employee before HasDNumber is set.
-			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "   UPDATE MainActor SET HasDNumber = @HasDNumber WHERE ActorId = @ActorID";
-			// This adds the line break after the UPDATE, so COMMIT lands on its own line.
+			// This adds the line break after the UPDATE.
 			_commandLine += ""+"\n";
+			// This returns the new employee after HasDNumber is set.
+			_commandLine += "	Exec SelectEmployeeByID @ActorID"+"\n";
 			_commandLine += "COMMIT TRAN"+"\n";
 			SP.CommandLine = _commandLine;
 
