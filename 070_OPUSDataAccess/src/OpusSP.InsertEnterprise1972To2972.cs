@@ -91,6 +91,7 @@ namespace OPUS.DataAccess
       // also replaced by the current server time.
       _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
       _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+      _commandLine += "SET XACT_ABORT ON\n";
       _commandLine += "BEGIN TRAN\n";
       _commandLine += "Declare @ActorID int\n";
       _commandLine += "\n";
@@ -201,6 +202,7 @@ namespace OPUS.DataAccess
       _commandLine += "SET NOCOUNT OFF; \n";
       _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
       _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+      _commandLine += "SET XACT_ABORT ON\n";
       _commandLine += "BEGIN TRAN\n";
       _commandLine += "Declare @ActorID int\n";
       _commandLine += "\n";
@@ -301,6 +303,7 @@ namespace OPUS.DataAccess
       _commandLine += "SET NOCOUNT OFF; \n";
       _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
       _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+      _commandLine += "SET XACT_ABORT ON\n";
       _commandLine += "BEGIN TRAN\n";
       _commandLine += "Declare @ActorID int\n";
       _commandLine += "\n";
@@ -405,6 +408,7 @@ namespace OPUS.DataAccess
       _commandLine += "SET NOCOUNT OFF; \n";
       _commandLine += "if (@RegDate is null)  set @RegDate = getDate()\n";
       _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
+      _commandLine += "SET XACT_ABORT ON\n";
       _commandLine += "BEGIN TRAN\n";
       _commandLine += "Declare @ActorID int\n";
       _commandLine += "\n";
