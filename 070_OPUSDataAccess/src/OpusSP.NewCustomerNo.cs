@@ -249,8 +249,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\tSET @Patient_cursor = CURSOR LOCAL SCROLL FOR\n";
 			_commandLine += "\t\t\t\n";
 			_commandLine += "\t\tSELECT\n";
-			// The first UNION part keeps its own filter of CustomerNo - 1 in range, while the
-			// value it returns is CustomerNo - @Correct. The two agree only when @Correct is 1.
+			// The first UNION part filters on CustomerNo - @Correct in range, the value it returns.
 			_commandLine += "\t\t\tISNULL(CustomerNo, @StartNo) - @Correct AS NewNumber,\n";
 			_commandLine += "\t\t\t(SELECT TOP 1 actorid from patientActor) as customerExist,\n";
 			_commandLine += "\t\t\tISNULL(CustomerNo, @StartNo) - @Correct AS OrderNumber\n";
@@ -259,7 +258,7 @@ namespace OPUS.DataAccess
 			_commandLine += "\t\tWHERE\n";
 			_commandLine += "\t\t\tCustomerNo - @Correct NOT IN (SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min  AND @Max)\n";
 			_commandLine += "\t\tAND\n";
-			_commandLine += "\t\t\tCustomerNo - 1 BETWEEN @Min AND @Max\n";
+			_commandLine += "\t\t\tCustomerNo - @Correct BETWEEN @Min AND @Max\n";
 			_commandLine += "\n";
 			_commandLine += "\t\tUNION\n";
 			_commandLine += "\n";
