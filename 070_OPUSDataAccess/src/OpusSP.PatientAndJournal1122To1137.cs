@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
             _commandLine += "			FROM CustomerActor\n";
             _commandLine += "			WHERE ISNULL(CustomerNo, @StartNo) - @Correct\n";
             _commandLine += "			NOT IN (SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min  AND @Max)\n";
-            _commandLine += "			AND ISNULL(CustomerNo, @StartNo) - 1 BETWEEN @Min AND @Max\n";
+            _commandLine += "			AND ISNULL(CustomerNo, @StartNo) - @Correct BETWEEN @Min AND @Max\n";
             // UNION removes duplicates, and ORDER BY makes the first fetched row the lowest
             // candidate. In the negative range that is the most negative one.
             _commandLine += "			UNION\n";
