@@ -397,7 +397,7 @@ namespace OPUS.DataAccess
 			_commandLine += "			FROM CustomerActor\n";
 			_commandLine += "			WHERE ISNULL(CustomerNo, @StartNo) - @Correct\n";
 			_commandLine += "			NOT IN (SELECT CustomerNo FROM CustomerActor WHERE CustomerNo BETWEEN @Min  AND @Max)\n";
-			_commandLine += "			AND ISNULL(CustomerNo, @StartNo) - 1 BETWEEN @Min AND @Max\n";
+			_commandLine += "			AND ISNULL(CustomerNo, @StartNo) - @Correct BETWEEN @Min AND @Max\n";
 			_commandLine += "			UNION\n";
 			_commandLine += "			SELECT  ISNULL(CustomerNo, @StartNo) + @Correct as NewNumber, (SELECT TOP 1 actorid from patientActor) as customerExist, ISNULL(CustomerNo, @StartNo) + @Correct as OrderNumber\n";
 			_commandLine += "			FROM CustomerActor\n";
