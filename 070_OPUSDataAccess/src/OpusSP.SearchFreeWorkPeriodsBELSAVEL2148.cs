@@ -449,8 +449,7 @@ namespace OPUS.DataAccess
             sp.CommandLine += "           bookingModelID INT \n";
             sp.CommandLine += "        ) \n";
             sp.CommandLine += " \n";
-            // This collects the booking models of Type 1 categories that no block overlapping the
-            // free times in the search range marks with AllowItem = 0. Only models flagged
+            // This collects the booking models of Type 1 categories. Only models flagged
             // UseInCreateInWeb are collected.
             sp.CommandLine += "      INSERT INTO @InvalidCategories \n";
             sp.CommandLine += "      SELECT bc.BookingCategoryGUID, \n";
@@ -459,19 +458,6 @@ namespace OPUS.DataAccess
             sp.CommandLine += "             LEFT JOIN BookingModel bm \n";
             sp.CommandLine += "                    ON bc.BookingCategoryGUID = bm.BookingCategory_GUID \n";
             sp.CommandLine += "      WHERE  Type = 1 \n";
-            // Free times are matched to blocks by the same business, employee and resource triple
-            // used when the slots were built.
-            sp.CommandLine += "             AND BookingCategoryGUID NOT IN (SELECT DISTINCT lnk.BookingCategory_GUID \n";
-            sp.CommandLine += "                                             FROM   @AllFreeTimes a \n";
-            sp.CommandLine += "                                                    LEFT JOIN Preblock p \n";
-            sp.CommandLine += "                                                           ON a.BusinessID = p.Business_ID \n";
-            sp.CommandLine += "                                                              AND a.EmployeeID = p.Employee_ID \n";
-            sp.CommandLine += "                                                              AND a.ResourceID = p.Resource_ID \n";
-            sp.CommandLine += "                                                    LEFT JOIN lnkPreblockBookingCategory lnk \n";
-            sp.CommandLine += "                                                           ON lnk.Preblock_ID = p.PreblockID \n";
-            sp.CommandLine += "                                             WHERE  a.PeriodStart >= @StartDate \n";
-            sp.CommandLine += "                                                    AND a.PeriodEnd <= @EndDate \n";
-            sp.CommandLine += "                                                    AND lnk.AllowItem = 0) \n";
             sp.CommandLine += "             AND bm.BookingModelID IS NOT NULL \n";
             sp.CommandLine += "             AND bm.UseInCreateInWeb = 1 \n";
             sp.CommandLine += " \n";
@@ -484,13 +470,17 @@ namespace OPUS.DataAccess
             sp.CommandLine += "                      PeriodEnd, \n";
             sp.CommandLine += "                      ic.bookingModelID \n";
             // The comma makes this a cross join. Every slot in a block with AllowItem = 0 is
-            // paired with every model in @InvalidCategories, so the row count is slots times
-            // models.
+            // paired with every model in @InvalidCategories except those of the categories that
+            // its own block marks with AllowItem = 0.
             sp.CommandLine += "      FROM   @BELSAVELTimeSlots belsavel \n";
             sp.CommandLine += "             LEFT JOIN lnkPreblockBookingCategory lnk \n";
             sp.CommandLine += "                    ON lnk.Preblock_ID = belsavel.PreblockID, \n";
             sp.CommandLine += "             @InvalidCategories ic \n";
             sp.CommandLine += "      WHERE  lnk.AllowItem = 0 \n";
+            sp.CommandLine += "             AND ic.categoryID NOT IN (SELECT x.BookingCategory_GUID \n";
+            sp.CommandLine += "                                       FROM   lnkPreblockBookingCategory x \n";
+            sp.CommandLine += "                                       WHERE  x.Preblock_ID = belsavel.PreblockID \n";
+            sp.CommandLine += "                                              AND x.AllowItem = 0) \n";
             sp.CommandLine += " \n";
             // UNION, not UNION ALL, removes rows that appear in both the include and the exclude
             // results. This is the only result set the procedure returns.
