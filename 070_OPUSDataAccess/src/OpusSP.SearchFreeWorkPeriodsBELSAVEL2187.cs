@@ -460,17 +460,6 @@ AS
              LEFT JOIN BookingModel bm 
                     ON bc.BookingCategoryGUID = bm.BookingCategory_GUID 
       WHERE  Type = 1 
-             AND BookingCategoryGUID NOT IN (SELECT DISTINCT lnk.BookingCategory_GUID 
-                                             FROM   @AllFreeTimes a 
-                                                    LEFT JOIN Preblock p 
-                                                           ON a.BusinessID = p.Business_ID 
-                                                              AND a.EmployeeID = p.Employee_ID 
-                                                              AND a.ResourceID = p.Resource_ID 
-                                                    LEFT JOIN lnkPreblockBookingCategory lnk 
-                                                           ON lnk.Preblock_ID = p.PreblockID 
-                                             WHERE  a.PeriodStart >= @StartDate 
-                                                    AND a.PeriodEnd <= @EndDate 
-                                                    AND lnk.AllowItem = 0) 
              AND bm.BookingModelID IS NOT NULL 
              AND bm.UseInCreateInWeb = 1 
              AND ( bm.BookingModelID IN (SELECT * 
@@ -489,6 +478,10 @@ AS
                     ON lnk.Preblock_ID = belsavel.PreblockID, 
              @InvalidCategories ic 
       WHERE  lnk.AllowItem = 0 
+             AND ic.categoryID NOT IN (SELECT x.BookingCategory_GUID 
+                                       FROM   lnkPreblockBookingCategory x 
+                                       WHERE  x.Preblock_ID = belsavel.PreblockID 
+                                              AND x.AllowItem = 0) 
  
       SELECT * 
       FROM   @resultExclude 
