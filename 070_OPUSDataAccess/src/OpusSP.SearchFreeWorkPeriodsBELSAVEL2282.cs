@@ -450,9 +450,7 @@ namespace OPUS.DataAccess
             cl.Append("           bookingModelID INT \n");
             cl.Append("        ) \n");
             cl.Append(" \n");
-            // Type = 1 categories whose models pass the web and filter checks are collected here,
-            // except those that some preblock touching free time in the range marks with AllowItem
-            // = 0.
+            // Type = 1 categories whose models pass the web and filter checks are collected here.
             cl.Append("      INSERT INTO @InvalidCategories \n");
             cl.Append("      SELECT bc.BookingCategoryGUID, \n");
             cl.Append("             bm.BookingModelID \n");
@@ -460,25 +458,14 @@ namespace OPUS.DataAccess
             cl.Append("             LEFT JOIN BookingModel bm \n");
             cl.Append("                    ON bc.BookingCategoryGUID = bm.BookingCategory_GUID \n");
             cl.Append("      WHERE  Type = 1 \n");
-            cl.Append("             AND BookingCategoryGUID NOT IN (SELECT DISTINCT lnk.BookingCategory_GUID \n");
-            cl.Append("                                             FROM   @FreeEmployeeTimeInWP a \n");
-            cl.Append("                                                    LEFT JOIN Preblock p \n");
-            cl.Append("                                                           ON a.Business_ID = p.Business_ID \n");
-            cl.Append("                                                              AND a.Employee_ID = p.Employee_ID \n");
-            cl.Append("                                                              AND a.Resource_ID = p.Resource_ID \n");
-            cl.Append("                                                    LEFT JOIN lnkPreblockBookingCategory lnk \n");
-            cl.Append("                                                           ON lnk.Preblock_ID = p.PreblockID \n");
-            cl.Append("                                             WHERE  a.StartDate >= @StartDate \n");
-            cl.Append("                                                    AND a.EndDate <= @EndDate \n");
-            cl.Append("                                                    AND lnk.AllowItem = 0) \n");
             cl.Append("             AND bm.BookingModelID IS NOT NULL \n");
             cl.Append("             AND bm.UseInCreateInWeb = 1 \n");
             cl.Append("             AND ( bm.BookingModelID IN (SELECT * \n");
             cl.Append("                                         FROM   @BookingModels) ) \n");
             cl.Append(" \n");
             // Slots from preblocks with an AllowItem = 0 link are cross-joined with every category
-            // in @InvalidCategories. Each such slot is therefore offered for each of those booking
-            // models.
+            // in @InvalidCategories that their own preblock does not mark with AllowItem = 0. Each
+            // such slot is therefore offered for each of those booking models.
             cl.Append("      INSERT INTO @resultExclude \n");
             cl.Append("      --Filter out duplicates and apply bookingmodel filter (if any)      \n");
             cl.Append("      SELECT DISTINCT EmployeeID, \n");
@@ -492,6 +479,10 @@ namespace OPUS.DataAccess
             cl.Append("                    ON lnk.Preblock_ID = belsavel.PreblockID, \n");
             cl.Append("             @InvalidCategories ic \n");
             cl.Append("      WHERE  lnk.AllowItem = 0 \n");
+            cl.Append("             AND ic.categoryID NOT IN (SELECT x.BookingCategory_GUID \n");
+            cl.Append("                                       FROM   lnkPreblockBookingCategory x \n");
+            cl.Append("                                       WHERE  x.Preblock_ID = belsavel.PreblockID \n");
+            cl.Append("                                              AND x.AllowItem = 0) \n");
             cl.Append(" \n");
             // UNION merges the include and exclude results and removes rows that appear in both.
             // Both tables share the same six columns in the same order, so SELECT * lines up.
