@@ -434,17 +434,6 @@ AS
              LEFT JOIN BookingModel bm 
                     ON bc.BookingCategoryGUID = bm.BookingCategory_GUID 
       WHERE  Type = 1 
-             AND BookingCategoryGUID NOT IN (SELECT DISTINCT lnk.BookingCategory_GUID 
-                                             FROM   @FreeEmployeeTimeInWP a 
-                                                    LEFT JOIN Preblock p 
-                                                           ON a.Business_ID = p.Business_ID 
-                                                              AND a.Employee_ID = p.Employee_ID 
-                                                              AND a.Resource_ID = p.Resource_ID 
-                                                    LEFT JOIN lnkPreblockBookingCategory lnk 
-                                                           ON lnk.Preblock_ID = p.PreblockID 
-                                             WHERE  a.StartDate >= @StartDate 
-                                                    AND a.EndDate <= @EndDate 
-                                                    AND lnk.AllowItem = 0) 
              AND bm.BookingModelID IS NOT NULL 
              AND (UseInCreateInWeb = 1 OR UseInCancelInWeb = 1 OR UseInChangeInWeb = 1) 
              AND ( bm.BookingModelID IN (SELECT * 
@@ -464,6 +453,10 @@ AS
                     ON lnk.Preblock_ID = belsavel.PreblockID, 
              @InvalidCategories ic 
       WHERE  lnk.AllowItem = 0 
+             AND ic.categoryID NOT IN (SELECT x.BookingCategory_GUID 
+                                       FROM   lnkPreblockBookingCategory x 
+                                       WHERE  x.Preblock_ID = belsavel.PreblockID 
+                                              AND x.AllowItem = 0) 
    
       SELECT * 
       FROM   @resultExclude 
