@@ -82,6 +82,7 @@ namespace OPUS.DataAccess
                 _commandLine += "if (@RevDate is null)  set @RevDate = getDate()\n";
                 // The MainActor, EnterpriseActor, settings, address and phone inserts all sit
                 // between BEGIN TRAN and COMMIT TRAN.
+                _commandLine += "SET XACT_ABORT ON\n";
                 _commandLine += "BEGIN TRAN\n";
                 _commandLine += "Declare @ActorID int\n";
                 _commandLine += "\n";
