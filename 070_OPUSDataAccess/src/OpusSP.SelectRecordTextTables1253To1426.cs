@@ -225,15 +225,16 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             // PrePeriodStart is the latest PeriodStart before the from-date for the same employee
             // and resources, which lets callers see the work day just before the requested range.
-            _commandLine += "SET @Select = N' SELECT DISTINCT PeriodStart, (SELECT TOP 1 PeriodStart FROM WorkPeriod WHERE   (Resource_ID IN (SELECT Resource_ID FROM #Resources) OR Resource_ID IS NULL )   AND PeriodStart < '  + '''' + @FromDateText + '''' + '  AND WorkPeriod.Employee_ID = ' + CAST(@EmployeeID as varchar(25)) + ' ORDER BY PeriodStart DESC ) AS PrePeriodStart FROM WorkPeriod '\n";
+            // Without a from-date it is NULL.
+            _commandLine += "SET @Select = N' SELECT DISTINCT PeriodStart, (SELECT TOP 1 PeriodStart FROM WorkPeriod WHERE   (Resource_ID IN (SELECT Resource_ID FROM #Resources) OR Resource_ID IS NULL )   AND PeriodStart < '  + ISNULL('''' + @FromDateText + '''', 'NULL') + '  AND WorkPeriod.Employee_ID = ' + CAST(@EmployeeID as varchar(25)) + ' ORDER BY PeriodStart DESC ) AS PrePeriodStart FROM WorkPeriod '\n";
             _commandLine += "\n";
             _commandLine += "if(@NoOfDays <> 0)\n";
             _commandLine += "BEGIN\n";
             // CAST to varchar(3) limits @NoOfDays to three characters; a value of 1000 or more
             // cannot be converted and the conversion fails. The derived table picks the first N
-            // (OPUSWEEK, DAY) groups that match @Where.
+            // (OPUSWEEK, DAY) groups that match @Where, in the order of their first PeriodStart.
             _commandLine += "	SET @Select = @Select + N' , (Select TOP  '  + CAST(@NoOfDays as varchar(3)) + ' OPUSWEEK,DAY from WORKPERIOD WHERE ' + @Where\n";
-            _commandLine += "	SET @Select = @Select + N' GROUP BY OPUSWEEK,DAY) as WP WHERE WP.DAY = WorkPeriod.DAY AND WP.OPUSWEEK = WorkPeriod.OPUSWEEK AND '\n";
+            _commandLine += "	SET @Select = @Select + N' GROUP BY OPUSWEEK,DAY ORDER BY MIN(PeriodStart)) as WP WHERE WP.DAY = WorkPeriod.DAY AND WP.OPUSWEEK = WorkPeriod.OPUSWEEK AND '\n";
             _commandLine += "END\n";
             _commandLine += "else\n";
             // Both branches leave @Select ending in WHERE or AND, so @Where is appended directly
