@@ -160,22 +160,23 @@ namespace OPUS.DataAccess
             // Type 1 rows mark when a booking ends, pushed later by @MinimumMinutes. Type 2 rows
             // mark when a booking starts, pulled earlier by the same amount. So every gap shrinks
             // by 2 × @MinimumMinutes. For example, a 60-minute gap with @MinimumMinutes = 15
-            // leaves 30 free minutes.
+            // leaves 30 free minutes. A booking qualifies if any part of it overlaps the period,
+            // also one that covers the whole period.
             _commandLine += "Select 1 AS Type,  DATEADD ( mi , @MinimumMinutes, PeriodEnd )  as PDATE ,Employee_ID\n";
             _commandLine += "from ViewBookingPeriod\n";
-            _commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+            _commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
             _commandLine += "AND STATUS = 1\n";
             // With @_employeeID = 1, only ids from the @Employee_ID list are used. With 0, the
             // list is ignored and all employees are included.
             _commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
             _commandLine += "\n";
-            // UNION removes duplicate rows, so two bookings of one employee that end at the same
-            // moment count once. This can skew the start and end counters.
-            _commandLine += "UNION\n";
+            // UNION ALL keeps duplicate rows, so two bookings of one employee that end at the same
+            // moment count twice and the start and end counters stay balanced.
+            _commandLine += "UNION ALL\n";
             _commandLine += "\n";
             _commandLine += "Select 2 AS Type, DATEADD ( mi , (@MinimumMinutes * -1), PeriodStart ) as PDATE , Employee_ID\n";
             _commandLine += "from ViewBookingPeriod\n";
-            _commandLine += "WHERE (PeriodStart Between @StartDate and @EndDate OR PeriodEnd Between @StartDate and @EndDate)\n";
+            _commandLine += "WHERE (PeriodStart <= @EndDate AND PeriodEnd >= @StartDate)\n";
             _commandLine += "AND STATUS = 1\n";
             _commandLine += "AND ((Employee_ID IN (SELECT * FROM dbo.GetArrayList(@Employee_ID)) AND @_employeeID = 1) OR @_employeeID = 0)\n";
             _commandLine += "\n";
