@@ -92,8 +92,9 @@ namespace OPUS.DataAccess
         [OpusDB(241, OpusAppVer.Opus51, 241, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_241()
         {
-            // Names the same table and column as step 239.
-            DM.CreateField("TimeAvtale", "VarsletIkkeMott");
+            // Names the same table and column as step 239, so it adds the column only when missing.
+            if (!DM.ObjectExist(ObjectType.Column, "TimeAvtale", "VarsletIkkeMott"))
+                DM.CreateField("TimeAvtale", "VarsletIkkeMott");
         }
 
         [OpusDB(242, OpusAppVer.Opus51, 242, OPUS.Main.OpusBuild.General)]
