@@ -625,7 +625,7 @@ namespace OPUS.DataAccess
             sb2.Append("    <Width>170</Width> \n");
             sb2.Append("  </ColumnParam> \n");
             sb2.Append("  <ColumnParam DataField=\"BirthDate\"> \n");
-            sb2.Append("    <Datatype>Date</Datatype> \n");
+            sb2.Append("    <DataType>Date</DataType> \n");
             sb2.Append("    <CaptionName>Födelsedatum</CaptionName> \n");
             sb2.Append("    <HeaderToolTip>Hämtas från reg.kortet</HeaderToolTip> \n");
             sb2.Append("    <Width>170</Width> \n");
