@@ -648,7 +648,7 @@ namespace OPUS.DataAccess
             sqlUpdatePivotBooking.Append("    <Width>170</Width> \n");
             sqlUpdatePivotBooking.Append("  </ColumnParam> \n");
             sqlUpdatePivotBooking.Append("  <ColumnParam DataField=\"PatientRegDate\"> \n");
-            sqlUpdatePivotBooking.Append("    <Datatype>Date</Datatype> \n");
+            sqlUpdatePivotBooking.Append("    <DataType>Date</DataType> \n");
             sqlUpdatePivotBooking.Append("    <CaptionName>Pasient - reg dato</CaptionName> \n");
             sqlUpdatePivotBooking.Append("    <HeaderToolTip>Dato pasient ble reg i Opus</HeaderToolTip> \n");
             sqlUpdatePivotBooking.Append("    <Width>170</Width> \n");
