@@ -250,8 +250,9 @@ namespace OPUS.DataAccess {
     public void Update1588()
     {
       // This adds TestMode again through the field definition, for databases where step 1583 did
-      // not add it. The existence check makes it do nothing where the column is already there.
-      if (!DM.ObjectExist(ObjectType.Column, "RegExternalService", "TestMode"))
+      // not add it. Like step 1583, it does nothing where the table is missing or the column is
+      // already there.
+      if (DM.ObjectExist(ObjectType.Table, "RegExternalService", "RegExternalService") && !DM.ObjectExist(ObjectType.Column, "RegExternalService", "TestMode"))
         DM.CreateField("RegExternalService", "TestMode");
     }
 
