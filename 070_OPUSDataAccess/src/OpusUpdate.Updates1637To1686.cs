@@ -579,6 +579,7 @@ namespace OPUS.DataAccess
 
 
                 // Betalinger med EDI-kobling får type 50
+                if (!DM.ObjectExist(ObjectType.Table, "lnkBetalingEDI", "lnkBetalingEDI")) { DM.CreateTable("lnkBetalingEDI"); }
                 MSSQLDM.ExecuteSQL(
                     "UPDATE Betaling SET Type = 50 WHERE (ID IN (SELECT BetalingID FROM lnkBetalingEDI WHERE (BetalingID = Betaling.ID)))");
 
