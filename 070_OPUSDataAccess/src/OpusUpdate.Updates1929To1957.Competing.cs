@@ -101,12 +101,25 @@ namespace OPUS.DataAccess
             sb.Append("              WHILE( @@FETCH_STATUS = 0 ) \n");
             sb.Append("                BEGIN \n");
             sb.Append("                    --sätt värdet på första raden \n");
-            // UPDATE only touches a row that already exists at @MinCode. No HealthProp row is
-            // created for a Health_ID that has none at that code.
+            // UPDATE touches the row at @MinCode; for a Health_ID that has none at that code, one
+            // duplicate row with value 1 is moved there instead. No HealthProp row is created.
+            sb.Append("                    IF EXISTS (SELECT * \n");
+            sb.Append("                               FROM   HealthProp \n");
+            sb.Append("                               WHERE  Health_ID = @HealthID \n");
+            sb.Append("                                      AND PropCode = @MinCode) \n");
             sb.Append("                    UPDATE HealthProp \n");
             sb.Append("                    SET    PropValue = 1 \n");
             sb.Append("                    WHERE  Health_ID = @HealthID \n");
             sb.Append("                           AND PropCode = @MinCode \n");
+            sb.Append("                    ELSE \n");
+            sb.Append("                    UPDATE TOP (1) HealthProp \n");
+            sb.Append("                    SET    PropCode = @MinCode \n");
+            sb.Append("                    WHERE  Health_ID = @HealthID \n");
+            sb.Append("                           AND PropCode > @MinCode \n");
+            sb.Append("                           AND PropCode IN (SELECT Code \n");
+            sb.Append("                                            FROM   HealthField \n");
+            sb.Append("                                            WHERE  FieldName = @FieldName) \n");
+            sb.Append("                           AND PropValue = 1 \n");
             sb.Append(" \n");
             sb.Append("                    FETCH C2 INTO @HealthID \n");
             sb.Append("                END \n");
