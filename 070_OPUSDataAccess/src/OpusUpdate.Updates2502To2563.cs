@@ -409,11 +409,11 @@ namespace OPUS.DataAccess
                 DM.CreateField("PRIVILIXService", "FullSyncDate");
 
             // This copy must run after the new columns are added and before the old ones are
-            // dropped. In any other order the AutoResync values would be lost. AutoResyncDate
-            // values are not carried over; they are dropped with the column.
+            // dropped. In any other order the AutoResync and AutoResyncDate values would be lost.
             MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET EnableFullSync = AutoResync");
-            // Rows with ImportNewPatients = 1 get no FullSyncDate. All other rows keep whatever
-            // FullSyncDate already holds.
+            MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET FullSyncDate = AutoResyncDate");
+            // Rows with ImportNewPatients = 1 get no FullSyncDate. All other rows keep the date
+            // copied from AutoResyncDate.
             MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET FullSyncDate = NULL WHERE ImportNewPatients = 1");
 
             if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResync"))
