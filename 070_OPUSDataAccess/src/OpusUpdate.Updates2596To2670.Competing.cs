@@ -26,12 +26,12 @@ namespace OPUS.DataAccess
         [OpusDB(2597, OpusAppVer.Opus71, 2597)]
         public void Update2597()
         {
-            // This takes 256 off the default permission of entity 14. The >= 256 condition keeps
-            // the value from going negative, so 263 becomes 7 and 100 is left as it is.
-            MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET DefaultPermission = DefaultPermission - 256 WHERE PermissionEntityID = 14 AND DefaultPermission >= 256");
+            // This clears the 256 flag of the default permission of entity 14. Only values with
+            // that flag set change, so 263 becomes 7 and 704 is left as it is.
+            MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET DefaultPermission = DefaultPermission - 256 WHERE PermissionEntityID = 14 AND (DefaultPermission & 256) = 256");
             // Granted permissions for entity 14 get the same 256 taken off, so they stay in line
             // with the default adjusted above.
-            MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = Permission - 256 WHERE PermissionEntity_ID = 14 AND Permission >= 256");
+            MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = Permission - 256 WHERE PermissionEntity_ID = 14 AND (Permission & 256) = 256");
         }
         [OpusDB(2598, OpusAppVer.Opus71, 2598)]
         public void Update2598()
