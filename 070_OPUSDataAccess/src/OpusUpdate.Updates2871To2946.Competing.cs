@@ -562,13 +562,13 @@ namespace OPUS.DataAccess
             }
 
             // Copying happens only when some registration of this service has URL2, and it must
-            // come before URL2 is cleared in the same block. Because of TOP 1, every type 9
-            // certificate without an address receives the same single value, even if several
-            // registrations exist. Certificates that already have an address keep it.
+            // come before URL2 is cleared in the same block. Each type 9 certificate without an
+            // address receives the URL2 of the registration linked to it. Certificates that
+            // already have an address keep it.
             string sql = @"
 IF (SELECT COUNT(*) FROM RegExternalService WHERE ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082' AND URL2 IS NOT NULL) <> 0
 BEGIN
-	UPDATE Certificate SET AuthorizationURL = (SELECT TOP 1 URL2 FROM RegExternalService R INNER JOIN Certificate C ON R.Certificate_GUID = C.CertificateGUID AND R.Certificate_GUID IS NOT NULL AND R.ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082') WHERE CertificateType = 9 AND AuthorizationURL IS NULL;
+	UPDATE Certificate SET AuthorizationURL = (SELECT TOP 1 R.URL2 FROM RegExternalService R WHERE R.Certificate_GUID = Certificate.CertificateGUID AND R.Certificate_GUID IS NOT NULL AND R.ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082') WHERE CertificateType = 9 AND AuthorizationURL IS NULL;
 	UPDATE RegExternalService SET URL2 = NULL WHERE ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082';
 END";
             MSSQLDM.ExecuteSQLWithDBEvent(sql);
