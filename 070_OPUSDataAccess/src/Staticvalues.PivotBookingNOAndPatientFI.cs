@@ -167,7 +167,7 @@ public static string PivotBooking_NO()
     objSB.Append("    <Width>170</Width> \n");
     objSB.Append("  </ColumnParam> \n");
     objSB.Append("  <ColumnParam DataField=\"PatientRegDate\"> \n");
-    objSB.Append("    <Datatype>Date</Datatype> \n");
+    objSB.Append("    <DataType>Date</DataType> \n");
     objSB.Append("    <CaptionName>Pasient - reg dato</CaptionName> \n");
     objSB.Append("    <HeaderToolTip>Dato pasient ble reg i Opus</HeaderToolTip> \n");
     objSB.Append("    <Width>170</Width> \n");
@@ -250,7 +250,7 @@ public static string PivotBooking_NO()
     objSB.Append("    <Width>170</Width> \n");
     objSB.Append("  </ColumnParam> \n");
     objSB.Append("  <ColumnParam DataField=\"BirthDate\"> \n");
-    objSB.Append("    <Datatype>Date</Datatype> \n");
+    objSB.Append("    <DataType>Date</DataType> \n");
     objSB.Append("    <CaptionName>Syntymäpäivä</CaptionName> \n");
     objSB.Append("    <HeaderToolTip>Haetaan rekisterikortilta</HeaderToolTip> \n");
     objSB.Append("    <Width>170</Width> \n");
