@@ -60,7 +60,7 @@ namespace OPUS.DataAccess
             // This entry carries a type element ahead of its caption, which makes it the only
             // typed column in this method. All other columns here have no type element at all.
             sbTemp.Append("  <ColumnParam DataField=\"BirthDate\"> \n");
-            sbTemp.Append("    <Datatype>Date</Datatype> \n");
+            sbTemp.Append("    <DataType>Date</DataType> \n");
             sbTemp.Append("    <CaptionName>Födelsedatum</CaptionName> \n");
             sbTemp.Append("    <HeaderToolTip>Hämtas från reg.kortet</HeaderToolTip> \n");
             sbTemp.Append("    <Width>170</Width> \n");
