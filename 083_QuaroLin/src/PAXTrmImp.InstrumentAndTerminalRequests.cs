@@ -15,10 +15,11 @@ namespace QuaroLin
             
             // Only type and currency are set here, so the amount stays at its default until a
             // Payment call updates the setup.
-            transactionSetup = new TransactionSetup{type=type, Currency  = Config["DefaultCurrency"]} ;
+            var setup = new TransactionSetup{type=type, Currency  = Config["DefaultCurrency"]} ;
+            transactionSetup = setup;
 
             //Start the Payment Instrument Thread
-            Task.Factory.StartNew(doGetPaymentInstrument);
+            Task.Factory.StartNew(() => doGetPaymentInstrument(setup));
 
            logger.Debug($"GetPaymentIntrument() End");
         }
@@ -30,15 +31,15 @@ namespace QuaroLin
             transactionSetup = setup;
 
             //Start the Payment Instrument Thread
-            Task.Factory.StartNew(doGetPaymentInstrument);
+            Task.Factory.StartNew(() => doGetPaymentInstrument(setup));
 
             logger.Debug($"GetPaymentIntrument() End");
         }
 
-        private void doGetPaymentInstrument()
+        private void doGetPaymentInstrument(TransactionSetup setup)
         {
             // Runs on a pool thread and blocks on the async call until the terminal answers.
-            var result = GetPaymentInstrumentAsync(transactionSetup).Result;
+            var result = GetPaymentInstrumentAsync(setup).Result;
             if (CallbackInterface != null) fireSyncRequestResult(result);
         }
 
