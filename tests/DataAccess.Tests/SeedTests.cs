@@ -52,6 +52,14 @@ namespace DataAccess.Tests
             Assert.True(planner[PlannerSettings.MaxStart].ValueToInt32() < planner[PlannerSettings.MinEnd].ValueToInt32());
         }
 
+        [Fact]
+        public void NewDatabase_SeedTable_IsFoundByName()
+        {
+            // AddPredefines keeps each table under its order number; the name lookup must find it there.
+            DB db = new DB(OpusAppVer.Opus71, 3000, OpusBuild.Norway) { DBCulture = "nb-NO" };
+            Assert.Equal("VAT", new OpusDBPredef(db).AddPredefines()["VAT"].TableName);
+        }
+
         private static GroupSetting Group(DataTable rows, int groupCode)
         {
             GroupSetting group = new GroupSetting { GroupCode = groupCode };
