@@ -40,6 +40,13 @@ namespace DataAccess.Tests
             Assert.Contains("CREATE PROCEDURE dbo.InsertRecall", recall.CommandLine);
         }
 
+        // A database between builds 1327 and 2962 gets SelectWorkPeriodList's text (the upgrades' CreateSP needs one).
+        [Fact]
+        public void WorkPeriodList_HasItsTextBetweenBuilds1327And2962()
+        {
+            Assert.Contains("CREATE PROCEDURE dbo.SelectWorkPeriodList", Procedure("SelectWorkPeriodList", OpusAppVer.Opus70, 1700).CommandLine);
+        }
+
         // An Icelandic database below build 1198 gets SelectRecordTextTables from the Iceland texts; they are filed
         // under the procedure they create, the name the upgrade drops and looks them up by.
         [Fact]
