@@ -59,5 +59,17 @@ namespace Samhandling.Tests
             var e = Assert.Throws<Exception>(() => client.SendMessage("1", "HER", "x", "c", new BehandlerKravHandler()));
             Assert.Contains("SetServerURL", e.Message);
         }
+
+        [Fact]
+        public void Calls_after_a_new_server_location_go_to_that_location()
+        {
+            var client = new ApplicationInterface(new RecordingServer());
+            Assert.True(client.TestConnection());
+
+            // Nothing listens on port 1 of this machine.
+            client.SetServerURL("127.0.0.1", 1, null, null, 5000, false, null, 0, null, null);
+
+            Assert.False(client.TestConnection());
+        }
     }
 }
