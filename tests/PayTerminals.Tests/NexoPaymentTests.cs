@@ -19,7 +19,7 @@ namespace PayTerminals.Tests
     /// </summary>
     public class NexoPaymentTests
     {
-        private static int FreePort()
+        internal static int FreePort()
         {
             var l = new TcpListener(IPAddress.Loopback, 0);
             l.Start();

@@ -2,7 +2,6 @@ using System;
 using System.IO;
 using System.Net;
 using System.Net.Http;
-using System.Net.Sockets;
 using System.Reflection;
 using System.Text;
 using System.Threading.Tasks;
@@ -17,15 +16,6 @@ namespace PayTerminals.Tests
     /// </summary>
     public class NexoTerminalMessageTests
     {
-        private static int FreePort()
-        {
-            var l = new TcpListener(IPAddress.Loopback, 0);
-            l.Start();
-            int port = ((IPEndPoint)l.LocalEndpoint).Port;
-            l.Stop();
-            return port;
-        }
-
         private static string Display(string header, string text)
         {
             return "<SaleToPOIRequest>" + header +
@@ -37,7 +27,7 @@ namespace PayTerminals.Tests
         [Fact]
         public async Task A_message_without_header_does_not_stop_the_next_display()
         {
-            int port = FreePort();
+            int port = NexoPaymentTests.FreePort();
             var pax = PAXTrmImp.Create(new LorbevelIfConfig { TerminalRxPort = port, UICulture = "sv-SE", LogPath = Path.GetTempPath() }, null);
             var shown = new TaskCompletionSource<string>();
             pax.OnTerminalDisplay += text => shown.TrySetResult(text);
