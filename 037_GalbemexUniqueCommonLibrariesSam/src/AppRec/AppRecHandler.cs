@@ -116,22 +116,22 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             // Any status other than Ok collects the error texts. Ok leaves error null.
             AppRecCommon.Status st = AppRecCommon.GetStatusEnum(status);
-            StringBuilder str = new StringBuilder();
+            StringBuilder sb = new StringBuilder();
             error = null;
             if(st != AppRecCommon.Status.Ok)
             {
-                string error1, errorCode, errorDn;
+                string errorCode, errorKodeverk, errorDn;
                 // The first error's display name is appended with no line break before it, and
                 // later ones each start a new line. If the error list is empty, error is an empty
                 // string, not null.
-                GetNextError(out error1, out errorCode, out errorDn);
-                str.Append(errorDn);
-                while(GetNextError(out error1, out errorCode, out errorDn))
+                GetNextError(out errorCode, out errorKodeverk, out errorDn);
+                sb.Append(errorDn);
+                while(GetNextError(out errorCode, out errorKodeverk, out errorDn))
                 {
-                    str.AppendLine();
-                    str.Append(errorDn);
+                    sb.AppendLine();
+                    sb.Append(errorDn);
                 }
-                error = str.ToString();
+                error = sb.ToString();
             }
             return st;
         }

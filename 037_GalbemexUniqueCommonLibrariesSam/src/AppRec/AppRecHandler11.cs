@@ -168,19 +168,19 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             error = null;
             if (status != AppRecCommon.Status.Ok)
             {
-                string s1;
-                string s2;
-                string s3;
+                string errorCode;
+                string errorKodeverk;
+                string errorDn;
                 // The first error is read outside the loop so that line breaks go only between
                 // entries. With errors "A" and "B" the result is "A", a newline, then "B".
-                GetNextError(out s1, out s2, out s3);
-                sb.Append(s3);
+                GetNextError(out errorCode, out errorKodeverk, out errorDn);
+                sb.Append(errorDn);
                 // Stops when the enumerator is drained. The drain resets _enumError, so a later
                 // call reads from the start again.
-                while (GetNextError(out s1, out s2, out s3))
+                while (GetNextError(out errorCode, out errorKodeverk, out errorDn))
                 {
                     sb.AppendLine();
-                    sb.Append(s3);
+                    sb.Append(errorDn);
                 }
                 error = sb.ToString();
             }
