@@ -11,7 +11,7 @@ namespace Rallavik.Online.OnlineBooking.ServiceContracts.Integration.v1
         { 
             get { return _Name; }
             // Names are stored in lower case so comparisons ignore case. Null stays null.
-            set { _Name = (value == null) ? (string)null : value.ToLowerInvariant(); }
+            set { _Name = (value == null) ? null : value.ToLowerInvariant(); }
         }
         [DataMember(Order = 2)]
         public System.Guid AccountID
