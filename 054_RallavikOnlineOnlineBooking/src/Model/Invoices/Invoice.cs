@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Runtime.Serialization;
+using Rallavik.Online.OnlineBooking.Model.Journal;
 
 namespace Rallavik.Online.OnlineBooking.Model.Invoices
 {
@@ -228,15 +229,15 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
             // be excluded.
             switch (recordTypeCode)
             {
-                case 2000:
-                case 2300:
-                case 2200:
-                case 2100:
-                case 2400:
-                case 3200:
-                case 7500:
-                case 7501:
-                case 32003:
+                case JournalEntryCode.PaymentCash:
+                case JournalEntryCode.PaymentPostTranfer:
+                case JournalEntryCode.PaymentBankTransfer:
+                case JournalEntryCode.PaymentCard:
+                case JournalEntryCode.Depreciation:
+                case JournalEntryCode.ReminderFee:
+                case JournalEntryCode.VatLow:
+                case JournalEntryCode.VatHigh:
+                case JournalEntryCode.TransferPaymentSource:
                     return false;
                 default:
                     return true;

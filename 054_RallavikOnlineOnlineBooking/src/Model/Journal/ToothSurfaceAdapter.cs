@@ -28,7 +28,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Journal
             {
                 // For these trauma record types the result is just "r", whatever root bits are
                 // set.
-                if (recordTypeCode == 24400 || recordTypeCode == 12100 || recordTypeCode == 21500) // trauma
+                if (recordTypeCode == JournalEntryCode.oKodeTraume || recordTypeCode == JournalEntryCode.oKodeTraumeD || recordTypeCode == JournalEntryCode.oKodeTraumeT) // trauma
                 {
                     return "r"; //1506 Roten
                 }
