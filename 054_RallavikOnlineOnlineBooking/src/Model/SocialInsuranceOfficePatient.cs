@@ -52,13 +52,13 @@ namespace Rallavik.Online.OnlineBooking.Model
         {
             // Reports null when no date is stored or the stored date falls before the default
             // date, so placeholder dates never reach callers.
-            get { return (_highCostStartDate == null || ((DateTime)_highCostStartDate).IsBeforeDefaultDate()) ? null : (DateTime?)_highCostStartDate; }
+            get { return (_highCostStartDate == null || ((DateTime)_highCostStartDate).IsBeforeDefaultDate()) ? null : _highCostStartDate; }
             set { _highCostStartDate = value; }
         }
         public virtual DateTime? HighCostEndDate
         {
             // Same rule as HighCostStartDate: a null or too-early stored end date reads as null.
-            get { return (_highCostEndDate == null || ((DateTime)_highCostEndDate).IsBeforeDefaultDate()) ? null : (DateTime?)_highCostEndDate; }
+            get { return (_highCostEndDate == null || ((DateTime)_highCostEndDate).IsBeforeDefaultDate()) ? null : _highCostEndDate; }
             set { _highCostEndDate = value; }
         }
         public virtual string Registration
