@@ -206,14 +206,14 @@ namespace OPUS.DataAccess
                     {
                         // All nested messages are joined so the reason from the innermost
                         // exception is kept in the rethrown message.
-                        string str = "";
-                        for (Exception exception2 = exception; exception2 != null; exception2 = exception2.InnerException)
+                        string reason = "";
+                        for (Exception current = exception; current != null; current = current.InnerException)
                         {
-                            str = str + exception2.Message + "\n";
+                            reason = reason + current.Message + "\n";
                         }
                         // The first failure stops the run; methods after it in FullDBVer order are
                         // not invoked and earlier ones are not undone.
-                        throw new Exception(string.Format("Method {0} failed and threw an exception.\nReason: {1}", info.Name, str));
+                        throw new Exception(string.Format("Method {0} failed and threw an exception.\nReason: {1}", info.Name, reason));
                     }
                 }
             }
