@@ -25,7 +25,7 @@ namespace OPUS.DataAccess
         {
             // The SP arguments repeat the values in the OpusDB attribute above the method, so
             // change both together.
-            SP cls = new SP("Createpedstatistics", OpusAppVer.Opus71, 2516, "", OPUS.Main.OpusBuild.Internal, OpusAppVer.Opus71, 2611);
+            SP sp = new SP("Createpedstatistics", OpusAppVer.Opus71, 2516, "", OPUS.Main.OpusBuild.Internal, OpusAppVer.Opus71, 2611);
 
             StringBuilder strBuffer = new StringBuilder();
 
@@ -519,9 +519,9 @@ namespace OPUS.DataAccess
 
             // The script is stored, not run, here. Executing CommandLine is what creates the
             // procedure.
-            cls.CommandLine = strBuffer.ToString();
+            sp.CommandLine = strBuffer.ToString();
 
-            return cls;
+            return sp;
 
         }
 
@@ -535,7 +535,7 @@ namespace OPUS.DataAccess
         {
             // The SP arguments repeat the values in the attribute above the method and must be
             // kept in step with it.
-            SP cls = new SP("SelectHealthFullByID", OpusAppVer.Opus60, 0, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2533);
+            SP sp = new SP("SelectHealthFullByID", OpusAppVer.Opus60, 0, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2533);
 
             // The shared buffer is reset first, so text from an earlier builder does not get
             // prepended to this script.
@@ -564,9 +564,9 @@ namespace OPUS.DataAccess
             _commandLine += "Select * from HealthField \n";
             _commandLine += "RETURN \n";
 
-            cls.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return cls;
+            return sp;
         }
 
 
@@ -577,7 +577,7 @@ namespace OPUS.DataAccess
         public SP SelectPeriodontalDeepestPocketByPatientID2549()
         {
             // Unlike the other builders, this call passes no OpusBuild value.
-            SP cls = new SP("SelectPeriodontalDeepestPocketByPatientID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2549);
+            SP sp = new SP("SelectPeriodontalDeepestPocketByPatientID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2549);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectPeriodontalDeepestPocketByPatientID\n";
@@ -601,9 +601,9 @@ namespace OPUS.DataAccess
             _commandLine += "\n";
             _commandLine += "RETURN\n";
 
-            cls.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return cls;
+            return sp;
         }
 
         /// <summary>
@@ -613,7 +613,7 @@ namespace OPUS.DataAccess
         public SP InsertPreLastName2569()
         {
             // No OpusBuild value is passed here, matching the builder above.
-            SP cls = new SP("InsertPreLastName", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2569);
+            SP sp = new SP("InsertPreLastName", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2569);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.InsertPreLastName\n";
@@ -636,9 +636,9 @@ namespace OPUS.DataAccess
             // session.
             _commandLine += "\tSELECT * FROM PreLastName WHERE PreLastNameID = @@Identity\n";
 
-            cls.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return cls;
+            return sp;
         }
 
 

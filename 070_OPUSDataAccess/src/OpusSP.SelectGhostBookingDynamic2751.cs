@@ -16,7 +16,7 @@ namespace OPUS.DataAccess
         {
             // Returns an SP whose CommandLine holds the full CREATE PROCEDURE text. The SP carries
             // the name and version numbers passed here.
-            SP obj = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 2745, "", OpusAppVer.Opus71, 2751);
+            SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 2745, "", OpusAppVer.Opus71, 2751);
 
             /* 
              * Ghost bookings dynamic func.
@@ -252,8 +252,8 @@ namespace OPUS.DataAccess
 
             // _commandLine is a shared field. It is reset at the start, so the text assigned here
             // holds only this procedure.
-            obj.CommandLine = _commandLine;
-            return obj;
+            sp.CommandLine = _commandLine;
+            return sp;
         }
         #endregion
 

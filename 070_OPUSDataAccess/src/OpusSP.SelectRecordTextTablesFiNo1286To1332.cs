@@ -19,7 +19,7 @@ namespace OPUS.DataAccess
         {
             // The "from" and "to" versions passed here repeat the attribute's range. The empty
             // string argument is passed the same way in every version of this procedure.
-            SP foo =
+            SP sp =
                 new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1284, "",
                 OpusAppVer.Opus60, (short)1330);
 
@@ -124,9 +124,9 @@ namespace OPUS.DataAccess
             _commandLine += "        	\n";
             _commandLine += "	        RETURN      \n";
 
-            foo.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return foo;
+            return sp;
         }
 
 
@@ -139,7 +139,7 @@ namespace OPUS.DataAccess
         public SP SelectRecordTextTablesFi1332()
         {
             // These constructor versions mirror the attribute's 1330 to 1332 range.
-            SP foo =
+            SP sp =
                 new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1330, "",
                 OpusAppVer.Opus60, (short)1332);
 
@@ -222,9 +222,9 @@ namespace OPUS.DataAccess
             _commandLine += "        	\n";
             _commandLine += "	        RETURN      \n";
 
-            foo.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return foo;
+            return sp;
         }
 
 
@@ -237,7 +237,7 @@ namespace OPUS.DataAccess
             public SP SelectRecordTextTablesNo1286()
         {
             // These constructor versions mirror the attribute's 1284 to 1286 range.
-            SP foo =
+            SP sp =
                 new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1284, "",
                 OpusAppVer.Opus60, (short)1286);
 
@@ -318,9 +318,9 @@ namespace OPUS.DataAccess
             _commandLine += "        	\n";
             _commandLine += "	        RETURN      \n";
 
-            foo.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return foo;
+            return sp;
         }
 
         /// <summary>
@@ -332,7 +332,7 @@ namespace OPUS.DataAccess
         public SP SelectRecordTextTablesNo1330()
         {
             // These constructor versions mirror the attribute's 1286 to 1330 range.
-            SP foo =
+            SP sp =
                 new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1286, "",
                 OpusAppVer.Opus60, (short)1330);
 
@@ -413,9 +413,9 @@ namespace OPUS.DataAccess
             _commandLine += "	        RETURN\n";
             // The finished text is stored on the SP object, which is the only thing returned.
             // _commandLine still holds the same text until the next method resets it.
-            foo.CommandLine = _commandLine;
+            sp.CommandLine = _commandLine;
 
-            return foo;
+            return sp;
         }
         #endregion STOREDPROCEDURES
     }

@@ -539,34 +539,34 @@ namespace OPUS.DataAccess
             // The text is built in a local string here, not in _commandLine, so the shared field
             // keeps whatever the previous builder left in it. The default of 0 lets callers run
             // the procedure with no argument.
-            string str = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
-            str = str + "AS \n";
-            str = str + "    SELECT UserID, \n";
-            str = str + "           TS_User, \n";
-            str = str + "           ExternalUser_ID, \n";
-            str = str + "           Employee_ID, \n";
-            str = str + "           [FullName], \n";
-            str = str + "           ShortName, \n";
-            str = str + "           Username, \n";
-            str = str + "           Description, \n";
-            str = str + "           Active, \n";
-            str = str + "           RegDeletedDate, \n";
-            str = str + "           PersonalIdentityNumber, \n";
-            str = str + "           ForceUpdatePassword, \n";
-            str = str + "           Expires, \n";
-            str = str + "           ExpiryDate, \n";
+            string commandLine = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
+            commandLine = commandLine + "AS \n";
+            commandLine = commandLine + "    SELECT UserID, \n";
+            commandLine = commandLine + "           TS_User, \n";
+            commandLine = commandLine + "           ExternalUser_ID, \n";
+            commandLine = commandLine + "           Employee_ID, \n";
+            commandLine = commandLine + "           [FullName], \n";
+            commandLine = commandLine + "           ShortName, \n";
+            commandLine = commandLine + "           Username, \n";
+            commandLine = commandLine + "           Description, \n";
+            commandLine = commandLine + "           Active, \n";
+            commandLine = commandLine + "           RegDeletedDate, \n";
+            commandLine = commandLine + "           PersonalIdentityNumber, \n";
+            commandLine = commandLine + "           ForceUpdatePassword, \n";
+            commandLine = commandLine + "           Expires, \n";
+            commandLine = commandLine + "           ExpiryDate, \n";
             // UsePKILogin is returned in every version from this one on, but the InsertUser and
             // UpdateUser scripts shown never write it.
-            str = str + "           UsePKILogin \n";
-            str = str + "    FROM   [User] \n";
+            commandLine = commandLine + "           UsePKILogin \n";
+            commandLine = commandLine + "    FROM   [User] \n";
             // When the flag is 0, only rows with IsOnlineBooking = 0 are returned. A row whose
             // IsOnlineBooking is NULL fails both conditions and is left out unless the flag is 1.
             // Passing 1 returns every row.
-            str = str + "    WHERE  IsOnlineBooking = 0 \n";
-            str = str + "            OR @includeNonInteractiveUsers = 1 \n";
+            commandLine = commandLine + "    WHERE  IsOnlineBooking = 0 \n";
+            commandLine = commandLine + "            OR @includeNonInteractiveUsers = 1 \n";
             // The text ends without a newline because this is the last line of the procedure body.
-            str = str + "    ORDER  BY Username ";
-            sp.CommandLine = str;
+            commandLine = commandLine + "    ORDER  BY Username ";
+            sp.CommandLine = commandLine;
             return sp;
         }
 
@@ -575,32 +575,32 @@ namespace OPUS.DataAccess
         {
             // The bounds run from Opus71/0x953 to 0xa17, directly after SelectUserList2387.
             SP sp = new SP("SelectUserList", OpusAppVer.Opus71, 0x953, "", OpusAppVer.Opus71, 0xa17);
-            string str = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
-            str = str + "AS \n";
-            str = str + "    SELECT UserID, \n";
-            str = str + "           TS_User, \n";
-            str = str + "           ExternalUser_ID, \n";
-            str = str + "           Employee_ID, \n";
-            str = str + "           [FullName], \n";
-            str = str + "           ShortName, \n";
-            str = str + "           Username, \n";
-            str = str + "           Description, \n";
-            str = str + "           Active, \n";
-            str = str + "           RegDeletedDate, \n";
-            str = str + "           PersonalIdentityNumber, \n";
-            str = str + "           ForceUpdatePassword, \n";
-            str = str + "           Expires, \n";
-            str = str + "           ExpiryDate, \n";
-            str = str + "           UsePKILogin, \n";
+            string commandLine = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
+            commandLine = commandLine + "AS \n";
+            commandLine = commandLine + "    SELECT UserID, \n";
+            commandLine = commandLine + "           TS_User, \n";
+            commandLine = commandLine + "           ExternalUser_ID, \n";
+            commandLine = commandLine + "           Employee_ID, \n";
+            commandLine = commandLine + "           [FullName], \n";
+            commandLine = commandLine + "           ShortName, \n";
+            commandLine = commandLine + "           Username, \n";
+            commandLine = commandLine + "           Description, \n";
+            commandLine = commandLine + "           Active, \n";
+            commandLine = commandLine + "           RegDeletedDate, \n";
+            commandLine = commandLine + "           PersonalIdentityNumber, \n";
+            commandLine = commandLine + "           ForceUpdatePassword, \n";
+            commandLine = commandLine + "           Expires, \n";
+            commandLine = commandLine + "           ExpiryDate, \n";
+            commandLine = commandLine + "           UsePKILogin, \n";
             // These two columns match the e-prescription parameters that InsertUser2583 and
             // UpdateUser2583 accept for the same version range.
-            str = str + "\tEprescriptionAssistant,\n";
-            str = str + "\tEprescriptionPrescriber\n";
-            str = str + "    FROM   [User] \n";
-            str = str + "    WHERE  IsOnlineBooking = 0 \n";
-            str = str + "            OR @includeNonInteractiveUsers = 1 \n";
-            str = str + "    ORDER  BY Username ";
-            sp.CommandLine = str;
+            commandLine = commandLine + "\tEprescriptionAssistant,\n";
+            commandLine = commandLine + "\tEprescriptionPrescriber\n";
+            commandLine = commandLine + "    FROM   [User] \n";
+            commandLine = commandLine + "    WHERE  IsOnlineBooking = 0 \n";
+            commandLine = commandLine + "            OR @includeNonInteractiveUsers = 1 \n";
+            commandLine = commandLine + "    ORDER  BY Username ";
+            sp.CommandLine = commandLine;
             return sp;
         }
 
@@ -610,33 +610,33 @@ namespace OPUS.DataAccess
             // This entry covers Opus71/0xa17 to 0xba9, the same range as InsertUser2985 and
             // UpdateUser2985. Its result set therefore matches the columns those versions write.
             SP sp = new SP("SelectUserList", OpusAppVer.Opus71, 0xa17, "", OpusAppVer.Opus71, 0xba9);
-            string str = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
-            str = str + "AS \n";
-            str = str + "    SELECT UserID, \n";
-            str = str + "           TS_User, \n";
-            str = str + "           ExternalUser_ID, \n";
-            str = str + "           Employee_ID, \n";
-            str = str + "           [FullName], \n";
-            str = str + "           ShortName, \n";
-            str = str + "           Username, \n";
-            str = str + "           Description, \n";
-            str = str + "           Active, \n";
-            str = str + "           RegDeletedDate, \n";
-            str = str + "           PersonalIdentityNumber, \n";
-            str = str + "           ForceUpdatePassword, \n";
-            str = str + "           Expires, \n";
-            str = str + "           ExpiryDate, \n";
-            str = str + "           UsePKILogin, \n";
-            str = str + "\t       EprescriptionAssistant,\n";
-            str = str + "\t       EprescriptionPrescriber,\n";
+            string commandLine = "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
+            commandLine = commandLine + "AS \n";
+            commandLine = commandLine + "    SELECT UserID, \n";
+            commandLine = commandLine + "           TS_User, \n";
+            commandLine = commandLine + "           ExternalUser_ID, \n";
+            commandLine = commandLine + "           Employee_ID, \n";
+            commandLine = commandLine + "           [FullName], \n";
+            commandLine = commandLine + "           ShortName, \n";
+            commandLine = commandLine + "           Username, \n";
+            commandLine = commandLine + "           Description, \n";
+            commandLine = commandLine + "           Active, \n";
+            commandLine = commandLine + "           RegDeletedDate, \n";
+            commandLine = commandLine + "           PersonalIdentityNumber, \n";
+            commandLine = commandLine + "           ForceUpdatePassword, \n";
+            commandLine = commandLine + "           Expires, \n";
+            commandLine = commandLine + "           ExpiryDate, \n";
+            commandLine = commandLine + "           UsePKILogin, \n";
+            commandLine = commandLine + "\t       EprescriptionAssistant,\n";
+            commandLine = commandLine + "\t       EprescriptionPrescriber,\n";
             // SFMAdmin is not in this list. This entry ends at 0xba9, before the versions that add
             // that column.
-            str = str + "\t       AnonymizedTimebook\n";
-            str = str + "    FROM   [User] \n";
-            str = str + "    WHERE  IsOnlineBooking = 0 \n";
-            str = str + "            OR @includeNonInteractiveUsers = 1 \n";
-            str = str + "    ORDER  BY Username ";
-            sp.CommandLine = str;
+            commandLine = commandLine + "\t       AnonymizedTimebook\n";
+            commandLine = commandLine + "    FROM   [User] \n";
+            commandLine = commandLine + "    WHERE  IsOnlineBooking = 0 \n";
+            commandLine = commandLine + "            OR @includeNonInteractiveUsers = 1 \n";
+            commandLine = commandLine + "    ORDER  BY Username ";
+            sp.CommandLine = commandLine;
             return sp;
         }
     }
