@@ -100,7 +100,7 @@ namespace OPUS.DataAccess
                 // and on values outside the Int32 range, which aborts the loop with no rows
                 // changed.
                 if (int.Parse(paymentSpecificationResponseType.totalamount) == 0)
-                    updateList.Add((string)dataSet.Tables[0].Rows[i]["SeFKResponseMessageID"].ToString()); 
+                    updateList.Add(dataSet.Tables[0].Rows[i]["SeFKResponseMessageID"].ToString()); 
             }
 
             // Builds a comma-separated list of the collected IDs, e.g. "12, 57, 301", for the IN

@@ -163,36 +163,36 @@ namespace OPUS.DataAccess
             // needs both steps to cover ID.
             tJournal.PrimaryKey.Add("PK_Journal_ID");
             tJournal.PrimaryKey.Fields.Add("ID");
-            tJournal.Indexes.Add("IX_Journal_PID_DATO", false, OpusAppVer.Opus51, Since, (string[])new[] { "PID", "Dato" });
-            tJournal.Indexes.Add("IX_Journal_PID", false, OpusAppVer.Opus51, Since, (string[])new[] { "PID" });
-            tJournal.Indexes.Add("IX_Journal_FaktID", false, OpusAppVer.Opus51, Since, (string[])new[] { "FaktID" });
-            tJournal.Indexes.Add("IX_Journal_RID", false, OpusAppVer.Opus51, Since, (string[])new[] { "RID" });
-            tJournal.Indexes.Add("IX_Journal_Kode", false, OpusAppVer.Opus51, Since, (string[])new[] { "Kode" });
-            tJournal.Indexes.Add("IX_Journal_TVRID", false, OpusAppVer.Opus51, Since, (string[])new[] { "TVRID" });
-            tJournal.Indexes.Add("IX_Journal_SBID", false, OpusAppVer.Opus51, Since, (string[])new[] { "SBID" });
-            tJournal.Indexes.Add("IX_Journal_BetID_Index", false, OpusAppVer.Opus51, Since, (string[])new[] { "BetID" });
-            tJournal.Indexes.Add("IX_Journal_TSID", false, OpusAppVer.Opus51, Since, (string[])new[] { "TSID" });
-            tJournal.Indexes.Add("IX_Journal_EcoExport_ID", false, OpusAppVer.Opus51, Since, (string[])new[] { "EcoExport_ID" });
+            tJournal.Indexes.Add("IX_Journal_PID_DATO", false, OpusAppVer.Opus51, Since, new[] { "PID", "Dato" });
+            tJournal.Indexes.Add("IX_Journal_PID", false, OpusAppVer.Opus51, Since, new[] { "PID" });
+            tJournal.Indexes.Add("IX_Journal_FaktID", false, OpusAppVer.Opus51, Since, new[] { "FaktID" });
+            tJournal.Indexes.Add("IX_Journal_RID", false, OpusAppVer.Opus51, Since, new[] { "RID" });
+            tJournal.Indexes.Add("IX_Journal_Kode", false, OpusAppVer.Opus51, Since, new[] { "Kode" });
+            tJournal.Indexes.Add("IX_Journal_TVRID", false, OpusAppVer.Opus51, Since, new[] { "TVRID" });
+            tJournal.Indexes.Add("IX_Journal_SBID", false, OpusAppVer.Opus51, Since, new[] { "SBID" });
+            tJournal.Indexes.Add("IX_Journal_BetID_Index", false, OpusAppVer.Opus51, Since, new[] { "BetID" });
+            tJournal.Indexes.Add("IX_Journal_TSID", false, OpusAppVer.Opus51, Since, new[] { "TSID" });
+            tJournal.Indexes.Add("IX_Journal_EcoExport_ID", false, OpusAppVer.Opus51, Since, new[] { "EcoExport_ID" });
             // This index is introduced at build 1211 under Opus60, so it is created only when
             // upgrading across that build.
-            tJournal.Indexes.Add("IX_Journal_REFTBID", false, OpusAppVer.Opus60, 1211, (string[])new[] { "REFTBID" });
+            tJournal.Indexes.Add("IX_Journal_REFTBID", false, OpusAppVer.Opus60, 1211, new[] { "REFTBID" });
             // From here on, some index column names are written in square brackets while earlier
             // ones are not. Both forms name the same column. New entries should follow whichever
             // form the index overload they use expects.
-            tJournal.Indexes.Add("IX_Journal_PID_Kode_Dato_CodeY", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[PID]", "[Kode]", "[Dato]", "[CodeY]" });
-            tJournal.Indexes.Add("IX_Journal_Status_PID_RID_Hon", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[Status]", "[PID]", "[RID]", "[Hon]" });
+            tJournal.Indexes.Add("IX_Journal_PID_Kode_Dato_CodeY", false, OpusAppVer.Opus60, 1278, new[] { "[PID]", "[Kode]", "[Dato]", "[CodeY]" });
+            tJournal.Indexes.Add("IX_Journal_Status_PID_RID_Hon", false, OpusAppVer.Opus60, 1278, new[] { "[Status]", "[PID]", "[RID]", "[Hon]" });
             // In these wide indexes the column order matters. Only queries that filter on a
             // leading prefix of the list, here starting with PID, can seek on the index.
-            tJournal.Indexes.Add("IX_Journal_Large_8_A", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[PID]", "[Skjult]", "[Kode]", "[Status]", "[TakstID]", "[ID]", "[RefDato]", "[Dato]" });
-            tJournal.Indexes.Add("IX_Journal_Large_12_A", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[PID]", "[Dato]", "[Status]", "[Tann]", "[FL5]", "[FL4]", "[FL3]", "[FL2]", "[FL1]", "[CodeY]", "[CodeX]", "[Kode]" });
+            tJournal.Indexes.Add("IX_Journal_Large_8_A", false, OpusAppVer.Opus60, 1278, new[] { "[PID]", "[Skjult]", "[Kode]", "[Status]", "[TakstID]", "[ID]", "[RefDato]", "[Dato]" });
+            tJournal.Indexes.Add("IX_Journal_Large_12_A", false, OpusAppVer.Opus60, 1278, new[] { "[PID]", "[Dato]", "[Status]", "[Tann]", "[FL5]", "[FL4]", "[FL3]", "[FL2]", "[FL1]", "[CodeY]", "[CodeX]", "[Kode]" });
             // This index has the same fourteen columns as the next one, but the first leads with
             // Dato and the next with RID. Each serves queries filtered on its own leading column,
             // so reordering either one changes which queries it helps.
-            tJournal.Indexes.Add("IX_Journal_Large_14_A", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[Dato]", "[Kode]", "[Status]", "[Hon]", "[RID]", "[PID]", "[FaktID]", "[RefDato]", "[ID]", "[Fakturert]", "[CodeX]", "[RefHon]", "[CodeY]", "[FkHon]" });
-            tJournal.Indexes.Add("IX_Journal_Large_14_B", false, OpusAppVer.Opus60, 1278, (string[])new[] { "[RID]", "[Kode]", "[Status]", "[Hon]", "[Dato]", "[PID]", "[FaktID]", "[RefDato]", "[ID]", "[Fakturert]", "[CodeX]", "[RefHon]", "[CodeY]", "[FkHon]" });
+            tJournal.Indexes.Add("IX_Journal_Large_14_A", false, OpusAppVer.Opus60, 1278, new[] { "[Dato]", "[Kode]", "[Status]", "[Hon]", "[RID]", "[PID]", "[FaktID]", "[RefDato]", "[ID]", "[Fakturert]", "[CodeX]", "[RefHon]", "[CodeY]", "[FkHon]" });
+            tJournal.Indexes.Add("IX_Journal_Large_14_B", false, OpusAppVer.Opus60, 1278, new[] { "[RID]", "[Kode]", "[Status]", "[Hon]", "[Dato]", "[PID]", "[FaktID]", "[RefDato]", "[ID]", "[Fakturert]", "[CodeX]", "[RefHon]", "[CodeY]", "[FkHon]" });
             // The BehDato index arrives at build 1441. It supports filtering by treatment date as
             // opposed to registration date (Dato).
-            tJournal.Indexes.Add("IX_Journal_BehDato", false, OpusAppVer.Opus60, 1441, (string[]) new[] { "BehDato" });
+            tJournal.Indexes.Add("IX_Journal_BehDato", false, OpusAppVer.Opus60, 1441, new[] { "BehDato" });
             // This overload splits the index into keys, the ordered seek columns, and columns,
             // which are carried as included columns only. Each array holds one string with the
             // comma-separated list inside it, not one element per column. Entries added later
@@ -208,7 +208,7 @@ namespace OPUS.DataAccess
             tJournal.Indexes.Add("INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7", false, OpusAppVer.Opus71, 0, "", includeFields: new[] { "[TakstID], [Dato], [Hon], [RefHon], [RefTB], [FkHon2], [BehDato]" }, fields: new[] { "[PID] ASC, [RID] ASC, [ID] ASC, [Skjult] ASC, [Kode] ASC, [Status] ASC, [InsuranceSystem] ASC, [Fordeling] ASC, [TVRID] ASC" });
             // This index on AnBetID arrives at Opus71 build 2131, even though the column itself
             // has existed since Opus51.
-            tJournal.Indexes.Add("IX_Journal_AnBetID", false, OpusAppVer.Opus71, 2131, (string[])new string[] { "AnBetID" });
+            tJournal.Indexes.Add("IX_Journal_AnBetID", false, OpusAppVer.Opus71, 2131, new string[] { "AnBetID" });
             // The keys are Kode and RefTBID, with CodeY only carried along. The earlier
             // IX_Journal_REFTBID has RefTBID as its leading key, so each index serves a different
             // filter.
@@ -280,8 +280,8 @@ namespace OPUS.DataAccess
             // The constraint is named first, and then JrLockedID is attached as its only column.
             tJrLocked.PrimaryKey.Add("PK_JrLockedID");
             tJrLocked.PrimaryKey.Fields.Add("JrLockedID");
-            tJrLocked.Indexes.Add("IX_JrLockedKode", false, OpusAppVer.Opus62, Since, (string[])new[] { "Kode" });
-            tJrLocked.Indexes.Add("IX_DentalRecord_ID", false, OpusAppVer.Opus62, Since, (string[])new[] { "DentalRecord_ID" });
+            tJrLocked.Indexes.Add("IX_JrLockedKode", false, OpusAppVer.Opus62, Since, new[] { "Kode" });
+            tJrLocked.Indexes.Add("IX_DentalRecord_ID", false, OpusAppVer.Opus62, Since, new[] { "DentalRecord_ID" });
             return tJrLocked;
         }
     }

@@ -501,7 +501,7 @@ namespace OPUS.DataAccess
         public void Update1922()
         {
             MainFetcher fetcher = new MainFetcher();
-            fetcher.LoginInfo = ((OPUSDataAccessor)this.DBFetcher).LoginInfo;
+            fetcher.LoginInfo = this.DBFetcher.LoginInfo;
             EconomyType Economy = fetcher.GetDBEconomyType();
 
             //Only create if ecomony

@@ -153,7 +153,7 @@ namespace OPUS.DataAccess
 						
 						OpusDBPredef opusDBPredef = new OpusDBPredef(_db); 
 						
-						return (DataTable)opusDBPredef.AddDataTable(dtName); 
+						return opusDBPredef.AddDataTable(dtName); 
 					} 
 				} 
 				catch (NullReferenceException) 
