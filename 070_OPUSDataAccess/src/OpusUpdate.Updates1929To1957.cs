@@ -824,7 +824,7 @@ namespace OPUS.DataAccess
             // The journal grid settings are converted only when at least one permission row with
             // value 32 exists for the summary menu entity; otherwise nothing is imported. TOP 1 is
             // only used to test whether such a row exists.
-            DataSet ds = MSSQLDM.ExecuteSQLAdapter("SELECT TOP 1 * FROM Permission WHERE Permission = 32 AND PermissionEntity_ID = " + ((int)PermissionEntity.POMenuSummary).ToString() + " order by permissionid desc", ref count, ref error);
+            DataSet ds = MSSQLDM.ExecuteSQLAdapter("SELECT TOP 1 * FROM Permission WHERE Permission = 32 AND PermissionEntity_ID = " + PermissionEntity.POMenuSummary.ToString() + " order by permissionid desc", ref count, ref error);
             if (ds.Tables.Count > 0 && ds.Tables[0].Rows.Count > 0)
             {
                 try

@@ -617,8 +617,8 @@ namespace OPUS.DataAccess
         [OpusDB(2689, OpusAppVer.Opus71, 2689, OPUS.Main.OpusBuild.General)]
         public void Update2689()
         {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewBookingStatuses, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewBookingStatusHistory, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.ViewBookingStatuses, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.ViewBookingStatusHistory, true);
         }
 
         [OpusDB(2688, OpusAppVer.Opus71, 2688, OPUS.Main.OpusBuild.General)]
@@ -658,14 +658,14 @@ namespace OPUS.DataAccess
         [OpusDB(2657, OpusAppVer.Opus71, 2657, OPUS.Main.OpusBuild.General)]
         public void Update2657()
         {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.DisableAutoLogout, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.DisableAutoLogout, true);
         }
 
         [OpusDB(2638, OpusAppVer.Opus71, 2638, OPUS.Main.OpusBuild.General)]
         public void Update2638()
         {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.Auto_classic, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.Auto_material, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.Auto_classic, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.Auto_material, true);
         }
 
         [OpusDB(2636, OpusAppVer.Opus71, 2636, OPUS.Main.OpusBuild.General)]
@@ -697,7 +697,7 @@ namespace OPUS.DataAccess
             sb.AppendLine("VALUES ('68D66499-72E6-4B23-9FE6-15D9ECCC61F8', NULL, NULL, NULL, 'https://optin-ocr-report-dev.azurewebsites.net/AccountBalancing.svc', 1)");
             sb.AppendLine("END ");
             MSSQLDM.ExecuteSQL(sb.ToString());
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.DisableMouseWheelOnInputControls, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.DisableMouseWheelOnInputControls, true);
         }
 
         [OpusDB(2633, OpusAppVer.Opus71, 2633, OPUS.Main.OpusBuild.General)]
@@ -737,13 +737,13 @@ namespace OPUS.DataAccess
         [OpusDB(2607, OpusAppVer.Opus71, 2607, OPUS.Main.OpusBuild.General)]
         public void Update2607()
         {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewCourseHistory, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.ViewCourseHistory, true);
         }
 
         [OpusDB(2606, OpusAppVer.Opus71, 2606, OPUS.Main.OpusBuild.General)]
         public void Update2606()
         {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewCourses, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.ViewCourses, true);
         }
     }
 }
