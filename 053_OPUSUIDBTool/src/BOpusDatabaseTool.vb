@@ -470,9 +470,8 @@ Public Class BOpusDatabaseTool
     ''' errors are not caught here.
     ''' </summary>
     Public Overloads Function DeleteJob(ByVal jobID As Guid, ByVal jobName As String) As Boolean
-        Dim result2, result As Boolean
+        Dim result As Boolean
         result = False
-        result2 = False
         Dim sqlConnection As SqlConnection = Nothing
         Dim strSqldeletejobschedule As String = ""
         Dim strSqldeletejobsteps As String = ""
@@ -496,8 +495,7 @@ Public Class BOpusDatabaseTool
             KillConnection(sqlConnection)
 
         End If
-        result2 = result
-        Return result2
+        Return result
     End Function
 
     Private Function GetBackupPath() As String
