@@ -203,7 +203,7 @@ Partial Public Class frmConfigureBackup
     Private Function GetWeekdays() As RunAtDayFlags
 
         ' With no day checked, the result is 0, meaning no flags.
-        Dim runAtDay As RunAtDayFlags = 0
+        Dim runAtDay As RunAtDayFlags = RunAtDayFlags.None
         If chkMonday.Checked Then
             runAtDay = runAtDay Or RunAtDayFlags.Monday
         End If
