@@ -111,7 +111,7 @@ namespace OPUS.DataAccess
             bool ok = false;
             // Build is a flag set. The change counts only if at least one of its flags is shared
             // with CurrentBuild, and the default All is assumed to share one.
-            if ((this.Build & CurrentBuild) == (OpusBuild)0)
+            if ((this.Build & CurrentBuild) == OpusBuild.None)
                 ok = false;
             else // correct build specification
             {

@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// The numeric arguments of this attribute are used as they stand; this method only defines
         /// the conversion body.
         /// </summary>
-        [OpusDB("Convert6045_JrPreDefToTreatment", 6045, OpusAppVer.Opus51, 45, (OpusBuild)32767)]
+        [OpusDB("Convert6045_JrPreDefToTreatment", 6045, OpusAppVer.Opus51, 45, OpusBuild.General)]
         public void Convert6045_JrPreDefToTreatment() 
         {
             // Every statement below runs on this one connection and transaction, so a failure at

@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
 		/// The name in the attribute, the SP constructor and the CREATE PROCEDURE line should all
 		/// be the same procedure name.
 		/// </summary>
-		[OpusDB("InsertBookingDuration", 1767, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus71, 1873)]
+		[OpusDB("InsertBookingDuration", 1767, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus71, 1873)]
 		public SP InsertBookingDuration()
 		{
 			// The version and build arguments here repeat those in the attribute above, so a
@@ -55,7 +55,7 @@ namespace OPUS.DataAccess
 			return sp;
 
 		}
-		[OpusDB("UpdateBookingDuration", 1768, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus71, 1873)]
+		[OpusDB("UpdateBookingDuration", 1768, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus71, 1873)]
 		public SP UpdateBookingDuration()
 		{
 			SP sp = new SP("UpdateBookingDuration", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1873);
@@ -103,7 +103,7 @@ namespace OPUS.DataAccess
 
 		}
 
-		[OpusDB("DeleteBookingDuration", 1769, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus71, 1873)]
+		[OpusDB("DeleteBookingDuration", 1769, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus71, 1873)]
 		public SP DeleteBookingDuration()
 		{
 			SP sp = new SP("DeleteBookingDuration", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1873);
@@ -126,7 +126,7 @@ namespace OPUS.DataAccess
 		}
 
 
-		[OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 1341, (OpusBuild)32767)]
+		[OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 1341, OpusBuild.General)]
 		public SP SelectBookingByID()
 		{
 			SP sp = new SP("SelectBookingByID", OpusAppVer.Opus60, 1341, "");
@@ -156,10 +156,10 @@ namespace OPUS.DataAccess
 			return sp;
 
 		}
-		[OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1276, (OpusBuild)32767, OpusAppVer.Opus71, 1947)]
+		[OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1276, OpusBuild.General, OpusAppVer.Opus71, 1947)]
 		public SP SelectBookingDynamicByID()
 		{
-			SP sp = new SP("SelectBookingDynamicByID", OpusAppVer.Opus60, 1276, "", (OpusBuild)32767, OpusAppVer.Opus71, 1947);
+			SP sp = new SP("SelectBookingDynamicByID", OpusAppVer.Opus60, 1276, "", OpusBuild.General, OpusAppVer.Opus71, 1947);
 			_commandLine = "";
 
 			_commandLine += "            CREATE PROCEDURE dbo.SelectBookingDynamicByID\n";
@@ -270,7 +270,7 @@ namespace OPUS.DataAccess
 			return sp;
 
 		}
-		[OpusDB("SelectBookingList", 1790, OpusAppVer.Opus60, 1175, (OpusBuild)32767)]
+		[OpusDB("SelectBookingList", 1790, OpusAppVer.Opus60, 1175, OpusBuild.General)]
 		public SP SelectBookingList()
 		{
 			SP sp = new SP("SelectBookingList", OpusAppVer.Opus60, 1175, "");

@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
         /// script covers Opus60 builds 1279 to 1313. The next method continues the same procedure
         /// name from 1313 onwards.
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1279, (OpusBuild)32767, OpusAppVer.Opus60, 1313 )]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1279, OpusBuild.General, OpusAppVer.Opus60, 1313 )]
         public SP GetBusinessWithEcoSettings1313()
         { 
             // The command text is collected in the shared _commandLine field. It is reset to an
@@ -74,7 +74,7 @@ namespace OPUS.DataAccess
         /// from Opus60 build 1313 to Opus62 build 1547. Its start build must equal the previous
         /// range's end build so that the two ranges leave no gap.
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1313, (OpusBuild)32767, OpusAppVer.Opus62, 1547 )]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1313, OpusBuild.General, OpusAppVer.Opus62, 1547 )]
         public SP GetBusinessWithEcoSettings1547()
         { 
             SP sp1535 = new SP("GetBusinessWithEcoSettings", OpusAppVer.Opus60, 1313, "", OpusAppVer.Opus62, 1547);
@@ -121,7 +121,7 @@ namespace OPUS.DataAccess
         /// plus BusinessActor and EconomySettingActor rows, adds address and phone rows when they
         /// are given, and then returns the stored record.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1279, (OpusBuild)32767, OpusAppVer.Opus60, 1313 )]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1279, OpusBuild.General, OpusAppVer.Opus60, 1313 )]
         public SP InsertBusiness1313()
         {
             SP sp800 = new SP("InsertBusiness", OpusAppVer.Opus60, 1279, "", OpusAppVer.Opus60, 1313);
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
         #endregion
 
        #region [UpdateBusiness,805,Opus60,1279,32767,Opus60,1313]
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1279, (OpusBuild)32767, OpusAppVer.Opus60, 1313 )]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1279, OpusBuild.General, OpusAppVer.Opus60, 1313 )]
         public SP UpdateBusiness1313()
         { 
             SP sp805 = new SP("UpdateBusiness", OpusAppVer.Opus60, 1279, "", OpusAppVer.Opus60, 1313);

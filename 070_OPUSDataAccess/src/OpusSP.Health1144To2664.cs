@@ -12,7 +12,7 @@ namespace OPUS.DataAccess {
         /// procedure, along with the version pair it is tagged with. InsertHealth only has this one
         /// version, which adds the general practitioner name and HPR columns.
         /// </summary>
-        [OpusDB("InsertHealth", 200, OpusAppVer.Opus71, 2007, (OpusBuild)32767, OpusAppVer.Opus71, 2426)]
+        [OpusDB("InsertHealth", 200, OpusAppVer.Opus71, 2007, OpusBuild.General, OpusAppVer.Opus71, 2426)]
         public SP InsertHealth2426() {
             // The second version pair passed here matches the last version pair in the attribute
             // above.
@@ -76,7 +76,7 @@ namespace OPUS.DataAccess {
         /// This is the first InsertHealthProp version. PropNB holds up to 500 characters here, and
         /// the newer version below widens it.
         /// </summary>
-        [OpusDB("InsertHealthProp", 220, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus71, 2426)]
+        [OpusDB("InsertHealthProp", 220, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus71, 2426)]
         public SP InsertHealthProp2426() {
             SP sp = new SP("InsertHealthProp", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2426);
             
@@ -108,7 +108,7 @@ namespace OPUS.DataAccess {
         /// The only change from the previous version is that PropNB is widened to varchar(4000), so
         /// longer free-text answers are kept. Shorter values are stored exactly as before.
         /// </summary>
-        [OpusDB("InsertHealthProp", 220, OpusAppVer.Opus71, 2426, (OpusBuild)32767, OpusAppVer.Opus71, 2664)]
+        [OpusDB("InsertHealthProp", 220, OpusAppVer.Opus71, 2426, OpusBuild.General, OpusAppVer.Opus71, 2664)]
         public SP InsertHealthProp2664() {
             SP sp = new SP("InsertHealthProp", OpusAppVer.Opus71, 2426, "", OpusAppVer.Opus71, 2664);
             
@@ -134,7 +134,7 @@ namespace OPUS.DataAccess {
             return sp;
         }
         
-        [OpusDB("SelectBusinessByID", 270, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus60, 1144)]
+        [OpusDB("SelectBusinessByID", 270, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus60, 1144)]
         public SP SelectBusinessByID1144() {
             SP sp = new SP("SelectBusinessByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1144);
             
@@ -179,7 +179,7 @@ namespace OPUS.DataAccess {
         /// The reader depends on the order of the result sets, which matches the list in the header
         /// comment. Inserting, removing or reordering a SELECT shifts every table after it.
         /// </summary>
-        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 1127, (OpusBuild)32767, OpusAppVer.Opus60, 1144)]
+        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 1127, OpusBuild.General, OpusAppVer.Opus60, 1144)]
         public SP SelectMainDataControlFiller1144() {
             SP sp = new SP("SelectMainDataControlFiller", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1144);
             
@@ -278,7 +278,7 @@ namespace OPUS.DataAccess {
         /// matches the stored rowversion. If another save came in between, no row changes, and
         /// SelectHealth returns the current stored record.
         /// </summary>
-        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus60, 1205)]
+        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus60, 1205)]
         public SP UpdateHealth1205() {
             SP sp = new SP("UpdateHealth", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1205);
             
@@ -335,7 +335,7 @@ namespace OPUS.DataAccess {
         /// This is the same as the previous version except for the WHERE clause, which adds the
         /// signed-record rule.
         /// </summary>
-        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 1205, (OpusBuild)32767, OpusAppVer.Opus60, 1221)]
+        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 1205, OpusBuild.General, OpusAppVer.Opus60, 1221)]
         public SP UpdateHealth1221() {
             SP sp = new SP("UpdateHealth", OpusAppVer.Opus60, 1205, "", OpusAppVer.Opus60, 1221);
             
@@ -387,7 +387,7 @@ namespace OPUS.DataAccess {
             return sp;
         }
         
-        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 1221, (OpusBuild)32767, OpusAppVer.Opus71, 2007)]
+        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus60, 1221, OpusBuild.General, OpusAppVer.Opus71, 2007)]
         public SP UpdateHealth2007() {
             SP sp = new SP("UpdateHealth", OpusAppVer.Opus60, 1221, "", OpusAppVer.Opus71, 2007);
             
@@ -440,7 +440,7 @@ namespace OPUS.DataAccess {
             return sp;
         }
         
-        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus71, 2007, (OpusBuild)32767, OpusAppVer.Opus71, 2426)]
+        [OpusDB("UpdateHealth", 710, OpusAppVer.Opus71, 2007, OpusBuild.General, OpusAppVer.Opus71, 2426)]
         public SP UpdateHealth2426() {
             SP sp = new SP("UpdateHealth", OpusAppVer.Opus71, 2007, "", OpusAppVer.Opus71, 2426);
             
@@ -497,7 +497,7 @@ namespace OPUS.DataAccess {
         /// In this first UpdateHealthProp version, the rowversion must match for the update to
         /// apply. The parent Health record's signed state is not checked.
         /// </summary>
-        [OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus60, 1205)]
+        [OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus60, 1205)]
         public SP UpdateHealthProp1205() {
             SP sp = new SP("UpdateHealthProp", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1205);
             
@@ -533,7 +533,7 @@ namespace OPUS.DataAccess {
         /// its parent Health row has a NULL SignDate. PropNB stays at varchar(500) here, although
         /// InsertHealthProp at the same version allows 4000.
         /// </summary>
-        [OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus60, 1205, (OpusBuild)32767, OpusAppVer.Opus71, 2426)]
+        [OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus60, 1205, OpusBuild.General, OpusAppVer.Opus71, 2426)]
         public SP UpdateHealthProp2426() {
             SP sp = new SP("UpdateHealthProp", OpusAppVer.Opus60, 1205, "", OpusAppVer.Opus71, 2426);
             

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor below carry the same version pair (2972 to 2984).
         /// Keep the two in step.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2972, (OpusBuild)32767, OpusAppVer.Opus71, 2984)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2972, OpusBuild.General, OpusAppVer.Opus71, 2984)]
         public SP InsertBusiness2984()
         {
             // The numbers here repeat the attribute above; a mismatch would describe the script
@@ -167,7 +167,7 @@ namespace OPUS.DataAccess
         /// This version starts at build 2984, where the previous version ends, so the two
         /// definitions chain without a gap.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2984, (OpusBuild)32767, OpusAppVer.Opus71, 2998)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2984, OpusBuild.General, OpusAppVer.Opus71, 2998)]
         public SP InsertBusiness2998()
         {
             // The numbers here repeat the attribute above (2984 to 2998). Keep the two in step.

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor below carry the same procedure name and version
         /// range. Keep the two in step when a version is added or changed.
         /// </summary>
-        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 0, (OpusBuild)32767, OpusAppVer.Opus60, 1090)]
+        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus60, 1090)]
         public SP InsertPatient1090()
         {
             // The range runs from Opus60 build 0 to Opus60 build 1090. This is the only
@@ -163,7 +163,7 @@ namespace OPUS.DataAccess
         /// the previous version's "to" build: 1092, 1782, 1835, 1998 and 2475. Keep the chain
         /// unbroken so every database build maps to exactly one script.
         /// </summary>
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus60, 0, (OpusBuild)4, OpusAppVer.Opus60, 1092)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus60, 0, OpusBuild.Norway, OpusAppVer.Opus60, 1092)]
         public SP InsertPatientNo1092()
         {
             // InsertPatientNo adds the national patient data for a patient that already exists.
@@ -209,7 +209,7 @@ namespace OPUS.DataAccess
             return SP;
         }
 
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus60, 1092, (OpusBuild)4, OpusAppVer.Opus70, 1782)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus60, 1092, OpusBuild.Norway, OpusAppVer.Opus70, 1782)]
         public SP InsertPatientNo1782()
         {
             // From build 1092 on, the SocialSecurityOfficeName parameter and column are gone.
@@ -249,7 +249,7 @@ namespace OPUS.DataAccess
             return SP;
         }
 
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus70, 1782, (OpusBuild)4, OpusAppVer.Opus71, 1835)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus70, 1782, OpusBuild.Norway, OpusAppVer.Opus71, 1835)]
         public SP InsertPatientNo1835()
         {
             SP SP = new SP("InsertPatientNo", OpusAppVer.Opus70, 1782, "", OpusAppVer.Opus71, 1835);
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Build 1998 extends the MainActor update with HasHNumber, HasFHNumber and FHNumber.
         /// </summary>
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 1835, (OpusBuild)4, OpusAppVer.Opus71, 1998)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 1835, OpusBuild.Norway, OpusAppVer.Opus71, 1998)]
         public SP InsertPatientNo1998()
         {
             SP SP = new SP("InsertPatientNo", OpusAppVer.Opus71, 1835, "", OpusAppVer.Opus71, 1998);
@@ -341,7 +341,7 @@ namespace OPUS.DataAccess
             return SP;
         }
 
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 1998, (OpusBuild)4, OpusAppVer.Opus71, 2475)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 1998, OpusBuild.Norway, OpusAppVer.Opus71, 2475)]
         public SP InsertPatientNo2475()
         {
             SP SP = new SP("InsertPatientNo", OpusAppVer.Opus71, 1998, "", OpusAppVer.Opus71, 2475);

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Stored procdure used by the internet timebook to retrieve free timeslots
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2127, (OpusBuild)32767, OpusAppVer.Opus71, (short)2148)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2127, OpusBuild.General, OpusAppVer.Opus71, (short)2148)]
         public SP SearchFreeWorkPeriodsBELSAVEL2148()
         {
             // The procedure name passed here has to match the name in the CREATE PROCEDURE text

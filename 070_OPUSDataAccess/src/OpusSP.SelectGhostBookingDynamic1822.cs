@@ -3,7 +3,7 @@ using OPUS.Main;
 namespace OPUS.DataAccess {
 	internal partial class OpusSP {
 
-        [OpusDB("SelectGhostBookingDynamic",(short) 2630, OpusAppVer.Opus70, (short) 1851, (OpusBuild) 32767, OpusAppVer.Opus71, (short) 1822)]
+        [OpusDB("SelectGhostBookingDynamic",(short) 2630, OpusAppVer.Opus70, (short) 1851, OpusBuild.General, OpusAppVer.Opus71, (short) 1822)]
 		public SP SelectGhostBookingDynamic1822() { 
 			SP result = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, (short) 1851, "", OpusAppVer.Opus71, (short) 1822); 
 			_commandLine = ""; 

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         // Stored procedures
 
         #region SelectGhostBookingDynamic 1852
-        [OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)1822, (OpusBuild)32767, OpusAppVer.Opus71, (short)1852)]
+        [OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)1822, OpusBuild.General, OpusAppVer.Opus71, (short)1852)]
         public SP SelectGhostBookingDynamic1852()
         {
             // The attribute and the SP object carry the same name and version numbers, so change

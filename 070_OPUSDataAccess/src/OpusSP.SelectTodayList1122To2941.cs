@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
 {
     partial class OpusSP
     {
-        [OpusDB("SelectTodayList", (short)2240, OpusAppVer.Opus71, (short)2870, (OpusBuild)32767, OpusAppVer.Opus71, (short)2941)]
+        [OpusDB("SelectTodayList", (short)2240, OpusAppVer.Opus71, (short)2870, OpusBuild.General, OpusAppVer.Opus71, (short)2941)]
         public SP SelectTodayList2941()
         {
             SP sp = new SP("SelectTodayList", OpusAppVer.Opus71, (short)2870, "", OpusAppVer.Opus71, (short)2941);
@@ -135,7 +135,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)0, (OpusBuild)32767, OpusAppVer.Opus60, (short)1122)]
+        [OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)0, OpusBuild.General, OpusAppVer.Opus60, (short)1122)]
         public SP SelectEmptyEmployee1122()
         {
             // The command text is built in the shared _commandLine field, so this method changes

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
     {
         #region OpusDB 1929
 
-        [OpusDB(1929, OpusAppVer.Opus70, 1929, (OpusBuild)32767)]
+        [OpusDB(1929, OpusAppVer.Opus70, 1929, OpusBuild.General)]
         public void Update1929()
         {
             //Ska kunna köras hur många ggr som helst...
@@ -212,7 +212,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1932
 
-        [OpusDB(1932, OpusAppVer.Opus70, 1932, (OpusBuild)32767)]
+        [OpusDB(1932, OpusAppVer.Opus70, 1932, OpusBuild.General)]
         public void Update1932()
         {
         }
@@ -221,7 +221,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1933
 
-        [OpusDB(1933, OpusAppVer.Opus70, 1933, (OpusBuild)32767)]
+        [OpusDB(1933, OpusAppVer.Opus70, 1933, OpusBuild.General)]
         public void Update1933()
         {
             // Item codes 110 and 111 and treatment codes 114 and 115 are reapplied from the
@@ -236,7 +236,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1934
 
-        [OpusDB(1934, OpusAppVer.Opus70, 1934, (OpusBuild)32767)]
+        [OpusDB(1934, OpusAppVer.Opus70, 1934, OpusBuild.General)]
         public void Update1934()
         {
             #region OPUS.Constants
@@ -527,7 +527,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1935
 
-        [OpusDB(1935, OpusAppVer.Opus70, 1935, (OpusBuild)32767)]
+        [OpusDB(1935, OpusAppVer.Opus70, 1935, OpusBuild.General)]
         public void Update1935()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 147, true);
@@ -537,7 +537,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1936
 
-        [OpusDB(1936, OpusAppVer.Opus71, 1936, (OpusBuild)32767)]
+        [OpusDB(1936, OpusAppVer.Opus71, 1936, OpusBuild.General)]
         public void Update1936()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 149, true);
@@ -547,7 +547,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1937
 
-        [OpusDB(1937, OpusAppVer.Opus70, 1937, (OpusBuild)32767)]
+        [OpusDB(1937, OpusAppVer.Opus70, 1937, OpusBuild.General)]
         public void Update1937()
         {
         }
@@ -556,7 +556,7 @@ namespace OPUS.DataAccess
 
         #region Opusdb 1938
 
-        [OpusDB(1938, OpusAppVer.Opus71, 1938, (OpusBuild)32767)]
+        [OpusDB(1938, OpusAppVer.Opus71, 1938, OpusBuild.General)]
         public void Update1938()
         {
             // Each column is added only if missing, so the step can run again. The view and the
@@ -578,7 +578,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1939
 
-        [OpusDB(1939, OpusAppVer.Opus70, 1939, (OpusBuild)32767)]
+        [OpusDB(1939, OpusAppVer.Opus70, 1939, OpusBuild.General)]
         public void Update1939()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 298, true);
@@ -588,7 +588,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1940
 
-        [OpusDB(1940, OpusAppVer.Opus71, 1940, (OpusBuild)32767)]
+        [OpusDB(1940, OpusAppVer.Opus71, 1940, OpusBuild.General)]
         public void Update1940()
         {
             
@@ -597,7 +597,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1941
 
-        [OpusDB(1941, OpusAppVer.Opus71, 1941, (OpusBuild)32767)]
+        [OpusDB(1941, OpusAppVer.Opus71, 1941, OpusBuild.General)]
         public void Update1941()
         {
             DM.CreateSP("SelectTodayList");
@@ -607,7 +607,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1942
 
-        [OpusDB(1942, OpusAppVer.Opus70, 1942, (OpusBuild)32767)]
+        [OpusDB(1942, OpusAppVer.Opus70, 1942, OpusBuild.General)]
         public void Update1942()
         {
         }
@@ -616,7 +616,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1943
 
-        [OpusDB(1943, OpusAppVer.Opus71, 1943, (OpusBuild)32767)]
+        [OpusDB(1943, OpusAppVer.Opus71, 1943, OpusBuild.General)]
         public void Update1943()
         {
             // The column is added before the procedure is rebuilt, since SelectTodayList is
@@ -631,7 +631,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1944
 
-        [OpusDB(1944, OpusAppVer.Opus71, 1944, (OpusBuild)32767)]
+        [OpusDB(1944, OpusAppVer.Opus71, 1944, OpusBuild.General)]
         public void Update1944()
         {
         }
@@ -660,7 +660,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1947
 
-        [OpusDB(1947, OpusAppVer.Opus71, 1947, (OpusBuild)32767)]
+        [OpusDB(1947, OpusAppVer.Opus71, 1947, OpusBuild.General)]
         public void Update1947()
         {
             //Lägg till nya fält i Booking objektet
@@ -686,7 +686,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1948
 
-        [OpusDB(1948, OpusAppVer.Opus71, 1948, (OpusBuild)32767)]
+        [OpusDB(1948, OpusAppVer.Opus71, 1948, OpusBuild.General)]
         public void Update1948()
         {
 
@@ -696,7 +696,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1949
 
-        [OpusDB(1949, OpusAppVer.Opus70, 1949, (OpusBuild)32767)]
+        [OpusDB(1949, OpusAppVer.Opus70, 1949, OpusBuild.General)]
         public void Update1949()
         {
             DM.CreateSP("SaveApplication");
@@ -707,7 +707,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1950
 
-        [OpusDB(1950, OpusAppVer.Opus71, 1950, (OpusBuild)32767)]
+        [OpusDB(1950, OpusAppVer.Opus71, 1950, OpusBuild.General)]
         public void Update1950()
         {
             // EmployeeSimple is rebuilt before Employee, and both views are rebuilt before the
@@ -723,7 +723,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1951
 
-        [OpusDB(1951, OpusAppVer.Opus71, 1951, (OpusBuild)32767)]
+        [OpusDB(1951, OpusAppVer.Opus71, 1951, OpusBuild.General)]
         public void Update1951()
         {
             DM.CreateSP("UpdateEmployee");
@@ -742,7 +742,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1953
 
-        [OpusDB(1953, OpusAppVer.Opus70, 1953, (OpusBuild)32767)]
+        [OpusDB(1953, OpusAppVer.Opus70, 1953, OpusBuild.General)]
         public void Update1953()
         {
             // The fetcher uses the updater's login, so the economy type is read from the database
@@ -760,7 +760,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1954
 
-        [OpusDB(1954, OpusAppVer.Opus70, 1954, (OpusBuild)32767)]
+        [OpusDB(1954, OpusAppVer.Opus70, 1954, OpusBuild.General)]
         public void Update1954()
         {
             DM.CreateSP("UpdatePasswordActor");
@@ -774,7 +774,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1955
 
-        [OpusDB(1955, OpusAppVer.Opus70, 1955, (OpusBuild)32767)]
+        [OpusDB(1955, OpusAppVer.Opus70, 1955, OpusBuild.General)]
         public void Update1955()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 110, true);
@@ -787,7 +787,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1956
 
-        [OpusDB(1956, OpusAppVer.Opus71, 1956, (OpusBuild)32767)]
+        [OpusDB(1956, OpusAppVer.Opus71, 1956, OpusBuild.General)]
         public void Update1956()
         {
             // The column is added only when the Announcement table exists, since not every
@@ -800,7 +800,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1957
 
-        [OpusDB(1957, OpusAppVer.Opus70, 1957, (OpusBuild)32767)]
+        [OpusDB(1957, OpusAppVer.Opus70, 1957, OpusBuild.General)]
         public void Update1957()
         {
             // The view is rebuilt before its report mapping is updated, so the mapping describes
@@ -813,7 +813,7 @@ namespace OPUS.DataAccess
 
         #endregion
 
-        [OpusDB(1931, OpusAppVer.Opus71, 1931, (OpusBuild)32767)]
+        [OpusDB(1931, OpusAppVer.Opus71, 1931, OpusBuild.General)]
         public void Update1931()
         {
             #region importera journalgridinställningarna för "Kassadagbok"
