@@ -214,7 +214,7 @@ AND type='D'" //order by most recent to least recent
                     {
                         // Without rights to read the history, the log backup goes ahead without
                         // checking the chain.
-                        case 262: //Insufficient priviledge!
+                        case BackupErrorCodes.PermissionNotGranted: //Insufficient priviledge!
                             WarningMessage =
                                string.Format(Rallavik.Backup.Properties.Resources.BackupInsufficientPriviledgeWarning,
                                    _configuration.ServerInstanceName + ":" + _configuration.DatabaseName);
@@ -223,7 +223,7 @@ AND type='D'" //order by most recent to least recent
                             return desiredBackupActionType;
                         // Here the fallback is a full backup, which first rotates the file that is
                         // in use.
-                        case 3201: //Can't access the backup file as the file is still in use!
+                        case BackupErrorCodes.CannotOpenBackupDevice: //Can't access the backup file as the file is still in use!
                         WarningMessage =
                                string.Format(Rallavik.Backup.Properties.Resources.BackupInsufficientPriviledgeWarning,
                                    _configuration.ServerInstanceName + ":" + _configuration.DatabaseName);
@@ -314,7 +314,7 @@ AND type='D'" //order by most recent to least recent
             catch (SqlException exception)
             {
                 // 4208 is logged with a message, and the exception is always rethrown.
-                if (exception.Number == 4208)
+                if (exception.Number == BackupErrorCodes.SimpleRecoveryModelLogBackupError)
                     //full backup cannot be performed because the database has the simple recovery model.
                 {
                     WarningMessage =
