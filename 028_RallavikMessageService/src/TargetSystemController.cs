@@ -277,29 +277,29 @@ namespace Rallavik.MessageService
             catch
             {
                 // We are dealing with some kind of invalid message
-                string str = null;
+                string decodedMessage = null;
                 try
                 {
-                    str = Encoding.UTF8.GetString(Convert.FromBase64String(message.MessageBase64));
+                    decodedMessage = Encoding.UTF8.GetString(Convert.FromBase64String(message.MessageBase64));
                     // Strips anything before the first '<', such as a byte-order mark or leading
                     // text. With no '<' at all, IndexOf gives -1, Substring(-1) throws, and the
                     // catch below logs and rethrows.
-                    var firstIndex = str.IndexOf('<');
+                    var firstIndex = decodedMessage.IndexOf('<');
                     if (firstIndex != 0)
                     {
-                        str = str.Substring(firstIndex);
+                        decodedMessage = decodedMessage.Substring(firstIndex);
                     }
 
                     var em = new ExternalMessage();
-                    em.XmlMessage = str;
+                    em.XmlMessage = decodedMessage;
                     messageType = em.GetMessageType();
                 }
                 catch (Exception ex)
                 {
                     _logger.Error("Error retrieving messagetype: " + ex.Message);
-                    if (str != null)
+                    if (decodedMessage != null)
                     {
-                        _logger.Error("Message dump: \n" + str);
+                        _logger.Error("Message dump: \n" + decodedMessage);
                     }
                     throw;
                 }

@@ -29,18 +29,18 @@ namespace Rallavik.Privilix.Commands
 
             foreach (var g in guardianshipArray)
             {
-                var obj = g as JObject;
-                if (obj == null)
+                var entry = g as JObject;
+                if (entry == null)
                     continue;
 
                 // Skip if not valid
-                if (obj["isValid"] == null || !Convert.ToBoolean(obj["isValid"]))
+                if (entry["isValid"] == null || !Convert.ToBoolean(entry["isValid"]))
                     continue;
 
                 // Parse temporal dates
                 DateTime? validTo = null;
-                if (obj["validTo"] != null && !string.IsNullOrEmpty(obj["validTo"].ToString()))
-                    validTo = Convert.ToDateTime(obj["validTo"]).Date;
+                if (entry["validTo"] != null && !string.IsNullOrEmpty(entry["validTo"].ToString()))
+                    validTo = Convert.ToDateTime(entry["validTo"]).Date;
                 // Entries whose validTo is today are kept; only dates strictly before today's
                 // local date are dropped, and an entry without validTo never expires here.
                 if (validTo.HasValue && validTo.Value.Date < DateTime.Now.Date)
@@ -49,23 +49,23 @@ namespace Rallavik.Privilix.Commands
                 DateTime? validFrom = null;
                 // validFrom falls back to registeredAt when validFrom is missing or empty; if both
                 // are absent, ValidFrom stays null.
-                if (obj["validFrom"] != null && !string.IsNullOrEmpty(obj["validFrom"].ToString()))
-                    validFrom = Convert.ToDateTime(obj["validFrom"]).Date;
-                else if (obj["registeredAt"] != null && !string.IsNullOrEmpty(obj["registeredAt"].ToString()))
-                    validFrom = Convert.ToDateTime(obj["registeredAt"]).Date;
+                if (entry["validFrom"] != null && !string.IsNullOrEmpty(entry["validFrom"].ToString()))
+                    validFrom = Convert.ToDateTime(entry["validFrom"]).Date;
+                else if (entry["registeredAt"] != null && !string.IsNullOrEmpty(entry["registeredAt"].ToString()))
+                    validFrom = Convert.ToDateTime(entry["registeredAt"]).Date;
 
                 var guardianship = new PSGuardianship
                 {
-                    GuardianshipType = Convert.ToString(obj["guardianshipType"]),
-                    Office = Convert.ToString(obj["office"]),
-                    Reason = Convert.ToString(obj["reason"]),
+                    GuardianshipType = Convert.ToString(entry["guardianshipType"]),
+                    Office = Convert.ToString(entry["office"]),
+                    Reason = Convert.ToString(entry["reason"]),
                     IsValid = true,
                     ValidFrom = validFrom,
                     ValidTo = validTo
                 };
 
                 // Parse guardian details
-                var guardian = obj["guardian"];
+                var guardian = entry["guardian"];
                 if (guardian != null)
                 {
                     guardianship.GuardianIdentificationNumber = Convert.ToString(guardian["identificationNumber"]);

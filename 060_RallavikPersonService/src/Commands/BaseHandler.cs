@@ -164,9 +164,9 @@ namespace Rallavik.PersonService.Commands
 
         private bool IsSuccess(HttpStatusCode code)
         {
-            int num = (int)code;
+            int statusCode = (int)code;
             // Integer division by 100 keeps 200–299; for example, 204 / 100 = 2 but 302 / 100 = 3.
-            return num / 100 == 2;
+            return statusCode / 100 == 2;
         }
 
         private void LogToFile(string requestData, string responseData)
