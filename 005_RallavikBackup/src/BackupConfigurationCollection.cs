@@ -11,8 +11,7 @@ namespace Rallavik.Backup
   {
     protected override ConfigurationElement CreateNewElement()
     {
-      var newElement = new BackupConfiguration();
-      return newElement;
+      return new BackupConfiguration();
     }
 
     protected override object GetElementKey(ConfigurationElement element)

@@ -40,8 +40,7 @@ namespace Rallavik.Backup
                            new SqlParameter("@databaseName", _databaseName)
                          };
 
-      var tableData = SqlExecutor.FetchTableData(fetchStatusTemplate, _connectionString, parameters);
-      return tableData;
+      return SqlExecutor.FetchTableData(fetchStatusTemplate, _connectionString, parameters);
     }
 
     public RecoveryModel DetermineRecoveryModel()

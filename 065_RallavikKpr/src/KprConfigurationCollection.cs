@@ -7,8 +7,7 @@ namespace Rallavik.Kpr {
 	[ConfigurationCollection(typeof(KprConfiguration), CollectionType = ConfigurationElementCollectionType.AddRemoveClearMap)]
 	public class KprConfigurationCollection : ConfigurationElementCollection {
 		protected override ConfigurationElement CreateNewElement() {
-			var config = new KprConfiguration();
-			return config;
+			return new KprConfiguration();
 		}
 
 		protected override object GetElementKey(ConfigurationElement element) {

@@ -4,8 +4,7 @@ namespace Rallavik.Kpr {
 	[ConfigurationCollection(typeof(KprEnvironmentSetting), CollectionType = ConfigurationElementCollectionType.AddRemoveClearMap)]
 	public class KprEnvironmentSettingCollection : ConfigurationElementCollection {
 		protected override ConfigurationElement CreateNewElement() {
-			var element = new KprEnvironmentSetting();
-			return element;
+			return new KprEnvironmentSetting();
 		}
 		
 		/// <summary>

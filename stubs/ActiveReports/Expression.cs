@@ -17,8 +17,7 @@ namespace DataDynamics.ActiveReports
         public static object Evaluate(string expression, FieldCollection fields)
         {
             var e = new Expression(expression.TrimEnd(' ', ';'), fields);
-            object v = e.Conditional();
-            return v;
+            return e.Conditional();
         }
 
         private object Conditional()

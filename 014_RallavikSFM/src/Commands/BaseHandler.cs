@@ -224,8 +224,7 @@ namespace Rallavik.SFM.Commands
                 Host = subdomain + '.' + uri.Host
             };
 
-            var result = uriBuilder.Uri.ToString();
-            return result;
+            return uriBuilder.Uri.ToString();
         }
         /// <summary>
         /// Integer division of the code by 100 gives its class, e.g. 204 gives 2 and 301 gives 3.

@@ -254,8 +254,7 @@ namespace Rallavik.SFM.Helpers
             }
             // The ninth digit decides sex: even gives 2, odd gives 1. A pid that is not 11
             // characters long gives 0.
-            byte who = int.Parse(pid[8].ToString()) % 2 == 0 ? (byte)2 : (byte)1;
-            return who;
+            return int.Parse(pid[8].ToString()) % 2 == 0 ? (byte)2 : (byte)1;
         }
 
     }

@@ -8,8 +8,7 @@ namespace Rallavik.PersonService.Commands
     {
         public List<PSPerson> GetPersonsFromJson(dynamic jsonContent, ApiAccessType apiAccessType)
         {
-            var persons = JsonToPSPersonV3(jsonContent, apiAccessType);
-            return persons;
+            return JsonToPSPersonV3(jsonContent, apiAccessType);
         }
 
         /// <summary>
