@@ -157,16 +157,16 @@ Feil:
         On Error GoTo Feil
         If Not IsDBNull(Felt) Then
             If Felt.ToString = "" Then
-                Return CBool(False)
+                Return False
             Else
                 Return CBool(Felt)
             End If
         Else
-            Return CBool(False)
+            Return False
         End If
         Exit Function
 Feil:
-        IkkeNullBool = CBool(False)
+        IkkeNullBool = False
         Err.Clear()
     End Function
 

@@ -506,7 +506,7 @@ eofset:
                 Loop
                 If blnKodSum Then
                     dblTemp = dblRest
-                    dblRest = dblRest - CDbl(dblTemp)
+                    dblRest = dblRest - dblTemp
                     Call sqlExecute("Insert into payments (Journal_ID,Hon,Trigger_ID,Payment_ID,Type) values(" & RS.Fields("ID").Value & "," & Replace(CStr(dblTemp), ",", ".") & "," & lngTriggerID & "," & jrID & ", " & intTraceType & ")")
                 End If
             End If

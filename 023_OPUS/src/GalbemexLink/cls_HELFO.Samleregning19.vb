@@ -135,7 +135,7 @@ Partial Public Class cls_HELFO
                 Do While Not .EOF
                     ' A rolled-back line is skipped completely. It goes into no category sum, no
                     ' frikort sum, and neither the claim amount nor the claim count.
-                    Select Case CBool(RolledBackRecord(.Fields("ID").Value, Nothing))
+                    Select Case RolledBackRecord(.Fields("ID").Value, Nothing)
                         Case True
                             'Do Nothing
                         Case Else

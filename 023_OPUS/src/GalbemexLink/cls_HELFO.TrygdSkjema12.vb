@@ -639,7 +639,7 @@ Partial Public Class cls_HELFO
                     ' is added to the insurer's total.
                     If OpusNRefType = OpusNRefType09.BittF AndAlso tvrRefKroner = 100 Then
                         TotHonEgenandel = 0
-                        TotalBelopFrikort += CDec(TotHonRefAndel)
+                        TotalBelopFrikort += TotHonRefAndel
                     End If
 
                     Dim strTotalbeløpEgenandel As String

@@ -215,7 +215,7 @@ Namespace GalbemexLink
                         ' When BehForm is empty, the office code and text are sent as Nothing.
                         If IsDBNull(rsRegning.Fields("BehForm").Value) = False Then
                             officeCode = Trim(BStr(rsRegning.Fields("BehForm").Value))
-                            officeText = GetBehFormTekstFraKode(CStr(officeCode))
+                            officeText = GetBehFormTekstFraKode(officeCode)
                         End If
 
                         DR = New ADODB.Recordset
@@ -588,8 +588,8 @@ Namespace GalbemexLink
                                             ' only the fee is kept, and the share and remainder
                                             ' become empty strings.
                                             linje(5) = CStr(BNum(DR.Fields("FKHon").Value))
-                                            linje(6) = CStr("")
-                                            linje(7) = CStr("")
+                                            linje(6) = ""
+                                            linje(7) = ""
                                         End If
                                     Else
                                         ' Types that are neither ref-takst nor exemption-card

@@ -163,9 +163,9 @@ Partial Public Class cls_HELFO
                             End If
                         End If
 
-                        BehandlerKrav.AddPatientTarget(LTStrTrim(rspas.Fields("LastName").Value), Nothing, LTStrTrim(rspas.Fields("FirstName").Value), sSex, "NO", sIdentification, sIdentificationtype, CStr(sInsuranceCountryCode), dPatientBD, "1", Nothing)
+                        BehandlerKrav.AddPatientTarget(LTStrTrim(rspas.Fields("LastName").Value), Nothing, LTStrTrim(rspas.Fields("FirstName").Value), sSex, "NO", sIdentification, sIdentificationtype, sInsuranceCountryCode, dPatientBD, "1", Nothing)
                     Else
-                        BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", CStr(sInsuranceCountryCode), Date.Parse("1990-05-01"), "1", Nothing)
+                        BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", sInsuranceCountryCode, Date.Parse("1990-05-01"), "1", Nothing)
                     End If
 
                     BehandlerKrav.StepOut()

@@ -677,7 +677,7 @@ Partial Public Class cls_HELFO
                                             ' For these codes under Hypo, Allergi and TannskadeA,
                                             ' the refund column is replaced by the full FKHon
                                             ' amount.
-                                            BTrad(6) = CDbl(BNum(Rs("FKHon").Value))
+                                            BTrad(6) = BNum(Rs("FKHon").Value)
                                         Case Else
                                     End Select
                                     Exit Select

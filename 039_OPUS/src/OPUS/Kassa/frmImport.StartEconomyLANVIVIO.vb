@@ -121,7 +121,7 @@ Partial Friend Class frmImport
                     ' numeric literal in the SQL, for example "125,50" becomes 125.50.
                     tmpBelopp = Replace(EcoExportItem.Fields("Amount").Value, ",", ".")
 
-                    tmpSQL = tmpSQL & CStr(tmpNextID) & ",'Ö'," & CStr(0) & "," & CStr(100) & "," & CStr(tmpBelopp) & "," & CStr(3001) & "," & CStr(0) & "," & CStr(0) & "," & _
+                    tmpSQL = tmpSQL & CStr(tmpNextID) & ",'Ö'," & CStr(0) & "," & CStr(100) & "," & tmpBelopp & "," & CStr(3001) & "," & CStr(0) & "," & CStr(0) & "," & _
                         EcoExportItem.Fields("EcoExportItemID").Value & "," & 0 & "," & tmpRID & "," & _
                         "'Överföring, Kontant'" & "," & "'" & VB6.Format(EcoExportItem.Fields("RegDate").Value, "yyyymmdd") & "'" & "," & EcoExportItem.Fields("EcoExport_ID").Value & "," & "'Kontant'" & "," & "null)"
 
@@ -130,7 +130,7 @@ Partial Friend Class frmImport
                     tmpRID = GetBusiness_ID(EcoExportItem.Fields("RID").Value)
                     tmpBelopp = Replace(EcoExportItem.Fields("Amount").Value, ",", ".")
 
-                    tmpSQL = tmpSQL & CStr(tmpNextID) & ",'Ö'," & CStr(0) & "," & CStr(101) & "," & CStr(tmpBelopp) & "," & CStr(3002) & "," & CStr(0) & "," & CStr(0) & "," & _
+                    tmpSQL = tmpSQL & CStr(tmpNextID) & ",'Ö'," & CStr(0) & "," & CStr(101) & "," & tmpBelopp & "," & CStr(3002) & "," & CStr(0) & "," & CStr(0) & "," & _
                         EcoExportItem.Fields("EcoExportItemID").Value & "," & 0 & "," & tmpRID & "," & _
                         "'Överföring, Kort'" & "," & "'" & VB6.Format(EcoExportItem.Fields("RegDate").Value, "yyyymmdd") & "'" & "," & EcoExportItem.Fields("EcoExport_ID").Value & "," & "'Kort'" & "," & "null)"
 

@@ -522,7 +522,7 @@ Partial Friend Class frmImport
                 strSQL = strSQL & "0, "
                 strSQL = strSQL & Str(iKontoNr) & ", "
 
-                dBelopp = CDbl(dInbet)
+                dBelopp = dInbet
                 strBelopp = CStr(dBelopp)
 
                 vPosition = InStr(strBelopp, ",")
@@ -786,7 +786,7 @@ Partial Friend Class frmImport
                 strSQL = strSQL & "0, "
                 strSQL = strSQL & Str(iKontoNr) & ", "
 
-                dBelopp = CDbl(dInbet2)
+                dBelopp = dInbet2
                 strBelopp = CStr(dBelopp)
 
                 vPosition = InStr(strBelopp, ",")
@@ -842,7 +842,7 @@ Partial Friend Class frmImport
                 strSQL = strSQL & "0, "
                 strSQL = strSQL & Str(iKontoNr) & ", "
 
-                dBelopp = CDbl(dInbet3)
+                dBelopp = dInbet3
                 strBelopp = CStr(dBelopp)
 
                 vPosition = InStr(strBelopp, ",")

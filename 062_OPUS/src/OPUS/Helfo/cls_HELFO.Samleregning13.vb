@@ -228,7 +228,7 @@ Partial Public Class cls_HELFO
                             ' Only RefusjonOrto values 1 to 5 have a bucket. Any other value,
                             ' including an empty field read as 0, leaves the fee out of every Bitt
                             ' sum.
-                            Select Case CDbl(BNum(rs.Fields("RefusjonOrto").Value))
+                            Select Case BNum(rs.Fields("RefusjonOrto").Value)
                                 Case 3
                                     BittPOrto3 = BittPOrto3 + BNum(rs.Fields("Hon").Value)
                                     'ONR4413 Ikke regnings-ID ved ekstra-linje

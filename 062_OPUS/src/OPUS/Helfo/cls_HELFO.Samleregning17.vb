@@ -327,7 +327,7 @@ Partial Public Class cls_HELFO
             BehandlerKrav.CreateBehandlerKrav("", bankAccount)
             ' CInt raises an overflow error above 2,147,483,647. That error reaches ErrM, so no
             ' claim is returned.
-            BehandlerKrav.AddKrav(CInt(SumAnm), CDbl(SumKrav), "NOK")
+            BehandlerKrav.AddKrav(CInt(SumAnm), SumKrav, "NOK")
 
 
         Return BehandlerKrav

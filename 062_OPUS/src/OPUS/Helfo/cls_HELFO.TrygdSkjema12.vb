@@ -258,7 +258,7 @@ Namespace OPUS.Helfo
                                         ' from the patient record, and the sibling comment is set
                                         ' again for Ref60 or Ref90.
                                         If refusjonOrto = 4 Or refusjonOrto = 5 Then
-                                            orthoRefType = CType(refusjonOrto, OpusNRefusion)
+                                            orthoRefType = refusjonOrto
                                             If orthoRefType = OpusNRefusion.Ref60 Or orthoRefType = OpusNRefusion.Ref90 Then
                                                 applCommentCode = "S"
                                                 applComment = "Søskenmoderasjon"
@@ -332,7 +332,7 @@ Namespace OPUS.Helfo
                             If BNum(rsPat.Fields("Tann").Value) > 0 Then
                                 aFlater = Flater(rsPat.Fields("Tann").Value, rsPat.Fields("FL1").Value, rsPat.Fields("FL2").Value, rsPat.Fields("FL3").Value, rsPat.Fields("FL4").Value, rsPat.Fields("FL5").Value, 0, 0)
                                 For i = 0 To aFlater.Count - 1
-                                    Dim sTann As String() = aFlater(CInt(i))
+                                    Dim sTann As String() = aFlater(i)
                                     ' Only entries with a tooth number above 0 are kept.
                                     If BNum(sTann(0)) > 0 Then
                                         ReDim sTannManuell(3)
@@ -349,7 +349,7 @@ Namespace OPUS.Helfo
                                         If IsNumeric(iTann) Then
                                             aFlater = mod_Misc.Region(iTann)
                                             For i = 0 To aFlater.Count - 1
-                                                Dim sTann As String() = aFlater(CInt(i))
+                                                Dim sTann As String() = aFlater(i)
                                                 ' Only region entries flagged "J" are kept.
                                                 If sTann(2) = "J" Then
                                                     ReDim sTannManuell(3)
@@ -723,7 +723,7 @@ Namespace OPUS.Helfo
                                 Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
                                     aFlater = mod_Misc.Region(0)
                                     For i = 0 To aFlater.Count - 1
-                                        Dim sTann As String() = aFlater(CInt(i))
+                                        Dim sTann As String() = aFlater(i)
                                         If sTann(2) = "J" Then
                                             ReDim sTannManuell(3)
                                             sTannManuell(0) = CStr(0)
@@ -760,7 +760,7 @@ Namespace OPUS.Helfo
                         Next i
 
                         For i = 0 To aManuellTakst.Count - 1
-                            Dim sRad As String() = aManuellTakst(CInt(i))
+                            Dim sRad As String() = aManuellTakst(i)
                             ' A line is sent when it has a refund, or when it is rate 501 with
                             ' refund code 10, which was zeroed at 541 and marked in slot 11. With
                             ' a free card the fee slot is sent instead of the refund.

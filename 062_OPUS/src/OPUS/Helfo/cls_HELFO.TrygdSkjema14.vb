@@ -843,11 +843,11 @@ Namespace OPUS.Helfo
                         ' into Beløp, so the claim sum goes out with 0 patient share.
                         If Frikort Then
 
-                            Beløp = CStr(CDec(iSumFK) + CDec(iSumFK2))
+                            Beløp = CStr(iSumFK + iSumFK2)
 
                             iSumFK2 = 0
                         Else
-                            Beløp = CStr(CDec(iSumFK))
+                            Beløp = CStr(iSumFK)
                         End If
 
                         Dim sTottak = CStr(TVRID)

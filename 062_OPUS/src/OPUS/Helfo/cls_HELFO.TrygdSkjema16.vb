@@ -178,7 +178,7 @@ Partial Public Class cls_HELFO
                             PasID, _
                             PasNR, _
                             "8116", _
-                            CDate(PasDato), _
+                            PasDato, _
                             "1", _
                             Nothing)
                     Else

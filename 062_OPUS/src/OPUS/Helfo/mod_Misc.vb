@@ -141,7 +141,7 @@ Namespace OPUS.Helfo
                 LTStrTrim = ""
             Else
                 ' LTrim and RTrim remove spaces only, so tabs and line breaks stay.
-                LTStrTrim = CStr(LTrim(RTrim(str_Renamed)))
+                LTStrTrim = LTrim(RTrim(str_Renamed))
             End If
 
         End Function
