@@ -9,25 +9,25 @@ namespace Rallavik.Kpr {
 		[ConfigurationProperty("ConnectionString", IsRequired = true)]
 		public string ConnectionString {
 			get { return (string)this["ConnectionString"]; }
-			set { this["ConnectionString"] = (object)value; }
+			set { this["ConnectionString"] = value; }
 		}
 
 		[ConfigurationProperty("Id", IsRequired = true)]
 		public int Id {
 			get { return (int)this["Id"]; }
-			set { this["Id"] = (object)value; }
+			set { this["Id"] = value; }
 		}
 
 		[ConfigurationProperty("BatchSize", IsRequired = true)]
 		public int BatchSize {
 			get { return (int)this["BatchSize"]; }
-			set { this["BatchSize"] = (object)value; }
+			set { this["BatchSize"] = value; }
 		}
 
 		[ConfigurationProperty("Schedule", IsRequired = true)]
 		public ScheduleConfiguration Schedule {
 			get { return (ScheduleConfiguration)this["Schedule"]; }
-			set { this["Schedule"] = (object)value; }
+			set { this["Schedule"] = value; }
 		}
 
 		public KprConfiguration() {
