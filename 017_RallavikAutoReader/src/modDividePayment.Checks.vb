@@ -396,7 +396,7 @@ Partial Module modDividePayment
         Dim sumPa As Double
         rsSum = New ADODB.Recordset
         sql = "Select ID, Hon from Journal where TVRID=" & tvrId &
-              " and Kode=" & 32001
+              " and Kode=" & oKodeTVRDelRakning
         sumPa = 0
         rsSum.Open(sql, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If Not rsSum.EOF Then

@@ -49,7 +49,7 @@ Partial Public Module modDividePayment
         ' query, nothing is split. The lines found later are booked as Type 1.
         If Kode = 32004 Then 'Kode 32004 er fælles for alle inter danmark
             intBolRunTeknik = 1
-            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
 
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 

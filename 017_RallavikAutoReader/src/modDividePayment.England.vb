@@ -47,7 +47,7 @@ Partial Public Module modDividePayment
         If Kode = 32004 Then
             iStep = 1
 
-            SQLString = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            SQLString = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
             rs.Open(SQLString, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
             ' With no 32003 row for lngAnBetID, nothing is recorded.

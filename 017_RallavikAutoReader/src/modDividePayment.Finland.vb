@@ -53,7 +53,7 @@ Partial Public Module modDividePayment
         ' the call.
         If Kode = 32004 Then
             insStep = 1
-            SQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            SQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
 
             rs.Open(SQL, AdoCon, 0, 1)
             If Not rs.EOF Then

@@ -41,7 +41,7 @@ Partial Public Module modDividePayment
         ' part of the loop below.
         If Kode = 32004 Then 'Only AnprisningsForekomst
             Counter = 1
-            sqlStr = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            sqlStr = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
             rs.Open(sqlStr, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rs.EOF = False Then
                 If Not IsDBNull(rs.Fields("ID").Value) Then

@@ -40,7 +40,7 @@ Partial Public Module modDividePayment
             'Dele opp viss setningen er 32004, men finnes det ingen obligatorisk egenandel fkt (32003) f√∏rst. 
             FormforJournal = 1
 
-            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
             rsFind.Open(strSQL, AdoCon, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             If Not rsFind.EOF Then
                 If Not IsDBNull(rsFind.Fields("ID").Value) Then

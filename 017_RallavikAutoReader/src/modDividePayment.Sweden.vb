@@ -49,7 +49,7 @@ Partial Public Module modDividePayment
         ' written.
         If Kode = 32004 Then 'vid regress sätts återgång av kostnaders mot kostnader i samma trafikförsäkring
             intTraceType = 1
-            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
             RS.Open((strSQL), AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not RS.EOF Then
                 If Not IsDBNull(RS.Fields("ID").Value) Then

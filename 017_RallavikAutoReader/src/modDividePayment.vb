@@ -61,7 +61,7 @@ Partial Public Module modDividePayment
                          " group by  Journal_ID,type) as J2 on J1.ID = J2.Journal_ID) " &
                          " Left join (Select Type,Journal_ID,sum(Hon) as InbetFK from Payments Where Type in (2,6,17) group by  Journal_ID,type) as J3 on J1.ID = J3.Journal_ID) " &
                          " Left join (Select Type,Journal_ID,sum(Hon) as InbetTeknik from Payments Where Type in (7,17) group by  Journal_ID,type) as J4 on J1.ID = J4.Journal_ID " &
-                         " where FaktID = " & lngFaktID & " AND J1.KODE <> " & 32003 & "" &
+                         " where FaktID = " & lngFaktID & " AND J1.KODE <> " & oKodeAnnenBetalerAvs & "" &
                          " " & "Order by Hon, TransHon, " & GetDividePaymentSQLSortKodeString() & ", HaveFaktHon desc,J2.Type Desc , dato, J1.ID"
             ElseIf lngBetID <> 0 Then
                 sReturn = sReturn & "Select " & strFields & ", " & GetTillbakafortField() & ",(SELECT Hon FROM Journal WHERE Kode = 32000 AND BetID = " & lngBetID & ") AS KelaHon" &
@@ -73,7 +73,7 @@ Partial Public Module modDividePayment
                         " group by  Journal_ID,type) as J2 on J1.ID = J2.Journal_ID) " &
                         " Left join (Select Type,Journal_ID,sum(Hon) as InbetFK from Payments Where Type in (2,6,17) group by  Journal_ID,type) as J3 on J1.ID = J3.Journal_ID) " &
                         " Left join (Select Type,Journal_ID,sum(Hon) as InbetTeknik from Payments Where Type in (7,17) group by  Journal_ID,type) as J4 on J1.ID = J4.Journal_ID " &
-                        " where BetID = " & lngBetID & " AND J1.KODE <> " & 32003 & "" &
+                        " where BetID = " & lngBetID & " AND J1.KODE <> " & oKodeAnnenBetalerAvs & "" &
                         " " & "Order by Hon, TransHon, " & GetDividePaymentSQLSortKodeString() & ", HaveFaktHon desc,J2.Type Desc ,dato, J1.ID"
             End If
         Else
@@ -88,7 +88,7 @@ Partial Public Module modDividePayment
                          " group by  Journal_ID,type) as J2 on J1.ID = J2.Journal_ID) " &
                          " Left join (Select Type,Journal_ID,sum(Hon) as InbetFK from Payments Where Type in (2,6,17) group by  Journal_ID,type) as J3 on J1.ID = J3.Journal_ID) " &
                          " Left join (Select Type,Journal_ID,sum(Hon) as InbetTeknik from Payments Where Type in (7,17) group by  Journal_ID,type) as J4 on J1.ID = J4.Journal_ID " &
-                         " where FaktID = " & lngFaktID & " AND J1.KODE <> " & 32003 & "" &
+                         " where FaktID = " & lngFaktID & " AND J1.KODE <> " & oKodeAnnenBetalerAvs & "" &
                          " " & "Order by Hon, TransHon, " & GetDividePaymentSQLSortKodeString() & ", HaveFaktHon desc,J2.Type Desc , dato, J1.ID"
             ElseIf lngBetID <> 0 Then
                 sReturn = sReturn & "Select " & strFields & ", " & GetTillbakafortField() & ", NULL AS KelaHon" &
@@ -100,7 +100,7 @@ Partial Public Module modDividePayment
                         " group by  Journal_ID,type) as J2 on J1.ID = J2.Journal_ID) " &
                         " Left join (Select Type,Journal_ID,sum(Hon) as InbetFK from Payments Where Type in (2,6,17) group by  Journal_ID,type) as J3 on J1.ID = J3.Journal_ID) " &
                         " Left join (Select Type,Journal_ID,sum(Hon) as InbetTeknik from Payments Where Type in (7,17) group by  Journal_ID,type) as J4 on J1.ID = J4.Journal_ID " &
-                        " where BetID = " & lngBetID & " AND J1.KODE <> " & 32003 & "" &
+                        " where BetID = " & lngBetID & " AND J1.KODE <> " & oKodeAnnenBetalerAvs & "" &
                         " " & "Order by Hon, TransHon, " & GetDividePaymentSQLSortKodeString() & ", HaveFaktHon desc,J2.Type Desc ,dato,  J1.ID"
             End If
         End If

@@ -65,7 +65,7 @@ Partial Public Class cls_HELFO
           RsI = New ADODB.Recordset
           ' The journal row with code 22000 for this invoice supplies BID and RID. Only the first
           ' matching row is read.
-          RsI.Open("SELECT BID, RID, Dato FROM Journal WHERE Kode = " & 22000 & " AND FaktID = " & FaktID, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+          RsI.Open("SELECT BID, RID, Dato FROM Journal WHERE Kode = " & oKodeFaktura & " AND FaktID = " & FaktID, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
           If Not RsI.EOF Then
               BID = BNum(RsI!BID)
               RID = BNum(RsI!RID)
@@ -112,7 +112,7 @@ Partial Public Class cls_HELFO
           ' The 22000 row is excluded so that it is neither summed nor counted as a claim line.
           FRa.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.* " & _
                    " FROM TKassen LEFT JOIN Journal ON Journal.TVRID = TKassen.ID" & _
-                   " WHERE FaktID = " & FaktID & " AND Kode NOT IN (" & 22000 & ")" & Sorting, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                   " WHERE FaktID = " & FaktID & " AND Kode NOT IN (" & oKodeFaktura & ")" & Sorting, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
           Do Until FRa.EOF
               ' Rolled-back rows are skipped entirely. They add to no category, no count and no
               ' total.
