@@ -1173,9 +1173,9 @@ Feil:
     ''' </summary>
     Public Function BuildDNumber(ByVal _date As Date) As String
         If IsDate(_date) Then
-            Dim str As String = Format(_date, "ddMMyy")
-            Dim dag As String = Left(str, 1)
-            Dim resten As String = Mid(str, 2)
+            Dim dateText As String = Format(_date, "ddMMyy")
+            Dim dag As String = Left(dateText, 1)
+            Dim resten As String = Mid(dateText, 2)
             ' dag holds a single digit 0–3 here, so the sum stays one digit and the result keeps
             ' six characters.
             dag = CInt(dag) + 4

@@ -94,9 +94,9 @@ Public Class MsgHeadHandler
         If _MsgHeadHandlerSigned.OuterXml = "" Then
             Dim doc As New XmlDocument
             doc.LoadXml(xmlMsgHeadHandler.GetXml)
-            Dim str As String = doc.OuterXml
-            xmlMsgHeadHandler.Content = str
-            xmlMsgHeadHandler.LoadXml(str)
+            Dim messageXml As String = doc.OuterXml
+            xmlMsgHeadHandler.Content = messageXml
+            xmlMsgHeadHandler.LoadXml(messageXml)
             xmlMsgHeadHandler.Encoding = xmlEncoding
             Return New MemoryStream(Text.Encoding.UTF8.GetBytes(_MsgHeadHandlerSigned.OuterXml))
         Else
@@ -302,7 +302,7 @@ Public Class MsgHeadHandler
     End Sub
 
     Public Sub AddTeleCom(ByVal typeTelecom As String, ByVal teleAddress As String, ByVal urlPrefix As String)
-        Dim str As String
+        Dim prefix As String
 
 
         For i = 0 To V.TelekommunikasjonList.Count - 1
@@ -318,12 +318,12 @@ Public Class MsgHeadHandler
                     If Not IsNothing(urlPrefix) AndAlso urlPrefix <> "" Then
                         ' urlPrefix "ab" and teleAddress "123" give V="ab:123"; without a prefix,
                         ' V is the address alone.
-                        str = urlPrefix & ":"
+                        prefix = urlPrefix & ":"
                     Else
-                        str = ""
+                        prefix = ""
                     End If
                     xmlMsgHeadHandler = xmlMsgHeadHandler.NewChild("TeleAddress", "")
-                    xmlMsgHeadHandler.AddAttribute("V", str & teleAddress)
+                    xmlMsgHeadHandler.AddAttribute("V", prefix & teleAddress)
 
                     xmlMsgHeadHandler.GetParent2()
                     xmlMsgHeadHandler.GetParent2()
@@ -340,18 +340,18 @@ Public Class MsgHeadHandler
     ''' Writes TeleCom without a TypeTelecom element. A Nothing or empty address writes nothing.
     ''' </summary>
     Public Sub AddTeleCom_SYKMELD(ByVal typeTelecom As String, ByVal teleAddress As String, ByVal urlPrefix As String)
-        Dim str As String
+        Dim prefix As String
 
         If Not IsNothing(teleAddress) AndAlso teleAddress <> "" Then
             If Not IsNothing(urlPrefix) AndAlso urlPrefix <> "" Then
-                str = urlPrefix & ":"
+                prefix = urlPrefix & ":"
             Else
-                str = ""
+                prefix = ""
             End If
             xmlMsgHeadHandler = xmlMsgHeadHandler.NewChild("TeleCom", "")
 
             xmlMsgHeadHandler = xmlMsgHeadHandler.NewChild("TeleAddress", "")
-            xmlMsgHeadHandler.AddAttribute("V", str & teleAddress)
+            xmlMsgHeadHandler.AddAttribute("V", prefix & teleAddress)
             xmlMsgHeadHandler.GetParent2()
             xmlMsgHeadHandler.GetParent2()
         End If
@@ -737,12 +737,12 @@ Public Class MsgHeadHandler
         doc = New XmlDocument
         doc.LoadXml(xmlMsgHeadHandler.GetXml)
         Dim sc As New BuyPass
-        Dim str As String = sc.SignBuypass(doc).OuterXml
-        If InStr(str, xmlHeader, CompareMethod.Text) = 0 Then
-            str = xmlHeader & str
+        Dim messageXml As String = sc.SignBuypass(doc).OuterXml
+        If InStr(messageXml, xmlHeader, CompareMethod.Text) = 0 Then
+            messageXml = xmlHeader & messageXml
         End If
-        xmlMsgHeadHandler.Content = str
-        xmlMsgHeadHandler.LoadXml(str)
+        xmlMsgHeadHandler.Content = messageXml
+        xmlMsgHeadHandler.LoadXml(messageXml)
 
     End Sub
 
@@ -758,27 +758,27 @@ Public Class MsgHeadHandler
         ' InStr and Mid are both 1-based, so the cut starts exactly at "<MsgHead". The length
         ' given is the whole text, and Mid clips it at the end. If the tag is absent, InStr
         ' returns 0 and Mid throws.
-        Dim str As String = (Mid(xmlMsgHeadHandler.GetXml().ToString(), InStr(xmlMsgHeadHandler.GetXml().ToString(), "<MsgHead".ToString(), CompareMethod.Binary), Len(xmlMsgHeadHandler.GetXml().ToString())))
-        If InStr(str, xmlHeader, CompareMethod.Text) = 0 Then
-            str = xmlHeader & str
+        Dim messageXml As String = (Mid(xmlMsgHeadHandler.GetXml().ToString(), InStr(xmlMsgHeadHandler.GetXml().ToString(), "<MsgHead".ToString(), CompareMethod.Binary), Len(xmlMsgHeadHandler.GetXml().ToString())))
+        If InStr(messageXml, xmlHeader, CompareMethod.Text) = 0 Then
+            messageXml = xmlHeader & messageXml
         End If
-        doc.LoadXml(str)
+        doc.LoadXml(messageXml)
         Dim sc As New BuyPass
         ' Loaded with whitespace dropped, the same as the input document.
         _MsgHeadHandlerSigned = New XmlDocument
         _MsgHeadHandlerSigned.PreserveWhitespace = False
         _MsgHeadHandlerSigned.LoadXml(sc.SignDocument(doc))
-        str = _MsgHeadHandlerSigned.OuterXml
+        messageXml = _MsgHeadHandlerSigned.OuterXml
         ' Keeps the signed text without an added declaration; only the builder copy gets one.
-        _MsgHeadHandlerSignedXml = str
-        If InStr(str, xmlHeader, CompareMethod.Text) = 0 Then
-            str = xmlHeader & str
+        _MsgHeadHandlerSignedXml = messageXml
+        If InStr(messageXml, xmlHeader, CompareMethod.Text) = 0 Then
+            messageXml = xmlHeader & messageXml
         End If
         ' The builder is reloaded from the signed text so that getXmlString and SaveXml return the
         ' signed message. SignedXml and SignedXmlDoc are separate copies, so elements added after
         ' this point never reach them.
-        xmlMsgHeadHandler.Content = str
-        xmlMsgHeadHandler.LoadXml(str)
+        xmlMsgHeadHandler.Content = messageXml
+        xmlMsgHeadHandler.LoadXml(messageXml)
 
     End Sub
 
