@@ -342,13 +342,13 @@ Public Module Evlevan
 
         End If
         '----------------------------------------------------------------------------------
-        Dim Var As New frmMain
-        Var.IsStartedFromElderix = isStartedFromElderix
+        Dim mainForm As New frmMain
+        mainForm.IsStartedFromElderix = isStartedFromElderix
         ' "salj" shows the main form non-modally and returns at once. "over" runs the import
         ' dialog to completion before the main form opens modally. Any other value opens the main
         ' form modally.
         If sUtryck = "salj" Then
-            Var.Show()
+            mainForm.Show()
             ' For "salj" this flag is set while the form is still open. For "over" it is set only
             ' after the main form closes.
             bLaddaÖversikt = True
@@ -362,10 +362,10 @@ Public Module Evlevan
                     frmImport.StartaAutomatiskt = False
             End Select
             frmImport.ShowDialog()
-            Var.ShowDialog()
+            mainForm.ShowDialog()
             bLaddaÖversikt = True
         Else
-            Var.ShowDialog()
+            mainForm.ShowDialog()
         End If
 
     End Sub
