@@ -95,10 +95,10 @@ namespace Rallavik.Backup
                     var fileExtension = Path.GetExtension(databaseFileRelocate.ExistingPhysicalName);
                     // Each moved file is named after the target database plus the original
                     // extension; two files with the same extension would get the same target path.
-                    var temp = _targetDatabaseName + fileExtension;
+                    var targetFileName = _targetDatabaseName + fileExtension;
                     query += string.Format("MOVE N'{0}' TO N'{1}',\n",
                       EscapeLiteral(databaseFileRelocate.LogicalName),
-                        EscapeLiteral(Path.Combine(_destinationDataFolder, temp)));
+                        EscapeLiteral(Path.Combine(_destinationDataFolder, targetFileName)));
 
                     if (databaseFileRelocate.IsFileStream)
                     {
