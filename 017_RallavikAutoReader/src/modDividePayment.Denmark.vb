@@ -49,7 +49,7 @@ Partial Public Module modDividePayment
         ' query, nothing is split. The lines found later are booked as Type 1.
         If Kode = 32004 Then 'Kode 32004 er fælles for alle inter danmark
             intBolRunTeknik = 1
-            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
 
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
@@ -305,7 +305,7 @@ Redo_Dividepayment:
                                     'ForsLagstabel vil man ikke dette Hvis det så er en ForsLag Kontakt med takst v[rde.
                                     'Vi vælger at være enige og siger at der ikke skal være en takst Kontakt til ForsLaget
                                     'Og så er det ForsLaget der skal dividerers op
-                                    GetDividePaymentCompensation(rs.Fields("PasFDato").Value, IkkeNullBool(rs.Fields("TVR99").Value), CLng(IkkeNullTall(rs.Fields("TakstID").Value)), CStr(IkkeNull(rs.Fields("Fordeling").Value)), CDbl(IkkeNullTall(rs.Fields("Hon").Value)), CDbl(IkkeNullTall(rs.Fields("FKHon").Value)), CDbl(IkkeNullTall(rs.Fields("FKHon2").Value)), IkkeNullBool(rs.Fields("ForhojdErs").Value), CDate(rs.Fields("Dato").Value), CDbl(IkkeNullTall(rs.Fields("Kode").Value)), CDbl(IkkeNullTall(rs.Fields("OrgKode").Value)), CDbl(IkkeNullTall(rs.Fields("CodeX").Value)), dblRest, dblEgenAndel, IkkeNullTall(rs.Fields("InsuranceSystem").Value), IkkeNullTall(rs.Fields("TVRID").Value))
+                                    GetDividePaymentCompensation(rs.Fields("PasFDato").Value, IkkeNullBool(rs.Fields("TVR99").Value), CLng(IkkeNullTall(rs.Fields("TakstID").Value)), CStr(IkkeNull(rs.Fields("Fordeling").Value)), IkkeNullTall(rs.Fields("Hon").Value), IkkeNullTall(rs.Fields("FKHon").Value), IkkeNullTall(rs.Fields("FKHon2").Value), IkkeNullBool(rs.Fields("ForhojdErs").Value), CDate(rs.Fields("Dato").Value), IkkeNullTall(rs.Fields("Kode").Value), IkkeNullTall(rs.Fields("OrgKode").Value), IkkeNullTall(rs.Fields("CodeX").Value), dblRest, dblEgenAndel, IkkeNullTall(rs.Fields("InsuranceSystem").Value), IkkeNullTall(rs.Fields("TVRID").Value))
                                     dblEgenAndelToRemoved = dblRest + dblEgenAndel
 
                                     dblHov = IkkeNullTall(rs.Fields("Hon").Value) - dblEgenAndelToRemoved - IkkeNullTall(rs.Fields("TransHon").Value) - IkkeNullTall(rs.Fields("Inbet").Value)

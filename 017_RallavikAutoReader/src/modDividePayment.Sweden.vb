@@ -49,7 +49,7 @@ Partial Public Module modDividePayment
         ' written.
         If Kode = 32004 Then 'vid regress sätts återgång av kostnaders mot kostnader i samma trafikförsäkring
             intTraceType = 1
-            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & 32003
+            strSQL = "Select ID, BetID,FaktID from Journal where AnBetID = " & lngAnBetID & " AND KODE = " & oKodeAnnenBetalerAvs
             RS.Open((strSQL), AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not RS.EOF Then
                 If Not IsDBNull(RS.Fields("ID").Value) Then
@@ -506,7 +506,7 @@ eofset:
                 Loop
                 If blnKodSum Then
                     dblTemp = dblRest
-                    dblRest = dblRest - CDbl(dblTemp)
+                    dblRest = dblRest - dblTemp
                     Call sqlExecute("Insert into payments (Journal_ID,Hon,Trigger_ID,Payment_ID,Type) values(" & RS.Fields("ID").Value & "," & Replace(CStr(dblTemp), ",", ".") & "," & lngTriggerID & "," & jrID & ", " & intTraceType & ")")
                 End If
             End If
