@@ -51,7 +51,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvCommentaryResponse = new DataView(dsContractMessages.Tables["CommentaryDetails"]);
                 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
                 for (int i = 0; i < dsContractMessages.Tables["ContractResponse"].Rows.Count; i++)
                 {
                     drError = dsContractMessages.Tables["ContractResponse"].Rows[i];
@@ -78,7 +78,7 @@ namespace OPUS.DataAccess.Dental
                                 dvContractMessages[0]["FKResponseCommentary"] += dvCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
 
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess.Dental
                         dvContractMessages[0]["ResponseMessage"] = drError["ErrorText"];
                         dvContractMessages[0]["ReceivedStatus"] = FKResponseResultType.NotOk;
                         dvContractMessages[0]["ReceivedDate"] = drError["ReceivedTime"];
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
 
@@ -104,7 +104,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         SaveDentalCareContract_V5(dsContractDetails, ref trans, ref conn);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -112,7 +112,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsContractDetails;
@@ -213,7 +213,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvStbCommentaryResponse = new DataView(dsClaimSTBResponses.Tables["CommentaryDetail"]);
 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
 
             #region ClaimResponse
             for (int i = 0; i < dsClaimResponses.Tables["ClaimResponse"].Rows.Count; i++)
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvSubmitCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvPreAssessmentCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
             #endregion
@@ -338,7 +338,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvStbCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -375,7 +375,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKITems[j]["SubmitResultComment"] = drError["ErrorText"];
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -410,7 +410,7 @@ namespace OPUS.DataAccess.Dental
                         trans.Commit();
                         conn.Close();
                         trans = null;
-                        list1.Add(guid);
+                        handledRequestIDs.Add(guid);
                     }
                 }
                 #endregion
@@ -423,7 +423,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         UpdateSeClaimMessageTable_V5(ref conn, ref trans, ref dsFKMessages);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -431,7 +431,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsFKMessages;
@@ -479,7 +479,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvStbCommentaryResponse = new DataView(dsClaimSTBResponses.Tables["CommentaryDetail"]);
 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
 
             #region ClaimResponse
             for (int i = 0; i < dsClaimResponses.Tables["ClaimResponse"].Rows.Count; i++)
@@ -532,7 +532,7 @@ namespace OPUS.DataAccess.Dental
                                     Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvPreAssessmentCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -607,7 +607,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvStbCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -644,7 +644,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKITems[j]["SubmitResultComment"] = Functions.NotDBNullString(drError["ErrorText"]);
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -655,7 +655,7 @@ namespace OPUS.DataAccess.Dental
                 for (int i = 0; i < dsAttachmentResponses.Tables["AttachmentResponse"].Rows.Count; i++)
                 {
                     drFKError = dsAttachmentResponses.Tables["AttachmentResponse"].Rows[i];
-                    list1.Add(new Guid(drFKError["RequestID"].ToString()));
+                    handledRequestIDs.Add(new Guid(drFKError["RequestID"].ToString()));
                 }
             #endregion
 
@@ -680,7 +680,7 @@ namespace OPUS.DataAccess.Dental
                         var fileMan = new FileController();
                         fileMan.SetTransactionContext(trans);
                         fileMan.RegisterFKFileItemResponse(guid, int.Parse(dv[0]["SeClaimMessage_SeClaimMessageID"].ToString()), errorCode);
-                        list1.Add(guid);
+                        handledRequestIDs.Add(guid);
 
                     }
                 }
@@ -695,7 +695,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         UpdateSeClaimMessageTable_V5(ref conn, ref trans, ref dsFKMessages);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -703,7 +703,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsFKMessages;
