@@ -235,7 +235,7 @@ namespace OPUS.DataAccess.Dental
 
                 SubscriptionDentalCareNotificationRequest4Type requestData = new SubscriptionDentalCareNotificationRequest4Type();
                 //temp IU 5 - TU-1840
-                SubscriptionDefinition2Type item1 = new SubscriptionDefinition2Type();
+                SubscriptionDefinition2Type subscriptionDefinition = new SubscriptionDefinition2Type();
                 ATBUsageType2 atbusage = new ATBUsageType2();
                 TandenService tanden = new TandenService(UrlEndpoint, WSCriticalTimeout);
 
@@ -271,8 +271,8 @@ namespace OPUS.DataAccess.Dental
                     requestData.stbcause = contractRow["STBCause"].ToString();
                 }
                 
-                item1.startdate = (DateTime)contractRow["StartDate"];
-                item1.enddate = (DateTime)contractRow["EndDate"];
+                subscriptionDefinition.startdate = (DateTime)contractRow["StartDate"];
+                subscriptionDefinition.enddate = (DateTime)contractRow["EndDate"];
 
                 if (Functions.NotDBNullDecimal(contractRow["ATBDemand"]) > 0)
                 {
@@ -284,17 +284,17 @@ namespace OPUS.DataAccess.Dental
                     requestData.atbusage = atbusage;
                 }
                 //Trac #2155 - correct currency error
-                item1.price = Convert.ToInt32((decimal)contractRow["ContractPrice"]).ToString(); 
+                subscriptionDefinition.price = Convert.ToInt32((decimal)contractRow["ContractPrice"]).ToString(); 
 
 
-                item1.diagnosis = new string[diagnosisList.Count];
+                subscriptionDefinition.diagnosis = new string[diagnosisList.Count];
 
                 for (int selRows = 0; selRows < diagnosisList.Count; selRows++)
                 {
-                    item1.diagnosis[selRows] = diagnosisList[selRows].ToString();
+                    subscriptionDefinition.diagnosis[selRows] = diagnosisList[selRows].ToString();
                 }
 
-                requestData.Item1 = item1;
+                requestData.Item1 = subscriptionDefinition;
 
                 // Send the message
                 response = tanden.FKTVSubscriptionDentalCarev4(requestData);
@@ -383,7 +383,7 @@ namespace OPUS.DataAccess.Dental
                 }
 
                 SubscriptionDentalCareNotificationRequest4Type requestData = new SubscriptionDentalCareNotificationRequest4Type();
-                SubscriptionDefinition4Type item1 = new SubscriptionDefinition4Type();
+                SubscriptionDefinition4Type subscriptionDefinition = new SubscriptionDefinition4Type();
 
                 TandenService tanden = new TandenService(UrlEndpoint, WSCriticalTimeout);
 
@@ -414,14 +414,14 @@ namespace OPUS.DataAccess.Dental
                 requestData.ItemElementName = itemElementName;
                 requestData.externalid = contractRow["SeDentalCareContractMessageID"].ToString();
 
-                item1.contractid = contractRow["DentalCareContractID"].ToString();
+                subscriptionDefinition.contractid = contractRow["DentalCareContractID"].ToString();
 
                 if (CancelContract.HasValue)
-                    item1.Item = CancelContract;
+                    subscriptionDefinition.Item = CancelContract;
                 else
-                    item1.Item = ChangedEndDate;
+                    subscriptionDefinition.Item = ChangedEndDate;
 
-                requestData.Item1 = item1;
+                requestData.Item1 = subscriptionDefinition;
 
                 // Send the message
                 response = tanden.FKTVSubscriptionDentalCarev4(requestData);//Trac #5035
