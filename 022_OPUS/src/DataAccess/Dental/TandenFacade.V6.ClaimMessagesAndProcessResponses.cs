@@ -27,12 +27,12 @@ namespace OPUS.DataAccess.Dental {
 
         private void AddPAClaimResponseRow_V6(ref DataSet ds, OPUS.DataAccess.Dental.TandenV6.PreAssessmentClaimResponse4Type response, DataRow drResponse) {
             DataRow dataRow = null;
-            DataRow dataRow2 = ds.Tables["PreAssessmentClaimResponse"].NewRow();
-            dataRow2["RequestID"] = new Guid(response.requestid);
-            dataRow2["ClaimID"] = response.claimid;
-            dataRow2["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
-            dataRow2["ClaimStatus"] = response.claimstatus;
-            ds.Tables["PreAssessmentClaimResponse"].Rows.Add(dataRow2);
+            DataRow paClaimResponseRow = ds.Tables["PreAssessmentClaimResponse"].NewRow();
+            paClaimResponseRow["RequestID"] = new Guid(response.requestid);
+            paClaimResponseRow["ClaimID"] = response.claimid;
+            paClaimResponseRow["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
+            paClaimResponseRow["ClaimStatus"] = response.claimstatus;
+            ds.Tables["PreAssessmentClaimResponse"].Rows.Add(paClaimResponseRow);
             for (int i = 0; i < response.itemresult.Length; i++) {
                 dataRow = ds.Tables["ItemResult"].NewRow();
                 dataRow["RequestID"] = new Guid(response.requestid);
@@ -71,14 +71,14 @@ namespace OPUS.DataAccess.Dental {
         /// </summary>        
         private void AddPASTBResponseRow_V6(ref DataSet ds, OPUS.DataAccess.Dental.TandenV6.PreAssessmentSTBResponse3Type response, DataRow drResponse) {
             DataRow dataRow = null;
-            DataRow dataRow2 = ds.Tables["PreAssessmentSTBResponse"].NewRow();
-            dataRow2["RequestID"] = new Guid(response.requestid);
-            dataRow2["PatientSTBId"] = response.pastbid;
-            dataRow2["PatientSTBStatus"] = response.pastbstatus;
-            dataRow2["ValidFrom"] = response.validfrom;
-            dataRow2["ValidTo"] = response.validto;
-            dataRow2["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
-            ds.Tables["PreAssessmentSTBResponse"].Rows.Add(dataRow2);
+            DataRow paSTBResponseRow = ds.Tables["PreAssessmentSTBResponse"].NewRow();
+            paSTBResponseRow["RequestID"] = new Guid(response.requestid);
+            paSTBResponseRow["PatientSTBId"] = response.pastbid;
+            paSTBResponseRow["PatientSTBStatus"] = response.pastbstatus;
+            paSTBResponseRow["ValidFrom"] = response.validfrom;
+            paSTBResponseRow["ValidTo"] = response.validto;
+            paSTBResponseRow["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
+            ds.Tables["PreAssessmentSTBResponse"].Rows.Add(paSTBResponseRow);
             if (response.commentary != null) {
                 for (int i = 0; i < response.commentary.Length; i++) {
                     dataRow = ds.Tables["CommentaryDetail"].NewRow();
