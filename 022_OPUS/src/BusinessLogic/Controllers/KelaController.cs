@@ -288,7 +288,7 @@ namespace OPUS.BusinessLogic.Controllers
 
         private void AddTValues(string unmodifiedAnstaltNumber, DataRow patientInvoiceRow, DataTable xrayTreatmentTable)
         {
-            int num;
+            int examinationProviderNumber;
 
             // No T records are written when the group is empty or when no row has FkHon above 0.
             if ((xrayTreatmentTable.Rows.Count <= 0) || !HasXrayLabWithCost(xrayTreatmentTable))
@@ -312,9 +312,9 @@ namespace OPUS.BusinessLogic.Controllers
                 // Only the first six characters of ExaminationProvider are parsed. The integer
                 // loses any leading zeros, so "001234" becomes "1234". If they are not numeric,
                 // the AlternativeId or ProviderID value is kept.
-                if (Int32.TryParse(((string)xrayTreatmentTable.Rows[0]["ExaminationProvider"]).Substring(0, 6), out num))
+                if (Int32.TryParse(((string)xrayTreatmentTable.Rows[0]["ExaminationProvider"]).Substring(0, 6), out examinationProviderNumber))
                 {
-                    strNumber = num.ToString();
+                    strNumber = examinationProviderNumber.ToString();
                 }
                 RefDato = (DateTime)xrayTreatmentTable.Rows[0]["PrescriptionDate"];
                 BehDato = (DateTime)xrayTreatmentTable.Rows[0]["ExaminationDate"];

@@ -39,14 +39,14 @@ namespace OPUS.DataAccess.Scheduler
       bool foundName = true;
       string addString = "";      
       string resourceName = "";
-      int num = 0;
+      int passNumber = 0;
       
       // foundName is true while another candidate is still needed. Inside the pass it is set to
       // false when the candidate is already in the resource list, and stays true when the
       // candidate is free.
       while(foundName)
       {
-        num++;
+        passNumber++;
         foundName = true;
         resourceName = Resources.strResourceName + " " + employeeNo.ToString() + addString;
 
@@ -68,9 +68,9 @@ namespace OPUS.DataAccess.Scheduler
         {
           foundName = true;
 
-          // num counts the passes, so pass 1 queues " A" for pass 2. On the 11th pass the default
+          // passNumber counts the passes, so pass 1 queues " A" for pass 2. On the 11th pass the default
           // branch ends the loop and keeps the " J" candidate, whether or not that name is free.
-          switch (num)
+          switch (passNumber)
           {
             case 1:
               addString = " A";
