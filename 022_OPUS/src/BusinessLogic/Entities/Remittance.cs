@@ -1228,7 +1228,7 @@ namespace OPUS.BusinessLogic.Entities
             try
             {
                 XDocument thisOutput = ConvertBase64ToXml();
-                bool patientNumberTypeIsFnr = true;
+                bool noFnrFound = true;
 
                 //Check if RemittanceInfo is instanced, if not then create new object
                 if (_remInfo == null)
@@ -1264,7 +1264,7 @@ namespace OPUS.BusinessLogic.Entities
 
                 //Patient number type
                 //If FNR exists
-                if (patientNumberTypeIsFnr)
+                if (noFnrFound)
                 {
                     // Each identification step has its own empty catch, so a Patient element that
                     // has no TypeOffId makes that step yield nothing instead of aborting the whole
@@ -1283,7 +1283,7 @@ namespace OPUS.BusinessLogic.Entities
                             _remInfo.PatientSSN = i.personalNo;
                             // Clearing the flag here is what skips the HNR/DNR branch below; if
                             // there are several FNR entries, the last one wins.
-                            patientNumberTypeIsFnr = false;
+                            noFnrFound = false;
                         }
 
                     }
@@ -1293,7 +1293,7 @@ namespace OPUS.BusinessLogic.Entities
                     }
                 }
                 //If HNR exists
-                if (patientNumberTypeIsFnr)
+                if (noFnrFound)
                 {
                     try
                     {

@@ -1100,7 +1100,7 @@ namespace OPUS.BusinessLogic.Entities
 
                 // The flag stays true until an FNR patient is found. Only then are the HNR, DNR,
                 // sex and birth-date lookups skipped.
-                bool flag = true;
+                bool noFnrFound = true;
 
                 foreach (var p in from p in xml.Descendants("Patient")
                                   select new { Name = (string)p.Element("Name") ?? "" })
@@ -1136,12 +1136,12 @@ namespace OPUS.BusinessLogic.Entities
                     {
                         RemittanceInfo.PatientNumberType = p.PatinetNumberType;
                         RemittanceInfo.PatientSSN = p.PersonalNo;
-                        flag = false;
+                        noFnrFound = false;
                     }
                 }
                 catch (Exception) { }
 
-                if (flag)
+                if (noFnrFound)
                 {
                     try
                     {
