@@ -368,10 +368,10 @@ namespace OPUS.DataAccess.Main
                                 break;
                             case "ERROR":
                                 string responseMsg = "";
-                                string temp2 = finalResult.GetChildContent("ErrorSource");
+                                string errorSource = finalResult.GetChildContent("ErrorSource");
                                 // Only error source "2" carries a decryptable XML reply. Other
                                 // sources report just the source code.
-                                if (temp2 == "2")
+                                if (errorSource == "2")
                                 {
                                     responseMsg = OPUS.BusinessLogic.Properties.Resources.MainFunctions_ErrorFromGalbemex;
                                     string encErrXml = finalResult.GetChildContent("xmlMessage");
@@ -380,7 +380,7 @@ namespace OPUS.DataAccess.Main
                                 }
                                 else
                                 {
-                                    responseMsg = "Error, source: " + temp2;
+                                    responseMsg = "Error, source: " + errorSource;
                                 }
 
                                 string encTxtMsg = finalResult.GetChildContent("txtMessage");
@@ -574,8 +574,8 @@ namespace OPUS.DataAccess.Main
                         break;
                     case "ERROR":
                         string responseMsg = "";
-                        string temp2 = finalResult.GetChildContent("ErrorSource");
-                        if(temp2 == "2")
+                        string errorSource = finalResult.GetChildContent("ErrorSource");
+                        if(errorSource == "2")
                         {
                             responseMsg = OPUS.BusinessLogic.Properties.Resources.MainFunctions_ErrorFromGalbemex;
                             string encErrXml = finalResult.GetChildContent("xmlMessage");
@@ -584,7 +584,7 @@ namespace OPUS.DataAccess.Main
                         }
                         else
                         {
-                            responseMsg = "Error, source: " + temp2;
+                            responseMsg = "Error, source: " + errorSource;
                         }
 
                         string encTxtMsg = finalResult.GetChildContent("txtMessage");
@@ -598,12 +598,12 @@ namespace OPUS.DataAccess.Main
             }
             catch (Exception ex)
             {
-                string temp2 = "";
+                string exceptionMessage = "";
                 if (!string.IsNullOrWhiteSpace(ex.Message))
                 {
-                    temp2 = ex.Message;
+                    exceptionMessage = ex.Message;
                 }
-                responseMessage = "Exception during the transfer to the API: " + temp2;
+                responseMessage = "Exception during the transfer to the API: " + exceptionMessage;
             }
             return sent;
 
