@@ -213,7 +213,7 @@ namespace OPUS.DataAccess.Dental
             // so each such row gets a distinct negative key: -1, -2, -3 and so on, in the row order
             // the query returns. Rows already stored keep their own key. Negative values cannot
             // clash with identity values already stored, and the relation set up below needs unique keys.
-            Int32 i2 = -1;
+            Int32 nextIDValue = -1;
             if (DataSetToUse.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
             {
                 foreach (System.Data.DataRow Row in DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
@@ -222,8 +222,8 @@ namespace OPUS.DataAccess.Dental
                     {
                         continue;
                     }
-                    Row["SeClaimMessageTreatmentsID"] = i2;
-                    i2 = i2 - 1;
+                    Row["SeClaimMessageTreatmentsID"] = nextIDValue;
+                    nextIDValue = nextIDValue - 1;
                 }
 
             }
@@ -298,13 +298,13 @@ namespace OPUS.DataAccess.Dental
             // This uses the same negative numbering as in GetClaimMessageByRecordID. Here every
             // treatment row comes from Journal, so its key is NULL before this loop. The first row
             // gets -1, the second -2, and so on.
-            Int32 i2 = -1;
+            Int32 nextIDValue = -1;
             if (DataSetToUse.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
             {
                 foreach (System.Data.DataRow Row in DataSetToUse.Tables["SEClaimMessageTreatments"].Rows)
                 {
-                    Row["SeClaimMessageTreatmentsID"] = i2;
-                    i2 = i2 - 1;
+                    Row["SeClaimMessageTreatmentsID"] = nextIDValue;
+                    nextIDValue = nextIDValue - 1;
                 }
 
             }
