@@ -573,40 +573,40 @@ namespace OPUS.DataAccess.Dental
 
                 for (int i = 0; i < ds.Tables["SEClaimMessageTreatments"].Rows.Count; i++)
                 {
-                    DataRow dr1 = ds.Tables["SEClaimMessageTreatments"].Rows[i];
+                    DataRow drTreatment = ds.Tables["SEClaimMessageTreatments"].Rows[i];
                     claim.treatment[i] = new ValidateClaimRequest6TypeTreatment();
-                    claim.treatment[i].itemid = Functions.NotDBNullInt(dr1["ItemID"]).ToString();
+                    claim.treatment[i].itemid = Functions.NotDBNullInt(drTreatment["ItemID"]).ToString();
                     // Diagnosis codes are left-padded to four digits, so "12" becomes "0012" and
                     // an empty value becomes "0000".
-                    claim.treatment[i].diagnosis = Functions.NotDBNullString(dr1["DiagnosisCode"]).PadLeft(4, '0');
+                    claim.treatment[i].diagnosis = Functions.NotDBNullString(drTreatment["DiagnosisCode"]).PadLeft(4, '0');
 
                     // A non-empty AlternateTreatmentCode takes precedence over TreatmentCode. When
                     // both are missing, the treatment field stays null.
-                    if (dr1["AlternateTreatmentCode"] != DBNull.Value && dr1["AlternateTreatmentCode"].ToString().Length > 0)
+                    if (drTreatment["AlternateTreatmentCode"] != DBNull.Value && drTreatment["AlternateTreatmentCode"].ToString().Length > 0)
                     {
-                        claim.treatment[i].treatment = Functions.NotDBNullString(dr1["AlternateTreatmentCode"]);
+                        claim.treatment[i].treatment = Functions.NotDBNullString(drTreatment["AlternateTreatmentCode"]);
                     }
-                    else if (dr1["TreatmentCode"] != DBNull.Value)
+                    else if (drTreatment["TreatmentCode"] != DBNull.Value)
                     {
-                        claim.treatment[i].treatment = Functions.NotDBNullString(dr1["TreatmentCode"]);
+                        claim.treatment[i].treatment = Functions.NotDBNullString(drTreatment["TreatmentCode"]);
                     }
-                    if (dr1["Referral"] != DBNull.Value && int.Parse(dr1["Referral"].ToString()) == 1)
+                    if (drTreatment["Referral"] != DBNull.Value && int.Parse(drTreatment["Referral"].ToString()) == 1)
                     {
                         claim.treatment[i].referralSpecified = true;
                         claim.treatment[i].referral = true;
                     }
-                    if (dr1["Tooth"] != DBNull.Value)
+                    if (drTreatment["Tooth"] != DBNull.Value)
                     {
-                        claim.treatment[i].tooth = Functions.NotDBNullString(dr1["Tooth"]);
+                        claim.treatment[i].tooth = Functions.NotDBNullString(drTreatment["Tooth"]);
                     }
                     else
                     {
                         // A missing tooth or position is sent as the literal "NA".
                         claim.treatment[i].tooth = "NA";
                     }
-                    if (dr1["Position"] != DBNull.Value && dr1["Position"].ToString().Length > 0)
+                    if (drTreatment["Position"] != DBNull.Value && drTreatment["Position"].ToString().Length > 0)
                     {
-                        claim.treatment[i].position = Functions.NotDBNullString(dr1["Position"]);
+                        claim.treatment[i].position = Functions.NotDBNullString(drTreatment["Position"]);
                     }
                     else
                     {
@@ -614,24 +614,24 @@ namespace OPUS.DataAccess.Dental
                     }
                     // Prices are rounded to whole units with the banker's rounding of Math.Round,
                     // so 100.5 becomes 100 and 101.5 becomes 102.
-                    claim.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(dr1["Price"])).ToString();
+                    claim.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(drTreatment["Price"])).ToString();
                 }
 
-                DataSet ds1 = this.GetDentalCareContractByPatientID_V8(int.Parse(dr["PatientActor_ID"].ToString()), DentalCareContractCreationType.FK);
+                DataSet dsDentalCareContractPatient = this.GetDentalCareContractByPatientID_V8(int.Parse(dr["PatientActor_ID"].ToString()), DentalCareContractCreationType.FK);
 
                 // foretrade is true when there is a claim date, an FK contract exists, and the
                 // claim date falls before the contract's StartDate. It stays false when no
                 // treatment row set claim.date.
-                bool foretrade = (claim.date > DateTime.MinValue && ds1.Tables[0].Rows.Count > 0 && claim.date < (DateTime)ds1.Tables[0].Rows[0]["StartDate"]);
+                bool foretrade = (claim.date > DateTime.MinValue && dsDentalCareContractPatient.Tables[0].Rows.Count > 0 && claim.date < (DateTime)dsDentalCareContractPatient.Tables[0].Rows[0]["StartDate"]);
 
                 // The first treatment with Fordeling "N" decides the flag. The subscription is
                 // disregarded only for claims dated on or after the contract start, and the loop
                 // stops at that row either way.
-                foreach (DataRow dr1 in ds.Tables["SEClaimMessageTreatments"].Rows)
+                foreach (DataRow drTreatment in ds.Tables["SEClaimMessageTreatments"].Rows)
                 {
-                    if (ds1.Tables[0].Rows.Count > 0)
+                    if (dsDentalCareContractPatient.Tables[0].Rows.Count > 0)
                     {
-                        if (dr1["Fordeling"].ToString() == "N")
+                        if (drTreatment["Fordeling"].ToString() == "N")
                         {
                             if (!foretrade)
                             {
