@@ -123,7 +123,7 @@ namespace OPUS.DataAccess.Dental
                 DataSet ds = GetDentalCareContractBypatientID_V3(patientID, DentalCareContractCreationType.FK);
 
                 DataRow dr = null;
-                DataRow dr2 = null;
+                DataRow drDiagnosis = null;
                 DataView dv = null;
                 orgNo = orgNo.Replace("-", "");
                 orgNo = orgNo.Replace(" ", "");
@@ -174,11 +174,11 @@ namespace OPUS.DataAccess.Dental
                         // the list are kept.
                         if (dv.Count == 0)
                         {
-                            dr2 = ds.Tables["SeDentalCareContractDiagnosis"].NewRow();
-                            dr2["SeDentalCareContractDiagnosisID"] = dentalCareContractDiagnosisID;
-                            dr2["SeDentalCareContract_ID"] = dr["SeDentalCareContractID"];
-                            dr2["DiagnosisCode"] = diagnosis[i];
-                            ds.Tables["SeDentalCareContractDiagnosis"].Rows.Add(dr2);
+                            drDiagnosis = ds.Tables["SeDentalCareContractDiagnosis"].NewRow();
+                            drDiagnosis["SeDentalCareContractDiagnosisID"] = dentalCareContractDiagnosisID;
+                            drDiagnosis["SeDentalCareContract_ID"] = dr["SeDentalCareContractID"];
+                            drDiagnosis["DiagnosisCode"] = diagnosis[i];
+                            ds.Tables["SeDentalCareContractDiagnosis"].Rows.Add(drDiagnosis);
                             dentalCareContractDiagnosisID--;
                         }
                     }

@@ -73,7 +73,7 @@ namespace OPUS.DataAccess.Dental
             OpusException cuE = null;
             OPUS.DataAccess.Dental.TandenV3.ResponseType sr = null;
             DataRow dr = null;
-            DataRow dr2 = null;
+            DataRow drTreatment = null;
             SqlTransaction trans = null;
             SqlConnection sqlCon = null;
 
@@ -196,46 +196,46 @@ namespace OPUS.DataAccess.Dental
 
                 for (int i = 0; i < dataRows.Length; i++)
                 {
-                    dr2 = dataRows[i];
+                    drTreatment = dataRows[i];
 
                     submitRequest.treatment[i] = new OPUS.DataAccess.Dental.TandenV3.FullClaimRequest3TypeTreatment();
 
-                    submitRequest.treatment[i].itemid = Functions.NotDBNullInt(dr2["ItemID"]).ToString();
+                    submitRequest.treatment[i].itemid = Functions.NotDBNullInt(drTreatment["ItemID"]).ToString();
                     // Diagnosis codes are left-padded with zeros to four characters. For example,
                     // "12" becomes "0012".
-                    submitRequest.treatment[i].diagnosis = Functions.NotDBNullString(dr2["DiagnosisCode"]).PadLeft(4, '0');
+                    submitRequest.treatment[i].diagnosis = Functions.NotDBNullString(drTreatment["DiagnosisCode"]).PadLeft(4, '0');
                     // Items always has two slots. Slot 0 holds the treatment code and slot 1 the
                     // alternate code, and a slot stays null when its column is empty.
                     submitRequest.treatment[i].Items = new String[2];
                     submitRequest.treatment[i].ItemsElementName = new OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType[2];
 
-                    if (dr2["TreatmentCode"] != DBNull.Value)
+                    if (drTreatment["TreatmentCode"] != DBNull.Value)
                     {
-                        submitRequest.treatment[i].Items[0] = Functions.NotDBNullString(dr2["TreatmentCode"]);
+                        submitRequest.treatment[i].Items[0] = Functions.NotDBNullString(drTreatment["TreatmentCode"]);
                         submitRequest.treatment[i].ItemsElementName[0] = OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType.treatment;
                     }
 
-                    if (dr2["AlternateTreatmentCode"] != DBNull.Value && dr2["AlternateTreatmentCode"].ToString().Length > 0)
+                    if (drTreatment["AlternateTreatmentCode"] != DBNull.Value && drTreatment["AlternateTreatmentCode"].ToString().Length > 0)
                     {
-                        submitRequest.treatment[i].Items[1] = Functions.NotDBNullString(dr2["AlternateTreatmentCode"]);
+                        submitRequest.treatment[i].Items[1] = Functions.NotDBNullString(drTreatment["AlternateTreatmentCode"]);
                         submitRequest.treatment[i].ItemsElementName[1] = OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType.alternatetreatment;
                     }
 
 
                     // Referral is flagged only when the column parses to exactly 1. Setting
                     // referralSpecified is what makes the flag go out in the serialised request.
-                    if (dr2["Referral"] != null && dr2["Referral"] != DBNull.Value && int.Parse(dr2["Referral"].ToString()) == 1)
+                    if (drTreatment["Referral"] != null && drTreatment["Referral"] != DBNull.Value && int.Parse(drTreatment["Referral"].ToString()) == 1)
                     {
                         submitRequest.treatment[i].referralSpecified = true;
                         submitRequest.treatment[i].referral = true;
                     }
 
-                    submitRequest.treatment[i].tooth = Functions.NotDBNullString(dr2["Tooth"]);
-                    submitRequest.treatment[i].position = Functions.NotDBNullString(dr2["Position"]);
+                    submitRequest.treatment[i].tooth = Functions.NotDBNullString(drTreatment["Tooth"]);
+                    submitRequest.treatment[i].position = Functions.NotDBNullString(drTreatment["Position"]);
 
                     // The price is rounded to whole currency units. Math.Round on a decimal uses
                     // banker's rounding, so 10.5 becomes "10" and 11.5 becomes "12".
-                    submitRequest.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(dr2["Price"])).ToString();
+                    submitRequest.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(drTreatment["Price"])).ToString();
 
                 }
 
@@ -395,7 +395,7 @@ namespace OPUS.DataAccess.Dental
                 opusTs.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
 
                 DataRow dr = null;
-                DataRow dr2 = null;
+                DataRow drTreatment = null;
                 string patientIdentity = "";
 
                 dr = ds.Tables["SEClaimMessage"].Rows[0];
@@ -437,46 +437,46 @@ namespace OPUS.DataAccess.Dental
 
                 for (int i = 0; i < ds.Tables["SEClaimMessageTreatments"].Rows.Count; i++)
                 {
-                    dr2 = ds.Tables["SEClaimMessageTreatments"].Rows[i];
+                    drTreatment = ds.Tables["SEClaimMessageTreatments"].Rows[i];
 
                     req.treatment[i] = new OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimRequest3TypeTreatment();
 
-                    req.treatment[i].itemid = Functions.NotDBNullInt(dr2["Record_ID"]).ToString();
+                    req.treatment[i].itemid = Functions.NotDBNullInt(drTreatment["Record_ID"]).ToString();
 
-                    req.treatment[i].diagnosis = Functions.NotDBNullString(dr2["DiagnosisCode"]).PadLeft(4, '0');
+                    req.treatment[i].diagnosis = Functions.NotDBNullString(drTreatment["DiagnosisCode"]).PadLeft(4, '0');
 
                     req.treatment[i].Items = new String[2];
                     req.treatment[i].ItemsElementName = new OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType[2];
                     
-                    if (dr2["TreatmentCode"] != DBNull.Value)
+                    if (drTreatment["TreatmentCode"] != DBNull.Value)
                     {
-                        req.treatment[i].Items[0] = Functions.NotDBNullString(dr2["TreatmentCode"]);
+                        req.treatment[i].Items[0] = Functions.NotDBNullString(drTreatment["TreatmentCode"]);
                         req.treatment[i].ItemsElementName[0] = OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType.treatment;
                     }
 
-                    if (dr2["AlternateTreatmentCode"] != DBNull.Value && dr2["AlternateTreatmentCode"].ToString().Length > 0)
+                    if (drTreatment["AlternateTreatmentCode"] != DBNull.Value && drTreatment["AlternateTreatmentCode"].ToString().Length > 0)
                     {
-                        req.treatment[i].Items[1] = Functions.NotDBNullString(dr2["AlternateTreatmentCode"]);
+                        req.treatment[i].Items[1] = Functions.NotDBNullString(drTreatment["AlternateTreatmentCode"]);
                         req.treatment[i].ItemsElementName[1] = OPUS.DataAccess.Dental.TandenV3.ItemsChoiceType.alternatetreatment;
                     }
                     
 
                     // A missing tooth is sent as "NA". A position that is null or empty is also
                     // sent as "NA".
-                    if (dr2["Tooth"] != DBNull.Value)
+                    if (drTreatment["Tooth"] != DBNull.Value)
                     {
-                        req.treatment[i].tooth = Functions.NotDBNullString(dr2["Tooth"]);
+                        req.treatment[i].tooth = Functions.NotDBNullString(drTreatment["Tooth"]);
                     }
                     else
                     {
                         req.treatment[i].tooth = "NA";
                     }
 
-                    if (dr2["Position"] != DBNull.Value)
+                    if (drTreatment["Position"] != DBNull.Value)
                     {
-                        if (dr2["Position"].ToString().Length > 0)
+                        if (drTreatment["Position"].ToString().Length > 0)
                         {
-                            req.treatment[i].position = Functions.NotDBNullString(dr2["Position"]);
+                            req.treatment[i].position = Functions.NotDBNullString(drTreatment["Position"]);
                         }
                         else
                         {
@@ -488,7 +488,7 @@ namespace OPUS.DataAccess.Dental
                         req.treatment[i].position = "NA";
                     }
 
-                    req.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(dr2["Price"])).ToString();
+                    req.treatment[i].price = Math.Round(Functions.NotDBNullDecimal(drTreatment["Price"])).ToString();
 
                 }
 
