@@ -173,8 +173,8 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
             };
         }
 
-        public fagreidsluyfirlitResponse GetPaymentOverView(DateTime dateTime1, DateTime dateTime2) {
-            fagreidsluyfirlitRequest request = new fagreidsluyfirlitRequest("", "TLK", dateTime1, dateTime2);
+        public fagreidsluyfirlitResponse GetPaymentOverView(DateTime fromDate, DateTime toDate) {
+            fagreidsluyfirlitRequest request = new fagreidsluyfirlitRequest("", "TLK", fromDate, toDate);
             XMLSaveHelper.SaveToXML("Sjukra_fagreidsluyfirlitRequest", request);
             fagreidsluyfirlitResponse response = _serviceClient.fagreidsluyfirlit(request);
             XMLSaveHelper.SaveToXML("Sjukra_fagreidsluyfirlitResponse", response);
