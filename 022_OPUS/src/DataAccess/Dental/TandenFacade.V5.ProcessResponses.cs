@@ -155,7 +155,7 @@ namespace OPUS.DataAccess.Dental
             {
                 TandenFetcher atb = new TandenFetcher { LoginInfo = LoginInfo };
                 MemoryStream sqlCmdMS = null;
-                SendAttachmentResponse2Type t7 = null;
+                SendAttachmentResponse2Type attachmentResponse = null;
                 var ser = new XmlSerializer(typeof(GetMessageResponseType));
                 object obj = null;
                 BinaryFormatter formatter = new BinaryFormatter { Binder = new BusinessLogicSerializationBinder() };
@@ -172,12 +172,12 @@ namespace OPUS.DataAccess.Dental
                     drFKError = null;
                     sqlCmdMS = new MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                     obj = formatter.Deserialize(sqlCmdMS);
-                    t7 = (SendAttachmentResponse2Type)(GetMessageResponseType_V5(obj)).Item;
+                    attachmentResponse = (SendAttachmentResponse2Type)(GetMessageResponseType_V5(obj)).Item;
                     sqlCmdMS.Close();
-                    if (t7.requestid != Guid.Empty.ToString())
+                    if (attachmentResponse.requestid != Guid.Empty.ToString())
                     {
                         drFKError = dsFKErrors.Tables["AttachmentResponse"].NewRow();
-                        drFKError["RequestID"] = new Guid(t7.requestid);
+                        drFKError["RequestID"] = new Guid(attachmentResponse.requestid);
                         drFKError["ReceivedTime"] = (DateTime) ds.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
                         dsFKErrors.Tables["AttachmentResponse"].Rows.Add(drFKError);
                     }
