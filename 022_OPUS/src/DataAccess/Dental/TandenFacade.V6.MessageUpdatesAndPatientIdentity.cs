@@ -589,12 +589,12 @@ namespace OPUS.DataAccess.Dental
                         // *2 columns. With equal start dates, index 0 is treated as primary.
                         if (tArr.Length > 1)
                         {
-                            DateTime tmp1 = tArr[0].startdate;
-                            DateTime tmp2 = tArr[1].startdate;
+                            DateTime firstStartDate = tArr[0].startdate;
+                            DateTime secondStartDate = tArr[1].startdate;
                             int primInd;
                             int subInd;
 
-                            if (tmp1 > tmp2)
+                            if (firstStartDate > secondStartDate)
                             {
                                 primInd = 1;
                                 subInd = 0;
