@@ -150,10 +150,10 @@ namespace OPUS.BusinessLogic.Controllers
                             var dentistInvoice = dentistInvoiceRows.CopyToDataTable();
                             var dentistCommission = CreateRecordContainingTheGeneralInfoAboutTheDentistCommission(sfAnstaltsNumber, Counter, dentistInvoice, date);
                             double sumHon = 0;
-                            foreach (var row4 in checkList)
+                            foreach (var invoiceRow in checkList)
                             {
-                                var kelaRecord2 = CreateRecordContainingTheActionProcedureOfTheExamination(Counter, row4);
-                                if (kelaRecord2 != null)
+                                var actionRecord = CreateRecordContainingTheActionProcedureOfTheExamination(Counter, invoiceRow);
+                                if (actionRecord != null)
                                 {
                                     // The commission record is written only in front of the first
                                     // action record that actually qualifies. A date whose rows all
@@ -169,14 +169,14 @@ namespace OPUS.BusinessLogic.Controllers
                                         // with Counter at 5 the action record is built as 5, the
                                         // commission is added as 5, Counter becomes 6 and the
                                         // action record is renumbered to 6.
-                                        kelaRecord2.UpdateRecordSerialNumber(Counter);
+                                        actionRecord.UpdateRecordSerialNumber(Counter);
                                         hasDentistCommission = true;
                                     }
 
-                                    _kelaRows.Add(kelaRecord2);
+                                    _kelaRows.Add(actionRecord);
                                     // FKHon is multiplied by 100 to get cents, so 12.5 becomes
                                     // 1250.
-                                    sumHon += (double) row4["FKHon"]*100;
+                                    sumHon += (double) invoiceRow["FKHon"]*100;
                                     Counter++;
                                 }
                             }
@@ -443,10 +443,10 @@ namespace OPUS.BusinessLogic.Controllers
             // in the main loop.
             var rec = new KelaExport(KelaRecordTypeEnum.N2, Counter);
 
-            var ds2 = new BusinessFetcher();
+            var businessFetcher = new BusinessFetcher();
             var bdsl = new List<int>();
             bdsl.Add((int)paymentDS.Tables[0].Rows[0]["RID"]);
-            var ds = ds2.GetBusinessByID(new List<int>(), bdsl);
+            var ds = businessFetcher.GetBusinessByID(new List<int>(), bdsl);
 
             string bankAccountNo = ds.Tables[0].Rows[0]["IBANNr"].ToString();
             string bicCode = ds.Tables[0].Rows[0]["BICCode"].ToString();
@@ -768,10 +768,10 @@ SELECT @otherPayerMax / (@totalInvoiced - @kelaAmount); ";
             // This is always 0, so the physiotherapy field is written as zero.
             var physiotherapyCompensation = CalculatePhysiotherapyCompensationSum();
 
-            var ds2 = new BusinessFetcher();
+            var businessFetcher = new BusinessFetcher();
             var bdsl = new List<int>();
             bdsl.Add((int)paymentDS.Tables[0].Rows[0]["RID"]);
-            var ds = ds2.GetBusinessByID(new List<int>(), bdsl);
+            var ds = businessFetcher.GetBusinessByID(new List<int>(), bdsl);
 
             //Retrieve account number
             string accountNo = ds.Tables[0].Rows[0]["AccountNumber"].ToString();
