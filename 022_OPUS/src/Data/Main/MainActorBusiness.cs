@@ -570,7 +570,7 @@ namespace OPUS.Data.Main
                 case BusinessDefaultProperty.StandardAdminFee:
                     return "0";
                 case BusinessDefaultProperty.EXPORT_FILE_TYPE:
-                    return ((int)0).ToString();
+                    return ((int)ExportFormatEnum.Blank).ToString();
                 case BusinessDefaultProperty.EXPORT_FILE_PATH:
                     // ExportFilePath is the only default that is not numeric, and it is never
                     // parsed.
