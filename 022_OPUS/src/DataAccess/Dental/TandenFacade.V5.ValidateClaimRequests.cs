@@ -335,7 +335,7 @@ namespace OPUS.DataAccess.Dental
             {
                 TandenModifier modifier = new TandenModifier();
                 modifier.LoginInfo = this.LoginInfo;
-                ds = (DataSet)modifier.SaveSEClaimMessage_V3(ref sqlConn, ref sqlTransaction, ds);
+                ds = modifier.SaveSEClaimMessage_V3(ref sqlConn, ref sqlTransaction, ds);
                 return true;
             }
             else
