@@ -147,84 +147,84 @@ namespace OPUS.BusinessLogic.Entities.DynamicPrintouts
            // unlike ImplantRemovedDate it does not depend on the culture. DateTime.Parse throws
            // FormatException if the element is empty.
            if (TreatmentDate.ToShortDateString() != null)
-               TreatmentDate = DateTime.Parse(((XElement)doc.Element("Root").Element("TreatmentDate")).Value);
+               TreatmentDate = DateTime.Parse(doc.Element("Root").Element("TreatmentDate").Value);
            // Flags are written by ToXml as "true" or "false", and bool.Parse accepts these in any
            // case. An empty or other value throws FormatException.
-           if (MktgNameOnePhase =toX) MktgNameOnePhase = bool.Parse(((XElement)doc.Element("Root").Element("MktgNameOnePhase")).Value);
-           if (MktgNameTwoPhase=toX) MktgNameTwoPhase = bool.Parse(((XElement)doc.Element("Root").Element("MktgNameTwoPhase")).Value);
-           if (MktgNameText != string.Empty) MktgNameText = ((XElement)doc.Element("Root").Element("MktgNameText")).Value;
+           if (MktgNameOnePhase =toX) MktgNameOnePhase = bool.Parse(doc.Element("Root").Element("MktgNameOnePhase").Value);
+           if (MktgNameTwoPhase=toX) MktgNameTwoPhase = bool.Parse(doc.Element("Root").Element("MktgNameTwoPhase").Value);
+           if (MktgNameText != string.Empty) MktgNameText = doc.Element("Root").Element("MktgNameText").Value;
            // A tooth that was null when saved comes back as an empty string, because a null value
            // gives an empty element whose Value is "".
-           if (Tooth11 != string.Empty) Tooth11 = ((XElement)doc.Element("Root").Element("Tooth11")).Value;
-           if (Tooth12 != string.Empty) Tooth12 = ((XElement)doc.Element("Root").Element("Tooth12")).Value;
-           if (Tooth13 != string.Empty) Tooth13 = ((XElement)doc.Element("Root").Element("Tooth13")).Value;
-           if (Tooth14 != string.Empty) Tooth14 = ((XElement)doc.Element("Root").Element("Tooth14")).Value;
-           if (Tooth15 != string.Empty) Tooth15 = ((XElement)doc.Element("Root").Element("Tooth15")).Value;
-           if (Tooth16 != string.Empty) Tooth16 = ((XElement)doc.Element("Root").Element("Tooth16")).Value;
-           if (Tooth17 != string.Empty) Tooth17 = ((XElement)doc.Element("Root").Element("Tooth17")).Value;
-           if (Tooth21 != string.Empty) Tooth21 = ((XElement)doc.Element("Root").Element("Tooth21")).Value;
-           if (Tooth22 != string.Empty) Tooth22 = ((XElement)doc.Element("Root").Element("Tooth22")).Value;
-           if (Tooth23 != string.Empty) Tooth23 = ((XElement)doc.Element("Root").Element("Tooth23")).Value;
-           if (Tooth24 != string.Empty) Tooth24 = ((XElement)doc.Element("Root").Element("Tooth24")).Value;
-           if (Tooth25 != string.Empty) Tooth25 = ((XElement)doc.Element("Root").Element("Tooth25")).Value;
-           if (Tooth26 != string.Empty) Tooth26 = ((XElement)doc.Element("Root").Element("Tooth26")).Value;
-           if (Tooth27 != string.Empty) Tooth27 = ((XElement)doc.Element("Root").Element("Tooth27")).Value;
-           if (Tooth31 != string.Empty) Tooth31 = ((XElement)doc.Element("Root").Element("Tooth31")).Value;
-           if (Tooth32 != string.Empty) Tooth32 = ((XElement)doc.Element("Root").Element("Tooth32")).Value;
-           if (Tooth33 != string.Empty) Tooth33 = ((XElement)doc.Element("Root").Element("Tooth33")).Value;
-           if (Tooth34 != string.Empty) Tooth34 = ((XElement)doc.Element("Root").Element("Tooth34")).Value;
-           if (Tooth35 != string.Empty) Tooth35 = ((XElement)doc.Element("Root").Element("Tooth35")).Value;
-           if (Tooth36 != string.Empty) Tooth36 = ((XElement)doc.Element("Root").Element("Tooth36")).Value;
-           if (Tooth37 != string.Empty) Tooth37 = ((XElement)doc.Element("Root").Element("Tooth37")).Value;
-           if (Tooth41 != string.Empty) Tooth41 = ((XElement)doc.Element("Root").Element("Tooth41")).Value;
-           if (Tooth42 != string.Empty) Tooth42 = ((XElement)doc.Element("Root").Element("Tooth42")).Value;
-           if (Tooth43 != string.Empty) Tooth43 = ((XElement)doc.Element("Root").Element("Tooth43")).Value;
-           if (Tooth44 != string.Empty) Tooth44 = ((XElement)doc.Element("Root").Element("Tooth44")).Value;
-           if (Tooth45 != string.Empty) Tooth45 = ((XElement)doc.Element("Root").Element("Tooth45")).Value;
-           if (Tooth46 != string.Empty) Tooth46 = ((XElement)doc.Element("Root").Element("Tooth46")).Value;
-           if (Tooth47 != string.Empty) Tooth47 = ((XElement)doc.Element("Root").Element("Tooth47")).Value;
-           if (ImplantReasonProsProblem =toX) ImplantReasonProsProblem = bool.Parse(((XElement)doc.Element("Root").Element("ImplantReasonProsProblem")).Value);
-           if (ImplantReasonMissingTeeth=toX) ImplantReasonMissingTeeth = bool.Parse(((XElement)doc.Element("Root").Element("ImplantReasonMissingTeeth")).Value);
-           if (ImplantReasonNoOfTeeth=toX) ImplantReasonNoOfTeeth = bool.Parse(((XElement)doc.Element("Root").Element("ImplantReasonNoOfTeeth")).Value);
-           if (ImplantReasonLostTeeth=toX) ImplantReasonLostTeeth = bool.Parse(((XElement)doc.Element("Root").Element("ImplantReasonLostTeeth")).Value);
-           if (ImplantReasonOther=toX) ImplantReasonOther = bool.Parse(((XElement)doc.Element("Root").Element("ImplantReasonOther")).Value);
-           if (ImplantReasonOtherText != string.Empty) ImplantReasonOtherText = ((XElement)doc.Element("Root").Element("ImplantReasonOtherText")).Value;
-           if (ProsTreatBoneOrImplantFix=toX) ProsTreatBoneOrImplantFix = bool.Parse(((XElement)doc.Element("Root").Element("ProsTreatBoneOrImplantFix")).Value);
-           if (ProsTreatDetachable=toX) ProsTreatDetachable = bool.Parse(((XElement)doc.Element("Root").Element("ProsTreatDetachable")).Value);
-           if (MicrobialMedYes=toX) MicrobialMedYes = bool.Parse(((XElement)doc.Element("Root").Element("MicrobialMedYes")).Value);
-           if (MicrobialMedNo=toX) MicrobialMedNo = bool.Parse(((XElement)doc.Element("Root").Element("MicrobialMedNo")).Value);
+           if (Tooth11 != string.Empty) Tooth11 = doc.Element("Root").Element("Tooth11").Value;
+           if (Tooth12 != string.Empty) Tooth12 = doc.Element("Root").Element("Tooth12").Value;
+           if (Tooth13 != string.Empty) Tooth13 = doc.Element("Root").Element("Tooth13").Value;
+           if (Tooth14 != string.Empty) Tooth14 = doc.Element("Root").Element("Tooth14").Value;
+           if (Tooth15 != string.Empty) Tooth15 = doc.Element("Root").Element("Tooth15").Value;
+           if (Tooth16 != string.Empty) Tooth16 = doc.Element("Root").Element("Tooth16").Value;
+           if (Tooth17 != string.Empty) Tooth17 = doc.Element("Root").Element("Tooth17").Value;
+           if (Tooth21 != string.Empty) Tooth21 = doc.Element("Root").Element("Tooth21").Value;
+           if (Tooth22 != string.Empty) Tooth22 = doc.Element("Root").Element("Tooth22").Value;
+           if (Tooth23 != string.Empty) Tooth23 = doc.Element("Root").Element("Tooth23").Value;
+           if (Tooth24 != string.Empty) Tooth24 = doc.Element("Root").Element("Tooth24").Value;
+           if (Tooth25 != string.Empty) Tooth25 = doc.Element("Root").Element("Tooth25").Value;
+           if (Tooth26 != string.Empty) Tooth26 = doc.Element("Root").Element("Tooth26").Value;
+           if (Tooth27 != string.Empty) Tooth27 = doc.Element("Root").Element("Tooth27").Value;
+           if (Tooth31 != string.Empty) Tooth31 = doc.Element("Root").Element("Tooth31").Value;
+           if (Tooth32 != string.Empty) Tooth32 = doc.Element("Root").Element("Tooth32").Value;
+           if (Tooth33 != string.Empty) Tooth33 = doc.Element("Root").Element("Tooth33").Value;
+           if (Tooth34 != string.Empty) Tooth34 = doc.Element("Root").Element("Tooth34").Value;
+           if (Tooth35 != string.Empty) Tooth35 = doc.Element("Root").Element("Tooth35").Value;
+           if (Tooth36 != string.Empty) Tooth36 = doc.Element("Root").Element("Tooth36").Value;
+           if (Tooth37 != string.Empty) Tooth37 = doc.Element("Root").Element("Tooth37").Value;
+           if (Tooth41 != string.Empty) Tooth41 = doc.Element("Root").Element("Tooth41").Value;
+           if (Tooth42 != string.Empty) Tooth42 = doc.Element("Root").Element("Tooth42").Value;
+           if (Tooth43 != string.Empty) Tooth43 = doc.Element("Root").Element("Tooth43").Value;
+           if (Tooth44 != string.Empty) Tooth44 = doc.Element("Root").Element("Tooth44").Value;
+           if (Tooth45 != string.Empty) Tooth45 = doc.Element("Root").Element("Tooth45").Value;
+           if (Tooth46 != string.Empty) Tooth46 = doc.Element("Root").Element("Tooth46").Value;
+           if (Tooth47 != string.Empty) Tooth47 = doc.Element("Root").Element("Tooth47").Value;
+           if (ImplantReasonProsProblem =toX) ImplantReasonProsProblem = bool.Parse(doc.Element("Root").Element("ImplantReasonProsProblem").Value);
+           if (ImplantReasonMissingTeeth=toX) ImplantReasonMissingTeeth = bool.Parse(doc.Element("Root").Element("ImplantReasonMissingTeeth").Value);
+           if (ImplantReasonNoOfTeeth=toX) ImplantReasonNoOfTeeth = bool.Parse(doc.Element("Root").Element("ImplantReasonNoOfTeeth").Value);
+           if (ImplantReasonLostTeeth=toX) ImplantReasonLostTeeth = bool.Parse(doc.Element("Root").Element("ImplantReasonLostTeeth").Value);
+           if (ImplantReasonOther=toX) ImplantReasonOther = bool.Parse(doc.Element("Root").Element("ImplantReasonOther").Value);
+           if (ImplantReasonOtherText != string.Empty) ImplantReasonOtherText = doc.Element("Root").Element("ImplantReasonOtherText").Value;
+           if (ProsTreatBoneOrImplantFix=toX) ProsTreatBoneOrImplantFix = bool.Parse(doc.Element("Root").Element("ProsTreatBoneOrImplantFix").Value);
+           if (ProsTreatDetachable=toX) ProsTreatDetachable = bool.Parse(doc.Element("Root").Element("ProsTreatDetachable").Value);
+           if (MicrobialMedYes=toX) MicrobialMedYes = bool.Parse(doc.Element("Root").Element("MicrobialMedYes").Value);
+           if (MicrobialMedNo=toX) MicrobialMedNo = bool.Parse(doc.Element("Root").Element("MicrobialMedNo").Value);
            // This property is stored under the element name MicrobialMedication, not MicrobialMed.
            // Both names must stay the same here and in ToXml.
-           if (MicrobialMed != string.Empty) MicrobialMed = ((XElement)doc.Element("Root").Element("MicrobialMedication")).Value;
-           if (CompInfection=toX) CompInfection = bool.Parse(((XElement)doc.Element("Root").Element("CompInfection")).Value);
-           if (CompInsatisfactoryPos=toX) CompInsatisfactoryPos = bool.Parse(((XElement)doc.Element("Root").Element("CompInsatisfactoryPos")).Value);
-           if (CompNerveDamage=toX) CompNerveDamage = bool.Parse(((XElement)doc.Element("Root").Element("CompNerveDamage")).Value);
-           if (CompOther=toX) CompOther = bool.Parse(((XElement)doc.Element("Root").Element("CompOther")).Value);
-           if (CompOtherText != string.Empty) CompOtherText = ((XElement)doc.Element("Root").Element("CompOtherText")).Value;
-           if (GenInfoGenDisease=toX) GenInfoGenDisease = bool.Parse(((XElement)doc.Element("Root").Element("GenInfoGenDisease")).Value);
-           if (GenInfoTherapy=toX) GenInfoTherapy = bool.Parse(((XElement)doc.Element("Root").Element("GenInfoTherapy")).Value);
-           if (GenInfoRegSmoking=toX) GenInfoRegSmoking = bool.Parse(((XElement)doc.Element("Root").Element("GenInfoRegSmoking")).Value);
-           if (BkgdMethodBoneTp=toX) BkgdMethodBoneTp = bool.Parse(((XElement)doc.Element("Root").Element("BkgdMethodBoneTp")).Value);
-           if (BkgdMethodBoneRpl=toX) BkgdMethodBoneRpl = bool.Parse(((XElement)doc.Element("Root").Element("BkgdMethodBoneRpl")).Value);
-           if (BkgdMethodMembrane=toX) BkgdMethodMembrane = bool.Parse(((XElement)doc.Element("Root").Element("BkgdMethodMembrane")).Value);
-           if (BkgdMethodMktgName1 != string.Empty) BkgdMethodMktgName1 = ((XElement)doc.Element("Root").Element("BkgdMethodMktgName1")).Value;
-           if (BkgdMethodMktgName2 != string.Empty) BkgdMethodMktgName2 = ((XElement)doc.Element("Root").Element("BkgdMethodMktgName2")).Value;
-           if (ImplantRemovedWhen != string.Empty) ImplantRemovedWhen = ((XElement)doc.Element("Root").Element("ImplantRemovedWhen")).Value;
+           if (MicrobialMed != string.Empty) MicrobialMed = doc.Element("Root").Element("MicrobialMedication").Value;
+           if (CompInfection=toX) CompInfection = bool.Parse(doc.Element("Root").Element("CompInfection").Value);
+           if (CompInsatisfactoryPos=toX) CompInsatisfactoryPos = bool.Parse(doc.Element("Root").Element("CompInsatisfactoryPos").Value);
+           if (CompNerveDamage=toX) CompNerveDamage = bool.Parse(doc.Element("Root").Element("CompNerveDamage").Value);
+           if (CompOther=toX) CompOther = bool.Parse(doc.Element("Root").Element("CompOther").Value);
+           if (CompOtherText != string.Empty) CompOtherText = doc.Element("Root").Element("CompOtherText").Value;
+           if (GenInfoGenDisease=toX) GenInfoGenDisease = bool.Parse(doc.Element("Root").Element("GenInfoGenDisease").Value);
+           if (GenInfoTherapy=toX) GenInfoTherapy = bool.Parse(doc.Element("Root").Element("GenInfoTherapy").Value);
+           if (GenInfoRegSmoking=toX) GenInfoRegSmoking = bool.Parse(doc.Element("Root").Element("GenInfoRegSmoking").Value);
+           if (BkgdMethodBoneTp=toX) BkgdMethodBoneTp = bool.Parse(doc.Element("Root").Element("BkgdMethodBoneTp").Value);
+           if (BkgdMethodBoneRpl=toX) BkgdMethodBoneRpl = bool.Parse(doc.Element("Root").Element("BkgdMethodBoneRpl").Value);
+           if (BkgdMethodMembrane=toX) BkgdMethodMembrane = bool.Parse(doc.Element("Root").Element("BkgdMethodMembrane").Value);
+           if (BkgdMethodMktgName1 != string.Empty) BkgdMethodMktgName1 = doc.Element("Root").Element("BkgdMethodMktgName1").Value;
+           if (BkgdMethodMktgName2 != string.Empty) BkgdMethodMktgName2 = doc.Element("Root").Element("BkgdMethodMktgName2").Value;
+           if (ImplantRemovedWhen != string.Empty) ImplantRemovedWhen = doc.Element("Root").Element("ImplantRemovedWhen").Value;
            // ImplantRemovedDate is written by ToXml with ToShortDateString, which follows the
            // current culture, and DateTime.Parse here also reads with the current culture. A form
            // must therefore be read back under the same culture it was saved in. For example,
            // "3.4.2012" saved under a day-first culture is read as 4 March under a month-first
            // culture, or fails to parse.
-           if (ImplantRemovedDate.ToShortDateString() != null) ImplantRemovedDate = DateTime.Parse(((XElement)doc.Element("Root").Element("ImplantRemovedDate")).Value);
-           if (ImplantRemovalDetaching=toX) ImplantRemovalDetaching = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalDetaching")).Value);
-           if (ImplantRemovalInfection=toX) ImplantRemovalInfection = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalInfection")).Value);
-           if (ImplantRemovalExtTrauma=toX) ImplantRemovalExtTrauma = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalExtTrauma")).Value);
-           if (ImplantRemovalFalsePos=toX) ImplantRemovalFalsePos = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalFalsePos")).Value);
-           if (ImplantRemovalFracture=toX) ImplantRemovalFracture = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalFracture")).Value);
-           if (ImplantRemovalOther=toX) ImplantRemovalOther = bool.Parse(((XElement)doc.Element("Root").Element("ImplantRemovalOther")).Value);
-           if (ImplantRemovalOtherText != string.Empty) ImplantRemovalOtherText = ((XElement)doc.Element("Root").Element("ImplantRemovalOtherText")).Value;
-           if (NotesText != string.Empty) NotesText = ((XElement)doc.Element("Root").Element("NotesText")).Value;
-           if (NotesMonth != string.Empty) NotesMonth = ((XElement)doc.Element("Root").Element("NotesMonth")).Value; 
+           if (ImplantRemovedDate.ToShortDateString() != null) ImplantRemovedDate = DateTime.Parse(doc.Element("Root").Element("ImplantRemovedDate").Value);
+           if (ImplantRemovalDetaching=toX) ImplantRemovalDetaching = bool.Parse(doc.Element("Root").Element("ImplantRemovalDetaching").Value);
+           if (ImplantRemovalInfection=toX) ImplantRemovalInfection = bool.Parse(doc.Element("Root").Element("ImplantRemovalInfection").Value);
+           if (ImplantRemovalExtTrauma=toX) ImplantRemovalExtTrauma = bool.Parse(doc.Element("Root").Element("ImplantRemovalExtTrauma").Value);
+           if (ImplantRemovalFalsePos=toX) ImplantRemovalFalsePos = bool.Parse(doc.Element("Root").Element("ImplantRemovalFalsePos").Value);
+           if (ImplantRemovalFracture=toX) ImplantRemovalFracture = bool.Parse(doc.Element("Root").Element("ImplantRemovalFracture").Value);
+           if (ImplantRemovalOther=toX) ImplantRemovalOther = bool.Parse(doc.Element("Root").Element("ImplantRemovalOther").Value);
+           if (ImplantRemovalOtherText != string.Empty) ImplantRemovalOtherText = doc.Element("Root").Element("ImplantRemovalOtherText").Value;
+           if (NotesText != string.Empty) NotesText = doc.Element("Root").Element("NotesText").Value;
+           if (NotesMonth != string.Empty) NotesMonth = doc.Element("Root").Element("NotesMonth").Value; 
        }
 
        /// <summary>
