@@ -182,8 +182,8 @@ namespace OPUS.BusinessLogic.Entities
                               select new { s = x, Ident = x.Element("Ident") })
                               .Where(a=> a.Ident != null && a.Ident.Element("TypeId") != null)
                               .Select(a => new { OrganisationName = (string) a.s.Element("OrganisationName")??"", 
-                                  OrganisationNumber = (string)((XContainer)a.s.Element("Ident")).Element("Id")??"", 
-                                  OrganisationTypeID = (string) ((XContainer)a.s.Element("Ident")).Element("TypeId").Attribute("V")??""});
+                                  OrganisationNumber = (string)a.s.Element("Ident").Element("Id")??"", 
+                                  OrganisationTypeID = (string) a.s.Element("Ident").Element("TypeId").Attribute("V")??""});
                 // First() throws when no sender organisation qualifies, and the outer catch turns
                 // that into the general read error.
                 var firstSender = sender.First();
@@ -226,8 +226,8 @@ namespace OPUS.BusinessLogic.Entities
                                         .Select(a => new {FamilyName = (string)a.s.Element("FamilyName") ?? "",
                                             MiddleName = (string)a.s.Element("MiddleName") ?? "", 
                                             GivenName = (string)a.s.Element("GivenName") ?? "", 
-                                            HerId = (string)((XContainer)a.s.Element("Ident")).Element("Id") ?? "",
-                                            TypeId = (string)((XContainer)a.s.Element("Ident")).Element("TypeId").Attribute("V") ?? "", }).FirstOrDefault();
+                                            HerId = (string)a.s.Element("Ident").Element("Id") ?? "",
+                                            TypeId = (string)a.s.Element("Ident").Element("TypeId").Attribute("V") ?? "", }).FirstOrDefault();
                 if (senderHealthcare != null)
                 {
                     // The name is built as given name, then middle name only when it is present,
@@ -247,9 +247,9 @@ namespace OPUS.BusinessLogic.Entities
                 foreach (var senderAddr in xml.Descendants("Organisation").Select(a => new  { a = a, address = a.Element("Address") })
                                   .Where(a=>a.address != null)
                                   .Where(a => a.a.Parent.Name == "Sender")
-                                  .Select(a => new { Address = (string)((XContainer)a.a.Element("Address")).Element("StreetAdr") ?? "", 
-                                      City = (string)((XContainer)a.a.Element("Address")).Element("City") ?? "",
-                                      PostalCode = (string)((XContainer)a.a.Element("Address")).Element("PostalCode") ?? "" }))
+                                  .Select(a => new { Address = (string)a.a.Element("Address").Element("StreetAdr") ?? "", 
+                                      City = (string)a.a.Element("Address").Element("City") ?? "",
+                                      PostalCode = (string)a.a.Element("Address").Element("PostalCode") ?? "" }))
                 {
                     dialogue.Sender.InstAddress = senderAddr.Address;
                     dialogue.Sender.InstCity = senderAddr.City;
@@ -260,8 +260,8 @@ namespace OPUS.BusinessLogic.Entities
                                 select new { s = x, Ident = x.Element("Ident") })
                                 .Where(a => a.Ident != null && a.Ident.Element("TypeId") != null)
                                 .Select(a => new { OrganisationName = (string)a.s.Element("OrganisationName") ?? "",
-                                    OrganisationNumber = (string)((XContainer)a.s.Element("Ident")).Element("Id") ?? "",
-                                    OrganisationTypeID = (string)((XContainer)a.s.Element("Ident")).Element("TypeId").Attribute("V") ?? "" });
+                                    OrganisationNumber = (string)a.s.Element("Ident").Element("Id") ?? "",
+                                    OrganisationTypeID = (string)a.s.Element("Ident").Element("TypeId").Attribute("V") ?? "" });
                 // First() throws when the receiver has no qualifying organisation.
                 var firstReceiver = receiver.First();
 
@@ -300,10 +300,10 @@ namespace OPUS.BusinessLogic.Entities
                                           .Where(a => a.r.Parent.Name == "Receiver")
                                           .Select(a => new { rd = a, Ident = a.healthcare.Element("Ident") })
                                           .Where(a=>a.Ident != null && a.Ident.Element("TypeId") != null)
-                                          .Select(a => new {FamilyName = (string)((XContainer)a.rd.r.Element("HealthcareProfessional")).Element("FamilyName") ?? "",
-                                              GivenName = (string)((XContainer)a.rd.r.Element("HealthcareProfessional")).Element("GivenName") ?? "", 
-                                              HerId = (string)((XContainer)((XContainer)a.rd.r.Element("HealthcareProfessional")).Element("Ident")).Element("Id") ?? "", 
-                                              TypeId = (string)((XContainer)((XContainer)a.rd.r.Element("HealthcareProfessional")).Element("Ident")).Element("TypeId").Attribute("V") ?? "" }))
+                                          .Select(a => new {FamilyName = (string)a.rd.r.Element("HealthcareProfessional").Element("FamilyName") ?? "",
+                                              GivenName = (string)a.rd.r.Element("HealthcareProfessional").Element("GivenName") ?? "", 
+                                              HerId = (string)a.rd.r.Element("HealthcareProfessional").Element("Ident").Element("Id") ?? "", 
+                                              TypeId = (string)a.rd.r.Element("HealthcareProfessional").Element("Ident").Element("TypeId").Attribute("V") ?? "" }))
                                               
                 {
                     // The receiver name joins given and family name only; any middle name is not
@@ -317,9 +317,9 @@ namespace OPUS.BusinessLogic.Entities
                 foreach (var receiverAddress in xml.Descendants("Organisation").Select(a => new { a = a, address = a.Element("Address") })
                                        .Where(a => a.address != null)
                                        .Where(a => a.a.Parent.Name == "Receiver")
-                                       .Select(a => new { Address = (string)((XContainer)a.a.Element("Address")).Element("StreetAdr") ?? "",
-                                           City = (string)((XContainer)a.a.Element("Address")).Element("City") ?? "",
-                                           PostalCode = (string)((XContainer)a.a.Element("Address")).Element("PostalCode") ?? "" }))
+                                       .Select(a => new { Address = (string)a.a.Element("Address").Element("StreetAdr") ?? "",
+                                           City = (string)a.a.Element("Address").Element("City") ?? "",
+                                           PostalCode = (string)a.a.Element("Address").Element("PostalCode") ?? "" }))
                 {
                     dialogue.ReceiverAddress = receiverAddress.Address;
                     dialogue.ReceiverCity = receiverAddress.City;
@@ -344,8 +344,8 @@ namespace OPUS.BusinessLogic.Entities
                 var patientIdent = (from p in xml.Descendants("Patient")
                                     select new { p = p, ident = p.Element("Ident") })
                                     .Where(a=>a.ident != null)
-                                    .Select(a => new { Id = (string)((XContainer)a.p.Element("Ident")).Element("Id") ?? "",
-                                        TypeId = (string)((XContainer)a.p.Element("Ident")).Element("TypeId").Attribute("V") ?? "" });
+                                    .Select(a => new { Id = (string)a.p.Element("Ident").Element("Id") ?? "",
+                                        TypeId = (string)a.p.Element("Ident").Element("TypeId").Attribute("V") ?? "" });
                 foreach (var p in patientIdent)
                 {
                     dialogue.PatientIdent = p.Id;
