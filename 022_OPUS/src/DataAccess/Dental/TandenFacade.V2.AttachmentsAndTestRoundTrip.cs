@@ -65,13 +65,13 @@ namespace OPUS.DataAccess.Dental
                 responseObject = v.Deserialize(ms);
                 if (responseObject.GetType() == typeof(GetMessageResponseType)) //version1
                 {
-                    message = (GetMessageResponseType)(GetMessageResponseType)responseObject;
+                    message = (GetMessageResponseType)responseObject;
                 }
                 else
                 {
                     message = (GetMessageResponseType)responseObject;
                 }
-                response = (SendAttachmentResponse2Type)(SendAttachmentResponse2Type)message.Item;
+                response = (SendAttachmentResponse2Type)message.Item;
                 ms.Close();
                 if (response.requestid != "")
                 { //skickade attachment
@@ -215,13 +215,13 @@ namespace OPUS.DataAccess.Dental
                 responseObject = v.Deserialize(ms);
                 if (responseObject.GetType() == typeof(GetMessageResponseType)) //version1
                 {
-                    message = (GetMessageResponseType)(GetMessageResponseType)responseObject;
+                    message = (GetMessageResponseType)responseObject;
                 }
                 else
                 {
                     message = (GetMessageResponseType)responseObject;
                 }
-                response = (TestRoundTripResponseType)(TestRoundTripResponseType)message.Item;
+                response = (TestRoundTripResponseType)message.Item;
 
                 ms.Close();
 

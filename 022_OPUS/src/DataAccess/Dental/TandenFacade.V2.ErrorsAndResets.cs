@@ -114,7 +114,7 @@ namespace OPUS.DataAccess.Dental
                 o = fmt.Deserialize(stream);
                 if (o.GetType() == typeof (GetMessageResponseType))
                 {
-                    response = (TandenV2.GetMessageResponseType)(GetMessageResponseType)o;
+                    response = (TandenV2.GetMessageResponseType)o;
                 }
                 else
                 {
@@ -175,7 +175,7 @@ namespace OPUS.DataAccess.Dental
                 o = fmt.Deserialize(stream);
                 if (o.GetType() == typeof(GetMessageResponseType))
                 {
-                    response = (TandenV2.GetMessageResponseType)(GetMessageResponseType)o;
+                    response = (TandenV2.GetMessageResponseType)o;
                 }
                 else
                 {

@@ -388,7 +388,7 @@ namespace OPUS.DataAccess.Dental
 
 				if (sfkResponse.GetType() == typeof(GetMessageResponseType))
 				{
-					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)((GetMessageResponseType)sfkResponse);
+					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)sfkResponse;
 				}
 				else
 				{
@@ -457,7 +457,7 @@ namespace OPUS.DataAccess.Dental
 
 				if (sfkResponse.GetType() == typeof(GetMessageResponseType))
 				{
-					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)((GetMessageResponseType)sfkResponse);
+					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)sfkResponse;
 				}
 				else
 				{
@@ -538,7 +538,7 @@ namespace OPUS.DataAccess.Dental
 
 				if (sfkResponse.GetType() == typeof(GetMessageResponseType))
 				{
-					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)((GetMessageResponseType)sfkResponse);
+					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)sfkResponse;
 				}
 				else
 				{
@@ -706,7 +706,7 @@ namespace OPUS.DataAccess.Dental
 
 				if (sfkResponse.GetType() == typeof(GetMessageResponseType))
 				{
-					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)((GetMessageResponseType)sfkResponse);
+					getMessageFkResponse = (OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)sfkResponse;
 				}
 				else
 				{
