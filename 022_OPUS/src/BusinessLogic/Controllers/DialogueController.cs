@@ -118,7 +118,7 @@ namespace OPUS.BusinessLogic.Controllers
             // applies only to a null string, never to a missing element.
             item.ReceiverTopOrganization = (from receiver in xml.Descendants("Organisation")
                                    where receiver.Parent.Name == "Receiver"
-                           select ((string)receiver.Element("OrganisationName").Value) ?? "").FirstOrDefault();
+                           select receiver.Element("OrganisationName").Value ?? "").FirstOrDefault();
 
             var receiverName = xml.Descendants("Receiver")
                          .SelectMany(x => x.Descendants("HealthcareProfessional"))
@@ -145,7 +145,7 @@ namespace OPUS.BusinessLogic.Controllers
 
             item.SenderTopOrganization = (from sender in xml.Descendants("Organisation")
                                           where sender.Parent.Name == "Sender"
-                                  select ((string)sender.Element("OrganisationName").Value) ?? "").FirstOrDefault();
+                                  select sender.Element("OrganisationName").Value ?? "").FirstOrDefault();
 
             var senderName = xml.Descendants("Sender")
                          .SelectMany(x => x.Descendants("HealthcareProfessional"))
@@ -225,7 +225,7 @@ namespace OPUS.BusinessLogic.Controllers
             // Only the first Patient element is used. If Patient has no Ident or Id, the chained
             // .Element/.Value calls throw before the switch is reached.
             var healthCareNumber = (from id in xml.Descendants("Patient")
-                                    select ((string)id.Element("Ident").Element("Id").Value)).FirstOrDefault();
+                                    select id.Element("Ident").Element("Id").Value).FirstOrDefault();
 
             var patientIdType = (from id in xml.Descendants("Patient")
                                  select (id.Element("Ident").Element("TypeId").Attribute("V").Value)).FirstOrDefault();
@@ -332,8 +332,8 @@ namespace OPUS.BusinessLogic.Controllers
             // Callers rely on enumeration order matching document order when they pick elements 0
             // and 1.
             return (from e in xml.Descendants("Receiver").Descendants("Organisation")
-                    select e).ToDictionary(e => (string)e.Element("Ident").Element("Id").Value,
-                                           e => (string)e.Element("Ident").Element("TypeId").Attribute("V").Value);
+                    select e).ToDictionary(e => e.Element("Ident").Element("Id").Value,
+                                           e => e.Element("Ident").Element("TypeId").Attribute("V").Value);
         }
 
         public static string GetReceiverEmployeeIDFromXml(XDocument xml)
@@ -352,8 +352,8 @@ namespace OPUS.BusinessLogic.Controllers
             // Keyed by the professional's Id, so a repeated Id among receiver professionals throws
             // on the duplicate key.
             return (from e in xml.Descendants("Receiver").Descendants("HealthcareProfessional")
-                    select e).ToDictionary(e => (string)e.Element("Ident").Element("Id").Value,
-                                           e => (string)e.Element("Ident").Element("TypeId").Attribute("V").Value);
+                    select e).ToDictionary(e => e.Element("Ident").Element("Id").Value,
+                                           e => e.Element("Ident").Element("TypeId").Attribute("V").Value);
         }
 
         public static string GetReceiverEmployeeIDTypeFromXml(XDocument xml)

@@ -648,7 +648,7 @@ namespace OPUS.BusinessLogic.Controllers {
                 using(System.IO.FileStream fs = new System.IO.FileStream(PathName, System.IO.FileMode.Create)) {
                     // Files of 2 GB or more do not fit in a single Write and throw, and that error
                     // is swallowed too.
-                    fs.Write(fileData.FileItem, 0, (int)fileData.FileItem.Length);
+                    fs.Write(fileData.FileItem, 0, fileData.FileItem.Length);
                 }
             } catch(Exception) {
                 //ignored
@@ -660,7 +660,7 @@ namespace OPUS.BusinessLogic.Controllers {
         public void CreateFileOnDisk(OPUS.BusinessLogic.Entities.FileData fileData, string path) {
             try {
                 using(System.IO.FileStream fs = new System.IO.FileStream(path, System.IO.FileMode.Create)) {
-                    fs.Write(fileData.FileItem, 0, (int)fileData.FileItem.Length);
+                    fs.Write(fileData.FileItem, 0, fileData.FileItem.Length);
                 }
             } catch(Exception) {
                 //ignored

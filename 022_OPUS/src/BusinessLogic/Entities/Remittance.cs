@@ -565,7 +565,7 @@ namespace OPUS.BusinessLogic.Entities
 
                 // Only Patient elements inside ServReq count. If there are several, the last one
                 // wins; if there are none, the result is an empty string.
-                var names = from a in ((XDocument)ConvertBase64ToXml()).Descendants("ServReq").
+                var names = from a in ConvertBase64ToXml().Descendants("ServReq").
                                 Select(p => new
                                 {
                                     patient = p.Element("Patient"),
@@ -993,7 +993,7 @@ namespace OPUS.BusinessLogic.Entities
         {
             // Only Medication elements directly under InfItem count. DrugId is dereferenced, so a
             // Medication without DrugId throws.
-            var medications = from m in ((XDocument) ConvertBase64ToXml()).Descendants("Medication").Where(m => m.Parent.Name == "InfItem")
+            var medications = from m in ConvertBase64ToXml().Descendants("Medication").Where(m => m.Parent.Name == "InfItem")
                               select new
                               {
                                   id = (string) m.Element("DrugId").Attribute("V") ?? "",
@@ -1020,7 +1020,7 @@ namespace OPUS.BusinessLogic.Entities
         /// <returns>A long string of med:s.</returns>
         private string GetStringOfMedicationsFromKITHXml()
         {
-            var medications = from a in ((XDocument) ConvertBase64ToXml()).Descendants("InfItem").
+            var medications = from a in ConvertBase64ToXml().Descendants("InfItem").
                                   Select(m => new
                                   {
                                       m,
@@ -1047,7 +1047,7 @@ namespace OPUS.BusinessLogic.Entities
         {
             // Every Concept in the document becomes a diagnosis, wherever it sits; missing code or
             // name attributes become empty strings.
-            var diagnosis = from d in ((XDocument)ConvertBase64ToXml()).Descendants("Concept")
+            var diagnosis = from d in ConvertBase64ToXml().Descendants("Concept")
                             select new
                             {
                                 code = d.Attribute("V") != null ? (string)d.Attribute("V") : "",
