@@ -508,7 +508,7 @@ namespace OPUS.BusinessLogic.Controllers
         private string GetExportFolder()
         {
             // If the setting is empty, the file goes to the root of drive C.
-            string exportFolder = settingsController.GetSetting(9000, 17).ToString();  
+            string exportFolder = settingsController.GetSetting(9000, (byte)OtherSettings.AccountingFileExportFolder).ToString();  
             if (string.IsNullOrEmpty(exportFolder.ToString()))
             {
                 exportFolder = "C:\\";

@@ -65,7 +65,7 @@ namespace OPUS.BusinessLogic.Controllers
         /// </summary>
         public bool PerformExport(int ecoExportID, string xmlString)
         {
-            string filepath = (string)Facade.Settings.GetSetting(9000, (byte)13, OpusInformation.ActiveComputer_ComputerID, SettingType.Computer);
+            string filepath = (string)Facade.Settings.GetSetting(9000, (byte)OtherSettings.AccountingTransFileFolder, OpusInformation.ActiveComputer_ComputerID, SettingType.Computer);
             if (string.IsNullOrEmpty(filepath) || string.IsNullOrEmpty(xmlString) || ecoExportID <= 0)
             {
                 string message = string.Format("Problem with input. filepath: '{0}', exportid: '{1}', xml-file length: '{2}'",
@@ -159,7 +159,7 @@ namespace OPUS.BusinessLogic.Controllers
         #region helpers:
         private void CleanUpFile()
         {
-            string filepath = (string)Facade.Settings.GetSetting(9000, (byte)13, OpusInformation.ActiveComputer_ComputerID, SettingType.Computer);
+            string filepath = (string)Facade.Settings.GetSetting(9000, (byte)OtherSettings.AccountingTransFileFolder, OpusInformation.ActiveComputer_ComputerID, SettingType.Computer);
             if (!string.IsNullOrEmpty(filepath) && File.Exists(filepath))
             {
                 File.Delete(filepath);
