@@ -348,7 +348,7 @@ namespace OPUS.General
     public byte[] ToByteArray(String HexString) 
     {
       // Create a Byte Array with the right size
-      int byteArraySize = (int) HexString.Length;
+      int byteArraySize = HexString.Length;
       Byte[] b = new Byte[byteArraySize / 2];
  
       // Now convert from HEX to BIN and store in the byte array

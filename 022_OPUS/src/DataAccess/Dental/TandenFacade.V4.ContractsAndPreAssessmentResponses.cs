@@ -452,12 +452,12 @@ namespace OPUS.DataAccess.Dental
                 if (response != null && response.Item != null && response.Item.GetType() == typeof(PreAssessmentClaimResponse3Type)) {
                     pacResponse = (PreAssessmentClaimResponse3Type)response.Item;
                     AddPAClaimResponseRow_V4(ref retDataSet, pacResponse, tmpDataSet.Tables["SeFKResponseMessage"].Rows[x]);
-                    ((Stream)ms).Close();
+                    ms.Close();
                 }
                 else if (response != null && response.Item != null && response.Item.GetType() == typeof(PreAssessmentClaimResponse4Type)) {
                     pacResponse2 = (PreAssessmentClaimResponse4Type)response.Item;
                     AddPAClaimResponseRow_V4(ref retDataSet, pacResponse2, tmpDataSet.Tables["SeFKResponseMessage"].Rows[x]);
-                    ((Stream)ms).Close();
+                    ms.Close();
                 }
 
                 // These are reset on every pass so a value from one message cannot leak into the

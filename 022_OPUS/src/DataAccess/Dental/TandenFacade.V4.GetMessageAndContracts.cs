@@ -532,7 +532,7 @@ namespace OPUS.DataAccess.Dental {
             try {
                 SqlConnection sqlc = new SqlConnection(LoginInfo.ConnectionString);
                 sqlc.Open();
-                tm.SaveSubmittedDentalCareContract_V3((string)contractRow["SeDentalCareContractID"].ToString(), (string)contractRow["SeDentalCareContractMessageID"].ToString(), ref sqlc);
+                tm.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref sqlc);
                 return new Guid(tandenResponse.requestid);
             }
             catch (Exception ex) {

@@ -45,7 +45,7 @@ namespace OPUS.DataAccess.Dental
                 };
                 myMemoryStream = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[n]["XMLMessage"]);
 
-                MessageResponseObject = (object)binFormatter.Deserialize(myMemoryStream);
+                MessageResponseObject = binFormatter.Deserialize(myMemoryStream);
                 myMemoryStream.Close();
 
                 MessageResponse = GetMessageResponseType_V8(MessageResponseObject);
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess.Dental
                 };
                 myMemoryStream = new System.IO.MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
 
-                MessageResponseObject = (object)binFormatter.Deserialize(myMemoryStream);
+                MessageResponseObject = binFormatter.Deserialize(myMemoryStream);
                 myMemoryStream.Close();
 
                 MessageResponse = GetMessageResponseType_V8(MessageResponseObject);

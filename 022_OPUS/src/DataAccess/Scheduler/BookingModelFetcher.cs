@@ -27,7 +27,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             else
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", (SqlDbType)SqlDbType.BigInt));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", SqlDbType.BigInt));
             }
             if (((int)BookingModelDataSelection.Treatment & (int)DS) == (int)BookingModelDataSelection.Treatment)
             {
@@ -35,7 +35,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             else
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", (SqlDbType)SqlDbType.BigInt));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", SqlDbType.BigInt));
             }
         }
         
@@ -49,7 +49,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             else
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", (SqlDbType)SqlDbType.BigInt));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", SqlDbType.BigInt));
             }
             if (((int)BookingModelDataSelection.Treatment & (int)DS) == (int)BookingModelDataSelection.Treatment)
             {
@@ -57,7 +57,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             else
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", (SqlDbType)SqlDbType.BigInt));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", SqlDbType.BigInt));
             }
         }
 
