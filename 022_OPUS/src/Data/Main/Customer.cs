@@ -36,22 +36,22 @@ namespace OPUS.Data.Main
         {
             // The deleted-state check is needed because reading a column of a deleted DataRow
             // throws; other getters in this class lack it and would throw on a deleted row.
-            get { return drActor != null && drActor.RowState != DataRowState.Deleted ? (int)OpusConvertDBNull.NullToInt(drActor["CustomerNo"]) : 0; }
+            get { return drActor != null && drActor.RowState != DataRowState.Deleted ? OpusConvertDBNull.NullToInt(drActor["CustomerNo"]) : 0; }
             set { drActor["CustomerNo"] = value; }
         }
         public int RespEmployee_ID
         {
-            get { return drActor != null ? (int)OpusConvertDBNull.NullToInt(drActor["RespEmployee_ID"]) : 0; }
+            get { return drActor != null ? OpusConvertDBNull.NullToInt(drActor["RespEmployee_ID"]) : 0; }
             set { drActor["RespEmployee_ID"] = value; }
         }
         public int RespBusiness_ID
         {
-            get { return drActor != null ? (int)OpusConvertDBNull.NullToInt(drActor["RespBusiness_ID"]) : 0; }
+            get { return drActor != null ? OpusConvertDBNull.NullToInt(drActor["RespBusiness_ID"]) : 0; }
             set { drActor["RespBusiness_ID"] = value; }
         }
         public int EconomicResp_ID
         {
-            get { return drActor != null ? (int)OpusConvertDBNull.NullToInt(drActor["EconomicResp_ID"]) : 0; }
+            get { return drActor != null ? OpusConvertDBNull.NullToInt(drActor["EconomicResp_ID"]) : 0; }
             set { drActor["EconomicResp_ID"] = value; }
         }
         /// <summary>
@@ -201,7 +201,7 @@ namespace OPUS.Data.Main
         }
         public byte AddressProtection
         {
-            get { return drActor != null ? (byte)OpusConvertDBNull.NullToByte(drActor["AddressProtection"]) : (byte)0; }
+            get { return drActor != null ? OpusConvertDBNull.NullToByte(drActor["AddressProtection"]) : (byte)0; }
             set { drActor["AddressProtection"] = value; }
         }
         public bool Locked

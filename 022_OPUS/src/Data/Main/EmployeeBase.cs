@@ -96,7 +96,7 @@ namespace OPUS.Data.Main
 
         public bool WorkPeriodNoBusiness
         {
-            get { return drActor != null ? (bool)OpusConvertDBNull.NullToBool(drActor["WorkPeriodNoBusiness"]) : false; }
+            get { return drActor != null ? OpusConvertDBNull.NullToBool(drActor["WorkPeriodNoBusiness"]) : false; }
             set { drActor["WorkPeriodNoBusiness"] = value; }
         }
 
