@@ -99,7 +99,7 @@ namespace OPUS.BusinessLogic.Adapters
 
 			if (row["HasAttachments"] != DBNull.Value)
 			{
-				((Remittance)businessObject).RemittanceInfo.HasAttachments = (bool)row["HasAttachments"];
+				businessObject.RemittanceInfo.HasAttachments = (bool)row["HasAttachments"];
 			}
 
             // Must run before the TBA block, which reads RemittanceInfo fields that are filled

@@ -43,7 +43,7 @@ namespace OPUS.BusinessLogic.Helpers
             if ((ParentalResponsibilityTypeEnum)parentalResponsibilityType == ParentalResponsibilityTypeEnum.Joint)
                 return true;
 
-            return parentalResponsibilityType == (int)parentRole.Value;
+            return parentalResponsibilityType == parentRole.Value;
         }
     }
 

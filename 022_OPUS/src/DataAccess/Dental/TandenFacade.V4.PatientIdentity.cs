@@ -462,7 +462,7 @@ namespace OPUS.DataAccess.Dental
 
                 // The client certificate is loaded and validated on every call. Certificate
                 // problems surface as OpusException before the request is sent.
-                ts.ClientCertificates.Add(GetTandenCertificate_V4(businessID) as X509Certificate);
+                ts.ClientCertificates.Add(GetTandenCertificate_V4(businessID));
 
                 externalDentalCareContracts = tf.GetExternalClinicContractsByPatientID(patientActorID);
 
@@ -715,7 +715,7 @@ namespace OPUS.DataAccess.Dental
 
                 OPUS.DataAccess.Dental.TandenV4.TandenService ts = new OPUS.DataAccess.Dental.TandenV4.TandenService(UrlEndpoint, WSDefaultTimeout);
 
-                ts.ClientCertificates.Add(GetTandenCertificate_V4(businessID) as X509Certificate);
+                ts.ClientCertificates.Add(GetTandenCertificate_V4(businessID));
 
                 OPUS.DataAccess.Dental.TandenV4.RegisterPatientRequestType rpr = new OPUS.DataAccess.Dental.TandenV4.RegisterPatientRequestType();
 

@@ -170,9 +170,9 @@ namespace OPUS.DataAccess.Dental
             if (seClaimMessageId != null && seClaimMessageId.GetType() == typeof(int))
             {
                 int claimMessageId = (int)seClaimMessageId;
-                updateParams[0] = new SqlParameter("@SeClaimMessageID", (int)claimMessageId);
+                updateParams[0] = new SqlParameter("@SeClaimMessageID", claimMessageId);
                 updateParams[1] = new SqlParameter("@Amount", amount);
-                updateParams[2] = new SqlParameter("@PID", (int)patientActorID);
+                updateParams[2] = new SqlParameter("@PID", patientActorID);
 
                 // Counts journal rows for this claim whose FaktID matches an existing Betaling
                 // row; the LEFT JOIN plus "is not null" keeps only rows that have a payment. Any

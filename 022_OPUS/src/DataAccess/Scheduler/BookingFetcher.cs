@@ -1770,8 +1770,8 @@ WHERE AppointmentNotificationBatch_ID = {0}", batchID);
 			SelectString = "SELECT COUNT(*) FROM Booking WHERE Status = 1 AND Actor_ID = @ActorID AND Start >= @StartDate";
 
 			selectParamsArrList = new ArrayList();
-			selectParamsArrList.Add(new SqlParameter("@ActorID", (int) actorID));
-			selectParamsArrList.Add(new SqlParameter("@StartDate", (DateTime) getFromDate));
+			selectParamsArrList.Add(new SqlParameter("@ActorID", actorID));
+			selectParamsArrList.Add(new SqlParameter("@StartDate", getFromDate));
 			tableMapArray = new ArrayList();
 			tableMapArray.Add(new System.Data.Common.DataTableMapping("Table", "Booking"));
 
