@@ -99,7 +99,7 @@ namespace OPUS.BusinessLogic.Wrappers
             string[] splitorder = OrderID.Split(' ');
             string returnOrderID = "";
             for (int i = 1; i < splitorder.Length; i++)
-                returnOrderID += ((string)splitorder[i]).ToString();
+                returnOrderID += splitorder[i].ToString();
             return returnOrderID.Trim();
         }
         public Announcement GetAnnouncementByPersonalNo(string personId, DataFormat dataFormPersonPost)
