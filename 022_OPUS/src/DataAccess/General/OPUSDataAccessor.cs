@@ -264,8 +264,7 @@ namespace OPUS.DataAccess.General
         //converts an input string into a str that can be sent to the database as it may have a quote or a pipe within it
         public string FixSQLString(string strText)
         {
-            string strText2 = strText.Replace("'", "''").Replace("|", System.Convert.ToChar(124).ToString());
-            return strText2;
+            return strText.Replace("'", "''").Replace("|", System.Convert.ToChar(124).ToString());
 
         }
 
