@@ -82,10 +82,10 @@ namespace OPUS.General.Xml
                     // only add measurements to the existing bill.
                     foreach (DataRow dr in newDs.Tables["xmlRäkning"].Rows)
                     {
-                        int tmp1 = int.Parse(dr["Nr"].ToString());
-                        int tmp2 = int.Parse(drInvoice["No"].ToString());  
+                        int existingBillNo = int.Parse(dr["Nr"].ToString());
+                        int billNo = int.Parse(drInvoice["No"].ToString());  
                         
-                        if (tmp1.Equals(tmp2))
+                        if (existingBillNo.Equals(billNo))
                         {
                             existBill = true;
                             break;
@@ -529,9 +529,9 @@ namespace OPUS.General.Xml
 
             // Each recorded error gives one line, so repeated errors from several list rows are
             // repeated in the output.
-            foreach (ErrorCode tmp1 in this.errorCodes)
+            foreach (ErrorCode errorCode in this.errorCodes)
             {
-                switch (tmp1)
+                switch (errorCode)
                 {
                     case ErrorCode.MissingAccountNumber:
                         result.AppendLine("Giro/kontonummer saknas");
@@ -550,7 +550,7 @@ namespace OPUS.General.Xml
                         break;
 
                     default:
-                        if (tmp1 == ErrorCode.General)
+                        if (errorCode == ErrorCode.General)
                             result.AppendLine("Ett fel inträffade vid export av fil");
                         break;
                 }
