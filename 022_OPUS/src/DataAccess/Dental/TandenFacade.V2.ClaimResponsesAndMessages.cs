@@ -125,11 +125,11 @@ namespace OPUS.DataAccess.Dental
 			//Update Status.
 			try
 			{
-                TandenV2.ReceiptType tmp = (TandenV2.ReceiptType)response;
+                TandenV2.ReceiptType receipt = (TandenV2.ReceiptType)response;
 
                 DataRow dr = ds.Tables["SeClaimMessage"].Rows[0];
 
-				dr["RequestID"] = new Guid(tmp.requestid);
+				dr["RequestID"] = new Guid(receipt.requestid);
 				dr["Submitted"] = true;
 				dr["SubmittedDate"] = DateTime.Now; //Setting submitted time
 
@@ -518,9 +518,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetClaimMessageByClinicID_V2(clinicID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetClaimMessageByClinicID_V2(clinicID);
             }
             catch (Exception)
             {
@@ -538,9 +538,9 @@ namespace OPUS.DataAccess.Dental
 		{
 			try
 			{
-				TandenFetcher tmp = new TandenFetcher();
-				tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetClaimMessageInfoByClinicID_V2(clinicID, fkActorID, includeTreated);
+				TandenFetcher tandenFetcher = new TandenFetcher();
+				tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetClaimMessageInfoByClinicID_V2(clinicID, fkActorID, includeTreated);
 			}
 			catch (Exception)
 			{
@@ -552,9 +552,9 @@ namespace OPUS.DataAccess.Dental
 		{
 			try
 			{
-				TandenFetcher tmp = new TandenFetcher();
-				tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetSubscriptionInfoByClinicID_V2(clinicID, fkActorID);
+				TandenFetcher tandenFetcher = new TandenFetcher();
+				tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetSubscriptionInfoByClinicID_V2(clinicID, fkActorID);
 			}
 			catch (Exception)
 			{
@@ -571,9 +571,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetUnHandledClaimMessageByClinicID_V2(clinicID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetUnHandledClaimMessageByClinicID_V2(clinicID);
             }
             catch (Exception)
             {
@@ -585,9 +585,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetDentalCareContractsByClinicID_V2(clinicID, treated);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetDentalCareContractsByClinicID_V2(clinicID, treated);
             }
             catch (Exception)
             {
@@ -604,9 +604,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetClaimMessageByID_V2(ID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetClaimMessageByID_V2(ID);
             }
             catch (Exception)
             {
@@ -623,9 +623,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetClaimMessageByRecordID_V2(recordID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetClaimMessageByRecordID_V2(recordID);
             }
             catch (Exception)
             {
@@ -642,9 +642,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetNewClaimMessageByRecordID_V2(recordID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetNewClaimMessageByRecordID_V2(recordID);
             }
             catch (Exception)
             {
@@ -663,9 +663,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.CountPreviousClaims_V2(ClinicID, PatientID, date, onlyNonSubmitted);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.CountPreviousClaims_V2(ClinicID, PatientID, date, onlyNonSubmitted);
             }
             catch (Exception)
             {
@@ -677,9 +677,9 @@ namespace OPUS.DataAccess.Dental
         {
             try
             {
-                TandenFetcher tmp = new TandenFetcher();
-                tmp.LoginInfo = this.LoginInfo;
-                return tmp.GetDentalExaminationById_V2(ExaminationID);
+                TandenFetcher tandenFetcher = new TandenFetcher();
+                tandenFetcher.LoginInfo = this.LoginInfo;
+                return tandenFetcher.GetDentalExaminationById_V2(ExaminationID);
             }
             catch (Exception)
             {
