@@ -260,17 +260,17 @@ namespace OPUS.DataAccess.Dental
 
             if (response.commentary != null)
             {
-                foreach (V7.CommentaryType tmp in response.commentary)
+                foreach (V7.CommentaryType commentary in response.commentary)
                 {
                     // Only commentary entries whose id is exactly the string "1" are copied. Every
                     // other entry is dropped.
-                    if (tmp.id == "1")
+                    if (commentary.id == "1")
                     {
                         drCommentary = ds.Tables["CommentaryDetail"].NewRow();
                         drCommentary["RequestID"] = new System.Guid(response.requestid);
-                        drCommentary["Id"] = tmp.id;
-                        drCommentary["Code"] = tmp.code;
-                        drCommentary["Commentary"] = tmp.commentary;
+                        drCommentary["Id"] = commentary.id;
+                        drCommentary["Code"] = commentary.code;
+                        drCommentary["Commentary"] = commentary.commentary;
                         ds.Tables["CommentaryDetail"].Rows.Add(drCommentary);
                     }
                 }
