@@ -47,13 +47,13 @@ namespace OPUS.DataAccess.Dental
                 dvSeDentalCareContractMessage.RowFilter = " RequestID = '" + row["RequestID"].ToString() + "'";
                 if (dvSeDentalCareContractMessage.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    if (Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         // Ny status i meddelande
                         dvSeDentalCareContract.RowFilter = " SeDentalCareContractID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContract_ID"].ToString()
                         + " AND SeDentalCareContractMessageID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContractMessageID"].ToString();
                         dvSeDentalCareContract[0]["DentalCareContractID"] = row["ContractID"];
-                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = 1;
+                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         dvSeDentalCareContractMessage[0]["ReceivedDate"] = row["ReceivedTime"];
                         dvSeDentalCareContractMessage[0]["ResponseMessage"] = "";
                         dvSeDentalCareContractMessage[0]["ATBResponse"] = row["AtbUsageTotal"];
@@ -69,7 +69,7 @@ namespace OPUS.DataAccess.Dental
                 dvSeDentalCareContractMessage.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
                 if (dvSeDentalCareContractMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeDentalCareContractMessage[0]["ResponseMessage"] = rowError["ErrorText"];
                         dvSeDentalCareContractMessage[0]["ReceivedStatus"] = OPUS.Main.FKResponseResultType.NotOk;

@@ -73,11 +73,11 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvDCCMsg.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvDCCMsg[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(dvDCCMsg[0]["RfrStatus"]) == 3)
+                    if (Functions.NotDBNullInt(dvDCCMsg[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(dvDCCMsg[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
                     {
                         dvDCC.RowFilter = " SeDentalCareContractID = " + dvDCCMsg[0]["SeDentalCareContract_ID"].ToString() + " AND SeDentalCareContractMessageID = " + dvDCCMsg[0]["SeDentalCareContractMessageID"].ToString();
                         dvDCC[0]["DentalCareContractID"] = response["ContractID"];
-                        dvDCCMsg[0]["ReceivedStatus"] = 1;
+                        dvDCCMsg[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         dvDCCMsg[0]["ReceivedDate"] = response["ReceivedTime"];
                         dvDCCMsg[0]["ResponseMessage"] = "";
                         dvDCCMsg[0]["ATBResponse"] = response["AtbUsageTotal"];
@@ -104,7 +104,7 @@ namespace OPUS.DataAccess.Dental
             {
                 errorResponse = dsErrorResponses.Tables["ErrorResponse"].Rows[i];
                 dvDCCMsg.RowFilter = "RequestID = '" + errorResponse["RequestID"].ToString() + "'";
-                if (dvDCCMsg.Count > 0 && Functions.NotDBNullInt(dvDCCMsg[0]["ReceivedStatus"]) != 1)
+                if (dvDCCMsg.Count > 0 && Functions.NotDBNullInt(dvDCCMsg[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                 {
                     dvDCCMsg[0]["ResponseMessage"] = errorResponse["ErrorText"];
                     dvDCCMsg[0]["ReceivedStatus"] = FKResponseResultType.NotOk;

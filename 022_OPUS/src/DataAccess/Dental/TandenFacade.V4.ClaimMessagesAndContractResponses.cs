@@ -297,11 +297,11 @@ namespace OPUS.DataAccess.Dental {
 				commentaryView.RowFilter = " RequestID = '" + FRetResRow["RequestID"].ToString() + "'";
 				if (FRetConMes.Count > 0)
 				{
-					if ((OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["ReceivedStatus"]) != 1) || (OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling))
+					if ((OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK) || (OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling))
 					{
 						FRetCon.RowFilter = " SeDentalCareContractID = " + FRetConMes[0]["SeDentalCareContract_ID"].ToString() + " AND SeDentalCareContractMessageID = " + FRetConMes[0]["SeDentalCareContractMessageID"].ToString();
 						FRetCon[0]["DentalCareContractID"] = FRetResRow["ContractID"];
-						FRetConMes[0]["ReceivedStatus"] = 1; //OK
+						FRetConMes[0]["ReceivedStatus"] = (int)FKResponseResultType.OK; //OK
 						FRetConMes[0]["ReceivedDate"] = FRetResRow["ReceivedTime"];
 						FRetConMes[0]["ResponseMessage"] = "";
 						FRetConMes[0]["ATBResponse"] = FRetResRow["AtbUsageTotal"];
@@ -327,7 +327,7 @@ namespace OPUS.DataAccess.Dental {
 			{
 				FRetErrRow = Error.Tables["ErrorResponse"].Rows[e];
 				FRetConMes.RowFilter = "RequestID = '" + FRetErrRow["RequestID"].ToString() + "'";
-				if (FRetConMes.Count > 0 && (OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["ReceivedStatus"]) != 1))
+				if (FRetConMes.Count > 0 && (OPUS.General.Functions.NotDBNullInt(FRetConMes[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK))
 				{
 					FRetConMes[0]["ResponseMessage"] = FRetErrRow["ErrorText"];
 					FRetConMes[0]["ReceivedStatus"] = FKResponseResultType.NotOk;

@@ -59,11 +59,11 @@ namespace OPUS.DataAccess.Dental
                     dvCommentaryResponse.RowFilter = " RequestID = '" + drError["RequestID"] + "'";
                     if (dvContractMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(dvContractMessages[0]["RfrStatus"]) == 3)
+                        if (Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(dvContractMessages[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
                         {
                             dvFKMessages.RowFilter = " SeDentalCareContractID = " + dvContractMessages[0]["SeDentalCareContract_ID"] + " AND SeDentalCareContractMessageID = " + dvContractMessages[0]["SeDentalCareContractMessageID"];
                             dvFKMessages[0]["DentalCareContractID"] = drError["ContractID"];
-                            dvContractMessages[0]["ReceivedStatus"] = 1;
+                            dvContractMessages[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                             dvContractMessages[0]["ReceivedDate"] = drError["ReceivedTime"];
                             dvContractMessages[0]["ResponseMessage"] = "";
                             dvContractMessages[0]["ATBResponse"] = drError["AtbUsageTotal"];
@@ -87,7 +87,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     drError = dsErrors.Tables["ErrorResponse"].Rows[i];
                     dvContractMessages.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
-                    if (dvContractMessages.Count > 0 && Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != 1)
+                    if (dvContractMessages.Count > 0 && Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         dvContractMessages[0]["ResponseMessage"] = drError["ErrorText"];
                         dvContractMessages[0]["ReceivedStatus"] = FKResponseResultType.NotOk;

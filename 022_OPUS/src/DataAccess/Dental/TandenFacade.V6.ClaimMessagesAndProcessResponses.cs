@@ -325,10 +325,10 @@ namespace OPUS.DataAccess.Dental {
                 contractMessagesView.RowFilter = " RequestID = '" + response["RequestID"].ToString() + "'";
                 commentaryView.RowFilter = " RequestID = '" + response["RequestID"].ToString() + "'";
                 if (contractMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(contractMessagesView[0]["RfrStatus"])==3) {
+                    if (Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(contractMessagesView[0]["RfrStatus"])==(int)FKRfrStatus.ManualHandling) {
                         contractsView.RowFilter = " SeDentalCareContractID = " + contractMessagesView[0]["SeDentalCareContract_ID"].ToString() + " AND SeDentalCareContractMessageID = " + contractMessagesView[0]["SeDentalCareContractMessageID"].ToString();
                         contractsView[0]["DentalCareContractID"] = response["ContractID"];
-                        contractMessagesView[0]["ReceivedStatus"] = 1;
+                        contractMessagesView[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         contractMessagesView[0]["ReceivedDate"] = response["ReceivedTime"];
                         contractMessagesView[0]["ResponseMessage"] = "";
                         contractMessagesView[0]["ATBResponse"] = response["AtbUsageTotal"];
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess.Dental {
             for (int i = 0; i < serverErrors.Tables["ErrorResponse"].Rows.Count; i++) {
                 errorRow = serverErrors.Tables["ErrorResponse"].Rows[i];
                 contractMessagesView.RowFilter = "RequestID = '" + errorRow["RequestID"].ToString() + "'";
-                if (contractMessagesView.Count > 0 && Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != 1) {
+                if (contractMessagesView.Count > 0 && Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK) {
                     contractMessagesView[0]["ResponseMessage"] = errorRow["ErrorText"];
                     contractMessagesView[0]["ReceivedStatus"] = FKResponseResultType.NotOk;
                     contractMessagesView[0]["ReceivedDate"] = errorRow["ReceivedTime"];

@@ -57,13 +57,13 @@ namespace OPUS.DataAccess.Dental
 
                if (dvAllContractsMessage.Count > 0 )
                {
-                   if (Functions.NotDBNullInt(dvAllContractsMessage[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(dvAllContractsMessage[0]["RfrStatus"]) == 3)
+                   if (Functions.NotDBNullInt(dvAllContractsMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(dvAllContractsMessage[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
                    {
                         dvAllContracts.RowFilter = " SeDentalCareContractID = " + dvAllContractsMessage[0]["SeDentalCareContract_ID"].ToString() 
                                                  + " AND SeDentalCareContractMessageID = " + dvAllContractsMessage[0]["SeDentalCareContractMessageID"].ToString();
                         dvAllContracts[0]["DentalCareContractID"] = drContractResponse["ContractID"];
 
-                        dvAllContractsMessage[0]["ReceivedStatus"] = 1;
+                        dvAllContractsMessage[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         dvAllContractsMessage[0]["ReceivedDate"] = drContractResponse["ReceivedTime"];
                         dvAllContractsMessage[0]["ResponseMessage"] = "";
 
@@ -91,7 +91,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvAllContractsMessage.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvAllContractsMessage[0]["ReceivedStatus"]) != 1)
+                    if (Functions.NotDBNullInt(dvAllContractsMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         dvAllContractsMessage[0]["ResponseMessage"] = drErrorResponse["ErrorText"];
                         dvAllContractsMessage[0]["ReceivedStatus"] = FKResponseResultType.NotOk;

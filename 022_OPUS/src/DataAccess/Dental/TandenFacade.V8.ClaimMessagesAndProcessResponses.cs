@@ -318,7 +318,7 @@ namespace OPUS.DataAccess.Dental
                 if (messageView.Count > 0)
                 {
                     // get valid response state rfrstatus
-                    if (Functions.NotDBNullInt(messageView[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(messageView[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
+                    if (Functions.NotDBNullInt(messageView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(messageView[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
                     {
                         // found the message, put it in the correct contract and mark it handled
                         contractView.RowFilter = " SeDentalCareContractID = " + messageView[0]["SeDentalCareContract_ID"].ToString()
@@ -355,7 +355,7 @@ namespace OPUS.DataAccess.Dental
                 errorResponseRow = errorResponseSet.Tables["ErrorResponse"].Rows[i];
                 messageView.RowFilter = "RequestID = '" + errorResponseRow["RequestID"].ToString() + "'";
                 if (messageView.Count > 0
-                    && Functions.NotDBNullInt(messageView[0]["ReceivedStatus"]) != 1)
+                    && Functions.NotDBNullInt(messageView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                 {
                     messageView[0]["ResponseMessage"] = errorResponseRow["ErrorText"];
                     messageView[0]["ReceivedStatus"] = FKResponseResultType.NotOk;
