@@ -193,36 +193,36 @@ namespace OPUS.DataAccess.Dental {
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.ClaimResponseType) ||
                             getMessageResponse.Item.GetType() == typeof(TandenV4.SubmitClaimResponse3Type) ||
                             getMessageResponse.Item.GetType() == typeof(TandenV4.SubmitClaimResponse4Type)) {
-                            myRow["ResponseType"] = (short)3;
+                            myRow["ResponseType"] = (short)FKResoponseType.Claim;
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentClaimResponse3Type) ||
                             getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentClaimResponse4Type)) {
-                            myRow["ResponseType"] = (short)2;
+                            myRow["ResponseType"] = (short)FKResoponseType.PreAssessment;
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.SubscriptionDentalCareNotificationResponse4Type) ||
                             getMessageResponse.Item.GetType() == typeof(TandenV4.SubscriptionDentalCareNotificationResponse3Type)) {
-                            myRow["ResponseType"] = (short)4;
+                            myRow["ResponseType"] = (short)FKResoponseType.Subscription;
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.PaymentSpecificationResponse2Type)) {
-                            myRow["ResponseType"] = (short)1;
+                            myRow["ResponseType"] = (short)FKResoponseType.Payment;
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.ErrorMessageType)) {
-                            myRow["ResponseType"] = (short)6;
+                            myRow["ResponseType"] = (short)FKResoponseType.Error;
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.TestRoundTripResponseType)) {
-                            myRow["ResponseType"] = (short)5; // test round trip message resp.
+                            myRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip; // test round trip message resp.
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.ReverseClaimResponseType)) {
-                            myRow["ResponseType"] = (short)7; // Reverse ClaimResponseType
+                            myRow["ResponseType"] = (short)FKResoponseType.ReverseClaim; // Reverse ClaimResponseType
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.ReverseClaimResponse2Type)) {
-                            myRow["ResponseType"] = (short)10; // Reverse ClaimResponseType
+                            myRow["ResponseType"] = (short)FKResoponseType.ReverseClaim2; // Reverse ClaimResponseType
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.SendAttachmentResponse2Type)) {
-                            myRow["ResponseType"] = (short)8; // SendAttachment ClaimResponseType
+                            myRow["ResponseType"] = (short)FKResoponseType.SendAttachmentResponse; // SendAttachment ClaimResponseType
                         }
                         if (getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentSTBResponse3Type)) {
-                            myRow["ResponseType"] = (short)9; // PreAssessmentSTB ClaimResponseType
+                            myRow["ResponseType"] = (short)FKResoponseType.PreAssessmentSTB; // PreAssessmentSTB ClaimResponseType
                         }
                         myRow["Business_ID"] = businessID;
                         myRow["ReceivedTime"] = DateTime.Now;
@@ -326,38 +326,38 @@ namespace OPUS.DataAccess.Dental {
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.ClaimResponseType) ||
                         getMessageResponse.Item.GetType() == typeof(TandenV4.SubmitClaimResponse3Type) ||
                         getMessageResponse.Item.GetType() == typeof(TandenV4.SubmitClaimResponse4Type)) {
-                        myRow["ResponseType"] = (short)3;
+                        myRow["ResponseType"] = (short)FKResoponseType.Claim;
                         result = GetSubmitClaimResponseType(getMessageResponse);
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentClaimResponse3Type) ||
                         getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentClaimResponse4Type)) {
-                        myRow["ResponseType"] = (short)2;
+                        myRow["ResponseType"] = (short)FKResoponseType.PreAssessment;
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.SubscriptionDentalCareNotificationResponse4Type) ||
                         getMessageResponse.Item.GetType() == typeof(TandenV4.SubscriptionDentalCareNotificationResponse3Type)) {
-                        myRow["ResponseType"] = (short)4;
+                        myRow["ResponseType"] = (short)FKResoponseType.Subscription;
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.PaymentSpecificationResponse2Type)) {
-                        myRow["ResponseType"] = (short)1;
+                        myRow["ResponseType"] = (short)FKResoponseType.Payment;
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.ErrorMessageType)) {
-                        myRow["ResponseType"] = (short)6;
+                        myRow["ResponseType"] = (short)FKResoponseType.Error;
                         result = GetSubmitClaimResponseType(getMessageResponse);
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.TestRoundTripResponseType)) {
-                        myRow["ResponseType"] = (short)5; // test round trip message resp.
+                        myRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip; // test round trip message resp.
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.ReverseClaimResponseType)) {
-                        myRow["ResponseType"] = (short)7; // Reverse ClaimResponseType
+                        myRow["ResponseType"] = (short)FKResoponseType.ReverseClaim; // Reverse ClaimResponseType
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.ReverseClaimResponse2Type)) {
-                        myRow["ResponseType"] = (short)10; // Reverse ClaimResponseType
+                        myRow["ResponseType"] = (short)FKResoponseType.ReverseClaim2; // Reverse ClaimResponseType
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.SendAttachmentResponse2Type)) {
-                        myRow["ResponseType"] = (short)8; // SendAttachment ClaimResponseType
+                        myRow["ResponseType"] = (short)FKResoponseType.SendAttachmentResponse; // SendAttachment ClaimResponseType
                     }
                     if (getMessageResponse.Item.GetType() == typeof(TandenV4.PreAssessmentSTBResponse3Type)) {
-                        myRow["ResponseType"] = (short)9; // PreAssessmentSTB ClaimResponseType
+                        myRow["ResponseType"] = (short)FKResoponseType.PreAssessmentSTB; // PreAssessmentSTB ClaimResponseType
                     }
                     myRow["Business_ID"] = businessID;
                     myRow["ReceivedTime"] = DateTime.Now;

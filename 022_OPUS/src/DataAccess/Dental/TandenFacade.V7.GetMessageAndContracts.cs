@@ -180,52 +180,52 @@ namespace OPUS.DataAccess.Dental
                         // Find out what type of GetMessageResponseType it is
                         if (response.Item.GetType() == typeof(ClaimResponseType) || response.Item.GetType() == typeof(SubmitClaimResponse3Type) || response.Item.GetType() == typeof(SubmitClaimResponse4Type) || response.Item.GetType() == typeof(SubmitClaimResponse5Type))
                         {
-                            responseRow["ResponseType"] = 3;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Claim;
                         }
 
                         if (response.Item.GetType() == typeof(PreAssessmentClaimResponse3Type) || response.Item.GetType() == typeof(PreAssessmentClaimResponse4Type))
                         {
-                            responseRow["ResponseType"] = 2;
+                            responseRow["ResponseType"] = (int)FKResoponseType.PreAssessment;
                         }
 
                         if (response.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponse4Type))
                         {
-                            responseRow["ResponseType"] = 4;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Subscription;
                         }
 
                         if (response.Item.GetType() == typeof(PaymentSpecificationResponse2Type) || response.Item.GetType() == typeof(PaymentSpecificationResponse3Type))
                         {
-                            responseRow["ResponseType"] = 1;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Payment;
                         }
 
                         if (response.Item.GetType() == typeof(ErrorMessageType))
                         {
-                            responseRow["ResponseType"] = 6;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Error;
                         }
 
                         if (response.Item.GetType() == typeof(TestRoundTripResponseType))
                         {
-                            responseRow["ResponseType"] = 5;
+                            responseRow["ResponseType"] = (int)FKResoponseType.TestRoundTrip;
                         }
 
                         if (response.Item.GetType() == typeof(ReverseClaimResponseType))
                         {
-                            responseRow["ResponseType"] = 7;
+                            responseRow["ResponseType"] = (int)FKResoponseType.ReverseClaim;
                         }
 
                         if (response.Item.GetType() == typeof(ReverseClaimResponse2Type))
                         {
-                            responseRow["ResponseType"] = 10;
+                            responseRow["ResponseType"] = (int)FKResoponseType.ReverseClaim2;
                         }
 
                         if (response.Item.GetType() == typeof(SendAttachmentResponse2Type))
                         {
-                            responseRow["ResponseType"] = 8;
+                            responseRow["ResponseType"] = (int)FKResoponseType.SendAttachmentResponse;
                         }
 
                         if (response.Item.GetType() == typeof(PreAssessmentSTBResponse3Type))
                         {
-                            responseRow["ResponseType"] = 9;
+                            responseRow["ResponseType"] = (int)FKResoponseType.PreAssessmentSTB;
                         }
 
                         responseRow["Business_ID"] = businessID;
@@ -348,7 +348,7 @@ namespace OPUS.DataAccess.Dental
                         // Find out what type of GetMessageResponseType it is
                         if (response.Item.GetType() == typeof(ClaimResponseType) || response.Item.GetType() == typeof(SubmitClaimResponse3Type) || response.Item.GetType() == typeof(SubmitClaimResponse4Type) || response.Item.GetType() == typeof(SubmitClaimResponse5Type))
                         {
-                            responseRow["ResponseType"] = 3;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Claim;
                             // Only claim and error responses change the result. Every other
                             // stored type reports OK, and an invalid empty requestid also stays OK.
                             resultType = GetSubmitClaimResponseType(response);
@@ -356,48 +356,48 @@ namespace OPUS.DataAccess.Dental
 
                         if (response.Item.GetType() == typeof(PreAssessmentClaimResponse3Type) || response.Item.GetType() == typeof(PreAssessmentClaimResponse4Type))
                         {
-                            responseRow["ResponseType"] = 2;
+                            responseRow["ResponseType"] = (int)FKResoponseType.PreAssessment;
                         }
 
                         if (response.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponse4Type))
                         {
-                            responseRow["ResponseType"] = 4;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Subscription;
                         }
 
                         if (response.Item.GetType() == typeof(PaymentSpecificationResponse2Type) || response.Item.GetType() == typeof(PaymentSpecificationResponse3Type))
                         {
-                            responseRow["ResponseType"] = 1;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Payment;
                         }
 
                         if (response.Item.GetType() == typeof(ErrorMessageType))
                         {
-                            responseRow["ResponseType"] = 6;
+                            responseRow["ResponseType"] = (int)FKResoponseType.Error;
                             resultType = GetSubmitClaimResponseType(response);
                         }
 
                         if (response.Item.GetType() == typeof(TestRoundTripResponseType))
                         {
-                            responseRow["ResponseType"] = 5;
+                            responseRow["ResponseType"] = (int)FKResoponseType.TestRoundTrip;
                         }
 
                         if (response.Item.GetType() == typeof(ReverseClaimResponseType))
                         {
-                            responseRow["ResponseType"] = 7;
+                            responseRow["ResponseType"] = (int)FKResoponseType.ReverseClaim;
                         }
 
                         if (response.Item.GetType() == typeof(ReverseClaimResponse2Type))
                         {
-                            responseRow["ResponseType"] = 10;
+                            responseRow["ResponseType"] = (int)FKResoponseType.ReverseClaim2;
                         }
 
                         if (response.Item.GetType() == typeof(SendAttachmentResponse2Type))
                         {
-                            responseRow["ResponseType"] = 8;
+                            responseRow["ResponseType"] = (int)FKResoponseType.SendAttachmentResponse;
                         }
 
                         if (response.Item.GetType() == typeof(PreAssessmentSTBResponse3Type))
                         {
-                            responseRow["ResponseType"] = 9;
+                            responseRow["ResponseType"] = (int)FKResoponseType.PreAssessmentSTB;
                         }
 
                         responseRow["Business_ID"] = businessID;

@@ -235,46 +235,46 @@ namespace OPUS.DataAccess.Dental
                                 responseMessage.Item.GetType() == typeof(SubmitClaimResponse5Type) ||
                                 responseMessage.Item.GetType() == typeof(SubmitClaimResponse6Type))
                             {
-                                row["ResponseType"] = 3;
+                                row["ResponseType"] = (int)FKResoponseType.Claim;
                             }
                             if (responseMessage.Item.GetType() == typeof(PreAssessmentClaimResponse3Type) ||
                                 responseMessage.Item.GetType() == typeof(PreAssessmentClaimResponse4Type) ||
                                 responseMessage.Item.GetType() == typeof(PreAssessmentClaimResponse5Type))
                             {
-                                row["ResponseType"] = 2;
+                                row["ResponseType"] = (int)FKResoponseType.PreAssessment;
                             }
                             if (responseMessage.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponse4Type))
                             {
-                                row["ResponseType"] = 4;
+                                row["ResponseType"] = (int)FKResoponseType.Subscription;
                             }
                             if (responseMessage.Item.GetType() == typeof(PaymentSpecificationResponse2Type) ||
                                 responseMessage.Item.GetType() == typeof(PaymentSpecificationResponse3Type))
                             {
-                                row["ResponseType"] = 1;
+                                row["ResponseType"] = (int)FKResoponseType.Payment;
                             }
                             if (responseMessage.Item.GetType() == typeof(ErrorMessageType))
                             {
-                                row["ResponseType"] = 6;
+                                row["ResponseType"] = (int)FKResoponseType.Error;
                             }
                             if (responseMessage.Item.GetType() == typeof(TestRoundTripResponseType))
                             {
-                                row["ResponseType"] = 5;
+                                row["ResponseType"] = (int)FKResoponseType.TestRoundTrip;
                             }
                             if (responseMessage.Item.GetType() == typeof(ReverseClaimResponseType))
                             {
-                                row["ResponseType"] = 7;
+                                row["ResponseType"] = (int)FKResoponseType.ReverseClaim;
                             }
                             if (responseMessage.Item.GetType() == typeof(ReverseClaimResponse2Type))
                             {
-                                row["ResponseType"] = 10;
+                                row["ResponseType"] = (int)FKResoponseType.ReverseClaim2;
                             }
                             if (responseMessage.Item.GetType() == typeof(SendAttachmentResponse2Type))
                             {
-                                row["ResponseType"] = 8;
+                                row["ResponseType"] = (int)FKResoponseType.SendAttachmentResponse;
                             }
                             if (responseMessage.Item.GetType() == typeof(PreAssessmentSTBResponse3Type) || responseMessage.Item.GetType() == typeof(PreAssessmentSTBResponse4Type))
                             {
-                                row["ResponseType"] = 9;
+                                row["ResponseType"] = (int)FKResoponseType.PreAssessmentSTB;
                             }
 
                             row["Business_ID"] = businessID;

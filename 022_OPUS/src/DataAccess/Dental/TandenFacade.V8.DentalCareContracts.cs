@@ -107,38 +107,38 @@ namespace OPUS.DataAccess.Dental
                         // ResponseType codes stored per message kind: 1 payment, 2 pre-assessment,
                         // 3 claim, 4 subscription, 5 round trip, 6 error, 7 and 10 reversal, 8
                         // attachment, 9 STB. An Item of any other type gets no ResponseType value.
-                        dataRow["ResponseType"] = 3;
+                        dataRow["ResponseType"] = (int)FKResoponseType.Claim;
                         returnResultType = GetSubmitClaimResponseType(getMessageResponse);
                     }
 
                     if (getMessageResponse.Item.GetType() == typeof(PreAssessmentClaimResponse3Type) || getMessageResponse.Item.GetType() == typeof(PreAssessmentClaimResponse4Type)
                         || getMessageResponse.Item.GetType() == typeof(PreAssessmentClaimResponse5Type))
-                        dataRow["ResponseType"] = 2;
+                        dataRow["ResponseType"] = (int)FKResoponseType.PreAssessment;
 
                     if (getMessageResponse.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponse4Type))
-                        dataRow["ResponseType"] = 4;
+                        dataRow["ResponseType"] = (int)FKResoponseType.Subscription;
 
                     if (getMessageResponse.Item.GetType() == typeof(PaymentSpecificationResponse2Type) || getMessageResponse.Item.GetType() == typeof(PaymentSpecificationResponse3Type))
-                        dataRow["ResponseType"] = 1;
+                        dataRow["ResponseType"] = (int)FKResoponseType.Payment;
 
                     if (getMessageResponse.Item.GetType() == typeof(ErrorMessageType))
-                        dataRow["ResponseType"] = 6;
+                        dataRow["ResponseType"] = (int)FKResoponseType.Error;
 
                     if (getMessageResponse.Item.GetType() == typeof(TestRoundTripResponseType))
-                        dataRow["ResponseType"] = 5;
+                        dataRow["ResponseType"] = (int)FKResoponseType.TestRoundTrip;
 
                     if (getMessageResponse.Item.GetType() == typeof(ReverseClaimResponseType))
-                        dataRow["ResponseType"] = 7;
+                        dataRow["ResponseType"] = (int)FKResoponseType.ReverseClaim;
 
                     if (getMessageResponse.Item.GetType() == typeof(ReverseClaimResponse2Type))
-                        dataRow["ResponseType"] = 10;
+                        dataRow["ResponseType"] = (int)FKResoponseType.ReverseClaim2;
 
                     if (getMessageResponse.Item.GetType() == typeof(SendAttachmentResponse2Type))
-                        dataRow["ResponseType"] = 8;
+                        dataRow["ResponseType"] = (int)FKResoponseType.SendAttachmentResponse;
 
                     if (getMessageResponse.Item.GetType() == typeof(PreAssessmentSTBResponse3Type) || getMessageResponse.Item.GetType() == typeof(PreAssessmentSTBResponse4Type))
                     {
-                        dataRow["ResponseType"] = 9;
+                        dataRow["ResponseType"] = (int)FKResoponseType.PreAssessmentSTB;
                     }
 
                     dataRow["Business_ID"] = businessID;
