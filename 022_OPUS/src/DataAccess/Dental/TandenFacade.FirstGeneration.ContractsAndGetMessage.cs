@@ -707,7 +707,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         if (preAssessmentClaimDV.Count > 0)
                         {
-                            if (Functions.NotDBNullInt(unHandledClaimsDV[0]["FKResponse"]) != 1)
+                            if (Functions.NotDBNullInt(unHandledClaimsDV[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                             {
                                 // get SeClaimtreatment lines
 

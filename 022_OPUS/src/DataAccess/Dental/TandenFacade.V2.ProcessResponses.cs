@@ -161,7 +161,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvSeClaimMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
                         dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
@@ -207,7 +207,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreAssessmentItemResult.Count > 0)
                     {
-                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
 
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
@@ -367,7 +367,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvSeClaimMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
                         dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
@@ -414,7 +414,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreAssessmentItemResult.Count > 0)
                     {
-                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
 
@@ -451,7 +451,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
@@ -484,7 +484,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
                         dvSeClaimMessage[0]["FKResponseDate"] = rowAttachment["ReceivedTime"];

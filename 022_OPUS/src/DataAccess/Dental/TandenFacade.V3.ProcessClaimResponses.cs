@@ -89,7 +89,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvClaim.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvClaim[0]["ClaimID"] = response["ClaimID"];
                         dvClaim[0]["FKResponse"] = GetFKResponseResultType_V3(response["ClaimStatus"].ToString());
@@ -140,7 +140,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvClaim.Count > 0)
                 {
-                    if (dvPreAssessmentClaimResult.Count > 0 && Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != 1)
+                    if (dvPreAssessmentClaimResult.Count > 0 && Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvClaimTreatments.RowFilter = "SEClaimMessage_ID = " + dvClaim[0]["SEClaimMessageID"].ToString();
                         dvClaim[0]["ClaimID"] = response["ClaimID"];
@@ -182,7 +182,7 @@ namespace OPUS.DataAccess.Dental
                 if (dvClaim.Count > 0)
                 {
 
-                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvClaim[0]["ClaimID"] = response["PatientSTBId"];
                         dvClaim[0]["FKResponse"] = GetFKResponseResultType_V3(response["PatientSTBStatus"].ToString());
@@ -213,7 +213,7 @@ namespace OPUS.DataAccess.Dental
                 if (dvClaim.Count > 0)
                 {
                     dvClaimTreatments.RowFilter = "SeClaimMessage_ID = " + dvClaim[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvClaim[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvClaim[0]["FkResponseMessage"] = errorResponse["ErrorText"];
                         dvClaim[0]["FKResponse"] = FKResponseResultType.NotOk;

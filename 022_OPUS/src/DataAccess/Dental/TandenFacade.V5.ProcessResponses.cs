@@ -225,7 +225,7 @@ namespace OPUS.DataAccess.Dental
 
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["ClaimStatus"].ToString());
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess.Dental
                     if (dvFKMessages.Count > 0)
                     {
                         if (dvPreAssessmentTreatmentResponse.Count > 0 &&
-                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SEClaimMessageID"];
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
@@ -320,7 +320,7 @@ namespace OPUS.DataAccess.Dental
                     dvStbCommentaryResponse.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["PatientSTBId"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["PatientSTBStatus"].ToString());
@@ -353,7 +353,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FkResponseMessage"] = drError["ErrorText"];
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
@@ -390,7 +390,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
                             dvFKMessages[0]["FKResponseDate"] = drError["ReceivedTime"];
@@ -491,7 +491,7 @@ namespace OPUS.DataAccess.Dental
 
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["ClaimStatus"].ToString());
@@ -548,7 +548,7 @@ namespace OPUS.DataAccess.Dental
                     if (dvFKMessages.Count > 0)
                     {
                         if (dvPreAssessmentTreatmentResponse.Count > 0 &&
-                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SEClaimMessageID"];
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
@@ -589,7 +589,7 @@ namespace OPUS.DataAccess.Dental
                     dvStbCommentaryResponse.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["PatientSTBId"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["PatientSTBStatus"].ToString());
@@ -622,7 +622,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FkResponseMessage"] = drError["ErrorText"];
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;

@@ -422,7 +422,7 @@ namespace OPUS.DataAccess.Dental {
                 claimResponsesView.RowFilter = "RequestID = '" + response["RequestID"] + "'";
                 claimCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["ClaimID"] = response["ClaimID"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["ClaimStatus"].ToString());
                         claimMessagesView[0]["FKResponseDate"] = response["ReceivedTime"];
@@ -463,7 +463,7 @@ namespace OPUS.DataAccess.Dental {
                 paResponsesView.RowFilter = "RequestID = '" + response["RequestID"] + "'";
                 paCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (paResponsesView.Count > 0 && Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (paResponsesView.Count > 0 && Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimTreatmentsMessagesView.RowFilter = "SEClaimMessage_ID = " + claimMessagesView[0]["SEClaimMessageID"].ToString();
                         claimMessagesView[0]["ClaimID"] = response["ClaimID"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["ClaimStatus"].ToString());
@@ -495,7 +495,7 @@ namespace OPUS.DataAccess.Dental {
 
                 pastbCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["ClaimID"] = response["PatientSTBId"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["PatientSTBStatus"].ToString());
                         claimMessagesView[0]["FKResponseDate"] = response["ReceivedTime"];
@@ -520,7 +520,7 @@ namespace OPUS.DataAccess.Dental {
                 claimMessagesView.RowFilter = "RequestID = '" + errorRow["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
                     claimTreatmentsMessagesView.RowFilter = "SeClaimMessage_ID = " + claimMessagesView[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["FkResponseMessage"] = errorRow["ErrorText"];
                         claimMessagesView[0]["FKResponse"] = FKResponseResultType.NotOk;
                         claimMessagesView[0]["FKResponseDate"] = errorRow["ReceivedTime"];

@@ -252,7 +252,7 @@ namespace OPUS.DataAccess.Dental
                 dvItemCommentary.RowFilter = "RequestID = '" + drTemp["RequestID"].ToString() + "'";
                 if (dvOriginalMessages.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["ClaimID"] = drTemp["ClaimID"];
                         dvOriginalMessages[0]["FKResponse"] = GetFKResponseResultType_V7(drTemp["ClaimStatus"].ToString());
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreassessmentItemResult.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvOriginelTreatments.RowFilter = "SEClaimMessage_ID = " + dvOriginalMessages[0]["SEClaimMessageID"].ToString();
                             dvOriginalMessages[0]["ClaimID"] = drTemp["ClaimID"];
@@ -351,7 +351,7 @@ namespace OPUS.DataAccess.Dental
                 dvPreassessmentSTBItemCommentary.RowFilter = "RequestID = '" + drTemp["RequestID"].ToString() + "'";
                 if (dvOriginalMessages.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["ClaimID"] = drTemp["PatientSTBId"];
                         dvOriginalMessages[0]["FKResponse"] = GetFKResponseResultType_V7(drTemp["PatientSTBStatus"].ToString());
@@ -385,7 +385,7 @@ namespace OPUS.DataAccess.Dental
                 if (dvOriginalMessages.Count > 0)
                 {
                     dvOriginelTreatments.RowFilter = "SeClaimMessage_ID = " + dvOriginalMessages[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["FkResponseMessage"] = dataRow["ErrorText"];
                         dvOriginalMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
@@ -420,7 +420,7 @@ namespace OPUS.DataAccess.Dental
                 if (dvOriginalMessages.Count > 0)
                 {
                     dvOriginelTreatments.RowFilter = "SeClaimMessage_ID = " + dvOriginalMessages[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
                         dvOriginalMessages[0]["FKResponseDate"] = dataRow_attachmentResponse["ReceivedTime"];
@@ -525,7 +525,7 @@ namespace OPUS.DataAccess.Dental
                 dvItemCommentary.RowFilter = "RequestID = '" + drTemp["RequestID"].ToString() + "'";
                 if (dvOriginalMessages.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["ClaimID"] = drTemp["ClaimID"];
                         dvOriginalMessages[0]["FKResponse"] = GetFKResponseResultType_V7(drTemp["ClaimStatus"].ToString());
@@ -580,7 +580,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreassessmentItemResult.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvOriginelTreatments.RowFilter = "SEClaimMessage_ID = " + dvOriginalMessages[0]["SEClaimMessageID"].ToString();
                             dvOriginalMessages[0]["ClaimID"] = drTemp["ClaimID"];
@@ -624,7 +624,7 @@ namespace OPUS.DataAccess.Dental
                 dvPreassessmentSTBItemCommentary.RowFilter = "RequestID = '" + drTemp["RequestID"].ToString() + "'";
                 if (dvOriginalMessages.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["ClaimID"] = drTemp["PatientSTBId"];
                         dvOriginalMessages[0]["FKResponse"] = GetFKResponseResultType_V7(drTemp["PatientSTBStatus"].ToString());
@@ -658,7 +658,7 @@ namespace OPUS.DataAccess.Dental
                 if (dvOriginalMessages.Count > 0)
                 {
                     dvOriginelTreatments.RowFilter = "SeClaimMessage_ID = " + dvOriginalMessages[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(dvOriginalMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvOriginalMessages[0]["FkResponseMessage"] = dataRow["ErrorText"];
                         dvOriginalMessages[0]["FKResponse"] = FKResponseResultType.NotOk;

@@ -466,7 +466,7 @@ namespace OPUS.DataAccess.Dental
                 if (seClaimMessageView.Count > 0)
                 {
                     // if it is a valid response state, we found our messages
-                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         seClaimMessageView[0]["ClaimID"] = claimResponseRow["ClaimID"];
                         seClaimMessageView[0]["FKResponse"] = GetFKResponseResultType_V8(claimResponseRow["ClaimStatus"].ToString());
@@ -534,7 +534,7 @@ namespace OPUS.DataAccess.Dental
                 if (seClaimMessageView.Count > 0)
                 {
                     // if it is a valid response state, we found our messages
-                    if (PreClaimResponseView.Count > 0 && Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != 1)
+                    if (PreClaimResponseView.Count > 0 && Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         seClaimMessagetreatmentsView.RowFilter = "SEClaimMessage_ID = " + seClaimMessageView[0]["SEClaimMessageID"].ToString();
 
@@ -589,7 +589,7 @@ namespace OPUS.DataAccess.Dental
                 if (seClaimMessageView.Count > 0)
                 {
                     // if it is a valid response state, we found our messages
-                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         seClaimMessageView[0]["ClaimID"] = claimResponseRow["PatientSTBId"];
                         seClaimMessageView[0]["FKResponse"] = GetFKResponseResultType_V8(claimResponseRow["PatientSTBStatus"].ToString());
@@ -629,7 +629,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     seClaimMessagetreatmentsView.RowFilter = "SeClaimMessage_ID = " + seClaimMessageView[0]["SeClaimMessageID"].ToString();
 
-                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != 1)
+                    if (Functions.NotDBNullInt(seClaimMessageView[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         seClaimMessageView[0]["FkResponseMessage"] = errorResponseRow["ErrorText"];
                         seClaimMessageView[0]["FKResponse"] = FKResponseResultType.NotOk;
