@@ -47,13 +47,13 @@ namespace OPUS.DataAccess.Dental
                 dvSeDentalCareContractMessage.RowFilter = " RequestID = '" + row["RequestID"].ToString() + "'";
                 if (dvSeDentalCareContractMessage.Count > 0)
                 {
-                    if (Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    if (Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         // Ny status i meddelande
                         dvSeDentalCareContract.RowFilter = " SeDentalCareContractID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContract_ID"].ToString()
                         + " AND SeDentalCareContractMessageID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContractMessageID"].ToString();
                         dvSeDentalCareContract[0]["DentalCareContractID"] = row["ContractID"];
-                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = 1;
+                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         dvSeDentalCareContractMessage[0]["ReceivedDate"] = row["ReceivedTime"];
                         dvSeDentalCareContractMessage[0]["ResponseMessage"] = "";
                         dvSeDentalCareContractMessage[0]["ATBResponse"] = row["AtbUsageTotal"];
@@ -69,7 +69,7 @@ namespace OPUS.DataAccess.Dental
                 dvSeDentalCareContractMessage.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
                 if (dvSeDentalCareContractMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeDentalCareContractMessage[0]["ResponseMessage"] = rowError["ErrorText"];
                         dvSeDentalCareContractMessage[0]["ReceivedStatus"] = OPUS.Main.FKResponseResultType.NotOk;
@@ -161,7 +161,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvSeClaimMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
                         dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
@@ -207,7 +207,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreAssessmentItemResult.Count > 0)
                     {
-                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
 
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
@@ -367,7 +367,7 @@ namespace OPUS.DataAccess.Dental
 
                 if (dvSeClaimMessage.Count > 0)
                 {
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
                         dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
@@ -414,7 +414,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     if (dvPreAssessmentItemResult.Count > 0)
                     {
-                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
 
@@ -451,7 +451,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
@@ -484,7 +484,7 @@ namespace OPUS.DataAccess.Dental
                 {
                     dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
 
-                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                     {
                         dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
                         dvSeClaimMessage[0]["FKResponseDate"] = rowAttachment["ReceivedTime"];

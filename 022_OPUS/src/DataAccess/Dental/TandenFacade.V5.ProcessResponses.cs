@@ -51,7 +51,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvCommentaryResponse = new DataView(dsContractMessages.Tables["CommentaryDetails"]);
                 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
                 for (int i = 0; i < dsContractMessages.Tables["ContractResponse"].Rows.Count; i++)
                 {
                     drError = dsContractMessages.Tables["ContractResponse"].Rows[i];
@@ -59,11 +59,11 @@ namespace OPUS.DataAccess.Dental
                     dvCommentaryResponse.RowFilter = " RequestID = '" + drError["RequestID"] + "'";
                     if (dvContractMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(dvContractMessages[0]["RfrStatus"]) == 3)
+                        if (Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(dvContractMessages[0]["RfrStatus"]) == (int)FKRfrStatus.ManualHandling)
                         {
                             dvFKMessages.RowFilter = " SeDentalCareContractID = " + dvContractMessages[0]["SeDentalCareContract_ID"] + " AND SeDentalCareContractMessageID = " + dvContractMessages[0]["SeDentalCareContractMessageID"];
                             dvFKMessages[0]["DentalCareContractID"] = drError["ContractID"];
-                            dvContractMessages[0]["ReceivedStatus"] = 1;
+                            dvContractMessages[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                             dvContractMessages[0]["ReceivedDate"] = drError["ReceivedTime"];
                             dvContractMessages[0]["ResponseMessage"] = "";
                             dvContractMessages[0]["ATBResponse"] = drError["AtbUsageTotal"];
@@ -78,7 +78,7 @@ namespace OPUS.DataAccess.Dental
                                 dvContractMessages[0]["FKResponseCommentary"] += dvCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
 
@@ -87,12 +87,12 @@ namespace OPUS.DataAccess.Dental
                 {
                     drError = dsErrors.Tables["ErrorResponse"].Rows[i];
                     dvContractMessages.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
-                    if (dvContractMessages.Count > 0 && Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != 1)
+                    if (dvContractMessages.Count > 0 && Functions.NotDBNullInt(dvContractMessages[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK)
                     {
                         dvContractMessages[0]["ResponseMessage"] = drError["ErrorText"];
                         dvContractMessages[0]["ReceivedStatus"] = FKResponseResultType.NotOk;
                         dvContractMessages[0]["ReceivedDate"] = drError["ReceivedTime"];
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
 
@@ -104,7 +104,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         SaveDentalCareContract_V5(dsContractDetails, ref trans, ref conn);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -112,7 +112,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsContractDetails;
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess.Dental
             {
                 TandenFetcher atb = new TandenFetcher { LoginInfo = LoginInfo };
                 MemoryStream sqlCmdMS = null;
-                SendAttachmentResponse2Type t7 = null;
+                SendAttachmentResponse2Type attachmentResponse = null;
                 var ser = new XmlSerializer(typeof(GetMessageResponseType));
                 object obj = null;
                 BinaryFormatter formatter = new BinaryFormatter { Binder = new BusinessLogicSerializationBinder() };
@@ -172,12 +172,12 @@ namespace OPUS.DataAccess.Dental
                     drFKError = null;
                     sqlCmdMS = new MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                     obj = formatter.Deserialize(sqlCmdMS);
-                    t7 = (SendAttachmentResponse2Type)(GetMessageResponseType_V5(obj)).Item;
+                    attachmentResponse = (SendAttachmentResponse2Type)(GetMessageResponseType_V5(obj)).Item;
                     sqlCmdMS.Close();
-                    if (t7.requestid != Guid.Empty.ToString())
+                    if (attachmentResponse.requestid != Guid.Empty.ToString())
                     {
                         drFKError = dsFKErrors.Tables["AttachmentResponse"].NewRow();
-                        drFKError["RequestID"] = new Guid(t7.requestid);
+                        drFKError["RequestID"] = new Guid(attachmentResponse.requestid);
                         drFKError["ReceivedTime"] = (DateTime) ds.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
                         dsFKErrors.Tables["AttachmentResponse"].Rows.Add(drFKError);
                     }
@@ -213,7 +213,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvStbCommentaryResponse = new DataView(dsClaimSTBResponses.Tables["CommentaryDetail"]);
 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
 
             #region ClaimResponse
             for (int i = 0; i < dsClaimResponses.Tables["ClaimResponse"].Rows.Count; i++)
@@ -225,7 +225,7 @@ namespace OPUS.DataAccess.Dental
 
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["ClaimStatus"].ToString());
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvSubmitCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess.Dental
                     if (dvFKMessages.Count > 0)
                     {
                         if (dvPreAssessmentTreatmentResponse.Count > 0 &&
-                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SEClaimMessageID"];
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvPreAssessmentCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
             #endregion
@@ -320,7 +320,7 @@ namespace OPUS.DataAccess.Dental
                     dvStbCommentaryResponse.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["PatientSTBId"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["PatientSTBStatus"].ToString());
@@ -338,7 +338,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvStbCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -353,7 +353,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FkResponseMessage"] = drError["ErrorText"];
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
@@ -375,7 +375,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKITems[j]["SubmitResultComment"] = drError["ErrorText"];
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -390,7 +390,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
                             dvFKMessages[0]["FKResponseDate"] = drError["ReceivedTime"];
@@ -410,7 +410,7 @@ namespace OPUS.DataAccess.Dental
                         trans.Commit();
                         conn.Close();
                         trans = null;
-                        list1.Add(guid);
+                        handledRequestIDs.Add(guid);
                     }
                 }
                 #endregion
@@ -423,7 +423,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         UpdateSeClaimMessageTable_V5(ref conn, ref trans, ref dsFKMessages);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -431,7 +431,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsFKMessages;
@@ -479,7 +479,7 @@ namespace OPUS.DataAccess.Dental
                 DataView dvStbCommentaryResponse = new DataView(dsClaimSTBResponses.Tables["CommentaryDetail"]);
 
                 DataRow drError = null;
-                List<Guid> list1 = new List<Guid>();
+                List<Guid> handledRequestIDs = new List<Guid>();
 
             #region ClaimResponse
             for (int i = 0; i < dsClaimResponses.Tables["ClaimResponse"].Rows.Count; i++)
@@ -491,7 +491,7 @@ namespace OPUS.DataAccess.Dental
 
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["ClaimStatus"].ToString());
@@ -532,7 +532,7 @@ namespace OPUS.DataAccess.Dental
                                     Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -548,7 +548,7 @@ namespace OPUS.DataAccess.Dental
                     if (dvFKMessages.Count > 0)
                     {
                         if (dvPreAssessmentTreatmentResponse.Count > 0 &&
-                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                            Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKITems.RowFilter = "SEClaimMessage_ID = " + dvFKMessages[0]["SEClaimMessageID"];
                             dvFKMessages[0]["ClaimID"] = drError["ClaimID"];
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvPreAssessmentCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -589,7 +589,7 @@ namespace OPUS.DataAccess.Dental
                     dvStbCommentaryResponse.RowFilter = "RequestID = '" + drError["RequestID"] + "'";
                     if (dvFKMessages.Count > 0)
                     {
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["ClaimID"] = drError["PatientSTBId"];
                             dvFKMessages[0]["FKResponse"] = GetFKResponseResultType_V5(drError["PatientSTBStatus"].ToString());
@@ -607,7 +607,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKMessages[0]["FKResponseCommentary"] += dvStbCommentaryResponse[j]["Commentary"] + Environment.NewLine;
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -622,7 +622,7 @@ namespace OPUS.DataAccess.Dental
                     {
                         dvFKITems.RowFilter = "SeClaimMessage_ID = " + dvFKMessages[0]["SeClaimMessageID"];
 
-                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != 1)
+                        if (Functions.NotDBNullInt(dvFKMessages[0]["FKResponse"]) != (int)FKResponseResultType.OK)
                         {
                             dvFKMessages[0]["FkResponseMessage"] = drError["ErrorText"];
                             dvFKMessages[0]["FKResponse"] = FKResponseResultType.NotOk;
@@ -644,7 +644,7 @@ namespace OPUS.DataAccess.Dental
                                 dvFKITems[j]["SubmitResultComment"] = Functions.NotDBNullString(drError["ErrorText"]);
                             }
                         }
-                        list1.Add(new Guid(drError["RequestID"].ToString()));
+                        handledRequestIDs.Add(new Guid(drError["RequestID"].ToString()));
                     }
                 }
                 #endregion
@@ -655,7 +655,7 @@ namespace OPUS.DataAccess.Dental
                 for (int i = 0; i < dsAttachmentResponses.Tables["AttachmentResponse"].Rows.Count; i++)
                 {
                     drFKError = dsAttachmentResponses.Tables["AttachmentResponse"].Rows[i];
-                    list1.Add(new Guid(drFKError["RequestID"].ToString()));
+                    handledRequestIDs.Add(new Guid(drFKError["RequestID"].ToString()));
                 }
             #endregion
 
@@ -680,7 +680,7 @@ namespace OPUS.DataAccess.Dental
                         var fileMan = new FileController();
                         fileMan.SetTransactionContext(trans);
                         fileMan.RegisterFKFileItemResponse(guid, int.Parse(dv[0]["SeClaimMessage_SeClaimMessageID"].ToString()), errorCode);
-                        list1.Add(guid);
+                        handledRequestIDs.Add(guid);
 
                     }
                 }
@@ -695,7 +695,7 @@ namespace OPUS.DataAccess.Dental
                         conn.Open();
                         trans = conn.BeginTransaction();
                         UpdateSeClaimMessageTable_V5(ref conn, ref trans, ref dsFKMessages);
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     else
@@ -703,7 +703,7 @@ namespace OPUS.DataAccess.Dental
                         conn = new SqlConnection(LoginInfo.ConnectionString);
                         conn.Open();
                         trans = conn.BeginTransaction();
-                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, list1);
+                        atm.SaveHandledFKResponseMessages_V3(ref conn, ref trans, handledRequestIDs);
                         trans.Commit();
                     }
                     return dsFKMessages;

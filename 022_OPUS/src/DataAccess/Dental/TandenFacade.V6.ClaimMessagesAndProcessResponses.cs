@@ -27,12 +27,12 @@ namespace OPUS.DataAccess.Dental {
 
         private void AddPAClaimResponseRow_V6(ref DataSet ds, OPUS.DataAccess.Dental.TandenV6.PreAssessmentClaimResponse4Type response, DataRow drResponse) {
             DataRow dataRow = null;
-            DataRow dataRow2 = ds.Tables["PreAssessmentClaimResponse"].NewRow();
-            dataRow2["RequestID"] = new Guid(response.requestid);
-            dataRow2["ClaimID"] = response.claimid;
-            dataRow2["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
-            dataRow2["ClaimStatus"] = response.claimstatus;
-            ds.Tables["PreAssessmentClaimResponse"].Rows.Add(dataRow2);
+            DataRow paClaimResponseRow = ds.Tables["PreAssessmentClaimResponse"].NewRow();
+            paClaimResponseRow["RequestID"] = new Guid(response.requestid);
+            paClaimResponseRow["ClaimID"] = response.claimid;
+            paClaimResponseRow["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
+            paClaimResponseRow["ClaimStatus"] = response.claimstatus;
+            ds.Tables["PreAssessmentClaimResponse"].Rows.Add(paClaimResponseRow);
             for (int i = 0; i < response.itemresult.Length; i++) {
                 dataRow = ds.Tables["ItemResult"].NewRow();
                 dataRow["RequestID"] = new Guid(response.requestid);
@@ -71,14 +71,14 @@ namespace OPUS.DataAccess.Dental {
         /// </summary>        
         private void AddPASTBResponseRow_V6(ref DataSet ds, OPUS.DataAccess.Dental.TandenV6.PreAssessmentSTBResponse3Type response, DataRow drResponse) {
             DataRow dataRow = null;
-            DataRow dataRow2 = ds.Tables["PreAssessmentSTBResponse"].NewRow();
-            dataRow2["RequestID"] = new Guid(response.requestid);
-            dataRow2["PatientSTBId"] = response.pastbid;
-            dataRow2["PatientSTBStatus"] = response.pastbstatus;
-            dataRow2["ValidFrom"] = response.validfrom;
-            dataRow2["ValidTo"] = response.validto;
-            dataRow2["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
-            ds.Tables["PreAssessmentSTBResponse"].Rows.Add(dataRow2);
+            DataRow paSTBResponseRow = ds.Tables["PreAssessmentSTBResponse"].NewRow();
+            paSTBResponseRow["RequestID"] = new Guid(response.requestid);
+            paSTBResponseRow["PatientSTBId"] = response.pastbid;
+            paSTBResponseRow["PatientSTBStatus"] = response.pastbstatus;
+            paSTBResponseRow["ValidFrom"] = response.validfrom;
+            paSTBResponseRow["ValidTo"] = response.validto;
+            paSTBResponseRow["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
+            ds.Tables["PreAssessmentSTBResponse"].Rows.Add(paSTBResponseRow);
             if (response.commentary != null) {
                 for (int i = 0; i < response.commentary.Length; i++) {
                     dataRow = ds.Tables["CommentaryDetail"].NewRow();
@@ -325,10 +325,10 @@ namespace OPUS.DataAccess.Dental {
                 contractMessagesView.RowFilter = " RequestID = '" + response["RequestID"].ToString() + "'";
                 commentaryView.RowFilter = " RequestID = '" + response["RequestID"].ToString() + "'";
                 if (contractMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != 1 || Functions.NotDBNullInt(contractMessagesView[0]["RfrStatus"])==3) {
+                    if (Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK || Functions.NotDBNullInt(contractMessagesView[0]["RfrStatus"])==(int)FKRfrStatus.ManualHandling) {
                         contractsView.RowFilter = " SeDentalCareContractID = " + contractMessagesView[0]["SeDentalCareContract_ID"].ToString() + " AND SeDentalCareContractMessageID = " + contractMessagesView[0]["SeDentalCareContractMessageID"].ToString();
                         contractsView[0]["DentalCareContractID"] = response["ContractID"];
-                        contractMessagesView[0]["ReceivedStatus"] = 1;
+                        contractMessagesView[0]["ReceivedStatus"] = (int)FKResponseResultType.OK;
                         contractMessagesView[0]["ReceivedDate"] = response["ReceivedTime"];
                         contractMessagesView[0]["ResponseMessage"] = "";
                         contractMessagesView[0]["ATBResponse"] = response["AtbUsageTotal"];
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess.Dental {
             for (int i = 0; i < serverErrors.Tables["ErrorResponse"].Rows.Count; i++) {
                 errorRow = serverErrors.Tables["ErrorResponse"].Rows[i];
                 contractMessagesView.RowFilter = "RequestID = '" + errorRow["RequestID"].ToString() + "'";
-                if (contractMessagesView.Count > 0 && Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != 1) {
+                if (contractMessagesView.Count > 0 && Functions.NotDBNullInt(contractMessagesView[0]["ReceivedStatus"]) != (int)FKResponseResultType.OK) {
                     contractMessagesView[0]["ResponseMessage"] = errorRow["ErrorText"];
                     contractMessagesView[0]["ReceivedStatus"] = FKResponseResultType.NotOk;
                     contractMessagesView[0]["ReceivedDate"] = errorRow["ReceivedTime"];
@@ -422,7 +422,7 @@ namespace OPUS.DataAccess.Dental {
                 claimResponsesView.RowFilter = "RequestID = '" + response["RequestID"] + "'";
                 claimCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["ClaimID"] = response["ClaimID"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["ClaimStatus"].ToString());
                         claimMessagesView[0]["FKResponseDate"] = response["ReceivedTime"];
@@ -463,7 +463,7 @@ namespace OPUS.DataAccess.Dental {
                 paResponsesView.RowFilter = "RequestID = '" + response["RequestID"] + "'";
                 paCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (paResponsesView.Count > 0 && Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (paResponsesView.Count > 0 && Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimTreatmentsMessagesView.RowFilter = "SEClaimMessage_ID = " + claimMessagesView[0]["SEClaimMessageID"].ToString();
                         claimMessagesView[0]["ClaimID"] = response["ClaimID"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["ClaimStatus"].ToString());
@@ -495,7 +495,7 @@ namespace OPUS.DataAccess.Dental {
 
                 pastbCommentaryView.RowFilter = "RequestID = '" + response["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["ClaimID"] = response["PatientSTBId"];
                         claimMessagesView[0]["FKResponse"] = GetFKResponseResultType_V6(response["PatientSTBStatus"].ToString());
                         claimMessagesView[0]["FKResponseDate"] = response["ReceivedTime"];
@@ -520,7 +520,7 @@ namespace OPUS.DataAccess.Dental {
                 claimMessagesView.RowFilter = "RequestID = '" + errorRow["RequestID"].ToString() + "'";
                 if (claimMessagesView.Count > 0) {
                     claimTreatmentsMessagesView.RowFilter = "SeClaimMessage_ID = " + claimMessagesView[0]["SeClaimMessageID"].ToString();
-                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != 1) {
+                    if (Functions.NotDBNullInt(claimMessagesView[0]["FKResponse"]) != (int)FKResponseResultType.OK) {
                         claimMessagesView[0]["FkResponseMessage"] = errorRow["ErrorText"];
                         claimMessagesView[0]["FKResponse"] = FKResponseResultType.NotOk;
                         claimMessagesView[0]["FKResponseDate"] = errorRow["ReceivedTime"];
