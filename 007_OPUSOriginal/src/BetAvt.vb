@@ -708,7 +708,7 @@ Partial Friend Class BetAvt
                                 DsBet.Fields("Skjult").Value = True
                         End Select
 
-                        If inBetID = 0 Then inBetID = CInt(time)
+                        If inBetID = 0 Then inBetID = time
 
                         DsBet.Fields("FaktID").Value = time
                         DsBet.Fields("FaktHon").Value = sngHonInit

@@ -88,7 +88,7 @@ Partial Friend Class InngGiro2
                     If Dv.Rows(i).Cells(4).Value <> Nothing Then
                         If Dv.Rows(i).Cells(4).Value.ToString = UCase(sSearch) Then
                             Dv.ClearSelection()
-                            Dv.FirstDisplayedScrollingRowIndex = CInt(i)
+                            Dv.FirstDisplayedScrollingRowIndex = i
                             Dv.CurrentCell = Dv(5, i)
                             Exit For
                         End If
@@ -121,7 +121,7 @@ Partial Friend Class InngGiro2
                 For i = 0 To Dv.Rows.Count - 1
                     If Dv.Rows(i).Cells(index).Value.ToString = UCase(sSearch) Then
                         Dv.ClearSelection()
-                        Dv.FirstDisplayedScrollingRowIndex = CInt(i)
+                        Dv.FirstDisplayedScrollingRowIndex = i
                         Dv.CurrentCell = Dv(5, i)
                         Exit For
                     End If

@@ -377,13 +377,13 @@ TestBoolen:
 
             ' Date.MinValue is treated as the patient having no journal entries, so today's date
             ' is used instead.
-            If CDate(KDato) = (Date.MinValue) Then
+            If KDato = (Date.MinValue) Then
                 KDato = Today
 
             Else
                 ' Stepping back 60 seconds from the patient's earliest journal date makes the
                 ' generated tooth rows sort before every existing entry.
-                KDato = DateAdd(DateInterval.Second, -60, CDate(KDato))
+                KDato = DateAdd(DateInterval.Second, -60, KDato)
             End If
 
             If Kode = 10100 Then
@@ -392,7 +392,7 @@ TestBoolen:
                     With UpgradeSupport.AdoCon
                         ' Quotes in the resource text are doubled so that the literal stays inside
                         ' the SQL string.
-                        .Execute("INSERT INTO Journal (" & "Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & CStr(10100) & ", " & CStr(UpgradeSupport.pubWID) & ", " & CStr(UpgradeSupport.pubCID) & ", " & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString & ", " & "1, " & CStr(tKode) & ", '" & "[a] " & Replace(LoadResString(329), "'", "''") & " " & VB6.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(CDate(KDato)) & ", 0)")
+                        .Execute("INSERT INTO Journal (" & "Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & CStr(10100) & ", " & CStr(UpgradeSupport.pubWID) & ", " & CStr(UpgradeSupport.pubCID) & ", " & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString & ", " & "1, " & CStr(tKode) & ", '" & "[a] " & Replace(LoadResString(329), "'", "''") & " " & VB6.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(KDato) & ", 0)")
                     End With
                     ' At 17, 27 and 37 the counter jumps to 20, 30 and 40, and Next then moves it
                     ' to 21, 31 and 41. That writes teeth 11-17, 21-27, 31-37 and 41-47, which is
@@ -406,7 +406,7 @@ TestBoolen:
                 For X = 11 To 45
                     tKode = X
                     With UpgradeSupport.AdoCon
-                        .Execute("INSERT INTO Journal (" & "Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & CStr(10200) & ", " & CStr(UpgradeSupport.pubWID) & ", " & CStr(UpgradeSupport.pubCID) & ", " & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString & ", " & "1, " & CStr(tKode) & ", '" & "[a] " & Replace(LoadResString(328), "'", "''") & " " & VB6.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(CDate(KDato)) & ", 0)")
+                        .Execute("INSERT INTO Journal (" & "Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & CStr(10200) & ", " & CStr(UpgradeSupport.pubWID) & ", " & CStr(UpgradeSupport.pubCID) & ", " & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString & ", " & "1, " & CStr(tKode) & ", '" & "[a] " & Replace(LoadResString(328), "'", "''") & " " & VB6.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(KDato) & ", 0)")
                     End With
                     ' At 15, 25 and 35 the counter jumps to 20, 30 and 40, and Next then moves it
                     ' to 21, 31 and 41. That writes teeth 11-15, 21-25, 31-35 and 41-45, which is

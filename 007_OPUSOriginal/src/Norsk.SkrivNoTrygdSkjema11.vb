@@ -606,10 +606,10 @@ Partial Public Module Norsk
                         If bDirekteOpp = False Then bCreateOK = True
                     Else
                         If bDirekteOpp Then
-                            If CDec(curTotalOwnRisk) > 0 Then bCreatePart2 = True
+                            If curTotalOwnRisk > 0 Then bCreatePart2 = True
                         Else
                             bCreateOK = True
-                            If CDec(curTotalOwnRisk) > 0 Then bCreatePart2 = True
+                            If curTotalOwnRisk > 0 Then bCreatePart2 = True
                         End If
                     End If
                 Else
@@ -619,7 +619,7 @@ Partial Public Module Norsk
                     If bPasientNy Then
                         bCreatePart2 = False
                     Else
-                        If CDec(curTotalOwnRisk) > 0 Then bCreatePart2 = True
+                        If curTotalOwnRisk > 0 Then bCreatePart2 = True
                     End If
                 End If
             End If

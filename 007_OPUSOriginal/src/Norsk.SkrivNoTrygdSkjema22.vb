@@ -610,7 +610,7 @@ Partial Public Module Norsk
             If blnFrikort Then
                 sAmount = CStr(CDec(nTotRefund + nTotOwnRisk))
             Else
-                sAmount = CStr(CDec(nTotRefund))
+                sAmount = CStr(nTotRefund)
             End If
             ' The claim number is converted implicitly to text for the ID labels and the print
             ' title.

@@ -567,7 +567,7 @@ Partial Public Module Norsk
             ' With a frikort, the invoice sum is the refund plus the share. Otherwise it is the
             ' refund alone.
             If GodkjentFKort Then
-                SumEgenandelFaktura = (CDec(TotalRefundert) + CDec(TotalEgenandel))
+                SumEgenandelFaktura = (TotalRefundert + TotalEgenandel)
             Else
                 SumEgenandelFaktura = TotalRefundert
             End If

@@ -479,7 +479,7 @@ CatchError:
             ' Each cell gets an equal share of the tooth width after one-pixel gaps between cells.
             ' With a tooth width of 600, three cells and 15 twips per pixel: (600 - 2 * 15) / 3 =
             ' 190. So x2 = x1 + 190, x3 = x1 + 395 and x4 = x1 + 600.
-            sngCellWidth = (sngToothWidth - ((CSng(sngOneTwipCell) * (GetNumberOfCells(clsGraphicTeeth.EnumExamineType.opExPlaque) - 1)))) / GetNumberOfCells(clsGraphicTeeth.EnumExamineType.opExPlaque)
+            sngCellWidth = (sngToothWidth - ((sngOneTwipCell * (GetNumberOfCells(clsGraphicTeeth.EnumExamineType.opExPlaque) - 1)))) / GetNumberOfCells(clsGraphicTeeth.EnumExamineType.opExPlaque)
 
             For intIndex = 0 To 15
                 intTmpToothIndex = GetToothIndex(arrTeeth(intIndex))

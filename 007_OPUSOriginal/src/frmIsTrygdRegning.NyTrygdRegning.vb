@@ -148,7 +148,7 @@ Partial Friend Class frmIsTrygdRegning
             strSQLFordeling = strSQLFordeling & 1 & ", "
             strSQLFordeling = strSQLFordeling & "'U')"
 
-            Conn.Execute(CStr(strSQLFordeling))
+            Conn.Execute(strSQLFordeling)
 
             strSQLFordeling = "SELECT ID FROM Journal WHERE TVRID=" & TVRID
             ' At this point only the line just inserted carries this TVRID, so the lookup finds
@@ -187,7 +187,7 @@ Partial Friend Class frmIsTrygdRegning
             strSQLFordeling = strSQLFordeling & 0 & ", "
             strSQLFordeling = strSQLFordeling & "'U')"
 
-            Conn.Execute(CStr(strSQLFordeling))
+            Conn.Execute(strSQLFordeling)
 
             Application.DoEvents()
         Else
@@ -218,7 +218,7 @@ Partial Friend Class frmIsTrygdRegning
             strSQLFordeling = strSQLFordeling & 0 & ", "
             strSQLFordeling = strSQLFordeling & "'U')"
 
-            Conn.Execute(CStr(strSQLFordeling))
+            Conn.Execute(strSQLFordeling)
 
             strSQLFordeling = "SELECT ID FROM Journal WHERE TVRID=" & TVRID
             NyTrygdRegning = sqlGetNumber(strSQLFordeling, False, Conn)
@@ -267,7 +267,7 @@ Partial Friend Class frmIsTrygdRegning
             ' Linking happens only after both checks pass and is committed together with the
             ' claim.
             strSQLFordeling = "UPDATE Journal SET TVRID = " & TVRID & " WHERE ID IN(" & ValgteTVR & ")"
-            Conn.Execute(CStr(strSQLFordeling))
+            Conn.Execute(strSQLFordeling)
 
 
             Conn.CommitTrans()

@@ -617,7 +617,7 @@ Partial Friend Class frmNOTrygdRegning
                         If dHon <> 0 Then
                             arrGrid(i, 9) = dHon
                             If SkalTaMed = True Then
-                                m_Hon += CDbl(dHon)
+                                m_Hon += dHon
                             End If
                         End If
 
@@ -632,7 +632,7 @@ Partial Friend Class frmNOTrygdRegning
                         If fHonFradrag <> 0 Then
                             arrGrid(i, 10) = fHonFradrag
                             If SkalTaMed = True Then
-                                m_Ref += CDbl(fHonFradrag)
+                                m_Ref += fHonFradrag
                             End If
                         End If
 
@@ -709,7 +709,7 @@ Partial Friend Class frmNOTrygdRegning
                         If fHonFradrag <> 0 Then
                             arrGrid(i, 10) = fHonFradrag
                             If SkalTaMed = True Then
-                                m_Ref += CDbl(fHonFradrag)
+                                m_Ref += fHonFradrag
                             End If
                         End If
 
@@ -724,7 +724,7 @@ Partial Friend Class frmNOTrygdRegning
                         If dHon <> 0 Then
                             arrGrid(i, 9) = dHon
                             If SkalTaMed = True Then
-                                m_Hon += CDbl(dHon)
+                                m_Hon += dHon
                             End If
                         End If
 
@@ -741,7 +741,7 @@ Partial Friend Class frmNOTrygdRegning
                                     If dEgenandelTillegg <> 0 Then
                                         arrGrid(i, 11) = dEgenandelTillegg
                                         If SkalTaMed = True Then
-                                            m_Egen += CDbl(dEgenandelTillegg)
+                                            m_Egen += dEgenandelTillegg
                                         End If
                                     End If
                                 Else
@@ -770,7 +770,7 @@ Partial Friend Class frmNOTrygdRegning
                             If dEgenandelTillegg <> 0 Then
                                 arrGrid(i, 11) = dEgenandelTillegg
                                 If SkalTaMed = True Then
-                                    m_Egen += CDbl(dEgenandelTillegg)
+                                    m_Egen += dEgenandelTillegg
                                 End If
                             End If
 

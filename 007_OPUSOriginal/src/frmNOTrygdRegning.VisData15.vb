@@ -862,8 +862,8 @@ Partial Friend Class frmNOTrygdRegning
                             ' selected in lstDato. With no item selected, SelectedItem.ToString
                             ' fails and the error handler runs.
                             arrGrid(lTek, 12) = Check_GyldigKombinasjon(GLBPID, _
-                                                                        CStr(TakstID), _
-                                                                        CStr(lstDato.SelectedItem.ToString), _
+                                                                        TakstID, _
+                                                                        lstDato.SelectedItem.ToString, _
                                                                         InsuranceSystem, _
                                                                         DirekteOppgjor, _
                                                                         RsJ.Fields("ID").Value, _
@@ -871,7 +871,7 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             ' Without direct settlement the line's own Dato is used for the check.
                             arrGrid(lTek, 12) = Check_GyldigKombinasjon(GLBPID, _
-                                                                        CStr(TakstID), _
+                                                                        TakstID, _
                                                                         CStr(RsJ.Fields("Dato").Value), _
                                                                         InsuranceSystem, _
                                                                         DirekteOppgjor, _

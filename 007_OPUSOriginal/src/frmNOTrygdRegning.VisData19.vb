@@ -571,7 +571,7 @@ Partial Friend Class frmNOTrygdRegning
 						' Direct settlement checks the combination against the date chosen in
 						' lstDato, which must have a selection. Other claims use each line's own
 						' Dato.
-						arrGrid(LinNr, 12) = Norsk.Check_GyldigKombinasjon(GLBPID, SQLKopi, CStr(lstDato.SelectedItem.ToString), InsuranceSystem, DirekteOppgjor, rs.Fields("ID").Value, False)
+						arrGrid(LinNr, 12) = Norsk.Check_GyldigKombinasjon(GLBPID, SQLKopi, lstDato.SelectedItem.ToString, InsuranceSystem, DirekteOppgjor, rs.Fields("ID").Value, False)
 					Else
 						arrGrid(LinNr, 12) = Norsk.Check_GyldigKombinasjon(GLBPID, SQLKopi, rs.Fields("Dato").Value, InsuranceSystem, DirekteOppgjor, rs.Fields("ID").Value, False)
 					End If

@@ -329,7 +329,7 @@ Partial Friend Class frmNOTrygdRegning
                         End If
 
                         sSQLTemp = IkkeNull(RsT("DelOppgjorNr").Value)
-                        txtDeloppgjørNummer.Text = CStr(sSQLTemp)
+                        txtDeloppgjørNummer.Text = sSQLTemp
                         txtBeløpTidligereFakturert.Text = IkkeNullTall(RsT("DelOppgjorTidlFakturert").Value)
 
                         If IsDate(RsT("DelOppgjorTidlDato").Value) Then
@@ -342,7 +342,7 @@ Partial Friend Class frmNOTrygdRegning
                         arrGrid.ReDim(0, 0, 0, 12)
 
                         sSQLTemp = IkkeNull(RsT("DelOppgjorNr").Value)
-                        txtDeloppgjørNummer.Text = CStr(sSQLTemp)
+                        txtDeloppgjørNummer.Text = sSQLTemp
 
                         txtBeløpTidligereFakturert.Text = CStr(IkkeNullTall(RsT("DelOppgjorTidlFakturert").Value))
 
@@ -374,7 +374,7 @@ Partial Friend Class frmNOTrygdRegning
                         arrGrid.ReDim(0, 0, 0, 12)
 
                         sSQLTemp = IkkeNull(RsT("DelOppgjorNr").Value)
-                        txtDeloppgjørNummer.Text = CStr(sSQLTemp)
+                        txtDeloppgjørNummer.Text = sSQLTemp
 
                         'Last inn forrige deloppgjørsdato
                         If IsDate(RsT("DelOppgjorTidlDato").Value) Then

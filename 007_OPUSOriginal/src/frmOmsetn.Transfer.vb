@@ -351,7 +351,7 @@ Partial Public Class frmOmsetn
 							' DateTime, which t_dato holds before the first row and after a
 							' row with NULL FinancialYearTo.
 							If CBool(DateDiff(DateInterval.Day, f_dato, CDate(ora.Fields("FinancialYearFrom").Value))) And _
-							(CDate(t_dato) = CDate("00:00:00") Or (CDate(t_dato) <> CDate("00:00:00") And DateDiff(DateInterval.Day, t_dato, financialYearToLine))) Then
+							(t_dato = CDate("00:00:00") Or (t_dato <> CDate("00:00:00") And DateDiff(DateInterval.Day, t_dato, financialYearToLine))) Then
 								If IsBellaren() Then
 									ExtractFormat = ExternalServiceTypeID.Bellaren_20
 								ElseIf ProgRegn11() Then

@@ -250,7 +250,7 @@ err_:
                 ' Enter and F8 never reach UserInputData, nor does a key whose value was already
                 ' stored during this key press.
                 If KeyCode <> System.Windows.Forms.Keys.Enter And KeyCode <> System.Windows.Forms.Keys.F8 And Not registrates Then
-                    UserInputData(-1, KeyCode, CShort(Shift))
+                    UserInputData(-1, KeyCode, Shift)
                     ShowSelectedTooth(strToothName)
                 End If
             End If

@@ -720,7 +720,7 @@ Partial Friend Class frmSnomedToothHealthStatus
                 End If
                 rsPatients.MoveNext()
                 If iCounter = 1000 Then
-                    PatientIDs.Add(CStr(PatientIDLists))
+                    PatientIDs.Add(PatientIDLists)
                     PatientIDLists = ""
                     iCounter = 0
                 End If
@@ -729,7 +729,7 @@ Partial Friend Class frmSnomedToothHealthStatus
         End If
         ' Always appended. An empty recordset, or a row count that is an exact multiple of 1000,
         ' therefore ends the list with an empty string, so callers must skip empty entries.
-        PatientIDs.Add(CStr(PatientIDLists))
+        PatientIDs.Add(PatientIDLists)
 
         Return PatientIDs
 

@@ -434,7 +434,7 @@ Partial Public Module modFaktura
         End If
         ' Only the ActorId in the first row of the first table is used.
         orgid = CType(New OPUS.Global.BusinessHandler(CType(bustable.Tables(0).Rows(0).Item("ActorId").ToString, Integer)).Data, OPUS.Data.Main.BusinessBase).Enterprise_ID
-        Return CType(New OPUS.Global.EnterpriseHandler(CType(orgid, Integer)).Data, OPUS.Data.Main.EnterpriseBase).ExportInvoiceStatus
+        Return CType(New OPUS.Global.EnterpriseHandler(orgid).Data, OPUS.Data.Main.EnterpriseBase).ExportInvoiceStatus
 
     End Function
 

@@ -263,7 +263,7 @@ Partial Public Module modFaktura
 
                 If bIsPayingInFinnish = True And bIsPayingInNorway = False Then
                     'betalingsinformasjon_starts
-                    If CDate(dtmDueDate) <> CDate("00:00:00") Then
+                    If dtmDueDate <> CDate("00:00:00") Then
                         .lblDueDate.Text = CStr(dtmDueDate)
                         .lblDueDate2.Text = VB6.Format(dtmDueDate, "dd.mm.yyyy")
                     End If

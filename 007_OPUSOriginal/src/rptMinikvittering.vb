@@ -974,21 +974,21 @@ Public Class rptMinikvittering
                 ' Each call also adds the row to _vatSummary, so every row must pass through here
                 ' exactly once or the breakdown counts it twice.
                 GetAmountDetails(rs.Fields("Hon").Value, rs.Fields("MvaSats").Value, AmountA, AmountB, VatRate)
-                If (CType(VatRate, System.Double) <> 0) Then lblVatRate.Text = VatRate.ToString & "%"
+                If (VatRate <> 0) Then lblVatRate.Text = VatRate.ToString & "%"
 
                 If bDelbet Or bBetFakt Then
                     ' In both refund modes, amounts and FKHon are summed negated, so the total
                     ' prints as a negative figure.
-                    dArvode.Text = Format((CType(AmountA, System.Double) + CType(AmountB, System.Double)) * -1, "#,##0.00")
-                    TotalSum = TotalSum + (CType(AmountA, System.Double) + CType(AmountB, System.Double)) * -1
+                    dArvode.Text = Format((AmountA + AmountB) * -1, "#,##0.00")
+                    TotalSum = TotalSum + (AmountA + AmountB) * -1
 
                     If Not IsDBNull(rs.Fields("FKHon").Value) Then
                         TkSum = TkSum + (rs.Fields("FKHon").Value * -1)
                     ElseIf Not IsDBNull(rs.Fields("FKHon1").Value) Then
                     End If
                 Else
-                    dArvode.Text = Format((CType(AmountA, System.Double) + CType(AmountB, System.Double)), "#,##0.00")
-                    TotalSum = TotalSum + CType(AmountA, System.Double) + CType(AmountB, System.Double)
+                    dArvode.Text = Format((AmountA + AmountB), "#,##0.00")
+                    TotalSum = TotalSum + AmountA + AmountB
 
                     If Not IsDBNull(rs.Fields("FKHon").Value) Then
                         TkSum = TkSum + rs.Fields("FKHon").Value
@@ -1016,7 +1016,7 @@ Public Class rptMinikvittering
 
                 While Not rs.EOF
                     GetAmountDetails(rs.Fields("Hon").Value, rs.Fields("MvaSats").Value, AmountA, AmountB, VatRate)
-                    TotalSum = TotalSum + CType(AmountA, System.Double) + CType(AmountB, System.Double)
+                    TotalSum = TotalSum + AmountA + AmountB
 
                     If Not IsDBNull(rs.Fields("FKHon").Value) Then
                         TkSum = TkSum + rs.Fields("FKHon").Value
