@@ -59,11 +59,11 @@ Partial Public Class rptKjortHenv24
         ' PageNumber counts from 1, so the address appears on the third printed page only. A run
         ' shorter than three pages never shows it.
         If Me.PageNumber = 3 Then
-            CType(Me.txtHelfoUrl, DataDynamics.ActiveReports.TextBox).Visible = True
+            Me.txtHelfoUrl.Visible = True
         Else
             ' Format runs for every page on the same footer object, so the address must be hidden
             ' again here, or the page 3 setting would carry over onto later pages.
-            CType(Me.txtHelfoUrl, DataDynamics.ActiveReports.TextBox).Visible = False
+            Me.txtHelfoUrl.Visible = False
         End If
     End Sub
 End Class
