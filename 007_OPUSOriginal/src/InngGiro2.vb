@@ -466,11 +466,11 @@ Partial Friend Class InngGiro2
                 If IsInvoicePaid() Then
                     Exit Sub
                 End If
-                Dim rowIdong As Integer = Dv.CurrentCell.RowIndex
-                Dim PID As Integer = Dv.Rows(rowIdong).Cells(16).Value
+                Dim rowIndex As Integer = Dv.CurrentCell.RowIndex
+                Dim PID As Integer = Dv.Rows(rowIndex).Cells(16).Value
 
                 ' The warning only informs. The partial payment dialog still opens afterwards.
-                If OpusLang = 0 AndAlso CInt(Dv.Rows(rowIdong).Cells(3).Value) = -32000 Then
+                If OpusLang = 0 AndAlso CInt(Dv.Rows(rowIndex).Cells(3).Value) = -32000 Then
                     UserMessage.ShowWarning(ProjectResources.FAKTBET_ReturnRejectedPayments)
                 End If
 
@@ -494,22 +494,22 @@ Partial Friend Class InngGiro2
                 If Not IsFinans Then
                     ' Payments can only be registered on rows of the logged-in clinic (column 15),
                     ' unless pubCID is 585265.
-                    If pubCID = Dv.Rows(rowIdong).Cells(15).Value Or pubCID = 585265 Then
+                    If pubCID = Dv.Rows(rowIndex).Cells(15).Value Or pubCID = 585265 Then
                         Dim myRegBet As New RegBet
-                        myRegBet.RID = Dv.Rows(rowIdong).Cells(15).Value
+                        myRegBet.RID = Dv.Rows(rowIndex).Cells(15).Value
                         myRegBet.FullBet = False
                         myRegBet.PID = PID
-                        myRegBet.ID = Dv.Rows(rowIdong).Cells(11).Value
-                        myRegBet.FaktL.Text = Dv.Rows(rowIdong).Cells(2).Value.ToString
+                        myRegBet.ID = Dv.Rows(rowIndex).Cells(11).Value
+                        myRegBet.FaktL.Text = Dv.Rows(rowIndex).Cells(2).Value.ToString
                         myRegBet.Text = LoadResString(4420)
-                        myRegBet.Status = Dv.Rows(rowIdong).Cells(9).Value
+                        myRegBet.Status = Dv.Rows(rowIndex).Cells(9).Value
                         myRegBet.ShowDialog()
                         ' The scroll position is saved before the reload so the list stays where
                         ' the user was.
-                        rowIdong = Dv.FirstDisplayedScrollingRowIndex
+                        rowIndex = Dv.FirstDisplayedScrollingRowIndex
                         HentData()
 
-                        If Dv.Rows.Count > 0 Then Dv.FirstDisplayedScrollingRowIndex = rowIdong
+                        If Dv.Rows.Count > 0 Then Dv.FirstDisplayedScrollingRowIndex = rowIndex
                     Else
                         UserMessage.ShowWarning(Me, LoadResString(4421))
                     End If

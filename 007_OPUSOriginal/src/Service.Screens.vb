@@ -295,9 +295,9 @@ ErrorHandler:
 
         Dim S As String = ""
         Dim rapp As Boolean = False
-        Dim new_data1 As Integer = 0, new_data2 As Integer = 0
+        Dim fissureTeeth As Integer = 0, fissureSurfaces As Integer = 0
 
-        SjekkPasient(PID, Dato1, Dato2, FDato, ParST, ParDT, ParMT, ParFT, ParAPROX, ParAPROXD1D2, ParDECFL, ParDECT, ParD0, ParD1, ParD2, ParD3, ParD4, ParD5, ParD6, ParIMPLANTATER, ParSS, ParDS, ParMS, ParFS, ParD_APROX, ParF_APROX, GrenseMT, ParFissur67T, ParErosjonPermT, S, Nothing, rapp, new_data1, new_data2)
+        SjekkPasient(PID, Dato1, Dato2, FDato, ParST, ParDT, ParMT, ParFT, ParAPROX, ParAPROXD1D2, ParDECFL, ParDECT, ParD0, ParD1, ParD2, ParD3, ParD4, ParD5, ParD6, ParIMPLANTATER, ParSS, ParDS, ParMS, ParFS, ParD_APROX, ParF_APROX, GrenseMT, ParFissur67T, ParErosjonPermT, S, Nothing, rapp, fissureTeeth, fissureSurfaces)
 
     End Sub
 

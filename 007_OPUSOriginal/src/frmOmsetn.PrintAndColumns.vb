@@ -45,8 +45,8 @@ ErrorHandler:
     ''' </summary>
     Private Sub Utskrift(ByRef bExportEvlevan As Boolean, ByRef landscape As Boolean)
         Dim rptRapp As rptTurnover
-        Dim replaceMe As String
-        Dim hostVarible As Double
+        Dim reportTitle As String
+        Dim cellAmount As Double
 		
 		' In automatic export nothing is printed and column widths are left as they are.
 		If IsAutomaticEcoExport Then Exit Sub
@@ -78,9 +78,9 @@ ErrorHandler:
 
                             ' Cells that do not parse as a number add nothing to the total or the
                             ' width.
-                            If Double.TryParse(SS.Splits.Item(0).DisplayColumns(i).DataColumn.CellValue(size).ToString(), hostVarible) Then
-                                Sum += hostVarible
-                                TextCount = System.Math.Max(TextCount, hostVarible.ToString("N").Length)
+                            If Double.TryParse(SS.Splits.Item(0).DisplayColumns(i).DataColumn.CellValue(size).ToString(), cellAmount) Then
+                                Sum += cellAmount
+                                TextCount = System.Math.Max(TextCount, cellAmount.ToString("N").Length)
 
                             End If
                         Next
@@ -102,28 +102,28 @@ ErrorHandler:
 
             End If
 
-            replaceMe = SS.Text
+            reportTitle = SS.Text
 
             ' The first checked option wins. If none is checked, the title is just the grid text.
             Select Case True
 
                 Case EgetOpt.Checked
-                    replaceMe = replaceMe & vbTab & vbTab & LoadResString(3345) & " " & objWkr.DisplayedEmployeeNo & " " & objWkr.Name
+                    reportTitle = reportTitle & vbTab & vbTab & LoadResString(3345) & " " & objWkr.DisplayedEmployeeNo & " " & objWkr.Name
                 Case FellesOpt.Checked
                     If OpusLang = 3 Then
                         ' OpusLang 3 puts a different label in front of the RF number than the
                         ' other languages.
-                        replaceMe = replaceMe & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(7170) & objWkr.RFNo
+                        reportTitle = reportTitle & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(7170) & objWkr.RFNo
                     Else
-                        replaceMe = replaceMe & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
+                        reportTitle = reportTitle & vbTab & vbTab & LoadResString(3346) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
                     End If
                 Case KlinikkOpt.Checked
-                    replaceMe = replaceMe & vbTab & vbTab & LoadResString(3348) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
+                    reportTitle = reportTitle & vbTab & vbTab & LoadResString(3348) & ": " & OPUS.[Global].OpusGlobal.Instance().ActiveBusiness.DisplayedName & " " & LoadResString(3347) & objWkr.RFNo
             End Select
 
             'Possibly alter text if not refresh
             If chkEjRefDato.CheckState = System.Windows.Forms.CheckState.Checked Then
-                replaceMe = replaceMe & vbTab & vbTab & LoadResString(3349)
+                reportTitle = reportTitle & vbTab & vbTab & LoadResString(3349)
             End If
 				
             ' The audit record is written before the report is built, so a print that fails or is
@@ -131,7 +131,7 @@ ErrorHandler:
             MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.NoTable, 0, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintTurnoverSurvey, clsAudit.AuditSeverity.Low, "Print TurnoverSurvey", False)
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            rptRapp = New rptTurnover(SS, replaceMe)
+            rptRapp = New rptTurnover(SS, reportTitle)
             OPUS.UI.General.PrintUI.PrintReport(rptRapp, OPUS.UI.General.PrintType.UsePrinterDialog, landscape)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
