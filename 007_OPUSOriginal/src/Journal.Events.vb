@@ -203,7 +203,7 @@ Partial Public Class Journal
         ShowExecuteOrder()
     End Sub
 
-    ' The export routines of JournalProcedures.vb.
+    ' The export routines of Journal.Procedures.vb.
     Friend Sub mnuExportToFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFile.Click
         ExportToFile()
     End Sub

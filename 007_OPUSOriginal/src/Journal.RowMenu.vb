@@ -3,7 +3,7 @@ Option Explicit On
 ' Journal's row-menu and helper members: ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth
 ' (Journal.SelectionAndClear.vb); VelgFraBase (Journal.VelgFraBase.vb)
 ' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR; the zoom menu (mnuZoom_Click), the picture
-' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments;
+' tree's double click and the Show menu (Journal.Procedures.vb) call btnViewer_Click with three further arguments;
 ' DailyNoticePopup calls SetAllMenuesVisibleFalse and GetShortText, SlettLinje GetShortText, ShowRightClickMenu
 ' SeekToJournalRow.
 Partial Public Class Journal

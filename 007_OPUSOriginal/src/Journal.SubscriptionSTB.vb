@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Journal's members and names for the Swedish subscription's
-' STB row that CreateSeDentalCareContractSTBRecord's menu handler makes (JournalProcedures.vb), and the edition code UtgK
+' STB row that CreateSeDentalCareContractSTBRecord's menu handler makes (Journal.Procedures.vb), and the edition code UtgK
 ' that mnuChangeEHFReference_Click compares objNet.Utg1 with (Journal.Helpers.vb).
 Imports OPUS.Global
 

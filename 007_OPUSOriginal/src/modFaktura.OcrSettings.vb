@@ -1,10 +1,10 @@
 ' modFaktura.IsOcrEnabled and CreateOCR (055 UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, frm_KjOrtBehAvtale.PrintOgOppdater for each
-' instalment, InngGiro2 and BetAvt for invoices missing an OCR), as the prints make the reference (modFakturaFaks,
+' instalment, InngGiro2 and BetAvt for invoices missing an OCR), as the prints make the reference (modFaktura.PrintPurring,
 ' modFaktura.PrintFaktura): the KID is the invoice number [No] followed by MakeNoX, made into
 ' an OCR by MakeNOCR with the business's OCRID, and saved to Betaling.OCR when the invoice has none yet; a stored one is reused.
 ' The setting is the business's own UseOCR (BusinessActor.UseOCR, which WkrPrint.UseOCR reads for the active business).
 ' SaveOCR: the prints that make an invoice's OCR themselves (modFaktura.PrintFaktura/.SwedishInvoices/.PrintFInvoice/
-' .DelFakturaIs/.SDelBankFaktura, modFakturaFaks) store it with it, as CreateOCR stores the one it makes.
+' .DelFakturaIs/.SDelBankFaktura, modFaktura.PrintPurring) store it with it, as CreateOCR stores the one it makes.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic.DA
 

@@ -2,7 +2,7 @@
 ' (modFaktura.SDelBankFaktura's Finnish reminder print) name a reminder item's status, the invoice's reminder level
 ' (Betaling.PurreStatus) that InngGiro2.PrintReminders raises: 1 the first reminder, 2 the second (the collection
 ' notice), 3 the third; each reads the report texts of that type (rptTekster.Type 1-3) as the other reminder prints
-' (modFakturaFaks.PrintPurring) do.
+' (modFaktura.PrintPurring) do.
 ' PrintPatientDetails (modFaktura.SDelBankFaktura/.SwedishInvoices' Swedish part invoices, and PrintSFaktura's invoice):
 ' the patient's own name and address on the report, from the address history as of the invoice's date, before the
 ' invoice's recipient is set (as modFaktura.PrintFaktura does).
