@@ -750,52 +750,52 @@ Partial Public Class Journal
     End Sub
 
     Friend Sub _mKaries_5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Click
-        InitNyJrLn(10000, 0, False, 5, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 5, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 
     Friend Sub _mKaries_6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Click
-        InitNyJrLn(10000, 0, False, 6, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 6, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 
     ' Findings (mFunn, from cmdFunn1): general, endo, perio, as the therapy menu's 30100/30101/30102.
     Friend Sub mFGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Click
-        InitNyJrLn(30000, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeFunn, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mFEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Click
-        InitNyJrLn(30001, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeFunnEndo, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mFPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Click
-        InitNyJrLn(30002, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeFunnPerio, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     ' Epicrises and referrals as InitNyJrLn builds them: 22803 general (frmEpicrisis), 22806 surgery, 22801 endo
     ' (frm_rptEndo), 22100 referral (HenvNy).
     Friend Sub mGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeGenerellEpikrise, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mnuGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeGenerellEpikrise, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub GenEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeGenerellEpikrise, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Click
-        InitNyJrLn(22806, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeSurgeryEpicrisis, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mEpiEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Click
-        InitNyJrLn(22801, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeSendtEndoEpikrise, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     Friend Sub mHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Click
-        InitNyJrLn(22100, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeSendtHenvisning, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     ' A treatment chosen in the record graphics: {code, sub-value (caries grade), action}.
@@ -841,19 +841,19 @@ Partial Public Class Journal
     ' The orthodontic referral of the performed-treatment print menu: a line of code 29392 (the orthodontic referral code
     ' JOURNAL1 groups with 22100 and 22150; HenvNy's orthodontic texts), as mHenvisning adds 22100.
     Friend Sub mHenvisningOrto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Click
-        InitNyJrLn(29392, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKjOrtHenvisning, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     ' The examination form of the performed print menu (its Finnish SV3 submenu is emptied for the other countries, so the
     ' item itself is clicked): a line of code 22250, for which InitNyJrLn opens frmExaminationRpt(FI).
     Friend Sub mnuExaminationForm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExaminationForm.Click
-        InitNyJrLn(22250, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeExaminationForm, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     ' Extraction of a superfluous tooth: a line of code 29860 (the code whose tooth 022's SjukraSuperfluousHelper gives its
     ' suffix), as the other menus add their codes through InitNyJrLn.
     Friend Sub mnuExSuperfluousTooth_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExSuperfluousTooth.Click
-        InitNyJrLn(29860, 0, False, 0, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeExSuperfluous, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
     ' The performed-treatment panel (PanelUtf): a button registers a new line of the treatment code its Tag carries
@@ -869,22 +869,22 @@ Partial Public Class Journal
     ' Graded caries (KariesM, opened by cmdDiag11 in graded mode): grade N of code 10000 goes in CodeY, as the record
     ' graphics' caries menu raises {10000, N, 2}; then the refresh of cmdDiag_MouseDown.
     Friend Sub _mKaries_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Click
-        InitNyJrLn(10000, 0, False, 1, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 1, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 
     Friend Sub _mKaries_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Click
-        InitNyJrLn(10000, 0, False, 2, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 2, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 
     Friend Sub _mKaries_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Click
-        InitNyJrLn(10000, 0, False, 3, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 3, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 
     Friend Sub _mKaries_4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Click
-        InitNyJrLn(10000, 0, False, 4, Nothing, 0, 1, Nothing)
+        InitNyJrLn(oKodeKaries, 0, False, 4, Nothing, 0, 1, Nothing)
         RefreshAfterNewLine()
     End Sub
 

@@ -78,10 +78,10 @@ Public Class RegBet
 
     ''' <summary>The journal code of the payment: 2400 a loss, 2000 cash, 2100 card (bank or credit card), 2200 bank giro.</summary>
     Friend Function BetalingsKode() As Integer
-        If sType = "Tap" Then Return 2400
-        If KontantOpt.Checked Then Return 2000
-        If KortOpt.Checked Or KKortOpt.Checked Then Return 2100
-        Return 2200
+        If sType = "Tap" Then Return oKodeTap
+        If KontantOpt.Checked Then Return oKodeInnbetKontant
+        If KortOpt.Checked Or KKortOpt.Checked Then Return oKodeInnbetKort
+        Return oKodeInnbetBank
     End Function
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
@@ -111,17 +111,17 @@ Public Class RegBet
         Dim catID As Integer = 0
         Dim tekst As String
         Select Case kode
-            Case 2400
+            Case oKodeTap
                 tekst = LoadResString(4441) & " " & FaktL.Text
-            Case 2000, 2100
-                If kode = 2100 And KortOpt.Checked Then
+            Case oKodeInnbetKontant, oKodeInnbetKort
+                If kode = oKodeInnbetKort And KortOpt.Checked Then
                     ' The card is taken through the pay terminal first; a refused or cancelled payment registers nothing.
                     Dim cardAmount As Decimal = CDec(-belop)
                     catID = RegCAT(0, PID, cardAmount)
                     If catID < 0 Then Return False
                 End If
                 kvittNr = HentOgSettNr(1, Nothing, Nothing, Nothing, 0)
-                tekst = LoadResString(If(kode = 2000, 367, 374)) & kvittNr & LoadResString(372) & FaktL.Text
+                tekst = LoadResString(If(kode = oKodeInnbetKontant, 367, 374)) & kvittNr & LoadResString(372) & FaktL.Text
             Case Else
                 tekst = LoadResString(4265) & " " & FaktL.Text & ",  " & VB6.Format(dtpDato.Value, "Short Date")
         End Select

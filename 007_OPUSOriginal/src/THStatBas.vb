@@ -26,7 +26,7 @@ Public Module THStatBas
     Public DistDSa(64), DistFSa(64), DistDFSa(64) As Integer
     Public DistSS(160), DistDS(160), DistMS(160), DistFS(160), DistDFS(160), DistDMFS(160), DistDMFSS(160) As Integer
 
-    Private ReadOnly FillingCodes As Integer() = {29600, 29700, 29800, 29850, 26000, 26100}
+    Private ReadOnly FillingCodes As Integer() = {oKodeAmalgam, oKodeKompositt, oKodeGlass, oKodeMidlFylling, oKodeGull, oKodePorselen}
     Private ReadOnly CrownCodes As Integer() = {26300, 26600}
     Private ReadOnly MissingCodes As Integer() = {oKodeManglende, oKodeEx, oKodeImplantat, oKodeBroledd}
     Private Const ToothCodeList As String = "10000, 10100, 10200, 10300, 28000, 28200, 26500, 29600, 29700, 29800, 29850, 26000, 26100, 26300, 26600, 25100"

@@ -1052,7 +1052,7 @@ Partial Public Class frmJrLinje
 			' set counties to the textboxes for clinics that use county lists
 			SetCountyLists()
 			' Shown only when the global setting is on and the code is neither 12700 nor 29500.
-			cbUseHighRefPrice.Visible = ((GrpCode <> 12700) AndAlso (GrpCode <> 29500) AndAlso CBool(_opusSetting.GetSetting(9000, CByte(OPUS.Main.RecordSettings.JRE_UseRsHighRefPriceEnabled), OPUS.Main.SettingType.Global_)))
+			cbUseHighRefPrice.Visible = ((GrpCode <> oKodePsd) AndAlso (GrpCode <> oKodePspPsu) AndAlso CBool(_opusSetting.GetSetting(9000, CByte(OPUS.Main.RecordSettings.JRE_UseRsHighRefPriceEnabled), OPUS.Main.SettingType.Global_)))
 
 			UpdateSio10T()
 

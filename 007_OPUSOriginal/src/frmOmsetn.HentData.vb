@@ -137,17 +137,17 @@ Partial Public Class frmOmsetn
             beløp(GridCons.cHon) = GetFeeAmount(kunde, kode, hon, CLng(IkkeNullTall(rs.Fields("CodeX").Value)), IkkeNullTall(rs.Fields("TechnicanAmount").Value))
             beløp(GridCons.cTekn) = GetTechnicanAmount(kode, hon, IkkeNullTall(rs.Fields("TechnicanAmount").Value))
             beløp(GridCons.cSalg) = GetSalesAmount(kode, hon, IkkeNullTall(rs.Fields("MvaSats").Value), IkkeNullTall(rs.Fields("MvaSats").Value))
-            beløp(GridCons.cMVA1) = GetVatAmount(kode, hon, 7500)
-            beløp(GridCons.cMVA2) = GetVatAmount(kode, hon, 7501)
+            beløp(GridCons.cMVA1) = GetVatAmount(kode, hon, oKodeMoms)
+            beløp(GridCons.cMVA2) = GetVatAmount(kode, hon, oKodeMomsHog)
             beløp(GridCons.cFKHon) = GetSFUAmount(kunde, kode, hon, faktHon)
             ' Payments carry a negative Hon: 2000 cash, 2100 card (CodeX 1 the cash card), 2200 bank giro, 2300 postal giro
             ' (the receipts' rule, MainOpus.PrintSKvitto).
             Select Case kode
-                Case 2000 : beløp(GridCons.cKontant) = -hon
-                Case 2100 : beløp(If(IkkeNullTall(rs.Fields("CodeX").Value) = 1, GridCons.cCashKort, GridCons.cKort)) = -hon
-                Case 2200 : beløp(GridCons.cBank) = -hon
-                Case 2300 : beløp(GridCons.cPost) = -hon
-                Case 22000 : beløp(GridCons.cFakturert) = faktHon
+                Case oKodeInnbetKontant : beløp(GridCons.cKontant) = -hon
+                Case oKodeInnbetKort : beløp(If(IkkeNullTall(rs.Fields("CodeX").Value) = 1, GridCons.cCashKort, GridCons.cKort)) = -hon
+                Case oKodeInnbetBank : beløp(GridCons.cBank) = -hon
+                Case oKodeInnbetPost : beløp(GridCons.cPost) = -hon
+                Case oKodeFaktura : beløp(GridCons.cFakturert) = faktHon
             End Select
             If IsFee(rs) Or IsKelaFee(rs) Then beløp(GridCons.cFinInnt) = hon
             If IsAdminFee(rs) Then beløp(GridCons.cAdmBid) = hon

@@ -39,7 +39,7 @@ Partial Public Module modFaktura
                     .P3.Text = objPasRS.PasAdr2
                     .P4.Text = objPasRS.PasPostNr & Chr(32) & objPasRS.PasPostSted
                 End If
-                If IkkeNullTall(objJr.rs.Fields("Kode").Value) = 2100 Then
+                If IkkeNullTall(objJr.rs.Fields("Kode").Value) = oKodeInnbetKort Then
                     Dim catCmd As New ADODB.Command With {.ActiveConnection = AdoCon, .CommandText = "SELECT CustomerReceipt FROM CAT WHERE RefID = ?"}
                     catCmd.Parameters.Append(catCmd.CreateParameter("RefID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , CInt(objJr.rs.Fields("ID").Value)))
                     Dim cat As ADODB.Recordset = catCmd.Execute()

@@ -120,7 +120,7 @@ ErrorHandler:
         If Antall > 1 Then c("txtCount").Text = CStr(Antall)
         c("txtPrice").Text = CStr(Honorar / Antall)
         c("txtFee").Text = CStr(Refusjon)
-        If Kode = 27500 OrElse Kode = 29397 Then SumLab = SumLab + Honorar
+        If Kode = oKodeTekniker OrElse Kode = oKodeKjOrtTekniker Then SumLab = SumLab + Honorar
         Return Refusjon
     End Function
 End Module
