@@ -554,10 +554,10 @@ namespace Rallavik.UI.Wpf.UserControls
                     StackPanelOrtho.Children.Add(cbo);
                 }
 
-                if ((string)dr["Hoverbitt2"].ToString() != "")
+                if (dr["Hoverbitt2"].ToString() != "")
                 {
                     cbo = new CheckBox();
-                    cbo.Content = ((string)dr["Hoverbitt2"].ToString());
+                    cbo.Content = (dr["Hoverbitt2"].ToString());
                     StackPanelOrtho.Children.Add(cbo);
                 }
 
@@ -593,10 +593,10 @@ namespace Rallavik.UI.Wpf.UserControls
                         break;
                 }
 
-                if ((string)dr["Voverbitt2"].ToString() != "")
+                if (dr["Voverbitt2"].ToString() != "")
                 {
                     cbo = new CheckBox();
-                    cbo.Content = (string)dr["Voverbitt2"].ToString();
+                    cbo.Content = dr["Voverbitt2"].ToString();
                     StackPanelOrtho.Children.Add(cbo);
                 }
 
@@ -699,10 +699,10 @@ namespace Rallavik.UI.Wpf.UserControls
                     cbo.Content = cbotext;
                     StackPanelOrtho.Children.Add(cbo);
                 }
-                if ((string)dr["Tvang3"].ToString() != "")
+                if (dr["Tvang3"].ToString() != "")
                 {
                     cbo = new CheckBox();
-                    cbo.Content = ((string)dr["Tvang3"].ToString());
+                    cbo.Content = (dr["Tvang3"].ToString());
                     StackPanelOrtho.Children.Add(cbo);
                 }
                 cbotext = "";

@@ -195,7 +195,7 @@ namespace Rallavik.UI.Wpf.Windows
                 bool allLockedFlag = true;
                 foreach (var fileItemStatus in _fileCollection)
                 {
-                    if ((int)fileItemStatus.Status != 2)
+                    if (fileItemStatus.Status != 2)
                     {
                         allLockedFlag = false;
                     }
@@ -1129,7 +1129,7 @@ namespace Rallavik.UI.Wpf.Windows
             bool allLockedFlag = true;
             foreach (var fileItemStatus in _fileCollection)
             {
-                if ((int)fileItemStatus.Status != 2)
+                if (fileItemStatus.Status != 2)
                 {
                     allLockedFlag = false;
                 }
@@ -1262,7 +1262,7 @@ namespace Rallavik.UI.Wpf.Windows
                 // The batch is locked only if every file still at status 0 has the error code
                 // ÖVERFÖRT. One unsent file with any other code blocks locking for the whole
                 // batch. Files with status 1 or 2 do not affect the check.
-                if ((int)fileItemStatus.Status == 0)
+                if (fileItemStatus.Status == 0)
                 {
                     if ((int)fileItemStatus.ErrorCode != (int)FileValidationResult.ÖVERFÖRT)
                     {

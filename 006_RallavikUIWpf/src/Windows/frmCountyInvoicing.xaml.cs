@@ -123,15 +123,15 @@ namespace Rallavik.UI.Wpf.Windows
 
             busiID =
                 OpusGlobal.Instance().DSControlFiller.GetBusinessLicenseIDByActorID(
-                    ((CboItemOpus) (object) cboBusiness.SelectedItem).ID);
+                    ((CboItemOpus) cboBusiness.SelectedItem).ID);
 
             if (radioEmployee.IsChecked == true && cboEmployee.SelectedItem != null)
                 empLicID =
                     OpusGlobal.Instance().DSControlFiller.GetEmployeeLicenseIDByEmployeeID(
-                        ((CboItemOpus) (object) cboEmployee.SelectedItem).ID);
+                        ((CboItemOpus) cboEmployee.SelectedItem).ID);
 
             if (cboCounty.SelectedIndex > -1)
-                countyID = ((CountySettings) (object) cboCounty.SelectedItem).County_ID;
+                countyID = ((CountySettings) cboCounty.SelectedItem).County_ID;
 
             if (chkDateFtomTo.IsChecked == true)
             {
@@ -176,7 +176,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void cboBusiness_SelectionChanged(object sender, System.Windows.Controls.SelectionChangedEventArgs e)
         {
-            LoadEmployeeCboItemOpus(cboEmployee, true, ((CboItemOpus) (object) cboBusiness.SelectedItem).ID, true, false, false, false, false, false, false);
+            LoadEmployeeCboItemOpus(cboEmployee, true, ((CboItemOpus) cboBusiness.SelectedItem).ID, true, false, false, false, false, false, false);
         }
 
         private void cboEmployee_SelectionChanged(object sender, System.Windows.Controls.SelectionChangedEventArgs e)
@@ -186,7 +186,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void gridData_MouseDoubleClick(object sender, MouseButtonEventArgs e)
         {
-            OpusGlobal.Instance().ChangeActiveCustomer(this, ((CountyJournalRow) (object) gridData.SelectedItem).ActorID,
+            OpusGlobal.Instance().ChangeActiveCustomer(this, ((CountyJournalRow) gridData.SelectedItem).ActorID,
                 false, false, false);
         }
 
@@ -206,7 +206,7 @@ namespace Rallavik.UI.Wpf.Windows
 
                 foreach (var row in childRows)
                 {
-                    if (((CboItemOpus) (object) cboBusiness.SelectedItem).ID == (int) row["Business_ID"])
+                    if (((CboItemOpus) cboBusiness.SelectedItem).ID == (int) row["Business_ID"])
                     {
                         b = 1;
                     }
@@ -312,10 +312,10 @@ namespace Rallavik.UI.Wpf.Windows
         {
             var ic = new InvoiceController();
 
-            var businessAccount = ic.GetBusinessSettings(((CboItemOpus)(object)cboBusiness.SelectedItem).ID);
+            var businessAccount = ic.GetBusinessSettings(((CboItemOpus)cboBusiness.SelectedItem).ID);
             var s = "";
             // The error text is written into s. A return value of 0 means no invoice was created.
-            FaktID = ic.CreateInvoice(IDs, OpusGlobal.Instance().ActiveEmployee.ELID, ((CboItemOpus) (object) cboBusiness.SelectedItem).ID,
+            FaktID = ic.CreateInvoice(IDs, OpusGlobal.Instance().ActiveEmployee.ELID, ((CboItemOpus) cboBusiness.SelectedItem).ID,
                 county.County_ID,
                 OpusGlobal.Instance().ActiveUser.UserID,
                 ref s);
@@ -390,7 +390,7 @@ namespace Rallavik.UI.Wpf.Windows
                 if (e.ClickCount > 1)
                 {
                     OpusGlobal.Instance().ChangeActiveCustomer(this,
-                        ((CountyJournalRow) (object) gridData.SelectedItem).ActorID, false, false, false);
+                        ((CountyJournalRow) gridData.SelectedItem).ActorID, false, false, false);
                 }
                 else
                 {
@@ -407,7 +407,7 @@ namespace Rallavik.UI.Wpf.Windows
                         dlgText.Left = position.X;
                         dlgText.Top = position.Y;
 
-                        dlgText.ResponseText = ((CountyJournalRow) (object) gridData.SelectedItem).Note;
+                        dlgText.ResponseText = ((CountyJournalRow) gridData.SelectedItem).Note;
                         // Notes are limited to 100 characters.
                         dlgText.MaxLength = 100;
                         dlgText.ShowDialog();
@@ -416,7 +416,7 @@ namespace Rallavik.UI.Wpf.Windows
                         // the old text.
                         if (dlgText.DialogResult == true)
                         {
-                            ((CountyJournalRow) (object) gridData.SelectedItem).Note = dlgText.ResponseText;
+                            ((CountyJournalRow) gridData.SelectedItem).Note = dlgText.ResponseText;
                         }
                     }
                 }

@@ -81,7 +81,7 @@ namespace Rallavik.UI.Wpf.Windows
                 insuranceSettlement.CustomerNo = (int)row["CustomerNo"];
                 insuranceSettlement.EmployeeNo = row["EmployeeNo"].ToString();
                 // Shown as number and name so rows sort and print by employee number first.
-                insuranceSettlement.EmployeeName = (string)(insuranceSettlement.EmployeeNo + " " + row["EmployeeName"].ToString());
+                insuranceSettlement.EmployeeName = (insuranceSettlement.EmployeeNo + " " + row["EmployeeName"].ToString());
 
                 insuranceSettlements.Add(insuranceSettlement);
             }

@@ -43,7 +43,7 @@ namespace Rallavik.UI.Wpf.Windows
                 this.stbPatientGroupID = e.STBPatientGroupID;
                 this.SelectSTBPatientGroup(this.stbPatientGroupID);
             }
-            this.DataContext = (MainActor)Patient;
+            this.DataContext = Patient;
             this.FillFormWithSeClaimMessage(e.SeClaimMessageID);
         }
 
