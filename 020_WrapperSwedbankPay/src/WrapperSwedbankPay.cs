@@ -474,7 +474,7 @@ namespace WrapperSwedbankPay
                                 {
                                     TerminalType = (int)PayTerminalTypes.ptSwedbankPay,
                                     JournalID = Convert.ToInt32(splittedSplittedReference[splittedSplittedReference.Length - 1]),
-                                    Amount = -((double) Convert.ToDouble(splittedSplittedReference[0]) / 100),
+                                    Amount = -(Convert.ToDouble(splittedSplittedReference[0]) / 100),
                                     PaymentActorId = paymentActorId,
                                     Result = new Result
                                             {

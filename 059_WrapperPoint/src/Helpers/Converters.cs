@@ -17,7 +17,7 @@ namespace WrapperPoint.Helpers
             for (int i = 0; i < message.Length; i++)
             {
                 int tmp = message[i];
-                hex += String.Format("{0:x2}", (uint)System.Convert.ToUInt32(tmp.ToString()));
+                hex += String.Format("{0:x2}", System.Convert.ToUInt32(tmp.ToString()));
                 hex += " ";
             }
             return hex;

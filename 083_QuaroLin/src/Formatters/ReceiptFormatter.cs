@@ -75,7 +75,7 @@ namespace QuaroLin.Formatters
             // otherwise the "Merchant" section must be present.
             this.cardholderReceipt = receiptData.ContainsKey("Cardholder");
 
-            var storeData = this.cardholderReceipt ? (JToken) receiptData.SelectToken("Cardholder") : (JToken) receiptData.SelectToken("Merchant");
+            var storeData = this.cardholderReceipt ? receiptData.SelectToken("Cardholder") : receiptData.SelectToken("Merchant");
 
             var cardAcceptor = storeData.SelectToken("Mandatory.CardAcceptor");
 
