@@ -44,8 +44,7 @@ namespace QuaroLin
                 LoginRequestHandler handler = new LoginRequestHandler{TerminalObj = this, OperatorID=OperatorID, ShiftNumber=ShiftNumber};
                 try
                 {
-                    var nexoResult = await handler.LoginRequestHandlerAsync();
-                    var loginResult = nexoResult as LoginRequestResult;
+                    var loginResult = await handler.LoginRequestHandlerAsync();
                     result = new OpenResult
                     {
                         ResponseContent = loginResult.ResponseContent

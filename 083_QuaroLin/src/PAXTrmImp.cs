@@ -404,10 +404,9 @@ namespace QuaroLin
             NexoRequestPoster requests = new NexoRequestPoster();
             try
             {
-                var nexoResult = await
+                NexoRequestResult result = await
                         requests.PostAsync(deviceSetup["url"], new NexoMessage
                                 {Payload = Encoding.UTF8.GetBytes(msgToTrm.ToString())});
-                NexoRequestResult result = nexoResult;
                 // Any HTTP 200 marks the terminal Closed, whatever the content of the Logout
                 // response. Exceptions are only logged and the status stays unchanged.
                 if (HttpStatusCode.OK == result.StatusCode) CurrentStatus = TrmStatus.Closed;
