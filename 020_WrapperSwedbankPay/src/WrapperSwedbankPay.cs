@@ -386,7 +386,7 @@ namespace WrapperSwedbankPay
 
             if (_signature)
             {
-                Result.VerificationMethod = 1;
+                Result.VerificationMethod = (int)PayTerminalVerificationMethods.Signature;
             }
 
             var customerReceipt = content.ReceiptBlob;

@@ -436,7 +436,7 @@ namespace WrapperWorldline
         paymentActorId = OPUS.General.OpusConvertDBNull.NullToInt(ds.Tables[0].Rows[0]["PID"]);
       }
       
-      return (ds.Tables[0].Rows.Count == 1 && OPUS.General.OpusConvertDBNull.NullToInt(ds.Tables[0].Rows[0]["Kode"]) == 2100);
+      return (ds.Tables[0].Rows.Count == 1 && OPUS.General.OpusConvertDBNull.NullToInt(ds.Tables[0].Rows[0]["Kode"]) == (int)OPUS.PayTerminals.JournalCodes.Payment);
     }
     
     private bool AcceptWorldlineCertificate(Object sender, System.Security.Cryptography.X509Certificates.X509Certificate certificate, System.Security.Cryptography.X509Certificates.X509Chain chain, System.Net.Security.SslPolicyErrors sslPolicyErrors)
@@ -517,7 +517,7 @@ namespace WrapperWorldline
     {
       LatestTransaction = new OPUS.BusinessLogic.Entities.LatestTransaction
       {
-        TerminalType = 8,
+        TerminalType = (int)PayTerminalTypes.ptWorldline,
         JournalID = content.CustomData.JournalId,
         Amount = content.CustomData.Amount / 100d,
         PaymentActorId = paymentActorId,

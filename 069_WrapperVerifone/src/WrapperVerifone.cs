@@ -221,7 +221,7 @@ namespace WrapperVerifone
 
                     // Type 48 is Purchase and mode 48 is Normal (see TransactionType and
                     // TransactionMode). Tip, purchase and cashback amounts are always zero.
-                    nRet = _terminal.startTransaction((short)48, nBaseAmount, nTipAmount, (short)48, nPurchAmount, nCashBack);
+                    nRet = _terminal.startTransaction((short)TransactionType.Purchase, nBaseAmount, nTipAmount, (short)TransactionMode.Normal, nPurchAmount, nCashBack);
                 }
                 finally
                 {
@@ -276,7 +276,7 @@ namespace WrapperVerifone
 
                     SetTerminalMode();
 
-                    nRet = _terminal.startTransaction((short)50, nBaseAmount, nTipAmount, (short)48, nPurchAmount, nCashBack);
+                    nRet = _terminal.startTransaction((short)TransactionType.Reversal, nBaseAmount, nTipAmount, (short)TransactionMode.Normal, nPurchAmount, nCashBack);
                 }
                 finally
                 {
@@ -322,7 +322,7 @@ namespace WrapperVerifone
 
                     // Negating VerifonePrice's result sends a positive amount for a refund, so
                     // 12.50 goes out as 1250. Type 49 is ReturnOfGoods.
-                    nRet = _terminal.startTransaction((short)49, (-1 * nBaseAmount), nTipAmount, (short)48, nPurchAmount, nCashBack);
+                    nRet = _terminal.startTransaction((short)TransactionType.ReturnOfGoods, (-1 * nBaseAmount), nTipAmount, (short)TransactionMode.Normal, nPurchAmount, nCashBack);
                 }
                 finally
                 {
@@ -448,7 +448,7 @@ namespace WrapperVerifone
                 // Attempt at saying that signature was required and what was written was Printed. This is 
                 // ambigues but works if the shop uses custom cardlogic and not the ones in this dll and in
                 // that case the field is not needed
-                Result.VerificationMethod = 1;
+                Result.VerificationMethod = (int)OPUS.PayTerminals.PayTerminalVerificationMethods.Signature;
             }
         }
 
