@@ -265,7 +265,7 @@ namespace WrapperPoint
                 if (serialPort.IsOpen)
                 {
 
-                    SendData(new byte[] {0x05});
+                    SendData(new byte[] {(byte)ASCIIAbbrDecEnum.ENQ});
                     returnvalue = 1;
                 }
 
@@ -532,19 +532,19 @@ namespace WrapperPoint
                     // An ACK (0x06) arriving alone, outside a frame, only clears the waiting flag.
                     // It is never kept as message data, because every branch that does not start a
                     // frame resets the buffer.
-                    if (!_inMessage && iBufBytes.Length == 1 && iByte == 0x06)
+                    if (!_inMessage && iBufBytes.Length == 1 && iByte == (int)ASCIIAbbrDecEnum.ACK)
                     {
                         waitingForTerminalResponse = false;
                     }
 
-                    else if (!_inMessage && iBufBytes.Length == 1 && iByte == 0x02)
+                    else if (!_inMessage && iBufBytes.Length == 1 && iByte == (int)ASCIIAbbrDecEnum.STX)
                     {
                         _inMessage = true;
                     }
 
                     else if (_inMessage)
                     {
-                        if (iBufBytes.Length > 1 && iByte == 0x03)
+                        if (iBufBytes.Length > 1 && iByte == (int)ASCIIAbbrDecEnum.ETX)
                         {
                             try { iByte = serialPort.ReadByte(); } catch (Exception e) { Console.WriteLine(e.Message); }
 
@@ -622,7 +622,7 @@ namespace WrapperPoint
                     // 1-19 : Action required, no errors nor problems
                     if (resultCode < 20)
                     {
-                        SendData(new byte[] {0x06});
+                        SendData(new byte[] {(byte)ASCIIAbbrDecEnum.ACK});
                     }
                     // 1000-1999 : Transaction ended with an error
                     else if (resultCode > 1000 && resultCode < 1999)
@@ -708,14 +708,14 @@ namespace WrapperPoint
 
                 else if (message is TransactionResultMessage)
                 {
-                    SendData(new byte[] { 0x06 });
+                    SendData(new byte[] { (byte)ASCIIAbbrDecEnum.ACK });
 
                 }
                 else if (message is PointReceipt)
                 {
                     // The receipt is acknowledged first so the terminal is not left waiting while
                     // the result is stored.
-                    SendData(new byte[] { 0x06 });
+                    SendData(new byte[] { (byte)ASCIIAbbrDecEnum.ACK });
                     
                     PointReceipt terminalReceipt = (message as PointReceipt);
                     
@@ -926,7 +926,7 @@ namespace WrapperPoint
         {
             while (frm.AuthorizationCode == null)
             {
-                SendData(new byte[] { 0x06 });
+                SendData(new byte[] { (byte)ASCIIAbbrDecEnum.ACK });
                 Thread.Sleep(5000);
             }
 
