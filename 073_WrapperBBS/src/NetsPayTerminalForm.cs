@@ -160,10 +160,10 @@ namespace WrapperBBS
             // in place.
             switch (_localmodeEvent.Result)
             {
-                case 0:
+                case LocalModeResult.TransactionOk:
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.Godkjent;
                     break;
-                case 2:
+                case LocalModeResult.TransactionRejected:
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.PaymentFailed;
                     break;
             }
@@ -272,12 +272,12 @@ namespace WrapperBBS
         {
             switch (args.Result)
             {
-                case 0:
+                case LocalModeResult.TransactionOk:
                     _transactionApproved = true;
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.Godkjent;
                     PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Success;
                     break;
-                case 2:
+                case LocalModeResult.TransactionRejected:
                     _transactionApproved = false;
                     PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.PaymentFailed;
