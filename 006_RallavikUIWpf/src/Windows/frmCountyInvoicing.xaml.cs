@@ -55,7 +55,7 @@ namespace Rallavik.UI.Wpf.Windows
         private void LoadSettings()
         {
             // The setting is cast straight to bool, so the stored value must be a boolean.
-            var patientInvoice = (bool)OpusGlobal.Instance().Setting.GetSetting(9000, 20);
+            var patientInvoice = (bool)OpusGlobal.Instance().Setting.GetSetting(9000, (byte)OtherSettings.PrintPatientInvoice);
             chkPatientInvoice.IsChecked = patientInvoice;
         }
 
@@ -378,7 +378,7 @@ namespace Rallavik.UI.Wpf.Windows
             
             // Reading .Value assumes the checkbox is never in the indeterminate (null) state.
             var patientInvoice = chkPatientInvoice.IsChecked.Value;
-            g.Setting.SaveSetting(9000,20, patientInvoice);
+            g.Setting.SaveSetting(9000,(byte)OtherSettings.PrintPatientInvoice, patientInvoice);
         }
 
         private void GridDataControl_CellClick_1(object sender, GridCellClickEventArgs e)

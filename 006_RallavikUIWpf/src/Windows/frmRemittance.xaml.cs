@@ -936,11 +936,11 @@ namespace Rallavik.UI.Wpf.Windows
             }
 
             string recordText = Rallavik.UI.Wpf.Properties.Resources.frmRemittance_SaveToJournal + " " + regText;
-            int ret = SaveToJournal("U", recordText, false, 22100);
+            int ret = SaveToJournal("U", recordText, false, OPUS.Original.MainOpus.oKodeSendtHenvisning);
             return ret;
         }
 
-        private int SaveToJournal(string status, string text, bool invoiced, int code = 22100)
+        private int SaveToJournal(string status, string text, bool invoiced, int code = OPUS.Original.MainOpus.oKodeSendtHenvisning)
         {
             OpusGlobal g = OpusGlobal.Instance();
             Customer patient = OpusGlobal.Instance().ActiveCustomer;
@@ -1443,7 +1443,7 @@ namespace Rallavik.UI.Wpf.Windows
                     Rem.MessageGUID = savedRemMessageGuid;
                     string s = StatusToUse(o);
 
-                    Rem.Record_ID = SaveToJournal(s, Rallavik.UI.Wpf.Properties.Resources.Remittance_JournalText_Started, false, 22160);
+                    Rem.Record_ID = SaveToJournal(s, Rallavik.UI.Wpf.Properties.Resources.Remittance_JournalText_Started, false, OPUS.Original.MainOpus.oKodeRemittanceSavedNotSent);
                     remController.CreateRemittance(Rem);
                 }
                 else if(Rem.MessageGUID != Guid.Empty)

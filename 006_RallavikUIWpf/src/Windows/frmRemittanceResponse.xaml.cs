@@ -1578,7 +1578,7 @@ namespace Rallavik.UI.Wpf.Windows
 
             string status = StatusToUse(global);
             string initial = Properties.Resources.RemittanceResponce_JournalText_Started;
-            remittanceResponse.Record_ID = InserRemittanceResponseSentIntoRecords(22810, status, initial);
+            remittanceResponse.Record_ID = InserRemittanceResponseSentIntoRecords(OPUS.Original.MainOpus.oKodeRemittanceResponseSavedNotSend, status, initial);
             Controller.CreateRemittanceResponse(remittanceResponse);
           }
           else
