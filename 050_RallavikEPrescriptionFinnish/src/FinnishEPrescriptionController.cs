@@ -169,9 +169,9 @@ namespace Rallavik.EPrescription.Finnish
         // deletion while this check is still in progress.
         if (OpenServiceEvent(serviceEventOid, false)) //No recursive service event empty check
         {
-          List<Entry> diagnoses = GetSavedEntries(serviceEventOid, "98");
-          List<Entry> treatments = GetSavedEntries(serviceEventOid, "360");
-          List<Entry> dentalStatuses = GetSavedEntries(serviceEventOid, "58");
+          List<Entry> diagnoses = GetSavedEntries(serviceEventOid, LoginConstants.DataViewYleCode);
+          List<Entry> treatments = GetSavedEntries(serviceEventOid, LoginConstants.DataViewHamCode);
+          List<Entry> dentalStatuses = GetSavedEntries(serviceEventOid, LoginConstants.DataViewSuuCode);
           CloseServiceEvent(false, false); //No recursive service event empty check
           // The event counts as empty only when all three views return no entries. GetSavedEntries
           // also returns an empty list on any failure, so a failed query looks empty here. Any
@@ -468,9 +468,9 @@ namespace Rallavik.EPrescription.Finnish
       // The same entry can appear in more than one data view. deletedOids makes sure each OID is
       // deleted once, even when diagnoses, treatments and dental statuses overlap.
       List<string> deletedOids = new List<string>();
-      List<Entry> diagnoses = GetSavedEntries(serviceEventOid, "98");
-      List<Entry> treatments = GetSavedEntries(serviceEventOid, "360");
-      List<Entry> dentalStatuses = GetSavedEntries(serviceEventOid, "58");
+      List<Entry> diagnoses = GetSavedEntries(serviceEventOid, LoginConstants.DataViewYleCode);
+      List<Entry> treatments = GetSavedEntries(serviceEventOid, LoginConstants.DataViewHamCode);
+      List<Entry> dentalStatuses = GetSavedEntries(serviceEventOid, LoginConstants.DataViewSuuCode);
       foreach(Entry entry in diagnoses)
       {
         if (!deletedOids.Contains(entry.Oid))
@@ -788,7 +788,7 @@ namespace Rallavik.EPrescription.Finnish
     {
       KillSession.KillSessionData killData = new KillSession.KillSessionData();
       killData.RegistrationNumber = _employeeRegistrationNumber;
-      KillSession.Request request = new KillSession.Request { InterfaceVersion = "3.1", SystemId = _usedSystemId, Session = killData };
+      KillSession.Request request = new KillSession.Request { InterfaceVersion = LoginConstants.InterfaceVersion, SystemId = _usedSystemId, Session = killData };
       KillSession killSession = new KillSession();
       Response<KillSession.Response> response = killSession.Handle(request);
       if (response.IsSuccess)
@@ -1817,7 +1817,7 @@ namespace Rallavik.EPrescription.Finnish
         {
           return false;
         }
-        Entry entry = GetSavedEntry(entryOid, serviceEventOid, "98");
+        Entry entry = GetSavedEntry(entryOid, serviceEventOid, LoginConstants.DataViewYleCode);
         if (entry != null)
         {
           // Only the first section's first content is replaced and marked modified. An entry
@@ -1911,16 +1911,16 @@ namespace Rallavik.EPrescription.Finnish
 
     private DataView GetDataView(string dataViewCode)
     {
-      if (dataViewCode == "98")
+      if (dataViewCode == LoginConstants.DataViewYleCode)
       {
-        return new DataView("98", "YLE", "");
+        return new DataView(LoginConstants.DataViewYleCode, LoginConstants.DataViewYleName, "");
       }
-      if (dataViewCode == "58")
+      if (dataViewCode == LoginConstants.DataViewSuuCode)
       {
-        return new DataView("58", "SUU", "");
+        return new DataView(LoginConstants.DataViewSuuCode, LoginConstants.DataViewSuuName, "");
       }
       // Any code other than "98" or "58" maps to the "360" view.
-      return new DataView("360", "HAM", "");
+      return new DataView(LoginConstants.DataViewHamCode, LoginConstants.DataViewHamName, "");
     }
 
     public bool RevertToServiceEvent(string originalServiceEvent)
@@ -1956,7 +1956,7 @@ namespace Rallavik.EPrescription.Finnish
       }
       try
       {
-        PrimaryDataView dataView = new PrimaryDataView("98", "YLE", "");
+        PrimaryDataView dataView = new PrimaryDataView(LoginConstants.DataViewYleCode, LoginConstants.DataViewYleName, "");
         EntrySectionContent sscText = new EntrySectionContent(StructuredContentType.Text);
         sscText.Text = new SCTextContent(fullHealthDeclaration);
         List<EntrySectionContent> sscTexts = new List<EntrySectionContent> { sscText };

@@ -28,7 +28,7 @@ namespace Rallavik.EPrescription.Finnish.Commands
 			public Request(string systemId, string smartCardPort)
 			{
 				// Every login request sends this fixed interface version.
-				InterfaceVersion = "3.1";
+				InterfaceVersion = LoginConstants.InterfaceVersion;
 				SystemId = systemId;
 				LoginRequest = new SmartCardLoginRequest(smartCardPort);
 			}
