@@ -35,7 +35,7 @@ namespace QuaroLin
     /// </summary>
     public interface IConfirmationResult
     {
-        void Confirmation(bool flag);
+        void Confirmation(bool confirmed);
     };
 
     public delegate void ConfirmationEventHandler(string text, IConfirmationResult callback);

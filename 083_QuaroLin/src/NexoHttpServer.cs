@@ -206,18 +206,18 @@ namespace QuaroLin
                 Encoding encodingRequest = ctx.Request.ContentEncoding;
                 StreamReader readStream = new StreamReader(iStream, encodingRequest);
                 Encoding sysEncoding = readStream.CurrentEncoding;
-                string str = readStream.ReadToEnd();
+                string requestBody = readStream.ReadToEnd();
                 if (Config["LogTerminalHandler"] == "yes")
                 {
-                    logger.Debug(string.Format("{0}, encoding: {1}, length: {2} System encoding: {3}", ctx.Request.RemoteEndPoint.Port, encodingRequest, str.Length, sysEncoding));
+                    logger.Debug(string.Format("{0}, encoding: {1}, length: {2} System encoding: {3}", ctx.Request.RemoteEndPoint.Port, encodingRequest, requestBody.Length, sysEncoding));
                 }
-                if (str.Length > 0)
+                if (requestBody.Length > 0)
                 {
                     try
                     {                        
                         var xmlDoc = new System.Xml.XmlDocument();
                         xmlDoc.XmlResolver = null;
-                        xmlDoc.LoadXml(str);
+                        xmlDoc.LoadXml(requestBody);
                         var xmlnsManager = new XmlNamespaceManager(xmlDoc.NameTable);
                         xmlnsManager.AddNamespace(string.Empty, xmlDoc.DocumentElement.NamespaceURI);
                         string devId = "";
@@ -259,7 +259,7 @@ namespace QuaroLin
                             ctx.Response.StatusCode = (int)HttpStatusCode.NoContent;
                         }
                         param.RequestMessage = new NexoMessage();
-                        param.RequestMessage.Payload = UTF8Encoding.UTF8.GetBytes(str);
+                        param.RequestMessage.Payload = UTF8Encoding.UTF8.GetBytes(requestBody);
                         if (Config["LogTerminalHandler"] == "yes")
                         {
                             logger.Debug(string.Format("{0} Enqueue for application: {1}", ctx.Request.RemoteEndPoint.Port, param.RequestMessage));

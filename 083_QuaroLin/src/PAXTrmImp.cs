@@ -357,7 +357,7 @@ namespace QuaroLin
 
         internal class CloseParameter
         {
-            public bool flag { get; set; }
+            public bool MaintenanceAllowed { get; set; }
 
             public CloseParameter()
             {
@@ -367,7 +367,7 @@ namespace QuaroLin
         public void Close(bool MaintenanceAllowed = true)
         {
             logger.Debug($"Close({MaintenanceAllowed}) Begin");
-            var parameter = new CloseParameter{flag = MaintenanceAllowed};
+            var parameter = new CloseParameter{MaintenanceAllowed = MaintenanceAllowed};
             requestParameters = parameter; 
             Task.Factory.StartNew(() => doClose(parameter));
             logger.Debug("Close() End");
@@ -375,10 +375,10 @@ namespace QuaroLin
 
         private void doClose(CloseParameter closeParameter)
         {
-            var flag = closeParameter?.flag ?? true;
+            var maintenanceAllowed = closeParameter?.MaintenanceAllowed ?? true;
             // GetAwaiter only starts the logout; nothing waits for it and its outcome is not
             // reported.
-            var ev = CloseAsync(flag).GetAwaiter();
+            var ev = CloseAsync(maintenanceAllowed).GetAwaiter();
         }
 
         public async Task CloseAsync(bool MaintenanceAllowed = true)

@@ -32,11 +32,11 @@ namespace QuaroLin.Handlers
                 
                 // Throws if the reply lacks DisplayResponse/OutputResult/Response or its Result
                 // attribute, which includes replies with no XML.
-                var str = result.Xml.XPathSelectElement("./DisplayResponse/OutputResult/Response").Attribute("Result").Value;
+                var resultText = result.Xml.XPathSelectElement("./DisplayResponse/OutputResult/Response").Attribute("Result").Value;
 
                 // Result text must exactly match a NexoResponseResult name, otherwise Enum.Parse
                 // throws.
-                result.ResponseResult = (NexoResponseResult)Enum.Parse(typeof(NexoResponseResult), str);
+                result.ResponseResult = (NexoResponseResult)Enum.Parse(typeof(NexoResponseResult), resultText);
                 
                 return result;
             }

@@ -67,9 +67,9 @@ namespace QuaroLin.Handlers
         /// Must run only after Process has created waitHandle and before it is closed, otherwise
         /// Set fails.
         /// </summary>
-        public void Confirmation(Boolean flag)
+        public void Confirmation(Boolean confirmed)
         {
-            conf = flag;
+            conf = confirmed;
             waitHandle.Set(); //Update and signal the confirmation
         }
     }
