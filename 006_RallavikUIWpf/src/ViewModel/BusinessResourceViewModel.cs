@@ -21,14 +21,14 @@ namespace Rallavik.UI.Wpf.ViewModel {
     /// </summary>
     public class BusinessResourceViewModel : ObservableObject {
 
-        private OpenBusinessResourceEventArgs e37;
+        private OpenBusinessResourceEventArgs openArgs;
         private ObservableCollection<BusinessResource> _resources;
         private BusinessResource _selectedResource;
         private DataSet ds;
         public View.BusinessResourceView View { get; set; }
         
-        public BusinessResourceViewModel(OpenBusinessResourceEventArgs e37) {
-            this.e37 = e37;
+        public BusinessResourceViewModel(OpenBusinessResourceEventArgs openArgs) {
+            this.openArgs = openArgs;
         }
 
         public ObservableCollection<BusinessResource> Resources {
@@ -45,7 +45,7 @@ namespace Rallavik.UI.Wpf.ViewModel {
             get {
                 if (ds == null) {
                     List<SqlParameter> parameters = new List<SqlParameter>();
-                    parameters.Add(new SqlParameter("@BusinessID", e37.BusinessID));
+                    parameters.Add(new SqlParameter("@BusinessID", openArgs.BusinessID));
                     // The DataSet is cached until a successful save sets ds to null.
                     ds = DatabaseFactory.ExecuteDataSet("SELECT * FROM Resource WHERE ResourceType = 2 AND ResourceTypeID = @BusinessID", null, parameters);
                 }
@@ -57,7 +57,7 @@ namespace Rallavik.UI.Wpf.ViewModel {
         private ObservableCollection<BusinessResource> GetResources() {
             _resources = new ObservableCollection<BusinessResource>();
             foreach (DataRow dr in DS.Tables[0].Rows) {
-                _resources.Add(new BusinessResource(e37.BusinessID, (int)dr["ResourceID"], dr["ResourceName"].ToString(), (bool)dr["Active"]));
+                _resources.Add(new BusinessResource(openArgs.BusinessID, (int)dr["ResourceID"], dr["ResourceName"].ToString(), (bool)dr["Active"]));
             }
             return _resources;
         }
@@ -145,7 +145,7 @@ namespace Rallavik.UI.Wpf.ViewModel {
         private void ExecuteNewTask() {
             // An ID of -1 marks the resource as unsaved, and Save then inserts it instead of
             // updating it.
-            BusinessResource n = new BusinessResource(e37.BusinessID, -1, Rallavik.UI.Wpf.Properties.Resources.MoveBookingsFromResourceView_New, true);
+            BusinessResource n = new BusinessResource(openArgs.BusinessID, -1, Rallavik.UI.Wpf.Properties.Resources.MoveBookingsFromResourceView_New, true);
             n.Changed = true;
             Resources.Add(n);
             SelectedResource = n;

@@ -13,10 +13,10 @@ namespace Rallavik.UI.Wpf.ViewModel {
     public class ChoosePKIUserViewModel: ObservableObject {
 
         public View.ChoosePKIUserView View { get; set; }
-        private OpenChoosePKIUserEventArgs e36;
+        private OpenChoosePKIUserEventArgs openArgs;
 
-        public ChoosePKIUserViewModel(OpenChoosePKIUserEventArgs e36) {
-            this.e36 = e36;
+        public ChoosePKIUserViewModel(OpenChoosePKIUserEventArgs openArgs) {
+            this.openArgs = openArgs;
         }
 
         private ObservableCollection<CboItemOpus> _users;
@@ -31,7 +31,7 @@ namespace Rallavik.UI.Wpf.ViewModel {
 
         private ObservableCollection<CboItemOpus> GetUsers() {
             _users = new ObservableCollection<CboItemOpus>();
-            foreach (DataRow dr in e36.ds.Tables[0].Rows) {
+            foreach (DataRow dr in openArgs.ds.Tables[0].Rows) {
                 _users.Add(new CboItemOpus((int)dr["UserID"], dr["UserName"].ToString()));
             }
             return _users;
@@ -66,15 +66,15 @@ namespace Rallavik.UI.Wpf.ViewModel {
         /// </summary>
         private void ExecuteCloseTask() {
             if (SelectedUser != null) {
-                e36.UserID = SelectedUser.ID;
-                e36.UserName = SelectedUser.DisplayedName;
+                openArgs.UserID = SelectedUser.ID;
+                openArgs.UserName = SelectedUser.DisplayedName;
             }
             View.Close();
         }
 
         private void ExecuteCancelTask() {
             // A UserID of 0 tells the caller that the choice was cancelled.
-            e36.UserID = 0;
+            openArgs.UserID = 0;
             View.Close();
         }
 

@@ -22,16 +22,16 @@ namespace Rallavik.UI.Wpf.ViewModel
 		private EprescriptionNorwayView _view;
 		private ObservableCollection<Prescription> _prescriptions;
         private EprescriptionController _epController;
-        private OpenEprescriptionNorwayEventArgs _e39;
+        private OpenEprescriptionNorwayEventArgs _openArgs;
         private bool _inProgress;
 
-		public EprescriptionNorwayViewModel(OpenEprescriptionNorwayEventArgs e39)
+		public EprescriptionNorwayViewModel(OpenEprescriptionNorwayEventArgs openArgs)
 		{
-            _e39 = e39;
-            _epController = e39.EprescriptionController;
+            _openArgs = openArgs;
+            _epController = openArgs.EprescriptionController;
             _prescriptions = new ObservableCollection<Prescription>();
             // A RecordID above zero means one chosen record; zero or less loads all prescriptions.
-            if (_e39.RecordID > 0)
+            if (_openArgs.RecordID > 0)
             {
                 GetSpecificPrescription();
             }
@@ -91,7 +91,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                     {
                         // The database record ID is turned into a service prescription ID, and the
                         // match is an exact string comparison on Id.
-                        string escriptionDbId = _epController.GetPrescriptionID(_e39.RecordID).ToString();
+                        string escriptionDbId = _epController.GetPrescriptionID(_openArgs.RecordID).ToString();
                         Prescription info = response.Prescriptions.Find(item =>
                             {
                                 return item.Id == escriptionDbId;
@@ -143,12 +143,12 @@ namespace Rallavik.UI.Wpf.ViewModel
         }
 
         private ReadProductsInUseResponse GetPrescriptions() {
-            ReadProductsInUseResponse response = _epController.ReadPrescriptionsInUse(_e39.PatientRow, _e39.UserName, _e39.UserPassword, _e39.HerId);
+            ReadProductsInUseResponse response = _epController.ReadPrescriptionsInUse(_openArgs.PatientRow, _openArgs.UserName, _openArgs.UserPassword, _openArgs.HerId);
             // Any code other than NoErrorOccurred shows an error and returns null, so callers must
             // check for null before using the result.
             if (response.ReturnCode != EprescriptionErrorCode.NoErrorOccurred)
             {
-                UserMessage.ShowError(EprescriptionEnumToString.EprescriptionErrorCodeToString(response.ReturnCode, _e39.UserName));
+                UserMessage.ShowError(EprescriptionEnumToString.EprescriptionErrorCodeToString(response.ReturnCode, _openArgs.UserName));
                 return null;
             }
 

@@ -24,7 +24,7 @@ namespace Rallavik.UI.Wpf.ViewModel
     public class MoveSubscriptionFromResourceViewModel : ObservableObject
     {
         #region Fields
-        private OpenMoveSubscriptionFromResourceEventArgs _e48;
+        private OpenMoveSubscriptionFromResourceEventArgs _openArgs;
         private ObservableCollection<CboItemOpus> _businessesFrom;
         private ObservableCollection<CboItemOpus> _employeesFrom;
         private CboItemOpus _selectedBusinessFrom;
@@ -40,9 +40,9 @@ namespace Rallavik.UI.Wpf.ViewModel
         #endregion
 
         #region Constructors
-        public MoveSubscriptionFromResourceViewModel(OpenMoveSubscriptionFromResourceEventArgs e48)
+        public MoveSubscriptionFromResourceViewModel(OpenMoveSubscriptionFromResourceEventArgs openArgs)
         {
-            this._e48 = e48;
+            this._openArgs = openArgs;
             this._opusGlobal = OpusGlobal.Instance();
             // Setting the business also fills that side's employee list and selects the active
             // employee in it, if that employee is listed.

@@ -34,7 +34,7 @@ namespace Rallavik.UI.Wpf.ViewModel
         /// <summary>
         /// Kept from construction; nothing in this class reads it afterwards.
         /// </summary>
-        private OpenPerioStatisticsEventArgs e43;
+        private OpenPerioStatisticsEventArgs openArgs;
 
         private BaseViewModels.DateFromToYearBaseViewModel dateFromToYear;
 
@@ -54,9 +54,9 @@ namespace Rallavik.UI.Wpf.ViewModel
 
         private Boolean onlyFirstPerioChecked = true;
 
-        public PerioStatisticsViewModel(OpenPerioStatisticsEventArgs e43)
+        public PerioStatisticsViewModel(OpenPerioStatisticsEventArgs openArgs)
         {
-            this.e43 = e43;
+            this.openArgs = openArgs;
             this.AllEnterpriseBusinessEmployee =
                 new BaseViewModels.AllEnterpriseBusinessEmployeeBaseViewModel();
             this.AllEnterpriseBusinessEmployee.AllChecked = true;
