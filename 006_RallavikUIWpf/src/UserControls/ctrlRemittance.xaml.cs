@@ -377,9 +377,9 @@ namespace Rallavik.UI.Wpf.UserControls
         {
             bool allValid = false;
 
-            string msg_1 = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_PharmastatusAndName;
-            string msg_2 = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_Pharma_Status;
-            string msg_3 = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_Pharma_Name;
+            string statusAndNameMessage = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_PharmastatusAndName;
+            string statusMessage = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_Pharma_Status;
+            string nameMessage = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittance_Pharma_Name;
 
             if (this.cboPharmaceuticalsStatus.SelectedIndex != -1 && !string.IsNullOrEmpty(this.txtPharmaceuticalsName.Text))
             {
@@ -387,15 +387,15 @@ namespace Rallavik.UI.Wpf.UserControls
             }
             else if (this.cboPharmaceuticalsStatus.SelectedIndex == -1 && string.IsNullOrEmpty(this.txtPharmaceuticalsName.Text))
             {
-                MessageBox.Show(msg_1);
+                MessageBox.Show(statusAndNameMessage);
             }
             else if (this.cboPharmaceuticalsStatus.SelectedIndex == -1)
             {
-                MessageBox.Show(msg_2);
+                MessageBox.Show(statusMessage);
             }
             else if (string.IsNullOrEmpty(this.txtPharmaceuticalsName.Text))
             {
-                MessageBox.Show(msg_3);
+                MessageBox.Show(nameMessage);
             }
 
             return allValid;
@@ -576,10 +576,10 @@ namespace Rallavik.UI.Wpf.UserControls
                     StackPanelOrtho.Children.Add(cbo);
                 }
 
-                Int16 Voverbitt1_3 = (Int16)dr["Voverbitt3"];
+                Int16 voverbitt3 = (Int16)dr["Voverbitt3"];
                 cbo = new CheckBox();
                 // Only codes 1 and 2 produce a checkbox. Any other value adds nothing.
-                switch (Voverbitt1_3)
+                switch (voverbitt3)
                 {
                     case 1:
                         cbo.Content = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceOrthoReason_Gingival;
@@ -601,12 +601,12 @@ namespace Rallavik.UI.Wpf.UserControls
                 }
 
                 string cbotext = "";
-                Int16 KryssSaks_3 = (Int16)dr["KryssSaks"];
+                Int16 kryssSaks = (Int16)dr["KryssSaks"];
                 cbo = new CheckBox();
                 // Codes 1 to 9 map to inversion, or to crossbite or scissor bite on the right,
                 // left or both sides, or on a single tooth. Any other code leaves cbotext empty,
                 // and no checkbox is added.
-                switch (KryssSaks_3)
+                switch (kryssSaks)
                 {
                     case 1:
                         cbotext =Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceOrthoReason_Inversion;
@@ -672,11 +672,11 @@ namespace Rallavik.UI.Wpf.UserControls
                 }
 
                 cbotext = "";
-                Int16 Tvang2_1 = (Int16)dr["Tvang2"];
+                Int16 tvang2 = (Int16)dr["Tvang2"];
                 cbo = new CheckBox();
                 // Codes 1 to 4 append the letter h, v, p or a to the forced-occlusion text. Other
                 // codes add nothing.
-                switch (Tvang2_1)
+                switch (tvang2)
                 {
                     case 1:
                         cbotext = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceOrthoReason_Forced_occlusion+": h";
@@ -706,11 +706,11 @@ namespace Rallavik.UI.Wpf.UserControls
                     StackPanelOrtho.Children.Add(cbo);
                 }
                 cbotext = "";
-                Int16 PusteVane_1 = (Int16)dr["PusteVane"];
+                Int16 pusteVane = (Int16)dr["PusteVane"];
                 cbo = new CheckBox();
                 // Code 1 means mouth breather and code 2 means nose breather. Other codes add
                 // nothing.
-                switch (PusteVane_1)
+                switch (pusteVane)
                 {
                     case 1:
                         cbotext = Rallavik.UI.Wpf.Properties.Resources.ctrlRemittanceOrthoReason_Mouth_breather;
