@@ -244,14 +244,14 @@ namespace Rallavik.UI.Wpf.Windows
                     personNo = patientNumber;
                     break;
                 case "HNR":
-                    int temp = int.Parse(patientNumber[2].ToString()) - 4;
+                    int monthTensDigit = int.Parse(patientNumber[2].ToString()) - 4;
                     personNo = patientNumber.Remove(2, 1);
-                    personNo = personNo.Insert(2, temp.ToString());
+                    personNo = personNo.Insert(2, monthTensDigit.ToString());
                     break;
                 case "DNR":
-                    int temp1 = int.Parse(patientNumber[0].ToString()) - 4;
+                    int dayTensDigit = int.Parse(patientNumber[0].ToString()) - 4;
                     personNo = patientNumber.Remove(0, 1);
-                    personNo = personNo.Insert(0, temp1.ToString());
+                    personNo = personNo.Insert(0, dayTensDigit.ToString());
                     break;
             }
             // The digits at 6..8 pick the century. For example, with "15039012345" the digits are

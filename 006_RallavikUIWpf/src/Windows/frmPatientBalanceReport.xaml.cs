@@ -141,15 +141,15 @@ namespace Rallavik.UI.Wpf.Windows
                 {
                     datePicker1.SelectedDate = DateTime.Today;
                 }
-                DateTime asDate1 = (DateTime)datePicker1.SelectedDate;
+                DateTime asDate = (DateTime)datePicker1.SelectedDate;
                 // The picked day is made exclusive-upper-bound friendly by moving one day ahead,
                 // so entries on the chosen date itself are included when the query compares
                 // against this value; removing it drops that day. For example, a selection of 10
                 // March is passed as 11 March at midnight.
-                asDate1 = asDate1.AddDays(1);
+                asDate = asDate.AddDays(1);
 
 
-                _gridData = OPUS.BusinessLogic.Facade.Economy.GetUnpaidStatistics(_conditions, asDate1);
+                _gridData = OPUS.BusinessLogic.Facade.Economy.GetUnpaidStatistics(_conditions, asDate);
                 // The grid binds to string-formatted copies of the rows, while printing uses
                 // _gridData directly, so both must come from the same fetch.
                 gridPatientBalance.ItemsSource = DataModel.DataSetToList(_gridData);

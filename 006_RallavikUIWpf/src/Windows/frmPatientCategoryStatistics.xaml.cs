@@ -274,11 +274,11 @@ namespace Rallavik.UI.Wpf.Windows
             // Business 0 is the whole-database row and is always reported.
             if (businessID == 0)
                 return true;
-            string str = "Select COUNT(*) FROM Patient WHERE Active = 1 AND RespBusiness_ID = @BusinessID";
+            string sql = "Select COUNT(*) FROM Patient WHERE Active = 1 AND RespBusiness_ID = @BusinessID";
 
             List<SqlParameter> sqlParams = GetParameters(businessID, TotalGroup);
 
-            int count = DatabaseFactory.ExecuteScalar(str, null, sqlParams);
+            int count = DatabaseFactory.ExecuteScalar(sql, null, sqlParams);
 
             if (count > 0)
                 return true;
