@@ -446,8 +446,8 @@ namespace WrapperSwedbankPay
                 return false;
             }
 
-            var splittedSplittedReference = reference.Split(',');
-            var journalId = Convert.ToInt32(splittedSplittedReference[splittedSplittedReference.Length - 1]);
+            var referenceParts = reference.Split(',');
+            var journalId = Convert.ToInt32(referenceParts[referenceParts.Length - 1]);
 
             var sql = "SELECT PID, Kode FROM Journal WHERE ID = @ID";
             var sqlParameters = new List<SqlParameter>
@@ -468,13 +468,13 @@ namespace WrapperSwedbankPay
 
         private void SaveLastestTransaction(PaymentRequestResult content, int paymentActorId)
         {
-            var splittedSplittedReference = content.Reference.Split(',');
+            var referenceParts = content.Reference.Split(',');
             
             LatestTransaction = new LatestTransaction
                                 {
                                     TerminalType = (int)PayTerminalTypes.ptSwedbankPay,
-                                    JournalID = Convert.ToInt32(splittedSplittedReference[splittedSplittedReference.Length - 1]),
-                                    Amount = -(Convert.ToDouble(splittedSplittedReference[0]) / 100),
+                                    JournalID = Convert.ToInt32(referenceParts[referenceParts.Length - 1]),
+                                    Amount = -(Convert.ToDouble(referenceParts[0]) / 100),
                                     PaymentActorId = paymentActorId,
                                     Result = new Result
                                             {
