@@ -7,7 +7,7 @@ namespace Rallavik.UI.Wpf.UserControls
 {
     /// <summary>
     /// The time picker of frmSearchFreeWorkPeriods (tpBefore/tpAfter, read through
-    /// SelectedTime) whose change event and args stand in ctrlTimeSelector.xaml.cs and
+    /// SelectedTime) whose change event and args stand in TimeSelectedChangedEventHandler.cs and
     /// TimeSelectedChangedRoutedEventArgs.cs. Hours and minutes are typed in two boxes; a value out of range or not
     /// a number leaves the time as it was.
     /// </summary>
