@@ -4,8 +4,8 @@ using System.Threading;
 
 namespace BAXILib
 {
-    // The event interop of the BAXI terminal control that its event provider (_IBaxiCtrlEvents_EventProvider.cs) works with, written
-    // from the provider: the source interface whose id Init looks up, one delegate and one sink field per event, the
+    // The event interop of the BAXI terminal control that its event provider (_IBaxiCtrlEvents_EventProvider.cs) works with:
+    // the source interface whose id Init looks up, one delegate and one sink field per event, the
     // .NET event interface. The events' arguments follow the terminal's texts and codes (display and printer text,
     // local-mode result, status, error code and text, the answer to sendData, incoming data).
 
