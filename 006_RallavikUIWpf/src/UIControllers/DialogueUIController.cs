@@ -1555,8 +1555,8 @@ namespace Rallavik.UI.Wpf.UIControllers
                 // carries internal sender ids for a non-service sender.
                 Dialogue.XmlMessage = Dialogue.ToKITHXml(msgHeader, _mode);
 
-                byte[] array = Encoding.UTF8.GetBytes(Dialogue.XmlMessage);
-                Dialogue.MessageBase64 = Convert.ToBase64String(array);
+                byte[] asBytes = Encoding.UTF8.GetBytes(Dialogue.XmlMessage);
+                Dialogue.MessageBase64 = Convert.ToBase64String(asBytes);
 
                 var dialogueController = new DialogueController();
 
