@@ -123,28 +123,28 @@ namespace OPUS.UI.Components
         private void AddHotTrackAppearance()
         {
             UltraExplorerBar[] barArray = new UltraExplorerBar[] { this.statusDiagnosisExplorerBar, this.previousExplorerBar, this.plannedExplorerBar, this.completedExplorerBar };
-            int num = this.completedExplorerBar.Groups[0].Items[0].SettingsResolved.Height;
+            int itemHeight = this.completedExplorerBar.Groups[0].Items[0].SettingsResolved.Height;
             foreach (UltraExplorerBar bar in barArray)
             {
                 foreach (UltraExplorerBarGroup group in bar.Groups)
                 {
-                    foreach (UltraExplorerBarItem item2 in group.Items)
+                    foreach (UltraExplorerBarItem item in group.Items)
                     {
-                        item2.Settings.Height = num;
+                        item.Settings.Height = itemHeight;
                         // Items with empty text get no hover effect, are set inactive and are
                         // disabled, so they cannot be clicked or highlighted.
-                        if (!item2.Text.Equals(""))
+                        if (!item.Text.Equals(""))
                         {
-                            item2.Settings.HotTracking = DefaultableBoolean.True;
-                            item2.Settings.HotTrackStyle = ItemHotTrackStyle.HighlightText;
-                            item2.Settings.HotTrackBorderStyle = UIElementBorderStyle.Raised;
+                            item.Settings.HotTracking = DefaultableBoolean.True;
+                            item.Settings.HotTrackStyle = ItemHotTrackStyle.HighlightText;
+                            item.Settings.HotTrackBorderStyle = UIElementBorderStyle.Raised;
                         }
                         else
                         {
-                            item2.Active = false;
-                            item2.Settings.HotTrackStyle = ItemHotTrackStyle.None;
-                            item2.Settings.HotTrackBorderStyle = UIElementBorderStyle.None;
-                            item2.Settings.Enabled = DefaultableBoolean.False;
+                            item.Active = false;
+                            item.Settings.HotTrackStyle = ItemHotTrackStyle.None;
+                            item.Settings.HotTrackBorderStyle = UIElementBorderStyle.None;
+                            item.Settings.Enabled = DefaultableBoolean.False;
                         }
                     }
                 }
@@ -637,9 +637,9 @@ namespace OPUS.UI.Components
                     {
                         this.AllSurfacesCleared();
                     }
-                    foreach (object obj2 in list)
+                    foreach (object markedTooth in list)
                     {
-                        int toothNr = System.Convert.ToInt32(obj2);
+                        int toothNr = System.Convert.ToInt32(markedTooth);
                         // Each tooth is sent as its Incisal surface mapped to the old surface
                         // numbering, with the fixed arguments 8 and true. The sender is this
                         // panel, not the chart.

@@ -34,19 +34,19 @@ namespace OPUS.UI.Components
 				else
 				{
 					ToothSurface toothSurface = null;
-					int num = 0;
-					bool flag = false;
+					int i = 0;
+					bool surfaceUnmarked = false;
 					// Marked surfaces are tested before tooth outlines, so a second click on a
 					// marked surface unmarks it instead of marking it again.
 					int count = this._selectedMarkedCollection.Count;
 					if (count > 0)
 					{
-						for (num = 0; num < count; num++)
+						for (i = 0; i < count; i++)
 						{
-							ToothSurface item = this._selectedMarkedCollection[num];
+							ToothSurface item = this._selectedMarkedCollection[i];
 							if (item.SurfaceGraphicsPath.IsVisible(x, y))
 							{
-								flag = true;
+								surfaceUnmarked = true;
 								// Removing during the loop is only allowed because the break
 								// follows at once, so the stale count is never used again.
 								this._selectedMarkedCollection.Remove(item);
@@ -60,11 +60,11 @@ namespace OPUS.UI.Components
 					}
 					// Quadrants are searched in order 1 to 4, incisors to premolars first, and the
 					// search stops at the first hit.
-					if (!flag)
+					if (!surfaceUnmarked)
 					{
-						for (num = 11; num <= 15; num++)
+						for (i = 11; i <= 15; i++)
 						{
-							toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+							toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 							if (toothSurface != null)
 							{
 								break;
@@ -74,9 +74,9 @@ namespace OPUS.UI.Components
 						// view. In the 28-tooth milk view they are skipped.
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 16; num <= 18; num++)
+							for (i = 16; i <= 18; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -85,9 +85,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 21; num <= 25; num++)
+							for (i = 21; i <= 25; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -96,9 +96,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 26; num <= 28; num++)
+							for (i = 26; i <= 28; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -107,9 +107,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 31; num <= 35; num++)
+							for (i = 31; i <= 35; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -118,9 +118,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 36; num <= 38; num++)
+							for (i = 36; i <= 38; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -129,9 +129,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 41; num <= 45; num++)
+							for (i = 41; i <= 45; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -140,9 +140,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 46; num <= 48; num++)
+							for (i = 46; i <= 48; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -489,7 +489,7 @@ namespace OPUS.UI.Components
 		private void PictureBox2_Paint(object sender, PaintEventArgs e)
 		{
 			int count = 0;
-			int num = 0;
+			int i = 0;
 			// _graphics is borrowed from the paint event only for this call. It is cleared at the
 			// end and must not be used after this method returns.
 			this._graphics = e.Graphics;
@@ -499,9 +499,9 @@ namespace OPUS.UI.Components
 			count = this._selectedSurfaceCollection2.Count;
 			try
 			{
-				for (num = 0; num < count; num++)
+				for (i = 0; i < count; i++)
 				{
-					ToothSurface toothSurface = this._selectedSurfaceCollection2[num];
+					ToothSurface toothSurface = this._selectedSurfaceCollection2[i];
 					if (toothSurface.OCode == PaintStyle.oKodeOvertallig)
 					{
 						toothSurface.DrawSurface(ref this._graphics, ref pen);
@@ -512,12 +512,12 @@ namespace OPUS.UI.Components
 			{
 			}
 			count = this._selectedMarkedCollection.Count;
-			for (num = 0; num < count; num++)
+			for (i = 0; i < count; i++)
 			{
-				ToothSurface toothSurface2 = this._selectedMarkedCollection[num];
-				if (toothSurface2.OCode == PaintStyle.oKodeOvertallig)
+				ToothSurface toothSurface = this._selectedMarkedCollection[i];
+				if (toothSurface.OCode == PaintStyle.oKodeOvertallig)
 				{
-					toothSurface2.DrawSurface(ref this._graphics, ref pen);
+					toothSurface.DrawSurface(ref this._graphics, ref pen);
 				}
 			}
 			this._graphics = null;
@@ -527,7 +527,7 @@ namespace OPUS.UI.Components
 		private void PictureBox1_Paint2(object sender, PaintEventArgs e)
 		{
 			int count = 0;
-			int num = 0;
+			int i = 0;
 			this._graphics = e.Graphics;
 			this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 			this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
@@ -535,9 +535,9 @@ namespace OPUS.UI.Components
 			count = this._selectedSurfaceCollection2.Count;
 			try
 			{
-				for (num = 0; num < count; num++)
+				for (i = 0; i < count; i++)
 				{
-					ToothSurface toothSurface = this._selectedSurfaceCollection2[num];
+					ToothSurface toothSurface = this._selectedSurfaceCollection2[i];
 					if (toothSurface != null)
 					{
 						// Surface types 0-12 are crown surfaces and types 13 and up are root
@@ -565,9 +565,9 @@ namespace OPUS.UI.Components
 			}
 			// Marked surfaces are drawn last, on top, whatever the visible areas are.
 			count = this._selectedMarkedCollection.Count;
-			for (num = 0; num < count; num++)
+			for (i = 0; i < count; i++)
 			{
-				this._selectedMarkedCollection[num].DrawSurface(ref this._graphics, ref pen);
+				this._selectedMarkedCollection[i].DrawSurface(ref this._graphics, ref pen);
 			}
 			this._graphics = null;
 			pen.Dispose();
@@ -858,7 +858,6 @@ namespace OPUS.UI.Components
 
 		public void InsertMilkTooth(ref Tooth2 tooth)
 		{
-			int num = (int)tooth.ToothNumber;
 			StartCrownSurface startCrownSurface = new StartCrownSurface();
 			ToothSurface toothSurface = tooth.StartSurfacesCollection[0];
 			startCrownSurface.ToothNumber = toothSurface.ToothNumber;

@@ -104,7 +104,7 @@ namespace OPUS.UI.Components
 
 		#region members
 
-		int num;
+		int baseCodeX;
 
 		protected Font font;
 
@@ -115,8 +115,8 @@ namespace OPUS.UI.Components
 			: base()
 		{
 
-			// num keeps whatever _codeX the base constructor set, before it is replaced by 7.
-			num = _codeX;
+			// baseCodeX keeps whatever _codeX the base constructor set, before it is replaced by 7.
+			baseCodeX = _codeX;
 			_codeX = 7;
 			_oCode = PaintStyle.oKodeKaries;
 		}
