@@ -176,22 +176,22 @@ namespace OPUS.UI.Main
                     string text =this.BuildText(customerID, rows);
                     if (pendingSmsId > 0)
                     {
-                        DataSet dataSet2 = FetchSmsById(pendingSmsId);
-                        if (dataSet2.Tables["SMS"].Rows.Count == 0) return;
-                        DataSMS dataSMS2 =
-                            _sms.ConvertSMSDataRowToDataSMS(dataSet2.Tables["SMS"].Rows[0], 0L);
+                        DataSet dataSet = FetchSmsById(pendingSmsId);
+                        if (dataSet.Tables["SMS"].Rows.Count == 0) return;
+                        DataSMS dataSMS =
+                            _sms.ConvertSMSDataRowToDataSMS(dataSet.Tables["SMS"].Rows[0], 0L);
                         // Differences in the schedule below one minute count as unchanged. When
                         // the text also matches, nothing is written, so repeated reconciles do not
                         // dirty the record.
-                        double totalSeconds = Math.Abs((dataSMS2.SMSScheduled - dateTime).TotalSeconds);
-                        if (dataSMS2.SMSText == text && totalSeconds < 60.0) return;
-                        dataSMS2.SMSText = text;
-                        dataSMS2.SMSScheduled = dateTime;
+                        double totalSeconds = Math.Abs((dataSMS.SMSScheduled - dateTime).TotalSeconds);
+                        if (dataSMS.SMSText == text && totalSeconds < 60.0) return;
+                        dataSMS.SMSText = text;
+                        dataSMS.SMSScheduled = dateTime;
                         // The message expires at 23:00 on the appointment day, so it is never sent
                         // after that day is over.
-                        dataSMS2.SMSExpire = date.Date.AddHours(23.0);
-                        dataSMS2.SMSDirty = true;
-                        _sms.UpdateSMS(dataSet2, dataSMS2);
+                        dataSMS.SMSExpire = date.Date.AddHours(23.0);
+                        dataSMS.SMSDirty = true;
+                        _sms.UpdateSMS(dataSet, dataSMS);
                         return;
                     }
                     else
@@ -200,7 +200,7 @@ namespace OPUS.UI.Main
                         // no new message is created. An existing pending one is still updated
                         // above.
                         if (smsContext == null) return;
-                        var dataSMS3 = new DataSMS
+                        var dataSMS = new DataSMS
                         {
                             SMSID = 0,
                             SMSBookingID = 0L,
@@ -221,7 +221,7 @@ namespace OPUS.UI.Main
                             SMSDirty = true
                         };
                         DataSet smsByBookingID = FetchSmsTemplate();
-                        _sms.UpdateSMS(smsByBookingID, dataSMS3);
+                        _sms.UpdateSMS(smsByBookingID, dataSMS);
 
                     }
                 }
@@ -252,10 +252,10 @@ namespace OPUS.UI.Main
                     DateTime.Now.AddHours(1.0)
                 }.Max<DateTime>();
                 string text = this.BuildText(sms.SMSCustomer_ID, rows);
-                int value = FetchPendingConsolidatedSmsId(sms.SMSCustomer_ID, date);
-                var dataSMS2 = new DataSMS
+                int pendingSmsId = FetchPendingConsolidatedSmsId(sms.SMSCustomer_ID, date);
+                var dataSMS = new DataSMS
                 {
-                    SMSID = ((value > 0) ? value : 0),
+                    SMSID = ((pendingSmsId > 0) ? pendingSmsId : 0),
                     SMSBookingID = 0L,
                     SMSCustomer_ID = sms.SMSCustomer_ID,
                     SMSBusiness_ID = sms.SMSBusiness_ID,
@@ -274,7 +274,7 @@ namespace OPUS.UI.Main
                     SMSDirty = true
                 };
                 DataSet smsByBookingID = FetchSmsTemplate();
-                _sms.UpdateSMS(smsByBookingID, dataSMS2);
+                _sms.UpdateSMS(smsByBookingID, dataSMS);
             }
 
             public void OnSMSCancelled(DataSMS sms)

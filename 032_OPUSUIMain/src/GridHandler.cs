@@ -385,13 +385,13 @@ namespace OPUS.UI.Main
                  // The values go straight into a DataTable.Select expression inside single quotes.
                  String query = "TreatmentCode = '" + treatment + "' AND DiagnosisCode = '" + diagnos + "'";
                  String comma = "";
-                 String array = "";
+                 String alternateTreatments = "";
                  // Each matching reference price row adds its AlternateTreatment text, so the
                  // result is a comma-joined list such as "A,B,C"; values that already hold commas
                  // split into several codes below.
                  foreach (DataRow row in _recTextData.RecordTextTables.Tables["SeReferencePriceList"].Select(query, "TreatmentCode"))
                  {
-                     array = array + comma + row["AlternateTreatment"].ToString();
+                     alternateTreatments = alternateTreatments + comma + row["AlternateTreatment"].ToString();
                      comma = ",";
                  }
 
@@ -399,7 +399,7 @@ namespace OPUS.UI.Main
                  // Split always returns at least one element, so with no matching rows this adds
                  // one condition that equals the empty string, and the dropdown shows only rows
                  // whose InsuranceCode matches "".
-                 alts = array.Split(',');
+                 alts = alternateTreatments.Split(',');
                  if (alts.Length > 0)
                  {
                      for (int i = 0; i < alts.Length; i++)

@@ -123,13 +123,13 @@ namespace OPUS.UI.Main
 				Person[] persons = searchResult.Persons;
 				// Each person is converted separately, so one bad record does not drop the other
 				// results.
-				foreach (Person person2 in persons)
+				foreach (Person person in persons)
 				{
 					try
 					{
-						DataRow dataRow2 = set.Tables["Patient"].NewRow();
-						dataRow2 = PRIVILIXPersonToDataRow(dataRow2, person2);
-						set.Tables["Patient"].Rows.Add(dataRow2);
+						DataRow dataRow = set.Tables["Patient"].NewRow();
+						dataRow = PRIVILIXPersonToDataRow(dataRow, person);
+						set.Tables["Patient"].Rows.Add(dataRow);
 					}
 					catch (Exception ex)
 					{
@@ -249,10 +249,10 @@ namespace OPUS.UI.Main
 		private bool HasGuardianToRemove(Person person)
 		{
 			int? regStatus = person.RegStatus;
-			int num = 5;
+			int deceasedRegStatus = 5;
 			// True only when RegStatus is present and equals 5; a null status never marks the
 			// guardian for removal.
-			if (regStatus.GetValueOrDefault() == num && regStatus.HasValue)
+			if (regStatus.GetValueOrDefault() == deceasedRegStatus && regStatus.HasValue)
 			{
 				return true;
 			}
@@ -327,13 +327,13 @@ namespace OPUS.UI.Main
 			DataTable dataTable = OpusGlobal.Instance().MainWebService.GetExternalServices().Tables["ExternalService"];
 			// The filter drops empty user names and passwords, but whitespace-only values still
 			// match, so the loop repeats the check with IsNullOrWhiteSpace.
-			DataRow[] array = dataTable.Select("Username <> '' AND Password <> '' AND Business_ID = " + businessId + " AND ServiceID = " + 14, "Username");
+			DataRow[] serviceRows = dataTable.Select("Username <> '' AND Password <> '' AND Business_ID = " + businessId + " AND ServiceID = " + 14, "Username");
 			int index = 0;
 			// This loop runs at most once: only the first row sorted by Username is checked, and
 			// if that row has a blank URL, user name or password, later rows are not tried.
-			while (index < array.Length)
+			while (index < serviceRows.Length)
 			{
-				DataRow dataRow = array[index];
+				DataRow dataRow = serviceRows[index];
 				if (string.IsNullOrWhiteSpace(dataRow["URL"].ToString()) || string.IsNullOrWhiteSpace(dataRow["UserName"].ToString()) || string.IsNullOrWhiteSpace(dataRow["Password"].ToString()))
 				{
 					break;
@@ -353,11 +353,11 @@ namespace OPUS.UI.Main
 			DataTable dataTable = OpusGlobal.Instance().MainWebService.GetExternalServices().Tables["ExternalService"];
 			// The same check as PreparePRIVILIXConfig, but across every business, so it can be true
 			// while this business has no configuration of its own.
-			DataRow[] array = dataTable.Select("Username <> '' AND Password <> '' AND ServiceID = " + 14, "Username");
+			DataRow[] serviceRows = dataTable.Select("Username <> '' AND Password <> '' AND ServiceID = " + 14, "Username");
 			int index = 0;
-			while (index < array.Length)
+			while (index < serviceRows.Length)
 			{
-				DataRow dataRow = array[index];
+				DataRow dataRow = serviceRows[index];
 				if (string.IsNullOrWhiteSpace(dataRow["URL"].ToString()) || string.IsNullOrWhiteSpace(dataRow["UserName"].ToString()) || string.IsNullOrWhiteSpace(dataRow["Password"].ToString()))
 				{
 					break;

@@ -587,11 +587,11 @@ namespace OPUS.UI.Main
                 //Find the wanted item and move it to first position.
                 if (item.itemName == first)
                 {
-                    TreatmentCodeItem item2 = new TreatmentCodeItem();
-                    item2.priceGUID = item.priceGUID;
-                    item2.itemName = item.itemName;
+                    TreatmentCodeItem firstItem = new TreatmentCodeItem();
+                    firstItem.priceGUID = item.priceGUID;
+                    firstItem.itemName = item.itemName;
                     list.RemoveAt(i);
-                    list.Insert(0, item2);
+                    list.Insert(0, firstItem);
                     break;
                 }
             }

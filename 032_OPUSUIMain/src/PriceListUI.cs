@@ -372,8 +372,8 @@ namespace OPUS.UI.Main
                     }
                     for (int i = 0; i < list.Count; i++)
                     {
-                        UltraGridRow row2 = (UltraGridRow)list[i];
-                        this._priceListData.DeletePriceList((Guid)row2.Cells["PriceListGUID"].Value);
+                        UltraGridRow priceListRow = (UltraGridRow)list[i];
+                        this._priceListData.DeletePriceList((Guid)priceListRow.Cells["PriceListGUID"].Value);
                     }
                     this.FrmPriceList.SetModified_PriceLists(true);
                 }
@@ -891,46 +891,46 @@ namespace OPUS.UI.Main
                     ArrayList tag = (ArrayList)this._activeCell.Tag;
                     if (e.NewValue == CheckState.Checked)
                     {
-                        TreatmentCodeItem item2 = new TreatmentCodeItem();
-                        item2.treatmentCodeID = item.treatmentCodeID;
-                        item2.priceGUID = this._activeCell.Row.Cells["PriceGUID"].Value.ToString();
-                        item2.itemName = item.itemName;
-                        tag.Add(item2);
+                        TreatmentCodeItem newItem = new TreatmentCodeItem();
+                        newItem.treatmentCodeID = item.treatmentCodeID;
+                        newItem.priceGUID = this._activeCell.Row.Cells["PriceGUID"].Value.ToString();
+                        newItem.itemName = item.itemName;
+                        tag.Add(newItem);
                         // The tag list is kept sorted, so the cell text comes out in a fixed
                         // order.
                         tag.Sort();
-                        this._priceListData.InsertTreatmentCodeItem(item2.priceGUID, item2.treatmentCodeID);
-                        UltraGridCell cell2 = this._activeCell.Row.Cells["ValidSurfacesView"];
+                        this._priceListData.InsertTreatmentCodeItem(newItem.priceGUID, newItem.treatmentCodeID);
+                        UltraGridCell surfacesCell = this._activeCell.Row.Cells["ValidSurfacesView"];
                         // Surfaces editing follows only the group just checked. Unchecking a group
                         // leaves the Activation as it was.
-                        if (this._priceListData.IsSurfaceRelated(item2.treatmentCodeID))
+                        if (this._priceListData.IsSurfaceRelated(newItem.treatmentCodeID))
                         {
-                            cell2.Activation = Activation.AllowEdit;
+                            surfacesCell.Activation = Activation.AllowEdit;
                         }
                         else
                         {
-                            cell2.Activation = Activation.NoEdit;
+                            surfacesCell.Activation = Activation.NoEdit;
                         }
                     }
                     else
                     {
                         // -9 marks "not found". An item is only removed when it is both in the tag
                         // and has a price GUID.
-                        int count = -9;
+                        int foundIndex = -9;
                         string priceGUID = "";
                         for (int i = 0; i < tag.Count; i++)
                         {
-                            TreatmentCodeItem item3 = (TreatmentCodeItem)tag[i];
-                            if (item3.treatmentCodeID == item.treatmentCodeID)
+                            TreatmentCodeItem tagItem = (TreatmentCodeItem)tag[i];
+                            if (tagItem.treatmentCodeID == item.treatmentCodeID)
                             {
-                                count = i;
-                                priceGUID = item3.priceGUID;
+                                foundIndex = i;
+                                priceGUID = tagItem.priceGUID;
                                 break;
                             }
                         }
-                        if ((count != -9) && (priceGUID != ""))
+                        if ((foundIndex != -9) && (priceGUID != ""))
                         {
-                            tag.RemoveAt(count);
+                            tag.RemoveAt(foundIndex);
                             this._priceListData.RemoveTreatmentCodeItem(priceGUID, item.treatmentCodeID);
                         }
                     }
@@ -1242,13 +1242,13 @@ namespace OPUS.UI.Main
                 // group is present, and the surface picker is reopened.
                 if (((this._activeCell != null) && (e.Cell.Column.ToString() == "Rate1")) && ((this._activeCell.Column.ToString() == "ValidSurfacesView") && (this._activeCell.Text == "")))
                 {
-                    UltraGridCell cell3 = this._activeCell.Row.Cells["TreatmentCodeView"];
+                    UltraGridCell cell = this._activeCell.Row.Cells["TreatmentCodeView"];
                     bool hasSurfaceRelatedGroup = false;
-                    if (cell3 != null)
+                    if (cell != null)
                     {
-                        foreach (TreatmentCodeItem item3 in (ArrayList)cell3.Tag)
+                        foreach (TreatmentCodeItem item in (ArrayList)cell.Tag)
                         {
-                            if (this._priceListData.IsSurfaceRelated(item3.treatmentCodeID))
+                            if (this._priceListData.IsSurfaceRelated(item.treatmentCodeID))
                             {
                                 hasSurfaceRelatedGroup = true;
                                 break;
@@ -1259,7 +1259,7 @@ namespace OPUS.UI.Main
                             string message = "You must enter value for surfaces since one or more surfacerelated values exists in column Groups";
                             UserMessage.ShowWarning(this.FrmPriceList, message);
                             e.Cancel = true;
-                            this._grdPriceList.UltraGrid.ActiveCell = cell3.Row.Cells["ValidSurfacesView"];
+                            this._grdPriceList.UltraGrid.ActiveCell = cell.Row.Cells["ValidSurfacesView"];
                             this.HandleSurfacePickerClick();
                             return;
                         }

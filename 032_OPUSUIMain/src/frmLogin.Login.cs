@@ -72,7 +72,7 @@ namespace OPUS.UI.Main
                     // of these types.
                     bool checkStrongPassword = (bool)this._opusSetting.GetSetting(9000, 5, OPUS.Main.SettingType.Application);
                     bool checkPasswordExpires = (bool)this._opusSetting.GetSetting(9000, 7, OPUS.Main.SettingType.Application);
-                    int num2 = (int) this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.Application);
+                    int passwordValidMonths = (int) this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.Application);
                     // From here, success stays true unless a PKI rule or a password dialog turns
                     // it false.
                     success = true;
@@ -574,12 +574,12 @@ namespace OPUS.UI.Main
                             case OPUS.Main.DBStatus.NeedUpdate:
                                 {
                                     string updateQuestion = string.Format(this._resDBStatus_NeedUpdate, this.cboDatabase.Text.Trim());
-                                    DialogResult result2 = UserMessage.ShowQuestion(this, updateQuestion);
+                                    DialogResult updateAnswer = UserMessage.ShowQuestion(this, updateQuestion);
                                     this.Refresh();
-                                    if (result2 == DialogResult.Yes)
+                                    if (updateAnswer == DialogResult.Yes)
                                     {
                                         OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("Login form", "Database update started", "HandleDatabase");
-                                        this.UpdateDB(callLoginSqlDirect, ref dbStatus, opusGlobal, loginInfo, ref dbReady, ref result2, setCulture);
+                                        this.UpdateDB(callLoginSqlDirect, ref dbStatus, opusGlobal, loginInfo, ref dbReady, ref updateAnswer, setCulture);
                                         OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("Login form", "Database update done", "HandleDatabase");
                                     }
                                     else
@@ -692,8 +692,8 @@ namespace OPUS.UI.Main
                                         dbReady = true;
                                         break;
                                     }
-                                    DialogResult result3 = UserMessage.ShowQuestion(this, OPUS.UI.Main.Properties.Resources.frmLogin_resDBStatus_KassaDBConvertWhitoutData);
-                                    if (result3 != DialogResult.Yes)
+                                    DialogResult convertAnswer = UserMessage.ShowQuestion(this, OPUS.UI.Main.Properties.Resources.frmLogin_resDBStatus_KassaDBConvertWhitoutData);
+                                    if (convertAnswer != DialogResult.Yes)
                                     {
                                         dbReady = true;
                                         break;

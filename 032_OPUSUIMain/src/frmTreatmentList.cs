@@ -1656,11 +1656,11 @@ namespace OPUS.UI.Main
 
                                 if (_dsLnkTreatmentListChosen != null)
                                 {
-                                    DataTable dataTable2 = null;
-                                    dataTable2 = _dsLnkTreatmentListChosen.Tables["LnkTreatmentList"];
-                                    if (dataTable2 != null)
+                                    DataTable linkTable = null;
+                                    linkTable = _dsLnkTreatmentListChosen.Tables["LnkTreatmentList"];
+                                    if (linkTable != null)
                                     {
-                                        ctrlTreatments.ForeignDataTable = dataTable2;
+                                        ctrlTreatments.ForeignDataTable = linkTable;
                                         ctrlTreatments.ForeignValueColumn = "Treatment_GUID";
                                         ctrlTreatments.ForeignSortColumn = "Priority";
                                         ctrlTreatments.ForeignBaseColumn = "TreatmentList_GUID";

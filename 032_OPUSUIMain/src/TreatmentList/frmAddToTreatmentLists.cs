@@ -108,8 +108,8 @@ namespace OPUS.UI.Main.TreatmentList
                 int nGuidExistsInTable = 0;
                 for (int i = 0; i < chkListTreatmentLists.Items.Count; i++)
                 {
-                    DataRowView obj = (DataRowView)chkListTreatmentLists.Items[i];
-                    Guid TreatmentListGuid = (Guid)obj.Row[0];
+                    DataRowView treatmentListRow = (DataRowView)chkListTreatmentLists.Items[i];
+                    Guid TreatmentListGuid = (Guid)treatmentListRow.Row[0];
                     //Check if the Guid exist in the table
                     nGuidExistsInTable = GuidExistsInTable(TreatmentListGuid);
                     if (chkListTreatmentLists.GetItemChecked(i) == true)
@@ -119,7 +119,7 @@ namespace OPUS.UI.Main.TreatmentList
                         if (nGuidExistsInTable == -1)
                         {
                             DSLnkTreatment.Tables["LnkTreatmentList"].Rows.Add(new
-                                      object[] { (Guid)obj.Row[0], _treatment, (decimal)obj.Row["HighestPriority"] + 1 });
+                                      object[] { (Guid)treatmentListRow.Row[0], _treatment, (decimal)treatmentListRow.Row["HighestPriority"] + 1 });
                         }
                     }
                     else if (nGuidExistsInTable > -1)
