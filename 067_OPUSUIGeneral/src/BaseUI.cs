@@ -217,7 +217,7 @@ namespace OPUS.UI.General
 		/// </summary>
 		protected bool CheckString(Control control, int minLength, int maxLength)
 		{
-			string str = "";
+			string errMsg = "";
 			try {
 				// Writes the trimmed text back into the control, so trailing spaces typed by the
 				// user are removed as a side effect.
@@ -227,28 +227,28 @@ namespace OPUS.UI.General
 				// message is shown.
 				if (control.Text.Length < minLength && minLength == 1)
 				{
-					str += "The field can't be empty";
+					errMsg += "The field can't be empty";
 				}
 				else if (control.Text.Length < minLength)
 				{
-					str += string.Format("The field must at least contain {0} characters", minLength);
+					errMsg += string.Format("The field must at least contain {0} characters", minLength);
 				}
 				// Length messages are concatenated, so both can appear together only if minLength
 				// exceeds maxLength.
 				if (control.Text.Length > maxLength)
 				{
-					str += string.Format("The field can't be longer than {0} characters", maxLength);
+					errMsg += string.Format("The field can't be longer than {0} characters", maxLength);
 				}
 
 				// An empty message clears any icon left by an earlier failed check on the same
 				// control.
-				_errorProvider.SetError(control, str);
+				_errorProvider.SetError(control, errMsg);
 
-				return str.Length == 0;
+				return errMsg.Length == 0;
 			}
 			catch(Exception ex){
 				HandleError(ex);
-				return str.Length == 0;
+				return errMsg.Length == 0;
 			}
 		}
 
@@ -257,7 +257,7 @@ namespace OPUS.UI.General
 		/// </summary>
 		protected bool CheckNumber(Control control, int minValue, int maxValue, bool allowEmpty)
 		{
-			string str = "";
+			string errMsg = "";
 
 			try {
 				control.Text.Trim();
@@ -267,18 +267,18 @@ namespace OPUS.UI.General
 					return true;
 				}
 				if (!allowEmpty && control.Text.Length == 0) {
-					str += "The field can't be empty";
+					errMsg += "The field can't be empty";
 				}
 
-				if (str.Length == 0) {
-					str += CheckNumberValue(control.Text, minValue, maxValue);
+				if (errMsg.Length == 0) {
+					errMsg += CheckNumberValue(control.Text, minValue, maxValue);
 				}
-				_errorProvider.SetError(control, str);
-				return str.Length == 0;
+				_errorProvider.SetError(control, errMsg);
+				return errMsg.Length == 0;
 			}
 			catch(Exception ex) {
 				HandleError(ex);
-				return str.Length == 0;
+				return errMsg.Length == 0;
 			}
 		}
 
@@ -314,21 +314,21 @@ namespace OPUS.UI.General
 		private string CheckNumberValue(string text, int minValue, int maxValue)
 		{
 			try{
-				string str = "";
+				string errMsg = "";
 				// Parsed as a long, so values outside the int range still fail the bounds check
 				// instead of the parse. For example, "5000000000" against a max of 100 reports the
 				// maximum.
 				long numberValue = Convert.ToInt64(text);
 				if (numberValue < minValue)
 				{
-					str = string.Format("The numeric value must at least be '{0}'", minValue);
+					errMsg = string.Format("The numeric value must at least be '{0}'", minValue);
 				}
 				// When both bounds fail, the maximum message replaces the minimum message.
 				if (numberValue > maxValue)
 				{
-					str = string.Format("The numeric value can't exceed value '{0}'", maxValue);
+					errMsg = string.Format("The numeric value can't exceed value '{0}'", maxValue);
 				}
-				return str;
+				return errMsg;
 			}
 			catch {
 				return "The field must contain a numeric value";

@@ -129,8 +129,8 @@ namespace OPUS.UI.General.Reports
                         // Inbet with no such check, so for those codes Inbet must be present.
                         amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
                             double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")) : 0);
-                        string str1 = dr["Cash"].ToString().Replace(" ", "");
-                        dr["Cash"] = String.Format("{0:## ### ##0.00}", double.Parse(str1) + amountValue);
+                        string cashText = dr["Cash"].ToString().Replace(" ", "");
+                        dr["Cash"] = String.Format("{0:## ### ##0.00}", double.Parse(cashText) + amountValue);
                         break;
                     case 2100:
                         amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
@@ -139,26 +139,26 @@ namespace OPUS.UI.General.Reports
                         // value adds the amount to neither column.
                         if (String.IsNullOrEmpty(dtRow["CodeX"].ToString()) || Int32.Parse(dtRow["CodeX"].ToString()) == 0)
                         {
-                            string str2 = dr["Card"].ToString().Replace(" ", "");
-                            dr["Card"] = String.Format("{0:## ### ##0.00}", double.Parse(str2) + amountValue);
+                            string cardText = dr["Card"].ToString().Replace(" ", "");
+                            dr["Card"] = String.Format("{0:## ### ##0.00}", double.Parse(cardText) + amountValue);
                         }
                         else if (!String.IsNullOrEmpty(dtRow["CodeX"].ToString()) && Int32.Parse(dtRow["CodeX"].ToString()) == 1)
                         {
-                            string str3 = dr["CCard"].ToString().Replace(" ", "");
-                            dr["CCard"] = String.Format("{0:## ### ##0.00}", double.Parse(str3) + amountValue);
+                            string cCardText = dr["CCard"].ToString().Replace(" ", "");
+                            dr["CCard"] = String.Format("{0:## ### ##0.00}", double.Parse(cCardText) + amountValue);
                         }
                         break;
                     case 2200:
                         amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
                             double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")) : 0);
-                        string str4 = dr["Bank"].ToString().Replace(" ", "");
-                        dr["Bank"] = String.Format("{0:## ### ##0.00}", double.Parse(str4) + amountValue);
+                        string bankText = dr["Bank"].ToString().Replace(" ", "");
+                        dr["Bank"] = String.Format("{0:## ### ##0.00}", double.Parse(bankText) + amountValue);
                         break;
                     case 2300:
                         amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
                             double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")) : 0);
-                        string str5 = dr["Post"].ToString().Replace(" ", "");
-                        dr["Post"] = String.Format("{0:## ### ##0.00}", double.Parse(str5) + amountValue);
+                        string postText = dr["Post"].ToString().Replace(" ", "");
+                        dr["Post"] = String.Format("{0:## ### ##0.00}", double.Parse(postText) + amountValue);
                         break;
                     case 2400:
                         amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
@@ -175,26 +175,26 @@ namespace OPUS.UI.General.Reports
                 switch (type)
                 {
                     case 2:
-                        string str7 = dr["Insurance"].ToString().Replace(" ", "");
+                        string insuranceTextType2 = dr["Insurance"].ToString().Replace(" ", "");
                         dr["Insurance"] = String.Format("{0:## ### ##0.00}",
-                            double.Parse(str7) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
+                            double.Parse(insuranceTextType2) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         break;
                     case 3:
-                        string str8 = dr["Insurance"].ToString().Replace(" ", "");
+                        string insuranceTextType3 = dr["Insurance"].ToString().Replace(" ", "");
                         dr["Insurance"] = String.Format("{0:## ### ##0.00}",
-                            double.Parse(str8) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
+                            double.Parse(insuranceTextType3) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         // Loss is reduced by this row's Inbet.
                         dr["Loss"] = String.Format("{0:## ### ##0.00}", double.Parse(dr["Loss"].ToString().Replace(" ", "")) - double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         break;
                     case 5:
-                        string str9 = dr["Loss"].ToString().Replace(" ", "");
+                        string lossText = dr["Loss"].ToString().Replace(" ", "");
                         dr["Loss"] = String.Format("{0:## ### ##0.00}",
-                            double.Parse(str9) - double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
+                            double.Parse(lossText) - double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         break;
                     case 7:
-                        string str10 = dr["Technical"].ToString().Replace(" ", "");
+                        string technicalText = dr["Technical"].ToString().Replace(" ", "");
                         dr["Technical"] = String.Format("{0:## ### ##0.00}",
-                            double.Parse(str10) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
+                            double.Parse(technicalText) + double.Parse(dtRow["Inbet"].ToString().Replace(" ", "")));
                         break;
                 }
 
@@ -206,9 +206,9 @@ namespace OPUS.UI.General.Reports
                 if (rcode > 9999 && rcode < 30000 && !String.IsNullOrEmpty(dtRow["TechnicanAmount"].ToString())
                     && rcode != 27500 && rcode != 29397 && rcode > 0 && double.Parse(dtRow["TechnicanAmount"].ToString().Replace(" ", "")) != 0)
                 {
-                    string str = dr["Technical"].ToString().Replace(" ", "");
+                    string technicalText = dr["Technical"].ToString().Replace(" ", "");
                     dr["Technical"] = String.Format("{0:## ### ##0.00}",
-                        double.Parse(str) + double.Parse(dtRow["TechnicanAmount"].ToString().Replace(" ", "")));
+                        double.Parse(technicalText) + double.Parse(dtRow["TechnicanAmount"].ToString().Replace(" ", "")));
                 }
 
                 amountValue = (!String.IsNullOrEmpty(dtRow["Inbet"].ToString()) ?
@@ -585,10 +585,10 @@ namespace OPUS.UI.General.Reports
         private void detail_BeforePrint(object sender, System.EventArgs e)
         {
             float cellHeight = 0.200f;
-            System.Collections.IEnumerator enumerator = this.detail.Controls.GetEnumerator();
-            while (enumerator.MoveNext())
+            System.Collections.IEnumerator detailControls = this.detail.Controls.GetEnumerator();
+            while (detailControls.MoveNext())
             {
-                DataDynamics.ActiveReports.TextBox t = (enumerator.Current as DataDynamics.ActiveReports.TextBox);
+                DataDynamics.ActiveReports.TextBox t = (detailControls.Current as DataDynamics.ActiveReports.TextBox);
                 // Controls are visited in their AddRange order: txtCustomerNo, then txtName, then
                 // the amounts. So `no` is already set when txtName is reached, and every box after
                 // txtName takes the new height. txtCustomerNo, which came earlier, gets its height
