@@ -644,7 +644,7 @@ namespace OPUS.Main
             // Widths are estimated from character counts: 0.1 per character, or 0.2 when the text
             // is all capitals, with 0.3 as the minimum. For example, the header "DMFT" gives 4 ×
             // 0.2 = 0.8, and the header "Nr" gives 0.2, which is raised to 0.3.
-            float minWidth = (float)0.3, str2 = 0;
+            float minWidth = (float)0.3, headerWidth = 0;
             string columnText = "";
             List<RowStyle> styles = new List<RowStyle>();
 
@@ -666,12 +666,12 @@ namespace OPUS.Main
                 rowStyle.DataField = grdCol.ToString();
                 //lage kolonner bredere på bakgrunn av verdier i kolonnen, utifra kolonneverdien med flest antall tegn.
                 if(AllCapitals(rowStyle.HeaderText))
-                    str2 = (float)(((float)rowStyle.HeaderText.Length)* 0.2) ;
+                    headerWidth = (float)(((float)rowStyle.HeaderText.Length)* 0.2) ;
                 else
-                    str2 = (float)(((float)rowStyle.HeaderText.Length)* 0.1);
+                    headerWidth = (float)(((float)rowStyle.HeaderText.Length)* 0.1);
                 
-                if(str2 > minWidth)
-                    rowStyle.Width = str2;
+                if(headerWidth > minWidth)
+                    rowStyle.Width = headerWidth;
                 else
                     rowStyle.Width = minWidth;
                 try

@@ -190,8 +190,8 @@ namespace OPUS.Main {
                 List<int> closeBoxList = new List<int>();
 
                 if (this.lstPatientCat.Items.Count != 0) {
-                    foreach (CboItemOpus current in this.lstPatientCat.Items) {
-                        list.Add(current);
+                    foreach (CboItemOpus category in this.lstPatientCat.Items) {
+                        list.Add(category);
                     }
                 }
                 // The dialog gets the lists by ref: it can fill list with categories to add and
@@ -200,23 +200,23 @@ namespace OPUS.Main {
                 if (frmActorGroup.ShowDialog() == DialogResult.OK) {
                     // Additions are matched by ID, so a category already in the list is not added
                     // twice. Removals run after additions, so an ID in both lists ends up removed.
-                    foreach (OPUS.UI.General.CboItemOpus current2 in list) {
+                    foreach (OPUS.UI.General.CboItemOpus chosenCategory in list) {
                         bool alreadyListed = false;
-                        foreach (CboItemOpus current3 in this.lstPatientCat.Items) {
-                            if (current3.ID == current2.ID) {
+                        foreach (CboItemOpus listedCategory in this.lstPatientCat.Items) {
+                            if (listedCategory.ID == chosenCategory.ID) {
                                 alreadyListed = true;
                                 break;
                             }
                         }
                         if (!alreadyListed) {
-                            this.lstPatientCat.Items.Add(current2);
+                            this.lstPatientCat.Items.Add(chosenCategory);
                         }
                     }
-                    foreach (int current4 in closeBoxList) {
+                    foreach (int removedID in closeBoxList) {
                         CboItemOpus opusComboBoxItem = null;
-                        foreach (CboItemOpus current5 in this.lstPatientCat.Items) {
-                            if (current5.ID == current4) {
-                                opusComboBoxItem = current5;
+                        foreach (CboItemOpus listedCategory in this.lstPatientCat.Items) {
+                            if (listedCategory.ID == removedID) {
+                                opusComboBoxItem = listedCategory;
                                 break;
                             }
                         }
