@@ -1549,9 +1549,9 @@ namespace OPUS.UI.Scheduler
             if (force)
             {
                 //all notify target is the calling card, so we have to change the value for the same
-                foreach (DataRow row1 in dsReturn.Tables["Booking"].Rows)
+                foreach (DataRow returnRow in dsReturn.Tables["Booking"].Rows)
                 {
-                    row1["NotifyType"] = DeliveryMessageType.CallingCard;
+                    returnRow["NotifyType"] = DeliveryMessageType.CallingCard;
                 }
             }
 
