@@ -502,10 +502,10 @@ namespace OPUS.UI.Components
                     {
                         if (appearance.Image != null)
                         {
-                            Image image2 = appearance.Image as Image;
-                            if (image2 != null)
+                            Image image = appearance.Image as Image;
+                            if (image != null)
                             {
-                                image2.Dispose();
+                                image.Dispose();
                                 appearance.Image = null;
                             }
                         }

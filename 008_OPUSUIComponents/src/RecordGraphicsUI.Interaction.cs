@@ -185,15 +185,15 @@ namespace OPUS.UI.Components
 							// The cast is to StartRootSurface, not just RootSurface. This copy
 							// also needs ShortRootPath, which only that type carries.
 							StartRootSurface startRootSurface = (StartRootSurface)toothSurface;
-							StartRootSurface startRootSurface2 = new StartRootSurface();
-							startRootSurface2.ToothNumber = startRootSurface.ToothNumber;
-							startRootSurface2.SurfaceGraphicsPath = (GraphicsPath)startRootSurface.SurfaceGraphicsPath.Clone();
-							startRootSurface2.ShortRootPath = (GraphicsPath)startRootSurface.ShortRootPath.Clone();
-							startRootSurface2.SurfacePoint = startRootSurface.SurfacePoint;
-							startRootSurface2.SurfaceType = startRootSurface.SurfaceType;
-							startRootSurface2.CodeX = startRootSurface.CodeX;
-							this._selectedMarkedCollection.Add(startRootSurface2);
-							this._graphicsForm.PictureBox1.Invalidate(Rectangle.Truncate(startRootSurface2.SurfaceGraphicsPath.GetBounds()));
+							StartRootSurface markedRootSurface = new StartRootSurface();
+							markedRootSurface.ToothNumber = startRootSurface.ToothNumber;
+							markedRootSurface.SurfaceGraphicsPath = (GraphicsPath)startRootSurface.SurfaceGraphicsPath.Clone();
+							markedRootSurface.ShortRootPath = (GraphicsPath)startRootSurface.ShortRootPath.Clone();
+							markedRootSurface.SurfacePoint = startRootSurface.SurfacePoint;
+							markedRootSurface.SurfaceType = startRootSurface.SurfaceType;
+							markedRootSurface.CodeX = startRootSurface.CodeX;
+							this._selectedMarkedCollection.Add(markedRootSurface);
+							this._graphicsForm.PictureBox1.Invalidate(Rectangle.Truncate(markedRootSurface.SurfaceGraphicsPath.GetBounds()));
 							this._graphicsForm.PictureBox1.Update();
 						}
 						else if (toothSurface is TriangleSurface)
@@ -889,24 +889,24 @@ namespace OPUS.UI.Components
 		/// </summary>
 		private void PerioValue_Click(object sender, EventArgs e)
 		{
-			byte b = 0;
-			byte b2 = 0;
+			byte toothNumber = 0;
+			byte perioValue = 0;
 			bool isBlodning = false;
 			if (this._graphicsForm.ToothNumber.Text != string.Empty)
 			{
-				b = byte.Parse(this._graphicsForm.ToothNumber.Text);
+				toothNumber = byte.Parse(this._graphicsForm.ToothNumber.Text);
 			}
 			if (this._graphicsForm.PerioInsertValue.Text != string.Empty)
 			{
-				b2 = byte.Parse(this._graphicsForm.PerioInsertValue.Text);
+				perioValue = byte.Parse(this._graphicsForm.PerioInsertValue.Text);
 			}
-			if (b != 0 && b2 != 0)
+			if (toothNumber != 0 && perioValue != 0)
 			{
 				if (this._graphicsForm.Blodning.Checked)
 				{
 					isBlodning = true;
 				}
-				this.InsertPerioValue(b, b2, isBlodning);
+				this.InsertPerioValue(toothNumber, perioValue, isBlodning);
 			}
 			this._graphicsForm.ToothNumber.Text = "";
 			this._graphicsForm.PerioInsertValue.Text = "";
@@ -923,7 +923,7 @@ namespace OPUS.UI.Components
 				return;
 			}
 			// Indexed directly by tooth number, from 11 to 48. Teeth without a row stay 0.
-			int[] array = new int[49];
+			int[] deepestPockets = new int[49];
 			this._ds = OpusGlobal.Instance().DentalWebService.GetPeriodontalDeepestPocketByPatientID(OpusGlobal.Instance().ActiveCustomer.ActorID, 1);
 			if (this._ds.Periodontal.Rows.Count != 0)
 			{
@@ -936,7 +936,7 @@ namespace OPUS.UI.Components
 						PeriodontalDeepestPocket.ToothRow toothRow = childRows[i];
 						int toothNo = toothRow.ToothNo;
 						short deep = toothRow.Deep;
-						array[toothNo] = (int)deep;
+						deepestPockets[toothNo] = (int)deep;
 					}
 				}
 			}
@@ -946,18 +946,18 @@ namespace OPUS.UI.Components
 			this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 			this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
 			// Walks 48 down to 41 and 38 to 31 on the lower image, then 28 to 21 and 18 to 11 on
-			// the upper one. Setting b to 39, 29 or 19 lets the decrement land on 38, 28 or 18.
-			for (byte b = 48; b >= 11; b -= 1)
+			// the upper one. Setting toothNumber to 39, 29 or 19 lets the decrement land on 38, 28 or 18.
+			for (byte toothNumber = 48; toothNumber >= 11; toothNumber -= 1)
 			{
-				Tooth2 tooth = this._teethCollection2[b];
+				Tooth2 tooth = this._teethCollection2[toothNumber];
 				Rectangle rectangle = tooth.PerioDisplayer.GetRectangle();
 				if (GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio)
 				{
-					array[(int)tooth.ToothNumber] = 0;
+					deepestPockets[(int)tooth.ToothNumber] = 0;
 				}
 				GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio = false;
 				// Depths above 4 are filled IndianRed. For example, 5 is red and 4 is white.
-				if (array[(int)tooth.ToothNumber] > 4)
+				if (deepestPockets[(int)tooth.ToothNumber] > 4)
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.IndianRed), rectangle);
 				}
@@ -965,15 +965,15 @@ namespace OPUS.UI.Components
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.White), rectangle);
 				}
-				this._graphics.DrawString(array[(int)tooth.ToothNumber].ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
+				this._graphics.DrawString(deepestPockets[(int)tooth.ToothNumber].ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
 				this._graphics.DrawEllipse(pen, rectangle);
-				if (b == 41)
+				if (toothNumber == 41)
 				{
-					b = 39;
+					toothNumber = 39;
 				}
 				else
 				{
-					if (b == 31)
+					if (toothNumber == 31)
 					{
 						// After tooth 31 the lower image is done, so drawing moves to the upper
 						// bitmap.
@@ -982,13 +982,13 @@ namespace OPUS.UI.Components
 						this._graphics = Graphics.FromImage(this._graphicsForm.PicPerioUP.Image);
 						this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 						this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
-						b = 29;
+						toothNumber = 29;
 					}
 					else
 					{
-						if (b == 21)
+						if (toothNumber == 21)
 						{
-							b = 19;
+							toothNumber = 19;
 						}
 					}
 				}
