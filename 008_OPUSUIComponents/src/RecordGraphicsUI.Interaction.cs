@@ -649,7 +649,6 @@ namespace OPUS.UI.Components
 			{
 				DictionaryEntry dictionaryEntry = (DictionaryEntry)current;
 				Tooth2 tooth = this._teethCollection2[(int)dictionaryEntry.Key];
-				SurfaceCollection2 startSurfacesCollection = tooth.StartSurfacesCollection;
 				if (!this.IsMilkTeeth || tooth.MilkToothNumber != 0)
 				{
 					Rectangle rectangle = tooth.ToothNumberDisplay.GetRectangle();
