@@ -94,19 +94,19 @@ namespace OPUS.UI.Components
         UltraExplorerBar lb = (UltraExplorerBar)sender;
         // Groups with suffixes 1 and 2 share one record category; an unknown group key leaves type
         // at -1.
-        if (((string)lb.ActiveItem.Group.Key).Equals("Planned1") || ((string)lb.ActiveItem.Group.Key).Equals("Planned2"))
+        if (lb.ActiveItem.Group.Key.Equals("Planned1") || lb.ActiveItem.Group.Key.Equals("Planned2"))
         { type = 3; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Completed1") || ((string)lb.ActiveItem.Group.Key).Equals("Completed2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Completed1") || lb.ActiveItem.Group.Key.Equals("Completed2"))
         { type = 4; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Previous1") || ((string)lb.ActiveItem.Group.Key).Equals("Previous2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Previous1") || lb.ActiveItem.Group.Key.Equals("Previous2"))
         { type = 7; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Status1") || ((string)lb.ActiveItem.Group.Key).Equals("Status2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Status1") || lb.ActiveItem.Group.Key.Equals("Status2"))
         { type = 1; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Diagnosis"))
+        else if (lb.ActiveItem.Group.Key.Equals("Diagnosis"))
         { type = 2; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Findings"))
+        else if (lb.ActiveItem.Group.Key.Equals("Findings"))
         { type = 6; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Therapy"))
+        else if (lb.ActiveItem.Group.Key.Equals("Therapy"))
         { type = 8; }
 
         retObj = new int[] { tooth, fordid, type };
@@ -199,19 +199,19 @@ namespace OPUS.UI.Components
         }
 
         UltraExplorerBar lb = (UltraExplorerBar)sender;
-        if (((string)lb.ActiveItem.Group.Key).Equals("Planned1") || ((string)lb.ActiveItem.Group.Key).Equals("Planned2"))
+        if (lb.ActiveItem.Group.Key.Equals("Planned1") || lb.ActiveItem.Group.Key.Equals("Planned2"))
         { type = 3; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Completed1") || ((string)lb.ActiveItem.Group.Key).Equals("Completed2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Completed1") || lb.ActiveItem.Group.Key.Equals("Completed2"))
         { type = 4; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Previous1") || ((string)lb.ActiveItem.Group.Key).Equals("Previous2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Previous1") || lb.ActiveItem.Group.Key.Equals("Previous2"))
         { type = 7; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Status1") || ((string)lb.ActiveItem.Group.Key).Equals("Status2"))
+        else if (lb.ActiveItem.Group.Key.Equals("Status1") || lb.ActiveItem.Group.Key.Equals("Status2"))
         { type = 1; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Diagnosis"))
+        else if (lb.ActiveItem.Group.Key.Equals("Diagnosis"))
         { type = 2; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Findings"))
+        else if (lb.ActiveItem.Group.Key.Equals("Findings"))
         { type = 6; }
-        else if (((string)lb.ActiveItem.Group.Key).Equals("Therapy"))
+        else if (lb.ActiveItem.Group.Key.Equals("Therapy"))
         { type = 8; }
 
         retObj = new int[] { tooth, fordid, type };
