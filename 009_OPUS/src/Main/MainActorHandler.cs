@@ -25,7 +25,7 @@ namespace OPUS.Main
 			{
 				if (_mainActor == null)
 					_mainActor = new OPUS.Data.Main.MainActor(drActor);
-				return (OPUS.Data.Main.MainActor)_mainActor;
+				return _mainActor;
 			}
 		}
 

@@ -694,7 +694,7 @@ namespace OPUS.WebService
             {
                 // The county's stored export type is cast straight to the enum. A value outside
                 // the defined members still passes through as an undefined enum value.
-                exportType = (eInvoiceExportType)_opusGlb.ActiveCustomer.CountySetting.InvoiceExportType;
+                exportType = _opusGlb.ActiveCustomer.CountySetting.InvoiceExportType;
                 careModel = _opusGlb.ActiveCustomer.CountySetting.CareModel;
                 // The active customer's actor id is sent as the SioActorId.
                 SioActorId = _opusGlb.ActiveCustomer.ActorID;

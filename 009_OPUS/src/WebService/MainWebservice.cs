@@ -114,7 +114,7 @@ namespace OPUS.WebService
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
-            return (int)mainFacade.DeleteComputerSettings(computerID);
+            return mainFacade.DeleteComputerSettings(computerID);
         }
 
         public System.Data.DataSet GetOfficeById(int officeId)
@@ -434,7 +434,7 @@ namespace OPUS.WebService
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
-            return (int)mainFacade.GetDBBuild();
+            return mainFacade.GetDBBuild();
         }
 
         public void SetAutoCloseOff()
