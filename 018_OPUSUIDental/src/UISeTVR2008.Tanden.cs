@@ -356,7 +356,7 @@ namespace OPUS.UI.Dental
 					// patient before CreatedDate. Otherwise the row gets a RowError and is
 					// skipped.
 					try{
-						if ( ((OpusGlobal)OpusGlobal.Instance()).DentalWebService.CountPreviousClaims(clinicID,pDisplayedPersonalNo,createdDate,true) == 0)
+						if ( OpusGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID,pDisplayedPersonalNo,createdDate,true) == 0)
 						{
 							returnDataSet=OpusGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest(
 							businessID,

@@ -371,7 +371,7 @@ namespace OPUS.UI.Dental
             Permission rights = Permission.ReadWrite;
             bool activeState = false;
 
-            int clinicNoActive = (int)OpusGlobal.Instance().ActiveBusiness.ActorID;
+            int clinicNoActive = OpusGlobal.Instance().ActiveBusiness.ActorID;
 
 
             if (OpusGlobal.Instance().ActiveBusiness.ClinicNo == _clinicNo)

@@ -434,7 +434,7 @@ namespace OPUS.UI.Dental
 
 						break;
 					case "validated":
-						if ((bool)e.Value == (bool)true)
+						if ((bool)e.Value == true)
 						{
 							e.Value = "Ja";
 						}

@@ -351,8 +351,8 @@ namespace OPUS.UI.Dental
                     // dtmTo are included. AddDays handles month and year rollover: a dtmTo on the
                     // last day of a month becomes the first of the next month. The bound uses <=,
                     // so a row stamped exactly at midnight of that next day also matches.
-                    sDate = "(CreatedDate >= '" + ((System.DateTime)dtmFrom.Value).Year.ToString() + "-" + dtmFrom.Value.Month.ToString("00") + "-" + dtmFrom.Value.Day.ToString("00") +
-                        "' AND CreatedDate <= '" + ((System.DateTime)dtmTo.Value.AddDays(1)).Year.ToString() + "-" + dtmTo.Value.AddDays(1).Month.ToString("00") + "-" + dtmTo.Value.AddDays(1).Day.ToString("00") + "')";
+                    sDate = "(CreatedDate >= '" + dtmFrom.Value.Year.ToString() + "-" + dtmFrom.Value.Month.ToString("00") + "-" + dtmFrom.Value.Day.ToString("00") +
+                        "' AND CreatedDate <= '" + dtmTo.Value.AddDays(1).Year.ToString() + "-" + dtmTo.Value.AddDays(1).Month.ToString("00") + "-" + dtmTo.Value.AddDays(1).Day.ToString("00") + "')";
                 }
            // claims or payments
             if (rbnClaim.Checked)
