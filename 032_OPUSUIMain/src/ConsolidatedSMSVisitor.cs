@@ -105,7 +105,7 @@ namespace OPUS.UI.Main
                     return string.Format(" {0}. {1:HH:mm}{2}", i + 1, a.Time, details);
                 });
                 string companyName =
-                    ((MainActor) ((OpusGlobal) _opusGlobal).ActiveBusiness).CompanyName;
+                    ((MainActor) _opusGlobal.ActiveBusiness).CompanyName;
                 return string.Format(Resources.frmSMS_MultipleAppointmentsReminder,
                     name, list.Count, date, string.Join("\n", values), companyName);
             }

@@ -523,7 +523,7 @@ namespace OPUS.UI.Main
                 DataRowView rowView = (DataRowView)bmActor.Current;
                 // Keeps the row in step with the picker and stores DBNull when the picker has no
                 // value.
-                rowView["PaymentRejectDate"] = (object)frmEnterprise.dtpPaymentRejectDate.Value ?? DBNull.Value;
+                rowView["PaymentRejectDate"] = frmEnterprise.dtpPaymentRejectDate.Value ?? DBNull.Value;
             }
         }
 

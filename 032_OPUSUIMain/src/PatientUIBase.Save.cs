@@ -184,7 +184,7 @@ namespace OPUS.UI.Main
             // and the new row becomes the current one for the bindings.
             GetActor(-1);
             EndCurrentUpdate();
-            ((BindingManagerBase)frmPatient.BindingContext[dsActor, "Patient"]).AddNew();
+            frmPatient.BindingContext[dsActor, "Patient"].AddNew();
 
             EndCurrentUpdate();
             frmPatient.PermissionProvider.SetState(frmPatient.buttonPanel1.New_Button, false);

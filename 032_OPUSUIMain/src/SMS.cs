@@ -1110,7 +1110,7 @@ namespace OPUS.UI.Main
 
           dataSMS.SMSText = SetupSMSText(dataSMS.SMSCustomer_ID, dataSMS.SMSEmployee_ID, dataSMS.SMSBusiness_ID, dataSMS.ActivityStart, dataSMS.SMSText, dataSMS.SMSType);
 
-          this.ScheduleSMS(overrideHoursToSend, decHoursToSend, (SMS_Type)dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
+          this.ScheduleSMS(overrideHoursToSend, decHoursToSend, dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
 
           dataSMS.SMSCreated = System.DateTime.Now;
           dataSMS.SMSStatus = SMS_Status.Scheduled;
@@ -1201,7 +1201,7 @@ namespace OPUS.UI.Main
         }
 
         dataSMS.SMSText = SetupSMSText(dataSMS.SMSCustomer_ID, dataSMS.SMSEmployee_ID, dataSMS.SMSBusiness_ID, dataSMS.ActivityStart, strMsg, dataSMS.SMSType);
-        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, (SMS_Type)dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
+        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
 
         dataSMS.SMSScheduled = dtmScheduled;
         dataSMS.SMSExpire = dtmExpire;
@@ -1295,7 +1295,7 @@ namespace OPUS.UI.Main
         }
 
         dataSMS.SMSText = SetupSMSText(dataSMS.SMSCustomer_ID, dataSMS.SMSEmployee_ID, dataSMS.SMSBusiness_ID, dataSMS.ActivityStart, strMsg, dataSMS.SMSType);
-        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, (SMS_Type)dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
+        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
 
         dataSMS.SMSScheduled = dtmScheduled;
         dataSMS.SMSExpire = dtmExpire;
@@ -1389,7 +1389,7 @@ namespace OPUS.UI.Main
 
         DateTime dtmScheduled = new DateTime();
         DateTime dtmExpire = new DateTime();
-        ScheduleSMS(overrideHoursToSend, decHoursToSend, (SMS_Type)dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
+        ScheduleSMS(overrideHoursToSend, decHoursToSend, dataSMS.SMSType, sendWhen, dataSMS.ActivityStart, dataSMS.ActivityEnd, 0, ref dtmScheduled, ref dtmExpire);
 
         dataSMS.SMSScheduled = dtmScheduled;
         dataSMS.SMSExpire = dtmExpire;
@@ -1457,7 +1457,7 @@ namespace OPUS.UI.Main
         }
 
         // Calc send and expire
-        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, (SMS_Type)smsType, sendWhen, activityStart, activityEnd, 0, ref dtmScheduled, ref dtmExpire);
+        this.ScheduleSMS(overrideHoursToSend, decHoursToSend, smsType, sendWhen, activityStart, activityEnd, 0, ref dtmScheduled, ref dtmExpire);
 
         objSMS.SMSScheduled = dtmScheduled;
         objSMS.SMSExpire = dtmExpire;        
@@ -2120,11 +2120,11 @@ namespace OPUS.UI.Main
       // DateTime.Compare already compares down to the tick, so the equality branch can only be
       // reached when both values are identical. In that case the hour and minute differences are
       // 0, and the result stays false.
-      if (System.DateTime.Compare((DateTime)dtmControl, (DateTime)dtmSchedule) < 0)
+      if (System.DateTime.Compare(dtmControl, dtmSchedule) < 0)
       {
         bResult = true;
       }
-      else if (System.DateTime.Compare((DateTime)dtmControl, (DateTime)dtmSchedule) == 0)
+      else if (System.DateTime.Compare(dtmControl, dtmSchedule) == 0)
       {
         if (dtmSchedule.Hour - dtmControl.Hour > 0)
         {
@@ -2241,7 +2241,7 @@ namespace OPUS.UI.Main
     {
       string returnText = "";
       color = Color.Black;
-      switch ((SMS_Status)smsStatus)
+      switch (smsStatus)
       {
         case SMS_Status.NotSet:
           color = Color.Black;
@@ -2337,7 +2337,7 @@ namespace OPUS.UI.Main
     {
       string returnText = "";
 
-      switch ((SMS_Status)smsStatus)
+      switch (smsStatus)
       {
         case SMS_Status.All:
           returnText = OPUS.UI.General.Properties.Resources.ResText_All_;
@@ -2417,7 +2417,7 @@ namespace OPUS.UI.Main
     {
       string returnText = "";
 
-      switch ((SMS_Status)smsStatus)
+      switch (smsStatus)
       {
         case SMS_Status.All:
           returnText = "-";
@@ -2550,7 +2550,7 @@ namespace OPUS.UI.Main
     {
       string returnText = "";
 
-      switch ((SMS_Type)smsType)
+      switch (smsType)
       {
         case SMS_Type.All:
           returnText = OPUS.UI.General.Properties.Resources.ResText_All_;
@@ -2612,7 +2612,7 @@ namespace OPUS.UI.Main
     {
       string returnText = "";
 
-      switch ((SMS_Type)smsType)
+      switch (smsType)
       {
         case SMS_Type.All:
           returnText = "-";

@@ -189,8 +189,8 @@ namespace OPUS.UI.Main
 		/// </summary>
 		public void LoadData()
 		{
-			this.entityGroupRow = (OPUS.Data.Main.PermissionDS.PermissionEntityGroupRow)this.entityRow.PermissionEntityGroupRow;
-			this.typeRow = (OPUS.Data.Main.PermissionDS.PermissionTypeRow)this.entityRow.PermissionTypeRow;
+			this.entityGroupRow = this.entityRow.PermissionEntityGroupRow;
+			this.typeRow = this.entityRow.PermissionTypeRow;
 
 			foreach(OPUS.Data.Main.PermissionDS.PermissionRow pRow in this.entityRow.GetPermissionRows() )
 			{

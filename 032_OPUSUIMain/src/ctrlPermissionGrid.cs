@@ -235,7 +235,7 @@ namespace OPUS.UI.Main
 			// just what was edited, not the whole PermissionDS.
 			PermissionDS dsChanges = (PermissionDS) dsPermission.GetChanges();
 
-			PermissionDS result = OpusGlobal.Instance().MainWebService.UpdatePermission((PermissionDS) dsChanges);
+			PermissionDS result = OpusGlobal.Instance().MainWebService.UpdatePermission(dsChanges);
 
 			return result;
 		}

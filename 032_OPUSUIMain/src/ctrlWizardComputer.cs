@@ -132,7 +132,7 @@ namespace OPUS.UI.Main
                     row["Room_ID"] = _selectedRoomID;
                 }
                 // The row is marked active every time the page is shown.
-                row["Active"] = (int)1;
+                row["Active"] = 1;
                 // Reloaded after Room_ID may have changed, so the locked combo shows the current
                 // room.
                 ctrlComputer1.ReloadRoomDropDown();

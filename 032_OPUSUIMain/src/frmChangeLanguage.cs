@@ -143,7 +143,7 @@ namespace OPUS.UI.Main
 
                     default:
                         string stringToDisplay = OPUS.General.Functions.GetLanguage(c);
-                        CboItemOpus cio = new CboItemOpus((int)code, stringToDisplay);
+                        CboItemOpus cio = new CboItemOpus(code, stringToDisplay);
                         ciolList.Add(cio);
                         break;
                 }

@@ -121,7 +121,7 @@ namespace OPUS.UI.Main
                         // Update Parent Table
                         if (_updateDbGenerate != null)
                         {
-                            _updateDbGenerate((DataRow)_dataRow);
+                            _updateDbGenerate(_dataRow);
                         }
                         Save_Retry();
                         SetDataBoundControls();

@@ -1478,19 +1478,19 @@ namespace OPUS.UI.Main
                        into BusinessEmployeeTmps from BusinessEmployeeTmp in BusinessEmployeeTmps.DefaultIfEmpty()
                        select new
                        {
-                           Business_ID = (int?)BusinessEmployee.Field<Nullable<int>>("Business_ID"),
-                           Employee_ID = (int)BusinessEmployee.Field<Int32>("Employee_ID"),
-                           DisplayedName = (string)BusinessEmployee.Field<String>("DisplayedName"),
-                           Active = (bool)BusinessEmployee.Field<Boolean>("Active"),
-                           ActiveLicense = (bool)BusinessEmployee.Field<Boolean>("ActiveLicense"),
-                           FullName = (string)BusinessEmployee.Field<String>("FullName"),
-                           EmployeeLicenseID = (int)BusinessEmployee.Field<Int32>("EmployeeLicenseID"),
-                           FirstName = (string)BusinessEmployee.Field<String>("FirstName"),
-                           LastName = (string)BusinessEmployee.Field<String>("LastName"),
-                           Title = (string)BusinessEmployee.Field<String>("Title"),
+                           Business_ID = BusinessEmployee.Field<Nullable<int>>("Business_ID"),
+                           Employee_ID = BusinessEmployee.Field<Int32>("Employee_ID"),
+                           DisplayedName = BusinessEmployee.Field<String>("DisplayedName"),
+                           Active = BusinessEmployee.Field<Boolean>("Active"),
+                           ActiveLicense = BusinessEmployee.Field<Boolean>("ActiveLicense"),
+                           FullName = BusinessEmployee.Field<String>("FullName"),
+                           EmployeeLicenseID = BusinessEmployee.Field<Int32>("EmployeeLicenseID"),
+                           FirstName = BusinessEmployee.Field<String>("FirstName"),
+                           LastName = BusinessEmployee.Field<String>("LastName"),
+                           Title = BusinessEmployee.Field<String>("Title"),
                            EmployeeNo = (dynamic)BusinessEmployee.Field<object>("EmployeeNO"),
-                           RegQuitted = (DateTime?)BusinessEmployee.Field<Nullable<DateTime>>("RegQuitted"),
-                           Initials = (string)BusinessEmployee.Field<String>("Initials"),
+                           RegQuitted = BusinessEmployee.Field<Nullable<DateTime>>("RegQuitted"),
+                           Initials = BusinessEmployee.Field<String>("Initials"),
                            Class = (dynamic)(BusinessEmployeeTmp != null ? BusinessEmployeeTmp.Field<object>("Class") : "")
                        };
             DataTable dtCast = new DataTable();
@@ -1514,7 +1514,7 @@ namespace OPUS.UI.Main
             {
                 if (oProps == null)
                 {
-                    oProps = ((Type)rec.GetType()).GetProperties();
+                    oProps = rec.GetType().GetProperties();
                     foreach (PropertyInfo pi in oProps)
                     {
                         Type colType = pi.PropertyType;

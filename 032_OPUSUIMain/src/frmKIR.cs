@@ -545,7 +545,7 @@ namespace OPUS.UI.Main
             object announcementSettingsID = null;
             foreach (DataRow r in this.settings.Tables["AnnouncementArea"].Rows)
             {
-                if (postnr.ToUpper().Trim() == (string)r["Area"].ToString().ToUpper().Trim())
+                if (postnr.ToUpper().Trim() == r["Area"].ToString().ToUpper().Trim())
                     announcementSettingsID = int.Parse(r["AnnouncementSetting_ID"].ToString());
             }
             if (announcementSettingsID != null)

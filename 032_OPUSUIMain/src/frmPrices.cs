@@ -1497,7 +1497,7 @@ namespace OPUS.UI.Main
                     {
                         if (e.Value != null)
                         {
-                            Int16 surfaces = (Int16)Int16.Parse(e.Value.ToString());
+                            Int16 surfaces = Int16.Parse(e.Value.ToString());
                             if ((surfaces & (Int16)SurfaceIndex.Surface1) != 0)
                                 myValue = myValue + "1,";
                             if ((surfaces & (Int16)SurfaceIndex.Surface2) != 0)

@@ -244,7 +244,7 @@ namespace OPUS.UI.Main
                 // keep their state. Only the clones in _smsToDelete are marked Delete and dirty.
                 foreach (DataSMS sms in _dataSMS)
                 {
-                    DataSMS smsClone = (DataSMS)sms.Clone();
+                    DataSMS smsClone = sms.Clone();
                     if (smsClone.SMSStatus == SMS_Status.UnableToSend)
                     {
                         smsClone.Delete = true;

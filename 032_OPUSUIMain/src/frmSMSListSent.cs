@@ -1449,7 +1449,7 @@ namespace OPUS.UI.Main
                         return;
                     }
 
-                    string _message = String.Format(this._resDeleteMultipleSMS, (int)_rows.Count);
+                    string _message = String.Format(this._resDeleteMultipleSMS, _rows.Count);
                     if (UI.General.UserMessage.ShowWarningQuestion(this, _message) == DialogResult.Yes)
                     {
                         List<int> _smsSentIDs = new List<int>();

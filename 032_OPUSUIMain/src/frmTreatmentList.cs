@@ -2346,7 +2346,7 @@ namespace OPUS.UI.Main
                 dataRows = dataTable.Select(filterExpression);
                 if (dataRows.Length > 0)
                 {
-                    dataRow = (DataRow)dataRows[0];
+                    dataRow = dataRows[0];
                 }
 
                 if (listName == "")

@@ -260,7 +260,7 @@ namespace OPUS.UI.Main
 				foreach (PermissionDS.PermissionEntityGroupRow groupRow in _permissionDS.PermissionEntityGroup) 
 				{
 					// Groups with no entity rows get no header and take no vertical space.
-					if(((PermissionDS.PermissionEntityRow[])groupRow.GetPermissionEntityRows()).Length>0){
+					if(groupRow.GetPermissionEntityRows().Length>0){
 						//Header
 						ctrlPermissionHeader header = new ctrlPermissionHeader();
 						header.Location= new Point(0, y);
