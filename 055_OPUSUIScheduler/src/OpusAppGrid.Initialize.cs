@@ -655,7 +655,7 @@ namespace OPUS.UI.Scheduler
                         }
                         else
                         {
-                            _col.Rect = new Rectangle(this._colWidth * _col.Col + this._rectColumnArea.X + this._colDividerWidth * (int)((_col.Col / this._columnsPerDay)), this._rectColumnArea.Y, this._colWidth, this._rowHeight * this._rowsInDay);
+                            _col.Rect = new Rectangle(this._colWidth * _col.Col + this._rectColumnArea.X + this._colDividerWidth * (_col.Col / this._columnsPerDay), this._rectColumnArea.Y, this._colWidth, this._rowHeight * this._rowsInDay);
                         }
                     }
                     else if (this._columnsPerDay > 0)
@@ -663,7 +663,7 @@ namespace OPUS.UI.Scheduler
                         {
                             if (_col.Col != 0)
                             {
-                                _col.Rect = new Rectangle(this._colWidth * _col.Col + this._rectColumnArea.X + this._colDividerWidth * (int)((_col.Col / this._columnsPerDay)), this._rectColumnArea.Y, this._colWidth, this._rowHeight * this._rowsInDay);
+                                _col.Rect = new Rectangle(this._colWidth * _col.Col + this._rectColumnArea.X + this._colDividerWidth * (_col.Col / this._columnsPerDay), this._rectColumnArea.Y, this._colWidth, this._rowHeight * this._rowsInDay);
                             }
                             else
                             {
@@ -948,7 +948,7 @@ namespace OPUS.UI.Scheduler
 
                 if (this._searchBooking != null)
                 {
-                    OpusPaintBooking(this.Columns[this._searchBooking.Col].Rect, (Booking)this._searchBooking, grfx, true);
+                    OpusPaintBooking(this.Columns[this._searchBooking.Col].Rect, this._searchBooking, grfx, true);
                     OpusPaintSelectedBooking(grfx, this._searchBooking, new Pen(Color.Black, 4));
                     MarkTimeslotInTimeArea(grfx, (TimeSlot)this._searchBooking);
                 }

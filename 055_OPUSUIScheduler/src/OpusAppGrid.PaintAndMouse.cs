@@ -671,7 +671,7 @@ namespace OPUS.UI.Scheduler
 
                 Rectangle colDateHeaderArea = new Rectangle();
                 colDateHeaderArea.Width = (iPrintWidth - _rowHeaderWidth);
-                colDateHeaderArea.Height = (int)_colHeaderHeight/2;
+                colDateHeaderArea.Height = _colHeaderHeight/2;
                 colDateHeaderArea.X = _rowHeaderWidth;
                 colDateHeaderArea.Y = 0;
 
@@ -683,7 +683,7 @@ namespace OPUS.UI.Scheduler
                 colDateHeaderArea.Width = colDateHeaderArea.Width / cols.Count;
                 // Resource headers use the lower half of the header band, and date headers the
                 // upper half.
-                colDateHeaderArea.Y = (int)_colHeaderHeight / 2;
+                colDateHeaderArea.Y = _colHeaderHeight / 2;
 
                 Rectangle _rectTemp = new Rectangle();
                 _rectTemp.Width = (iPrintWidth - _rowHeaderWidth) / cols.Count;

@@ -258,7 +258,7 @@ namespace OPUS.UI.Scheduler
         /// <param name="e"></param>
         private void Calendar_Leave(object sender, System.EventArgs e)
         {
-            ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).Visible = false;
+            this.frmScheduler.monthCalendar1.Visible = false;
         }
         /// <summary>
         /// Set for new booking
@@ -290,8 +290,8 @@ namespace OPUS.UI.Scheduler
         {
             // The picked date is only the request. After population, startingDate is reset to the
             // grid's first column date, which may differ.
-            startingDate = ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).SelectionStart;
-            ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).Visible = false;
+            startingDate = this.frmScheduler.monthCalendar1.SelectionStart;
+            this.frmScheduler.monthCalendar1.Visible = false;
             PopulateGrid(true, false, false);
             startingDate = _appGrid.Columns[0].Date.Date;
         }
@@ -328,7 +328,7 @@ namespace OPUS.UI.Scheduler
             // Assumes the selected slot is a Booking whose patient is an OpusPatient. Otherwise
             // the casts throw.
             Booking booking = ((Booking)_selectedTimeSlot);
-            OpusPatient patient = (OpusPatient)booking.Patient;
+            OpusPatient patient = booking.Patient;
             // The address-protection check and audit entry must come before any patient data is
             // passed on. If the login is refused, nothing is opened.
             if (

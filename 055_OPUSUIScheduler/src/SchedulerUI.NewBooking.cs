@@ -550,7 +550,7 @@ namespace OPUS.UI.Scheduler
 							{
 								// Each update gets a fresh empty copy of the loaded dataset's
 								// structure, so earlier updates do not accumulate in it.
-								objSMS.UpdateSMS((DataSet)smsData.Clone(), t);
+								objSMS.UpdateSMS(smsData.Clone(), t);
 								t.SMSDirty = false;
 							}
 						}
@@ -684,7 +684,7 @@ namespace OPUS.UI.Scheduler
 
 						int duration = end.Time.ToMinutes - c.Time.ToMinutes + (5 * (byte)_appGrid.RowTime);
 						Patient customer = new Patient();
-						if (((Customer)OpusGlobal.Instance().ActiveCustomer).ActorType == ActorType.Patient)
+						if (OpusGlobal.Instance().ActiveCustomer.ActorType == ActorType.Patient)
 						{
 							customer = (Patient)OpusGlobal.Instance().ActiveCustomer;
 						}
@@ -726,7 +726,7 @@ namespace OPUS.UI.Scheduler
 				{
 					// If no patient is active yet, the user must pick one. Cancelling aborts
 					// without creating anything.
-					if ((int)((Customer)OpusGlobal.Instance().ActiveCustomer).ActorType == (int)ActorType.All)
+					if ((int)OpusGlobal.Instance().ActiveCustomer.ActorType == (int)ActorType.All)
 					{
 						UserMessage.ShowWarning(General.Properties.Resources.ResText_ChoosePatient);
 						if (OpusGlobal.Instance().ActivateCustomer(this).DialogResult != DialogResult.OK)

@@ -327,7 +327,7 @@ namespace OPUS.UI.Scheduler {
 				if (frmScheduler.toolStripButtonWeek.Checked == false) {
 					// The work-hours view always shows a full week, so the grid is repopulated
 					// only when the week button was not already checked.
-					ChangeNoOfDays((ToolStripButton)frmScheduler.toolStripButtonWeek);
+					ChangeNoOfDays(frmScheduler.toolStripButtonWeek);
 					PopulateGrid(false, false, false);
 				}
 			} else if (frmScheduler.SchedulerView == eSchedulerView.ScheduleBookings) {

@@ -281,7 +281,7 @@ namespace OPUS.UI.Scheduler
                     DataRow[] drarr = this.dsPlanner.Employee.Select("ActorID = " + empID);
                     if (drarr.Length > 0)
                     {                        
-                        DataRow ndr =(DataRow) drarr[0];
+                        DataRow ndr =drarr[0];
                         if (ndr["RecallMinutes"] != System.DBNull.Value)
                         {
                             minimumMinutes = (int) ndr["RecallMinutes"];
@@ -458,7 +458,7 @@ namespace OPUS.UI.Scheduler
                                             DataRow[] drarr2 = this.dsPlanner.Employee.Select("ActorID = " + empID);
                                             if (drarr2.Length == 0)
                                                 break;
-                                            DataRow provider1Row = (DataRow)drarr2[0];
+                                            DataRow provider1Row = drarr2[0];
                                             if (provider1Row["Pride1Emp_ID"] == System.DBNull.Value)
                                                 break;
                                             OpusGlobal.Instance().SetColorOnEmployee((int)provider1Row["Pride1Emp_ID"], ref c1, ref c2);
@@ -470,7 +470,7 @@ namespace OPUS.UI.Scheduler
                                             DataRow[] drarr3 = this.dsPlanner.Employee.Select("ActorID = " + empID);
                                             if (drarr3.Length == 0)
                                                 break;
-                                            DataRow provider2Row = (DataRow)drarr3[0];
+                                            DataRow provider2Row = drarr3[0];
                                             if (provider2Row["Pride2Emp_ID"] == System.DBNull.Value)
                                                 break;
                                             OpusGlobal.Instance().SetColorOnEmployee((int)provider2Row["Pride2Emp_ID"], ref c1, ref c2);

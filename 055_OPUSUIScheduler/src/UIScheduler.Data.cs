@@ -478,8 +478,8 @@ namespace OPUS.UI.Scheduler
         ///
         internal bool GetBookingsWorkingHoursFromDBEmployeeDay()
         {
-            this.GetBookingPlannerNoteDynamic(DateTime.Today, DateTime.Today, ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID);
-            this.GetEmployeeWorkingSchema(DateTime.Today, DateTime.Today, ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID.ToString(), 0);
+            this.GetBookingPlannerNoteDynamic(DateTime.Today, DateTime.Today, OpusGlobal.Instance().ActiveEmployee.ActorID);
+            this.GetEmployeeWorkingSchema(DateTime.Today, DateTime.Today, OpusGlobal.Instance().ActiveEmployee.ActorID.ToString(), 0);
             return true;
         }
         /// <summary>
@@ -776,7 +776,7 @@ namespace OPUS.UI.Scheduler
         ///
         internal bool GetBookingsWorkingHoursFromDB(Columns columns, ref bool renewData, string employeeList, int noOfDays, bool workWeek, bool movePrevious)
         {
-            int employeeID = ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            int employeeID = OpusGlobal.Instance().ActiveEmployee.ActorID;
             bool dataLoaded = false;
             bool reload = false;
             DateTime endDate = displayToDate;
@@ -919,7 +919,7 @@ namespace OPUS.UI.Scheduler
                     // listed only once, and listing stops when iDaysToFetch is reached.
                     if (drPlanner.ShowWhenEmpWorks)
                     {
-                        GetEmployeeWoorkingDays(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0), ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID, iDaysToFetch);
+                        GetEmployeeWoorkingDays(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0), OpusGlobal.Instance().ActiveEmployee.ActorID, iDaysToFetch);
                         if (dsWorkDay != null)
                         {
                             if (dsWorkDay.Tables.Contains("WorkPeriod"))
@@ -1048,7 +1048,7 @@ namespace OPUS.UI.Scheduler
                     #region DynamicDB
                     GetBookingPlannerNoteDynamic(displayFromDate, endDate, employeeID);
                     GetEmployeeWorkingSchema(displayFromDate, endDate, employeeList, 0);
-                    int NotUsed = ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID;
+                    int NotUsed = OpusGlobal.Instance().ActiveEmployee.ActorID;
                     GetPreblock(displayFromDate, endDate, NotUsed);
                     #endregion DynamicDB
                 }

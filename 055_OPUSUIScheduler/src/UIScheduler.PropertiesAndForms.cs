@@ -261,7 +261,7 @@ namespace OPUS.UI.Scheduler
                 // recompute from the planner row on the next read.
                 if (_timeUnit == eTimeUnit.minute)
                 {
-                    DataRow[] rows = ((PlannerDS.PlannerDataTable)dsPlanner.Planner).Select("PlannerID = " + plannerID);
+                    DataRow[] rows = dsPlanner.Planner.Select("PlannerID = " + plannerID);
 
                     if (rows.Length > 0)
                     {

@@ -382,7 +382,7 @@ namespace OPUS.UI.Scheduler
                                         List<SqlParameter> sqlPars = new List<SqlParameter>();
                                         sqlPars.Add(new SqlParameter("@Booking_ID", dRow["BookingID"]));
 
-                                        noPlannedWork = (int)OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteScalar(@"SELECT COUNT(ID) FROM lnkDentalRecordBookingModel WHERE [Journal_ID] IN (SELECT DentalRecord_ID FROM lnkBookingTreatment WHERE Booking_ID = @Booking_ID); ", null, sqlPars) == 0;
+                                        noPlannedWork = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteScalar(@"SELECT COUNT(ID) FROM lnkDentalRecordBookingModel WHERE [Journal_ID] IN (SELECT DentalRecord_ID FROM lnkBookingTreatment WHERE Booking_ID = @Booking_ID); ", null, sqlPars) == 0;
 
                                         if (noPlannedWork)
                                         {

@@ -275,7 +275,7 @@ namespace OPUS.UI.Scheduler
         {
             try
             {
-                int index = (int)e.Index;
+                int index = e.Index;
                 e.DrawBackground();
                 // Index is -1 when the closed box shows no selection; only the background (and
                 // focus, if selected) is drawn then.

@@ -968,7 +968,7 @@ namespace OPUS.UI.Scheduler
         {
             OpusGlobal og = OpusGlobal.Instance();
 
-            Business b = (Business) og.ActiveBusiness;
+            Business b = og.ActiveBusiness;
 
             // Company-specific report texts are fetched with the business's ID. Otherwise ID 0
             // selects the shared texts.
@@ -1022,7 +1022,7 @@ namespace OPUS.UI.Scheduler
         {
             OpusGlobal og = OpusGlobal.Instance();
 
-            Business b = (Business) og.ActiveBusiness;
+            Business b = og.ActiveBusiness;
 
             int customID = b.UseCompanySpecificReportTexts || ((og.App.MinorType == MinorApplicationType.Digitalrøntgen) && (og.App.Country == OpusCountry.Denmark))
                 ? b.BLID

@@ -289,7 +289,7 @@ namespace OPUS.UI.Scheduler
                 if (chkSMS.Checked == true && _objSMS.State == SMS_State.Ready && _validSMS == true && _smsArray.Count != 0)
                 {
                     _smsArray = _objSMS.SetupSMSBooking(_booking.BookingID,
-                                                   ((Patient)_booking.Patient).ActorID,
+                                                   _booking.Patient.ActorID,
                                                    _booking.RespEmployeeID,
                                                    _booking.BusinessID,
                                                    _booking.Date,
@@ -352,7 +352,7 @@ namespace OPUS.UI.Scheduler
 
 
                                 _smsArray = _objSMS.SetupSMSBooking(_booking.BookingID,
-                                                                ((Patient)_booking.Patient).ActorID,
+                                                                _booking.Patient.ActorID,
                                                                 _booking.RespEmployeeID,
                                                                 _booking.BusinessID,
                                                                 _booking.Date,
@@ -687,7 +687,7 @@ namespace OPUS.UI.Scheduler
             // Builds a temporary SMS set only to find the mobile number, taken from the first SMS;
             // with none, an empty string is returned.
             ArrayList alSMS =  _objSMS.SetupSMSBooking(_booking.BookingID,
-                                                   ((Patient)_booking.Patient).ActorID,
+                                                   _booking.Patient.ActorID,
                                                    _booking.RespEmployeeID,
                                                    _booking.BusinessID,
                                                    _booking.Date,

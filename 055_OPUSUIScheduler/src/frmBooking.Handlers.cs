@@ -68,7 +68,7 @@ namespace OPUS.UI.Scheduler
                         needToWork = false;
                         hasWork = false;
 
-                        TimeSlot Slot = (TimeSlot)iCells[i];
+                        TimeSlot Slot = iCells[i];
                         // A slot counts as needing work only when its original booking is found in
                         // the loaded set and is marked Busy; if no row is found it stays false.
                         if (Slot.OriginalBookingID.HasValue)

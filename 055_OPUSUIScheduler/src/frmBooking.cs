@@ -615,14 +615,14 @@ namespace OPUS.UI.Scheduler
 
                 Color dummCol = Color.Black;
                 Color defaultColor = objUI.defaultColour;
-                OpusGlobal.Instance().SetColorOnEmployee((int)(_booking.RespEmployeeID), ref dummCol, ref defaultColor);
+                OpusGlobal.Instance().SetColorOnEmployee(_booking.RespEmployeeID, ref dummCol, ref defaultColor);
                 this.lblPrideDentistSymbol.Tag = defaultColor;
             }
             else
             {
                 Color dummCol = Color.Black;
                 Color defaultColor = objUI.defaultColour;
-                OpusGlobal.Instance().SetColorOnEmployee((int)(_booking.RespEmployeeID), ref dummCol, ref defaultColor);
+                OpusGlobal.Instance().SetColorOnEmployee(_booking.RespEmployeeID, ref dummCol, ref defaultColor);
                 this.lblPrideDentistSymbol.Tag = defaultColor;
             }
 

@@ -1232,7 +1232,7 @@ namespace OPUS.UI.Scheduler
                 else
                 {
                     // A null NotifyType counts as card, email and SMS all allowed.
-                    notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                    notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                 }
                 if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.CallingCard) == (int)DeliveryMessageType.CallingCard || (force && _bookingList.ContainsKey(int.Parse(_ds.Tables["Booking"].Rows[i]["BookingID"].ToString()))))
                 {
@@ -1372,7 +1372,7 @@ namespace OPUS.UI.Scheduler
                     }
                     else
                     {
-                        notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                        notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                     }
                     if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Email) == (int)DeliveryMessageType.Email)
                     {
@@ -1437,7 +1437,7 @@ namespace OPUS.UI.Scheduler
             }
             else
             {
-                notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
             }
             if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Sms) == (int)DeliveryMessageType.Sms)
             {
@@ -1759,7 +1759,7 @@ namespace OPUS.UI.Scheduler
                 }
                 else
                 {
-                    notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                    notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                 }
                 deliveryType = (DeliveryMessageType)short.Parse(row["DeliveryMessageType"].ToString());
                 if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Email) == (int)DeliveryMessageType.Email)

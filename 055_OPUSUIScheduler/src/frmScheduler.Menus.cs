@@ -185,7 +185,7 @@ namespace OPUS.UI.Scheduler
 			// Clears the selection and the grid's blocking state after the text dialog closes, so
 			// the booking is not left highlighted.
 			opusAppGrid.UnSelectBooking();
-			((OpusAppGrid)opusAppGrid).ResetBlocking();
+			opusAppGrid.ResetBlocking();
 		}
 		#endregion
 

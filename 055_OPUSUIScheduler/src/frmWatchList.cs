@@ -833,7 +833,7 @@ namespace OPUS.UI.Scheduler
                         // Reselects by position after the reload. This relies on the row staying
                         // at the same index and on the list still having that many rows.
                         int index = row.Index;
-                        ((frmWaitingListNote)new frmWaitingListNote((int)row.Cells["GhostBookingID"].Value, row.Cells["Notes"].Value.ToString())).ShowDialog();
+                        new frmWaitingListNote((int)row.Cells["GhostBookingID"].Value, row.Cells["Notes"].Value.ToString()).ShowDialog();
                         GetWaitingList();
                         this.gridWatchList.Rows[index].Activate();
                         DeselectRows();
