@@ -529,8 +529,8 @@ namespace OPUS.Main
             // categories the IDs run 0 to 4. None starts checked, so the combo never opens empty.
             DataSet DS = new OPUS.BusinessLogic.Controllers.ScheduleController().GetQueueCategories();
 
-            cbo.Items.Add(new CboItemOpus((int)0, Guid.Empty, OPUS.UI.General.Properties.Resources.ResText_None));
-            cbo.Items.Add(new CboItemOpus((int)1, OPUS.UI.General.Properties.Resources.ResText_All));
+            cbo.Items.Add(new CboItemOpus(0, Guid.Empty, OPUS.UI.General.Properties.Resources.ResText_None));
+            cbo.Items.Add(new CboItemOpus(1, OPUS.UI.General.Properties.Resources.ResText_All));
             cbo.SetItemChecked(0, true);
 
 
@@ -558,8 +558,8 @@ namespace OPUS.Main
         {
             
             cbo.Items.Clear();
-            cbo.Items.Add(new CboItemOpus((int)0, OPUS.UI.General.Properties.Resources.ResText_None));
-            cbo.Items.Add(new CboItemOpus((int)1, OPUS.UI.General.Properties.Resources.ResText_All));
+            cbo.Items.Add(new CboItemOpus(0, OPUS.UI.General.Properties.Resources.ResText_None));
+            cbo.Items.Add(new CboItemOpus(1, OPUS.UI.General.Properties.Resources.ResText_All));
             cbo.SetItemChecked(0, true);
 
             for (int i = 2; i <= 6; i++)
@@ -579,7 +579,7 @@ namespace OPUS.Main
         {
             List<CboItemOpus> items = new List<CboItemOpus>();
 
-            items.Add(new CboItemOpus((int)-1, "(" + OPUS.UI.General.Properties.Resources.ResText_All + ")"));
+            items.Add(new CboItemOpus(-1, "(" + OPUS.UI.General.Properties.Resources.ResText_All + ")"));
 
             for (short index = 0; index <= 10; index++)
             {
@@ -600,9 +600,9 @@ namespace OPUS.Main
         {
             var cboBox = cboNextAppointmentType;
             cboBox.Items.Clear();
-            cboBox.Items.Add(new CboItemOpus((int)0, OPUS.UI.General.Properties.Resources.ResText_All));
-            cboBox.Items.Add(new CboItemOpus((int)1, OPUS.UI.General.Properties.Resources.ResText_ActiveBusiness));
-            cboBox.Items.Add(new CboItemOpus((int)2, OPUS.UI.General.Properties.Resources.ResText_ActiveEmployee));
+            cboBox.Items.Add(new CboItemOpus(0, OPUS.UI.General.Properties.Resources.ResText_All));
+            cboBox.Items.Add(new CboItemOpus(1, OPUS.UI.General.Properties.Resources.ResText_ActiveBusiness));
+            cboBox.Items.Add(new CboItemOpus(2, OPUS.UI.General.Properties.Resources.ResText_ActiveEmployee));
             cboBox.DisplayMember = "DisplayedName";
             cboBox.ValueMember = "ID";
             cboBox.SelectedIndex = 0;

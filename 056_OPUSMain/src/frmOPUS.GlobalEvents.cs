@@ -866,8 +866,8 @@ namespace OPUS.Main
             if (og.Permission.HasAccess(Entity.AddressProtectionLog, Permission.LogInAddressProtectedPatient) == false)
             {
                 og.AuditAddRecord(null, new OpusAuditEventArgs(
-                    ((Employee)og.ActiveEmployee).ActorID,
-                    ((Business)og.ActiveBusiness).ActorID,
+                    og.ActiveEmployee.ActorID,
+                    og.ActiveBusiness.ActorID,
                     actorID, AuditTable.NotSet, 0, 0, AuditType.Insert,
                     AuditEvent.AttemptWrongAdrProtLvl6Or7Pat, AuditSeverity.Assertion,
                     "PatientID " + actorID.ToString() + " attempt to open with code 6/7 without access"));
