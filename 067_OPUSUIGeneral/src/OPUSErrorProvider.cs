@@ -327,7 +327,7 @@ namespace OPUS.UI.General
 			{
 				// For numbers, MaxSize is an upper value bound, not a length. Note that the
 				// default of 0 rejects every positive value.
-				string errorText = CheckNumberValue(control.Text,(int)int.MinValue,maxsize);
+				string errorText = CheckNumberValue(control.Text,int.MinValue,maxsize);
 				if (errorText.Length != 0)
 				{
 					SetError(control,string.Format(errorText));

@@ -177,7 +177,7 @@ namespace OPUS.UI.General
 		{
 			// The stored value is a position in this printer's PaperSources list, not a RawKind,
 			// so the default's RawKind is matched to find that position; no match gives 0.
-			int raw = (int)p.DefaultPageSettings.PaperSource.RawKind;
+			int raw = p.DefaultPageSettings.PaperSource.RawKind;
 			for(int i = 0; i < p.PaperSources.Count; i++ ) 
 				if(p.PaperSources[i].RawKind == raw) 
 			{
@@ -191,9 +191,9 @@ namespace OPUS.UI.General
 		{
 			// Same as the paper source: stores the position of the default size in PaperSizes, or
 			// 0 when no RawKind matches.
-			int raw = (int)p.DefaultPageSettings.PaperSize.RawKind;
+			int raw = p.DefaultPageSettings.PaperSize.RawKind;
 			for(int i = 0; i < p.PaperSizes.Count; i++ )
-				if((int)p.PaperSizes[i].RawKind == raw)
+				if(p.PaperSizes[i].RawKind == raw)
 			{
 				_paperSize = i;
 				return;
