@@ -625,7 +625,7 @@ public partial class SchedulerUI : BaseUI
 				// When this application setting is true, the switch happens without asking.
 				// Otherwise the user is asked, except on a V8 customer change, where the answer
 				// stays No.
-				if ((bool)new OpusSetting().GetSetting(3000, 28, SettingType.Application))
+				if ((bool)new OpusSetting().GetSetting((int)SettingGroup.Scheduler, (byte)PlannerSettings.AutomaticallyActivate, SettingType.Application))
 				{
 					if (employeeActive)
 					{

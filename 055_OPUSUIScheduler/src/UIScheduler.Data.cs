@@ -488,7 +488,7 @@ namespace OPUS.UI.Scheduler
         internal void GetSchedulerSettings()
         {
             OpusSetting setting = new OpusSetting(false);
-            _groupSettings = setting.GetSettingGroup(3000);
+            _groupSettings = setting.GetSettingGroup(SettingGroup.Scheduler);
         }
         #region dynamic
         /// <summary>

@@ -52,7 +52,7 @@ namespace OPUS.UI.Scheduler
 		private void InitializeListBox()
 		{
 			opusSettings = new OpusSetting(false);
-			groupSettings = opusSettings.GetSettingGroup(3000);
+			groupSettings = opusSettings.GetSettingGroup(SettingGroup.Scheduler);
 			setting = groupSettings[PlannerSettings.THODA_SETTING].ValueToString();
 			// Pads short or empty stored values with "1" to 24 characters, so every Substring
 			// below is in range and columns with no stored flag start out shown.

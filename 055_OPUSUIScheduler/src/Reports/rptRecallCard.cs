@@ -780,7 +780,7 @@ namespace OPUS.UI.Scheduler.Reports
             }
             // This setting is stored as text and must parse as a boolean, otherwise
             // Convert.ToBoolean throws.
-            string s = this.settingController.GetSetting(3000, 46).ToString();
+            string s = this.settingController.GetSetting((int)SettingGroup.Scheduler, (byte)PlannerSettings.PlannerEmployeePrintingDate).ToString();
             this.arlblPrintDate.Visible = Convert.ToBoolean(s);
         }
 
