@@ -384,7 +384,7 @@ namespace OPUS.UI.Main
                 int actorID = CurrentActorID();
                 // Setting 27 of group 3000 ("Activate patients registered provider") decides whether activation goes
                 // straight on to the registration.
-                bool directEditRegistration = (bool)OpusGlobal.Instance().Setting.GetSetting(3000, (byte)27);
+                bool directEditRegistration = (bool)OpusGlobal.Instance().Setting.GetSetting((int)OPUS.Main.SettingGroup.Scheduler, (byte)OPUS.Main.PlannerSettings.ActivateProvider);
                 if (OpusGlobal.Instance().ChangeActiveCustomer(this, actorType, actorID, directEditRegistration, false, false, false))
                 {
                     _customerSearchResult.CustomerID = actorID;
