@@ -325,8 +325,8 @@ namespace OPUS.UI.Main
         {
             // Reads options 3 and 4 from settings group 4200 as four-row insert mode and the VAT
             // column.
-            _fourRows = (bool)_opusGlobal.Setting.GetSetting(4200, (byte)3);
-            _showVAT = (bool)_opusGlobal.Setting.GetSetting(4200, (byte)4);
+            _fourRows = (bool)_opusGlobal.Setting.GetSetting((short)OPUS.Global.OpusGlobal.PanelIDs.frmClientMain, (byte)OPUS.Global.OpusGlobal.SettingIDs.DisableFourRowsText);
+            _showVAT = (bool)_opusGlobal.Setting.GetSetting((short)OPUS.Global.OpusGlobal.PanelIDs.frmClientMain, (byte)OPUS.Global.OpusGlobal.SettingIDs.RecordTxtToolBox_ShowWAT);
         }
 
         /// <summary>

@@ -82,8 +82,8 @@ namespace OPUS.UI.Main
 
             // Setting 4200 is read twice. Its Enabled flag unlocks the price group box and its
             // Value unlocks the VAT combo.
-            bool surfaceIsVAT = (Boolean)settings.GetSetting(4200, GeneralSettingProperties.Value);
-            if ((Boolean)settings.GetSetting(4200, GeneralSettingProperties.Enabled))
+            bool surfaceIsVAT = (Boolean)settings.GetSetting((int)SettingsGroup.priceListToolbox, GeneralSettingProperties.Value);
+            if ((Boolean)settings.GetSetting((int)SettingsGroup.priceListToolbox, GeneralSettingProperties.Enabled))
                 groupBox5.Enabled = true;
 
             if (surfaceIsVAT)
@@ -150,8 +150,8 @@ namespace OPUS.UI.Main
 
             OpusSetting settings = new OpusSetting(false);
 
-            bool surfaceIsVAT = (Boolean)settings.GetSetting(4200, GeneralSettingProperties.Value);
-            if ((Boolean)settings.GetSetting(4200, GeneralSettingProperties.Enabled))
+            bool surfaceIsVAT = (Boolean)settings.GetSetting((int)SettingsGroup.priceListToolbox, GeneralSettingProperties.Value);
+            if ((Boolean)settings.GetSetting((int)SettingsGroup.priceListToolbox, GeneralSettingProperties.Enabled))
                 groupBox5.Enabled = true;
 
             if (surfaceIsVAT)

@@ -2403,7 +2403,7 @@ namespace OPUS.UI.Main
         {
             // Reads setting 1 of group 2000 directly. Both 1 (last name) and 2 (SSN) go to the
             // company name box, because the firm layout has neither field.
-            byte foc1 = (byte)_objGlobal.Setting.GetSetting(2000, (byte)1);
+            byte foc1 = (byte)_objGlobal.Setting.GetSetting((short)OPUS.Global.OpusGlobal.PanelIDs.frmSearchSettings, (byte)OPUS.Global.OpusGlobal.SettingIDs.SearchSettingsCursor);
 
             switch (foc1)
             {
@@ -2499,7 +2499,7 @@ namespace OPUS.UI.Main
 
         private void SetCursorTechnician()
         {
-            byte foc1 = (byte)_objGlobal.Setting.GetSetting(2000, (byte)1);
+            byte foc1 = (byte)_objGlobal.Setting.GetSetting((short)OPUS.Global.OpusGlobal.PanelIDs.frmSearchSettings, (byte)OPUS.Global.OpusGlobal.SettingIDs.SearchSettingsCursor);
 
             switch (foc1)
             {
