@@ -114,7 +114,7 @@ namespace OPUS.UI.Scheduler
         private void IniInsertMenu() 
         {
             OpusGlobal opusGlobal = OpusGlobal.Instance();
-            object bookingListID = opusGlobal.Setting.GetSetting(8003, (byte)1);
+            object bookingListID = opusGlobal.Setting.GetSetting(LoadComboBox.BookingModelListGroupcode, (byte)1);
 
             // A null setting, "-1" or "0" means no list is chosen. Equals compares against
             // strings, so these two values match only when the setting comes back as a string.
@@ -457,7 +457,7 @@ namespace OPUS.UI.Scheduler
         private void IniInsertMenuPreblock()
         {
             OpusGlobal opusGlobal = OpusGlobal.Instance();
-            object preBlockListID = opusGlobal.Setting.GetSetting(8005, (byte)1);
+            object preBlockListID = opusGlobal.Setting.GetSetting(LoadComboBox.PreblockmodellistGroupcode, (byte)1);
 
             if (preBlockListID == null || preBlockListID.Equals("-1") || preBlockListID.Equals("0"))
                 IniInsertMenuPreblockOld();
