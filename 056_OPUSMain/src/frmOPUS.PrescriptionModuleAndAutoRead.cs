@@ -488,7 +488,7 @@ namespace OPUS.Main
             OpusSetting opusSetting = new OpusSetting(false);
 
             // Optin Auto reading
-            Object objSettingValue = opusSetting.GetSetting(11000, 25);
+            Object objSettingValue = opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadInBackground);
             // A missing setting means no Optin reading. A present value is cast to bool, so it
             // must hold a bool.
             if (objSettingValue != null)
