@@ -301,7 +301,7 @@ namespace OPUS.UI.Scheduler
 
         /// <summary>
         /// Adds other-provider bookings to the same-day index, avoiding duplicates
-        /// (a booking might already be in the index from Plan 1 data).
+        /// (a booking might already be in the index from the fetched bookings).
         /// </summary>
         private void SupplementSameDayIndex(List<Booking> otherProviderBookings)
         {
@@ -407,7 +407,7 @@ namespace OPUS.UI.Scheduler
 
 
         /// <summary>
-        /// Builds an index of same-day bookings per patient from already-fetched Plan 1 data.
+        /// Builds an index of same-day bookings per patient from the already-fetched bookings.
         /// Index key: patient.ActorID → list of bookings for that patient on each date.
         /// </summary>
         private void BuildSameDayIndex(TimeSlots bookings)
@@ -438,7 +438,7 @@ namespace OPUS.UI.Scheduler
         {
             var result = new List<Booking>();
 
-            // Collect unique patients from Plan 1 bookings
+            // Collect unique patients from the fetched bookings
             var patients = new Dictionary<int, OPUS.Data.Main.Patient>();
             // The date range covers only the days of the bookings that qualify.
             DateTime earliest = DateTime.MaxValue, latest = DateTime.MinValue;
