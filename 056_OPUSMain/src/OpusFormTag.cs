@@ -1,4 +1,4 @@
-// A child window's Tag (frmOpus.WindowsAndMenus.cs) that keeps the bounds its window had before the
+// A child window's Tag (frmOPUS.WindowsAndMenus.cs) that keeps the bounds its window had before the
 // window menu's Maximize (maximizeToolStripMenuItem_Click) filled the main window with it; Restore down
 // (RestoreDown_ToolStripMenuItem_Click) puts them back. An empty RestoreSize means no size was kept.
 using System.Drawing;

@@ -1,5 +1,5 @@
 // OpenAutoReaderReadFile and OpenAutoReaderReports. The Accounting menu's Automatic entry of payments items
-// (frmOpus.WindowsAndMenus.cs: Read file without a kind, Credicare, Svea Finans, Payzmart, PayEx,
+// (frmOPUS.WindowsAndMenus.cs: Read file without a kind, Credicare, Svea Finans, Payzmart, PayEx,
 // Rivr) and the Elderix functions ("ReadFile", the reports) call them with the kind of reading
 // (AutoReadEnum; None reads a file from disk); they hand on to 007's auto reader, clsUOAutoReader.AutoRead2, which opens
 // the payment reading window frmAutoRead for that kind, and OpenReports2, which opens the read files' reports

@@ -1,5 +1,5 @@
 // Openers, each opening a classic screen as the others are opened: the Accounting menu's mnuInvoices handler
-// (frmOpus.WindowsAndMenus.cs, and frmRALLAVIK's copy) opens the invoice list through
+// (frmOPUS.WindowsAndMenus.cs, and frmRALLAVIK's copy) opens the invoice list through
 // OpenPrintInvoicesList (007's Service.GetPrintInvoicesList, frmUtskriftFakturor); Options - This workstation > Digital
 // imaging software (mnuDigtalImgSoftw_Click in frmOPUS.LoadAndMenus.cs) the X-ray link settings through
 // OpenSetupWorkstationDigitalImaging (Service.GetCfgDigitalNorradorForm, frmDigitalNorrador). OpusGlobal's

@@ -1,10 +1,10 @@
 // The openers of 032's communication screens that frmOPUS calls.
 // OpenSMS, the two forms of it that OpusGlobal_OpenSMS (frmOPUS.PatientGlobalEvents.cs) hands OpusGlobal's SMS requests to (055's
 // booking and scheduler, 032's sent-SMS list: OpusGlobal.OpenSMSWindow), shows frmSMS for the messages (with the booking
-// when there is one) and returns its result; OpenSMSSentList/OpenSMSRecievedList (the SMS list menu, frmOpus.WindowsAndMenus.cs) and
+// when there is one) and returns its result; OpenSMSSentList/OpenSMSRecievedList (the SMS list menu, frmOPUS.WindowsAndMenus.cs) and
 // OpenEmailHistory (the e-mail list menu, and the Elderix function "EmailHistory" with true) open the lists inside the
 // main window. The Send SMS handlers mnuSendSMS1_Click (Patient menu) and mnuSendSMS2_Click (Tools menu) call
-// SendPatientSMS/SendGeneralSMS (they stand in frmOpus.WindowsAndMenus.cs). CloseOpenWindows, which the FM
+// SendPatientSMS/SendGeneralSMS (they stand in frmOPUS.WindowsAndMenus.cs). CloseOpenWindows, which the FM
 // notifications button calls first, closes the windows open in the main window as the Window menu's item does.
 using System;
 using System.Collections;

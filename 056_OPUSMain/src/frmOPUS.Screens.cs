@@ -1,4 +1,4 @@
-// Called by frmOPUS.PatientGlobalEvents.cs, .MenuHandlers.cs, frmOpus.WindowsAndMenus.cs and the designer's wiring
+// Called by frmOPUS.PatientGlobalEvents.cs, .MenuHandlers.cs, frmOPUS.WindowsAndMenus.cs and the designer's wiring
 // lines, as the sibling items are: the openers of the info channel (Help > Info channel, OpusGlobal.OpenInfoChannel),
 // the service functions (Tools > Service functions), the file management (OpusGlobal.OpenFileManagement/AddFileManagement:
 // 018's frmFileManagement over a dental record's files or the files handed in) and the treatment plan (OpusGlobal

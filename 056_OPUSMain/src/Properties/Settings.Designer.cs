@@ -1,5 +1,5 @@
 // The user settings of OPUS.Main that the code reads (frmOPUS.LoadAndMenus.cs LoadSettings/SaveSettings,
-// frmOpus.WindowsAndMenus.cs language change).
+// frmOPUS.WindowsAndMenus.cs language change).
 namespace OPUS.Main.Properties {
     
     
