@@ -1,3 +1,0 @@
-namespace OPUS.UI.General
-{
-}
