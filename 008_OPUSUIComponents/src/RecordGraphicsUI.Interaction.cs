@@ -34,19 +34,19 @@ namespace OPUS.UI.Components
 				else
 				{
 					ToothSurface toothSurface = null;
-					int num = 0;
-					bool flag = false;
+					int i = 0;
+					bool surfaceUnmarked = false;
 					// Marked surfaces are tested before tooth outlines, so a second click on a
 					// marked surface unmarks it instead of marking it again.
 					int count = this._selectedMarkedCollection.Count;
 					if (count > 0)
 					{
-						for (num = 0; num < count; num++)
+						for (i = 0; i < count; i++)
 						{
-							ToothSurface item = this._selectedMarkedCollection[num];
+							ToothSurface item = this._selectedMarkedCollection[i];
 							if (item.SurfaceGraphicsPath.IsVisible(x, y))
 							{
-								flag = true;
+								surfaceUnmarked = true;
 								// Removing during the loop is only allowed because the break
 								// follows at once, so the stale count is never used again.
 								this._selectedMarkedCollection.Remove(item);
@@ -60,11 +60,11 @@ namespace OPUS.UI.Components
 					}
 					// Quadrants are searched in order 1 to 4, incisors to premolars first, and the
 					// search stops at the first hit.
-					if (!flag)
+					if (!surfaceUnmarked)
 					{
-						for (num = 11; num <= 15; num++)
+						for (i = 11; i <= 15; i++)
 						{
-							toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+							toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 							if (toothSurface != null)
 							{
 								break;
@@ -74,9 +74,9 @@ namespace OPUS.UI.Components
 						// view. In the 28-tooth milk view they are skipped.
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 16; num <= 18; num++)
+							for (i = 16; i <= 18; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -85,9 +85,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 21; num <= 25; num++)
+							for (i = 21; i <= 25; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -96,9 +96,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 26; num <= 28; num++)
+							for (i = 26; i <= 28; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -107,9 +107,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 31; num <= 35; num++)
+							for (i = 31; i <= 35; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -118,9 +118,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 36; num <= 38; num++)
+							for (i = 36; i <= 38; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -129,9 +129,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null)
 						{
-							for (num = 41; num <= 45; num++)
+							for (i = 41; i <= 45; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -140,9 +140,9 @@ namespace OPUS.UI.Components
 						}
 						if (toothSurface == null && this._graphicsViewStyle == GraphicsViewStyle.Show32)
 						{
-							for (num = 46; num <= 48; num++)
+							for (i = 46; i <= 48; i++)
 							{
-								toothSurface = this._teethCollection2[num].CheckIfInsideStartSurfaces(x, y);
+								toothSurface = this._teethCollection2[i].CheckIfInsideStartSurfaces(x, y);
 								if (toothSurface != null)
 								{
 									break;
@@ -185,15 +185,15 @@ namespace OPUS.UI.Components
 							// The cast is to StartRootSurface, not just RootSurface. This copy
 							// also needs ShortRootPath, which only that type carries.
 							StartRootSurface startRootSurface = (StartRootSurface)toothSurface;
-							StartRootSurface startRootSurface2 = new StartRootSurface();
-							startRootSurface2.ToothNumber = startRootSurface.ToothNumber;
-							startRootSurface2.SurfaceGraphicsPath = (GraphicsPath)startRootSurface.SurfaceGraphicsPath.Clone();
-							startRootSurface2.ShortRootPath = (GraphicsPath)startRootSurface.ShortRootPath.Clone();
-							startRootSurface2.SurfacePoint = startRootSurface.SurfacePoint;
-							startRootSurface2.SurfaceType = startRootSurface.SurfaceType;
-							startRootSurface2.CodeX = startRootSurface.CodeX;
-							this._selectedMarkedCollection.Add(startRootSurface2);
-							this._graphicsForm.PictureBox1.Invalidate(Rectangle.Truncate(startRootSurface2.SurfaceGraphicsPath.GetBounds()));
+							StartRootSurface markedRootSurface = new StartRootSurface();
+							markedRootSurface.ToothNumber = startRootSurface.ToothNumber;
+							markedRootSurface.SurfaceGraphicsPath = (GraphicsPath)startRootSurface.SurfaceGraphicsPath.Clone();
+							markedRootSurface.ShortRootPath = (GraphicsPath)startRootSurface.ShortRootPath.Clone();
+							markedRootSurface.SurfacePoint = startRootSurface.SurfacePoint;
+							markedRootSurface.SurfaceType = startRootSurface.SurfaceType;
+							markedRootSurface.CodeX = startRootSurface.CodeX;
+							this._selectedMarkedCollection.Add(markedRootSurface);
+							this._graphicsForm.PictureBox1.Invalidate(Rectangle.Truncate(markedRootSurface.SurfaceGraphicsPath.GetBounds()));
 							this._graphicsForm.PictureBox1.Update();
 						}
 						else if (toothSurface is TriangleSurface)
@@ -489,7 +489,7 @@ namespace OPUS.UI.Components
 		private void PictureBox2_Paint(object sender, PaintEventArgs e)
 		{
 			int count = 0;
-			int num = 0;
+			int i = 0;
 			// _graphics is borrowed from the paint event only for this call. It is cleared at the
 			// end and must not be used after this method returns.
 			this._graphics = e.Graphics;
@@ -499,9 +499,9 @@ namespace OPUS.UI.Components
 			count = this._selectedSurfaceCollection2.Count;
 			try
 			{
-				for (num = 0; num < count; num++)
+				for (i = 0; i < count; i++)
 				{
-					ToothSurface toothSurface = this._selectedSurfaceCollection2[num];
+					ToothSurface toothSurface = this._selectedSurfaceCollection2[i];
 					if (toothSurface.OCode == PaintStyle.oKodeOvertallig)
 					{
 						toothSurface.DrawSurface(ref this._graphics, ref pen);
@@ -512,12 +512,12 @@ namespace OPUS.UI.Components
 			{
 			}
 			count = this._selectedMarkedCollection.Count;
-			for (num = 0; num < count; num++)
+			for (i = 0; i < count; i++)
 			{
-				ToothSurface toothSurface2 = this._selectedMarkedCollection[num];
-				if (toothSurface2.OCode == PaintStyle.oKodeOvertallig)
+				ToothSurface toothSurface = this._selectedMarkedCollection[i];
+				if (toothSurface.OCode == PaintStyle.oKodeOvertallig)
 				{
-					toothSurface2.DrawSurface(ref this._graphics, ref pen);
+					toothSurface.DrawSurface(ref this._graphics, ref pen);
 				}
 			}
 			this._graphics = null;
@@ -527,7 +527,7 @@ namespace OPUS.UI.Components
 		private void PictureBox1_Paint2(object sender, PaintEventArgs e)
 		{
 			int count = 0;
-			int num = 0;
+			int i = 0;
 			this._graphics = e.Graphics;
 			this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 			this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
@@ -535,9 +535,9 @@ namespace OPUS.UI.Components
 			count = this._selectedSurfaceCollection2.Count;
 			try
 			{
-				for (num = 0; num < count; num++)
+				for (i = 0; i < count; i++)
 				{
-					ToothSurface toothSurface = this._selectedSurfaceCollection2[num];
+					ToothSurface toothSurface = this._selectedSurfaceCollection2[i];
 					if (toothSurface != null)
 					{
 						// Surface types 0-12 are crown surfaces and types 13 and up are root
@@ -565,9 +565,9 @@ namespace OPUS.UI.Components
 			}
 			// Marked surfaces are drawn last, on top, whatever the visible areas are.
 			count = this._selectedMarkedCollection.Count;
-			for (num = 0; num < count; num++)
+			for (i = 0; i < count; i++)
 			{
-				this._selectedMarkedCollection[num].DrawSurface(ref this._graphics, ref pen);
+				this._selectedMarkedCollection[i].DrawSurface(ref this._graphics, ref pen);
 			}
 			this._graphics = null;
 			pen.Dispose();
@@ -649,7 +649,6 @@ namespace OPUS.UI.Components
 			{
 				DictionaryEntry dictionaryEntry = (DictionaryEntry)current;
 				Tooth2 tooth = this._teethCollection2[(int)dictionaryEntry.Key];
-				SurfaceCollection2 startSurfacesCollection = tooth.StartSurfacesCollection;
 				if (!this.IsMilkTeeth || tooth.MilkToothNumber != 0)
 				{
 					Rectangle rectangle = tooth.ToothNumberDisplay.GetRectangle();
@@ -858,7 +857,6 @@ namespace OPUS.UI.Components
 
 		public void InsertMilkTooth(ref Tooth2 tooth)
 		{
-			int num = (int)tooth.ToothNumber;
 			StartCrownSurface startCrownSurface = new StartCrownSurface();
 			ToothSurface toothSurface = tooth.StartSurfacesCollection[0];
 			startCrownSurface.ToothNumber = toothSurface.ToothNumber;
@@ -890,24 +888,24 @@ namespace OPUS.UI.Components
 		/// </summary>
 		private void PerioValue_Click(object sender, EventArgs e)
 		{
-			byte b = 0;
-			byte b2 = 0;
+			byte toothNumber = 0;
+			byte perioValue = 0;
 			bool isBlodning = false;
 			if (this._graphicsForm.ToothNumber.Text != string.Empty)
 			{
-				b = byte.Parse(this._graphicsForm.ToothNumber.Text);
+				toothNumber = byte.Parse(this._graphicsForm.ToothNumber.Text);
 			}
 			if (this._graphicsForm.PerioInsertValue.Text != string.Empty)
 			{
-				b2 = byte.Parse(this._graphicsForm.PerioInsertValue.Text);
+				perioValue = byte.Parse(this._graphicsForm.PerioInsertValue.Text);
 			}
-			if (b != 0 && b2 != 0)
+			if (toothNumber != 0 && perioValue != 0)
 			{
 				if (this._graphicsForm.Blodning.Checked)
 				{
 					isBlodning = true;
 				}
-				this.InsertPerioValue(b, b2, isBlodning);
+				this.InsertPerioValue(toothNumber, perioValue, isBlodning);
 			}
 			this._graphicsForm.ToothNumber.Text = "";
 			this._graphicsForm.PerioInsertValue.Text = "";
@@ -924,7 +922,7 @@ namespace OPUS.UI.Components
 				return;
 			}
 			// Indexed directly by tooth number, from 11 to 48. Teeth without a row stay 0.
-			int[] array = new int[49];
+			int[] deepestPockets = new int[49];
 			this._ds = OpusGlobal.Instance().DentalWebService.GetPeriodontalDeepestPocketByPatientID(OpusGlobal.Instance().ActiveCustomer.ActorID, 1);
 			if (this._ds.Periodontal.Rows.Count != 0)
 			{
@@ -937,7 +935,7 @@ namespace OPUS.UI.Components
 						PeriodontalDeepestPocket.ToothRow toothRow = childRows[i];
 						int toothNo = toothRow.ToothNo;
 						short deep = toothRow.Deep;
-						array[toothNo] = (int)deep;
+						deepestPockets[toothNo] = (int)deep;
 					}
 				}
 			}
@@ -947,18 +945,18 @@ namespace OPUS.UI.Components
 			this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 			this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
 			// Walks 48 down to 41 and 38 to 31 on the lower image, then 28 to 21 and 18 to 11 on
-			// the upper one. Setting b to 39, 29 or 19 lets the decrement land on 38, 28 or 18.
-			for (byte b = 48; b >= 11; b -= 1)
+			// the upper one. Setting toothNumber to 39, 29 or 19 lets the decrement land on 38, 28 or 18.
+			for (byte toothNumber = 48; toothNumber >= 11; toothNumber -= 1)
 			{
-				Tooth2 tooth = this._teethCollection2[b];
+				Tooth2 tooth = this._teethCollection2[toothNumber];
 				Rectangle rectangle = tooth.PerioDisplayer.GetRectangle();
 				if (GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio)
 				{
-					array[(int)tooth.ToothNumber] = 0;
+					deepestPockets[(int)tooth.ToothNumber] = 0;
 				}
 				GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio = false;
 				// Depths above 4 are filled IndianRed. For example, 5 is red and 4 is white.
-				if (array[(int)tooth.ToothNumber] > 4)
+				if (deepestPockets[(int)tooth.ToothNumber] > 4)
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.IndianRed), rectangle);
 				}
@@ -966,15 +964,15 @@ namespace OPUS.UI.Components
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.White), rectangle);
 				}
-				this._graphics.DrawString(array[(int)tooth.ToothNumber].ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
+				this._graphics.DrawString(deepestPockets[(int)tooth.ToothNumber].ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
 				this._graphics.DrawEllipse(pen, rectangle);
-				if (b == 41)
+				if (toothNumber == 41)
 				{
-					b = 39;
+					toothNumber = 39;
 				}
 				else
 				{
-					if (b == 31)
+					if (toothNumber == 31)
 					{
 						// After tooth 31 the lower image is done, so drawing moves to the upper
 						// bitmap.
@@ -983,13 +981,13 @@ namespace OPUS.UI.Components
 						this._graphics = Graphics.FromImage(this._graphicsForm.PicPerioUP.Image);
 						this._graphics.SmoothingMode = SmoothingMode.HighQuality;
 						this._graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit;
-						b = 29;
+						toothNumber = 29;
 					}
 					else
 					{
-						if (b == 21)
+						if (toothNumber == 21)
 						{
-							b = 19;
+							toothNumber = 19;
 						}
 					}
 				}

@@ -1656,11 +1656,11 @@ namespace OPUS.UI.Main
 
                                 if (_dsLnkTreatmentListChosen != null)
                                 {
-                                    DataTable dataTable2 = null;
-                                    dataTable2 = _dsLnkTreatmentListChosen.Tables["LnkTreatmentList"];
-                                    if (dataTable2 != null)
+                                    DataTable linkTable = null;
+                                    linkTable = _dsLnkTreatmentListChosen.Tables["LnkTreatmentList"];
+                                    if (linkTable != null)
                                     {
-                                        ctrlTreatments.ForeignDataTable = dataTable2;
+                                        ctrlTreatments.ForeignDataTable = linkTable;
                                         ctrlTreatments.ForeignValueColumn = "Treatment_GUID";
                                         ctrlTreatments.ForeignSortColumn = "Priority";
                                         ctrlTreatments.ForeignBaseColumn = "TreatmentList_GUID";
@@ -2346,7 +2346,7 @@ namespace OPUS.UI.Main
                 dataRows = dataTable.Select(filterExpression);
                 if (dataRows.Length > 0)
                 {
-                    dataRow = (DataRow)dataRows[0];
+                    dataRow = dataRows[0];
                 }
 
                 if (listName == "")

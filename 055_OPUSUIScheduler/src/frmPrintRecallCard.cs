@@ -1232,7 +1232,7 @@ namespace OPUS.UI.Scheduler
                 else
                 {
                     // A null NotifyType counts as card, email and SMS all allowed.
-                    notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                    notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                 }
                 if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.CallingCard) == (int)DeliveryMessageType.CallingCard || (force && _bookingList.ContainsKey(int.Parse(_ds.Tables["Booking"].Rows[i]["BookingID"].ToString()))))
                 {
@@ -1372,7 +1372,7 @@ namespace OPUS.UI.Scheduler
                     }
                     else
                     {
-                        notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                        notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                     }
                     if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Email) == (int)DeliveryMessageType.Email)
                     {
@@ -1437,7 +1437,7 @@ namespace OPUS.UI.Scheduler
             }
             else
             {
-                notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
             }
             if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Sms) == (int)DeliveryMessageType.Sms)
             {
@@ -1549,9 +1549,9 @@ namespace OPUS.UI.Scheduler
             if (force)
             {
                 //all notify target is the calling card, so we have to change the value for the same
-                foreach (DataRow row1 in dsReturn.Tables["Booking"].Rows)
+                foreach (DataRow returnRow in dsReturn.Tables["Booking"].Rows)
                 {
-                    row1["NotifyType"] = DeliveryMessageType.CallingCard;
+                    returnRow["NotifyType"] = DeliveryMessageType.CallingCard;
                 }
             }
 
@@ -1759,7 +1759,7 @@ namespace OPUS.UI.Scheduler
                 }
                 else
                 {
-                    notifyType = (DeliveryMessageType)DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
+                    notifyType = DeliveryMessageType.CallingCard + (int)DeliveryMessageType.Email + (int)DeliveryMessageType.Sms;
                 }
                 deliveryType = (DeliveryMessageType)short.Parse(row["DeliveryMessageType"].ToString());
                 if (DontCheckRecall || ((int)notifyType & (int)DeliveryMessageType.Email) == (int)DeliveryMessageType.Email)
