@@ -765,6 +765,11 @@ namespace OPUS.UI.Dental
                     response = TandenValidateClaimRequest_V5(pOrgNo, ref dsClaim, claimMode);
                     synchStatus.Close();
 
+                    if (response == null)
+                    {
+                        return null;
+                    }
+
                     bool success = true;
 
                     // A single Rejected item makes the whole validation fail. A missing item list
@@ -837,8 +842,8 @@ namespace OPUS.UI.Dental
                 return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V5(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
             }
 
-            // null means no patient is selected. ValidateRequest_V5 reads response.itemresult
-            // directly after this call.
+            // null means no patient is selected. ValidateRequest_V5 then returns null without
+            // reading the item results.
             return null;
 
         }
