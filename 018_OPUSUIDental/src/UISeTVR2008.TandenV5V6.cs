@@ -737,6 +737,10 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
                     string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
                     claimQuery = this.TandenValidateClaimRequest_V6(orgNo, ref dsClaim, claimMode);
                     frm.Close();
+                    if (claimQuery == null)
+                    {
+                        return null;
+                    }
                     bool authToContinue = true;
                     if (claimQuery.itemresult != null)
                     {
