@@ -914,6 +914,9 @@ namespace OPUS.UI.Dental
 
                     frmResponse.Close();
 
+                    if (validateResponse == null)
+                        return null;
+
                     // One rejected item fails the whole claim. A null itemresult counts as
                     // approved.
                     bool validationApproved = true;
