@@ -508,6 +508,8 @@ namespace OPUS.UI.Dental
                     validationResult = TandenValidateClaimRequest_V8(businessNo, ref dsClaim, claimMode);
 
                     fc.Close();
+                    if (validationResult == null)
+                        return null;
 
                     // Validation counts as not approved only when some item comes back with status
                     // D (denied). Other item statuses do not change the message shown.

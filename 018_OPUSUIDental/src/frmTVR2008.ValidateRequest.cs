@@ -141,6 +141,10 @@ namespace OPUS.UI.Dental
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V8(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // This compares the exact type. Any other response leaves
                     // claimResponse6Type_V8 null.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type))

@@ -1,4 +1,8 @@
 using System;
+using System.Data;
+using System.Runtime.Serialization;
+using System.Windows.Forms;
+using OPUS.Global;
 using OPUS.UI.Dental;
 using Xunit;
 
@@ -18,6 +22,39 @@ namespace UIDental.Tests
             Assert.False(ui.IsATBEnabledCheckByDate("20170101", start));
             Assert.False(ui.IsATBEnabledCheckByDate("20170315 registrerad", start));
             Assert.False(ui.IsATBEnabledCheckByDate("ingen registrering", start));
+        }
+
+        // Validating a claim while no patient is selected: the user closes the patient search that the validation
+        // opens, nothing is sent to FK, and the validation ends without a result (the claim form then returns false).
+        [Fact]
+        public void ValidationWithoutASelectedPatientEndsWithoutAResult()
+        {
+            OpusGlobal og = OpusGlobal.Instance();
+            EmployeeHandler employee = (EmployeeHandler)FormatterServices.GetUninitializedObject(typeof(EmployeeHandler));
+            employee.Data = new OPUS.Data.Main.Employee();
+            og.ActiveEmployeeHandler = employee;
+            BusinessHandler business = (BusinessHandler)FormatterServices.GetUninitializedObject(typeof(BusinessHandler));
+            business.Data = new OPUS.Data.Main.Business();
+            og.ActiveBusinessHandler = business;
+            og.DelOpenCustomerSearch = (sender, e) => new CustomerSearchResult { DialogResult = DialogResult.Cancel };
+            DataSet claim = new DataSet();
+            DataTable message = claim.Tables.Add("SeClaimMessage");
+            foreach (string c in new[] { "PatientActor_ID", "ClinicID", "ProviderSocialInsuranceNo", "ATBUsageCount", "ATBAmount", "HighCostResetFlag" })
+                message.Columns.Add(c, typeof(object));
+            message.Rows.Add(4711);
+            claim.Tables.Add("SEClaimMessageTreatments").Columns.Add("SEClaimMessageTreatmentsID", typeof(int));
+            try
+            {
+                object result = new UISeTVR2008().ValidateRequest_V8(claim, 0, 0m, 0m, 0, false, 0, 0, false, false, DateTime.Today,
+                    OPUS.Main.FKClaimMode.New, null, false);
+                Assert.Null(result);
+            }
+            finally
+            {
+                og.DelOpenCustomerSearch = null;
+                og.ActiveEmployeeHandler = null;
+                og.ActiveBusinessHandler = null;
+            }
         }
     }
 }
