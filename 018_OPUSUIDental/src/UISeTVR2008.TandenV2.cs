@@ -477,6 +477,8 @@ public partial class UISeTVR2008 : BaseUI
                 // refers to the returned dataset.
                 validateClaimResponseType = TandenValidateClaimRequest_V2(orgNo, ref dsClaim, claimMode);
                 frmStatus.Close();
+                if (validateClaimResponseType == null)
+                    return null;
                 bool isClaimApproved = true;
                 // One REJECTED item fails the whole claim. A null itemresult counts as approved.
                 if (validateClaimResponseType.itemresult != null)

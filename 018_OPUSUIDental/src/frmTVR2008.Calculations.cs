@@ -613,6 +613,10 @@ using OPUS.BusinessLogic.Helpers;
                     object dResponse = _uiTVR2008Dental.ValidateRequest_V2(_claim.dsTVR, _ATBUsesCount, SelfDeductableAmount, withGiventTeethCount,
                         teethCount, untreatedTeethCount, resetAccHighCost, usePlannedTreatmentdate, resetAccHighCostDate, _claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // The exact-type check means any other result leaves claimResponse2Type at its
                     // previous value.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type))
