@@ -162,7 +162,7 @@ namespace OPUS.UI.Scheduler
 
                     start = (DateTime)dr["PeriodStart"];
                     Period period = new Period((int)dr["PeriodID"],
-                                               booking,
+                                               newBooking,
                                                start.Hour,
                                                start.Minute,
                                                (int)dr["PeriodDuration"],
