@@ -329,7 +329,7 @@ Friend Class AddressHistory
         Me.PatientPersonNumber = simpleCustomer.BirthDate.ToShortDateString()
 
         ' Hvis kunden ikke har fakturaresipient skal fakturaresipient være den samme som pasienten.
-        If guardianDs Is Nothing Then
+        If guardianDs Is Nothing OrElse guardianDs.Tables(0).Rows.Count = 0 Then
             Me.InvoiceAdress1 = simpleCustomer.Address1
             Me.InvoiceAdress2 = simpleCustomer.Address2
             Me.InvoicePostalCode = DataKonv.settPostNr(simpleCustomer.PostalCode)
