@@ -475,7 +475,7 @@ ErrLabel:
                 Case 14, 15 : intInvPos = GetInvPos(intToothNr)
                 Case Else : intInvPos = GetInvPos(intToothNr) + 1
             End Select
-            If intInvPos = 0 Then
+            If GetInvPos(intToothNr) = 0 Then
                 Exit Property
             End If
 
@@ -540,6 +540,7 @@ ErrLabel:
     Public Function Add(ByRef objTooth As BTooth, ByRef strToothNr As String) As BTooth
         'add the item to the collection
         mCol.Add(objTooth, strToothNr)
+        Add = objTooth
     End Function
 
     ''' <summary>

@@ -17,4 +17,15 @@ Public Class PerioPocketValueTests
         Assert.Equal("", perios.ConvValFromDB(" "))
     End Sub
 
+    ' The Inv string holds one character per furcation site; a second furcation value given for a tooth without
+    ' furcation sites (an incisor) is not stored, and the first site, tooth 14's, keeps its value.
+    <Fact>
+    Public Sub FurcationValueOfAToothWithoutFurcationIsNotStored()
+        Dim perio As New BPerio()
+        perio.SplitFromDB_Inv_PLI_GI("", "", "")
+        perio.Inv(14) = "2"
+        perio.AdvInv2(11) = "3"
+        Assert.Equal("2", perio.Inv(14))
+    End Sub
+
 End Class
