@@ -99,7 +99,7 @@ Partial Public Class BPerios
                 End If
 
                 strSupraCalculus = ifNull(rs.Fields("SupraCalculus").Value)
-                If Len(strSubCalculus) < 32 Then
+                If Len(strSupraCalculus) < 32 Then
                     strSupraCalculus = strSupraCalculus & New String(Chr(32), 32 - Len(strSupraCalculus))
                 End If
 
@@ -176,7 +176,7 @@ Partial Public Class BPerios
 ' Closes the recordset if it is still open and hands the error to ClassError. Examinations added
 ' before the failure stay in the collection.
 PROC_ERR:
-        If rs.State <> 0 Then
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then
             rs.Close()
         End If
         rs = Nothing
@@ -270,7 +270,7 @@ PROC_ERR:
             End If
 
             strSupraCalculus = ifNull(rs.Fields("SupraCalculus").Value)
-            If Len(strSubCalculus) < 32 Then
+            If Len(strSupraCalculus) < 32 Then
                 strSupraCalculus = strSupraCalculus & New String(Chr(32), 32 - Len(strSupraCalculus))
             End If
 
@@ -329,7 +329,7 @@ PROC_ERR:
         Exit Sub
 
 PROC_ERR:
-        If rs.State <> 0 Then
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then
             rs.Close()
         End If
         rs = Nothing
@@ -426,7 +426,7 @@ PROC_ERR:
         Exit Sub
 
 PROC_ERR:
-        If rs.State <> 0 Then
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then
             rs.Close()
         End If
         rs = Nothing
