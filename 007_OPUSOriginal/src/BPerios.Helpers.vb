@@ -38,7 +38,7 @@ Partial Public Class BPerios
 ErrorHandler:
 
         ' A State of 0 means the recordset is closed, so only an open one is closed here.
-        If rs.State <> 0 Then rs.Close()
+        If Not rs Is Nothing AndAlso rs.State <> 0 Then rs.Close()
         rs = Nothing
         ClassError("BPerio2.Perios", "GetCompanyInfo", Err)
 
@@ -81,7 +81,7 @@ ErrorHandler:
 
 ErrorHandler:
 
-        If rs.State <> 0 Then rs.Close()
+        If Not rs Is Nothing AndAlso rs.State <> 0 Then rs.Close()
         rs = Nothing
         ClassError("BPerio2.Perios", "GetCustomerInfo", Err)
 
@@ -118,7 +118,7 @@ ErrorHandler:
 
 ErrorHandler:
 
-        If rs.State <> 0 Then rs.Close()
+        If Not rs Is Nothing AndAlso rs.State <> 0 Then rs.Close()
         rs = Nothing
         ClassError("BPerio2.Perios", "GetCustomerInfo2", Err)
 
@@ -128,7 +128,7 @@ ErrorHandler:
 
         Dim rs As ADODB.Recordset
         Dim strFileName As String, lngImageSize As Integer, StartByte As Integer
-        Dim btChunk As Object, btImage
+        Dim btChunk As Object, btImage As New System.IO.MemoryStream
 
         On Error GoTo ErrorHandler
 
@@ -164,14 +164,12 @@ ErrorHandler:
                 ' size of 450 gives three passes, at 0, 200 and 400.
                 Do While StartByte < lngImageSize
                     btChunk = rs.Fields("Logo").GetChunk(200)
-                    btImage = btImage & btChunk
+                    If TypeOf btChunk Is Byte() Then btImage.Write(CType(btChunk, Byte()), 0, CType(btChunk, Byte()).Length)
                     StartByte = StartByte + 200
                 Loop
 
                 GetPicFromBase = My.Application.Info.DirectoryPath & "\" & strFileName
-                FileOpen(5, GetPicFromBase, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
-                PrintLine(5, btImage)
-                FileClose(5)
+                System.IO.File.WriteAllBytes(GetPicFromBase, btImage.ToArray())
             Else
                 GetPicFromBase = My.Application.Info.DirectoryPath & "\" & strFileName
             End If
@@ -184,7 +182,7 @@ ErrorHandler:
         Exit Function
 
 ErrorHandler:
-        If rs.State <> 0 Then rs.Close()
+        If Not rs Is Nothing AndAlso rs.State <> 0 Then rs.Close()
         rs = Nothing
         ClassError("BPerio2.Perios", "GetPicFromBase", Err)
         ' The error is reported through ClassError and then cleared, so the caller sees no pending
@@ -231,7 +229,7 @@ ErrorHandler:
             End While
 
             'Store data in an array
-            intData(t + 1) = CShort(tmp)
+            intData(t + 1) = ifIntNull(tmp)
         Next
 
         Exit Sub
