@@ -46,14 +46,16 @@ Partial Public Class BPerios
                             tanngang = ConvPerioValue(2, rs.Fields("GI1"), rs.Fields("GI2"), rs.Fields("GI3"), rs.Fields("GI4"), rs.Fields("GI5"), rs.Fields("GI6"), rs.Fields("GI7"), rs.Fields("GI8"))
                             ' A PType of 6 selects codes 3 and 6. Any other value uses codes 4 and
                             ' 7 and reads the lower molars from other columns.
-                            If ifNull(rs.Fields("PType").Value) = 6 Then
+                            If Not IsDBNull(rs.Fields("PType").Value) AndAlso rs.Fields("PType").Value = 6 Then
                                 blodning = ConvPerioValue(3, rs.Fields("INV16"), rs.Fields("INV17"), rs.Fields("INV18"), rs.Fields("INV26"), rs.Fields("INV27"), rs.Fields("INV28"), rs.Fields("INV36"), rs.Fields("INV37"), rs.Fields("INV38"), rs.Fields("INV46"), rs.Fields("INV47"), rs.Fields("INV48"))
                                 sondering = ConvPerioValue(5, rs.Fields("MOB11"), rs.Fields("MOB12"), rs.Fields("MOB13"), rs.Fields("MOB14"), rs.Fields("MOB15"), rs.Fields("MOB16"), rs.Fields("MOB17"), rs.Fields("MOB18"), rs.Fields("MOB21"), rs.Fields("MOB22"), rs.Fields("MOB23"), rs.Fields("MOB24"), rs.Fields("MOB25"), rs.Fields("MOB26"), rs.Fields("MOB27"), rs.Fields("MOB28"), rs.Fields("MOB31"), rs.Fields("MOB32"), rs.Fields("MOB33"), rs.Fields("MOB34"), rs.Fields("MOB35"), rs.Fields("MOB36"), rs.Fields("MOB37"), rs.Fields("MOB38"), rs.Fields("MOB41"), rs.Fields("MOB42"), rs.Fields("MOB43"), rs.Fields("MOB44"), rs.Fields("MOB45"), rs.Fields("MOB46"), rs.Fields("MOB47"), rs.Fields("MOB48"))
                                 intervall = ConvPerioValue(6, rs.Fields("K11"), rs.Fields("K12"), rs.Fields("K13"), rs.Fields("K14"), rs.Fields("K15"), rs.Fields("K16"), rs.Fields("K17"), rs.Fields("K18"), rs.Fields("K21"), rs.Fields("K22"), rs.Fields("K23"), rs.Fields("K24"), rs.Fields("K25"), rs.Fields("K26"), rs.Fields("K27"), rs.Fields("K28"), rs.Fields("K31"), rs.Fields("K32"), rs.Fields("K33"), rs.Fields("K34"), rs.Fields("K35"), rs.Fields("K36"), rs.Fields("K37"), rs.Fields("K38"), rs.Fields("K41"), rs.Fields("K42"), rs.Fields("K43"), rs.Fields("K44"), rs.Fields("K45"), rs.Fields("K46"), rs.Fields("K47"), rs.Fields("K48"))
-                                ' Only a PType 6 row gives new values to Midlgsk and Farge.
+                                ' Only a PType 6 row reads Midlgsk and Farge from its own columns.
                                 Midlgsk = ConvPerioValue(8, rs.Fields("Plakk"))
                                 Farge = ConvPerioValue(10, rs.Fields("Ret")) 'retester
                             Else
+                                Midlgsk = ""
+                                Farge = ""
                                 ' In this layout, bleeding for teeth 36–38 and 46–48 comes from
                                 ' the MOB columns rather than INV.
                                 blodning = ConvPerioValue(4, rs.Fields("INV16"), rs.Fields("INV17"), rs.Fields("INV18"), rs.Fields("INV26"), rs.Fields("INV27"), rs.Fields("INV28"), rs.Fields("MOB36"), rs.Fields("MOB37"), rs.Fields("MOB38"), rs.Fields("MOB46"), rs.Fields("MOB47"), rs.Fields("MOB48"))
@@ -93,7 +95,7 @@ Partial Public Class BPerios
         Return True
 ErrPeriosConvertPerio:
         ' Closes a set that was still open when the error struck.
-        If rs.State <> 0 Then rs.Close()
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then rs.Close()
         rs = Nothing
 
         ' Restores the insert setting, whichever pass failed.
