@@ -121,10 +121,12 @@ ErrorHandler:
         Dim rst As ADODB.Recordset
         Dim strInv As String
         Dim intPos As Short
+        Dim bOpen As Boolean
 
         On Error GoTo ErrorHandler
 
         objDB.OpenConnection()
+        bOpen = True
         rst = objDB.GetInv30Length()
 
         If Not rst.EOF Then
@@ -162,9 +164,10 @@ ErrorHandler:
 ErrorHandler:
         ' State is nonzero only while the recordset is open, so Close is skipped for one that is
         ' already closed.
-        If rst.State Then rst.Close()
+        If rst IsNot Nothing AndAlso rst.State <> 0 Then rst.Close()
         rst = Nothing
         ClassError("BPerio2.Perios", "ConvertINV30To38", Err)
+        If bOpen Then objDB.CloseConnection()
 
     End Function
 
@@ -443,7 +446,7 @@ ErrorHandler:
                 clsSnomedCTStat = New SnomedCTStat(UpgradeSupport.AdoCon)
                 clsSnomedCTStat.Snomed_UpdatePerioFromID(lngPerioID, 0, True, False)
 
-                RaiseEvent PerioUpdated(SaveData2)
+                RaiseEvent PerioUpdated(lngPerioID)
             End If
         End With
 
