@@ -71,6 +71,7 @@ ErrHandler:
             mCol.Add(objPerio)
         End If
 
+        Add = objPerio
     End Function
 
     ''' <summary>
@@ -263,7 +264,7 @@ ErrHandler:
         ' **********************************************************************************
 
         ' If no data, default to zero
-        If IsDBNull(varData) Or Len(varData) < 1 Or varData.ToString = "" Or varData.ToString = " " Then
+        If IsDBNull(varData) OrElse Len(varData) < 1 OrElse varData.ToString = "" OrElse varData.ToString = " " Then
             ' DBNull, an empty value or a single blank all give "0".
             AdjustValueToDB = 0
         Else
@@ -300,7 +301,7 @@ ErrHandler:
         ' **********************************************************************************
 
         ' If no data, default to zero
-        If IsDBNull(varData) Or Len(varData) < 1 Or varData = "" Or varData = " " Then
+        If IsDBNull(varData) OrElse Len(varData) < 1 OrElse varData = "" OrElse varData = " " Then
             ConvertValueFromDB = 0
         Else
             Select Case varData
@@ -333,7 +334,7 @@ ErrHandler:
         ' **********************************************************************************
 
         ' If no data, default to empty
-        If IsDBNull(varData) Or Len(varData) < 1 Or varData = "" Or varData = " " Then
+        If IsDBNull(varData) OrElse Len(varData) < 1 OrElse varData = "" OrElse varData = " " Then
             ConvValFromDB = ""
         Else
             Select Case varData

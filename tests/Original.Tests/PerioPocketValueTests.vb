@@ -17,6 +17,15 @@ Public Class PerioPocketValueTests
         Assert.Equal("", perios.ConvValFromDB(" "))
     End Sub
 
+    ' A record set field holding NULL, as the three take it, is no depth on the way in and out.
+    <Fact>
+    Public Sub NullFieldsAreNoDepth()
+        Dim perios As New BPerios()
+        Assert.Equal("0", perios.AdjustValueToDB(DBNull.Value))
+        Assert.Equal(CShort(0), perios.ConvertValueFromDB(DBNull.Value))
+        Assert.Equal("", perios.ConvValFromDB(DBNull.Value))
+    End Sub
+
     ' The Inv string holds one character per furcation site; a second furcation value given for a tooth without
     ' furcation sites (an incisor) is not stored, and the first site, tooth 14's, keeps its value.
     <Fact>
