@@ -64,6 +64,7 @@ ErrorHandler:
             mCol.Add(objPreDef)
         End If
 
+        Add = objPreDef
         Exit Function
 ErrorHandler:
         ClassError("BPreDefText", "Add", Err)
