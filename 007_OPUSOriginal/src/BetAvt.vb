@@ -234,9 +234,9 @@ Partial Friend Class BetAvt
         ' always come from a complete grid.
         OKPB.Enabled = False 'Don't let user press OK before everything is calculated
 
-        ' Nothing is recalculated until all six fields hold text. txtBetAvtGebyr is left out here,
-        ' but Stopp rejects it when empty.
-        If RentesatsT.Text <> "" And TermingebyrT.Text <> "" And AntAvdragT.Text <> "" And AvdrHyppighetT.Text <> "" And MndForfDatoT.Text <> "" And tAvtBel.Text <> "" Then
+        ' Nothing is recalculated until all six fields hold text and the amount is numeric.
+        ' txtBetAvtGebyr is left out here, but Stopp rejects it when empty.
+        If RentesatsT.Text <> "" And TermingebyrT.Text <> "" And AntAvdragT.Text <> "" And AvdrHyppighetT.Text <> "" And MndForfDatoT.Text <> "" And tAvtBel.Text <> "" AndAlso IsNumeric(tAvtBel.Text) Then
             ' Because every TextChanged runs this, a half-typed value already shows Stopp's
             ' warning. An example is the 1 typed on the way to 12 instalments.
             If Stopp() <> -1 Then
@@ -668,8 +668,8 @@ Partial Friend Class BetAvt
                         End If
                         DSKon.Fields("PurreStatus").Value = 0
                         ' The due date is read back from the grid text, so it must parse with the
-                        ' UI culture's date format.
-                        Dim krevd As Date = Convert.ToDateTime(TDBGrid(NoX - 1, Cols.colForfall), Threading.Thread.CurrentThread.CurrentUICulture.DateTimeFormat())
+                        ' same culture's date format that filled the grid.
+                        Dim krevd As Date = Convert.ToDateTime(TDBGrid(NoX - 1, Cols.colForfall), Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat())
                         DSKon.Fields("Forfall").Value = krevd
                         DSKon.Fields("OriginalDueDate").Value = krevd
                         ' The first reminder date is the due date plus the configured number of
@@ -789,8 +789,7 @@ Partial Friend Class BetAvt
                     End If
                     If chkFaktura.CheckState = System.Windows.Forms.CheckState.Unchecked Then
                         If UserMessage.ShowQuestion(Me, LoadResString(2868) & vbLf & LoadResString(2869) & vbLf & vbLf & LoadResString(2870)) = System.Windows.Forms.DialogResult.No Then
-                            ' Answering No leaves the dialog open and PubOK unset.
-                            Exit Sub
+                            ' The plan is already committed, so either answer finishes and closes.
                         End If
                     Else
                         If chkBetplan.CheckState = System.Windows.Forms.CheckState.Checked Then

@@ -39,4 +39,27 @@ Public Class InstalmentPlanTests
         End Using
     End Sub
 
+    ' An amount that is no number yet (as typed) leaves the plan uncalculated and OK off, without an error.
+    <Fact>
+    Public Sub AmountThatIsNoNumberLeavesThePlanUncalculated()
+        Using f As New BetAvt()
+            For i As Integer = 0 To 8
+                f.TDBGrid.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn())
+            Next
+            CallPrivate(f, "IniTDbGrid")
+            f.Forfall1.Value = New Date(2026, 1, 15)
+            f.txtBetAvtGebyr.Text = "0"
+            f.RentesatsT.Text = "12"
+            f.TermingebyrT.Text = "0"
+            f.AntAvdragT.Text = "3"
+            f.AvdrHyppighetT.Text = "12"
+            f.MndForfDatoT.Text = "15"
+            f.tAvtBel.Text = "1000x"
+            CallPrivate(f, "Settgrid")
+
+            Assert.False(f.OKPB.Enabled)
+            Assert.Equal(0, f.TDBGrid.RowCount)
+        End Using
+    End Sub
+
 End Class
