@@ -145,8 +145,8 @@ Partial Public Class frmJrLinje
 						If Not IsDbNull(_selectedRow("RateDK1")) Then
 							dblPrice = _selectedRow("RateDK1")
 						ElseIf Not IsDbNull(_selectedRow("PercentageDK1")) And Val(txtPat.Text) <> 0 Then 
-							dblPrice = (CDbl(txtPat.Text) * 0.01) * _selectedRow("PercentageDK1")
-							If (ikkeNullTall(_selectedRow("MaxDK1")) < dblPrice) Then
+							dblPrice = (ikkeNullTall(txtPat.Text) * 0.01) * _selectedRow("PercentageDK1")
+							If Not IsDbNull(_selectedRow("MaxDK1")) AndAlso (ikkeNullTall(_selectedRow("MaxDK1")) < dblPrice) Then
 								dblPrice = _selectedRow("MaxDK1")
 							End If
 						Else
@@ -156,8 +156,8 @@ Partial Public Class frmJrLinje
 						If Not IsDbNull(_selectedRow("RateDK2")) Then
 							dblPrice = _selectedRow("RateDK2")
 						ElseIf Not IsDbNull(_selectedRow("PercentageDK2")) And Val(txtPat.Text) <> 0 Then 
-							dblPrice = (CDbl(txtPat.Text) * 0.01) * _selectedRow("PercentageDK2")
-							If (ikkeNullTall(_selectedRow("MaxDK2")) < dblPrice) Then
+							dblPrice = (ikkeNullTall(txtPat.Text) * 0.01) * _selectedRow("PercentageDK2")
+							If Not IsDbNull(_selectedRow("MaxDK2")) AndAlso (ikkeNullTall(_selectedRow("MaxDK2")) < dblPrice) Then
 								dblPrice = _selectedRow("MaxDK2")
 							End If
 						Else
@@ -168,8 +168,8 @@ Partial Public Class frmJrLinje
 						If Not IsDbNull(_selectedRow("RateDK5")) Then
 							dblPrice = _selectedRow("RateDK5")
 						ElseIf Not IsDbNull(_selectedRow("PercentageDK5")) And Val(txtPat.Text) <> 0 Then 
-							dblPrice = (CDbl(txtPat.Text) * 0.01) * _selectedRow("PercentageDK5")
-							If (ikkeNullTall(_selectedRow("MaxDK5")) < dblPrice) Then
+							dblPrice = (ikkeNullTall(txtPat.Text) * 0.01) * _selectedRow("PercentageDK5")
+							If Not IsDbNull(_selectedRow("MaxDK5")) AndAlso (ikkeNullTall(_selectedRow("MaxDK5")) < dblPrice) Then
 								dblPrice = _selectedRow("MaxDK5")
 							End If
 						Else
@@ -237,8 +237,8 @@ Partial Public Class frmJrLinje
 
 	Private Function SkapaAb(ByRef PID As Integer, ByRef Belop As Double, ByRef Contract_ID As Integer, ByRef startDate As Date) As Integer
            Dim returnvalue As Integer
+		Dim Rs As New ADODB.Recordset
 		Try
-			Dim Rs As New ADODB.Recordset
 			Rs.Open("Abonnement", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 			Rs.AddNew()
 			Rs.Fields("Abdato").Value = startDate
@@ -289,6 +289,10 @@ Partial Public Class frmJrLinje
 		Catch exp As System.Exception
                Call VisErr(Me, exp, "frmJrLinje.SkapaAb")
            Finally
+               If Rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                   If Rs.EditMode <> ADODB.EditModeEnum.adEditNone Then Rs.CancelUpdate()
+                   Rs.Close()
+               End If
                SkapaAb = returnvalue
            End Try
 		

@@ -57,7 +57,7 @@ namespace ADODB
         adModeShareDenyWrite = 8, adModeShareExclusive = 12, adModeShareDenyNone = 16
     }
 
-    internal enum EditModeEnum { adEditNone = 0, adEditInProgress = 1, adEditAdd = 2, adEditDelete = 4 }
+    public enum EditModeEnum { adEditNone = 0, adEditInProgress = 1, adEditAdd = 2, adEditDelete = 4 }
 
     internal enum FilterGroupEnum { adFilterNone = 0, adFilterPendingRecords = 1, adFilterAffectedRecords = 2, adFilterFetchedRecords = 3, adFilterConflictingRecords = 5 }
 

@@ -57,6 +57,7 @@ namespace ADODB
 
         public CursorTypeEnum CursorType { get; set; } = CursorTypeEnum.adOpenForwardOnly;
         public LockTypeEnum LockType { get; set; } = LockTypeEnum.adLockReadOnly;
+        public EditModeEnum EditMode { get { CheckOpen(); return _edit; } }
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         public int CacheSize { get; set; } = 1;
         public int MaxRecords { get; set; }

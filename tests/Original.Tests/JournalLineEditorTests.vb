@@ -145,6 +145,33 @@ Public Class JournalLineEditorTests
                      New Object() {row("FKHon"), row("FKHon1"), row("FKHon2"), row("Refusjon"), row("Fordeling"), row("TakstIDRef")})
     End Sub
 
+    ' Denmark: a price row with a percentage of the patient's amount and no maximum gives that percentage, uncapped
+    ' (SettDkPriser, as the patient amount box and the insurance choice call it).
+    <Fact>
+    Public Sub DanishPercentageWithoutAMaximumIsNotCapped()
+        ' The editor reads the setting definitions as it is made (none here).
+        Dim settings As New DataSet()
+        settings.Tables.Add("Setting")
+        GetType(OPUS.Global.OpusSetting).GetField("_dsSetting", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, settings)
+        Dim f As frmJrLinje
+        Try
+            f = New frmJrLinje(New Integer(88) {})
+        Finally
+            OPUS.Global.OpusSetting.Reset()
+        End Try
+        Dim t As New DataTable()
+        For Each c As String In New String() {"MeasureID", "RateDK1", "PercentageDK1", "MaxDK1"}
+            t.Columns.Add(c, GetType(Object))
+        Next
+        GetType(frmJrLinje).GetField("_selectedRow", Flags).SetValue(f, t.Rows.Add(7, DBNull.Value, 40.0, DBNull.Value))
+        GetType(frmJrLinje).GetField("_rowSelected", Flags).SetValue(f, True)
+        f.optDKdanmark(1).Checked = True
+        f.txtPat.Text = "200"
+        GetType(frmJrLinje).GetMethod("SettDkPriser", Flags).Invoke(f, Nothing)
+        Assert.Equal(80.0, CDbl(f.txtDKdanmark.Text))
+        f.Dispose()
+    End Sub
+
     Private Shared Sub SelectClass(f As frmJrLinje, c As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs)
         For n As Integer = 0 To f.cboRefIs.Items.Count - 1
             If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(f.cboRefIs, n) = c Then f.cboRefIs.SelectedIndex = n
