@@ -35,9 +35,9 @@ Module CDR
         Dim blnPatFound As Boolean = False
         Dim CdrHWND As Integer
 
-		' When no patient is selected, this returns 0 before mode is read, so "X" cannot close the
-		' application either.
-		If Not GLBPID > 0 Then
+		' When no patient is selected, this returns 0 unless mode is "X", which still closes the
+		' application.
+		If Not GLBPID > 0 AndAlso Microsoft.VisualBasic.Left(Mode, 1) <> "X" Then
 			Exit Function
 		End If
 
