@@ -50,6 +50,7 @@ Friend Class CfgSkolekrets
 
         Dim ID As Integer = f.SelectedID
         Dim Name As String = f.SelectedName
+        f.Dispose()
 
         If ID > 0 Then
             Dim sqlTmp As String
@@ -165,9 +166,10 @@ Friend Class CfgSkolekrets
         Exit Sub
 LagrePB_Error:
         UserMessage.ShowWarning(Me, "Feil ved registrering av ny krets")
-        ' After a failed save NyReg is false. If editNr is still -1, the next save reaches the
-        ' Exit Sub branch and writes nothing.
-        NyReg = False
+        ' After a failed save the pending change is cancelled, and NyReg follows editNr so the
+        ' next save adds or updates as before.
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+        NyReg = (editNr < 0)
     End Sub
 
 
@@ -227,8 +229,8 @@ NoData:
         modODBC.sqlExecute(sqlString, cboIndex, False)
 
         ' Endret dette fordi index er satt i felleskomponentene, CreateTable i cncode.AddTable...
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
         rs = New ADODB.Recordset
-        If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
         rs.Open("Skolekretser", UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         If rs.Supports(ADODB.CursorOptionEnum.adIndex) Then
             rs.Index = "PK_Skolekretser"
@@ -259,13 +261,13 @@ NoData:
             row("Kommune") = GetKommuneName(row("Kommunekode"))
         Next
 
-        ' The selected filter index is kept across the rebuild. Setting it again raises
+        ' The selected filter municipality is kept across the rebuild. Selecting it again raises
         ' SelectedIndexChanged, which filters the grid once more.
         If cboFilter.SelectedIndex > 0 Then
             With cboFilter
-                cboIndex = .SelectedIndex
+                cboIndex = VB6.GetItemData(cboFilter, .SelectedIndex)
                 SettcboFilter(cboIndex)
-                .SelectedIndex = cboIndex
+                If .SelectedIndex < 0 Then .SelectedIndex = 0
             End With
         Else
             cboIndex = 0
