@@ -873,7 +873,7 @@ L0:
                 Replace(strDeep, "'", "''") & "', '" & _
                 Replace(strRet, "'", "''") & "'"
         ' Plaque is sent only for type 6 rows. For other rows the column is left out of the list.
-        If ifNull(rsPerio.Fields("PType").Value) = 6 Then
+        If Not IsDBNull(rsPerio.Fields("PType").Value) AndAlso rsPerio.Fields("PType").Value = 6 Then
             strValues = strValues & ", '" & Replace(strPlaque, "'", "''") & "'"
             strFields = "PeriodontalExID, Customer_ID, Employee_ID, PType, PDate, ExtOral, IntOral, Xray, Diagnose, TreatPlan, Surgery, MedTreat, Prognose, Comments, PLI, GI, INV, Mob, Pocket, Ret, Plaque"
         Else
