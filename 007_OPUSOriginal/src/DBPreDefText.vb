@@ -167,6 +167,9 @@ hErr:
 		
 hErr: 
 		If ADOCon.State <> ADODB.ObjectStateEnum.adStateClosed Then
+			If Not rs Is Nothing Then
+				rs.ActiveConnection = Nothing
+			End If
 			ADOCon.Close()
 		End If
 		ClassError("DBPreDefText", "UpdateRecordset", Err())
