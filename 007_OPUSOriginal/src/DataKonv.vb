@@ -362,7 +362,7 @@ ErrHandler:
         Err.Clear()
     End Function
     Function Skille(ByVal Streng As Object, ByVal Tegn As String, ByVal Foran As Short) As String
-        If Streng <> "" Then
+        If CStr(Streng) <> "" Then
             ' A nonzero Foran puts Tegn in front, and 0 puts it after. Empty input gives ""
             ' with no Tegn.
             If Foran Then
@@ -403,7 +403,7 @@ ErrHandler:
                 Exit Do
             End If
         Loop
-        StrFørSlash = Left(InnStr, j - 1)
+        StrFørSlash = Left(InnStr, Math.Max(j - 1, 0))
     End Function
     Function StringEtterFørsteBlanke(ByVal Streng As String) As String
         If Len(Streng) > 0 Then
@@ -430,7 +430,7 @@ ErrHandler:
         i = Len(InnStr)
         j = 1
         Do Until Mid(InnStr, j, 1) = " "
-            If j = i Then
+            If j > i Then
                 Exit Do
             End If
             j = j + 1
@@ -450,7 +450,6 @@ ErrHandler:
             End If
             j = j + 1
         Loop
-        UserMessage.ShowInformation(CStr(j))
         StrTilBlankNY = s
     End Function
     ''' <summary>
@@ -478,11 +477,11 @@ ErrHandler:
         j = 1
         Do Until Mid(InnStr, j, 1) = "."
             j = j + 1
-            If j = Len(InnStr) Then
+            If j > Len(InnStr) Then
                 Exit Do
             End If
         Loop
-        If j = Len(InnStr) Then
+        If j > Len(InnStr) Then
             StrTilPunktumForfra = InnStr
         Else
             StrTilPunktumForfra = Left(InnStr, j - 1)
@@ -632,7 +631,7 @@ ErrHandler:
 
     End Function
 
-    Function RoundOffAmount(ByVal dblAmount As Double, ByVal RoundingType As OpusRoundingOffToNearest, Optional ByVal dblDiff As Double = 0) As Double
+    Function RoundOffAmount(ByVal dblAmount As Double, ByVal RoundingType As OpusRoundingOffToNearest, Optional ByRef dblDiff As Double = 0) As Double
         'Avrunde 0,51 til nærmeste relevante verdi, motsvarende mynt
         'Input: type myndhaving, beløp
         'Output: beløpet avrunda
