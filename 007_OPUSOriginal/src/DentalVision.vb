@@ -119,6 +119,7 @@ Partial Friend Module DentalVision
         End If
 ErrorHandler:
         OPUS.UI.General.UserMessage.ShowError("Link Dental Vision" & vbCrLf & "Run-time Error #" & Err().Number & " - " & Err().Description)
+        If fnIntegration <> 0 Then FileClose(fnIntegration)
         Return 0
     End Function
 End Module
