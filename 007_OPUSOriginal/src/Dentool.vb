@@ -168,10 +168,12 @@ ErrorHandler:
         ' second copy.
         If WINApi.FindWindow(vbNullString, "DenTool") > 0 Then
             AppActivate("DenTool")
+            StartDenTool = True
             Exit Function
         End If
 
         br = Shell(DenToolExe(), AppWinStyle.NormalFocus)
+        StartDenTool = True
 
         Exit Function
 
