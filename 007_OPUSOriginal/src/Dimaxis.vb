@@ -246,7 +246,7 @@ Module Dimaxis
                 End Select
                 ' Restored so that a placement failure is reported as step 3.
                 On Error GoTo LinkDxNoStartErrHandler
-                If Microsoft.VisualBasic.Left$(strKundeNr, 1) <> "B" Or Microsoft.VisualBasic.Left$(strKundeNr, 1) <> "I" Then
+                If Microsoft.VisualBasic.Left$(strKundeNr, 1) <> "B" And Microsoft.VisualBasic.Left$(strKundeNr, 1) <> "I" Then
                     strStep = 3
                     lngErr = PmBridgeAPI.DxSetWindowPlacement(nDxModeMoveWindow)
                 End If
@@ -472,8 +472,8 @@ LinkDxNoStartErrHandler:
                         End If
                     Next nInx
                 End If
-                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Next nImg
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             ' Each array is sorted on its own, so after this index i in Dx_arrImageDate or
             ' Dx_arrImageType no longer refers to image i in Dx_arrImageData.
             System.Array.Sort(Dx_arrImageDate)
@@ -530,7 +530,7 @@ LinkDxNoStartErrHandler:
     End Function
 
     ''' <summary>
-    ''' Teeth 1 to 32 map to quadrant numbers 10, 20, 30 and 40 plus the remainder mod 8; for
+    ''' Teeth 1 to 32 map to quadrant numbers 10, 20, 30 and 40 plus the position 1 to 8; for
     ''' example 3 gives "13", 11 gives "23" and 27 gives "43". Values above 32 give "0".
     ''' </summary>
     Function DxToothNoToStr(ByVal nToothNo As Integer) As String
@@ -538,10 +538,10 @@ LinkDxNoStartErrHandler:
 
         sRet = "0"
         Select Case nToothNo
-            Case Is <= 8 : sRet = CStr(10 + nToothNo Mod 8)
-            Case Is <= 16 : sRet = CStr(20 + nToothNo Mod 8)
-            Case Is <= 24 : sRet = CStr(30 + nToothNo Mod 8)
-            Case Is <= 32 : sRet = CStr(40 + nToothNo Mod 8)
+            Case Is <= 8 : sRet = CStr(10 + (nToothNo - 1) Mod 8 + 1)
+            Case Is <= 16 : sRet = CStr(20 + (nToothNo - 1) Mod 8 + 1)
+            Case Is <= 24 : sRet = CStr(30 + (nToothNo - 1) Mod 8 + 1)
+            Case Is <= 32 : sRet = CStr(40 + (nToothNo - 1) Mod 8 + 1)
         End Select
         DxToothNoToStr = sRet
     End Function
