@@ -11,7 +11,7 @@ Partial Public Class DtxStudioClinic
 
     ''' <summary>
     ''' Starts DTX Studio Clinic with UPDATE_CREATE for the current patient. Returns 0 once launched
-    ''' and -1 when a check fails or WinExec throws.
+    ''' and -1 when a check fails or WinExec fails or throws.
     ''' </summary>
     Public Function SendMessage() As Integer
         Dim strExePath As String = GlbXRayLink(28).Cmd
@@ -90,7 +90,10 @@ Partial Public Class DtxStudioClinic
         sbCommand.Append(" -i " & strQuote & strPatientId & strQuote)
 
         Try
-            WINApi.WinExec(sbCommand.ToString(), 9)
+            If WINApi.WinExec(sbCommand.ToString(), 9) <= 31 Then
+                UserMessage.ShowWarning("DTX Studio Clinic could not be started.")
+                Return -1
+            End If
         Catch ex As Exception
             Return -1
         End Try
