@@ -164,8 +164,8 @@ Partial Friend Class FKassen
 	Private Sub chkRem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkRem.Click
 		Try
 			Dim Index As Integer = chkRem.GetIndex(eventSender)
-			' Boxes 0 and 1 exclude each other; if both end up ticked, box 0 is kept.
-			If chkRem(0).CheckState = 1 Then chkRem(1).CheckState = System.Windows.Forms.CheckState.Unchecked
+			' Boxes 0 and 1 exclude each other; if both end up ticked, the box just clicked is kept, or box 0 when neither was clicked.
+			If Index <> 1 And chkRem(0).CheckState = 1 Then chkRem(1).CheckState = System.Windows.Forms.CheckState.Unchecked
 			If chkRem(1).CheckState = 1 Then chkRem(0).CheckState = System.Windows.Forms.CheckState.Unchecked
 		Catch ex As Exception
 			ErrMod.VisErr(Me, ex, "FKassen.chkRem_Click")
