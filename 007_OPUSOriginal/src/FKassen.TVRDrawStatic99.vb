@@ -75,13 +75,13 @@ Partial Friend Class FKassen
 				
 				X = 0
 				' Only the newest matching journal line is read. The referral source is the text
-				' from 5 characters after "från" up to the first comma. If "från" is at 10 and the
+				' from 5 characters after "från" up to the next comma. If "från" is at 10 and the
 				' comma at 30, Mid takes 15 characters from position 15.
 				X = InStr(1, CStr(rs.Fields("Tekst").Value), "från", CompareMethod.Binary)
 				
 				If X > 0 Then
 					Y = 0
-					Y = InStr(1, CStr(rs.Fields("Tekst").Value), ",", CompareMethod.Binary)
+					Y = InStr(X + 5, CStr(rs.Fields("Tekst").Value), ",", CompareMethod.Binary)
 					If Y > 0 Then
 						pRem_text(1).Text = CStr(Mid(CStr(rs.Fields("Tekst").Value), X + 5, Y - (X + 5)))
 						
