@@ -12,6 +12,7 @@ Friend Class frmJournalPrint
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		Try
 			Dim strCustomer As String = ""
+			Me.Tag = Nothing
             If optPatient.Checked Then
                 strCustomer = "Patient"
             ElseIf optFK.Checked Then
