@@ -71,7 +71,7 @@ Partial Class frmJrLinje
                     modODBC.sqlExecute(sql, 0, True)
                     tvrPid = Svensk.FinnTVRPID(-32000)
                     journalText = "[Rättning ersättningsbegäran från patient " & OPUS.[Global].OpusGlobal.Instance().ActiveCustomer.CustomerNumber & " - " & OPUS.[Global].OpusGlobal.Instance().ActiveCustomer.DisplayedName & "]"
-                    amount = CDec(CDbl(tBel.Text) * -1)
+                    amount = CDec(DataKonv.IkkeNullTall(tBel.Text)) * -1
                     isLocked = False
                     isPrinted = False
                     insuranceSystem = 200807
