@@ -98,6 +98,7 @@ Partial Friend Class HenvNy
                     If Not _sfmHelper.CheckLib Then
                         isDirty = False
                         Me.Close()
+                        Return
                     End If
                     If _oKode = 29392 Then
                         Me.AddFMInformationOrthoReferral()
@@ -143,13 +144,13 @@ Partial Friend Class HenvNy
 
     Private Function Save() As Boolean
         Dim fSaved As Boolean = False
+        Dim rs As ADODB.Recordset = Nothing
         Try
             ' Only a new referral, or one unlocked after its first save, is written; otherwise
             ' nothing is saved and False is returned.
             If _ID = 0 Or _bAllowToChange Then
                 Dim fVedArv As Boolean = False
                 Dim sVed As String = ""
-                Dim rs As ADODB.Recordset = Nothing
                 'Hvis Ortopediske funn og årsaker, fyller tekstboksene
                 If _ID = 0 And _oKode = 29392 Then
                     fVedArv = False
@@ -243,6 +244,11 @@ Partial Friend Class HenvNy
             Err.Clear()
             ' A failed save returns False, so the close handler keeps the dialog open.
             fSaved = False
+        Finally
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
         End Try
         Return fSaved
     End Function
@@ -381,7 +387,7 @@ Partial Friend Class HenvNy
         Dim rs As ADODB.Recordset
 
 
-        ' Any error jumps to Feil, where it is shown and cleared; the recordset is then left open.
+        ' Any error jumps to Feil, where it is shown and cleared and the recordset is closed.
         On Error GoTo Feil
         ' With no recipient chosen nothing is looked up and the address labels keep their values.
         If _TilID <= 0 Then Exit Sub
@@ -413,6 +419,7 @@ Partial Friend Class HenvNy
 Feil:
         ErrMod.VisErr("HenvNy, HentHenvTil")
         Err.Clear()
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
     End Sub
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         Try
