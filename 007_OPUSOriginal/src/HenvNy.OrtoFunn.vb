@@ -33,7 +33,7 @@ Partial Friend Class HenvNy
             ' The stored value is offset by 10, so 10 means zero and is skipped. For example, 13
             ' shows "+3" and 8 shows "-2", where the minus comes from the number itself.
             If rs.Fields("Hoverbitt1").Value <> 10 Then
-                bTall = IIf(CShort(rs.Fields("Hoverbitt1").Value - 11) > 0, "+", "")
+                bTall = IIf(CShort(rs.Fields("Hoverbitt1").Value - 10) > 0, "+", "")
                 lstFunn.Items.Add("Horisontalt overbitt: " & bTall & (rs.Fields("Hoverbitt1").Value - 10))
             End If
 
@@ -42,7 +42,7 @@ Partial Friend Class HenvNy
             End If
 
             If rs.Fields("Voverbitt1").Value <> 10 Then
-                bTall = IIf(CShort(rs.Fields("Voverbitt1").Value - 11) > 0, "+", "")
+                bTall = IIf(CShort(rs.Fields("Voverbitt1").Value - 10) > 0, "+", "")
                 lstFunn.Items.Add("Vertikalt overbitt: " & bTall & (rs.Fields("Voverbitt1").Value - 10))
             End If
             Select Case rs.Fields("Voverbitt3").Value
