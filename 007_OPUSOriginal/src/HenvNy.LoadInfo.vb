@@ -134,6 +134,8 @@ ERR_Renamed:
         ' The error is shown and cleared, and LoadInfo returns normally. Fields filled before the
         ' failure keep their values.
         VisErr("HenvNy, LoadInfo")
+        If Not rs Is Nothing AndAlso rs.State <> 0 Then rs.Close()
+        rs = Nothing
         Err.Clear()
     End Sub
 
@@ -338,6 +340,7 @@ ERR_Renamed:
                         " FROM Customer LEFT JOIN Postadresseregister ON KommuneKode = Municipalitycode" & _
                         " WHERE ActorType = -1 AND NOT Speciality IS NULL AND Active = 1" & sTilfSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
+        Try
         If rs.EOF Then
             UserMessage.ShowInformation(Me, LoadResString(3106) & vbNewLine & vbNewLine & LoadResString(3107))
         End If
@@ -377,10 +380,12 @@ ERR_Renamed:
 
             rs.MoveNext()
         Loop
+        Finally
 
         ' State is nonzero only while the recordset is open.
         If rs.State Then rs.Close()
         rs = Nothing
+        End Try
 
     End Sub
 
@@ -426,16 +431,18 @@ ERR_Renamed:
     Private Sub btnGetMedicine_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnGetMedicine.Click
         Dim controller As OPUS.BusinessLogic.Controllers.PatientController = New OPUS.BusinessLogic.Controllers.PatientController()
         Dim ds As System.Data.DataSet = New System.Data.DataSet()
+        Dim sOldText As String = _InnhT_1.Text
         Try
-            ' The heading is appended before the health card is read. Any exception is caught and
-            ' ignored, so the heading can stay with no medicines under it.
+            ' The heading is appended before the health card is read. On any exception the
+            ' previous text is restored and a warning is shown.
             _InnhT_1.Text = _InnhT_1.Text + System.Environment.NewLine + LoadResString(1112) + ":" + System.Environment.NewLine
             ds = controller.GetPatientMedicineFromHealthCard(GLBPID)
             For Each drv As System.Data.DataRow In ds.Tables(0).Rows
                 _InnhT_1.Text = _InnhT_1.Text + drv("MedicamentName").ToString + System.Environment.NewLine
             Next drv
         Catch e As System.Exception
-
+            _InnhT_1.Text = sOldText
+            UserMessage.ShowWarning(Me, e.Message)
         End Try
     End Sub
     ''' <summary>
