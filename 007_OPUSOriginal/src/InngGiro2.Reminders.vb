@@ -251,9 +251,11 @@ ErrorHandler:
         ' just the "(n) " prefix.
         If rsRptTekster.EOF Then
             GetReminderHeading = ""
+            rsRptTekster.Close()
             Exit Function
         Else
             GetReminderHeading = IkkeNull(rsRptTekster.Fields("Overskrift").Value).ToString
+            rsRptTekster.Close()
         End If
     End Function
 
