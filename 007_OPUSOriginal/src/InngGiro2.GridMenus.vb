@@ -175,7 +175,7 @@ Partial Class InngGiro2
                     ' found.
                     GiroRs.MoveFirst()
 
-                    Status = DV.Rows(j).Cells.Item(9).Value
+                    Status = DV.Rows(j).Cells.Item(11).Value
 
                     GiroRs.Find("ID=" & Status, , ADODB.SearchDirectionEnum.adSearchForward)
                     If Not GiroRs.EOF Then
@@ -319,6 +319,11 @@ Partial Class InngGiro2
         Catch ex As Exception
             VisErr("FaktBet, Endre restbeløp")
             HandleError(ex)
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
         End Try
     End Sub
 

@@ -1,4 +1,5 @@
 Imports System.Data
+Imports System.Drawing
 Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Windows.Forms
@@ -33,6 +34,37 @@ Public Class PaymentScreenTests
     Public Sub SortedColumnBecomesTheOrderOfTheQuery()
         Assert.Equal("No ASC, NoX ASC", CallPrivate("GetSortColumn", 2, SortOrder.Ascending))
         Assert.Equal("Navn DESC, Fornavn DESC", CallPrivate("GetSortColumn", 5, SortOrder.Descending))
+    End Sub
+
+    ' A double-click on a grey (marked) row unmarks it and gives back the colour of its payment (InngGiro2.GiroRs,
+    ' found by the payment ID in the row's column 11): here payment 7 on its second reminder, due 20 days ago.
+    Private Shared Function UnmarkedRowColour(nextReminder As Object) As Color
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim t As New DataTable()
+        t.Columns.Add("ID", GetType(Integer))
+        t.Columns.Add("PurreStatus", GetType(Integer))
+        t.Columns.Add("NestePurring", GetType(Date))
+        t.Columns.Add("Forfall", GetType(Date))
+        t.Rows.Add(7, 2, nextReminder, Today.AddDays(-20))
+        Dim rs As New ADODB.Recordset
+        rs.GetType().GetMethod("OpenFromTable", flags).Invoke(rs, {t, Nothing, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockBatchOptimistic, ""})
+        Dim terminal As OPUS.BusinessLogic.Entities.PayTerminal = Nothing
+        Using form As Form = New Service().GetPaymentForm(terminal, "", Nothing, "")
+            GetType(InngGiro2).GetField("GiroRs", flags).SetValue(form, rs)
+            Dim grid = CType(GetType(InngGiro2).GetField("_DV", flags).GetValue(form), DataGridView)
+            Dim i As Integer = grid.Rows.Add()
+            grid.Rows(i).Cells(2).Value = "1234"
+            grid.Rows(i).Cells(9).Value = "2"
+            grid.Rows(i).Cells(11).Value = "7"
+            grid.Rows(i).DefaultCellStyle.BackColor = Color.Gray
+            GetType(InngGiro2).GetMethod("DV_CellDoubleClick", flags).Invoke(form, {grid, New DataGridViewCellEventArgs(5, i)})
+            Return grid.Rows(i).DefaultCellStyle.BackColor
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub UnmarkedRowGetsBackTheColourOfItsReminder()
+        Assert.Equal(Color.Magenta, UnmarkedRowColour(Today.AddDays(-3)))
     End Sub
 
 End Class
