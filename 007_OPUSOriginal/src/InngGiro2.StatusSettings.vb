@@ -300,7 +300,7 @@ Partial Friend Class InngGiro2
                 Exit Sub
             End If
             AddOcrWhenMissing(invoices)
-            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIdList, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus)
+            Using frmExportedHistory As New frmExportedInvoiceHistory(invoiceIdList, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus)
             ' When nothing is left to export, the grid is not reloaded.
             If frmExportedHistory.InvoicesToExport > 0 Then
                 frmExportedHistory.ShowDialog()
@@ -308,6 +308,7 @@ Partial Friend Class InngGiro2
                 UserMessage.ShowWarning(Me, LoadResString("strWarningNoRowsToExportForStatus"))
                 Exit Sub
             End If
+            End Using
             ' The grid is reloaded so exported invoices show their new state.
             HentData()
 
@@ -341,8 +342,9 @@ Partial Friend Class InngGiro2
                     RollbackFeesForCredicare(invoices)
                 End If
             End If
-            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIds, status)
-            frmExportedHistory.ShowDialog()
+            Using frmExportedHistory As New frmExportedInvoiceHistory(invoiceIds, status)
+                frmExportedHistory.ShowDialog()
+            End Using
             HentData()
         Catch ex As Exception
             Me.HandleError(ex)
