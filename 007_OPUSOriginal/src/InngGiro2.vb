@@ -226,11 +226,11 @@ Partial Friend Class InngGiro2
                 ' has passed. Cyan marks a payment that is past due with no reminder due yet.
                 If IkkeNullTall(GiroRs("PurreStatus").Value) = 4 Then
                     cl = Drawing.Color.Orange
-                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) >= 2 And GiroRs("NestePurring").Value < Now Then
+                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) >= 2 AndAlso Not IsDBNull(GiroRs("NestePurring").Value) AndAlso GiroRs("NestePurring").Value < Now Then
                     cl = Drawing.Color.Magenta
-                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) = 1 And GiroRs("NestePurring").Value < Now Then
+                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) = 1 AndAlso Not IsDBNull(GiroRs("NestePurring").Value) AndAlso GiroRs("NestePurring").Value < Now Then
                     cl = Drawing.Color.Red
-                ElseIf (IkkeNullTall(GiroRs("PurreStatus").Value) = 0 Or IsDBNull(GiroRs("PurreStatus").Value)) And GiroRs("NestePurring").Value < Now Then
+                ElseIf (IkkeNullTall(GiroRs("PurreStatus").Value) = 0 Or IsDBNull(GiroRs("PurreStatus").Value)) AndAlso Not IsDBNull(GiroRs("NestePurring").Value) AndAlso GiroRs("NestePurring").Value < Now Then
                     cl = Drawing.Color.Yellow
                 ElseIf GiroRs("Forfall").Value < Now Then
                     cl = Drawing.Color.Cyan
