@@ -69,6 +69,7 @@ Partial Public Module JOURNAL1
 
                     If AntallAndreBet > 0 Then
                         UserMessage.ShowInformation(form, LoadResString(4030))
+                        datars.Close()
                         Exit Function
                     End If
                     If bShowMsg = True Then
@@ -139,6 +140,8 @@ Partial Public Module JOURNAL1
                                 End If
                             End If
                         End If
+                        recordset.Close()
+                        rs_abonnement.Close()
 
                         If OpusLang = Opuslanguage.Sweden Then
                             Dim rs As ADODB.Recordset
@@ -174,6 +177,7 @@ Partial Public Module JOURNAL1
                                 rs.MoveNext()
 
                             End While
+                            rs.Close()
 
                         ElseIf OpusLang = Opuslanguage.Norway Then
                             ' VB6283
@@ -286,6 +290,7 @@ Partial Public Module JOURNAL1
 
                     If AntallAndreBet > 0 Then
                         UserMessage.ShowInformation(form, LoadResString(4030))
+                        datars.Close()
                         Exit Function
                     End If
 
