@@ -35,9 +35,10 @@ Partial Public Module JOURNAL1
                 End Select
             Case Else  'FDI
 
-                ' CShort throws for text that is not a whole number or is outside the Short range,
-                ' so such input raises an exception here instead of returning False.
-                Select Case CShort(strTooth)
+                ' Text that is not a number returns False, and numbers outside the ranges below fail.
+                Dim dblTooth As Double
+                If Not Double.TryParse(strTooth, dblTooth) Then Exit Function
+                Select Case Math.Round(dblTooth)
 
 
                     ' The first digit is the quadrant and the second is the tooth. For example,
