@@ -113,6 +113,8 @@ ErrorHandler:
         Dim AdoCon2 As ADODB.Connection
         Dim Rec As ADODB.Recordset
         Dim strSQL As String
+        Dim strMakIDs As String = ""
+        Dim cmdMak As New ADODB.Command
         DeleteInvoiceAndOtherPayer = False
 
         If OKToDeleteInvoiceOtherPayer(lngJRID, lngFaktID, lngPID, Plan, bShowMsg) = True Then
@@ -144,6 +146,8 @@ ErrorHandler:
                 Do Until Rec.EOF
                     ' Passing AdoCon2 keeps the voiding inside this transaction.
                     SetMakulerat(Rec.Fields("ID").Value, AdoCon2)
+                    strMakIDs = strMakIDs & IIf(strMakIDs = "", "?", ",?")
+                    cmdMak.Parameters.Append(cmdMak.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, Rec.Fields("ID").Value))
                     Rec.MoveNext()
                 Loop
             End If
@@ -156,6 +160,12 @@ ErrorHandler:
                 AdoCon2.Execute("UPDATE DKDanmarkJournal SET ratereduction = 0 WHERE Journal_ID  IN (SELECT ID FROM Journal WHERE FaktID = " & lngFaktID & " AND PID=" & lngPID & ")")
             End If
             AdoCon2.Execute("UPDATE Journal SET Fakturert = 0, FaktID = NULL WHERE FaktID = " & lngFaktID & " And PID=" & lngPID)
+            ' Voided lines keep their never-invoice marking.
+            If strMakIDs <> "" Then
+                cmdMak.ActiveConnection = AdoCon2
+                cmdMak.CommandText = "UPDATE Journal SET Fakturert = " & CInt(enumFakturert.Dont_Invoice) & " WHERE ID IN (" & strMakIDs & ")"
+                cmdMak.Execute()
+            End If
             DeleteDivisionPayment(lngJRID, AdoCon2)
 
             AdoCon2.CommitTrans()
