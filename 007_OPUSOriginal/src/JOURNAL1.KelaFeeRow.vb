@@ -17,6 +17,7 @@ Partial Public Module JOURNAL1
         ' A negative fee means this row is itself a reversal, and reversing it again is refused.
         If CDbl(lJournal.Fields("Hon").Value) < 0 Then
             UserMessage.ShowWarning(ProjectResources.Warning_NumberOfReturs)
+            lJournal.Close()
             Return False
         End If
 
@@ -26,11 +27,13 @@ Partial Public Module JOURNAL1
         Dim lUserNumberOfBacks As Integer
         ' Non-numeric or cancelled input ends here before anything is written.
         If Not Integer.TryParse(InputBox(ProjectResources.Question_NumberOfEKelaToReturn + String.Format(" (max {0})", maxNumberOfReversals)), lUserNumberOfBacks) Then
+            lJournal.Close()
             Return False
         End If
 
-        If lUserNumberOfBacks > maxNumberOfReversals Then
+        If lUserNumberOfBacks < 1 OrElse lUserNumberOfBacks > maxNumberOfReversals Then
             UserMessage.ShowWarning(ProjectResources.Warning_NumberOfReturs)
+            lJournal.Close()
             Return False
         End If
 
@@ -110,6 +113,8 @@ Partial Public Module JOURNAL1
             ' The row is saved before the balance is changed, so the balance is only reduced after
             ' the journal entry exists.
             .Update()
+            .Close()
+            lJournal.Close()
 
             UpdateInvoiceAmount(lInvoiceId, lAmount)
 
@@ -125,7 +130,9 @@ Partial Public Module JOURNAL1
         Dim lJournal As New ADODB.Recordset
         lJournal.Open(maximumNumberOfReversalsSql, AdoCon)
 
-        Return lJournal.Fields("MaximumReversals").Value
+        Dim lMaximum As Integer = lJournal.Fields("MaximumReversals").Value
+        lJournal.Close()
+        Return lMaximum
     End Function
 
     Private Sub UpdateInvoiceAmount(affectedInvoiceId As Integer, amountToSubtract As Double)
