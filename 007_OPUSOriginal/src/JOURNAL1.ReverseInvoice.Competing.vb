@@ -60,6 +60,8 @@ Partial Public Module JOURNAL1
                         If iAnt > 0 Then
                             UserMessage.ShowInformation(form, UpgradeSupport.LoadResString(4030))
                             ' If the invoice already paid,you can't remove the bill card
+                            RsJournal.Close()
+                            RsJournal = Nothing
                             Exit Function
                         End If
                         ' With messages on, nothing is changed unless the user answers Yes.
@@ -112,6 +114,10 @@ Partial Public Module JOURNAL1
                                     If rs4.Fields("Kode").Value = 24300 Or rs4.Fields("Kode").Value = 32005 Then AboDato(FaktID, PID, False)
                                 End If
                             End If
+                            rs4.Close()
+                            rs4 = Nothing
+                            rs5.Close()
+                            rs5 = Nothing
 
                             If UpgradeSupport.OpusLang = 0 Then
                                 rs2 = New ADODB.Recordset
@@ -134,6 +140,7 @@ Partial Public Module JOURNAL1
                                     rs2.Update()
                                     rs2.MoveNext()
                                 Loop
+                                rs2.Close()
                             ElseIf UpgradeSupport.OpusLang = 1 Then
                                 ' Rows with these codes are deleted outright rather than kept
                                 ' as reversal entries.
@@ -231,6 +238,8 @@ Partial Public Module JOURNAL1
                         If iAnt > 0 Then
                             UserMessage.ShowInformation(form, UpgradeSupport.LoadResString(4030))
                             ' If the invoice already paid,you can't remove the bill card
+                            RsJournal.Close()
+                            RsJournal = Nothing
                             Exit Function
                         End If
                         If UserMessage.ShowQuestion(form, UpgradeSupport.LoadResString(4031)) = Windows.Forms.DialogResult.Yes Then
