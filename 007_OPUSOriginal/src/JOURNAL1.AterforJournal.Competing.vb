@@ -81,7 +81,7 @@ Partial Public Module JOURNAL1
                     If StrTakstText <> "" Then
                         ' The support code is derived from pubCID and today's date. Any other
                         ' input, or an empty one, cancels the reversal.
-                        If CDbl(StrTakstText) = Val(CStr(pubCID)) * 6 * DateValue(VB6.Format(Now, "Short Date")).ToOADate Then
+                        If IsNumeric(StrTakstText) AndAlso CDbl(StrTakstText) = Val(CStr(pubCID)) * 6 * DateValue(VB6.Format(Now, "Short Date")).ToOADate Then
                         Else
                             pAterforJournal = False
                             GoTo Kvittering1
@@ -112,10 +112,10 @@ Partial Public Module JOURNAL1
                 Else
                     ' Leftover decision-letter rows are deleted so that they stay linked to no row
                     ' after the reversal.
-                    If modODBC.sqlGet("SELECT Count(seclaimmessagetreatmentsID) FROM seclaimmessagetreatments WHERE Record_ID = " & objJr.rs.Fields("ID").Value & _
+                    If modODBC.sqlGet("SELECT Count(seclaimmessagetreatmentsID) FROM seclaimmessagetreatments WHERE Record_ID = " & Journal1Rec.Fields("ID").Value & _
                                   " AND SubmitResult = 'D'", True, Nothing) > 0 Then
                         'Have data from pre assessment decission letter
-                        sqlExecute("DELETE FROM SeClaimMessageTreatments WHERE Record_ID = " & objJr.rs.Fields("ID").Value & _
+                        sqlExecute("DELETE FROM SeClaimMessageTreatments WHERE Record_ID = " & Journal1Rec.Fields("ID").Value & _
                                    " AND SubmitResult = 'D'")
 
                     End If
@@ -304,7 +304,6 @@ AterforRad:
             Case 27500, 2500, 3200, 25200, 2600, 3000, 3001, 2700
             Case 3400
             Case 11000, 11001, 11002, 11003, 11004, 11005, 11006
-                Journal2Rec.Fields("Kode").Value = 24100
             Case 22100, 22150, 29392, 32100, 32101, 32102, 32103, 32104, 22800, 22801, 22802, 22803, 22805, 22806, 22850
                 Journal2Rec.Fields("Kode").Value = 24100
             Case Else
@@ -537,6 +536,15 @@ Avslutt:
         Journal1Rec = Nothing
         pAterforJournal = True
 Kvittering1:
+        If Journal2Rec IsNot Nothing Then
+            If Journal2Rec.EditMode <> EditModeEnum.adEditNone Then Journal2Rec.CancelUpdate()
+            Journal2Rec.Close()
+            Journal2Rec = Nothing
+        End If
+        If Journal1Rec IsNot Nothing Then
+            Journal1Rec.Close()
+            Journal1Rec = Nothing
+        End If
 
     End Function
 
