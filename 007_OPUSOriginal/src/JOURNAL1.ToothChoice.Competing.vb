@@ -18,9 +18,10 @@ Partial Public Module JOURNAL1
                     If TnNo = 18 Or TnNo = 17 Or TnNo = 16 Or TnNo = 28 Or TnNo = 27 Or TnNo = 26 Or TnNo = 38 Or TnNo = 37 Or TnNo = 36 Or TnNo = 48 Or TnNo = 47 Or TnNo = 46 Then
                         OPUS.UI.General.UserMessage.ShowWarning(String.Format(LoadResString(319), CStr(TnNo)))
                         ResettFlater(True)
-                        ' The loop stops at the first selected molar (x6-x8). The result then
-                        ' reflects only teeth scanned before it, and the surface selection has
+                        ' The loop stops at the first selected molar (x6-x8). The result is then
+                        ' False, since the surface selection has
                         ' already been reset.
+                        ToothChoosen = False
                         Exit For
                     ElseIf Journal.DefInstance(200, 200).Status1.TnLTag(TnNo) = "Prim" Then
                         Exit For
