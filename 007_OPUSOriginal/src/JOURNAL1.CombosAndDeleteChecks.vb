@@ -148,6 +148,7 @@ Partial Module JOURNAL1
 ' Errors are shown and the function returns False without setting bExit.
 FindHenvisning_Error:
 		UserMessage.ShowError(Err.Number & " " & Err.Description & " FindHenvisning")
+		If Not rc Is Nothing AndAlso rc.State = ADODB.ObjectStateEnum.adStateOpen Then rc.Close()
 	End Function
 
 	''' <summary>
@@ -230,6 +231,7 @@ FindHenvisning_Error:
         If Not rc.EOF Then
             RolledBackRecordDate = CDate(rc.Fields("Dato").Value).Date
         End If
+        rc.Close()
         'BILLING
 
     End Function
