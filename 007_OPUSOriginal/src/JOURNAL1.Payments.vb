@@ -28,7 +28,7 @@ Partial Public Module JOURNAL1
         rs.Open(SQL, tmpAdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         GetPayments = 0
         While Not rs.EOF
-            If Not rs.Fields("Hon").Value = 0 Or Not IsDBNull(rs.Fields("Hon").Value) Then _
+            If Not IsDBNull(rs.Fields("Hon").Value) AndAlso Not rs.Fields("Hon").Value = 0 Then _
                 GetPayments += rs.Fields("Hon").Value
             rs.MoveNext()
         End While
