@@ -162,26 +162,27 @@ Partial Public Module JOURNAL1
             rsKvitteringer = New ADODB.Recordset
             rsKvitteringer.Open(strSQL, AdoConTemp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
-            'Lägg till makuleringstexter på alla fakturerade rader som inte är makulerade och kvittering, 50 kr, 50 kr
-            If Not rsKvitteringer.EOF Then
-                While Not rsKvitteringer.EOF
-                    ' SetMakulerat catches its own errors. A failure there shows a message but
-                    ' does not roll back this transaction.
-                    SetMakulerat(rsKvitteringer.Fields("ID").Value, AdoConTemp)
-                    rsKvitteringer.MoveNext()
-                End While
-            End If
-            rsKvitteringer.Close()
-            rsKvitteringer = Nothing
-
             ' The TransHon and ratereduction resets apply only when OpusLang is 2.
             If OpusLang = 2 Then
                 AdoConTemp.Execute("UPDATE Journal SET TransHon = NULL WHERE FaktID = " & lngFaktID & " AND PID=" & lngPid)  'TransHon är fullbetald behandling som inte är sänd både till efakta och Danmark. Saatt till null vid makulering.
                 AdoConTemp.Execute("UPDATE DKDanmarkJournal SET ratereduction = 0 WHERE Journal_ID  IN (SELECT ID FROM Journal WHERE FaktID = " & lngFaktID & " AND PID=" & lngPid & ")")
             End If
             ' Must stay last among the FaktID-based statements. After it runs, none of these rows
-            ' can be found by FaktID.
+            ' can be found by FaktID. The receipt rows are voided below from the keyset opened
+            ' above, so this reset does not undo their never-invoice marking.
             AdoConTemp.Execute("UPDATE Journal SET Fakturert = 0, FaktID = NULL WHERE FaktID = " & lngFaktID & " And PID=" & lngPid)
+
+            'Lägg till makuleringstexter på alla fakturerade rader som inte är makulerade och kvittering, 50 kr, 50 kr
+            If Not rsKvitteringer.EOF Then
+                While Not rsKvitteringer.EOF
+                    ' SetMakulerat shows its own errors. Because a connection is passed, a failure
+                    ' there is raised again and the handler below rolls back this transaction.
+                    SetMakulerat(rsKvitteringer.Fields("ID").Value, AdoConTemp)
+                    rsKvitteringer.MoveNext()
+                End While
+            End If
+            rsKvitteringer.Close()
+            rsKvitteringer = Nothing
 
             'Om det finns delbetalning, och fakturan raader referera till bet ID och lngJrID raden.
             DeleteDivisionPayment(lngJRID, AdoConTemp)
@@ -236,6 +237,7 @@ ErrorHandler:
         Dim strSQL As String = ""
         Dim strUtskriftsTekst As String = ""
         Dim strStatus As String = ""
+        Dim bCallerCon As Boolean = Not tmpAdoCon Is Nothing
 
         ' Without a connection the global AdoCon is used, and the update then falls outside any
         ' caller's transaction.
@@ -286,9 +288,11 @@ ErrorHandler:
         ' The 5000 and 80 character limits are measured on the text after SQLFix.
         If Len(strNewTekst) > 5000 Then
             strNewTekst = Left(strNewTekst, 5000)
+            If (Len(strNewTekst) - Len(strNewTekst.TrimEnd("'"c))) Mod 2 = 1 Then strNewTekst = Left(strNewTekst, Len(strNewTekst) - 1)
         End If
         If Len(strUtskriftsTekst) > 80 Then
             strUtskriftsTekst = Left(strUtskriftsTekst, 80)
+            If (Len(strUtskriftsTekst) - Len(strUtskriftsTekst.TrimEnd("'"c))) Mod 2 = 1 Then strUtskriftsTekst = Left(strUtskriftsTekst, Len(strUtskriftsTekst) - 1)
         End If
 
 
@@ -324,10 +328,15 @@ ErrorHandler:
 
         Exit Sub
 
-' The error is shown but not raised again, so the caller cannot tell that the row was left
-' unchanged.
+' The error is shown. It is raised again only when the caller passed a connection, so that
+' caller can roll back its transaction.
 ErrorHandler:
+        Dim lngErrNo As Integer = Err.Number
+        Dim strErrDesc As String = Err.Description
         UserMessage.ShowError(Err.Number & " " & Err.Description & " " & "Journal1: SetMakulerat")
+        If bCallerCon Then
+            Err.Raise(lngErrNo, , strErrDesc)
+        End If
 
     End Sub
 
