@@ -67,22 +67,26 @@ Partial Public Module JOURNAL1
 							' 6 multiplied by today's date serial. For example, pubCID 5 shows
 							' 30 and needs 30 times today's OADate. An empty or different
 							' answer cancels the reversal.
-							If CDbl(strJournalTekst) <> (Val(CStr(pubCID)) * 6 * DateValue(VB6.Format(Now, "Short Date")).ToOADate) Then
+							If Not IsNumeric(strJournalTekst) OrElse CDbl(strJournalTekst) <> (Val(CStr(pubCID)) * 6 * DateValue(VB6.Format(Now, "Short Date")).ToOADate) Then
+								adoPas.Close()
 								Return False
 							End If
 						Else
+							adoPas.Close()
 							Return False
 						End If
 					End If
 				ElseIf Not IsDBNull(adoPas.Fields("AID").Value) AndAlso DataKonv.IkkeNullTall(adoPas.Fields("Kode").Value) = 24300 Then
 					UI.General.UserMessage.ShowInformation("Journalraden ingår i en ersättningsbegäran. För att kunna återföra journalraden måste du först återföra ersättningsbegäran.")
+					adoPas.Close()
 					Return False
 				ElseIf sqlGet(CStr("SELECT Count(seclaimmessagetreatmentsID) FROM seclaimmessagetreatments WHERE seclaimmessage_ID IN (select seclaimmessageID from seclaimmessage where not Preassessmentclaimstatus is null and Preassessmentclaimstatus <> 0 AND patientActor_ID = " & adoPas.Fields("PID").Value & ") AND Record_ID = " & adoPas.Fields("ID").Value & " AND SubmitResult <> 'D'"), True, Nothing) > 0 Then
 					UserMessage.ShowInformation("Det går inte att återföra en journalrad som ingår i en förhandsprövning." & ControlChars.NewLine & "Ta bort eller återför förhandsprövningen först.")
+					adoPas.Close()
 					Return False
-				ElseIf sqlGet(CStr("SELECT Count(seclaimmessagetreatmentsID) FROM seclaimmessagetreatments WHERE Record_ID = " & objJr.rs.Fields("ID").Value & " AND SubmitResult = 'D'"), True, Nothing) > 0 Then
+				ElseIf sqlGet(CStr("SELECT Count(seclaimmessagetreatmentsID) FROM seclaimmessagetreatments WHERE Record_ID = " & adoPas.Fields("ID").Value & " AND SubmitResult = 'D'"), True, Nothing) > 0 Then
 					' only for FI- Should never get here for SE customers but just in case
-					Dim strDeleteSql As String = CStr("DELETE FROM SeClaimMessageTreatments WHERE Record_ID = " & objJr.rs.Fields("ID").Value & " AND SubmitResult = 'D'")
+					Dim strDeleteSql As String = CStr("DELETE FROM SeClaimMessageTreatments WHERE Record_ID = " & adoPas.Fields("ID").Value & " AND SubmitResult = 'D'")
 					intRecsAffected = 0
 					sqlExecute(strDeleteSql, intRecsAffected, True)
 				End If
@@ -152,6 +156,11 @@ Partial Public Module JOURNAL1
 							If Not blnRegErstattning Then
 								adoRsSrec.Close()
 								adoRsSrec = Nothing
+								If adoRsS.EditMode <> EditModeEnum.adEditNone Then adoRsS.CancelUpdate()
+								adoRsS.Close()
+								adoRsS = Nothing
+								adoPas.Close()
+								adoPas = Nothing
 								UserMessage.ShowInformation(LoadResString(298))
 								Return False
 							End If
@@ -263,7 +272,6 @@ Partial Public Module JOURNAL1
 					' These codes keep their Kode on the original row.
 					Case 27500, 2500, 3200, 25200, 2600, 3000, 3001, 2700
 					Case 11000, 11001, 11002, 11003, 11004, 11005, 11006
-						adoRsS.Fields("Kode").Value = 24100
 					' These codes keep their Kode and get no counter-entry below.
 					Case 22100, 22150, 29392, 32100, 32101, 32102, 32103, 32104, _
 						 22800, 22801, 22802, 22803, 22805, 22806, 22850
@@ -483,10 +491,10 @@ Partial Public Module JOURNAL1
 					End If
 					adoRsDkode.Close()
 					adoRsDkode = Nothing
-					adoRsS.Close()
-					adoRsS = Nothing
 				End If
 			End If
+			adoRsS.Close()
+			adoRsS = Nothing
 			adoPas.Close()
 			adoPas = Nothing
 			' Returns True once a row was found, even if the updatable reopen returned no row.
