@@ -183,9 +183,9 @@ Partial Public Class Journal
 
                 PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Done", "RefreshDentalForms")
             Catch ex As Exception
-                ' Every failure, including a setting that CBool cannot convert, is swallowed
-                ' without notice.
-                Err.Clear()
+                ' Every failure, including a setting that CBool cannot convert, is reported
+                ' to the user.
+                VisErr(Me, ex, "Journal.RefreshDentalForms")
             End Try
         End If
     End Sub
