@@ -947,7 +947,7 @@ Partial Public Class Journal
                                 If (Not FK1Value = 0) And (Ded2Value = "7") Then
                                     kjOppgjor = kjOppgjor + FK1Value
                                 ElseIf Not FK2Value = 0 And Ded2Value = "7" Then
-                                    kjOppgjor = kjOppgjor + FK1Value
+                                    kjOppgjor = kjOppgjor + FK2Value
                                 End If
                             End If
                         End If

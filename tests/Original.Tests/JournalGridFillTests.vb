@@ -59,6 +59,53 @@ Public Class JournalGridFillTests
         End Using
     End Sub
 
+    ' An orthodontic clinic and patient on OpusLang 0: a done row of distribution 7 whose settlement is the second amount
+    ' (FkHon1, FkHon 0) counts that amount in the orthodontic settlement (kjOppgjor).
+    <Fact>
+    Public Sub OrthoSettlementCountsTheSecondInsuranceAmount()
+        Dim app = OPUS.Global.OpusGlobal.Instance().App
+        Dim country = app.Country
+        Dim handler = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Global.EmployeeHandler)), OPUS.Global.EmployeeHandler)
+        handler.Data = New OPUS.Data.Main.Employee()
+        handler.Orthodontist = True
+        Dim patient As New DataTable()
+        patient.Columns.Add("CustomerNo", GetType(Integer))
+        patient.Columns.Add("ActorType", GetType(Integer))
+        patient.Columns.Add("OrthoRecord", GetType(Boolean))
+        Dim customer = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Global.PatientHandler)), OPUS.Global.PatientHandler)
+        customer.Data = New OPUS.Data.Main.Patient(patient.Rows.Add(5, Nothing, True))
+        Dim business = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Global.BusinessHandler)), OPUS.Global.BusinessHandler)
+        business.Data = New OPUS.Data.Main.Business()
+        OPUS.Global.OpusGlobal.Instance().ActiveEmployeeHandler = handler
+        OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler = business
+        OPUS.Global.OpusGlobal.Instance().ActiveCustomerHandler = customer
+        OPUS.Global.OpusGlobal.Instance().DSControlFiller = New OPUS.Data.Main.DSControlFiller()
+        app.Country = OPUS.Main.OpusCountry.Denmark ' OpusLang 0
+        Try
+            Using j As New Journal(New Size(800, 600))
+                j.InitializeNoShow()
+                j.Status1 = New ChartWithoutControl()
+                Dim rs = JournalRecordSet(New Object() {1, "U", 20000, 26, False, True, False, "Regulering", 500.0})
+                rs.Fields("Fordeling").Value = "7"
+                rs.Fields("FkHon").Value = 0.0
+                rs.Fields("FkHon1").Value = 300.0
+                rs.Update()
+                rs.MoveFirst()
+                MainOpus.objJr.rs = rs
+                MainOpus.objJr2.rs = UserRecordSet()
+                j.GetType().GetMethod("DimTann", Flags).Invoke(j, Nothing)
+                j.GetType().GetMethod("IterateJournalRows", Flags).Invoke(j, New Object() {New List(Of DataGridViewRow), False, 0L, 0L, False, False, False, False, False})
+                Assert.Equal(300.0, CDbl(GetField(j, "kjOppgjor")))
+            End Using
+        Finally
+            app.Country = country
+            OPUS.Global.OpusGlobal.Instance().ActiveEmployeeHandler = Nothing
+            OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler = Nothing
+            OPUS.Global.OpusGlobal.Instance().ActiveCustomerHandler = Nothing
+            OPUS.Global.OpusGlobal.Instance().DSControlFiller = Nothing
+        End Try
+    End Sub
+
     ' A journal record set on the stand-in: each row is ID, Status, Kode, Tann, FL1, FL2, Skjult, Tekst, Hon; every other
     ' column the grid fill reads is empty.
     Private Shared Function JournalRecordSet(ParamArray rows As Object()()) As ADODB.Recordset
