@@ -61,6 +61,7 @@ Partial Public Class Journal
                     i = i + 1
                 End If
             Next iIndex
+            If i = 0 Then Exit Sub
             idStr = idStr & ")"
             'Start visning av kostnadsoverslag
             OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("Prepare form", "Start", "ShowKostnadsoverslag")
@@ -70,6 +71,7 @@ Partial Public Class Journal
             ' but not the time the dialog is open.
             OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureEnded("ShowKostnadsoverslag")
             objCostEstimate.ShowDialog()
+            objCostEstimate.Dispose()
 
         Catch ex As Exception
             HandleError(ex)
