@@ -85,7 +85,7 @@ Partial Public Class Journal
                     intID = rsTarget.Fields("Id").Value
                     rsTarget.Close()
                     rsTarget = Nothing
-                    UpgradeSupport.AdoCon.Execute(String.Format("UPDATE MessageCentral SET Record_Id = {0} WHERE Record_Id = {1}", intID, byRadnrId))
+                    cnJournalCopy.Execute(String.Format("UPDATE MessageCentral SET Record_Id = {0} WHERE Record_Id = {1}", intID, byRadnrId))
                     ' Update FileHandler for work item
                     rsTarget = New ADODB.Recordset
                     ' Moves the original entry's file links over to the copy.
@@ -144,18 +144,24 @@ Partial Public Class Journal
 
 
     Private Sub AllFilesSaved(ByVal eventSender As Object, ByVal eventArgs As FilesSavedEventArgs)
+        Dim committed As Boolean = False
         Try
             ' Commits the lnkDentalRecordFileItem rows that FileSaved inserted under the same
             ' transaction; until now none of the links were permanent.
             _sqlTransaction.Commit()
+            committed = True
             Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
                   clsAudit.AuditTable.NoTable, objJr.rs.Fields("ID").Value, 0, _
                   OPUS.Original.clsAudit.AuditType.NoType, OPUS.Original.clsAudit.AuditEvent.InsertFileHandling, _
                   clsAudit.AuditSeverity.Medium, "Insert " & eventArgs.Count & " File Item(s)", False)
             UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFilesAddedToRecord, eventArgs.Count.ToString))
         Catch ex As Exception
-            _sqlTransaction.Rollback()
-            UserMessage.ShowError(OPUS.BusinessLogic.Properties.Resources.FileControllerNoFilesAddedToRecord)
+            If committed Then
+                HandleError(ex)
+            Else
+                _sqlTransaction.Rollback()
+                UserMessage.ShowError(OPUS.BusinessLogic.Properties.Resources.FileControllerNoFilesAddedToRecord)
+            End If
         End Try
     End Sub
 
@@ -330,8 +336,8 @@ Partial Public Class Journal
                 mnuEreceptHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
             End If
         Catch ex As Exception
-            ' Errors are only written to the console; the user sees nothing.
-            Console.WriteLine(ex.Message)
+            ' Errors are reported to the user.
+            HandleError(ex)
         End Try
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -444,9 +450,12 @@ Partial Public Class Journal
 
 
         Catch ex As Exception
-            ' Any failure here is swallowed after the rollback, so no menu is shown and the user
-            ' gets no message.
-            _sqlTransaction.Rollback()
+            ' Any failure here is reported after the rollback of a still open transaction, and no
+            ' menu is shown.
+            If _sqlTransaction IsNot Nothing AndAlso _sqlTransaction.Connection IsNot Nothing Then
+                _sqlTransaction.Rollback()
+            End If
+            HandleError(ex)
         End Try
 
         System.Windows.Forms.Application.DoEvents()
