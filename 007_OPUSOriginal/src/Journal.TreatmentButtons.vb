@@ -189,14 +189,14 @@ Partial Public Class Journal
                 Case "cmdDiag16"
                     InitNyJrLn(12000, 0, False, 0, Nothing, 0, 1, Nothing)
             End Select
-            ' The body acts on this form, not on TempForm, so it runs once for every open form
-            ' named Journal. Forms that need Invoke are skipped.
+            ' The body acts on each open form named Journal. Forms that need Invoke are
+            ' skipped.
             For Each TempForm In System.Windows.Forms.Application.OpenForms
                 With TempForm
                     If Not TempForm.InvokeRequired Then
                         If TempForm.Name = "Journal" Then
-                            VisTenner()
-                            VelgFraBase(True, False)
+                            DirectCast(TempForm, Journal).VisTenner()
+                            DirectCast(TempForm, Journal).VelgFraBase(True, False)
                             ' TailtUpdate is always True at this point, so open dental forms are
                             ' refreshed after every diagnosis click that reaches the loop.
                             If TailtUpdate Then OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
