@@ -123,6 +123,7 @@ Partial Public Class Journal
                             UserMessage.ShowWarning(LoadResString("THDPas_Journal_NeiTakk"))
                         End If
                     End If
+                    rs.Close()
                 End If
             End If
 
@@ -565,8 +566,8 @@ Partial Public Class Journal
                                 NyJrLinje.frameEndo.Controls("tRef" & S.ToString).Text = endo.Fields("M3" & S).Value
                             End If
                         Next S
-                        endo.Close()
                     End If
+                    endo.Close()
                     endo = Nothing
                 End If
             ElseIf HovedKode = 22805 Then
@@ -862,6 +863,7 @@ Partial Public Class Journal
                     globalInstance.DoRefreshDentalForms(Nothing, False, False)
                 End If
             End If
+            NyJrLinje.Dispose()
             NyJrLinje = Nothing
 
         Catch ex As Exception
