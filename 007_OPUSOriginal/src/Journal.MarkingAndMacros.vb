@@ -296,6 +296,7 @@ Partial Public Class Journal
                             ' False tells the caller that baseline entries were inserted. It is
                             ' returned True when nothing was added.
                             CreateTeeth = False
+                            rsStat.rs.Close()
                             Exit Function
                         End If
                     Else 'Set permanent teeth
