@@ -127,8 +127,6 @@ Partial Public Class Journal
                     ' lJrBID.
                     If GlobalOpus.OpusGlobal.Instance().ActiveEmployee.Specialist = 1 And GlobalOpus.OpusGlobal.Instance().ActiveEmployee.ELID = objJr.rs.Fields("BID").Value Then
                         RowFiltered = True
-                    Else
-                        RowFiltered = False
                     End If
             End Select
 
@@ -426,6 +424,7 @@ Partial Public Class Journal
                             Case "F", "D", "T", "P", "U", "STF", "STD", "STT", "STP", "STU"
                                 objForm = New frmEndreJrTxt
                                 objForm.ShowDialog()
+                                objForm.Dispose()
                         End Select
                     End If
                 Case 4
@@ -440,10 +439,13 @@ Partial Public Class Journal
                     Else
                         Dim frm As New frmEndreJrTn()
                         frm.ShowDialog()
+                        frm.Dispose()
                     End If
                 Case 3
 
                 Case 14
+
+                    GLBLong = 0
 
                     If UserMessage.ShowQuestion(LoadResString("str4117")) = Windows.Forms.DialogResult.Yes Then
 
@@ -499,6 +501,7 @@ Partial Public Class Journal
                         Form_frmJrBehTid_1.cmdDelete.Visible = True
 
                         Form_frmJrBehTid_1.ShowDialog()
+                        Form_frmJrBehTid_1.Dispose()
 
                         ' OADate 0 means no change. OADate -1 writes DBNull into BehDato. Any
                         ' other date is stored as is.
@@ -514,6 +517,8 @@ Partial Public Class Journal
                             Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
                              CInt(objJr.rs.Fields("ID").Value), 0, _
                              clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
+
+                            GLBDate = System.DateTime.FromOADate(0)
 
                         End If
 
@@ -541,6 +546,7 @@ Partial Public Class Journal
                                 End If
                                 frm.InsuranceSystem = BNum(objJr.rs.Fields("InsuranceSystem").Value)
                                 frm.ShowDialog()
+                                frm.Dispose()
                                 frm = Nothing
 
                             Case Else
@@ -558,6 +564,7 @@ Partial Public Class Journal
                                 Form_frmJrBehTid_1.cmdDelete.Visible = True
 
                                 Form_frmJrBehTid_1.ShowDialog()
+                                Form_frmJrBehTid_1.Dispose()
 
                         End Select
 
@@ -609,6 +616,7 @@ Partial Public Class Journal
         Dim res As System.Windows.Forms.DialogResult = mfrm.ShowDialog()
         ' The flag is copied from the dialog even when it is cancelled.
         addFilesToKjeveortopediskAvtale = mfrm.addFilesToKjeveortopediskAvtale
+        mfrm.Dispose()
         Me.Refresh()
         If res = System.Windows.Forms.DialogResult.OK Then
 
