@@ -314,7 +314,7 @@ Partial Public Class Journal
                             Dim hz As String = String.Join(",", listOfRowsThatShouldHaveHonZeroed.ToArray())
                             Dim filterExpression As String = "Kode <> 32001 AND TVRID = " & journalRow("TVRID")
                             If hz <> "" Then
-                                filterExpression &= "AND ID NOT IN (" & hz & ")"
+                                filterExpression &= " AND ID NOT IN (" & hz & ")"
                             End If
 
                             Dim expressionSort As String = "Hon DESC, FkHon2 ASC" 'Compensation amount is in column FkHon2
