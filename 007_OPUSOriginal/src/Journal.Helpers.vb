@@ -445,6 +445,10 @@ Partial Public Class Journal
         ' Fetch reference value from database record for this journal row's linked invoice
         Dim invoiceRow As New ADODB.Recordset
         invoiceRow.Open("SELECT ID, OrderReference, EHFReference FROM Betaling WHERE ID = " & invoiceID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        If invoiceRow.EOF Then
+            invoiceRow.Close()
+            Return
+        End If
 
         If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
             Dim currentReference = invoiceRow.Fields("OrderReference").Value.ToString()
@@ -520,7 +524,7 @@ Partial Public Class Journal
         Dim SignaturDeviceID As Integer = signaturedeviceTable.Tables(0).Rows(0)("SignatureDevice_ID")
         Dim SignaturDeviceRow As DataRow() = signaturedeviceTable.Tables("SignatureDevice").Select("SignatureDeviceID = " + SignaturDeviceID.ToString() + " ")
         Dim journalID As Integer = objJr.rs.Fields("ID").Value
-        Dim invoiceID As Integer = objJr.rs.Fields("FaktID").Value
+        Dim invoiceID As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("FaktID").Value)
         Dim patientName As String = _opusGlobal.ActiveCustomer.DisplayedName()
         ' A Tag of 2 on mnuSignatureCreate selects co-signing.
         Dim isCoSign As Boolean = (mnuSignatureCreate.Tag = 2)
