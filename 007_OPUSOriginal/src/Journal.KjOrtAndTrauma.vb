@@ -116,10 +116,13 @@ Partial Public Class Journal
             strBilde.Write(rstHenvJourn("Bilde").Value)
             System.Windows.Forms.Application.DoEvents()
             strBilde.SaveToFile(tmpfile, ADODB.SaveOptionsEnum.adSaveCreateOverWrite)
+            strBilde.Close()
             System.Windows.Forms.Application.DoEvents()
 
             kjBilde.Visible = True
-            kjBilde.Image = Image.FromFile(tmpfile)
+            Using imgFil As Image = Image.FromFile(tmpfile)
+                kjBilde.Image = New Bitmap(imgFil)
+            End Using
 
             Kill(tmpfile)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -206,6 +209,7 @@ Partial Public Class Journal
             kjHenvist.Text = ""
             kjHPRNr.Text = ""
         End If
+        If rstHenv.State <> 0 Then rstHenv.Close()
         rstHenv = Nothing
         ' lSID is the referrer's ActorID, or 0 when none was found.
         lSID = cOrtRefID
@@ -357,6 +361,7 @@ Partial Public Class Journal
                 End If
             Next i
         End If
+        If rstNoPas.State <> 0 Then rstNoPas.Close()
 
         UpdateBehForm = False
     End Sub
@@ -465,6 +470,7 @@ Partial Public Class Journal
                 frmTraume.ShowDialog()
             End If
         End If
+        If rstTraume.State <> 0 Then rstTraume.Close()
     End Sub
 
     ''' <summary>
