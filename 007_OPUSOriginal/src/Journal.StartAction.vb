@@ -77,6 +77,7 @@ Partial Public Class Journal
                                 gradertKariesModus = True
                                 JournalStatus1.ExtendedCaries = True
                             Else
+                                gradertKariesModus = False
                                 JournalStatus1.ExtendedCaries = False
                             End If
                         End If
@@ -219,7 +220,7 @@ Partial Public Class Journal
                                     End If
 
                                     If bPrintFromOutside Then
-                                        Me.mUtførtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                        Me.mUtførtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
                                     Else
                                         Me.mUtførtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
                                     End If
@@ -465,7 +466,7 @@ Partial Public Class Journal
                                     mnuHelfoSoknad.Visible = True
                                 End If
                                 If bTkSoknadTillegg = True Then
-                                    mnuTkSoknadTillegg.Visible = True
+                                    mnuHelfoSoknadTillegg.Visible = True
                                 End If
                                 If bTkOppgjor = True Then
                                     mnuHelfoOppgjor.Visible = True
@@ -518,6 +519,7 @@ Partial Public Class Journal
                                     HelfoAddMenuItem(ms, True)
                                     rs.MoveNext()
                                 Loop
+                                rs.Close()
 
                             End If
                             ' Same filter as above, but for bill lines: Debitering NULL or
@@ -540,6 +542,7 @@ Partial Public Class Journal
                                     HelfoAddMenuItem(ms, False)
                                     rs.MoveNext()
                                 Loop
+                                rs.Close()
                             End If
 
                             ' The popup is shown only when at least one kind was found.
@@ -567,7 +570,9 @@ Partial Public Class Journal
                                 If AntallTSoknaderIs(bTkSoknadTillegg, False, False, False, pubCID, GLBPID, Norsk.OpusNRefType.Ingen, True, False) > 0 Then
                                     bTkSoknad = True
                                 End If
-                                AntallTRegningerIs(bTkDelOppgjor, True, False, pubCID, GLBPID, False, True)
+                                If AntallTRegningerIs(bTkDelOppgjor, True, False, pubCID, GLBPID, False, True) > 0 Then
+                                    bTkOppgjor = True
+                                End If
                                 If AntallTRegningerIs(bTkDelregning, False, False, pubCID, GLBPID, False, True) > 0 Then
                                     bTkRegning = True
                                 End If
