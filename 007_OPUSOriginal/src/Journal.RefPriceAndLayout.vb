@@ -466,11 +466,12 @@ Partial Public Class Journal
                 avrund.Close()
                 avrund = Nothing
             End If
-            ' On an exception this assignment is skipped and the function returns 0, while rows
-            ' already updated stay updated.
+            ' On an exception this assignment is skipped and the error is passed on to the caller,
+            ' while rows already updated stay updated.
             ClearRoundingAmount = retVal
         Catch ex As Exception
             Me.HandleError(ex, "Journal.ClearRoundingAmount")
+            Throw
         End Try
 
     End Function
@@ -578,7 +579,12 @@ Partial Public Class Journal
         If ShowWarningQuestion(Me, LoadResString(4042)) = System.Windows.Forms.DialogResult.Yes Then
             ' This runs, and saves its voided rounding lines, before the invoice row is read, so
             ' those lines stay voided even when that row is missing below.
-            Dim PlusTransfer As Double = ClearRoundingAmount(FaktID, IkkeNullTall(objJr.rs("BetID").Value))
+            Dim PlusTransfer As Double
+            Try
+                PlusTransfer = ClearRoundingAmount(FaktID, IkkeNullTall(objJr.rs("BetID").Value))
+            Catch ex As Exception
+                Return False
+            End Try
             Dim RsBet As New ADODB.Recordset
             RsBet.Open("Select RestBel,Betalt from betaling where ID = " & FaktID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If RsBet.EOF = False Then
