@@ -63,7 +63,7 @@ Partial Public Class Journal
                                 End If
                                 mnuUpdateFKHon.Visible = False
                                 If IsNumeric(rsJr.Fields("TakstID").Value) And IsNumeric(rsJr.Fields("DiagnosisCode").Value) Then
-                                    If Not IkkeNullTall(rsJr.Fields("InsuranceSystem").Value = 200807) = 0 Then
+                                    If IkkeNullTall(rsJr.Fields("InsuranceSystem").Value) = 200807 Then
                                         mnuUpdateFKHon.Visible = True
                                     End If
                                 End If
@@ -78,6 +78,7 @@ Partial Public Class Journal
                             mLineDelete.Visible = False
                             mLineDeletePerm.Visible = False
 
+                            If rsJr IsNot Nothing Then rsJr.Close()
                             rsJr = New ADODB.Recordset
                             rsJr.Open("Select * From Journal Where ID=" & DV(JOURNAL1.SSCol.ID, Row).Value.ToString, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -92,6 +93,7 @@ Partial Public Class Journal
                                 rsLUL.Open("Select * From JrLocked Where DentalRecord_ID=" & DV(JOURNAL1.SSCol.ID, Row).Value.ToString, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                                 If Not rsLUL.EOF Then mUnLockLine.Visible = True
+                                rsLUL.Close()
                             End If
 
                             mLockLine.Enabled = canAccess
@@ -112,6 +114,7 @@ Partial Public Class Journal
 
                                 GLBLong = 0
                                 If Not (rsJr.EOF And rsJr.BOF) Then
+                                    rsJr.Close()
                                     rsJr = New ADODB.Recordset
                                     rsJr.Open("Select * From Journal Where ID=" & DV(JOURNAL1.SSCol.ID, Row).Value.ToString, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                                 End If
@@ -249,7 +252,7 @@ Partial Public Class Journal
                                         End If
                                         rs.Close()
                                         rs = Nothing
-                                    Else
+                                    ElseIf Not accessOk Then
                                         System.Windows.Forms.MessageBox.Show("Du har ikke tilgang til å endre status på samleregningen. Ta kontakt med systemadministrator for å få tilgang eller for at noen med tilgang kan gjøre dette.", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                     End If
@@ -297,6 +300,7 @@ Partial Public Class Journal
             End If
 
             If Row <> -1 And Row < DV.RowCount Then
+                If rsJr IsNot Nothing AndAlso rsJr.State = ADODB.ObjectStateEnum.adStateOpen Then rsJr.Close()
                 rsJr = New ADODB.Recordset
 
                 rsJr.Open("Select * From Journal Where ID=" & DV(JOURNAL1.SSCol.ID, Row).Value.ToString, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
