@@ -614,6 +614,7 @@ Partial Public Class Journal
 							nomeldt = True
 						End If
 						If modIslandsk.AntallTRegningerIs(False, False, False, pubCID, GLBPID, False, True) > 0 Then
+							reg = True
 						End If
 					End If
 
@@ -673,6 +674,9 @@ Partial Public Class Journal
 			Catch ex As Exception
 				' Controls disabled or hidden earlier in the load stay that way when an exception
 				' reaches here.
+				If objISClaimMessageJr.rs IsNot Nothing AndAlso objISClaimMessageJr.rs.State <> 0 Then
+					objISClaimMessageJr.rs.Close()
+				End If
 				HandleError(ex)
 			End Try
 		End If
