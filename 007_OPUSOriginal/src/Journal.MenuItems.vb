@@ -603,6 +603,7 @@ Partial Public Class Journal
             ' The new line is created only on OK with a non-empty GLBString.
             Call InitNyJrLn(22150, 0, True, Nothing, System.Guid.Empty, Nothing, 1, d)
         End If
+        f.Dispose()
         ' Reset after the dialog, whether or not a line was added.
         GLBLong = 0
     End Sub
