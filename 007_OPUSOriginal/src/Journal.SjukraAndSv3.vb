@@ -274,6 +274,7 @@ Partial Public Class Journal
     End Sub
 
     Private Sub mnuChangeTechnicianAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             GLBLong = 0
@@ -299,7 +300,7 @@ Partial Public Class Journal
             MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value), CStr(objJr.rs.Fields("Tekst").Value), CType(objJr.rs.Fields("Kode").Value, Short))
 
             ' Remove all tech amount
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             ' WHERE 0 = 1 returns no rows but gives the column layout. The keyset cursor with
             ' optimistic locking allows AddNew.
             rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -362,6 +363,11 @@ Partial Public Class Journal
 
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "Journal.mnuChangeTechnicianAmount_Click")
+        Finally
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
         End Try
     End Sub
 
