@@ -647,7 +647,7 @@ Partial Public Class Journal
                                     If Not rsMisc.EOF Then
                                         UpddateText = rsMisc.Fields("Tekst").Value
                                         intTextPos = InStr(1, UpddateText, Strings.Left(CStr(objJr.rs.Fields("Tekst").Value), 10), CompareMethod.Text)
-                                        UpddateText = Trim(Strings.Left(UpddateText, intTextPos - 1))
+                                        If intTextPos > 0 Then UpddateText = Trim(Strings.Left(UpddateText, intTextPos - 1))
                                         rsMisc.Fields("subid").Value = System.DBNull.Value
                                         rsMisc.Fields("Tekst").Value = UpddateText
                                         rsMisc.Update()
@@ -721,7 +721,7 @@ Partial Public Class Journal
                                         If UserMessage.ShowWarningQuestion(Me, "Vill du verkligen ta bort denna journalrad?") = DialogResult.No Then
                                             Exit Sub
                                         End If
-                                        If (Kode_Ren = 22301 Or 22305) <> 0 AndAlso objJr.rs.Fields("InsuranceSystem").Value = 200807 Then
+                                        If (Kode_Ren = 22301 Or Kode_Ren = 22305) AndAlso objJr.rs.Fields("InsuranceSystem").Value = 200807 Then
                                             sqlExecute("DELETE FROM SeClaimMessageTreatments WHERE SeClaimMessage_ID = " & objJr.rs.Fields("RefTBID").Value)
                                             sqlExecute("DELETE FROM SeClaimMessage WHERE SeClaimMessageID = " & objJr.rs.Fields("RefTBID").Value)
                                         End If
@@ -786,10 +786,6 @@ Partial Public Class Journal
 
                         ElseIf VB6.Format(objJr.rs.Fields("Dato").Value, "Short Date") = VB6.Format(Now, "Short Date") Or System.Windows.Forms.Control.ModifierKeys = Keys.Control And DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value) = 200807 Then
                             If (Kode_Ren = 22000 And objJr.rs.Fields("Status").Value = "U") AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value) > 0 Then
-                                ' The 24300 rows with CodeX -1 for this invoice are deleted before
-                                ' the checks for OpusLang 2 and 3. An exit in those checks leaves
-                                ' them deleted.
-                                sqlExecute("DELETE FROM Journal WHERE FaktID = " & objJr.rs.Fields("FaktID").Value & " AND Kode = 24300 AND CodeX = -1 ")
                                 Select Case OpusLang
                                     Case 2
                                         If sqlGet("Select Fakturert from journal where TVRID = " & objJr.rs.Fields("ID").Value & " AND KODE = " & CShort(32000), True) = True Then
@@ -819,6 +815,10 @@ Partial Public Class Journal
                                 If dateForToday Then
                                     bNewJournal = False
                                 End If
+                                ' The 24300 rows with CodeX -1 for this invoice go after the checks
+                                ' above but before ReverseInvoice, which takes every row still on
+                                ' the invoice off it.
+                                sqlExecute("DELETE FROM Journal WHERE FaktID = " & objJr.rs.Fields("FaktID").Value & " AND Kode = 24300 AND CodeX = -1 ")
                                 ' Nothing further is removed unless ReverseInvoice succeeds.
                                 If Not JOURNAL1.ReverseInvoice(CInt(objJr.rs.Fields("ID").Value), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)), CInt(objJr.rs.Fields("PID").Value), False, bNewJournal, CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value)), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)), Me) Then
                                     Exit Sub
@@ -902,7 +902,7 @@ Partial Public Class Journal
                                     If Not rsMisc.EOF Then
                                         UpddateText = rsMisc.Fields("Tekst").Value
                                         intTextPos = InStr(1, UpddateText, Strings.Left(CStr(objJr.rs.Fields("Tekst").Value), 10), CompareMethod.Text)
-                                        UpddateText = Trim(Strings.Left(UpddateText, intTextPos - 1))
+                                        If intTextPos > 0 Then UpddateText = Trim(Strings.Left(UpddateText, intTextPos - 1))
                                         rsMisc.Fields("subid").Value = System.DBNull.Value
                                         rsMisc.Fields("Tekst").Value = UpddateText
                                         rsMisc.Update()
@@ -1008,25 +1008,25 @@ Partial Public Class Journal
                     End Select
                 End If
 
-                ' Dependent data is removed before the journal row.
-                DeleteFileItems()
-                If OPUS.Global.OpusGlobal.Instance.IsGalbeNix Then
-                    DeleteJournalTextComments()
-                End If
-                If OpusLang = 2 Then
-                    sqlExecute("Delete from DKdanmarkJournal where Journal_ID = " & objJr.rs.Fields("ID").Value)
-                End If
-
-                If JOURNAL1.IsCodeWithMaterial(Kode_Ren) Then
-                    sqlExecute("DELETE FROM MaterialItem WHERE DentalRecord_ID = " & objJr.rs.Fields("ID").Value)
-                End If
-                Dim statObj As New SnomedCTStat(AdoCon)
-                statObj.Snomed_UpdateStatFromID(CInt(objJr.rs.Fields("ID").Value), False, True)
-                ' A 22200 with CodeX 1 and CodeY 1 only shows a warning. The row and its audit
-                ' entry stay, but the dependent rows above are already gone.
+                ' A 22200 with CodeX 1 and CodeY 1 only shows a warning. The row, its dependent
+                ' data and its audit entry stay.
                 If DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) = 22200 AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value) = 1 AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value) = 1 Then
                     UserMessage.ShowWarning(ProjectResources.Journal_ErrorCannotDeleteSfmRow)
                 Else
+                    ' Dependent data is removed before the journal row.
+                    DeleteFileItems()
+                    If OPUS.Global.OpusGlobal.Instance.IsGalbeNix Then
+                        DeleteJournalTextComments()
+                    End If
+                    If OpusLang = 2 Then
+                        sqlExecute("Delete from DKdanmarkJournal where Journal_ID = " & objJr.rs.Fields("ID").Value)
+                    End If
+
+                    If JOURNAL1.IsCodeWithMaterial(Kode_Ren) Then
+                        sqlExecute("DELETE FROM MaterialItem WHERE DentalRecord_ID = " & objJr.rs.Fields("ID").Value)
+                    End If
+                    Dim statObj As New SnomedCTStat(AdoCon)
+                    statObj.Snomed_UpdateStatFromID(CInt(objJr.rs.Fields("ID").Value), False, True)
                     _opusGlobal.DentalWebService.DeleteOriginalRecordTextInArchive(CInt(objJr.rs.Fields("ID").Value))
                     ' The archived original text is removed before the row. The audit entry uses
                     ' the ID read at the start, since the current record is now deleted.
