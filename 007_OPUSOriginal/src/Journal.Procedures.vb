@@ -554,6 +554,7 @@ Partial Public Class Journal
                     mSurgeryEpicrisis_Click(sender, e)
             End Select
         Catch ex As Exception
+            Call ErrMod.VisErr(Me, ex, "Journal.Journal_KeyUp")
         End Try
     End Sub
 End Class
