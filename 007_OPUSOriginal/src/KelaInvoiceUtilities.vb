@@ -20,7 +20,11 @@ Partial Friend Class KelaInvoiceUtilities
 			If Not IsDBNull(journalData.Fields("ExaminationProvider").Value) Then
 				' The first six characters must parse as an integer; rows without a provider
 				' are skipped.
-				Dim middlePart As String = CType(journalData.Fields("ExaminationProvider").Value, String).Substring(0, 6)
+				Dim provider As String = CType(journalData.Fields("ExaminationProvider").Value, String)
+				If provider.Length < 6 Then
+					Return False
+				End If
+				Dim middlePart As String = provider.Substring(0, 6)
 				Dim sfNo As Integer = 0
 				If Not Integer.TryParse(middlePart, sfNo) Then
 					Return False
@@ -50,7 +54,11 @@ WHERE rptFiKelaID =" & tvrId
 		Dim labRes As Recordset = AdoCon.Execute(labNoSql)
 
 		' PatTreatmentType 0 is what makes this return True.
-		Return (CInt(labRes.Fields("PatTreatmentType").Value) = 0)
+		Try
+			Return (CInt(labRes.Fields("PatTreatmentType").Value) = 0)
+		Finally
+			labRes.Close()
+		End Try
 	End Function
 
 
@@ -151,6 +159,7 @@ WHERE TvrId = (
 
 	Public Shared Function KelaInvoiceTypeForRow(kelaJournalRowId As Integer, kelaPid As Integer) As KelaInvoiceType
 		Dim journalData As Recordset = GetPatientJournalData(kelaJournalRowId, kelaPid)
+		Try
 		' No rows share this row's TVRID once the kelaPid rows are excluded, so the row counts
 		' as incorrect.
 		If journalData.EOF Then Return KelaInvoiceType.Incorrect
@@ -169,6 +178,9 @@ WHERE TvrId = (
 		If HasXRayLabTreatmentNotConnectedToSv3(journalData) AndAlso HasXRayLabNo(CInt(journalData.Fields("TVRID").Value)) Then Return KelaInvoiceType.SendByMail
 		If Not ExaminationProviderHasValidSfNumber(journalData) Then Return KelaInvoiceType.SendByMail
 		Return KelaInvoiceType.EKela
+		Finally
+			journalData.Close()
+		End Try
 	End Function
 
 	Public Shared Function IsValidForEKelaFee(kelaJournalRowId As Integer, kelaPid As Integer) As Boolean
