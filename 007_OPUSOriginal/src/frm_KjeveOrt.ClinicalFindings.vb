@@ -36,10 +36,11 @@ Partial Friend Class frm_KjeveOrt
 		On Error Resume Next
 
 		Dim x As Short
+		If rsKlinisk1 IsNot Nothing AndAlso (rsKlinisk1.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsKlinisk1.Close()
 		rsKlinisk1 = New ADODB.Recordset
 		rsKlinisk1.Open("Select * From kjoKlinisk1 Where ID=" & ID, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 		
-		If rsKlinisk1.EOF = False Then
+		If rsKlinisk1.State <> 0 AndAlso rsKlinisk1.EOF = False Then
 			If IsDBNull(rsKlinisk1.Fields("Tekst1").Value) = False Then
 				txtKlinisk1.Item(0).Text = rsKlinisk1.Fields("Tekst1").Value
 			End If
@@ -66,7 +67,7 @@ Partial Friend Class frm_KjeveOrt
 	End Sub
 	
 	Private Sub Lagre_Funksjon()
-		If IsDBNull(txtFunksjon.Text) = False Then
+		If txtFunksjon.Text <> "" Then
 			' If the date list already shows today's date, the current row is overwritten instead
 			' of a new one being added.
 			If cboDato(6).Text <> VB6.Format(Now, "Short Date") Then rsFunksjon.AddNew()
