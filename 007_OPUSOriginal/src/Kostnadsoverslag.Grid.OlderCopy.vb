@@ -68,8 +68,8 @@ Partial Friend Class Kostnadsoverslag
 				TDBGrid.Width = 900
 			End If
 			
-			' The two money columns are widened only for printing. Column colPatPayAmount gets its
-			' 6 back after the print call.
+			' The two money columns are widened only for printing. Both get their extra width
+			' back after the print call.
 			TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width = TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width + 6
 			TDBGrid.Splits(0).DisplayColumns(colHon).Width = TDBGrid.Splits(0).DisplayColumns(colHon).Width + 4
 			
@@ -77,6 +77,9 @@ Partial Friend Class Kostnadsoverslag
 			' and the listed columns summing to 640, it gets 260. This depends on the grid width
 			' set just above.
 			TDBGrid.Splits(0).DisplayColumns(7).Width = TDBGrid.Width - (TDBGrid.Splits(0).DisplayColumns(1).Width + TDBGrid.Splits(0).DisplayColumns(2).Width + TDBGrid.Splits(0).DisplayColumns(3).Width + TDBGrid.Splits(0).DisplayColumns(4).Width + TDBGrid.Splits(0).DisplayColumns(5).Width + TDBGrid.Splits(0).DisplayColumns(colHon).Width + TDBGrid.Splits(0).DisplayColumns(8).Width + TDBGrid.Splits(0).DisplayColumns(colInsurance2).Width + TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width + TDBGrid.Splits(0).DisplayColumns(6).Width)
+			If OpusLang = 0 Then
+				TDBGrid.Splits(0).DisplayColumns(7).Width = TDBGrid.Splits(0).DisplayColumns(7).Width - (TDBGrid.Splits(0).DisplayColumns(_colVatRate).Width + TDBGrid.Splits(0).DisplayColumns(_colVatRateText).Width + TDBGrid.Splits(0).DisplayColumns(_colVatAmount).Width + TDBGrid.Splits(0).DisplayColumns(_colPriceIncVat).Width)
+			End If
 			
 			TDBGrid.EmptyRows = False
 			TDBGrid.MoveFirst()
@@ -220,8 +223,9 @@ Partial Friend Class Kostnadsoverslag
 			End With
 			R = Nothing
 			
-			' Restores the screen width of colPatPayAmount after printing.
+			' Restores the screen widths of colPatPayAmount and colHon after printing.
 			TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width = TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width - 6
+			TDBGrid.Splits(0).DisplayColumns(colHon).Width = TDBGrid.Splits(0).DisplayColumns(colHon).Width - 4
 			
 			Cursor.Current = System.Windows.Forms.Cursors.Default
 		Catch ex As Exception
