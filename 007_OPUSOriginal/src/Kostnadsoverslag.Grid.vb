@@ -79,7 +79,7 @@ Partial Friend Class Kostnadsoverslag
                 Me.TDBGrid.Width = 900
             End If
             ' These columns are widened only for printing. After the report has been sent, the
-            ' patient share column is narrowed by the same 6.
+            ' patient share and fee columns are narrowed by the same 6 and 4.
             TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width = TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width + 6
             TDBGrid.Splits(0).DisplayColumns(colHon).Width = TDBGrid.Splits(0).DisplayColumns(colHon).Width + 4
             ' Column 7, the treatment text, takes whatever width the other listed columns leave.
@@ -87,6 +87,9 @@ Partial Friend Class Kostnadsoverslag
             ' 6 is 0. Fee is 74, column 8 is 70, insurance is 70 and patient share is 76, which
             ' sums to 470 and leaves 430 for the text.
             TDBGrid.Splits(0).DisplayColumns(7).Width = TDBGrid.Width - TDBGrid.Splits(0).DisplayColumns(1).Width - TDBGrid.Splits(0).DisplayColumns(2).Width - TDBGrid.Splits(0).DisplayColumns(3).Width - TDBGrid.Splits(0).DisplayColumns(4).Width - TDBGrid.Splits(0).DisplayColumns(5).Width - TDBGrid.Splits(0).DisplayColumns(colHon).Width - TDBGrid.Splits(0).DisplayColumns(8).Width - TDBGrid.Splits(0).DisplayColumns(colInsurance2).Width - TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width - TDBGrid.Splits(0).DisplayColumns(6).Width
+            If OpusLang = UpgradeSupport.LANG.NORWAY Then
+                TDBGrid.Splits(0).DisplayColumns(7).Width = TDBGrid.Splits(0).DisplayColumns(7).Width - TDBGrid.Splits(0).DisplayColumns(_colVatRate).Width - TDBGrid.Splits(0).DisplayColumns(_colVatRateText).Width - TDBGrid.Splits(0).DisplayColumns(_colVatAmount).Width - TDBGrid.Splits(0).DisplayColumns(_colPriceIncVat).Width
+            End If
             TDBGrid.EmptyRows = False
             TDBGrid.MoveFirst()
 
@@ -102,12 +105,12 @@ Partial Friend Class Kostnadsoverslag
                     .ReportFooter.Height = 2.0729167!
                 End If
                 ' The spaced caption is in place only while the grid is handed to the report. The
-                ' next caption line then sets "Patientavg" for every country, replacing whatever
-                ' IniGrid gave that column.
+                ' next caption line then restores the caption that IniGrid gave that column.
+                Dim patPayCaption As String = TDBGrid.Columns(colPatPayAmount).Caption
                 TDBGrid.Columns(colPatPayAmount).Caption = "Patient avg"
                 .Grid = TDBGrid
 
-                TDBGrid.Columns(colPatPayAmount).Caption = "Patientavg"
+                TDBGrid.Columns(colPatPayAmount).Caption = patPayCaption
 
                 If OpusLang = 0 Then
                     .PageSettings.Margins.Top = 0.3!
@@ -244,8 +247,9 @@ Partial Friend Class Kostnadsoverslag
             End With
             tmpRptForm = Nothing
 
-            ' Undoes the +6 applied before printing so the on-screen grid keeps its IniGrid width.
+            ' Undoes the +6 and +4 applied before printing so the on-screen grid keeps its IniGrid widths.
             TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width = TDBGrid.Splits(0).DisplayColumns(colPatPayAmount).Width - 6
+            TDBGrid.Splits(0).DisplayColumns(colHon).Width = TDBGrid.Splits(0).DisplayColumns(colHon).Width - 4
 
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
