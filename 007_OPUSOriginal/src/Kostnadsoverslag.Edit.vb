@@ -268,6 +268,13 @@ Partial Friend Class Kostnadsoverslag
 					Exit Sub
 				End If
 			End If
+			If orbCounty.Checked = True Then
+				If cboCounty.SelectedIndex = -1 Then
+					UserMessage.ShowInformation(Me, orbCounty.Text)
+					cboCounty.Focus()
+					Exit Sub
+				End If
+			End If
 			
 			PerformanceLogger.Instance.FeatureStarted("Print cost estimate", "OKPB_Click")
 			
