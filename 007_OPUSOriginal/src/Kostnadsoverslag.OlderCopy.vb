@@ -275,6 +275,7 @@ Partial Friend Class Kostnadsoverslag
                     ' branch.
                     FillGrid(SQLstr)
 
+                    rs.Close()
                     rs = New ADODB.Recordset
                     rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     rs.Open(SQLstr, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
@@ -285,9 +286,10 @@ Partial Friend Class Kostnadsoverslag
                             rs.MoveNext()
                         Loop
                     End If
+                    rs.Close()
                     ' This drops the trailing comma and closes the list, for example "(12,15,"
                     ' becomes "(12,15)".
-                    strID = strID.Remove(strID.Length - 1) & ")"
+                    strID = If(strID.Length > 1, strID.Remove(strID.Length - 1) & ")", "")
                     SQLstr = "SELECT ID,TVR99,InsuranceSystem, Kode, OrgKode, CodeX, Fordeling,Debitering,FKHon,FKHon1,FKHon2,ForhojdErs,TakstID,TakstIDText,Tann,FL1,FL2,FL3,FL4,FL5,Takst,TidsDebTid,Tekst,UtskTekst,RefHon,Hon,Dato,SUBID From Journal "
                     SeKostOverslag = False
                     SQLstr = SQLstr & " WHERE ID IN " & strID
@@ -420,6 +422,7 @@ Partial Friend Class Kostnadsoverslag
                     SQLstr = SQLstr & " ORDER BY Dato, ID"
                     ShowData(SQLstr)
                 End If
+                rs.Close()
             Else
                 SQLstr = "SELECT ID ,InsuranceSystem, Tann as Tooth,Surface, Kode, OrgKode, CodeX, Fordeling,Debitering,FKHon,FKHon1,FKHon2,ForhojdErs,TakstID as PriceCode,TakstIDText,Tann,FL1,FL2,FL3,FL4,FL5,Takst,TidsDebTid,Tekst,UtskTekst,RefHon,Hon,Dato,SUBID From Journal "
                 SeKostOverslag = True
