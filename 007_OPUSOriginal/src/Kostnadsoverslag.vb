@@ -364,6 +364,7 @@ Partial Friend Class Kostnadsoverslag
                     'Fillgrid with one parameter is to fill the grid with data from SQL
                     Call FillGrid(strSQL & " ORDER BY DentalRecord_ID")
 
+                    tmpRecordset.Close()
                     tmpRecordset = New ADODB.Recordset
                     tmpRecordset.CursorLocation = 3 'ADODB.CursorLocationEnum.adUseClient
                     tmpRecordset.Open(strSQL, UpgradeSupport.AdoCon)
@@ -377,9 +378,10 @@ Partial Friend Class Kostnadsoverslag
                             tmpRecordset.MoveNext()
                         End While
                     End If
+                    tmpRecordset.Close()
                     ' Removes the trailing comma and closes the list, so "(12,15," becomes
                     ' "(12,15)".
-                    strID = strID.Remove(strID.Length - 1) & ")"
+                    strID = If(strID.Length > 1, strID.Remove(strID.Length - 1) & ")", "")
 
                     'setting strsql for retrieving therapy data
                     strSQL = SwedishCostCalculationQuery1
