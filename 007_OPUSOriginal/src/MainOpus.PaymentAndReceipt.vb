@@ -35,6 +35,7 @@ Partial Public Module MainOpus
 
         Dim frmAvtrykk As New Avtrykk
         frmAvtrykk.ShowDialog()
+        frmAvtrykk.Dispose()
     End Sub
 
     Public Sub StartBetaling(Optional UseCard As Boolean = False)
@@ -107,6 +108,7 @@ Partial Public Module MainOpus
             ' Cancel aborts, Yes opens InngGiro2 and skips the payment window, and No falls
             ' through to the normal payment window.
             If Ans = DialogResult.Cancel Then
+                frmKont.Dispose()
                 frmKont = Nothing
                 Exit Sub
             ElseIf Ans = DialogResult.Yes Then
@@ -115,10 +117,12 @@ Partial Public Module MainOpus
                 InnbetalingConfirmed = False
             End If
             If InnbetalingConfirmed Then
+                frmKont.Dispose()
                 frmKont = Nothing
                 UserMessage.ShowInformation(LoadResString(1221))
                 Dim frmMak2 As New OPUS.Original.InngGiro2
                 frmMak2.ShowDialog()
+                frmMak2.Dispose()
                 Exit Sub
             End If
         End If
@@ -127,6 +131,7 @@ Partial Public Module MainOpus
         ' Other open dental forms are refreshed only after a payment window was shown, not on the
         ' giro or cancel paths.
         OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+        frmKont.Dispose()
         frmKont = Nothing
         Exit Sub
 Err_:
