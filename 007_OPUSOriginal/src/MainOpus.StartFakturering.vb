@@ -60,9 +60,11 @@ Partial Public Module MainOpus
                             OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                         End If
                     End If
+                    fKont.Dispose()
                 Catch ex As Exception
                 End Try
             End If
+            rsFaktura.Close()
 
             ' Only the 2008 scheme code is matched here; 0 was already handled with 2007.
             SQL = "SELECT * FROM Journal WHERE RID = " & pubCID & " AND PID = " & GLBPID & " AND Status = 'U' AND Fakturert = 0 And Kode > 0 AND not Hon is NULL And InsuranceSystem=" & 200801 & " ORDER BY Dato"
@@ -80,9 +82,11 @@ Partial Public Module MainOpus
                             OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                         End If
                     End If
+                    fKont.Dispose()
                 Catch ex As Exception
                 End Try
             End If
+            rsFaktura.Close()
 
             Dim bHasOnly As Boolean = False
             Dim bHasEKA As Boolean = False
@@ -95,6 +99,7 @@ Partial Public Module MainOpus
             If Not rsFaktura.EOF Then
                 bHasOnly = True
             End If
+            rsFaktura.Close()
 
             rsFaktura = New ADODB.Recordset
             ' This only sets a flag. The invoice windows below run their own queries.
@@ -102,6 +107,7 @@ Partial Public Module MainOpus
             If Not rsFaktura.EOF Then
                 bHasEKA = True
             End If
+            rsFaktura.Close()
 
             ' When both kinds exist for 2009, the user is told first. The non-electronic window is
             ' then shown, followed by the electronic one.
@@ -126,10 +132,12 @@ Partial Public Module MainOpus
                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                             End If
                         End If
+                        fKont.Dispose()
                     Catch ex As Exception
 
                     End Try
                 End If
+                rsFaktura.Close()
 
                 ' The electronic passes filter on Hon <> 0 rather than Hon not null. Zero-fee
                 ' entries counted by the check above are not selected here, and the window then
@@ -150,11 +158,13 @@ Partial Public Module MainOpus
                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                             End If
                         End If
+                        fKont.Dispose()
                     Catch ex As Exception
 
                     End Try
 
                 End If
+                rsFaktura.Close()
             ElseIf bHasEKA And Not bHasOnly Then
 
                 SQL = "SELECT Journal.*, TKassen.RegningGuid FROM Journal INNER JOIN TKassen ON Journal.TVRID = TKassen.ID WHERE (Journal.Kode > 0) AND (Journal.PID = " & GLBPID & ") AND (Journal.RID = " & pubCID & ") AND (Journal.Status = 'U') AND (Journal.Fakturert = 0) AND (Journal.Hon <> 0) AND (Journal.InsuranceSystem = " & 200901 & ") AND (NOT (TKassen.RegningGuid IS NULL)) ORDER BY Journal.Dato"
@@ -173,11 +183,13 @@ Partial Public Module MainOpus
                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                             End If
                         End If
+                        fKont.Dispose()
                     Catch ex As Exception
 
                     End Try
 
                 End If
+                rsFaktura.Close()
             ElseIf Not bHasEKA And bHasOnly Then
                 SQL = "SELECT Journal.*, TKassen.RegningGuid FROM Journal INNER JOIN TKassen ON Journal.TVRID = TKassen.ID WHERE (Journal.Kode > 0) AND (Journal.PID = " & GLBPID & ") AND (Journal.RID = " & pubCID & ") AND (Journal.Status = 'U') AND (Journal.Fakturert = 0) AND (NOT (Journal.Hon IS NULL)) AND (Journal.InsuranceSystem = " & 200901 & ") AND (TKassen.RegningGuid IS NULL) ORDER BY Journal.Dato"
                 rsFaktura = New ADODB.Recordset
@@ -197,10 +209,12 @@ Partial Public Module MainOpus
                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                             End If
                         End If
+                        fKont.Dispose()
                     Catch ex As Exception
 
                     End Try
                 End If
+                rsFaktura.Close()
 
             End If
             ' Walks scheme years 201001, 201101, … 202601. Step 100 keeps the "01" suffix, so 17
@@ -219,12 +233,14 @@ Partial Public Module MainOpus
                 If Not rsFaktura.EOF Then
                     bHasOnly = True
                 End If
+                rsFaktura.Close()
 
                 rsFaktura = New ADODB.Recordset
                 rsFaktura.Open("SELECT Journal.*, TKassen.RegningGuid FROM Journal INNER JOIN TKassen ON Journal.TVRID = TKassen.ID WHERE (Journal.Kode > 0) AND (Journal.PID = " & GLBPID & ") AND (Journal.RID = " & pubCID & ") AND (Journal.Status = 'U') AND (Journal.Fakturert = 0) AND (NOT (Journal.Hon IS NULL)) AND (Journal.InsuranceSystem = " & i & ") AND (NOT (TKassen.RegningGuid IS NULL)) ORDER BY Journal.Dato", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not rsFaktura.EOF Then
                     bHasEKA = True
                 End If
+                rsFaktura.Close()
 
                 ' The message is only an information notice. Each kind is handled below by its own
                 ' flag, non-electronic first.
@@ -258,6 +274,7 @@ Partial Public Module MainOpus
                                         OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                                     End If
                                 End If
+                                fKont.Dispose()
                             End If
 
                             'removes providers until none are left
@@ -327,6 +344,7 @@ Partial Public Module MainOpus
                                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                                             End If
                                         End If
+                                        fKont.Dispose()
 
                                     Else
                                         'cancel all faktura processing at once
@@ -357,6 +375,7 @@ Partial Public Module MainOpus
 
 
                     End If
+                    rsFaktura.Close()
                     ' Clearing the flag has no effect on later years, since both flags are reset
                     ' at the top of each iteration.
                     bHasOnly = False
@@ -385,6 +404,7 @@ Partial Public Module MainOpus
                                         OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                                     End If
                                 End If
+                                fKont.Dispose()
                             End If
 
                             'removes providers until none are left
@@ -434,6 +454,7 @@ Partial Public Module MainOpus
                                                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
                                             End If
                                         End If
+                                        fKont.Dispose()
 
                                     Else
                                         'cancel all faktura processing at once
@@ -457,6 +478,7 @@ Partial Public Module MainOpus
                         End Try
 
                     End If
+                    rsFaktura.Close()
                     bHasEKA = False
 
                 End If
@@ -472,6 +494,7 @@ Partial Public Module MainOpus
                 fKont.ShowDialog()
                 OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
             End If
+            fKont.Dispose()
         End If
 
     End Sub
