@@ -398,8 +398,8 @@ Partial Public Module MainOpus
                 ' Intervals 12 and 24 are passed as two separate flags.
                 If rs.Fields("FkHon").Value > 0 Then
                     Dim id As Integer = rs.Fields("ID").Value
-                    ' BehDato must be set here, because CDate of DBNull throws.
-                    Dim valid As Boolean = ExaminationReimbursementIsValid(id, rs.Fields("TakstIdText").Value, CDate(rs.Fields("BehDato").Value), (rs.Fields("ExaminationInterval").Value = 12), (rs.Fields("ExaminationInterval").Value = 24), CBool(rs.Fields("Fordeling").Value = 2))
+                    ' Dato stands in when BehDato is empty, because CDate of DBNull throws.
+                    Dim valid As Boolean = ExaminationReimbursementIsValid(id, rs.Fields("TakstIdText").Value, CDate(If(IsDBNull(rs.Fields("BehDato").Value), rs.Fields("Dato").Value, rs.Fields("BehDato").Value)), (rs.Fields("ExaminationInterval").Value = 12), (rs.Fields("ExaminationInterval").Value = 24), CBool(rs.Fields("Fordeling").Value = 2))
                     If Not valid Then
                         rs.Fields("FkHon").Value = 0
                         rs.Update()
