@@ -36,7 +36,7 @@ Partial Public Module MainOpus
 #End Region
 
     Public Sub FillcboTime(ByRef cboTime As ComboBox, ByRef Minutes As Short, ByRef Dato As Date)
-        Dim ExSpotIndex As Short
+        Dim ExSpotIndex As Short = -1
         Dim jObj As Date
         Dim TotalTimeSpots As Integer
         Dim TotalTimeSpotsInDay As Integer
@@ -67,7 +67,7 @@ Partial Public Module MainOpus
             CheckTime = DateAdd(DateInterval.Minute, Minutes, CheckTime)
 
             'UPGRADE_WARNING: DateDiff behavior has changed Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DEC3998A169"'
-            If ExSpotIndex = 0 Then
+            If ExSpotIndex = -1 Then
                 ' CheckTime has already moved to the next slot. The slot just added is chosen when
                 ' the next one starts after the given time, which is the slot containing it. With
                 ' 15 minutes and 10:20, item 41 (10:15) is selected.
@@ -80,7 +80,7 @@ Partial Public Module MainOpus
 
         ' If no slot was found, for example when the time is after the last slot, index 0 (00:00)
         ' is selected.
-        cboTime.SelectedIndex = ExSpotIndex
+        cboTime.SelectedIndex = If(ExSpotIndex < 0, 0, ExSpotIndex)
 
     End Sub
 	Public Function GetGruppeNavn(ByVal oKode As Integer) As String
@@ -362,6 +362,7 @@ L0:
 			strSql = ""
 		End If
 
+		Rs.Close()
 		GetLoginNameFromID = strSql
 
 	End Function
@@ -428,6 +429,7 @@ L0:
 			thePayTerminal = "None"
 		End If
 
+		If Rs.State = CInt(ObjectStateEnum.adStateOpen) Then Rs.Close()
 		Return thePayTerminal
 
 	End Function
@@ -443,7 +445,8 @@ L0:
 		If Rs.EOF = False Then
 			' A line counts as paid only when Fakturert is nonzero and it has an invoice ID or a
 			' payment ID above zero. Any error leaves the result False.
-			If BNum(Rs.Fields("Fakturert").Value) <> 0 And (BNum(Rs.Fields("FaktID").Value) > 0 Or BNum(Rs.Fields("BetID").Value) > 0) Then
+			Dim isPaid As Boolean = BNum(Rs.Fields("Fakturert").Value) <> 0 And (BNum(Rs.Fields("FaktID").Value) > 0 Or BNum(Rs.Fields("BetID").Value) > 0)
+			If isPaid Then
 				JrLinjeBetalt = True
 			End If
 		Else
@@ -454,7 +457,7 @@ L0:
 	End Function
 
 	Private Sub MarkJournalRecordPaymentDeclined(ByVal reason As String)
-		' Any failure here is swallowed, and the record may be left partly updated.
+		' Any failure here is reported, and the record may be left partly updated.
 		Try
 			If Not String.IsNullOrEmpty(reason) Then
 				reason = " - " & reason
@@ -471,6 +474,7 @@ L0:
 			Dim sqlString As String = "UPDATE Journal SET BetID = null, Fakturert = 0 WHERE Kode <> 7501 AND BetID = " & objJr.rs.Fields("ID").Value
 			sqlExecute(sqlString, 0, True)
 		Catch ex As Exception
+			UserMessage.ShowError(String.Concat(ex.Message, " MainOpus: MarkJournalRecordPaymentDeclined"))
 		End Try
 
 	End Sub
@@ -523,7 +527,8 @@ L0:
 
 		' This returns True for every option except None. The card fields are written only for
 		' manual entry, so other options leave the caller's values as passed.
-		Return dialog.SelectedPaymentOption <> PosCardPaymentOptions.None
+		dialog.Dispose()
+		Return selection <> PosCardPaymentOptions.None
 	End Function
 
 	Public Sub CardPaymentPatientWarning(ByVal actorId As Integer, ByVal latestPaymentActorId As Integer, ByVal callerForm As Form)
@@ -588,5 +593,6 @@ L0:
 		End Select
 
 		reportToShow.ShowDialog()
+		reportToShow.Dispose()
 	End Sub
 End Module

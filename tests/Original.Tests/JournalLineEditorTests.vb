@@ -145,6 +145,19 @@ Public Class JournalLineEditorTests
                      New Object() {row("FKHon"), row("FKHon1"), row("FKHon2"), row("Refusjon"), row("Fordeling"), row("TakstIDRef")})
     End Sub
 
+    ' The editor's treatment-time list (MainOpus.FillcboTime, five-minute steps) selects the slot the time falls in: a
+    ' time in the first slot, 00:03, selects 00:00.
+    <Fact>
+    Public Sub TimeListSelectsTheFirstSlotForATimeInIt()
+        Dim cbo As New ComboBox()
+        Try
+            MainOpus.FillcboTime(cbo, 5, #12:03:00 AM#)
+            Assert.Equal(0, cbo.SelectedIndex)
+        Finally
+            cbo.Dispose()
+        End Try
+    End Sub
+
     ' Denmark: a price row with a percentage of the patient's amount and no maximum gives that percentage, uncapped
     ' (SettDkPriser, as the patient amount box and the insurance choice call it).
     <Fact>
