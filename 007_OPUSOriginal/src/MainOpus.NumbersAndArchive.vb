@@ -489,13 +489,14 @@ ErrorHandler:
         Dim Sqltxt As String = ""
         Dim fieldName As String = ""
         Dim RS As ADODB.Recordset = Nothing
+        Dim bOwnCon As Boolean
 
         On Error GoTo ErrorHandler
 
 
         ' When no connection is supplied, a separate connection is opened with AdoCon's connection
-        ' string. Because the parameter is ByRef, a caller that passed a Nothing variable gets
-        ' this connection back.
+        ' string. It is closed again, and the parameter set back to Nothing, before the function
+        ' returns.
         If Not VB.IsReference(tmpAdoCon) Or tmpAdoCon Is Nothing Then
             ' initiate own ADODB connection
             tmpAdoCon = New ADODB.Connection
@@ -504,6 +505,7 @@ ErrorHandler:
             tmpAdoCon.ConnectionString = AdoCon.ConnectionString
             tmpAdoCon.CommandTimeout = 200
             tmpAdoCon.Open()
+            bOwnCon = True
         End If
 
         '#20030506 Prioriterad: 2
@@ -530,6 +532,7 @@ ErrorHandler:
                 fieldName = "InvoiceNo" ' FAKTURA
             Case 3
                 UserMessage.ShowInformation("TODO: Nästa patientnummer ska inte hämtas från metoden HentOgSettNr. Ska använda en metod som använder sp SelectNewCusomterNo")
+                If bOwnCon Then tmpAdoCon.Close() : tmpAdoCon = Nothing
                 Exit Function ' PASIENTNUMMER
         End Select
 
@@ -546,6 +549,7 @@ ErrorHandler:
             RS = Nothing
             HentOgSettNr = 0
             UserMessage.ShowError(LoadResString(366))
+            If bOwnCon Then tmpAdoCon.Close() : tmpAdoCon = Nothing
             Exit Function
         End If
 
@@ -602,6 +606,7 @@ ErrorHandler:
 
         RS.Close()
         RS = Nothing
+        If bOwnCon Then tmpAdoCon.Close() : tmpAdoCon = Nothing
         Exit Function
 
 ErrorHandler:
@@ -609,6 +614,8 @@ ErrorHandler:
         UserMessage.ShowError("HentOgSettNr" & vbCrLf & "Runtime Error # " & Err.Number & ": " & Err.Description)
         If Not RS Is Nothing AndAlso RS.State <> ADODB.ObjectStateEnum.adStateClosed Then RS.Close()
         RS = Nothing
+        If bOwnCon AndAlso tmpAdoCon.State <> ADODB.ObjectStateEnum.adStateClosed Then tmpAdoCon.Close()
+        If bOwnCon Then tmpAdoCon = Nothing
         Return 0
 
     End Function
