@@ -290,6 +290,7 @@ LagKvitteringError:
 		Dim Avtrykkform As New Avtrykk
 
         Avtrykkform.ShowDialog()
+        Avtrykkform.Dispose()
     End Sub
 
 
@@ -362,16 +363,19 @@ LagKvitteringError:
                 ' Cancel leaves with nothing shown. Yes opens InngGiro2 instead of the payment
                 ' dialog. Any other answer falls through to the payment dialog.
                 If result = Windows.Forms.DialogResult.Cancel Then
+                    Kont.Dispose()
                     Kont = Nothing
 
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
+                    Kont.Dispose()
                     Kont = Nothing
 
                     UserMessage.ShowInformation(LoadResString(1221))
 
                     Dim frmInnbetaling As New InngGiro2
                     frmInnbetaling.ShowDialog()
+                    frmInnbetaling.Dispose()
 
                     Exit Sub
                 End If
@@ -381,6 +385,7 @@ LagKvitteringError:
 
 
 		Kont.ShowDialog()
+		Kont.Dispose()
 
         ' This runs after the modal dialog closes, whatever the user did in it.
         OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
@@ -424,6 +429,7 @@ Main_StartBetaling_Error:
 		If frmFaktura.IsDisposed() Then Exit Sub
 
 		frmFaktura.ShowDialog()
+		frmFaktura.Dispose()
 
 
         OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
