@@ -30,6 +30,7 @@ Module UnsortedSharedMethods
         Dim currentPriceList As New System.Guid
         rsCurrentPriceList.Open("SELECT TOP 1 PriceListGUID FROM Pricelist WHERE Type = 2 AND ACTIVE = 1 AND StartDate < GetDate() ORDER BY StartDate DESC", AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If Not rsCurrentPriceList.EOF Then currentPriceList = New System.Guid(CStr(rsCurrentPriceList.Fields("PriceListGUID").Value))
+        rsCurrentPriceList.Close()
         Return currentPriceList
     End Function
 
