@@ -188,6 +188,7 @@ Partial Public Module Norsk
                 Select Case g_intSoknadType
                     ' Type 0 prints no form and shows no message.
                     Case 0 'Ingen
+                        rsTmp.Close()
                         Exit Sub
 
                     Case 4 'Stønadssøknad
@@ -212,6 +213,7 @@ Partial Public Module Norsk
             Call UserMessage.ShowError("Fant ikke tilhørende søknad")
         End If
 
+        rsTmp.Close()
         rsTmp = Nothing
         Exit Sub
 
@@ -219,6 +221,7 @@ Partial Public Module Norsk
 ErrHandler:
         ' The method name is passed so the error report shows where the error came from.
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdSoknad")
+        If rsTmp IsNot Nothing AndAlso rsTmp.State = ADODB.ObjectStateEnum.adStateOpen Then rsTmp.Close()
     End Sub
 
 End Module
