@@ -106,6 +106,7 @@ Partial Public Module Norsk
                     klientkomm = KommNavnAvPostnr(IkkeNull(rstemp.Fields("PostalCode").Value))
                 End If
             End If
+            rstemp.Close()
             rstemp = New ADODB.Recordset
             SQLQuery = "SELECT TSoknad.*, Journal.BID, Journal.RID, Journal.Dato " & _
                 "FROM TSoknad " & _
@@ -159,6 +160,7 @@ Partial Public Module Norsk
             SQLQuery = "SELECT COUNT(*) FROM Journal WHERE Journal.TSID = " & TSID & " AND Kode NOT IN (22301,22304) AND Skjult = 0"
             tannLinjeAntall = sqlGet(SQLQuery, True, Nothing)
             linjeantall = ((tannLinjeAntall - 1) \ 14) + 1
+            rstemp.Close()
             rstemp = New ADODB.Recordset
             SQLQuery = "SELECT * " & _
                  "FROM Journal " & _
@@ -278,6 +280,7 @@ Partial Public Module Norsk
                 totalSum = totalKostnad
             End If
 
+            rstemp.Close()
             rstemp = Nothing
 
             soknadIDTekst = "ID: " & TSID
