@@ -101,6 +101,7 @@ Partial Public Module Norsk
                     rekv_Municipality = POST.KommNavnAvPostnr(IkkeNull(rs.Fields("PostalCode").Value))
                 End If
             End If
+            rs.Close()
             rs = New ADODB.Recordset
             sSQL = "SELECT TSoknad.*, Journal.BID, Journal.RID, Journal.Dato FROM TSoknad LEFT JOIN Journal ON TSoknad.ID = Journal.TSID WHERE Journal.ID = " & jrID
             rs.Open(sSQL, AdoCon)
@@ -136,7 +137,7 @@ Partial Public Module Norsk
                 pasReason = CStr(IkkeNull(rs.Fields("PasBegrunnelse").Value))
                 pasDoneDate = VB6.Format(IkkeNull(rs.Fields("PasSistFerdigDato").Value), "Short Date")
                 pasDentalHealth = CInt(IkkeNullTall(rs.Fields("PasTannhelse").Value))
-                pasIllness = CBool(rs.Fields("PasMedFodtLidelse").Value)
+                pasIllness = IkkeNullBool(rs.Fields("PasMedFodtLidelse").Value)
                 pasHygiene = CInt(IkkeNullTall(rs.Fields("PasMunnHygiene").Value))
                 pasStatus = CStr(IkkeNull(rs.Fields("PasTannStatus").Value))
                 pasNursing = IkkeNullBool(rs.Fields("PasHarHjemmesykepleie").Value)
@@ -157,6 +158,7 @@ Partial Public Module Norsk
             ' Number of 14-line pages the lines would need. For example, 14 lines gives 1, 15
             ' gives 2, and 0 gives 1 because (0 - 1) \ 14 is 0.
             nCurRevisjon = (innNo - 1) \ 14 + 1
+            rs.Close()
             rs = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TSID = " & tSkjema & " AND Kode NOT IN (22301,22304) AND Skjult = 0 ORDER BY Dato"
             rs.Open(sSQL, AdoCon)
@@ -263,6 +265,7 @@ Partial Public Module Norsk
             If Not nTotFkHon = 0 Then nTotFkHonStr = CStr(nTotFkHon)
             If Not nTotFkLab = 0 Then nTotFkLabStr = CStr(nTotFkLab)
             If Not nTotFkMat = 0 Then nTotFkMatStr = CStr(nTotFkMat)
+            rs.Close()
             rs = Nothing
             journalID = "ID: " & CStr(tSkjema)
         End If
