@@ -47,6 +47,7 @@ Partial Public Module Norsk
 
                 Select Case CInt(Rs.Fields("Regningtype").Value)
                     Case 0
+                        Rs.Close()
                         Exit Function
 
                     Case Else
@@ -59,11 +60,13 @@ Partial Public Module Norsk
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        Rs.Close()
         Rs = Nothing
 
         Exit Function
 ErrorHandler:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdRegning11")
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
     End Function
 
     Function SkrivNoTrygdRegning09(ByVal jrID As Integer, ByVal PrintRpt As Boolean, Optional ByVal bForce As Boolean = False, Optional ByVal TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
@@ -95,6 +98,7 @@ ErrorHandler:
 
                 Select Case CInt(Rs.Fields("Regningtype").Value)
                     Case 0
+                        Rs.Close()
                         Exit Function
 
                     Case Else
@@ -107,11 +111,13 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        Rs.Close()
         Rs = Nothing
 
         Exit Function
 ErrorHandler:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdRegning09")
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
     End Function
 
 
@@ -144,6 +150,7 @@ ErrorHandler:
 
                 Select Case CInt(Rs.Fields("Regningtype").Value)
                     Case 0
+                        Rs.Close()
                         Exit Function
 
                     Case Else
@@ -156,11 +163,13 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        Rs.Close()
         Rs = Nothing
 
         Exit Function
 ErrorHandler:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdRegning12")
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
     End Function
     Function SkrivNoTrygdRegning08(ByVal jrID As Integer, ByVal PrintRpt As Boolean, Optional ByVal bForce As Boolean = False, Optional ByVal TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         '=========================================================================
@@ -192,6 +201,7 @@ ErrorHandler:
 
                 Select Case CInt(Rs.Fields("Regningtype").Value)
                     Case 0
+                        Rs.Close()
                         Exit Function
 
                     ' Here the bill type only decides whether a claim is printed. Every non-zero
@@ -205,11 +215,13 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        Rs.Close()
         Rs = Nothing
 
         Exit Function
 ErrorHandler:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdRegning08")
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
     End Function
 
     Function SkrivNoTrygdRegning(ByVal jrID As Integer, ByVal PrintRpt As Boolean) As DataDynamics.ActiveReports.ActiveReport
@@ -249,7 +261,7 @@ ErrorHandler:
                 ' Bill type 0 produces no claim, and the empty report is returned. A null
                 ' Regningtype makes CInt fail and lands in the error handler.
                 Case 0
-                    Exit Function
+                    GoTo ExitSub
                 Case 1, 9, 10, 11, 12 'Vanlig regning til NoTrygd
                     SkrivNoTrygdRegning = SkrivNoTrygdSkjema(jrID, PrintRpt)
                 ' Bill type 7 uses the orthodontic form.
@@ -263,12 +275,14 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 ExitSub:
+        Rs.Close()
         Rs = Nothing
         Exit Function
 ' After the error is shown the function returns whatever report was assigned so far, at least the
 ' empty one.
 ErrorHandler:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdRegning")
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
     End Function
 
 End Module
