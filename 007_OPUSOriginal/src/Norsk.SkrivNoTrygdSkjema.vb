@@ -50,8 +50,8 @@ Partial Public Module Norsk
         Dim dlgADR2 As String = ""
         Dim regType As String = ""
 
-        ' Default result. It is returned when only copy II is made or an error stops the method,
-        ' so the caller never gets Nothing.
+        ' Default result. It is returned when an error stops the method, so the caller never gets
+        ' Nothing.
         SkrivNoTrygdSkjema = New DataDynamics.ActiveReports.ActiveReport
         'Journal
         If jrID > 0 Then
@@ -76,6 +76,7 @@ Partial Public Module Norsk
             End If
 
             'TKasse
+            rs.Close()
             rs = New Recordset
             skj = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " _
             & "FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
@@ -118,13 +119,14 @@ Partial Public Module Norsk
             ' Number of 19-line pages, rounded up: 19 lines give 1, 20 give 2. An empty result
             ' also gives 1, because -1 \ 19 is 0.
             Dim j As Integer = (CInt(sqlGet(skj, True, Nothing)) - 1) \ 19 + 1
+            rs.Close()
             rs = New Recordset
             skj = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(TVkode) & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(skj, AdoCon)
             refusTot = 0
             egetTot = 0
             i = 1
-            While Not (rs.EOF)
+            While TVkode > 0 AndAlso Not (rs.EOF)
                 ' The form holds 19 lines. Later rows are left off the form and out of both totals
                 ' after the warning.
                 If i > 19 Then
@@ -148,12 +150,13 @@ Partial Public Module Norsk
                 End If
                 ' Own share is the rate minus the refund, e.g. 500 - 350 = 150. Both totals add up
                 ' these per-line values.
-                eget(i) = Val(sats(i)) - Val(refus(i))
-                refusTot = refusTot + Val(refus(i))
-                egetTot = egetTot + Val(eget(i))
+                eget(i) = CDec(sats(i)) - CDec(refus(i))
+                refusTot = refusTot + CDec(refus(i))
+                egetTot = egetTot + CDec(eget(i))
                 i = i + 1
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             jID = CStr(TVkode)
 
@@ -322,6 +325,7 @@ Partial Public Module Norsk
                 .imgCopyI.Visible = False
                 .imgCopyII.Visible = True
                 .Run()
+                If Not firstExec Then SkrivNoTrygdSkjema = rpt
                 If PrintRpt Then Call PrintUI.PrintReport(rpt, "NAV05-06.12-II_ID" & jID, PrintType.SELECTED_PAGE)
             End With
             rpt = Nothing
@@ -331,6 +335,7 @@ Partial Public Module Norsk
         Exit Function
 Feil:
         Call VisErr("Norsk.SkrivNoTrygdSkjema")
+        If Not rs Is Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
     End Function
 
 End Module
