@@ -71,12 +71,12 @@ Partial Public Module Norsk
                 End If
             End If
 
+            R.Close()
             R = New ADODB.Recordset
             I = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             R.Open(I, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not R.EOF Then
-                ' If the journal has no claim row, TVR stays 0, and the line queries below run
-                ' with TVRID = 0.
+                ' If the journal has no claim row, TVR stays 0, and no line is read below.
                 TVR = IkkeNullTall(R.Fields("ID").Value)
                 sTannlegeDato = VB6.Format(IkkeNull(R.Fields("Dato").Value), "Short Date")
 
@@ -147,6 +147,7 @@ Partial Public Module Norsk
             N = (CLng(sqlGet(I, True, Nothing)) - 1) \ 30 + 1
 
 
+            R.Close()
             R = New ADODB.Recordset
             ' Must use the same exclusion list as the count above, or the two disagree.
             I = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVR & " AND Kode NOT IN (32000,32001,22400)"
@@ -154,7 +155,7 @@ Partial Public Module Norsk
             TotRef = 0
             TotEget = 0
             Linje = 1
-            Do While Not R.EOF
+            Do While TVR > 0 AndAlso Not R.EOF
                 ' The form has 30 line slots. Further lines get a warning and are left off both
                 ' the form and the totals.
                 If Linje > 30 Then
@@ -507,6 +508,7 @@ Partial Public Module Norsk
                 Linje = Linje + 1
                 R.MoveNext()
             Loop
+            R.Close()
             R = Nothing
 
             ' A claim type outside the refund tariffs has no own-share total, except PerioB when
@@ -1067,6 +1069,7 @@ Partial Public Module Norsk
                 .sID = TVRDataID
                 .Run()
             End With
+            If Not bUseRapportI Then SkrivNoTrygdSkjema09 = rptDuplicate
             If PrintRpt Then
                 PrintUI.PrintReport(rptDuplicate, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & TVRDataID, PrintType.Trygdeskjema)
             End If
@@ -1078,6 +1081,7 @@ ErrorHandler:
         ' Shows the error with its location and clears it. The function still returns its current
         ' value.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema09")
+        If Not R Is Nothing AndAlso R.State = ADODB.ObjectStateEnum.adStateOpen Then R.Close()
         Err.Clear()
     End Function
 
