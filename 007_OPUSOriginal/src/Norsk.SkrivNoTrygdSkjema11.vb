@@ -107,6 +107,7 @@ Partial Public Module Norsk
             End If
 
 
+            rs.Close()
             rs = New ADODB.Recordset
 
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID " &
@@ -114,7 +115,7 @@ Partial Public Module Norsk
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rs.EOF = False Then
                 ' The claim ID becomes the claim number and the filter for the treatment lines.
-                ' With no claim row it stays 0.
+                ' With no claim row it stays 0 and no line is read.
                 i = DataKonv.IkkeNullTall(rs.Fields("ID").Value)
                 strDate = VB6.Format(DataKonv.IkkeNull(rs.Fields("Dato").Value), "Short Date")
 
@@ -182,6 +183,7 @@ Partial Public Module Norsk
             strSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & i & " AND Kode NOT IN (32000,32001,22400)"
             Dim lngTreat As Long = (CLng(modODBC.sqlGet(strSQL, True, Nothing)) - 1) \ 30 + 1
 
+            rs.Close()
             rs = New ADODB.Recordset
 
             ' Rows coded 32000, 32001 and 22400 are left off the form.
@@ -191,7 +193,7 @@ Partial Public Module Norsk
             curTotalOwnRisk = 0
             ' Lines fill indexes 1 to 30; index 0 of each array is never used.
             i2 = 1
-            Do While Not rs.EOF
+            Do While i > 0 AndAlso Not rs.EOF
                 ' Only 30 lines fit the form and the arrays. Further lines are skipped after the
                 ' message and left out of the totals.
                 If i2 > 30 Then
@@ -558,6 +560,7 @@ Partial Public Module Norsk
                 rs.MoveNext()
             Loop
 
+            rs.Close()
             rs = Nothing
 
             ' The own-risk total is zeroed for claims without reference rates, for the types
@@ -1138,6 +1141,7 @@ Partial Public Module Norsk
             .sID = strClaimNo
 
             .Run()
+            If Not bCreateOK Then SkrivNoTrygdSkjema11 = rp
             If PrintRpt Then OPUS.UI.General.PrintUI.PrintReport(rp, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strClaimNo)
         End With
         rp = Nothing
@@ -1145,8 +1149,11 @@ Partial Public Module Norsk
 
         Exit Function
 ErrorHandler:
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        End If
         ' Any error shows a message and returns whatever result was set so far: the empty report
-        ' or part 1.
+        ' or the part made.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema11")
         Call Err.Clear()
         Exit Function
