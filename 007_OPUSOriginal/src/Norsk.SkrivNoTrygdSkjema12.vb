@@ -93,10 +93,11 @@ Partial Public Module Norsk
 
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' The TKassen row is the claim header the journal row points to through TVRID, and its
             ' ID is used to fetch every line of the claim. If no header is found, rcJRNO stays 0
-            ' and the line query asks for TVRID = 0.
+            ' and no line is read.
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not rs.EOF Then
@@ -165,6 +166,7 @@ Partial Public Module Norsk
             Dim pSide As Long = ((pCount - 1) \ 30) + 1
 
             'Reads from detail rows in journal
+            rs.Close()
             rs = New ADODB.Recordset
             ' Lines with Kode 32000, 32001 or 22400 never appear on the form or in its totals.
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & rcJRNO & " AND Kode NOT IN (32000,32001,22400)"
@@ -175,7 +177,7 @@ Partial Public Module Norsk
             curEgenAndel = 0
             i = 1
 
-            Do While rs.EOF = False
+            Do While rcJRNO > 0 AndAlso rs.EOF = False
 
                 ' The form and the arrays have only 30 line slots. Any further rows are dropped
                 ' after the warning and are left out of every total.
@@ -510,6 +512,7 @@ Partial Public Module Norsk
                 rs.MoveNext()
             Loop
 
+            rs.Close()
             rs = Nothing
 
             ' After the loop the own-share total is set to zero for non-refund types, for PerioB,
@@ -547,8 +550,9 @@ Partial Public Module Norsk
             sPid = CStr(rcJRNO)
 
             ' These flags choose the copies. bValidateRTekst builds and returns copy I;
-            ' bValidateEAndel builds copy II. A ContactType of -32000 always gives copy I. bForce
-            ' always gives copy I, and drops copy II when a free-card date is set.
+            ' bValidateEAndel builds copy II, which is returned when copy I is not built. A
+            ' ContactType of -32000 always gives copy I. bForce always gives copy I, and drops
+            ' copy II when a free-card date is set.
             If objPas.ContactType = -32000 Then
                 bValidateRTekst = True
             ElseIf Not bForce Then
@@ -1027,6 +1031,7 @@ Partial Public Module Norsk
 
             rpt2.sID = sPid
             rpt2.Run()
+            If Not bValidateRTekst Then SkrivNoTrygdSkjema12 = rpt2
 
             If PrintRpt Then
                 PrintUI.PrintReport(rpt2, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sPid, PrintType.ptPrint)
@@ -1043,6 +1048,9 @@ Partial Public Module Norsk
 ErrHandler:
         VisErr("Norsk.SkrivNoTrygdSkjema11")
         Err.Clear()
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        End If
 
     End Function
 
