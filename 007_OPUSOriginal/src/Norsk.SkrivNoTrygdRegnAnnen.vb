@@ -60,6 +60,7 @@ Partial Public Module Norsk
                 If Not IsDBNull(Rs("MunicipalityCode").Value) Then strPatientCounty = KommNavnAvKommnr(Rs("MunicipalityCode").Value) Else strPatientCounty = KommNavnAvPostnr(DataKonv.IkkeNull(Rs("PostalCode").Value))
             End If
 
+            Rs.Close()
             Rs = New ADODB.Recordset
             SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             Rs.Open(SQL, AdoCon, , ADODB.LockTypeEnum.adLockReadOnly)
@@ -114,11 +115,12 @@ Partial Public Module Norsk
             SQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & tvrID & " AND Kode NOT IN (32000,32001,22400)"
             lngFant = CInt(sqlGet(SQL, True, Nothing))
 
+            Rs.Close()
             Rs = New ADODB.Recordset
             SQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & tvrID & " AND Kode NOT IN (32000,32001,22400)"
             Rs.Open(SQL, AdoCon, , ADODB.LockTypeEnum.adLockReadOnly)
             u = 1
-            Do While Not Rs.EOF
+            Do While tvrID > 0 AndAlso Not Rs.EOF
                 ' The form has 14 rows. Any further rows are dropped with a warning and are not
                 ' counted in the totals.
                 If u > 14 Then
@@ -134,6 +136,7 @@ Partial Public Module Norsk
                 tid1(u) = DataKonv.IkkeNull(Rs("TidsDebTid").Value)
                 lngFant = CInt(DataKonv.IkkeNullTall(Rs("CodeX").Value))
                 tTimer = CInt(DataKonv.IkkeNullTall(Rs("TidsDebTid").Value))
+                gap2 = ""
                 If JOURNAL1.RateUsesNoOf(CInt(DataKonv.IkkeNullTall(Rs("kode").Value))) Then
                     ' The marker has the form " (3 á" for CodeX 3. It is later used to cut the
                     ' printed text off where this marker starts.
@@ -199,6 +202,7 @@ Partial Public Module Norsk
             ' A zero sum leaves the total field blank instead of printing 0.
             If lSum <> 0 Then strSumTotal = CStr(lSum)
             If kSum <> 0 Then strSumLab = CStr(kSum)
+            Rs.Close()
             Rs = Nothing
             ' The claim ID is shown on the form and used in the print file name.
             Ref = CStr(tvrID)
