@@ -107,6 +107,7 @@ Partial Public Module Norsk
                     ' With no linked journal lines the period is only month and two-digit year
                     ' ("mmyy"), not a date range.
                     strPeriode = VB6.Format(RS.Fields("Dato").Value, "mmyy")
+                    RS2.Close()
                 End If
 
                 
@@ -118,6 +119,7 @@ Partial Public Module Norsk
                 strPeriode = VB6.Format(Today, "mmyy")
             End If
             
+            RS.Close()
             RS = Nothing
             ' WkrPrint must be loaded for this batch's provider before its address is read below.
             ' It is reset to pubWID/pubCID at the end of the function.
@@ -256,6 +258,7 @@ Partial Public Module Norsk
 
             Loop
             
+            RS.Close()
             RS = Nothing
             ' strNo is the batch reference used for the report ID, the label and the print file
             ' name. It stays empty when FaktID is 0.
@@ -335,13 +338,13 @@ Partial Public Module Norsk
                 If Val(CStr(SumFor6)) <> 0 Then .lblSumAmount.Text = Val(CStr(SumFor6))
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
 
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the postcode are doubled so the value can sit inside
                         ' the SQL string literal. The variable is reused here to hold the
                         ' municipality name.
-                        SamleregningSsn = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        SamleregningSsn = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = SamleregningSsn
                     End If
                 End If
