@@ -146,6 +146,7 @@ Partial Public Module Norsk
                 Else
                     ' Finner ikke bakover så bruk månedsprefiks på laveste regningsnr
                     PeriodeTekst = Format(rsFakt.Fields("Dato").Value, "MMyy")
+                    RsJpost.Close()
                 End If
             Else
                 ' Without a Kode 22000 row for this FaktID, the current worker and clinic are used
@@ -155,6 +156,7 @@ Partial Public Module Norsk
                 '
                 PeriodeTekst = VB6.Format(Today, "mmyy")
             End If
+            rsFakt.Close()
             rsFakt = Nothing
             '
             ' Send stiftelseskode til printworker
@@ -350,6 +352,7 @@ Partial Public Module Norsk
                 End If
                 rsFakt.MoveNext()
             End While
+            rsFakt.Close()
             rsFakt = Nothing
             '
             ' Les inn info til fakturaen
@@ -537,11 +540,11 @@ Partial Public Module Norsk
                 '
                 If FaktID > 0 Then
                     ' Oppgi tannlegens egen KtoNr på rekvisisjonen.
-                    .lblProviderAccount.Text = UpgradeSupport.objWkr.KtoNr
-                    If UpgradeSupport.objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the postcode are doubled so they stay inside the SQL
                         ' string literal.
-                        SQL = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(UpgradeSupport.objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        SQL = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = SQL
                     End If
                 End If
@@ -581,6 +584,15 @@ Err_SkrivNoSamleregning05:
         ' so far: the empty one from the start unless the form had already been run.
         Call ErrMod.VisErr("Norsk.SkrivNoSamleregning08")
         Err.Clear()
+        If Not RsJpost Is Nothing Then
+            If RsJpost.State = ObjectStateEnum.adStateOpen Then RsJpost.Close()
+        End If
+        If Not rsFakt Is Nothing Then
+            If rsFakt.State = ObjectStateEnum.adStateOpen Then rsFakt.Close()
+        End If
+        On Error GoTo -1
+        On Error Resume Next
+        Call WkrPrint.IniWorker(pubWID, pubCID)
         '
     End Function
 
