@@ -129,6 +129,7 @@ Partial Public Module Norsk
                     ' No journal lines for the invoice, so the period falls back to the invoice
                     ' row's date as four digits, month then two-digit year.
                     Periods = Format(RsPeriod("Dato").Value, "MMyy")
+                    RsTemp.Close()
                 End If
             Else
                 ' No invoice row with Kode 22000: the current session's provider is used and the
@@ -137,6 +138,7 @@ Partial Public Module Norsk
                 CID = pubCID
                 Periods = VB6.Format(Today, "mmyy")
             End If
+            RsPeriod.Close()
             RsPeriod = Nothing
             ' Loads objWkr for the invoice's provider. It must run before the provider labels are
             ' filled below, and is undone at the end of the function.
@@ -321,6 +323,7 @@ Partial Public Module Norsk
                 End If
                 RsPrefs.MoveNext()
             Loop
+            RsPrefs.Close()
             RsPrefs = Nothing
 
             '---Vi henter samleregningens ID.
@@ -453,9 +456,13 @@ Partial Public Module Norsk
         Exit Function
 Feil:
         ' On error the message is shown and the function returns whatever report was assigned so
-        ' far. The provider reset above is not reached on this path.
+        ' far. The provider of the current session is restored on this path too.
         VisErr("Norsk.SkrivNoSamleregning09")
         Err.Clear()
+        If RsPrefs IsNot Nothing AndAlso RsPrefs.State = ADODB.ObjectStateEnum.adStateOpen Then RsPrefs.Close()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module
