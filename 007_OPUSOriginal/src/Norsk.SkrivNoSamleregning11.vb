@@ -21,8 +21,8 @@ Partial Public Module Norsk
                                           ByVal PrintRpt As Boolean, _
                                           ByVal _InsuranceSystem As OpusNInsuranceSystem, _
                                           Optional ByVal TOCnode As String = "") As DataDynamics.ActiveReports.ActiveReport
-        ' Any runtime error jumps to the handler at the end, so the worker switch-back after the
-        ' report is skipped on that path.
+        ' Any runtime error jumps to the handler at the end, which also switches the worker back
+        ' on that path.
         On Error GoTo ErrorHandler
 
         'Declare variables
@@ -149,6 +149,7 @@ Partial Public Module Norsk
                     ' With no linked lines, the period is just the invoice month and two-digit
                     ' year from the 22000 row.
                     PeriodTxt = Format(rs.Fields("Dato").Value, "MMyy")
+                    Call RsPeriode.Close()
                 End If
             Else
                 ' With no Kode 22000 row, the current worker and clinic are used and the period
@@ -159,6 +160,7 @@ Partial Public Module Norsk
                 ' result has the same four-digit month-year shape as the "MMyy" fallback above.
                 PeriodTxt = VB6.Format(DateTime.Today, "mmyy")
             End If
+            Call rs.Close()
             rs = Nothing
 
             ' Switches the worker to the invoice's BID/RID before any provider field is read. The
@@ -337,6 +339,7 @@ Partial Public Module Norsk
                 End If
                 Call rs.MoveNext()
             Loop
+            Call rs.Close()
             rs = Nothing
 
             ' This number becomes the printed ID, the bookmark and part of the print job name.
@@ -624,6 +627,9 @@ ErrorHandler:
         'Handles any unexpected errors that occur
         VisErr("Norsk.SkrivNoSamleregning11")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        Call WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module
