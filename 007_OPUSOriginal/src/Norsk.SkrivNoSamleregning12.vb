@@ -85,6 +85,7 @@ Partial Public Module Norsk
                     ' With no linked lines, the period is only a month and year: a four-digit
                     ' "mmyy" string instead of a date range.
                     tmpPeriod = VB6.Format(rsJournal.Fields("Dato").Value, "mmyy")
+                    rsJLinje.Close()
                 End If
             Else
                 ' With no 22000 row, the current pubWID and pubCID and today's month stand in for
@@ -94,6 +95,7 @@ Partial Public Module Norsk
                 tmpPeriod = VB6.Format(Date.Today, "mmyy")
             End If
 
+            rsJournal.Close()
             rsJournal = Nothing
 
             ' The provider fields read from objWkr further down depend on this call. The same call
@@ -274,6 +276,7 @@ Partial Public Module Norsk
                 rsJournal.MoveNext()
             Loop
 
+            rsJournal.Close()
             rsJournal = Nothing
 
             ' tmpID is the No of the invoice. It goes into the ID label, the bookmark and the
@@ -509,10 +512,13 @@ Partial Public Module Norsk
 
 
 ' Errors end here and return rpt, which may still be the new report that was never run. This path
-' does not call WkrPrint.IniWorker(pubWID, pubCID), so WkrPrint stays set up for BID and RID.
+' also calls WkrPrint.IniWorker(pubWID, pubCID), so WkrPrint is set back on pubWID and pubCID.
 ErrorHandler:
         ErrMod.VisErr("Norsk.SkrivNoSamleregning12")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
 
 
         Return rpt
