@@ -60,6 +60,8 @@ Ungódig:
             ' "" through ToString.
             GetPriceListGUIDFromInsuranceSystem = "NULL"
         End If
+        l_rs.Close()
+        l_rs = Nothing
     End Function
 
     '(Type = 2) 2 = Norway
@@ -136,6 +138,10 @@ Ungódig:
                 End If
             Next l_i
         Catch ex As Exception
+            errMod.VisErr("Norsk.FillcboNOInsuranceSystem")
+        Finally
+            If l_rs IsNot Nothing AndAlso l_rs.State = ADODB.ObjectStateEnum.adStateOpen Then l_rs.Close()
+            l_rs = Nothing
         End Try
 
     End Sub
@@ -188,6 +194,7 @@ Ungódig:
         Exit Sub
 VisFeil:
         errMod.VisErr("Norsk.ResetNoTSLinjer")
+        On Error GoTo -1
         On Error Resume Next
         AdoCon.RollbackTrans()
         AdoCon.Close()
@@ -202,7 +209,7 @@ VisFeil:
         Dim lngTVRID As Integer
 
         ' Settlements already on a collective invoice are refused before anything is changed.
-        Dim b1 As Boolean = IkkeNullBool(sqlGet("SELECT Fakturert FROM Journal WHERE TVRID = " & ID & " AND PID = " & FinnTVRPID(-32000), True, Nothing))
+        Dim b1 As Boolean = IkkeNullBool(sqlGet("SELECT Fakturert FROM Journal WHERE TVRID = (SELECT TVRID FROM Journal WHERE ID = " & ID & ") AND PID = " & FinnTVRPID(-32000), True, Nothing))
         If b1 Then
             UserMessage.ShowInformation("Kan ikke slette oppgjør som er del av en samleregning")
             Exit Sub
@@ -246,8 +253,9 @@ VisFeil:
         Exit Sub
 VisFeil:
         errMod.VisErr("Norsk.ResetNoTRLinjer")
-        ' Resume Next lets rollback and close run even when the connection never opened or the
-        ' transaction never began.
+        ' GoTo -1 ends the active handler, so that Resume Next lets rollback and close run even when
+        ' the connection never opened or the transaction never began.
+        On Error GoTo -1
         On Error Resume Next
         AdoCon.RollbackTrans()
         AdoCon.Close()
@@ -299,6 +307,8 @@ VisFeil:
         Exit Sub
 VisFeil:
         errMod.VisErr("Norsk.TilbakeforNoTSLinjer")
+        On Error GoTo -1
+        On Error Resume Next
         AdoCon.Close()
         AdoCon = Nothing
     End Sub
@@ -353,6 +363,8 @@ VisFeil:
         Exit Sub
 VisFeil:
         errMod.VisErr("Norsk.TilbakeforNoTRLinjer")
+        On Error GoTo -1
+        On Error Resume Next
         AdoCon.Close()
         AdoCon = Nothing
     End Sub
