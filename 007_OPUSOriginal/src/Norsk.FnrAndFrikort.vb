@@ -214,6 +214,7 @@ ErrLine:
         Else
             GetInsuranceListStartDate = OpusNInsuranceSystem.IS2026
         End If
+        rs.Close()
     End Function
 
     ''' <summary>
