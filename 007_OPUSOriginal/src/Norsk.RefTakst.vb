@@ -112,13 +112,14 @@ Partial Public Module Norsk
 						' The comparison always uses the 2008 enum's BittF value, whatever
 						' insurance system is passed. If the patient's OrthoRefund is 3, the entry
 						' gets ForhojdErs = -1 (VB True), and this is saved at once.
-						If _Reps("Fordeling").Value = OpusNRefType08.BittF Then
+						If BNum(_Reps("Fordeling").Value) = OpusNRefType08.BittF Then
 							Dim _Orto As New ADODB.RecordsetClass
 							_Orto.Open("Select OrthoRefund From Patient Where ActorID=" & _Reps("PID").Value, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 							If (BNum(_Orto("OrthoRefund").Value) = 3) Then
 								_Reps("ForhojdErs").Value = -1
 								_Reps.Update()
 							End If
+							_Orto.Close()
 						End If
 						' Refund fields are set only for entries with a positive Fordeling. A zero
 						' or empty Fordeling leaves existing RefHon/RefBel as they are.
@@ -136,6 +137,7 @@ Partial Public Module Norsk
 						End If
 						_Reps.Update()
 					End If
+					_Rsg.Close()
 					_Reps.MoveNext()
 				End While
 				' Shown whenever any candidate entry existed, even if no rate matched.
@@ -158,6 +160,7 @@ Partial Public Module Norsk
             ' An empty string means the ID is unknown.
             GetBehFormKodeFraID = ""
         End If
+        _Reps.Close()
     End Function
 
     Public Function GetBehFormIDFraKode(ByVal _kode As String) As Long
@@ -176,6 +179,7 @@ Partial Public Module Norsk
             ' 0 means no code is valid today.
             GetBehFormIDFraKode = 0
         End If
+        frm.Close()
     End Function
 
     Public Function GetICD10(ByVal _kode As String) As String 'kun ICD10 eller ICD10code
@@ -196,7 +200,9 @@ Partial Public Module Norsk
                 Else
                     GetICD10 = "0"
                 End If
+                _Rsg.Close()
             End If
+            _Reps.Close()
         Else
             ' Any other length is matched against the full ICD10CODE. The result is "code text",
             ' or empty when the code is unknown.
@@ -208,6 +214,7 @@ Partial Public Module Norsk
             Else
                 GetICD10 = ""
             End If
+            _Reps.Close()
         End If
     End Function
 
@@ -218,11 +225,13 @@ Partial Public Module Norsk
             With New frm_NAV0807_2019
                 .ID = lngID
                 .ShowDialog()
+                .Dispose()
             End With
         Else
             With New frm_NAV0807
                 .ID = lngID
                 .ShowDialog()
+                .Dispose()
             End With
         End If
         Exit Sub
