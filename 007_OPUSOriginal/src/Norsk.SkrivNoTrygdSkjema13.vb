@@ -59,6 +59,7 @@ Partial Public Module Norsk
         Dim nHonorTot As Decimal
         Dim nAnt As Long
         Dim nRefTyp As Norsk.OpusNRefType13
+        Dim nRefTypOppgj As Norsk.OpusNRefType13
         Dim sSumTot As String = ""
         Dim bSkriv As Boolean
         Dim bSkrivKopi As Boolean
@@ -102,6 +103,7 @@ Partial Public Module Norsk
             End If
 
             'Finn opplysninger om oppgjøret
+            oRs.Close()
             oRs = New ADODB.Recordset
             ' TVR stays 0 when no settlement row is found. The line queries then look for TVRID =
             ' 0.
@@ -142,6 +144,7 @@ Partial Public Module Norsk
                 sType = NoRefTypeLangTekst13(CType(CInt(IkkeNullTall(oRs.Fields("Regningtype").Value)), Norsk.OpusNRefType10))
                 bRett = oRs.Fields("Rettighet").Value
                 nRefTyp = CInt(mod_Tekniker.BNum(oRs.Fields("Regningtype").Value))
+                nRefTypOppgj = nRefTyp
                 nOrtoRef = CInt(mod_Tekniker.BNum(oRs.Fields("RefusjonOrto").Value))
                 ListeSmt = oRs.Fields("Sykdomslistepunkt").Value
 
@@ -195,6 +198,7 @@ Partial Public Module Norsk
 
 
             'Loop etter behandlingslinjene og legg inn første oppgjørsblankett
+            oRs.Close()
             oRs = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVR & " AND Kode NOT IN (32000,32001,22400)"
             oRs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -218,6 +222,7 @@ Partial Public Module Norsk
                     nRefsjonX = oRs.Fields("Refusjon").Value - 75
                     nRefTyp = Norsk.OpusNRefType13.TUFKjort
                 Else
+                    nRefTyp = nRefTypOppgj
                     nRefsjonX = oRs.Fields("Refusjon").Value
                 End If
 
@@ -577,11 +582,12 @@ Partial Public Module Norsk
                 nAnt += 1
                 oRs.MoveNext()
             Loop
+            oRs.Close()
             oRs = Nothing
+            nRefTyp = nRefTypOppgj
 
-            ' nRefTyp here is the type of the last line read, not necessarily the one loaded from
-            ' TKassen. It decides the own-share total, the category box and which sum fields are
-            ' filled.
+            ' nRefTyp here is the type loaded from TKassen again. It decides the own-share total,
+            ' the category box and which sum fields are filled.
             If Not IsRefTakst13(nRefTyp) Then
                 If nRefTyp = Norsk.OpusNRefType13.PerioB Then
                     nEgenBetTot = CDec(0.0)
@@ -1261,6 +1267,10 @@ Partial Public Module Norsk
 
             If PrintRpt = True Then
                 PrintUI.PrintReport(rptX2, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sNoterRef, PrintType.PRINTER_AUTO_END_DOCKED)
+            ElseIf bSkriv = True Then
+                SkrivNoTrygdSkjema13.Document.Pages.AddRange(rptX2.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema13 = rptX2
             End If
 
             rptX2 = Nothing
@@ -1272,6 +1282,7 @@ Partial Public Module Norsk
 
 Feil:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema13")
+        If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
         ' Clears the error so the caller does not see it after the message is shown.
         Err.Clear()
         Return SkrivNoTrygdSkjema13
