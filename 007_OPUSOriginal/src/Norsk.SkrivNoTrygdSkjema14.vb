@@ -97,6 +97,7 @@ Partial Public Module Norsk
                     KommNavnAvPostnr(IkkeNull(rsP.Fields("PostalCode").Value))
                 End If
             End If
+            rsP.Close()
             rsP = New ADODB.Recordset
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rsP.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -195,6 +196,7 @@ Partial Public Module Norsk
             ReDim fraHon3(nJournal)
             ReDim EkstraTenner(nJournal)
 
+            rsP.Close()
             rsP = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVFkasseID & " AND Kode NOT IN (32000,32001,22400)"
             rsP.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -537,6 +539,7 @@ Partial Public Module Norsk
 
                 rsP.MoveNext()
             End While
+            rsP.Close()
             rsP = Nothing
 
             ' The patient share total is zeroed after the loop for these claim types. The per-row
@@ -769,7 +772,7 @@ Partial Public Module Norsk
                         Else
                             Z = X
                         End If
-                        If fraDato(Z) <> "" Then
+                        If fraDato(X) <> "" Then
                             ' Field and control names are built from Z, so Z has to stay within
                             ' the 1 to 16 slots of the part II layout.
                             .Fields.Add("txtDate" & Z)
@@ -1032,7 +1035,7 @@ Partial Public Module Norsk
                     Else
                         Z = X
                     End If
-                    If fraDato(Z) <> "" Then
+                    If fraDato(X) <> "" Then
                         .Fields.Add("txtDate" & Z)
                         .Fields("txtDate" & Z).Value = DateTime.Parse(fraDato(X).ToString).ToShortDateString
                         .Detail.Controls("txtDate" & Z).DataField = "txtDate" & Z
@@ -1139,6 +1142,9 @@ Partial Public Module Norsk
 ' the empty report or copy I.
 Err_Renamed:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema13")
+        If Not rsP Is Nothing Then
+            If rsP.State <> ADODB.ObjectStateEnum.adStateClosed Then rsP.Close()
+        End If
         Err.Clear()
 
     End Function
