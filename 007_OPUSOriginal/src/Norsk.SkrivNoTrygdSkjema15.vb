@@ -102,6 +102,7 @@ Partial Public Module Norsk
             End If
 
             ''Henter deloppgjørsnr, og teller antall journallinjer
+            rsKasse.Close()
             rsKasse = New ADODB.Recordset
             ' Reads the account row via Journal.TVRID. With no match TKassenID stays 0, and the
             ' line queries then filter on TVRID = 0.
@@ -189,6 +190,7 @@ Partial Public Module Norsk
 
 
             ''Teller antall journallinjer
+            rsKasse.Close()
             SQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & (TKassenID) & " AND Kode NOT IN (32000,32001,22400)"
             ' This count must use the same filter as the SELECT that fills the line arrays. The
             ' arrays are sized from it, so a row returned but not counted would index past their
@@ -568,6 +570,7 @@ Partial Public Module Norsk
                 rsKasse.MoveNext()
             End While
 
+            rsKasse.Close()
             rsKasse = Nothing
             ' SumEget is zeroed here, before the copy decision. So for non-refund-rate types, the
             ' refund-only group and BittF with 100, SumEget > 0 can never request Del II. Per-line
@@ -807,7 +810,7 @@ Partial Public Module Norsk
                         Else
                             i = intLinje
                         End If
-                        If sTempTann(i) <> "" Then
+                        If sTempTann(intLinje) <> "" Then
                             .Fields.Add("txtDate" & i)
                             ' The Short Date text is parsed again under the current culture. Text
                             ' that is not a date jumps to Feil.
@@ -1096,7 +1099,7 @@ Partial Public Module Norsk
                         Else
                             i = intLinje
                         End If
-                        If sTempTann(i) <> "" Then
+                        If sTempTann(intLinje) <> "" Then
                             .Fields.Add("txtDate" & i)
                             .Fields("txtDate" & i).Value = Date.Parse(sTempTann(intLinje).ToString).ToShortDateString
 
@@ -1231,6 +1234,7 @@ Feil:
         ' last assigned report.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema15")
         Err.Clear()
+        If rsKasse IsNot Nothing AndAlso rsKasse.State <> ADODB.ObjectStateEnum.adStateClosed Then rsKasse.Close()
 
     End Function
 
