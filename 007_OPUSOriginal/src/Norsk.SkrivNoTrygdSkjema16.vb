@@ -101,6 +101,7 @@ Partial Public Module Norsk
 
             ' The claim header (TKassen) is joined through Journal.TVRID. If no row is found,
             ' _TVRID stays 0 and the line queries below filter on 0.
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " & _
                      "FROM TKassen LEFT JOIN Journal " & _
@@ -197,6 +198,7 @@ Partial Public Module Norsk
             ReDim _ownRisk(_Records)
             ReDim _antall(_Records)
 
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & _TVRID & " AND Kode NOT IN (32000,32001,22400)"
 
@@ -569,6 +571,7 @@ Partial Public Module Norsk
                 j = j + 1
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' Own risk is not totalled for types that are not refund-takst types.
@@ -807,7 +810,7 @@ Partial Public Module Norsk
                         Else
                             _antsjekk = j
                         End If
-                        If _date(_antsjekk) <> "" Then
+                        If _date(j) <> "" Then
                             ' The detail section needs controls named txtDate1 to txtDate16, and
                             ' likewise for Tooth, Text, Rate, Refund, OwnRisk and Antall. Each
                             ' field is bound to its control by that name.
@@ -1080,7 +1083,7 @@ Partial Public Module Norsk
                         Else
                             _antsjekk = j
                         End If
-                        If _date(_antsjekk) <> "" Then
+                        If _date(j) <> "" Then
                             .Fields.Add("txtDate" & CStr(_antsjekk))
                             .Fields("txtDate" & CStr(_antsjekk)).Value = Date.Parse(_date(j).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & CStr(_antsjekk)).DataField = "txtDate" & CStr(_antsjekk)
@@ -1204,6 +1207,10 @@ Partial Public Module Norsk
 errHandler:
         ' The error is shown and cleared, and the function returns its last assigned value.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema16")
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+            rs = Nothing
+        End If
         Err.Clear()
     End Function
 
