@@ -125,6 +125,7 @@ Partial Public Module Norsk
 
             '*******************************************************
             'Henter inn trygdekassen sine data
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -237,6 +238,7 @@ Partial Public Module Norsk
             ReDim dblTEgenandel(lngAntTakster)
             ReDim strAntall(lngAntTakster)
 
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & sysID & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -604,6 +606,7 @@ Partial Public Module Norsk
                     .MoveNext()
                 Loop
             End With
+            rs.Close()
             rs = Nothing
 
             ' Only the total share is cleared here and in the steps below. The row shares already
@@ -872,7 +875,7 @@ VidereUtskrift:
                             lngID = j
                         End If
 
-                        If strTBetaltDato(lngID) <> "" Then
+                        If strTBetaltDato(j) <> "" Then
                             .Fields.Add("txtDate" & lngID)
                             ' The Short Date text is parsed back under the same current culture
                             ' that wrote it.
@@ -1187,7 +1190,7 @@ VidereUtskrift:
                         lngID = j
                     End If
 
-                    If strTBetaltDato(lngID) <> "" Then
+                    If strTBetaltDato(j) <> "" Then
                         .Fields.Add("txtDate" & lngID)
                         .Fields("txtDate" & lngID).Value = Date.Parse(strTBetaltDato(j).ToString).ToShortDateString ' F.eks 1.1.2009
                         .Detail.Controls("txtDate" & lngID).DataField = "txtDate" & lngID
@@ -1313,6 +1316,9 @@ VidereUtskrift:
 VisFeil:
         ' The error is shown and cleared here, not raised again.
         VisErr("Norsk.SkrivNoTrygdSkjema17")
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        End If
         Err.Clear()
     End Function
 
