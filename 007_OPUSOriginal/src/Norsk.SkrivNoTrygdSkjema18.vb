@@ -105,6 +105,7 @@ Partial Public Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rs.Fields("PostalCode").Value))
                 End If
             End If
+            rs.Close()
             rs = New Recordset
             ' Without a TKassen row iTvrID stays 0, and the later queries look for TVRID 0.
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
@@ -198,6 +199,7 @@ Partial Public Module Norsk
             ReDim sOR(maxTeeth)
             ReDim sKS(maxTeeth)
             ReDim strCodeX(maxTeeth)
+            rs.Close()
             rs = New Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(iTvrID) & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -541,6 +543,7 @@ Partial Public Module Norsk
                 iTeeth += 1
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             ' The own-risk total is zeroed here and at 492 and 500, before the print choice below.
             ' For these bill types own risk therefore never asks for part II on a real account.
@@ -757,7 +760,7 @@ Partial Public Module Norsk
                         Else
                             iTeeth = i
                         End If
-                        If sDate(iTeeth) <> "" Then
+                        If sDate(i) <> "" Then
                             .Fields.Add("txtDate" & CStr(iTeeth))
                             ' The date was stored as Short Date text and is parsed back under the
                             ' current culture. Both steps must use the same culture, or Date.Parse
@@ -1003,7 +1006,7 @@ Partial Public Module Norsk
                         Else
                             iTeeth = i
                         End If
-                        If sDate(iTeeth) <> "" Then
+                        If sDate(i) <> "" Then
                             .Fields.Add("txtDate" & CStr(iTeeth))
                             .Fields("txtDate" & CStr(iTeeth)).Value = Date.Parse(sDate(i).ToString()).ToShortDateString()
                             CType(.Detail, Detail).Controls("txtDate" & CStr(iTeeth)).DataField = "txtDate" & CStr(iTeeth)
@@ -1103,6 +1106,7 @@ Partial Public Module Norsk
 ' Err is cleared after ErrMod.VisErr, and the function returns whatever was last assigned to it.
 ' That is the empty placeholder, or a report that may be only partly filled.
 feil:
+        If Not rs Is Nothing AndAlso rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema18")
         Err.Clear()
     End Function
