@@ -105,6 +105,8 @@ Partial Public Module Norsk
                 End If
             End If
 
+            m.Close()
+
             'TKassen, for LegeDiagnose, DirekteOppgjor, TannBeh. og NyPasient
             m = New Recordset
             ' j, the TKassen id read here, keys every later line query; if no row matches, it
@@ -213,6 +215,7 @@ Partial Public Module Norsk
             'dr() Txt
             'dv() OwnRisk
 
+            m.Close()
             m = New Recordset
             k = "SELECT * FROM Journal WHERE Journal.TVRID = " & j & " AND Kode NOT IN (32000,32001,22400)"
             m.Open(k, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -564,6 +567,7 @@ Partial Public Module Norsk
                 m.MoveNext()
             Loop
 
+            m.Close()
             m = Nothing
 
             ' The patient share total is cleared for types outside IsRefTakst16, for the types
@@ -810,7 +814,7 @@ Partial Public Module Norsk
                             l = j
                         End If
 
-                        If dDato(l) <> "" Then
+                        If dDato(j) <> "" Then
                             .Fields.Add("txtDate" & l)
                             .Fields("txtDate" & l).Value = DateTime.Parse(dDato(j).ToString()).ToShortDateString()
                             .Detail.Controls("txtDate" & l).DataField = "txtDate" & l
@@ -1099,7 +1103,7 @@ Partial Public Module Norsk
                             l = j
                         End If
 
-                        If dDato(l) <> "" Then
+                        If dDato(j) <> "" Then
                             .Fields.Add("txtDate" & l)
                             .Fields("txtDate" & l).Value = DateTime.Parse(dDato(j).ToString()).ToShortDateString()
                             .Detail.Controls("txtDate" & l).DataField = "txtDate" & l
@@ -1220,6 +1224,9 @@ Partial Public Module Norsk
 err:
         Call VisErr("Norsk.SkrivNoTrygdSkjema19")
         Err.Clear()
+        If Not m Is Nothing Then
+            If m.State <> ObjectStateEnum.adStateClosed Then m.Close()
+        End If
 
     End Function
 
