@@ -109,6 +109,7 @@ Partial Public Module Norsk
 
             End If
 
+            rsAP.Close()
             rsAP = New ADODB.Recordset
             strJount = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID" & _
                         " WHERE Journal.ID = " & jrID
@@ -241,6 +242,7 @@ Partial Public Module Norsk
             ReDim aRateHonDiff(vRad)
             ReDim aFactorX(vRad)
 
+            rsAP.Close()
             rsAP = New ADODB.Recordset
 
             strJount = "SELECT * FROM Journal WHERE Journal.TVRID = " & lngTvrID & _
@@ -613,6 +615,7 @@ Partial Public Module Norsk
                 rsAP.MoveNext()
             End While
 
+            rsAP.Close()
             rsAP = Nothing
 
             ' Assigning Nothing to a Decimal sets it to 0. These blocks clear the patient share
@@ -867,7 +870,7 @@ Partial Public Module Norsk
                             intSeq = i
                         End If
 
-                        If aDate(intSeq) <> "" Then
+                        If aDate(i) <> "" Then
                             .Fields.Add("txtDate" & intSeq)
                             ' The date is parsed back with the current culture, so this relies on
                             ' the Short Date text written earlier in the same culture.
@@ -1170,7 +1173,7 @@ Partial Public Module Norsk
                         intSeq = i
                     End If
 
-                    If aDate(intSeq) <> "" Then
+                    If aDate(i) <> "" Then
 
                         .Fields.Add("txtDate" & intSeq)
                         .Fields("txtDate" & intSeq).Value = Date.Parse(aDate(i).ToString).ToShortDateString
@@ -1299,6 +1302,7 @@ Partial Public Module Norsk
 
 ' The error is shown and cleared here, and the function then returns.
 ErrorHandler:
+        If Not rsAP Is Nothing AndAlso rsAP.State = ADODB.ObjectStateEnum.adStateOpen Then rsAP.Close()
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema20")
         Err.Clear()
 
