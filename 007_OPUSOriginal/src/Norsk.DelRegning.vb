@@ -316,6 +316,7 @@ Partial Public Module Norsk
             Else
                 xForbiRef = 0
             End If
+            RsTavle.Close()
         Else
             xForbiRef = 0
         End If
@@ -360,6 +361,7 @@ Partial Public Module Norsk
             Else
                 xForbiRef = 0
             End If
+            RsTavle.Close()
         Else
             'et nytt delgregningsnummer
             xForbiRef = 0
@@ -404,6 +406,7 @@ Partial Public Module Norsk
             Else
                 xForbiRef = 0
             End If
+            RsTavle.Close()
         Else
             'et nytt delgregningsnummer
             xForbiRef = 0
