@@ -109,6 +109,7 @@ Partial Public Module Norsk
 
             End If
             'Finner første journalrecord samt den sist utskrevne behndlingen for pasienten
+            rs.Close()
             rs = New ADODB.Recordset
             ' If no TKassen row matches, j stays 0 and the journal queries below look for TVRID 0.
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
@@ -223,6 +224,7 @@ Partial Public Module Norsk
             ReDim nTreatmentRefund(lantall)
             ReDim nTreatmentOwnRisk(lantall)
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' This filter must stay identical to the COUNT query above. A row the count did not
             ' include would index past the array bounds and end in errHndl.
@@ -611,6 +613,7 @@ Partial Public Module Norsk
 
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The own-risk total is forced to 0 whenever IsRefTakst16 is false, for the categories
@@ -906,7 +909,7 @@ Partial Public Module Norsk
                         End If
 
                         'Skrive ut data på siktelige plasser i skjema
-                        If nTreatmentDate(j) <> "" Then
+                        If nTreatmentDate(i) <> "" Then
                             .Fields.Add("txtDate" & j)
                             .Fields("txtDate" & j).Value = Date.Parse(nTreatmentDate(i).ToString).ToShortDateString()
 
@@ -1209,7 +1212,7 @@ Partial Public Module Norsk
                     End If
 
                     'Skrive ut data på siktelige plasser i skjema
-                    If nTreatmentDate(j) <> "" Then
+                    If nTreatmentDate(i) <> "" Then
                         .Fields.Add("txtDate" & j)
                         .Fields("txtDate" & j).Value = Date.Parse(nTreatmentDate(i).ToString).ToShortDateString()
 
