@@ -93,6 +93,7 @@ Partial Public Module Norsk
                 End If
             End If
             'Orto nr. Sant-Patri hentes:
+            rs.Close()
             rs = New Recordset
             ' Reads the claim row that the journal entry points to through TVRID. Its ID becomes
             ' the claim number used to select all treatment lines and is printed as the recipient
@@ -215,6 +216,7 @@ Partial Public Module Norsk
             ReDim intAntall(nRecCount)
 
             SQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & Orto & " AND Kode NOT IN (32000,32001,22400)"
+            rs.Close()
             rs = New Recordset
             rs.Open(SQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
@@ -453,7 +455,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 rate(I) = ""
-                                refund(I) = DataKonv.IkkeNullTall(rs.Fields("FKHon2").Value) / 100 * 80
+                                refund(I) = System.Math.Floor(BNum(rs.Fields("FKHon2").Value) / 100 * 80)
                                 If eRegningType = OpusNRefType15.PerioB Then
                                     ownrisk(I) = 0
                                 Else
@@ -574,6 +576,7 @@ Partial Public Module Norsk
                 I = I + 1
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
             ' The patient-share total survives only for types where IsRefTakst16 is true that are
             ' outside the list below and are neither BittF nor PerioB. This zeroing must stay
@@ -836,7 +839,7 @@ Partial Public Module Norsk
                             I = iRow
                         End If
 
-                        If dates(I) <> "" Then
+                        If dates(iRow) <> "" Then
                             .Fields.Add("txtDate" & I)
                             ' The date is parsed back from the short-date text made earlier under
                             ' the same culture, then printed as a short date again.
@@ -1117,7 +1120,7 @@ Partial Public Module Norsk
                         Else
                             I = iRow
                         End If
-                        If dates(I) <> "" Then
+                        If dates(iRow) <> "" Then
                             .Fields.Add("txtDate" & I)
                             .Fields("txtDate" & I).Value = Date.Parse(dates(iRow).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & I).DataField = "txtDate" & I
@@ -1219,7 +1222,11 @@ Partial Public Module Norsk
             Next
 
 
-            SkrivNoTrygdSkjema22 = rptTrygd0601
+            If bForceNew And Not PrintRpt Then
+                SkrivNoTrygdSkjema22.Document.Pages.AddRange(rptTrygd0601.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema22 = rptTrygd0601
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(rptTrygd0601, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sRecipientNo, PrintType.CheckSilentSet)
             End If
@@ -1229,6 +1236,7 @@ Partial Public Module Norsk
         Exit Function
 
 ErrorHandler:
+        If Not rs Is Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema22")
         Err.Clear()
 
