@@ -116,6 +116,7 @@ Partial Public Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rsRef.Fields.Item("PostalCode").Value))
                 End If
             End If
+            rsRef.Close()
             rsRef = New ADODB.Recordset
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             rsRef.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -206,6 +207,7 @@ Partial Public Module Norsk
             ReDim arrRefusjon(iAnt)
             ReDim arrEgenandel(iAnt)
             ReDim arrAntall(iAnt)
+            rsRef.Close()
             rsRef = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(lTKID) & " AND Kode NOT IN (32000,32001,22400)"
             rsRef.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -559,6 +561,7 @@ Partial Public Module Norsk
                 i = i + 1
                 rsRef.MoveNext()
             Loop
+            rsRef.Close()
             rsRef = Nothing
             ' nRefType here is the last line's value, TUFKjort included. Egenandel stays in the
             ' total only for refund-takst categories and PerioB. The Select below also zeroes it
@@ -780,7 +783,7 @@ Partial Public Module Norsk
                         Else
                             i = Teeth
                         End If
-                        If arrDato(i) <> "" Then
+                        If arrDato(Teeth) <> "" Then
                             .Fields.Add("txtDate" & i)
                             ' arrDato holds a short date in the current culture, so parsing in the
                             ' same culture reads it back.
@@ -1042,7 +1045,7 @@ Partial Public Module Norsk
                             i = Teeth
                         End If
 
-                        If arrDato(i) <> "" Then
+                        If arrDato(Teeth) <> "" Then
                             .Fields.Add("txtDate" & i)
                             .Fields("txtDate" & i).Value = Date.Parse(arrDato(Teeth).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & i).DataField = "txtDate" & i
@@ -1152,6 +1155,7 @@ Partial Public Module Norsk
 ' Shows the error and returns the report built so far, so a copy may already have been printed.
 Feil:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema23")
+        If rsRef IsNot Nothing AndAlso (rsRef.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsRef.Close()
         Call Err.Clear()
     End Function
 
