@@ -93,13 +93,14 @@ Partial Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rsPas("PostalCode").Value))
                 End If
             End If
+            rsPas.Close()
             rsPas = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID " & _
                      "WHERE Journal.ID = " & jrID
             rsPas.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rsPas.EOF = False Then
                 ' If no TKassen row matches, TVRID stays 0 and the line queries below select
-                ' journal rows with TVRID 0.
+                ' no rows.
                 TVRID = DataKonv.IkkeNullTall(rsPas("ID").Value)
                 PrintDate = VB6.Format(DataKonv.IkkeNull(rsPas("Dato").Value), "Short Date")
                 WkrPrint.IniWorker(rsPas("BID").Value, rsPas("RID").Value)
@@ -168,7 +169,7 @@ Partial Module Norsk
             ' Rows with Kode 32000, 32001 or 22400 are left off the form; the row query below
             ' repeats this filter.
             strSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & TVRID & _
-                     " AND Kode NOT IN (32000,32001,22400)"
+                     " AND Journal.TVRID <> 0 AND Kode NOT IN (32000,32001,22400)"
             Dim jCount As Long
             jCount = sqlGet(strSQL, True, Nothing)
             ' One continuation page per started block of 16 lines. VB's / keeps the fraction
@@ -180,9 +181,10 @@ Partial Module Norsk
             ' this count, so the count query and the row query below must keep the same filter.
             ReDim arrTeeth(jCount), arrDates(jCount), arrHPR(jCount), arrText(jCount), arrRefund(jCount), arrRate(jCount)
             ReDim arrOwnRisk(jCount), arrAntall(jCount)
+            rsPas.Close()
             rsPas = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & _
-                     " AND Kode NOT IN (32000,32001,22400)"
+                     " AND Journal.TVRID <> 0 AND Kode NOT IN (32000,32001,22400)"
             rsPas.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             SumRefund = 0
             SumOwnRisk = 0
@@ -508,6 +510,7 @@ Partial Module Norsk
                 i = i + 1
                 rsPas.MoveNext()
             Loop
+            rsPas.Close()
             rsPas = Nothing
             ' The total patient share is kept only for PerioB and for IsRefTakst16 types not
             ' cleared below. Attrisjon, Hypo, Allergi, TannskadeA, MEvne, RøntgenLege and BittF
@@ -722,7 +725,7 @@ Partial Module Norsk
                         Else
                             iNo = iLine
                         End If
-                        If arrDates(iNo) <> "" Then
+                        If arrDates(iLine) <> "" Then
                             .Fields.Add("txtDate" & iNo)
                             .Fields("txtDate" & iNo).Value = Date.Parse(arrDates(iLine).ToString).ToShortDateString()
                             .Detail.Controls("txtDate" & iNo).DataField = "txtDate" & iNo
@@ -819,7 +822,11 @@ Partial Module Norsk
                     .lblID.Text = "ID: " & strID
 
                     ' WkrPrint is loaded above only when a journal ID is given.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    If jrID > 0 Then
+                        .lblHprNumber.Text = WkrPrint.ProviderID
+                    Else
+                        .lblHprNumber.Text = ""
+                    End If
 
                     .Label155.Text = strMerknad
                     .Run()
@@ -988,7 +995,7 @@ Partial Module Norsk
                     Else
                         iNo = iLine
                     End If
-                    If arrDates(iNo) <> "" Then
+                    If arrDates(iLine) <> "" Then
                         .Fields.Add("txtDate" & iNo)
                         .Fields("txtDate" & iNo).Value = Date.Parse(arrDates(iLine).ToString).ToShortDateString()
                         .Detail.Controls("txtDate" & iNo).DataField = "txtDate" & iNo
@@ -1076,7 +1083,11 @@ Partial Module Norsk
                 .lblDentistPostOffice.Text = DentistPostOff
                 .lblID.Text = "ID: " & strID
 
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                If jrID > 0 Then
+                    .lblHprNumber.Text = WkrPrint.ProviderID
+                Else
+                    .lblHprNumber.Text = ""
+                End If
 
                 .Run()
             End With
