@@ -108,6 +108,7 @@ Partial Public Module Norsk
                     KommNavnAvPostnr(DataKonv.IkkeNull(Rs.Fields("PostalCode").Value))
                 End If
             End If
+            Rs.Close()
             Rs = New Recordset
             teSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             Rs.Open(teSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -205,12 +206,14 @@ Partial Public Module Norsk
             ReDim GodKjentHon(TotItems)
             ReDim PasAndel(TotItems)
             ReDim PasAntall(TotItems)
+            Rs.Close()
             Rs = New Recordset
             teSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & tID & " AND Kode NOT IN (32000,32001,22400)"
             Rs.Open(teSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             TotalRefundert = 0
             TotalEgenandel = 0
             i = 1
+            Dim BillType As OpusNRefType15 = TypeReg
             While Not Rs.EOF
                 'Calculate Percentage based
                 If BNum(Rs.Fields("Refusjon").Value) >= 75 Then
@@ -218,6 +221,7 @@ Partial Public Module Norsk
                     TypeReg = OpusNRefType15.TUFKjort
                 Else
                     BehStart = Rs.Fields("Refusjon").Value
+                    TypeReg = BillType
                 End If
                 If Not IsDBNull(Rs.Fields("BehDato").Value) Then
                     BehandlingDato(i) = Format(DataKonv.IkkeNull(Rs.Fields("BehDato").Value), "Short Date")
@@ -541,8 +545,10 @@ Partial Public Module Norsk
                 i += 1
                 Rs.MoveNext()
             End While
+            Rs.Close()
             Rs = Nothing
-            ' TypeReg here is the value left by the last row. The share total is kept only for
+            TypeReg = BillType
+            ' TypeReg here is the bill's category. The share total is kept only for
             ' categories accepted by IsRefTakst16, or for PerioB.
             If Not IsRefTakst16(TypeReg) Then
                 If TypeReg <> OpusNRefType15.PerioB Then
