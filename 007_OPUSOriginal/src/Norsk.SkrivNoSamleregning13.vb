@@ -168,6 +168,7 @@ Partial Public Module Norsk
                         ' With a header but no linked lines, the period is only month and year.
                         ' For example, a header dated March 2012 gives "0312".
                         PeriodeStr = Format(RS0.Fields("Dato").Value, "MMyy")
+                        RSHode.Close()
                     End If
                 Else
                     'Kunne ikke finne korrigert hode som relaterer til samlereg.
@@ -176,6 +177,7 @@ Partial Public Module Norsk
                     PeriodeStr = VB6.Format(Today, "mmyy")
                 End If
             End With
+            RS0.Close()
             RS0 = Nothing
 
             ' This must run before any objWkr field is read below. The worker is set back to
@@ -376,6 +378,7 @@ Partial Public Module Norsk
                     .MoveNext()
                 End While
             End With
+            RS0.Close()
             RS0 = Nothing
 
 
@@ -705,6 +708,9 @@ errorhandler:
         ' ActiveReport if the failure happened before rpt was assigned.
         Call ErrMod.VisErr("Norsk.SkrivNoSamleregning13")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         SkrivNoSamleregning13 = rpt
     End Function
 End Module
