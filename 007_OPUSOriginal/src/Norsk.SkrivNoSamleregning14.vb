@@ -156,6 +156,7 @@ Partial Public Module Norsk
                     ' Without any linked lines the period becomes the month and two-digit year of
                     ' the Kode 22000 row's Dato, for example "0324".
                     FaktPeriode = Format(RFakt.Fields("Dato").Value, "MMyy")
+                    rsPeriod.Close()
                 End If
             Else
                 ' Without a Kode 22000 row the current worker and clinic are used, and the period
@@ -164,6 +165,7 @@ Partial Public Module Norsk
                 RID = pubCID
                 FaktPeriode = VB6.Format(Today, "mmyy")
             End If
+            RFakt.Close()
             RFakt = Nothing
 
             ' This switches the worker context to the invoice's BID and RID before the provider
@@ -305,6 +307,7 @@ Partial Public Module Norsk
 
                 RFakt.MoveNext()
             End While
+            RFakt.Close()
             RFakt = Nothing
             ' The payment number in Betaling.No becomes the form ID, the bookmark and part of the
             ' print file name. It stays empty when no Betaling row matches.
@@ -464,8 +467,8 @@ Partial Public Module Norsk
 
         Application.DoEvents()
 
-        ' This restores the worker context changed at row 150. The error path at Feil returns
-        ' without reaching this line.
+        ' This restores the worker context changed at row 150. The error path at Feil restores
+        ' it as well.
         WkrPrint.IniWorker(pubWID, pubCID)
 
         Return (R)
@@ -473,6 +476,11 @@ Partial Public Module Norsk
 ' created at row 21.
 Feil:
         ErrMod.VisErr("Norsk.SkrivNoSamleregning14")
+        If Not rsPeriod Is Nothing AndAlso rsPeriod.State <> ObjectStateEnum.adStateClosed Then rsPeriod.Close()
+        If Not RFakt Is Nothing AndAlso RFakt.State <> ObjectStateEnum.adStateClosed Then RFakt.Close()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         Err.Clear()
         Return (R)
     End Function
