@@ -24,7 +24,7 @@ Partial Module Norsk
                                           ByVal _InsuranceSystem As Norsk.OpusNInsuranceSystem, _
                                           Optional ByVal TOCnode As String = "") As ActiveReport
         ' Any failure jumps to ErrHandler, which shows the error and returns whatever the function
-        ' value held at that moment. That path never reaches the worker reset at 407.
+        ' value held at that moment. That path also resets the worker to pubWID/pubCID.
         On Error GoTo ErrHandler
 
         Dim rptF2k As rptNoTSamleregning16
@@ -137,6 +137,7 @@ Partial Module Norsk
                     ' With no treatment rows, the period falls back to the header date as month
                     ' plus two-digit year, four digits in all.
                     strPeriod = Format(objRs.Fields("Dato").Value, "MMyy")
+                    objRs2.Close()
                 End If
             Else
                 ' With no header row, the current pubWID/pubCID and today's month-year fill in for
@@ -145,6 +146,7 @@ Partial Module Norsk
                 tmpRID = pubCID
                 strPeriod = VB6.Format(Date.Today, "mmyy")
             End If
+            objRs.Close()
             objRs = Nothing
             ' Called with the chosen BID/RID before any objWkr field is read further down. 407
             ' switches back to pubWID/pubCID.
@@ -329,6 +331,7 @@ Partial Module Norsk
                 End If
                 objRs.MoveNext()
             Loop
+            objRs.Close()
             objRs = Nothing
             ' The printed ID is Betaling.No for this invoice. It stays "" when FaktID is not
             ' positive.
@@ -460,7 +463,7 @@ Partial Module Norsk
         rptF2k = Nothing
         System.Windows.Forms.Application.DoEvents()
 
-        ' Only the normal path reaches this reset; ErrHandler returns without it.
+        ' The normal path resets here; ErrHandler does the same before it returns.
         WkrPrint.IniWorker(pubWID, pubCID)
         Exit Function
 
@@ -469,6 +472,9 @@ ErrHandler:
         ' return except by the report's content.
         Call ErrMod.VisErr("Norsk.SkrivNoSamleregning16")
         Call Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module
