@@ -111,7 +111,8 @@ Partial Public Module Norsk
                 Else
                     ' Without treatment lines the period is the header's date in month-year form,
                     ' not a date range.
-                    Periode = Format(rsFakt.Fields("Dato").Value, "mmyy")
+                    Periode = VB6.Format(rsFakt.Fields("Dato").Value, "mmyy")
+                    rsJourn.Close()
                 End If
             Else
                 ' Without a header row the session's own IDs and today's month stand in.
@@ -119,6 +120,7 @@ Partial Public Module Norsk
                 CID = UpgradeSupport.pubCID
                 Periode = VB6.Format(Date.Today, "mmyy")
             End If
+            rsFakt.Close()
             rsFakt = Nothing
             WkrPrint.IniWorker(WID, CID)
 
@@ -237,6 +239,7 @@ Partial Public Module Norsk
                 End If
                 rsFakt.MoveNext()
             End While
+            rsFakt.Close()
             rsFakt = Nothing
 
             ' This number becomes the report ID, the bookmark and part of the print file name. It
@@ -374,5 +377,8 @@ Partial Public Module Norsk
 Feil:
         ErrMod.VisErr("Norsk.SkrivNoSamleregning17")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 End Module
