@@ -96,6 +96,7 @@ Partial Public Module Norsk
                     ' With no matching journal lines, the period falls back to month and
                     ' two-digit year of the header date.
                     sPeriode = Format(rsBet.Fields("Dato").Value, "MMyy")
+                    rsJ1.Close()
                 End If
             Else
                 ' Without a header row, the logged-in worker and clinic and the current month
@@ -104,6 +105,7 @@ Partial Public Module Norsk
                 mCID = pubCID
                 sPeriode = VB6.Format(Today, "mmyy")
             End If
+            rsBet.Close()
             rsBet = Nothing
 
             WkrPrint.IniWorker(mWID, mCID)
@@ -304,6 +306,7 @@ Partial Public Module Norsk
                 End If
                 rsBet.MoveNext()
             Loop
+            rsBet.Close()
             rsBet = Nothing
             '2008.03.28
             sID = DataKonv.IkkeNull(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & CStr(FaktID), True, Nothing))
@@ -440,6 +443,11 @@ ErrPt:
         ' at that point and no exception.
         VisErr("Norsk.SkrivNoSamleregning18")
         Err.Clear()
+        If Not rsBet Is Nothing AndAlso rsBet.State = ADODB.ObjectStateEnum.adStateOpen Then rsBet.Close()
+        If Not rsJ1 Is Nothing AndAlso rsJ1.State = ADODB.ObjectStateEnum.adStateOpen Then rsJ1.Close()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         Exit Function
     End Function
 
