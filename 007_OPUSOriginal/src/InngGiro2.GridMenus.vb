@@ -184,18 +184,18 @@ Partial Class InngGiro2
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Orange
 
                             ' purret siste purring
-                        ElseIf GiroRs.Fields("PurreStatus").Value >= 2 And
+                        ElseIf GiroRs.Fields("PurreStatus").Value >= 2 AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                 GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Magenta
 
                             ' purre 1
-                        ElseIf GiroRs.Fields("PurreStatus").Value = 1 And
+                        ElseIf GiroRs.Fields("PurreStatus").Value = 1 AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                 GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Red
 
 
                             ' ikke purret
-                        ElseIf (GiroRs.Fields("PurreStatus").Value = 0 Or IsDBNull(GiroRs.Fields("PurreStatus").Value)) And
+                        ElseIf (GiroRs.Fields("PurreStatus").Value = 0 Or IsDBNull(GiroRs.Fields("PurreStatus").Value)) AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Yellow
 

@@ -67,4 +67,9 @@ Public Class PaymentScreenTests
         Assert.Equal(Color.Magenta, UnmarkedRowColour(Today.AddDays(-3)))
     End Sub
 
+    <Fact>
+    Public Sub UnmarkedRowWithoutANextReminderDateGetsTheColourOfItsDueDate()
+        Assert.Equal(Color.Cyan, UnmarkedRowColour(DBNull.Value))
+    End Sub
+
 End Class
