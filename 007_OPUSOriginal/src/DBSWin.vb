@@ -22,6 +22,7 @@ Partial Friend Module DBSWin
     ''' 0 is returned.
     ''' </summary>
     Public Function SendMessage() As Short
+        Dim fnIntegration As Short
         On Error GoTo ErrorHandler
         If GLBPID <= 0 Then
             Exit Function
@@ -50,7 +51,6 @@ Partial Friend Module DBSWin
             OPUS.UI.General.UserMessage.ShowError("Kunne ikke starte DBSWin, kontroller innstillingene for Digital norrador")
             Return 0
         Else
-            Dim fnIntegration As Short
             fnIntegration = FreeFile()
             FileOpen(fnIntegration, strIntegrationFile, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
             PrintLine(fnIntegration, strMsg)
@@ -59,6 +59,7 @@ Partial Friend Module DBSWin
         End If
 ErrorHandler:
         OPUS.UI.General.UserMessage.ShowError("Link DBSWin" & vbCrLf & "Run-time Error #" & Err().Number & " - " & Err().Description)
+        If fnIntegration <> 0 Then FileClose(fnIntegration)
         Return 0
     End Function
 End Module
