@@ -120,6 +120,7 @@ Module Onyx
         Exit Function
 ErrorTrap:
         UserMessage.ShowError("Link Onyx" & vbCrLf & "Run-time Error #" & Err.Number & " - " & Err.Description)
+        If fNo <> 0 Then FileClose(fNo)
     End Function
 
 End Module
