@@ -542,10 +542,10 @@ namespace Rallavik.UI.Wpf.UserControls
                 {
                     cbo = new CheckBox();
                     int op_do;
-                    // The sign is decided from raw - 11 but the shown number is raw - 10. Raw 13
-                    // shows "+3", raw 12 shows "+2", raw 11 shows "1" without a plus, and raw 8
-                    // shows "-2", where the minus comes from the number itself.
-                    op_do = (Int16)dr["Hoverbitt1"] - 11;
+                    // The shown number is raw - 10, with a plus when it is above zero. Raw 13
+                    // shows "+3", raw 11 shows "+1", and raw 8 shows "-2", where the minus comes
+                    // from the number itself.
+                    op_do = (Int16)dr["Hoverbitt1"] - 10;
                     var lk = op_do > 0 ? "+" : "";
                     op_do = (Int16)dr["Hoverbitt1"] - 10;
 
@@ -562,12 +562,12 @@ namespace Rallavik.UI.Wpf.UserControls
                 }
 
                 // Same encoding as Hoverbitt1: 10 means nothing is recorded, and the shown value
-                // is raw - 10, with a plus only for raw 12 and above.
+                // is raw - 10, with a plus for raw 11 and above.
                 if ((Int16)dr["Voverbitt1"] != 10)
                 {
                     cbo = new CheckBox();
                     int op_do;
-                    op_do = (Int16)dr["Voverbitt1"] - 11;
+                    op_do = (Int16)dr["Voverbitt1"] - 10;
                     var lk = op_do > 0 ? "+" : "";
                     op_do = (Int16)dr["Voverbitt1"] - 10;
 
