@@ -83,10 +83,11 @@ Partial Public Module JOURNAL1
                 If HovedKode = 10200 Then
                     ' For code 10200, a selected tooth in positions 6-8 of any quadrant raises the
                     ' warning and clears the surfaces. The loop then stops, so no later tooth is
-                    ' examined.
+                    ' examined, and the result is False.
                     If X = 18 Or X = 17 Or X = 16 Or X = 28 Or X = 27 Or X = 26 Or X = 38 Or X = 37 Or X = 36 Or X = 48 Or X = 47 Or X = 46 Then
                         OPUS.UI.General.UserMessage.ShowWarning(String.Format(LoadResString(319), CStr(X)))
                         ResettFlater(True)
+                        ToothChoosen = False
                         Exit For
                     Else
                         ' The first selected tooth already tagged "Prim" ends the loop without
