@@ -123,6 +123,7 @@ Partial Friend Class Kostnadsoverslag
                         ShowData(SQL & " ORDER BY KodeSortOrder, Dato, ID")
 
                     End If
+                    rsfk.Close()
                 Else
                     'sortering på kode
                     SQL = "SELECT DISTINCT sereferencepricelist.DiagnosisName, FKHon AS ReferencePrice, InsuranceSystem, " & _
