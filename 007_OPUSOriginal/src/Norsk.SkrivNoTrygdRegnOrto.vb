@@ -117,6 +117,7 @@ Partial Public Module Norsk
 			End If
 			'================================================================================
 			'Refusjonskomponenter og takster
+			rs.Close()
 			rs = New ADODB.Recordset
 			lSql = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
 			rs.Open(lSql, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -182,6 +183,7 @@ Partial Public Module Norsk
 			lAntSider = ((lAntLinjer - 1) \ 14) + 1
 			'--------------------------------------------------------------------------------
 			'Bruk rapport RegnOrto
+			rs.Close()
 			rs = New ADODB.Recordset
 			lSql = "SELECT * FROM Journal WHERE Journal.TVRID = " & lTmp & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(lSql, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -310,6 +312,7 @@ Partial Public Module Norsk
 				lSumMin = TKTid
 			End If
 			
+			rs.Close()
 			rs = Nothing
 			' sDato holds the claim ID, not a date.
 			sDato = lTmp
