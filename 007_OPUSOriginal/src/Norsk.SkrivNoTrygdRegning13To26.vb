@@ -119,8 +119,8 @@ Partial Module Norsk
             cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , v))
         Next
         Dim rs As ADODB.Recordset = cmd.Execute()
-        If rs.EOF Then Return Nothing
-        Return rs.Fields(0).Value
+        If Not rs.EOF Then JournalVerdi = rs.Fields(0).Value
+        rs.Close()
     End Function
 
     ' The latest date, in "Short Date" as the DatoTSiste* siblings (Norsk.DatoTSisteDel.vb) give it, of the patient's journal rows of the
