@@ -149,6 +149,7 @@ Partial Public Class frmJrLinje
         If rs.EOF = False Then
             NyLista = New Guid(CStr(rs.Fields("PriceListGUID").Value))
         End If
+        rs.Close()
         ' Returns Guid.Empty when no list matches.
         Return NyLista
 
