@@ -5197,6 +5197,7 @@ Exit_Sub:
         If rs.EOF = False Then
             activeInsuranceListGuid = New Guid(CStr(rs.Fields("PriceListGUID").Value))
         End If
+        rs.Close()
         Return activeInsuranceListGuid
     End Function
 
