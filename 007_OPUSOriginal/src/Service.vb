@@ -218,6 +218,7 @@ Partial Public Class Service
                 typeProg = "None"
             End Try
         End If
+        If rtst.State = ADODB.ObjectStateEnum.adStateOpen Then rtst.Close()
         Return typeProg
     End Function
 
@@ -374,6 +375,7 @@ Partial Public Class Service
                 typeProg = "None"
             End Try
         End If
+        If rtst.State = ADODB.ObjectStateEnum.adStateOpen Then rtst.Close()
         Return typeProg
     End Function
 
