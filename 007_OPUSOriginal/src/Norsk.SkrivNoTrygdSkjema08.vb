@@ -53,11 +53,11 @@ Partial Public Module Norsk
                 End If
             End If
 
+            rs.Close()
             rs = New Recordset
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-            ' With no claim row, lngMainID stays 0. The line queries then select rows with TVRID
-            ' 0.
+            ' With no claim row, lngMainID stays 0 and no line is read below.
             If Not rs.EOF Then
                 lngMainID = IkkeNullTall(rs("ID").Value)
                 DentistDate = VB6.Format(IkkeNull(rs("Dato").Value), "Short Date")
@@ -132,13 +132,14 @@ Partial Public Module Norsk
             sSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & lngMainID & " AND Kode NOT IN (32000,32001,22400)"
             nLoops = (CLng(sqlGet(sSQL)) - 1) \ 30 + 1
 
+            rs.Close()
             rs = New Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & lngMainID & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             n = 0
             o = 0
             i = 1
-            Do While Not rs.EOF
+            Do While lngMainID > 0 AndAlso Not rs.EOF
                 ' The form has 30 line slots, and the arrays use indexes 1 to 30 only. Extra lines
                 ' are reported once and left out of both the form and the totals.
                 If i > 30 Then
@@ -367,6 +368,7 @@ Partial Public Module Norsk
                 rs.MoveNext()
             Loop
 
+            rs.Close()
             rs = Nothing
 
             ' The own-share total is forced to 0 for non-refund types, for the listed types and
@@ -901,6 +903,7 @@ Partial Public Module Norsk
             .sID = ID
 
             .Run()
+            If Not lastDateOdd Then SkrivNoTrygdSkjema08 = rpt2
             If PrintRpt Then PrintUI.PrintReport(rpt2, RefKontor & " NAV 05-06.20 - Del II" & ID, PrintType.LabelPrint)
         End With
         rpt2 = Nothing
@@ -909,6 +912,7 @@ Partial Public Module Norsk
 
 ErrorHandler:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema08")
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         Err.Clear()
     End Function
 
