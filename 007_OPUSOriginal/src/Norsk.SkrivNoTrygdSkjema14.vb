@@ -204,17 +204,19 @@ Partial Public Module Norsk
             SumHonorar = 0 '-- akkumulativ
             SumEgenandel = 0 '-- akkumulativ
             Z = 1
+            Dim OpusNRefTypeOppgj As OpusNRefType14 = OpusNRefType
 
             While Not rsP.EOF
 
                 ' A Refusjon value of 75 or more marks a TUFKjort entry, and 75 is taken off to
-                ' get the base code: 81 gives 6. OpusNRefType is not reset per row, so once set
-                ' this holds for every later row, for the totals and for the page layout.
+                ' get the base code: 81 gives 6. TUFKjort holds for that row only; the next row,
+                ' the totals and the page layout use the claim's type again.
                 If BNum(rsP.Fields("Refusjon").Value) >= 75 Then
                     fraRefusjon = rsP.Fields("Refusjon").Value - 75
                     OpusNRefType = OpusNRefType14.TUFKjort
                 Else
                     fraRefusjon = rsP.Fields("Refusjon").Value
+                    OpusNRefType = OpusNRefTypeOppgj
                 End If
 
                 If Not IsDBNull(rsP.Fields("BehDato").Value) Then
@@ -541,6 +543,7 @@ Partial Public Module Norsk
             End While
             rsP.Close()
             rsP = Nothing
+            OpusNRefType = OpusNRefTypeOppgj
 
             ' The patient share total is zeroed after the loop for these claim types. The per-row
             ' share cells already filled stay on the page.
