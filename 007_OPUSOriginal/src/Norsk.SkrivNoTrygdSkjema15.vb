@@ -221,18 +221,20 @@ Partial Public Module Norsk
             SumRefus = 0
             SumEget = 0
             i = 1
+            Dim OpusNRefTypeIDOppgj As OpusNRefType15 = OpusNRefTypeID
             While Not rsKasse.EOF
 
                 Dim refusjon As Integer
                 ' A Refusjon value of 75 or more marks a TUF-run line. The code subtracts 75 to
                 ' get the underlying category (81 gives 6). It also switches OpusNRefTypeID to
-                ' TUFKjort. That variable is never reset inside the loop, so every later line, the
-                ' header images and the column layout all use TUFKjort from here on.
+                ' TUFKjort for that line only; the next line, the header images and the column
+                ' layout use the account's type again.
                 If mod_Tekniker.BNum(rsKasse.Fields("Refusjon").Value) >= 75 Then
                     refusjon = rsKasse.Fields("Refusjon").Value - 75
                     OpusNRefTypeID = OpusNRefType15.TUFKjort
                 Else
                     refusjon = rsKasse.Fields("Refusjon").Value
+                    OpusNRefTypeID = OpusNRefTypeIDOppgj
                 End If
 
                 If Not IsDBNull(rsKasse.Fields("BehDato").Value) Then
@@ -572,6 +574,7 @@ Partial Public Module Norsk
 
             rsKasse.Close()
             rsKasse = Nothing
+            OpusNRefTypeID = OpusNRefTypeIDOppgj
             ' SumEget is zeroed here, before the copy decision. So for non-refund-rate types, the
             ' refund-only group and BittF with 100, SumEget > 0 can never request Del II. Per-line
             ' own shares are still shown.
