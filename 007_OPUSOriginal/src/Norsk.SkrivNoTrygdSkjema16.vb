@@ -207,15 +207,17 @@ Partial Public Module Norsk
             _totalDiv = 0
 
             j = 1
+            Dim _refTypeOppgj As OpusNRefType15 = _refType
             Do Until rs.EOF
                 ' A Refusjon value of 75 or more is reduced by 75 into _total. It also switches
-                ' _refType to TUFKjort, and that type then stays for every later row and for the
-                ' whole form.
+                ' _refType to TUFKjort for that row only; the next row and the whole form use
+                ' the claim's type again.
                 If mod_Tekniker.BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     _total = rs.Fields("Refusjon").Value - 75
                     _refType = OpusNRefType15.TUFKjort
                 Else
                     _total = rs.Fields("Refusjon").Value
+                    _refType = _refTypeOppgj
                 End If
 
                 ' BehDato is the line date when present. Otherwise the journal date is used.
@@ -573,6 +575,7 @@ Partial Public Module Norsk
             Loop
             rs.Close()
             rs = Nothing
+            _refType = _refTypeOppgj
 
             ' Own risk is not totalled for types that are not refund-takst types.
             If Not IsRefTakst16(_refType) Then
