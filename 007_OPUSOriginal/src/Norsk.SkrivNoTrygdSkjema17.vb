@@ -251,17 +251,19 @@ Partial Public Module Norsk
                 TotalEgenandel = 0
 
                 i = 1
+                Dim refusjonstypeOppgj As OpusNRefType15 = refusjonstype
 
                 Do While Not .EOF
 
                     ' Refusjon values of 75 or more carry an offset of 75, so 81 gives intProsent
-                    ' 6. Such a row also switches refusjonstype to TUFKjort, and nothing sets it
-                    ' back. Every later row, the totals and the form layout then use TUFKjort.
+                    ' 6. Such a row also switches refusjonstype to TUFKjort for that row only. The
+                    ' next row, the totals and the form layout use the claim's type again.
                     If BNum(.Fields("Refusjon").Value) >= 75 Then
                         intProsent = .Fields("Refusjon").Value - 75
                         refusjonstype = OpusNRefType15.TUFKjort
                     Else
                         intProsent = .Fields("Refusjon").Value
+                        refusjonstype = refusjonstypeOppgj
                     End If
 
                     ' The treatment date is used when present, and the journal date stands in when
@@ -605,6 +607,7 @@ Partial Public Module Norsk
 
                     .MoveNext()
                 Loop
+                refusjonstype = refusjonstypeOppgj
             End With
             rs.Close()
             rs = Nothing
