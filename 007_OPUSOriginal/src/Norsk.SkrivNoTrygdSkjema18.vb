@@ -207,17 +207,19 @@ Partial Public Module Norsk
             iSumRefund = 0
             iSumOwnRisk = 0
             iTeeth = 1
+            Dim iRegningstypeOppgj As OpusNRefType15 = iRegningstype
             While Not rs.EOF
                 Dim iRefusion As Integer
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the refusion
                 ' code, so 81 is read as code 6. Such a row switches iRegningstype to TUFKjort for
-                ' itself, every later row, the totals, the print choice and the layout. Rows read
-                ' before it keep the type read from TKassen.
+                ' itself only. Every other row, the totals, the print choice and the layout keep
+                ' the type read from TKassen.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     iRefusion = CInt(rs.Fields("Refusjon").Value - 75)
                     iRegningstype = OpusNRefType15.TUFKjort
                 Else
                     iRefusion = CInt(rs.Fields("Refusjon").Value)
+                    iRegningstype = iRegningstypeOppgj
                 End If
                 If Not IsDBNull(rs.Fields("BehDato").Value) Then
                     sDate(iTeeth) = Format(DataKonv.IkkeNull(rs.Fields("BehDato").Value), "Short Date")
@@ -545,6 +547,7 @@ Partial Public Module Norsk
             End While
             rs.Close()
             rs = Nothing
+            iRegningstype = iRegningstypeOppgj
             ' The own-risk total is zeroed here and at 492 and 500, before the print choice below.
             ' For these bill types own risk therefore never asks for part II on a real account.
             ' The own-risk total printed on the form and used in CanvasTag is then 0.
