@@ -224,6 +224,7 @@ Partial Public Module Norsk
             SumRef = 0
 
             i = 1
+            Dim NrReimbTypeOppgj As OpusNRefType15 = NrReimbType
             Do While Not m.EOF
 
                 ' Refusjon values of 75 and up hold the line percent offset by 75; 81, for
@@ -231,11 +232,12 @@ Partial Public Module Norsk
                 If BNum(m.Fields("Refusjon").Value) >= 75 Then
                     'Check for 'tilskudd utenfor tann. fellesskap' and temporary add refund amount for display purposes b4 regularization
                     iLineRefPercent = m.Fields("Refusjon").Value - 75
-                    ' NrReimbType is not reset for each line. After the first such line, every
-                    ' later line, the sums and the ticked boxes are all handled as TUFKjort.
+                    ' NrReimbType is TUFKjort for this line only. The next line, the sums and the
+                    ' ticked boxes use the claim's type again.
                     NrReimbType = OpusNRefType15.TUFKjort
                 Else
                     iLineRefPercent = m.Fields("Refusjon").Value
+                    NrReimbType = NrReimbTypeOppgj
                 End If
 
                 'Found faulty dates
@@ -569,6 +571,7 @@ Partial Public Module Norsk
 
             m.Close()
             m = Nothing
+            NrReimbType = NrReimbTypeOppgj
 
             ' The patient share total is cleared for types outside IsRefTakst16, for the types
             ' listed below and for BittF. It then adds nothing to sDateNoRef, the canvas tag or
