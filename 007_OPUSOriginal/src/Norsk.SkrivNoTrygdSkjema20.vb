@@ -253,18 +253,20 @@ Partial Public Module Norsk
             decTotRate = 0
             decTotRefusjon = 0
             i = 1
+            Dim iRegTypeOppgj As OpusNRefType15 = iRegType
 
             While Not rsAP.EOF
 
                 ' A Refusjon value of 75 or more is read as the value minus 75, and the bill type
                 ' is switched to TUFKjort. For example, 81 becomes 6 with TUFKjort. iRegType is
-                ' not reset for later rows, so from that row on every line, every total and the
-                ' cover page checkboxes are handled as TUFKjort.
+                ' TUFKjort for that row only; the next row, every total and the cover page
+                ' checkboxes use the bill's type again.
                 If mod_Tekniker.BNum(rsAP.Fields("Refusjon").Value) >= 75 Then
                     iNoRefusjon = rsAP.Fields("Refusjon").Value - 75
                     iRegType = OpusNRefType15.TUFKjort
                 Else
                     iNoRefusjon = rsAP.Fields("Refusjon").Value
+                    iRegType = iRegTypeOppgj
                 End If
 
                 ' BehDato is used when present, otherwise the journal date.
@@ -617,6 +619,7 @@ Partial Public Module Norsk
 
             rsAP.Close()
             rsAP = Nothing
+            iRegType = iRegTypeOppgj
 
             ' Assigning Nothing to a Decimal sets it to 0. These blocks clear the patient share
             ' total for bill types that do not carry one on the form.
