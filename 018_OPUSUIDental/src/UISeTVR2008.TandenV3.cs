@@ -143,9 +143,11 @@ namespace OPUS.UI.Dental
 
                     string orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
                     // TandenValidateClaimRequest_V3 returns null when no patient is selected, and
-                    // vcr.itemresult below is then read from that null.
+                    // null is then returned without reading the item results.
                     vcr = TandenValidateClaimRequest_V3(orgNo, ref dsClaim, claimMode);
                     ssi.Close();
+                    if (vcr == null)
+                        return null;
 
                     bool successfull = true;
 
