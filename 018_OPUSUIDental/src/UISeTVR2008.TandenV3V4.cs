@@ -489,6 +489,8 @@ namespace OPUS.UI.Dental
                     string orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
                     vcr = TandenValidateClaimRequest_V4(orgNo, ref dsClaim, claimMode);
                     ssi.Close();
+                    if (vcr == null)
+                        return null;
 
                     bool successfull = true;
 

@@ -638,6 +638,10 @@ namespace OPUS.UI.Dental
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V4(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // This compares the exact type. A derived type or any other object leaves
                     // claimResponse4Type null.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type))
