@@ -141,7 +141,7 @@ namespace OPUS.UI.Scheduler
                             b.Resource = new Resource(int.Parse(dr["Resource_ID"].ToString()), "", "", "", "");
                         }
                         _start = (DateTime)dr["PeriodStart"];
-                        Period period = new Period((int)dr["PeriodID"], tempBooking, _start.Hour, _start.Minute, (int)dr["PeriodDuration"], ePosition.pos1, "", Color.White, ePride.None);
+                        Period period = new Period((int)dr["PeriodID"], b, _start.Hour, _start.Minute, (int)dr["PeriodDuration"], ePosition.pos1, "", Color.White, ePride.None);
                         if (dr["Employee_ID"].ToString() != "")
                         {
                             period.EmployeeID = (int)dr["Employee_ID"];
