@@ -131,7 +131,7 @@ Partial Public Class BPerios
 ERROR_Renamed:
         ' On error objRs is closed only if it is still open, and the error is then passed to
         ' ClassError under the name "BPerio2.Perios".
-        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+        If objRs IsNot Nothing AndAlso objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
             objRs.Close()
         End If
         objRs = Nothing
@@ -244,7 +244,7 @@ ERROR_Renamed:
         Exit Function
 
 ERROR_Renamed:
-        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+        If objRs IsNot Nothing AndAlso objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
             objRs.Close()
         End If
         objRs = Nothing
@@ -324,7 +324,7 @@ ERROR_Renamed:
         Exit Function
 
 ERROR_Renamed:
-        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+        If objRs IsNot Nothing AndAlso objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
             objRs.Close()
         End If
         objRs = Nothing
@@ -429,7 +429,7 @@ ERROR_Renamed:
         Exit Function
 
 ERROR_Renamed:
-        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+        If objRs IsNot Nothing AndAlso objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
             objRs.Close()
         End If
         objRs = Nothing
@@ -535,7 +535,7 @@ ERROR_Renamed:
         Exit Function
 
 ERROR_Renamed:
-        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+        If objRs IsNot Nothing AndAlso objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
             objRs.Close()
         End If
         objRs = Nothing
