@@ -130,6 +130,7 @@ Namespace Global.OPUS.Original
                         ' With no matching lines, the period falls back to the invoice row's own
                         ' Dato in a shorter format.
                         strPeriode = Format(datTmp.Fields("Dato").Value, "mmyy")
+                        datJournal.Close()
                     End If
                 Else
                     ' With no Kode 22000 row, the current worker and today's date are used
@@ -138,6 +139,7 @@ Namespace Global.OPUS.Original
                     lngTpa = pubCID
                     strPeriode = VB6.Format(Today, "mmyy")
                 End If
+                datTmp.Close()
                 datTmp = Nothing
                 ' Switches the worker to the invoice's BID/RID before any objWkr field is read
                 ' below. The call after the report switches it back to pubWID/pubCID.
@@ -337,6 +339,7 @@ Namespace Global.OPUS.Original
                     End If  'Skriv
                     datTmp.MoveNext()
                 End While
+                datTmp.Close()
                 datTmp = Nothing
                 ' The form's ID comes from Betaling.No for the same ID as FaktID. It is fetched
                 ' even when there are no lines.
