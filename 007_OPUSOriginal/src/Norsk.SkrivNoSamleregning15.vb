@@ -578,6 +578,9 @@ Err_:
             ' empty report unless the filled one was already assigned.
             ErrMod.VisErr("Norsk.SkrivNoSamleregning15")
             Err.Clear()
+            On Error GoTo -1
+            On Error Resume Next
+            WkrPrint.IniWorker(pubWID, pubCID)
 
         End Function
 
