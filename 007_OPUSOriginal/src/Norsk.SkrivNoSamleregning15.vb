@@ -129,7 +129,7 @@ Namespace Global.OPUS.Original
                     Else
                         ' With no matching lines, the period falls back to the invoice row's own
                         ' Dato in a shorter format.
-                        strPeriode = Format(datTmp.Fields("Dato").Value, "mmyy")
+                        strPeriode = VB6.Format(datTmp.Fields("Dato").Value, "mmyy")
                         datJournal.Close()
                     End If
                 Else
