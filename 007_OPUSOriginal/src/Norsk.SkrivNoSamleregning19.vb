@@ -77,6 +77,7 @@ Partial Public Module Norsk
                     ' When no lines are linked, the period is just month and two-digit year of the
                     ' invoice row, four digits in all.
                     strPeriode = VB.Format(rstRef.Fields("Dato").Value, "MMyy")
+                    rstFirstLastDate.Close()
                 End If
             Else
                 ' With no invoice row, the header uses the worker and clinic of the current
@@ -85,6 +86,7 @@ Partial Public Module Norsk
                 CID = UpgradeSupport.pubCID
                 strPeriode = VB6.Format(Date.Today, "mmyy")
             End If
+            rstRef.Close()
             rstRef = Nothing
 
             ' Loads the provider that objWkr exposes for the header fields below. It is reset to
@@ -235,6 +237,7 @@ Partial Public Module Norsk
                 rstRef.MoveNext()
             Loop
 
+            rstRef.Close()
             rstRef = Nothing
             ' The Betaling number becomes the report ID, the bookmark and part of the export file
             ' name.
