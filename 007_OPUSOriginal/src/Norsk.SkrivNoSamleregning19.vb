@@ -90,7 +90,7 @@ Partial Public Module Norsk
             rstRef = Nothing
 
             ' Loads the provider that objWkr exposes for the header fields below. It is reset to
-            ' the session worker before a normal exit.
+            ' the session worker before the function returns.
             UpgradeSupport.WkrPrint.IniWorker(WID, CID)
 
             rstRef = New ADODB.Recordset
@@ -365,6 +365,9 @@ ErrorHandler:
         ' assigned: the empty one, or the run one if the failure came after it was returned.
         Call ErrMod.VisErr("Norsk.SkrivNoSamleregning19")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        UpgradeSupport.WkrPrint.IniWorker(UpgradeSupport.pubWID, UpgradeSupport.pubCID)
 
         Exit Function
     End Function
