@@ -104,6 +104,7 @@ Partial Public Module Norsk
                     ' With no linked lines the period is a single value formatted from the invoice
                     ' entry's Dato, not a "start - end" range.
                     PeriodString = Format(rstKassen.Fields("Dato").Value, "mmyy")
+                    rstLinje.Close()
                 End If
             Else
                 ' Without an invoice entry, the logged-in worker and today's date are used
@@ -112,6 +113,7 @@ Partial Public Module Norsk
                 pvCID = pubCID
                 PeriodString = VB6.Format(DateTime.Today, "mmyy")
             End If
+            rstKassen.Close()
             rstKassen = Nothing
 
 
@@ -231,6 +233,7 @@ Partial Public Module Norsk
                 End If
                 rstKassen.MoveNext()
             End While
+            rstKassen.Close()
             rstKassen = Nothing
 
             'Henter regningens nr
