@@ -406,7 +406,7 @@ Partial Public Module Norsk
         rpt = Nothing
         Application.DoEvents()
         ' Restores the logged-in worker so later printing does not keep the invoice's provider.
-        ' This is not reached from the error path.
+        ' The error path at feil restores it as well.
         WkrPrint.IniWorker(pubWID, pubCID)
         Return RegnR
 
@@ -415,6 +415,9 @@ feil:
         ' stands.
         VisErr("Norsk.SkrivNoSamleregning20")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         Return RegnR
     End Function
 End Module
