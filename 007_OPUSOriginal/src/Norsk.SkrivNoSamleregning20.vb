@@ -103,7 +103,7 @@ Partial Public Module Norsk
                 Else
                     ' With no linked lines the period is a single value formatted from the invoice
                     ' entry's Dato, not a "start - end" range.
-                    PeriodString = Format(rstKassen.Fields("Dato").Value, "mmyy")
+                    PeriodString = VB6.Format(rstKassen.Fields("Dato").Value, "mmyy")
                     rstLinje.Close()
                 End If
             Else
