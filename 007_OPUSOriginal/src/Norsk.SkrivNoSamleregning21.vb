@@ -115,6 +115,7 @@ Partial Public Module Norsk
                     ' If no linked journal lines are found, the period is the header's date as
                     ' four digits, month then two-digit year, instead of a range.
                     strPeriode = Format(rsRec.Fields("Dato").Value, "MMyy")
+                    rsPer.Close()
                 End If
             Else
                 ' If there is no header line, the current worker, the current clinic and today's
@@ -124,6 +125,7 @@ Partial Public Module Norsk
                 strPeriode = VB6.Format(Today, "mmyy")
             End If
 
+            rsRec.Close()
             rsRec = Nothing
             ' This switches the print worker to the invoice's BID/RID so that the provider fields
             ' below describe the invoicing worker. It is set back to pubWID/pubCID at the end of
@@ -315,6 +317,7 @@ Partial Public Module Norsk
                 rsRec.MoveNext()
             Loop
 
+            rsRec.Close()
             rsRec = Nothing
             ' The payment's No becomes the form ID, the bookmark and part of the print document
             ' name. It stays empty if no row matches.
