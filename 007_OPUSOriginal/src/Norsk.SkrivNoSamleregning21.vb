@@ -465,6 +465,9 @@ ErrorHandler:
         ' before the failure.
         ErrMod.VisErr("Norsk.SkrivNoSamleregning21")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        UpgradeSupport.WkrPrint.IniWorker(UpgradeSupport.pubWID, UpgradeSupport.pubCID)
 
     End Function
 End Module
