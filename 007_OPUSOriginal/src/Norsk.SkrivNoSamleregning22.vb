@@ -130,6 +130,7 @@ Partial Public Module Norsk
                     ' With no lines the period falls back to month and year of the invoice row as
                     ' four digits, MMyy. That is shorter than the date range form.
                     wPeriode = Format(rs.Fields("Dato").Value, "MMyy")
+                    rs1.Close()
                 End If
             Else
                 ' With no Kode 22000 row the current worker and clinic are used, and the period is
@@ -138,6 +139,7 @@ Partial Public Module Norsk
                 wRID = pubCID
                 wPeriode = VB6.Format(Date.Today, "mmyy")
             End If
+            rs.Close()
             rs = Nothing
             ' This switches the print worker to the invoice's BID/RID. The normal exit switches
             ' back to pubWID/pubCID.
@@ -330,6 +332,7 @@ Partial Public Module Norsk
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The claim ID is the No column of the payment row. It stays empty for a blank form,
