@@ -141,8 +141,8 @@ Partial Public Module Norsk
             End If
             rs.Close()
             rs = Nothing
-            ' This switches the print worker to the invoice's BID/RID. The normal exit switches
-            ' back to pubWID/pubCID.
+            ' This switches the print worker to the invoice's BID/RID. The normal exit and the
+            ' error handler switch back to pubWID/pubCID.
             WkrPrint.IniWorker(wBID, wRID)
 
             rs = New ADODB.Recordset
@@ -570,6 +570,9 @@ ErrorHandler:
         ' then.
         VisErr("Norsk.SkrivNoSamleregning22")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module
