@@ -124,6 +124,7 @@ Partial Public Module Norsk
                     rs_Trans.Close()
                 Else
                     Period = Format(rs.Fields("Dato").Value, "mmyy")
+                    rs_Trans.Close()
                 End If
             Else
                 ' With no header line, the current worker and clinic are used and the period
@@ -131,6 +132,7 @@ Partial Public Module Norsk
                 BID = pubWID : CID = pubCID
                 Period = VB6.Format(Today, "mmyy")
             End If
+            rs.Close()
             rs = Nothing
 
             ' The parentheses pass copies, so IniWorker cannot change BID or CID. This loads
@@ -317,6 +319,7 @@ Partial Public Module Norsk
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The invoice number serves as report ID, bookmark and print job name.
