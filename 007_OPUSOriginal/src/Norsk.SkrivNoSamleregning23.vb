@@ -453,6 +453,9 @@ Partial Public Module Norsk
 ErrorHandler:
         ErrMod.VisErr("Norsk.SkrivNoSamleregning23")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker((pubWID), (pubCID))
         Return rptReport
     End Function
 
