@@ -123,7 +123,7 @@ Partial Public Module Norsk
                     End If
                     rs_Trans.Close()
                 Else
-                    Period = Format(rs.Fields("Dato").Value, "mmyy")
+                    Period = VB6.Format(rs.Fields("Dato").Value, "mmyy")
                     rs_Trans.Close()
                 End If
             Else
