@@ -134,6 +134,7 @@ Partial Public Module Norsk
                     ' With no linked lines, the period is only the month and year of the 22000
                     ' row's Dato as "mmyy", not a range.
                     Kvartal = VB6.Format(rsF.Fields("Dato").Value, "mmyy") 'Passer ikke
+                    rsL.Close()
                 End If
             Else
                 ' With no 22000 row, the current pubWID/pubCID and today's month and year are used
@@ -142,6 +143,7 @@ Partial Public Module Norsk
                 C_ID = pubCID
                 Kvartal = VB6.Format(Date.Today, "mmyy") 'Passer best
             End If
+            rsF.Close()
             rsF = Nothing
             'Ini worker
             WkrPrint.IniWorker(W_ID, C_ID)
@@ -261,6 +263,7 @@ Partial Public Module Norsk
                 End If
                 rsF.MoveNext()
             Loop ' Linjer
+            rsF.Close()
             rsF = Nothing
             ' B_ID is reused as the ID label, the report bookmark and part of the print file name.
             B_ID = IkkeNull(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
