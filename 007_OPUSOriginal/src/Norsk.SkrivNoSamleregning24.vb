@@ -497,6 +497,9 @@ feil:
         ' leaking into the caller's error state.
         ErrMod.VisErr("Norsk.SkrivNoSamleregning24")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         Exit Function
     End Function
 
