@@ -132,6 +132,7 @@ Partial Public Module Norsk
                     ' When no lines match, the period falls back to the date of the Kode 22000
                     ' row.
                     DateOrderTxt = Format(rtNB.Fields("Dato").Value, "mmyy")
+                    rtNB2.Close()
                 End If
             Else
                 ' When the batch has no Kode 22000 row, the current pubWID/pubCID and today's date
@@ -141,6 +142,7 @@ Partial Public Module Norsk
                 DateOrderTxt = VB6.Format(Date.Today, "mmyy")
             End If
 
+            rtNB.Close()
             rtNB = Nothing
 
             ' Switches the worker context to the batch's worker for the provider fields below. It
@@ -277,6 +279,7 @@ Partial Public Module Norsk
 
             Loop
 
+            rtNB.Close()
             rtNB = Nothing
             ' The batch number from Betaling is used as the report ID, as the bookmark and in the
             ' print job name.
