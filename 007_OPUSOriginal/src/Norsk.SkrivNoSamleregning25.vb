@@ -422,6 +422,9 @@ Feil:
         ' the report assigned so far and no exception.
         VisErr("Norsk.SkrivNoSamleregning25")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
 
     End Function
 
