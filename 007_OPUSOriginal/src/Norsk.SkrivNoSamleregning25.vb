@@ -131,7 +131,7 @@ Partial Public Module Norsk
                 Else
                     ' When no lines match, the period falls back to the date of the Kode 22000
                     ' row.
-                    DateOrderTxt = Format(rtNB.Fields("Dato").Value, "mmyy")
+                    DateOrderTxt = VB6.Format(rtNB.Fields("Dato").Value, "mmyy")
                     rtNB2.Close()
                 End If
             Else
