@@ -76,6 +76,7 @@ Partial Public Module Norsk
                     ' When the bill has no linked journal lines, the period is only the bill
                     ' line's own date.
                     Dato = Format(rsFaktNr.Fields("Dato").Value, "mmyy")
+                    rs.Close()
                 End If
             Else
                 ' This bill is missing from the journal
@@ -83,6 +84,7 @@ Partial Public Module Norsk
                 CID = pubCID
                 Dato = VB6.Format(Today, "mmyy")
             End If
+            rsFaktNr.Close()
             rsFaktNr = Nothing
 
             ' This loads the bill's provider into the shared worker data (objWkr) used by the
@@ -316,6 +318,7 @@ Partial Public Module Norsk
                 rsFakt.MoveNext()
 
             Loop
+            rsFakt.Close()
             rsFakt = Nothing
 
             ' The bill number printed on the form and used for the bookmark and print name comes
