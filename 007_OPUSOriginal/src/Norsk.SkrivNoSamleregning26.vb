@@ -88,8 +88,8 @@ Partial Public Module Norsk
             rsFaktNr = Nothing
 
             ' This loads the bill's provider into the shared worker data (objWkr) used by the
-            ' header and footer. It is set back to pubWID/pubCID before the normal return, so the
-            ' current clinic's values are restored.
+            ' header and footer. It is set back to pubWID/pubCID before the function returns, so
+            ' the current clinic's values are restored.
             WkrPrint.IniWorker(WID, CID)
 
             rsFakt = New ADODB.Recordset
@@ -454,6 +454,9 @@ Partial Public Module Norsk
 ErrorHandler:
         VisErr("Norsk.SkrivNoSamleregning26")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module
