@@ -75,7 +75,7 @@ Partial Public Module Norsk
                 Else
                     ' When the bill has no linked journal lines, the period is only the bill
                     ' line's own date.
-                    Dato = Format(rsFaktNr.Fields("Dato").Value, "mmyy")
+                    Dato = VB6.Format(rsFaktNr.Fields("Dato").Value, "mmyy")
                     rs.Close()
                 End If
             Else
