@@ -79,6 +79,7 @@ Partial Public Module Norsk
                 End If
             End If
             ' ***** Trygdekassen data
+            Rec1.Close()
             Rec1 = New ADODB.Recordset
             StrSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             Rec1.Open(StrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -188,6 +189,7 @@ Partial Public Module Norsk
             ReDim OwnRiskBd(nrofrefs)
             ReDim NrOfTreatments(nrofrefs)
 
+            Rec1.Close()
             Rec1 = New ADODB.Recordset
             StrSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & LID & " AND Kode NOT IN (32000,32001,22400)"
             Rec1.Open(StrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -539,6 +541,7 @@ Partial Public Module Norsk
 
                 Rec1.MoveNext()
             Loop
+            Rec1.Close()
             Rec1 = Nothing
 
             ' Zeroing the own-risk total here affects RefundJa, the printed totals and the Part II
