@@ -795,7 +795,7 @@ Partial Public Module Norsk
                             nrIntLoop = X
                         End If
 
-                        If (treatmentDateBd(nrIntLoop) <> "") Then
+                        If (treatmentDateBd(X) <> "") Then
                             .Fields.Add("txtDate" + CStr(nrIntLoop))
                             .Fields("txtDate" + CStr(nrIntLoop)).Value = Date.Parse(treatmentDateBd(X).ToString()).ToShortDateString
                             .Detail.Controls("txtDate" + CStr(nrIntLoop)).DataField = "txtDate" + CStr(nrIntLoop)
@@ -1085,7 +1085,7 @@ Partial Public Module Norsk
                             nrIntLoop = X
                         End If
 
-                        If (treatmentDateBd(nrIntLoop) <> "") Then
+                        If (treatmentDateBd(X) <> "") Then
                             .Fields.Add("txtDate" + CStr(nrIntLoop))
                             .Fields("txtDate" + CStr(nrIntLoop)).Value = Date.Parse(treatmentDateBd(X).ToString()).ToShortDateString
                             .Detail.Controls("txtDate" + CStr(nrIntLoop)).DataField = "txtDate" + CStr(nrIntLoop)
