@@ -199,15 +199,17 @@ Partial Public Module Norsk
 
             Dim Refund As Integer
             nrIntLoop = 1
+            Dim BillType As OpusNRefType15 = oRegistryType
             Do While Not Rec1.EOF
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the base refund
-                ' code, so 81 gives Refund 6. It also switches oRegistryType to TUFKjort, and that
-                ' holds for every later row, for the totals and for both printed parts.
+                ' code, so 81 gives Refund 6. It also switches oRegistryType to TUFKjort for that
+                ' row only; the other rows, the totals and both printed parts keep the bill's type.
                 If (BNum(Rec1("Refusjon").Value) >= 75) Then
                     Refund = (Rec1("Refusjon").Value - 75)
                     oRegistryType = OpusNRefType15.TUFKjort
                 Else
                     Refund = (Rec1("Refusjon").Value)
+                    oRegistryType = BillType
                 End If
                 If (Not IsDBNull(Rec1("BehDato").Value)) Then
                     treatmentDateBd(nrIntLoop) = Format(DataKonv.IkkeNull(Rec1("BehDato").Value), "Short Date")
@@ -543,10 +545,10 @@ Partial Public Module Norsk
             Loop
             Rec1.Close()
             Rec1 = Nothing
+            oRegistryType = BillType
 
             ' Zeroing the own-risk total here affects RefundJa, the printed totals and the Part II
-            ' decision. The per-line cells are not changed. The test uses oRegistryType as it
-            ' stands after the loop, which may have become TUFKjort.
+            ' decision. The per-line cells are not changed. The test uses the bill's oRegistryType.
             If (Not IsRefTakst16(oRegistryType) AndAlso oRegistryType <> OpusNRefType15.PerioB) Then
                 SumOwnRisk = 0
             End If
