@@ -429,7 +429,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 HonorarBd(nrIntLoop) = ""
-                                RefundPerio(nrIntLoop) = ((DataKonv.IkkeNullTall(Rec1("FKHon2").Value) / 100) * 80)
+                                RefundPerio(nrIntLoop) = Math.Floor((BNum(Rec1("FKHon2").Value) / 100) * 80)
 
                                 If (oRegistryType = OpusNRefType15.PerioB) Then
                                     OwnRiskBd(nrIntLoop) = Math.Ceiling((BNum(Rec1("FKHon2").Value) / 100) * 20)
