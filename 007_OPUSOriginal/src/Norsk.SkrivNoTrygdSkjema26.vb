@@ -435,9 +435,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 Honorar(i) = CStr("")
-                                ' This branch keeps the decimals of the 80 percent refund. For
-                                ' example, 999 gives 799.2 rather than 799.
-                                GodKjentHon(i) = CStr(DataKonv.IkkeNullTall(Rs.Fields("FKHon2").Value) / 100 * 80)
+                                GodKjentHon(i) = CStr(Floor(BNum(Rs.Fields("FKHon2").Value) / 100 * 80))
                                 If TypeReg = OpusNRefType15.PerioB Then
                                     PasAndel(i) = CStr(Ceiling(BNum(Rs.Fields("FKHon2").Value) / 100 * 20))
                                 Else
