@@ -445,9 +445,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 arrHonorar(i) = ""
-                                ' In this branch the refund is not floored, so 333 gives 266.4
-                                ' beside an egenandel of 67.
-                                arrRefusjon(i) = DataKonv.IkkeNullTall(rsRef.Fields.Item("FKHon2").Value) / 100 * 80
+                                arrRefusjon(i) = Math.Floor(BNum(rsRef.Fields.Item("FKHon2").Value) / 100 * 80)
                                 If nRefType = OpusNRefType15.PerioB Then
                                     arrEgenandel(i) = Math.Ceiling(BNum(rsRef.Fields.Item("FKHon2").Value) / 100 * 20)
                                 Else
