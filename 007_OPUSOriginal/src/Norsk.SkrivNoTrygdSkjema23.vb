@@ -215,19 +215,19 @@ Partial Public Module Norsk
             sumEgen = 0
             Dim iRefusjon As Integer
             i = 1
+            Dim BillType As OpusNRefType15 = nRefType
             Do While rsRef.EOF = False
                 ' A Refusjon of 75 or more carries the TUFKjort marker on top of the refund code.
                 ' Subtracting 75 leaves the code itself, so 81 gives 6, the code that the branches
                 ' below treat as a halved refund.
                 If BNum(rsRef.Fields.Item("Refusjon").Value) >= 75 Then
                     iRefusjon = (rsRef.Fields.Item("Refusjon").Value - 75)
-                    ' Any line whose Refusjon is 75 or more switches nRefType to TUFKjort, and
-                    ' nothing switches it back. Later lines, the totals, the copy choice and the
-                    ' category image on the form all see TUFKjort from then on, whatever
-                    ' Regningtype said.
+                    ' Any line whose Refusjon is 75 or more is handled as TUFKjort. The other lines,
+                    ' the totals, the copy choice and the category image keep Regningtype.
                     nRefType = OpusNRefType15.TUFKjort
                 Else
                     iRefusjon = rsRef.Fields.Item("Refusjon").Value
+                    nRefType = BillType
                 End If
                 If IsDBNull(rsRef.Fields.Item("BehDato").Value) = False Then
                     arrDato(i) = Format(DataKonv.IkkeNull(rsRef.Fields.Item("BehDato").Value), "Short Date")
@@ -561,7 +561,8 @@ Partial Public Module Norsk
             Loop
             rsRef.Close()
             rsRef = Nothing
-            ' nRefType here is the last line's value, TUFKjort included. Egenandel stays in the
+            nRefType = BillType
+            ' nRefType here is the bill's Regningtype. Egenandel stays in the
             ' total only for refund-takst categories and PerioB. The Select below also zeroes it
             ' for the other listed categories, and BittF always does. Copy II is chosen only when
             ' sumEgen is above 0, so zeroing here also drops copy II.
