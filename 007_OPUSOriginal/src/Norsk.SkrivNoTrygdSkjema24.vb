@@ -190,16 +190,17 @@ Partial Module Norsk
             SumOwnRisk = 0
             Dim beh As Integer
             i = 1
+            Dim BillType As OpusNRefType15 = refType
             Do While rsPas.EOF = False
                 ' Refusjon of 75 or more is stored with 75 added. The remainder gives beh (81
-                ' gives 6), and refType is switched to TUFKjort. refType is never reset inside the
-                ' loop, so from such a row on, every later row, the totals, the part choice and
-                ' the form layout are handled as TUFKjort.
+                ' gives 6), and refType is switched to TUFKjort for that row only. The other rows,
+                ' the totals, the part choice and the form layout keep the bill's type.
                 If BNum(rsPas("Refusjon").Value) >= 75 Then
                     beh = rsPas("Refusjon").Value - 75
                     refType = OpusNRefType15.TUFKjort
                 Else
                     beh = rsPas("Refusjon").Value
+                    refType = BillType
                 End If
                 If IsDBNull(rsPas("BehDato").Value) = False Then
                     arrDates(i) = Format(DataKonv.IkkeNull(rsPas("BehDato").Value), "Short Date")
@@ -512,6 +513,7 @@ Partial Module Norsk
             Loop
             rsPas.Close()
             rsPas = Nothing
+            refType = BillType
             ' The total patient share is kept only for PerioB and for IsRefTakst16 types not
             ' cleared below. Attrisjon, Hypo, Allergi, TannskadeA, MEvne, RøntgenLege and BittF
             ' always end with 0. Part selection tests SumOwnRisk > 0, so these resets also decide
