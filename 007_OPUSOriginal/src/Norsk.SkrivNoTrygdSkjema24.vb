@@ -398,9 +398,7 @@ Partial Module Norsk
                                 End If
                             Else
                                 arrRate(i) = ""
-                                ' The refund is not rounded here: 1234 gives 987.2, while the
-                                ' share is rounded up to 247.
-                                arrRefund(i) = DataKonv.IkkeNullTall(rsPas("FKHon2").Value) / 100 * 80
+                                arrRefund(i) = Math.Floor(BNum(rsPas("FKHon2").Value) / 100 * 80)
                                 If refType = OpusNRefType15.PerioB Then
                                     arrOwnRisk(i) = Math.Ceiling(BNum(rsPas("FKHon2").Value) / 100 * 20)
                                 Else
