@@ -224,19 +224,21 @@ Partial Public Module Norsk
             nTotOwnRisk = 0
 
             I = 1
+            Dim BillType As OpusNRefType15 = eRegningType
 
             Do Until rs.EOF
 
                 Dim eOrtoProsentSingle As Integer
 
                 ' A Refusjon code of 75 or more is a base code plus 75, e.g. 81 gives code 6. It
-                ' also switches eRegningType to TUFKjort. That switch is never undone, so it
-                ' applies to every later line, to the totals and to the checkboxes on the form.
+                ' also switches eRegningType to TUFKjort for that line only. The other lines, the
+                ' totals and the checkboxes on the form keep the bill's type.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     eOrtoProsentSingle = rs.Fields("Refusjon").Value - 75
                     eRegningType = OpusNRefType15.TUFKjort
                 Else
                     eOrtoProsentSingle = rs.Fields("Refusjon").Value
+                    eRegningType = BillType
                 End If
 
                 '1010 15.04.18 Bruker tekst fra journal nå - bedre løsning:
@@ -578,6 +580,7 @@ Partial Public Module Norsk
             Loop
             rs.Close()
             rs = Nothing
+            eRegningType = BillType
             ' The patient-share total survives only for types where IsRefTakst16 is true that are
             ' outside the list below and are neither BittF nor PerioB. This zeroing must stay
             ' before the part decision, which tests nTotOwnRisk > 0.
