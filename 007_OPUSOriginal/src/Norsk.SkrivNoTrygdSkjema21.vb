@@ -236,6 +236,7 @@ Partial Public Module Norsk
             ' From here lantall is the 1-based row index into the arrays, no longer the row count;
             ' nTreatmentCount keeps the count.
             lantall = 1
+            Dim BillType As Norsk.OpusNRefType15 = nRefTakst
             Do While Not rs.EOF
 
                 ' Refusjon values of 75 and up carry a second meaning, and myRefBel keeps the part
@@ -243,13 +244,13 @@ Partial Public Module Norsk
                 ' the branches below.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     myRefBel = rs.Fields("Refusjon").Value - 75
-                    ' The switch to TUFKjort is not undone for later rows. Once any row has a
-                    ' Refusjon of 75 or more, every following row uses TUFKjort, and so do all
-                    ' choices made after the loop: own-risk totals, ticked boxes, columns and
-                    ' sums.
+                    ' The switch to TUFKjort holds for this row only. The other rows and the
+                    ' choices made after the loop (own-risk totals, ticked boxes, columns and
+                    ' sums) keep the bill's category.
                     nRefTakst = OpusNRefType15.TUFKjort
                 Else
                     myRefBel = rs.Fields("Refusjon").Value
+                    nRefTakst = BillType
                 End If
 
                 ' The treatment date falls back to the journal Dato when BehDato is null.
@@ -615,6 +616,7 @@ Partial Public Module Norsk
             Loop
             rs.Close()
             rs = Nothing
+            nRefTakst = BillType
 
             ' The own-risk total is forced to 0 whenever IsRefTakst16 is false, for the categories
             ' listed below, for BittF and for PerioB. Only the remaining IsRefTakst16 categories
