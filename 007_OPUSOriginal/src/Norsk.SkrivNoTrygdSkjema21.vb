@@ -1026,7 +1026,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = strDentAddr
                     .lblDentistPostOffice.Text = strDentPostNr
                     .lblID.Text = "ID: " & nPatID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknadTekst
                     .Run()
                     ' Line pages are appended to the first page's document, so one report holds
@@ -1314,7 +1314,7 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = strDentAddr
                 .lblDentistPostOffice.Text = strDentPostNr
                 .lblID.Text = "ID: " & nPatID
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                 .Run()
                 rptA.Document.Pages.AddRange(rptB.Document.Pages)
             End With
