@@ -948,7 +948,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAddr
                     .lblDentistPostOffice.Text = sPostAddr
                     .lblID.Text = "ID: " & sRecipientNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknad
                     .Run()
                     rptTrygd0601.Document.Pages.AddRange(rptTrygd0602.Document.Pages)
@@ -1216,7 +1216,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAddr
                     .lblDentistPostOffice.Text = sPostAddr
                     .lblID.Text = "ID: " & sRecipientNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     rptTrygd0601.Document.Pages.AddRange(rptTrygd0602.Document.Pages)

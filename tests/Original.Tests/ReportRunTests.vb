@@ -41,6 +41,31 @@ Public Class ReportRunTests
     End Sub
 
     <Fact>
+    Public Sub BlankInsuranceClaimBuiltWithoutPrintingHoldsBothParts()
+        ' Norsk.SkrivNoTrygdSkjema22 with no journal id builds part I and part II of the blank NAV 05-06.20 form, each a
+        ' form page and one line page. Not printing, the caller gets them in one report, part I first.
+        Dim shown As New System.Collections.Generic.List(Of String)
+        Dim rpt As ActiveReport
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            If text IsNot Nothing Then
+                                                shown.Add(CStr(text.GetValue(f)))
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            closer.Start()
+            rpt = Norsk.SkrivNoTrygdSkjema22(0, False)
+        End Using
+
+        Assert.Empty(shown)
+        Assert.Equal("Trygderefusjonsskjema NAV 05-06.20 - Del I", rpt.Document.Name)
+        Assert.Equal(4, rpt.Document.Pages.Count)
+    End Sub
+
+    <Fact>
     Public Sub SwedishInvoicePrintWithoutAnInvoiceSaysItCannotPrint()
         ' modFaktura.SwedishInvoices' PrintSFaktura(FaktID, ...) (Svensk.SEPrintAll, the county invoice) hands on to the print of prnFaktId,
         ' as BetAvt and frmUtskriftFakturor call it; it had bound to itself (a stack overflow).
