@@ -1320,7 +1320,11 @@ Partial Public Module Norsk
             End With
         Next
 
-        rpt = rptA
+        If nul201 And Not PrintRpt Then
+            rpt.Document.Pages.AddRange(rptA.Document.Pages)
+        Else
+            rpt = rptA
+        End If
 
         ' Part II is printed by a separate call under its own name, so the two parts go out as
         ' separate jobs.
@@ -1328,9 +1332,9 @@ Partial Public Module Norsk
         System.Windows.Forms.Application.DoEvents()
 
         Return rpt
-' rpt is the empty report from the top, a finished Part I, or a finished Part II. The pages of a
-' part that failed midway are never returned, because rpt is assigned only after a part's loop
-' completes.
+' rpt is the empty report from the top, a finished Part I, a finished Part II, or without PrintRpt
+' both parts. The pages of a part that failed midway are never returned, because rpt is assigned
+' only after a part's loop completes.
 errHndl:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema21")
         Err.Clear()
