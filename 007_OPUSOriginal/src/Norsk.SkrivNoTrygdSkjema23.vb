@@ -21,9 +21,9 @@ Partial Public Module Norsk
     ''' <summary>
     ''' Builds the dental refund form for journal jrID: a header report with patient, dentist and
     ''' category, then one line report per 16 treatment lines, appended as pages. It returns the
-    ''' last copy built, or an empty report. PrintRpt also prints each built copy. bForce sets aside
-    ''' the frikort and direct-settlement rules that pick the copies. TOCItem goes into the header's
-    ''' Detail.Tag.
+    ''' last copy built (both copies when PrintRpt is off), or an empty report. PrintRpt also prints
+    ''' each built copy. bForce sets aside the frikort and direct-settlement rules that pick the
+    ''' copies. TOCItem goes into the header's Detail.Tag.
     ''' </summary>
     Public Function SkrivNoTrygdSkjema23(jrID As Integer, PrintRpt As Boolean, Optional bForce As Boolean = False, Optional TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         ' Any runtime error jumps to Feil, which shows it and returns what has been built so far.
@@ -1146,7 +1146,11 @@ Partial Public Module Norsk
 
             Next iDelNo
 
-            SkrivNoTrygdSkjema23 = oRptB
+            If DoPrint1 = True And PrintRpt = False Then
+                SkrivNoTrygdSkjema23.Document.Pages.AddRange(oRptB.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema23 = oRptB
+            End If
             If PrintRpt = True Then OPUS.UI.General.PrintUI.PrintReport(oRptB, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sharedTKID, PrintType.CustomerPrint)
             Application.DoEvents()
         End If
