@@ -847,7 +847,8 @@ Partial Module Norsk
             Exit Function
         End If
 
-        ' Part II reuses rpt(0), so the caller receives part II when both parts are made.
+        ' Part II reuses rpt(0). When both parts are made, the caller receives part II, or
+        ' without PrintRpt part I followed by part II.
         rpt(0) = New rptNoTRefusjon201
         With rpt(0)
             .ID = strID
@@ -1096,7 +1097,11 @@ Partial Module Norsk
         '
         ' End of form.
         '
-        SkrivNoTrygdSkjema24 = rpt(0)
+        If FirstPart = True And PrintRpt = False Then
+            SkrivNoTrygdSkjema24.Document.Pages.AddRange(rpt(0).Document.Pages)
+        Else
+            SkrivNoTrygdSkjema24 = rpt(0)
+        End If
         If PrintRpt = True Then Call PrintUI.PrintReport(rpt(0), "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strID)
         System.Windows.Forms.Application.DoEvents()
 
