@@ -1189,7 +1189,11 @@ Partial Public Module Norsk
                 End With
             Next
 
-            rptNoTrygdSkjema = rptSchema
+            If bPrintPartI And Not PrintRpt Then
+                rptNoTrygdSkjema.Document.Pages.AddRange(rptSchema.Document.Pages)
+            Else
+                rptNoTrygdSkjema = rptSchema
+            End If
 
             If PrintRpt Then
                 PrintUI.PrintReport(rptNoTrygdSkjema, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & JournalID, PrintType.Normal)
