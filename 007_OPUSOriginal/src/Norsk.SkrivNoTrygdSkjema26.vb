@@ -868,8 +868,8 @@ Partial Public Module Norsk
                     teRp201.Document.Pages.AddRange(teRp202.Document.Pages)
                 End With
             Next n
-            ' If part two is also built, this return value is replaced at 1019, so the caller
-            ' receives only part two. Part one reaches paper only through PrintReport here.
+            ' If part two is also built, it is added to this return value when PrintRpt is off;
+            ' with PrintRpt the caller receives part two, and part one reaches paper here.
             SkrivNoTrygdSkjema26 = teRp201
             If PrintRpt Then
                 PrintUI.PrintReport(teRp201, "Trygderefusjonsskjema NAV 05-06.20 - Del I" & sLopNr, PrintType.Copy)
@@ -1111,7 +1111,11 @@ Partial Public Module Norsk
                 teRp201.Document.Pages.AddRange(teRp202.Document.Pages)
             End With
         Next n
-        SkrivNoTrygdSkjema26 = teRp201
+        If bNPRT And Not PrintRpt Then
+            SkrivNoTrygdSkjema26.Document.Pages.AddRange(teRp201.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema26 = teRp201
+        End If
         If PrintRpt Then
             PrintUI.PrintReport(teRp201, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sLopNr, PrintType.Copy)
         End If
