@@ -885,7 +885,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAdr1     'Adresse på journalen / Clinic's address
                     .lblDentistPostOffice.Text = sPostSted  'Postnr
                     .lblID.Text = "ID: " & sharedTKID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     ' The remark label is filled only on copy I.
                     .Label155.Text = sBem                    'Bem for deloppgjør
                     Call .Run()
@@ -1139,7 +1139,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAdr1     'Adresse på journalen / Clinic's address
                     .lblDentistPostOffice.Text = sPostSted  'Postnr
                     .lblID.Text = "ID: " & sharedTKID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     Call .Run()
                 End With
                 oRptB.Document.Pages.AddRange(oRptA.Document.Pages)
