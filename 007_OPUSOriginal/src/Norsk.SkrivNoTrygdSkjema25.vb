@@ -904,7 +904,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAddress
                     .lblDentistPostOffice.Text = DentistPostOffice
                     .lblID.Text = "ID: " & JournalID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = Remark
                     .Run()
                     ' The items pages are appended to the form document, so each part is one
@@ -1183,7 +1183,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAddress
                     .lblDentistPostOffice.Text = DentistPostOffice
                     .lblID.Text = "ID: " & JournalID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     rptSchema.Document.Pages.AddRange(rptItems.Document.Pages)
                 End With
