@@ -859,7 +859,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = ForAdr1
                     .lblDentistPostOffice.Text = ForPost
                     .lblID.Text = "ID: " & sLopNr
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     ' The remark is printed only on part-one pages.
                     .Label155.Text = xMerknad
                     .Run()
@@ -1106,7 +1106,7 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = ForAdr1
                 .lblDentistPostOffice.Text = ForPost
                 .lblID.Text = "ID: " & sLopNr
-                .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                 .Run()
                 teRp201.Document.Pages.AddRange(teRp202.Document.Pages)
             End With
