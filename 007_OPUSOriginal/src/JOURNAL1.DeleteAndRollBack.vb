@@ -29,6 +29,7 @@ Partial Public Module JOURNAL1
         Dim strTmpTekst As String
         Dim strTmpTekst2 As String
         Dim strTmpUtskTekst As String
+        Dim bCallerCon As Boolean = Not tmpAdoCon Is Nothing
 
         strJR = ""
         strSQL = ""
@@ -74,9 +75,11 @@ Partial Public Module JOURNAL1
         ' These lengths limit Tekst to 5000 characters and UtskTekst to 80.
         If Len(strJR) > 5000 Then
             strJR = Left(strJR, 5000)
+            If (Len(strJR) - Len(strJR.TrimEnd("'"c))) Mod 2 = 1 Then strJR = Left(strJR, Len(strJR) - 1)
         End If
         If Len(strTmpUtskTekst) > 80 Then
             strTmpUtskTekst = Left(strTmpUtskTekst, 80)
+            If (Len(strTmpUtskTekst) - Len(strTmpUtskTekst.TrimEnd("'"c))) Mod 2 = 1 Then strTmpUtskTekst = Left(strTmpUtskTekst, Len(strTmpUtskTekst) - 1)
         End If
 
         strSQL = "UPDATE Journal SET Tekst = '" & strJR & "'" & IIf(strTmpUtskTekst <> "", ", UtskTekst = '" & strTmpUtskTekst & "'", "")
@@ -102,9 +105,14 @@ Partial Public Module JOURNAL1
 
         Exit Sub
 ErrorHandler:
-        ' Errors are shown here and not raised, so a caller inside a transaction carries on and
-        ' commits.
+        ' Errors are shown here. They are raised again only when the caller passed a connection, so
+        ' that caller can roll back its transaction.
+        Dim lngErrNo As Integer = Err.Number
+        Dim strErrDesc As String = Err.Description
         UserMessage.ShowError(Err.Number & " " & Err.Description & " Journal1: SetMakulerat")
+        If bCallerCon Then
+            Err.Raise(lngErrNo, , strErrDesc)
+        End If
     End Sub
 
     Public Function DeleteInvoiceAndOtherPayer(ByVal lngJRID As Integer, ByVal lngFaktID As Integer, ByVal lngPID As Integer, ByVal Plan As Boolean, ByVal bShowMsg As Boolean) As Boolean
