@@ -251,6 +251,7 @@ feil:
         VisErr("frmIsTrygdRegning.OppdaterTrygdRegning")
         ' Resume Next lets the rollback and close run even when the connection never opened or the
         ' transaction was never started.
+        On Error GoTo -1
         On Error Resume Next
         mConnection.RollbackTrans()
         mConnection.Close()
