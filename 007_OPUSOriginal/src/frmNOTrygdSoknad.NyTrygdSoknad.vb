@@ -358,6 +358,7 @@ err_Renamed:
         ErrMod.VisErr("frmNOTrygdSoknad.NyTrygdSoknad")
         ' Errors are ignored from here on because ADOCon may be Nothing, not yet open, or have no
         ' transaction when the original error occurred.
+        On Error GoTo -1
         On Error Resume Next
         ADOCon.RollbackTrans()
         ADOCon.Close()
