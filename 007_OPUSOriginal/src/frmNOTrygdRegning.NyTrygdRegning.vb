@@ -1173,6 +1173,7 @@ ErrorHandler:
         ' Resume Next lets the rollback and close go ahead even when the connection or transaction
         ' was never opened or has already ended. The caller always gets 0 from this path, after
         ' VisErr has reported the error.
+        On Error GoTo -1
         On Error Resume Next
         adoCon.RollbackTrans()
         adoCon.Close()
