@@ -353,6 +353,7 @@ Partial Friend Class frm_KjOrtBehAvtale
 Err_Renamed:
         VisErr("FakturaReg")
         UserMessage.ShowWarning(Me, LoadResString(5999))
+        On Error GoTo -1
         On Error Resume Next
         ADOTempCon.RollBackTrans()
         ADOTempCon.Close()
