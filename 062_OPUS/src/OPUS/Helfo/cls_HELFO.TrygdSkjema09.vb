@@ -268,6 +268,7 @@ Partial Public Class cls_HELFO
                     Dim aRefTanndkr(2) As String
                     Dim iRegion As Integer = 0
                     Dim nLinje As Long = 1
+                    Dim nRefTypeOppgj As OpusNRefType09 = nRefType
 
                     While Not rsMstr.EOF
                         ' ReDim without Preserve gives each journal row a fresh array.
@@ -275,12 +276,13 @@ Partial Public Class cls_HELFO
                         ' would make every stored line show the last row's values.
                         ReDim RefTakster(10)
 
-                        ' A line with Refusjon 75 or more switches nRefType to TUFKjort. Nothing
-                        ' resets it, so every later row and the totals after the loop are handled
-                        ' as TUFKjort.
+                        ' A line with Refusjon 75 or more is handled as TUFKjort. Other rows and
+                        ' the totals after the loop keep the invoice's type.
                         If BNum(rsMstr.Fields("Refusjon").Value) >= 75 Then
                             Dim nKjortRefusjon As Integer = CInt(rsMstr.Fields("Refusjon").Value - 75)
                             nRefType = OpusNRefType09.TUFKjort
+                        Else
+                            nRefType = nRefTypeOppgj
                         End If
 
                         RefTakster(0) = CStr(nLinje)
@@ -681,6 +683,7 @@ Partial Public Class cls_HELFO
                         rsMstr.MoveNext()
                     End While
                     rsMstr = Nothing
+                    nRefType = nRefTypeOppgj
 
                     ' After the loop, invoice types that are not refund types drop the frikort
                     ' total. PerioB keeps it only when a line set bHarPerioB.
