@@ -275,6 +275,7 @@ Partial Public Class cls_HELFO
                     Dim newIndex As Long
 
                     newIndex = 1
+                    Dim bvTypeOppgj As OpusNRefType09 = bvType
 
                     While rJ.EOF = False
 
@@ -283,14 +284,15 @@ Partial Public Class cls_HELFO
                         ' line's values. Slot 1 holds the treatment date, 4 the rate code, 5 the
                         ' fee, 6 the refund, 7 the patient share and 8 the count.
                         ReDim takstArray(10) 'Denne leses inn til BehandlerKrav
-                        ' A Refusjon of 75 or more switches bvType to TUFKjort. bvType is not
-                        ' reset per line, so every following line and the totals after the loop
-                        ' are also handled as TUFKjort. refusjonsKode keeps the remainder, e.g. 80
-                        ' gives 5.
+                        ' A Refusjon of 75 or more handles this line as TUFKjort. Other lines
+                        ' and the totals after the loop keep the bill's type. refusjonsKode keeps
+                        ' the remainder, e.g. 80 gives 5.
                         If BNum(rJ.Fields("Refusjon").Value) >= 75 Then
                             'Vi må sette type refusjon til 100%
                             refusjonsKode = rJ.Fields("Refusjon").Value - 75
                             bvType = OpusNRefType09.TUFKjort
+                        Else
+                            bvType = bvTypeOppgj
                         End If
                         takstArray(0) = newIndex
                         If IsDBNull(rJ.Fields("BehDato").Value) = False Then
@@ -677,6 +679,7 @@ Partial Public Class cls_HELFO
 
                     End While
                     rJ = Nothing
+                    bvType = bvTypeOppgj
 
 
                     ' For types that are not refund types the patient share total is dropped.
