@@ -307,18 +307,20 @@ Namespace OPUS.Helfo
                         Dim aTann As New ArrayList
                         Dim aFlater As New ArrayList
                         Dim nRef As Integer
+                        Dim regtypeOppgj As OpusNRefType09 = regtype
 
                         While Not rsPat.EOF
                             ' Each fee line needs a fresh array. aManuellTakst keeps a reference
                             ' to the array, not a copy, so reusing one array would make every
                             ' stored line show the values of the last journal row.
                             ReDim sTakstManuell(11)
-                            ' A refund code of 75 or more switches regtype to TUFKjort. regtype is
-                            ' not reset per row, so this row and every later row, as well as the
-                            ' totals after the loop, are treated as TUFKjort.
+                            ' A refund code of 75 or more treats this row as TUFKjort. Other rows
+                            ' and the totals after the loop keep the bill's type.
                             If BNum(rsPat.Fields("Refusjon").Value) >= 75 Then
                                 nRef = CInt(rsPat.Fields("Refusjon").Value - 75)
                                 regtype = OpusNRefType09.TUFKjort
+                            Else
+                                regtype = regtypeOppgj
                             End If
 
                             sTakstManuell(0) = CStr(i)
@@ -669,9 +671,10 @@ Namespace OPUS.Helfo
                         End While ' End Loop Takster (Journalen)
 
                         rsPat = Nothing
+                        regtype = regtypeOppgj
 
-                        ' regtype here is the value left by the last journal row, possibly changed
-                        ' at 272. It decides the bill-wide patient share total.
+                        ' regtype here is the bill's type again. It decides the bill-wide patient
+                        ' share total.
                         If IsRefTakst09(regtype) = False Then
                             TotSumEgenandel_Maunell = 0
                         End If
