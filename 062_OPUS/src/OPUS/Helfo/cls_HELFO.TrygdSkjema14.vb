@@ -336,18 +336,20 @@ Namespace OPUS.Helfo
 
                         'Lag oversikter over takster og regioner
                         i = 1
+                        Dim RefType14Oppgj As OpusNRefType14 = RefType14
                         Do While rs.EOF = False
                             ' ReDim makes a new array for every journal row. Takstliste.Add stores
                             ' the array reference, so reusing one array would make every list
                             ' entry show the last row.
                             ReDim _tmpArr(11)
-                            ' A line refund of 75 or more switches RefType14 to TUFKjort, and
-                            ' nothing switches it back, so this line and every later line of the
-                            ' bill are priced as TUFKjort. For example, a refund of 80 leaves
-                            ' RefTotDeromOver75 at 5.
+                            ' A line refund of 75 or more prices this line as TUFKjort. Other
+                            ' lines and the totals after the loop keep the bill's type. For
+                            ' example, a refund of 80 leaves RefTotDeromOver75 at 5.
                             If BNum(rs("Refusjon").Value) >= 75 Then
                                 RefTotDeromOver75 = rs("Refusjon").Value - 75
                                 RefType14 = OpusNRefType14.TUFKjort
+                            Else
+                                RefType14 = RefType14Oppgj
                             End If
 
                             _tmpArr(0) = i
@@ -813,6 +815,7 @@ Namespace OPUS.Helfo
                         Loop
 
                         rs = Nothing
+                        RefType14 = RefType14Oppgj
 
 
                         ' The patient-share total is cleared for non-refund rate types, PerioB,
