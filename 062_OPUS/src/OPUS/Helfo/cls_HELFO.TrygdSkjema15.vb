@@ -262,6 +262,7 @@ Partial Public Class cls_HELFO
 					Dim arrTAnn(2) As String
 
 					i = 1
+					Dim UtgiftTypeOppgj As OpusNRefType15 = UtgiftType
 
 					While Not rs.EOF
 
@@ -271,12 +272,13 @@ Partial Public Class cls_HELFO
 						' patient share, 8 count, 11 Refusjon (501 only).
 						Tannmerking = New String(11) {}
 						' A Refusjon value of 75 or more switches UtgiftType to TUFKjort for this
-						' row and every later row. TUFRef keeps the offset, e.g. 80 gives 5. The
-						' post-loop Hon2 rules read UtgiftType as left by the last row, so one
-						' such row changes the totals for the whole bill.
+						' row only. TUFRef keeps the offset, e.g. 80 gives 5. Other rows and the
+						' post-loop Hon2 rules keep the bill's UtgiftType.
 						If BNum(rs("Refusjon").Value) >= 75 Then
 							TUFRef = CInt(rs("Refusjon").Value - 75)
 							UtgiftType = OpusNRefType15.TUFKjort
+						Else
+							UtgiftType = UtgiftTypeOppgj
 						End If
 
 						Tannmerking(0) = i
@@ -633,8 +635,9 @@ Partial Public Class cls_HELFO
 						rs.MoveNext()
 					End While
 					rs = Nothing
+					UtgiftType = UtgiftTypeOppgj
 
-					' These resets use the final UtgiftType, not a per-row type, so the patient
+					' These resets use the bill's UtgiftType, not a per-row type, so the patient
 					' share is dropped for the whole bill.
 					If Not IsRefTakst15(UtgiftType) Then
 						Hon2 = 0
