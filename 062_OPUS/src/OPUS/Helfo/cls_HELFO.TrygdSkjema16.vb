@@ -317,6 +317,7 @@ Partial Public Class cls_HELFO
                     Dim aLong() As String = New String(2) {}
                     Dim Flatetakst() As String
                     j = 1
+                    Dim BehandlingstypeOppgj As OpusNRefType15 = Behandlingstype
                     Do While Not rs.EOF
                         ' Each row needs its own array. Takster stores a reference, so reusing one
                         ' array would make every entry show the last row.
@@ -324,12 +325,13 @@ Partial Public Class cls_HELFO
 
                         ' bug 1432
                         If BNum(rs.Fields("Refusjon").Value) >= 75 Then
-                            ' A line with Refusjon 75 or more switches Behandlingstype to
-                            ' TUFKjort, and nothing switches it back. Every later line, the dTakst
-                            ' rules and the SumE checks after the loop then treat the claim as
-                            ' TUFKjort. Example: Refusjon 78 gives DiagnoseKode 3.
+                            ' A line with Refusjon 75 or more is handled as TUFKjort. Other lines
+                            ' and the SumE checks after the loop keep the invoice's Regningtype.
+                            ' Example: Refusjon 78 gives DiagnoseKode 3.
                             DiagnoseKode = CInt(rs.Fields("Refusjon").Value - 75)
                             Behandlingstype = OpusNRefType15.TUFKjort
+                        Else
+                            Behandlingstype = BehandlingstypeOppgj
                         End If
 
                         ' Løpenummer på oppgavelinje
@@ -710,10 +712,9 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     Loop
                     rs = Nothing
+                    Behandlingstype = BehandlingstypeOppgj
 
-                    ' These checks use Behandlingstype as left by the last journal line, which may
-                    ' be TUFKjort from the Refusjon check in the loop rather than the invoice's
-                    ' Regningtype.
+                    ' These checks use the invoice's Regningtype.
                     If IsRefTakst16(CType(Behandlingstype, mod_Misc.OpusNRefType15)) = False Then
                         SumE = 0
                     End If
