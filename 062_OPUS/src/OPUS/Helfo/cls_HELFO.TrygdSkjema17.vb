@@ -315,6 +315,7 @@ Namespace OPUS.Helfo
                         Dim Beh(0 To 11) As String
                         Dim TidBeh(0 To 2) As String
                         I = 1
+                        Dim RefTypeOppgj As OpusNRefType15 = RefType
                         Do While Not tempRS.EOF
                             ' A fresh array is needed for every journal line because
                             ' BehandlingListe stores a reference to it. Without this ReDim every
@@ -322,12 +323,13 @@ Namespace OPUS.Helfo
                             ' line's values.
                             ReDim Beh(0 To 11)
 
-                            ' Once a line has Refusjon of 75 or more, RefType stays TUFKjort for
-                            ' all later lines. It is never reset per line, and the totals after
-                            ' the loop also use it.
+                            ' A line with Refusjon of 75 or more is handled as TUFKjort. Other
+                            ' lines and the totals after the loop keep the bill's RefType.
                             If BNum(tempRS("Refusjon").Value) >= 75 Then
                                 FornyRute = tempRS("Refusjon").Value - 75           ' FornyRute kommer ikke til å være til stede og utfylt i RALLAVIK NT per versjon 2.6.1
                                 RefType = OpusNRefType15.TUFKjort
+                            Else
+                                RefType = RefTypeOppgj
                             End If
 
                             Beh(0) = CStr(I)
@@ -693,6 +695,7 @@ Namespace OPUS.Helfo
                         Loop
 
                         tempRS = Nothing
+                        RefType = RefTypeOppgj
 
                         ' Fjerner egenandel for ikke frikort refusjoner
                         If Not IsRefTakst17(CType(RefType, mod_Misc.OpusNRefType15)) Then
