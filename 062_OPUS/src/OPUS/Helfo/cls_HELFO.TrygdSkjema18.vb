@@ -364,6 +364,8 @@ Partial Public Class cls_HELFO
                             PasAntBeh = RS1.Fields("Refusjon").Value - 75
                             HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort 'TUF
 
+                        Else
+                            HelfoMode = aREFTYPE
                         End If
 
                         'Times treated..
@@ -812,6 +814,7 @@ Partial Public Class cls_HELFO
                         RS1.MoveNext()
                     Loop
                     RS1 = Nothing
+                    HelfoMode = aREFTYPE
 
                     'Returns only B_Amount when applied 23.04.2018
 
