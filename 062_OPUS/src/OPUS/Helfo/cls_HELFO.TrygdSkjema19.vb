@@ -352,6 +352,7 @@ Partial Public Class cls_HELFO
                     ReDim tmp_Reg(2)
 
                     tLinjeNr = 1
+                    Dim RefTypeOppgj As cls_HELFO.OpusNRefType15 = RefType
 
 
                     While rcJR.EOF = False
@@ -361,12 +362,13 @@ Partial Public Class cls_HELFO
                         ' line's values.
                         ReDim djrRow(11)
 
-                        ' RefType is not reset per line. Once a line has Refusjon of 75 or more,
-                        ' that line, every later line and the totals after the loop are all
-                        ' handled as TUFKjort.
+                        ' A line with Refusjon of 75 or more is handled as TUFKjort. Other lines
+                        ' and the totals after the loop keep the bill's RefType.
                         If BNum(rcJR.Fields("Refusjon").Value) >= 75 Then
                             UtBets = rcJR.Fields("Refusjon").Value - 75
                             RefType = OpusNRefType15.TUFKjort
+                        Else
+                            RefType = RefTypeOppgj
                         End If
 
 
@@ -775,11 +777,11 @@ Partial Public Class cls_HELFO
                         rcJR.MoveNext()
                     End While
                     rcJR = Nothing
+                    RefType = RefTypeOppgj
 
-                    ' These checks use the RefType left after the last line, which the check at
-                    ' 318 may have changed. Only refundable bills that are not PerioB, Attrisjon,
-                    ' Hypo, Allergi, TannskadeA, RøntgenLege, BittF or free-card keep a nonzero
-                    ' share total.
+                    ' These checks use the bill's RefType. Only refundable bills that are not
+                    ' PerioB, Attrisjon, Hypo, Allergi, TannskadeA, RøntgenLege, BittF or free-card
+                    ' keep a nonzero share total.
                     If IsRefTakst17(RefType) = False Then
                         SumEgenBetaling = 0
                     End If
