@@ -314,6 +314,7 @@ Partial Public Class cls_HELFO
                         Dim behh_inp(11) As String
                         Dim RegionArr(2) As String
                         i = 1
+                        Dim GjlRefTypeOppgj As cls_HELFO.OpusNRefType15 = GjlRefType
 
                         Do While JournalRS.EOF = False
                             ' ReDim allocates a fresh array for every journal row. The list below
@@ -321,12 +322,14 @@ Partial Public Class cls_HELFO
                             ' every list entry show the last row's values.
                             ReDim behh_inp(11)
                             ' A Refusjon of 75 or more carries a free-card type offset by 75, so
-                            ' 78 gives type 3. GjlRefType is switched to TUFKjort and is never
-                            ' reset. Every later row and the checks after the loop therefore also
-                            ' treat the invoice as TUFKjort.
+                            ' 78 gives type 3. GjlRefType is switched to TUFKjort for this row
+                            ' only. Other rows and the checks after the loop keep the invoice's
+                            ' type.
                             If BNum(JournalRS.Fields("Refusjon").Value) >= 75 Then
                                 FrikortType = CType(JournalRS.Fields("Refusjon").Value - 75, cls_HELFO.OpusNRefType15)
                                 GjlRefType = cls_HELFO.OpusNRefType15.TUFKjort
+                            Else
+                                GjlRefType = GjlRefTypeOppgj
                             End If
 
                             behh_inp(0) = i
@@ -696,6 +699,7 @@ Partial Public Class cls_HELFO
                             JournalRS.MoveNext()
                         Loop
                         JournalRS = Nothing
+                        GjlRefType = GjlRefTypeOppgj
 
                         ' Only refund types keep a patient share in the sum claim.
                         If IsRefTakst17(CType(GjlRefType, mod_Misc.OpusNRefType15)) = False Then
