@@ -335,6 +335,7 @@ Partial Public Class cls_HELFO
                         Dim i As Long = 1
                         Dim Pris As Double
                         Dim RefusjonsProsent As Integer
+                        Dim RefType17Oppgj As OpusNRefType15 = RefType17
 
                         ' Each journal line on the voucher becomes one row in PerioMatrix. Tooth
                         ' entries from all rows are gathered into TanntypeMatrix.
@@ -345,12 +346,14 @@ Partial Public Class cls_HELFO
                             ' values.
                             ReDim MyArray(11)
 
-                            ' A Refusjon value of 75 or more switches RefType17 to TUFKjort. The
-                            ' switch is never undone inside the loop, so every later row and the
-                            ' total checks after the loop also treat the invoice as TUFKjort.
+                            ' A Refusjon value of 75 or more switches RefType17 to TUFKjort for
+                            ' this row only. Other rows and the total checks after the loop keep
+                            ' the invoice's type.
                             If BNum(rsTmp20.Fields("Refusjon").Value) >= 75 Then
                                 RefusjonsProsent = rsTmp20.Fields("Refusjon").Value - 75
                                 RefType17 = OpusNRefType15.TUFKjort
+                            Else
+                                RefType17 = RefType17Oppgj
                             End If
 
                             MyArray(0) = i
@@ -741,6 +744,7 @@ Partial Public Class cls_HELFO
                         End While
 
                         rsTmp20 = Nothing
+                        RefType17 = RefType17Oppgj
 
                         ' These steps clear the patient-share total, and assigning Nothing to a
                         ' Decimal makes it 0. It stays non-zero only for refund rate types outside
