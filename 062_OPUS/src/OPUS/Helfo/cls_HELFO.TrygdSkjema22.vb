@@ -295,6 +295,7 @@ Partial Public Class cls_HELFO
                     Dim vVTann(2) As String
 
                     dLinje = 1
+                    Dim lRefTypeXOppgj As OpusNRefType15 = lRefTypeX
 
                     While Not pRsKrav.EOF = True
 
@@ -303,11 +304,13 @@ Partial Public Class cls_HELFO
                         ' line showing the last row's values.
                         ReDim vData(11)
 
-                        ' lRefTypeX is not reset per row. Once one row has Refusjon of 75 or more,
-                        ' every later row and the totals after the loop are treated as TUFKjort.
+                        ' A row with Refusjon of 75 or more is treated as TUFKjort. Other rows and
+                        ' the totals after the loop keep the bill's type.
                         If BNum(pRsKrav.Fields("Refusjon").Value) >= 75 Then
                             Dim tmpCIval As Integer = CInt(pRsKrav.Fields("Refusjon").Value - 75)
                             lRefTypeX = OpusNRefType15.TUFKjort
+                        Else
+                            lRefTypeX = lRefTypeXOppgj
                         End If
 
                         'Takstlinjene
@@ -658,9 +661,9 @@ Partial Public Class cls_HELFO
                         pRsKrav.MoveNext()
                     End While
                     pRsKrav = Nothing
+                    lRefTypeX = lRefTypeXOppgj
 
-                    ' These checks use lRefTypeX as left by the last row, which the 75 rule may
-                    ' have turned into TUFKjort.
+                    ' These checks use the bill's type.
                     If IsRefTakst17(lRefTypeX) = False Then
                         pPasientBetaler = 0
                     End If
