@@ -262,6 +262,7 @@ Namespace OPUS.Helfo
                         Dim TAtext1(2) As String
                         Dim i As Long = 1
                         Dim hBelop As Integer = 0
+                        Dim RefTypeOppgj As OpusNRefType15 = RefType
 
                         While rs.EOF = False
                             ' A fresh array is needed for every journal row because takst.Add
@@ -271,10 +272,11 @@ Namespace OPUS.Helfo
                             If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                                 'Korriger
                                 hBelop = rs.Fields("Refusjon").Value - 75
-                                ' RefType is not reset per row. Once a row with Refusjon of 75 or
-                                ' more is read, every later row is priced as TUFKjort, and so are
-                                ' the totals after the loop.
+                                ' A row with Refusjon of 75 or more is priced as TUFKjort. Other
+                                ' rows and the totals after the loop keep the bill's type.
                                 RefType = OpusNRefType15.TUFKjort
+                            Else
+                                RefType = RefTypeOppgj
                             End If
 
                             'Type   DTM+183:påregningsdato
@@ -633,6 +635,7 @@ Namespace OPUS.Helfo
                         End While
 
                         rs = Nothing
+                        RefType = RefTypeOppgj
 
                         'Inkludere Sum andre utgifter
                         If IsRefTakst17(RefType) = False Then
