@@ -296,17 +296,20 @@ Partial Public Class cls_HELFO
                     Dim pat(2) As String
 
                     iCount = 1
+                    Dim iFrikortOppgj As OpusNRefType15 = iFrikort
                     While Not oRs.EOF
                         ' ReDim gives each row a new array. Arrays are reference types, so without
                         ' it every entry in tmpArrayBB would be the same array holding the last
                         ' row's values.
                         ReDim refunded(11)
-                        ' A Refusjon of 75 or more switches iFrikort to TUFKjort. iFrikort is not
-                        ' reset per row, so every later row and the checks after the loop are also
-                        ' handled as TUFKjort. nRefTot keeps the excess, for example 80 gives 5.
+                        ' A Refusjon of 75 or more switches iFrikort to TUFKjort for this row
+                        ' only. Other rows and the checks after the loop keep the bill's type.
+                        ' nRefTot keeps the excess, for example 80 gives 5.
                         If BNum(oRs.Fields("Refusjon").Value) >= 75 Then
                             nRefTot = BNum(oRs.Fields("Refusjon").Value) - 75
                             iFrikort = OpusNRefType15.TUFKjort
+                        Else
+                            iFrikort = iFrikortOppgj
                         End If
                         refunded(0) = CStr(iCount)
                         If Not IsDBNull(oRs.Fields("BehDato").Value) Then
@@ -669,6 +672,7 @@ Partial Public Class cls_HELFO
 
 
                     oRs = Nothing
+                    iFrikort = iFrikortOppgj
                     ' dFull survives only for refund-rate types outside the lists below and
                     ' without direct settlement. In every other case the first amount sent at the
                     ' end is 0.
