@@ -324,6 +324,7 @@ Partial Public Class cls_HELFO
                     ReDim BehTakst(11)
                     ReDim TannNr(2)
                     i = 1
+                    Dim RefTypOppgj As OpusNRefType15 = RefTyp
 
                     While (Not rs.EOF)
 
@@ -333,12 +334,13 @@ Partial Public Class cls_HELFO
                         ReDim BehTakst(11)
 
                         ' A Refusjon of 75 or more marks the row as TUFKjort, and the refund type
-                        ' becomes the value minus 75 (85 gives 10). RefTyp is not reset per row,
-                        ' so the change carries over to the following rows and to the claim-level
-                        ' checks after the loop.
+                        ' becomes the value minus 75 (85 gives 10). The other rows and the
+                        ' claim-level checks after the loop keep the claim's RefTyp.
                         If (BNum(rs.Fields("Refusjon").Value)) >= 75 Then
                             Refusjon = CType(CInt(rs.Fields("Refusjon").Value - 75), OpusNRefusion)
                             RefTyp = OpusNRefType15.TUFKjort
+                        Else
+                            RefTyp = RefTypOppgj
                         End If
                         BehTakst(0) = CStr(i)
                         If Not IsDBNull(rs.Fields("BehDato").Value) Then
@@ -702,9 +704,9 @@ Partial Public Class cls_HELFO
                     End While
 
                     rs = Nothing
+                    RefTyp = RefTypOppgj
 
-                    ' These checks use RefTyp as it stands after the loop, so a TUFKjort row read
-                    ' at the end decides the outcome for the whole claim.
+                    ' These checks use the claim's RefTyp.
                     If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.OpusNRefType15)) = False Then
                         diffHon = 0
                     End If
