@@ -372,17 +372,19 @@ Partial Public Class cls_HELFO
                Dim strDBText4() As String = New String(11) {}
                Dim strDBText5() As String = New String(2) {}
                lngCounter = 1
+               Dim iRegTypeOppgj As OpusNRefType13 = iRegType
 
                Do Until RS.EOF
                   strDBText4 = New String(11) {}
 
 
-                  ' A Refusjon of 75 or more switches iRegType to TUFKjort. The switch is never
-                  ' undone, so it also applies to every later line and to the totals after the
-                  ' loop.
+                  ' A Refusjon of 75 or more switches iRegType to TUFKjort for this line only;
+                  ' the next line and the totals after the loop use the claim's type again.
                   If BNum(RS.Fields("Refusjon").Value) >= 75 Then
                      refusjon50 = CInt(RS.Fields("Refusjon").Value - 75)
                      iRegType = OpusNRefType13.TUFKjort
+                  Else
+                     iRegType = iRegTypeOppgj
                   End If
 
                   strDBText4(0) = CStr(lngCounter) 'Rad/Linje nr
@@ -694,6 +696,7 @@ Partial Public Class cls_HELFO
                   RS.MoveNext()
                Loop
                RS = Nothing
+               iRegType = iRegTypeOppgj
 
                'Nullstiller tanngrupper
                If Not IsRefTakst13(iRegType) Then
