@@ -336,6 +336,7 @@ Partial Public Class cls_HELFO
                     ' and 10 are not set here.
                     Dim arrTilskudd = New String(11) {}
                     Dim arrRabatt = New String(2) {}
+                    Dim refTypeOppgj As OpusNRefType14 = refType
                     Do While TVRFile.EOF = False
 
                         ' Each row needs a fresh array. arrX stores the array reference, so
@@ -344,10 +345,12 @@ Partial Public Class cls_HELFO
                         'Burde også hentes fra TKassen..
                         If BNum(TVRFile.Fields("Refusjon").Value) >= 75 Then
                             ' A refund class of 75 or more switches refType to TUFKjort for this
-                            ' row and every later row, because refType is not reset per row.
-                            ' Example: Refusjon 85 gives refOrtoPct 10.
+                            ' row only; the next row and the totals after the loop use the
+                            ' claim's type again. Example: Refusjon 85 gives refOrtoPct 10.
                             refOrtoPct = TVRFile.Fields("Refusjon").Value - 75
                             refType = OpusNRefType14.TUFKjort
+                        Else
+                            refType = refTypeOppgj
                         End If
 
                         arrTilskudd(0) = r
@@ -692,6 +695,7 @@ Partial Public Class cls_HELFO
                     Loop
 
                     TVRFile = Nothing
+                    refType = refTypeOppgj
 
                     ' For non-refund claim types no discount total is reported.
                     If Not IsRefTakst14(refType) Then
