@@ -265,18 +265,21 @@ Partial Public Class cls_HELFO
 						Dim trTullArray(11) As String
 						Dim tArray(2) As String
 						Dim Teller1 As Long = 1
+						Dim _RefTypeOppgj As OpusNRefType15 = _RefType
 
 						While Not tRs.EOF
 							' ReDim gives each journal row a new array. trArray stores a
 							' reference, so reusing one array would make every stored row show the
 							' last row's values.
 							ReDim trTullArray(11)
-							' When any row has Refusjon of 75 or more, _RefType becomes TUFKjort
-							' for this row and every later row, because nothing resets it inside
-							' the loop.
+							' When a row has Refusjon of 75 or more, _RefType becomes TUFKjort
+							' for this row only; the next row and the sums after the loop use the
+							' claim's type again.
 							If BNum(tRs.Fields("Refusjon").Value) >= 75 Then
 								Dim Kjort As Integer = tRs.Fields("Refusjon").Value - 75
 								_RefType = OpusNRefType15.TUFKjort
+							Else
+								_RefType = _RefTypeOppgj
 							End If
 							' Teller1 is also the loop variable of the tooth and region loops
 							' below and of the fKH/fRef indexes. The value written here depends on
@@ -615,6 +618,7 @@ Partial Public Class cls_HELFO
 							tRs.MoveNext()
 						End While
 						tRs = Nothing
+						_RefType = _RefTypeOppgj
 
 						'Fikser sumene
 						If IsRefTakst15(_RefType) = False Then
