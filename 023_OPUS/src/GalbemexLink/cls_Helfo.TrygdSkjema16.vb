@@ -276,6 +276,7 @@ Partial Public Class cls_HELFO
                         Dim egenandel As Decimal
                         egenandel = 0
                         Dim sKonsultasjon(11), RefText(2) As String
+                        Dim OpusNRefOppgj As OpusNRefType15 = OpusNRef
                         While Not rs.EOF
 
                             ' A fresh array is needed for every row because m_Region keeps a
@@ -285,12 +286,13 @@ Partial Public Class cls_HELFO
                             ' share, 8 count, 11 the Refusjon value of a 501 line.
                             sKonsultasjon = New String(11) {}
 
-                            ' OpusNRef is never reset per row. Once one row has Refusjon of 75 or
-                            ' more, every later row and all totals after the loop are handled as
-                            ' TUFKjort.
+                            ' A row with Refusjon of 75 or more is handled as TUFKjort; the next
+                            ' row and all totals after the loop use the claim's type again.
                             If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                                 iKode = BNum(rs.Fields("Refusjon").Value - 75)
                                 OpusNRef = OpusNRefType15.TUFKjort
+                            Else
+                                OpusNRef = OpusNRefOppgj
                             End If
 
                             '0
@@ -729,6 +731,7 @@ Partial Public Class cls_HELFO
                         End While
 
                         rs = Nothing
+                        OpusNRef = OpusNRefOppgj
 
                         ' The patient share total is sent as 0 for types where IsRefTakst16 is
                         ' false, for PerioB, for types 19 to 22, for RøntgenLege and for BittF.
