@@ -282,15 +282,16 @@ Partial Public Class cls_HELFO
                     Dim inData(11) As String
                     Dim regionInfo(2) As String
                     i = 1
+                    Dim RefTypeOppgj As OpusNRefType15 = RefType
 
                     Do Until rs.EOF
                         ' ReDim gives every line a fresh array. TakstArr stores references, so
                         ' reusing one array would make every stored line equal to the last one.
                         ReDim inData(11)
-                        ' A line with a refund level of 75 or more switches RefType to TUFKjort.
-                        ' RefType is not reset per line, so every later line and the totals after
-                        ' the loop are also handled as TUFKjort.
-                        If BNum(rs.Fields("Refusjon").Value) >= 75 Then _Refusjon = rs.Fields("Refusjon").Value - 75 : RefType = OpusNRefType15.TUFKjort
+                        ' A line with a refund level of 75 or more switches RefType to TUFKjort
+                        ' for that line only; the next line and the totals after the loop use
+                        ' the claim's type again.
+                        If BNum(rs.Fields("Refusjon").Value) >= 75 Then _Refusjon = rs.Fields("Refusjon").Value - 75 : RefType = OpusNRefType15.TUFKjort Else RefType = RefTypeOppgj
 
                         inData(0) = CStr(i)
                         If Not IsDBNull(rs.Fields("BehDato").Value) Then
@@ -637,6 +638,7 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     Loop
                     rs = Nothing
+                    RefType = RefTypeOppgj
 
                     ' After this step and the two below, only IsRefTakst17 types that are neither
                     ' in the list below nor BittF keep a patient share total.
