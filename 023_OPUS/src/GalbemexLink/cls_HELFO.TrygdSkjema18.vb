@@ -279,17 +279,20 @@ Partial Public Class cls_HELFO
           Dim mTruffet As String
           Dim Ind, Ndx, i As Long
           i = 1
+          Dim mRefOppgj As OpusNRefType15 = mRef
           Do While R2.EOF = False
             ' A new array is allocated for every row because LokColl.Add stores a reference to it.
             ' Refilling one shared array would leave every entry pointing at the last row's
             ' values. Slots used: 0 line number, 1 date, 4 tariff code, 5 fee, 6 refund, 7 patient
             ' share, 8 count, 11 refund code.
             ReDim mCols(11)
-            ' mRef is not reset for each row. Once a line has Refusjon 75 or more, that line and
-            ' every later line are handled as TUFKjort.
+            ' A line with Refusjon 75 or more is handled as TUFKjort; the next line and the totals
+            ' after the loop use the claim's type again.
             If BNum(R2("Refusjon").Value) >= 75 Then
               Dim _refFoer2015 As Integer = R2("Refusjon").Value - 75
               mRef = OpusNRefType15.TUFKjort
+            Else
+              mRef = mRefOppgj
             End If
 
 
@@ -620,6 +623,7 @@ Partial Public Class cls_HELFO
             R2.MoveNext()
           Loop
           R2 = Nothing
+          mRef = mRefOppgj
           ' The patient share total ends at 0 for these cases: types outside IsRefTakst17, PerioB,
           ' types 19 to 22, RøntgenLege, BittF, and any free card. Only the remaining types send
           ' the summed share.
