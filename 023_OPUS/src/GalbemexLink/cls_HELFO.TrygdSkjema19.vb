@@ -252,10 +252,9 @@ Namespace GalbemexLink
                             _RefusjonType = NoRefTypeLangTekst09(BNum(DR.Fields("Regningtype").Value))
                             Dim Hode As Boolean = CBool(DR.Fields("Rettighet").Value)
                             ' RHullType starts as the invoice type, but the loop below switches it
-                            ' to TUFKjort as soon as a journal line has Refusjon of 75 or more.
-                            ' The switch holds for that line, every later line, and the totals and
-                            ' checks after the loop, so the order of journal rows can change the
-                            ' outcome.
+                            ' to TUFKjort for a journal line with Refusjon of 75 or more. The next
+                            ' line and the totals and checks after the loop use the invoice type
+                            ' again.
                             RHullType = BNum(DR.Fields("Regningtype").Value)
                             _orto = BNum(DR.Fields("RefusjonOrto").Value)
 
@@ -320,6 +319,7 @@ Namespace GalbemexLink
                         ' fee, 6 amount claimed from the insurer, 7 remainder for the patient, 8
                         ' count, and 11 the refund code for takst 501. The other slots stay empty.
                         Dim linje(11) As String
+                        Dim RHullTypeOppgj As OpusNRefType15 = RHullType
 
                         While Not DR.EOF
 
@@ -331,6 +331,8 @@ Namespace GalbemexLink
                             If BNum(DR.Fields("Refusjon").Value) >= 75 Then
                                 tmpHon = DR.Fields("Refusjon").Value - 75
                                 RHullType = OpusNRefType15.TUFKjort
+                            Else
+                                RHullType = RHullTypeOppgj
                             End If
 
                             linje(0) = CStr(i)
@@ -706,6 +708,7 @@ Namespace GalbemexLink
 
                         End While
                         DR = Nothing
+                        RHullType = RHullTypeOppgj
 
                         ' With the checks below, NoHon reaches AddBehandlingTarget as non-zero
                         ' only in one case. RHullType must pass IsRefTakst17, must not be PerioB,
