@@ -262,11 +262,14 @@ Partial Public Class cls_HELFO
                     Dim LinjeRef(11) As String
                     Dim LinjeTan(2) As String
                     idx = 1
+                    Dim Refusjon15Oppgj As OpusNRefType15 = Refusjon15
                     While Rs4.EOF = False
                         LinjeRef = New String() {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}
                         If BNum(Rs4.Fields("Refusjon").Value) >= 75 Then
                             TaniVerdi = Rs4.Fields("Refusjon").Value - 75
                             Refusjon15 = OpusNRefType15.TUFKjort
+                        Else
+                            Refusjon15 = Refusjon15Oppgj
                         End If
                         LinjeRef(0) = idx
 
@@ -582,6 +585,7 @@ Partial Public Class cls_HELFO
                         Rs4.MoveNext()
                     End While
                     Rs4 = Nothing
+                    Refusjon15 = Refusjon15Oppgj
 
                     If Not IsRefTakst17(Refusjon15) Then
                         If Refusjon15 = OpusNRefType15.PerioB Then
