@@ -263,6 +263,7 @@ Partial Public Class cls_HELFO
                         ' the takst, 5 the fee (Honorar), 6 the refund (Refusjon), 7 the fee minus
                         ' refund, 8 the count, and 11 the Refusjon marker for takst 501.
                         Dim aTreatmentRow(11) As String, aArray As String(), aTotArray(2) As String, aNew As String()
+                        Dim TretmentRefOppgj As OpusNRefType15 = TretmentRef
 
                         Do While Rs.EOF = False
 
@@ -272,11 +273,12 @@ Partial Public Class cls_HELFO
                             ' last journal row.
                             ReDim aTreatmentRow(11)
 
-                            ' Once a row has Refusjon 75 or above, TretmentRef becomes TUFKjort
-                            ' and is never reset. Every later row is therefore priced as TUFKjort.
-                            ' The sums after the loop are also decided by this value.
+                            ' A row with Refusjon 75 or above is priced as TUFKjort. The next row
+                            ' and the sums after the loop use the claim's type again.
                             If BNum(Rs.Fields("Refusjon").Value) >= 75 Then
                                 TretmentRef = OpusNRefType15.TUFKjort
+                            Else
+                                TretmentRef = TretmentRefOppgj
                             End If
 
                             'Patient treatment row number, aligned with the primary key from the Journal table (starting with 1)
@@ -679,6 +681,7 @@ Partial Public Class cls_HELFO
                         Loop
 
                         Rs = Nothing
+                        TretmentRef = TretmentRefOppgj
                         ' Behandelte with Flate ikke refusjonsberettiget
                         If IsRefTakst17(TretmentRef) = False Then
                             If TretmentRef = OpusNRefType15.PerioB Then
