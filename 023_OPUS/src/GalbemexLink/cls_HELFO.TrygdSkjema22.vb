@@ -260,6 +260,7 @@ Partial Public Class cls_HELFO
                         Dim teller As Long = 1
                         Dim ReVal As Decimal = 0
                         Dim ReVal1 As Decimal = 0
+                        Dim OpusNRegistrationOppgj As OpusNRefType15 = OpusNRegistration
                         ' Line slots: 0 line counter, 1 date, 4 rate code, 5 fee, 6 amount
                         ' claimed, 7 co-payment, 8 quantity, 11 Refusjon (set only for code 501
                         ' with Refusjon 10).
@@ -275,11 +276,12 @@ Partial Public Class cls_HELFO
                             'Det er denne linjen på 1 når vi fakturerer samarbeidsavtale.
                             If BNum(objTKassen.Fields("Refusjon").Value) >= 75 Then
                                 Dim iTmp As Integer = objTKassen.Fields("Refusjon").Value - 75
-                                ' Once one journal line has Refusjon of 75 or more,
-                                ' OpusNRegistration stays TUFKjort for every later line, for the
-                                ' 423/504 and per-type rules, and for the totals after the loop.
-                                ' Lines read before it keep the type taken from Regningtype.
+                                ' A journal line with Refusjon of 75 or more is handled as
+                                ' TUFKjort; the next line and the totals after the loop use the
+                                ' type taken from Regningtype again.
                                 OpusNRegistration = OpusNRefType15.TUFKjort
+                            Else
+                                OpusNRegistration = OpusNRegistrationOppgj
                             End If
                             tmpArray(0) = teller
                             If Not IsDBNull(objTKassen.Fields("BehDato").Value) Then
@@ -635,6 +637,7 @@ Partial Public Class cls_HELFO
                         Loop
 
                         objTKassen = Nothing
+                        OpusNRegistration = OpusNRegistrationOppgj
                         ' ReVal is a Decimal, so setting it to Nothing further down stores 0, the
                         ' same as zeroing it. The summed co-payment reaches AddBehandlingTarget
                         ' only for IsRefTakst17 types that are not in the list below, not BittF
