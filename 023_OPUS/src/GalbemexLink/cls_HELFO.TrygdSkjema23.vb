@@ -290,19 +290,21 @@ Partial Public Class cls_HELFO
                         Dim nOffTrl As Double = 0
 
                         Linje = 1
+                        Dim eRefTypeOppgj As OpusNRefType15 = eRefType
                         Do Until rs.EOF
                             ' A fresh array is needed for every row because alLinjer stores the
                             ' reference. Reusing one array would leave every stored line holding
                             ' the values of the last row.
                             ReDim behT(11)
 
-                            ' From the first row with Refusjon 75 or above, eRefType becomes
-                            ' TUFKjort. Because eRefType is not reset per row, this row and every
-                            ' later row are priced as TUFKjort, and so are the totals checks after
-                            ' the loop.
+                            ' A row with Refusjon 75 or above is priced as TUFKjort. The next
+                            ' row and the totals checks after the loop use the claim's type
+                            ' again.
                             If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                                 x = CInt(rs.Fields("Refusjon").Value - 75)
                                 eRefType = OpusNRefType15.TUFKjort
+                            Else
+                                eRefType = eRefTypeOppgj
                             End If
 
                             behT(0) = CStr(Linje)
@@ -681,10 +683,11 @@ Partial Public Class cls_HELFO
                             rs.MoveNext()
                         Loop
                         rs = Nothing
+                        eRefType = eRefTypeOppgj
 
-                        ' These checks use eRefType as left by the last row, which may be
-                        ' TUFKjort. The rules leave nEgenanBeh non-zero only for IsRefTakst17
-                        ' types other than the Krone types, RøntgenLege and BittF.
+                        ' These checks use the claim's type. The rules leave nEgenanBeh non-zero
+                        ' only for IsRefTakst17 types other than the Krone types, RøntgenLege and
+                        ' BittF.
                         If Not IsRefTakst17(eRefType) Then
                             nEgenanBeh = 0
                         End If
