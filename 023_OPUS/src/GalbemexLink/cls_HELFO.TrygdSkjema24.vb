@@ -254,16 +254,19 @@ Partial Public Class cls_HELFO
                     Dim linje(11) As String
                     Dim tann(2) As String
                     i = 1
+                    Dim refTypeOppgj As OpusNRefType15 = refType
                     Do While Not rs.EOF
                         ' A fresh array each pass is required: linjer stores the reference, so
                         ' reusing one array would make every entry the last line.
                         ReDim linje(11)
-                        ' Refusjon of 75 or more switches refType to TUFKjort. refType is never
-                        ' reset, so all later lines and the totals after the loop are handled as
-                        ' TUFKjort too.
+                        ' Refusjon of 75 or more switches refType to TUFKjort for this line
+                        ' only; the next line and the totals after the loop use the claim's type
+                        ' again.
                         If mod_Misc.BNum(rs.Fields("Refusjon").Value) >= 75 Then
                             refusjonProsent = rs.Fields("Refusjon").Value - 75
                             refType = OpusNRefType15.TUFKjort
+                        Else
+                            refType = refTypeOppgj
                         End If
                         linje(0) = CStr(i)
                         If Not IsDBNull(rs.Fields("BehDato").Value) Then
@@ -578,10 +581,11 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     Loop
                     rs = Nothing
+                    refType = refTypeOppgj
 
                     ' Patient share is reported only for IsRefTakst17 types, not for the listed
-                    ' types or BittF, and never with a free card. These checks use refType as it
-                    ' stands after the loop.
+                    ' types or BittF, and never with a free card. These checks use the claim's
+                    ' type.
                     If Not mod_Misc.IsRefTakst17(refType) Then
                         sumEgenandel = 0
                     End If
