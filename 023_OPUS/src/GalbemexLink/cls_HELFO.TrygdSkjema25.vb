@@ -275,6 +275,7 @@ Partial Public Class cls_HELFO
                     Dim RegneLinje(2) As String
 
                     i = 1
+                    Dim RefusjonsType15Oppgj As OpusNRefType15 = RefusjonsType15
 
                     While Not rs.EOF
                         ' ReDim without Preserve makes a new array for each journal line.
@@ -282,12 +283,13 @@ Partial Public Class cls_HELFO
                         ' every list entry showing the last line.
                         ReDim FRegnLinje(11)
 
-                        ' Once a line has Refusjon of 75 or more, RefusjonsType15 becomes
-                        ' TUFKjort. It is never reset inside the loop, so that line, every later
-                        ' line and the totals after the loop are all computed as TUFKjort.
+                        ' A line with Refusjon of 75 or more is computed as TUFKjort; the next
+                        ' line and the totals after the loop use the settlement's type again.
                         If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                             Dim tmpEgenandel As Integer = CInt(rs.Fields("Refusjon").Value - 75)
                             RefusjonsType15 = OpusNRefType15.TUFKjort
+                        Else
+                            RefusjonsType15 = RefusjonsType15Oppgj
                         End If
 
                         FRegnLinje(0) = CStr(i)
@@ -689,9 +691,9 @@ Partial Public Class cls_HELFO
                     End While
 
                     rs = Nothing
+                    RefusjonsType15 = RefusjonsType15Oppgj
 
-                    ' The zeroing below tests RefusjonsType15 as the last journal line left it,
-                    ' not the settlement's original Regningtype.
+                    ' The zeroing below tests the settlement's Regningtype.
                     If Not IsRefTakst17(RefusjonsType15) Then
                         FKTotal = 0
                     End If
