@@ -325,17 +325,20 @@ Partial Public Class cls_HELFO
                         Dim TakstX As String
                         Dim intRefusjon As Integer
                         Dim strTypeJaw As String
+                        Dim ReftypeYtelseOppgj As OpusNRefType15 = ReftypeYtelse
                         While Rs.EOF = False
                             ' Each journal line needs a fresh array. arrTakst stores references,
                             ' so reusing one array would leave every entry showing the last line's
                             ' values.
                             ReDim BTrad(11)
-                            ' A Refusjon of 75 or more switches ReftypeYtelse to TUFKjort. It is
-                            ' never reset inside the loop, so the switch also applies to every
-                            ' later line and to the totals after the loop.
+                            ' A Refusjon of 75 or more switches ReftypeYtelse to TUFKjort for
+                            ' that line only; the next line and the totals after the loop use the
+                            ' claim's type again.
                             If BNum(Rs("Refusjon").Value) >= 75 Then
                                 intRefusjon = CInt(Rs("Refusjon").Value - 75)
                                 ReftypeYtelse = OpusNRefType15.TUFKjort
+                            Else
+                                ReftypeYtelse = ReftypeYtelseOppgj
                             End If
                             BTrad(0) = JPKnr 'the line no'
                             If Not IsDBNull(Rs("BehDato").Value) Then
@@ -757,6 +760,7 @@ Partial Public Class cls_HELFO
                             Rs.MoveNext()
                         End While
                         Rs = Nothing
+                        ReftypeYtelse = ReftypeYtelseOppgj
                         'dette vil ikke si noe! Derfor har vi flere IF'er her'
                         If IsRefTakst17(ReftypeYtelse) = False Then
                             EgenandelBeløp = 0
