@@ -236,6 +236,7 @@ Partial Public Class cls_HELFO
                     CountLopL = 1
                     Dim FlTannF() As String
                     Dim OrtoRest As Integer
+                    Dim cRefOppgj As OpusNRefType09 = cRef
                     While RsK.EOF = False
                         ' Each row needs a fresh array. PerioSesjoner stores a reference to the
                         ' array, so reusing one array would make every stored row show the last
@@ -243,13 +244,14 @@ Partial Public Class cls_HELFO
                         ' 7 patient share, 8 count.
                         ReDim BrRefArr(10)
 
-                        ' cRef is not reset per row. Once a row has Refusjon of 75 or more, this
-                        ' row and every later row are priced as TUFKjort. The row type read from
-                        ' Regningtype is not restored. OrtoRest is the excess over 75, e.g. 100
-                        ' gives 25.
+                        ' A row with Refusjon of 75 or more is priced as TUFKjort; the next row
+                        ' and the totals after the loop use the type read from Regningtype
+                        ' again. OrtoRest is the excess over 75, e.g. 100 gives 25.
                         If BNum(RsK.Fields("Refusjon").Value) >= 75 Then
                             OrtoRest = CInt(RsK.Fields("Refusjon").Value - 75)
                             cRef = OpusNRefType09.TUFKjort
+                        Else
+                            cRef = cRefOppgj
                         End If
                         BrRefArr(0) = CountLopL  'Flateteller. kan være mer enn en linje på hver behandling.
                         If IsDBNull(RsK.Fields("BehDato").Value) = False Then
@@ -626,6 +628,7 @@ Partial Public Class cls_HELFO
                     End While
 
                     RsK = Nothing
+                    cRef = cRefOppgj
                     ' For types that are not refund-rate types, the patient share total is
                     ' dropped. PerioB keeps it only when PerioBsdler was set.
                     If IsRefTakst09(cRef) = False Then
