@@ -264,6 +264,7 @@ Partial Public Class cls_HELFO
                     Dim Tann As Integer
                     Dim TakstID As Long
                     TakstID = 1
+                    Dim RegTypeOppgj As OpusNRefType09 = RegType
 
                     Do While Not Rs2.EOF
                         ' A fresh array is needed for every journal line because arrTakst keeps
@@ -274,11 +275,12 @@ Partial Public Class cls_HELFO
                         TmpInfo = New String(10) {}
                         If BNum(Rs2.Fields("Refusjon").Value) >= 75 Then
                             Faktor = Rs2.Fields("Refusjon").Value - 75
-                            ' RegType is not reset per line. Once a line with Refusjon 75 or more
-                            ' sets TUFKjort, every later line and the totals after the loop are
-                            ' worked out as TUFKjort. Faktor is the excess over 75, e.g. 80 gives
-                            ' 5.
+                            ' A line with Refusjon 75 or more is worked out as TUFKjort; the next
+                            ' line and the totals after the loop use the claim's type again.
+                            ' Faktor is the excess over 75, e.g. 80 gives 5.
                             RegType = OpusNRefType09.TUFKjort 'Tufkjort
+                        Else
+                            RegType = RegTypeOppgj
                         End If
 
                         TmpInfo(0) = CStr(TakstID)
@@ -662,11 +664,12 @@ Partial Public Class cls_HELFO
                         Rs2.MoveNext()
                     Loop
                     Rs2 = Nothing
+                    RegType = RegTypeOppgj
 
 
-                    ' These rules use RegType as it stands after the loop, including a switch to
-                    ' TUFKjort made by any line. RefHonorar survives only for refund rate types
-                    ' outside the listed group, or for PerioB when a line set AttestPerio.
+                    ' These rules use the claim's RegType. RefHonorar survives only for refund
+                    ' rate types outside the listed group, or for PerioB when a line set
+                    ' AttestPerio.
                     If Not IsRefTakst09(RegType) Then
                         If RegType = OpusNRefType09.PerioB Then
                             If Not AttestPerio Then
