@@ -276,17 +276,20 @@ Partial Public Class cls_HELFO
                     Dim Regel201DagarTilKupering As Integer = 0
 
                     i_Index = 1
+                    Dim OpusNRefTypeOppgj As OpusNRefType09 = OpusNRefType
                     Do While Not rsTvr.EOF
                         ' ReDim gives each journal line a new array. ArrayList.Add stores the
                         ' reference, so reusing one array would make every entry in
                         ' ArrBehandlinger show the last line's values.
                         ReDim sBehandling(11)
-                        ' Once any line has Refusjon 75 or more, OpusNRefType becomes TUFKjort. It
-                        ' stays so for every later line and for the totals and the tooth and fee
-                        ' handling after the loop.
+                        ' A line with Refusjon 75 or more is handled as TUFKjort; the next line
+                        ' and the totals and the tooth and fee handling after the loop use the
+                        ' bill's type again.
                         If BNum(rsTvr.Fields("Refusjon").Value) >= 75 Then
                             iRefAndel = CInt(rsTvr.Fields("Refusjon").Value - 75)
                             OpusNRefType = OpusNRefType09.TUFKjort
+                        Else
+                            OpusNRefType = OpusNRefTypeOppgj
                         End If
                         sBehandling(0) = CStr(i_Index)
                         If Not IsDBNull(rsTvr.Fields("BehDato").Value) Then
@@ -607,6 +610,7 @@ Partial Public Class cls_HELFO
                         rsTvr.MoveNext()
                     Loop
                     rsTvr = Nothing
+                    OpusNRefType = OpusNRefTypeOppgj
 
                     ' Bill types for which IsRefTakst09 is false send a patient total of 0.
                     If IsRefTakst09(OpusNRefType) = False Then
