@@ -105,8 +105,7 @@ Partial Public Module Norsk
             'Finn opplysninger om oppgjøret
             oRs.Close()
             oRs = New ADODB.Recordset
-            ' TVR stays 0 when no settlement row is found. The line queries then look for TVRID =
-            ' 0.
+            ' TVR stays 0 when no settlement row is found, and no line is read below.
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             oRs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If oRs.EOF = False Then
@@ -206,7 +205,7 @@ Partial Public Module Norsk
             nEgenBetTot = 0
             ' nAnt is 1-based to match the slot numbers in the report control names.
             nAnt = 1
-            Do While oRs.EOF = False
+            Do While TVR > 0 AndAlso oRs.EOF = False
                 ' Lines after the sixteenth are dropped from both forms and from all totals after
                 ' the warning.
                 If nAnt > 16 Then
