@@ -873,7 +873,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAdresse
                     .lblDentistPostOffice.Text = DentistPostAdresse
                     .lblID.Text = "ID: " & RecordNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     rCopyI.Document.Pages.AddRange(rCopyII.Document.Pages)
                 End With
@@ -1128,7 +1128,7 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = DentistAdresse
                 .lblDentistPostOffice.Text = DentistPostAdresse
                 .lblID.Text = "ID: " & RecordNo
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                 .Run()
                 rCopyI.Document.Pages.AddRange(rCopyII.Document.Pages)
             End With
