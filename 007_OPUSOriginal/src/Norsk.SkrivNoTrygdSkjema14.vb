@@ -178,7 +178,7 @@ Partial Public Module Norsk
 
             ' The count must use the same filter as the row query below. The arrays are sized from
             ' it, and rows are stored from index 1, so index 0 stays unused. With no TKassen row,
-            ' TVFkasseID is 0 and both queries look for TVRID = 0.
+            ' TVFkasseID is 0 and no row is read below.
             sSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & TVFkasseID & " AND Kode NOT IN (32000,32001,22400)"
             Dim nJournal As Long = sqlGet(sSQL, True, Nothing)
 
@@ -206,7 +206,7 @@ Partial Public Module Norsk
             Z = 1
             Dim OpusNRefTypeOppgj As OpusNRefType14 = OpusNRefType
 
-            While Not rsP.EOF
+            While TVFkasseID > 0 AndAlso Not rsP.EOF
 
                 ' A Refusjon value of 75 or more marks a TUFKjort entry, and 75 is taken off to
                 ' get the base code: 81 gives 6. TUFKjort holds for that row only; the next row,
