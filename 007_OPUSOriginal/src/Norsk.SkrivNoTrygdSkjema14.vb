@@ -1133,8 +1133,13 @@ Partial Public Module Norsk
                 rCopyI.Document.Pages.AddRange(rCopyII.Document.Pages)
             End With
         Next ZPage
-        ' With both copies made, the returned document is copy II.
-        SkrivNoTrygdSkjema14 = rCopyI
+        ' With both copies made, the returned document is copy II, or without PrintRpt copy I
+        ' followed by copy II.
+        If CopyI And Not PrintRpt Then
+            SkrivNoTrygdSkjema14.Document.Pages.AddRange(rCopyI.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema14 = rCopyI
+        End If
         If PrintRpt Then
             PrintUI.PrintReport(rCopyI, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & RecordNo, PrintType.Trygdeskjema)
         End If
