@@ -939,7 +939,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & s24
                     ' The HPR number here comes from the loaded worker. The one on the main form
                     ' comes from TKassen.HPR.
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                     .Run()
 
@@ -1214,7 +1214,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAdr
                     .lblDentistPostOffice.Text = DentistPostNr
                     .lblID.Text = "ID: " & s24
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                     .Run()
 
