@@ -104,8 +104,8 @@ Partial Public Module Norsk
             ''Henter deloppgjørsnr, og teller antall journallinjer
             rsKasse.Close()
             rsKasse = New ADODB.Recordset
-            ' Reads the account row via Journal.TVRID. With no match TKassenID stays 0, and the
-            ' line queries then filter on TVRID = 0.
+            ' Reads the account row via Journal.TVRID. With no match TKassenID stays 0, and no
+            ' line is read below.
             SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rsKasse.Open(SQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not rsKasse.EOF Then
@@ -222,7 +222,7 @@ Partial Public Module Norsk
             SumEget = 0
             i = 1
             Dim OpusNRefTypeIDOppgj As OpusNRefType15 = OpusNRefTypeID
-            While Not rsKasse.EOF
+            While TKassenID > 0 AndAlso Not rsKasse.EOF
 
                 Dim refusjon As Integer
                 ' A Refusjon value of 75 or more marks a TUF-run line. The code subtracts 75 to
