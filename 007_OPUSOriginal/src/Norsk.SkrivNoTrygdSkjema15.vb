@@ -948,7 +948,8 @@ Partial Public Module Norsk
             Next resPageloop
 
 
-            ' If Del II is also built, this return value is replaced by it.
+            ' If Del II is also built, it replaces this return value, or without PrintRpt is
+            ' added to it.
             SkrivNoTrygdSkjema15 = oTrygg1
             If PrintRpt Then
                 ' The job name is the document name followed directly by the account ID, for
@@ -1223,7 +1224,11 @@ Partial Public Module Norsk
             Next resPageloop
 
 
-            SkrivNoTrygdSkjema15 = oTrygg1
+            If bPrintCopy2 And Not PrintRpt Then
+                SkrivNoTrygdSkjema15.Document.Pages.AddRange(oTrygg1.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema15 = oTrygg1
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & s24, PrintType.Standard)
             End If
