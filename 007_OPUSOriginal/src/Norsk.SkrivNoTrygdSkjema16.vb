@@ -930,7 +930,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & _TotalMask
                     ' Detail pages take the HPR number from WkrPrint.ProviderID. The front page
                     ' uses the claim's HPR field.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     ' Detail pages are appended to the front page, so each copy becomes one
                     ' document.
@@ -1191,7 +1191,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = _dentistAddress1
                     .lblDentistPostOffice.Text = _dentistAddressCity
                     .lblID.Text = "ID: " & _TotalMask
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
 
                     .Run()
                     rpt.Document.Pages.AddRange(rptDet2.Document.Pages)
