@@ -100,7 +100,7 @@ Partial Public Module Norsk
             End If
 
             ' The claim header (TKassen) is joined through Journal.TVRID. If no row is found,
-            ' _TVRID stays 0 and the line queries below filter on 0.
+            ' _TVRID stays 0 and no line is read below.
             rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " & _
@@ -208,7 +208,7 @@ Partial Public Module Norsk
 
             j = 1
             Dim _refTypeOppgj As OpusNRefType15 = _refType
-            Do Until rs.EOF
+            Do While _TVRID > 0 AndAlso Not rs.EOF
                 ' A Refusjon value of 75 or more is reduced by 75 into _total. It also switches
                 ' _refType to TUFKjort for that row only; the next row and the whole form use
                 ' the claim's type again.
