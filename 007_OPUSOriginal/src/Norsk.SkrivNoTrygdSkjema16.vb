@@ -14,9 +14,9 @@ Partial Public Module Norsk
                             Optional ByVal TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         ' Builds the refund claim form for one journal entry as a front page plus detail pages of
         ' 16 lines each. It can build copy I, copy II, both or neither, and returns the last
-        ' report built. A jrID of 0 or less gives both copies as one blank page each. Any runtime
-        ' error is shown by ErrMod.VisErr, and the function then returns whatever report had been
-        ' assigned by that point.
+        ' report built (both copies when PrintRpt is off). A jrID of 0 or less gives both copies
+        ' as one blank page each. Any runtime error is shown by ErrMod.VisErr, and the function
+        ' then returns whatever report had been assigned by that point.
         On Error GoTo errHandler
 
         Dim rs As ADODB.Recordset
@@ -947,7 +947,8 @@ Partial Public Module Norsk
         ' Copy II repeats copy I. Only the copy markers and the document name differ.
         If bPrint2 Then
             Dim _TotalDokks As Integer
-            ' rpt is reused, so when both copies are built, the function returns copy II.
+            ' rpt is reused, so when both copies are built, the function returns copy II, or
+            ' without PrintRpt copy I followed by copy II.
             rpt = New rptNoTRefusjon161
             With rpt
                 .ID = CLng(_TotalMask)
@@ -1197,7 +1198,11 @@ Partial Public Module Norsk
                     rpt.Document.Pages.AddRange(rptDet2.Document.Pages)
                 End With
             Next
-            SkrivNoTrygdSkjema16 = rpt
+            If bPrint1 And Not PrintRpt Then
+                SkrivNoTrygdSkjema16.Document.Pages.AddRange(rpt.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema16 = rpt
+            End If
 
             If PrintRpt Then
                 PrintUI.PrintReport(rpt, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & _TotalMask, CType(7000, OPUS.UI.General.PrintType))
