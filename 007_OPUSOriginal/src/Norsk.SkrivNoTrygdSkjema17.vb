@@ -994,7 +994,7 @@ VidereUtskrift:
                     .lblDentistAddress.Text = strWkrAdr
                     .lblDentistPostOffice.Text = strWkrPostnr
                     .lblID.Text = "ID: " & strID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknad
                     .Run()
                     rptDelI.Document.Pages.AddRange(rptDelII.Document.Pages)
@@ -1298,7 +1298,7 @@ VidereUtskrift:
                 .lblDentistAddress.Text = strWkrAdr
                 .lblDentistPostOffice.Text = strWkrPostnr
                 .lblID.Text = "ID: " & strID
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
 
                 .Run()
                 rptDelI.Document.Pages.AddRange(rptDelII.Document.Pages)
