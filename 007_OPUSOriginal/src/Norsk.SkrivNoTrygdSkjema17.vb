@@ -253,7 +253,7 @@ Partial Public Module Norsk
                 i = 1
                 Dim refusjonstypeOppgj As OpusNRefType15 = refusjonstype
 
-                Do While Not .EOF
+                Do While sysID > 0 AndAlso Not .EOF
 
                     ' Refusjon values of 75 or more carry an offset of 75, so 81 gives intProsent
                     ' 6. Such a row also switches refusjonstype to TUFKjort for that row only. The
