@@ -1002,8 +1002,9 @@ VidereUtskrift:
 
             Next
 
-            ' If bEB is also set, this value is replaced below, so the caller receives only the
-            ' second set. The first set reaches paper only through PrintRpt.
+            ' If bEB is also set, the second set is added to this value below when PrintRpt is
+            ' off; with PrintRpt the caller receives the second set, and the first reaches paper
+            ' here.
             SkrivNoTrygdSkjema17 = rptDelI
 
             If PrintRpt Then
@@ -1307,7 +1308,11 @@ VidereUtskrift:
 
         Next
 
-        SkrivNoTrygdSkjema17 = rptDelI
+        If bDM And Not PrintRpt Then
+            SkrivNoTrygdSkjema17.Document.Pages.AddRange(rptDelI.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema17 = rptDelI
+        End If
 
         If PrintRpt Then
             OPUS.UI.General.PrintUI.PrintReport(rptDelI, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strID, CType(7000, OPUS.UI.General.PrintType))
