@@ -857,7 +857,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sTannlegeAdr
                     .lblDentistPostOffice.Text = sTannlegePostnr
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknad
                     .Run()
                     Rpt.Document.Pages.AddRange(rpt2.Document.Pages)
@@ -1092,7 +1092,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sTannlegeAdr
                     .lblDentistPostOffice.Text = sTannlegePostnr
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     Rpt.Document.Pages.AddRange(rpt2.Document.Pages)
