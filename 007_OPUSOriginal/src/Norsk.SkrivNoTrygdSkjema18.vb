@@ -107,7 +107,7 @@ Partial Public Module Norsk
             End If
             rs.Close()
             rs = New Recordset
-            ' Without a TKassen row iTvrID stays 0, and the later queries look for TVRID 0.
+            ' Without a TKassen row iTvrID stays 0, and no row is read below.
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             If Not rs.EOF Then
@@ -208,7 +208,7 @@ Partial Public Module Norsk
             iSumOwnRisk = 0
             iTeeth = 1
             Dim iRegningstypeOppgj As OpusNRefType15 = iRegningstype
-            While Not rs.EOF
+            While iTvrID > 0 AndAlso Not rs.EOF
                 Dim iRefusion As Integer
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the refusion
                 ' code, so 81 is read as code 6. Such a row switches iRegningstype to TUFKjort for
