@@ -1098,7 +1098,11 @@ Partial Public Module Norsk
                     Rpt.Document.Pages.AddRange(rpt2.Document.Pages)
                 End With
             Next
-            SkrivNoTrygdSkjema18 = Rpt 'Added to return the report Part II in special cases.
+            If bPrintA And Not PrintRpt Then
+                SkrivNoTrygdSkjema18.Document.Pages.AddRange(Rpt.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema18 = Rpt 'Added to return the report Part II in special cases.
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(Rpt, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sID, CType(7000, PrintType))
             End If
