@@ -930,7 +930,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & sID
                     ' Taken from the worker loaded for the claim, while the cover page shows the
                     ' HPR stored in TKassen.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknader
 
                     .Run()
@@ -1207,7 +1207,7 @@ Partial Public Module Norsk
                     .lblDentistPostOffice.Text = sDentistPostOffice
 
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     rpt1.Document.Pages.AddRange(rpt2.Document.Pages)
