@@ -225,7 +225,7 @@ Partial Public Module Norsk
 
             i = 1
             Dim NrReimbTypeOppgj As OpusNRefType15 = NrReimbType
-            Do While Not m.EOF
+            Do While j > 0 AndAlso Not m.EOF
 
                 ' Refusjon values of 75 and up hold the line percent offset by 75; 81, for
                 ' example, gives a line percent of 6.
