@@ -1214,7 +1214,11 @@ Partial Public Module Norsk
                 End With
             Next i
 
-            SkrivNoTrygdSkjema19 = rpt1
+            If bMultiple = True And PrintRpt = False Then
+                SkrivNoTrygdSkjema19.Document.Pages.AddRange(rpt1.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema19 = rpt1
+            End If
 
             If PrintRpt = True Then
                 'Ver 1.0.105
