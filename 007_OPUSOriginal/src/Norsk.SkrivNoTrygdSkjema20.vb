@@ -989,7 +989,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = strDentistAdr
                     .lblDentistPostOffice.Text = strDentistPostPlace
                     .lblID.Text = "ID: " & strJournalID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknad
 
                     .Run()
@@ -1284,7 +1284,7 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = strDentistAdr
                 .lblDentistPostOffice.Text = strDentistPostPlace
                 .lblID.Text = "ID: " & strJournalID
-                .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                 .Run()
 

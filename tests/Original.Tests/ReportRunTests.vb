@@ -66,6 +66,50 @@ Public Class ReportRunTests
     End Sub
 
     <Fact>
+    Public Sub BlankInsuranceClaimAfterAnotherDentistsClaimPrintsNoHprNumber()
+        ' The blank NAV 05-06.20 forms of 2014 to 2020 (no journal id) after a claim whose dentist, HPR 7654321, IniWorker
+        ' left in the shared WkrPrint: no page of either part shows that dentist's HPR number.
+        Dim handler = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Global.EmployeeHandler)), OPUS.Global.EmployeeHandler)
+        Dim employee As New System.Data.DataTable()
+        employee.Columns.Add("ProviderID", GetType(String))
+        handler.Data = New OPUS.Data.Main.Employee(employee.Rows.Add("7654321"))
+        Dim earlier As New OPUS.Rome.Service.Worker(False)
+        GetType(OPUS.Rome.Service.Worker).GetField("_employeeTempActorHandler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(earlier, handler)
+        Dim kept = UpgradeSupport.WkrPrint
+        UpgradeSupport.WkrPrint = earlier
+        Dim shown As New System.Collections.Generic.List(Of String)
+        Dim withHpr As New System.Collections.Generic.List(Of String)
+        Try
+            Using closer As New Timer With {.Interval = 200}
+                AddHandler closer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                                Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                If text IsNot Nothing Then
+                                                    shown.Add(CStr(text.GetValue(f)))
+                                                    f.Close()
+                                                End If
+                                            Next
+                                        End Sub
+                closer.Start()
+                Dim forms As New System.Collections.Generic.Dictionary(Of String, Func(Of ActiveReport)) From {
+                    {"14", Function() Norsk.SkrivNoTrygdSkjema14(0, False)}, {"15", Function() Norsk.SkrivNoTrygdSkjema15(0, False)},
+                    {"16", Function() Norsk.SkrivNoTrygdSkjema16(0, False)}, {"17", Function() Norsk.SkrivNoTrygdSkjema17(0, False)},
+                    {"18", Function() Norsk.SkrivNoTrygdSkjema18(0, False)}, {"19", Function() Norsk.SkrivNoTrygdSkjema19(0, False)},
+                    {"20", Function() Norsk.SkrivNoTrygdSkjema20(0, False)}}
+                For Each claim In forms
+                    Dim pages = claim.Value.Invoke().Document.Pages.Cast(Of DataDynamics.ActiveReports.Document.Page)()
+                    If pages.Any(Function(p) p.Texts.Any(Function(t) t.Text = "7654321")) Then withHpr.Add(claim.Key)
+                Next
+            End Using
+        Finally
+            UpgradeSupport.WkrPrint = kept
+        End Try
+
+        Assert.Empty(shown)
+        Assert.Empty(withHpr)
+    End Sub
+
+    <Fact>
     Public Sub SwedishInvoicePrintWithoutAnInvoiceSaysItCannotPrint()
         ' modFaktura.SwedishInvoices' PrintSFaktura(FaktID, ...) (Svensk.SEPrintAll, the county invoice) hands on to the print of prnFaktId,
         ' as BetAvt and frmUtskriftFakturor call it; it had bound to itself (a stack overflow).
