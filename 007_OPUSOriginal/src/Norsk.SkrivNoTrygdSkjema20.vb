@@ -255,7 +255,7 @@ Partial Public Module Norsk
             i = 1
             Dim iRegTypeOppgj As OpusNRefType15 = iRegType
 
-            While Not rsAP.EOF
+            While lngTvrID > 0 AndAlso Not rsAP.EOF
 
                 ' A Refusjon value of 75 or more is read as the value minus 75, and the bill type
                 ' is switched to TUFKjort. For example, 81 becomes 6 with TUFKjort. iRegType is
