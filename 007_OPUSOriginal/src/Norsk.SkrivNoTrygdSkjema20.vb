@@ -1293,7 +1293,11 @@ Partial Public Module Norsk
             End With
         Next
 
-        SkrivNoTrygdSkjema20 = rptPart1
+        If bShowTotal = True And PrintRpt = False Then
+            SkrivNoTrygdSkjema20.Document.Pages.AddRange(rptPart1.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema20 = rptPart1
+        End If
 
         If PrintRpt = True Then
             PrintUI.PrintReport(rptPart1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strJournalID, CType(7000, PrintType))
