@@ -111,7 +111,7 @@ Partial Public Module Norsk
             'Finner første journalrecord samt den sist utskrevne behndlingen for pasienten
             rs.Close()
             rs = New ADODB.Recordset
-            ' If no TKassen row matches, j stays 0 and the journal queries below look for TVRID 0.
+            ' If no TKassen row matches, j stays 0 and no journal line is read below.
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(strSQL, adoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
@@ -237,7 +237,7 @@ Partial Public Module Norsk
             ' nTreatmentCount keeps the count.
             lantall = 1
             Dim BillType As Norsk.OpusNRefType15 = nRefTakst
-            Do While Not rs.EOF
+            Do While j > 0 AndAlso Not rs.EOF
 
                 ' Refusjon values of 75 and up carry a second meaning, and myRefBel keeps the part
                 ' above 75. Refusjon 81 gives myRefBel 6, and a myRefBel of 6 halves the refund in
