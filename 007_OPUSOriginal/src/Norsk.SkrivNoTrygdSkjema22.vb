@@ -97,7 +97,7 @@ Partial Public Module Norsk
             rs = New Recordset
             ' Reads the claim row that the journal entry points to through TVRID. Its ID becomes
             ' the claim number used to select all treatment lines and is printed as the recipient
-            ' ID. If no row is found, Orto stays 0 and the lines are looked up with TVRID = 0.
+            ' ID. If no row is found, Orto stays 0 and no line is read below.
             SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(SQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
@@ -226,7 +226,7 @@ Partial Public Module Norsk
             I = 1
             Dim BillType As OpusNRefType15 = eRegningType
 
-            Do Until rs.EOF
+            Do While Orto > 0 AndAlso Not rs.EOF
 
                 Dim eOrtoProsentSingle As Integer
 
