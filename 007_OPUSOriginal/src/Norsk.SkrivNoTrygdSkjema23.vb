@@ -121,8 +121,7 @@ Partial Public Module Norsk
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             rsRef.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rsRef.EOF = False Then
-                ' If no TKassen row matches, lTKID stays 0, and the line queries below run with
-                ' TVRID = 0.
+                ' If no TKassen row matches, lTKID stays 0, and no line is read below.
                 lTKID = DataKonv.IkkeNullTall(rsRef.Fields.Item("ID").Value)
                 sDato = VB6.Format(DataKonv.IkkeNull(rsRef.Fields.Item("Dato").Value), "Short Date")
                 ' Loads the dentist from the journal's BID and RID. The line pages read
@@ -216,7 +215,7 @@ Partial Public Module Norsk
             Dim iRefusjon As Integer
             i = 1
             Dim BillType As OpusNRefType15 = nRefType
-            Do While rsRef.EOF = False
+            Do While lTKID > 0 AndAlso rsRef.EOF = False
                 ' A Refusjon of 75 or more carries the TUFKjort marker on top of the refund code.
                 ' Subtracting 75 leaves the code itself, so 81 gives 6, the code that the branches
                 ' below treat as a halved refund.
