@@ -83,8 +83,7 @@ Partial Public Module Norsk
             Rec1 = New ADODB.Recordset
             StrSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             Rec1.Open(StrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-            ' When no claim row is found, LID stays 0, and the line queries below run against
-            ' TVRID 0.
+            ' When no claim row is found, LID stays 0, and no line is read below.
             If (Not Rec1.EOF) Then
                 LID = (DataKonv.IkkeNullTall(Rec1("ID").Value))
 
@@ -200,7 +199,7 @@ Partial Public Module Norsk
             Dim Refund As Integer
             nrIntLoop = 1
             Dim BillType As OpusNRefType15 = oRegistryType
-            Do While Not Rec1.EOF
+            Do While LID > 0 AndAlso Not Rec1.EOF
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the base refund
                 ' code, so 81 gives Refund 6. It also switches oRegistryType to TUFKjort for that
                 ' row only; the other rows, the totals and both printed parts keep the bill's type.
