@@ -113,7 +113,7 @@ Partial Public Module Norsk
             teSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             Rs.Open(teSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             If Not Rs.EOF Then
-                ' If no claim row is found, tID stays 0 and the line queries select on TVRID = 0.
+                ' If no claim row is found, tID stays 0 and no line is read below.
                 tID = DataKonv.IkkeNullTall(Rs.Fields("ID").Value)
                 BehDato = VB6.Format(DataKonv.IkkeNull(Rs.Fields("Dato").Value), "Short Date")
                 ' This loads the dentist into WkrPrint. The name, phone, address and HPR fields on
@@ -214,7 +214,7 @@ Partial Public Module Norsk
             TotalEgenandel = 0
             i = 1
             Dim BillType As OpusNRefType15 = TypeReg
-            While Not Rs.EOF
+            While tID > 0 AndAlso Not Rs.EOF
                 'Calculate Percentage based
                 If BNum(Rs.Fields("Refusjon").Value) >= 75 Then
                     BehStart = Rs.Fields("Refusjon").Value - 75
