@@ -175,7 +175,7 @@ Partial Class InngGiro2
                     ' found.
                     GiroRs.MoveFirst()
 
-                    Status = DV.Rows(j).Cells.Item(9).Value
+                    Status = DV.Rows(j).Cells.Item(11).Value
 
                     GiroRs.Find("ID=" & Status, , ADODB.SearchDirectionEnum.adSearchForward)
                     If Not GiroRs.EOF Then
@@ -184,18 +184,18 @@ Partial Class InngGiro2
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Orange
 
                             ' purret siste purring
-                        ElseIf GiroRs.Fields("PurreStatus").Value >= 2 And
+                        ElseIf GiroRs.Fields("PurreStatus").Value >= 2 AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                 GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Magenta
 
                             ' purre 1
-                        ElseIf GiroRs.Fields("PurreStatus").Value = 1 And
+                        ElseIf GiroRs.Fields("PurreStatus").Value = 1 AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                 GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Red
 
 
                             ' ikke purret
-                        ElseIf (GiroRs.Fields("PurreStatus").Value = 0 Or IsDBNull(GiroRs.Fields("PurreStatus").Value)) And
+                        ElseIf (GiroRs.Fields("PurreStatus").Value = 0 Or IsDBNull(GiroRs.Fields("PurreStatus").Value)) AndAlso Not IsDBNull(GiroRs.Fields("NestePurring").Value) AndAlso
                                GiroRs.Fields("NestePurring").Value < Now Then
                             DV.Rows(j).DefaultCellStyle.BackColor = Color.Yellow
 
@@ -319,6 +319,11 @@ Partial Class InngGiro2
         Catch ex As Exception
             VisErr("FaktBet, Endre restbeløp")
             HandleError(ex)
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
         End Try
     End Sub
 

@@ -29,6 +29,7 @@ Partial Public Module JOURNAL1
         Dim strTmpTekst As String
         Dim strTmpTekst2 As String
         Dim strTmpUtskTekst As String
+        Dim bCallerCon As Boolean = Not tmpAdoCon Is Nothing
 
         strJR = ""
         strSQL = ""
@@ -74,9 +75,11 @@ Partial Public Module JOURNAL1
         ' These lengths limit Tekst to 5000 characters and UtskTekst to 80.
         If Len(strJR) > 5000 Then
             strJR = Left(strJR, 5000)
+            If (Len(strJR) - Len(strJR.TrimEnd("'"c))) Mod 2 = 1 Then strJR = Left(strJR, Len(strJR) - 1)
         End If
         If Len(strTmpUtskTekst) > 80 Then
             strTmpUtskTekst = Left(strTmpUtskTekst, 80)
+            If (Len(strTmpUtskTekst) - Len(strTmpUtskTekst.TrimEnd("'"c))) Mod 2 = 1 Then strTmpUtskTekst = Left(strTmpUtskTekst, Len(strTmpUtskTekst) - 1)
         End If
 
         strSQL = "UPDATE Journal SET Tekst = '" & strJR & "'" & IIf(strTmpUtskTekst <> "", ", UtskTekst = '" & strTmpUtskTekst & "'", "")
@@ -102,9 +105,14 @@ Partial Public Module JOURNAL1
 
         Exit Sub
 ErrorHandler:
-        ' Errors are shown here and not raised, so a caller inside a transaction carries on and
-        ' commits.
+        ' Errors are shown here. They are raised again only when the caller passed a connection, so
+        ' that caller can roll back its transaction.
+        Dim lngErrNo As Integer = Err.Number
+        Dim strErrDesc As String = Err.Description
         UserMessage.ShowError(Err.Number & " " & Err.Description & " Journal1: SetMakulerat")
+        If bCallerCon Then
+            Err.Raise(lngErrNo, , strErrDesc)
+        End If
     End Sub
 
     Public Function DeleteInvoiceAndOtherPayer(ByVal lngJRID As Integer, ByVal lngFaktID As Integer, ByVal lngPID As Integer, ByVal Plan As Boolean, ByVal bShowMsg As Boolean) As Boolean
@@ -113,6 +121,8 @@ ErrorHandler:
         Dim AdoCon2 As ADODB.Connection
         Dim Rec As ADODB.Recordset
         Dim strSQL As String
+        Dim strMakIDs As String = ""
+        Dim cmdMak As New ADODB.Command
         DeleteInvoiceAndOtherPayer = False
 
         If OKToDeleteInvoiceOtherPayer(lngJRID, lngFaktID, lngPID, Plan, bShowMsg) = True Then
@@ -144,6 +154,8 @@ ErrorHandler:
                 Do Until Rec.EOF
                     ' Passing AdoCon2 keeps the voiding inside this transaction.
                     SetMakulerat(Rec.Fields("ID").Value, AdoCon2)
+                    strMakIDs = strMakIDs & IIf(strMakIDs = "", "?", ",?")
+                    cmdMak.Parameters.Append(cmdMak.CreateParameter("", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, Rec.Fields("ID").Value))
                     Rec.MoveNext()
                 Loop
             End If
@@ -156,6 +168,12 @@ ErrorHandler:
                 AdoCon2.Execute("UPDATE DKDanmarkJournal SET ratereduction = 0 WHERE Journal_ID  IN (SELECT ID FROM Journal WHERE FaktID = " & lngFaktID & " AND PID=" & lngPID & ")")
             End If
             AdoCon2.Execute("UPDATE Journal SET Fakturert = 0, FaktID = NULL WHERE FaktID = " & lngFaktID & " And PID=" & lngPID)
+            ' Voided lines keep their never-invoice marking.
+            If strMakIDs <> "" Then
+                cmdMak.ActiveConnection = AdoCon2
+                cmdMak.CommandText = "UPDATE Journal SET Fakturert = " & CInt(enumFakturert.Dont_Invoice) & " WHERE ID IN (" & strMakIDs & ")"
+                cmdMak.Execute()
+            End If
             DeleteDivisionPayment(lngJRID, AdoCon2)
 
             AdoCon2.CommitTrans()

@@ -103,7 +103,8 @@ Partial Public Module Norsk
                 Else
                     ' With no linked lines the period is a single value formatted from the invoice
                     ' entry's Dato, not a "start - end" range.
-                    PeriodString = Format(rstKassen.Fields("Dato").Value, "mmyy")
+                    PeriodString = VB6.Format(rstKassen.Fields("Dato").Value, "mmyy")
+                    rstLinje.Close()
                 End If
             Else
                 ' Without an invoice entry, the logged-in worker and today's date are used
@@ -112,6 +113,7 @@ Partial Public Module Norsk
                 pvCID = pubCID
                 PeriodString = VB6.Format(DateTime.Today, "mmyy")
             End If
+            rstKassen.Close()
             rstKassen = Nothing
 
 
@@ -231,6 +233,7 @@ Partial Public Module Norsk
                 End If
                 rstKassen.MoveNext()
             End While
+            rstKassen.Close()
             rstKassen = Nothing
 
             'Henter regningens nr
@@ -403,7 +406,7 @@ Partial Public Module Norsk
         rpt = Nothing
         Application.DoEvents()
         ' Restores the logged-in worker so later printing does not keep the invoice's provider.
-        ' This is not reached from the error path.
+        ' The error path at feil restores it as well.
         WkrPrint.IniWorker(pubWID, pubCID)
         Return RegnR
 
@@ -412,6 +415,9 @@ feil:
         ' stands.
         VisErr("Norsk.SkrivNoSamleregning20")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
         Return RegnR
     End Function
 End Module

@@ -130,6 +130,7 @@ Partial Public Module Norsk
                     ' With no lines the period falls back to month and year of the invoice row as
                     ' four digits, MMyy. That is shorter than the date range form.
                     wPeriode = Format(rs.Fields("Dato").Value, "MMyy")
+                    rs1.Close()
                 End If
             Else
                 ' With no Kode 22000 row the current worker and clinic are used, and the period is
@@ -138,9 +139,10 @@ Partial Public Module Norsk
                 wRID = pubCID
                 wPeriode = VB6.Format(Date.Today, "mmyy")
             End If
+            rs.Close()
             rs = Nothing
-            ' This switches the print worker to the invoice's BID/RID. The normal exit switches
-            ' back to pubWID/pubCID.
+            ' This switches the print worker to the invoice's BID/RID. The normal exit and the
+            ' error handler switch back to pubWID/pubCID.
             WkrPrint.IniWorker(wBID, wRID)
 
             rs = New ADODB.Recordset
@@ -330,6 +332,7 @@ Partial Public Module Norsk
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The claim ID is the No column of the payment row. It stays empty for a blank form,
@@ -567,6 +570,9 @@ ErrorHandler:
         ' then.
         VisErr("Norsk.SkrivNoSamleregning22")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module

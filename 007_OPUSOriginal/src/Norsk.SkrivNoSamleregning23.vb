@@ -123,7 +123,8 @@ Partial Public Module Norsk
                     End If
                     rs_Trans.Close()
                 Else
-                    Period = Format(rs.Fields("Dato").Value, "mmyy")
+                    Period = VB6.Format(rs.Fields("Dato").Value, "mmyy")
+                    rs_Trans.Close()
                 End If
             Else
                 ' With no header line, the current worker and clinic are used and the period
@@ -131,6 +132,7 @@ Partial Public Module Norsk
                 BID = pubWID : CID = pubCID
                 Period = VB6.Format(Today, "mmyy")
             End If
+            rs.Close()
             rs = Nothing
 
             ' The parentheses pass copies, so IniWorker cannot change BID or CID. This loads
@@ -317,6 +319,7 @@ Partial Public Module Norsk
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The invoice number serves as report ID, bookmark and print job name.
@@ -450,6 +453,9 @@ Partial Public Module Norsk
 ErrorHandler:
         ErrMod.VisErr("Norsk.SkrivNoSamleregning23")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker((pubWID), (pubCID))
         Return rptReport
     End Function
 

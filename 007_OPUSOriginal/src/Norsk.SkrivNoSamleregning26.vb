@@ -75,7 +75,8 @@ Partial Public Module Norsk
                 Else
                     ' When the bill has no linked journal lines, the period is only the bill
                     ' line's own date.
-                    Dato = Format(rsFaktNr.Fields("Dato").Value, "mmyy")
+                    Dato = VB6.Format(rsFaktNr.Fields("Dato").Value, "mmyy")
+                    rs.Close()
                 End If
             Else
                 ' This bill is missing from the journal
@@ -83,11 +84,12 @@ Partial Public Module Norsk
                 CID = pubCID
                 Dato = VB6.Format(Today, "mmyy")
             End If
+            rsFaktNr.Close()
             rsFaktNr = Nothing
 
             ' This loads the bill's provider into the shared worker data (objWkr) used by the
-            ' header and footer. It is set back to pubWID/pubCID before the normal return, so the
-            ' current clinic's values are restored.
+            ' header and footer. It is set back to pubWID/pubCID before the function returns, so
+            ' the current clinic's values are restored.
             WkrPrint.IniWorker(WID, CID)
 
             rsFakt = New ADODB.Recordset
@@ -316,6 +318,7 @@ Partial Public Module Norsk
                 rsFakt.MoveNext()
 
             Loop
+            rsFakt.Close()
             rsFakt = Nothing
 
             ' The bill number printed on the form and used for the bookmark and print name comes
@@ -451,6 +454,9 @@ Partial Public Module Norsk
 ErrorHandler:
         VisErr("Norsk.SkrivNoSamleregning26")
         Err.Clear()
+        On Error GoTo -1
+        On Error Resume Next
+        WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
 End Module

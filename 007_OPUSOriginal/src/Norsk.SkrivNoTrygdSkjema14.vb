@@ -97,6 +97,7 @@ Partial Public Module Norsk
                     KommNavnAvPostnr(IkkeNull(rsP.Fields("PostalCode").Value))
                 End If
             End If
+            rsP.Close()
             rsP = New ADODB.Recordset
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rsP.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -177,7 +178,7 @@ Partial Public Module Norsk
 
             ' The count must use the same filter as the row query below. The arrays are sized from
             ' it, and rows are stored from index 1, so index 0 stays unused. With no TKassen row,
-            ' TVFkasseID is 0 and both queries look for TVRID = 0.
+            ' TVFkasseID is 0 and no row is read below.
             sSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & TVFkasseID & " AND Kode NOT IN (32000,32001,22400)"
             Dim nJournal As Long = sqlGet(sSQL, True, Nothing)
 
@@ -195,6 +196,7 @@ Partial Public Module Norsk
             ReDim fraHon3(nJournal)
             ReDim EkstraTenner(nJournal)
 
+            rsP.Close()
             rsP = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVFkasseID & " AND Kode NOT IN (32000,32001,22400)"
             rsP.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -202,17 +204,19 @@ Partial Public Module Norsk
             SumHonorar = 0 '-- akkumulativ
             SumEgenandel = 0 '-- akkumulativ
             Z = 1
+            Dim OpusNRefTypeOppgj As OpusNRefType14 = OpusNRefType
 
-            While Not rsP.EOF
+            While TVFkasseID > 0 AndAlso Not rsP.EOF
 
                 ' A Refusjon value of 75 or more marks a TUFKjort entry, and 75 is taken off to
-                ' get the base code: 81 gives 6. OpusNRefType is not reset per row, so once set
-                ' this holds for every later row, for the totals and for the page layout.
+                ' get the base code: 81 gives 6. TUFKjort holds for that row only; the next row,
+                ' the totals and the page layout use the claim's type again.
                 If BNum(rsP.Fields("Refusjon").Value) >= 75 Then
                     fraRefusjon = rsP.Fields("Refusjon").Value - 75
                     OpusNRefType = OpusNRefType14.TUFKjort
                 Else
                     fraRefusjon = rsP.Fields("Refusjon").Value
+                    OpusNRefType = OpusNRefTypeOppgj
                 End If
 
                 If Not IsDBNull(rsP.Fields("BehDato").Value) Then
@@ -537,7 +541,9 @@ Partial Public Module Norsk
 
                 rsP.MoveNext()
             End While
+            rsP.Close()
             rsP = Nothing
+            OpusNRefType = OpusNRefTypeOppgj
 
             ' The patient share total is zeroed after the loop for these claim types. The per-row
             ' share cells already filled stay on the page.
@@ -769,7 +775,7 @@ Partial Public Module Norsk
                         Else
                             Z = X
                         End If
-                        If fraDato(Z) <> "" Then
+                        If fraDato(X) <> "" Then
                             ' Field and control names are built from Z, so Z has to stay within
                             ' the 1 to 16 slots of the part II layout.
                             .Fields.Add("txtDate" & Z)
@@ -867,7 +873,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAdresse
                     .lblDentistPostOffice.Text = DentistPostAdresse
                     .lblID.Text = "ID: " & RecordNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     rCopyI.Document.Pages.AddRange(rCopyII.Document.Pages)
                 End With
@@ -1032,7 +1038,7 @@ Partial Public Module Norsk
                     Else
                         Z = X
                     End If
-                    If fraDato(Z) <> "" Then
+                    If fraDato(X) <> "" Then
                         .Fields.Add("txtDate" & Z)
                         .Fields("txtDate" & Z).Value = DateTime.Parse(fraDato(X).ToString).ToShortDateString
                         .Detail.Controls("txtDate" & Z).DataField = "txtDate" & Z
@@ -1122,13 +1128,18 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = DentistAdresse
                 .lblDentistPostOffice.Text = DentistPostAdresse
                 .lblID.Text = "ID: " & RecordNo
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                 .Run()
                 rCopyI.Document.Pages.AddRange(rCopyII.Document.Pages)
             End With
         Next ZPage
-        ' With both copies made, the returned document is copy II.
-        SkrivNoTrygdSkjema14 = rCopyI
+        ' With both copies made, the returned document is copy II, or without PrintRpt copy I
+        ' followed by copy II.
+        If CopyI And Not PrintRpt Then
+            SkrivNoTrygdSkjema14.Document.Pages.AddRange(rCopyI.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema14 = rCopyI
+        End If
         If PrintRpt Then
             PrintUI.PrintReport(rCopyI, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & RecordNo, PrintType.Trygdeskjema)
         End If
@@ -1139,6 +1150,9 @@ Partial Public Module Norsk
 ' the empty report or copy I.
 Err_Renamed:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema13")
+        If Not rsP Is Nothing Then
+            If rsP.State <> ADODB.ObjectStateEnum.adStateClosed Then rsP.Close()
+        End If
         Err.Clear()
 
     End Function

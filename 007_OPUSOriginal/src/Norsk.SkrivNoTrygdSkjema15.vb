@@ -102,9 +102,10 @@ Partial Public Module Norsk
             End If
 
             ''Henter deloppgjørsnr, og teller antall journallinjer
+            rsKasse.Close()
             rsKasse = New ADODB.Recordset
-            ' Reads the account row via Journal.TVRID. With no match TKassenID stays 0, and the
-            ' line queries then filter on TVRID = 0.
+            ' Reads the account row via Journal.TVRID. With no match TKassenID stays 0, and no
+            ' line is read below.
             SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rsKasse.Open(SQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If Not rsKasse.EOF Then
@@ -189,6 +190,7 @@ Partial Public Module Norsk
 
 
             ''Teller antall journallinjer
+            rsKasse.Close()
             SQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & (TKassenID) & " AND Kode NOT IN (32000,32001,22400)"
             ' This count must use the same filter as the SELECT that fills the line arrays. The
             ' arrays are sized from it, so a row returned but not counted would index past their
@@ -219,18 +221,20 @@ Partial Public Module Norsk
             SumRefus = 0
             SumEget = 0
             i = 1
-            While Not rsKasse.EOF
+            Dim OpusNRefTypeIDOppgj As OpusNRefType15 = OpusNRefTypeID
+            While TKassenID > 0 AndAlso Not rsKasse.EOF
 
                 Dim refusjon As Integer
                 ' A Refusjon value of 75 or more marks a TUF-run line. The code subtracts 75 to
                 ' get the underlying category (81 gives 6). It also switches OpusNRefTypeID to
-                ' TUFKjort. That variable is never reset inside the loop, so every later line, the
-                ' header images and the column layout all use TUFKjort from here on.
+                ' TUFKjort for that line only; the next line, the header images and the column
+                ' layout use the account's type again.
                 If mod_Tekniker.BNum(rsKasse.Fields("Refusjon").Value) >= 75 Then
                     refusjon = rsKasse.Fields("Refusjon").Value - 75
                     OpusNRefTypeID = OpusNRefType15.TUFKjort
                 Else
                     refusjon = rsKasse.Fields("Refusjon").Value
+                    OpusNRefTypeID = OpusNRefTypeIDOppgj
                 End If
 
                 If Not IsDBNull(rsKasse.Fields("BehDato").Value) Then
@@ -568,7 +572,9 @@ Partial Public Module Norsk
                 rsKasse.MoveNext()
             End While
 
+            rsKasse.Close()
             rsKasse = Nothing
+            OpusNRefTypeID = OpusNRefTypeIDOppgj
             ' SumEget is zeroed here, before the copy decision. So for non-refund-rate types, the
             ' refund-only group and BittF with 100, SumEget > 0 can never request Del II. Per-line
             ' own shares are still shown.
@@ -807,7 +813,7 @@ Partial Public Module Norsk
                         Else
                             i = intLinje
                         End If
-                        If sTempTann(i) <> "" Then
+                        If sTempTann(intLinje) <> "" Then
                             .Fields.Add("txtDate" & i)
                             ' The Short Date text is parsed again under the current culture. Text
                             ' that is not a date jumps to Feil.
@@ -933,7 +939,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & s24
                     ' The HPR number here comes from the loaded worker. The one on the main form
                     ' comes from TKassen.HPR.
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                     .Run()
 
@@ -942,7 +948,8 @@ Partial Public Module Norsk
             Next resPageloop
 
 
-            ' If Del II is also built, this return value is replaced by it.
+            ' If Del II is also built, it replaces this return value, or without PrintRpt is
+            ' added to it.
             SkrivNoTrygdSkjema15 = oTrygg1
             If PrintRpt Then
                 ' The job name is the document name followed directly by the account ID, for
@@ -1096,7 +1103,7 @@ Partial Public Module Norsk
                         Else
                             i = intLinje
                         End If
-                        If sTempTann(i) <> "" Then
+                        If sTempTann(intLinje) <> "" Then
                             .Fields.Add("txtDate" & i)
                             .Fields("txtDate" & i).Value = Date.Parse(sTempTann(intLinje).ToString).ToShortDateString
 
@@ -1208,7 +1215,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAdr
                     .lblDentistPostOffice.Text = DentistPostNr
                     .lblID.Text = "ID: " & s24
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                     .Run()
 
@@ -1217,7 +1224,11 @@ Partial Public Module Norsk
             Next resPageloop
 
 
-            SkrivNoTrygdSkjema15 = oTrygg1
+            If bPrintCopy2 And Not PrintRpt Then
+                SkrivNoTrygdSkjema15.Document.Pages.AddRange(oTrygg1.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema15 = oTrygg1
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(oTrygg1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & s24, PrintType.Standard)
             End If
@@ -1231,6 +1242,7 @@ Feil:
         ' last assigned report.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema15")
         Err.Clear()
+        If rsKasse IsNot Nothing AndAlso rsKasse.State <> ADODB.ObjectStateEnum.adStateClosed Then rsKasse.Close()
 
     End Function
 

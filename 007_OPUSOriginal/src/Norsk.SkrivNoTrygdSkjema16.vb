@@ -14,9 +14,9 @@ Partial Public Module Norsk
                             Optional ByVal TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         ' Builds the refund claim form for one journal entry as a front page plus detail pages of
         ' 16 lines each. It can build copy I, copy II, both or neither, and returns the last
-        ' report built. A jrID of 0 or less gives both copies as one blank page each. Any runtime
-        ' error is shown by ErrMod.VisErr, and the function then returns whatever report had been
-        ' assigned by that point.
+        ' report built (both copies when PrintRpt is off). A jrID of 0 or less gives both copies
+        ' as one blank page each. Any runtime error is shown by ErrMod.VisErr, and the function
+        ' then returns whatever report had been assigned by that point.
         On Error GoTo errHandler
 
         Dim rs As ADODB.Recordset
@@ -100,7 +100,8 @@ Partial Public Module Norsk
             End If
 
             ' The claim header (TKassen) is joined through Journal.TVRID. If no row is found,
-            ' _TVRID stays 0 and the line queries below filter on 0.
+            ' _TVRID stays 0 and no line is read below.
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " & _
                      "FROM TKassen LEFT JOIN Journal " & _
@@ -197,6 +198,7 @@ Partial Public Module Norsk
             ReDim _ownRisk(_Records)
             ReDim _antall(_Records)
 
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & _TVRID & " AND Kode NOT IN (32000,32001,22400)"
 
@@ -205,15 +207,17 @@ Partial Public Module Norsk
             _totalDiv = 0
 
             j = 1
-            Do Until rs.EOF
+            Dim _refTypeOppgj As OpusNRefType15 = _refType
+            Do While _TVRID > 0 AndAlso Not rs.EOF
                 ' A Refusjon value of 75 or more is reduced by 75 into _total. It also switches
-                ' _refType to TUFKjort, and that type then stays for every later row and for the
-                ' whole form.
+                ' _refType to TUFKjort for that row only; the next row and the whole form use
+                ' the claim's type again.
                 If mod_Tekniker.BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     _total = rs.Fields("Refusjon").Value - 75
                     _refType = OpusNRefType15.TUFKjort
                 Else
                     _total = rs.Fields("Refusjon").Value
+                    _refType = _refTypeOppgj
                 End If
 
                 ' BehDato is the line date when present. Otherwise the journal date is used.
@@ -569,7 +573,9 @@ Partial Public Module Norsk
                 j = j + 1
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
+            _refType = _refTypeOppgj
 
             ' Own risk is not totalled for types that are not refund-takst types.
             If Not IsRefTakst16(_refType) Then
@@ -807,7 +813,7 @@ Partial Public Module Norsk
                         Else
                             _antsjekk = j
                         End If
-                        If _date(_antsjekk) <> "" Then
+                        If _date(j) <> "" Then
                             ' The detail section needs controls named txtDate1 to txtDate16, and
                             ' likewise for Tooth, Text, Rate, Refund, OwnRisk and Antall. Each
                             ' field is bound to its control by that name.
@@ -924,7 +930,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & _TotalMask
                     ' Detail pages take the HPR number from WkrPrint.ProviderID. The front page
                     ' uses the claim's HPR field.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     ' Detail pages are appended to the front page, so each copy becomes one
                     ' document.
@@ -941,7 +947,8 @@ Partial Public Module Norsk
         ' Copy II repeats copy I. Only the copy markers and the document name differ.
         If bPrint2 Then
             Dim _TotalDokks As Integer
-            ' rpt is reused, so when both copies are built, the function returns copy II.
+            ' rpt is reused, so when both copies are built, the function returns copy II, or
+            ' without PrintRpt copy I followed by copy II.
             rpt = New rptNoTRefusjon161
             With rpt
                 .ID = CLng(_TotalMask)
@@ -1080,7 +1087,7 @@ Partial Public Module Norsk
                         Else
                             _antsjekk = j
                         End If
-                        If _date(_antsjekk) <> "" Then
+                        If _date(j) <> "" Then
                             .Fields.Add("txtDate" & CStr(_antsjekk))
                             .Fields("txtDate" & CStr(_antsjekk)).Value = Date.Parse(_date(j).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & CStr(_antsjekk)).DataField = "txtDate" & CStr(_antsjekk)
@@ -1185,13 +1192,17 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = _dentistAddress1
                     .lblDentistPostOffice.Text = _dentistAddressCity
                     .lblID.Text = "ID: " & _TotalMask
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
 
                     .Run()
                     rpt.Document.Pages.AddRange(rptDet2.Document.Pages)
                 End With
             Next
-            SkrivNoTrygdSkjema16 = rpt
+            If bPrint1 And Not PrintRpt Then
+                SkrivNoTrygdSkjema16.Document.Pages.AddRange(rpt.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema16 = rpt
+            End If
 
             If PrintRpt Then
                 PrintUI.PrintReport(rpt, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & _TotalMask, CType(7000, OPUS.UI.General.PrintType))
@@ -1204,6 +1215,10 @@ Partial Public Module Norsk
 errHandler:
         ' The error is shown and cleared, and the function returns its last assigned value.
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema16")
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+            rs = Nothing
+        End If
         Err.Clear()
     End Function
 

@@ -125,6 +125,7 @@ Partial Public Module Norsk
 
             '*******************************************************
             'Henter inn trygdekassen sine data
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -237,6 +238,7 @@ Partial Public Module Norsk
             ReDim dblTEgenandel(lngAntTakster)
             ReDim strAntall(lngAntTakster)
 
+            rs.Close()
             rs = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & sysID & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -249,17 +251,19 @@ Partial Public Module Norsk
                 TotalEgenandel = 0
 
                 i = 1
+                Dim refusjonstypeOppgj As OpusNRefType15 = refusjonstype
 
-                Do While Not .EOF
+                Do While sysID > 0 AndAlso Not .EOF
 
                     ' Refusjon values of 75 or more carry an offset of 75, so 81 gives intProsent
-                    ' 6. Such a row also switches refusjonstype to TUFKjort, and nothing sets it
-                    ' back. Every later row, the totals and the form layout then use TUFKjort.
+                    ' 6. Such a row also switches refusjonstype to TUFKjort for that row only. The
+                    ' next row, the totals and the form layout use the claim's type again.
                     If BNum(.Fields("Refusjon").Value) >= 75 Then
                         intProsent = .Fields("Refusjon").Value - 75
                         refusjonstype = OpusNRefType15.TUFKjort
                     Else
                         intProsent = .Fields("Refusjon").Value
+                        refusjonstype = refusjonstypeOppgj
                     End If
 
                     ' The treatment date is used when present, and the journal date stands in when
@@ -603,7 +607,9 @@ Partial Public Module Norsk
 
                     .MoveNext()
                 Loop
+                refusjonstype = refusjonstypeOppgj
             End With
+            rs.Close()
             rs = Nothing
 
             ' Only the total share is cleared here and in the steps below. The row shares already
@@ -872,7 +878,7 @@ VidereUtskrift:
                             lngID = j
                         End If
 
-                        If strTBetaltDato(lngID) <> "" Then
+                        If strTBetaltDato(j) <> "" Then
                             .Fields.Add("txtDate" & lngID)
                             ' The Short Date text is parsed back under the same current culture
                             ' that wrote it.
@@ -988,7 +994,7 @@ VidereUtskrift:
                     .lblDentistAddress.Text = strWkrAdr
                     .lblDentistPostOffice.Text = strWkrPostnr
                     .lblID.Text = "ID: " & strID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknad
                     .Run()
                     rptDelI.Document.Pages.AddRange(rptDelII.Document.Pages)
@@ -996,8 +1002,9 @@ VidereUtskrift:
 
             Next
 
-            ' If bEB is also set, this value is replaced below, so the caller receives only the
-            ' second set. The first set reaches paper only through PrintRpt.
+            ' If bEB is also set, the second set is added to this value below when PrintRpt is
+            ' off; with PrintRpt the caller receives the second set, and the first reaches paper
+            ' here.
             SkrivNoTrygdSkjema17 = rptDelI
 
             If PrintRpt Then
@@ -1187,7 +1194,7 @@ VidereUtskrift:
                         lngID = j
                     End If
 
-                    If strTBetaltDato(lngID) <> "" Then
+                    If strTBetaltDato(j) <> "" Then
                         .Fields.Add("txtDate" & lngID)
                         .Fields("txtDate" & lngID).Value = Date.Parse(strTBetaltDato(j).ToString).ToShortDateString ' F.eks 1.1.2009
                         .Detail.Controls("txtDate" & lngID).DataField = "txtDate" & lngID
@@ -1292,7 +1299,7 @@ VidereUtskrift:
                 .lblDentistAddress.Text = strWkrAdr
                 .lblDentistPostOffice.Text = strWkrPostnr
                 .lblID.Text = "ID: " & strID
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
 
                 .Run()
                 rptDelI.Document.Pages.AddRange(rptDelII.Document.Pages)
@@ -1301,7 +1308,11 @@ VidereUtskrift:
 
         Next
 
-        SkrivNoTrygdSkjema17 = rptDelI
+        If bDM And Not PrintRpt Then
+            SkrivNoTrygdSkjema17.Document.Pages.AddRange(rptDelI.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema17 = rptDelI
+        End If
 
         If PrintRpt Then
             OPUS.UI.General.PrintUI.PrintReport(rptDelI, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strID, CType(7000, OPUS.UI.General.PrintType))
@@ -1313,6 +1324,9 @@ VidereUtskrift:
 VisFeil:
         ' The error is shown and cleared here, not raised again.
         VisErr("Norsk.SkrivNoTrygdSkjema17")
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        End If
         Err.Clear()
     End Function
 

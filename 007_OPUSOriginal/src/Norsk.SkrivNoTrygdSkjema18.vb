@@ -105,8 +105,9 @@ Partial Public Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rs.Fields("PostalCode").Value))
                 End If
             End If
+            rs.Close()
             rs = New Recordset
-            ' Without a TKassen row iTvrID stays 0, and the later queries look for TVRID 0.
+            ' Without a TKassen row iTvrID stays 0, and no row is read below.
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             If Not rs.EOF Then
@@ -198,6 +199,7 @@ Partial Public Module Norsk
             ReDim sOR(maxTeeth)
             ReDim sKS(maxTeeth)
             ReDim strCodeX(maxTeeth)
+            rs.Close()
             rs = New Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(iTvrID) & " AND Kode NOT IN (32000,32001,22400)"
             rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -205,17 +207,19 @@ Partial Public Module Norsk
             iSumRefund = 0
             iSumOwnRisk = 0
             iTeeth = 1
-            While Not rs.EOF
+            Dim iRegningstypeOppgj As OpusNRefType15 = iRegningstype
+            While iTvrID > 0 AndAlso Not rs.EOF
                 Dim iRefusion As Integer
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the refusion
                 ' code, so 81 is read as code 6. Such a row switches iRegningstype to TUFKjort for
-                ' itself, every later row, the totals, the print choice and the layout. Rows read
-                ' before it keep the type read from TKassen.
+                ' itself only. Every other row, the totals, the print choice and the layout keep
+                ' the type read from TKassen.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     iRefusion = CInt(rs.Fields("Refusjon").Value - 75)
                     iRegningstype = OpusNRefType15.TUFKjort
                 Else
                     iRefusion = CInt(rs.Fields("Refusjon").Value)
+                    iRegningstype = iRegningstypeOppgj
                 End If
                 If Not IsDBNull(rs.Fields("BehDato").Value) Then
                     sDate(iTeeth) = Format(DataKonv.IkkeNull(rs.Fields("BehDato").Value), "Short Date")
@@ -541,7 +545,9 @@ Partial Public Module Norsk
                 iTeeth += 1
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
+            iRegningstype = iRegningstypeOppgj
             ' The own-risk total is zeroed here and at 492 and 500, before the print choice below.
             ' For these bill types own risk therefore never asks for part II on a real account.
             ' The own-risk total printed on the form and used in CanvasTag is then 0.
@@ -757,7 +763,7 @@ Partial Public Module Norsk
                         Else
                             iTeeth = i
                         End If
-                        If sDate(iTeeth) <> "" Then
+                        If sDate(i) <> "" Then
                             .Fields.Add("txtDate" & CStr(iTeeth))
                             ' The date was stored as Short Date text and is parsed back under the
                             ' current culture. Both steps must use the same culture, or Date.Parse
@@ -851,7 +857,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sTannlegeAdr
                     .lblDentistPostOffice.Text = sTannlegePostnr
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknad
                     .Run()
                     Rpt.Document.Pages.AddRange(rpt2.Document.Pages)
@@ -1003,7 +1009,7 @@ Partial Public Module Norsk
                         Else
                             iTeeth = i
                         End If
-                        If sDate(iTeeth) <> "" Then
+                        If sDate(i) <> "" Then
                             .Fields.Add("txtDate" & CStr(iTeeth))
                             .Fields("txtDate" & CStr(iTeeth)).Value = Date.Parse(sDate(i).ToString()).ToShortDateString()
                             CType(.Detail, Detail).Controls("txtDate" & CStr(iTeeth)).DataField = "txtDate" & CStr(iTeeth)
@@ -1086,13 +1092,17 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sTannlegeAdr
                     .lblDentistPostOffice.Text = sTannlegePostnr
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     Rpt.Document.Pages.AddRange(rpt2.Document.Pages)
                 End With
             Next
-            SkrivNoTrygdSkjema18 = Rpt 'Added to return the report Part II in special cases.
+            If bPrintA And Not PrintRpt Then
+                SkrivNoTrygdSkjema18.Document.Pages.AddRange(Rpt.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema18 = Rpt 'Added to return the report Part II in special cases.
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(Rpt, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sID, CType(7000, PrintType))
             End If
@@ -1103,6 +1113,7 @@ Partial Public Module Norsk
 ' Err is cleared after ErrMod.VisErr, and the function returns whatever was last assigned to it.
 ' That is the empty placeholder, or a report that may be only partly filled.
 feil:
+        If Not rs Is Nothing AndAlso rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema18")
         Err.Clear()
     End Function

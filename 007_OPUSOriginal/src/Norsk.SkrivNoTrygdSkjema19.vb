@@ -105,6 +105,8 @@ Partial Public Module Norsk
                 End If
             End If
 
+            m.Close()
+
             'TKassen, for LegeDiagnose, DirekteOppgjor, TannBeh. og NyPasient
             m = New Recordset
             ' j, the TKassen id read here, keys every later line query; if no row matches, it
@@ -213,6 +215,7 @@ Partial Public Module Norsk
             'dr() Txt
             'dv() OwnRisk
 
+            m.Close()
             m = New Recordset
             k = "SELECT * FROM Journal WHERE Journal.TVRID = " & j & " AND Kode NOT IN (32000,32001,22400)"
             m.Open(k, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -221,18 +224,20 @@ Partial Public Module Norsk
             SumRef = 0
 
             i = 1
-            Do While Not m.EOF
+            Dim NrReimbTypeOppgj As OpusNRefType15 = NrReimbType
+            Do While j > 0 AndAlso Not m.EOF
 
                 ' Refusjon values of 75 and up hold the line percent offset by 75; 81, for
                 ' example, gives a line percent of 6.
                 If BNum(m.Fields("Refusjon").Value) >= 75 Then
                     'Check for 'tilskudd utenfor tann. fellesskap' and temporary add refund amount for display purposes b4 regularization
                     iLineRefPercent = m.Fields("Refusjon").Value - 75
-                    ' NrReimbType is not reset for each line. After the first such line, every
-                    ' later line, the sums and the ticked boxes are all handled as TUFKjort.
+                    ' NrReimbType is TUFKjort for this line only. The next line, the sums and the
+                    ' ticked boxes use the claim's type again.
                     NrReimbType = OpusNRefType15.TUFKjort
                 Else
                     iLineRefPercent = m.Fields("Refusjon").Value
+                    NrReimbType = NrReimbTypeOppgj
                 End If
 
                 'Found faulty dates
@@ -564,7 +569,9 @@ Partial Public Module Norsk
                 m.MoveNext()
             Loop
 
+            m.Close()
             m = Nothing
+            NrReimbType = NrReimbTypeOppgj
 
             ' The patient share total is cleared for types outside IsRefTakst16, for the types
             ' listed below and for BittF. It then adds nothing to sDateNoRef, the canvas tag or
@@ -810,7 +817,7 @@ Partial Public Module Norsk
                             l = j
                         End If
 
-                        If dDato(l) <> "" Then
+                        If dDato(j) <> "" Then
                             .Fields.Add("txtDate" & l)
                             .Fields("txtDate" & l).Value = DateTime.Parse(dDato(j).ToString()).ToShortDateString()
                             .Detail.Controls("txtDate" & l).DataField = "txtDate" & l
@@ -923,7 +930,7 @@ Partial Public Module Norsk
                     .lblID.Text = "ID: " & sID
                     ' Taken from the worker loaded for the claim, while the cover page shows the
                     ' HPR stored in TKassen.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknader
 
                     .Run()
@@ -1099,7 +1106,7 @@ Partial Public Module Norsk
                             l = j
                         End If
 
-                        If dDato(l) <> "" Then
+                        If dDato(j) <> "" Then
                             .Fields.Add("txtDate" & l)
                             .Fields("txtDate" & l).Value = DateTime.Parse(dDato(j).ToString()).ToShortDateString()
                             .Detail.Controls("txtDate" & l).DataField = "txtDate" & l
@@ -1200,14 +1207,18 @@ Partial Public Module Norsk
                     .lblDentistPostOffice.Text = sDentistPostOffice
 
                     .lblID.Text = "ID: " & sID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     rpt1.Document.Pages.AddRange(rpt2.Document.Pages)
                 End With
             Next i
 
-            SkrivNoTrygdSkjema19 = rpt1
+            If bMultiple = True And PrintRpt = False Then
+                SkrivNoTrygdSkjema19.Document.Pages.AddRange(rpt1.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema19 = rpt1
+            End If
 
             If PrintRpt = True Then
                 'Ver 1.0.105
@@ -1220,6 +1231,9 @@ Partial Public Module Norsk
 err:
         Call VisErr("Norsk.SkrivNoTrygdSkjema19")
         Err.Clear()
+        If Not m Is Nothing Then
+            If m.State <> ObjectStateEnum.adStateClosed Then m.Close()
+        End If
 
     End Function
 

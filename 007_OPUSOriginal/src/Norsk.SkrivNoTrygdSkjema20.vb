@@ -109,6 +109,7 @@ Partial Public Module Norsk
 
             End If
 
+            rsAP.Close()
             rsAP = New ADODB.Recordset
             strJount = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID" & _
                         " WHERE Journal.ID = " & jrID
@@ -241,6 +242,7 @@ Partial Public Module Norsk
             ReDim aRateHonDiff(vRad)
             ReDim aFactorX(vRad)
 
+            rsAP.Close()
             rsAP = New ADODB.Recordset
 
             strJount = "SELECT * FROM Journal WHERE Journal.TVRID = " & lngTvrID & _
@@ -251,18 +253,20 @@ Partial Public Module Norsk
             decTotRate = 0
             decTotRefusjon = 0
             i = 1
+            Dim iRegTypeOppgj As OpusNRefType15 = iRegType
 
-            While Not rsAP.EOF
+            While lngTvrID > 0 AndAlso Not rsAP.EOF
 
                 ' A Refusjon value of 75 or more is read as the value minus 75, and the bill type
                 ' is switched to TUFKjort. For example, 81 becomes 6 with TUFKjort. iRegType is
-                ' not reset for later rows, so from that row on every line, every total and the
-                ' cover page checkboxes are handled as TUFKjort.
+                ' TUFKjort for that row only; the next row, every total and the cover page
+                ' checkboxes use the bill's type again.
                 If mod_Tekniker.BNum(rsAP.Fields("Refusjon").Value) >= 75 Then
                     iNoRefusjon = rsAP.Fields("Refusjon").Value - 75
                     iRegType = OpusNRefType15.TUFKjort
                 Else
                     iNoRefusjon = rsAP.Fields("Refusjon").Value
+                    iRegType = iRegTypeOppgj
                 End If
 
                 ' BehDato is used when present, otherwise the journal date.
@@ -613,7 +617,9 @@ Partial Public Module Norsk
                 rsAP.MoveNext()
             End While
 
+            rsAP.Close()
             rsAP = Nothing
+            iRegType = iRegTypeOppgj
 
             ' Assigning Nothing to a Decimal sets it to 0. These blocks clear the patient share
             ' total for bill types that do not carry one on the form.
@@ -867,7 +873,7 @@ Partial Public Module Norsk
                             intSeq = i
                         End If
 
-                        If aDate(intSeq) <> "" Then
+                        If aDate(i) <> "" Then
                             .Fields.Add("txtDate" & intSeq)
                             ' The date is parsed back with the current culture, so this relies on
                             ' the Short Date text written earlier in the same culture.
@@ -983,7 +989,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = strDentistAdr
                     .lblDentistPostOffice.Text = strDentistPostPlace
                     .lblID.Text = "ID: " & strJournalID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknad
 
                     .Run()
@@ -1170,7 +1176,7 @@ Partial Public Module Norsk
                         intSeq = i
                     End If
 
-                    If aDate(intSeq) <> "" Then
+                    If aDate(i) <> "" Then
 
                         .Fields.Add("txtDate" & intSeq)
                         .Fields("txtDate" & intSeq).Value = Date.Parse(aDate(i).ToString).ToShortDateString
@@ -1278,7 +1284,7 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = strDentistAdr
                 .lblDentistPostOffice.Text = strDentistPostPlace
                 .lblID.Text = "ID: " & strJournalID
-                .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
 
                 .Run()
 
@@ -1287,7 +1293,11 @@ Partial Public Module Norsk
             End With
         Next
 
-        SkrivNoTrygdSkjema20 = rptPart1
+        If bShowTotal = True And PrintRpt = False Then
+            SkrivNoTrygdSkjema20.Document.Pages.AddRange(rptPart1.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema20 = rptPart1
+        End If
 
         If PrintRpt = True Then
             PrintUI.PrintReport(rptPart1, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strJournalID, CType(7000, PrintType))
@@ -1299,6 +1309,7 @@ Partial Public Module Norsk
 
 ' The error is shown and cleared here, and the function then returns.
 ErrorHandler:
+        If Not rsAP Is Nothing AndAlso rsAP.State = ADODB.ObjectStateEnum.adStateOpen Then rsAP.Close()
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema20")
         Err.Clear()
 

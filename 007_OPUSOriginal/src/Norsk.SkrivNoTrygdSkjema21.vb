@@ -109,8 +109,9 @@ Partial Public Module Norsk
 
             End If
             'Finner første journalrecord samt den sist utskrevne behndlingen for pasienten
+            rs.Close()
             rs = New ADODB.Recordset
-            ' If no TKassen row matches, j stays 0 and the journal queries below look for TVRID 0.
+            ' If no TKassen row matches, j stays 0 and no journal line is read below.
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(strSQL, adoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
@@ -223,6 +224,7 @@ Partial Public Module Norsk
             ReDim nTreatmentRefund(lantall)
             ReDim nTreatmentOwnRisk(lantall)
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' This filter must stay identical to the COUNT query above. A row the count did not
             ' include would index past the array bounds and end in errHndl.
@@ -234,20 +236,21 @@ Partial Public Module Norsk
             ' From here lantall is the 1-based row index into the arrays, no longer the row count;
             ' nTreatmentCount keeps the count.
             lantall = 1
-            Do While Not rs.EOF
+            Dim BillType As Norsk.OpusNRefType15 = nRefTakst
+            Do While j > 0 AndAlso Not rs.EOF
 
                 ' Refusjon values of 75 and up carry a second meaning, and myRefBel keeps the part
                 ' above 75. Refusjon 81 gives myRefBel 6, and a myRefBel of 6 halves the refund in
                 ' the branches below.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     myRefBel = rs.Fields("Refusjon").Value - 75
-                    ' The switch to TUFKjort is not undone for later rows. Once any row has a
-                    ' Refusjon of 75 or more, every following row uses TUFKjort, and so do all
-                    ' choices made after the loop: own-risk totals, ticked boxes, columns and
-                    ' sums.
+                    ' The switch to TUFKjort holds for this row only. The other rows and the
+                    ' choices made after the loop (own-risk totals, ticked boxes, columns and
+                    ' sums) keep the bill's category.
                     nRefTakst = OpusNRefType15.TUFKjort
                 Else
                     myRefBel = rs.Fields("Refusjon").Value
+                    nRefTakst = BillType
                 End If
 
                 ' The treatment date falls back to the journal Dato when BehDato is null.
@@ -611,7 +614,9 @@ Partial Public Module Norsk
 
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
+            nRefTakst = BillType
 
             ' The own-risk total is forced to 0 whenever IsRefTakst16 is false, for the categories
             ' listed below, for BittF and for PerioB. Only the remaining IsRefTakst16 categories
@@ -906,7 +911,7 @@ Partial Public Module Norsk
                         End If
 
                         'Skrive ut data på siktelige plasser i skjema
-                        If nTreatmentDate(j) <> "" Then
+                        If nTreatmentDate(i) <> "" Then
                             .Fields.Add("txtDate" & j)
                             .Fields("txtDate" & j).Value = Date.Parse(nTreatmentDate(i).ToString).ToShortDateString()
 
@@ -1021,7 +1026,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = strDentAddr
                     .lblDentistPostOffice.Text = strDentPostNr
                     .lblID.Text = "ID: " & nPatID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = strMerknadTekst
                     .Run()
                     ' Line pages are appended to the first page's document, so one report holds
@@ -1209,7 +1214,7 @@ Partial Public Module Norsk
                     End If
 
                     'Skrive ut data på siktelige plasser i skjema
-                    If nTreatmentDate(j) <> "" Then
+                    If nTreatmentDate(i) <> "" Then
                         .Fields.Add("txtDate" & j)
                         .Fields("txtDate" & j).Value = Date.Parse(nTreatmentDate(i).ToString).ToShortDateString()
 
@@ -1309,13 +1314,17 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = strDentAddr
                 .lblDentistPostOffice.Text = strDentPostNr
                 .lblID.Text = "ID: " & nPatID
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                 .Run()
                 rptA.Document.Pages.AddRange(rptB.Document.Pages)
             End With
         Next
 
-        rpt = rptA
+        If nul201 And Not PrintRpt Then
+            rpt.Document.Pages.AddRange(rptA.Document.Pages)
+        Else
+            rpt = rptA
+        End If
 
         ' Part II is printed by a separate call under its own name, so the two parts go out as
         ' separate jobs.
@@ -1323,9 +1332,9 @@ Partial Public Module Norsk
         System.Windows.Forms.Application.DoEvents()
 
         Return rpt
-' rpt is the empty report from the top, a finished Part I, or a finished Part II. The pages of a
-' part that failed midway are never returned, because rpt is assigned only after a part's loop
-' completes.
+' rpt is the empty report from the top, a finished Part I, a finished Part II, or without PrintRpt
+' both parts. The pages of a part that failed midway are never returned, because rpt is assigned
+' only after a part's loop completes.
 errHndl:
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema21")
         Err.Clear()

@@ -93,10 +93,11 @@ Partial Public Module Norsk
                 End If
             End If
             'Orto nr. Sant-Patri hentes:
+            rs.Close()
             rs = New Recordset
             ' Reads the claim row that the journal entry points to through TVRID. Its ID becomes
             ' the claim number used to select all treatment lines and is printed as the recipient
-            ' ID. If no row is found, Orto stays 0 and the lines are looked up with TVRID = 0.
+            ' ID. If no row is found, Orto stays 0 and no line is read below.
             SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             rs.Open(SQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
@@ -215,6 +216,7 @@ Partial Public Module Norsk
             ReDim intAntall(nRecCount)
 
             SQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & Orto & " AND Kode NOT IN (32000,32001,22400)"
+            rs.Close()
             rs = New Recordset
             rs.Open(SQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
@@ -222,19 +224,21 @@ Partial Public Module Norsk
             nTotOwnRisk = 0
 
             I = 1
+            Dim BillType As OpusNRefType15 = eRegningType
 
-            Do Until rs.EOF
+            Do While Orto > 0 AndAlso Not rs.EOF
 
                 Dim eOrtoProsentSingle As Integer
 
                 ' A Refusjon code of 75 or more is a base code plus 75, e.g. 81 gives code 6. It
-                ' also switches eRegningType to TUFKjort. That switch is never undone, so it
-                ' applies to every later line, to the totals and to the checkboxes on the form.
+                ' also switches eRegningType to TUFKjort for that line only. The other lines, the
+                ' totals and the checkboxes on the form keep the bill's type.
                 If BNum(rs.Fields("Refusjon").Value) >= 75 Then
                     eOrtoProsentSingle = rs.Fields("Refusjon").Value - 75
                     eRegningType = OpusNRefType15.TUFKjort
                 Else
                     eOrtoProsentSingle = rs.Fields("Refusjon").Value
+                    eRegningType = BillType
                 End If
 
                 '1010 15.04.18 Bruker tekst fra journal nå - bedre løsning:
@@ -453,7 +457,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 rate(I) = ""
-                                refund(I) = DataKonv.IkkeNullTall(rs.Fields("FKHon2").Value) / 100 * 80
+                                refund(I) = System.Math.Floor(BNum(rs.Fields("FKHon2").Value) / 100 * 80)
                                 If eRegningType = OpusNRefType15.PerioB Then
                                     ownrisk(I) = 0
                                 Else
@@ -574,7 +578,9 @@ Partial Public Module Norsk
                 I = I + 1
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
+            eRegningType = BillType
             ' The patient-share total survives only for types where IsRefTakst16 is true that are
             ' outside the list below and are neither BittF nor PerioB. This zeroing must stay
             ' before the part decision, which tests nTotOwnRisk > 0.
@@ -836,7 +842,7 @@ Partial Public Module Norsk
                             I = iRow
                         End If
 
-                        If dates(I) <> "" Then
+                        If dates(iRow) <> "" Then
                             .Fields.Add("txtDate" & I)
                             ' The date is parsed back from the short-date text made earlier under
                             ' the same culture, then printed as a short date again.
@@ -942,7 +948,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAddr
                     .lblDentistPostOffice.Text = sPostAddr
                     .lblID.Text = "ID: " & sRecipientNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = sMerknad
                     .Run()
                     rptTrygd0601.Document.Pages.AddRange(rptTrygd0602.Document.Pages)
@@ -1117,7 +1123,7 @@ Partial Public Module Norsk
                         Else
                             I = iRow
                         End If
-                        If dates(I) <> "" Then
+                        If dates(iRow) <> "" Then
                             .Fields.Add("txtDate" & I)
                             .Fields("txtDate" & I).Value = Date.Parse(dates(iRow).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & I).DataField = "txtDate" & I
@@ -1210,7 +1216,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAddr
                     .lblDentistPostOffice.Text = sPostAddr
                     .lblID.Text = "ID: " & sRecipientNo
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
 
                     rptTrygd0601.Document.Pages.AddRange(rptTrygd0602.Document.Pages)
@@ -1219,7 +1225,11 @@ Partial Public Module Norsk
             Next
 
 
-            SkrivNoTrygdSkjema22 = rptTrygd0601
+            If bForceNew And Not PrintRpt Then
+                SkrivNoTrygdSkjema22.Document.Pages.AddRange(rptTrygd0601.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema22 = rptTrygd0601
+            End If
             If PrintRpt Then
                 PrintUI.PrintReport(rptTrygd0601, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sRecipientNo, PrintType.CheckSilentSet)
             End If
@@ -1229,6 +1239,7 @@ Partial Public Module Norsk
         Exit Function
 
 ErrorHandler:
+        If Not rs Is Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
         ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema22")
         Err.Clear()
 

@@ -21,9 +21,9 @@ Partial Public Module Norsk
     ''' <summary>
     ''' Builds the dental refund form for journal jrID: a header report with patient, dentist and
     ''' category, then one line report per 16 treatment lines, appended as pages. It returns the
-    ''' last copy built, or an empty report. PrintRpt also prints each built copy. bForce sets aside
-    ''' the frikort and direct-settlement rules that pick the copies. TOCItem goes into the header's
-    ''' Detail.Tag.
+    ''' last copy built (both copies when PrintRpt is off), or an empty report. PrintRpt also prints
+    ''' each built copy. bForce sets aside the frikort and direct-settlement rules that pick the
+    ''' copies. TOCItem goes into the header's Detail.Tag.
     ''' </summary>
     Public Function SkrivNoTrygdSkjema23(jrID As Integer, PrintRpt As Boolean, Optional bForce As Boolean = False, Optional TOCItem As String = "") As DataDynamics.ActiveReports.ActiveReport
         ' Any runtime error jumps to Feil, which shows it and returns what has been built so far.
@@ -116,12 +116,12 @@ Partial Public Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rsRef.Fields.Item("PostalCode").Value))
                 End If
             End If
+            rsRef.Close()
             rsRef = New ADODB.Recordset
             sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             rsRef.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rsRef.EOF = False Then
-                ' If no TKassen row matches, lTKID stays 0, and the line queries below run with
-                ' TVRID = 0.
+                ' If no TKassen row matches, lTKID stays 0, and no line is read below.
                 lTKID = DataKonv.IkkeNullTall(rsRef.Fields.Item("ID").Value)
                 sDato = VB6.Format(DataKonv.IkkeNull(rsRef.Fields.Item("Dato").Value), "Short Date")
                 ' Loads the dentist from the journal's BID and RID. The line pages read
@@ -206,6 +206,7 @@ Partial Public Module Norsk
             ReDim arrRefusjon(iAnt)
             ReDim arrEgenandel(iAnt)
             ReDim arrAntall(iAnt)
+            rsRef.Close()
             rsRef = New ADODB.Recordset
             sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(lTKID) & " AND Kode NOT IN (32000,32001,22400)"
             rsRef.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -213,19 +214,19 @@ Partial Public Module Norsk
             sumEgen = 0
             Dim iRefusjon As Integer
             i = 1
-            Do While rsRef.EOF = False
+            Dim BillType As OpusNRefType15 = nRefType
+            Do While lTKID > 0 AndAlso rsRef.EOF = False
                 ' A Refusjon of 75 or more carries the TUFKjort marker on top of the refund code.
                 ' Subtracting 75 leaves the code itself, so 81 gives 6, the code that the branches
                 ' below treat as a halved refund.
                 If BNum(rsRef.Fields.Item("Refusjon").Value) >= 75 Then
                     iRefusjon = (rsRef.Fields.Item("Refusjon").Value - 75)
-                    ' Any line whose Refusjon is 75 or more switches nRefType to TUFKjort, and
-                    ' nothing switches it back. Later lines, the totals, the copy choice and the
-                    ' category image on the form all see TUFKjort from then on, whatever
-                    ' Regningtype said.
+                    ' Any line whose Refusjon is 75 or more is handled as TUFKjort. The other lines,
+                    ' the totals, the copy choice and the category image keep Regningtype.
                     nRefType = OpusNRefType15.TUFKjort
                 Else
                     iRefusjon = rsRef.Fields.Item("Refusjon").Value
+                    nRefType = BillType
                 End If
                 If IsDBNull(rsRef.Fields.Item("BehDato").Value) = False Then
                     arrDato(i) = Format(DataKonv.IkkeNull(rsRef.Fields.Item("BehDato").Value), "Short Date")
@@ -443,9 +444,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 arrHonorar(i) = ""
-                                ' In this branch the refund is not floored, so 333 gives 266.4
-                                ' beside an egenandel of 67.
-                                arrRefusjon(i) = DataKonv.IkkeNullTall(rsRef.Fields.Item("FKHon2").Value) / 100 * 80
+                                arrRefusjon(i) = Math.Floor(BNum(rsRef.Fields.Item("FKHon2").Value) / 100 * 80)
                                 If nRefType = OpusNRefType15.PerioB Then
                                     arrEgenandel(i) = Math.Ceiling(BNum(rsRef.Fields.Item("FKHon2").Value) / 100 * 20)
                                 Else
@@ -559,8 +558,10 @@ Partial Public Module Norsk
                 i = i + 1
                 rsRef.MoveNext()
             Loop
+            rsRef.Close()
             rsRef = Nothing
-            ' nRefType here is the last line's value, TUFKjort included. Egenandel stays in the
+            nRefType = BillType
+            ' nRefType here is the bill's Regningtype. Egenandel stays in the
             ' total only for refund-takst categories and PerioB. The Select below also zeroes it
             ' for the other listed categories, and BittF always does. Copy II is chosen only when
             ' sumEgen is above 0, so zeroing here also drops copy II.
@@ -780,7 +781,7 @@ Partial Public Module Norsk
                         Else
                             i = Teeth
                         End If
-                        If arrDato(i) <> "" Then
+                        If arrDato(Teeth) <> "" Then
                             .Fields.Add("txtDate" & i)
                             ' arrDato holds a short date in the current culture, so parsing in the
                             ' same culture reads it back.
@@ -883,7 +884,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAdr1     'Adresse på journalen / Clinic's address
                     .lblDentistPostOffice.Text = sPostSted  'Postnr
                     .lblID.Text = "ID: " & sharedTKID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     ' The remark label is filled only on copy I.
                     .Label155.Text = sBem                    'Bem for deloppgjør
                     Call .Run()
@@ -1042,7 +1043,7 @@ Partial Public Module Norsk
                             i = Teeth
                         End If
 
-                        If arrDato(i) <> "" Then
+                        If arrDato(Teeth) <> "" Then
                             .Fields.Add("txtDate" & i)
                             .Fields("txtDate" & i).Value = Date.Parse(arrDato(Teeth).ToString).ToShortDateString
                             .Detail.Controls("txtDate" & i).DataField = "txtDate" & i
@@ -1137,14 +1138,18 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = sAdr1     'Adresse på journalen / Clinic's address
                     .lblDentistPostOffice.Text = sPostSted  'Postnr
                     .lblID.Text = "ID: " & sharedTKID
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     Call .Run()
                 End With
                 oRptB.Document.Pages.AddRange(oRptA.Document.Pages)
 
             Next iDelNo
 
-            SkrivNoTrygdSkjema23 = oRptB
+            If DoPrint1 = True And PrintRpt = False Then
+                SkrivNoTrygdSkjema23.Document.Pages.AddRange(oRptB.Document.Pages)
+            Else
+                SkrivNoTrygdSkjema23 = oRptB
+            End If
             If PrintRpt = True Then OPUS.UI.General.PrintUI.PrintReport(oRptB, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sharedTKID, PrintType.CustomerPrint)
             Application.DoEvents()
         End If
@@ -1152,6 +1157,7 @@ Partial Public Module Norsk
 ' Shows the error and returns the report built so far, so a copy may already have been printed.
 Feil:
         Call ErrMod.VisErr("Norsk.SkrivNoTrygdSkjema23")
+        If rsRef IsNot Nothing AndAlso (rsRef.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsRef.Close()
         Call Err.Clear()
     End Function
 

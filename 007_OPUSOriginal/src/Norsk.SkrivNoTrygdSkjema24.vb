@@ -93,13 +93,14 @@ Partial Module Norsk
                     POST.KommNavnAvPostnr(DataKonv.IkkeNull(rsPas("PostalCode").Value))
                 End If
             End If
+            rsPas.Close()
             rsPas = New ADODB.Recordset
             strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID " & _
                      "WHERE Journal.ID = " & jrID
             rsPas.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rsPas.EOF = False Then
                 ' If no TKassen row matches, TVRID stays 0 and the line queries below select
-                ' journal rows with TVRID 0.
+                ' no rows.
                 TVRID = DataKonv.IkkeNullTall(rsPas("ID").Value)
                 PrintDate = VB6.Format(DataKonv.IkkeNull(rsPas("Dato").Value), "Short Date")
                 WkrPrint.IniWorker(rsPas("BID").Value, rsPas("RID").Value)
@@ -168,7 +169,7 @@ Partial Module Norsk
             ' Rows with Kode 32000, 32001 or 22400 are left off the form; the row query below
             ' repeats this filter.
             strSQL = "SELECT COUNT(*) FROM Journal WHERE Journal.TVRID = " & TVRID & _
-                     " AND Kode NOT IN (32000,32001,22400)"
+                     " AND Journal.TVRID <> 0 AND Kode NOT IN (32000,32001,22400)"
             Dim jCount As Long
             jCount = sqlGet(strSQL, True, Nothing)
             ' One continuation page per started block of 16 lines. VB's / keeps the fraction
@@ -180,24 +181,26 @@ Partial Module Norsk
             ' this count, so the count query and the row query below must keep the same filter.
             ReDim arrTeeth(jCount), arrDates(jCount), arrHPR(jCount), arrText(jCount), arrRefund(jCount), arrRate(jCount)
             ReDim arrOwnRisk(jCount), arrAntall(jCount)
+            rsPas.Close()
             rsPas = New ADODB.Recordset
             strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & _
-                     " AND Kode NOT IN (32000,32001,22400)"
+                     " AND Journal.TVRID <> 0 AND Kode NOT IN (32000,32001,22400)"
             rsPas.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             SumRefund = 0
             SumOwnRisk = 0
             Dim beh As Integer
             i = 1
+            Dim BillType As OpusNRefType15 = refType
             Do While rsPas.EOF = False
                 ' Refusjon of 75 or more is stored with 75 added. The remainder gives beh (81
-                ' gives 6), and refType is switched to TUFKjort. refType is never reset inside the
-                ' loop, so from such a row on, every later row, the totals, the part choice and
-                ' the form layout are handled as TUFKjort.
+                ' gives 6), and refType is switched to TUFKjort for that row only. The other rows,
+                ' the totals, the part choice and the form layout keep the bill's type.
                 If BNum(rsPas("Refusjon").Value) >= 75 Then
                     beh = rsPas("Refusjon").Value - 75
                     refType = OpusNRefType15.TUFKjort
                 Else
                     beh = rsPas("Refusjon").Value
+                    refType = BillType
                 End If
                 If IsDBNull(rsPas("BehDato").Value) = False Then
                     arrDates(i) = Format(DataKonv.IkkeNull(rsPas("BehDato").Value), "Short Date")
@@ -395,9 +398,7 @@ Partial Module Norsk
                                 End If
                             Else
                                 arrRate(i) = ""
-                                ' The refund is not rounded here: 1234 gives 987.2, while the
-                                ' share is rounded up to 247.
-                                arrRefund(i) = DataKonv.IkkeNullTall(rsPas("FKHon2").Value) / 100 * 80
+                                arrRefund(i) = Math.Floor(BNum(rsPas("FKHon2").Value) / 100 * 80)
                                 If refType = OpusNRefType15.PerioB Then
                                     arrOwnRisk(i) = Math.Ceiling(BNum(rsPas("FKHon2").Value) / 100 * 20)
                                 Else
@@ -508,7 +509,9 @@ Partial Module Norsk
                 i = i + 1
                 rsPas.MoveNext()
             Loop
+            rsPas.Close()
             rsPas = Nothing
+            refType = BillType
             ' The total patient share is kept only for PerioB and for IsRefTakst16 types not
             ' cleared below. Attrisjon, Hypo, Allergi, TannskadeA, MEvne, RøntgenLege and BittF
             ' always end with 0. Part selection tests SumOwnRisk > 0, so these resets also decide
@@ -722,7 +725,7 @@ Partial Module Norsk
                         Else
                             iNo = iLine
                         End If
-                        If arrDates(iNo) <> "" Then
+                        If arrDates(iLine) <> "" Then
                             .Fields.Add("txtDate" & iNo)
                             .Fields("txtDate" & iNo).Value = Date.Parse(arrDates(iLine).ToString).ToShortDateString()
                             .Detail.Controls("txtDate" & iNo).DataField = "txtDate" & iNo
@@ -819,7 +822,11 @@ Partial Module Norsk
                     .lblID.Text = "ID: " & strID
 
                     ' WkrPrint is loaded above only when a journal ID is given.
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    If jrID > 0 Then
+                        .lblHprNumber.Text = WkrPrint.ProviderID
+                    Else
+                        .lblHprNumber.Text = ""
+                    End If
 
                     .Label155.Text = strMerknad
                     .Run()
@@ -840,7 +847,8 @@ Partial Module Norsk
             Exit Function
         End If
 
-        ' Part II reuses rpt(0), so the caller receives part II when both parts are made.
+        ' Part II reuses rpt(0). When both parts are made, the caller receives part II, or
+        ' without PrintRpt part I followed by part II.
         rpt(0) = New rptNoTRefusjon201
         With rpt(0)
             .ID = strID
@@ -988,7 +996,7 @@ Partial Module Norsk
                     Else
                         iNo = iLine
                     End If
-                    If arrDates(iNo) <> "" Then
+                    If arrDates(iLine) <> "" Then
                         .Fields.Add("txtDate" & iNo)
                         .Fields("txtDate" & iNo).Value = Date.Parse(arrDates(iLine).ToString).ToShortDateString()
                         .Detail.Controls("txtDate" & iNo).DataField = "txtDate" & iNo
@@ -1076,7 +1084,11 @@ Partial Module Norsk
                 .lblDentistPostOffice.Text = DentistPostOff
                 .lblID.Text = "ID: " & strID
 
-                .lblHprNumber.Text = WkrPrint.ProviderID
+                If jrID > 0 Then
+                    .lblHprNumber.Text = WkrPrint.ProviderID
+                Else
+                    .lblHprNumber.Text = ""
+                End If
 
                 .Run()
             End With
@@ -1085,7 +1097,11 @@ Partial Module Norsk
         '
         ' End of form.
         '
-        SkrivNoTrygdSkjema24 = rpt(0)
+        If FirstPart = True And PrintRpt = False Then
+            SkrivNoTrygdSkjema24.Document.Pages.AddRange(rpt(0).Document.Pages)
+        Else
+            SkrivNoTrygdSkjema24 = rpt(0)
+        End If
         If PrintRpt = True Then Call PrintUI.PrintReport(rpt(0), "Trygderefusjonsskjema NAV 05-06.20 - Del II" & strID)
         System.Windows.Forms.Application.DoEvents()
 

@@ -79,11 +79,11 @@ Partial Public Module Norsk
                 End If
             End If
             ' ***** Trygdekassen data
+            Rec1.Close()
             Rec1 = New ADODB.Recordset
             StrSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
             Rec1.Open(StrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-            ' When no claim row is found, LID stays 0, and the line queries below run against
-            ' TVRID 0.
+            ' When no claim row is found, LID stays 0, and no line is read below.
             If (Not Rec1.EOF) Then
                 LID = (DataKonv.IkkeNullTall(Rec1("ID").Value))
 
@@ -188,6 +188,7 @@ Partial Public Module Norsk
             ReDim OwnRiskBd(nrofrefs)
             ReDim NrOfTreatments(nrofrefs)
 
+            Rec1.Close()
             Rec1 = New ADODB.Recordset
             StrSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & LID & " AND Kode NOT IN (32000,32001,22400)"
             Rec1.Open(StrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -197,15 +198,17 @@ Partial Public Module Norsk
 
             Dim Refund As Integer
             nrIntLoop = 1
-            Do While Not Rec1.EOF
+            Dim BillType As OpusNRefType15 = oRegistryType
+            Do While LID > 0 AndAlso Not Rec1.EOF
                 ' A Refusjon value of 75 or more carries an offset of 75 on top of the base refund
-                ' code, so 81 gives Refund 6. It also switches oRegistryType to TUFKjort, and that
-                ' holds for every later row, for the totals and for both printed parts.
+                ' code, so 81 gives Refund 6. It also switches oRegistryType to TUFKjort for that
+                ' row only; the other rows, the totals and both printed parts keep the bill's type.
                 If (BNum(Rec1("Refusjon").Value) >= 75) Then
                     Refund = (Rec1("Refusjon").Value - 75)
                     oRegistryType = OpusNRefType15.TUFKjort
                 Else
                     Refund = (Rec1("Refusjon").Value)
+                    oRegistryType = BillType
                 End If
                 If (Not IsDBNull(Rec1("BehDato").Value)) Then
                     treatmentDateBd(nrIntLoop) = Format(DataKonv.IkkeNull(Rec1("BehDato").Value), "Short Date")
@@ -425,7 +428,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 HonorarBd(nrIntLoop) = ""
-                                RefundPerio(nrIntLoop) = ((DataKonv.IkkeNullTall(Rec1("FKHon2").Value) / 100) * 80)
+                                RefundPerio(nrIntLoop) = Math.Floor((BNum(Rec1("FKHon2").Value) / 100) * 80)
 
                                 If (oRegistryType = OpusNRefType15.PerioB) Then
                                     OwnRiskBd(nrIntLoop) = Math.Ceiling((BNum(Rec1("FKHon2").Value) / 100) * 20)
@@ -539,11 +542,12 @@ Partial Public Module Norsk
 
                 Rec1.MoveNext()
             Loop
+            Rec1.Close()
             Rec1 = Nothing
+            oRegistryType = BillType
 
             ' Zeroing the own-risk total here affects RefundJa, the printed totals and the Part II
-            ' decision. The per-line cells are not changed. The test uses oRegistryType as it
-            ' stands after the loop, which may have become TUFKjort.
+            ' decision. The per-line cells are not changed. The test uses the bill's oRegistryType.
             If (Not IsRefTakst16(oRegistryType) AndAlso oRegistryType <> OpusNRefType15.PerioB) Then
                 SumOwnRisk = 0
             End If
@@ -792,7 +796,7 @@ Partial Public Module Norsk
                             nrIntLoop = X
                         End If
 
-                        If (treatmentDateBd(nrIntLoop) <> "") Then
+                        If (treatmentDateBd(X) <> "") Then
                             .Fields.Add("txtDate" + CStr(nrIntLoop))
                             .Fields("txtDate" + CStr(nrIntLoop)).Value = Date.Parse(treatmentDateBd(X).ToString()).ToShortDateString
                             .Detail.Controls("txtDate" + CStr(nrIntLoop)).DataField = "txtDate" + CStr(nrIntLoop)
@@ -899,7 +903,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAddress
                     .lblDentistPostOffice.Text = DentistPostOffice
                     .lblID.Text = "ID: " & JournalID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Label155.Text = Remark
                     .Run()
                     ' The items pages are appended to the form document, so each part is one
@@ -1082,7 +1086,7 @@ Partial Public Module Norsk
                             nrIntLoop = X
                         End If
 
-                        If (treatmentDateBd(nrIntLoop) <> "") Then
+                        If (treatmentDateBd(X) <> "") Then
                             .Fields.Add("txtDate" + CStr(nrIntLoop))
                             .Fields("txtDate" + CStr(nrIntLoop)).Value = Date.Parse(treatmentDateBd(X).ToString()).ToShortDateString
                             .Detail.Controls("txtDate" + CStr(nrIntLoop)).DataField = "txtDate" + CStr(nrIntLoop)
@@ -1178,13 +1182,17 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = DentistAddress
                     .lblDentistPostOffice.Text = DentistPostOffice
                     .lblID.Text = "ID: " & JournalID
-                    .lblHprNumber.Text = WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, WkrPrint.ProviderID, "")
                     .Run()
                     rptSchema.Document.Pages.AddRange(rptItems.Document.Pages)
                 End With
             Next
 
-            rptNoTrygdSkjema = rptSchema
+            If bPrintPartI And Not PrintRpt Then
+                rptNoTrygdSkjema.Document.Pages.AddRange(rptSchema.Document.Pages)
+            Else
+                rptNoTrygdSkjema = rptSchema
+            End If
 
             If PrintRpt Then
                 PrintUI.PrintReport(rptNoTrygdSkjema, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & JournalID, PrintType.Normal)

@@ -108,11 +108,12 @@ Partial Public Module Norsk
                     KommNavnAvPostnr(DataKonv.IkkeNull(Rs.Fields("PostalCode").Value))
                 End If
             End If
+            Rs.Close()
             Rs = New Recordset
             teSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
             Rs.Open(teSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             If Not Rs.EOF Then
-                ' If no claim row is found, tID stays 0 and the line queries select on TVRID = 0.
+                ' If no claim row is found, tID stays 0 and no line is read below.
                 tID = DataKonv.IkkeNullTall(Rs.Fields("ID").Value)
                 BehDato = VB6.Format(DataKonv.IkkeNull(Rs.Fields("Dato").Value), "Short Date")
                 ' This loads the dentist into WkrPrint. The name, phone, address and HPR fields on
@@ -205,19 +206,22 @@ Partial Public Module Norsk
             ReDim GodKjentHon(TotItems)
             ReDim PasAndel(TotItems)
             ReDim PasAntall(TotItems)
+            Rs.Close()
             Rs = New Recordset
             teSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & tID & " AND Kode NOT IN (32000,32001,22400)"
             Rs.Open(teSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             TotalRefundert = 0
             TotalEgenandel = 0
             i = 1
-            While Not Rs.EOF
+            Dim BillType As OpusNRefType15 = TypeReg
+            While tID > 0 AndAlso Not Rs.EOF
                 'Calculate Percentage based
                 If BNum(Rs.Fields("Refusjon").Value) >= 75 Then
                     BehStart = Rs.Fields("Refusjon").Value - 75
                     TypeReg = OpusNRefType15.TUFKjort
                 Else
                     BehStart = Rs.Fields("Refusjon").Value
+                    TypeReg = BillType
                 End If
                 If Not IsDBNull(Rs.Fields("BehDato").Value) Then
                     BehandlingDato(i) = Format(DataKonv.IkkeNull(Rs.Fields("BehDato").Value), "Short Date")
@@ -431,9 +435,7 @@ Partial Public Module Norsk
                                 End If
                             Else
                                 Honorar(i) = CStr("")
-                                ' This branch keeps the decimals of the 80 percent refund. For
-                                ' example, 999 gives 799.2 rather than 799.
-                                GodKjentHon(i) = CStr(DataKonv.IkkeNullTall(Rs.Fields("FKHon2").Value) / 100 * 80)
+                                GodKjentHon(i) = CStr(Floor(BNum(Rs.Fields("FKHon2").Value) / 100 * 80))
                                 If TypeReg = OpusNRefType15.PerioB Then
                                     PasAndel(i) = CStr(Ceiling(BNum(Rs.Fields("FKHon2").Value) / 100 * 20))
                                 Else
@@ -541,8 +543,10 @@ Partial Public Module Norsk
                 i += 1
                 Rs.MoveNext()
             End While
+            Rs.Close()
             Rs = Nothing
-            ' TypeReg here is the value left by the last row. The share total is kept only for
+            TypeReg = BillType
+            ' TypeReg here is the bill's category. The share total is kept only for
             ' categories accepted by IsRefTakst16, or for PerioB.
             If Not IsRefTakst16(TypeReg) Then
                 If TypeReg <> OpusNRefType15.PerioB Then
@@ -855,7 +859,7 @@ Partial Public Module Norsk
                     .lblDentistAddress.Text = ForAdr1
                     .lblDentistPostOffice.Text = ForPost
                     .lblID.Text = "ID: " & sLopNr
-                    .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                    .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                     ' The remark is printed only on part-one pages.
                     .Label155.Text = xMerknad
                     .Run()
@@ -864,8 +868,8 @@ Partial Public Module Norsk
                     teRp201.Document.Pages.AddRange(teRp202.Document.Pages)
                 End With
             Next n
-            ' If part two is also built, this return value is replaced at 1019, so the caller
-            ' receives only part two. Part one reaches paper only through PrintReport here.
+            ' If part two is also built, it is added to this return value when PrintRpt is off;
+            ' with PrintRpt the caller receives part two, and part one reaches paper here.
             SkrivNoTrygdSkjema26 = teRp201
             If PrintRpt Then
                 PrintUI.PrintReport(teRp201, "Trygderefusjonsskjema NAV 05-06.20 - Del I" & sLopNr, PrintType.Copy)
@@ -1102,12 +1106,16 @@ Partial Public Module Norsk
                 .lblDentistAddress.Text = ForAdr1
                 .lblDentistPostOffice.Text = ForPost
                 .lblID.Text = "ID: " & sLopNr
-                .lblHprNumber.Text = UpgradeSupport.WkrPrint.ProviderID
+                .lblHprNumber.Text = If(jrID > 0, UpgradeSupport.WkrPrint.ProviderID, "")
                 .Run()
                 teRp201.Document.Pages.AddRange(teRp202.Document.Pages)
             End With
         Next n
-        SkrivNoTrygdSkjema26 = teRp201
+        If bNPRT And Not PrintRpt Then
+            SkrivNoTrygdSkjema26.Document.Pages.AddRange(teRp201.Document.Pages)
+        Else
+            SkrivNoTrygdSkjema26 = teRp201
+        End If
         If PrintRpt Then
             PrintUI.PrintReport(teRp201, "Trygderefusjonsskjema NAV 05-06.20 - Del II" & sLopNr, PrintType.Copy)
         End If

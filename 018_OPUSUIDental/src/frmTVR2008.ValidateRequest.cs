@@ -141,6 +141,10 @@ namespace OPUS.UI.Dental
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V8(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // This compares the exact type. Any other response leaves
                     // claimResponse6Type_V8 null.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type))
@@ -289,6 +293,10 @@ namespace OPUS.UI.Dental
                 if (this._claim.HasTreatments)
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V6(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
 
                     // This compares the exact type. Any other response leaves
                     // claimResponse4Type_V6 null.
@@ -451,6 +459,10 @@ namespace OPUS.UI.Dental
                 if (this._claim.HasTreatments)
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V3(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
 
                     // This compares the exact type. A derived type or any other object leaves
                     // claimResponse3Type null.
@@ -626,6 +638,10 @@ namespace OPUS.UI.Dental
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V4(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // This compares the exact type. A derived type or any other object leaves
                     // claimResponse4Type null.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type))
@@ -788,6 +804,10 @@ namespace OPUS.UI.Dental
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V7(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
 
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
+
                     // This compares the exact type. Any other response leaves
                     // claimResponse5Type_V7 null.
                     if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type))
@@ -938,6 +958,10 @@ namespace OPUS.UI.Dental
                 if (this._claim.HasTreatments)
                 {
                     Object dResponse = this._uiTVR2008Dental.ValidateRequest_V5(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // null: no patient was selected (or no claim row), so nothing was validated.
+                    if (dResponse == null)
+                        return false;
 
                     // This compares the exact type. Any other response leaves
                     // claimResponse4Type_V5 null.
