@@ -44,21 +44,8 @@ Public Class ReportRunTests
     Public Sub BlankInsuranceClaimBuiltWithoutPrintingHoldsBothParts()
         ' Norsk.SkrivNoTrygdSkjema22 with no journal id builds part I and part II of the blank NAV 05-06.20 form, each a
         ' form page and one line page. Not printing, the caller gets them in one report, part I first.
-        Dim shown As New System.Collections.Generic.List(Of String)
-        Dim rpt As ActiveReport
-        Using closer As New Timer With {.Interval = 200}
-            AddHandler closer.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                            If text IsNot Nothing Then
-                                                shown.Add(CStr(text.GetValue(f)))
-                                                f.Close()
-                                            End If
-                                        Next
-                                    End Sub
-            closer.Start()
-            rpt = Norsk.SkrivNoTrygdSkjema22(0, False)
-        End Using
+        Dim rpt As ActiveReport = Nothing
+        Dim shown = ClosingMessages(Sub() rpt = Norsk.SkrivNoTrygdSkjema22(0, False))
 
         Assert.Empty(shown)
         Assert.Equal("Trygderefusjonsskjema NAV 05-06.20 - Del I", rpt.Document.Name)
@@ -77,30 +64,20 @@ Public Class ReportRunTests
         GetType(OPUS.Rome.Service.Worker).GetField("_employeeTempActorHandler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(earlier, handler)
         Dim kept = UpgradeSupport.WkrPrint
         UpgradeSupport.WkrPrint = earlier
-        Dim shown As New System.Collections.Generic.List(Of String)
+        Dim shown As System.Collections.Generic.List(Of String)
         Dim withHpr As New System.Collections.Generic.List(Of String)
         Try
-            Using closer As New Timer With {.Interval = 200}
-                AddHandler closer.Tick, Sub()
-                                            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                                Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                If text IsNot Nothing Then
-                                                    shown.Add(CStr(text.GetValue(f)))
-                                                    f.Close()
-                                                End If
-                                            Next
-                                        End Sub
-                closer.Start()
-                Dim forms As New System.Collections.Generic.Dictionary(Of String, Func(Of ActiveReport)) From {
-                    {"14", Function() Norsk.SkrivNoTrygdSkjema14(0, False)}, {"15", Function() Norsk.SkrivNoTrygdSkjema15(0, False)},
-                    {"16", Function() Norsk.SkrivNoTrygdSkjema16(0, False)}, {"17", Function() Norsk.SkrivNoTrygdSkjema17(0, False)},
-                    {"18", Function() Norsk.SkrivNoTrygdSkjema18(0, False)}, {"19", Function() Norsk.SkrivNoTrygdSkjema19(0, False)},
-                    {"20", Function() Norsk.SkrivNoTrygdSkjema20(0, False)}}
-                For Each claim In forms
-                    Dim pages = claim.Value.Invoke().Document.Pages.Cast(Of DataDynamics.ActiveReports.Document.Page)()
-                    If pages.Any(Function(p) p.Texts.Any(Function(t) t.Text = "7654321")) Then withHpr.Add(claim.Key)
-                Next
-            End Using
+            Dim forms As New System.Collections.Generic.Dictionary(Of String, Func(Of ActiveReport)) From {
+                {"14", Function() Norsk.SkrivNoTrygdSkjema14(0, False)}, {"15", Function() Norsk.SkrivNoTrygdSkjema15(0, False)},
+                {"16", Function() Norsk.SkrivNoTrygdSkjema16(0, False)}, {"17", Function() Norsk.SkrivNoTrygdSkjema17(0, False)},
+                {"18", Function() Norsk.SkrivNoTrygdSkjema18(0, False)}, {"19", Function() Norsk.SkrivNoTrygdSkjema19(0, False)},
+                {"20", Function() Norsk.SkrivNoTrygdSkjema20(0, False)}}
+            shown = ClosingMessages(Sub()
+                                        For Each claim In forms
+                                            Dim pages = claim.Value.Invoke().Document.Pages.Cast(Of DataDynamics.ActiveReports.Document.Page)()
+                                            If pages.Any(Function(p) p.Texts.Any(Function(t) t.Text = "7654321")) Then withHpr.Add(claim.Key)
+                                        Next
+                                    End Sub)
         Finally
             UpgradeSupport.WkrPrint = kept
         End Try
@@ -129,5 +106,24 @@ Public Class ReportRunTests
         End Using
         Assert.Equal({LoadResString(4008)}, shown.ToArray())
     End Sub
+
+    ' Runs the action while a timer reads and closes the program's message boxes; the run's own windows stay.
+    Private Shared Function ClosingMessages(action As Action) As System.Collections.Generic.List(Of String)
+        Dim shown As New System.Collections.Generic.List(Of String)
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            If text IsNot Nothing Then
+                                                shown.Add(CStr(text.GetValue(f)))
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            closer.Start()
+            action()
+        End Using
+        Return shown
+    End Function
 
 End Class
