@@ -66,6 +66,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -116,6 +117,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -162,6 +164,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -208,6 +211,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -254,6 +258,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -300,6 +305,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -346,6 +352,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
@@ -395,6 +402,7 @@ Partial Public Module Norsk
                     iDel = 0
                 End If
             End With
+            RsDelReg.Close()
         Else
             iDel = 0
         End If
