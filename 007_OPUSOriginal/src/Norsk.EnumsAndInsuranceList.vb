@@ -541,6 +541,7 @@ Partial Public Module Norsk
         ' Takes the first type-2 price list for the system. It returns 2007 when there is none or
         ' when StartDate is not a date.
         rs.Open("Select * From PriceList Where [Type]=2 AND InsuranceSystem=" & CInt(_ins), AdoCon, 1, 3)
+        Try
         If Not rs.EOF Then
             If IsDate(rs.Fields("StartDate").Value) Then
                 Return CDate(rs.Fields("StartDate").Value).Year
@@ -550,6 +551,9 @@ Partial Public Module Norsk
         Else
             Return 2007
         End If
+        Finally
+            rs.Close()
+        End Try
 
     End Function
 
@@ -640,6 +644,7 @@ Partial Public Module Norsk
                                         " AND NOT Status IN(2,3,4,5)" & _
                                         " ORDER BY Start DESC"
 
+                    rs.Close()
                     rs = New ADODB.Recordset
                     rs.Open(tmpSQLStr, AdoCon, 1, 3)
                     If Not rs.EOF Then
@@ -656,6 +661,7 @@ Partial Public Module Norsk
                 Else
                     retString = CDate(rs.Fields("Start").Value)
                 End If
+                rs.Close()
 
             End If
         Catch ex As Exception
@@ -677,7 +683,7 @@ Partial Public Module Norsk
         Dim stepInMin As Integer = 5
         ' 1440 minutes in steps of 5 gives 288 slots, from 00:00 to 23:55.
         Dim jumps As Integer = 1440 \ stepInMin
-        Dim closestItem As Int16
+        Dim closestItem As Int16 = -1
 
         ' Both compared values are time-only, so they share the same base date and DateDiff
         ' compares clock minutes only.
@@ -693,7 +699,7 @@ Partial Public Module Norsk
             listboxindex = lstItems.Add(New Compatibility.VB6.ListBoxItem(compareDateString.ToString("HH:mm"), compareDateString.ToOADate))
 
             compareDateString = DateAdd(DateInterval.Minute, stepInMin, compareDateString)
-            If closestItem = 0 Then
+            If closestItem = -1 Then
                 ' The step has already moved one slot ahead, so this picks the slot holding the
                 ' input time. This rounds down to 5 minutes. For example, 10:07 picks 10:05, and
                 ' 23:58 picks 23:55.
@@ -743,6 +749,7 @@ Partial Public Module Norsk
         rs.Open("SELECT Kode From Journal WHERE Kode IN(32000,32001) AND PID = " & _PID & " AND TVRID = " & _tvrid, AdoCon, 1, 3)
         If Not rs.EOF Then
             Dim orgKode As Integer = CInt(rs.Fields("Kode").Value)
+            rs.Close()
             rs = New ADODB.Recordset
             ' Reports reversed only when a line on the same settlement has that code both as Kode
             ' and as OrgKode.
@@ -752,6 +759,7 @@ Partial Public Module Norsk
                 Tilbakefort = True
             End If
         End If
+        rs.Close()
 
         Return Tilbakefort
 
@@ -897,9 +905,11 @@ Partial Public Module Norsk
 
                     End If
                 End If
+                rs.Close()
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Oppgjør", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

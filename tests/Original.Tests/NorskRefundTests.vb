@@ -28,4 +28,11 @@ Public Class NorskRefundTests
         Assert.Equal("Ingen", cbo.Text)
     End Sub
 
+    ' The treatment time a done line takes (Norsk.GetStartTimeClosest, Journal's SetDone) rounds down to five minutes:
+    ' 00:02 is 00:00, the day's first slot.
+    <Fact>
+    Public Sub TreatmentTimeJustAfterMidnightRoundsDownToMidnight()
+        Assert.Equal(New Date(2024, 3, 5, 0, 0, 0), Norsk.GetStartTimeClosest(New Date(2024, 3, 5, 0, 2, 0)))
+    End Sub
+
 End Class
