@@ -62,6 +62,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -113,6 +114,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -165,6 +167,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -213,6 +216,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -261,6 +265,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -309,6 +314,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
@@ -357,6 +363,7 @@ Partial Public Module Norsk
             Else
                 TDelOppgjor = 0
             End If
+            rsTKassen.Close()
         Else
             TDelOppgjor = 0
         End If
