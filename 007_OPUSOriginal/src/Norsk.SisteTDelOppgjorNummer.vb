@@ -96,6 +96,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -135,6 +136,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -169,6 +171,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -203,6 +206,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -237,6 +241,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -270,6 +275,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -303,6 +309,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -336,6 +343,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -370,6 +378,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            rs.Close()
         Else
             DelOppgjorNr = 0
         End If
