@@ -55,6 +55,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer17 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer17 = 0
         End If
@@ -95,6 +96,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer18 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer18 = 0
         End If
@@ -133,6 +135,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer19 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer19 = 0
         End If
@@ -171,6 +174,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer20 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer20 = 0
         End If
@@ -209,6 +213,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer21 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer21 = 0
         End If
@@ -250,6 +255,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer22 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer22 = 0
         End If
@@ -289,6 +295,7 @@ Partial Public Module Norsk
             Else
                 SisteTDelOppgjorNummer23 = 0
             End If
+            TKassen.Close()
         Else
             SisteTDelOppgjorNummer23 = 0
         End If
