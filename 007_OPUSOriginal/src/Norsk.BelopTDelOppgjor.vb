@@ -59,6 +59,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            RS.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -102,6 +103,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            RS.Close()
         Else
             DelOppgjorNr = 0
         End If
@@ -145,6 +147,7 @@ Partial Public Module Norsk
             Else
                 DelOppgjorNr = 0
             End If
+            RS.Close()
         Else
             DelOppgjorNr = 0
         End If
