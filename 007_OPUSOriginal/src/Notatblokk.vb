@@ -17,7 +17,10 @@ Friend Class Notatblokk
     Private Sub ActorChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Reloads the note whenever the active customer changes while the dialog is open, but
         ' only when a patient is selected.
-        If GLBPID > 0 Then HentData()
+        If GLBPID > 0 Then
+            HentData()
+            SetModified(False)
+        End If
     End Sub
 
     Private Sub Notatblokk_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -79,8 +82,7 @@ Friend Class Notatblokk
                 result = UserMessage.ShowWarningQuestionCancel(Me, sMelding)
 
                 If result = System.Windows.Forms.DialogResult.Yes Then
-                    Save()
-                    OkToLeave = True
+                    OkToLeave = Save()
                 ElseIf result = System.Windows.Forms.DialogResult.No Then
                     OkToLeave = True
                 Else    '' Cancel
@@ -147,6 +149,7 @@ Friend Class Notatblokk
             sSQL = "SELECT RememberNotes FROM ActorRememberNotes WHERE ActorID = " & CStr(Global.OPUS.Global.OpusGlobal.Instance.ActiveCustomer.ActorID)
 
             MemoT.Text = ""
+            chkPopupNotes.Checked = False
             MemoT.Focus()
             sNotat = DataKonv.IkkeNull(sqlGet(sSQL, True, Nothing))
             If sNotat <> "" Then
@@ -157,7 +160,7 @@ Friend Class Notatblokk
                 If (InStr(1, MemoT.Text, sInitialer, vbTextCompare) = 0) Then
                     MemoT.Text = MemoT.Text & vbCrLf & vbCrLf & sInitialer & vbCrLf
                 End If
-                ' Only sets the box. The stored flag never clears it here.
+                ' Only sets the box, which was cleared above for the new customer.
                 If DataKonv.IkkeNullBool(sqlGet("SELECT PopupRememberNotes FROM ActorRememberNotes WHERE ActorID = " & CStr(Global.OPUS.Global.OpusGlobal.Instance.ActiveCustomer.ActorID), True, Nothing)) Then 'some notes is stored, if popup is false then already showed the notes
                     chkPopupNotes.Checked = True
                 End If
