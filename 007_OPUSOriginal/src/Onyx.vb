@@ -81,6 +81,7 @@ Module Onyx
             'Build the file
             strPatID = objPas.Code1
 
+            strBirthDate = ""
             If Not IsDBNull(objPas.PasFDato) Then
                 strBirthDate = VB6.Format(objPas.PasFDato, "dd.mm.yyyy")
             End If
@@ -109,7 +110,7 @@ Module Onyx
             ' The patient ID is also passed on the command line, after a space.
             strOnyx = strOnyx & " " & strPatID
             ' WinExec returns 2 when the file is not found, and 9 shows the window restored.
-            If WinExec(strOnyx, 9) = 2 Then 'WinExec win9x)
+            If WinExec(strOnyx, 9) < 32 Then 'WinExec win9x)
                 UserMessage.ShowError("Failed to start Onyx")
                 Exit Function
             Else
