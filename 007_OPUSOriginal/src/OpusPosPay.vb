@@ -551,6 +551,7 @@ pppAuthorizeError:
     ''' Create the status window
     ''' </summary>
     Private Sub PreparePosPayWindow(ByVal text As String)
+        If frmStatus IsNot Nothing Then frmStatus.Dispose()
         frmStatus = New frmPOSPay
 
         With frmStatus
@@ -574,7 +575,7 @@ pppAuthorizeError:
         LocalEvent = pppLastEvent
         tmrMsg.Enabled = False
 
-        With pppLastEvent
+        With LocalEvent
             Select Case .Type
                 Case pppEventType.pppEventError
                     POSPayState = ppStateType.ppError
@@ -656,6 +657,7 @@ pppAuthorizeError:
                             ' A rejected reversal leaves the original sale standing, so the state
                             ' returns to ppAuthorized and Send closes the window.
                             POSPayState = ppStateType.ppAuthorized
+                            TransState = ppStateType.ppAuthorized
                             frmStatus.SetInfoText(ProjectResources.OpusPosPay_ReversalRejected)
                             frmStatus.SendVisible(True)
                             frmStatus.SendEnabled(True)
@@ -1608,7 +1610,7 @@ pppCloseError:
         ' a value that has a one-to-one relationship with an hour of the current quarter of the current year
         ' & day & hour & minute & second
 
-        UniqueID = CStr(Month(Now) Mod 3 * 30 * 24 * 3600 + _
+        UniqueID = CStr((Month(Now) Mod 3) * 30 * 24 * 3600 + _
                         DateAndTime.Day(Now) * 24 * 3600 + _
                         Hour(Now) * 3600 + _
                         Minute(Now) * 60 + _
