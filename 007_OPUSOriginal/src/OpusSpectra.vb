@@ -889,6 +889,7 @@ PROC_ERR:
     System.Windows.Forms.Application.DoEvents()
     'receive
     lSize = scoBufferSize
+    ReceiveBuffer.Data = New String(" ", scoBufferSize)
     ' ReceiveTrans takes the size by reference, so it is reset to the full 512 before every poll.
     lResult = ReceiveTrans(Session.lHandle, ReceiveBuffer.Data, lSize)
     Select Case lResult
@@ -927,7 +928,10 @@ PROC_ERR:
             Select Case True
               Case AnswerResult = AnswerType.scoOK
                 'New response receipt
-                CreateReceiptAnswer()
+                If CreateReceiptAnswer() = ResultType.scoFailure Then
+                  lblStatus.Text = "Feil"
+                  Exit Sub
+                End If
                 lstAnswer.Items.Clear()
                 ' Copies the receipt into AnswerText, which holds indexes up to 50 and cuts each
                 ' line to 37 characters. AnswerLength tells callers how many lines are valid.
@@ -937,7 +941,10 @@ PROC_ERR:
                 Next iLine
                 Me.AnswerLength = UBound(Receipt.Answer)
 
-                CreateShopReceipt()
+                If CreateShopReceipt() = ResultType.scoFailure Then
+                  lblStatus.Text = "Feil"
+                  Exit Sub
+                End If
                 For iLine = 1 To UBound(ShopReceipt.Answer)
                   Me.ShopReceiptText(iLine) = ShopReceipt.Answer(iLine)
                 Next iLine
@@ -969,7 +976,10 @@ PROC_ERR:
                 ' ConFlg holds the answer the cashier sent last. Confirm builds the receipts, and
                 ' delete reports that the control call was cancelled.
                 If ConFlg = ConfirmType.scoConfirm Then
-                  CreateReceiptAnswer()
+                  If CreateReceiptAnswer() = ResultType.scoFailure Then
+                    lblStatus.Text = "Feil"
+                    Exit Sub
+                  End If
                   lstAnswer.Items.Clear()
                   For iLine = 1 To UBound(Receipt.Answer)
                     lstAnswer.Items.Add(Receipt.Answer(iLine))
@@ -977,7 +987,10 @@ PROC_ERR:
                   Next iLine
                   Me.AnswerLength = UBound(Receipt.Answer)
 
-                  CreateShopReceipt()
+                  If CreateShopReceipt() = ResultType.scoFailure Then
+                    lblStatus.Text = "Feil"
+                    Exit Sub
+                  End If
                   For iLine = 1 To UBound(ShopReceipt.Answer)
                     Me.ShopReceiptText(iLine) = ShopReceipt.Answer(iLine)
                   Next iLine
@@ -1208,7 +1221,7 @@ PROC_ERR:
 ' reads therefore also leaves the object closed and failed.
 PROC_ERR:
     Select Case Err.Number
-      Case 52 ' File Not Found
+      Case 53 ' File Not Found
         UserMessage.ShowError("Error: Spectracom Client DLL (ScoCli32.dll) not found")
       Case Else
         UserMessage.ShowError("Error: " & Err.Number & " - " & Err.Description)
@@ -1405,6 +1418,7 @@ PROC_ERR:
       sID = Header.sSID
     End Get
     Set(ByVal Value As String)
+      Header.sSID = New String("0", 4)
       PadNumString(Header.sSID, VB.Left(Value, 4))
     End Set
   End Property
@@ -1414,6 +1428,7 @@ PROC_ERR:
       DID = Header.sDID
     End Get
     Set(ByVal Value As String)
+      Header.sDID = New String("0", 4)
       PadNumString(Header.sDID, VB.Left(Value, 4))
     End Set
   End Property
@@ -1425,6 +1440,7 @@ PROC_ERR:
     Set(ByVal Value As Integer)
       ' The integer becomes text first, so 12345 keeps "1234". Numbers from GetNextSequenceNumber
       ' stay within 4 digits.
+      Header.sSeqNbr = New String("0", 4)
       PadNumString(Header.sSeqNbr, VB.Left(Value, 4))
     End Set
   End Property
@@ -1435,6 +1451,7 @@ PROC_ERR:
     End Get
     Set(ByVal Value As String)
       ' An empty value gives 7 spaces.
+      Header.sRetInfo = New String(" ", 7)
       PadAlphaString(Header.sRetInfo, VB.Left(Value, 7))
     End Set
   End Property
@@ -1865,6 +1882,7 @@ PROC_ERR:
     ' The form's controls are bound to the WithEvents fields, so their events, including the timer
     ' that polls for answers, run in this class. They are unbound after the dialog closes.
     frmDialog = frmSpectra.DefInstance
+    frmStatus = frmDialog
     With frmDialog
       tmrMsg = .MsgTimer
       lstHeader = .lstHeader
