@@ -27,6 +27,7 @@ Partial Public Class ParodGraph
         Dim MyPen As New Pen(Color.Black, penWidth)
         Graph.DrawRectangle(MyPen, RectX)
         MyPen.Dispose()
+        Graph.Dispose()
     End Sub
 
 
@@ -43,6 +44,7 @@ Partial Public Class ParodGraph
         Dim MyBrush As New SolidBrush(fillColor)
         Graph.FillRectangle(MyBrush, RectX)
         MyBrush.Dispose()
+        Graph.Dispose()
     End Sub
 
 
@@ -51,6 +53,7 @@ Partial Public Class ParodGraph
         Dim MyPen As New Pen(Color.Black, penWidth)
         Graph.DrawLine(MyPen, CSng(TwipsToPixelsX(sngX1)), CSng(TwipsToPixelsX(sngY1)), CSng(TwipsToPixelsX(sngX2)), CSng(TwipsToPixelsX(sngY2)))
         MyPen.Dispose()
+        Graph.Dispose()
     End Sub
 
     Private Sub DrawParodString(ByVal text As String, ByVal font As Font, ByVal color As Color, ByVal sngX1 As Single, ByVal sngY1 As Single)
@@ -58,12 +61,14 @@ Partial Public Class ParodGraph
         Dim MyBrush As New SolidBrush(color)
         Graph.DrawString(text, font, MyBrush, CSng(TwipsToPixelsX(sngX1)), CSng(TwipsToPixelsX(sngY1)))
         MyBrush.Dispose()
+        Graph.Dispose()
     End Sub
 
     Private Sub DrawParodImage(ByVal drawImage As System.Drawing.Image, ByVal sngX1 As Single, ByVal sngY1 As Single, ByVal width As Single, ByVal height As Single)
         Dim Graph As Graphics = Graphics.FromImage(picParod.Image)
         ' The position is converted from twips, but width and height are used as given, in pixels.
         Graph.DrawImage(drawImage, CSng(TwipsToPixelsX(sngX1)), CSng(TwipsToPixelsX(sngY1)), width, height)
+        Graph.Dispose()
     End Sub
 
     Private Sub MarkCurrentMeasure(ByVal sngX1 As Single, ByVal sngY1 As Single, ByVal sngX2 As Single, ByVal sngY2 As Single, ByVal pen As Pen)
@@ -115,10 +120,10 @@ Partial Public Class ParodGraph
                             If intCell = .intCPLIGIPos Or intCell = .intCPLIGIPos - 4 Then
                                 intCell = 4
                                 If .intCPLIGIPos < 5 Then
-                                    MarkCurrentMeasure(sngCurrentCursorX, .sngCY1, sngCurrentCursorX + ((.sngCX2 - .sngCX1) / 4), (((.sngCY2 - .sngCY1) / 2) + .sngCY1), New Pen(Color.Blue, 3))
+                                    MarkCurrentMeasure(sngCurrentCursorX, .sngCY1, sngCurrentCursorX + ((.sngCX2 - .sngCX1) / 4), (((.sngCY2 - .sngCY1) / 2) + .sngCY1), Nothing)
                                 Else
                                     y2 = (((.sngCY2 - .sngCY1) / 2) + .sngCY1)
-                                    MarkCurrentMeasure(sngCurrentCursorX, y2, sngCurrentCursorX + ((.sngCX2 - .sngCX1) / 4), y2 + ((.sngCY2 - .sngCY1) / 2), New Pen(Color.Blue, 3))
+                                    MarkCurrentMeasure(sngCurrentCursorX, y2, sngCurrentCursorX + ((.sngCX2 - .sngCX1) / 4), y2 + ((.sngCY2 - .sngCY1) / 2), Nothing)
                                 End If
                             End If
                             sngCurrentCursorX = sngCurrentCursorX + ((.sngCX2 - .sngCX1) / 4)
@@ -132,30 +137,30 @@ Partial Public Class ParodGraph
                         .intCExamineType = EnumExamine.opExSubCalculus Or _
                         .intCExamineType = EnumExamine.opExSupraCalculus Or _
                         (.intCExamineType = EnumExamine.opExAdvInv And .intCCell = 2) Then
-                    MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX4, .sngCY2, New Pen(Color.Blue, 3))
+                    MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX4, .sngCY2, Nothing)
                 ' Advanced invasion cell 2 is already caught above and marks the full width. For
                 ' cell 1 the half up to sngCX2 is used only when sngCX2 is above zero, otherwise
                 ' the full width. Any other cell number marks X3 to X4.
                 ElseIf .intCExamineType = EnumExamine.opExAdvInv Then
                     If .intCCell = 1 Then
                         If .sngCX2 > 0 Then
-                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX2, .sngCY2, New Pen(Color.Blue, 3))
+                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX2, .sngCY2, Nothing)
                         Else
-                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX4, .sngCY2, New Pen(Color.Blue, 3))
+                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX4, .sngCY2, Nothing)
                         End If
                     Else
-                        MarkCurrentMeasure(.sngCX3, .sngCY1, .sngCX4, .sngCY2, New Pen(Color.Blue, 3))
+                        MarkCurrentMeasure(.sngCX3, .sngCY1, .sngCX4, .sngCY2, Nothing)
                     End If
                 Else
                     Select Case .intCCell
                         Case 1
-                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX2, .sngCY2, New Pen(Color.Blue, 3))
+                            MarkCurrentMeasure(.sngCX1, .sngCY1, .sngCX2, .sngCY2, Nothing)
                         Case 2
                             ' The middle cell is widened by one pixel (sngCellBorder in twips) so
                             ' the highlight also covers the border line on its right.
-                            MarkCurrentMeasure(.sngCX2, .sngCY1, .sngCX3 + sngCellBorder, .sngCY2, New Pen(Color.Blue, 3))
+                            MarkCurrentMeasure(.sngCX2, .sngCY1, .sngCX3 + sngCellBorder, .sngCY2, Nothing)
                         Case Else
-                            MarkCurrentMeasure(.sngCX3, .sngCY1, .sngCX4, .sngCY2, New Pen(Color.Blue, 3))
+                            MarkCurrentMeasure(.sngCX3, .sngCY1, .sngCX4, .sngCY2, Nothing)
                     End Select
                 End If
             End If
@@ -211,7 +216,9 @@ MarkTooth_Error:
                         ' The background is filled first so the new number covers whatever was
                         ' drawn there before.
                         DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
-                        DrawParodString(strToothNr, New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold), ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                        Dim boldFont As New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold)
+                        DrawParodString(strToothNr, boldFont, ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                        boldFont.Dispose()
                     Else
                         DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
                         DrawParodString(strToothNr, .Font, ColorTranslator.FromOle(CInt(BarChartTextColour)), centerString, sngY)
@@ -224,7 +231,9 @@ MarkTooth_Error:
                     centerString = ((sngToothWidth - (textWidth * 1.5)) / 2) + sngX
                     If intToothNr = objCurrentTooth.intCToothNr And objCurrentTooth.intCExamineType <> EnumExamine.opExPLI And objCurrentTooth.intCExamineType <> EnumExamine.opExGI Then
                         DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
-                        DrawParodString(strToothNr, New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold), ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                        Dim boldFont As New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold)
+                        DrawParodString(strToothNr, boldFont, ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                        boldFont.Dispose()
                     Else
                         DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
                         DrawParodString(strToothNr, .Font, ColorTranslator.FromOle(CInt(BarChartTextColour)), centerString, sngY)
@@ -258,6 +267,7 @@ PaintToothNumber_Error:
         ' family at a fixed 9 points.
         Dim strFontFamily As String = Me.strFontFamily
         Dim FontSize As Single = 9
+        Dim regularFont As New Font(strFontFamily, FontSize, FontStyle.Regular)
         Dim sngRawToothTextStartY As Single
         Dim sngRawPLIGITextHeight As Single
 
@@ -365,22 +375,22 @@ PaintToothNumber_Error:
                                                 'Tiefe wo die Zahl eingetragen wird
                                                 If intToothNo < 10 Then
                                                     'Bei einziffern Zahlen soll die Zahl selbst mehr nach rechts geruckt werden
-                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                    DrawParodString(CStr(intToothNo), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
                                                 Else
                                                     ' Two-digit values are moved left by the full
                                                     ' textWidth. Single-digit ones are moved by
                                                     ' textWidth / 1.5, which is textWidth / 3 less.
                                                     ' Example: textWidth 300 gives 300 versus 200.
-                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                    DrawParodString(CStr(intToothNo), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
                                                 End If
                                             Next
                                         Else
                                             For Each intToothNo As Integer In HalfSizeArray
                                                 If intToothNo < 10 Then
                                                     'Bei einziffern Zahlen soll die Zahl selbst mehr nach rechts geruckt werden
-                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                    DrawParodString(CStr(intToothNo), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
                                                 Else
-                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                    DrawParodString(CStr(intToothNo), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
                                                 End If
                                             Next
                                         End If
@@ -388,9 +398,9 @@ PaintToothNumber_Error:
                                         If intArrayColumn = 1 Then
                                             ' ScaleStart is written at the gum line itself, with
                                             ' no depth offset.
-                                            DrawParodString(CType(ScaleStart, String), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY)
+                                            DrawParodString(CType(ScaleStart, String), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY)
                                         Else
-                                            DrawParodString(CType(ScaleStart, String), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY)
+                                            DrawParodString(CType(ScaleStart, String), regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY)
                                         End If
                                     Case EnumExamine.opExPLI
                                         ' Same precedence as in MarkTooth: (HalfSize And UpperJaw)
@@ -400,11 +410,11 @@ PaintToothNumber_Error:
                                             ' The PLI label sits 500 twips left of the cell and
                                             ' the GI label sits 250 twips right of it. Both are
                                             ' placed one quarter of the cell height below its top.
-                                            DrawParodString(PLI, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX1Twips - 500, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
+                                            DrawParodString(PLI, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX1Twips - 500, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
                                         End If
                                     Case EnumExamine.opExGI
                                         If intArrayColumn = 1 AndAlso (HalfSize = True And UpperJaw = True Or HalfSize = False) Then
-                                            DrawParodString(GI, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX2Twips + 250, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
+                                            DrawParodString(GI, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX2Twips + 250, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
                                         End If
                                 End Select
                                 ' This Select runs independently of the first one. The row names
@@ -413,51 +423,51 @@ PaintToothNumber_Error:
                                 Select Case Examine
                                     Case EnumExamine.opExPlaque
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Plaque, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Plaque, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Plaque, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Plaque, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExBleeding
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Bleeding, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Bleeding, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Bleeding, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Bleeding, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExRet
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Ret, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Ret, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Ret, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Ret, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExInv
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Inv, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Inv, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Inv, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Inv, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExMob
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Mob, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Mob, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Mob, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Mob, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExSubCalculus
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(SubCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(SubCalculus, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(SubCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(SubCalculus, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExSupraCalculus
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(SupraCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(SupraCalculus, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(SupraCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(SupraCalculus, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                     Case EnumExamine.opExSuppuration
                                         If intArrayColumn = 1 Then
-                                            DrawParodString(Suppuration, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                            DrawParodString(Suppuration, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
                                         Else
-                                            DrawParodString(Suppuration, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                            DrawParodString(Suppuration, regularFont, ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
                                         End If
                                 End Select
                             End If
@@ -484,10 +494,12 @@ PaintToothNumber_Error:
         If Not myRWKToothsIteratorToDispose Is Nothing Then
             myRWKToothsIteratorToDispose.Dispose()
         End If
+        regularFont.Dispose()
 
         Exit Sub
 
 PrintToothText_Error:
+        If regularFont IsNot Nothing Then regularFont.Dispose()
         RaiseEvent ActiveXControlError(Me, New OPUS.Original.ParodGraph.ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PrintToothText", Err()))
 
     End Sub
