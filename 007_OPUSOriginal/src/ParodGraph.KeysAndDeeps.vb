@@ -90,6 +90,7 @@ ERROR_Renamed:
         Dim sngDCX1 As Single
         Dim sngDCY1 As Single
         Dim cellIndex As Integer
+        Dim fontValue As System.Drawing.Font
 
         On Error GoTo ERROR_Renamed
 
@@ -128,7 +129,9 @@ ERROR_Renamed:
                     If intThisToothDeep > 0 Then
                         ' The text sits one third down the cell, raised by constSngSpace. For sngY
                         ' = 1000 and sngY2 = 1600 that is 1000 + 200 - 100 = 1100.
-                        DrawParodString((intThisToothDeep & ""), New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular), System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, ((sngY2 - sngY) / 3 + sngY - constSngSpace))   ''constSngSpace is a single space for the trapacza (picture moves upwards)else there would'nt be any space
+                        fontValue = New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular)
+                        DrawParodString((intThisToothDeep & ""), fontValue, System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, ((sngY2 - sngY) / 3 + sngY - constSngSpace))   ''constSngSpace is a single space for the trapacza (picture moves upwards)else there would'nt be any space
+                        fontValue.Dispose()
                     End If
                     ' Zero is stored even though it is not drawn, so the arrays hold a value for
                     ' every measured cell.
@@ -140,7 +143,9 @@ ERROR_Renamed:
                     sngDCX1 = CSng(sngCellRangeX1 + (textWidth / 2.5))
                     ''Only draw the value if it´s greater than zero
                     If intThisToothDeep > 0 Then
-                        DrawParodString((intThisToothDeep & ""), New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular), System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, ((sngY2 - sngY) / 3 + sngY - constSngSpace))
+                        fontValue = New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular)
+                        DrawParodString((intThisToothDeep & ""), fontValue, System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, ((sngY2 - sngY) / 3 + sngY - constSngSpace))
+                        fontValue.Dispose()
                     End If
                     AddPocketToArray(cellIndex, intThisToothDeep, intobjLastToothDeep, intRow)
                 End If
@@ -149,6 +154,7 @@ ERROR_Renamed:
         End If
         Exit Sub
 ERROR_Renamed:
+        If fontValue IsNot Nothing Then fontValue.Dispose()
         RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "CalcDeeps", VB.Err))
     End Sub
 
@@ -268,10 +274,9 @@ ERROR_Renamed:
                 sngYTemp1 = sngTempPLIGIImageYWidth + sngYTemp1
             End If
 
-            ' From here the two values hold the width and height of one sub-cell, not a right and
-            ' a bottom coordinate.
-            sngXTemp2 = sngTempPLIGIImageXWidth
-            sngYTemp2 = sngTempPLIGIImageYWidth
+            ' From here the two values hold the right and bottom coordinates of one sub-cell.
+            sngXTemp2 = sngXTemp1 + sngTempPLIGIImageXWidth
+            sngYTemp2 = sngYTemp1 + sngTempPLIGIImageYWidth
 
             ' The fill is inset from the sub-cell edges so it does not cover the border lines.
             DrawParodRectangleFilled(sngXTemp1 + 20, sngYTemp1 + 30, sngXTemp2 - 60, sngYTemp2 - 60, System.Drawing.ColorTranslator.FromOle(GetBarChartColourCells(intToothNo)))
@@ -483,22 +488,26 @@ ERROR_Renamed:
                                     sngPosition = sngCellRangeX1 - textWidth / 3
                                     sngDCX1 = textWidth / 3
                                     If bits > 0 Then
-                                        DrawParodString(CStr(bits), New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular), System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, (sngY2 - sngY1) / 3 + sngY1 - constSngSpace)
+                                        DrawParodString(CStr(bits), fontTopLine, System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, (sngY2 - sngY1) / 3 + sngY1 - constSngSpace)
                                     End If
                                 Else
                                     sngPosition = CSng(sngCellRangeX1 - textWidth / 2.5)
                                     sngDCX1 = CSng(sngCellRangeX1 + textWidth / 2.5)
                                     If bits > 0 Then
-                                        DrawParodString(CStr(bits), New System.Drawing.Font(strFontFamily, 9, Drawing.FontStyle.Regular), System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, (sngY2 - sngY1) / 3 + sngY1 - constSngSpace)
+                                        DrawParodString(CStr(bits), fontTopLine, System.Drawing.ColorTranslator.FromOle(Me.BarChartTextColour), sngPosition, (sngY2 - sngY1) / 3 + sngY1 - constSngSpace)
                                     End If
                                 End If
                         End Select
                     End If
             End Select
         End With
+        fontTopLine.Dispose()
+        fontBottomLine.Dispose()
         Exit Sub
 
 ERROR_Renamed:
+        If fontTopLine IsNot Nothing Then fontTopLine.Dispose()
+        If fontBottomLine IsNot Nothing Then fontBottomLine.Dispose()
         RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "CalculateExaminesCoordinates", VB.Err))
     End Sub
 
