@@ -673,10 +673,8 @@ GetSelectedToothName_Error:
                                             intCountedADV = intCountedADV + 2
                                         End If
                                     Case 15, 25
-                                        If ShowFurc1525 = True Then
-                                            If lngROWCOUNT = 1 Or lngROWCOUNT = 4 Then
-                                                intCountedADV = intCountedADV + 2
-                                            End If
+                                        If lngROWCOUNT = 1 Or lngROWCOUNT = 4 Then
+                                            intCountedADV = intCountedADV + 2
                                         End If
                                     ' One slot, matching position 2 for a present lower molar.
                                     Case 36, 37, 38, 46, 47, 48
