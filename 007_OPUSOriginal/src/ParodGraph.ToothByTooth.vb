@@ -549,6 +549,9 @@ Partial Public Class ParodGraph
                 Case Else
                     GetNextExamineStandard()
             End Select
+            objCurrentTooth.strCToothName = _
+                    objGraphicTeeth.Item(objCurrentTooth.intCRow) _
+                                        (GetToothIndex(objCurrentTooth.intCToothNr)).ToothName
         End If
 
         Exit Function
