@@ -130,6 +130,8 @@ Partial Public Class ParodGraph
 
         End With
 
+        prtFont.Dispose()
+
         ' Moves the caller's Y below this row so the next row starts there.
         sngBeginY += sngCellHeight
 
@@ -437,6 +439,7 @@ Partial Public Class ParodGraph
 
             ' The extra quarter of text height leaves a gap before the next row.
             sngBeginY += textHeight * 1.25
+            prtFont.Dispose()
 
         End With
 
