@@ -788,6 +788,7 @@ ErrHandler:
             .ShowPreviousPocketValues = showPreviousPocketValues
             gr = Graphics.FromImage(picParod.Image)
             _toothGraphUpperJaw.Paint(gr)
+            gr.Dispose()
         End With
     End Sub
 
@@ -799,6 +800,7 @@ ErrHandler:
             .ShowPreviousPocketValues = showPreviousPocketValues
             gr = Graphics.FromImage(picParod.Image)
             _toothGraphLowerJaw.Paint(gr)
+            gr.Dispose()
         End With
     End Sub
 
@@ -844,7 +846,9 @@ ErrHandler:
         ' the current control size. DrawToothUpperGraph and DrawToothLowerGraph draw on this
         ' image.
         Dim bmp As Image = New Bitmap(picParod.Width, picParod.Height)
+        Dim oldImage As Image = picParod.Image
         picParod.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
 
         For Each objGraphicToothRow In objGraphicTeeth
