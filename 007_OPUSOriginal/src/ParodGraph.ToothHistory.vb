@@ -48,7 +48,7 @@ Partial Public Class ParodGraph
             ' size. Each call therefore starts from an empty canvas that matches the control.
             Dim cTempPic2 As Image = New Bitmap(picParod.Width, picParod.Height)
             Dim temp As Image = picParod.Image
-            temp.Dispose()
+            If temp IsNot Nothing Then temp.Dispose()
             picParod.Image = cTempPic2
 
             .BackColor = System.Drawing.ColorTranslator.FromOle(ToothHistoryBackColour)
@@ -208,6 +208,7 @@ ErrPaintGraphicToothHistory:
     ' Draw Inv picture in ruler.
     Private Sub PaintGraphicInvToothHistory(ByRef sngBeginY As Single, ByVal sngCellWidth As Single, ByVal sngCellHeight As Single, ByVal intToothNr As Short, ByRef strValue(,) As String)
         ' Reads row 0, one entry per column, and moves sngBeginY down by one cell height.
+        Dim fntRoman As New Font("Times New Roman", 9, FontStyle.Regular)
         Dim sngCellSpaceWidth As Single
         Dim intColumnIndex As Short
         Dim sngLeftCellPos As Single
@@ -233,11 +234,11 @@ ErrPaintGraphicToothHistory:
                         If Val(strValue(0, intColumnIndex - 1)) Then
                             Select Case Val(strValue(0, intColumnIndex - 1))
                                 Case 3
-                                    DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                    DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                 Case 2
-                                    DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5)), sngBeginY)
+                                    DrawParodString("II", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5)), sngBeginY)
                                 Case Else
-                                    DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                    DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                             End Select
                         End If
                 End Select
@@ -246,6 +247,8 @@ ErrPaintGraphicToothHistory:
             ' twips in from the right edge.
             DrawParodString(Inv, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(Inv, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
+            fntRoman.Dispose()
 
         End With
         sngBeginY = sngBeginY + sngCellHeight
