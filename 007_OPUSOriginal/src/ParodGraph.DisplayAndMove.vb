@@ -589,7 +589,7 @@ ErrorHandler:
                     ' objLastTooth keeps the tooth the outermost call started from. When
                     ' bStopMoving is True the skip does not happen. The flag is cleared on the way
                     ' out, so it stops one level only.
-                    If bStopMoving = False Then
+                    If bStopMoving = False And Not ((m = EnumMove.opSelected Or m = EnumMove.opPrev) And RegisterMethod <> EnumRegisterMethod.opPerioProbe) Then
                         intCallAgain = intCallAgain + 1
                         MovePosition(strToothName, m)
                         intCallAgain = intCallAgain - 1
@@ -599,8 +599,8 @@ ErrorHandler:
         Else
             ' This is the same skip as for tooth 18 above, and it has no depth limit. The
             ' recursion ends only when a move lands on an accepted tooth, when bStopMoving is
-            ' True, or when an error is raised.
-            If bStopMoving = False Then
+            ' True, when this direction and method make no move, or when an error is raised.
+            If bStopMoving = False And Not ((m = EnumMove.opSelected Or m = EnumMove.opPrev) And RegisterMethod <> EnumRegisterMethod.opPerioProbe) Then
                 intCallAgain = intCallAgain + 1
                 MovePosition(strToothName, m)
                 intCallAgain = intCallAgain - 1

@@ -32,4 +32,29 @@ Public Class PerioMoveTests
         End Using
     End Sub
 
+    ' A tooth found missing after it was chosen (the chart redrawn with its new status): a step back with Ctrl+Tab in the
+    ' standard method moves nothing, and the tooth stays chosen instead of MovePosition calling itself without end.
+    <Fact>
+    Public Sub StepBackOnAChosenToothNowMissingKeepsIt()
+        Using g As New ParodGraph()
+            g.Size = New Drawing.Size(1600, 900)
+            g.TypeOfRegistration = ParodGraph.EnumTypeOfPerioRegistration.op2Point
+            g.RegisterMethod = ParodGraph.EnumRegisterMethod.opStandard
+            Dim names(63) As String
+            For i As Integer = 0 To 63 : names(i) = "T" & i : Next
+            Dim status(32) As String
+            For i As Integer = 0 To 32 : status(i) = "0" : Next
+            Dim toothName As String = ""
+            g.PaintGraphic2(names, toothName, status)
+            g.MovePosition(toothName, ParodGraph.EnumMove.opFirst)
+            g.MoveTo("+", toothName)
+            Assert.Equal(17S, g.intCurrentToothNumber)
+
+            status(2) = "2"
+            g.PaintGraphic2(names, toothName, status)
+            Assert.Equal(1S, g.MovePosition(toothName, ParodGraph.EnumMove.opPrev))
+            Assert.Equal(17S, g.intCurrentToothNumber)
+        End Using
+    End Sub
+
 End Class
