@@ -38,6 +38,7 @@ errFinnKommKode:
 errPost:
         VisErr("Post, SettFylkeArr")
         Err.Clear()
+        If RS.State = ADODB.ObjectStateEnum.adStateOpen Then RS.Close()
     End Sub
 
     Function KommNavnAvKommnr(ByVal Kommnr As Object) As String
