@@ -65,7 +65,17 @@ Partial Friend Class PurrEnkeltGebyr
 
         ' Text that is not a number throws InvalidCastException, and a value outside the Short
         ' range throws OverflowException.
-        GlbGebyr = CShort(tGebyr.Text)
+        Try
+            GlbGebyr = CShort(tGebyr.Text)
+        Catch ex As InvalidCastException
+            tGebyr.Focus()
+            selText(tGebyr)
+            Exit Sub
+        Catch ex As OverflowException
+            tGebyr.Focus()
+            selText(tGebyr)
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 End Class
