@@ -33,8 +33,14 @@ Partial Friend Class PurrEnkeltGebyr
     End Sub
     Private Sub OKPB_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OKPB.Click
         ' The text box allows at most three characters, so the value fits a Short. Empty or
-        ' non-numeric text makes CShort throw.
-        GlbGebyr = CShort(tGebyr.Text)
+        ' non-numeric text makes CShort throw; the dialog then stays open on the box.
+        Try
+            GlbGebyr = CShort(tGebyr.Text)
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            tGebyr.Focus()
+            selText(tGebyr)
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 End Class

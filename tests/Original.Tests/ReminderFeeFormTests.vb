@@ -30,4 +30,15 @@ Public Class ReminderFeeFormTests
         Assert.Equal(CShort(35), REGNSKAP.GlbGebyr)
     End Sub
 
+    ' An emptied fee box is refused: OK leaves the fee as it was and keeps the dialog on the box.
+    <Fact>
+    Public Sub EmptyFeeIsRefusedAndKeepsTheFee()
+        REGNSKAP.GlbGebyr = 25
+        Using f As New PurrEnkeltGebyr()
+            f.tGebyr.Text = ""
+            Click(f, "OKPB_Click")
+        End Using
+        Assert.Equal(CShort(25), REGNSKAP.GlbGebyr)
+    End Sub
+
 End Class
