@@ -382,10 +382,10 @@ Friend Class FaktHist
     End Sub
 
     Private Sub SettData()
+        Dim rsData As New ADODB.Recordset
         Try
             ' Rows are cleared before refilling. i starts at -1, so the first appended row is 0.
             arrGrid.Clear()
-            Dim rsData As New ADODB.Recordset
             rsData.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             Select Case intType
                 Case 1
@@ -430,6 +430,8 @@ Friend Class FaktHist
             TDBGrid.Rebind(True)
         Catch ex As Exception
             VisErr(Me, ex, "FaktHist.SettData")
+        Finally
+            If rsData.State = ADODB.ObjectStateEnum.adStateOpen Then rsData.Close()
         End Try
     End Sub
 
