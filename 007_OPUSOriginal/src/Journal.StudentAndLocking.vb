@@ -70,10 +70,12 @@ Partial Public Class Journal
                 Else
                     SjekkFakturaEDI = False
                 End If
+                objRs_BehFormStatus.Close()
             End If
         Else
             SjekkFakturaEDI = False
         End If
+        objRs.Close()
     End Function
 #End Region
 
@@ -84,6 +86,10 @@ Partial Public Class Journal
         Else
             lFSum.Text = lFSum.Text.Replace("*", "").Trim
             toolTip.SetToolTip(lFSum, "")
+            If ByEmployeeFilterButton.Checked Then
+                lFSum.Text = lFSum.Text & " *"
+                toolTip.SetToolTip(lFSum, UpgradeSupport.LoadResString("frmJournal_tooltipByEmployee_Text"))
+            End If
         End If
 
     End Sub
@@ -96,6 +102,10 @@ Partial Public Class Journal
         Else
             lFSum.Text = lFSum.Text.Replace("*", "").Trim
             toolTip.SetToolTip(lFSum, "")
+            If ByEconomiFilterButton.Checked Then
+                lFSum.Text = lFSum.Text & " *"
+                toolTip.SetToolTip(lFSum, UpgradeSupport.LoadResString("frmJournal_tooltipByEconomi_Text"))
+            End If
         End If
 
     End Sub
@@ -170,6 +180,8 @@ Partial Public Class Journal
                                 End If
                             Next
                         End If
+                        objRs.Close()
+                        objRs = Nothing
                     End If
                 End If
             Catch ex As Exception
@@ -205,6 +217,7 @@ Partial Public Class Journal
                 objRsBehForm.MoveNext()
             Loop
         End If
+        objRsBehForm.Close()
 
         If bv = 1 Then
             cboBehForm.SelectedIndex = 1
@@ -348,10 +361,12 @@ Partial Public Class Journal
                              & " AND (Kode=32000 or Kode=32001) AND PID=" & FinnTVRPID(-32000), AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     If objRs.EOF = False Then
                         If BNum(objRs.Fields("FaktID").Value) = 0 Then
+                            objRs.Close()
                             UserMessage.ShowInformation(ProjectResources.Journal_CannotLockLine_IsPartOfUnsentInsuranceClaim)
                             Exit Sub
                         End If
                     End If
+                    objRs.Close()
                 End If
         End Select
 
@@ -440,6 +455,7 @@ Partial Public Class Journal
         Dim cnt As Object = 1
         For Each treatment In treatmentData
             If Tannivå(CShort(treatment.TreatmentCodeID)) > 1 Then
+                _macroCodes(0) = treatment.TreatmentCodeID
                 JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, cnt, 1)
                 If cnt = 0 Then
                     UserMessage.ShowWarning(LoadResString(320))

@@ -55,6 +55,22 @@ Public Class JournalTests
         End Using
     End Sub
 
+    ' The sum's filter mark (lFSum's " *" and tooltip): with the economy and the employee filter both on, turning one off
+    ' leaves the mark while the other stays on; turning that one off too clears it.
+    <Fact>
+    Public Sub SumKeepsItsFilterMarkWhileOneFilterStaysOn()
+        Using j As New Journal(New Size(800, 600))
+            j.InitializeNoShow()
+            j.lFSum.Text = "1250.00"
+            j.ByEconomiFilterButton.Checked = True
+            j.ByEmployeeFilterButton.Checked = True
+            j.ByEconomiFilterButton.Checked = False
+            Assert.Equal("1250.00 *", j.lFSum.Text)
+            j.ByEmployeeFilterButton.Checked = False
+            Assert.Equal("1250.00", j.lFSum.Text)
+        End Using
+    End Sub
+
     Private Shared Sub AddRow(dv As DataGridView, status As String, fee As Double, refund As Double, tvr As Double)
         Dim r As DataGridViewRow = dv.Rows(dv.Rows.Add())
         r.Cells(JOURNAL1.SSCol.Status).Value = status
