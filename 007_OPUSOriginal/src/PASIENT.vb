@@ -82,9 +82,7 @@ Module PASIENT
 
     GhostBookingRec.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
-    If GhostBookingRec.EOF = False Then
-      PatOnWaitingList = True
-    End If
+    PatOnWaitingList = (GhostBookingRec.EOF = False)
 
     GhostBookingRec.Close()
     GhostBookingRec = Nothing
@@ -108,9 +106,7 @@ Module PASIENT
 
     GhostBookingRec.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
-    If GhostBookingRec.EOF = False Then
-      PatShortNotice = True
-    End If
+    PatShortNotice = (GhostBookingRec.EOF = False)
 
     GhostBookingRec.Close()
     GhostBookingRec = Nothing
