@@ -159,7 +159,7 @@ Namespace Global.OPUS.Original
         Public Const EC_ENABLEALL As Short = 0
 
         Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
-        Public Declare Function OpenPrinter Lib "winspool.drv" Alias "OpenPrinterA" (ByVal pPrinterName As String, ByVal phPrinter As Integer, ByVal pDefault As Integer) As Integer
+        Public Declare Function OpenPrinter Lib "winspool.drv" Alias "OpenPrinterA" (ByVal pPrinterName As String, ByRef phPrinter As Integer, ByVal pDefault As Integer) As Integer
         Public Declare Function ClosePrinter Lib "winspool.drv" (ByVal hPrinter As Integer) As Integer
         Public Declare Function IsWindow Lib "user32" (ByVal hWnd As Integer) As Integer
         ''' <summary>
@@ -202,7 +202,7 @@ Namespace Global.OPUS.Original
         Public Declare Function GetUserDefaultLangID Lib "kernel32" () As Short
         Public Declare Function GetSystemDefaultLangID Lib "kernel32" () As Short
         Public Declare Function GetUserDefaultLCID Lib "kernel32" () As Short
-        Public Declare Function GetDateFormat Lib "kernel32" Alias "GetDateFormatA" (ByVal Locale As Integer, ByVal dwFlags As Integer, ByVal lpDate As SYSTEMTIME, ByVal lpFormat As String, ByVal lpDateStr As String, ByVal cchDate As Integer) As Integer
+        Public Declare Function GetDateFormat Lib "kernel32" Alias "GetDateFormatA" (ByVal Locale As Integer, ByVal dwFlags As Integer, ByRef lpDate As SYSTEMTIME, ByVal lpFormat As String, ByVal lpDateStr As String, ByVal cchDate As Integer) As Integer
         ''' <summary>
         ''' String buffers passed to this and the other filling calls must already be at least as
         ''' long as the count passed. The return value tells how many characters were used.
@@ -240,21 +240,21 @@ Namespace Global.OPUS.Original
         Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
         Public Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal hMem As Integer)
         Public Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Integer
-        Public Declare Function SHBrowseForFolder Lib "shell32" (ByVal lpBI As BrowseInfo) As Integer
+        Public Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpBI As BrowseInfo) As Integer
         ''' <summary>
         ''' The buffer must hold at least 260 characters. The item list from SHBrowseForFolder must
         ''' afterwards be released with CoTaskMemFree. A zero list means the dialog was cancelled.
         ''' </summary>
         Public Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Integer, ByVal lpBuffer As String) As Integer
-        Public Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal hpvDest As Byte, ByVal hpvSource As Byte, ByVal cbCopy As Integer)
+        Public Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByRef hpvDest As Byte, ByRef hpvSource As Byte, ByVal cbCopy As Integer)
         ''' <summary>
         ''' The callback returns nonzero to continue the enumeration and zero to stop it.
         ''' </summary>
         Public Declare Function EnumWindows Lib "user32" (ByVal CallBack As DxWindowCallBack, ByVal lParam As IntPtr) As Integer
         Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As IntPtr, ByVal lpString As String, ByVal cch As Integer) As Integer
         Public Declare Function GetWindowRect Lib "user32" (ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
-        Public Declare Auto Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hWnd As IntPtr, ByVal lpClassName As String, ByVal nMaxCount As Integer) As Integer
-        Public Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As IntPtr, ByVal lpdwProcessId As Integer) As Integer
+        Public Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hWnd As IntPtr, ByVal lpClassName As String, ByVal nMaxCount As Integer) As Integer
+        Public Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As IntPtr, ByRef lpdwProcessId As Integer) As Integer
         Public Declare Function RegisterClipboardFormat Lib "user32" Alias "RegisterClipboardFormatA" (ByVal lpszFormat As String) As Integer
         ''' <summary>
         ''' The callback delegate passed here must stay referenced for as long as the DDE instance
