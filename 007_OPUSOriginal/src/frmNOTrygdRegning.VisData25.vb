@@ -92,6 +92,9 @@ Partial Friend Class frmNOTrygdRegning
             End If
             Select Case aRef
                 Case 0
+                    AdoCon.Close()
+                    AdoCon = Nothing
+                    Windows.Forms.Cursor.Current = Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
 
@@ -286,12 +289,17 @@ Partial Friend Class frmNOTrygdRegning
 
             If (Not Rs.EOF) Then
 
-                ' lTVRID is only set when the header is found. It drives the line query at the end
-                ' of this branch.
+                ' lTVRID is set from the header when it is found and cleared otherwise. It drives
+                ' the line query at the end of this branch.
                 lTVRID = CInt(DataKonv.IkkeNullTall(Rs.Fields("ID").Value))
 
                 Select Case aRef
                     Case 0
+                        Rs.Close()
+                        Rs = Nothing
+                        AdoCon.Close()
+                        AdoCon = Nothing
+                        Windows.Forms.Cursor.Current = Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
 
@@ -442,6 +450,7 @@ Partial Friend Class frmNOTrygdRegning
                 End If
 
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             Rs = Nothing
@@ -844,6 +853,13 @@ Partial Friend Class frmNOTrygdRegning
         Exit Sub
 
 ERR_Renamed:
+        If Not Rs Is Nothing AndAlso (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+        If Not Rs2 Is Nothing AndAlso (Rs2.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs2.Close()
+        If Not AdoCon Is Nothing AndAlso (AdoCon.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then AdoCon.Close()
+        Rs = Nothing
+        Rs2 = Nothing
+        AdoCon = Nothing
+        Windows.Forms.Cursor.Current = Cursors.Default
         ErrMod.VisErr("frmNOTrygdRegning.VisData25")
 
     End Sub
