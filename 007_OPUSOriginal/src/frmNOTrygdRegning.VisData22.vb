@@ -241,13 +241,12 @@ Partial Friend Class frmNOTrygdRegning
             End If
             ' A 16-character value, a date with hours and minutes, limits lines to that minute:
             ' from second 00 up to, but not including, the next minute. A date alone limits lines
-            ' to that day with both bounds exclusive, so a BehDato of exactly 00:00:01 or 23:59:59
-            ' is not matched.
+            ' to that day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
             If _Dato <> "" Then
                 If Len(_Dato) = 16 Then
                     sTid = " AND (BehDato >= CONVERT(nchar(16), '" & Format(CDate(_Dato), "yyyy-MM-dd HH:mm:00") & "', 120)" & " AND BehDato < CONVERT(nchar(16), '" & Format(DateAdd(DateInterval.Minute, 1, CDate(_Dato)), "yyyy-MM-dd HH:mm:00") & "', 120))"
                 Else
-                    sTid = " AND (BehDato > " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & DataKonv.sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                    sTid = " AND (BehDato >= " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
                 End If
             End If
             ' TaMedLinjer chooses between all lines, only lines without an OrgKode, or only lines
@@ -894,6 +893,18 @@ Partial Friend Class frmNOTrygdRegning
 ' Any error above ends the load here and is reported under this method's name.
 ErrHandler:
         Call ErrMod.VisErr("frmNOTrygdRegning.VisData22")
+        If Not RC Is Nothing Then
+            If RC.State <> ObjectStateEnum.adStateClosed Then RC.Close()
+            RC = Nothing
+        End If
+        If Not RC2 Is Nothing Then
+            If RC2.State <> ObjectStateEnum.adStateClosed Then RC2.Close()
+            RC2 = Nothing
+        End If
+        If Not CN Is Nothing Then
+            If CN.State <> ObjectStateEnum.adStateClosed Then CN.Close()
+            CN = Nothing
+        End If
 
     End Sub
 
