@@ -55,7 +55,7 @@ Partial Friend Class frmIsTrygdSoknad
     'UPGRADE_WARNING: Event optTypeortho.CheckedChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
     Private Sub optTypeortho_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optTypeOrtho.CheckedChanged
         If eventSender.Checked Then
-            Dim Index As Short = optType.GetIndex(eventSender)
+            Dim Index As Short = optTypeOrtho.GetIndex(eventSender)
             m_DeknType = 1
             m_SoknType = Index
             VisType(m_SoknType)
@@ -218,18 +218,19 @@ ErrLoad:
             ' x is the highest column index for the type. Orto needs 13, and PerioRehab and
             ' PerioRehabImplantat need 11, to match what ResizeGridCols addresses.
             Select Case RefType
-                Case RallavikNRefType.Tak2
-                    x = 11
+                Case RallavikNRefType.Tak2, RallavikNRefType.RPR, RallavikNRefType.SPR
+                    x = 12
                 Case RallavikNRefType.Orto
                     x = 13
-                Case RallavikNRefType.RPR, RallavikNRefType.SPR, RallavikNRefType.PerioRehab, RallavikNRefType.PerioRehabImplantat
+                Case RallavikNRefType.PerioRehab, RallavikNRefType.PerioRehabImplantat
                     x = 11
                 Case Else
                     x = 12
             End Select
 
+            .Columns.Clear()
             For i = 0 To x
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn())
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn())
             Next
 
         End With
