@@ -149,32 +149,32 @@ Partial Friend Class frm_KjeveOrt
 			If Not IsDbNull(rsKlinisk.Fields("PasientVane").Value) Then txtKlinisk(8).Text = rsKlinisk.Fields("PasientVane").Value
 			' Any non-zero value counts as checked, for example -1 from a true value. PasientVane2
 			' to 7 map to chkPasientVane(0) to (5).
-			If rsKlinisk.Fields("PasientVane2").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane2").Value) AndAlso rsKlinisk.Fields("PasientVane2").Value <> 0 Then
 				chkPasientVane(0).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(0).CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
-			If rsKlinisk.Fields("PasientVane3").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane3").Value) AndAlso rsKlinisk.Fields("PasientVane3").Value <> 0 Then
 				chkPasientVane(1).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(1).CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
-			If rsKlinisk.Fields("PasientVane4").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane4").Value) AndAlso rsKlinisk.Fields("PasientVane4").Value <> 0 Then
 				chkPasientVane(2).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(2).CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
-			If rsKlinisk.Fields("PasientVane5").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane5").Value) AndAlso rsKlinisk.Fields("PasientVane5").Value <> 0 Then
 				chkPasientVane(3).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(3).CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
-			If rsKlinisk.Fields("PasientVane6").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane6").Value) AndAlso rsKlinisk.Fields("PasientVane6").Value <> 0 Then
 				chkPasientVane(4).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(4).CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
-			If rsKlinisk.Fields("PasientVane7").Value <> 0 Then
+			If Not IsDbNull(rsKlinisk.Fields("PasientVane7").Value) AndAlso rsKlinisk.Fields("PasientVane7").Value <> 0 Then
 				chkPasientVane(5).CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				chkPasientVane(5).CheckState = System.Windows.Forms.CheckState.Unchecked
