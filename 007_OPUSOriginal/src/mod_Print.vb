@@ -123,8 +123,9 @@ err_Renamed:
 		Dim rs As New Recordset
 		rs.Open("SELECT Field_1_2 FROM NoNAV08072019 WHERE NoNAV08072019ID = " & ID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 		' With no matching row, the sub exits without printing and without a warning.
-		If rs.EOF = True Then Exit Sub
+		If rs.EOF = True Then rs.Close() : Exit Sub
 		Dim ssn As String = rs.Fields("Field_1_2").Value
+		rs.Close()
 
 
 		Dim barCode2A As String = GetBarcode2(ssn, PageType.A) '900011
@@ -216,6 +217,7 @@ err_Renamed:
 		Exit Sub
 ' On any error a message is shown and nothing is printed.
 err_Renamed:
+		If rs IsNot Nothing AndAlso (rs.State And ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
 		UserMessage.ShowError(CStr(Err.Number) & " " & Err.Description)
 		Err.Clear()
 	End Sub
