@@ -157,24 +157,26 @@ Partial Public Class rptFPrescription
             Label82.Text = "SV 1r DATA 04.12 Av FPA godkännt datarecept 843r-54"
 
             With RichEdit1
-                ' The "=" replaces the RTF loaded from resources. The following lines append to it
-                ' in order.
-                .RTF = "{\rtf1\ansi{\fonttbl\f0\fArial;}\f0 \fs16 Närmare upplysningar om behandlingen av uppgifterna på detta recept ges i respektive fall av det apotek som tagit emot receptet, Folkpensions- \par}"
-                .RTF &= "{\f0 \fs16 anstalten eller arbetsplatskassan.\par}"
-                .RTF &= "{\f0 \fs16 Visa upp {\b FPA-kortet} på apoteket. För läkemedel som inhandlats på en och samma gång betalas ersättning för högst {\b 3 månaders} behandling. Receptet\par}"
-                .RTF &= "{\f0 \fs16 är giltigt {\b ett år} från förskrivnings- eller förnyandedagen.\par}"
-                .RTF &= "{\f0 \fs16 Om Ni är missnöjd med den sjukförsäkringsersättning som apoteket dragit av på läkemedlets pris kan Ni söka ändring. Ni ska då be Folkpensions- \par}"
-                .RTF &= "{\f0 \fs16anstalten eller arbetsplatskassan om ett skriftligt beslut inom 6 månader från det Ni köpte läkemedlet.\par}"
+                ' The text is built in order below. The final "=" replaces the RTF loaded from
+                ' resources.
+                Dim sRtf As String = "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 \fs16 Närmare upplysningar om behandlingen av uppgifterna på detta recept ges i respektive fall av det apotek som tagit emot receptet, Folkpensions- \par"
+                sRtf &= "{\f0 \fs16 anstalten eller arbetsplatskassan.\par}"
+                sRtf &= "{\f0 \fs16 Visa upp {\b FPA-kortet} på apoteket. För läkemedel som inhandlats på en och samma gång betalas ersättning för högst {\b 3 månaders} behandling. Receptet\par}"
+                sRtf &= "{\f0 \fs16 är giltigt {\b ett år} från förskrivnings- eller förnyandedagen.\par}"
+                sRtf &= "{\f0 \fs16 Om Ni är missnöjd med den sjukförsäkringsersättning som apoteket dragit av på läkemedlets pris kan Ni söka ändring. Ni ska då be Folkpensions- \par}"
+                sRtf &= "{\f0 \fs16anstalten eller arbetsplatskassan om ett skriftligt beslut inom 6 månader från det Ni köpte läkemedlet.\par}"
+                .RTF = sRtf & "}"
 
             End With
         Else
             With RichEdit1
-                .RTF = "{\rtf1\ansi{\fonttbl\f0\fArial;}\f0 \fs16 Lääkemääräyksen vastaanottanut apteekki, Kela ja työpaikkakassa antavat kukin omalta osaltaan lisätietoja tässä lääkemääräyksessä \par}"
-                .RTF &= "{\f0 \fs16 olevien tietojen käsittelystä.\par}"
-                .RTF &= "{\f0 \fs16 Esittäkää {\b Kela-kortti} apteekissa. Samalla kertaa ostetuista lääkkeistä korvataan enintään {\b 3 kuukauden} hoitoaikaa vastaava määrä. Lääkemääräys on\par}"
-                .RTF &= "{\f0 \fs16 voimassa {\b vuoden} sen määräämis- tai uusimispäivästä lukien.\par}"
-                .RTF &= "{\f0 \fs16 Jos olette tyytymätön apteekin lääkkeen hinnasta vähentämään sairausvakuutuslain mukaiseen korvaukseen, voitte pyytää muutoksenhakua varten \par}"
-                .RTF &= "{\f0 \fs16 kirjallisen päätöksen Kelasta tai työpaikkakassasta 6 kuukauden kuluessa lääkkeen ostamisesta.\par}"
+                Dim sRtf As String = "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 \fs16 Lääkemääräyksen vastaanottanut apteekki, Kela ja työpaikkakassa antavat kukin omalta osaltaan lisätietoja tässä lääkemääräyksessä \par"
+                sRtf &= "{\f0 \fs16 olevien tietojen käsittelystä.\par}"
+                sRtf &= "{\f0 \fs16 Esittäkää {\b Kela-kortti} apteekissa. Samalla kertaa ostetuista lääkkeistä korvataan enintään {\b 3 kuukauden} hoitoaikaa vastaava määrä. Lääkemääräys on\par}"
+                sRtf &= "{\f0 \fs16 voimassa {\b vuoden} sen määräämis- tai uusimispäivästä lukien.\par}"
+                sRtf &= "{\f0 \fs16 Jos olette tyytymätön apteekin lääkkeen hinnasta vähentämään sairausvakuutuslain mukaiseen korvaukseen, voitte pyytää muutoksenhakua varten \par}"
+                sRtf &= "{\f0 \fs16 kirjallisen päätöksen Kelasta tai työpaikkakassasta 6 kuukauden kuluessa lääkkeen ostamisesta.\par}"
+                .RTF = sRtf & "}"
             End With
         End If
 
