@@ -182,7 +182,7 @@ Friend Class RPTRegn
       ' included. Negative codes are listed with the note used for deleted invoices and add
       ' nothing to the payment totals.
       Sql = "SELECT Dato,KvittNr,ActorID AS PID,Kode,CodeX,CodeY,Hon,FKHon,CustomerNo AS Code1, LastName AS Navn,FirstName AS Fornavn,Address1 AS Adr1,Address2 AS Adr2,PostalCode AS Postnr,City, AddressProtection FROM Journal INNER JOIN Patient ON Journal.PID = Patient.ActorID" & _
-      "  WHERE RID = " & pubCID & " AND Dato between " & sqlDato(cboDato0.Value.Date, False, "") & " AND " & sqlDato(DateAdd(DateInterval.Day, 1, cboDato1.Value.Date), False, "") & " AND Kode in (2000,2100,-2000,-2100) ORDER BY KvittNr,Dato"
+      "  WHERE RID = " & pubCID & " AND Dato >= " & sqlDato(cboDato0.Value.Date, False, "") & " AND Dato < " & sqlDato(DateAdd(DateInterval.Day, 1, cboDato1.Value.Date), False, "") & " AND Kode in (2000,2100,-2000,-2100) ORDER BY KvittNr,Dato"
 
     End If
 
@@ -193,6 +193,7 @@ Friend Class RPTRegn
     lAnt = -1
 
     arrGrid.Clear()
+    currentFaktID = 0
 
 		' A client-side static cursor detached from the connection keeps all rows in memory, so
 		' the loop does not hold AdoCon while GetPayments runs its own queries.
@@ -399,7 +400,7 @@ Friend Class RPTRegn
 
         End If 'bWrite
 
-        If hasSignatureDate AndAlso Not IsDBNull(rs.Fields("SignDate").Value) Then
+        If bWrite AndAlso hasSignatureDate AndAlso Not IsDBNull(rs.Fields("SignDate").Value) Then
           arrGrid.ItemArray(lAnt, GridCons.cSignDate) = CDate(rs.Fields("SignDate").Value).ToShortDateString
         End If
 
@@ -571,7 +572,9 @@ GetData_noDBAccess:
 ' An error jumps here past the cleanup above; VisErr reports it with this routine's name.
 GetData_Error:
 
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		VisErr("RPTRegn, GetData")
+		If rs IsNot Nothing AndAlso Not rs.State = 0 Then rs.Close()
 		Err.Clear()
 	End Sub
 
@@ -1015,7 +1018,7 @@ Print_Error:
 
     ' The grouped result is cached in ds and queried again only when the invoice ID changes. The
     ' four back-to-back calls GetData makes per invoice therefore cost one query. The cache is
-    ' kept between GetData runs.
+    ' cleared at the start of each GetData run.
     If currentFaktID <> _FaktID Then
       Dim psql As New StringBuilder
 
