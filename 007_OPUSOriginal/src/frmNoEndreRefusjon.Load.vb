@@ -36,6 +36,7 @@ Partial Friend Class frmNoEndreRefusjon
 
             Dim oRs As New ADODB.Recordset
             oRs.Open("Select Name,InsuranceSystem From PriceList Where Type=2 Order By Name", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
+            oRs.Close()
             ' When Fordeling is non-zero, no year is picked here and InsuranceSystem keeps
             ' whatever value it already held.
             If BNum(objJr.rs.Fields("Fordeling").Value) = 0 Then
@@ -227,6 +228,7 @@ Partial Friend Class frmNoEndreRefusjon
             ' Any failure while loading leaves OK disabled, so a partly filled dialog cannot be
             ' confirmed.
             OKPB.Enabled = False
+            MsgBox(myEx.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 

@@ -25,9 +25,25 @@ Public Class NorskEndreRefusjonTests
         Dim f As New frmNoEndreRefusjon With {.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2016}
         Dim field = Sub(name As String, value As Object) GetType(frmNoEndreRefusjon).GetField(name, Flags).SetValue(f, value)
         Dim prices = Sub() GetType(frmNoEndreRefusjon).GetMethod("SettNoPriser", Flags).Invoke(f, {800.0, "301"})
-        ' Its load ends at the price lists it asks the server for and leaves OK off.
-        f.Show()
+        ' Runs the action while a timer reads and closes the boxes the program shows.
+        Dim shown As New List(Of String)
+        Dim closing = Sub(action As Action)
+                          Using t As New System.Windows.Forms.Timer With {.Interval = 200}
+                              AddHandler t.Tick, Sub()
+                                                     For Each o In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
+                                                         shown.Add(String.Join(" ", o.GetType().GetFields(Flags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(o)))))
+                                                         o.Close()
+                                                     Next
+                                                 End Sub
+                              t.Start()
+                              action()
+                          End Using
+                      End Sub
+        ' Its load ends at the price lists it asks the server for, says so in its box and leaves OK off.
+        closing(Sub() f.Show())
+        Assert.Single(shown)
         Assert.False(f.OKPB.Enabled)
+        shown.Clear()
 
         ' The coverage chosen as the user chooses it, with the tariff number already found (no tariff list asked for).
         Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
@@ -55,17 +71,7 @@ Public Class NorskEndreRefusjonTests
 
         ' OK writes the line and then ends at the audit record, which needs the login (its error box, closed here).
         f.tBel.Text = "800"
-        Dim shown As New List(Of String)
-        Using t As New System.Windows.Forms.Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each o In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
-                                       shown.Add(String.Join(" ", o.GetType().GetFields(Flags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(o)))))
-                                       o.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            GetType(frmNoEndreRefusjon).GetMethod("OKPB_Click", Flags).Invoke(f, {f, EventArgs.Empty})
-        End Using
+        closing(Sub() GetType(frmNoEndreRefusjon).GetMethod("OKPB_Click", Flags).Invoke(f, {f, EventArgs.Empty}))
         Assert.Contains("You are not logged in.", Assert.Single(shown))
         Dim row As DataRow = journal.Rows(0)
         Assert.Equal(New Object() {11, "F", 500.0, "301", 800.0}, New Object() {row("Fordeling"), row("Debitering"), row("FKHon1"), row("TakstIDRef"), row("Hon")})
