@@ -55,6 +55,7 @@ Public Class Resept2
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        If _rs.State = ADODB.ObjectStateEnum.adStateOpen Then _rs.Close()
         Me.Close()
     End Sub
 
@@ -75,8 +76,8 @@ Public Class Resept2
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' Only a zero ID adds a row. Otherwise the row opened in Load is edited in place.
-        If (_id = 0) Then
+        ' A zero ID, or an ID whose row no longer exists, adds a row. Otherwise the row opened in Load is edited in place.
+        If (_id = 0) OrElse _rs.EOF Then
             _rs.AddNew()
         End If
         _rs.Fields("SavedName").Value = DataKonv.TilNull(txtArrayDefault(6).Text, "")
@@ -93,6 +94,7 @@ Public Class Resept2
         ' a newly added one.
         Me.ID = CInt(_rs.Fields("ID").Value)
         Me.DialogResult = Windows.Forms.DialogResult.OK
+        _rs.Close()
         Me.Close()
     End Sub
 #End Region
