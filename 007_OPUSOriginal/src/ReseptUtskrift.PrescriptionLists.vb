@@ -228,6 +228,8 @@ Partial Friend Class Reseptutskrift
             rs.MoveNext()
         Loop
 
+        rs.Close()
+
     End Sub
 
     Private Sub AddNewPrescriptionToCurrentList(ByVal receiptID As Integer)
