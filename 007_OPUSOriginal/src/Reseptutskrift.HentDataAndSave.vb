@@ -110,6 +110,7 @@ Partial Friend Class Reseptutskrift
             cboPrescriptionLists.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(tekst, spaltId))
             rs.MoveNext()
         Loop
+        rs.Close()
 
         If isEmpty Then
             OPUS.UI.General.UserMessage.ShowInformation(Me, ProjectResources.frmReseptNoListsMessage)
@@ -167,7 +168,7 @@ Partial Friend Class Reseptutskrift
             rs = New ADODB.Recordset
             rs.Open(sqlStr, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
-            rs.MoveFirst()
+            If Not rs.EOF Then rs.MoveFirst()
             Do While Not rs.EOF
                 Dim sqlAddReceptToListStr As String = "Insert into lnkPrescriptionList " & _
                                                "(PrescriptionList_ID, Utskrifter_ID, Priority) " & _
@@ -349,6 +350,7 @@ Partial Friend Class Reseptutskrift
                     f.prescriptionListID = listID
 
                     Dim res = f.ShowDialog(Me)
+                    f.Dispose()
                     If res = System.Windows.Forms.DialogResult.OK Then
                         FillCombo()
                         System.Windows.Forms.Application.DoEvents()
@@ -389,6 +391,7 @@ Partial Friend Class Reseptutskrift
                     f.prescriptionListID = listId
 
                     Dim res = f.ShowDialog()
+                    f.Dispose()
                     Refresh()
                     If (res = System.Windows.Forms.DialogResult.OK) Then
                         'just refill the combo 
