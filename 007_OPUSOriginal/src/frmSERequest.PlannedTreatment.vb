@@ -29,11 +29,13 @@ Inherits OPUS.UI.General.frmBase
                 RS = New ADODB.Recordset
                 RS.Open((strSQL), UpgradeSupport.AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly, -1)
 
+                Try
                 If Not RS.EOF Then
                     While Not RS.EOF
                         ' A row with no tooth takes its jaw from the Jaw column. If that column
-                        ' names neither jaw, strJaw keeps its value from the previous row.
+                        ' names neither jaw, strJaw is empty.
                         If IsDBNull(RS.Fields("Tann").Value) Then
+                            strJaw = ""
                             Dim iJAW As Double = DataKonv.IkkeNullTall(RS.Fields("Jaw").Value)
                             If iJAW = JOURNAL1.Jaw.UpperJaw Then
                                 strJaw = JOURNAL1.GetJawText(JOURNAL1.Jaw.UpperJaw)
@@ -113,7 +115,9 @@ Inherits OPUS.UI.General.frmBase
                         RS.MoveNext()
                     End While
                 End If
+                Finally
                 RS.Close()
+                End Try
                 RS = Nothing
 
                 strUpperTann = Trim(strUpperTann)
@@ -199,8 +203,7 @@ Inherits OPUS.UI.General.frmBase
             End If
 
         Catch ex As Exception
-            ' Boxes already filled before the error stay filled. The recordset is left unclosed if
-            ' the error happened while reading it.
+            ' Boxes already filled before the error stay filled.
             ErrMod.VisErr(Me, ex, "frmSERequest.PopulatePlannedTreatment")
         End Try
 
