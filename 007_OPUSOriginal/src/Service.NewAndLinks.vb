@@ -54,8 +54,8 @@ ErrorHandler:
     Sub UpdateJournalAlert(ByVal LID As Long, ByVal PID As Long, ByVal BID As Long, ByVal RID As Long, ByVal Reason As String) Implements BusinessLogic.Interfaces.IClassicService.UpdateJournalAlert
 
 
+        Dim AdoReg As New ADODB.Recordset
         Try
-            Dim AdoReg As New ADODB.Recordset
 
             ' The ID = 0 filter only supplies an updatable recordset to call AddNew on.
             AdoReg.Open("Select * From Journal Where ID=0", AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -77,6 +77,14 @@ ErrorHandler:
             AdoReg = Nothing
         Catch ex As System.Exception
             'Do nothing. This is only an extra log and we do not want to give problems to the startup if the db has errors
+            Try
+                If AdoReg IsNot Nothing AndAlso AdoReg.State = ADODB.ObjectStateEnum.adStateOpen Then
+                    If AdoReg.EditMode <> ADODB.EditModeEnum.adEditNone Then AdoReg.CancelUpdate()
+                    AdoReg.Close()
+                End If
+            Catch
+            End Try
+            AdoReg = Nothing
         Finally
             'Oppdaterer pasientens tilgangsnivå etter at journaldata er lagt inn.
             [Global].OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
