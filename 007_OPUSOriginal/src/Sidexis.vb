@@ -144,6 +144,7 @@ Module Sidexis
             FileHandle = FreeFile()
             ' LockWrite stops other writers while the four parts are appended.
             FileOpen(FileHandle, SidexisDB, OpenMode.Binary, OpenAccess.Write, OpenShare.LockWrite)
+            Try
             SMLFileLength = LOF(FileHandle)
 
             ' File positions here start at 1, so LOF + 1 is just past the last byte and
@@ -158,15 +159,17 @@ Module Sidexis
             FilePut(FileHandle, utfDataLoginBytes)
             FilePut(FileHandle, utfDataLogin)
 
+            Finally
             FileClose(FileHandle)
+            End Try
 
             ' AppActivate raises an error when no SIDEXIS window is found, and only then is
-            ' the program started. Resume Next stays in effect to the end of the function.
-            On Error Resume Next
-            AppActivate("SIDEXIS")
-            If Err.Number Then
+            ' the program started.
+            Try
+                AppActivate("SIDEXIS")
+            Catch
                 WinExec(SidexisCmd, 9)
-            End If
+            End Try
             SendMessage = 1
         End If
 
