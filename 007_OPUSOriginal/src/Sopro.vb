@@ -240,6 +240,11 @@ Partial Public Class clsVixWin
         End If
         On Error GoTo PROC_ERR
         intReturnCode = WINApi.WinExec(strCommandLine, 9)
+        If intReturnCode <= 31 Then
+            UserMessage.ShowError("Error when transferring data to VixWin.")
+            PokeDDEMessage = False
+            Exit Function
+        End If
         '***********************************
         ' return to Opus
         '***********************************
@@ -441,14 +446,14 @@ Partial Public Class clsDexis
         If objPas.PasFDato > #12:00:00 AM# Then strDOB = VB6.Format(objPas.PasFDato, "Short Date")
 
         ' OpusLang 1 with PersNr gives YYMMDD-PersNr, and all other combinations except OpusLang 4
-        ' with PersNr give DDMMYY-PersNr, for example 050387-12345. OpusLang 4 with PersNr keeps
-        ' the short date set above.
+        ' with PersNr give DDMMYY-PersNr, for example 050387-12345. OpusLang 4 with PersNr gives
+        ' the computed personal number.
         If (OpusLang = 1 Or OpusLang = 4) And GlbXRayLink(22).ID = "PersNr" Then
             Select Case (OpusLang)
                 Case 1
                     strDOB = VB6.Format(objPas.PasFDato, "YYMMDD") & "-" & objPas.PasPersNr
                 Case 4
-                    PersonalNumber(OpusLang, False, True)
+                    strDOB = PersonalNumber(OpusLang, False, True)
             End Select
         Else
             strDOB = VB6.Format(objPas.PasFDato, "DDMMYY") & "-" & objPas.PasPersNr
