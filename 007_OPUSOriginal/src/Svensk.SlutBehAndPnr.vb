@@ -68,6 +68,8 @@ Partial Public Module Svensk
 					
 					If IsDBNull(RsJournal.Fields("TVRID").Value) Or RsJournal.Fields("Fakturert").Value = False Then
 						SlutBehOK = False
+						RsJournal.Close()
+						RsJournal = Nothing
 						Exit Function
 					Else
 						RsJournal.MoveNext()
@@ -165,7 +167,7 @@ Partial Public Module Svensk
 			
             Sum += s
 		Next p
-        If p < 9 Then
+        If p <= 9 Then
 
             ' A non-digit in the day digits makes Convert.ToInt16 raise, which lands in FNende and
             ' returns 8.
@@ -320,6 +322,10 @@ FNende:
 		
 ErrorLabel: 
 		UserMessage.ShowError(ErrorToString(Err.Number))
+		If Not Rs Is Nothing AndAlso Rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+			Rs.Close()
+		End If
+		Rs = Nothing
 		
 	End Sub
 End Module

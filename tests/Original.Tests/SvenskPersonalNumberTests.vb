@@ -14,4 +14,10 @@ Public Class SvenskPersonalNumberTests
         Assert.Equal(CShort(8), Svensk.gfnPnrkoll("8112"))
     End Sub
 
+    <Fact>
+    Public Sub NinthCharacterThatIsNoDigitIsRefused()
+        ' The first eight digits sum to 40, so a letter read as 0 in the ninth place would pass as the check digit.
+        Assert.Equal(CShort(7), Svensk.gfnPnrkoll("811218-99X6"))
+    End Sub
+
 End Class
