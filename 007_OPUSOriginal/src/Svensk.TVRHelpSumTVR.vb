@@ -64,6 +64,7 @@ Partial Public Module Svensk
         Total99N_FK2 = 0
         Total99P = 0
         Total99F = 0
+        Total99B = 0
         Total99N_Pat = 0
         Total99N_FK = 0
         Total = 0
