@@ -38,7 +38,7 @@ Partial Public Module Svensk
 
                     ' InputBox returns an empty string on Cancel, which is treated the same as a
                     ' wrong code.
-                    If ret.Length = 0 OrElse Convert.ToDouble(ret) <> dblpasscode Then
+                    If ret.Length = 0 OrElse Not IsNumeric(ret) OrElse Convert.ToDouble(ret) <> dblpasscode Then
                         Exit Function
                     End If
                     kollad = True
@@ -46,7 +46,7 @@ Partial Public Module Svensk
                     Dim ret As String
                     ret = InputBox(LoadResString(2486) & vbLf & vbLf & LoadResString(2487) & CStr(UpgradeSupport.pubCID * 2))
 
-                    If ret.Length = 0 OrElse Convert.ToDouble(ret) <> dblpasscode Then
+                    If ret.Length = 0 OrElse Not IsNumeric(ret) OrElse Convert.ToDouble(ret) <> dblpasscode Then
                         Exit Function
                     End If
                 Case Else
@@ -158,8 +158,8 @@ Partial Public Module Svensk
     ''' credit, and that credit cannot be larger than protKompNedre.
     ''' </summary>
     Public Function GetCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double) As Double
-        Const compLowerLimit As Double = -1
-        Const compUpperLimit As Double = -1
+        Dim compLowerLimit As Double = GetLowerCompensationLimit()
+        Dim compUpperLimit As Double = GetUpperCompensationLimit()
 
         Dim protKompNedre, protKompOvre, KompProt As Double
         Dim eg35, eg50, compProtPart As Double
@@ -413,7 +413,7 @@ Partial Public Module Svensk
                 Case "Ä"
                     'Debet 31
                     'Akuttandvård
-                    Select Case jRsSumJ.Fields("Debitering").Value
+                    Select Case DataKonv.IkkeNull(jRsSumJ.Fields("Debitering").Value)
                         Case "M", "G"
                             'Extramaterial and laboratory az does not recide in total and in compensationable amount
                         Case Else
@@ -439,7 +439,7 @@ Partial Public Module Svensk
         jRsSumJ.Close()
 
 
-        strSQLsumJ = "Select Kode, OrgKode, CodeX, Hon,fordeling,FKHon,FKHon2,ForhojdErs,TakstID,Dato" & " " & "From Journal Where PID=" & PID & " And RID=" & UpgradeSupport.pubCID & " And Fordeling in ('N','Ä', 'F','P','B') And TVRID Is Null And Kode Between 24000 And 29999 " & _
+        strSQLsumJ = "Select Kode, OrgKode, CodeX, Hon,fordeling,FKHon,FKHon2,ForhojdErs,TakstID,Dato" & " " & "From Journal Where PID=" & PID & " And RID=" & RID & " And Fordeling in ('N','Ä', 'F','P','B') And TVRID Is Null And Kode Between 24000 And 29999 " & _
         "And Skjult=0 And ID>=" & GlbPasBehStartLinjeId & " And TVR99 <> 0 AND InsuranceSystem <> 200807" & _
         " And Status='" & jStatus & "'"
 
