@@ -447,6 +447,7 @@ ErrorHandler:
         frmPreRequest.strID = strID
         frmPreRequest.DontShowSave = DontShowSave
         frmPreRequest.ShowDialog()
+        frmPreRequest.Dispose()
 
     End Sub
 
