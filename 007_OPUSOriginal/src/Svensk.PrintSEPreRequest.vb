@@ -224,19 +224,19 @@ Partial Public Module Svensk
             rptSEpreReq = Nothing
             datReqDate = modODBC.sqlGet("SELECT RegDate FROM SEPreRequest WHERE SEPreRequestID = " & lngPreRequestID, True, Nothing)
             'Kontroll av patientens ålder med hänsyn tag av datum för inskrivning. Om patienten fyllt 65 år före inskrivningsdagen så skall kostnadskalkyl skrivas ut.
-            If objPasRS.ActorID <> GLBPID Then
-                PasVelgRS(GLBPID)
-            End If
             ' Only the birth year is used, counted from 1 January of that year. A patient born in
             ' year Y gets the estimate for requests dated after 1 January of Y + 65. A request
             ' dated on that day gives 0 and gets no estimate.
-            If DateDiff("d", datReqDate, DateAdd("YYYY", 65, DataKonv.MakeDate(Year(objPas.PasFDato), "01", "01"))) < 0 Then
+            If DateDiff("d", datReqDate, DateAdd("YYYY", 65, DataKonv.MakeDate(Year(objPasRS.PasFDato), "01", "01"))) < 0 Then
                 blnPrintEstimate = True
             End If
             If blnPrintEstimate Then
                 ' rs is still open here because Notes and CaseNo are read from it, so it must not
                 ' be closed before this call.
                 Call PrintSEPreRequestCost(DataKonv.IkkeNull(rs.Fields("Notes").Value), DataKonv.IkkeNull(rs.Fields("CaseNo").Value), lngPreRequestID)
+            End If
+            If objPasRS.ActorID <> GLBPID Then
+                PasVelgRS(GLBPID)
             End If
         End If
         rs.Close()
@@ -245,6 +245,10 @@ Partial Public Module Svensk
 ' Any failure, including a tag with no matching control, lands here. It skips the rest of the
 ' routine, so no estimate form is printed.
 ErrErrNr:
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+            rs = Nothing
+        End If
         UserMessage.ShowError(Err.Number & " " & Err.Description & " Svensk.bas: PrintSERequest")
     End Sub
 
