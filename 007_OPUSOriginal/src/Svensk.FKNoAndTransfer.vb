@@ -179,6 +179,7 @@ Partial Public Module Svensk
                         bFound = True
                     End If
                 Else
+                    bSelected = False
                     bFound = True
                 End If
             Catch ex As Exception
