@@ -216,6 +216,9 @@ Partial Public Module Svensk
 
                             If FKToDelete = 1 Then
                                 Call UserMessage.ShowInformation("Denna räkningen är skickad till FK och får ej tas bort.")
+                                TVRSkapandeTranaction.Close()
+                                ReSettConn.RollbackTrans()
+                                ReSettConn.Close()
                                 Exit Sub
                             End If
                         End If
@@ -223,6 +226,9 @@ Partial Public Module Svensk
                     If (objJr.rs.Fields("Kode").Value = 32001 Or objJr.rs.Fields("Kode").Value = 32000) And (TVRSkapandeTranaction.Fields("Fakturert").Value = True) Then
                         If SjekkOmPIDErTVR(TVRSkapandeTranaction.Fields("PID").Value) Then
                             Call UserMessage.ShowInformation("Denna räkningen ingår i en samlingsräkning, får ej tas bort.")
+                            TVRSkapandeTranaction.Close()
+                            ReSettConn.RollbackTrans()
+                            ReSettConn.Close()
                             Exit Sub
                         End If
                     End If
@@ -259,6 +265,9 @@ Partial Public Module Svensk
         ElseIf TVRID = 0 And objJr.rs.Fields("CodeX").Value = -1 Then
             ReSettConn.Execute("Delete journal where CodeX = -1 AND TVRID is null AND KODE = 32001 AND ID = " & objJr.rs.Fields("ID").Value)
             ReSettConn.CommitTrans()
+            ReSettConn.Close()
+        Else
+            ReSettConn.RollbackTrans()
             ReSettConn.Close()
         End If
     End Sub
