@@ -323,7 +323,7 @@ Partial Public Module Svensk
 
         'Debiteringsbehovet (mat med patientens tidigare bidrag)
         'Fakturera endast okumpade debiteringar
-        strJTOT99N = "Select Kode, OrgKode, CodeX, Hon,fordeling,FKHon,FKHon2,ForhojdErs,TakstID,Dato From Journal Where PID=" & PID & " And RID=" & UpgradeSupport.pubCID & " And Fordeling in ('N','Ä', 'F','P','B') And TVRID Is Null And Kode Between 24000 And 29999 And Skjult=0 And ID>=" & GlbPasBehStartLinjeId & " And TVR99 <> 0 AND InsuranceSystem <> 200807 And Status='" & Replace(jStatus, "'", "''") & "'"
+        strJTOT99N = "Select Kode, OrgKode, CodeX, Hon,fordeling,FKHon,FKHon2,ForhojdErs,TakstID,Dato From Journal Where PID=" & PID & " And RID=" & RID & " And Fordeling in ('N','Ä', 'F','P','B') And TVRID Is Null And Kode Between 24000 And 29999 And Skjult=0 And ID>=" & GlbPasBehStartLinjeId & " And TVR99 <> 0 AND InsuranceSystem <> 200807 And Status='" & Replace(jStatus, "'", "''") & "'"
         rsJTOT99N.Open(strJTOT99N, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         While Not rsJTOT99N.EOF
             dblLngHon = DataKonv.IkkeNullTall(rsJTOT99N.Fields("Hon").Value)
