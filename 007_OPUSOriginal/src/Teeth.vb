@@ -38,7 +38,9 @@ Friend Class Teeth
 
         intMode = 0
 
+        Dim imgOld As Image = Me.picTeethDeep.Image
         Me.picTeethDeep.Image = bckTooth
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         Me.picTeethDeep.Visible = True
 
         Me.Size = New System.Drawing.Size(Me.picTeethDeep.Width, Me.picTeethDeep.Height)
@@ -143,6 +145,7 @@ Friend Class Teeth
         ImageDeep.MakeTransparent(System.Drawing.ColorTranslator.FromOle(VB.RGB(198, 198, 198)))
 
         grDraw.DrawImage(ImageDeep, 0, 0, ImageDeep.Width, ImageDeep.Height)
+        grDraw.Dispose()
 
 
         Exit Sub
@@ -172,7 +175,9 @@ ErrorHandler:
 
         intMode = 1
 
+        Dim imgOld As Image = Me.picTeethMark.Image
         Me.picTeethMark.Image = bckTooth
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         Me.picTeethMark.Visible = True
 
         Me.Size = New System.Drawing.Size(Me.picTeethMark.Width, Me.picTeethMark.Height)
@@ -304,6 +309,7 @@ ErrorHandler:
         ImageMark.MakeTransparent(System.Drawing.ColorTranslator.FromOle(VB.RGB(0, 255, 0)))
 
         grDraw.DrawImage(ImageMark, 0, 0, ImageMark.Width, ImageMark.Height)
+        grDraw.Dispose()
 
         Exit Sub
 ErrorHandler:
@@ -330,6 +336,7 @@ ErrorHandler:
         grDraw.FillRectangle(myBrush, rect)
 
         myBrush.Dispose()
+        grDraw.Dispose()
 
     End Sub
 
