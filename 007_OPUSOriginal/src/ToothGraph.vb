@@ -324,6 +324,7 @@ Partial Friend Class ToothGraph
                 parentControlGraphics.DrawLine(redGridLinePen, pointLeft, pointRight)
             Next
         End If
+        redGridLinePen.Dispose()
     End Sub
 
     Private Sub DrawSegments(ByVal points As List(Of PointF), ByVal previousPoints As List(Of PointF), ByVal graphics As Graphics, ByVal zeroLine As Single, ByVal redLevelY As Single, ByVal isUpper As Boolean)
@@ -342,6 +343,7 @@ Partial Friend Class ToothGraph
             End If
 
         Next
+        newPen.Dispose()
     End Sub
 
     Private Sub DrawSegment(ByVal segment As Segment, ByVal graphics As Graphics)
@@ -349,6 +351,8 @@ Partial Friend Class ToothGraph
         path.AddPolygon(segment.GetPoints)
         Dim fillBrush As New SolidBrush(segment.Color)
         graphics.FillPath(fillBrush, path)
+        fillBrush.Dispose()
+        path.Dispose()
 
     End Sub
 
@@ -482,7 +486,9 @@ Partial Friend Class ToothGraph
         Dim destinationRectangle As RectangleF = New RectangleF(posX, posY, Me._destinationImageWidth, Me._destinationImageHeight)
 
         If missingOrExtractedToday Then
-            parentControlGraphics.DrawImage(GetDarkGreyImage(projectionImage), destinationRectangle)
+            Using greyImage As Image = GetDarkGreyImage(projectionImage)
+                parentControlGraphics.DrawImage(greyImage, destinationRectangle)
+            End Using
         Else
             parentControlGraphics.DrawImage(projectionImage, destinationRectangle)
         End If
@@ -507,7 +513,9 @@ Partial Friend Class ToothGraph
         ' Teeth missing or extracted today are drawn in grey on the light yellow zone filled
         ' by DrawLinesAndFrame.
         If missingOrExtractedToday Then
-            parentControlGraphics.DrawImage(GetDarkGreyImage(projectionImage), destinationRectangle)
+            Using greyImage As Image = GetDarkGreyImage(projectionImage)
+                parentControlGraphics.DrawImage(greyImage, destinationRectangle)
+            End Using
         Else
             parentControlGraphics.DrawImage(projectionImage, destinationRectangle)
         End If
