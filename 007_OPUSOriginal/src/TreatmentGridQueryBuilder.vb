@@ -99,12 +99,12 @@ Public Class TreatmentGridQueryBuilder
         ' SurfaceIndex 0 passes for every surface count. Counts of 4 and above share one filter. A
         ' count of 0 or below adds no surface filter at all.
         If surfaceCount = 1 Then
-            sqlbuilder.Append(" AND (SurfaceIndex IN(1,3,5,7,9,15) OR SurfaceIndex = 0) " & vbNewLine)
+            sqlbuilder.Append(" AND (SurfaceIndex IN(1,3,5,7,9,11,13,15) OR SurfaceIndex = 0) " & vbNewLine)
 
         ElseIf surfaceCount = 2 Then
             sqlbuilder.Append(" AND (SurfaceIndex IN(2,3,6,7,10,11,14,15) OR SurfaceIndex = 0)" & vbNewLine)
         ElseIf surfaceCount = 3 Then
-            sqlbuilder.Append(" AND (SurfaceIndex IN(4,5,6,7,12,14,15) OR SurfaceIndex = 0)" & vbNewLine)
+            sqlbuilder.Append(" AND (SurfaceIndex IN(4,5,6,7,12,13,14,15) OR SurfaceIndex = 0)" & vbNewLine)
         ElseIf surfaceCount >= 4 Then
             sqlbuilder.Append(" AND (SurfaceIndex IN(8,9,10,11,12,13,14,15)  OR SurfaceIndex = 0)" & vbNewLine)
         End If
