@@ -707,12 +707,13 @@ Partial Module UpgradeSupport
 
         If Not MainOpus.GlbSuperBin Then
 
+            cboClinic.DataSource = Nothing
             cboClinic.Items.Clear()
             cboClinic.Text = ""
 
-            ' The view wraps the shared Business table. EndEdit on a row from AddNew commits it to
-            ' that table itself, not only to this view.
-            Dim dv As DataView = New DataView(OPUS.Global.OpusGlobal.Instance.DSControlFiller.Business)
+            ' The view wraps a copy of the shared Business table. EndEdit on a row from AddNew
+            ' commits it to that copy, not to the shared table.
+            Dim dv As DataView = New DataView(OPUS.Global.OpusGlobal.Instance.DSControlFiller.Business.Copy())
 
             cboClinic.DataSource = dv
 
@@ -888,7 +889,9 @@ Partial Module UpgradeSupport
     Public Function PasVelg(ByVal PID As Integer, Optional ByVal elderixCustomerChange As Boolean = False)
 
         On Error GoTo Err_Handler
-        If objPas.Load(PID, elderixCustomerChange) Then
+        Dim loaded As Boolean = False
+        loaded = objPas.Load(PID, elderixCustomerChange)
+        If loaded Then
             Dim XRayMode As String
 
             GLBJrOppdatert = 0
