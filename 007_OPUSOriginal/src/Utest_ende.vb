@@ -101,9 +101,9 @@ Friend Class Utestående
                 cboKlinikk.Items.Add(New VB6.ListBoxItem(CStr(KlinikkRS.Fields("Navn").Value), CInt(KlinikkRS.Fields("KlinikID").Value)))
                 KlinikkRS.MoveNext()
             End While
-            ' With no clinic rows, the list keeps only the placeholder and no item is selected.
-            cboKlinikk.SelectedIndex = 0
         End If
+        ' With no clinic rows, the list keeps only the placeholder, which is still selected.
+        cboKlinikk.SelectedIndex = 0
         KlinikkRS.Close()
         KlinikkRS = Nothing
     End Sub
@@ -780,6 +780,8 @@ VisErr:
                 End While
             End If
         End If
+        If rsUT IsNot Nothing AndAlso rsUT.State <> ADODB.ObjectStateEnum.adStateClosed Then rsUT.Close()
+        If rsUfakt IsNot Nothing AndAlso rsUfakt.State <> ADODB.ObjectStateEnum.adStateClosed Then rsUfakt.Close()
 
         '-----------------------------------
         ' report sum
@@ -1026,6 +1028,7 @@ VisErr:
 
 
     Private Sub Utestående_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler OpusGlobal.Instance.ActiveEmployeeChanged, AddressOf ActiveEmployeeChanged
         Call OpusGlobal.Instance.ElderixMinimizeOpusToTaskBar(IsStartedFromElderix)
     End Sub
     ''' <summary>
@@ -1125,14 +1128,17 @@ VisErr:
                         ' The totals become real rows before Run so they print in the PDF. They
                         ' are removed and widths reset afterwards.
                         Me.CreateTotalSumRows(expType)
+                        Try
                         Dim PdfReport As New DataDynamics.ActiveReports.Export.Pdf.PdfExport()
                         PdfReport.Version = DataDynamics.ActiveReports.Export.Pdf.PdfVersion.Pdf13
                         RptUt.Document.Printer.PaperKind = Drawing.Printing.PaperKind.A4
 
                         RptUt.Run()
                         PdfReport.Export(RptUt.Document, SaveFileDialogPDF.FileName)
+                        Finally
                         Me.DeleteTotalSumRows(expType)
                         Me.ResizeCols()
+                        End Try
                     Catch ex As Exception
                         HandleError(ex)
                     End Try
