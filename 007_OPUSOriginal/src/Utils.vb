@@ -44,9 +44,10 @@ Module Utils
                 ' det var sista raden i texten
                 rg(c) = Mid(s, nPos)
             Else
-                ' The length stops one character before the LF, so a CR+LF pair is dropped: for
-                ' "ab" & vbCrLf & "cd" the LF is at 4 and the line is Mid(s, 1, 2) = "ab".
-                rg(c) = Mid(s, nPos, iEndOfLnPos - nPos - 1)
+                ' The line stops before the LF, and a CR just before the LF is dropped: for
+                ' "ab" & vbCrLf & "cd" the LF is at 4 and the line is "ab".
+                rg(c) = Mid(s, nPos, iEndOfLnPos - nPos)
+                If Right(rg(c), 1) = vbCr Then rg(c) = Left(rg(c), Len(rg(c)) - 1)
             End If
 
             If Len(rg(c)) > 60 Then
