@@ -249,6 +249,8 @@ Partial Public Class VisualTeeth
         If Not picVisualTeeth.BackgroundImage Is Nothing Then g.DrawImage(picVisualTeeth.BackgroundImage, New System.Drawing.Point(0, 0))
         Call ClearTeeth(g)
         g.Save()
+        g.Dispose()
+        vbBrush.Dispose()
         picVisualTeeth.Image = imageNew
         Select Case opEnumExamine
             Case ParodGraph.EnumExamine.opExPLI
