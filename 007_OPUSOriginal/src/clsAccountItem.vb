@@ -139,7 +139,7 @@ Friend Class clsAccountItem
 
         ' ISNULL makes an empty Audit table yield GETDATE(), so a fresh database is judged by the
         ' current date. The select always returns exactly one row, so Rows(0) exists.
-        Dim ds As System.Data.DataSet = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT ISNULL((SELECT TOP 1 [TimeStamp] FROM [Audit]), GETDATE()) AS FirstDate ", Nothing, Nothing)
+        Dim ds As System.Data.DataSet = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT ISNULL((SELECT MIN([TimeStamp]) FROM [Audit]), GETDATE()) AS FirstDate ", Nothing, Nothing)
         Dim firstAuditSignDate As Date = CType(ds.Tables(0).Rows(0).Item("FirstDate"), Date)
 
         Dim minDateForNewExternNoExtern = New DateTime(2024, 12, 10)
