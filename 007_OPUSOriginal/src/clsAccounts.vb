@@ -445,6 +445,7 @@ ErrorHandler:
         Exit Sub
 ' A failure mid-read leaves the items already added in the collection.
 ErrorHandler:
+        If rsData.State <> ADODB.ObjectStateEnum.adStateClosed Then rsData.Close()
         OPUS.UI.General.UserMessage.ShowError(Nothing, CStr(Err.Number) & " " & Err.Description & " clsAccounts: GetItems")
     End Sub
 
@@ -542,7 +543,8 @@ ErrorHandler:
         rsData = Nothing
         Exit Sub
 ErrorHandler:
-        OPUS.UI.General.UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description & " clsAccounts: GetAccount")
+        If rsData.State <> ADODB.ObjectStateEnum.adStateClosed Then rsData.Close()
+        OPUS.UI.General.UserMessage.ShowError(Nothing, CStr(Err.Number) & " " & Err.Description & " clsAccounts: GetAccount")
     End Sub
 
     Public Sub UpdateAccount()
@@ -697,6 +699,6 @@ ErrorHandler:
         Next itmAccount
         Exit Sub
 ErrorHandler:
-        OPUS.UI.General.UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description & " clsAccounts: Update" & " (AccountID: " & itmAccount.AccountID & ")")
+        OPUS.UI.General.UserMessage.ShowError(Nothing, CStr(Err.Number) & " " & Err.Description & " clsAccounts: Update" & " (AccountID: " & If(itmAccount Is Nothing, CObj(""), itmAccount.AccountID) & ")")
     End Sub
 End Class
