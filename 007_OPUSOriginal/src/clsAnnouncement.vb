@@ -506,6 +506,7 @@ ErrorHandler:
 
         RsAN = Nothing
         RsCA = Nothing
+        If Not AdoCon2 Is Nothing AndAlso AdoCon2.State = 1 Then AdoCon2.Close()
         AdoCon2 = Nothing
 
         Exit Sub
@@ -513,7 +514,9 @@ ErrorHandler:
 
 Err_Renamed:
         MsgBox(Err.Number & " " & ErrorToString() & " in InsertPatient", MsgBoxStyle.Critical, "Avisering")
-        AdoCon2.RollbackTrans()
+        If (AdoCon2.State = 1) Then
+            AdoCon2.RollbackTrans()
+        End If
         Resume ErrorHandler
     End Sub
 
@@ -631,7 +634,7 @@ Err_Renamed:
         If Not RsAN.EOF Then
             ' A notice with Customer_ID 0 or NULL has no patient yet. A missing notice gives
             ' False.
-            If RsAN.Fields("Customer_ID").Value = 0 Or IsDBNull(RsAN.Fields("Customer_ID").Value) Then
+            If IsDBNull(RsAN.Fields("Customer_ID").Value) OrElse RsAN.Fields("Customer_ID").Value = 0 Then
                 CheckNewPatient = True
             Else
                 CheckNewPatient = False
@@ -852,13 +855,14 @@ Err_Renamed:
                     End If
                     sSQL = sSQL & " FirstName = '" & SqlEsc(RsAN.Fields("FirstName").Value) & "'"
                 End If
-                sSQL = sSQL & ", LastName = '" & SqlEsc(RsAN.Fields("LastName").Value) & "'"
+                sSQL = sSQL & If(sSQL.Length = 0, "", ",") & " LastName = '" & SqlEsc(RsAN.Fields("LastName").Value) & "'"
                 sSQL = sSQL & ", RevDate = '" & Date.Now & "'"
                 If Not sSQL.Length = 0 Then
-                    sSQL = "UPDATE MainActorActor SET " & sSQL
+                    sSQL = "UPDATE MainActor SET " & sSQL
                     sSQL = sSQL & " WHERE ActorID = " & RsAN.Fields("Customer_ID").Value
                     AdoCon2.Execute(sSQL, result)
                 End If
+                sSQL = ""
                 If RsAN.Fields("Address1").Value <> "" Then
                     If Not sSQL.Length = 0 Then
                         sSQL = sSQL & ","
@@ -888,12 +892,14 @@ Err_Renamed:
 
         AdoCon2.Execute(sSQL, result)
         AdoCon2.CommitTrans()
+        UpdatePatient = True
 
 ErrorHandler:
 
         RsAN = Nothing
         rsMainActor = Nothing
         rsCustomerHistory = Nothing
+        If Not AdoCon2 Is Nothing AndAlso AdoCon2.State = 1 Then AdoCon2.Close()
         AdoCon2 = Nothing
 
         Exit Function
@@ -1057,7 +1063,7 @@ Err_Renamed:
         End If
         '----Check Deceased-----
         sSQL = "UPDATE PatientActor SET "
-        sSQL = sSQL & " RegDeceased = " & rsCustomerHistory.Fields("Deceased").Value
+        sSQL = sSQL & " RegDeceased = " & IIf(CBool(rsCustomerHistory.Fields("Deceased").Value), "RegDeceased", "NULL")
         sSQL = sSQL & " WHERE ActorID = " & rsCustomerHistory.Fields("Customer_ID").Value
         AdoCon2.Execute(sSQL, result)
         rsCustomerHistory.Delete()
@@ -1072,6 +1078,7 @@ Err_Renamed:
 ErrorHandler:
 
         rsCustomerHistory = Nothing
+        If Not AdoCon2 Is Nothing AndAlso AdoCon2.State = 1 Then AdoCon2.Close()
         AdoCon2 = Nothing
 
 
@@ -1082,6 +1089,7 @@ Err_Renamed:
         If (AdoCon2.State = 1) Then
             AdoCon2.RollbackTrans()
         End If
+        MsgBox(Err.Number & " " & ErrorToString() & " in RevertUpdatedPatient", MsgBoxStyle.Critical, "Avisering")
         Resume ErrorHandler
     End Function
 
@@ -1272,7 +1280,9 @@ Err_Renamed:
 
 ErrorHandler:
 
+        If Not rsMainActor Is Nothing AndAlso rsMainActor.State = 1 Then rsMainActor.Close()
         rsMainActor = Nothing
+        If Not AdoCon2 Is Nothing AndAlso AdoCon2.State = 1 Then AdoCon2.Close()
         AdoCon2 = Nothing
 
         Exit Function
