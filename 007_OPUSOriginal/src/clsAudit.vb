@@ -298,6 +298,7 @@ Partial Friend Class clsAudit
     Friend Function Init(ByVal cnnOpus As ADODB.Connection) As AuditState
         Dim sValue As String
         Dim sSQLComm As String
+        Dim bImpersonating As Boolean = False
 
         On Error GoTo ErrorHandler
 
@@ -306,7 +307,10 @@ Partial Friend Class clsAudit
 
             .CnnOpusDB = cnnOpus
             ' A fresh connection is used so that a connection already opened by an earlier Init is
-            ' not reopened. The old connection object is simply dropped.
+            ' not reopened. The old connection is closed before it is replaced.
+            If .CnnAuditDB IsNot Nothing AndAlso .CnnAuditDB.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                .CnnAuditDB.Close()
+            End If
             .CnnAuditDB = New ADODB.Connection
 
             sSQLComm = "select Audit from [dbo].[Ini]"
@@ -335,19 +339,19 @@ Partial Friend Class clsAudit
                             ' keeps running under the impersonated identity.
                             If .Impersonation Then
                                 .StartImpersonate()
+                                bImpersonating = True
                             End If
                             CnnAuditDB.Open()
                             If .Impersonation Then
                                 .StopImpersonate()
+                                bImpersonating = False
                             End If
                         End With
                     End If
 
                     ' Er der nogen tabel med revisions data
                     sSQLComm = "select Top 1 ID FROM [dbo].[Audit]"
-                    sValue = CStr(.GetAuditSQL(.CnnAuditDB, sSQLComm))
-
-                    If sValue Is Nothing Or sValue = "" Then
+                    If .GetAuditSQL(.CnnAuditDB, sSQLComm) Is Nothing Then
                         Exit Function
                     End If
 
@@ -377,6 +381,9 @@ ErrorHandler:
         ' Any unexpected error is raised again to the caller with " OPUS" appended to its
         ' description. State stays Inactive unless it was already set to Active before the error
         ' occurred.
+        If bImpersonating Then
+            OpusGlobal.Instance.LoginInfo.StopImpersonate()
+        End If
         Err.Description = Err.Description & vbLf & " OPUS"
         Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
@@ -589,6 +596,7 @@ ErrorHandler:
         If _frmAdmin.ShowDialog() = DialogResult.OK Then
             Init(CnnOpusDB)
         End If
+        _frmAdmin.Dispose()
         _frmAdmin = Nothing
 ErrorHandler:
     End Function
@@ -602,6 +610,7 @@ ErrorHandler:
         _frmQuery = New frmQueryAuditDB
         _frmQuery.ShowDialog()
         ' Clearing the field after the modal dialog closes drops the WithEvents link to the form.
+        _frmQuery.Dispose()
         _frmQuery = Nothing
 ErrorHandler:
     End Function
