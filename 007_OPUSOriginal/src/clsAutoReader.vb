@@ -40,11 +40,11 @@ Partial Friend Class clsAutoReader
 	''' The received array and True are passed on unchanged to CreateInterestInvoice.
 	''' </summary>
 	Private Sub AutoReader_CreateInterestInvoice2(ByRef arrBet() As Rallavik.AutoReader.clsUOAutoReader.InterestInvoice2)
-		On Error Resume Next
+		On Error GoTo LocalErr
 		Call CreateInterestInvoice(True, arrBet)
 		Exit Sub
 LocalErr: 
-           Call UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description & " AutoReader_CreateInterestInvoice")
+           Call UserMessage.ShowError(Nothing, CStr(Err.Number) & " " & Err.Description & " AutoReader_CreateInterestInvoice")
 	End Sub
 
 End Class
