@@ -91,6 +91,8 @@ Public Class clsDentalEye
 		Const DMLERR_NO_ERROR As Short = 0
 		
 		If WINApi.DdeInitialize(hWnd, AddressOf DdeCallback, WINApi.AppClassInitEnum.MF_POSTMSGS Or WINApi.AppClassInitEnum.MF_SENDMSGS Or WINApi.AppClassInitEnum.APPCMD_CLIENTONLY, 0) <> DMLERR_NO_ERROR Then
+			ExecDDEMessage = 0
+			Exit Function
 		Else
 			
 			'    ' Connect to the server (the application name) and the given topic
