@@ -39,6 +39,7 @@
 	Public Function Add(ByRef objGraphicToothRow As clsGraphicToothRow) As clsGraphicToothRow
 		' Rows are added without a key, so they are reached by position, starting at 1.
 		mCol.Add(objGraphicToothRow)
+		Add = objGraphicToothRow
 	End Function
 	
 	Default Public ReadOnly Property Item(ByVal vntIndexKey As Object) As clsGraphicToothRow
