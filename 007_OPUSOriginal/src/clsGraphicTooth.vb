@@ -98,6 +98,7 @@
 		' strExamine is the key, and adding a key already present raises an error. An item can
 		' later be read by that key or by its 1-based position.
 		mCol.Add(objCoordinates, strExamine)
+		Add = objCoordinates
 	End Function
 	
 	Public Sub Remove(ByRef vntIndexKey As Object)
