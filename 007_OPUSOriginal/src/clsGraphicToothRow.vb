@@ -35,6 +35,7 @@
 	Public Function Add(ByRef objGraphicTooth As clsGraphicTooth) As clsGraphicTooth
         ' Teeth are stored without a key, so Item and Remove take a 1-based position.
         mCol.Add(objGraphicTooth)
+        Add = objGraphicTooth
 	End Function
 	
 	Public Sub Remove(ByRef vntIndexKey As Object)
