@@ -390,6 +390,7 @@ ErrorHandler:
             ADOJournal.MoveFirst()
             Dim FaktId As Integer? = If(IsDBNull(ADOJournal.Fields("FaktId").Value), Nothing, ADOJournal.Fields("FaktId").Value)
             Dim BetId As Integer? = If(IsDBNull(ADOJournal.Fields("BetId").Value), Nothing, ADOJournal.Fields("BetId").Value)
+            ADOJournal.Close()
 
             ' Print each Sv3
             For Each intFormID In alSv3Form_ID
@@ -476,6 +477,7 @@ ErrorHandler:
                 AdoObj_Valvoja.Open("SELECT * FROM FiExaminationForm WHERE FiExaminationFormID = (SELECT Max(RefTBID) FROM Journal WHERE Kode = 22250 AND PID = " & intPID & ")", AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                 If AdoObj_Valvoja.EOF Then
                     UserMessage.ShowInformation(LoadResString("PrintKelaNoRemiss"))
+                    AdoObj_Valvoja.Close()
                 Else
 
 
@@ -626,7 +628,7 @@ ErrorHandler:
 
                         Dim strLetter As String
                         For Each strLetter In sname
-                            sname2 += strLetter.Chars(0)
+                            If strLetter.Length > 0 Then sname2 += strLetter.Chars(0)
                         Next
 
                         .Initials = sname2.ToUpper
@@ -790,7 +792,7 @@ ErrorHandler:
                     sname2 = String.Empty
 
                     For Each sletter In sname
-                        sname2 += sletter.Chars(0)
+                        If sletter.Length > 0 Then sname2 += sletter.Chars(0)
                     Next
 
                     .Initials = sname2.ToUpper
