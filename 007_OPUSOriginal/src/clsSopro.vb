@@ -88,8 +88,8 @@ Partial Public Class clsSopro
         lCmd = lCmd & " " & lSI & " -A:""" & lDB & """"
 
 
-        ' Show mode 9 restores the window. Only the result 2 (file not found) is reported here.
-        If WinExec(lCmd, 9) = 2 Then
+        ' Show mode 9 restores the window. Any result of 31 or less means the program did not start.
+        If WinExec(lCmd, 9) <= 31 Then
             UserMessage.ShowError("Kunne ikke starte Sopro-Imaging, kontroller innstillingene for Digital norrador")
             Start = 0
             Exit Function
