@@ -604,6 +604,7 @@ ErrorHandler:
 
         ' Blocks until the user closes the form. The shared reference is cleared only after that.
         frmPerio.ShowDialog()
+        frmPerio.Dispose()
         objUOPeriodontal = Nothing
         Exit Sub
 ErrorHandler:
@@ -752,7 +753,7 @@ ErrorHandler:
 
         ' AndAlso keeps Nothing from reaching the comparison. When the caller passes 0 or Nothing,
         ' the previous varMissingTeeth stays in place.
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
+        If (Not IsNothing(varIntMissingTeeth) AndAlso (IsArray(varIntMissingTeeth) OrElse varIntMissingTeeth <> 0)) Then
             varMissingTeeth = varIntMissingTeeth
         End If
 
@@ -786,6 +787,7 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         ClassError("clsUOPeriodontal", "PrintEpicriseVisualTeeth", Err)
+        If Not frmPerio Is Nothing Then frmPerio.Dispose()
         EraseConnection()
         objUOPeriodontal = Nothing
         Exit Sub
