@@ -77,6 +77,7 @@ Public Class ctlCdrPreview
     ''' redraw everything. An empty list leaves the panel blank.
     ''' </summary>
     Private Sub UpdateDisplay()
+        ReleasePictures()
         pnlPictures.Controls.Clear()
 
         ' View set rectangles are scaled from a 1024 by 768 space to the panel's client size. For
@@ -110,6 +111,7 @@ Public Class ctlCdrPreview
             pbox.Tag = di.Image.UID
             pbox.Image.Tag = di.Tag
             tip.SetToolTip(pbox, di.Tag)
+            _Tips.Add(tip)
             AddHandler pbox.Click, AddressOf Image_Click
             pnlPictures.Controls.Add(pbox)
 
@@ -117,6 +119,24 @@ Public Class ctlCdrPreview
             pbox.SizeMode = PictureBoxSizeMode.StretchImage
             pbox.Refresh()
         Next
+    End Sub
+
+    Private _Tips As New ArrayList
+
+    ''' <summary>
+    ''' Disposes the tooltips and picture boxes of the previous display. The images stay alive
+    ''' because ImageSelected hands them to subscribers.
+    ''' </summary>
+    Private Sub ReleasePictures()
+        Dim tip As ToolTip
+        For Each tip In _Tips
+            tip.Dispose()
+        Next
+        _Tips.Clear()
+        For n As Integer = pnlPictures.Controls.Count - 1 To 0 Step -1
+            pnlPictures.Controls(n).Dispose()
+        Next
+        _SelectedImage = Nothing
     End Sub
 
     Private Sub LoadViewset()
