@@ -27,6 +27,7 @@ Public Class ctlDxPreview
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        AddHandler Me.Disposed, Sub(s, e) _ToolTip.Dispose()
 
     End Sub
 
@@ -52,6 +53,7 @@ Public Class ctlDxPreview
     Private _Scaling As Single = 1.0F, _Directory As String, _xDimension As Integer, _yDimension As Integer, _Border As Integer = 5, _Spacing As Integer = 5
     Private _Images As New List(Of NamedImage)
     Private _Files As New ArrayList()
+    Private _ToolTip As New ToolTip
 
     Public Property ImageLayout() As Orientation
         Get
@@ -136,6 +138,9 @@ Public Class ctlDxPreview
     ''' </summary>
     Private Sub GetImages(Optional ByVal Width As Integer = 0, Optional ByVal Height As Integer = 0)
         ' Empty the list of images and reset the image size specifications.
+        For Each img As NamedImage In _Images
+            img.Image.Dispose()
+        Next
         _Images.Clear()
         _xDimension = 80
         _yDimension = 80
@@ -154,7 +159,9 @@ Public Class ctlDxPreview
                 For Each file In di.GetFiles("*.bmp")
                     If file.Name = s Then
                         Using stream As New System.IO.FileStream(file.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                            image = image.FromStream(stream)
+                            Using loaded As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
+                                image = New System.Drawing.Bitmap(loaded)
+                            End Using
                             _Images.Add(New NamedImage(image, file.Name))
                             ' Example: a 200-wide image at Scaling 0.5 makes the cell 100 wide,
                             ' since that exceeds 80.
@@ -178,6 +185,12 @@ Public Class ctlDxPreview
     ''' </summary>
     Private Sub UpdateDisplay(Optional ByVal Width As Integer = 0, Optional ByVal Height As Integer = 0)
         ' Empty the container panel of all picture boxes.
+        _picSelected = Nothing
+        _ToolTip.RemoveAll()
+        For Each oldPic As PictureBoxEx In pnlPictures.Controls.Cast(Of PictureBoxEx)().ToList()
+            oldPic.Image = Nothing
+            oldPic.Dispose()
+        Next
         pnlPictures.Controls.Clear()
 
         ' Assign graphics with location.
@@ -207,8 +220,7 @@ Public Class ctlDxPreview
             ' InStr is 1-based and matches ".Bmp" only. Example: "12345.Bmp" gives 6, and the
             ' tooltip reads "12345".
             If LastPosPerSistoreNum > 4 Then
-                Dim toolTip1 As New ToolTip
-                toolTip1.SetToolTip(pic, img.FileName.Substring(0, LastPosPerSistoreNum - 1))
+                _ToolTip.SetToolTip(pic, img.FileName.Substring(0, LastPosPerSistoreNum - 1))
             End If
 
             ' Need to set xOffset and yOffset to center image.
