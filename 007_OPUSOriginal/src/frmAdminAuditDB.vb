@@ -123,7 +123,7 @@ Friend Class frmAdminAuditDB
         Dim blnSuccess As Boolean = False
         Dim strSQL As String = ""
 
-        strSQL = MainOpus.Audit.GetAuditSQL(MainOpus.Audit.CnnAuditDB, "select count(Audit) from [dbo].[Ini]", False)
+        strSQL = MainOpus.Audit.GetAuditSQL(MainOpus.Audit.CnnOpusDB, "select count(Audit) from [dbo].[Ini]", False)
 
         If strSQL IsNot Nothing Then
             Dim strQuery As String = ""
