@@ -17,6 +17,14 @@ Friend Class frmAnnouncementDetail
 	Private bDirty As Boolean  '!!!! Not used in this form
 	
 	
+	Private Function GetOpenAnnouncementForm() As frmAnnouncement
+		For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+			If TypeOf f Is frmAnnouncement Then Return DirectCast(f, frmAnnouncement)
+		Next
+		Return New frmAnnouncement
+	End Function
+	
+	
 	Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
 		Me.Close()
 	End Sub
@@ -40,9 +48,11 @@ Friend Class frmAnnouncementDetail
         frmAnnN.txtAnnNote.Text = txtAnnNote.Text
         ' The "detail" mode is passed to the note form, which opens as a modal dialog below.
         frmAnnN.lblMode.Text = "detail"
+        rs.Close()
         rs = Nothing
         clsAnn = Nothing
         frmAnnN.ShowDialog()
+        frmAnnN.Dispose()
     End Sub
 	
 	
@@ -51,7 +61,7 @@ Friend Class frmAnnouncementDetail
 	''' </summary>
 	Private Sub cmdReject_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReject.Click
 		Dim clsAnn As New clsAnnouncement
-		Dim frmAnn As New frmAnnouncement
+		Dim frmAnn As frmAnnouncement = GetOpenAnnouncementForm()
 		clsAnn.RejectAnnouncement(CInt(lblAnnouncementID.Text))
 		
 		' A startMode of 1 refreshes through cmdCustomerAnnouncement_Click; any other value
@@ -67,7 +77,7 @@ Friend Class frmAnnouncementDetail
 	
     Private Sub cmdRevert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRevert.Click
         Dim clsAnn As New clsAnnouncement
-        Dim frmAnn As New frmAnnouncement
+        Dim frmAnn As frmAnnouncement = GetOpenAnnouncementForm()
         ' Revert is refused while newer notices exist for this one, so they must be reverted
         ' newest first; the message appears before any change is made.
         If clsAnn.ExistNewerAnnouncement(CInt(lblAnnouncementID.Text)) Then
@@ -96,7 +106,7 @@ Friend Class frmAnnouncementDetail
 	
     Private Sub cmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUpdate.Click
         Dim clsAnn As New clsAnnouncement
-        Dim frmAnn As New frmAnnouncement
+        Dim frmAnn As frmAnnouncement = GetOpenAnnouncementForm()
         ' Val returns 0 for an empty or non-numeric patient number, so a notice with no stored
         ' patient inserts a new one, and any other value updates the existing patient.
         If Val(lblOpusPatientNo.Text) = 0 Then
