@@ -12,14 +12,17 @@ Friend Class frmAnnouncementNote
 	
 	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
 		Dim objAnnouncement As clsAnnouncement
-		Dim frmD As New frmAnnouncementDetail
+		Dim frmD As frmAnnouncementDetail = Nothing
 		
 		objAnnouncement = New clsAnnouncement
 		If bDirty = True Then
 			' lblAnnouncementID must hold an integer or CInt throws.
 			objAnnouncement.UpdateAnnouncementNote(CInt(lblAnnouncementID.Text), txtAnnNote.Text)
 			If lblMode.Text = "detail" Then
-				frmD.txtAnnNote.Text = txtAnnNote.Text
+				For Each frmOpen As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+					If TypeOf frmOpen Is frmAnnouncementDetail Then frmD = CType(frmOpen, frmAnnouncementDetail)
+				Next
+				If Not frmD Is Nothing Then frmD.txtAnnNote.Text = txtAnnNote.Text
 			End If
 			bDirty = False
 		End If
