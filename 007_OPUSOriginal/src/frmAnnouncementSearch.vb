@@ -137,6 +137,9 @@ Partial Friend Class frmAnnouncementSearch
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 End If
 			Catch eException As Exception
+				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+				UI.General.UserMessage.ShowError(Me, eException.Message)
+				Exit Sub
 			End Try
 		Else
 			
