@@ -151,6 +151,7 @@ Friend Class frmAnnouncementSettings
 		Dim SQLstring As String
 		Dim affected As Integer
 		Dim rsAnnounceSetting As New ADODB.Recordset
+		Dim bInTrans As Boolean
 		
 		db.ConnectionString = UpgradeSupport.AdoCon.ConnectionString
 		db.Open()
@@ -163,6 +164,7 @@ Friend Class frmAnnouncementSettings
 			' en ny post till med klinikens CID. Klinikens id hämtas och
 			' koden registreras i tabellen AnnouncementArea
 			db.BeginTrans()
+			bInTrans = True
 			SQLstring = "INSERT INTO AnnouncementSetting(Company_ID) VALUES(" & pubCID & ")"
 			db.Execute(SQLstring)
 			' @@Identity is read on the same connection that did the insert, which gives the new
@@ -173,6 +175,7 @@ Friend Class frmAnnouncementSettings
 			SQLstring = "INSERT INTO AnnouncementArea (AnnouncementSetting_ID,AreaType,Area) VALUES (" & affected & "," & CStr(AreaType) & ",?)"
 			ExecuteWithArea(db, SQLstring, Area)
 			db.CommitTrans()
+			bInTrans = False
 		Else
 			' Om tabellen AnnouncementSetting har befintliga inställningar så registreras
 			' endast en ny post i tabellen AnnouncementArea
@@ -180,6 +183,7 @@ Friend Class frmAnnouncementSettings
 			ExecuteWithArea(db, SQLstring, Area)
 		End If
 		
+cleanup_Renamed: 
 		If db.State = 1 Then db.Close()
 		If rsAnnounceSetting.State = ADODB.ObjectStateEnum.adStateOpen Then rsAnnounceSetting.Close()
 		
@@ -187,7 +191,11 @@ Friend Class frmAnnouncementSettings
 		
 error_Renamed: 
 		MsgBox(Err.Number & " " & Err.Description & vbNewLine & "Ett fel uppstod när koden skulle sparas", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Avisering - error")
-		db.RollbackTrans()
+		If bInTrans Then
+			bInTrans = False
+			db.RollbackTrans()
+			Resume cleanup_Renamed
+		End If
 		Resume Next
 	End Function
 	
@@ -259,6 +267,8 @@ error_Renamed:
 		' current values.
 		If rsAnnounceSetting.EOF Then
 			lstAreas.Items.Clear()
+			If rsAnnounceSetting.State = ADODB.ObjectStateEnum.adStateOpen Then rsAnnounceSetting.Close()
+			If db.State = 1 Then db.Close()
 			Exit Sub
 		Else
 			If Not IsDBNull(rsAnnounceSetting.Fields("UpdateTypes").Value) Then
