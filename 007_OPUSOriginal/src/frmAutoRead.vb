@@ -90,7 +90,7 @@ Public Class frmAutoRead
                 End With
             End If
         Catch ex As System.Exception
-            Err.Clear()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -427,8 +427,8 @@ Public Class frmAutoRead
             If remitFile <> "" Then
                 txtPath.Text = IO.Path.GetFileName(remitFile)
                 txtStatus.Text = ProjectResources.frmAutoRead_ProcessingFile
-                ' The file is renamed and counted only when the result is exactly 1.
-                If ReadFile(remitFile, Me) = 1 Then
+                ' The file is renamed and counted only when the result allows a rename.
+                If CanRenameFile(ReadFile(remitFile, Me)) Then
                     RenameFile(remitFile)
                     filesProcessed = 1
                 End If
@@ -457,7 +457,7 @@ Public Class frmAutoRead
             If remitFile <> "" Then
                 txtPath.Text = IO.Path.GetFileName(remitFile)
                 txtStatus.Text = ProjectResources.frmAutoRead_ProcessingFile
-                If ReadFile(remitFile, Me) = 1 Then
+                If CanRenameFile(ReadFile(remitFile, Me)) Then
                     RenameFile(remitFile)
                     filesProcessed = 1
                 End If
