@@ -146,9 +146,10 @@ Public Class frmAutoReadReports
         If ds.Tables.Count > 0 Then
             DataGridView1.DataSource = ds.Tables(0)
 
-            ' Column hiding, formats and widths are applied only on the first binding of this form
-            ' instance.
-            If Not _gridColumnsDisplayed Then
+            ' Column hiding, formats and widths are applied whenever the columns are new: on the
+            ' first binding, and again where a new binding generated them anew (the ID column shows
+            ' again). Kept columns are not prepared twice, which would widen column 6 once more.
+            If Not _gridColumnsDisplayed OrElse DataGridView1.Columns("InvoicePaymentFileID").Visible Then
                 PrepareGridColumns()
                 _gridColumnsDisplayed = True
             End If
@@ -173,8 +174,11 @@ Public Class frmAutoReadReports
                     row.Cells(6).Value = cellValue
                 End If
             Next
+        Else
+            DataGridView1.DataSource = Nothing
         End If
 
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         rs = Nothing
         Cursor.Current = Cursors.Arrow
         Exit Sub
