@@ -253,8 +253,8 @@ Partial Public Class frmCfgAccLink
                     accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_Avskrivningar, LoadResString(2862))
                     accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_UtestaendeSL, "Utestående")
                     accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_Foersaljningsintaekter, LoadResString(3323))
-                    accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_DefaultMVA25Account, "MVA lav")
-                    accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_DefaultMVA12Account, "MVA høy")
+                    accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_DefaultMVA25Account, "MVA høy")
+                    accountText.Add(OPUS.Main.EconomiAccountInternNo.OPUS_DefaultMVA12Account, "MVA lav")
 
                     AddColumnsForSieXml(accountsGiven, accountText)
                 End If
