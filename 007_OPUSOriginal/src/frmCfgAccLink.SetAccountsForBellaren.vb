@@ -79,8 +79,8 @@ Partial Public Class frmCfgAccLink
         ht.Add(EconomiAccountInternNo.DFacc_Outstanding, ProjectResources.ACCLINK_DF_Outstanding)
         ht.Add(EconomiAccountInternNo.DFacc_Cash, ProjectResources.ACCLINK_DF_Cash)
         ht.Add(EconomiAccountInternNo.DFacc_Card, ProjectResources.ACCLINK_DF_Card)
-        If _opusCountry = OpusCountry.Sweden Then
-            ' Swish is labelled only for Sweden. Its text comes from FAKTKVIT_Swish, not from an
+        If _opusCountry <> OpusCountry.Norway Then
+            ' Swish is labelled for every country but Norway. Its text comes from FAKTKVIT_Swish, not from an
             ' ACCLINK_DF resource.
             ht.Add(EconomiAccountInternNo.DFacc_Swish, ProjectResources.FAKTKVIT_Swish)
         End If

@@ -33,6 +33,23 @@ Public Class AccountSetupTests
     End Sub
 
     <Fact>
+    Public Sub BellarenSetupOutsideNorwayAndSwedenLabelsItsSwishAccount()
+        Dim form = CType(New Service().GetCfgAccLinkForm(), frmCfgAccLink)
+        Dim accounts As New clsAccounts
+        For Each intern As OPUS.Main.EconomiAccountInternNo In [Enum].GetValues(GetType(OPUS.Main.EconomiAccountInternNo))
+            accounts.add(New clsAccountItem With {.InternNo = intern, .ExternNo = CStr(CInt(intern)), .AccountName = intern.ToString()}, CStr(CInt(intern)))
+        Next
+        form.GetType().GetField("objAccounts", Flags).SetValue(form, accounts)
+        form.GetType().GetField("_opusCountry", Flags).SetValue(form, OPUS.Main.OpusCountry.Denmark)
+        form.GetType().GetMethod("InitializeTurnOverTables", Flags).Invoke(form, Nothing)
+        form.GetType().GetMethod("SetAccountsForBellaren", Flags).Invoke(form, Nothing)
+        Dim table = CType(Field(form, "_dtAccounts"), DataTable)
+        ' Fee, Technician, County, Outstanding, Cash, Card, then Swish.
+        Assert.Equal(CStr(CInt(OPUS.Main.EconomiAccountInternNo.DFacc_Swish)), table.Rows(6)("Konto"))
+        Assert.Equal(ProjectResources.FAKTKVIT_Swish, table.Rows(6)("AccountId").ToString())
+    End Sub
+
+    <Fact>
     Public Sub TurnoverSieLineCarriesTheAccountsNumberCostCenterEmployeeAndADotDecimalAmount()
         ' The line needs no state of the window (its constructor's session checks end at the login).
         Dim form = System.Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmOmsetn))
