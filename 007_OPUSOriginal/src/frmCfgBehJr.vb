@@ -69,10 +69,14 @@ Friend Class frmCfgBehJr
             myRSet.Fields("UseOwnPriceRange").Value = 0
         End If
 
-        myRSet.Update()
-
-        ' release used resources
-        myRSet = Nothing
+        Try
+            myRSet.Update()
+        Finally
+            ' release used resources
+            If myRSet.EditMode <> ADODB.EditModeEnum.adEditNone Then myRSet.CancelUpdate()
+            myRSet.Close()
+            myRSet = Nothing
+        End Try
 
         DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
