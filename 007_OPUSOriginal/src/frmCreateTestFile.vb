@@ -34,7 +34,7 @@ Partial Friend Class frmCreateTestFile
 				Case 2
 					txtCreditorNo.Visible = True
 					' Exactly 8 characters after trimming, matching the label's "8 figures".
-					If Len(Trim(txtCreditorNo.Text)) <> 8 Then
+					If Len(Trim(txtCreditorNo.Text)) <> 8 Or Not (Trim(txtCreditorNo.Text) Like "########") Then
 						MsgBox("Enter creditornumber for choosen provider!")
 						Exit Sub
 					Else
@@ -42,7 +42,12 @@ Partial Friend Class frmCreateTestFile
 					End If
 			End Select
 			' Per the label, 0 means all records; the designer default is 10.
-			modTestFile.intCreateTop = CShort(txtMaxRecords.Text)
+			Dim intTop As Short
+			If Not Short.TryParse(Trim(txtMaxRecords.Text), intTop) Then
+				MsgBox("Enter max records!")
+				Exit Sub
+			End If
+			modTestFile.intCreateTop = intTop
 		Else
 			MsgBox("Choose system!")
 			Exit Sub
