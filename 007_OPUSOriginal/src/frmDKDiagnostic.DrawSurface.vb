@@ -11,7 +11,9 @@ Partial Friend Class frmDKDiagnostic
         Dim dX As Integer = x2 - x1
         Dim dY As Integer = y2 - y1
         Dim Pen1 As New Pen(Farge, 1.0!)
-        pic.CreateGraphics.DrawLine(Pen1, x1, y1, x2, y2)
+        Using g As Graphics = pic.CreateGraphics
+            g.DrawLine(Pen1, x1, y1, x2, y2)
+        End Using
         Pen1.Dispose()
 
     End Sub
@@ -27,7 +29,9 @@ Partial Friend Class frmDKDiagnostic
         Dim dY As Integer = y2 - y1
         Dim Brush1 As SolidBrush
         Brush1 = New SolidBrush(Farge)
-        pic.CreateGraphics.FillRectangle(Brush1, x1, y1, dX, dY)
+        Using g As Graphics = pic.CreateGraphics
+            g.FillRectangle(Brush1, x1, y1, dX, dY)
+        End Using
         Brush1.Dispose()
 
     End Sub
@@ -73,7 +77,7 @@ Partial Friend Class frmDKDiagnostic
 
                         Call drawLine(Farge, 1, 32, 9, 32, ToothP.Item(idx))
                         Call drawLine(Farge, 1, 33, 8, 33, ToothP.Item(idx))
-                        Call drawLine(Farge, 1, 34, 6, 34, ToothP.Item(idx))
+                        Call drawLine(Farge, 1, 34, 7, 34, ToothP.Item(idx))
                         Call drawLine(Farge, 1, 35, 6, 35, ToothP.Item(idx))
                         Call drawLine(Farge, 2, 36, 5, 36, ToothP.Item(idx))
                         Call drawLine(Farge, 2, 37, 4, 37, ToothP.Item(idx))
