@@ -444,6 +444,8 @@ err_RBCheck:
                         If intPos <> 0 Then
                             intPos = 90 - intPos
                             CurrNotes = Mid(CurrNotes, 1, intPos)
+                        Else
+                            intPos = 90
                         End If
                         ' Report boxes are looked up by name, so the Detail section must hold
                         ' controls named txtNotes1 to txtNotes14.
@@ -462,6 +464,8 @@ err_RBCheck:
                         If intPos <> 0 Then
                             intPos = 135 - intPos
                             CurrNotes = Mid(CurrNotes, 1, intPos)
+                        Else
+                            intPos = 135
                         End If
                         CType(.Detail.Controls.Item("txtNotes" & intNotes), DataDynamics.ActiveReports.TextBox).Text = CurrNotes
                         strNotes = Trim(Mid(strNotes, intPos + 1, Len(strNotes) - intPos))
