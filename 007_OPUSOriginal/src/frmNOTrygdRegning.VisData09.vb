@@ -318,7 +318,7 @@ Partial Friend Class frmNOTrygdRegning
             '++++++++++++++++++++++++++++++++ DATO BEHANDLING ++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
             If _Dato <> "" Then
                 'NY: BEHDATO
-                J = " AND (BehDato > " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & DataKonv.sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                J = " AND (BehDato >= " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
             End If
             '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
 
@@ -335,8 +335,8 @@ Partial Friend Class frmNOTrygdRegning
             End Select
 
 
-            ' The J filter compares BehDato strictly between 00:00:01 and 23:59:59 of _Dato. A
-            ' line stamped at exactly midnight or at either bound is therefore not picked up.
+            ' The J filter takes the whole day of _Dato: from 00:00:00 up to, but not including,
+            ' 00:00:00 of the next day.
             sKrit = "SELECT * FROM Journal WHERE "
             If lBID > 0 Then sKrit = sKrit & "BID = " & lBID & " AND "
             ' Fordeling LIKE has no wildcards, so it matches the type number exactly as text.
