@@ -239,8 +239,9 @@ Partial Class frmNOTrygdRegning
 					End If
 
 					If _Dato <> "" Then
-						' Restricts lines to the calendar day of _Dato. Both bounds are exclusive.
-						DatoSQL = " AND (BehDato > " & DataKonv.sqlDato(_Dato, False, "00:00:01") & ") AND (BehDato < " & DataKonv.sqlDato(_Dato, False, "23:59:59") & ")"
+						' Restricts lines to the calendar day of _Dato, from 00:00:00 up to, but not
+						' including, 00:00:00 of the next day.
+						DatoSQL = " AND (BehDato >= " & DataKonv.sqlDato(_Dato, False, "00:00:00") & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
 					End If
 
 					Select Case TaMedLinjer
