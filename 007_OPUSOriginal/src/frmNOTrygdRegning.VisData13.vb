@@ -219,9 +219,8 @@ Partial Friend Class frmNOTrygdRegning
 			End If
 			
 			If _Dato <> "" Then ' Vise enkeltlinjer fra en dag
-				' Both bounds are exclusive, so a BehDato stored at exactly 00:00:00, 00:00:01 or
-				' 23:59:59 on that day is not matched.
-				DatoBetingelse = " AND (BehDato > " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & DataKonv.sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+				' The whole day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
+				DatoBetingelse = " AND (BehDato >= " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
 			End If
 			
 			Select Case TaMedLinjer
