@@ -240,9 +240,8 @@ Partial Friend Class frmNOTrygdRegning
 			' Finn linjer som skal tas med
 			' -------------------------------------------
 			If _Dato <> "" Then
-				' Both bounds are strict, so only BehDato times strictly between 00:00:01 and
-				' 23:59:59 on that day match.
-				DatoFilter = " AND (BehDato > " & sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+				' The whole day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
+				DatoFilter = " AND (BehDato >= " & sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
 			End If
 
 			Select Case TaMedLinjer
