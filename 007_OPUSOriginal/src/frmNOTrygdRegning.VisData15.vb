@@ -383,12 +383,11 @@ Partial Friend Class frmNOTrygdRegning
 
 
             If _Dato <> "" Then
-                ' Both limits are strict, so a BehDato of exactly 00:00:00 or 23:59:59 on that day
-                ' is left out.
-                sqlDato = " AND (BehDato > " & _
-                          DataKonv.sqlDato(CDate(_Dato), False, "00:00:01") & _
+                ' The whole day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
+                sqlDato = " AND (BehDato >= " & _
+                          DataKonv.sqlDato(CDate(_Dato), False, "00:00:00") & _
                           ") AND (BehDato < " & _
-                          DataKonv.sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                          DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
             End If
 
             ' Any other TaMedLinjer value leaves sqlTap empty, which is the same as showing both
