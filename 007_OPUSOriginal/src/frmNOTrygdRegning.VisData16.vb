@@ -255,8 +255,8 @@ Partial Class frmNOTrygdRegning
             End If
 
             If _Dato <> "" Then
-                ' Both date bounds are strict comparisons on BehDato.
-                DatoString = " AND (BehDato > " & DataKonv.sqlDato(CDate(_Dato)) & ") AND (BehDato < " & DataKonv.sqlDato(CDate(_Dato), , "23:59:59") & ")"
+                ' The whole day: from midnight up to, but not including, midnight of the next day.
+                DatoString = " AND (BehDato >= " & DataKonv.sqlDato(CDate(_Dato)) & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato))) & ")"
             End If
 
             Select Case TaMedLinjer
