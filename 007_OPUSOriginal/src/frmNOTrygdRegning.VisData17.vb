@@ -227,9 +227,8 @@ Partial Friend Class frmNOTrygdRegning
 			End If
 			
 			If _Dato <> "" Then
-				' Both bounds are strict, so only lines stamped after 00:00:01 and before 23:59:59
-				' on that day are taken.
-				strWhere2 = " AND (BehDato > " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & DataKonv.sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+				' The whole day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
+				strWhere2 = " AND (BehDato >= " & DataKonv.sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
 			End If
 			
 			' OrgKode set marks a reversed line. Begge adds no condition.
