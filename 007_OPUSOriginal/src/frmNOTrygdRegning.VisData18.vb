@@ -236,9 +236,8 @@ Partial Friend Class frmNOTrygdRegning
 
             'sorteringen av grid'en blir endret
             If _Dato <> "" Then
-                ' Both bounds are strict, so a line stamped exactly on either bound falls outside
-                ' the day.
-                strDato = " AND (BehDato > " & sqlDato(_Dato) & ") AND (BehDato < " & sqlDato(_Dato, , "23:59:59") & ")"
+                ' The whole day: from midnight up to, but not including, midnight of the next day.
+                strDato = " AND (BehDato >= " & sqlDato(_Dato) & ") AND (BehDato < " & sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato))) & ")"
             End If
 
             Select Case TaMedLinjer
