@@ -230,9 +230,8 @@ Partial Friend Class frmNOTrygdRegning
 				End If
 			End If
 			If _Dato <> "" Then
-				' Both bounds are strict, so a BehDato at exactly 00:00:00, 00:00:01 or 23:59:59
-				' falls outside the day.
-				SQLBehDato = " AND (BehDato > " & sqlDato(CDate(_Dato),  , "00:00:01") & ") AND (BehDato < " & sqlDato(CDate(_Dato),  , "23:59:59") & ")"
+				' The whole day: from 00:00:00 up to, but not including, 00:00:00 of the next day.
+				SQLBehDato = " AND (BehDato >= " & sqlDato(CDate(_Dato),  , "00:00:00") & ") AND (BehDato < " & sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)),  , "00:00:00") & ")"
 			End If
 			' Begge adds no filter. IkkeTilbakefort keeps only lines without OrgKode, and
 			' Tilbakefort keeps only lines with one.
