@@ -227,12 +227,12 @@ Partial Friend Class frmNOTrygdRegning
 
             If _Dato <> "" Then
                 ' A 16-character value with hours and minutes selects one minute: from hh:mm:00
-                ' inclusive up to the next minute exclusive. Any other date selects lines strictly
-                ' after 00:00:01 and strictly before 23:59:59 of that day.
+                ' inclusive up to the next minute exclusive. Any other date selects the whole day,
+                ' from 00:00:00 up to, but not including, 00:00:00 of the next day.
                 If Len(_Dato) = 16 Then
                     strDato = " AND (BehDato >= CONVERT(nchar(16), '" & Format(CDate(_Dato), "yyyy-MM-dd HH:mm:00") & "', 120) AND BehDato < CONVERT(nchar(16), '" & Format(DateAdd("n", 1, CDate(_Dato)), "yyyy-MM-dd HH:mm:00") & "', 120))"
                 Else
-                    strDato = " AND (BehDato > " & sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                    strDato = " AND (BehDato >= " & sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
                 End If
             End If
 
