@@ -251,9 +251,9 @@ Partial Friend Class frmNOTrygdRegning
                 If Len(_Dato) = 16 Then
                     DatoSQL = " AND (BehDato >= CONVERT(nchar(16), '" & Format(CDate(_Dato), "yyyy-MM-dd HH:mm:00") & "', 120) AND BehDato < CONVERT(nchar(16), '" & Format(DateAdd(DateInterval.Minute, 1, CDate(_Dato)), "yyyy-MM-dd HH:mm:00") & "', 120))"
                 Else
-                    ' Without a time the whole day is taken, using strict bounds at 00:00:01 and
-                    ' 23:59:59.
-                    DatoSQL = " AND (BehDato > " & sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                    ' Without a time the whole day is taken, from 00:00:00 up to, but not
+                    ' including, 00:00:00 of the next day.
+                    DatoSQL = " AND (BehDato >= " & sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato < " & sqlDato(DateAdd(DateInterval.Day, 1, CDate(_Dato)), False, "00:00:00") & ")"
                 End If
             End If
 
