@@ -402,6 +402,7 @@ error_Renamed:
 		Dim affected As Short
 		Dim rsAnnounceSetting As New ADODB.Recordset
 		Dim rsAnnouncArea As New ADODB.Recordset
+		Dim bInTrans As Boolean
 		
 		db.ConnectionString = AdoCon.ConnectionString
 		db.Open()
@@ -411,6 +412,7 @@ error_Renamed:
 		' --- Delete rad from AnnouncementArea
 		SQLstring = "Delete from AnnouncementArea where AnnouncementSetting_ID = " & rsAnnounceSetting.Fields("AnnouncementSettingID").Value & " and Area = ?"
 		db.BeginTrans()
+		bInTrans = True
 		ExecuteWithArea(db, SQLstring, item)
 		
 		SQLstring = "Select count(*) as NumAreas from AnnouncementArea where AnnouncementSetting_ID = " & rsAnnounceSetting.Fields("AnnouncementSettingID").Value
@@ -422,12 +424,15 @@ error_Renamed:
 			SQLstring = "Delete from AnnouncementSetting where AnnouncementSettingID = " & rsAnnounceSetting.Fields("AnnouncementSettingID").Value
 			db.Execute(SQLstring)
 			db.CommitTrans()
+			bInTrans = False
 		Else
 			' Om det fortfarande finns rader i AnnouncementArea för klinikobjektet
 			' skall endast DB-raden för klinikobjektet i tabellen AnnouncementSetting sparas
 			db.CommitTrans()
+			bInTrans = False
 		End If
 		
+cleanup_Renamed: 
 		If rsAnnouncArea.State = ADODB.ObjectStateEnum.adStateOpen Then rsAnnouncArea.Close()
 		If rsAnnounceSetting.State = ADODB.ObjectStateEnum.adStateOpen Then rsAnnounceSetting.Close()
 		If db.State = 1 Then db.Close()
@@ -435,7 +440,11 @@ error_Renamed:
 		
 error_Renamed: 
 		MsgBox(Err.Number & " " & Err.Description & vbNewLine & "Ett fel uppstod när koden skulle raderas", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Avisering - error")
-		db.RollbackTrans()
+		If bInTrans Then
+			bInTrans = False
+			db.RollbackTrans()
+			Resume cleanup_Renamed
+		End If
 		Resume Next
 	End Function
 	
