@@ -490,8 +490,8 @@ Partial Public Class clsDexis
         ' The file is closed before launch, so it is complete when Dexis reads it.
         stmDexis.Close()
         strExePath = strExePath & " @" & strTempFile
-        ' Only a return of 2 is treated as a failed start.
-        If WINApi.WinExec(strExePath, 9) = 2 Then
+        ' Any result of 31 or less means Dexis did not start.
+        If WINApi.WinExec(strExePath, 9) <= 31 Then
             UserMessage.ShowError("Kunne ikke starte Dexis, kontroller innstillingene for Digital norrador")
             Start = False
             Exit Function
