@@ -102,8 +102,8 @@ Partial Friend Module DentalVision
             ' is just activated.
             hwndWindow = FindWindow("SVMDIFRAME", Nothing)
             If hwndWindow = 0 Then
-                ' Only WinExec result 2 (file not found) is reported; the function then returns 0.
-                If WinExec(strDentalVision, 9) = 2 Then
+                ' A WinExec result of 31 or less (not started) is reported; the function then returns 0.
+                If WinExec(strDentalVision, 9) <= 31 Then
                     OPUS.UI.General.UserMessage.ShowError("Failed to start DentalVision")
                     Exit Function
                 End If
