@@ -123,11 +123,11 @@ namespace OPUS.BusinessLogic.DA.ADO
             switch (selectedSurfaceCount)
             {
                 case 1:
-                    return " AND (SurfaceIndex IN(1,3,5,7,9,15) OR SurfaceIndex = 0)";
+                    return " AND (SurfaceIndex IN(1,3,5,7,9,11,13,15) OR SurfaceIndex = 0)";
                 case 2:
                     return " AND (SurfaceIndex IN(2,3,6,7,10,11,14,15) OR SurfaceIndex = 0)";
                 case 3:
-                    return " AND (SurfaceIndex IN(4,5,6,7,12,14,15) OR SurfaceIndex = 0)";
+                    return " AND (SurfaceIndex IN(4,5,6,7,12,13,14,15) OR SurfaceIndex = 0)";
                 case 4:
                 case 5:
                     return " AND (SurfaceIndex IN(8,9,10,11,12,13,14,15) OR SurfaceIndex = 0)";
