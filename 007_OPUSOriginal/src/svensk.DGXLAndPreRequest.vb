@@ -678,6 +678,7 @@ ErrHandler:
 
         ' Modal; the call returns only after the form is closed.
         FormPreRequest.ShowDialog()
+        FormPreRequest.Dispose()
 
     End Sub
 
