@@ -580,6 +580,8 @@ Err_:
             Err.Clear()
             On Error GoTo -1
             On Error Resume Next
+            If Not datTmp Is Nothing AndAlso datTmp.State = ADODB.ObjectStateEnum.adStateOpen Then datTmp.Close()
+            If Not datJournal Is Nothing AndAlso datJournal.State = ADODB.ObjectStateEnum.adStateOpen Then datJournal.Close()
             WkrPrint.IniWorker(pubWID, pubCID)
 
         End Function
