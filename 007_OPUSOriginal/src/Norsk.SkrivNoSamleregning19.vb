@@ -367,6 +367,9 @@ ErrorHandler:
         Err.Clear()
         On Error GoTo -1
         On Error Resume Next
+        If Not rstRef Is Nothing Then
+            If rstRef.State = ADODB.ObjectStateEnum.adStateOpen Then rstRef.Close()
+        End If
         UpgradeSupport.WkrPrint.IniWorker(UpgradeSupport.pubWID, UpgradeSupport.pubCID)
 
         Exit Function
