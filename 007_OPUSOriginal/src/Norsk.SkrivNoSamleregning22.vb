@@ -572,6 +572,8 @@ ErrorHandler:
         Err.Clear()
         On Error GoTo -1
         On Error Resume Next
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        If Not rs1 Is Nothing AndAlso rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
         WkrPrint.IniWorker(pubWID, pubCID)
     End Function
 
