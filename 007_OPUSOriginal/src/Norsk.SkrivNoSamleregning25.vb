@@ -424,6 +424,7 @@ Feil:
         Err.Clear()
         On Error GoTo -1
         On Error Resume Next
+        If Not rtNB Is Nothing AndAlso rtNB.State = ADODB.ObjectStateEnum.adStateOpen Then rtNB.Close()
         WkrPrint.IniWorker(pubWID, pubCID)
 
     End Function
