@@ -1207,6 +1207,7 @@ Partial Public Module Norsk
 ' had been built so far is returned, which may be empty or partly filled.
 ErrorHandler:
         VisErr("Norsk.SkrivNoTrygdSkjema25")
+        If Not Rec1 Is Nothing AndAlso Rec1.State = ADODB.ObjectStateEnum.adStateOpen Then Rec1.Close()
         Err.Clear()
         Return rptNoTrygdSkjema
     End Function
