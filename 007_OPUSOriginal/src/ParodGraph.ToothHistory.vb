@@ -98,6 +98,7 @@ Partial Public Class ParodGraph
                         Next
                     End If
             End Select
+            fntFont.Dispose()
 
             ' The first row starts below the column numbers, at sngSpace plus 1.25 text heights.
             sngRowHeight = sngSpace + (textHeight * 1.25)
@@ -267,6 +268,7 @@ ErrPaintGraphicToothHistory:
         Dim intStrValueIndex As Short
         Dim fntFont As Font
         fntFont = New Font(strFontFamily, 9, FontStyle.Regular)
+        Dim fntRoman As New Font("Times New Roman", 9, FontStyle.Regular)
 
 
         With picParod
@@ -292,11 +294,11 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
@@ -319,11 +321,11 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
@@ -352,17 +354,19 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
                         intStrValueIndex = intStrValueIndex + 1
                     Next
             End Select
+            fntFont.Dispose()
+            fntRoman.Dispose()
 
 
         End With
@@ -395,6 +399,7 @@ ErrPaintGraphicToothHistory:
             Next
             DrawParodString(Mob, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(Mob, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -436,6 +441,7 @@ ErrPaintGraphicToothHistory:
             Next
             DrawParodString(SubCalculus, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(SubCalculus, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -473,6 +479,7 @@ ErrPaintGraphicToothHistory:
             DrawParodString(SupraCalculus, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(SupraCalculus, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
 
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -616,6 +623,7 @@ ErrPaintGraphicToothHistory:
             ' the cross.
             DrawParodString(Mid(Plaque, 1, 1), fntFont, Color.Black, 400 - textWidth, sngTextRowPos)
             DrawParodString(Mid(Plaque, 1, 1), fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngTextRowPos)
+            fntFont.Dispose()
         End With
         ' After the loop sngBeginY is on the bottom line, at start + 2.5 cell heights. One more
         ' cell height makes the row 3.5 × 200 = 700 twips tall.
