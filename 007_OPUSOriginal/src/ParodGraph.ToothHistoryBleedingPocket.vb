@@ -232,6 +232,8 @@ Partial Public Class ParodGraph
 
         End With
 
+        prtFont.Dispose()
+
         sngBeginY += sngCellHeight
 
     End Sub
@@ -322,6 +324,8 @@ Partial Public Class ParodGraph
 
 
         End With
+
+        prtFont.Dispose()
 
         sngBeginY += sngCellHeight
 
@@ -585,6 +589,8 @@ Partial Public Class ParodGraph
 
 
         End With
+
+        prtFont.Dispose()
 
         ' textWidthAssist is set only when at least one cell was drawn. If every cell is "-" or
         ' "X", the row advances by the cell height alone.
