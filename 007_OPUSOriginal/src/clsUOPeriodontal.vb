@@ -516,7 +516,7 @@ ErrorHandler:
 
         mbShowFurc1525 = ShowFurc1525
 
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
+        If (Not IsNothing(varIntMissingTeeth) AndAlso (IsArray(varIntMissingTeeth) OrElse varIntMissingTeeth <> 0)) Then
             varMissingTeeth = varIntMissingTeeth
         End If
 
@@ -541,6 +541,7 @@ ErrorHandler:
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Me.ActionHandle(1) 'viewed
         frmPerio.ShowDialog()
+        frmPerio.Dispose()
         objUOPeriodontal = Nothing
         Exit Sub
 ErrorHandler:
@@ -588,7 +589,7 @@ ErrorHandler:
         ' Only Display resets varMissingTeeth to a single element before the optional override.
         ' DisplayDeleted and the print methods keep the earlier value.
         ReDim varMissingTeeth(0)
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
+        If (Not IsNothing(varIntMissingTeeth) AndAlso (IsArray(varIntMissingTeeth) OrElse varIntMissingTeeth <> 0)) Then
             varMissingTeeth = varIntMissingTeeth
         End If
         objUOPeriodontal = Me
@@ -641,7 +642,7 @@ ErrorHandler:
 
         mbShowFurc1525 = ShowFurc1525
 
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
+        If (Not IsNothing(varIntMissingTeeth) AndAlso (IsArray(varIntMissingTeeth) OrElse varIntMissingTeeth <> 0)) Then
             varMissingTeeth = varIntMissingTeeth
         End If
 
@@ -673,6 +674,7 @@ ErrorHandler:
         ' Error 364 is not reported, but the connection is still erased and the shared reference
         ' cleared.
         If Err.Number <> 364 Then ClassError("clsUOPeriodontal", "PrintParod", Err)
+        If Not frmPerio Is Nothing Then frmPerio.Dispose()
         EraseConnection()
         objUOPeriodontal = Nothing
         Exit Sub
@@ -698,7 +700,7 @@ ErrorHandler:
 
         mbShowFurc1525 = ShowFurc1525
 
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
+        If (Not IsNothing(varIntMissingTeeth) AndAlso (IsArray(varIntMissingTeeth) OrElse varIntMissingTeeth <> 0)) Then
             varMissingTeeth = varIntMissingTeeth
         End If
 
@@ -726,6 +728,7 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         ClassError("clsUOPeriodontal", "PrintEpikrise", Err)
+        If Not frmPerio Is Nothing Then frmPerio.Dispose()
         EraseConnection()
         objUOPeriodontal = Nothing
         Exit Sub
