@@ -48,7 +48,7 @@ Partial Public Class ParodGraph
             ' size. Each call therefore starts from an empty canvas that matches the control.
             Dim cTempPic2 As Image = New Bitmap(picParod.Width, picParod.Height)
             Dim temp As Image = picParod.Image
-            temp.Dispose()
+            If temp IsNot Nothing Then temp.Dispose()
             picParod.Image = cTempPic2
 
             .BackColor = System.Drawing.ColorTranslator.FromOle(ToothHistoryBackColour)
@@ -98,6 +98,7 @@ Partial Public Class ParodGraph
                         Next
                     End If
             End Select
+            fntFont.Dispose()
 
             ' The first row starts below the column numbers, at sngSpace plus 1.25 text heights.
             sngRowHeight = sngSpace + (textHeight * 1.25)
@@ -208,6 +209,7 @@ ErrPaintGraphicToothHistory:
     ' Draw Inv picture in ruler.
     Private Sub PaintGraphicInvToothHistory(ByRef sngBeginY As Single, ByVal sngCellWidth As Single, ByVal sngCellHeight As Single, ByVal intToothNr As Short, ByRef strValue(,) As String)
         ' Reads row 0, one entry per column, and moves sngBeginY down by one cell height.
+        Dim fntRoman As New Font("Times New Roman", 9, FontStyle.Regular)
         Dim sngCellSpaceWidth As Single
         Dim intColumnIndex As Short
         Dim sngLeftCellPos As Single
@@ -233,11 +235,11 @@ ErrPaintGraphicToothHistory:
                         If Val(strValue(0, intColumnIndex - 1)) Then
                             Select Case Val(strValue(0, intColumnIndex - 1))
                                 Case 3
-                                    DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                    DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                 Case 2
-                                    DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5)), sngBeginY)
+                                    DrawParodString("II", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5)), sngBeginY)
                                 Case Else
-                                    DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                    DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                             End Select
                         End If
                 End Select
@@ -246,6 +248,8 @@ ErrPaintGraphicToothHistory:
             ' twips in from the right edge.
             DrawParodString(Inv, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(Inv, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
+            fntRoman.Dispose()
 
         End With
         sngBeginY = sngBeginY + sngCellHeight
@@ -264,6 +268,7 @@ ErrPaintGraphicToothHistory:
         Dim intStrValueIndex As Short
         Dim fntFont As Font
         fntFont = New Font(strFontFamily, 9, FontStyle.Regular)
+        Dim fntRoman As New Font("Times New Roman", 9, FontStyle.Regular)
 
 
         With picParod
@@ -289,11 +294,11 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
@@ -316,11 +321,11 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
@@ -349,17 +354,19 @@ ErrPaintGraphicToothHistory:
                                 If Val(strValue(4, intStrValueIndex)) Then
                                     Select Case Val(strValue(4, intStrValueIndex))
                                         Case 3
-                                            DrawParodString("III", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
+                                            DrawParodString("III", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 3)), sngBeginY)
                                         Case 2
-                                            DrawParodString("II", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
+                                            DrawParodString("II", fntRoman, Color.Black, (sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 5.5))), sngBeginY)
                                         Case Else
-                                            DrawParodString("I", New Font("Times New Roman", 9, FontStyle.Regular), Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
+                                            DrawParodString("I", fntRoman, Color.Black, sngLeftCellPos + (((sngRightCellPos - sngLeftCellPos) / 2) - (textWidth / 6)), sngBeginY)
                                     End Select
                                 End If
                         End Select
                         intStrValueIndex = intStrValueIndex + 1
                     Next
             End Select
+            fntFont.Dispose()
+            fntRoman.Dispose()
 
 
         End With
@@ -392,6 +399,7 @@ ErrPaintGraphicToothHistory:
             Next
             DrawParodString(Mob, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(Mob, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -433,6 +441,7 @@ ErrPaintGraphicToothHistory:
             Next
             DrawParodString(SubCalculus, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(SubCalculus, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -470,6 +479,7 @@ ErrPaintGraphicToothHistory:
             DrawParodString(SupraCalculus, fntFont, Color.Black, 400 - textWidth, sngBeginY)
             DrawParodString(SupraCalculus, fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngBeginY)
 
+            fntFont.Dispose()
         End With
         sngBeginY = sngBeginY + sngCellHeight
     End Sub
@@ -613,6 +623,7 @@ ErrPaintGraphicToothHistory:
             ' the cross.
             DrawParodString(Mid(Plaque, 1, 1), fntFont, Color.Black, 400 - textWidth, sngTextRowPos)
             DrawParodString(Mid(Plaque, 1, 1), fntFont, Color.Black, PixelsToTwipsX(.Width) - 450, sngTextRowPos)
+            fntFont.Dispose()
         End With
         ' After the loop sngBeginY is on the bottom line, at start + 2.5 cell heights. One more
         ' cell height makes the row 3.5 × 200 = 700 twips tall.

@@ -130,6 +130,8 @@ Partial Public Class ParodGraph
 
         End With
 
+        prtFont.Dispose()
+
         ' Moves the caller's Y below this row so the next row starts there.
         sngBeginY += sngCellHeight
 
@@ -230,6 +232,8 @@ Partial Public Class ParodGraph
 
         End With
 
+        prtFont.Dispose()
+
         sngBeginY += sngCellHeight
 
     End Sub
@@ -320,6 +324,8 @@ Partial Public Class ParodGraph
 
 
         End With
+
+        prtFont.Dispose()
 
         sngBeginY += sngCellHeight
 
@@ -437,6 +443,7 @@ Partial Public Class ParodGraph
 
             ' The extra quarter of text height leaves a gap before the next row.
             sngBeginY += textHeight * 1.25
+            prtFont.Dispose()
 
         End With
 
@@ -582,6 +589,8 @@ Partial Public Class ParodGraph
 
 
         End With
+
+        prtFont.Dispose()
 
         ' textWidthAssist is set only when at least one cell was drawn. If every cell is "-" or
         ' "X", the row advances by the cell height alone.
