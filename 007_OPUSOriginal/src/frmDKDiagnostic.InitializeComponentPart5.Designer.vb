@@ -273,7 +273,7 @@ Partial Class frmDKDiagnostic
         Me._ToothP_25.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me._ToothP_25.TabIndex = 124
         Me._ToothP_25.TabStop = False
-        Me._ToothP_25.Tag = "24"
+        Me._ToothP_25.Tag = "25"
         Me._ToothP_24.BackColor = System.Drawing.Color.White
         Me._ToothP_24.Cursor = System.Windows.Forms.Cursors.Default
         Me._ToothP_24.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -287,7 +287,7 @@ Partial Class frmDKDiagnostic
         Me._ToothP_24.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me._ToothP_24.TabIndex = 123
         Me._ToothP_24.TabStop = False
-        Me._ToothP_24.Tag = "25"
+        Me._ToothP_24.Tag = "24"
         Me.Line5.Location = New System.Drawing.Point(110, 0)
         Me.Line5.Name = "Line5"
         Me.Line5.Size = New System.Drawing.Size(1, 48)
