@@ -17,6 +17,7 @@ Partial Friend Class frmDKDiagnostic
 
         Dim strSQL As String
         Dim tmpCon As New ADODB.Connection
+        Dim blnNew As Boolean = (lngID = 0)
 
         ' A separate connection built from the shared connection string keeps this transaction to
         ' its own statements.
@@ -427,6 +428,7 @@ PROC_ERR:
         On Error Resume Next
 
         tmpCon.RollbackTrans()
+        If blnNew Then lngID = 0
 
         tmpCon.Close()
         tmpCon = Nothing
