@@ -10,7 +10,8 @@ Partial Friend Class frmDKDiagnostic
     ''' <summary>
     ''' Fills the form from the saved assessment lngID and its per-tooth rows. On Error Resume Next
     ''' skips any failing statement, so a missing field or a stored value outside a check box array
-    ''' leaves that control as it was, and loading carries on.
+    ''' leaves that control as it was, and loading carries on. A warning is shown at the end if any
+    ''' statement failed.
     ''' </summary>
     Private Sub getData()
         On Error Resume Next
@@ -148,12 +149,15 @@ Partial Friend Class frmDKDiagnostic
         rs.Close()
         rs = Nothing
 
+        ' The tooth rows below call routines that clear Err, so a failure so far is kept here.
+        Dim strErr As String = Err.Description
 
         rs = New ADODB.Recordset
         'Les inn informasjonen....
         strCommand = "SELECT * FROM DKToothInfo WHERE DKDiagnostic_ID = " & lngID
         rs.Open(strCommand, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-        If Not rs.EOF Then
+        ' A recordset that did not open is skipped: Resume Next would run the loop below forever.
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not rs.EOF Then
 
             While Not rs.EOF
 
@@ -186,6 +190,11 @@ Partial Friend Class frmDKDiagnostic
         End If
         rs.Close()
         rs = Nothing
+
+        If Err.Number <> 0 Then strErr = Err.Description
+        If strErr <> "" Then
+            UserMessage.ShowWarning(Me, "The saved assessment could not be loaded completely: " & strErr)
+        End If
 
     End Sub
     ''' <summary>
