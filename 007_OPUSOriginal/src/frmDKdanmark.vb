@@ -394,7 +394,7 @@ Friend Class frmDKdanmark
 				' These two updates stamp the new package ID on the journal links. Their filters
 				' must stay in step with the two branches of SearchForTransfer when lngID is 0, or
 				' the package will not hold the rows that were shown and counted.
-				dbCon.Execute("Update DKdanmarkJournal set  DKdanmarkJournal.DKDanmark_ID = " & lngDKid & " where DKdanmarkJournalID in (Select DKdanmarkJournalID from DKdanmarkJournal inner join (Betaling inner join (Worker inner join (journal as J2 inner join Pasient on J2.PID = pasient.ID ) on worker.ID = J2.BID) on Betaling.ID = J2.FaktID) on DKdanmarkJournal.Journal_ID = J2.ID where (J2.bid = " & pubIDWorker & " OR (J2.RID = " & pubCID & " AND (ReseptID is Null or ReseptID = '' or ReseptID = " & Val(objWkr.ReseptID) & "))) AND (Betaling.betalt <> 0 OR Betaling.RestBel = 0) AND Betaling.Slettet = 0 AND DKdanmark_ID Is Null and J2.Hon <> 0 AND DebitingType <> -1 and Pasient.Sikringstype2 > 0 AND (Betaling.id IN (Select Faktid from Journal J5 where Kode between 2000 and 2300 AND  J5.FaktID = J2.FaktID) OR   (Select sum(RestBel) from betaling b2 where no = betaling.NO and b2.type = 2 and Betaling.RID = b2.RID) = 0))")
+				dbCon.Execute("Update DKdanmarkJournal set  DKdanmarkJournal.DKDanmark_ID = " & lngDKid & " where DKdanmarkJournalID in (Select DKdanmarkJournalID from DKdanmarkJournal inner join (Betaling inner join (Worker inner join (journal as J2 inner join Pasient on J2.PID = pasient.ID ) on worker.ID = J2.BID) on Betaling.ID = J2.FaktID) on DKdanmarkJournal.Journal_ID = J2.ID where (J2.bid = " & pubIDWorker & " OR (Betaling.RID = " & pubCID & " AND (ReseptID is Null or ReseptID = '' or ReseptID = " & Val(objWkr.ReseptID) & "))) AND (Betaling.betalt <> 0 OR Betaling.RestBel = 0) AND Betaling.Slettet = 0 AND DKdanmark_ID Is Null and J2.Hon <> 0 AND DebitingType <> -1 and Pasient.Sikringstype2 > 0 AND (Betaling.id IN (Select Faktid from Journal J5 where Kode between 2000 and 2300 AND  J5.FaktID = J2.FaktID) OR   (Select sum(RestBel) from betaling b2 where no = betaling.NO and b2.type = 2 and Betaling.RID = b2.RID) = 0))")
 
 				dbCon.Execute("Update DKdanmarkJournal set DKdanmarkJournal.DKDanmark_ID = " & lngDKid & " where DKdanmarkJournalID in (Select DKdanmarkJournalID from DKdanmarkJournal inner join (Worker inner join (Journal as J2 inner join (journal as J1 inner join Pasient on J1.PID = pasient.ID ) on J2.ID = J1.BetID) on j1.bid = worker.id) on DKdanmarkJournal.Journal_ID = J1.ID where (J1.bid = " & pubIDWorker & " OR (J2.RID = " & pubCID & " AND (ReseptID is Null or ReseptID = '' or ReseptID = " & Val(objWkr.ReseptID) & "))) AND J1.fakturert <> 0 And DKdanmark_ID Is Null and J1.Hon <> 0 AND DebitingType <> -1 and Pasient.Sikringstype2 > 0 ) ")
 
@@ -647,7 +647,7 @@ ErrorHandler:
 		s.DisplayColumns.Item(colCorrectionCode).DataColumn.NumberFormat = "FormatText Event"
 
 		' The name column takes the space left after the fixed columns.
-		s.DisplayColumns.Item(1).Width = Compatibility.VB6.PixelsToTwipsX(TDBGrid.Width) - Compatibility.VB6.TwipsToPixelsX(8220)
+		s.DisplayColumns.Item(1).Width = TDBGrid.Width - Compatibility.VB6.TwipsToPixelsX(8220)
 		s.DisplayColumns.Item(1).DataColumn.Caption = LoadResString(29)
 
 		s.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightRow
