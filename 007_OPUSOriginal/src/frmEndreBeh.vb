@@ -184,6 +184,7 @@ err_cmdOK:
                 VB6.SetItemData(cboBeh, Itm, CInt(clsSBSystem.Fields("ID").Value))
                 clsSBSystem.MoveNext()
             Loop
+            clsSBSystem.Close()
 
             If cboBeh.Items.Count > 0 Then
                 ' The list preselects the worker in pubWID. If that worker is not listed, it falls
@@ -234,6 +235,7 @@ err_cmdOK:
 			VB6.SetItemData(cboBeh, Itm, CInt(clsSBBehandler.Fields("ID").Value))
 			clsSBBehandler.MoveNext()
 		Loop
+		clsSBBehandler.Close()
 			
 		If cboBeh.Items.Count > 0 Then
 			cboBeh.SelectedValue = pubWID
