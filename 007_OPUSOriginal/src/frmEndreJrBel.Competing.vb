@@ -244,6 +244,7 @@ Partial Friend Class frmEndreJrBel
             Dim sioClient As New SioValidationHttpClient()
             _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, patientHandler.Data.BirthDate, selectedTreatments)
         Catch ex As Exception
+            _sioValdationResponse = Nothing
             Dim resetToReferencePrice As Boolean
             Dim referencePrice As Double = DataKonv.IkkeNullTall(txtReferencePrice.Text)
             OPUS.UI.General.UserMessage.ShowWarning(OPUS.BusinessLogic.Helpers.SioValidatorHelper.HandleValidationException(fee, referencePrice, resetToReferencePrice))
