@@ -146,6 +146,7 @@ Partial Friend Class frmEndreJrBel
                 _sioValdationResponse = validationClient.ValidateTreatmentsForSte(age, CType(patientData.Data, MainActor).BirthDate, treatmentsDto)
 
             Catch ex As Exception
+                _sioValdationResponse = Nothing
                 Dim initRefPrice As Double = DataKonv.IkkeNullTall(Me.txtReferencePrice.Text)
                 Dim resetPrice As Boolean
                 Dim errorMessage As String = SioValidatorHelper.HandleValidationException(price, initRefPrice, resetPrice)
@@ -165,8 +166,7 @@ Partial Friend Class frmEndreJrBel
             _lbl_2.Enabled = True
             Cursor().Current = Cursors.Default
 
-            ' After a failed call the field still holds the previous response, if any, and those
-            ' results are shown again.
+            ' After a failed call the field holds no response, so no results are shown.
             If Not _sioValdationResponse Is Nothing Then
                 SetValidationTooltip(_sioValdationResponse.ValidationResults)
             End If
