@@ -140,9 +140,9 @@ Partial Friend Class frmEndreJrTn
         If DataKonv.IkkeNullTall(objJr.rs.Fields("Tann").Value) > 0 Then
             Side = CShort(objJr.rs.Fields("Tann").Value \ 10)
             ' Side is the quadrant of the tooth stored on the row (46 \ 10 = 4). intToothNum is
-            ' the quadrant of the newly chosen button, read from its caption. When the stored
-            ' tooth is 0 or null, Side stays 0 and no mirroring happens.
-            intToothNum = CShort((CDbl(rb(Tann).Text) \ 10))
+            ' the quadrant of the newly chosen button, converted from its caption to a tooth
+            ' number. When the stored tooth is 0 or null, Side stays 0 and no mirroring happens.
+            intToothNum = CShort((CDbl(GetToothNr(rb(Tann).Text)) \ 10))
         End If
 
         Select Case Side
