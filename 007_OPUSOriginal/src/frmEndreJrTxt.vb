@@ -211,7 +211,7 @@ ErrorHandler:
                 Select Case e.KeyChar
                     Case Char.ConvertFromUtf32(Keys.Back)
                         e.Handled = True
-                    Case Char.ConvertFromUtf32(Keys.Delete)
+                    Case ChrW(127)
                         e.Handled = True
                 End Select
                 Me.tTekst.SelectionStart = Me.tTekst.Text.Length

@@ -44,6 +44,19 @@ Public Class JoinedEventsTests
         End Using
     End Sub
 
+    ' frmEndreJrTxt: with deleting off, a period typed within the old text is taken, not swallowed as the Delete key.
+    <Fact>
+    Public Sub PeriodTypedWhileDeletingIsOffIsTaken()
+        Using f As New frmEndreJrTxt()
+            f.AllowDeleteTextInTextBox = False
+            f.tTekst.Text = "Fylling 16"
+            Fire(f.tTekst, "OnEnter")
+            Dim e As New KeyPressEventArgs("."c)
+            f.tTekst.GetType().GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.tTekst, New Object() {e})
+            Assert.False(e.Handled)
+        End Using
+    End Sub
+
     ' rptNoTSoknad07: its page is bookmarked with the patient and the form's ID when the report runs.
     <Fact>
     Public Sub ApplicationFormIsBookmarkedWithItsId()
