@@ -142,6 +142,7 @@ Friend Class frmEpicrisis
                     _sfmHelper = New SfmEpicrisisHelper()
                     If Not _sfmHelper.CheckLib() Then
                         Me.Close()
+                        Exit Sub
                     End If
 
                     ' Depends on HideReSizeControls having run above, which hides txtMedBeh for
@@ -230,6 +231,13 @@ Feil:
         Exit Sub
 Feil:
         VisErr("frmEpikrise, pbOK_Click")
+        If Not rs Is Nothing Then
+            If rs.State = ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
+            rs = Nothing
+        End If
         Err.Clear()
     End Sub
 
