@@ -67,8 +67,8 @@ Friend Class frmExaminationRpt
 	
 	
     Private Sub frmEpikrise_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-        ' The suffix is added only for a new report, on each activation.
-        If (_intExaminationFormID = 0) Then
+        ' The suffix is added only for a new report, on the first activation.
+        If (_intExaminationFormID = 0) And Not Loaded Then
             Text = Me.Text & LoadResString(1453)
         End If
 	
@@ -302,6 +302,13 @@ feil_i_update:
         ' On failure the form stays open so the user can retry or cancel.
         VisErr("frmExaminationRpt, pbOK_Click")
         Err.Clear()
+        If Not rsTmp Is Nothing Then
+            If rsTmp.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rsTmp.EditMode <> ADODB.EditModeEnum.adEditNone Then rsTmp.CancelUpdate()
+                rsTmp.Close()
+            End If
+            rsTmp = Nothing
+        End If
     End Sub
 	
     Private Sub GetHealth(usDate As Date)
@@ -311,7 +318,7 @@ feil_i_update:
         rsTmp = New ADODB.Recordset
         ' BETWEEN is inclusive at both ends, so a row stamped exactly at midnight of the next day
         ' is also picked up.
-        SQL = "SELECT * FROM Journal WHERE PID = " & GLBPID & " And (Status='U') AND KODE = 24000 AND  KODE > 0 AND " & _
+        SQL = "SELECT * FROM Journal WHERE PID = " & GLBPID & " And (Status='U') AND KODE = 24000 AND  KODE > 0 AND (Skjult = 0) AND " & _
               "dato between " & DataKonv.sqlDato(usDate, False) & " AND " & DataKonv.sqlDato(usDate.AddDays(1), False) & "  ORDER BY Dato ASC"
 
         ' A client-side cursor is needed to detach the recordset from the connection on the next
