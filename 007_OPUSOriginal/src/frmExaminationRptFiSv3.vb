@@ -222,6 +222,7 @@ Public Class frmExaminationRptFiSv3
         cboAvailableTreatments.Text = ""
         cboAvailableTreatments.Enabled = True
         btnAddTreatment.Enabled = True
+        MarkChosenTreatmentsDeleted()
         lstChosenTreatments.Items.Clear()
         lstChosenTreatments.Enabled = True
         btnRemoveTreatment.Enabled = True
@@ -239,12 +240,24 @@ Public Class frmExaminationRptFiSv3
         cboAvailableTreatments.Text = ""
         cboAvailableTreatments.Enabled = False
         btnAddTreatment.Enabled = False
+        MarkChosenTreatmentsDeleted()
         lstChosenTreatments.Items.Clear()
         lstChosenTreatments.Enabled = False
         btnRemoveTreatment.Enabled = False
         grpPrescriptionGiven.Enabled = False
         btnPrint.Enabled = _formSaved
         btnSave.Enabled = False
+    End Sub
+
+    Private Sub MarkChosenTreatmentsDeleted()
+        For Each item As Sv3TreatmentItem In lstChosenTreatments.Items
+            If item.ItemDbId > 0 AndAlso Not item.HasConnection Then
+                Dim row As DataRow = _dsSv3Treatment.Tables("FiSv3Treatment").Rows.Find(item.ItemDbId)
+                If row IsNot Nothing Then
+                    row.Delete()
+                End If
+            End If
+        Next
     End Sub
 
     Private Sub SetTreatmentsForIllness()
@@ -277,7 +290,7 @@ Public Class frmExaminationRptFiSv3
             End If
 
         Catch ex As Exception
-            UserMessage.ShowWarning(Me, "Error in SV 3 form: SetTreatmentsForIllness: \n\n " & ex.Message)
+            UserMessage.ShowWarning(Me, "Error in SV 3 form: SetTreatmentsForIllness: " & vbCrLf & vbCrLf & " " & ex.Message)
             Exit Sub
         End Try
     End Sub
@@ -408,10 +421,7 @@ Public Class frmExaminationRptFiSv3
 
     Private Sub SaveForm()
         If _formModified Then
-            ' The flags are set before the Try, so a failed save still counts as saved and
-            ' unmodified.
-            _formSaved = True
-            _formModified = False
+            ' The flags are set only once the save succeeds, so a failed save can be retried.
             Try
                 ' The new row's values follow the FiSv3Form column order. The -1 is a placeholder
                 ' id replaced by the server.
@@ -423,6 +433,7 @@ Public Class frmExaminationRptFiSv3
                     ' taken as the new id.
                     _sv3ExaminationFormId = _dsSv3Form.Tables("FiSv3Form").Compute("Max(FiSv3FormID)", Nothing)
                     _dsSv3Form.AcceptChanges()
+                    _formSaved = True
 
                     'Insert all treatments added to the treatment listbox
                     For Each treatment As Sv3TreatmentItem In lstChosenTreatments.Items
@@ -473,6 +484,7 @@ Public Class frmExaminationRptFiSv3
                         End If
                     Next
                 End If
+                _formModified = False
             Catch ex As Exception
                 VisErr("frmExaminationRptFiSv3: SaveForm")
             End Try
