@@ -120,11 +120,16 @@ Friend Class frmFritekstjournal
 				txtNy.Text = ""
 				DSNotat.Fields("FreeTextRecord").Value = DataKonv.TilNull(MemoT.Text, "")
 				DSNotat.Update()
+				If Err.Number <> 0 Then
+					UserMessage.ShowWarning(Me, Err.Description)
+					Exit Sub
+				End If
 				DSNotat.Close()
                 OPUS.Global.OpusGlobal.Instance.RefreshActiveCustomer(Me)
 				Me.Close()
 			End If
 		Else
+			If (DSNotat.State = ADODB.ObjectStateEnum.adStateOpen) Then DSNotat.Close()
 			Me.Close()
 		End If
 	End Sub
