@@ -30,7 +30,7 @@ Friend Class frmGetHost
         Dim h As System.Net.IPHostEntry
 		
 		' A failed lookup throws inside Load.
-		h = Dns.GetHostEntry("localhost")
+		h = Dns.GetHostEntry(Dns.GetHostName())
 		
 		Text1.Text = h.HostName
 		
