@@ -105,11 +105,11 @@ ErrorHandler:
 		On Error GoTo ErrorHandler
 		Select Case glbGlobalSetting
             Case MainOpus.GlobalSetting.ExcessXrayLab
+				rs.ActiveConnection = AdoCon
 				rs.AddNew()
 				rs.Fields("Kode").Value = MainOpus.GlobalSetting.ExcessXrayLab
 				rs.Fields("SettingValue").Value = VB6.Format(13.46, "Fixed")
 				rs.Fields("SettingDataType").Value = ADODB.DataTypeEnum.adDouble
-				rs.ActiveConnection = Nothing
 				rs.Update()
 				rs.Requery()
 				'UPGRADE_ISSUE: Metoden ActiveConnection for objektet rs.ActiveConnection kunne ikke fastslås. Klikk for flere muligheter.
@@ -126,7 +126,7 @@ ErrorHandler:
 		' 13.456 as "13.46".
 		rs.Fields("SettingValue").Value = VB6.Format(varValue, "fixed")
 		'UPGRADE_ISSUE: Metoden ActiveConnection for objektet rs.ActiveConnection kunne ikke fastslås. Klikk for flere muligheter.
-		rs.ActiveConnection = Nothing
+		rs.ActiveConnection = AdoCon
 		rs.Update()
 		rs.Close()
 		rs = Nothing
@@ -154,6 +154,8 @@ ErrorHandler:
 		Select Case Err.Number
 			Case 13
                 UserMessage.ShowError(Me, LoadResString(8677))
+			Case Else
+				UserMessage.ShowError(Me, Err.Number & " " & Err.Description & " frmGlobalSetting: OKToSave")
 		End Select
 		Err.Clear()
 	End Function
