@@ -100,13 +100,13 @@ Friend Class frmImpKontroll2
 		If Not rs.EOF Then
 			Do While Not rs.EOF
 				intLoop = List1.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(VB.UCase(rs.Fields("Navn").Value) & " " & VB.UCase(rs.Fields("Fornavn").Value), rs.Fields("ID").Value))
-				If (Len(PersNrT_0.Text) > 0) And rs.Fields("Persnr").Value = PersNrT_0.Text Then 
+				If (Len(PersNrT_0.Text) > 0) AndAlso CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value)) = PersNrT_0.Text Then 
 					intEksStatus = 1
 					intCount = intLoop
 					' On a personal-number hit the remaining rows are not listed, and that item is
 					' preselected instead of the first.
 					Exit Do
-				ElseIf Not CBool(((Len(PersNrT_0.Text) > 0) And (Len(rs.Fields("Persnr").Value) > 0)) And rs.Fields("Persnr").Value <> PersNrT_0.Text) Then 
+				ElseIf Not CBool(((Len(PersNrT_0.Text) > 0) And (Len(CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value))) > 0)) And CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value)) <> PersNrT_0.Text) Then 
 					intEksStatus = - 1
 				End If
 				rs.MoveNext()
