@@ -30,6 +30,7 @@ Partial Friend Class frmIsTrygdRegning
         Dim sCSV As String
         'UPGRADE_WARNING: Dim has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DEDAF088CC7"'
         Dim IDKrav As Integer
+        Dim bIDKravOrtho As Boolean
         Dim strType As Integer
         Dim ITT As OpusIsTreatmentType
         Dim sJournalTjeneste As String
@@ -59,6 +60,10 @@ Partial Friend Class frmIsTrygdRegning
             optType(i).Checked = False
             optType(i).Enabled = False
         Next i
+        For i As Short = 1 To optTypeOrtho.UBound Step 1
+            optTypeOrtho(i).Checked = False
+            optTypeOrtho(i).Enabled = False
+        Next i
 
         db = New Connection
         'UPGRADE_WARNING: Couldn't resolve default property of object db.ConnectionString. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -70,6 +75,9 @@ Partial Friend Class frmIsTrygdRegning
         If SoknadID > 0 Then
             personTypeId = modODBC.sqlGet("SELECT TSID FROM Journal WHERE ID = " & SoknadID, False, db)
             If personTypeId = 0 Then
+                db.Close()
+                db = Nothing
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Sub
             End If
             sJournalTjeneste = " AND Journal.TSID = " & personTypeId
@@ -115,6 +123,7 @@ Partial Friend Class frmIsTrygdRegning
                 ' later row can still set it.
                 If IDKrav = 0 Then
                     IDKrav = strType
+                    bIDKravOrtho = (ITT <> OpusIsTreatmentType.Dental)
                 End If
                 ' Klinikk rows enable a choice in optType and all other treatment types in
                 ' optTypeOrtho. The Refusjon value is used as the array index.
@@ -136,7 +145,9 @@ Partial Friend Class frmIsTrygdRegning
 
         ' With no type found the dialog closes, but only once it has loaded, so a call made during
         ' loading leaves it open.
-        If IDKrav > 0 Then
+        If IDKrav > 0 And bIDKravOrtho Then
+            optTypeOrtho(CShort(IDKrav)).Checked = True
+        ElseIf IDKrav > 0 Then
             optType(CShort(IDKrav)).Checked = True
         ElseIf bLoaded Then
             Me.Close()
