@@ -177,6 +177,7 @@ Partial Friend Class frmIsTrygdRegning
             Else
                 OPUS.UI.General.UserMessage.ShowError(Me, "Fant ikke regning/oppgjør")
             End If
+            Rs.Close()
             Rs = Nothing
             ' For a saved bill, list the lines tied to its TKassen record except codes 32000,
             ' 32001 and 22400. If the record was not found, oldTVRID stays 0.
@@ -295,9 +296,11 @@ Partial Friend Class frmIsTrygdRegning
                                 End If
                             End If
                             ' henter data friksort
-                            cboEgenandelDato.Text = Nothing
+                            If RegnID = 0 Then
+                                cboEgenandelDato.Text = Nothing
 
-                            txtEgenandelTK.Text = ""
+                                txtEgenandelTK.Text = ""
+                            End If
                             If bInc = True Then
                                 m_Dekning = m_Dekning + dTmp1
                             End If
