@@ -116,6 +116,22 @@ Partial Friend Class frmIsTrygdRegning
         '----------------------------
 
 
+        'finner ut om recordsettet inneholdt trygderegninger fra før
+        ValgteTVR = ""
+        Dim Found As Boolean
+        ' Rows marked "+" in column 1 are the selected entries; column 0 holds their journal ID,
+        ' joined as "12, 15, 20".
+        For Rad = 0 To arrGrid.UpperBound - 1
+            If arrGrid(Rad, 1) = "+" Then
+                If Found Then
+                    ValgteTVR = ValgteTVR & ", "
+                Else
+                    Found = True
+                End If
+                ValgteTVR = ValgteTVR & arrGrid(Rad, 0)
+            End If
+        Next Rad
+
         If DirekteOppgjor Then
             'Nytt oppgjør
             If chkDeloppgjør.CheckState = CheckState.Checked Then
@@ -226,22 +242,6 @@ Partial Friend Class frmIsTrygdRegning
             Application.DoEvents()
         End If
 
-
-        'finner ut om recordsettet inneholdt trygderegninger fra før
-        ValgteTVR = ""
-        Dim Found As Boolean
-        ' Rows marked "+" in column 1 are the selected entries; column 0 holds their journal ID,
-        ' joined as "12, 15, 20".
-        For Rad = 0 To arrGrid.UpperBound - 1
-            If arrGrid(Rad, 1) = "+" Then
-                If Found Then
-                    ValgteTVR = ValgteTVR & ", "
-                Else
-                    Found = True
-                End If
-                ValgteTVR = ValgteTVR & arrGrid(Rad, 0)
-            End If
-        Next Rad
 
         ' The count runs inside the open transaction, so it sees the lines written above; those
         ' lines are not in the selected ID list and do not count.
