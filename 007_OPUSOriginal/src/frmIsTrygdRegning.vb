@@ -210,8 +210,9 @@ ErrorHandler:
             Else
                 intMax = 11
             End If
+            .Columns.Clear()
             For i = 0 To intMax
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next i
 
         End With
@@ -445,7 +446,7 @@ ErrorHandler:
         arrGrid = New OPUSXarrayDB
 		
 		'ny funk:
-        IniGridCols(CType(RegnType, OpusIsTreatmentType))
+        IniGridCols(CType(m_DeknType, OpusIsTreatmentType))
 		
 		' A CheckState of 1 means Checked.
 		If chkNyPasient.CheckState = 1 Then
@@ -528,6 +529,7 @@ ErrorHandler:
         Dim strSQL As String
         Dim intRef As Integer
         Dim intDeknType As OpusIsTreatmentType
+        Dim intRefDekn As OpusIsTreatmentType
         Dim intTVRID As Integer = 0
         ' All twelve general type buttons are reset, so only the types found below are offered.
         For i = 1 To 12
@@ -553,6 +555,7 @@ ErrorHandler:
                 i = rstTreat.Fields("Refusjon").Value
                 If intRef = 0 Then
                     intRef = i
+                    intRefDekn = intDeknType
                 End If
                 If intDeknType = OpusIsTreatmentType.Dental Then
                     optType(i).Enabled = True
@@ -569,7 +572,11 @@ ErrorHandler:
         If intRef > 0 Then
             ' Checking this button raises optType_CheckedChanged, which builds the grid and shows
             ' the data.
-            optType(intRef).Checked = True
+            If intRefDekn = OpusIsTreatmentType.Dental Then
+                optType(intRef).Checked = True
+            Else
+                optTypeOrtho(intRef).Checked = True
+            End If
         Else
             ' If no line has a refund type, the form closes, but only once loading has finished.
             If bLoaded Then

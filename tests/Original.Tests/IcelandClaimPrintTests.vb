@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports OPUS.Original
 Imports Xunit
 
@@ -25,6 +26,19 @@ Public Class IcelandClaimPrintTests
         Assert.Equal("900", rpt.txtPrice2.Text)
         Assert.True(String.IsNullOrEmpty(rpt.txtCount2.Text))
         Assert.True(String.IsNullOrEmpty(rpt.txtMinutes3.Text))
+    End Sub
+
+    ' An orthodontic type (DeknType 1), chosen twice, lays the grid out in the orthodontic 14 columns whatever the
+    ' claim type's number, and the second choice does not add to the first.
+    <Fact>
+    Public Sub OrthodonticTypeLaysOutTheOrthodonticGrid()
+        Using frm As New frmIsTrygdRegning
+            GetType(frmIsTrygdRegning).GetField("m_DeknType", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, 1)
+            Dim visType = GetType(frmIsTrygdRegning).GetMethod("VisType", BindingFlags.Instance Or BindingFlags.NonPublic)
+            visType.Invoke(frm, New Object() {5})
+            visType.Invoke(frm, New Object() {5})
+            Assert.Equal(14, frm.TDBGrid.Columns.Count)
+        End Using
     End Sub
 
 End Class
