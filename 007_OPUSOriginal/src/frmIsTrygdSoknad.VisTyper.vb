@@ -70,6 +70,9 @@ Partial Friend Class frmIsTrygdSoknad
 			' Returns with every field cleared, every type unchecked and disabled, and nothing
 			' preselected.
 			If TvrID = 0 Then
+				cn.Close()
+				cn = Nothing
+				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 				Exit Sub
 			End If
 			FKL = " AND Journal.TVRID = " & TvrID
