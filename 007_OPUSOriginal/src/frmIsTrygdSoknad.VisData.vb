@@ -88,6 +88,8 @@ Partial Friend Class frmIsTrygdSoknad
 		If SoknID = 0 Then
 			Select Case SoknadType
 				Case 0
+					Cnn.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					GoTo ExitVisData
 				Case 7
 					' The upper column index must cover every column the loop writes: up to 11 for
@@ -124,6 +126,8 @@ Partial Friend Class frmIsTrygdSoknad
 				' leaves the screen as reset above.
 				TakstID = modODBC.sqlGet("SELECT TVRID FROM Journal WHERE ID = " & RegnID, False, Cnn)
 				If TakstID = 0 Then
+					Cnn.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					GoTo ExitVisData
 				End If
 				SqlDekning = " AND Journal.TVRID = " & TakstID
@@ -203,6 +207,9 @@ Partial Friend Class frmIsTrygdSoknad
 				' Data for skjemaet dannes . . .
 				Select Case SoknadType
 					Case 0
+						RsSoknad.Close()
+						Cnn.Close()
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						GoTo ExitVisData
 					' Generell
 					Case 7
