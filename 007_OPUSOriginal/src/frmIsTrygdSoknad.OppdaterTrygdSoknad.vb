@@ -176,7 +176,7 @@ ErrorHandler:
                 ' Bedøm forøvrig
                 tsoknad.Fields("SkjemaType").Value = DBNull.Value
                 If SoknadType = SoknadsType.IsBidrag Then
-                    SoknadTypeTekst = CStr(SoknadTypeTekst = SoknadTypeTekst & " om bidrag")
+                    SoknadTypeTekst = SoknadTypeTekst & " om bidrag"
                 Else
                     SoknadTypeTekst = SoknadTypeTekst & " om stønad"
                 End If
