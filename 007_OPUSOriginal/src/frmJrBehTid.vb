@@ -196,6 +196,9 @@ Friend Class frmJrBehTid
 				End If
 			End If
 			
+			If StartDato > Me.dtpBehDato.MaxDate Then
+				StartDato = Me.dtpBehDato.MaxDate
+			End If
 			Me.dtpBehDato.Value = New DateTime(StartDato.Year, StartDato.Month, StartDato.Day)
 			MainOpus.FillcboTime(cboBehTime, 5, Now)
 			
@@ -236,6 +239,7 @@ ERROR_Renamed:
 		End If
 		
 		DSTime.Open(SQLStr, UpgradeSupport.adoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+		Try
 		
 		inc = 0
 		dv.Rows.Clear()
@@ -287,8 +291,10 @@ ERROR_Renamed:
 			inc = inc + 1
 		Loop 
 		dv.ClearSelection()
-		DSTime.Close()
-		DSTime = Nothing
+		Finally
+			DSTime.Close()
+			DSTime = Nothing
+		End Try
 	End Sub
 	
 	Private Sub Translate_()
