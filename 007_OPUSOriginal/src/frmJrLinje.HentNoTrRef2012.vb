@@ -260,6 +260,7 @@ Partial Public Class frmJrLinje
                 ' Only the first returned row is read. The query has no ORDER BY, so if several
                 ' rows match, which one is used is not fixed.
                 temprs.Open(sSelect, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+                Try
                 If temprs.EOF = False Then
                     If sTakstNr = "50130" Or sTakstNr = "50120" Or sTakstNr = "50115" Or sTakstNr = "50110" Then
 
@@ -316,6 +317,9 @@ Partial Public Class frmJrLinje
                     VisNoTrRef(False)
 
                 End If
+                Finally
+                    temprs.Close()
+                End Try
             End If
         Else
             ' An empty code gives the same result as no match: fields hidden, Ref_ and Hon_ zero,
