@@ -325,7 +325,7 @@ Partial Public Class frmJrLinje
                     ' The alternate treatment's price caps the reference price. For example, a
                     ' reference price of 1000 with an alternate Price of 800 shows 800. A higher
                     ' alternate price leaves 1000.
-                    If CDbl(treatTable.Rows(0).Item(col)) < CDbl(txtReferencePrice.Text) Then
+                    If CDbl(treatTable.Rows(0).Item(col)) < BNum(txtReferencePrice.Text) Then
                         txtReferencePrice.Text = treatTable.Rows(0).Item(col)
                         txtDKSFU.Text = VB6.Format(treatTable.Rows(0).Item(col), "standard")
                     End If
@@ -388,10 +388,12 @@ Partial Public Class frmJrLinje
             currentSelectedValue = CStr(DataKonv.IkkeNull(_selectedRow.Item("DiagnosisCode")))
         End If
         LoadComboBox.LoadCboReferencePriceDiagnosisCodesList(cboDiagnose, tmpTable, False, currentSelectedValue)
-        ' With exactly two items the second one is selected automatically. Otherwise nothing is
-        ' selected.
+        ' With exactly two items the second one is selected automatically. Otherwise the passed
+        ' diagnosis is selected, or nothing when none is passed.
         If cboDiagnose.Items.Count = 2 Then
             cboDiagnose.SelectedIndex = 1
+        ElseIf selectedValue <> "" Then
+            cboDiagnose.SelectedValue = selectedValue
         Else
             cboDiagnose.SelectedIndex = -1
         End If
@@ -472,9 +474,9 @@ Partial Public Class frmJrLinje
 
         filteredTable = dsReferencePriceList.Tables("Insurance").Clone
         For Each dt As DataRow In dsReferencePriceList.Tables("Insurance").Rows
-            ' Substring match on the comma-joined list, so a TreatmentCode that is contained in a
-            ' longer alternate code is also imported.
-            If removedTreatments.Contains(dt("TreatmentCode").ToString()) Then
+            ' Whole-code match on the comma-joined list, so a TreatmentCode that is only part of a
+            ' longer alternate code is not imported.
+            If System.Text.RegularExpressions.Regex.IsMatch(removedTreatments, "\b" & System.Text.RegularExpressions.Regex.Escape(dt("TreatmentCode").ToString()) & "\b") Then
                 filteredTable.ImportRow(dt)
             End If
         Next
@@ -505,6 +507,7 @@ Partial Public Class frmJrLinje
             If Not tmpRecordSet.EOF Then
                 cboAlternateTreatment.SelectedValue = tmpRecordSet.Fields("InsuranceCode").Value
             End If
+            tmpRecordSet.Close()
         Else
             cboAlternateTreatment.SelectedValue = selectedValue
         End If

@@ -91,4 +91,37 @@ Public Class JournalLineRefundTests
         Assert.Equal(New String() {"800", "200"}, New String() {f.txtDKSFU.Text, f.txtPat.Text})
     End Sub
 
+    ' Sweden (TVR 2008): reloading the diagnosis list keeps the diagnosis passed in (the row's, or the one chosen before a
+    ' new treatment), and the reference price is that of the treatment and diagnosis.
+    <Fact>
+    Public Sub SwedishDiagnosisListKeepsThePassedDiagnosisAndItsReferencePrice()
+        Dim f As frmJrLinje = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmJrLinje)), frmJrLinje)
+        For Each fi As FieldInfo In GetType(frmJrLinje).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If fi.GetValue(f) Is Nothing AndAlso Not fi.FieldType.IsAbstract AndAlso (fi.FieldType Is GetType(ToolTip) OrElse (GetType(Control).IsAssignableFrom(fi.FieldType) AndAlso (fi.FieldType.Assembly Is GetType(Control).Assembly OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusComboBoxWithHorizontalScroll) OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusComboBox) OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusCheckBox)))) Then
+                fi.SetValue(f, Activator.CreateInstance(fi.FieldType))
+            End If
+        Next
+        Dim prices As New DataTable("SeReferencePricelist")
+        For Each c As String In New String() {"TreatmentCode", "DiagnosisCode", "DiagnosisName", "DisplayedDiagnosisCodeDiagnosisName", "AlternateTreatment", "ReferencePrice", "ReferencePrice2", "Conditions"}
+            prices.Columns.Add(c, GetType(String))
+        Next
+        prices.Rows.Add("301", "10", "Karies", "10 Karies", "", "1000", "1000", "")
+        prices.Rows.Add("301", "20", "Fraktur", "20 Fraktur", "", "1500", "1500", "")
+        Dim ds As New DataSet()
+        ds.Tables.Add(prices)
+        SetField(f, "dsReferencePriceList", ds)
+        Using host As New Form()
+            host.Controls.AddRange(New Control() {f.cboTreatment, f.cboDiagnose, f.cboAlternateTreatment})
+            Dim treatments As New DataTable()
+            treatments.Columns.Add("TreatmentCode", GetType(String))
+            treatments.Rows.Add("301")
+            f.cboTreatment.DataSource = treatments
+            f.cboTreatment.ValueMember = "TreatmentCode"
+            f.cboTreatment.SelectedValue = "301"
+
+            GetType(frmJrLinje).GetMethod("LoadReferencepriseListDiagnosis", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {"20"})
+            Assert.Equal(New String() {"20", "1500"}, New String() {CStr(f.cboDiagnose.SelectedValue), f.txtReferencePrice.Text})
+        End Using
+    End Sub
+
 End Class
