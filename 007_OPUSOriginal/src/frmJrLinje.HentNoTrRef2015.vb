@@ -105,6 +105,7 @@ Partial Public Class frmJrLinje
                     Hon_ = 0
 					VisNoTrRef(False)
 				End If
+				rs.Close()
 			Else
 				' For the systems below, this start is replaced, so the price-list filter added
 				' next applies only to the Case Else branch.
@@ -140,6 +141,7 @@ Partial Public Class frmJrLinje
 						sSQL = sSQL & " AND (PriceList.InsuranceSystem = 0 or PriceList.InsuranceSystem = " & 200701 & ")"
                 End Select
 
+				rs.Close()
 				rs = New ADODB.Recordset
 				rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 				If rs.EOF = False Then
