@@ -229,9 +229,9 @@ Partial Public Class frmJrLinje
         patient.LastName = customer.LastName
         patient.PatientId = customer.ActorID
         patient.PostalCode = customer.PostalCode
-        patient.RegDeceased = New Nullable(Of Date)(CDate(customer.RegDeceased))
-        patient.RegMoved = New Nullable(Of Date)(CDate(customer.RegMoved))
-        patient.RegQuitted = New Nullable(Of Date)(CDate(customer.RegQuitted))
+        patient.RegDeceased = If(IsDate(customer.RegDeceased) AndAlso CDate(customer.RegDeceased) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegDeceased)), New Nullable(Of Date)())
+        patient.RegMoved = If(IsDate(customer.RegMoved) AndAlso CDate(customer.RegMoved) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegMoved)), New Nullable(Of Date)())
+        patient.RegQuitted = If(IsDate(customer.RegQuitted) AndAlso CDate(customer.RegQuitted) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegQuitted)), New Nullable(Of Date)())
         patient.SSN = customer.DisplayedPersonalNo
         patient.Sex = customer.Sex
         patient.BirthDate = customer.BirthDate
@@ -340,12 +340,13 @@ Partial Public Class frmJrLinje
             End If
         Catch ex As Exception
             ' The rollback runs only while the transaction still has a connection. After a commit
-            ' or rollback, the connection is Nothing. The exception is not shown or rethrown.
+            ' or rollback, the connection is Nothing. The exception is then shown to the user.
             If Not _sqlTransaction Is Nothing Then
                 If Not _sqlTransaction.Connection Is Nothing Then
                     _sqlTransaction.Rollback()
                 End If
             End If
+            ErrMod.VisErr(Me, ex, ex.Message)
         End Try
     End Sub
 
@@ -364,14 +365,13 @@ Partial Public Class frmJrLinje
 
     Private Sub tTekst_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If Not AllowDeleteTextInTextBox Then
-            ' _tempText must be set whenever deleting is disallowed. Backspace and character 46
-            ' are swallowed while the caret is inside that leading text. The caret is then moved
-            ' to the end, so new typing is appended.
+            ' _tempText must be set whenever deleting is disallowed. Backspace is swallowed here,
+            ' and the Delete key in the tTekst_KeyDown of
+            ' frmJrLinje.SettAvListe.vb, while the caret is inside that leading text.
+            ' The caret is then moved to the end, so new typing is appended.
             If tTekst.SelectionStart <= _tempText.Length Then
                 Select Case e.KeyChar
                     Case Chr(8)
-                        e.Handled = True
-                    Case Chr(46)
                         e.Handled = True
                 End Select
                 tTekst.SelectionStart = tTekst.Text.Length

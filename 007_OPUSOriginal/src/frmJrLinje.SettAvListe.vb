@@ -36,7 +36,7 @@ Partial Public Class frmJrLinje
     ''' swallowed when the caret is inside it or at its end, and the caret is moved to the end, so
     ''' only newly added text can be removed.
     ''' </summary>
-    Private Sub tTekst_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub tTekst_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tTekst.KeyDown
 
         If Not AllowDeleteTextInTextBox AndAlso tTekst.SelectionStart <= _tempText.Length Then
             Select Case e.KeyCode
@@ -49,7 +49,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    Private Sub tTekst_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub tTekst_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tTekst.Enter
         Try
             ' The caret goes to the end and the snapshot is taken on every entry, so the protected
             ' part is whatever text the box holds at that moment.
