@@ -56,10 +56,10 @@ Partial Public Class frmJrLinje
 					m_lNoOffTimeHon1 = IkkeNullTall(CType(rs.Fields("insRateHour").Value, Object))
 					m_lNoOffRef1 = IkkeNullTall(CType(rs.Fields("insAmount").Value, Object))
 					
-					m_lNoOffHon2L = IkkeNullTall(CType(rs.Fields("insRateLow").Value, Object))
-					m_lNoOffHon2M = IkkeNullTall(CType(rs.Fields("insRate").Value, Object))
-					m_lNoOffHon2H = IkkeNullTall(CType(rs.Fields("insRateHigh").Value, Object))
-					m_lNoOffTimeHon2 = IkkeNullTall(CType(rs.Fields("insRateHour").Value, Object))
+					m_lNoOffHon2L = IkkeNullTall(CType(rs.Fields("RateLow2").Value, Object))
+					m_lNoOffHon2M = IkkeNullTall(CType(rs.Fields("Rate2").Value, Object))
+					m_lNoOffHon2H = IkkeNullTall(CType(rs.Fields("RateHigh2").Value, Object))
+					m_lNoOffTimeHon2 = IkkeNullTall(CType(rs.Fields("RateHour2").Value, Object))
 					
 					m_lNoOffHon1E = IkkeNullTall(CType(rs.Fields("insRate").Value, Object))
 					m_lNoOffHon2E = IkkeNullTall(CType(rs.Fields("insRate").Value, Object))
@@ -145,6 +145,7 @@ Partial Public Class frmJrLinje
 						sSQL = sSQL & " AND (PriceList.InsuranceSystem = 0 or PriceList.InsuranceSystem = " & 200701 & ")"
 				End Select
 				
+				If Not rs Is Nothing Then rs.Close()
 				rs = New ADODB.Recordset
 				
 				rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic, -1)
@@ -198,5 +199,6 @@ Partial Public Class frmJrLinje
 			Hon_ = 0
 			VisNoTrRef(False)
 		End If
+		If Not rs Is Nothing Then rs.Close()
 	End Function
 End Class
