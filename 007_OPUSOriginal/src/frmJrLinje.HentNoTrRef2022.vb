@@ -170,6 +170,7 @@ Partial Public Class frmJrLinje
                         ' date filter.
                         sSQL = sSQL & " AND (PriceList.InsuranceSystem = 0 or PriceList.InsuranceSystem = " & 200701 & ")"
                 End Select
+                oRs.Close()
                 oRs = New ADODB.Recordset
                 oRs.Open(sSQL, ADOCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not oRs.EOF Then
@@ -224,6 +225,7 @@ Partial Public Class frmJrLinje
                     VisNoTrRef(False)
                 End If
             End If
+            oRs.Close()
 
         Else
             Ref_ = 0
