@@ -2435,10 +2435,10 @@ Partial Public Class frmJrLinje
         End If
 
 
-        ' And binds tighter than Or, so this reads as optPriceType0 And ((bOpp700 And
-        ' m_lNoOffTimeHon2 > 0) Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0). Unlike the hourly
-        ' branch above, it does not look at cboDekning.
-        If (optPriceType0.Checked And (bOpp700 And m_lNoOffTimeHon2 > 0 Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0)) Then
+        ' And binds tighter than Or, so this reads as optPriceType0 And a coverage entry past the
+        ' first one And ((bOpp700 And m_lNoOffTimeHon2 > 0) Or m_lNoOffTimeHon1 > 0 Or
+        ' m_lNoOffTimeHon > 0). Like the hourly branch above, it looks at cboDekning.
+        If (optPriceType0.Checked And cboDekning.SelectedIndex > 0 And (bOpp700 And m_lNoOffTimeHon2 > 0 Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0)) Then
             ' Fee = minutes / 60 × rate. For example, 45 minutes at 1200 per hour gives 900, and
             ' 50 minutes at 1000 gives 833.33, rounded to 833. CInt rounds fractional minutes, and
             ' Math.Round rounds a .5 to the nearest even number, so 412.5 becomes 412. If no entry
@@ -2659,8 +2659,8 @@ Partial Public Class frmJrLinje
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2676,7 +2676,7 @@ Partial Public Class frmJrLinje
                             ' 6, fee and refund are both set to half of Ref_, capped at dHon, and
                             ' Pas is worked out again. For example, with Ref_ 700 and dHon 1000,
                             ' both become 350 and Pas becomes 650.
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2724,8 +2724,8 @@ Partial Public Class frmJrLinje
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2737,7 +2737,7 @@ Partial Public Class frmJrLinje
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2783,8 +2783,8 @@ Partial Public Class frmJrLinje
                         End If
                     ' From IS2016 ref type 11 shares the type-12 tariff split.
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2796,7 +2796,7 @@ Partial Public Class frmJrLinje
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2842,8 +2842,8 @@ Partial Public Class frmJrLinje
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2855,7 +2855,7 @@ Partial Public Class frmJrLinje
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)
@@ -2902,8 +2902,8 @@ Partial Public Class frmJrLinje
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2915,7 +2915,7 @@ Partial Public Class frmJrLinje
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)
@@ -2959,8 +2959,8 @@ Partial Public Class frmJrLinje
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2972,7 +2972,7 @@ Partial Public Class frmJrLinje
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)

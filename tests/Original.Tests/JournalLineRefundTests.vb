@@ -91,6 +91,35 @@ Public Class JournalLineRefundTests
         Assert.Equal(New String() {"800", "200"}, New String() {f.txtDKSFU.Text, f.txtPat.Text})
     End Sub
 
+    ' Norway (IS2016, ref type 12): refund code 6 on an ordinary tariff halves the public fee into the exported fee and
+    ' refund, and the patient pays the rest of the charged amount.
+    <Fact>
+    Public Sub NorwegianRefundCode6HalvesTheExportedFeeOfAnOrdinaryTariffUnderRefType12()
+        Dim f As frmJrLinje = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmJrLinje)), frmJrLinje)
+        For Each fi As FieldInfo In GetType(frmJrLinje).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If fi.GetValue(f) Is Nothing AndAlso fi.FieldType.Assembly Is GetType(Control).Assembly AndAlso GetType(Control).IsAssignableFrom(fi.FieldType) AndAlso Not fi.FieldType.IsAbstract Then
+                fi.SetValue(f, Activator.CreateInstance(fi.FieldType))
+            End If
+        Next
+        SetField(f, "InsuranceSystem", Norsk.OpusNInsuranceSystem.IS2016)
+        SetField(f, "m_lNoRefType", 12)
+        SetField(f, "m_lNoOffHon1M", 800.0)
+        SetField(f, "m_lNoOffRef1", 500.0)
+        SetField(f, "Hon_", 800.0)
+        Dim dekning As ComboBox = CType(GetType(frmJrLinje).GetField("_cboDekning", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        dekning.Items.AddRange(New Object() {"", "12"})
+        dekning.SelectedIndex = 1
+        Dim refCode As ComboBox = CType(GetType(frmJrLinje).GetField("_cboRef", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        refCode.Items.AddRange(New Object() {"", "Nedsatt"})
+        Microsoft.VisualBasic.Compatibility.VB6.SetItemData(refCode, 1, 6)
+        refCode.SelectedIndex = 1
+        f.optPriceType2.Checked = True
+
+        GetType(frmJrLinje).GetMethod("SettNoPriser", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {1000.0, "201"})
+        ' Half of the public fee 800: 400 exported as fee and as refund, 600 for the patient.
+        Assert.Equal(New String() {"400", "400", "600"}, New String() {f.txtDKdanmark.Text, f.txtDKSFU.Text, f.txtPat.Text})
+    End Sub
+
     ' Sweden (TVR 2008): reloading the diagnosis list keeps the diagnosis passed in (the row's, or the one chosen before a
     ' new treatment), and the reference price is that of the treatment and diagnosis.
     <Fact>
