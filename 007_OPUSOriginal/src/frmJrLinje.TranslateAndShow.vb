@@ -22,7 +22,7 @@ Partial Public Class frmJrLinje
                                                          ByVal stbAmount As Decimal) As Boolean
         Dim globalInstance As OpusGlobal = OpusGlobal.Instance()
         Dim FKTekst As String = "Ersättningsbegäran abonnemang"
-        Dim PastText As String = "Ersättningsbegäran abonnemang ATB " & atbAmount & " utnyttjat"
+        Dim PastText As String = FKTekst
         ' When both amounts are zero, both texts are the bare heading.
         If atbAmount = 0 AndAlso stbAmount = 0 Then PastText = FKTekst
         ' Each positive amount appends its part to both texts. The & operator formats the Decimal
