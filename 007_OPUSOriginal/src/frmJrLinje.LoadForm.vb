@@ -218,7 +218,7 @@ Partial Public Class frmJrLinje
 							End If
 
 							If GrpMain = "U" Or GrpMain = "P" Then VisRegBehTid()
-							If UpgradeSupport.objPas.Refusjon Then
+							If UpgradeSupport.objPas.Refusjon = 0 Then
 								Me.cboRefOrto.SelectedIndex = 0
 
 							Else
@@ -591,7 +591,7 @@ Partial Public Class frmJrLinje
 								Me.tLengde2.Visible = True
 								Me.tReamer2.Visible = True
 								Me.tRef2.Visible = True
-							ElseIf (i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 77 Or i = 86 Or i = 87 Or i = 88) Then
+							ElseIf (i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 78 Or i = 86 Or i = 87 Or i = 88) Then
 								Me.lKanal0.Text = "MB"
 								Me.lKanal1.Visible = True
 								Me.lKanal1.Text = "ML"
@@ -964,7 +964,7 @@ Partial Public Class frmJrLinje
 				' a list index.
 				If MainOpus.JrRegInsuranceListID <> -1 Then
 					If cboInsurancelist.Items.Count > 0 Then
-						If MainOpus.JrRegInsuranceListID <= cboInsurancelist.Items.Count Then
+						If MainOpus.JrRegInsuranceListID < cboInsurancelist.Items.Count Then
 							If cboInsurancelist.SelectedIndex <> MainOpus.JrRegInsuranceListID Then
 								' This flag is cleared before the selection changes, and only when
 								' the index actually differs.
@@ -1042,7 +1042,7 @@ Partial Public Class frmJrLinje
 						Dim tableServices As DataSet = OpusGlobal.Instance.MainWebService.GetExternalServices(OPUS.Main.ExternalServiceValidFor.JournalEntry, -1)
 						OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation.GetDetailsForExternalService(OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation.ExternalServiceTypeID.SolvonoReportDeflection, OPUS.Main.ExternalServiceValidFor.JournalEntry, -1, username, password, active, serviceurl, servicesettings, tableServices, Nothing)
 						btnReportDeflection.Text = OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation.GetButtonText(DataAccess.Main.ExternalService.ExternalServiceImplemenatation.ButtonName.ReportDeflectionButtonText, servicesettings)
-						btnReportDeflection.Visible = False
+						btnReportDeflection.Visible = active
 					End If
 
 				End If
@@ -1057,7 +1057,7 @@ Partial Public Class frmJrLinje
 			UpdateSio10T()
 
 			If (MainOpus.JrRegPriceListID <> -1) Then
-				If (MainOpus.JrRegPriceListID <= cboPricelist.Items.Count) Then
+				If (MainOpus.JrRegPriceListID < cboPricelist.Items.Count) Then
 					cboPricelist.SelectedIndex = MainOpus.JrRegPriceListID
 				End If
 			End If
