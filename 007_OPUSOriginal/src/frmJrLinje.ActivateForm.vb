@@ -23,8 +23,8 @@ Partial Public Class frmJrLinje
         Dim j As Integer
         Dim strTooth As String
         ' The list is built only when a selection exists and it is not the resource 322 entry.
-        ' Items.Count > 0 with SelectedIndex -1 would fail on the index.
-        If Me.cboTn.Items.Count > 0 AndAlso Not DirectCast(Me.cboTn.Items(Me.cboTn.SelectedIndex), frmJrLinje.comboItemMarkedTeeth).Displayedname = LoadResString(322) Then
+        ' With no selection (SelectedIndex -1) the table stays empty.
+        If Me.cboTn.Items.Count > 0 AndAlso Me.cboTn.SelectedIndex >= 0 AndAlso Not DirectCast(Me.cboTn.Items(Me.cboTn.SelectedIndex), frmJrLinje.comboItemMarkedTeeth).Displayedname = LoadResString(322) Then
 
             For i = 0 To cboTn.Items.Count - 1
                 ' Every item's display name, not just the selected one, must contain a space.
