@@ -135,6 +135,7 @@ Partial Public Class frmJrLinje
                 tmpAdoCon.ConnectionString = AdoCon.ConnectionString
                 tmpAdoCon.CommandTimeout = 200
                 tmpAdoCon.Open()
+                Try
                 For i = 0 To 6
                     If frameEndo.Controls("tLengde" & i.ToString).Text <> "" Then
                         ' Column names are M1, M2 or M3 followed by the canal index. For example,
@@ -174,6 +175,9 @@ Partial Public Class frmJrLinje
                 ' @@IDENTITY is scoped to the connection, so it must be read on tmpAdoCon, the
                 ' same connection that ran the insert.
                 LagreRensing = DataKonv.IkkeNullTall(sqlGet("SELECT @@IDENTITY", True, tmpAdoCon))
+                Finally
+                    If tmpAdoCon.State = ADODB.ObjectStateEnum.adStateOpen Then tmpAdoCon.Close()
+                End Try
             End If
         Catch ex As Exception
             VisErr(Me, ex, "frmJrLinje.LagreRensing")
@@ -512,6 +516,8 @@ Partial Public Class frmJrLinje
                             txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
                         End If
                     End If
+                    ' SaveData stores txtUtskTekst for every group, diagnoses included. An empty printout
+                    ' text is stored as NULL, so printouts fall back to the journal text.
                     txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
                     If GrpMain = "P" Or GrpMain = "U" Then 'Pasient/Utlevering
                         ' Prices must be set before the language block below, because that block
