@@ -126,8 +126,8 @@ Partial Public Class frmJrLinje
     ''' Set all time price items.
     ''' </summary>
     Private Sub SettTimepriser()
+        Dim rs As New ADODB.Recordset
         Try
-            Dim rs As New ADODB.Recordset
             Dim sPriceText As String = ""
             Dim BIDTemp As Object
             Select Case OpusLang
@@ -183,6 +183,8 @@ Partial Public Class frmJrLinje
             End Select
         Catch ex As Exception
             VisErr(Me, ex, "frmJrLinje.SettTimepriser")
+        Finally
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
         End Try
     End Sub
 
