@@ -48,12 +48,12 @@ Partial Public Class frmJrLinje
         Dim motivationText As String
         Dim isValid As Boolean
         Dim eligibleForSpecialSubsidy As Boolean
+        Dim originalAmount As String = String.Empty
         Try
             Dim continueSave As Boolean
             Dim recordDate As Date
             Dim spacePos As Short
             Dim printText As String
-            Dim originalAmount As String = String.Empty
             Dim parsedDate As Date
             Dim validationResults As List(Of SioValidationHttpClient.ValidationResult)
             Dim selectedTooth As Integer
@@ -421,8 +421,12 @@ Partial Public Class frmJrLinje
                         ' kr". txtDiscount then holds 150.
                         MainOpus.objJr.rs.Fields("Tekst").Value = tTekst.Text
                         If _insuranceSystem = 200807 AndAlso txtDiscount.Text <> "" Then
-                            MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & UpgradeSupport.LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & (CDbl(txtDiscount.Text) * Val(cboAntall.Text)) & " kr "
-                            txtDiscount.Text = CStr(CDbl(txtDiscount.Text) * Val(cboAntall.Text))
+                            If i = 0 Then
+                                MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & UpgradeSupport.LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & (CDbl(txtDiscount.Text) * Val(cboAntall.Text)) & " kr "
+                                txtDiscount.Text = CStr(CDbl(txtDiscount.Text) * Val(cboAntall.Text))
+                            Else
+                                MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & UpgradeSupport.LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & (CDbl(txtDiscount.Text) / Val(cboAntall.Text)) & " = " & CDbl(txtDiscount.Text) & " kr "
+                            End If
                         End If
                         ' For a count above 1 the unit price is appended as tBel divided by
                         ' the count, so 1500 with count 3 shows 500. For OpusLang values other
@@ -766,6 +770,8 @@ Partial Public Class frmJrLinje
                         contractId = CreateSeDentalCareContract(UpgradeSupport.GLBPID, Decimal.Parse(tBel.Text), CDec(opusDlg.Result2), CDec(opusDlg.Result3), CDate(opusDlg.Result4), CDate(contractEndDate), CType(opusDlg.Result5, List(Of String)), atbId, CDec(opusDlg.Result6), CInt(opusDlg.Result7))
                         ' A contract ID of 0 stops the save.
                         If contractId = 0 Then
+                            MainOpus.objJr.rs.CancelUpdate()
+                            DebiteringErr = True
                             GoTo CancelSave
                         End If
                     End If
@@ -921,7 +927,7 @@ Partial Public Class frmJrLinje
                         Dim treatmentCode As String = CStr(MainOpus.objJr.rs.Fields("TakstID").Value)
                         ' An alternate treatment code, when present, replaces the rate code in
                         ' the statistics.
-                        If MainOpus.objJr.rs.Fields("TakstIDRef").Value <> Nothing Then
+                        If Not IsDBNull(MainOpus.objJr.rs.Fields("TakstIDRef").Value) AndAlso MainOpus.objJr.rs.Fields("TakstIDRef").Value <> Nothing Then
                             treatmentCode = CStr(MainOpus.objJr.rs.Fields("TakstIDRef").Value)
                         End If
                         OpusGlobal.Instance().DentalWebService.CreateStatisticalVisitTreatment(CInt(MainOpus.objJr.rs.Fields("PID").Value), CInt(MainOpus.objJr.rs.Fields("ID").Value), CStr(MainOpus.objJr.rs.Fields("DiagnosisCode").Value), treatmentCode, toothNumberText, toothPositionText)
@@ -943,15 +949,21 @@ Partial Public Class frmJrLinje
                     fileParameters.Add(New SqlParameter("@JournalId", MainOpus.objJr.rs.Fields("ID").Value))
                     DatabaseFactory.ExecuteDataSet("INSERT INTO lnkDentalRecordFileItem (FileGUID, Journal_ID) VALUES (@FileGuid, @JournalId)", _sqlTransaction, fileParameters, Nothing, 30, CommandType.Text)
                 Next
+                Dim committed As Boolean = False
                 Try
                     _sqlTransaction.Commit()
+                    committed = True
                     For Each fileItem As FileData In _files
                         MainOpus.Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, clsAudit.AuditTable.NoTable, CInt(MainOpus.objJr.rs.Fields("ID").Value), 0, clsAudit.AuditType.NoType, clsAudit.AuditEvent.InsertFileHandling, clsAudit.AuditSeverity.Medium, "Insert File Item " & fileItem.GetFullName(), False)
                     Next
                     UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFilesAddedToRecord, _files.Count.ToString()))
                 Catch ex As Exception
-                    _sqlTransaction.Rollback()
-                    UserMessage.ShowError(OPUS.BusinessLogic.Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    If committed Then
+                        ErrMod.VisErr(Me, ex, "frmJrLinje.SaveData")
+                    Else
+                        _sqlTransaction.Rollback()
+                        UserMessage.ShowError(OPUS.BusinessLogic.Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    End If
                 End Try
                 _files.Clear()
             End If
@@ -1034,6 +1046,9 @@ CancelSave:
             DebiteringErr = True
             DoUnload = False
         Finally
+            If UpgradeSupport.OpusLang = 1 AndAlso Not String.IsNullOrEmpty(originalAmount) Then
+                tBel.Text = originalAmount
+            End If
             PerformanceLogger.Instance.LogPerformance("NYJRREG SaveData", "End", "SaveData")
         End Try
     End Sub
