@@ -99,9 +99,11 @@ Partial Friend Class frmKelaRpt
             objKelaTvr.TypeOfForm = intTypeOfForm
             'Kontrollera språk
             If chkPrintInSwedish.CheckState = System.Windows.Forms.CheckState.Checked Then
-                ' PrintInSwedish is only ever set to True here. An earlier True on a reused
-                ' objKelaTvr stays even if the box is now unchecked.
+                ' PrintInSwedish follows the box, so a reused objKelaTvr prints in the language
+                ' chosen now.
                 objKelaTvr.PrintInSwedish = True
+            Else
+                objKelaTvr.PrintInSwedish = False
             End If
             objKelaTvr.PrintKela()
         Else
@@ -404,8 +406,10 @@ ErrHandler:
         ' Only exactly one matching row counts as enabled. Duplicate rows, or a RecordCount of -1
         ' when the provider cannot count, give False.
         If recSet.RecordCount = 1 Then
+            recSet.Close()
             Return True
         Else
+            recSet.Close()
             Return False
         End If
     End Function
