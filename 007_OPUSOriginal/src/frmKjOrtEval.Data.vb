@@ -37,9 +37,9 @@ Partial Friend Class frmKjOrtEval
 			End If
 			I = I + 1
 		Loop 
-		' When no group from 0 to 7 is scored, n is 0. On Error Resume Next skips any line that
-		' fails, so a label keeps its old text instead of raising.
-		ASum.Text = VB6.Format(G / n, "Fixed")
+		' When no group from 0 to 7 is scored, n is 0 and ASum keeps its old text. On Error
+		' Resume Next skips any line that fails, so a label keeps its old text instead of raising.
+		If n > 0 Then ASum.Text = VB6.Format(G / n, "Fixed")
 		n = 0
 		I = 8
 		Do While I <= 13
@@ -227,20 +227,21 @@ Partial Friend Class frmKjOrtEval
 		
 		' An ID of 0 or less means a new evaluation. The patient, key and date fields are set only
 		' on the added row.
-		If ID <= 0 Then
+		If ID <= 0 OrElse rs.EOF Then
 			rs.AddNew()
 			rs.Fields("PID").Value = UpgradeSupport.GLBPID
 			rs.Fields("BID").Value = pubWID
 			rs.Fields("RID").Value = pubCID
 			rs.Fields("Dato").Value = lDate
+			NyReg = True
 		End If
 		LagreData()
 		rs.Update()
 		
 		' ID is read only after Update, once a newly added row has been saved.
 		ID = rs.Fields("ID").Value
-		' NyReg is set only when the form loaded without an ID, so only new evaluations get a
-		' journal entry.
+		' NyReg is set when the form loaded without an ID or its ID was not found, so only new
+		' evaluations get a journal entry.
 		If NyReg Then
 			SkrivJournal(rs.Fields("ID").Value)
 			NyReg = False
