@@ -243,11 +243,12 @@ Friend Class frmMottaHenvisning
                 lPostnr.Text = DataKonv.IkkeNull(rs800.Fields("Postnr").Value)
                 lPoststed.Text = DataKonv.IkkeNull(rs800.Fields("Poststedsnavn").Value)
 
-                ' The recordset is closed only when a row was found.
+                ' The recordset is closed whether or not a row was found.
                 rs800.Close()
 
             Else
                 UI.General.UserMessage.ShowError(LoadResString(3050))
+                rs800.Close()
             End If
         End If
         rs800 = Nothing
@@ -289,6 +290,7 @@ Friend Class frmMottaHenvisning
                 rs800.Close()
             Else
                 UI.General.UserMessage.ShowError(LoadResString(3050))
+                rs800.Close()
             End If
         End If
         rs800 = Nothing
@@ -304,6 +306,7 @@ Friend Class frmMottaHenvisning
         Else
             GetCompanyName = ""
         End If
+        rs.Close()
     End Function
 
     Overrides Sub Translate()
