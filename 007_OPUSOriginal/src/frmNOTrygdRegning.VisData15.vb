@@ -40,8 +40,8 @@ Partial Friend Class frmNOTrygdRegning
         Dim privReturnCol As Collection
 
         ' Any runtime error jumps to InitErr_Renamed, which reports it under this method's name.
-        ' The steps after the failing line, including closing the recordsets and connection and
-        ' restoring the cursor, do not run.
+        ' The handler closes the open recordset and connection and restores the cursor; the other
+        ' steps after the failing line do not run.
         On Error GoTo InitErr_Renamed
         Dim Idx As Integer = RegnType ' fremtidig endring
 
@@ -98,6 +98,8 @@ Partial Friend Class frmNOTrygdRegning
             '--------------
             Select Case RegnType 'Legger til ID linje
                 Case 0
+                    DB.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 ' Types 7, 16 and 18 prefill the diagnosis from the newest journal line with this
                 ' code that has an ICD10. Only the first row is read. If none exists the fields
@@ -447,6 +449,9 @@ Partial Friend Class frmNOTrygdRegning
 
                 Select Case CInt(RegnType)
                     Case 0
+                        TK.Close()
+                        DB.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -1059,6 +1064,9 @@ Partial Friend Class frmNOTrygdRegning
         Exit Sub
 
 InitErr_Renamed:
+        If Not RsJ Is Nothing AndAlso RsJ.State <> ObjectStateEnum.adStateClosed Then RsJ.Close()
+        If Not DB Is Nothing AndAlso DB.State <> ObjectStateEnum.adStateClosed Then DB.Close()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ErrMod.VisErr("frmNOTrygdRegning.VisData15")
 
     End Sub
