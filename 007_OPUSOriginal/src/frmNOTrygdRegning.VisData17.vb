@@ -86,6 +86,8 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case RegnType
 				Case 0
+					cnn.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18 '08 F og PSYK08F og Protetikk
 					arrGrid.[ReDim](0, 0, 0, 12)
@@ -264,6 +266,9 @@ Partial Friend Class frmNOTrygdRegning
 				lTVRID = DataKonv.IkkeNullTall(rs.Fields("ID").Value)
 				Select Case RegnType
 					Case 0
+						rs.Close()
+						cnn.Close()
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         'Klinisk regn
@@ -749,6 +754,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 		
 ErrorHandler: 
+		If Not Rs1 Is Nothing AndAlso (Rs1.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs1.Close()
+		If Not rs Is Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+		If Not cnn Is Nothing AndAlso (cnn.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then cnn.Close()
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		ErrMod.VisErr("frmNOTrygdRegning.VisData17")
 	End Sub
 
