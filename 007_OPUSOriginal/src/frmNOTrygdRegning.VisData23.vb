@@ -78,6 +78,8 @@ Partial Friend Class frmNOTrygdRegning
         If RegnID = 0 Then
             Select Case ct
                 Case 0
+                    cnHandler.Close()
+                    Windows.Forms.Cursor.Current = Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     arrGrid.ReDim(0, 0, 0, 12)
@@ -267,6 +269,9 @@ Partial Friend Class frmNOTrygdRegning
 
                 Select Case ct
                     Case 0
+                        rsHandler.Close()
+                        cnHandler.Close()
+                        Windows.Forms.Cursor.Current = Cursors.Default
                         Exit Sub
                     ' Only these types restore the new-patient flag, previous dentist and
                     ' exemption-card data. Type 7 and the rest leave those fields as they were.
@@ -408,6 +413,7 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            rsHandler.Close()
             rsHandler = Nothing
 
             ' Codes 32000, 32001 and 22400 are left out of the stored lines. Without ORDER BY, the
@@ -693,11 +699,15 @@ Partial Friend Class frmNOTrygdRegning
 
                         ' For types 9, 11, 12 and 18, a co-payment is also set when Hon is below
                         ' (RefBel - RefHon) × count. Example: Hon 300, RefBel 500, RefHon 100,
-                        ' CodeX 2 gives 300 < 800, so the co-payment is (FKHon2 - FKHon) × 2. It
+                        ' CodeX 2 gives 300 < 800, so the co-payment is (FKHon2 - refund) × 2. It
                         ' is written to column 11 and added to m_Egen on top of any amount added
                         ' above.
                         If BNum(rsHandler.Fields("Hon").Value) < (rsHandler.Fields("RefBel").Value - rsHandler.Fields("RefHon").Value) * iAntall Then
-                            egendel = (BNum(rsHandler.Fields("FKHon2").Value) - BNum(rsHandler.Fields("FKHon").Value)) * iAntall
+                            If DirekteOppgjor Then
+                                egendel = (BNum(rsHandler.Fields("FKHon2").Value) - BNum(rsHandler.Fields("FKHon").Value)) * iAntall
+                            Else
+                                egendel = (BNum(rsHandler.Fields("FKHon2").Value) - BNum(rsHandler.Fields("FKHon1").Value)) * iAntall
+                            End If
                             If egendel <> 0 Then
                                 arrGrid(i, 11) = egendel
                                 If bRegn Then
@@ -791,6 +801,15 @@ ErrorRoutine:
         ' Any runtime error, including a failed CInt, CBool or CDate conversion, is reported here
         ' and ends the method.
         ErrMod.VisErr("frmNOTrygdRegning.VisData23")
+        If rsHandler IsNot Nothing AndAlso rsHandler.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            rsHandler.Close()
+        End If
+        rsHandler = Nothing
+        If cnHandler IsNot Nothing AndAlso cnHandler.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            cnHandler.Close()
+        End If
+        cnHandler = Nothing
+        Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
 End Class
