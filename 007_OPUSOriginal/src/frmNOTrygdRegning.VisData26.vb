@@ -87,6 +87,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case _nRefType08
                 Case Norsk.OpusNRefType08.IkkeSatt
                     ' IkkeSatt loads nothing, and the fields cleared above stay empty.
+                    AdoCon.Close() : AdoCon = Nothing
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     ' The grid always has 13 columns, numbered 0 to 12.
@@ -289,6 +291,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = DataKonv.IkkeNullTall(RS.Fields("ID").Value)
                 Select Case _nRefType08
                     Case Norsk.OpusNRefType08.IkkeSatt
+                        RS.Close() : RS = Nothing
+                        AdoCon.Close() : AdoCon = Nothing
+                        Cursor.Current = Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14 To 24
                         Me.arrGrid.ReDim(0, 0, 0, 12)
@@ -827,6 +832,10 @@ Partial Friend Class frmNOTrygdRegning
 ' Every error is reported under this method's name.
 ErrHandler:
         ErrMod.VisErr("frmNOTrygdRegning.VisData26")
+        If Not RS Is Nothing AndAlso RS.State = ADODB.ObjectStateEnum.adStateOpen Then RS.Close()
+        If Not RecordSet123 Is Nothing AndAlso RecordSet123.State = ADODB.ObjectStateEnum.adStateOpen Then RecordSet123.Close()
+        If Not AdoCon Is Nothing AndAlso AdoCon.State = ADODB.ObjectStateEnum.adStateOpen Then AdoCon.Close()
+        Cursor.Current = Cursors.Default
     End Sub
 
 End Class
