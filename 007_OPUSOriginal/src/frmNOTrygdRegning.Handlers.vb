@@ -214,7 +214,7 @@ Partial Friend Class frmNOTrygdRegning
                                 ' instead.
                                 RegnID = NyTrygdRegning(m_Fordeling, lstDato.SelectedItem.ToString, txtHPR.Text)
                                 ' Only a positive ID is printed. Zero or less means no claim was
-                                ' created for this date, but the loop still moves on.
+                                ' created for this date, and the batch stops there.
                                 If RegnID > 0 Then
                                     ' Unknown, IS2007 and IS2008 have no case here, so bulk claims
                                     ' under those systems are saved but not printed. IS2009 and
@@ -255,6 +255,8 @@ Partial Friend Class frmNOTrygdRegning
                                         Case Norsk.OpusNInsuranceSystem.IS2026
                                             Call Norsk.SkrivNoTrygdRegning26(RegnID, True, False, "")
                                     End Select
+                                Else
+                                    Exit While
                                 End If
 
                                 ' The date list is rebuilt with the builder for the system's year
