@@ -115,10 +115,11 @@ FError:
     If add = True Then
       m_IkkeTaMed.Add(ID, CType(ID, String))
 
-      ' When every grid row is excluded, the user is only informed. The ID stays in the
-      ' collection.
+      ' When every grid row is excluded, the user is informed and the ID is taken out of the
+      ' collection again.
       If m_IkkeTaMed.Count = CType(TDBGrid, C1.Win.C1TrueDBGrid.BaseGrid.Frame).RowCount Then
         UserMessage.ShowInformation("Minst 1 linje må være valgt!")
+        m_IkkeTaMed.Remove(CType(ID, String))
       End If
     Else
       m_IkkeTaMed.Remove(CType(ID, String))
