@@ -33,7 +33,9 @@ Partial Friend Class frmNOTrygdRegning
                 ret = True _
                 Else _
                 ret = False
+                trec.Close()
             End If
+            rs.Close()
         Else
             ret = False
         End If
@@ -64,6 +66,7 @@ Partial Friend Class frmNOTrygdRegning
                     ret = ""
                 End If
         End Select
+        trec.Close()
 
         Return ret
     End Function
@@ -117,16 +120,15 @@ Partial Friend Class frmNOTrygdRegning
     End Sub
 
     ''' <summary>
-    ''' uKurr carries text over from earlier fetched rows, since this handler only appends to it.
-    ''' Once any "+" row has text in column 12, every "+" row fetched after it is painted red and
-    ''' the same text stays in txtRules.
+    ''' uKurr holds the column 12 text of the "+" row being fetched. A "+" row with text there is
+    ''' painted red and its text shown in txtRules.
     ''' </summary>
     Private Sub TDBGrid_FetchRowStyle(ByVal sender As Object, _
     ByVal e As C1.Win.C1TrueDBGrid.FetchRowStyleEventArgs) Handles TDBGrid.FetchRowStyle
         ' Only rows whose column 1 shows "+" are styled. Column 12 holds the rule text, with line
         ' breaks turned into ", " for the one-line box.
         If TDBGrid.Columns(1).CellText(e.Row).ToString = "+" Then
-            uKurr &= TDBGrid.Columns(12).CellText(e.Row).ToString
+            uKurr = TDBGrid.Columns(12).CellText(e.Row).ToString
             uKurr = Replace(uKurr, vbCrLf, ", ")
             If uKurr = "" Then
                 e.CellStyle.BackColor = Color.White
