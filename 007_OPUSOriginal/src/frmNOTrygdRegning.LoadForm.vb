@@ -183,7 +183,10 @@ Partial Friend Class frmNOTrygdRegning
 
         ' This relies on enum member names being "IS" plus a four-digit year, so IS2015 gives
         ' "2015" and then 2015. Renaming members changes every HELFO title that uses iYear.
-        Dim iYear As Integer = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        Dim iYear As Integer = 0
+        If InsuranceSystem <> Norsk.OpusNInsuranceSystem.None Then
+            iYear = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        End If
         ' A year added to the enum must be listed here, in the direct-settlement block, in the
         ' option labels and in the HentType dispatch. An unlisted member gets no title, no
         ' InitForm call and no saved claim data.
@@ -324,6 +327,7 @@ Partial Friend Class frmNOTrygdRegning
             RR.Open("Select * From Journal Where ID=" & RegnID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If Not RR.EOF Then
                 Dim lTVRID As Long = RR.Fields("TVRID").Value
+                RR.Close()
                 RR = New ADODB.Recordset
                 RR.Open("Select * From TKassen Where ID=" & lTVRID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not RR.EOF Then
@@ -335,6 +339,7 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             End If
+            RR.Close()
             ' PreventSaving is read only for an existing claim. A new claim keeps OK enabled
             ' whatever its value.
             If PreventSaving Then cmdOK.Enabled = False
