@@ -102,7 +102,11 @@ Partial Friend Class frmNOTrygdRegning
                 iTSID = CInt(sqlGet("SELECT TSID FROM Journal WHERE ID = " & CStr(SoknadID), False, cn))
                 ' A journal row with TSID 0 ends the method before any query, leaving the controls
                 ' as they were just reset. The form is not closed on this path.
-                If iTSID = 0 Then Exit Sub
+                If iTSID = 0 Then
+                    cn.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    Exit Sub
+                End If
                 ' For example, TSID 42 gives " AND Journal.TSID = 42".
                 sTSID = " AND Journal.TSID = " & CStr(iTSID)
             End If
@@ -204,14 +208,15 @@ Partial Friend Class frmNOTrygdRegning
                                             .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
                                             .SelectedIndex = 0
                                         Else
-                                            ' VB evaluates Items.Count - 1 once when the loop
-                                            ' starts, so items added inside the loop are never
-                                            ' visited by it.
+                                            ' A Refusjon not yet listed is added once; the first
+                                            ' entry stays selected.
                                             For i = 0 To .Items.Count - 1
                                                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstDekningsgrad, i) = DataKonv.IkkeNullTall(cRs.Fields("Refusjon").Value) Then Exit For
-                                                .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
-                                                .SelectedIndex = i
                                             Next i
+                                            If i = .Items.Count Then
+                                                .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
+                                                .SelectedIndex = 0
+                                            End If
                                         End If
                                     End With
                                 ' These categories only enable their option and need no extra
@@ -242,9 +247,11 @@ Partial Friend Class frmNOTrygdRegning
                                         Else
                                             For i = 0 To .Items.Count - 1
                                                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstDekningsgrad08, i) = DataKonv.IkkeNullTall(cRs.Fields("Refusjon").Value) Then Exit For
+                                            Next i
+                                            If i = .Items.Count Then
                                                 .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
                                                 .SelectedIndex = 0
-                                            Next i
+                                            End If
                                         End If
                                     End With
                                 Case 11 To 12 ' pasientreiser / follgeutgifter
@@ -320,9 +327,11 @@ Partial Friend Class frmNOTrygdRegning
                                         Else
                                             For i = 0 To .Items.Count - 1
                                                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstDekningsgrad08, i) = DataKonv.IkkeNullTall(cRs.Fields("Refusjon").Value) Then Exit For
+                                            Next i
+                                            If i = .Items.Count Then
                                                 .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
                                                 .SelectedIndex = 0
-                                            Next i
+                                            End If
                                         End If
                                     End With
                                 Case 18 ' Ekstrahiv fra 01.04.2007
@@ -389,9 +398,11 @@ Partial Friend Class frmNOTrygdRegning
                                         Else
                                             For i = 0 To .Items.Count - 1
                                                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstDekningsgrad08, i) = DataKonv.IkkeNullTall(cRs.Fields("Refusjon").Value) Then Exit For
+                                            Next i
+                                            If i = .Items.Count Then
                                                 .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
                                                 .SelectedIndex = 0
-                                            Next i
+                                            End If
                                         End If
                                     End With
                                 Case 18 ' Ekstrahiv fra 01.04.2007
@@ -458,9 +469,11 @@ Partial Friend Class frmNOTrygdRegning
                                         Else
                                             For i = 0 To .Items.Count - 1
                                                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstDekningsgrad08, i) = DataKonv.IkkeNullTall(cRs.Fields("Refusjon").Value) Then Exit For
+                                            Next i
+                                            If i = .Items.Count Then
                                                 .Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(Norsk.NoDekningsgradTekst(CInt(cRs.Fields("Refusjon").Value)), CInt(cRs.Fields("Refusjon").Value)))
                                                 .SelectedIndex = 0
-                                            Next i
+                                            End If
                                         End If
                                     End With
                                 Case 18 ' Ekstrahiv fra 01.04.2007
@@ -518,6 +531,7 @@ Partial Friend Class frmNOTrygdRegning
                 End If
                 cRs.MoveNext()
             End While
+            cRs.Close()
             cRs = Nothing
 
             cn.Close()
@@ -598,6 +612,8 @@ Partial Friend Class frmNOTrygdRegning
         Catch ex As Exception
             ' Any error in loading or filling the controls is reported under this method's name.
             VisErr("frmNOTrygdRegning.VisIkkeOppgjortfordeling")
+            If Not cRs Is Nothing AndAlso cRs.State = ADODB.ObjectStateEnum.adStateOpen Then cRs.Close()
+            If Not cn Is Nothing AndAlso cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         End Try
 
     End Sub
