@@ -78,6 +78,9 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case RegnType
 				Case 0
+					Conn.Close()
+					Conn = Nothing
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case CInt(Norsk.OpusNRefType.Orto), CInt(Norsk.OpusNRefType.Periodontitt), CInt(Norsk.OpusNRefType.Protese)
 					' The last ReDim bound fixes the highest column index the row loop may write.
@@ -203,6 +206,11 @@ Partial Friend Class frmNOTrygdRegning
 				'sette gyldig verdi
 				Select Case RegnType
 					Case 0
+						rstTKasse.Close()
+						rstTKasse = Nothing
+						Conn.Close()
+						Conn = Nothing
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case CInt(Norsk.OpusNRefType.Orto), CInt(Norsk.OpusNRefType.Periodontitt), CInt(Norsk.OpusNRefType.Protese), CInt(Norsk.OpusNRefType.Konservering), CInt(Norsk.OpusNRefType.Endodonti)
 						arrGrid.[ReDim](0, 0, 0, 11)
@@ -612,6 +620,7 @@ Partial Friend Class frmNOTrygdRegning
 						intLTemp = DataKonv.IkkeNullTall(rstGrid.Fields("TidsDebTid").Value)
 						If intLTemp > 0 Then
 							arrGrid(intLinjecount, 8) = intLTemp
+							dblfakturabeløp = DataKonv.IkkeNullTall(rstGrid.Fields("FKHon2").Value)
 							dblTempBeløp = DataKonv.IkkeNullTall(rstGrid.Fields("FkHonTime").Value)
 							If dblTempBeløp = 0 Then
 								dblTempBeløp = System.Math.Round(dblfakturabeløp * 60 / intLTemp)
