@@ -73,6 +73,8 @@ Partial Class frmNOTrygdRegning
             Select Case intTakstKombi
                 Case 0
                     ' Type 0 leaves the form cleared and the grid unchanged.
+                    Dish.Close()
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     arrGrid.ReDim(0, 0, 0, 12)
@@ -307,6 +309,8 @@ Partial Class frmNOTrygdRegning
 
                 Select Case intTakstKombi
                     Case 0
+                        Dish.Close()
+                        Cursor.Current = Cursors.Default
                         Exit Sub
 
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
@@ -458,6 +462,7 @@ Partial Class frmNOTrygdRegning
                     End If
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             D55 = Nothing
@@ -790,14 +795,15 @@ Partial Class frmNOTrygdRegning
                         ' RefHon) times the count, the patient share becomes (FKHon2 - FKHon)
                         ' times the count. Example: Hon 100, RefBel 300, RefHon 100, count 2 gives
                         ' 100 < 400, and FKHon2 250 with FKHon 150 gives a share of 200. Column 11
-                        ' is overwritten, but m_Egen gets this amount on top of any share already
+                        ' is overwritten, and m_Egen gets this amount in place of any share already
                         ' added for the same line.
                         If BNum(D51.Fields("Hon").Value) < ((D51.Fields("RefBel").Value - D51.Fields("RefHon").Value) * i) Then
+                            Dim zForrige As Double = z1
                             z1 = (BNum(D51.Fields("FKHon2").Value) - BNum(D51.Fields("FKHon").Value)) * i
                             If z1 <> 0 Then
                                 arrGrid(lCount, 11) = z1
                                 If TaMed Then
-                                    m_Egen = m_Egen + z1
+                                    m_Egen = m_Egen - zForrige + z1
                                 End If
                             End If
                         End If
@@ -894,6 +900,8 @@ Partial Class frmNOTrygdRegning
 
         Exit Sub
 VisErr:
+        If Not Dish Is Nothing AndAlso Dish.State = ADODB.ObjectStateEnum.adStateOpen Then Dish.Close()
+        Cursor.Current = Cursors.Default
         ' Reports the error under this method's name.
         ErrMod.VisErr("frmNOTrygdRegning.VisData16")
     End Sub
