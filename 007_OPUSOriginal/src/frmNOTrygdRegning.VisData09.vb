@@ -98,6 +98,8 @@ Partial Friend Class frmNOTrygdRegning
                 ' Type 0 loads nothing; the fields cleared above stay empty.
                 Case 0
                     'Do nothing
+                    rsUt.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
 
                 Case 7, 16, 18
@@ -364,6 +366,8 @@ Partial Friend Class frmNOTrygdRegning
                 Select Case CInt(RegnType)
                     Case 0
                         'Do nothing
+                        rsUt.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
 
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
@@ -908,6 +912,10 @@ Partial Friend Class frmNOTrygdRegning
 
 ' Any error is reported under this method's name, and the remaining steps are not run.
 ErrorHandler:
+        If Not rsUt Is Nothing Then
+            If rsUt.State <> 0 Then rsUt.Close()
+        End If
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ErrMod.VisErr("frmNOTrygdRegning.VisData09")
 
     End Sub
