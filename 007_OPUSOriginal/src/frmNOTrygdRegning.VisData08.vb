@@ -63,6 +63,9 @@ Partial Friend Class frmNOTrygdRegning
 
 			Select Case RegnType
 				Case 0
+					Connect.Close()
+					Connect = Nothing
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 18
 
@@ -200,6 +203,11 @@ Partial Friend Class frmNOTrygdRegning
 				Select Case RegnType
 					Case 0  'Ingen
 						rsTrygd = Nothing
+						Rs.Close()
+						Rs = Nothing
+						Connect.Close()
+						Connect = Nothing
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case 3, 4, 5, 9, 11, 12, 14 To 24 'Ny Pas, Oppgj.Bestemt, Oppgj.tilleggsselvbet, Oppgjør, Oppgj. Oppretting, Oppgj. Protese, Oppgj. Ortodonti
 						arrGrid.ReDim(0, 0, 0, 11)
@@ -573,6 +581,13 @@ Partial Friend Class frmNOTrygdRegning
 
 
 VisDataErr:
+		If Not Rs Is Nothing AndAlso (Rs.State And ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+		Rs = Nothing
+		If Not rsTrygd Is Nothing AndAlso (rsTrygd.State And ObjectStateEnum.adStateOpen) <> 0 Then rsTrygd.Close()
+		rsTrygd = Nothing
+		If Not Connect Is Nothing AndAlso (Connect.State And ObjectStateEnum.adStateOpen) <> 0 Then Connect.Close()
+		Connect = Nothing
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		VisErr("frmNOTrygdRegning.VisData08")
 
 	End Sub
