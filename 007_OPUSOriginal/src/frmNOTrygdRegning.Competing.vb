@@ -53,6 +53,8 @@ Partial Public Class frmNOTrygdRegning
 
             Select Case lType
                 Case 0
+                    AdoCon.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     arrGrid.ReDim(0, 0, 0, 11)
@@ -223,7 +225,7 @@ Partial Public Class frmNOTrygdRegning
 
             If _Dato <> "" Then
                 ' Limits lines to those treated on the given day.
-                sDato = " AND (BehDato > " & sqlDato(CDate(_Dato), False, "00:00:01") & ") AND (BehDato < " & sqlDato(CDate(_Dato), False, "23:59:59") & ")"
+                sDato = " AND (BehDato >= " & sqlDato(CDate(_Dato), False, "00:00:00") & ") AND (BehDato <= " & sqlDato(CDate(_Dato), False, "23:59:59") & ")"
             End If
 
             ' Begge takes all lines, IkkeTilbakefort only lines without OrgKode, and Tilbakefort
@@ -264,6 +266,9 @@ Partial Public Class frmNOTrygdRegning
 
                 Select Case lType
                     Case 0
+                        rst2.Close()
+                        AdoCon.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 11)
@@ -739,6 +744,9 @@ Partial Public Class frmNOTrygdRegning
 ErrH:
         ' Any runtime error in the method is reported here under this name.
         ErrMod.VisErr("frmNOTrygdRegning.VisData12")
+        If rst IsNot Nothing AndAlso rst.State <> ObjectStateEnum.adStateClosed Then rst.Close()
+        If rst2 IsNot Nothing AndAlso rst2.State <> ObjectStateEnum.adStateClosed Then rst2.Close()
+        If AdoCon IsNot Nothing AndAlso AdoCon.State <> ObjectStateEnum.adStateClosed Then AdoCon.Close()
 
     End Sub
 
