@@ -474,8 +474,9 @@ LoadError:
                 Case Else
                     iMax = 12
             End Select
+            .Columns.Clear()
             For i = 0 To iMax
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next i
         End With
     End Sub
