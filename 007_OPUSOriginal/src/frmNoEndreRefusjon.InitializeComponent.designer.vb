@@ -1095,7 +1095,7 @@ Friend Partial Class frmNoEndreRefusjon
 		'
 		Me.dtpBehDato.CalendarDimensions = New System.Drawing.Size(3, 2)
 		Me.dtpBehDato.Location = New System.Drawing.Point(230, 75)
-		Me.dtpBehDato.MaxDate = New Date(2009, 12, 31, 0, 0, 0, 0)
+		Me.dtpBehDato.MaxDate = System.Windows.Forms.DateTimePicker.MaximumDateTime
 		Me.dtpBehDato.MinDate = New Date(1990, 1, 1, 0, 0, 0, 0)
 		Me.dtpBehDato.Name = "dtpBehDato"
 		Me.dtpBehDato.Size = New System.Drawing.Size(84, 20)
