@@ -231,6 +231,7 @@ Partial Friend Class frmNoEndreRefusjon
             End Select
 
             oRs = New ADODB.Recordset
+            Try
             oRs.Open(sSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
             ' Only the first returned row is read. The outer query has no ORDER BY, so if several
@@ -292,6 +293,9 @@ Partial Friend Class frmNoEndreRefusjon
                 bOK = False
                 VisNoTrRef(bOK)
             End If
+            Finally
+                If oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+            End Try
         Else
             bOK = False
             VisNoTrRef(bOK)
