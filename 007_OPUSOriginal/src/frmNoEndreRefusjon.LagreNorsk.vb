@@ -86,11 +86,11 @@ Partial Friend Class frmNoEndreRefusjon
             If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then
                 MainOpus.objJr.rs.Fields("CodeX").Value = cboAntall.Text
                 If IsNumeric(txtDKdanmark.Text) Then
-                    txtDKdanmark.Text = Val(txtDKdanmark.Text) * Val(cboAntall.Text)
+                    txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text)
                 End If
 
                 If IsNumeric(txtDKSFU.Text) Then
-                    txtDKSFU.Text = Val(txtDKSFU.Text) * Val(cboAntall.Text)
+                    txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(cboAntall.Text)
                 End If
             End If
 
@@ -163,10 +163,10 @@ Partial Friend Class frmNoEndreRefusjon
             ' is always nulled, so at most one of the two holds it.
             If IsNumeric(txtDKSFU.Text) Then
                 If chkDirekte.CheckState = System.Windows.Forms.CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = DBNull.Value
                 End If
             Else
@@ -175,7 +175,7 @@ Partial Friend Class frmNoEndreRefusjon
             End If
             ' FKHon2 does not depend on the debit method.
             If IsNumeric(txtDKdanmark.Text) Then
-                MainOpus.objJr.rs.Fields("FKHon2").Value = Val(txtDKdanmark.Text)
+                MainOpus.objJr.rs.Fields("FKHon2").Value = CDbl(txtDKdanmark.Text)
             Else
                 MainOpus.objJr.rs.Fields("FKHon2").Value = DBNull.Value
             End If
@@ -259,11 +259,11 @@ Partial Friend Class frmNoEndreRefusjon
             If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then
                 MainOpus.objJr.rs.Fields("CodeX").Value = cboAntall.Text
                 If IsNumeric(txtDKdanmark.Text) Then
-                    txtDKdanmark.Text = Val(txtDKdanmark.Text) * Val(cboAntall.Text)
+                    txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text)
                 End If
 
                 If IsNumeric(txtDKSFU.Text) Then
-                    txtDKSFU.Text = Val(txtDKSFU.Text) * Val(cboAntall.Text)
+                    txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(cboAntall.Text)
                 End If
             End If
 
@@ -329,10 +329,10 @@ Partial Friend Class frmNoEndreRefusjon
 
             If IsNumeric(txtDKSFU.Text) Then
                 If chkDirekte.CheckState = System.Windows.Forms.CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = DBNull.Value
                 End If
             Else
@@ -340,7 +340,7 @@ Partial Friend Class frmNoEndreRefusjon
                 MainOpus.objJr.rs.Fields("FKHon1").Value = DBNull.Value
             End If
             If IsNumeric(txtDKdanmark.Text) Then
-                MainOpus.objJr.rs.Fields("FKHon2").Value = Val(txtDKdanmark.Text)
+                MainOpus.objJr.rs.Fields("FKHon2").Value = CDbl(txtDKdanmark.Text)
             Else
                 MainOpus.objJr.rs.Fields("FKHon2").Value = DBNull.Value
             End If

@@ -77,4 +77,34 @@ Public Class NorskEndreRefusjonTests
         Assert.Equal(New Object() {11, "F", 500.0, "301", 800.0}, New Object() {row("Fordeling"), row("Debitering"), row("FKHon1"), row("TakstIDRef"), row("Hon")})
     End Sub
 
+    <Fact>
+    Public Sub AnAmountWithADecimalCommaIsSavedWithItsDecimals()
+        ' A 2007 line (LagreNorsk) on a Norwegian desktop: the refund typed as 250,50 is stored as 250.5, not 250.
+        Dim journal As New DataTable("Journal")
+        For Each c As String In "ID InsuranceSystem TakstIDRef Fordeling Refusjon Debitering ForhojdErs AdditionalCharge FKHon FKHon1 FKHon2 TidsDebTid".Split(" "c)
+            journal.Columns.Add(c, GetType(Object))
+        Next
+        journal.Rows.Add(7)
+        Dim rs As New ADODB.Recordset()
+        GetType(ADODB.Recordset).GetMethod("OpenFromTable", Flags).Invoke(rs, {journal, Nothing, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, "Journal"})
+        MainOpus.objJr = New Jr With {.rs = rs}
+        Dim f As New frmNoEndreRefusjon With {.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2007}
+        GetType(frmNoEndreRefusjon).GetField("bSettPriser", Flags).SetValue(f, True)
+        GetType(frmNoEndreRefusjon).GetField("bStartup", Flags).SetValue(f, True)
+        Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
+        f.cboDekning.SelectedIndex = 1
+        f.lblRefTakstVerdi.Text = "301"
+        f.cboRef.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem("50", 50))
+        f.cboRef.SelectedIndex = 0
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nb-NO")
+            f.txtDKSFU.Text = "250,50"
+            GetType(frmNoEndreRefusjon).GetMethod("LagreNorsk", Flags, Nothing, Type.EmptyTypes, Nothing).Invoke(f, Nothing)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(250.5, CDbl(journal.Rows(0)("FKHon1")))
+    End Sub
+
 End Class
