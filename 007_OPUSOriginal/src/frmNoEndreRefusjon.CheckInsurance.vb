@@ -41,6 +41,7 @@ Partial Friend Class frmNoEndreRefusjon
 
             End If
         End If
+        rsData.Close()
     End Function
     ''' <summary>
     ''' Modes not listed leave every control as it is.
