@@ -146,8 +146,8 @@ Partial Friend Class frmNoEndreRefusjon
         ' The future-time warning applies only from reimbursement year 202001, with a coverage
         ' entry other than the first selected and main group "U".
         If InsuranceSystem >= 202001 AndAlso IIf(cboDekning.Items.Count >= 0, cboDekning.SelectedIndex, 0) > 0 AndAlso GrpMain = "U" Then
-            Dim behTime As Date = dtpBehDato.Value & " " & cboBehTime.Text
-            If behTime.ToString("G") > Now.ToString("G") Then
+            Dim behTime As Date = CDate(dtpBehDato.Value.Date & " " & cboBehTime.Text)
+            If behTime > Now Then
                 ' No is the default button, so Enter cancels. Answering No leaves without saving
                 ' and keeps the dialog open for editing.
                 If MessageBox.Show(varMessage, "Avvikende behandlingstidspunkt", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
