@@ -16,8 +16,8 @@ Partial Friend Class frmNoEndreRefusjon
 	
 
     Private Sub SettDeb()
-        ' Blank or zero amount, or non-numeric minutes, clears the rate.
-        If Val(tBel.Text) <> 0 And IsNumeric(txtMin.Text) Then
+        ' Blank or zero amount, or non-numeric or zero minutes, clears the rate.
+        If Val(tBel.Text) <> 0 And IsNumeric(txtMin.Text) And Val(txtMin.Text) <> 0 Then
 
             ' Hourly rate is amount times 60 over minutes, rounded to a whole number, e.g. 450 for
             ' 30 minutes gives 450 * 60 / 30 = 900.
@@ -51,7 +51,9 @@ Partial Friend Class frmNoEndreRefusjon
                     If BNum(lblRefTakstVerdi.Text) > 0 Then
                         HentNoTrRef(lblRefTakstVerdi.Text)
                     End If
-                    VisNoTrRef(True)
+                    If VB6.GetItemData(cboDekning, .SelectedIndex) <> 0 Then
+                        VisNoTrRef(True)
+                    End If
                 End If
             End If
             ' Read after any fallback above, so the stored type matches the final selection.
