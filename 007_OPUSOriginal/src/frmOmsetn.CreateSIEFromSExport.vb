@@ -44,6 +44,7 @@ Partial Public Class frmOmsetn
         Dim faktSum As Double
         Dim extendedSieFileWrite As clsAccounts
         Dim costCenterString As String = ""
+        Dim FileWrite As StreamWriter = Nothing
         Err.Clear()
         ' A failure while reading the stored path is ignored. SIEPath then stays empty, and the
         ' default name has no folder.
@@ -128,7 +129,6 @@ Partial Public Class frmOmsetn
             Loop
             ' The chosen file path is stored as a path setting for the active computer.
             _opusSetting.SaveSetting(9000, 13, OpusGlobal.Instance().ActiveComputer.ComputerID, SettingType.Path, SIEPath)
-            Dim FileWrite As StreamWriter
             ' Append is False, so a file the user agreed to overwrite is replaced, not extended.
             FileWrite = My.Computer.FileSystem.OpenTextFileWriter(SIEPath, False, System.Text.Encoding.GetEncoding("ISO-8859-1"))
 
@@ -278,8 +278,8 @@ Partial Public Class frmOmsetn
                     If costCenterString.Length <> 0 Then
                         costCenterString &= " "
                     End If
+                    costCenterString &= ChrW(34) & "2" & ChrW(34) & " " & ChrW(34) & businessCostCenter & ChrW(34)
                 End If
-                costCenterString &= ChrW(34) & "2" & ChrW(34) & " " & ChrW(34) & businessCostCenter & ChrW(34)
             End If
             ' Object lines are written for every extended export, also when the cost center flag
             ' is off.
@@ -576,7 +576,7 @@ Partial Public Class frmOmsetn
 
             ' Returns 1 once the file is closed.
             FileWrite.Close()
-            Return 1
+            CreateSIEFromSExport = 1
         End If
         AdoExp.Close()
         AdoExp = Nothing
@@ -586,6 +586,7 @@ Partial Public Class frmOmsetn
 ErrorHandler:
         Cursor.Current = Cursors.Default
         FileClose(1)
+        If FileWrite IsNot Nothing Then FileWrite.Close()
         If Err.Number <> 32755 Then VisErr("frmOmsetn, CreateSIE")
     End Function
 End Class
