@@ -74,6 +74,7 @@ Partial Public Class frmOmsetn
         Dim newCurrentDate As DateTime
         Dim hasMoreRows As Boolean
         Dim rowNo As Integer
+        Dim varSI As StreamWriter = Nothing
 
         CreateSIE = -1
 
@@ -270,7 +271,6 @@ Partial Public Class frmOmsetn
             ' The final path is saved as a per-computer setting before the file is opened.
             _opusSetting.SaveSetting(9000, CType(13, Byte), OPUS.[Global].OpusGlobal.Instance().ActiveComputer.ComputerID, SettingType.Computer, varPath)
 
-            Dim varSI As StreamWriter
             ' The header declares #FORMAT PC8, which SIE defines as IBM code page 437 text.
             ' The writer uses the same encoding so that å, ä and ö read correctly. False
             ' overwrites an existing file.
@@ -454,8 +454,8 @@ Partial Public Class frmOmsetn
                 If strCostCenter.Length Then strCostCenter = """1"" """ & strCostCenter & """"
                 If strBusinessCostCenter.Length Then
                     If strCostCenter.Length Then strCostCenter &= " "
+                    strCostCenter &= """2"" """ & strBusinessCostCenter & """"
                 End If
-                strCostCenter &= """2"" """ & strBusinessCostCenter & """"
             End If
 
             'Options
@@ -505,9 +505,9 @@ Partial Public Class frmOmsetn
 
                     strSQL = "SELECT EmployeeType from Journal LEFT JOIN Employee on Employee.EmployeeLicenseID = Journal.BID "
                     If exportedID > 0 Then
-                        ' Employee types are read from the first EcoExport_ID of the file
-                        ' only, unlike the employee list above.
-                        strSQL = strSQL & " where EcoExport_ID = (SELECT TOP 1 EcoExport_ID FROM EcoExportItem WHERE Exported_ID = " & exportedID & ") GROUP BY EmployeeType"
+                        ' Employee types are read from every EcoExport_ID of the file,
+                        ' like the employee list above.
+                        strSQL = strSQL & " where EcoExport_ID IN (SELECT EcoExport_ID FROM EcoExportItem WHERE Exported_ID = " & exportedID & ") GROUP BY EmployeeType"
                     Else
                         strSQL = strSQL & " where EcoExport_ID = " & lngSIEExportID & "  GROUP BY EmployeeType"
                     End If
@@ -913,6 +913,7 @@ Partial Public Class frmOmsetn
 Err_Renamed:
         Cursor.Current = System.Windows.Forms.Cursors.Default
         FileClose(1)
+        If varSI IsNot Nothing Then varSI.Close()
 
         If Err.Number <> 32755 Then
             If IsAutomaticEcoExport Then
