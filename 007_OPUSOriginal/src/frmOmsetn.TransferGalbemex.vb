@@ -57,6 +57,7 @@ Partial Public Class frmOmsetn
             strProgPath = ""
         Else
             strProgPath = regKey.GetValue("PROG_PATH", "")
+            regKey.Close()
         End If
 
         If strProgPath = "" Then
@@ -154,6 +155,7 @@ Partial Public Class frmOmsetn
 
         ' OpenMode.Output truncates an existing file of the same name.
         FileOpen(1, strProgPath & "\Import\" & strFilNavn, OpenMode.Output)
+        Try
 
         PrintLine(1, "@Firm_Begin(" & strEDB_Firma & ")")
         Print(1, "@VISIBLE(1)")
@@ -243,7 +245,9 @@ Partial Public Class frmOmsetn
         PrintLine(1, "@OPEN_WINDOW(" & strGalbemexKontoPlan & ")")
         PrintLine(1, "@Firm_End (" & strEDB_Firma & ")")
         ' The file has to be closed before Shell so the program reads the complete contents.
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
         objOpusKonto = Nothing
 
