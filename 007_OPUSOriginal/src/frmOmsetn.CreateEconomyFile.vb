@@ -168,7 +168,7 @@ Partial Public Class frmOmsetn
 
                 Dim SumColumn As Double = 0
                 If d.Visible Then
-                    For i As Integer = 0 To SS.RowCount
+                    For i As Integer = 0 To SS.RowCount - 1
                         SumColumn += DataKonv.IkkeNullTall(d.DataColumn.CellValue(i))
                     Next
                     ' The pattern groups thousands with spaces, e.g. 1234567.5 becomes "1 234
@@ -248,6 +248,9 @@ Partial Public Class frmOmsetn
                     tempDtmEndDate2 = frm.GetOtherFinancialYearEnd()
 
                 End If
+
+                frm.Dispose()
+                ds.Dispose()
 
             End If
 
