@@ -29,7 +29,7 @@ Partial Public Class frmOmsetn
     Public Function CreateDevis(ByVal overforingsID As Integer, ByVal dtmDate As Date) As Integer
         'Skapar skrivning till fakturasystemet
         Dim strInnehall As String = ""
-        Dim lngAnvandarnummer As Long = 0
+        Dim lngAnvandarnummer As String = ""
         Dim lngKundnummer As Long
         Dim sSumma As Double = 0
         ' Counts written account lines, not an amount. It becomes the line count in the trailer.
@@ -363,6 +363,7 @@ Partial Public Class frmOmsetn
 
 ErrorHandler:
         Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        If Not strFoljeObj Is Nothing AndAlso (strFoljeObj.State And ObjectStateEnum.adStateOpen) <> 0 Then strFoljeObj.Close()
         ' Error number 32755 is passed over without a message. Any trapped error leaves the return
         ' value at 0.
         If Err.Number <> 32755 Then ErrMod.VisErr("frmOmsetn, CreateDevis")
