@@ -192,6 +192,7 @@ Partial Public Class frmOmsetn
         Dim lngBID As Long
         Dim dblAmount As Double
         Dim lngJournalRecordNo As Long
+        Dim blnHasGroup As Boolean
 
         Dim strEmployeeNo As String
         Dim intEmployeeType As Main.EmployeeType
@@ -232,8 +233,8 @@ Partial Public Class frmOmsetn
         ' With no rows nothing is written, so an empty day produces no #TRANS lines.
         If Not rsJournal.EOF Then
             Do Until rsJournal.EOF = True
-                ' lngBID starts at 0, so the first row never flushes a group.
-                If (lngBID <> 0) Then
+                ' blnHasGroup starts as False, so the first row never flushes a group.
+                If blnHasGroup Then
                     If (lngBID <> rsJournal.Fields("BID").Value) Then
                         ' This flush runs before the employee fields are overwritten below. The
                         ' line therefore carries the employee number and type of the group that
@@ -268,6 +269,7 @@ Partial Public Class frmOmsetn
                 ' These values are overwritten on every row, so each group keeps the values from
                 ' its last row.
                 lngBID = rsJournal.Fields("BID").Value
+                blnHasGroup = True
                 strEmployeeNo = NotDBNullString(rsJournal.Fields("OptionalEmployeeNo").Value)
                 ' OptionalEmployeeNo takes precedence. Only the fallback EmployeeNo is left-padded
                 ' to four digits, e.g. "7" becomes "0007".
@@ -391,6 +393,9 @@ Partial Public Class frmOmsetn
 
             ' The export uses its own connection built from AdoCon's connection string, so its
             ' transaction and command timeout are kept apart from AdoCon.
+            If AdoConExp IsNot Nothing AndAlso AdoConExp IsNot AdoCon AndAlso AdoConExp.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                AdoConExp.Close()
+            End If
             AdoConExp = New ADODB.Connection
             AdoConExp.ConnectionString = AdoCon.ConnectionString
             AdoConExp.CommandTimeout = _adoCommandTimeout
