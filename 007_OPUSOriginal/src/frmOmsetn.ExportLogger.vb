@@ -31,7 +31,7 @@ Partial Public Class frmOmsetn
         ' the new file row.
         AdoConExp.Execute("UPDATE EcoExportItem SET Exported_ID = " & lngFileEcoExportID & " WHERE Exported_ID IS NULL AND " & _
                           "EcoExport_ID IN (SELECT EcoExportID FROM EcoExport WHERE Company_ID = " & pubCID & ") AND " & _
-                          "Regdate >= '" & pStartDate & "' And RegDate <= '" & pEndDate & "'")
+                          "Regdate >= " & sqlDato(pStartDate, False, pStartDate.ToString("HH\:mm\:ss")) & " And RegDate <= " & sqlDato(pEndDate, False, pEndDate.ToString("HH\:mm\:ss")))
         _dummyEcoExportFileCreated = True
 
     End Sub
@@ -65,7 +65,7 @@ Partial Public Class frmOmsetn
     End Sub
 
     Private Sub CheckAgressoLogger()
-        If _autoExportLogger Is Nothing Then
+        If _autoExportLogger Is Nothing OrElse Not ExportLoggerWritesTo("C:\OpusLogFiles\Agresso.log") Then
             StartExportLogger("C:\OpusLogFiles\Agresso.log")
         End If
     End Sub
@@ -85,11 +85,21 @@ Partial Public Class frmOmsetn
         ' setup Log4Net to log to our rolling file appender
         ' use an unique repository for the RootLogger
         Dim repoName As String = Me.GetType().FullName
-        Dim repoNameRoot As String = repoName & "Repository"
+        Dim repoNameRoot As String = repoName & "Repository" & loggerFile
 
-        ' A repository with the same name cannot be created twice. The Nothing check in the Check
-        ' methods keeps this to one call.
-        log4net.Config.BasicConfigurator.Configure(log4net.LogManager.CreateRepository(repoNameRoot), appender)
+        ' A repository with the same name cannot be created twice, so an existing one for this
+        ' log file is reused.
+        Dim existingRepository As log4net.Repository.ILoggerRepository = Nothing
+        For Each repository As log4net.Repository.ILoggerRepository In log4net.LogManager.GetAllRepositories()
+            If repository.Name = repoNameRoot Then
+                existingRepository = repository
+            End If
+        Next
+        If existingRepository Is Nothing Then
+            log4net.Config.BasicConfigurator.Configure(log4net.LogManager.CreateRepository(repoNameRoot), appender)
+        Else
+            appender.Close()
+        End If
         _autoExportLogger = log4net.LogManager.GetLogger(repoNameRoot, repoName)
 
         ' delete old log files
@@ -122,10 +132,23 @@ Partial Public Class frmOmsetn
     End Sub
 
     Private Sub CheckExportLogger()
-        If (_autoExportLogger Is Nothing) Then
+        If (_autoExportLogger Is Nothing) OrElse Not ExportLoggerWritesTo(_ecoExportLogFile) Then
             StartExportLogger(_ecoExportLogFile)
         End If
     End Sub
+
+    Private Function ExportLoggerWritesTo(ByVal loggerFile As String) As Boolean
+        If String.IsNullOrEmpty(loggerFile) Then
+            Return True
+        End If
+        For Each existingAppender As log4net.Appender.IAppender In _autoExportLogger.Logger.Repository.GetAppenders()
+            Dim fileAppender As log4net.Appender.FileAppender = TryCast(existingAppender, log4net.Appender.FileAppender)
+            If fileAppender IsNot Nothing AndAlso String.Equals(fileAppender.File, System.IO.Path.GetFullPath(loggerFile), StringComparison.OrdinalIgnoreCase) Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     Private Sub DisplayOrLogExportMessage(ByVal infoMessage As String, Optional showWarning As Boolean = False, Optional showError As Boolean = False)
         ' During automatic export, messages go to the log instead of a dialog. Warning takes
@@ -316,6 +339,7 @@ Partial Public Class frmOmsetn
         Else
             AdoConExp.RollbackTrans()
         End If
+        rsNumberOfRows.Close()
     End Sub
 
     Public Sub RunAutomaticAgressoReport()
