@@ -202,9 +202,7 @@ Partial Public Class frmOmsetn
 			sSQL = sSQL & "AND RegBy IS NULL "
 			sSQL = sSQL & "AND Company_ID = " & pubCID
 			rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-			If Not rs.EOF Then
-				IsKassaDagbokUpdatedToday = True
-			End If
+			IsKassaDagbokUpdatedToday = Not rs.EOF
 			rs.Close()
 			rs = Nothing
 		Else
@@ -274,7 +272,7 @@ Partial Public Class frmOmsetn
 		If Not rs.EOF Then
 			dateFrom = rs.Fields("DateFrom").Value
 			dateTo = rs.Fields("DateTo").Value
-			While Not rs.EOF
+			While rs.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not rs.EOF
 				exportList.Add(rs.Fields("EcoExport_ID").Value)
 				rs.MoveNext()
 			End While
