@@ -200,6 +200,8 @@ VidereMedExport:
                             AdoConExp.RollbackTrans()
                             economyController.RollbackExport()
                         End If
+                        AdoConExp.Close()
+                        AdoConExp = Nothing
                         Return 0
                     End If
 
@@ -211,6 +213,8 @@ VidereMedExport:
                             AdoConExp.RollbackTrans()
                             economyController.RollbackExport()
                         End If
+                        AdoConExp.Close()
+                        AdoConExp = Nothing
                         Return 0
                     End If
 
@@ -232,6 +236,7 @@ VidereMedExport:
                         "Alternativt kan årsaken være at inneværende dato har passert" & _
                         vbCrLf & "utgangsdatoen for gjeldende regnskapsår. Kontroller innstillingene for" & _
                         vbCrLf & "regnskapsår under verktøyknappen i omsetningsskjemaet."
+                        If bShowMessage Then UserMessage.ShowWarning(Me, strShowMessage)
                     End If
 
 
@@ -263,9 +268,6 @@ VidereMedExport:
 
 
                 If bTransactionStarted Then
-                    AdoConExp.CommitTrans()
-                    economyController.CommitExport()
-
                     If datFrom <> CDate("00:00:00") _
                         And datTo <> CDate("00:00:00") Then
                         AdoConExp.Execute("UPDATE Journal SET EcoExport_ID = " & lngEcoExportID & _
@@ -278,6 +280,9 @@ VidereMedExport:
                                           " WHERE Status = 'U' AND EcoExport_ID = 0 AND RID = " & pubCID & _
                                           " AND ID >= " & lngFirstID & " And ID <= " & lngLast)
                     End If
+
+                    AdoConExp.CommitTrans()
+                    economyController.CommitExport()
 
                     'Update the ID of last transfered voucher in case of Sie
                     If IsEconomyTypeSie() Then
@@ -431,6 +436,8 @@ VidereMedExport2:
                         AdoConExp.RollbackTrans()
                         economyController.RollbackExport()
                     End If
+                    AdoConExp.Close()
+                    AdoConExp = Nothing
                     Return 0
                 End If
 
@@ -443,6 +450,8 @@ VidereMedExport2:
                             AdoConExp.RollbackTrans()
                             economyController.RollbackExport()
                         End If
+                        AdoConExp.Close()
+                        AdoConExp = Nothing
                         Return 0
                     End If
                 End If
