@@ -111,6 +111,7 @@ Partial Public Class frmOmsetn
                     MessageBox.Show("Du har inte ""Skickat till LANVIVIO"" på över en vecka och bör göra det snarast. LANVIVIO rekommenderar att " &
                                     "skicka filerna dagligen för bokföring och för att undvika att filerna blir för stora.")
                 End If
+                rs.Close()
 
             End If
 
@@ -268,6 +269,9 @@ Partial Public Class frmOmsetn
                     economyController.RollbackExport()
 
                 End If
+                AdoConExp.Close()
+                AdoConExp = Nothing
+                bTransactionStarted = False
                 rsList.Clear()
                 Return rsList
             Else
