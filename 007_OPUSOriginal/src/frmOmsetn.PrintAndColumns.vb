@@ -74,7 +74,7 @@ ErrorHandler:
                         TextCount = 0
 
                         'Set size of column to largest text in any cell
-                        For size = 0 To SS.Splits.Item(0).Rows.Count
+                        For size = 0 To SS.Splits.Item(0).Rows.Count - 1
 
                             ' Cells that do not parse as a number add nothing to the total or the
                             ' width.
@@ -342,7 +342,7 @@ ErrorHandler:
                             SS.Splits.Item(0).SplitSize = (SS.Splits.Item(0).DisplayColumns(1).Width + SS.Splits.Item(0).DisplayColumns(3).Width) + 18
                         End If
 
-                        SS.Splits.Item(1).SplitSize = VB6.PixelsToTwipsX(SS.Width) - SS.Splits.Item(0).SplitSize
+                        SS.Splits.Item(1).SplitSize = SS.Width - SS.Splits.Item(0).SplitSize
                     End If
                 Case 2, 3
                     With SS.Splits.Item(1)
