@@ -216,7 +216,7 @@ Partial Public Class frmOmsetn
 								' Any non-zero result ends the loop, so later financial years
 								' are not attempted after a failure. Years already exported
 								' stay exported.
-								If sieResult <> 0 Then Exit Sub
+								If sieResult <> 0 Then Exit Do
 							End If
 
 							f_dato = CDate(ora.Fields("FinancialYearFrom").Value)
@@ -486,6 +486,8 @@ Partial Public Class frmOmsetn
 							' transaction was started. On Error Resume Next above keeps a
 							' failing rollback from re-entering ErrHandler.
 							If bTransactionStarted Then AdoConExp.RollbackTrans() : economyController.RollbackExport()
+							AdoConExp.Close()
+							AdoConExp = Nothing
 							Exit Sub
 						End If
 						WriteLine = False
@@ -494,6 +496,8 @@ Partial Public Class frmOmsetn
 						If UserMessage.ShowQuestion(Me, LoadResString(3355)) = Windows.Forms.DialogResult.No Then
 							UserMessage.ShowInformation(Me, LoadResString(3357))
 							If bTransactionStarted Then AdoConExp.RollbackTrans() : economyController.RollbackExport()
+							AdoConExp.Close()
+							AdoConExp = Nothing
 							Exit Sub
 						End If
 
@@ -786,6 +790,8 @@ Partial Public Class frmOmsetn
 							' their EcoExport row.
 							OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExportItem WHERE EcoExport_ID = " & lngEcoExportID)
 							OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteNonQuery("DELETE FROM EcoExport WHERE EcoExportID = " & lngEcoExportID)
+							AdoConExp.Close()
+							AdoConExp = Nothing
 							DisplayOrLogExportMessage(LoadResString(3357), False, False)
 							Exit Sub
 						End If
@@ -853,6 +859,8 @@ Partial Public Class frmOmsetn
 								UserMessage.ShowInformation(Me, LoadResString(3357))
 								On Error Resume Next
 								If bTransactionStarted Then AdoConExp.RollbackTrans() : economyController.RollbackExport()
+								AdoConExp.Close()
+								AdoConExp = Nothing
 								Exit Sub
 							End If
 
@@ -867,6 +875,8 @@ Partial Public Class frmOmsetn
 									UserMessage.ShowInformation(Me, LoadResString(3357))
 
 									If bTransactionStarted Then AdoConExp.RollbackTrans() : economyController.RollbackExport()
+									AdoConExp.Close()
+									AdoConExp = Nothing
 									Exit Sub
 								End If
 							End If
@@ -878,6 +888,8 @@ Partial Public Class frmOmsetn
 									' Both nested single-line Ifs guard the rollback and
 									' RollbackExport together.
 									If President Then If bTransactionStarted Then AdoConExp.RollbackTrans() : economyController.RollbackExport()
+									AdoConExp.Close()
+									AdoConExp = Nothing
 									Exit Sub
 								Else
 									GoTo TransferWasOK
@@ -933,7 +945,7 @@ TransferWasOK:
 					End If
 
 				ElseIf President Then
-					If bTransactionStarted Then AdoConExp.CommitTrans() : economyController.CommitExport()
+					If bTransactionStarted Then AdoConExp.CommitTrans() : economyController.CommitExport() : bTransactionStarted = False
 					If ProgRegn5() Then
 						If OPUS.Global.OpusGlobal.Instance.App.Permission.HasAccess(OPUS.Main.Entity.Salgsrapport_, OPUS.Main.Permission.Read) Then Svensk.StartaEkonomiModul(2, False)
 					Else
@@ -987,8 +999,8 @@ ErrHandler:
 			ora = Nothing
 		End If
 
-		' A rollback on error happens only for ProgRegn9 or when OpusLang is 1.
-		If ProgRegn9() Or OpusLang = 1 Then
+		' A rollback on error happens only for ProgRegn9, for a Sie or President export, or when OpusLang is 1.
+		If ProgRegn9() Or President Or OpusLang = 1 Then
 			Err.Clear()
 			On Error Resume Next
 			If CreateTrans Then
