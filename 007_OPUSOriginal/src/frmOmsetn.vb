@@ -169,7 +169,9 @@ Partial Public Class frmOmsetn
         If Not RS.EOF Then
             Do While Not RS.EOF
                 cboKlinikk.Items.Add(New VB6.ListBoxItem(RS("Navn").Value, CInt(RS("KlinikkID").Value)))
+                Err.Clear()
                 RS.MoveNext()
+                If Err.Number <> 0 Then Exit Do
             Loop
 
             ' With no clinic rows nothing is selected, not even the "all" entry.
