@@ -206,6 +206,7 @@ ErrorHandler:
 
     Private Sub Omsetn2_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         On Error Resume Next
+        RemoveHandler OPUS.Global.OpusGlobal.Instance().ActiveEmployeeChanged, AddressOf ActiveEmployeeChanged
     End Sub
 
     ''' <summary>
@@ -406,7 +407,7 @@ ErrorHandler:
                     sGroup & " ORDER BY ( IIf(IsNull([Journal.REFdato]),[Journal.Dato],[Journal.Refdato])),journal.id"
 
                 Case 2
-                    sSQL = "SELECT  Betaling.Type,Betaling.[No], Betaling.Bel as fBel,Pasient.ID as PasID,Pasient.Code1,Pasient.navn, Pasient.fornavn, Pasient.Fdato,Pasient.Gruppe, Journal.ID, Journal.Hon,Journal.Kode,Journal.CodeY, Journal.Dato, Journal.RefDato, ISNULL(Journal.BehDato, Journal.Dato) AS RecordBehDato, Journal.RID, ISNULL(Journal.RefDato,Journal.Dato) as dDato, Journal.FaktID, Journal.BetID " & _
+                    sSQL = "SELECT  Betaling.Type,Betaling.[No], Betaling.Bel as fBel,Pasient.ID as PasID,Pasient.Code1,Pasient.navn, Pasient.fornavn, Pasient.Fdato,Pasient.Gruppe, Journal.ID, Journal.Hon,Journal.Kode,Journal.CodeY, Journal.Dato, Journal.RefDato, ISNULL(Journal.BehDato, Journal.Dato) AS RecordBehDato, Journal.RID, " & If(chkEjRefDato.CheckState = 0, "ISNULL(Journal.RefDato,Journal.Dato)", "Journal.Dato") & " as dDato, Journal.FaktID, Journal.BetID " & _
                     "FROM (Pasient INNER JOIN Journal ON Pasient.ID = Journal.PID) LEFT JOIN Betaling ON Journal.FaktID = Betaling.ID " & _
                     "WHERE " & sPeriode & "  AND Journal.Status='U' AND (Journal.Hon <> 0 OR Journal.KODE in(2000,2100,2200,2300,22000))" & _
                     sGroup & " ORDER BY dDato,journal.id"
@@ -1284,8 +1285,9 @@ SkipBack:
 		
 		Exit Function
 		
-' Errors end silently in False, keeping whatever was added before.
+' Errors are shown and end in False, keeping whatever was added before.
 Feil_Renamed: 
+		Call ErrMod.VisErr("Omsetn2, GetValFromAnnenBet")
 		Err.Clear()
 		Exit Function
 	End Function
@@ -1304,7 +1306,7 @@ Feil_Renamed:
         myDS.Tables.Clear()
         VelgPB.Enabled = False
         Call HentData()
-        myDS.Tables.Add(Me.ugOverview.DataSource)
+        If Me.ugOverview.DataSource IsNot Nothing Then myDS.Tables.Add(Me.ugOverview.DataSource)
         VelgPB.Enabled = True
 
     End Sub
@@ -1416,6 +1418,7 @@ Feil:
 
         Dim excel As New OPUS.UI.Main.ExcelExporter
         Dim orgDataSource As DataTable = CType(ugOverview.DataSource, DataTable)
+        If orgDataSource Is Nothing Then Exit Sub
         Dim newDataSource As DataTable = ReCreateDataTable()
         newDataSource = FillDataTable(newDataSource)
         InitSummaryRow(False)
