@@ -36,6 +36,7 @@ Friend Class frmOverfor
         Dim strSQL As String
         Dim MyTrans As ADODB.Connection
         Dim MyRec As ADODB.Recordset
+        Dim strErr As String
 
         If ShowWarningQuestion("Er du sikker på at du vil angre siste overføring til fil?" & vbCrLf & "Data som angres tas med i neste oppretting av fil.") = DialogResult.Yes Then
             MyTrans = New ADODB.Connection
@@ -68,10 +69,14 @@ Friend Class frmOverfor
 
         Exit Sub
 errHandler:
+        strErr = Err.Description
         On Error Resume Next
+        MyRec.Close()
+        MyRec = Nothing
         MyTrans.RollbackTrans()
         MyTrans.Close()
         MyTrans = Nothing
+        ShowError(Me, strErr)
     End Sub
 
     Private Sub cmdFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFile.Click
@@ -1237,34 +1242,34 @@ decrypt:
                 xmlFileByteArray6 = CType(MyRec.Fields("OutputFile6").Value, Byte())
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile7").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile7").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile7").Value, Byte()))
             End If
 
             If Not IsDBNull(MyRec.Fields("OutputFile8").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile8").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile8").Value, Byte()))
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile9").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile9").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile9").Value, Byte()))
             End If
 
             If Not IsDBNull(MyRec.Fields("OutputFile10").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile10").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile10").Value, Byte()))
             End If
 
             If Not IsDBNull(MyRec.Fields("OutputFile11").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile11").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile11").Value, Byte()))
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile12").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile12").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile12").Value, Byte()))
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile13").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile13").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile13").Value, Byte()))
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile14").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile14").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile14").Value, Byte()))
             End If
             If Not IsDBNull(MyRec.Fields("OutputFile15").Value) Then
-                xmlFileByteArray6 = CType(MyRec.Fields("OutputFile15").Value, Byte())
+                xmlFileByteArray6 = AppendBytes(xmlFileByteArray6, CType(MyRec.Fields("OutputFile15").Value, Byte()))
             End If
 
             MyRec.MoveNext()
@@ -1273,6 +1278,14 @@ decrypt:
         MyRec = Nothing
 
     End Sub
+
+    Private Function AppendBytes(ByVal first() As Byte, ByVal second() As Byte) As Byte()
+        If first Is Nothing Then Return second
+        Dim result(first.Length + second.Length - 1) As Byte
+        first.CopyTo(result, 0)
+        second.CopyTo(result, first.Length)
+        Return result
+    End Function
 
     Private Sub SaveXmlToFile(xmlFileByteArray() As Byte, xmlFileByteArray2() As Byte, xmlFileByteArray3() As Byte, xmlFileByteArray4() As Byte, xmlFileByteArray5() As Byte, xmlFileByteArray6() As Byte)
         Dim strFilename As String
