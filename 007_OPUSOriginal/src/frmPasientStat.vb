@@ -730,6 +730,7 @@ err_HentData:
                     Case optBeh.Checked
                         sCriteria(X) = UpgradeSupport.LoadResString(3715) & cboBeh.SelectedValue.ToString
                 End Select
+                X = (CShort(X + 1))
             End With
 
 			Select Case Me.Tag
@@ -743,8 +744,12 @@ err_HentData:
 					
 					
                     If chkBox(cboCons.cchkDod).CheckState = CheckState.Checked Then
-                        sCriteria(X) = UpgradeSupport.LoadResString(3718)
-                        X = (CShort(X + 1))
+                        If X > 4 Then
+                            sCriteria(4) = sCriteria(4) & ", " & UpgradeSupport.LoadResString(3718)
+                        Else
+                            sCriteria(X) = UpgradeSupport.LoadResString(3718)
+                            X = (CShort(X + 1))
+                        End If
                     End If
                     If chkBox(cboCons.cchkSlutt).CheckState = CheckState.Checked Then
                         If X > 4 Then
@@ -764,8 +769,12 @@ err_HentData:
 					
 					
                     If chkBox(cboCons.cchkIkkeJrLinj).CheckState = CheckState.Checked Then
-                        sCriteria(X) = UpgradeSupport.LoadResString(3726)
-                        X = (CShort(X + 1))
+                        If X > 4 Then
+                            sCriteria(4) = sCriteria(4) & ", " & UpgradeSupport.LoadResString(3726)
+                        Else
+                            sCriteria(X) = UpgradeSupport.LoadResString(3726)
+                            X = (CShort(X + 1))
+                        End If
                     End If
                     If chkBox(cboCons.cchkITimebok).CheckState = CheckState.Checked Then
                         If X > 4 Then
@@ -968,7 +977,7 @@ err_PrintClick:
                 arrGrid(iNum, GridCons2.cFdato) = rst.Fields(dato).Value
             End If
 
-            If OPUS.BusinessLogic.Helpers.AddressProtection.HasAddressProtection(CByte(AddressProtection)) Then
+            If Not OPUS.BusinessLogic.Helpers.AddressProtection.HasAddressProtection(CByte(AddressProtection)) Then
                 arrGrid(iNum, GridCons2.cAdress) = IkkeNull(rst.Fields("Address1").Value) & " " & settPostNr(CStr(IkkeNull(rst.Fields("PostalCode").Value))) & " " & IkkeNull(rst.Fields("City").Value)
             End If
 
