@@ -322,6 +322,7 @@ cmdDown_Click_Error:
 cmdOK_Click_Error:
 
 
+        Me.Cursor = System.Windows.Forms.Cursors.Arrow
         MsgBox(Err.Number & " " & Err.Description & " " & Me.Name & ": cmdOK_Click")
     End Sub
 End Class
