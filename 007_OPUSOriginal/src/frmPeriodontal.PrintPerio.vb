@@ -46,9 +46,8 @@ Partial Friend Class frmPeriodontal
             myDp.YValues = value
             myDp.LegendText = ""
 
-            ' The red channel is current / 20, capped at 255. A value of 12 gives 0.6, which CInt
-            ' rounds to 1, so the colour is close to black; 255 is reached only at 5100.
-            clr = System.Drawing.Color.FromArgb(CInt(Math.Min((current / 20), 255)), 0, 0)
+            ' The red channel is current * 20, capped at 255. A value of 12 gives 240.
+            clr = System.Drawing.Color.FromArgb(Math.Min(CInt(current) * 20, 255), 0, 0)
             myDp.Backdrop = New DataDynamics.ActiveReports.Chart.BackdropItem(clr)
             mySerie.Points.Add(myDp)
         Next i
@@ -318,8 +317,10 @@ Partial Friend Class frmPeriodontal
                     .lblCustomer.Text = String.Join(vbCrLf, CustomerStr)
                 End If
                 If strLogoFilePath <> "" Then
-                    ' Image.FromFile keeps the file open for as long as the image exists.
-                    .imgLogo.Image = System.Drawing.Image.FromFile(strLogoFilePath)
+                    ' The file image is copied into a bitmap so the file is not kept open.
+                    Using imgFile As System.Drawing.Image = System.Drawing.Image.FromFile(strLogoFilePath)
+                        .imgLogo.Image = New System.Drawing.Bitmap(imgFile)
+                    End Using
                 End If
             End With
 
@@ -334,7 +335,7 @@ Partial Friend Class frmPeriodontal
                     rpt.strPDate6 = strPreDate(5)
                     rpt.bNotes = False
                     rpt.bDates = True
-                    rpt.imgData.Height = CSng(VB6.TwipsToPixelsX(6250))
+                    rpt.imgData.Height = CSng(6250 / 1440)
                     rpt.imgData.Image = ParodGraph1.Picture
                 Case clsUOPeriodontal.EnumView.opBarChart, clsUOPeriodontal.EnumView.opNrChart, clsUOPeriodontal.EnumView.opVisualTeeth
                     With rpt
@@ -511,8 +512,22 @@ Partial Friend Class frmPeriodontal
             End If
 
         Catch ex As Exception
-            ' Errors are not shown to the user; only the message goes to the console.
+            ' The message goes to the console and is shown to the user, and the form state is put back.
             Console.WriteLine(ex.Message)
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly)
+            SetFormOnTopStatus(True)
+            If (modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Or modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opToothHistory) AndAlso GraphPicWidth > 0 Then
+                With ParodGraph1
+                    If modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Then .HalfSize = bHalfsize
+                    .Width = CInt(VB6.TwipsToPixelsX(GraphPicWidth))
+                    .Height = CInt(VB6.TwipsToPixelsY(GraphPicHeight))
+                    .BarChartBackColour = CStr(PerioCol.MyParodSettings(ParodSettings.eBarChartBackColour).Value)
+                    .ToothHistoryBackColour = CStr(PerioCol.MyParodSettings(ParodSettings.eToothHistoryBackColour).Value)
+                End With
+            ElseIf modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opNrChart AndAlso GraphPicWidth > 0 Then
+                TDBNumbersChart.Width = CInt(VB6.TwipsToPixelsX(GraphPicWidth))
+                TDBNumbersChart2.Width = CInt(VB6.TwipsToPixelsX(GraphPicWidth2))
+            End If
         End Try
 
     End Sub
