@@ -192,6 +192,7 @@ Partial Friend Class frmPeriodontal
                     End If
                 End With
             Case clsUOPeriodontal.EnumView.opLineChart
+                intOldTop = toolStripParod2.Top + toolStripParod2.Height + 10
                 sglOldTop = (PixelsToTwipsY(Me.Height - (intOldTop) - 50)) \ 2 - 40
                 sglOldLeft = 25
                 sglOldWidth = PixelsToTwipsX(Me.Width) - 50
@@ -201,7 +202,7 @@ Partial Friend Class frmPeriodontal
 
                 _ChartJaw_0.Width = CShort(TwipsToPixelsX(sglOldWidth))
                 _ChartJaw_0.Height = CInt(TwipsToPixelsY(sglOldTop))
-                _ChartJaw_0.Top = CInt(TwipsToPixelsY(intOldTop))
+                _ChartJaw_0.Top = intOldTop
                 _ChartJaw_0.Left = CInt(TwipsToPixelsX(sglOldLeft))
 
                 _ChartJaw_1.Width = CShort(TwipsToPixelsX(sglOldWidth))
@@ -234,7 +235,7 @@ Partial Friend Class frmPeriodontal
 
                     lngNewTop = CInt(PixelsToTwipsY(TabStrip1.Top) + 400)
                     sglOldHeight = PixelsToTwipsX(TabStrip1.Height - (50 + 25))
-                    sglOldLeft = TwipsToPixelsX(((PixelsToTwipsX(TabStrip1.Width) - sglBaseWidth) \ 2) + PixelsToTwipsX(TabStrip1.Left))
+                    sglOldLeft = TwipsToPixelsX(((PixelsToTwipsX(TabStrip1.Width) - PixelsToTwipsX(sglBaseWidth)) \ 2) + PixelsToTwipsX(TabStrip1.Left))
                     .Width = CInt(sglBaseWidth)
                     .Height = CInt(TwipsToPixelsY(sglOldHeight / 2))
                     .Left = CInt(sglOldLeft)
