@@ -92,12 +92,13 @@ Partial Friend Class frmPeriodontal
                     intMarkTooth = intMarkTooth + 1
                 End If
         End Select
-        ' The cursor is reset only after the history is shown; Exit Sub keeps the success path out
+        ' On success the cursor is reset after the history is shown; Exit Sub keeps the success path out
         ' of ErrorHandler.
         ShowToothHistory( False)
         Me.Cursor = Windows.Forms.Cursors.Default
         Exit Sub
 ErrorHandler:
+        Me.Cursor = Windows.Forms.Cursors.Default
         Call ShowMessage(Err, "cmdNext_click")
     End Sub
 
@@ -132,6 +133,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        Me.Cursor = Windows.Forms.Cursors.Default
         Call ShowMessage(Err, "cmdPrevious_click")
     End Sub
 End Class
