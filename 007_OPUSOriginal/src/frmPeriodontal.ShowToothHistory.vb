@@ -290,8 +290,12 @@ ErrorHandler:
 									strToothHistory(9, intPlakeAndSupPos + 3) = PerioCol.ConvValFromDB(.Depth(CInt(Val(CStr(BTooth.EnumSurface.opL)))))
 
 								' The columns follow varArray's order: DB, B, MB, DL, L, ML when
-								' the first examination is registered with 6 points.
+								' the first examination is registered with 6 points, and also when
+								' its surface list holds fewer than six entries.
 								Case Else  '6 point registration
+									If UBound(varArray) < 5 Then
+										varArray = New Object() {EnumSurface.opDB, EnumSurface.opB, EnumSurface.opMB, EnumSurface.opDL, EnumSurface.opL, EnumSurface.opML}
+									End If
 
 									strToothHistory(6, intPlakeAndSupPos + 0) = PerioCol.ConvValFromDB(.Ret(CInt(Val(varArray(0)))))
 									strToothHistory(6, intPlakeAndSupPos + 1) = PerioCol.ConvValFromDB(.Ret(CInt(Val(varArray(1)))))
