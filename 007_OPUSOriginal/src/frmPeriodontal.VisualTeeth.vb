@@ -420,13 +420,13 @@ ErrorGetSurfaceName:
                                     strData(lngCnt) = PerioCol.ConvValFromDB(obTooth.Pocket(CInt(Val(CStr(vTempIndex)))))
 
                                     'Check if to compare and get from Original DB.
-                                    If PerioCol.Count > 1 And TabStrip1.SelectedIndex < TabStrip1.TabPages.Count Then
+                                    If PerioCol.Count > 1 And TabStrip1.SelectedIndex < TabStrip1.TabPages.Count - 1 Then
                                         ' This compares with the exam on the next tab.
                                         ' strCompareData gets the same index for the same tooth
                                         ' surface as strData.
                                         strCompareData(lngCnt) = PerioCol.ConvValFromDB(PerioCol.Item(TabStrip1.TabPages.Item(TabStrip1.SelectedIndex + 1).Tag).Item(vToothArr(k)).Pocket(CInt(Val(CStr(vTempIndex)))))
                                     Else
-                                        ' When there is only one exam, the compare data equals the
+                                        ' With only one exam, or on the last tab, the compare data equals the
                                         ' exam's own data, so no pocket differs.
                                         strCompareData(lngCnt) = strData(lngCnt)
                                     End If
