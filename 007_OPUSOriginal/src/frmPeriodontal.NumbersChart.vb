@@ -553,6 +553,8 @@ pErr:
         ' Keeps intTabIndex on the current selection even after a failure.
         intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
         Dim s As String = "TabStrip1_Click"
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        PerformanceLogger.Instance.FeatureEnded("TabStrip1_ClickEvent")
         ShowMessage(Err, s)
     End Sub
 
