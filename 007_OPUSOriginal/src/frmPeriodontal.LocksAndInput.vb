@@ -186,6 +186,7 @@ Partial Friend Class frmPeriodontal
         ParodGraph1.Refresh()
         Exit Sub
 ErrHandler:
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         Call ShowMessage(Err, "UserInputData")
         Exit Sub
     End Sub
