@@ -449,6 +449,7 @@ Partial Friend Class frmPeriodontal
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Exit Sub
 ErrParodGraph1_MouseDown:
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         ShowMessage(Err, "ParodGraph1_MouseDown")
     End Sub
 
@@ -503,6 +504,7 @@ ErrCopyLatestRegistration:
     ''' </summary>
     Private Sub SaveData()
         On Error GoTo ErrSaveData
+        bSaveDataFailed = False
         With objUOPeriodontal
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             If IsPerioNew() = True Then
@@ -530,8 +532,12 @@ ErrCopyLatestRegistration:
         End With
         Exit Sub
 ErrSaveData:
+        bSaveDataFailed = True
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ShowMessage(Err, "SaveData")
     End Sub
+
+    Private bSaveDataFailed As Boolean
 
     Private Sub mnuToolsOptions_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuToolsOptions.Click
         Dim oFrm As frmPeriodontalOptions
@@ -584,6 +590,7 @@ ErrSaveData:
         bOptions = oFrm.bOptions
         ' Drops the dialog's reference to the shared collection once the dialog is done with it.
         oFrm.PerioCol = Nothing
+        oFrm.Dispose()
         oFrm = Nothing
         SetFormOnTopStatus(True)
     End Sub
@@ -619,6 +626,7 @@ ErrSaveData:
         ' Only SaveData runs here, with no reload, because the form closes straight after.
         SaveData()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        If bSaveDataFailed = True Then Exit Sub
         ' Every close path sets okToClose before calling Close.
         okToClose = True
         Close()
@@ -630,6 +638,7 @@ ErrSaveData:
     Private Sub Save()
 
         SaveData()
+        If bSaveDataFailed = True Then Exit Sub
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         Dim lngToActivate As Integer
