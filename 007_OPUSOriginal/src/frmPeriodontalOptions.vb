@@ -32,8 +32,7 @@ Private Sub cmdBarChartBC_Click(ByVal eventSender As System.Object, ByVal eventA
         ' Every picker shares ColorDialog1, so it opens on the colour last chosen anywhere on this
         ' form.
         CD = ColorDialog1
-		CD.ShowDialog()
-		Me.txtBarChartBC.BackColor = CD.Color
+		If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtBarChartBC.BackColor = CD.Color
 		
 		Exit Sub
 ' Any failure sets this box back to its default colour.
@@ -45,8 +44,7 @@ Private Sub cmdBarChartBCC_Click(ByVal eventSender As System.Object, ByVal event
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtBarChartBCC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtBarChartBCC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -57,8 +55,7 @@ Private Sub cmdBarChartTC_Click(ByVal eventSender As System.Object, ByVal eventA
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtBarChartTC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtBarChartTC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -75,8 +72,7 @@ Private Sub cmdToothHistoryBC_Click(ByVal eventSender As System.Object, ByVal ev
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtToothHistoryBC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtToothHistoryBC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -87,8 +83,7 @@ Private Sub cmdToothHistoryBCC_Click(ByVal eventSender As System.Object, ByVal e
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtToothHistoryBCC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtToothHistoryBCC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -99,8 +94,7 @@ Private Sub cmdToothHistoryTC_Click(ByVal eventSender As System.Object, ByVal ev
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtToothHistoryTC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtToothHistoryTC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -117,8 +111,7 @@ Private Sub cmdNumbersChartBC_Click(ByVal eventSender As System.Object, ByVal ev
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtNumbersChartBC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtNumbersChartBC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -129,8 +122,7 @@ Private Sub cmdNumbersChartBCC_Click(ByVal eventSender As System.Object, ByVal e
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtNumbersChartBCC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtNumbersChartBCC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -141,8 +133,7 @@ Private Sub cmdNumbersChartTC_Click(ByVal eventSender As System.Object, ByVal ev
         Dim CD As System.Windows.Forms.ColorDialog
         On Error GoTo ErrHandler
         CD = ColorDialog1
-        CD.ShowDialog()
-        Me.txtNumbersChartTC.BackColor = CD.Color
+        If CD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Me.txtNumbersChartTC.BackColor = CD.Color
 
         Exit Sub
 ErrHandler: 
@@ -167,7 +158,7 @@ Private Sub chkBlood_CheckStateChanged(ByVal eventSender As System.Object, ByVal
 				Me.chkPLIGI.Enabled = False
 				Me.fraPLIGI.Enabled = False
 			End If
-			Me.fraPLIGI.Enabled = False
+			Me.fraPLIGI.Enabled = (Me.chkPlaque.CheckState = System.Windows.Forms.CheckState.Checked)
 			Me.chkVisual.Enabled = False
 		End If
 	End Sub
@@ -340,13 +331,13 @@ Private Sub Translate()
 			
 			' Visual and Inv are applied before their parent boxes, since a disabled control can
 			' still hold a value.
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Visual).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Visual) = True Then
 				Me.chkVisual.CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				Me.chkVisual.CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Inv).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Inv) = True Then
 				Me.optAdvanced.Checked = True
 			Else
 				Me.optSimple.Checked = True
@@ -355,43 +346,43 @@ Private Sub Translate()
 			' Boxes start unchecked from the designer, so only True needs applying. Checking
 			' Plaque, Bleeding or Inv fires their CheckStateChanged handlers, which enable the
 			' dependent groups.
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Plaque).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Plaque) = True Then
 				Me.chkPlaque.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Bleeding).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Bleeding) = True Then
 				Me.chkBlood.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Ret).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Ret) = True Then
 				Me.chkRet.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.Mob).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.Mob) = True Then
 				Me.chkMob.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.DoInv).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.DoInv) = True Then
 				Me.chkInv.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.PLIGI).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.PLIGI) = True Then
 				Me.chkPLIGI.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.DoSuppuration).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.DoSuppuration) = True Then
 				Me.chkSuppuration.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.SubCalculus).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.SubCalculus) = True Then
 				Me.chkSubCalculus.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 			
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.SupraCalculus).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.SupraCalculus) = True Then
 				Me.chkSupraCalculus.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 
-			If CBool(.MyParodSettings(OPUS.Main.ParodSettings.DoVoxit).Value) = True Then
+			If ParodSettingIsTrue(OPUS.Main.ParodSettings.DoVoxit) = True Then
 				Me.chkVoxit.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 
@@ -408,6 +399,12 @@ Private Sub Translate()
                 Case BPerios.EnumRegisterMethod.opPerioProbe
                     Me.optMethod(4).Checked = True
 			End Select
+
+			' The caller checks the button of the examination's point count before the form loads;
+			' a change away from it asks before the measurements are cleared.
+			For intIndex As Short = 0 To 2
+				If Me.optSurface(intIndex).Checked Then intSurface = intIndex
+			Next
 		End With
 
         ' Cleared last so that option changes made while filling the form never trigger the
@@ -415,6 +412,12 @@ Private Sub Translate()
         bLoading = False
 	End Sub
 
+	' Reads a Boolean setting. A missing or unconvertible value gives False.
+	Private Function ParodSettingIsTrue(ByVal Setting As OPUS.Main.ParodSettings) As Boolean
+		On Error Resume Next
+		ParodSettingIsTrue = False
+		ParodSettingIsTrue = CBool(PerioCol.MyParodSettings(Setting).Value)
+	End Function
 Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 
 		' A failure on one setting does not stop the rest from being assigned, or the group from
