@@ -240,6 +240,7 @@ ErrLabel:
 			Dialog.opEnumOwner = intOwner
 			Dialog.objUOPreDef = objUOPreDef
 			Dialog.ShowDialog()
+			Dialog.Dispose()
 			
 			Call GetData()
 			bDirty = False
