@@ -511,6 +511,8 @@ PROC_ERR:
 PROC_ERR:
         VisErr("frmQueryAuditDB, GetAuditData")
         Err.Clear()
+        If rs IsNot Nothing AndAlso CInt(rs.State) = CInt(ObjectStateEnum.adStateOpen) Then rs.Close()
+        rs = Nothing
 
     End Sub
 
@@ -772,10 +774,10 @@ PROC_ERR:
         ' event in _excludedEvents. Iceland and Sweden drop the Norway list. Every other country
         ' drops the Iceland and Sweden lists.
         If _opusCountry = OpusCountry.Iceland Then
-            _excludedEvents.AddRange(_includedOnlyIceland)
+            _excludedEvents.AddRange(_includedOnlySweden)
             _excludedEvents.AddRange(_includedOnlyNorway)
         ElseIf _opusCountry = OpusCountry.Sweden Then
-            _excludedEvents.AddRange(_includedOnlySweden)
+            _excludedEvents.AddRange(_includedOnlyIceland)
             _excludedEvents.AddRange(_includedOnlyNorway)
         Else
             _excludedEvents.AddRange(_includedOnlyIceland)
