@@ -88,6 +88,7 @@ Friend Class frmRecordInfo
 				Me.chkObs.Visible = False
 			End If
 		End If
+		rs_temp.Close()
 
 		Me.txtRecordText.Text = DataKonv.IkkeNull(objJr.rs.Fields("Tekst").Value)
 		Me.chkJournalFinished.Checked = DataKonv.IkkeNullBool(objJr.rs.Fields("JournalFinished").Value)
