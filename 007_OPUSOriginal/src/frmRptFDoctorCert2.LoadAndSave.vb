@@ -147,10 +147,10 @@ Partial Class frmRptFDoctorCert2
             Else
                 lblPhone.Text = objPas.PhoneMobile
             End If
-            txtEmployeer.Text = objPas.YrkeArbeidssted
+            txtEmployeer.Text = objPas.CompanyName
             ' These patient-based defaults for employer and occupation are replaced by the saved
             ' report's values when ReportId is set.
-            txtOccupation.Text = objPas.CompanyName
+            txtOccupation.Text = objPas.YrkeArbeidssted
         End If
 
         If ReportId <> 0 Then
@@ -326,7 +326,6 @@ Partial Class frmRptFDoctorCert2
             Exit Function
         Else
             SaveData = Me.UpdateReport(ReportId, _journalRowId)
-            SaveData = True
             Exit Function
         End If
 
@@ -374,7 +373,6 @@ ErrorHandler:
             If newCon IsNot Nothing Then
                 newCon.RollbackTrans()
             End If
-            newCon = Nothing
         Finally
             If newCon IsNot Nothing Then
                 newCon.Close()
@@ -416,7 +414,6 @@ ErrorHandler:
             If updateCon IsNot Nothing Then
                 updateCon.RollbackTrans()
             End If
-            updateCon = Nothing
         Finally
             If updateCon IsNot Nothing Then
                 updateCon.Close()
