@@ -349,7 +349,7 @@ Partial Class frmRptTHD
                 Dim listOfClinicsLibretto As New List(Of Integer)
 
                 ' The copied table keeps its name and must be called "Table1". Otherwise the loop
-                ' throws and the empty catch ends the export with no message.
+                ' throws and the catch ends the export with an error message.
                 For Each dataRow As DataRow In dsTransfer.Tables("Table1").Rows
                     Dim patientId As Integer = 0
                     Dim clinicId As Integer = 0
@@ -384,7 +384,7 @@ Partial Class frmRptTHD
             End If
 
         Catch ex As Exception
-
+            UI.General.UserMessage.ShowError("Export av Symfoni ej ok. " & ex.Message)
         End Try
 
     End Sub
@@ -399,7 +399,7 @@ Partial Class frmRptTHD
                 lblLibrettoStatus.Text = ""
 
                 ' Both date boxes are parsed even when the year option is chosen, so they must
-                ' hold valid dates either way, or the catch ends the export silently.
+                ' hold valid dates either way, or the catch ends the export with an error message.
                 Dim dFromDate As DateTime = DateTime.Parse(_cboDato_0.Text)
                 Dim dToDate As DateTime = DateTime.Parse(_cboDato_1.Text)
                 Dim dsTransfer As New DataSet
@@ -477,7 +477,7 @@ Partial Class frmRptTHD
             End If
 
         Catch ex As Exception
-
+            UI.General.UserMessage.ShowError("Export för Barn 2011 US-data ej ok. " & ex.Message)
         End Try
     End Sub
 
