@@ -213,7 +213,7 @@ Partial Friend Class frmRptTHD
                 End If
             End If
         Catch ex As Exception
-
+            HandleError(ex)
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Partial Friend Class frmRptTHD
                 End If
             End If
         Catch ex As Exception
-
+            HandleError(ex)
         End Try
     End Sub
 
@@ -399,11 +399,11 @@ Partial Friend Class frmRptTHD
                             ' Only a four-character year sets the report period. Otherwise the
                             ' generator's start and end stay as they were.
                             If strAr.ToString.Length = 4 Then
-                                ' This string is parsed in the current culture's date order. A
-                                ' parse failure lands in the catch below, which shows a message,
-                                ' and the write still runs afterwards.
-                                Dim fromDate As DateTime = DateTime.Parse("01-01-" & strAr.ToString)
-                                Dim toDate As DateTime = DateTime.Parse("12-31-" & strAr.ToString)
+                                ' The dates are built from the year number, independent of the
+                                ' culture's date order. A failure lands in the catch below, which
+                                ' shows a message, and the write still runs afterwards.
+                                Dim fromDate As DateTime = New DateTime(CInt(strAr.ToString), 1, 1)
+                                Dim toDate As DateTime = New DateTime(CInt(strAr.ToString), 12, 31)
                                 _librettoXmlGenerator.ReportStartYear = fromDate
                                 _librettoXmlGenerator.ReportEndYear = toDate
                             End If
