@@ -518,7 +518,7 @@ Partial Friend Class frmRptTHD
             If String.IsNullOrWhiteSpace(item.IdHelpString) Then
                 schoolIdList.Add(item.ID)
             Else
-                schoolDistrictAreaList.Add(item.IdHelpString)
+                schoolDistrictAreaList.Add("'" & Replace(item.IdHelpString, "'", "''") & "'")
             End If
         Next
 

@@ -22,4 +22,14 @@ Public Class OralHealthReportFilterTests
         End Using
     End Sub
 
+    ' A school imported with its district area (the area in IdHelpString) is matched by that text, quoted in the query.
+    <Fact>
+    Public Sub ChosenDistrictAreaIsQuotedInTheSchoolQuery()
+        Using f As New frmRptTHD()
+            f.lstSchool.Items.Add(New CboItemOpus(0, "School", "0301-12"))
+            Dim sql As String = CStr(GetType(frmRptTHD).GetMethod("GetSchoolQuery", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {""}))
+            Assert.Contains("SchoolDistrictArea IN ('0301-12')", sql)
+        End Using
+    End Sub
+
 End Class
