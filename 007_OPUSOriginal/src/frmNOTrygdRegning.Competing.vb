@@ -421,6 +421,7 @@ Partial Public Class frmNOTrygdRegning
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
             End If
 
+            rst2.Close()
             rst2 = Nothing
 
 
@@ -1199,6 +1200,7 @@ ErrH:
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            oRs.Close()
             oRs = Nothing
             ' Loads every journal line of that settlement except codes 32000, 32001 and 22400.
             sSQL = "SELECT * FROM Journal WHERE InsuranceSystem=" & CInt(InsuranceSystem) & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
