@@ -324,6 +324,7 @@ Partial Friend Class frmNOTrygdRegning
 			Else
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			Rs.Close()
 			Rs = Nothing
 
 			' For an existing claim, its lines are found through TVRID, which is set above from
