@@ -540,6 +540,7 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            rs.Close()
             rs = Nothing
 
             ' just copy details from the old journal
