@@ -449,6 +449,7 @@ Partial Class frmNOTrygdRegning
 						MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 					End If
 					Sql = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & CStr(lTVRID) & " AND Kode NOT IN (32000,32001,22400)"
+					rs.Close()
 					rs = Nothing
 				End If
 
