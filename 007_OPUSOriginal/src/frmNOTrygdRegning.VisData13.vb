@@ -374,6 +374,7 @@ Partial Friend Class frmNOTrygdRegning
 			Else
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			rs.Close()
 			rs = Nothing
 			
 			tKode = "SELECT * FROM Journal WHERE InsuranceSystem=" & CInt(InsuranceSystem) & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
