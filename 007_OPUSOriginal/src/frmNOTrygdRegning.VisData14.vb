@@ -468,6 +468,7 @@ Partial Friend Class frmNOTrygdRegning
 
 			End If
 
+			sqlQuery.Close()
 			sqlQuery = Nothing
 			' Journal codes 32000, 32001 and 22400 are left out of the listed lines.
 			s = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
