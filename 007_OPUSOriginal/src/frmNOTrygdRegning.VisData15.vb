@@ -609,6 +609,7 @@ Partial Friend Class frmNOTrygdRegning
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
+            TK.Close()
             TK = Nothing
             ' Saved claims take every line attached to the header, with no debit, date or coverage
             ' filter. There is no ORDER BY, so rows come in the order the database returns them.
