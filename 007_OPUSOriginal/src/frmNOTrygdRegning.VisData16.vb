@@ -465,6 +465,7 @@ Partial Class frmNOTrygdRegning
                 lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            D55.Close()
             D55 = Nothing
 
             ' The claim's own lines, excluding codes 32000, 32001 and 22400.
