@@ -413,6 +413,7 @@ Partial Friend Class frmNOTrygdRegning
 			Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			rs.Close()
 			rs = Nothing
 			'Henter SQL for regning
             d = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
