@@ -421,6 +421,7 @@ Partial Friend Class frmNOTrygdRegning
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
             End If
 
+            rsTKassen.Close()
             rsTKassen = Nothing
 
 
