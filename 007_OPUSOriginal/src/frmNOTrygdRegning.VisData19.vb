@@ -392,6 +392,7 @@ Partial Friend Class frmNOTrygdRegning
 				' lTVRID keeps its earlier value here, and the line query below uses it.
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			RsRegn.Close()
 			RsRegn = Nothing
 			SQLogg = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
 		End If
