@@ -457,6 +457,7 @@ Partial Friend Class frmNOTrygdRegning
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
+            RsT.Close()
             RsT = Nothing
             ' Lines of the saved claim, found by TVRID, leaving out codes 32000, 32001 and 22400.
             sqlSt = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
