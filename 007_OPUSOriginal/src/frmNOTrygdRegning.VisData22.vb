@@ -461,6 +461,7 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            RC.Close()
             RC = Nothing
 
             ' Lines already attached to the claim are reloaded, except codes 32000, 32001 and
