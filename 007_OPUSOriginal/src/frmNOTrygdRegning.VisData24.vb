@@ -392,6 +392,7 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            rs2.Close()
             rs2 = Nothing
             ' Codes 32000, 32001 and 22400 are never shown in the grid of a stored claim.
             SQL = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
