@@ -453,6 +453,7 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            Rs.Close()
             Rs = Nothing
 
             ' Lines with codes 32000, 32001 and 22400 are left out of an existing claim's grid.
