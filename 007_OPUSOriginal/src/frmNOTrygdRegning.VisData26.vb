@@ -445,6 +445,7 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            RS.Close()
             RS = Nothing
 
             ' Lines of the loaded settlement with these Kode values are not shown in the grid.
