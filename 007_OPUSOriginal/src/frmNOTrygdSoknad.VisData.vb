@@ -85,6 +85,8 @@ Partial Friend Class frmNOTrygdSoknad
 		If SoknID = 0 Then
 			Select Case SoknadType
 				Case Norsk.OpusNRefType.Ref0
+					AdoCon.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case Norsk.OpusNRefType.Ref7
 					' The last bound must cover the highest column index the loop writes: 11 for
@@ -131,7 +133,11 @@ Partial Friend Class frmNOTrygdSoknad
 			' TVRID ends the load. Without it, only lines with no TVRID are taken.
 			If RegnID > 0 Then
 				TilSoeke = sqlGet("SELECT TVRID FROM Journal WHERE ID = " & RegnID, False, AdoCon)
-				If TilSoeke = 0 Then Exit Sub 
+				If TilSoeke = 0 Then
+					AdoCon.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+					Exit Sub
+				End If
 				SQL1 = " AND Journal.TVRID = " & TilSoeke
 			Else
 				SQL1 = " AND Journal.TVRID IS NULL"
@@ -231,6 +237,9 @@ Partial Friend Class frmNOTrygdSoknad
 				
 				Select Case SoknadType
 					Case Norsk.OpusNRefType.Ref0
+						Rs.Close()
+						AdoCon.Close()
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case Norsk.OpusNRefType.Ref7
 						arrGrid.ReDim(0, 0, 0, 13)
