@@ -39,8 +39,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2008 claims use columns 0 to 11 whatever RefType is passed.
             lCols = 11
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -62,8 +63,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2013 claims use columns 0 to 12 whatever RefType is passed.
             lCols = 12
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -85,8 +87,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2014 claims use columns 0 to 13 whatever RefType is passed.
             lCols = 13
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -407,11 +410,9 @@ Feil:
                     lCols = 12
             End Select
 
+            .Columns.Clear()
             For i = 0 To lCols
-                ' Columns.Add returns the new column's index, and assigning it to i ties the loop
-                ' to the grid's column count. On an empty grid i keeps its value and the loop adds
-                ' lCols + 1 columns. Columns already present make it skip ahead.
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
