@@ -30,6 +30,7 @@ Partial Friend Class frmIsTrygdSoknad
                 Case Else
                     intMax = 12
             End Select
+            .Columns.Clear()
             For i = 0 To intMax
                 .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next i
