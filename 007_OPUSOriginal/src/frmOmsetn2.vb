@@ -299,7 +299,9 @@ ErrorHandler:
             Do While Not rs.EOF
 
                 cboKlinikk.Items.Add(New VB6.ListBoxItem(CStr(rs.Fields("Navn").Value), CInt(rs.Fields("KlinikID").Value)))
+                Err.Clear()
                 rs.MoveNext()
+                If Err.Number <> 0 Then Exit Do
 
             Loop
             ' The first entry is selected only when at least one clinic exists.
