@@ -99,7 +99,9 @@ Friend Class Utestående
         If Not KlinikkRS.EOF Then
             While Not KlinikkRS.EOF
                 cboKlinikk.Items.Add(New VB6.ListBoxItem(CStr(KlinikkRS.Fields("Navn").Value), CInt(KlinikkRS.Fields("KlinikID").Value)))
+                Err.Clear()
                 KlinikkRS.MoveNext()
+                If Err.Number <> 0 Then Exit While
             End While
         End If
         ' With no clinic rows, the list keeps only the placeholder, which is still selected.
