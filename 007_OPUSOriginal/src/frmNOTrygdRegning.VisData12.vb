@@ -446,6 +446,7 @@ Partial Class frmNOTrygdRegning
 							Next
 						End If
 					Else
+						lTVRID = 0
 						MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 					End If
 					Sql = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & CStr(lTVRID) & " AND Kode NOT IN (32000,32001,22400)"
@@ -470,7 +471,7 @@ Partial Class frmNOTrygdRegning
 				System.Windows.Forms.Application.DoEvents()
 				rs2 = New ADODB.Recordset
 				rs2.Open(Sql, cnSik, 0, 1)
-				If Not rs2.EOF Then
+				If rs2.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not rs2.EOF Then
 					Do While Not rs2.EOF
 
 						' Only the first MaxLines lines go into the grid, but Teller counts them
