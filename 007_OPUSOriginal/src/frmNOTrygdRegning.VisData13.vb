@@ -78,6 +78,9 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case iRegnType
 				Case 0
+					tAdo.Close()
+					tAdo = Nothing
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18
 					arrGrid.ReDim(0, 0, 0, 12)
@@ -256,6 +259,11 @@ Partial Friend Class frmNOTrygdRegning
 				
 				Select Case iRegnType
 					Case 0
+						rs.Close()
+						rs = Nothing
+						tAdo.Close()
+						tAdo = Nothing
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case 3, 4, 5, 9, 11, 12, 14 To 24
 						arrGrid.ReDim(0, 0, 0, 12)
@@ -729,6 +737,11 @@ Partial Friend Class frmNOTrygdRegning
 		
 ' Errors anywhere above end here and are reported under this method's name.
 ErrorHandler: 
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		If Not rs Is Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+		rs = Nothing
+		If Not tAdo Is Nothing AndAlso tAdo.State <> ADODB.ObjectStateEnum.adStateClosed Then tAdo.Close()
+		tAdo = Nothing
 		ErrMod.VisErr("frmNOTrygdRegning.VisData13")
 	End Sub
 
