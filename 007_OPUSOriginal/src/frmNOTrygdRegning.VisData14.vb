@@ -86,6 +86,8 @@ Partial Friend Class frmNOTrygdRegning
 			Select Case RegnType
 
 				Case 0
+					lokalCon.Close()
+					System.Windows.Forms.Cursor.Current = Cursors.Default
 					Exit Sub
 
 				Case 7, 16, 18
@@ -291,6 +293,9 @@ Partial Friend Class frmNOTrygdRegning
 				Select Case RegnType
 
 					Case 0
+						sqlQuery.Close()
+						lokalCon.Close()
+						System.Windows.Forms.Cursor.Current = Cursors.Default
 						Exit Sub
 
 					Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
@@ -840,6 +845,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 ErrorHand:
 		ErrMod.VisErr("frmNOTrygdRegning.VisData14")
+		If Not sqlQuery Is Nothing AndAlso sqlQuery.State <> ADODB.ObjectStateEnum.adStateClosed Then sqlQuery.Close()
+		If Not sqlQ2 Is Nothing AndAlso sqlQ2.State <> ADODB.ObjectStateEnum.adStateClosed Then sqlQ2.Close()
+		If Not lokalCon Is Nothing AndAlso lokalCon.State <> ADODB.ObjectStateEnum.adStateClosed Then lokalCon.Close()
+		System.Windows.Forms.Cursor.Current = Cursors.Default
 	End Sub
 
 End Class
