@@ -83,6 +83,8 @@ Partial Friend Class frmNOTrygdRegning
                 Case 0 'Forløpig oppgjør
                     ' Nothing is loaded for a provisional settlement. The fields cleared above
                     ' remain empty.
+                    cnn.Close()
+                    System.Windows.Forms.Cursor.Current = Cursors.Default
                     Exit Sub
 
                 Case 7, 16, 18 'Spesialtilsagn/stønad
@@ -281,6 +283,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = DataKonv.IkkeNullTall(rsTKassen.Fields("ID").Value)
                 Select Case RT
                     Case 0 'Forløpig oppgjør
+                        rsTKassen.Close()
+                        cnn.Close()
+                        System.Windows.Forms.Cursor.Current = Cursors.Default
                         Exit Sub
 
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24 'ortodonti primær/sekundærregning m.m.
@@ -780,6 +785,10 @@ Partial Friend Class frmNOTrygdRegning
 
         '------------
 VisDataErr:
+        If Not rsJournal Is Nothing AndAlso rsJournal.State = ADODB.ObjectStateEnum.adStateOpen Then rsJournal.Close()
+        If Not rsTKassen Is Nothing AndAlso rsTKassen.State = ADODB.ObjectStateEnum.adStateOpen Then rsTKassen.Close()
+        If Not cnn Is Nothing AndAlso cnn.State = ADODB.ObjectStateEnum.adStateOpen Then cnn.Close()
+        System.Windows.Forms.Cursor.Current = Cursors.Default
         VisErr("frmNOTrygdRegning.VisData18")
 
     End Sub
