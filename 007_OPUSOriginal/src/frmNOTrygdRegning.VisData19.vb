@@ -82,6 +82,8 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case RegnType
 				Case 0 ' Avbryter
+					sCon.Close()
+					Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18
 					arrGrid.ReDim(0, 0, 0, 12)
@@ -267,6 +269,9 @@ Partial Friend Class frmNOTrygdRegning
 				lTVRID = CInt(IkkeNullTall(RsRegn.Fields("ID").Value))
 				Select Case RegnType
 					Case 0 ' Avbryter
+						RsRegn.Close()
+						sCon.Close()
+						Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24 ' Alle som har fått egne journalskjema
 						arrGrid.ReDim(0, 0, 0, 12)
@@ -707,6 +712,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 ERR_DE: 
 		Call VisErr("frmNOTrygdRegning.VisData19")
+		If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+		If Not RsRegn Is Nothing AndAlso RsRegn.State = ADODB.ObjectStateEnum.adStateOpen Then RsRegn.Close()
+		If Not sCon Is Nothing AndAlso sCon.State = ADODB.ObjectStateEnum.adStateOpen Then sCon.Close()
+		Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 
 End Class
