@@ -74,6 +74,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case intRegnType
                 Case 0
                     ' Type 0 loads nothing and leaves the grid as it was.
+                    cnADO.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     arrGrid.ReDim(0, 0, 0, 12)
@@ -88,6 +90,7 @@ Partial Friend Class frmNOTrygdRegning
                         txtICD10.Text = BStr(rsD.Fields("ICD10").Value)
                         txtDiagnose.Text = BStr(rsD.Fields("Tekst").Value)
                     End If
+                    rsD.Close()
 
                     If intRegnType = 7 Then
                         If lstDekningsgrad08.SelectedIndex > -1 Then
@@ -280,6 +283,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(rsRegn.Fields("ID").Value)
                 Select Case intRegnType
                     Case 0
+                        rsRegn.Close()
+                        cnADO.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -765,6 +771,9 @@ Partial Friend Class frmNOTrygdRegning
 
 VisError:
         VisErr("frmNOTrygdRegning.VisData19")
+        If Not rsJournal Is Nothing AndAlso rsJournal.State <> ADODB.ObjectStateEnum.adStateClosed Then rsJournal.Close()
+        If Not cnADO Is Nothing AndAlso cnADO.State <> ADODB.ObjectStateEnum.adStateClosed Then cnADO.Close()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 
     End Sub
