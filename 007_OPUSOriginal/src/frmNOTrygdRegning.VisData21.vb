@@ -88,6 +88,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case RegnType
                 Case 0
                     ' Type 0 has no lines to load.
+                    CnReg.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
 
@@ -297,6 +299,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(RsT("ID").Value)
                 Select Case RegnType
                     Case 0
+                        RsT.Close()
+                        CnReg.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -452,8 +457,8 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             Else
-                ' If no header is found lTVRID keeps its previous value, and the line query below
-                ' uses it.
+                ' If no header is found lTVRID is cleared, so the line query below loads no lines.
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
@@ -873,6 +878,10 @@ Partial Friend Class frmNOTrygdRegning
 ErrHand:
         ' Any error jumps here and is reported under this method's name.
         ErrMod.VisErr("frmNOTrygdRegning.VisData21")
+        If Not CnReg Is Nothing AndAlso CnReg.State = ADODB.ObjectStateEnum.adStateOpen Then
+            CnReg.Close()
+        End If
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
 
     End Sub
