@@ -74,6 +74,8 @@ Partial Friend Class frmNOTrygdRegning
 
             Select Case RegnType
                 Case OpusNRefType08._0 ' 0 = Ikke bruk denne!
+                    cnMain.Close()
+                    Cursor.Current = Cursors.Default
                     Exit Sub
 
                 Case OpusNRefType08.Kombinert, OpusNRefType08.RefusjonKjedeHoved, OpusNRefType08.FrikortRef
@@ -272,6 +274,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(rs2.Fields("ID").Value)
                 Select Case RegnType
                     Case OpusNRefType08._0
+                        rs2.Close()
+                        cnMain.Close()
+                        Cursor.Current = Cursors.Default
                         Exit Sub
 
                     Case OpusNRefType08.Stonad, OpusNRefType08.Bidrag, OpusNRefType08.EROppsummering, OpusNRefType08.EgenRegning, _
@@ -778,6 +783,10 @@ Partial Friend Class frmNOTrygdRegning
 vis_feil:
         ' Any runtime error in this method ends here and is reported under this method's name.
         VisErr("frmNOTrygdRegning.VisData24")
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        If Not rs2 Is Nothing AndAlso rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
+        If Not cnMain Is Nothing AndAlso cnMain.State = ADODB.ObjectStateEnum.adStateOpen Then cnMain.Close()
+        Cursor.Current = Cursors.Default
     End Sub
 
 End Class
