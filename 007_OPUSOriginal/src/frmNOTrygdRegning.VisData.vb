@@ -319,6 +319,7 @@ Partial Friend Class frmNOTrygdRegning
 					txtBeløpTidligereFakturert.Visible = False
 				End If
 			Else
+				lTVRID = 0
 				Call OPUS.UI.General.UserMessage.ShowError(Me, "Fant ikke regning/oppgjør")
 			End If
 			rstTKasse = Nothing
