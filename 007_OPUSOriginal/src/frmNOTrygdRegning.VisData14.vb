@@ -469,6 +469,7 @@ Partial Friend Class frmNOTrygdRegning
 
 			Else
 
+				lTVRID = 0
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 
 			End If
