@@ -441,8 +441,7 @@ Partial Friend Class frmNOTrygdRegning
                     CursorTypeEnum.adOpenForwardOnly, _
                     LockTypeEnum.adLockReadOnly)
 
-            ' When no header is found, lTVRID keeps its earlier value, and the line query at 546
-            ' uses that value.
+            ' When no header is found, lTVRID is cleared, so the line query below loads no lines.
             If TK.EOF = False Then
 
                 lTVRID = CInt(IkkeNullTall(TK.Fields("ID").Value))
@@ -606,6 +605,7 @@ Partial Friend Class frmNOTrygdRegning
                 End If
 
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
