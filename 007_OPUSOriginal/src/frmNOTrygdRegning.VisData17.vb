@@ -261,8 +261,8 @@ Partial Friend Class frmNOTrygdRegning
 			rs = New ADODB.Recordset
 			rs.Open(d, cnn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 			If Not rs.EOF Then
-				' The line query below selects by lTVRID. It is set only when the settlement row
-				' is found.
+				' The line query below selects by lTVRID. It is set when the settlement row is
+				' found and cleared otherwise.
 				lTVRID = DataKonv.IkkeNullTall(rs.Fields("ID").Value)
 				Select Case RegnType
 					Case 0
@@ -411,6 +411,7 @@ Partial Friend Class frmNOTrygdRegning
 					End If
 				End If
 			Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
 			rs.Close()
