@@ -423,6 +423,7 @@ Partial Friend Class frmNOTrygdRegning
                 End If
 
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
             End If
 
