@@ -394,7 +394,8 @@ Partial Friend Class frmNOTrygdRegning
 					End If
 				End If
 			Else
-				' lTVRID keeps its earlier value here, and the line query below uses it.
+				' lTVRID is cleared here, so the line query below loads no lines.
+				lTVRID = 0
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
 			RsRegn.Close()
