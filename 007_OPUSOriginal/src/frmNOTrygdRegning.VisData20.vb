@@ -415,6 +415,7 @@ Partial Friend Class frmNOTrygdRegning
 
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             rsRegn.Close()
