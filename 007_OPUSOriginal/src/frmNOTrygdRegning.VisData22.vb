@@ -283,8 +283,8 @@ Partial Friend Class frmNOTrygdRegning
             sWhere = "SELECT TKassen.* FROM Journal INNER JOIN TKassen ON Journal.TVRID = TKassen.ID WHERE Journal.ID = " & RegnID
             ' RegnID is a Journal.ID whose TVRID points to the TKassen row of the earlier claim.
             ' That row's ID becomes lTVRID, which selects the lines already on that claim. If no
-            ' row is found, a message is shown, lTVRID keeps its current value, and the lines
-            ' below are still loaded with it.
+            ' row is found, a message is shown and lTVRID is cleared, so no lines are loaded
+            ' below.
             RC = New ADODB.Recordset
             RC.Open(sWhere, CN, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             If Not RC.EOF Then
@@ -459,6 +459,7 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             RC.Close()
