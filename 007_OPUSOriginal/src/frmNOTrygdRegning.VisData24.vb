@@ -395,6 +395,7 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             rs2.Close()
