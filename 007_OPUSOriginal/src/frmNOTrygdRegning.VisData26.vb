@@ -443,6 +443,7 @@ Partial Friend Class frmNOTrygdRegning
                     End Select
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             RS.Close()
