@@ -793,14 +793,18 @@ Partial Class frmNOTrygdRegning
                         End If
 
                         ' Travel check for types 11, 12 and 18. When Hon is below (RefBel -
-                        ' RefHon) times the count, the patient share becomes (FKHon2 - FKHon)
-                        ' times the count. Example: Hon 100, RefBel 300, RefHon 100, count 2 gives
+                        ' RefHon) times the count, the patient share becomes (FKHon2 - refund)
+                        ' times the count, the refund being FKHon in direct settlement, else FKHon1. Example: Hon 100, RefBel 300, RefHon 100, count 2 gives
                         ' 100 < 400, and FKHon2 250 with FKHon 150 gives a share of 200. Column 11
                         ' is overwritten, and m_Egen gets this amount in place of any share already
                         ' added for the same line.
                         If BNum(D51.Fields("Hon").Value) < ((D51.Fields("RefBel").Value - D51.Fields("RefHon").Value) * i) Then
                             Dim zForrige As Double = z1
-                            z1 = (BNum(D51.Fields("FKHon2").Value) - BNum(D51.Fields("FKHon").Value)) * i
+                            If DirekteOppgjor Then
+                                z1 = (BNum(D51.Fields("FKHon2").Value) - BNum(D51.Fields("FKHon").Value)) * i
+                            Else
+                                z1 = (BNum(D51.Fields("FKHon2").Value) - BNum(D51.Fields("FKHon1").Value)) * i
+                            End If
                             If z1 <> 0 Then
                                 arrGrid(lCount, 11) = z1
                                 If TaMed Then
