@@ -701,9 +701,10 @@ Partial Friend Class frmNOTrygdRegning
                         ' For types 9, 11, 12 and 18, a co-payment is also set when Hon is below
                         ' (RefBel - RefHon) × count. Example: Hon 300, RefBel 500, RefHon 100,
                         ' CodeX 2 gives 300 < 800, so the co-payment is (FKHon2 - refund) × 2. It
-                        ' is written to column 11 and added to m_Egen on top of any amount added
-                        ' above.
+                        ' is written to column 11 and added to m_Egen in place of any amount added
+                        ' above for the same line.
                         If BNum(rsHandler.Fields("Hon").Value) < (rsHandler.Fields("RefBel").Value - rsHandler.Fields("RefHon").Value) * iAntall Then
+                            Dim egendelForrige As Double = egendel
                             If DirekteOppgjor Then
                                 egendel = (BNum(rsHandler.Fields("FKHon2").Value) - BNum(rsHandler.Fields("FKHon").Value)) * iAntall
                             Else
@@ -712,7 +713,7 @@ Partial Friend Class frmNOTrygdRegning
                             If egendel <> 0 Then
                                 arrGrid(i, 11) = egendel
                                 If bRegn Then
-                                    m_Egen = m_Egen + egendel
+                                    m_Egen = m_Egen - egendelForrige + egendel
                                 End If
                             End If
                         End If
