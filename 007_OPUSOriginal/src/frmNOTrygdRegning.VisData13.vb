@@ -632,7 +632,7 @@ Partial Friend Class frmNOTrygdRegning
 							End If
 						End If
 						' For types 11, 12 and 18, a fee below the limit (RefBel - RefHon) × ns
-						' replaces the patient share with (FKHon2 - FKHon) × ns. ns is the line's
+						' replaces the patient share with (FKHon2 - refund) × ns. ns is the line's
 						' count when its rate uses a count above 1, else 1. Example: RefBel 500,
 						' RefHon 100, ns 2 gives a limit of 800; Hon 700 is below it, so with
 						' FKHon2 450 and FKHon 300 the share becomes 300.
@@ -643,10 +643,15 @@ Partial Friend Class frmNOTrygdRegning
 								ns = 1
 							End If
 							If mod_Tekniker.BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * ns Then
-								vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon").Value) * ns)
+								Dim vEgenForrige As Double = vEgen
+								If DirekteOppgjor Then
+									vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon").Value) * ns)
+								Else
+									vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon1").Value) * ns)
+								End If
 								If vEgen <> 0 Then
 									arrGrid(iRad, lASID + 8) = vEgen
-									If ErSpesialist Then m_Egen = m_Egen + vEgen
+									If ErSpesialist Then m_Egen = m_Egen - vEgenForrige + vEgen
 								End If
 							End If
 						End If
