@@ -746,13 +746,18 @@ Partial Friend Class frmNOTrygdRegning
 						End If
 						If (BNum(sqlQuery.Fields("Hon").Value) < (sqlQuery.Fields("RefBel").Value - sqlQuery.Fields("RefHon").Value) * ANTSql) Then
 							' When the fee is below (RefBel - RefHon) * ANTSql, own share
-							' becomes (FKHon2 - FKHon) * ANTSql. For example 900 and 700 with
+							' becomes (FKHon2 - refund) * ANTSql. For example 900 and 700 with
 							' a count of 2 give 400. This replaces the own share shown in
 							' column 11.
-							EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon").Value) * ANTSql
+							Dim EgetProcForrige As Double = EgetProc
+							If DirekteOppgjor Then
+								EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon").Value) * ANTSql
+							Else
+								EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon1").Value) * ANTSql
+							End If
 							If EgetProc <> 0 Then
 								arrGrid(i, 11) = EgetProc 'Egen andel
-								If JaID = True Then m_Egen = m_Egen + EgetProc
+								If JaID = True Then m_Egen = m_Egen - EgetProcForrige + EgetProc
 							End If
 						End If
 					End If
