@@ -950,18 +950,23 @@ Partial Friend Class frmNOTrygdRegning
                                 End If
 
                                 ' When the fee Hon is below (RefBel - RefHon) × count, the patient
-                                ' share becomes (FKHon2 - FKHon) × count and overwrites column 11.
+                                ' share becomes (FKHon2 - refund) × count and overwrites column 11.
                                 ' Example: RefBel 500, RefHon 300, count 2 gives a threshold of
                                 ' 400; with Hon 350, FKHon2 450 and FKHon 300 the share is 150 × 2
-                                ' = 300. If the line already added a share at 762, both amounts
-                                ' are in m_Egen.
+                                ' = 300. If the line already added a share at 762, this amount
+                                ' replaces it in m_Egen.
                                 If BNum(RsJ.Fields("Hon").Value) < (RsJ.Fields("RefBel").Value - RsJ.Fields("RefHon").Value) * lAntall Then
                                     '-Klarer ikke å summere de forskjellige dekningsgrader for en takst
-                                    mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * lAntall
+                                    Dim mEgenForrige As Double = mEgen
+                                    If DirekteOppgjor Then
+                                        mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * lAntall
+                                    Else
+                                        mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon1").Value)) * lAntall
+                                    End If
                                     If mEgen <> 0 Then
                                         arrGrid(lTek, 11) = mEgen
                                         If IkkeTaMed Then
-                                            m_Egen = m_Egen + mEgen
+                                            m_Egen = m_Egen - mEgenForrige + mEgen
                                         End If
                                     End If
                                 End If
