@@ -669,13 +669,18 @@ Partial Friend Class frmNOTrygdRegning
                         End If
 
                         ' For types 11, 12 and 18, when Hon is below (RefBel - RefHon) times the
-                        ' count, this overwrites the patient share with (FKHon2 - FKHon) times the
+                        ' count, this overwrites the patient share with (FKHon2 - refund) times the
                         ' count. For example, count 2, FKHon2 500 and FKHon 400 give 200.
                         If BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * NumX Then
-                            J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * NumX
+                            Dim J_RefusjonForrige As Double = J_Refusjon
+                            If DirekteOppgjor Then
+                                J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * NumX
+                            Else
+                                J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon1").Value)) * NumX
+                            End If
                             If J_Refusjon <> 0 Then
                                 arrGrid(J, 11) = J_Refusjon
-                                If TegnAdvarsel Then m_Egen = m_Egen + J_Refusjon
+                                If TegnAdvarsel Then m_Egen = m_Egen - J_RefusjonForrige + J_Refusjon
                             End If
                         End If
                     End If
