@@ -690,12 +690,17 @@ Partial Friend Class frmNOTrygdRegning
                         ' For types 11, 12 and 18 this replaces the patient share when Hon is
                         ' below (RefBel - RefHon) times the count. Example: Hon 400, RefBel 500,
                         ' RefHon 50, count 2 gives 400 < 900, so the share becomes (FKHon2 -
-                        ' FKHon) * 2.
+                        ' refund) * 2.
                         If BNum(rsJournal.Fields("Hon").Value) < (rsJournal.Fields("RefBel").Value - rsJournal.Fields("RefHon").Value) * Nr2 Then
-                            dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * Nr2
+                            Dim dblEgenForrige As Double = dblEgen
+                            If DirekteOppgjor Then
+                                dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * Nr2
+                            Else
+                                dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon1").Value)) * Nr2
+                            End If
                             If dblEgen <> 0 Then
                                 arrGrid(Nr, 11) = dblEgen
-                                If Forhanddata Then m_Egen = m_Egen + dblEgen
+                                If Forhanddata Then m_Egen = m_Egen - dblEgenForrige + dblEgen
                             End If
                         End If
                     End If
