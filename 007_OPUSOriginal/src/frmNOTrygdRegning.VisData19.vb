@@ -630,13 +630,18 @@ Partial Friend Class frmNOTrygdRegning
 						End If
 						' Frikort types recompute the share when the fee is below (RefBel -
 						' RefHon) * Multi. For example, Hon 200, RefBel 500, RefHon 100 and Multi
-						' 2 give 800, so the share becomes (FKHon2 - FKHon) * 2 and overwrites
+						' 2 give 800, so the share becomes (FKHon2 - refund) * 2 and overwrites
 						' column 11.
 						If BNum(rs.Fields("Hon").Value) < ((rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * Multi) Then
-							EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * Multi
+							Dim EgenandelAleneForrige As Double = EgenandelAlene
+							If DirekteOppgjor Then
+								EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * Multi
+							Else
+								EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon1").Value)) * Multi
+							End If
 							If EgenandelAlene <> 0 Then
 								arrGrid(LinNr, 11) = EgenandelAlene
-								If GyldigeMedSatsenuavhengigAvTid Then m_Egen = m_Egen + EgenandelAlene
+								If GyldigeMedSatsenuavhengigAvTid Then m_Egen = m_Egen - EgenandelAleneForrige + EgenandelAlene
 							End If
 						End If
 					End If
