@@ -685,14 +685,19 @@ Partial Friend Class frmNOTrygdRegning
                             x = 1
                         End If
                         ' When Hon is below (RefBel - RefHon) * x, the patient share is recomputed
-                        ' as (FKHon2 - FKHon) * x and overwrites column 11. For example, Hon 300,
+                        ' as (FKHon2 - refund) * x and overwrites column 11. For example, Hon 300,
                         ' RefBel 500, RefHon 100 and x 2 gives 300 < 800, so FKHon2 400 and FKHon
                         ' 250 give a share of 300.
                         If BNum(rsJournal.Fields("Hon").Value) < (rsJournal.Fields("RefBel").Value - rsJournal.Fields("RefHon").Value) * x Then
-                            tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * x
+                            Dim tEgenForrige As Double = tEgen
+                            If DirekteOppgjor Then
+                                tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * x
+                            Else
+                                tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon1").Value)) * x
+                            End If
                             If tEgen <> 0 Then
                                 arrGrid.Item(RadNr, 11) = tEgen
-                                If bOK = True Then m_Egen = m_Egen + tEgen
+                                If bOK = True Then m_Egen = m_Egen - tEgenForrige + tEgen
                             End If
                         End If
                     End If
