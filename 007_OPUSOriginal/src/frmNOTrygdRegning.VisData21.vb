@@ -771,19 +771,24 @@ Partial Friend Class frmNOTrygdRegning
                     'legger til Frikortandel litra - blir der dette for avtalepraksls??? Da må Fordeling og Fravær sees på!
                     If RegnType = 11 Or RegnType = 12 Or RegnType = 18 Then
                         ' For free-card types, a fee below (RefBel - RefHon) times the count gives
-                        ' a share of (FKHon2 - FKHon) times the count, e.g. 300 - 250 with count 2
-                        ' gives 100. It replaces what column 11 held and is added to m_Egen.
+                        ' a share of (FKHon2 - refund) times the count, e.g. 300 - 250 with count 2
+                        ' gives 100. It replaces what column 11 held and m_Egen got.
                         If (RateUsesNoOf(IkkeNullTall(RsJ.Fields("Kode").Value))) And (IkkeNullTall(RsJ.Fields("CodeX").Value) > 1) Then
                             Antall = IkkeNull(RsJ.Fields("CodeX").Value)
                         Else
                             Antall = 1
                         End If
                         If (BNum(RsJ.Fields("Hon").Value) < ((RsJ.Fields("RefBel").Value - RsJ.Fields("RefHon").Value) * Antall)) Then
-                            EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * Antall
+                            Dim EgenandelTKForrige As Double = EgenandelTK
+                            If DirekteOppgjor Then
+                                EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * Antall
+                            Else
+                                EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon1").Value)) * Antall
+                            End If
                             If EgenandelTK <> 0 Then
                                 arrGrid(Linje, 11) = EgenandelTK
                                 If NoReg = True Then
-                                    m_Egen = m_Egen + EgenandelTK
+                                    m_Egen = m_Egen - EgenandelTKForrige + EgenandelTK
                                 End If
                             End If
                         End If
