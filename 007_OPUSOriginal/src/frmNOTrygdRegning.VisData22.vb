@@ -782,18 +782,23 @@ Partial Friend Class frmNOTrygdRegning
                             End If
                             ' When Hon is below (RefBel - RefHon) times the count, only part of
                             ' this step's fee is on the claim, and the own share becomes (FKHon2 -
-                            ' FKHon) times the count. Example: RefBel 1000, RefHon 200 and count 2
+                            ' refund) times the count. Example: RefBel 1000, RefHon 200 and count 2
                             ' give a limit of 1600. Hon 1200 is below it, so FKHon2 500 and FKHon
-                            ' 300 give an own share of 400. This is added on top of any own share
+                            ' 300 give an own share of 400. This replaces any own share
                             ' already added for the line above.
                             If BNum(RC.Fields("Hon").Value) < (RC.Fields("RefBel").Value - RC.Fields("RefHon").Value) * iKurs Then
                                 ' Ikke all regninka i dette trinnet er med.
-                                n = (BNum(RC.Fields("FKHon2").Value) - BNum(RC.Fields("FKHon").Value)) * iKurs
+                                Dim nForrige As Double = n
+                                If DirekteOppgjor Then
+                                    n = (BNum(RC.Fields("FKHon2").Value) - BNum(RC.Fields("FKHon").Value)) * iKurs
+                                Else
+                                    n = (BNum(RC.Fields("FKHon2").Value) - BNum(RC.Fields("FKHon1").Value)) * iKurs
+                                End If
 
                                 If n <> 0 Then
                                     arrGrid(i, 11) = n ' Eget 2 desimalers kalkuleringsfelt - ikke eget felt i frmNotrygdDekning
                                     If Feil = True Then
-                                        m_Egen = m_Egen + n
+                                        m_Egen = m_Egen - nForrige + n
                                     End If
                                 End If
                             End If
