@@ -691,8 +691,8 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                     ' For these four types, column 11 is replaced when Hon is below (RefBel -
                     ' RefHon) times the count. Example: CodeX 3, RefBel 500, RefHon 300 gives a
-                    ' limit of 600, and then the share is (FKHon2 - FKHon) * 3. FKHon is used here
-                    ' whether or not the settlement is direct.
+                    ' limit of 600, and then the share is (FKHon2 - FKHon) * 3, with FKHon1 in place
+                    ' of FKHon outside direct settlement.
                     If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then ' @20171118 Mangel på oppdatering av Baner..sats OG Resten
                         If RateUsesNoOf(IkkeNullTall(rs.Fields("Kode").Value)) And IkkeNullTall(rs.Fields("CodeX").Value) > 1 Then
                             ' The count comes from CodeX only when the rate uses a number of items
@@ -703,11 +703,16 @@ Partial Friend Class frmNOTrygdRegning
                             iAnt = 1
                         End If
                         If BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * iAnt Then
-                            nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon").Value))) * iAnt
+                            Dim nTKEgenForrige As Double = nTKEgen
+                            If DirekteOppgjor Then
+                                nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon").Value))) * iAnt
+                            Else
+                                nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon1").Value))) * iAnt
+                            End If
                             If nTKEgen <> 0 Then
                                 Me.arrGrid(i, 11) = nTKEgen
                                 If bOK Then
-                                    m_Egen = m_Egen + nTKEgen
+                                    m_Egen = m_Egen - nTKEgenForrige + nTKEgen
                                 End If
                             End If
                         End If
