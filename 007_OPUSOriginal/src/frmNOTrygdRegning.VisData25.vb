@@ -752,9 +752,9 @@ Partial Friend Class frmNOTrygdRegning
                     End If
 
                     ' For these claim types, when Hon is below (RefBel − RefHon) × count, column
-                    ' 11 is replaced by (FKHon2 − FKHon) × count and that amount is added to
-                    ' m_Egen. The count is CodeX where the rate uses a number of units, otherwise
-                    ' 1. With count 3, FKHon2 200 and FKHon 150 this gives 150.
+                    ' 11 is replaced by (FKHon2 − refund) × count and that amount replaces the
+                    ' line's share in m_Egen. The count is CodeX where the rate uses a number of
+                    ' units, otherwise 1. With count 3, FKHon2 200 and FKHon 150 this gives 150.
                     If aRef = 9 Or aRef = 11 Or aRef = 12 Or aRef = RefType08.REF18 Then
                         Dim i2 As Integer
                         If JOURNAL1.RateUsesNoOf(CInt(DataKonv.IkkeNullTall(Rs.Fields("Kode").Value))) And DataKonv.IkkeNullTall(Rs.Fields("CodeX").Value) > 1 Then
@@ -763,11 +763,16 @@ Partial Friend Class frmNOTrygdRegning
                             i2 = 1
                         End If
                         If BNum(Rs.Fields("Hon").Value) < ((Rs.Fields("RefBel").Value - Rs.Fields("RefHon").Value) * i2) Then
-                            Diff = (BNum(Rs.Fields("FKHon2").Value) - BNum(Rs.Fields("FKHon").Value)) * i2
+                            Dim DiffForrige As Double = Diff
+                            If DirekteOppgjor Then
+                                Diff = (BNum(Rs.Fields("FKHon2").Value) - BNum(Rs.Fields("FKHon").Value)) * i2
+                            Else
+                                Diff = (BNum(Rs.Fields("FKHon2").Value) - BNum(Rs.Fields("FKHon1").Value)) * i2
+                            End If
                             If Diff <> 0 Then
                                 arrGrid(Tall, 11) = Diff
                                 If inc Then
-                                    m_Egen = m_Egen + Diff
+                                    m_Egen = m_Egen - DiffForrige + Diff
                                 End If
                             End If
                         End If
