@@ -743,15 +743,20 @@ Partial Friend Class frmNOTrygdRegning
                         ' iRate is the line's count, taken from CodeX when the code uses a count
                         ' and CodeX is above 1, otherwise 1. Example: Hon 200, RefBel 400, RefHon
                         ' 100 and iRate 2 give 200 < (400 - 100) * 2 = 600, so the co-payment
-                        ' becomes (FKHon2 - FKHon) * 2, for instance (250 - 150) * 2 = 200. This
+                        ' becomes (FKHon2 - refund) * 2, for instance (250 - 150) * 2 = 200. This
                         ' replaces the value already shown in column 11.
                         iRate = If(JOURNAL1.RateUsesNoOf(DataKonv.IkkeNullTall(RecordSet123.Fields("Kode").Value)) And DataKonv.IkkeNullTall(RecordSet123.Fields("CodeX").Value) > 1, CInt(CStr(RecordSet123.Fields("CodeX").Value)), 1)
                         If BNum(RecordSet123.Fields("Hon").Value) < (RecordSet123.Fields("RefBel").Value - RecordSet123.Fields("RefHon").Value) * iRate Then
-                            vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon").Value)) * iRate
+                            Dim vlEgenForrige As Double = vlEgen
+                            If DirekteOppgjor Then
+                                vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon").Value)) * iRate
+                            Else
+                                vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon1").Value)) * iRate
+                            End If
                             If vlEgen <> 0 Then
                                 Me.arrGrid(CInt(Row), 11) = vlEgen
                                 If bTaMed Then
-                                    Me.m_Egen = Me.m_Egen + vlEgen
+                                    Me.m_Egen = Me.m_Egen - vlEgenForrige + vlEgen
                                 End If
                             End If
                         End If
