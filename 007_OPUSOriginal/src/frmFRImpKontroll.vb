@@ -119,11 +119,11 @@ Friend Class frmFRImpKontroll
             Do Until rs.EOF
                 e = List1.Items.Add(New VB6.ListBoxItem(UCase(rs.Fields("Navn").Value) & " " & UCase(rs.Fields("Fornavn").Value), rs.Fields("ID").Value))
 
-                If Len(PersNrT_0.Text) > 0 And rs.Fields("persnr").Value = PersNrT_0.Text Then
+                If Len(PersNrT_0.Text) > 0 AndAlso CStr(IkkeNull(rs.Fields("persnr").Value)) = PersNrT_0.Text Then
                     sel = 1
                     X = e
                     Exit Do
-                ElseIf Not (Len(PersNrT_0.Text) > 0 And Len(rs.Fields("persnr").Value) > 0 And rs.Fields("persnr").Value <> PersNrT_0.Text) Then
+                ElseIf Not (Len(PersNrT_0.Text) > 0 And Len(CStr(IkkeNull(rs.Fields("persnr").Value))) > 0 And CStr(IkkeNull(rs.Fields("persnr").Value)) <> PersNrT_0.Text) Then
                     sel = -1
                 End If
 
