@@ -298,7 +298,7 @@ Partial Friend Class frmRptTHD
                 End If
             End If
         Catch ex As Exception
-
+            UserMessage.ShowError("Export för Barn 2011 EPIdata ej ok. " & ex.Message)
         End Try
     End Sub
 
@@ -417,12 +417,11 @@ Partial Friend Class frmRptTHD
                         ' A selected item of any other length leaves the report years unassigned
                         ' without a message.
                         If thisYear.ToString().Length = 4 Then
-                            ' DateTime.Parse uses the current culture, so "12-31-yyyy" only parses
-                            ' where the month comes first. A FormatException goes to the catch
-                            ' below, which shows the message, and Write still runs without these
-                            ' years being assigned.
-                            reportFromDate = DateTime.Parse("01-01-" & thisYear.ToString())
-                            reportEndDate = DateTime.Parse("12-31-" & thisYear.ToString())
+                            ' The dates are built from the year number, independent of the
+                            ' culture's date order. A failure goes to the catch below, which shows
+                            ' the message, and Write still runs without these years being assigned.
+                            reportFromDate = New DateTime(CInt(thisYear.ToString()), 1, 1)
+                            reportEndDate = New DateTime(CInt(thisYear.ToString()), 12, 31)
 
                             Me._librettoXmlGenerator.ReportStartYear = reportFromDate
                             Me._librettoXmlGenerator.ReportEndYear = reportEndDate
