@@ -248,7 +248,7 @@ Partial Friend Class frmSnomedToothHealthStatus
                     ' With the year option, the period from the date pickers is replaced by 1
                     ' January to 31 December of the chosen year. The pickers are still parsed
                     ' first, so a parse failure there is caught by the outer handler and nothing
-                    ' is sent, with no message shown.
+                    ' is sent; the handler shows an error message.
                     Period_start = Date.Parse(cboYear.Text.ToString + "-1-1")
                     Period_end = Date.Parse(cboYear.Text.ToString + "-12-31")
                 End If
@@ -261,6 +261,7 @@ Partial Friend Class frmSnomedToothHealthStatus
 
             End If
         Catch ex As Exception
+            OPUS.UI.General.UserMessage.ShowError("Export för Barn 2011 US-data ej ok. " & ex.Message)
         End Try
 
     End Sub
@@ -332,6 +333,7 @@ Partial Friend Class frmSnomedToothHealthStatus
             End If
 
         Catch ex As Exception
+            OPUS.UI.General.UserMessage.ShowError("Export för Barn 2011 EPIdata ej ok. " & ex.Message)
         End Try
 
 
@@ -448,12 +450,12 @@ Partial Friend Class frmSnomedToothHealthStatus
                         ElseIf optYear.Checked Then
                             Dim myYear As String = cboYear.SelectedItem.ToString
                             If myYear.ToString.Length = 4 Then
-                                ' The strings are month-day-year and parsed with the current
-                                ' culture. If parsing fails, the error is shown and Write still
-                                ' runs without these dates. Only a four-character year sets the
-                                ' dates.
-                                Dim myStartYear As Date = Date.Parse("01-01-" & myYear.ToString)
-                                Dim myEndYear As Date = Date.Parse("12-31-" & myYear.ToString)
+                                ' The dates are built from the year number, independent of the
+                                ' culture's date order. If that fails, the error is shown and Write
+                                ' still runs without these dates. Only a four-character year sets
+                                ' the dates.
+                                Dim myStartYear As Date = New Date(CInt(myYear.ToString), 1, 1)
+                                Dim myEndYear As Date = New Date(CInt(myYear.ToString), 12, 31)
                                 _librettoXmlGenerator.ReportStartYear = myStartYear
                                 _librettoXmlGenerator.ReportEndYear = myEndYear
                             End If
