@@ -66,8 +66,8 @@ Partial Friend Class frmNoEndreRefusjon
             ' below receive the multiplied text. For example, 120 with quantity 3 becomes 360.
             If Me.cboAntall.Text <> "" And IsNumeric(Me.cboAntall.Text) Then
                 MainOpus.objJr.rs.Fields("CodeX").Value = Me.cboAntall.Text
-                If IsNumeric(Me.txtDKdanmark.Text) Then Me.txtDKdanmark.Text = Val(Me.txtDKdanmark.Text) * Val(Me.cboAntall.Text)
-                If IsNumeric(Me.txtDKSFU.Text) Then Me.txtDKSFU.Text = Val(Me.txtDKSFU.Text) * Val(Me.cboAntall.Text)
+                If IsNumeric(Me.txtDKdanmark.Text) Then Me.txtDKdanmark.Text = CDbl(Me.txtDKdanmark.Text) * CDbl(Me.cboAntall.Text)
+                If IsNumeric(Me.txtDKSFU.Text) Then Me.txtDKSFU.Text = CDbl(Me.txtDKSFU.Text) * CDbl(Me.cboAntall.Text)
             End If
 
             ' Fordeling takes the item data of the chosen coverage, not its index.
@@ -138,10 +138,10 @@ Partial Friend Class frmNoEndreRefusjon
             ' is always cleared, so at most one holds a value.
             If IsNumeric(txtDKSFU.Text) Then
                 If chkDirekte.CheckState = System.Windows.Forms.CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = System.DBNull.Value
                 End If
             Else
@@ -149,7 +149,7 @@ Partial Friend Class frmNoEndreRefusjon
                 MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
             End If
             If IsNumeric(txtDKdanmark.Text) Then
-                MainOpus.objJr.rs.Fields("FKHon2").Value = Val(txtDKdanmark.Text)
+                MainOpus.objJr.rs.Fields("FKHon2").Value = CDbl(txtDKdanmark.Text)
             Else
                 MainOpus.objJr.rs.Fields("FKHon2").Value = System.DBNull.Value
             End If
@@ -221,8 +221,8 @@ Partial Friend Class frmNoEndreRefusjon
             ' receive the multiplied text. For example, 120 with quantity 3 becomes 360.
             If Me.cboAntall.Text <> "" And IsNumeric(Me.cboAntall.Text) Then
                 MainOpus.objJr.rs.Fields("CodeX").Value = Me.cboAntall.Text
-                If IsNumeric(Me.txtDKdanmark.Text) Then Me.txtDKdanmark.Text = Val(Me.txtDKdanmark.Text) * Val(Me.cboAntall.Text)
-                If IsNumeric(Me.txtDKSFU.Text) Then Me.txtDKSFU.Text = Val(Me.txtDKSFU.Text) * Val(Me.cboAntall.Text)
+                If IsNumeric(Me.txtDKdanmark.Text) Then Me.txtDKdanmark.Text = CDbl(Me.txtDKdanmark.Text) * CDbl(Me.cboAntall.Text)
+                If IsNumeric(Me.txtDKSFU.Text) Then Me.txtDKSFU.Text = CDbl(Me.txtDKSFU.Text) * CDbl(Me.cboAntall.Text)
             End If
             ' m_lNoRefType keeps the chosen coverage code for the FKHon2 decision further down.
             m_lNoRefType = CInt(VB6.GetItemData(Me.cboDekning, CInt(Me.cboDekning.SelectedIndex)))
@@ -295,10 +295,10 @@ Partial Friend Class frmNoEndreRefusjon
 
             If IsNumeric(txtDKSFU.Text) Then
                 If chkDirekte.CheckState = System.Windows.Forms.CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = System.DBNull.Value
                 End If
             Else
