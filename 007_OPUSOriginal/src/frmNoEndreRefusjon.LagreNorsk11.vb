@@ -70,11 +70,11 @@ Partial Friend Class frmNoEndreRefusjon
 			If Me.cboAntall.Text <> "" And VB.IsNumeric(Me.cboAntall.Text) Then
 				MainOpus.objJr.rs.Fields("CodeX").Value = Me.cboAntall.Text
 				If VB.IsNumeric(Me.txtDKdanmark.Text) Then
-					txtDKdanmark.Text = CStr(VB.Val(txtDKdanmark.Text) * VB.Val(cboAntall.Text))
+					txtDKdanmark.Text = CStr(CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text))
 				End If
 
 				If VB.IsNumeric(Me.txtDKSFU.Text) Then
-					txtDKSFU.Text = CStr(VB.Val(Me.txtDKSFU.Text) * VB.Val(cboAntall.Text))
+					txtDKSFU.Text = CStr(CDbl(Me.txtDKSFU.Text) * CDbl(cboAntall.Text))
 				End If
 			End If
 
@@ -170,10 +170,10 @@ Partial Friend Class frmNoEndreRefusjon
                 ' Only one of FKHon and FKHon1 holds the amount. Direct settlement uses FKHon, and
                 ' the other field is set to null.
                 If chkDirekte.CheckState = CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = System.DBNull.Value
                 End If
             Else
