@@ -72,11 +72,11 @@ Partial Friend Class frmNoEndreRefusjon
                 ' these scaled amounts.
                 objJr.rs.Fields("CodeX").Value = cboAntall.Text
                 If IsNumeric(txtDKdanmark.Text) Then
-                    txtDKdanmark.Text = Val(txtDKdanmark.Text) * Val(cboAntall.Text)
+                    txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text)
                 End If
 
                 If IsNumeric(txtDKSFU.Text) Then
-                    txtDKSFU.Text = Val(txtDKSFU.Text) * Val(cboAntall.Text)
+                    txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(cboAntall.Text)
                 End If
             End If
 
@@ -178,10 +178,10 @@ Partial Friend Class frmNoEndreRefusjon
                 ' Only one of FKHon and FKHon1 is filled: FKHon for direct settlement, FKHon1
                 ' otherwise, and the other is set to null.
                 If chkDirekte.CheckState = Windows.Forms.CheckState.Checked Then
-                    objJr.rs.Fields("FKHon").Value = CDbl(Val(txtDKSFU.Text))
+                    objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     objJr.rs.Fields("FKHon1").Value = DBNull.Value
                 Else
-                    objJr.rs.Fields("FKHon1").Value = CDbl(Val(txtDKSFU.Text))
+                    objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     objJr.rs.Fields("FKHon").Value = DBNull.Value
                 End If
             Else
