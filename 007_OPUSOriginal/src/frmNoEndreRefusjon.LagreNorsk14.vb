@@ -69,8 +69,8 @@ Partial Friend Class frmNoEndreRefusjon
 				MainOpus.objJr.rs.Fields("CodeX").Value = cboAntall.Text
 				' Multiplies the fee boxes on the form by the count before they are read below, so
 				' stored amounts are totals: 250 with count 3 becomes 750.
-				If IsNumeric(txtDKdanmark.Text) Then txtDKdanmark.Text = Val(txtDKdanmark.Text) * Val(CStr(cboAntall.Text))
-				If IsNumeric(txtDKSFU.Text) Then txtDKSFU.Text = Val(txtDKSFU.Text) * Val(CStr(cboAntall.Text))
+				If IsNumeric(txtDKdanmark.Text) Then txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(CStr(cboAntall.Text))
+				If IsNumeric(txtDKSFU.Text) Then txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(CStr(cboAntall.Text))
 			End If
 
 			m_lNoRefType = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
@@ -150,10 +150,10 @@ Partial Friend Class frmNoEndreRefusjon
 				' Only one of FKHon and FKHon1 keeps the amount: FKHon for direct debit, FKHon1
 				' otherwise. The other is nulled.
 				If chkDirekte.CheckState = System.Windows.Forms.CheckState.Checked Then
-					MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+					MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
 					MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
 				Else
-					MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+					MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
 					MainOpus.objJr.rs.Fields("FKHon").Value = System.DBNull.Value
 				End If
 			Else
