@@ -68,10 +68,10 @@ Partial Friend Class frmNoEndreRefusjon
             If (CType(cboAntall, System.Windows.Forms.ComboBox).Text <> "" And IsNumeric(CType(cboAntall, System.Windows.Forms.ComboBox).Text)) Then
                 MainOpus.objJr.rs.Fields("CodeX").Value = CStr(CType(cboAntall, System.Windows.Forms.ComboBox).Text)
                 If IsNumeric(CType(txtDKdanmark, System.Windows.Forms.TextBox).Text) = True Then
-                    CType(txtDKdanmark, System.Windows.Forms.TextBox).Text = CStr(CDbl(Val(CType(txtDKdanmark, System.Windows.Forms.TextBox).Text)) * CDbl(Val(CType(cboAntall, System.Windows.Forms.ComboBox).Text)))
+                    CType(txtDKdanmark, System.Windows.Forms.TextBox).Text = CStr(CDbl(CType(txtDKdanmark, System.Windows.Forms.TextBox).Text) * CDbl(CType(cboAntall, System.Windows.Forms.ComboBox).Text))
                 End If
                 If IsNumeric(CType(txtDKSFU, System.Windows.Forms.TextBox).Text) = True Then
-                    CType(txtDKSFU, System.Windows.Forms.TextBox).Text = CStr(CDbl(Val(CType(txtDKSFU, System.Windows.Forms.TextBox).Text)) * CDbl(Val(CType(cboAntall, System.Windows.Forms.ComboBox).Text)))
+                    CType(txtDKSFU, System.Windows.Forms.TextBox).Text = CStr(CDbl(CType(txtDKSFU, System.Windows.Forms.TextBox).Text) * CDbl(CType(cboAntall, System.Windows.Forms.ComboBox).Text))
                 End If
             End If
 
@@ -166,10 +166,10 @@ Partial Friend Class frmNoEndreRefusjon
             ' field is always cleared, so only one of them holds a value.
             If IsNumeric(CType(txtDKSFU, System.Windows.Forms.TextBox).Text) Then
                 If CType(chkDirekte, System.Windows.Forms.CheckBox).CheckState = System.Windows.Forms.CheckState.Checked Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(CType(txtDKSFU, System.Windows.Forms.TextBox).Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(CType(txtDKSFU, System.Windows.Forms.TextBox).Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = System.DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(CType(txtDKSFU, System.Windows.Forms.TextBox).Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(CType(txtDKSFU, System.Windows.Forms.TextBox).Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = System.DBNull.Value
                 End If
             Else
