@@ -70,11 +70,11 @@ Partial Friend Class frmNoEndreRefusjon
                 MainOpus.objJr.rs.Fields("CodeX").Value = cboAntall.Text
 
                 If IsNumeric(txtDKdanmark.Text) Then
-                    txtDKdanmark.Text = CStr(Val(txtDKdanmark.Text) * Val(cboAntall.Text))
+                    txtDKdanmark.Text = CStr(CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text))
                 End If
 
                 If IsNumeric(txtDKSFU.Text) Then
-                    txtDKSFU.Text = CStr(Val(txtDKSFU.Text) * Val(cboAntall.Text))
+                    txtDKSFU.Text = CStr(CDbl(txtDKSFU.Text) * CDbl(cboAntall.Text))
                 End If
 
             End If
@@ -158,10 +158,10 @@ Partial Friend Class frmNoEndreRefusjon
                 ' Direct billing decides which of FKHon and FKHon1 holds the SFU amount, and the
                 ' other is cleared so only one is ever filled.
                 If (chkDirekte.CheckState = CheckState.Checked) Then
-                    MainOpus.objJr.rs.Fields("FKHon").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon1").Value = DBNull.Value
                 Else
-                    MainOpus.objJr.rs.Fields("FKHon1").Value = Val(txtDKSFU.Text)
+                    MainOpus.objJr.rs.Fields("FKHon1").Value = CDbl(txtDKSFU.Text)
                     MainOpus.objJr.rs.Fields("FKHon").Value = DBNull.Value
                 End If
             Else
