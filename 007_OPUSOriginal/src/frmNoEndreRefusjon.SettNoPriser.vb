@@ -2430,10 +2430,10 @@ Partial Friend Class frmNoEndreRefusjon
         End If
 
 
-        ' And binds tighter than Or, so this reads as optPriceType(0) And ((bOpp700 And
-        ' m_lNoOffTimeHon2 > 0) Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0). Unlike the hourly
-        ' branch above, it does not look at cboDekning.
-        If (optPriceType(0).Checked And (bOpp700 And m_lNoOffTimeHon2 > 0 Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0)) Then
+        ' And binds tighter than Or, so this reads as optPriceType(0) And a coverage entry past the
+        ' first one And ((bOpp700 And m_lNoOffTimeHon2 > 0) Or m_lNoOffTimeHon1 > 0 Or
+        ' m_lNoOffTimeHon > 0). Like the hourly branch above, it looks at cboDekning.
+        If (optPriceType(0).Checked And cboDekning.SelectedIndex > 0 And (bOpp700 And m_lNoOffTimeHon2 > 0 Or m_lNoOffTimeHon1 > 0 Or m_lNoOffTimeHon > 0)) Then
             ' Fee = minutes / 60 × rate. For example, 45 minutes at 1200 per hour gives 900, and
             ' 50 minutes at 1000 gives 833.33, rounded to 833. CInt rounds fractional minutes, and
             ' Math.Round rounds a .5 to the nearest even number, so 412.5 becomes 412. If no entry
@@ -2654,8 +2654,8 @@ Partial Friend Class frmNoEndreRefusjon
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2671,7 +2671,7 @@ Partial Friend Class frmNoEndreRefusjon
                             ' 6, fee and refund are both set to half of Ref_, capped at dHon, and
                             ' Pas is worked out again. For example, with Ref_ 700 and dHon 1000,
                             ' both become 350 and Pas becomes 650.
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2719,8 +2719,8 @@ Partial Friend Class frmNoEndreRefusjon
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2732,7 +2732,7 @@ Partial Friend Class frmNoEndreRefusjon
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2778,8 +2778,8 @@ Partial Friend Class frmNoEndreRefusjon
                         End If
                     ' From IS2016 ref type 11 shares the type-12 tariff split.
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Hon_ / 2
                                     ref = Hon_ / 2
@@ -2791,7 +2791,7 @@ Partial Friend Class frmNoEndreRefusjon
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Ref_ / 2
@@ -2837,8 +2837,8 @@ Partial Friend Class frmNoEndreRefusjon
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2850,7 +2850,7 @@ Partial Friend Class frmNoEndreRefusjon
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)
@@ -2897,8 +2897,8 @@ Partial Friend Class frmNoEndreRefusjon
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2910,7 +2910,7 @@ Partial Friend Class frmNoEndreRefusjon
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)
@@ -2954,8 +2954,8 @@ Partial Friend Class frmNoEndreRefusjon
                             txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                         End If
                     Case 11, 12
-                        Select Case TakstNr
-                            Case Not "423", Not "504"
+                        Select Case True
+                            Case TakstNr <> "423" And TakstNr <> "504" And TakstNr <> "705" And TakstNr <> "706" And TakstNr <> "707"
                                 If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                     dHonNy = Math.Floor(Hon_ / 2)
                                     ref = Math.Floor(Hon_ / 2)
@@ -2967,7 +2967,7 @@ Partial Friend Class frmNoEndreRefusjon
                                 Else
                                     txtDKdanmark.Text = IIf(dHonNy > 0, dHonNy, "")
                                 End If
-                            Case "705", "706", "707" 'periodontal
+                            Case TakstNr = "705", TakstNr = "706", TakstNr = "707" 'periodontal
                                 If m_bFrikort Then
                                     If iRefusjon = 6 Then 'Kons nok kan brukes av alle tannreger, hvorfor skal ikke ob nmd6 kunne brukes
                                         dHonNy = Math.Floor(Ref_ / 2)
