@@ -2591,7 +2591,7 @@ Exit_Sub:
                         priceColumn = "Price2"
                     End If
                     'Compare if lowest price
-                    If CDbl(dt2.Rows(0).Item(priceColumn)) < CDbl(Me.txtReferencePrice.Text) Then
+                    If CDbl(dt2.Rows(0).Item(priceColumn)) < BNum(Me.txtReferencePrice.Text) Then
                         Me.txtReferencePrice.Text = dt2.Rows(0).Item(priceColumn)
                         Me.txtDKSFU.Text = VB6.Format(dt2.Rows(0).Item(priceColumn), "standard")
                     End If
@@ -2683,10 +2683,13 @@ Exit_Sub:
 
         LoadCboReferencePriceDiagnosisCodesList(cboDiagnose, dt, False, insuranceCode)
 
-        ' With exactly two entries the second is chosen automatically. Any other count leaves the
-        ' diagnosis unselected, which stops the price lookup in SetSeTvr2008Controls.
+        ' With exactly two entries the second is chosen automatically. Otherwise the passed
+        ' diagnosis is chosen; with none passed the diagnosis stays unselected, which stops the
+        ' price lookup in SetSeTvr2008Controls.
         If cboDiagnose.Items.Count = 2 Then
             cboDiagnose.SelectedIndex = 1
+        ElseIf selectedValue <> "" Then
+            cboDiagnose.SelectedValue = selectedValue
         Else
             cboDiagnose.SelectedIndex = -1
         End If
@@ -2776,8 +2779,9 @@ Exit_Sub:
                 dt = dsReferencePriceList.Tables("Insurance").Clone
                 For Each dr As DataRow In dsReferencePriceList.Tables("Insurance").Rows
 
-                    ' Matching is a text search in the joined list, not a comparison per code.
-                    If rowString.Contains(dr("TreatmentCode").ToString) Then
+                    ' Whole-code match in the joined list, so a code that is only part of a
+                    ' longer alternate code is not imported.
+                    If System.Text.RegularExpressions.Regex.IsMatch(rowString, "\b" & System.Text.RegularExpressions.Regex.Escape(dr("TreatmentCode").ToString) & "\b") Then
                         dt.ImportRow(dr)
                     End If
                 Next
@@ -2811,6 +2815,7 @@ Exit_Sub:
                     If Not rs.EOF Then
                         cboAlternateTreatment.SelectedValue = rs.Fields("InsuranceCode").Value
                     End If
+                    rs.Close()
                 Else
                     cboAlternateTreatment.SelectedValue = selectedValue
                 End If
