@@ -4503,7 +4503,7 @@ Exit_Sub:
                                 tLengde2.Visible = True
                                 tReamer2.Visible = True
                                 tRef2.Visible = True
-                            ElseIf i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 77 Or i = 86 Or i = 87 Or i = 88 Then
+                            ElseIf i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 78 Or i = 86 Or i = 87 Or i = 88 Then
                                 '4 Channels
                                 lKanal0.Text = "MB"
                                 lKanal1.Visible = True
@@ -4985,7 +4985,7 @@ Exit_Sub:
             ' Runs on every call, so a stored price list index is reapplied each time the method
             ' is entered.
             If JrRegPriceListID <> -1 Then
-                If JrRegPriceListID <= cboPricelist.Items.Count Then
+                If JrRegPriceListID < cboPricelist.Items.Count Then
                     cboPricelist.SelectedIndex = JrRegPriceListID
                 End If
             End If
