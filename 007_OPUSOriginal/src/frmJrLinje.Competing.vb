@@ -5014,9 +5014,9 @@ Exit_Sub:
         _dtTVR2008ToothPostition.Columns.Add("Position")
 
 
-        ' The table is left empty, with only its two columns, when the list is empty or the
-        ' selected item shows resource string 322.
-        If cboTn.Items.Count > 0 AndAlso DirectCast(cboTn.Items(cboTn.SelectedIndex), comboItemMarkedTeeth).DisplayedName <> LoadResString(322) Then
+        ' The table is left empty, with only its two columns, when the list is empty, nothing is
+        ' selected, or the selected item shows resource string 322.
+        If cboTn.Items.Count > 0 AndAlso cboTn.SelectedIndex >= 0 AndAlso DirectCast(cboTn.Items(cboTn.SelectedIndex), comboItemMarkedTeeth).DisplayedName <> LoadResString(322) Then
             'Fyll opp tennene på vanlig måte
             Dim Ln, Pos As Integer
             Dim s As String
