@@ -3132,10 +3132,11 @@ Exit_Sub:
         Catch ee As Exception
 
             ' Rollback is attempted only while the transaction still has a connection. The error
-            ' is not shown to the user.
+            ' is then shown to the user.
             If Not _sqlTransaction Is Nothing AndAlso Not _sqlTransaction.Connection Is Nothing Then
                 _sqlTransaction.Rollback()
             End If
+            ErrMod.VisErr(Me, ee, ee.Message)
             Exit Sub
 
         End Try
@@ -3167,8 +3168,6 @@ Exit_Sub:
 
             Select Case e.KeyChar
                 Case Chr(Keys.Back)
-                    e.Handled = True
-                Case Chr(Keys.Delete)
                     e.Handled = True
             End Select
 
