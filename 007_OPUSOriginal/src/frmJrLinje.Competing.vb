@@ -6334,6 +6334,7 @@ Exit_Sub:
                 conTmp.ConnectionString = UpgradeSupport.AdoCon.ConnectionString
                 conTmp.CommandTimeout = 200
                 conTmp.Open()
+                Try
                 For intCounter = 0 To 6
                     If Me.frameEndo.Controls.Item("tLengde" & intCounter.ToString).Text <> "" Then
                         ' strSql4 starts empty and becomes ", " after the first value, so the
@@ -6374,6 +6375,9 @@ Exit_Sub:
                 ' connection that ran the INSERT. When no reamer box is filled, nothing is
                 ' inserted and the function returns 0.
                 LagreRensing = CInt(DataKonv.IkkeNullTall(modODBC.sqlGet("SELECT @@IDENTITY", True, conTmp)))
+                Finally
+                    If conTmp.State = ADODB.ObjectStateEnum.adStateOpen Then conTmp.Close()
+                End Try
             End If
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frmJrLinje.LagreRensing")
