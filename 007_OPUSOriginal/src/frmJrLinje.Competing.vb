@@ -6447,8 +6447,8 @@ Exit_Sub:
 
     ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Private Sub SettTimepriser()
+        Dim rs As New ADODB.Recordset
         Try
-            Dim rs As New ADODB.Recordset
             Dim strItem As String = ""
             ' Language 2 fills cboTimeDeb, and every other language fills lstHon. Only price rows
             ' with BID equal to pubWID or 0 are listed.
@@ -6506,6 +6506,8 @@ Exit_Sub:
 
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frmJrLinje.SettTimepriser")
+        Finally
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
         End Try
     End Sub
 
