@@ -71,7 +71,7 @@ Partial Public Class frmJrLinje
                                   .PriceType = _priceType,
                                   .Fee = fee,
                                   .ToothPosition = 0,
-                                  .TreatmentDate = System.DateTime.Now.ToString("yyyy-MM-dd")}
+                                  .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
             treatmentList.Add(treatment)
         Else
             Dim Id As Integer = 0
@@ -90,7 +90,7 @@ Partial Public Class frmJrLinje
                                       .PriceType = _priceType,
                                       .Fee = fee,
                                       .ToothPosition = _tooth,
-                                       .TreatmentDate = System.DateTime.Now.ToString("yyyy-MM-dd")}
+                                       .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
                 treatmentList.Add(treatment)
             Next
         End If
@@ -107,6 +107,7 @@ Partial Public Class frmJrLinje
         Try
             _sioValdationResponse = New OPUS.UI.Dental.Services.SioValidationHttpClient().ValidateTreatmentsForSte(patientAge, _patientHandler.Data.BirthDate, treatmentList)
         Catch ex As Exception
+            _sioValdationResponse = Nothing
             Dim _isEnterRefPrice As Boolean
             Dim _refPrice As Double = DataKonv.IkkeNullTall(txtReferencePrice.Text)
             OPUS.UI.General.UserMessage.ShowWarning(OPUS.BusinessLogic.Helpers.SioValidatorHelper.HandleValidationException(fee, _refPrice, _isEnterRefPrice))
