@@ -5109,7 +5109,7 @@ Exit_Sub:
                 If _dtTVR2008ToothPostition.Rows.Count = 0 Then
                     Dim treatmentDto As New Services.SioValidationHttpClient.TreatmentDto() With {.Id = 1, .ProcedureCode = prodCode.ToString(),
                         .ConditionCode = conditionCode.ToString(), .PriceType = priceType, .Fee = treatmentFee,
-                         .ToothPosition = 0, .TreatmentDate = DateTime.Now.ToString("yyyy-MM-dd")}
+                         .ToothPosition = 0, .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
                     inputList.Add(treatmentDto)
                 Else
                     Dim rowId As Integer = 0
@@ -5124,7 +5124,7 @@ Exit_Sub:
                         End If
                         Dim treatmentDto As New Services.SioValidationHttpClient.TreatmentDto() With {.Id = rowId, .ProcedureCode = prodCode.ToString(),
                             .ConditionCode = conditionCode.ToString(), .PriceType = priceType, .Fee = treatmentFee,
-                             .ToothPosition = nToothPosition, .TreatmentDate = DateTime.Now.ToString("yyyy-MM-dd")}
+                             .ToothPosition = nToothPosition, .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
                         inputList.Add(treatmentDto)
 
                     Next
@@ -5144,6 +5144,7 @@ Exit_Sub:
                     Dim validator As New Services.SioValidationHttpClient()
                     _sioValdationResponse = validator.ValidateTreatmentsForSte(age, currentPatientHandler.Data.BirthDate, inputList)
                 Catch ex As Exception
+                    _sioValdationResponse = Nothing
                     Dim fixed As Boolean
                     Dim referencePrice As Double
                     referencePrice = DataKonv.IkkeNullTall(txtReferencePrice.Text)
@@ -5159,8 +5160,8 @@ Exit_Sub:
                 lbl2.Enabled = True
                 Windows.Forms.Cursor.Current = Cursors.Default
 
-                ' The response is a field. After a failed call it still holds the previous
-                ' response, and those results are shown.
+                ' The response is a field. After a failed call it holds no response, so no
+                ' results are shown.
                 If Not _sioValdationResponse Is Nothing Then
                     SetValidationTooltip(_sioValdationResponse.ValidationResults)
                 End If
