@@ -51,11 +51,11 @@ Partial Public Class frmJrLinje
 					m_lNoOffTimeHon1 = DataKonv.IkkeNullTall(rs.Fields("insRateHour").Value)
 					m_lNoOffRef1 = DataKonv.IkkeNullTall(rs.Fields("insAmount").Value)
 
-					' The second rate set is loaded from the same columns as the first.
-					m_lNoOffHon2L = DataKonv.IkkeNullTall(rs.Fields("insRateLow").Value)
-					m_lNoOffHon2M = DataKonv.IkkeNullTall(rs.Fields("insRate").Value)
-					m_lNoOffHon2H = DataKonv.IkkeNullTall(rs.Fields("insRateHigh").Value)
-					m_lNoOffTimeHon2 = DataKonv.IkkeNullTall(rs.Fields("insRateHour").Value)
+					' The second rate set is loaded from the second-rate columns.
+					m_lNoOffHon2L = DataKonv.IkkeNullTall(rs.Fields("RateLow2").Value)
+					m_lNoOffHon2M = DataKonv.IkkeNullTall(rs.Fields("Rate2").Value)
+					m_lNoOffHon2H = DataKonv.IkkeNullTall(rs.Fields("RateHigh2").Value)
+					m_lNoOffTimeHon2 = DataKonv.IkkeNullTall(rs.Fields("RateHour2").Value)
 
 					m_lNoOffHon1E = DataKonv.IkkeNullTall(rs.Fields("insRate").Value)
 					m_lNoOffHon2E = DataKonv.IkkeNullTall(rs.Fields("insRate").Value)
