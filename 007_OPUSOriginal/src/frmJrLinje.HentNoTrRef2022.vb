@@ -51,10 +51,10 @@ Partial Public Class frmJrLinje
 
                     m_lNoOffRef1 = IkkeNullTall(oRs.Fields("insAmount").Value)
 
-                    m_lNoOffHon2L = IkkeNullTall(oRs.Fields("insRateLow").Value)
-                    m_lNoOffHon2M = IkkeNullTall(oRs.Fields("insRate").Value)
-                    m_lNoOffHon2H = IkkeNullTall(oRs.Fields("insRateHigh").Value)
-                    m_lNoOffTimeHon2 = IkkeNullTall(oRs.Fields("insRateHour").Value)
+                    m_lNoOffHon2L = IkkeNullTall(oRs.Fields("RateLow2").Value)
+                    m_lNoOffHon2M = IkkeNullTall(oRs.Fields("Rate2").Value)
+                    m_lNoOffHon2H = IkkeNullTall(oRs.Fields("RateHigh2").Value)
+                    m_lNoOffTimeHon2 = IkkeNullTall(oRs.Fields("RateHour2").Value)
 
                     m_lNoOffHon1E = IkkeNullTall(oRs.Fields("insRate").Value)
                     m_lNoOffHon2E = IkkeNullTall(oRs.Fields("insRate").Value)
