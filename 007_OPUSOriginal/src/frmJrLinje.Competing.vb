@@ -1435,10 +1435,14 @@ Partial Public Class frmJrLinje
                         MainOpus.objJr.rs.Fields("Tekst").Value = Me.tTekst.Text
                         If _insuranceSystem = 200807 Then
                             If txtDiscount.Text <> "" Then
-                                MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & CDbl(txtDiscount.Text) * Val(cboAntall.Text) & " kr "
-                                ' Stores the total discount in the form, so Hon further down
-                                ' subtracts the whole amount, e.g. 100 × 2 = 200.
-                                txtDiscount.Text = CDbl(txtDiscount.Text) * Val(cboAntall.Text)
+                                If i = 0 Then
+                                    MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & CDbl(txtDiscount.Text) * Val(cboAntall.Text) & " kr "
+                                    ' Stores the total discount in the form on the first tooth, so
+                                    ' Hon further down subtracts the whole amount, e.g. 100 × 2 = 200.
+                                    txtDiscount.Text = CDbl(txtDiscount.Text) * Val(cboAntall.Text)
+                                Else
+                                    MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) / Val(cboAntall.Text) & " = " & CDbl(txtDiscount.Text) & " kr "
+                                End If
                             End If
                         End If
 
@@ -2004,10 +2008,12 @@ Partial Public Class frmJrLinje
                     DatabaseFactory.ExecuteDataSet("INSERT INTO lnkDentalRecordFileItem (FileGUID, Journal_ID) VALUES (@FileGuid, @JournalId)", _sqlTransaction, paramList)
                 Next
 
+                Dim committed As Boolean = False
                 Try
                     ' One commit covers all links. On failure all of them are rolled back while
                     ' the journal row stays.
                     _sqlTransaction.Commit()
+                    committed = True
 
                     For Each file As BusinessLogic.Entities.FileData In _files
                         MainOpus.Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, clsAudit.AuditTable.NoTable, MainOpus.objJr.rs.Fields("ID").Value, 0, clsAudit.AuditType.NoType,
@@ -2017,8 +2023,12 @@ Partial Public Class frmJrLinje
                     UserMessage.ShowInformation(String.Format(Properties.Resources.FileControllerFilesAddedToRecord, _files.Count.ToString))
 
                 Catch ex As Exception
-                    _sqlTransaction.Rollback()
-                    UserMessage.ShowError(Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    If committed Then
+                        ErrMod.VisErr(Me, ex, "frmJrLinje.SaveData")
+                    Else
+                        _sqlTransaction.Rollback()
+                        UserMessage.ShowError(Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    End If
                 End Try
                 ' Cleared in both outcomes, so files are never linked twice.
                 _files.Clear()
@@ -2144,6 +2154,9 @@ Exit_Sub:
 
         Finally
             ' Runs on every exit, including the aborts.
+            If UpgradeSupport.OpusLang = 1 AndAlso Not String.IsNullOrEmpty(tBelBackup) Then
+                tBel.Text = tBelBackup
+            End If
             PerformanceLogger.Instance.LogPerformance("NYJRREG SaveData", "End", "SaveData")
         End Try
 
