@@ -63,6 +63,7 @@ Partial Friend Class frmEndreJrBel
         loadingSeTVR2008PriceList = True
         LoadComboBox.LoadCboReferencePriceDiagnosisCodesList(cboDiagnose, tmpTable, False, selectedValue)
         If selectedValue = "" AndAlso cboDiagnose.Items.Count = 2 Then cboDiagnose.SelectedIndex = 1
+        If selectedValue <> "" Then cboDiagnose.SelectedValue = selectedValue
         loadingSeTVR2008PriceList = False
         SetSeTvr2008Controls()
     End Sub
