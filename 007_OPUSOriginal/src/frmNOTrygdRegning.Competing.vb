@@ -418,6 +418,7 @@ Partial Public Class frmNOTrygdRegning
                     chkDeloppgjør.Enabled = True
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
             End If
 
@@ -1198,6 +1199,7 @@ ErrH:
                     chkDeloppgjør.Enabled = True
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
             oRs.Close()
