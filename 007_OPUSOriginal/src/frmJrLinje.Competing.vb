@@ -1435,10 +1435,14 @@ Partial Public Class frmJrLinje
                         MainOpus.objJr.rs.Fields("Tekst").Value = Me.tTekst.Text
                         If _insuranceSystem = 200807 Then
                             If txtDiscount.Text <> "" Then
-                                MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & CDbl(txtDiscount.Text) * Val(cboAntall.Text) & " kr "
-                                ' Stores the total discount in the form, so Hon further down
-                                ' subtracts the whole amount, e.g. 100 × 2 = 200.
-                                txtDiscount.Text = CDbl(txtDiscount.Text) * Val(cboAntall.Text)
+                                If i = 0 Then
+                                    MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) & " = " & CDbl(txtDiscount.Text) * Val(cboAntall.Text) & " kr "
+                                    ' Stores the total discount in the form on the first tooth, so
+                                    ' Hon further down subtracts the whole amount, e.g. 100 × 2 = 200.
+                                    txtDiscount.Text = CDbl(txtDiscount.Text) * Val(cboAntall.Text)
+                                Else
+                                    MainOpus.objJr.rs.Fields("Tekst").Value = MainOpus.objJr.rs.Fields("Tekst").Value & " Rabatt avdragen med " & cboAntall.Text & " " & LoadResString(3245) & " " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CDbl(txtDiscount.Text) / Val(cboAntall.Text) & " = " & CDbl(txtDiscount.Text) & " kr "
+                                End If
                             End If
                         End If
 
@@ -2004,10 +2008,12 @@ Partial Public Class frmJrLinje
                     DatabaseFactory.ExecuteDataSet("INSERT INTO lnkDentalRecordFileItem (FileGUID, Journal_ID) VALUES (@FileGuid, @JournalId)", _sqlTransaction, paramList)
                 Next
 
+                Dim committed As Boolean = False
                 Try
                     ' One commit covers all links. On failure all of them are rolled back while
                     ' the journal row stays.
                     _sqlTransaction.Commit()
+                    committed = True
 
                     For Each file As BusinessLogic.Entities.FileData In _files
                         MainOpus.Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, clsAudit.AuditTable.NoTable, MainOpus.objJr.rs.Fields("ID").Value, 0, clsAudit.AuditType.NoType,
@@ -2017,8 +2023,12 @@ Partial Public Class frmJrLinje
                     UserMessage.ShowInformation(String.Format(Properties.Resources.FileControllerFilesAddedToRecord, _files.Count.ToString))
 
                 Catch ex As Exception
-                    _sqlTransaction.Rollback()
-                    UserMessage.ShowError(Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    If committed Then
+                        ErrMod.VisErr(Me, ex, "frmJrLinje.SaveData")
+                    Else
+                        _sqlTransaction.Rollback()
+                        UserMessage.ShowError(Properties.Resources.FileControllerNoFilesAddedToRecord)
+                    End If
                 End Try
                 ' Cleared in both outcomes, so files are never linked twice.
                 _files.Clear()
@@ -2144,6 +2154,9 @@ Exit_Sub:
 
         Finally
             ' Runs on every exit, including the aborts.
+            If UpgradeSupport.OpusLang = 1 AndAlso Not String.IsNullOrEmpty(tBelBackup) Then
+                tBel.Text = tBelBackup
+            End If
             PerformanceLogger.Instance.LogPerformance("NYJRREG SaveData", "End", "SaveData")
         End Try
 
@@ -2591,7 +2604,7 @@ Exit_Sub:
                         priceColumn = "Price2"
                     End If
                     'Compare if lowest price
-                    If CDbl(dt2.Rows(0).Item(priceColumn)) < CDbl(Me.txtReferencePrice.Text) Then
+                    If CDbl(dt2.Rows(0).Item(priceColumn)) < BNum(Me.txtReferencePrice.Text) Then
                         Me.txtReferencePrice.Text = dt2.Rows(0).Item(priceColumn)
                         Me.txtDKSFU.Text = VB6.Format(dt2.Rows(0).Item(priceColumn), "standard")
                     End If
@@ -2683,10 +2696,13 @@ Exit_Sub:
 
         LoadCboReferencePriceDiagnosisCodesList(cboDiagnose, dt, False, insuranceCode)
 
-        ' With exactly two entries the second is chosen automatically. Any other count leaves the
-        ' diagnosis unselected, which stops the price lookup in SetSeTvr2008Controls.
+        ' With exactly two entries the second is chosen automatically. Otherwise the passed
+        ' diagnosis is chosen; with none passed the diagnosis stays unselected, which stops the
+        ' price lookup in SetSeTvr2008Controls.
         If cboDiagnose.Items.Count = 2 Then
             cboDiagnose.SelectedIndex = 1
+        ElseIf selectedValue <> "" Then
+            cboDiagnose.SelectedValue = selectedValue
         Else
             cboDiagnose.SelectedIndex = -1
         End If
@@ -2776,8 +2792,9 @@ Exit_Sub:
                 dt = dsReferencePriceList.Tables("Insurance").Clone
                 For Each dr As DataRow In dsReferencePriceList.Tables("Insurance").Rows
 
-                    ' Matching is a text search in the joined list, not a comparison per code.
-                    If rowString.Contains(dr("TreatmentCode").ToString) Then
+                    ' Whole-code match in the joined list, so a code that is only part of a
+                    ' longer alternate code is not imported.
+                    If System.Text.RegularExpressions.Regex.IsMatch(rowString, "\b" & System.Text.RegularExpressions.Regex.Escape(dr("TreatmentCode").ToString) & "\b") Then
                         dt.ImportRow(dr)
                     End If
                 Next
@@ -2811,6 +2828,7 @@ Exit_Sub:
                     If Not rs.EOF Then
                         cboAlternateTreatment.SelectedValue = rs.Fields("InsuranceCode").Value
                     End If
+                    rs.Close()
                 Else
                     cboAlternateTreatment.SelectedValue = selectedValue
                 End If
@@ -3127,10 +3145,11 @@ Exit_Sub:
         Catch ee As Exception
 
             ' Rollback is attempted only while the transaction still has a connection. The error
-            ' is not shown to the user.
+            ' is then shown to the user.
             If Not _sqlTransaction Is Nothing AndAlso Not _sqlTransaction.Connection Is Nothing Then
                 _sqlTransaction.Rollback()
             End If
+            ErrMod.VisErr(Me, ee, ee.Message)
             Exit Sub
 
         End Try
@@ -3162,8 +3181,6 @@ Exit_Sub:
 
             Select Case e.KeyChar
                 Case Chr(Keys.Back)
-                    e.Handled = True
-                Case Chr(Keys.Delete)
                     e.Handled = True
             End Select
 
@@ -4498,7 +4515,7 @@ Exit_Sub:
                                 tLengde2.Visible = True
                                 tReamer2.Visible = True
                                 tRef2.Visible = True
-                            ElseIf i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 77 Or i = 86 Or i = 87 Or i = 88 Then
+                            ElseIf i = 36 Or i = 37 Or i = 38 Or i = 46 Or i = 47 Or i = 48 Or i = 76 Or i = 77 Or i = 78 Or i = 86 Or i = 87 Or i = 88 Then
                                 '4 Channels
                                 lKanal0.Text = "MB"
                                 lKanal1.Visible = True
@@ -4980,7 +4997,7 @@ Exit_Sub:
             ' Runs on every call, so a stored price list index is reapplied each time the method
             ' is entered.
             If JrRegPriceListID <> -1 Then
-                If JrRegPriceListID <= cboPricelist.Items.Count Then
+                If JrRegPriceListID < cboPricelist.Items.Count Then
                     cboPricelist.SelectedIndex = JrRegPriceListID
                 End If
             End If
@@ -5009,9 +5026,9 @@ Exit_Sub:
         _dtTVR2008ToothPostition.Columns.Add("Position")
 
 
-        ' The table is left empty, with only its two columns, when the list is empty or the
-        ' selected item shows resource string 322.
-        If cboTn.Items.Count > 0 AndAlso DirectCast(cboTn.Items(cboTn.SelectedIndex), comboItemMarkedTeeth).DisplayedName <> LoadResString(322) Then
+        ' The table is left empty, with only its two columns, when the list is empty, nothing is
+        ' selected, or the selected item shows resource string 322.
+        If cboTn.Items.Count > 0 AndAlso cboTn.SelectedIndex >= 0 AndAlso DirectCast(cboTn.Items(cboTn.SelectedIndex), comboItemMarkedTeeth).DisplayedName <> LoadResString(322) Then
             'Fyll opp tennene på vanlig måte
             Dim Ln, Pos As Integer
             Dim s As String
@@ -5105,7 +5122,7 @@ Exit_Sub:
                 If _dtTVR2008ToothPostition.Rows.Count = 0 Then
                     Dim treatmentDto As New Services.SioValidationHttpClient.TreatmentDto() With {.Id = 1, .ProcedureCode = prodCode.ToString(),
                         .ConditionCode = conditionCode.ToString(), .PriceType = priceType, .Fee = treatmentFee,
-                         .ToothPosition = 0, .TreatmentDate = DateTime.Now.ToString("yyyy-MM-dd")}
+                         .ToothPosition = 0, .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
                     inputList.Add(treatmentDto)
                 Else
                     Dim rowId As Integer = 0
@@ -5120,7 +5137,7 @@ Exit_Sub:
                         End If
                         Dim treatmentDto As New Services.SioValidationHttpClient.TreatmentDto() With {.Id = rowId, .ProcedureCode = prodCode.ToString(),
                             .ConditionCode = conditionCode.ToString(), .PriceType = priceType, .Fee = treatmentFee,
-                             .ToothPosition = nToothPosition, .TreatmentDate = DateTime.Now.ToString("yyyy-MM-dd")}
+                             .ToothPosition = nToothPosition, .TreatmentDate = dtpBehDato.Value.ToString("yyyy-MM-dd")}
                         inputList.Add(treatmentDto)
 
                     Next
@@ -5140,6 +5157,7 @@ Exit_Sub:
                     Dim validator As New Services.SioValidationHttpClient()
                     _sioValdationResponse = validator.ValidateTreatmentsForSte(age, currentPatientHandler.Data.BirthDate, inputList)
                 Catch ex As Exception
+                    _sioValdationResponse = Nothing
                     Dim fixed As Boolean
                     Dim referencePrice As Double
                     referencePrice = DataKonv.IkkeNullTall(txtReferencePrice.Text)
@@ -5155,8 +5173,8 @@ Exit_Sub:
                 lbl2.Enabled = True
                 Windows.Forms.Cursor.Current = Cursors.Default
 
-                ' The response is a field. After a failed call it still holds the previous
-                ' response, and those results are shown.
+                ' The response is a field. After a failed call it holds no response, so no
+                ' results are shown.
                 If Not _sioValdationResponse Is Nothing Then
                     SetValidationTooltip(_sioValdationResponse.ValidationResults)
                 End If
@@ -6330,6 +6348,7 @@ Exit_Sub:
                 conTmp.ConnectionString = UpgradeSupport.AdoCon.ConnectionString
                 conTmp.CommandTimeout = 200
                 conTmp.Open()
+                Try
                 For intCounter = 0 To 6
                     If Me.frameEndo.Controls.Item("tLengde" & intCounter.ToString).Text <> "" Then
                         ' strSql4 starts empty and becomes ", " after the first value, so the
@@ -6370,6 +6389,9 @@ Exit_Sub:
                 ' connection that ran the INSERT. When no reamer box is filled, nothing is
                 ' inserted and the function returns 0.
                 LagreRensing = CInt(DataKonv.IkkeNullTall(modODBC.sqlGet("SELECT @@IDENTITY", True, conTmp)))
+                Finally
+                    If conTmp.State = ADODB.ObjectStateEnum.adStateOpen Then conTmp.Close()
+                End Try
             End If
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frmJrLinje.LagreRensing")
@@ -6439,8 +6461,8 @@ Exit_Sub:
 
     ' Competing copy of the member that builds in frmJrLinje.Lagre.vb
     Private Sub SettTimepriser()
+        Dim rs As New ADODB.Recordset
         Try
-            Dim rs As New ADODB.Recordset
             Dim strItem As String = ""
             ' Language 2 fills cboTimeDeb, and every other language fills lstHon. Only price rows
             ' with BID equal to pubWID or 0 are listed.
@@ -6498,6 +6520,8 @@ Exit_Sub:
 
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frmJrLinje.SettTimepriser")
+        Finally
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
         End Try
     End Sub
 

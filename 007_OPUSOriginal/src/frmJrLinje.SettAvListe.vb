@@ -36,7 +36,7 @@ Partial Public Class frmJrLinje
     ''' swallowed when the caret is inside it or at its end, and the caret is moved to the end, so
     ''' only newly added text can be removed.
     ''' </summary>
-    Private Sub tTekst_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub tTekst_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tTekst.KeyDown
 
         If Not AllowDeleteTextInTextBox AndAlso tTekst.SelectionStart <= _tempText.Length Then
             Select Case e.KeyCode
@@ -49,7 +49,7 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    Private Sub tTekst_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub tTekst_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tTekst.Enter
         Try
             ' The caret goes to the end and the snapshot is taken on every entry, so the protected
             ' part is whatever text the box holds at that moment.
@@ -135,6 +135,7 @@ Partial Public Class frmJrLinje
                 tmpAdoCon.ConnectionString = AdoCon.ConnectionString
                 tmpAdoCon.CommandTimeout = 200
                 tmpAdoCon.Open()
+                Try
                 For i = 0 To 6
                     If frameEndo.Controls("tLengde" & i.ToString).Text <> "" Then
                         ' Column names are M1, M2 or M3 followed by the canal index. For example,
@@ -174,6 +175,9 @@ Partial Public Class frmJrLinje
                 ' @@IDENTITY is scoped to the connection, so it must be read on tmpAdoCon, the
                 ' same connection that ran the insert.
                 LagreRensing = DataKonv.IkkeNullTall(sqlGet("SELECT @@IDENTITY", True, tmpAdoCon))
+                Finally
+                    If tmpAdoCon.State = ADODB.ObjectStateEnum.adStateOpen Then tmpAdoCon.Close()
+                End Try
             End If
         Catch ex As Exception
             VisErr(Me, ex, "frmJrLinje.LagreRensing")
@@ -512,6 +516,8 @@ Partial Public Class frmJrLinje
                             txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
                         End If
                     End If
+                    ' SaveData stores txtUtskTekst for every group, diagnoses included. An empty printout
+                    ' text is stored as NULL, so printouts fall back to the journal text.
                     txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
                     If GrpMain = "P" Or GrpMain = "U" Then 'Pasient/Utlevering
                         ' Prices must be set before the language block below, because that block

@@ -39,8 +39,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2008 claims use columns 0 to 11 whatever RefType is passed.
             lCols = 11
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -62,8 +63,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2013 claims use columns 0 to 12 whatever RefType is passed.
             lCols = 12
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -85,8 +87,9 @@ Partial Friend Class frmNOTrygdRegning
             ' 2014 claims use columns 0 to 13 whatever RefType is passed.
             lCols = 13
 
+            .Columns.Clear()
             For i = 0 To lCols
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With
@@ -183,7 +186,10 @@ Partial Friend Class frmNOTrygdRegning
 
         ' This relies on enum member names being "IS" plus a four-digit year, so IS2015 gives
         ' "2015" and then 2015. Renaming members changes every HELFO title that uses iYear.
-        Dim iYear As Integer = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        Dim iYear As Integer = 0
+        If InsuranceSystem <> Norsk.OpusNInsuranceSystem.None Then
+            iYear = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        End If
         ' A year added to the enum must be listed here, in the direct-settlement block, in the
         ' option labels and in the HentType dispatch. An unlisted member gets no title, no
         ' InitForm call and no saved claim data.
@@ -324,6 +330,7 @@ Partial Friend Class frmNOTrygdRegning
             RR.Open("Select * From Journal Where ID=" & RegnID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If Not RR.EOF Then
                 Dim lTVRID As Long = RR.Fields("TVRID").Value
+                RR.Close()
                 RR = New ADODB.Recordset
                 RR.Open("Select * From TKassen Where ID=" & lTVRID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not RR.EOF Then
@@ -335,6 +342,7 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             End If
+            RR.Close()
             ' PreventSaving is read only for an existing claim. A new claim keeps OK enabled
             ' whatever its value.
             If PreventSaving Then cmdOK.Enabled = False
@@ -402,11 +410,9 @@ Feil:
                     lCols = 12
             End Select
 
+            .Columns.Clear()
             For i = 0 To lCols
-                ' Columns.Add returns the new column's index, and assigning it to i ties the loop
-                ' to the grid's column count. On an empty grid i keeps its value and the loop adds
-                ' lCols + 1 columns. Columns already present make it skip ahead.
-                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+                .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
             Next
 
         End With

@@ -78,6 +78,9 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case iRegnType
 				Case 0
+					tAdo.Close()
+					tAdo = Nothing
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18
 					arrGrid.ReDim(0, 0, 0, 12)
@@ -256,6 +259,11 @@ Partial Friend Class frmNOTrygdRegning
 				
 				Select Case iRegnType
 					Case 0
+						rs.Close()
+						rs = Nothing
+						tAdo.Close()
+						tAdo = Nothing
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case 3, 4, 5, 9, 11, 12, 14 To 24
 						arrGrid.ReDim(0, 0, 0, 12)
@@ -372,8 +380,10 @@ Partial Friend Class frmNOTrygdRegning
 					End If
 				End If
 			Else
+				lTVRID = 0
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			rs.Close()
 			rs = Nothing
 			
 			tKode = "SELECT * FROM Journal WHERE InsuranceSystem=" & CInt(InsuranceSystem) & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -622,7 +632,7 @@ Partial Friend Class frmNOTrygdRegning
 							End If
 						End If
 						' For types 11, 12 and 18, a fee below the limit (RefBel - RefHon) × ns
-						' replaces the patient share with (FKHon2 - FKHon) × ns. ns is the line's
+						' replaces the patient share with (FKHon2 - refund) × ns. ns is the line's
 						' count when its rate uses a count above 1, else 1. Example: RefBel 500,
 						' RefHon 100, ns 2 gives a limit of 800; Hon 700 is below it, so with
 						' FKHon2 450 and FKHon 300 the share becomes 300.
@@ -633,10 +643,15 @@ Partial Friend Class frmNOTrygdRegning
 								ns = 1
 							End If
 							If mod_Tekniker.BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * ns Then
-								vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon").Value) * ns)
+								Dim vEgenForrige As Double = vEgen
+								If DirekteOppgjor Then
+									vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon").Value) * ns)
+								Else
+									vEgen = ((rs.Fields("FKHon2").Value - rs.Fields("FKHon1").Value) * ns)
+								End If
 								If vEgen <> 0 Then
 									arrGrid(iRad, lASID + 8) = vEgen
-									If ErSpesialist Then m_Egen = m_Egen + vEgen
+									If ErSpesialist Then m_Egen = m_Egen - vEgenForrige + vEgen
 								End If
 							End If
 						End If
@@ -728,6 +743,11 @@ Partial Friend Class frmNOTrygdRegning
 		
 ' Errors anywhere above end here and are reported under this method's name.
 ErrorHandler: 
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		If Not rs Is Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+		rs = Nothing
+		If Not tAdo Is Nothing AndAlso tAdo.State <> ADODB.ObjectStateEnum.adStateClosed Then tAdo.Close()
+		tAdo = Nothing
 		ErrMod.VisErr("frmNOTrygdRegning.VisData13")
 	End Sub
 

@@ -86,6 +86,8 @@ Partial Friend Class frmNOTrygdRegning
 			Select Case RegnType
 
 				Case 0
+					lokalCon.Close()
+					System.Windows.Forms.Cursor.Current = Cursors.Default
 					Exit Sub
 
 				Case 7, 16, 18
@@ -291,6 +293,9 @@ Partial Friend Class frmNOTrygdRegning
 				Select Case RegnType
 
 					Case 0
+						sqlQuery.Close()
+						lokalCon.Close()
+						System.Windows.Forms.Cursor.Current = Cursors.Default
 						Exit Sub
 
 					Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
@@ -464,10 +469,12 @@ Partial Friend Class frmNOTrygdRegning
 
 			Else
 
+				lTVRID = 0
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 
 			End If
 
+			sqlQuery.Close()
 			sqlQuery = Nothing
 			' Journal codes 32000, 32001 and 22400 are left out of the listed lines.
 			s = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -739,13 +746,18 @@ Partial Friend Class frmNOTrygdRegning
 						End If
 						If (BNum(sqlQuery.Fields("Hon").Value) < (sqlQuery.Fields("RefBel").Value - sqlQuery.Fields("RefHon").Value) * ANTSql) Then
 							' When the fee is below (RefBel - RefHon) * ANTSql, own share
-							' becomes (FKHon2 - FKHon) * ANTSql. For example 900 and 700 with
+							' becomes (FKHon2 - refund) * ANTSql. For example 900 and 700 with
 							' a count of 2 give 400. This replaces the own share shown in
 							' column 11.
-							EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon").Value) * ANTSql
+							Dim EgetProcForrige As Double = EgetProc
+							If DirekteOppgjor Then
+								EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon").Value) * ANTSql
+							Else
+								EgetProc = (sqlQuery.Fields("FKHon2").Value - sqlQuery.Fields("FKHon1").Value) * ANTSql
+							End If
 							If EgetProc <> 0 Then
 								arrGrid(i, 11) = EgetProc 'Egen andel
-								If JaID = True Then m_Egen = m_Egen + EgetProc
+								If JaID = True Then m_Egen = m_Egen - EgetProcForrige + EgetProc
 							End If
 						End If
 					End If
@@ -839,6 +851,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 ErrorHand:
 		ErrMod.VisErr("frmNOTrygdRegning.VisData14")
+		If Not sqlQuery Is Nothing AndAlso sqlQuery.State <> ADODB.ObjectStateEnum.adStateClosed Then sqlQuery.Close()
+		If Not sqlQ2 Is Nothing AndAlso sqlQ2.State <> ADODB.ObjectStateEnum.adStateClosed Then sqlQ2.Close()
+		If Not lokalCon Is Nothing AndAlso lokalCon.State <> ADODB.ObjectStateEnum.adStateClosed Then lokalCon.Close()
+		System.Windows.Forms.Cursor.Current = Cursors.Default
 	End Sub
 
 End Class

@@ -40,8 +40,8 @@ Partial Friend Class frmNOTrygdRegning
         Dim privReturnCol As Collection
 
         ' Any runtime error jumps to InitErr_Renamed, which reports it under this method's name.
-        ' The steps after the failing line, including closing the recordsets and connection and
-        ' restoring the cursor, do not run.
+        ' The handler closes the open recordset and connection and restores the cursor; the other
+        ' steps after the failing line do not run.
         On Error GoTo InitErr_Renamed
         Dim Idx As Integer = RegnType ' fremtidig endring
 
@@ -98,6 +98,8 @@ Partial Friend Class frmNOTrygdRegning
             '--------------
             Select Case RegnType 'Legger til ID linje
                 Case 0
+                    DB.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 ' Types 7, 16 and 18 prefill the diagnosis from the newest journal line with this
                 ' code that has an ICD10. Only the first row is read. If none exists the fields
@@ -439,14 +441,16 @@ Partial Friend Class frmNOTrygdRegning
                     CursorTypeEnum.adOpenForwardOnly, _
                     LockTypeEnum.adLockReadOnly)
 
-            ' When no header is found, lTVRID keeps its earlier value, and the line query at 546
-            ' uses that value.
+            ' When no header is found, lTVRID is cleared, so the line query below loads no lines.
             If TK.EOF = False Then
 
                 lTVRID = CInt(IkkeNullTall(TK.Fields("ID").Value))
 
                 Select Case CInt(RegnType)
                     Case 0
+                        TK.Close()
+                        DB.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -601,9 +605,11 @@ Partial Friend Class frmNOTrygdRegning
                 End If
 
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
+            TK.Close()
             TK = Nothing
             ' Saved claims take every line attached to the header, with no debit, date or coverage
             ' filter. There is no ORDER BY, so rows come in the order the database returns them.
@@ -944,18 +950,23 @@ Partial Friend Class frmNOTrygdRegning
                                 End If
 
                                 ' When the fee Hon is below (RefBel - RefHon) × count, the patient
-                                ' share becomes (FKHon2 - FKHon) × count and overwrites column 11.
+                                ' share becomes (FKHon2 - refund) × count and overwrites column 11.
                                 ' Example: RefBel 500, RefHon 300, count 2 gives a threshold of
                                 ' 400; with Hon 350, FKHon2 450 and FKHon 300 the share is 150 × 2
-                                ' = 300. If the line already added a share at 762, both amounts
-                                ' are in m_Egen.
+                                ' = 300. If the line already added a share at 762, this amount
+                                ' replaces it in m_Egen.
                                 If BNum(RsJ.Fields("Hon").Value) < (RsJ.Fields("RefBel").Value - RsJ.Fields("RefHon").Value) * lAntall Then
                                     '-Klarer ikke å summere de forskjellige dekningsgrader for en takst
-                                    mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * lAntall
+                                    Dim mEgenForrige As Double = mEgen
+                                    If DirekteOppgjor Then
+                                        mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * lAntall
+                                    Else
+                                        mEgen = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon1").Value)) * lAntall
+                                    End If
                                     If mEgen <> 0 Then
                                         arrGrid(lTek, 11) = mEgen
                                         If IkkeTaMed Then
-                                            m_Egen = m_Egen + mEgen
+                                            m_Egen = m_Egen - mEgenForrige + mEgen
                                         End If
                                     End If
                                 End If
@@ -1059,6 +1070,9 @@ Partial Friend Class frmNOTrygdRegning
         Exit Sub
 
 InitErr_Renamed:
+        If Not RsJ Is Nothing AndAlso RsJ.State <> ObjectStateEnum.adStateClosed Then RsJ.Close()
+        If Not DB Is Nothing AndAlso DB.State <> ObjectStateEnum.adStateClosed Then DB.Close()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ErrMod.VisErr("frmNOTrygdRegning.VisData15")
 
     End Sub

@@ -86,6 +86,8 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case RegnType
 				Case 0
+					cnn.Close()
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18 '08 F og PSYK08F og Protetikk
 					arrGrid.[ReDim](0, 0, 0, 12)
@@ -259,11 +261,14 @@ Partial Friend Class frmNOTrygdRegning
 			rs = New ADODB.Recordset
 			rs.Open(d, cnn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 			If Not rs.EOF Then
-				' The line query below selects by lTVRID. It is set only when the settlement row
-				' is found.
+				' The line query below selects by lTVRID. It is set when the settlement row is
+				' found and cleared otherwise.
 				lTVRID = DataKonv.IkkeNullTall(rs.Fields("ID").Value)
 				Select Case RegnType
 					Case 0
+						rs.Close()
+						cnn.Close()
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         'Klinisk regn
@@ -406,8 +411,10 @@ Partial Friend Class frmNOTrygdRegning
 					End If
 				End If
 			Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			rs.Close()
 			rs = Nothing
 			'Henter SQL for regning
             d = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -662,13 +669,18 @@ Partial Friend Class frmNOTrygdRegning
                         End If
 
                         ' For types 11, 12 and 18, when Hon is below (RefBel - RefHon) times the
-                        ' count, this overwrites the patient share with (FKHon2 - FKHon) times the
+                        ' count, this overwrites the patient share with (FKHon2 - refund) times the
                         ' count. For example, count 2, FKHon2 500 and FKHon 400 give 200.
                         If BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * NumX Then
-                            J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * NumX
+                            Dim J_RefusjonForrige As Double = J_Refusjon
+                            If DirekteOppgjor Then
+                                J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * NumX
+                            Else
+                                J_Refusjon = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon1").Value)) * NumX
+                            End If
                             If J_Refusjon <> 0 Then
                                 arrGrid(J, 11) = J_Refusjon
-                                If TegnAdvarsel Then m_Egen = m_Egen + J_Refusjon
+                                If TegnAdvarsel Then m_Egen = m_Egen - J_RefusjonForrige + J_Refusjon
                             End If
                         End If
                     End If
@@ -749,6 +761,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 		
 ErrorHandler: 
+		If Not Rs1 Is Nothing AndAlso (Rs1.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs1.Close()
+		If Not rs Is Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+		If Not cnn Is Nothing AndAlso (cnn.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then cnn.Close()
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		ErrMod.VisErr("frmNOTrygdRegning.VisData17")
 	End Sub
 

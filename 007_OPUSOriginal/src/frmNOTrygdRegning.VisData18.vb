@@ -83,6 +83,8 @@ Partial Friend Class frmNOTrygdRegning
                 Case 0 'Forløpig oppgjør
                     ' Nothing is loaded for a provisional settlement. The fields cleared above
                     ' remain empty.
+                    cnn.Close()
+                    System.Windows.Forms.Cursor.Current = Cursors.Default
                     Exit Sub
 
                 Case 7, 16, 18 'Spesialtilsagn/stønad
@@ -281,6 +283,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = DataKonv.IkkeNullTall(rsTKassen.Fields("ID").Value)
                 Select Case RT
                     Case 0 'Forløpig oppgjør
+                        rsTKassen.Close()
+                        cnn.Close()
+                        System.Windows.Forms.Cursor.Current = Cursors.Default
                         Exit Sub
 
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24 'ortodonti primær/sekundærregning m.m.
@@ -418,9 +423,11 @@ Partial Friend Class frmNOTrygdRegning
                 End If
 
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
             End If
 
+            rsTKassen.Close()
             rsTKassen = Nothing
 
 
@@ -683,12 +690,17 @@ Partial Friend Class frmNOTrygdRegning
                         ' For types 11, 12 and 18 this replaces the patient share when Hon is
                         ' below (RefBel - RefHon) times the count. Example: Hon 400, RefBel 500,
                         ' RefHon 50, count 2 gives 400 < 900, so the share becomes (FKHon2 -
-                        ' FKHon) * 2.
+                        ' refund) * 2.
                         If BNum(rsJournal.Fields("Hon").Value) < (rsJournal.Fields("RefBel").Value - rsJournal.Fields("RefHon").Value) * Nr2 Then
-                            dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * Nr2
+                            Dim dblEgenForrige As Double = dblEgen
+                            If DirekteOppgjor Then
+                                dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * Nr2
+                            Else
+                                dblEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon1").Value)) * Nr2
+                            End If
                             If dblEgen <> 0 Then
                                 arrGrid(Nr, 11) = dblEgen
-                                If Forhanddata Then m_Egen = m_Egen + dblEgen
+                                If Forhanddata Then m_Egen = m_Egen - dblEgenForrige + dblEgen
                             End If
                         End If
                     End If
@@ -779,6 +791,10 @@ Partial Friend Class frmNOTrygdRegning
 
         '------------
 VisDataErr:
+        If Not rsJournal Is Nothing AndAlso rsJournal.State = ADODB.ObjectStateEnum.adStateOpen Then rsJournal.Close()
+        If Not rsTKassen Is Nothing AndAlso rsTKassen.State = ADODB.ObjectStateEnum.adStateOpen Then rsTKassen.Close()
+        If Not cnn Is Nothing AndAlso cnn.State = ADODB.ObjectStateEnum.adStateOpen Then cnn.Close()
+        System.Windows.Forms.Cursor.Current = Cursors.Default
         VisErr("frmNOTrygdRegning.VisData18")
 
     End Sub

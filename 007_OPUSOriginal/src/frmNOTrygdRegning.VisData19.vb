@@ -82,6 +82,8 @@ Partial Friend Class frmNOTrygdRegning
 		If RegnID = 0 Then
 			Select Case RegnType
 				Case 0 ' Avbryter
+					sCon.Close()
+					Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				Case 7, 16, 18
 					arrGrid.ReDim(0, 0, 0, 12)
@@ -267,6 +269,9 @@ Partial Friend Class frmNOTrygdRegning
 				lTVRID = CInt(IkkeNullTall(RsRegn.Fields("ID").Value))
 				Select Case RegnType
 					Case 0 ' Avbryter
+						RsRegn.Close()
+						sCon.Close()
+						Cursor.Current = System.Windows.Forms.Cursors.Default
 						Exit Sub
 					Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24 ' Alle som har fått egne journalskjema
 						arrGrid.ReDim(0, 0, 0, 12)
@@ -389,9 +394,11 @@ Partial Friend Class frmNOTrygdRegning
 					End If
 				End If
 			Else
-				' lTVRID keeps its earlier value here, and the line query below uses it.
+				' lTVRID is cleared here, so the line query below loads no lines.
+				lTVRID = 0
 				MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
 			End If
+			RsRegn.Close()
 			RsRegn = Nothing
 			SQLogg = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
 		End If
@@ -623,13 +630,18 @@ Partial Friend Class frmNOTrygdRegning
 						End If
 						' Frikort types recompute the share when the fee is below (RefBel -
 						' RefHon) * Multi. For example, Hon 200, RefBel 500, RefHon 100 and Multi
-						' 2 give 800, so the share becomes (FKHon2 - FKHon) * 2 and overwrites
+						' 2 give 800, so the share becomes (FKHon2 - refund) * 2 and overwrites
 						' column 11.
 						If BNum(rs.Fields("Hon").Value) < ((rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * Multi) Then
-							EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * Multi
+							Dim EgenandelAleneForrige As Double = EgenandelAlene
+							If DirekteOppgjor Then
+								EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon").Value)) * Multi
+							Else
+								EgenandelAlene = (BNum(rs.Fields("FKHon2").Value) - BNum(rs.Fields("FKHon1").Value)) * Multi
+							End If
 							If EgenandelAlene <> 0 Then
 								arrGrid(LinNr, 11) = EgenandelAlene
-								If GyldigeMedSatsenuavhengigAvTid Then m_Egen = m_Egen + EgenandelAlene
+								If GyldigeMedSatsenuavhengigAvTid Then m_Egen = m_Egen - EgenandelAleneForrige + EgenandelAlene
 							End If
 						End If
 					End If
@@ -706,6 +718,10 @@ Partial Friend Class frmNOTrygdRegning
 		Exit Sub
 ERR_DE: 
 		Call VisErr("frmNOTrygdRegning.VisData19")
+		If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+		If Not RsRegn Is Nothing AndAlso RsRegn.State = ADODB.ObjectStateEnum.adStateOpen Then RsRegn.Close()
+		If Not sCon Is Nothing AndAlso sCon.State = ADODB.ObjectStateEnum.adStateOpen Then sCon.Close()
+		Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 
 End Class

@@ -74,6 +74,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case intRegnType
                 Case 0
                     ' Type 0 loads nothing and leaves the grid as it was.
+                    cnADO.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     arrGrid.ReDim(0, 0, 0, 12)
@@ -88,6 +90,7 @@ Partial Friend Class frmNOTrygdRegning
                         txtICD10.Text = BStr(rsD.Fields("ICD10").Value)
                         txtDiagnose.Text = BStr(rsD.Fields("Tekst").Value)
                     End If
+                    rsD.Close()
 
                     If intRegnType = 7 Then
                         If lstDekningsgrad08.SelectedIndex > -1 Then
@@ -280,6 +283,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(rsRegn.Fields("ID").Value)
                 Select Case intRegnType
                     Case 0
+                        rsRegn.Close()
+                        cnADO.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -409,8 +415,10 @@ Partial Friend Class frmNOTrygdRegning
 
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            rsRegn.Close()
             rsRegn = Nothing
 
             Sql = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -677,14 +685,19 @@ Partial Friend Class frmNOTrygdRegning
                             x = 1
                         End If
                         ' When Hon is below (RefBel - RefHon) * x, the patient share is recomputed
-                        ' as (FKHon2 - FKHon) * x and overwrites column 11. For example, Hon 300,
+                        ' as (FKHon2 - refund) * x and overwrites column 11. For example, Hon 300,
                         ' RefBel 500, RefHon 100 and x 2 gives 300 < 800, so FKHon2 400 and FKHon
                         ' 250 give a share of 300.
                         If BNum(rsJournal.Fields("Hon").Value) < (rsJournal.Fields("RefBel").Value - rsJournal.Fields("RefHon").Value) * x Then
-                            tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * x
+                            Dim tEgenForrige As Double = tEgen
+                            If DirekteOppgjor Then
+                                tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon").Value)) * x
+                            Else
+                                tEgen = (BNum(rsJournal.Fields("FKHon2").Value) - BNum(rsJournal.Fields("FKHon1").Value)) * x
+                            End If
                             If tEgen <> 0 Then
                                 arrGrid.Item(RadNr, 11) = tEgen
-                                If bOK = True Then m_Egen = m_Egen + tEgen
+                                If bOK = True Then m_Egen = m_Egen - tEgenForrige + tEgen
                             End If
                         End If
                     End If
@@ -764,6 +777,9 @@ Partial Friend Class frmNOTrygdRegning
 
 VisError:
         VisErr("frmNOTrygdRegning.VisData19")
+        If Not rsJournal Is Nothing AndAlso rsJournal.State <> ADODB.ObjectStateEnum.adStateClosed Then rsJournal.Close()
+        If Not cnADO Is Nothing AndAlso cnADO.State <> ADODB.ObjectStateEnum.adStateClosed Then cnADO.Close()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 
     End Sub

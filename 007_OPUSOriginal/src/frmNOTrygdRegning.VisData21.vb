@@ -88,6 +88,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case RegnType
                 Case 0
                     ' Type 0 has no lines to load.
+                    CnReg.Close()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
 
@@ -297,6 +299,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(RsT("ID").Value)
                 Select Case RegnType
                     Case 0
+                        RsT.Close()
+                        CnReg.Close()
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -452,11 +457,12 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             Else
-                ' If no header is found lTVRID keeps its previous value, and the line query below
-                ' uses it.
+                ' If no header is found lTVRID is cleared, so the line query below loads no lines.
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
 
+            RsT.Close()
             RsT = Nothing
             ' Lines of the saved claim, found by TVRID, leaving out codes 32000, 32001 and 22400.
             sqlSt = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -765,19 +771,24 @@ Partial Friend Class frmNOTrygdRegning
                     'legger til Frikortandel litra - blir der dette for avtalepraksls??? Da må Fordeling og Fravær sees på!
                     If RegnType = 11 Or RegnType = 12 Or RegnType = 18 Then
                         ' For free-card types, a fee below (RefBel - RefHon) times the count gives
-                        ' a share of (FKHon2 - FKHon) times the count, e.g. 300 - 250 with count 2
-                        ' gives 100. It replaces what column 11 held and is added to m_Egen.
+                        ' a share of (FKHon2 - refund) times the count, e.g. 300 - 250 with count 2
+                        ' gives 100. It replaces what column 11 held and m_Egen got.
                         If (RateUsesNoOf(IkkeNullTall(RsJ.Fields("Kode").Value))) And (IkkeNullTall(RsJ.Fields("CodeX").Value) > 1) Then
                             Antall = IkkeNull(RsJ.Fields("CodeX").Value)
                         Else
                             Antall = 1
                         End If
                         If (BNum(RsJ.Fields("Hon").Value) < ((RsJ.Fields("RefBel").Value - RsJ.Fields("RefHon").Value) * Antall)) Then
-                            EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * Antall
+                            Dim EgenandelTKForrige As Double = EgenandelTK
+                            If DirekteOppgjor Then
+                                EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon").Value)) * Antall
+                            Else
+                                EgenandelTK = (BNum(RsJ.Fields("FKHon2").Value) - BNum(RsJ.Fields("FKHon1").Value)) * Antall
+                            End If
                             If EgenandelTK <> 0 Then
                                 arrGrid(Linje, 11) = EgenandelTK
                                 If NoReg = True Then
-                                    m_Egen = m_Egen + EgenandelTK
+                                    m_Egen = m_Egen - EgenandelTKForrige + EgenandelTK
                                 End If
                             End If
                         End If
@@ -872,6 +883,10 @@ Partial Friend Class frmNOTrygdRegning
 ErrHand:
         ' Any error jumps here and is reported under this method's name.
         ErrMod.VisErr("frmNOTrygdRegning.VisData21")
+        If Not CnReg Is Nothing AndAlso CnReg.State = ADODB.ObjectStateEnum.adStateOpen Then
+            CnReg.Close()
+        End If
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
 
     End Sub

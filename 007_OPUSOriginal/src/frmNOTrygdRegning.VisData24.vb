@@ -74,6 +74,8 @@ Partial Friend Class frmNOTrygdRegning
 
             Select Case RegnType
                 Case OpusNRefType08._0 ' 0 = Ikke bruk denne!
+                    cnMain.Close()
+                    Cursor.Current = Cursors.Default
                     Exit Sub
 
                 Case OpusNRefType08.Kombinert, OpusNRefType08.RefusjonKjedeHoved, OpusNRefType08.FrikortRef
@@ -272,6 +274,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = IkkeNullTall(rs2.Fields("ID").Value)
                 Select Case RegnType
                     Case OpusNRefType08._0
+                        rs2.Close()
+                        cnMain.Close()
+                        Cursor.Current = Cursors.Default
                         Exit Sub
 
                     Case OpusNRefType08.Stonad, OpusNRefType08.Bidrag, OpusNRefType08.EROppsummering, OpusNRefType08.EgenRegning, _
@@ -390,8 +395,10 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            rs2.Close()
             rs2 = Nothing
             ' Codes 32000, 32001 and 22400 are never shown in the grid of a stored claim.
             SQL = "SELECT * FROM Journal WHERE InsuranceSystem=" & InsuranceSystem & " AND Journal.TVRID = " & lTVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -684,8 +691,8 @@ Partial Friend Class frmNOTrygdRegning
                     End If
                     ' For these four types, column 11 is replaced when Hon is below (RefBel -
                     ' RefHon) times the count. Example: CodeX 3, RefBel 500, RefHon 300 gives a
-                    ' limit of 600, and then the share is (FKHon2 - FKHon) * 3. FKHon is used here
-                    ' whether or not the settlement is direct.
+                    ' limit of 600, and then the share is (FKHon2 - FKHon) * 3, with FKHon1 in place
+                    ' of FKHon outside direct settlement.
                     If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then ' @20171118 Mangel på oppdatering av Baner..sats OG Resten
                         If RateUsesNoOf(IkkeNullTall(rs.Fields("Kode").Value)) And IkkeNullTall(rs.Fields("CodeX").Value) > 1 Then
                             ' The count comes from CodeX only when the rate uses a number of items
@@ -696,11 +703,16 @@ Partial Friend Class frmNOTrygdRegning
                             iAnt = 1
                         End If
                         If BNum(rs.Fields("Hon").Value) < (rs.Fields("RefBel").Value - rs.Fields("RefHon").Value) * iAnt Then
-                            nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon").Value))) * iAnt
+                            Dim nTKEgenForrige As Double = nTKEgen
+                            If DirekteOppgjor Then
+                                nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon").Value))) * iAnt
+                            Else
+                                nTKEgen = (BNum(rs.Fields("FKHon2").Value) - (BNum(rs.Fields("FKHon1").Value))) * iAnt
+                            End If
                             If nTKEgen <> 0 Then
                                 Me.arrGrid(i, 11) = nTKEgen
                                 If bOK Then
-                                    m_Egen = m_Egen + nTKEgen
+                                    m_Egen = m_Egen - nTKEgenForrige + nTKEgen
                                 End If
                             End If
                         End If
@@ -777,6 +789,10 @@ Partial Friend Class frmNOTrygdRegning
 vis_feil:
         ' Any runtime error in this method ends here and is reported under this method's name.
         VisErr("frmNOTrygdRegning.VisData24")
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        If Not rs2 Is Nothing AndAlso rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
+        If Not cnMain Is Nothing AndAlso cnMain.State = ADODB.ObjectStateEnum.adStateOpen Then cnMain.Close()
+        Cursor.Current = Cursors.Default
     End Sub
 
 End Class

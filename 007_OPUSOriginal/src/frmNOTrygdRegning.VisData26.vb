@@ -87,6 +87,8 @@ Partial Friend Class frmNOTrygdRegning
             Select Case _nRefType08
                 Case Norsk.OpusNRefType08.IkkeSatt
                     ' IkkeSatt loads nothing, and the fields cleared above stay empty.
+                    AdoCon.Close() : AdoCon = Nothing
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 Case 7, 16, 18
                     ' The grid always has 13 columns, numbered 0 to 12.
@@ -289,6 +291,9 @@ Partial Friend Class frmNOTrygdRegning
                 lTVRID = DataKonv.IkkeNullTall(RS.Fields("ID").Value)
                 Select Case _nRefType08
                     Case Norsk.OpusNRefType08.IkkeSatt
+                        RS.Close() : RS = Nothing
+                        AdoCon.Close() : AdoCon = Nothing
+                        Cursor.Current = Cursors.Default
                         Exit Sub
                     Case 3, 4, 5, 9, 11, 12, 14 To 24
                         Me.arrGrid.ReDim(0, 0, 0, 12)
@@ -438,8 +443,10 @@ Partial Friend Class frmNOTrygdRegning
                     End Select
                 End If
             Else
+                lTVRID = 0
                 MsgBox("Fant ikke regning/oppgjør", MsgBoxStyle.Critical)
             End If
+            RS.Close()
             RS = Nothing
 
             ' Lines of the loaded settlement with these Kode values are not shown in the grid.
@@ -736,15 +743,20 @@ Partial Friend Class frmNOTrygdRegning
                         ' iRate is the line's count, taken from CodeX when the code uses a count
                         ' and CodeX is above 1, otherwise 1. Example: Hon 200, RefBel 400, RefHon
                         ' 100 and iRate 2 give 200 < (400 - 100) * 2 = 600, so the co-payment
-                        ' becomes (FKHon2 - FKHon) * 2, for instance (250 - 150) * 2 = 200. This
+                        ' becomes (FKHon2 - refund) * 2, for instance (250 - 150) * 2 = 200. This
                         ' replaces the value already shown in column 11.
                         iRate = If(JOURNAL1.RateUsesNoOf(DataKonv.IkkeNullTall(RecordSet123.Fields("Kode").Value)) And DataKonv.IkkeNullTall(RecordSet123.Fields("CodeX").Value) > 1, CInt(CStr(RecordSet123.Fields("CodeX").Value)), 1)
                         If BNum(RecordSet123.Fields("Hon").Value) < (RecordSet123.Fields("RefBel").Value - RecordSet123.Fields("RefHon").Value) * iRate Then
-                            vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon").Value)) * iRate
+                            Dim vlEgenForrige As Double = vlEgen
+                            If DirekteOppgjor Then
+                                vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon").Value)) * iRate
+                            Else
+                                vlEgen = (BNum(RecordSet123.Fields("FKHon2").Value) - BNum(RecordSet123.Fields("FKHon1").Value)) * iRate
+                            End If
                             If vlEgen <> 0 Then
                                 Me.arrGrid(CInt(Row), 11) = vlEgen
                                 If bTaMed Then
-                                    Me.m_Egen = Me.m_Egen + vlEgen
+                                    Me.m_Egen = Me.m_Egen - vlEgenForrige + vlEgen
                                 End If
                             End If
                         End If
@@ -827,6 +839,10 @@ Partial Friend Class frmNOTrygdRegning
 ' Every error is reported under this method's name.
 ErrHandler:
         ErrMod.VisErr("frmNOTrygdRegning.VisData26")
+        If Not RS Is Nothing AndAlso RS.State = ADODB.ObjectStateEnum.adStateOpen Then RS.Close()
+        If Not RecordSet123 Is Nothing AndAlso RecordSet123.State = ADODB.ObjectStateEnum.adStateOpen Then RecordSet123.Close()
+        If Not AdoCon Is Nothing AndAlso AdoCon.State = ADODB.ObjectStateEnum.adStateOpen Then AdoCon.Close()
+        Cursor.Current = Cursors.Default
     End Sub
 
 End Class

@@ -169,7 +169,9 @@ Partial Public Class frmOmsetn
         If Not RS.EOF Then
             Do While Not RS.EOF
                 cboKlinikk.Items.Add(New VB6.ListBoxItem(RS("Navn").Value, CInt(RS("KlinikkID").Value)))
+                Err.Clear()
                 RS.MoveNext()
+                If Err.Number <> 0 Then Exit Do
             Loop
 
             ' With no clinic rows nothing is selected, not even the "all" entry.
@@ -264,7 +266,7 @@ Partial Public Class frmOmsetn
                     ' The first split is just wide enough for column 2 plus a margin of 35, and
                     ' the second split takes the rest of the grid width.
                     SS.Splits(0).SplitSize = SS.Splits(0).DisplayColumns(2).Width + 35
-                    SS.Splits(1).SplitSize = CInt(VB6.PixelsToTwipsX(SS.Width) - SS.Splits(0).SplitSize)
+                    SS.Splits(1).SplitSize = CInt(SS.Width - SS.Splits(0).SplitSize)
 
                     SS.Splits(0).DisplayColumns(3).Visible = False
 

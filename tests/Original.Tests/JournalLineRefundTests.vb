@@ -91,4 +91,66 @@ Public Class JournalLineRefundTests
         Assert.Equal(New String() {"800", "200"}, New String() {f.txtDKSFU.Text, f.txtPat.Text})
     End Sub
 
+    ' Norway (IS2016, ref type 12): refund code 6 on an ordinary tariff halves the public fee into the exported fee and
+    ' refund, and the patient pays the rest of the charged amount.
+    <Fact>
+    Public Sub NorwegianRefundCode6HalvesTheExportedFeeOfAnOrdinaryTariffUnderRefType12()
+        Dim f As frmJrLinje = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmJrLinje)), frmJrLinje)
+        For Each fi As FieldInfo In GetType(frmJrLinje).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If fi.GetValue(f) Is Nothing AndAlso fi.FieldType.Assembly Is GetType(Control).Assembly AndAlso GetType(Control).IsAssignableFrom(fi.FieldType) AndAlso Not fi.FieldType.IsAbstract Then
+                fi.SetValue(f, Activator.CreateInstance(fi.FieldType))
+            End If
+        Next
+        SetField(f, "InsuranceSystem", Norsk.OpusNInsuranceSystem.IS2016)
+        SetField(f, "m_lNoRefType", 12)
+        SetField(f, "m_lNoOffHon1M", 800.0)
+        SetField(f, "m_lNoOffRef1", 500.0)
+        SetField(f, "Hon_", 800.0)
+        Dim dekning As ComboBox = CType(GetType(frmJrLinje).GetField("_cboDekning", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        dekning.Items.AddRange(New Object() {"", "12"})
+        dekning.SelectedIndex = 1
+        Dim refCode As ComboBox = CType(GetType(frmJrLinje).GetField("_cboRef", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        refCode.Items.AddRange(New Object() {"", "Nedsatt"})
+        Microsoft.VisualBasic.Compatibility.VB6.SetItemData(refCode, 1, 6)
+        refCode.SelectedIndex = 1
+        f.optPriceType2.Checked = True
+
+        GetType(frmJrLinje).GetMethod("SettNoPriser", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {1000.0, "201"})
+        ' Half of the public fee 800: 400 exported as fee and as refund, 600 for the patient.
+        Assert.Equal(New String() {"400", "400", "600"}, New String() {f.txtDKdanmark.Text, f.txtDKSFU.Text, f.txtPat.Text})
+    End Sub
+
+    ' Sweden (TVR 2008): reloading the diagnosis list keeps the diagnosis passed in (the row's, or the one chosen before a
+    ' new treatment), and the reference price is that of the treatment and diagnosis.
+    <Fact>
+    Public Sub SwedishDiagnosisListKeepsThePassedDiagnosisAndItsReferencePrice()
+        Dim f As frmJrLinje = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmJrLinje)), frmJrLinje)
+        For Each fi As FieldInfo In GetType(frmJrLinje).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If fi.GetValue(f) Is Nothing AndAlso Not fi.FieldType.IsAbstract AndAlso (fi.FieldType Is GetType(ToolTip) OrElse (GetType(Control).IsAssignableFrom(fi.FieldType) AndAlso (fi.FieldType.Assembly Is GetType(Control).Assembly OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusComboBoxWithHorizontalScroll) OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusComboBox) OrElse fi.FieldType Is GetType(OPUS.UI.General.OpusCheckBox)))) Then
+                fi.SetValue(f, Activator.CreateInstance(fi.FieldType))
+            End If
+        Next
+        Dim prices As New DataTable("SeReferencePricelist")
+        For Each c As String In New String() {"TreatmentCode", "DiagnosisCode", "DiagnosisName", "DisplayedDiagnosisCodeDiagnosisName", "AlternateTreatment", "ReferencePrice", "ReferencePrice2", "Conditions"}
+            prices.Columns.Add(c, GetType(String))
+        Next
+        prices.Rows.Add("301", "10", "Karies", "10 Karies", "", "1000", "1000", "")
+        prices.Rows.Add("301", "20", "Fraktur", "20 Fraktur", "", "1500", "1500", "")
+        Dim ds As New DataSet()
+        ds.Tables.Add(prices)
+        SetField(f, "dsReferencePriceList", ds)
+        Using host As New Form()
+            host.Controls.AddRange(New Control() {f.cboTreatment, f.cboDiagnose, f.cboAlternateTreatment})
+            Dim treatments As New DataTable()
+            treatments.Columns.Add("TreatmentCode", GetType(String))
+            treatments.Rows.Add("301")
+            f.cboTreatment.DataSource = treatments
+            f.cboTreatment.ValueMember = "TreatmentCode"
+            f.cboTreatment.SelectedValue = "301"
+
+            GetType(frmJrLinje).GetMethod("LoadReferencepriseListDiagnosis", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {"20"})
+            Assert.Equal(New String() {"20", "1500"}, New String() {CStr(f.cboDiagnose.SelectedValue), f.txtReferencePrice.Text})
+        End Using
+    End Sub
+
 End Class
