@@ -168,7 +168,7 @@ Partial Friend Class frmRptTHD
 		Else
 			arrGrid.ReDim(0, 0, 0, maxCol)
 			' The loop stops at the grid's own column count when that is smaller than maxCol.
-			For I = 0 To Math.Min(maxCol, C1TDBGrid1.Columns.Count) - 1
+			For I = 0 To Math.Min(maxCol, C1TDBGrid1.Columns.Count - 1)
 				C1TDBGrid1.Columns(I).FooterText = ""
 			Next
 		End If
@@ -260,11 +260,11 @@ Partial Friend Class frmRptTHD
 						
 						Select Case UpgradeSupport.OpusLang
 							Case 1
-								' This switches error handling for the rest of the call. After
-								' the first patient takes this path, later errors resume at
-								' the next statement instead of going to ErrorHandler.
+								' An error from this statement is skipped, and handling goes
+								' back to ErrorHandler right after it.
 								On Error Resume Next
 								arrGrid(r, 3) = Svensk.SkapaPnr(CDate(VB6.Format(Birth, "Short Date")), PersNo, True, True)
+								On Error GoTo ErrorHandler
 							Case Else
 								' The dots are removed from the birth date, and "-" plus
 								' PersonalNo is added only when PersonalNo is not empty.
@@ -449,7 +449,7 @@ Partial Friend Class frmRptTHD
 						Dim age_at_exam As Integer = 0
 						
 						If SSTab.SelectedTab.Name = _SSTab_TabPage3.Name Then
-							include_in_treatment_statistics = CheckPatientStatForLibretto(FraDato, TilDato, CDate(Birth), age_at_exam)
+							include_in_treatment_statistics = CheckPatientStatForLibretto(FraDato, TilDato, rgDato, age_at_exam)
 						End If
 						' An excluded patient still runs through the rest of this block with
 						' all tooth values at zero. The grid row shows zeros, and the tobacco,
@@ -909,6 +909,7 @@ Partial Friend Class frmRptTHD
 					RowNr = C1TDBGrid0.AddRows(1)
 				End If
 				C1TDBGrid0(RowNr, 0) = "Y" : C1TDBGrid0(RowNr, 1) = UpgradeSupport.LoadResString(4564) & ":"
+				RowNr = C1TDBGrid0.AddRows(1)
 				C1TDBGrid0(RowNr, 1) = UpgradeSupport.LoadResString(4565) : C1TDBGrid0(RowNr, 2) = CStr(THStatBas.DT + THStatBas.MT + THStatBas.FT + THStatBas.ST) : C1TDBGrid0(RowNr, 3) = UpgradeSupport.LoadResString(4566)
 				C1TDBGrid0(RowNr, 4) = UpgradeSupport.LoadResString(4567) & " " & msg55 & UpgradeSupport.LoadResString(4568)
 				' Averages per patient are not multiplied by 100. ST, DT, MT and FT adding up
