@@ -402,6 +402,7 @@ errHandler:
 		Dim Rpt As rptTrueDBGrid
 		Dim strHeader As String
 		Dim TeArt As Boolean
+		Dim bWidened As Boolean
 		
 		On Error GoTo errHandler
 		
@@ -427,6 +428,7 @@ errHandler:
             With C1TDBGrid0.Splits(0).DisplayColumns(5) 'Adresse
                 .Width = .Width + maxCol
             End With
+            bWidened = True
 
         End If
 
@@ -495,6 +497,7 @@ errHandler:
 
 		' This reverses the widening above, using the same columns and amounts.
 		If VisFormelChk.Checked = False Then
+            bWidened = False
 
             With C1TDBGrid0.Splits(0).DisplayColumns(1)
                 .Width = .Width - 135
@@ -515,6 +518,21 @@ errHandler:
 errHandler:
         Call ErrMod.VisErr("frmRptTHD, PrintC1TDBGRID0")
         Err.Clear()
+        If bWidened Then
+            bWidened = False
+            With C1TDBGrid0.Splits(0).DisplayColumns(1)
+                .Width = .Width - 135
+            End With
+            With C1TDBGrid0.Splits(0).DisplayColumns(3) 'Fornavn
+                .Width = .Width - 100
+            End With
+            With C1TDBGrid0.Splits(0).DisplayColumns(4) 'Etternavn
+                .Width = .Width - 150
+            End With
+            With C1TDBGrid0.Splits(0).DisplayColumns(5) 'Adresse
+                .Width = .Width - maxCol
+            End With
+        End If
         Exit Sub
 
 	End Sub
