@@ -25,7 +25,9 @@ Partial Friend Class frmRptTHD
 
         ' Enlarges the grid for printing. It must stay paired with ResizeC1TDBGrid(False) after
         ' PrintReport.
+        Dim bResized As Boolean
         ResizeC1TDBGrid(True)
+        bResized = True
 
         ' Lager streng for overskriften skriver ut skole/klinikk/tid
         If MainOpus.GlbSuperBin Then
@@ -58,6 +60,7 @@ Partial Friend Class frmRptTHD
 
 ErrorHandler:
         VisErr("frmRptTHD, PrintC1TDBGRID")
+        If bResized Then ResizeC1TDBGrid(False)
         Err.Clear()
     End Sub
 
@@ -90,6 +93,10 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         VisErr("frmRptTHD, imgPrint_Click")
+        If sTekst IsNot Nothing Then
+            C1TDBGrid1.Caption = sTekst
+            C1TDBGrid1.AlternatingRows = True
+        End If
         Err.Clear()
     End Sub
 
@@ -121,6 +128,10 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         VisErr("frmRptTHD, imgPrint_Click")
+        If sTekst IsNot Nothing Then
+            C1TDBGridLibretto.Caption = sTekst
+            C1TDBGridLibretto.AlternatingRows = True
+        End If
         Err.Clear()
     End Sub
     Private Sub PrintBarn2011(isUS As Boolean)
@@ -129,6 +140,7 @@ ErrorHandler:
         Dim sTekst As String
         Dim nBredde As Int32 = 10
         Dim col As C1DisplayColumn
+        Dim bWidened As Boolean = False
 
 
         oRpt.bOrientationLandscape = False
@@ -169,6 +181,7 @@ ErrorHandler:
             sTekst = C1TDBGridChild2011EPI.Caption
 
         End If
+        bWidened = True
 
 
         oRpt.ReportHeader.Height = 2
@@ -179,6 +192,7 @@ ErrorHandler:
         oRpt.lblHeader.Text = sTekst
         PrintReport(oRpt, PrintType.LandscapeC1Grid)
 
+ResetBack:
         'Resetting back
         If isUS Then
             col = C1TDBGridChild2011US.Splits(0).DisplayColumns(2)
@@ -203,6 +217,10 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         VisErr("frmRptTHD, PrintBarn2011")
+        If bWidened Then
+            bWidened = False
+            Resume ResetBack
+        End If
         Err.Clear()
     End Sub
 
@@ -353,7 +371,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         ' Returns True only for a custom age that is empty or zero. Text that CShort cannot
-        ' convert goes to the handler, which reports it and returns False.
+        ' convert goes to the handler, which reports it and returns True.
         Stopp = False
 
         If AnnenAlderOpt.Checked Then
@@ -371,6 +389,7 @@ ErrorHandler:
 ErrorHandler:
         VisErr("frmRptTHD, Stopp")
         Err.Clear()
+        Stopp = True
     End Function
 
 #End Region
@@ -404,9 +423,11 @@ ErrorHandler:
     Private Sub C1TDBGrid_OwnerDrawCell(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.OwnerDrawCellEventArgs) Handles C1TDBGrid.OwnerDrawCell
         ' Gråskraverer ruter
         If e.Col = 14 And (e.Row = 0 Or e.Row = 1) Then
-            e.Graphics.FillRectangle(New System.Drawing.Drawing2D.HatchBrush _
+            Using hb As New System.Drawing.Drawing2D.HatchBrush _
              (System.Drawing.Drawing2D.HatchStyle.WideUpwardDiagonal, _
-             System.Drawing.Color.DarkGray, System.Drawing.Color.White), e.CellRect)
+             System.Drawing.Color.DarkGray, System.Drawing.Color.White)
+                e.Graphics.FillRectangle(hb, e.CellRect)
+            End Using
             e.Handled = True
         End If
     End Sub
@@ -480,6 +501,7 @@ ErrorHandler:
 
         ' A reversed date range shows a warning and skips the fetch, but still falls through to
         ' SmMLC0 so the buttons are re-enabled.
+        Try
         If (optFromTom.Checked And Not dateIsLessOrEqual(_cboDato_0.Value, _cboDato_1.Value)) Then
             ShowWarning(LoadResString(3344))
         ElseIf IsNorway() AndAlso SSTab.SelectedIndex = 3 Then
@@ -530,6 +552,10 @@ ErrorHandler:
                     Application.DoEvents()
             End Select
         End If
+        Catch ex As Exception
+            VisErr("frmRptTHD, VelgPB_Click")
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+        End Try
 SmMLC0:
         PBar.Visible = False
         ' Stopped is reset at the start. If it is True here, the rows collected so far are
