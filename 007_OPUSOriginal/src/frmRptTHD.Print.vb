@@ -21,6 +21,7 @@ Partial Friend Class frmRptTHD
 
         Dim Tmp As String
         Dim rpt As New rptTDH
+        Dim resized As Boolean
 
         rpt.bOrientationLandscape = True
         rpt.bDontShowGrid = False
@@ -29,6 +30,7 @@ Partial Friend Class frmRptTHD
         rpt.bShowTableCaption = True
 
         ResizeC1TDBGrid(True)
+        resized = True
 
         ' The vbTab in both branches splits the header into a left and a right part.
         If GlbSuperBin = True Then
@@ -57,6 +59,7 @@ Partial Friend Class frmRptTHD
 
 err_Renamed:
         VisErr("frmRptTHD, PrintC1TDBGRID")
+        If resized Then ResizeC1TDBGrid(False)
         Err.Clear()
 
     End Sub
@@ -101,6 +104,10 @@ err_Renamed:
 
 err_Renamed:
         VisErr("frmRptTHD, imgPrint_Click")
+        If Caption IsNot Nothing Then
+            C1TDBGrid1.Caption = Caption
+            C1TDBGrid1.AlternatingRows = True
+        End If
         Err.Clear()
 
     End Sub
@@ -144,6 +151,10 @@ err_Renamed:
 
 err_Renamed:
         VisErr("frmRptTHD, imgPrint_Click")
+        If Caption IsNot Nothing Then
+            C1TDBGridLibretto.Caption = Caption
+            C1TDBGridLibretto.AlternatingRows = True
+        End If
         Err.Clear()
 
     End Sub
@@ -159,6 +170,7 @@ err_Renamed:
         Dim colWidthDelta As Integer
         Dim caption As String
         Dim i As C1DisplayColumn
+        Dim widened As Boolean
 
         ' Each listed column gains 10 for printing. The widen and narrow lists below must name the
         ' same columns, or the on-screen widths change with every print.
@@ -196,6 +208,7 @@ err_Renamed:
             rpt.Grid = C1TDBGridChild2011EPI
             caption = C1TDBGridChild2011EPI.Caption
         End If
+        widened = True
 
         rpt.ReportHeader.Height = 2
         rpt.lblHeader.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Bold)
@@ -205,6 +218,8 @@ err_Renamed:
         rpt.lblHeader.Text = caption
         PrintUI.PrintReport(rpt, OPUS.UI.General.PrintType.PreviewLocal)
 
+narrow_Renamed:
+        widened = False
         If isUS Then
             i = C1TDBGridChild2011US.Splits(0).DisplayColumns(2)
             i.Width = i.Width - colWidthDelta
@@ -229,6 +244,9 @@ err_Renamed:
 
 err_Renamed:
         VisErr("frmRptTHD, PrintBarn2011")
+        If widened Then
+            Resume narrow_Renamed
+        End If
         Err.Clear()
     End Sub
 
@@ -401,6 +419,7 @@ err_Renamed:
 err_Renamed:
         VisErr("frmRptTHD, Stopp")
         Err.Clear()
+        Stopp = True
 
     End Function
 
@@ -428,7 +447,9 @@ err_Renamed:
         ' Only the cells in column 14 of the first two rows are drawn hatched. Handled = True
         ' stops the grid from drawing its own content in those cells.
         If e.Col = 14 And (e.Row = 0 Or e.Row = 1) Then
-            e.Graphics.FillRectangle(New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.WideUpwardDiagonal, System.Drawing.Color.DarkGray, System.Drawing.Color.White), e.CellRect)
+            Using hatch As New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.WideUpwardDiagonal, System.Drawing.Color.DarkGray, System.Drawing.Color.White)
+                e.Graphics.FillRectangle(hatch, e.CellRect)
+            End Using
             e.Handled = True
         End If
     End Sub
@@ -472,8 +493,8 @@ err_Renamed:
     End Sub
 
     Private Function dateIsLessOrEqual(ByVal d1 As DateTime, ByVal d2 As DateTime) As Boolean
-        Dim s1 As Long = CLng(d1.Ticks / 1000 / 60 / 60 / 24)
-        Dim s2 As Long = CLng(d2.Ticks / 1000 / 60 / 60 / 24)
+        Dim s1 As Long = d1.Ticks \ TimeSpan.TicksPerDay
+        Dim s2 As Long = d2.Ticks \ TimeSpan.TicksPerDay
 
         If s1 <= s2 Then
             Return True
