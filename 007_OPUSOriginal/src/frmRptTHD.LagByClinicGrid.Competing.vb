@@ -159,7 +159,7 @@ Partial Friend Class frmRptTHD
                     displayCol.Visible = isFirstSplit
 
 
-                ElseIf Not isFirstSplit And displayCol.DataColumn.Tag.ToString().StartsWith(split.Name) Then
+                ElseIf Not isFirstSplit And displayCol.DataColumn.Tag.ToString().Length = split.Name.Length + "Column2".Length And displayCol.DataColumn.Tag.ToString().StartsWith(split.Name, StringComparison.Ordinal) Then
                     displayCol.Visible = True
 
 
