@@ -90,7 +90,7 @@ Partial Friend Class frmRptTHD
 				' displays, and the first split shows only the title column.
 				If displayCol.DataColumn.Tag.ToString.EndsWith("Column1") Then
 					displayCol.Visible = Visible
-				ElseIf (Not Visible) And (displayCol.DataColumn.Tag.ToString.StartsWith(Split.Name)) Then 
+				ElseIf (Not Visible) And (displayCol.DataColumn.Tag.ToString.StartsWith(Split.Name & "Column")) Then 
 					displayCol.Visible = True
 				Else
 					displayCol.Visible = False
@@ -266,6 +266,7 @@ Partial Friend Class frmRptTHD
 						' to the table.
 						Application.DoEvents()
 						If Me.Stopped Then
+							myRS.Close()
 							Exit Sub
 						End If
 						
@@ -359,7 +360,7 @@ Partial Friend Class frmRptTHD
 			myRow19.Item("TotalCalculation") = VB6.Format(NullDiv(CDbl(myRow7.Item("Total") + myRow8.Item("Total") + myRow9.Item("Total") + myRow18.Item("Total")), CDbl(myRow0.Item("Total"))) * 100, "0.0")
 		Else
 			myRow4b.Item("TotalCalculation") = VB6.Format(NullDiv(CDbl(myRow1.Item("Total") + myRow4.Item("Total") + myRow1b.Item("Total")), CDbl(myRow0.Item("Total"))) * 100, "0.0")
-			myRow19.Item("TotalCalculation") = VB6.Format(NullDiv(CDbl(myRow7.Item("Total") + myRow8.Item("Total") + myRow8.Item("Total") + myRow9.Item("Total") + myRow18.Item("Total")), CDbl(myRow0.Item("Total"))) * 100, "0.0")
+			myRow19.Item("TotalCalculation") = VB6.Format(NullDiv(CDbl(myRow7.Item("Total") + myRow8.Item("Total") + myRow9.Item("Total") + myRow18.Item("Total")), CDbl(myRow0.Item("Total"))) * 100, "0.0")
 		End If
 		
 		myRow20.Item("TotalCalculation") = VB6.Format(NullDiv(CDbl(myRow20.Item("Total")), CDbl(myRow4b.Item("Total"))) * 100, "0.0")
@@ -409,6 +410,9 @@ DiaErr2:
 		' The error is reported with the form and method name, then cleared so the caller
 		' continues.
 		VisErr("frmRptTHD, GetLagByClinicData")
+		If myRS IsNot Nothing AndAlso (myRS.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+			myRS.Close()
+		End If
 		Err.Clear()
 	End Sub
 End Class
