@@ -109,7 +109,7 @@ Partial Friend Class frmRptTHD
 						
 						' Stopping here returns before any row is added to the table, so the grid
 						' is left without the lag rows.
-						If Stopped Then Exit Sub
+						If Stopped Then rs.Close() : Exit Sub
 						GetLagByClinicValues(rs, splitName, dateFrom, dateTo, UnderStillaPrice, NotFullyParticipated, UnderStillaForSaleAndDistance, AlreadyPregnant, UnderStillaDefaultPriceFromCode, BirthYearCount, BirthYearPercent, hadCytologyTestWithin36Months, hadCytologyTestWithin3Months, hadCytologyTestWithin12Months, hadBeenControlledWithin6Months, undersøktSisteTreÅr, UnderStillaPrice3Year, hadCytologyTestWithin24Months)
 						
 						PBar.Value = PBar.Value + 1
@@ -244,6 +244,7 @@ ErrHandler:
 		' table, and the grid is not filled.
 		VisErr("frmRptTHD, GetLagByClinicData")
 		Err.Clear()
+		If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
 	End Sub
 	
 	''' <summary>
