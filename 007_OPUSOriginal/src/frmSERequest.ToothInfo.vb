@@ -24,7 +24,12 @@ Partial Friend Class frmSERequest
 		
 		
 		rs1 = New ADODB.Recordset
+		Err.Clear()
 		rs1.Open(strSql, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+		If Err.Number <> 0 Then
+			rs1 = Nothing
+			Exit Sub
+		End If
 		If Not rs1.EOF Then
 			Do While Not rs1.EOF
 				
