@@ -8,11 +8,11 @@ Partial Friend Class frmSERequest
 	Inherits OPUS.UI.General.frmBase
 
     Private Sub PopulateGeneralGrid(ByRef lngPRID As Integer, Optional ByRef strJRID As String = "")
+        Dim rsData As ADODB.Recordset = Nothing
         Try
             Dim strSQL As String
             Dim i As Integer
             Dim bFlag As Boolean
-            Dim rsData As ADODB.Recordset
             Dim dblPris As Double
             Dim dblA As Double
 
@@ -208,6 +208,10 @@ Partial Friend Class frmSERequest
             End If
 
         Catch ex As Exception
+            If Not rsData Is Nothing Then
+                If (rsData.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsData.Close()
+                rsData = Nothing
+            End If
             Call VisErr(Me, ex, "frmSERequest.PopulateGeneralGrid")
         End Try
     End Sub
