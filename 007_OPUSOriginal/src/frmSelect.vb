@@ -128,6 +128,7 @@ Friend Class frmSelect
         ' in the loop.
         tblPostadresseregister.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         tblPostadresseregister.Open(strSQL, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Try
 
         lstList.Items.Clear()
 
@@ -146,8 +147,10 @@ Friend Class frmSelect
             lstList.SetSelected(0, True)
         End If
 
+        Finally
         If Not tblPostadresseregister.State = ADODB.ObjectStateEnum.adStateClosed Then tblPostadresseregister.Close()
         tblPostadresseregister = Nothing
+        End Try
 
     End Sub
     ''' <summary>
@@ -202,11 +205,13 @@ Friend Class frmSelect
         If lstList.Items.Count > 1 Then
             Select Case KeyCode
                 Case 38 'Arrow up
+                    eventArgs.Handled = True
 
                     If lstList.SelectedIndex > 0 Then
                         lstList.SelectedIndex = lstList.SelectedIndex - 1
                     End If
                 Case 40 'Arrow down
+                    eventArgs.Handled = True
 
                     If lstList.SelectedIndex < lstList.Items.Count - 1 Then
                         lstList.SelectedIndex = lstList.SelectedIndex + 1
@@ -267,12 +272,12 @@ Friend Class frmSelect
 
     Private Sub txtName_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtName.TextChanged
         ' Each field clears the other, so a search is by number or by name, not both.
-        txtID.Text = ""
+        If txtName.Text <> "" Then txtID.Text = ""
         GetSelection(False)
     End Sub
 
     Private Sub txtID_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtID.TextChanged
-        txtName.Text = ""
+        If txtID.Text <> "" Then txtName.Text = ""
         GetSelection(False)
     End Sub
 End Class
