@@ -24,7 +24,7 @@ Partial Friend Class frmSnomedToothHealthStatus
             ' March 00:00.
             SQL = SQL & "Dato < CONVERT(DATETIME, '" & MainOpus.JrsqlDato2(DateAdd(DateInterval.Day, 1, _cboDato_1.Value)) & " 00:00:00', 102))"
             SQL = SQL & PerioSQL
-            SQL = SQL & " Order By Dato, SnomedStat_ID"
+            SQL = SQL & " Order By SnomedStatView.Dato, SnomedStat_ID"
 
             Dim dta As New OleDbDataAdapter(SQL, UpgradeSupport.AdoCon.ConnectionString)
             Dim dts As New DataSet
@@ -53,7 +53,7 @@ Partial Friend Class frmSnomedToothHealthStatus
                 Next
             End If
         Catch ex As Exception
-            MessageBox.Show("Error in SQL")
+            MessageBox.Show("Error in SQL" & vbCrLf & ex.Message)
         End Try
 
     End Sub
