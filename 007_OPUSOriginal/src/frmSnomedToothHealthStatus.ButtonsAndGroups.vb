@@ -302,6 +302,7 @@ ErrorHandler:
 
         Dim x As New rptTrueDBGrid
         Dim sTitle As String
+        Dim bWidened As Boolean
         With x
             ' Landscape is used only when formulas are shown. In portrait, columns 1, 3, 4 and 5
             ' are widened for printing.
@@ -314,6 +315,7 @@ ErrorHandler:
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(3) : .Width = .Width + 100 : End With
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(4) : .Width = .Width + 150 : End With
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(5) : .Width = .Width + 50 : End With
+                bWidened = True
             End If
 
             sTitle = "SNOMED Statistics"
@@ -368,6 +370,7 @@ ErrorHandler:
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(3) : .Width = .Width - 100 : End With
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(4) : .Width = .Width - 150 : End With
                 With gridSNOMEDStatistics.Splits(0).DisplayColumns(5) : .Width = .Width - 50 : End With
+                bWidened = False
             End If
         End With
 
@@ -375,6 +378,12 @@ ErrorHandler:
 ErrorHandler:
         ErrMod.VisErr("frmRptTHD, PrintgridSNOMEDStatistics")
         Err.Clear()
+        If bWidened Then
+            With gridSNOMEDStatistics.Splits(0).DisplayColumns(1) : .Width = .Width - 135 : End With
+            With gridSNOMEDStatistics.Splits(0).DisplayColumns(3) : .Width = .Width - 100 : End With
+            With gridSNOMEDStatistics.Splits(0).DisplayColumns(4) : .Width = .Width - 150 : End With
+            With gridSNOMEDStatistics.Splits(0).DisplayColumns(5) : .Width = .Width - 50 : End With
+        End If
 
     End Sub
     Private Sub PrintC1TDBGRID()
