@@ -121,7 +121,7 @@ ErrorHandler:
         If AnnenAlderOpt.Checked Then
             If AlderT.Text <> "" Then
                 ' CShort throws on text it cannot convert or that is outside the Short range. The
-                ' handler then returns with Stopp still False.
+                ' handler then returns with Stopp set to True.
                 If CShort(AlderT.Text) <> 0 Then
                     ' A non-zero age lets the caller continue with Stopp False.
                     Exit Function
@@ -142,6 +142,7 @@ ErrorHandler:
 ErrorHandler:
         VisErr("frmRptTHD, Stopp")
         Err.Clear()
+        Stopp = True
 
     End Function
 
@@ -169,7 +170,9 @@ ErrorHandler:
         ' from drawing those cells itself, so no text appears there.
         If e.Col = 14 And (e.Row = 0 Or e.Row = 1) Then
 
-            e.Graphics.FillRectangle(New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.WideUpwardDiagonal, Color.DarkGray, Color.White), e.CellRect)
+            Using hatch As New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.WideUpwardDiagonal, Color.DarkGray, Color.White)
+                e.Graphics.FillRectangle(hatch, e.CellRect)
+            End Using
 
             e.Handled = True
 
@@ -220,8 +223,8 @@ ErrorHandler:
         Dim d1Num As Long
         Dim d2Num As Long
 
-        d1Num = CLng(((((d1.Ticks / 1000) / 60) / 60) / 24))
-        d2Num = CLng(((((d2.Ticks / 1000) / 60) / 60) / 24))
+        d1Num = d1.Ticks \ TimeSpan.TicksPerDay
+        d2Num = d2.Ticks \ TimeSpan.TicksPerDay
 
         If d1Num <= d2Num Then
             Return True
@@ -454,7 +457,7 @@ ErrorHandler:
             TannHUIkkeUnders("TotalCalculation") = VB6.Format(NullDiv(CDbl(agoOfUnderSurveilance("Total") + TannHTittelRow("Total") + TannHUndersTreAar("Total") + TannHU1aar("Total")), CDbl(oneRow("Total"))) * 100, "0.0")
         Else
             SNOMEDU1aar("TotalCalculation") = VB6.Format(NullDiv(CDbl(twoRowVoksnaEll1aar("Total") + SNOMEDUndersTreAar("Total") + ArVoksennRBS("Total")), CDbl(oneRow("Total"))) * 100, "0.0")
-            TannHUIkkeUnders("TotalCalculation") = VB6.Format(NullDiv(CDbl(agoOfUnderSurveilance("Total") + TannHTittelRow("Total") + TannHTittelRow("Total") + TannHUndersTreAar("Total") + TannHU1aar("Total")), CDbl(oneRow("Total"))) * 100, "0.0")
+            TannHUIkkeUnders("TotalCalculation") = VB6.Format(NullDiv(CDbl(agoOfUnderSurveilance("Total") + TannHTittelRow("Total") + TannHUndersTreAar("Total") + TannHU1aar("Total")), CDbl(oneRow("Total"))) * 100, "0.0")
         End If
         ' The waiting-time bands are percentages of SNOMEDU1aar's Total, not of oneRow. For
         ' example, 12 of 48 gives "25.0".
@@ -498,6 +501,7 @@ ErrorHandler:
         rsPat.Close()
         Exit Sub
 ErrorHandler:
+        If rsPat IsNot Nothing AndAlso rsPat.State = ObjectStateEnum.adStateOpen Then rsPat.Close()
         VisErr("frmRptTHD, GetLagByClinicData")
         Err.Clear()
     End Sub
