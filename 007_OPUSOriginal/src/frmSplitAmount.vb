@@ -685,13 +685,13 @@ Friend Class frmSplitAmount
                                     " WHERE J4.FaktID = " & lngPaymentID & _
                                     " AND J4.Kode = 32000 " & _
                                     " AND NOT J2.TakstID IS NULL " & _
-                                    " AND J2.Fordeling IN (null, 0, 1, 2) AND NOT J2.FaktID IS NULL) "
+                                    " AND (J2.Fordeling IS NULL OR J2.Fordeling IN (0, 1, 2)) AND NOT J2.FaktID IS NULL) "
                     strInnerJoin2 = " (SELECT J2.ID FROM Journal AS J2 INNER JOIN (Journal AS J3 " & _
                                     " INNER JOIN Journal AS J4 On J3.ID = J4.TVRID) ON J2.BetID = J3.ID " & _
                                     " WHERE J4.FaktID = " & lngPaymentID & _
                                     " AND J4.Kode = 32000 " & _
                                     " AND NOT J2.TakstID IS NULL " & _
-                                    " AND J2.Fordeling IN (null, 0, 1, 2) AND J2.FaktID IS NULL))"
+                                    " AND (J2.Fordeling IS NULL OR J2.Fordeling IN (0, 1, 2)) AND J2.FaktID IS NULL))"
 
                     ' Selecterer nu uanset om vi ser høje eller almindelige takster eller
                     ' alm. pt. med senskade.
@@ -997,7 +997,7 @@ InitGrid_Err:
                     ' is rounded to cents under the current culture.
                     dblSum = VB6.Format(dblPresentSum / (1 - (dblPercentage / 100)) - dblPresentSum, "###0.00")
                 End If
-                intLastRow = x.UpperBound
+                intLastRow = x.UpperBound - 1
 
                 For i = 0 To intLastRow
                     If dblPercentage <> 0 Then
@@ -1240,8 +1240,11 @@ InitGrid_Err:
         Exit Sub
 
 RegFaktBet_Error:
-        UserMessage.ShowError(Me, Err.Number & " " & Err.Description & " frmSplitAmount: RegFaktBet")
+        Dim lngErrNo As Integer = Err.Number
+        Dim strErrDesc As String = Err.Description
+        UserMessage.ShowError(Me, lngErrNo & " " & strErrDesc & " frmSplitAmount: RegFaktBet")
         If bFirstPay Then rsReg.CancelUpdate()
+        Err.Raise(lngErrNo, , strErrDesc)
 
     End Sub
 
