@@ -145,6 +145,8 @@ Public Class frmSplitSIEView
         ' count as valid.
         If Not validDates Then
             lblLoadingBar.Text = String.Format(ProjectResources.frmSplitSIEView_Split_No_Dates, UpgradeSupport.LoadResString(3366))
+        Else
+            lblLoadingBar.Text = ""
         End If
 
     End Sub
