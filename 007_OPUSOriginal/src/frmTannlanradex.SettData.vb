@@ -30,7 +30,7 @@ Partial Friend Class frmTannlanradex
 		Me.lblHenvistData.Text = ""
 		' Journal codes 22100–22199 are referral codes. Entries up to the day after the end date
 		' are included.
-		SqlStr = "SELECT KODE FROM Journal WHERE PID = " & GLBPID & " AND Kode >= 22100 AND Kode < 22200 AND Dato <= " & sqlDato(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, TilDato))
+		SqlStr = "SELECT KODE FROM Journal WHERE PID = " & GLBPID & " AND Kode >= 22100 AND Kode < 22200 AND Dato <= " & sqlDato(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, TilDato)) & " ORDER BY Dato"
 		
 		RsHenv.Open(SqlStr, AdoCon, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
 		If Not RsHenv.EOF Then
@@ -232,11 +232,11 @@ VisFeil:
 		' The end date is moved one day forward so entries made during the end day itself fall
 		' inside the range.
 		OrgRegFerdig = THStatBas.SettFerdig(GLBPID, sqlDato(FraDato), sqlDato(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, TilDato)), DatoIntervallStr)
-		If OrgRegFerdig Then FerdigChk.CheckState = System.Windows.Forms.CheckState.Checked
+		If OrgRegFerdig Then FerdigChk.CheckState = System.Windows.Forms.CheckState.Checked Else FerdigChk.CheckState = System.Windows.Forms.CheckState.Unchecked
 		OrgIkkeMøtt = CShort(THStatBas.SettIkkeMøtt(GLBPID, sqlDato(FraDato), sqlDato(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, TilDato))))
-		If OrgIkkeMøtt Then IkkeMøttChk.CheckState = System.Windows.Forms.CheckState.Checked
+		If OrgIkkeMøtt Then IkkeMøttChk.CheckState = System.Windows.Forms.CheckState.Checked Else IkkeMøttChk.CheckState = System.Windows.Forms.CheckState.Unchecked
 		OrgNeiTakk = THStatBas.RegNeiTakk(GLBPID, TilDato)
-		If OrgNeiTakk Then NeitakkChk.CheckState = System.Windows.Forms.CheckState.Checked
+		If OrgNeiTakk Then NeitakkChk.CheckState = System.Windows.Forms.CheckState.Checked Else NeitakkChk.CheckState = System.Windows.Forms.CheckState.Unchecked
 		OrgOI = THStatBas.SettOI(GLBPID, TilDato)
 		' A stored value beyond the list length leaves the current selection unchanged.
 		If OrgOI < OICbo.Items.Count Then OICbo.SelectedIndex = OrgOI
@@ -317,11 +317,11 @@ VisFeil:
 		' CPIindex packs one decimal digit per sextant, starting with 18-14 as the highest digit.
 		' For example, 102030 selects 1,0,2,0,3,0. A value of 0 leaves all six combos unchanged.
 		If CPIindex > 0 Then
-			Me.cboUpperJaw1814.SelectedIndex = CInt(CPIindex / 100000)
-			Me.cboUpperJaw1323.SelectedIndex = CInt(CPIindex / 10000 Mod 10)
-			Me.cboUpperJaw2428.SelectedIndex = CInt(CPIindex / 1000 Mod 10)
-			Me.cboLowerJaw4844.SelectedIndex = CInt(CPIindex / 100 Mod 10)
-			Me.cboLowerJaw4333.SelectedIndex = CInt(CPIindex / 10 Mod 10)
+			Me.cboUpperJaw1814.SelectedIndex = CInt(CPIindex \ 100000)
+			Me.cboUpperJaw1323.SelectedIndex = CInt(CPIindex \ 10000 Mod 10)
+			Me.cboUpperJaw2428.SelectedIndex = CInt(CPIindex \ 1000 Mod 10)
+			Me.cboLowerJaw4844.SelectedIndex = CInt(CPIindex \ 100 Mod 10)
+			Me.cboLowerJaw4333.SelectedIndex = CInt(CPIindex \ 10 Mod 10)
 			Me.cboLowerJaw3438.SelectedIndex = CPIindex Mod 10
 		End If
 		' Group and age are computed against today, not the chosen end date.
