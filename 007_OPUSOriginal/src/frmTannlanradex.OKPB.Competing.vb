@@ -325,8 +325,8 @@ Partial Friend Class frmTannlanradex
 
         If grpAbonnemangsRisk.Visible Then
 
-            ' AbRisk starts as the chosen combo value. It is stored on the patient below whether
-            ' or not the question is asked or answered Yes.
+            ' AbRisk starts as the chosen combo value. It is stored on the patient below unless
+            ' the question is asked and answered No, which keeps the last stored risk.
             Dim AbRisk As Integer : AbRisk = CType(cboAbRisk.SelectedItem, Short)
 
             ' A journal row is offered only when the chosen risk differs from both the calculated
@@ -352,6 +352,8 @@ Partial Friend Class frmTannlanradex
 
                     AbRisk = CType(cboAbRisk.SelectedItem, Integer)
 
+                Else
+                    AbRisk = objPas.LastSubscriptionRisk
                 End If
 
             End If
