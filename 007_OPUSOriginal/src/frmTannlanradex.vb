@@ -19,6 +19,7 @@ Partial Friend Class frmTannlanradex
     Private serviceurl As String
 
     Private active As Boolean
+    Private cachedActivehelfo As Boolean
 
     Private buttons As Hashtable
 
@@ -69,8 +70,9 @@ Partial Friend Class frmTannlanradex
         ' stored credentials and URL, while the company list is still fetched every time.
         If serviceurl Is Nothing Then
             ExternalServiceImplemenatation.GetDetailsForExternalService(ExternalServiceImplemenatation.ExternalServiceTypeID.LANVIVIO, Main.ExternalServiceValidFor.TannlanradexRiskEntry, -1, username, password, active, serviceurl, buttons, companies, activehelfo)
-
+            cachedActivehelfo = activehelfo
         End If
+        activehelfo = cachedActivehelfo
 
         cust = CType(OpusGlobal.Instance.ActiveCustomer, Customer)
 
