@@ -17,6 +17,11 @@ Friend Class frmTannlegevakt
     Private arrGrid As New OPUSXarrayDB
 
     ''' <summary>
+    ''' The start date of the rows now in the grid, set by each successful fetch.
+    ''' </summary>
+    Private dHentetDato As Date
+
+    ''' <summary>
     ''' These are column indexes into arrGrid and TDBGrid.
     ''' </summary>
     Private Enum GridCons
@@ -263,6 +268,7 @@ ErrorHandler:
     End Sub
 
     Private Sub HentData()
+        Dim rs As ADODB.Recordset = Nothing
         Try
             Dim iLastPid As Integer
             Dim dDato As Date
@@ -273,7 +279,6 @@ ErrorHandler:
             ' footers show 0.
             arrGrid.Clear()
 
-            Dim rs As ADODB.Recordset
             Dim iRadNr As Integer = -1
             ' Val reads only the hour before the colon, so "19:00" gives 19 and "06:00" gives 6. A
             ' start hour above the end hour means the window runs past midnight, so it ends on the
@@ -356,7 +361,7 @@ ErrorHandler:
                                 Case "A", "B", "C", "E", "A1", "A2", "C1", "C2"
                                     'HerErHonFrittKlinikk
                                     arrGrid(iRadNr, GridCons.cHonFrittK) = BNum(arrGrid(iRadNr, GridCons.cHonFrittK)) + BNum(rs.Fields("Hon").Value)
-                                    dTotSum = dTotSum + rs.Fields("Hon").Value
+                                    dTotSum = dTotSum + BNum(rs.Fields("Hon").Value)
                                 Case Else
                             End Select
                         End If
@@ -413,11 +418,16 @@ ErrorHandler:
 
             Me.Cursor = Cursors.Default
             ' Print stays enabled only after a successful fetch. Editing a time disables it again.
+            dHentetDato = Me.cboDato.Value
             Me.cmdPrint.Enabled = True
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             UserMessage.ShowError(ex.ToString & vbNewLine & "frmTannlegevakt, HentData")
+        Finally
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                rs.Close()
+            End If
         End Try
 
     End Sub
@@ -514,9 +524,9 @@ ErrorHandler:
         ' This must match the next-day rule in HentData, or the printed range will differ from the
         ' fetched one.
         If Val(txtTid(0).Text) > Val(txtTid(1).Text) Then
-            dDato = DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, Me.cboDato.Value)
+            dDato = DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, dHentetDato)
         Else
-            dDato = Me.cboDato.Value
+            dDato = dHentetDato
         End If
 
 
@@ -548,7 +558,7 @@ ErrorHandler:
             X = 3
 
             .lblHeader.Text = Me.Text
-            FORMTEXT(X) = Me.cboDato.Value & " " & txtTid(0).Text & " til " & dDato & " " & txtTid(1).Text
+            FORMTEXT(X) = dHentetDato & " " & txtTid(0).Text & " til " & dDato & " " & txtTid(1).Text
 
             X = X + 1
             If X > 2 Then
