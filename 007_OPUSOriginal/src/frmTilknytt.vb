@@ -150,6 +150,12 @@ Feil:
 		If rs.State = False Then
 			HentDta()
 		End If
+		' A read-only recordset, such as the one a search opens, is reopened on the table so the
+		' entry can be deleted through it.
+		If Not rs.Supports(ADODB.CursorOptionEnum.adDelete) Then
+			rs.Close()
+			rs.Open(Tabell, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+		End If
 		' Find searches forward from the current row, so it starts from the first row to reach
 		' every entry. If there is no match, EOF is left true.
 		rs.MoveFirst()
@@ -283,14 +289,14 @@ Feil:
 		
 		If txtSearchText.Text <> "" Then
 			' The match is on the start of the text, with wc appended as the wildcard.
-			searchCriteria = "Gruppe LIKE '" & SQLFix(txtSearchText.Text) & wc & "'"
+			searchCriteria = FeltNavn & " LIKE '" & SQLFix(txtSearchText.Text) & wc & "'"
 		Else
 			' An empty search restores the full list.
 			txtSearchText.Text = ""
 			HentDta()
 			Exit Sub
 		End If
-		SQL = "SELECT DISTINCT ID, Gruppe  FROM " & Tabell & " WHERE (" & searchCriteria & ")  ORDER BY Gruppe"
+		SQL = "SELECT DISTINCT ID, " & FeltNavn & "  FROM " & Tabell & " WHERE (" & searchCriteria & ")  ORDER BY " & FeltNavn
 		If rs.State Then rs.Close()
 		rs.LockType = ADODB.LockTypeEnum.adLockOptimistic
 		rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
