@@ -85,6 +85,9 @@ Friend Class frmTimepriser
 
         BlankFelter()
 
+        If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            rs.Close()
+        End If
         rs = New ADODB.Recordset()
 
         rs.Open("Pris", AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -152,11 +155,13 @@ Friend Class frmTimepriser
     Private Sub lst_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lst.SelectedIndexChanged
         ' The search starts from the first row. If the ID is not found, rs ends at EOF and the
         ' error below is shown.
+        If lst.SelectedIndex < 0 Then Exit Sub
         If Not (rs.EOF And rs.BOF) Then
             rs.MoveFirst()
             rs.Find("ID=" & CStr(Microsoft.VisualBasic.Compatibility.VB6.Support.GetItemData(lst, lst.SelectedIndex)))
         End If
         If Not rs.EOF Then
+            NyReg = False
             BehCbo.SelectedValue = IkkeNullTall(rs.Fields("BID").Value)
             If Not IsDBNull(rs.Fields("Tekst").Value) Then
                 txtTekst.Text = rs.Fields("Tekst").Value
