@@ -77,6 +77,7 @@ Partial Friend Class frmTrygdRef
 	Private Sub DiagLst_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DiagLst.DoubleClick
 		' The form stores at most 19 lines (Takst0 to Takst18), so no more diagnoses can be picked
 		' than that.
+		If DiagLst.SelectedIndex < 0 Then Exit Sub
 		If VDiagLst.Items.Count < 19 Then
 			VDiagLst.Items.Add(New VB6.ListBoxItem(VB6.GetItemString(DiagLst, DiagLst.SelectedIndex), VB6.GetItemData(DiagLst, DiagLst.SelectedIndex)))
 		Else
@@ -202,6 +203,9 @@ Partial Friend Class frmTrygdRef
             Else
                 UserMessage.ShowError(Me, "Fant ikke trygderefusjonsskjema, kan være slettet")
                 bAllowToChange = False
+                RS.Close()
+                RS = Nothing
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
             RS.Close()
@@ -325,6 +329,7 @@ ErrorHandler:
 		Dim frmDiagnoseA As New frm_VelgDiagnose
 		
 		frmDiagnoseA.ShowDialog()
+		frmDiagnoseA.Dispose()
 		
 		' Both the diagnosis text and the ICD10 code must come back, or the fields are left as
 		' they were.
