@@ -109,8 +109,8 @@ Friend Class frmUSBW
 				If rt = 0 Then rt = InStr(1, UCase(J_Tekst), "BITWING", CompareMethod.Text)
 			End If
 			If (Modality = "XRAY") And (rt = 0) Then
-				rt = InStr(1, UCase(J_Tekst), "XRAY", CompareMethod.Text)
-				If rt = 0 Then rt = InStr(1, UCase(J_Tekst), "XRAY", CompareMethod.Text)
+				rt = InStr(1, UCase(J_Tekst), "X-RAY", CompareMethod.Text)
+				If rt = 0 Then rt = InStr(1, UCase(J_Tekst), "X RAY", CompareMethod.Text)
 			End If
 			
             ' Rows with the default Date value are skipped, so the newest dated match wins.
@@ -120,6 +120,7 @@ Friend Class frmUSBW
 			End If
 			RS.MoveNext()
 		Loop 
+		RS.Close()
 		Select Case Modality
 			Case "BW"
 				OpusGlobal.Instance.DoUpdatePatientBWDate(glbPID, J_Dato, X_NULL)
