@@ -321,8 +321,8 @@ err_Renamed:
         ' Make date formats for SQL search
         If optDueDate(0).Checked = True Then
             FromDate = "'" & CDate(cboDate1.Value).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture) & "'"
-            ' BETWEEN includes both ends, so the upper bound is midnight of the day after the
-            ' chosen end date. A due date at any time on end day D still falls inside. Both bounds
+            ' The upper bound is midnight of the day after the chosen end date and is excluded, so
+            ' a due date at any time on end day D still falls inside. Both bounds
             ' use the invariant culture, so the literal is always yyyy-MM-dd whatever the user's
             ' regional settings.
             ToDate = "'" & CDate(cboDate2.Value).AddDays(1).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture) & "'"
@@ -350,7 +350,7 @@ err_Renamed:
                 cmd &= " AND ISNULL(Betaling.PurreStatus, 0) <> 4"
             End If
 
-            cmd &= " AND Forfall BETWEEN " & FromDate & " AND " & ToDate
+            cmd &= " AND Forfall >= " & FromDate & " AND Forfall < " & ToDate
 
             cmd &= " GROUP BY Type, month(Forfall) ORDER BY Type, month(Forfall)"
 
@@ -437,7 +437,7 @@ err_Renamed:
             "ExportedInvoiceBatch.ExportedInvoiceBatchGUID = ExportedInvoices.ExportedInvoiceBatch_GUID ON Betaling.ID = ExportedInvoices.Betaling_ID " & _
             "WHERE Betaling.PID = Pasient.ID " & TypeSearch & " AND Slettet = 0 AND RID = " & pubCID
 
-            cmd &= " AND Forfall BETWEEN " & FromDate & " AND " & ToDate
+            cmd &= " AND Forfall >= " & FromDate & " AND Forfall < " & ToDate
 
             If Me.optNotPayed.Checked = True Then
                 cmd &= " AND Betalt = 0  AND RestBel <> 0"
@@ -944,9 +944,9 @@ err_Renamed:
         If Not op.EOF Then
             ' Reminder statuses 3 and 4 refuse the change with a warning. 4 is also the status the
             ' hide-exported filter drops.
-            If op.Fields("PurreStatus").Value = 3 Then
+            If IkkeNullTall(op.Fields("PurreStatus").Value) = 3 Then
                 UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
-            ElseIf op.Fields("PurreStatus").Value = 4 Then
+            ElseIf IkkeNullTall(op.Fields("PurreStatus").Value) = 4 Then
                 UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
             Else
                 Balanse.DefInstance.frmInngGiro2 = Me
@@ -989,6 +989,11 @@ err_Renamed:
 err_Renamed:
         ErrMod.VisErr("frmUtskriftFakturor, mEndreForfall_Click")
         Err.Clear()
+        If Not op Is Nothing AndAlso op.State = 1 Then
+            If op.EditMode <> 0 Then op.CancelUpdate()
+            op.Close()
+        End If
+        op = Nothing
 
 
     End Sub
