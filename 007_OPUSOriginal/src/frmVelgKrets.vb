@@ -16,6 +16,7 @@ Friend Class frmVelgKrets
   ''' list, -1 for single districts, and cancel sets -2.
   ''' </summary>
   Public KommuneID As Integer
+  Private bValgt As Boolean
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
 		
 		KommuneID = -2
@@ -35,6 +36,7 @@ Friend Class frmVelgKrets
 		Dim tmpString As String
 		KommuneID = 0
 		strArray = ""
+		bValgt = True
 
 		'Endring mhp å kunne velge flere kretser samtidig.
 		If KretsLst.SelectedIndex = 0 Then
@@ -101,6 +103,7 @@ Friend Class frmVelgKrets
 				End If
 				rs.MoveNext()
 			Loop 
+			rs.Close()
 			rs = Nothing
 			
 			' Preselecting the first entry makes OK return the whole list by default.
@@ -109,6 +112,7 @@ Friend Class frmVelgKrets
 		End With
 		Exit Sub
 ERR_Renamed: 
+		If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
 		ErrMod.VisErr("frmVelgKrets, SettKretser")
 		Err.Clear()
 	End Sub
@@ -140,6 +144,7 @@ ERR_Renamed:
 				KommuneLst.SelectedValue = KommuneID
 				rs.MoveNext()
 			Loop 
+			rs.Close()
 			rs = Nothing
 			
             ' ItemX is never set, so this selects the first entry, which fires
@@ -150,6 +155,7 @@ ERR_Renamed:
 		Exit Sub
 ERR_Renamed: 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
 		ErrMod.VisErr("frmVelgKrets, SettKommune")
 		Err.Clear()
 	End Sub
@@ -167,7 +173,8 @@ ERR_Renamed:
     Private Sub frmVelgKrets_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        KommuneID = -2
+        If Not bValgt Then KommuneID = -2
+        bValgt = False
         eventArgs.Cancel = Cancel
     End Sub
 
