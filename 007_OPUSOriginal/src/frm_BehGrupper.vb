@@ -133,7 +133,7 @@ Public Class frm_BehGrupper
 
     ''' <summary>
     ''' This is reached after SettLst's loop, which leaves rs at EOF, so the numbering branch is the
-    ''' one that runs. Null priorities are numbered 1, 2, 3 in row order.
+    ''' one that runs. Null priorities are numbered after the highest priority seen, in row order.
     ''' </summary>
     Private Sub ReorderPriorities()
         Dim i As Integer = 0
@@ -143,8 +143,8 @@ Public Class frm_BehGrupper
             lst.Items.Clear()
             Do While Not rs.EOF()
                 If IsDBNull(rs.Fields("Priority").Value) Then
-                    i = i + 1
-                    rs.Fields("Priority").Value = i
+                    _highestPriority = _highestPriority + 1
+                    rs.Fields("Priority").Value = _highestPriority
                 End If
                 rs.MoveNext()
             Loop
@@ -266,13 +266,12 @@ Public Class frm_BehGrupper
 
         Me.AcceptButton = cmdNew
 
-        cboGruppe.Enabled = True
-        cmdNew.Enabled = True
-
         If txtNavn.Text = "" Then
             UserMessage.ShowError(LoadResString("frm_BehGrupper_txtNewErrorMessage"))
             Exit Sub
         Else
+            cboGruppe.Enabled = True
+            cmdNew.Enabled = True
             rs.Fields("BehGrpNavn").Value = txtNavn.Text
             rs.Fields("KID").Value = pubCID
             'Reorder the priority if needed
@@ -355,7 +354,7 @@ Public Class frm_BehGrupper
     End Sub
     ''' <summary>
     ''' Swaps the Priority of the moved group with the row before it in rs, which is sorted by
-    ''' Priority. Rows are matched by name and Type, and apostrophes are doubled to keep each name
+    ''' Priority. Rows are matched by BehGrpID, name and Type, and apostrophes are doubled to keep each name
     ''' inside its SQL literal.
     ''' </summary>
     Private Sub SaveUp()
@@ -367,12 +366,14 @@ Public Class frm_BehGrupper
         Dim priorityUp As Integer = rs.Fields("Priority").Value
         priorityUp = rs.Fields("Priority").Value
         oldBeh = rs.Fields("BehGrpNavn").Value
+        Dim oldID As Integer = rs.Fields("BehGrpID").Value
         rs.MovePrevious()
         priorityDown = rs.Fields("Priority").Value
         newBeh = rs.Fields("BehGrpNavn").Value
+        Dim newID As Integer = rs.Fields("BehGrpID").Value
 
-        Dim strSQL As String = "Update BehandlingsGruppe Set Priority = " & priorityDown.ToString & " Where BehGrpNavn= '" & Replace(oldBeh.ToString, "'", "''") & "' And Type = " & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex)
-        strSQL = strSQL & "Update BehandlingsGruppe Set Priority = " & priorityUp.ToString & " Where BehGrpNavn = '" & Replace(newBeh.ToString, "'", "''") & "' And Type = " & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex)
+        Dim strSQL As String = "Update BehandlingsGruppe Set Priority = " & priorityDown.ToString & " Where BehGrpNavn= '" & Replace(oldBeh.ToString, "'", "''") & "' And Type = " & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex) & " And BehGrpID = " & oldID.ToString & " "
+        strSQL = strSQL & "Update BehandlingsGruppe Set Priority = " & priorityUp.ToString & " Where BehGrpNavn = '" & Replace(newBeh.ToString, "'", "''") & "' And Type = " & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex) & " And BehGrpID = " & newID.ToString
 
         sqlExecute(strSQL, 0, True)
 
@@ -390,13 +391,15 @@ Public Class frm_BehGrupper
         Dim priorityUp As Integer = rs.Fields("Priority").Value
         priorityDown = rs.Fields("Priority").Value
         newBeh = rs.Fields("BehGrpNavn").Value
+        Dim newID As Integer = rs.Fields("BehGrpID").Value
         rs.MoveNext()
         priorityUp = rs.Fields("Priority").Value
         oldBeh = rs.Fields("BehGrpNavn").Value
+        Dim oldID As Integer = rs.Fields("BehGrpID").Value
 
 
-        Dim strSQL As String = "Update BehandlingsGruppe Set Priority = " & priorityUp.ToString & " Where BehGrpNavn= '" & Replace(newBeh.ToString, "'", "''") & "' And Type=" & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex)
-        strSQL = strSQL & "Update BehandlingsGruppe Set Priority = " & priorityDown.ToString & " Where BehGrpNavn = '" & Replace(oldBeh.ToString, "'", "''") & "' And Type=" & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex)
+        Dim strSQL As String = "Update BehandlingsGruppe Set Priority = " & priorityUp.ToString & " Where BehGrpNavn= '" & Replace(newBeh.ToString, "'", "''") & "' And Type=" & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex) & " And BehGrpID = " & newID.ToString & " "
+        strSQL = strSQL & "Update BehandlingsGruppe Set Priority = " & priorityDown.ToString & " Where BehGrpNavn = '" & Replace(oldBeh.ToString, "'", "''") & "' And Type=" & VB6.GetItemData(cboGruppe, cboGruppe.SelectedIndex) & " And BehGrpID = " & oldID.ToString
 
         sqlExecute(strSQL, 0, True)
 
@@ -423,10 +426,23 @@ Public Class frm_BehGrupper
 
     Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
         Try
+            CloseRs()
             rs = Nothing
             Me.Close()
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frm_BehGrupper.cmdClose_Click")
         End Try
+    End Sub
+
+    Private Sub frm_BehGrupper_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        CloseRs()
+    End Sub
+
+    Private Sub CloseRs()
+        If rs Is Nothing Then Exit Sub
+        If rs.State Then
+            If Not (rs.EOF Or rs.BOF) AndAlso rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+            rs.Close()
+        End If
     End Sub
 End Class
