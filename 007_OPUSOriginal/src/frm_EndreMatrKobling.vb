@@ -33,6 +33,8 @@ Public Class frm_EndreMatrKobling
 
     Private Sub frm_EndreMatrKobling_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        Dim rsLineNo As ADODB.Recordset = Nothing
+        Dim rsMaterial As ADODB.Recordset = Nothing
         Try
             ' Order matters here. LoadForm fills the dropdowns, and ShowMaterialCombos binds them
             ' to the grid columns and adds the first row. The loop below needs both the dropdown
@@ -41,7 +43,6 @@ Public Class frm_EndreMatrKobling
             Translate()
             ShowMaterialCombos()
 
-            Dim rsLineNo As ADODB.Recordset
             rsLineNo = New ADODB.Recordset
             rsLineNo.Open("Select [LineNo] From MaterialItem where DentalRecord_ID=" & ID & " Group By [Lineno]", UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -64,7 +65,7 @@ Public Class frm_EndreMatrKobling
                 ' for the gaps.
                 Dim index As Short = 0
                 While rsLineNo.EOF = False
-                    Dim rsMaterial As New ADODB.Recordset
+                    rsMaterial = New ADODB.Recordset
                     rsMaterial.Open("Select * From MaterialItem Where DentalRecord_ID=" & ID & " And [LineNo]=" & rsLineNo.Fields("LineNo").Value & " Order By OpusArticleType", UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
                     While rsMaterial.EOF = False
@@ -265,6 +266,7 @@ Public Class frm_EndreMatrKobling
                         rsMaterial.MoveNext()
 
                     End While
+                    rsMaterial.Close()
                     index += 1
                     rsLineNo.MoveNext()
                 End While
@@ -274,6 +276,13 @@ Public Class frm_EndreMatrKobling
             ' Rows and cells filled before the error stay in the grid, so the dialog can open
             ' partly loaded.
             VisErr(Me, ex, "frm_EndreMatrKobling_Load")
+        Finally
+            If rsMaterial IsNot Nothing AndAlso rsMaterial.State = ADODB.ObjectStateEnum.adStateOpen Then
+                rsMaterial.Close()
+            End If
+            If rsLineNo IsNot Nothing AndAlso rsLineNo.State = ADODB.ObjectStateEnum.adStateOpen Then
+                rsLineNo.Close()
+            End If
         End Try
 
     End Sub
@@ -843,6 +852,7 @@ Public Class frm_EndreMatrKobling
         For Each ugr In grdTTekst.Rows
             itemList = New ArrayList
 
+            iColor = ""
             iAmount = ""
             ' -1 means no unit chosen; the same value is checked below before saving an unlinked
             ' line.
