@@ -42,7 +42,9 @@ Partial Friend Class frm_JournalEndreLinje
         If IsDirty Then
             If Not rs.EOF Then
                 'OK!
-                rs.Fields("Fordeling").Value = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
+                If cboDekning.SelectedIndex >= 0 Then
+                    rs.Fields("Fordeling").Value = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
+                End If
                 ' CheckState 1 is Checked.
                 If chkDirekte.CheckState = 1 Then
                     ' Direkte!
@@ -69,6 +71,8 @@ Partial Friend Class frm_JournalEndreLinje
                 rs.Fields("RefHon").Value = BNum(txtRefHon.Text)
                 rs.Fields("RefBel").Value = BNum(txtRefBel.Text)
                 rs.Update()
+                rs.Close()
+                rs = Nothing
                 Me.Close()
             End If
         Else
