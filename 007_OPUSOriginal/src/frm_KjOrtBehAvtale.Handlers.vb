@@ -277,9 +277,14 @@ feil:
 			rsJournal.Update()
 		End If
 		
+		rsJournal.Close()
 		Exit Sub
 feil: 
 		UserMessage.ShowError(Err.Number & " " & Err.Description & " frm_KjOrtBehAvtale: SkrivJournal")
+		If rsJournal.State Then
+			If rsJournal.EditMode <> ADODB.EditModeEnum.adEditNone Then rsJournal.CancelUpdate()
+			rsJournal.Close()
+		End If
 	End Sub
 	
 	Private Sub frm_KjOrtBehAvtale_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
