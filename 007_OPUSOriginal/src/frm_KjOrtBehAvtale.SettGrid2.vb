@@ -114,8 +114,8 @@ Partial Friend Class frm_KjOrtBehAvtale
                 ' Slots 1 to AntTerm hold the terms and slot AntTerm + 1 holds the totals. Slot 0
                 ' is not used.
                 ReDim arrspes(AntTerm + 1)
-                ' Any text other than exactly "0" counts as a first payment here.
-                If Val(Termin1.Text) > 0 Or Termin1.Text <> "0" Then
+                ' Only an amount above zero counts as a first payment here.
+                If Val(Termin1.Text) > 0 Then
                     'Kun renter på gjenstående saldo i starten !!
                     ii = 1
                     Dim iRow As Integer = TDBGrid.AddRows(1)
@@ -186,7 +186,7 @@ Partial Friend Class frm_KjOrtBehAvtale
                     TDBGrid.Item(iRow, 3) = CStr(Int(dAvtHon - renteiordtot))
                     arrspes(i).StartSaldo = dAvtHon - renteiordtot
                     If i < AntTerm Then
-                        If Val(Termin1.Text) > 0 Or Termin1.Text <> "0" Then
+                        If Val(Termin1.Text) > 0 Then
                             If Val(TerminA.Text) > 0 Then
                                 nAvdrag = TerminA.Text
                             Else
