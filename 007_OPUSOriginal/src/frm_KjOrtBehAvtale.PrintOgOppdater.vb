@@ -263,7 +263,6 @@ Partial Friend Class frm_KjOrtBehAvtale
         ' Commit happens only after every row is written. Any error before this jumps to err_ and
         ' rolls back the invoice update together with all instalment and journal rows.
         MyCon.CommitTrans()
-        MyCon.Close()
         MyCon = Nothing
 
 
