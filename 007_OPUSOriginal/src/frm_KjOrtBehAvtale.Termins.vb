@@ -75,15 +75,14 @@ Partial Friend Class frm_KjOrtBehAvtale
                 Exit Function
             End If
 
-            ' CShort rounds the rate to a whole number before the range checks, and text beyond
-            ' the Short range raises an overflow error instead of showing a warning.
-            If CShort(RentesatsT.Text) < 0 Then
+            ' The rate is rounded to a whole number before the range checks.
+            If Math.Round(CDbl(RentesatsT.Text)) < 0 Then
                 UserMessage.ShowWarning(Me, LoadResString(6023) & " '" & LoadResString(5991) & "' " & LoadResString(6025) & " 0")
                 Stopp = -1
                 Exit Function
             End If
 
-            If CShort(RentesatsT.Text) > 1000 Then
+            If Math.Round(CDbl(RentesatsT.Text)) > 1000 Then
                 UserMessage.ShowWarning(Me, LoadResString(6023) & " '" & LoadResString(5991) & "' " & LoadResString(6026) & " 1000 !")
                 Stopp = -1
                 Exit Function
@@ -121,7 +120,7 @@ Partial Friend Class frm_KjOrtBehAvtale
             End If
 
             ' A plan must have at least two instalments.
-            If CShort(AntAvdragT.Text) < 2 Then
+            If Math.Round(CDbl(AntAvdragT.Text)) < 2 Then
                 UserMessage.ShowWarning(Me, LoadResString(6023) & " '" & LoadResString(5993) & "' " & LoadResString(6025) & " 2")
                 Stopp = -1
                 Exit Function
@@ -139,7 +138,7 @@ Partial Friend Class frm_KjOrtBehAvtale
                 Exit Function
             End If
 
-            If CShort(AvdrHyppighetT.Text) < 1 Then
+            If Math.Round(CDbl(AvdrHyppighetT.Text)) < 1 Then
                 UserMessage.ShowWarning(Me, LoadResString(6023) & " '" & LoadResString(5994) & "' " & LoadResString(6025) & " 1")
                 Stopp = -1
                 Exit Function
@@ -158,7 +157,7 @@ Partial Friend Class frm_KjOrtBehAvtale
             Else
                 ' Keeping the due day between 1 and 28 means it exists in every month, February
                 ' included.
-                If CShort(MndForfDatoT.Text) < 1 Or CShort(MndForfDatoT.Text) > 28 Then
+                If Math.Round(CDbl(MndForfDatoT.Text)) < 1 Or Math.Round(CDbl(MndForfDatoT.Text)) > 28 Then
                     UserMessage.ShowWarning(Me, LoadResString(6023) & " '" & LoadResString(5995) & "' " & LoadResString(6028) & " 1 " & LoadResString(6027) & " 28")
                     Stopp = -1
                     Exit Function
@@ -170,7 +169,7 @@ Partial Friend Class frm_KjOrtBehAvtale
         ' shown to be numeric and at least 1. 12 divided by the frequency must be whole: 4 gives 3
         ' and passes, 5 gives 2.4 and is rejected, and anything above 12 gives less than 1 and
         ' fails. Only 1, 2, 3, 4, 6 and 12 pass.
-        If Int(12 / CShort(AvdrHyppighetT.Text)) <> 12 / CShort(AvdrHyppighetT.Text) Then
+        If Int(12 / Math.Round(CDbl(AvdrHyppighetT.Text))) <> 12 / Math.Round(CDbl(AvdrHyppighetT.Text)) Then
             UserMessage.ShowWarning(Me, LoadResString(6023) & " " & LoadResString(6030))
             Stopp = -1
             AvdrHyppighetT.Focus()
@@ -334,6 +333,7 @@ Partial Friend Class frm_KjOrtBehAvtale
 
             End If
         End If
+        rs.Close()
         If bRetBool = True Then bDisable = Not bDisable
         ' Binding creates the grid columns, so IniDgvTermins must run after the DataSource is set.
         If _updategrid = True Then
