@@ -4,8 +4,8 @@ Imports System.Data.SqlClient
 Partial Friend Class frm_KjOrtBehAvtale
     Inherits OPUS.UI.General.frmBase
     Private Sub LagreTilsagnData()
-        ' Zero or text that Val cannot read as a number stores null rather than 0.
-        If Val(tStonadTidligere.Text) <> 0 Then
+        ' Zero or text that is not a number stores null rather than 0.
+        If IsNumeric(tStonadTidligere.Text) AndAlso CDbl(tStonadTidligere.Text) <> 0 Then
             rs.Fields("StonadTidligere").Value = CDbl(tStonadTidligere.Text)
         Else
             rs.Fields("StonadTidligere").Value = System.DBNull.Value
@@ -17,7 +17,7 @@ Partial Friend Class frm_KjOrtBehAvtale
             If cboTilsagnDato.Checked = True Then
                 rs.Fields("TilsagnDatoVedtak").Value = cboTilsagnDato.Value
             End If
-            If Val(tTilsagnBelop.Text) > 0 Then
+            If IsNumeric(tTilsagnBelop.Text) AndAlso CDbl(tTilsagnBelop.Text) > 0 Then
                 rs.Fields("TilsagnBel").Value = CDbl(tTilsagnBelop.Text)
             End If
         Else
@@ -33,7 +33,7 @@ Partial Friend Class frm_KjOrtBehAvtale
             If IsDate(cboTilleggDato.Text) Then
                 rs.Fields("TilleggDatoVedtak").Value = cboTilleggDato.Value
             End If
-            If Val(tTilleggBelop.Text) > 0 Then
+            If IsNumeric(tTilleggBelop.Text) AndAlso CDbl(tTilleggBelop.Text) > 0 Then
                 rs.Fields("TilleggBel").Value = CDbl(tTilleggBelop.Text)
             End If
         Else
@@ -229,6 +229,7 @@ Partial Friend Class frm_KjOrtBehAvtale
         ' Kode selects the text set offered in the dialog.
         frm.Kode = 29370
         frm.ShowDialog()
+        frm.Dispose()
 
         ' kjoStr replaces an empty plan or is added on a new line. It is then cleared so the same
         ' text is not added again on the next click.
