@@ -94,6 +94,7 @@ Friend Class frm_KjOrtBilder
             st.LoadFromFile(FileKuhl.FileName)
             ' Read with no argument returns the whole stream loaded above.
             rs1.Fields("Bilde").Value = st.Read
+            st.Close()
             rs1.Update()
             Image1.Image = Image.FromFile(FileKuhl.FileName)
         End If
@@ -196,8 +197,7 @@ ErrHandler:
         ' must use adSaveCreateOverWrite.
         Diskfilename = System.IO.Path.GetTempFileName
 
-        ' cmdSave_Click exports by copying from this path, so it always refers to the last image
-        ' shown in either pane.
+        ' Diskfile1 always refers to the last image shown in either pane.
         Diskfile1 = Diskfilename
         Try
             st.Type = StreamTypeEnum.adTypeBinary
@@ -212,24 +212,32 @@ ErrHandler:
             System.Windows.Forms.Application.DoEvents()
 
             st.SaveToFile(Diskfilename, Adodb.SaveOptionsEnum.adSaveCreateOverWrite)
+            st.Close()
 
             System.Windows.Forms.Application.DoEvents()
             'vise bildet
             Select Case Index
-                Case 0 : Image1.Image = Image.FromFile(Diskfilename)
-                Case 1 : Image2.Image = Image.FromFile(Diskfilename)
+                Case 0 : ShowImageFromFile(Image1, Diskfilename)
+                Case 1 : ShowImageFromFile(Image2, Diskfilename)
             End Select
         Catch ex As Exception
         End Try
 
         Try
-            ' Image.FromFile keeps the file open for the life of the image, so this delete can
-            ' throw. The error is swallowed and the temp file may stay.
+            ' The image shown is a copy, so the file is not held open here. Any error is
+            ' swallowed and the temp file may stay.
             Kill(Diskfilename)
         Catch ex As Exception
         End Try
 
         Cursor.Current = Cursors.Default
+    End Sub
+    Private Shared Sub ShowImageFromFile(ByVal box As PictureBox, ByVal path As String)
+        Dim old As Image = box.Image
+        Using img As Image = Image.FromFile(path)
+            box.Image = New Bitmap(img)
+        End Using
+        If old IsNot Nothing Then old.Dispose()
     End Sub
     Private Sub VisData(ByRef Index As Short)
         On Error GoTo ErrHandler
@@ -285,6 +293,7 @@ ErrHandler:
     End Sub
     Private Sub cmdDelete_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdDelete.Click
         Dim nRet As DialogResult
+        If rs1.BOF Or rs1.EOF Then Exit Sub
 
         nRet = UserMessage.ShowWarningQuestion(Me, LoadResString("frm_KjOrtBilder_Question_Delete_Image"))
         If nRet = DialogResult.Yes Then
@@ -324,8 +333,13 @@ ErrHandler:
             Dim FileOut As String
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 FileOut = .FileName
-                Dim tmp As Integer = FileLen(Diskfile1)
-                If tmp <> 0 Then FileCopy(Diskfile1, FileOut)
+                If Not IsDBNull(rs1.Fields("Bilde").Value) Then
+                    st.Type = StreamTypeEnum.adTypeBinary
+                    st.Open()
+                    st.Write(rs1.Fields("Bilde").Value)
+                    st.SaveToFile(FileOut, SaveOptionsEnum.adSaveCreateOverWrite)
+                    st.Close()
+                End If
             End If
         End With
         Exit Sub
@@ -398,14 +412,19 @@ ErrHandler:
     End Sub
     Private Sub txtTekst_Leave(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtTekst.Leave
         Dim Index As Short = txtTekst.GetIndex(eventSender)
-        ' A failed Update is ignored, and IsDirty is still cleared below, so the edit is not
-        ' retried.
+        ' A failed Update is reported, and IsDirty stays set, so the edit is retried on the next
+        ' Leave.
         On Error Resume Next
         If IsDirty Then
             ' This always writes pane one's box into rs1's current row, whichever box lost focus.
             ' _txtTekst_1 is ReadOnly, so only pane one's comment is edited.
             rs1.Fields("Memo").Value = DataKonv.IkkeNull(txtTekst(0).Text)
             rs1.Update()
+            If Err.Number <> 0 Then
+                UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description)
+                Err.Clear()
+                Exit Sub
+            End If
             IsDirty = False 'Fikset den her slik at den ikke krasjer..nå.
         End If
     End Sub
