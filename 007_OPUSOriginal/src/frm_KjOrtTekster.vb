@@ -51,7 +51,7 @@ Friend Class frm_KjOrtTekster
                         ' For 29221 each non-empty Name goes on its own line; for 22300 Names are
                         ' joined with no separator and null Names are skipped.
                         If Kode = 29221 Then
-                            If Not dr.Cells("Name").Value = "" Then
+                            If Not IsDBNull(dr.Cells("Name").Value) AndAlso Not dr.Cells("Name").Value = "" Then
                                 s2 = s2 & dr.Cells("Name").Value & vbCrLf
                             End If
                         ElseIf Kode = 22300 Then
@@ -165,12 +165,16 @@ Friend Class frm_KjOrtTekster
                         Me.Close()
                     Else
                         cboTreatmentlist.SelectedIndex = 0
+                        rs.Close()
+                        rs = Nothing
+                        Return
                     End If
                 End If
             Else
                 Do While Not rs.EOF
                     rs.MoveNext()
                 Loop
+                rs.MoveFirst()
             End If
             LoadTreatmentText(rs)
             rs.Close()
