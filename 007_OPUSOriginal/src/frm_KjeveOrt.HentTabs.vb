@@ -135,6 +135,7 @@ Partial Friend Class frm_KjeveOrt
     Private Sub Hent_Diverse(ByRef ID As Integer)
         On Error Resume Next
 
+        If rsDiverse IsNot Nothing AndAlso (rsDiverse.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsDiverse.Close()
         rsDiverse = New ADODB.Recordset
         ' 3, 3 are adOpenStatic and adLockOptimistic. The recordset is kept in a form field, so it
         ' stays reachable after this method returns.
@@ -149,7 +150,7 @@ Partial Friend Class frm_KjeveOrt
             ' DoNothing is set True before the date search and cleared only when the record ID is
             ' found in an item's data.
             DoNothing = True
-            For i = 0 To cboDato(6).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
+            For i = 0 To cboDato(7).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
                 cboDato(7).SelectedIndex = i
                 ' The comparison uses the item data, which holds a record ID, so the match does
                 ' not depend on where the date sits in the list.
@@ -168,6 +169,7 @@ Partial Friend Class frm_KjeveOrt
     Private Sub Hent_Funksjon(ByRef ID As Integer)
         On Error Resume Next
 
+        If rsFunksjon IsNot Nothing AndAlso (rsFunksjon.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsFunksjon.Close()
         rsFunksjon = New ADODB.Recordset
         rsFunksjon.Open("Select * From kjoFunksjon Where ID=" & ID, UpgradeSupport.AdoCon, 3, 3)
 
@@ -176,7 +178,7 @@ Partial Friend Class frm_KjeveOrt
             Dim i As Short
             ' DoNothing stays True unless an item's data equals the loaded record ID.
             DoNothing = True
-            For i = 0 To cboDato(5).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
+            For i = 0 To cboDato(6).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
                 cboDato(6).SelectedIndex = i
                 If VB6.GetItemData(cboDato(6), i) = rsFunksjon.Fields("ID").Value Then
                     DoNothing = False
@@ -194,6 +196,7 @@ Partial Friend Class frm_KjeveOrt
         On Error Resume Next
 
         Dim i As Short
+        If rsModell IsNot Nothing AndAlso (rsModell.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsModell.Close()
         rsModell = New ADODB.Recordset
         rsModell.Open("Select * From kjoModell Where ID=" & ID, UpgradeSupport.AdoCon, 3, 3)
 
@@ -254,7 +257,7 @@ Partial Friend Class frm_KjeveOrt
             ' on a match. With no match it stays True and the last item stays selected. With an
             ' empty list the loop never runs.
             DoNothing = True
-            For i = 0 To cboDato(2).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
+            For i = 0 To cboDato(3).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
                 cboDato(3).SelectedIndex = i
                 If VB6.GetItemData(cboDato(3), i) = rsModell.Fields("ID").Value Then
                     DoNothing = False
@@ -272,6 +275,7 @@ Partial Friend Class frm_KjeveOrt
         On Error Resume Next
 
         Dim i As Short
+        If rsProfil IsNot Nothing AndAlso (rsProfil.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsProfil.Close()
         rsProfil = New ADODB.Recordset
         rsProfil.Open("Select * From kjoProfil Where ID=" & ID, UpgradeSupport.AdoCon, 3, 3)
 
@@ -285,7 +289,7 @@ Partial Friend Class frm_KjeveOrt
 
             ' DoNothing stays True unless an item's data equals the loaded record ID.
             DoNothing = True
-            For i = 0 To cboDato(4).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
+            For i = 0 To cboDato(5).Items.Count - 1 'Velger riktig dato i comboen (Velger ikke index)
                 cboDato(5).SelectedIndex = i
                 If VB6.GetItemData(cboDato(5), i) = rsProfil.Fields("ID").Value Then
                     DoNothing = False
