@@ -49,6 +49,7 @@ Partial Friend Class frm_KjeveOrt
         Dim frm_kOT As New frm_KjOrtTekster
         frm_kOT.Kode = 29250
 		frm_kOT.ShowDialog()
+		frm_kOT.Dispose()
 		' A non-empty kjoStr is appended on a new line below any existing text, then cleared so
 		' the next dialog does not reuse it.
 		If Len(kjoStr) > 0 Then
@@ -65,6 +66,7 @@ Partial Friend Class frm_KjeveOrt
         Dim frm_kOT As New frm_KjOrtTekster
         frm_kOT.Kode = 29240
 		frm_kOT.ShowDialog()
+		frm_kOT.Dispose()
 		If Len(kjoStr) > 0 Then
 			If txtRontgen(7).Text = "" Then
 				txtRontgen(7).Text = kjoStr
