@@ -378,6 +378,6 @@ Partial Friend Class frm_KjeveOrt
         Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
         Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
         Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
-        Me.Text = CStr(VB6.PixelsToTwipsY(Me.Top))
+        System.Diagnostics.Debug.WriteLine(CStr(VB6.PixelsToTwipsY(Me.Top)))
     End Sub
 End Class
