@@ -446,7 +446,9 @@ Partial Friend Class frm_KjeveOrt
 
 		' When a tracing has no image data, the picture box keeps whatever image was shown before.
 		If (fcHelper.GetDecodedImDataFromXML(cboFacadTracings.SelectedIndex).Length <> 0) Then
+			Dim oldImage As Image = picBoxFacadImage.Image
 			picBoxFacadImage.Image = Image.FromStream((fcHelper.GetDecodedImDataFromXML(cboFacadTracings.SelectedIndex)))
+			If oldImage IsNot Nothing Then oldImage.Dispose()
 		End If
 	End Sub
 
