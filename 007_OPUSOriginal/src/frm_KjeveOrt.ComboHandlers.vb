@@ -239,6 +239,7 @@ Partial Friend Class frm_KjeveOrt
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29270
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         ' frm_KjOrtTekster hands the chosen text back through kjoStr. It is appended on a new line
         ' and then cleared, so the next dialog cannot add it a second time.
         If Len(kjoStr) > 0 Then
@@ -258,6 +259,7 @@ Partial Friend Class frm_KjeveOrt
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29260
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtFunksjon.Text = "" Then
                 txtFunksjon.Text = kjoStr
@@ -272,6 +274,7 @@ Partial Friend Class frm_KjeveOrt
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29210
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtKasus(0).Text = "" Then
                 txtKasus(0).Text = kjoStr
@@ -283,7 +286,7 @@ Partial Friend Class frm_KjeveOrt
     End Sub
 
     Private Sub cmdKasus_TilbakemeldF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKasus_TilbakemeldF.Click
-        On Error Resume Next
+        On Error GoTo Feil
 
         ' The form letter is built from txtKasus(0), so an empty field blocks both printing and
         ' logging.
@@ -300,10 +303,8 @@ Partial Friend Class frm_KjeveOrt
             objJr.rs.Fields("Fakturert").Value = True
             objJr.rs.Fields("Status").Value = "U"
             If IsDate(objPas.PasFDato) Then
-                ' DateDiff with DateInterval.Year counts calendar-year boundaries, not completed
-                ' years. A patient whose 18th birthday falls later this year already gets the
-                ' adult text.
-                If DateDiff(DateInterval.Year, objPas.PasFDato, Now) >= 18 Then
+                ' The adult text is used from the 18th birthday.
+                If DateAdd(DateInterval.Year, 18, objPas.PasFDato) <= Today Then
                     objJr.rs.Fields("Tekst").Value = LoadResString(5899) & " " & LCase(LoadResString(1256))
                 Else
                     objJr.rs.Fields("Tekst").Value = LoadResString(5899) & " " & LoadResString(5901)
@@ -318,13 +319,17 @@ Partial Friend Class frm_KjeveOrt
         Else
             UserMessage.ShowWarning(Me, LoadResString(5902))
         End If
-
+        Exit Sub
+Feil:
+        UserMessage.ShowWarning(Me, Err.Description)
+        If objJr.rs.EditMode <> ADODB.EditModeEnum.adEditNone Then objJr.rs.CancelUpdate()
     End Sub
     Private Sub cmdKasus_TLTekster_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKasus_TLTekster.Click
         On Error Resume Next
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29211
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtKasus(1).Text = "" Then
                 txtKasus(1).Text = kjoStr
@@ -339,6 +344,7 @@ Partial Friend Class frm_KjeveOrt
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29220
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtKlinisk(14).Text = "" Then
                 txtKlinisk(14).Text = kjoStr
@@ -355,6 +361,7 @@ Partial Friend Class frm_KjeveOrt
         ' txtKlinisk1(0).
         HentTekst.Kode = 29221
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtKlinisk1(1).Text = "" Then
                 txtKlinisk1(1).Text = kjoStr
@@ -413,6 +420,7 @@ Partial Friend Class frm_KjeveOrt
         Dim HentTekst As New frm_KjOrtTekster
         HentTekst.Kode = 29230
         HentTekst.ShowDialog()
+        HentTekst.Dispose()
         If Len(kjoStr) > 0 Then
             If txtModell(8).Text = "" Then
                 txtModell(8).Text = kjoStr
@@ -457,7 +465,7 @@ Partial Friend Class frm_KjeveOrt
     End Sub
 
     Private Sub cmdKasus_Tilbakemeld_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKasus_Tilbakemeld.Click
-        On Error Resume Next
+        On Error GoTo Feil
 
         ' The letter needs a positive lSID on the Journal form. Without one, only a warning is
         ' shown and nothing is printed or logged.
@@ -496,6 +504,10 @@ Partial Friend Class frm_KjeveOrt
         Else
             UserMessage.ShowWarning(Me, LoadResString(5900))
         End If
-
+        Exit Sub
+Feil:
+        UserMessage.ShowWarning(Me, Err.Description)
+        If objJr.rs.EditMode <> ADODB.EditModeEnum.adEditNone Then objJr.rs.CancelUpdate()
+        If rsKasus.EditMode <> ADODB.EditModeEnum.adEditNone Then rsKasus.CancelUpdate()
     End Sub
 End Class
