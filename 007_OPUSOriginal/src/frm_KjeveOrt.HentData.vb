@@ -33,45 +33,68 @@ Partial Friend Class frm_KjeveOrt
         On Error Resume Next
         ' This replaces the recordset HentData used to fill the date list. Afterwards rsRontgen
         ' holds only the record with this ID.
+        If Not rsRontgen Is Nothing AndAlso rsRontgen.State <> ObjectStateEnum.adStateClosed Then rsRontgen.Close()
         rsRontgen = New Recordset
         rsRontgen.Open("Select * From kjoRontgen Where ID=" & ID,
                        AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
         If Not rsRontgen.EOF Then
-            ' A null column leaves the text box as it was, so it keeps whatever it showed before.
+            ' A null column clears the text box.
             If Not IsDBNull(rsRontgen.Fields("Agenesier").Value) Then
                 txtRontgen(0).Text = CStr(rsRontgen.Fields("Agenesier").Value)
+            Else
+                txtRontgen(0).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Atypier").Value) Then
                 txtRontgen(1).Text = CStr(rsRontgen.Fields("Atypier").Value)
+            Else
+                txtRontgen(1).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Ekstrahert").Value) Then
                 txtRontgen(2).Text = CStr(rsRontgen.Fields("Ekstrahert").Value)
+            Else
+                txtRontgen(2).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Retinert").Value) Then
                 txtRontgen(3).Text = CStr(rsRontgen.Fields("Retinert").Value)
+            Else
+                txtRontgen(3).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Impactert").Value) Then
                 txtRontgen(4).Text = CStr(rsRontgen.Fields("Impactert").Value)
+            Else
+                txtRontgen(4).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Resorp").Value) Then
                 ' Resorp is stored as the list index of cboRontgen_Res, not as text.
                 cboRontgen_Res.SelectedIndex = CInt(CShort(rsRontgen.Fields("Resorp").Value))
+            Else
+                cboRontgen_Res.SelectedIndex = -1
             End If
             If Not IsDBNull(rsRontgen.Fields("Traume").Value) Then
                 txtRontgen(5).Text = CStr(rsRontgen.Fields("Traume").Value)
+            Else
+                txtRontgen(5).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("KorteRotter").Value) Then
                 txtRontgen(6).Text = CStr(rsRontgen.Fields("KorteRotter").Value)
+            Else
+                txtRontgen(6).Text = ""
             End If
             If Not IsDBNull(rsRontgen.Fields("Diverse").Value) Then
                 txtRontgen(7).Text = CStr(rsRontgen.Fields("Diverse").Value)
+            Else
+                txtRontgen(7).Text = ""
             End If
 
-            ' Columns Ovf0 to Ovf8 map one to one onto the nine check boxes. A null value fails
-            ' the conversion and that box is left as it was.
+            ' Columns Ovf0 to Ovf8 map one to one onto the nine check boxes. A null value leaves
+            ' that box unchecked.
             For I = 0 To 8
-                chkRontgen_Ovf(I).CheckState = CInt(rsRontgen.Fields("Ovf" & CStr(I)).Value)
+                If IsDBNull(rsRontgen.Fields("Ovf" & CStr(I)).Value) Then
+                    chkRontgen_Ovf(I).CheckState = System.Windows.Forms.CheckState.Unchecked
+                Else
+                    chkRontgen_Ovf(I).CheckState = CInt(rsRontgen.Fields("Ovf" & CStr(I)).Value)
+                End If
             Next I
 
             ' Set the DoNothing flag to disable the ItemClick events
@@ -225,8 +248,8 @@ Partial Friend Class frm_KjeveOrt
 	
 	''' <summary>
 	''' Same pattern as Hent_Rontgen, for the case history. Tilb1 and tilb2 fill txtKasus(0) and
-	''' txtKasus(1), and nulls leave those boxes unchanged. Errors are skipped, and rsKasus is
-	''' replaced by the single record.
+	''' txtKasus(1), and nulls clear those boxes. A failed query is reported, other errors are
+	''' skipped, and rsKasus is closed and replaced by the single record.
 	''' </summary>
 	Private Sub Hent_Kasus(ByRef ID As Integer)
 		' #################################################################################
@@ -249,15 +272,25 @@ Partial Friend Class frm_KjeveOrt
 		Dim I As Short
 		
 		On Error Resume Next
+		If Not rsKasus Is Nothing AndAlso rsKasus.State <> ObjectStateEnum.adStateClosed Then rsKasus.Close()
 		rsKasus = New Recordset
+		Err.Clear()
 		rsKasus.Open("Select * From kjoKasus Where ID=" & ID, AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+		If Err.Number <> 0 Then
+			MsgBox(Err.Description)
+			Exit Sub
+		End If
 		
 		If Not rsKasus.EOF Then
 			If Not IsDbNull(rsKasus.Fields("Tilb1").Value) Then
 				txtKasus(0).Text = CStr(rsKasus.Fields("Tilb1").Value)
+			Else
+				txtKasus(0).Text = ""
 			End If
 			If Not IsDbNull(rsKasus.Fields("tilb2").Value) Then
 				txtKasus(1).Text = CStr(rsKasus.Fields("tilb2").Value)
+			Else
+				txtKasus(1).Text = ""
 			End If
 			
 			' Set the DoNothing flag to disable the ItemClick events
