@@ -333,6 +333,7 @@ Partial Friend Class frm_NAV0807_2019
         GLBString2 = ""
         frm.FormType = 0
         frm.ShowDialog()
+        frm.Dispose()
         ' Both globals must be set. If the dialog is closed without a choice, they stay "" and
         ' nothing is filled in.
         If GLBString <> "" And GLBString2 <> "" Then
