@@ -39,6 +39,7 @@ Public Class frm_SelectBRO
             lstList.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(rs.Fields("DisplayedName").Value, rs.Fields("ID").Value))
             rs.MoveNext()
         End While
+        rs.Close()
 
     End Sub
 
@@ -105,6 +106,7 @@ Public Class frm_SelectBRO
             lstList.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(rs.Fields("DisplayedName").Value, rs.Fields("ID").Value))
             rs.MoveNext()
         End While
+        rs.Close()
 
     End Sub
     Public Overrides Sub Translate()
