@@ -35,7 +35,7 @@ Partial Public Class frm_StatusAjour
             Else
                 ' Work-group members are filtered on MainActor.Active, not Employee.Active.
                 sSQL = "SELECT EmployeeActor.EmployeeLicenseID, RIGHT('0000' + Convert(varchar, EmployeeNo), 4) + ' ' + isnull([LastName]+' ','')+isnull([FirstName]+' ','')+isnull([Title],'') AS DisplayedName from MainActor inner join EmployeeActor ON MainActor.ActorID = EmployeeActor.ActorID WHERE EmployeeActor.WorkerGroup_ID = @WorkerGroupID AND MainActor.Active <> 0 Order By EmployeeNo"
-                sqlParams.Add(New SqlParameter("@WorkerGroupID", VB6.GetItemData(cboBehUtvalg, cboBehUtvalg.SelectedIndex)))
+                sqlParams.Add(New SqlParameter("@WorkerGroupID", VB6.GetItemData(cboAnsBehUtvalg, cboAnsBehUtvalg.SelectedIndex)))
             End If
             Dim ds As DataSet = DA.DatabaseFactory.ExecuteDataSet(sSQL, Nothing, sqlParams, Nothing, 30, CommandType.Text)
             cboAnsBeh.DataSource = ds.Tables(0)
