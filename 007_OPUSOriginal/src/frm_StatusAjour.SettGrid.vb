@@ -113,7 +113,7 @@ Partial Public Class frm_StatusAjour
 			i = i + 1
 			' iMaxPri is never reset here, so it keeps the highest priority seen across earlier
 			' loads and across SettGrid2.
-			If (CDbl(dr("Prioritet").ToString) > iMaxPri) Then iMaxPri = CShort(dr("Prioritet").ToString)
+			If IsDBNull(dr("Prioritet")) = False AndAlso (CDbl(dr("Prioritet").ToString) > iMaxPri) Then iMaxPri = CShort(dr("Prioritet").ToString)
 
             If pubCID = 368499 Or pubCID = 686952 Then
                 If IsDBNull(dr("KID")) = False Then dr_array(i) = FinnKlinikkNavn(CInt(dr("KID").ToString))
@@ -217,7 +217,7 @@ ErrorHandler:
         _lnkKpidDataColumn.DataType = System.Type.GetType("System.Object")
 		_StatusAjoronDataTable.Columns.Add(_lnkKpidDataColumn)
 		Dim _PrioritetDataColumn As DataColumn = New DataColumn("Prioritet")
-        _lnkKpidDataColumn.DataType = System.Type.GetType("System.Object")
+        _PrioritetDataColumn.DataType = GetType(Integer)
 		_StatusAjoronDataTable.Columns.Add(_PrioritetDataColumn)
 		Dim _KIDDataColumn As DataColumn = New DataColumn("KID")
         _KIDDataColumn.DataType = System.Type.GetType("System.Object")
@@ -286,7 +286,7 @@ ErrorHandler:
 			i = i + 1
 			' This continues from the maximum left by SettGrid1, so cboPR reflects the highest
 			' priority across both grids.
-			If (CDbl(dr("Prioritet").ToString) > iMaxPri) Then iMaxPri = CShort(dr("Prioritet").ToString)
+			If IsDBNull(dr("Prioritet")) = False AndAlso (CDbl(dr("Prioritet").ToString) > iMaxPri) Then iMaxPri = CShort(dr("Prioritet").ToString)
 			If IsDBNull(dr("KID")) = False Then dr_array(i) = FinnKlinikkNavn(CInt(dr("KID").ToString))
 			i = i + 1
 			If IsDBNull(dr("Status")) = False Then dr_array(i) = PStatusNumToTxt(CShort(dr("Status").ToString))
@@ -411,7 +411,7 @@ ErrorHandler:
 				' entry is written before Lagre runs.
 				Endret = 2
 				SkrivJournal(Endret)
-				Lagre()
+				If Lagre() = True Then
 				cmdNew.Enabled = True
 				cmdEdit.Text = LoadResString("frm_StatusAjour_cmdEdit_Text")
 				cmdDelete.Enabled = True
@@ -422,6 +422,7 @@ ErrorHandler:
 				grpQueueDate.Enabled = False
                 changedRegdate = False
 				txtStatusFreeTextt.Text = ""
+				End If
 		End Select
 		
 	End Sub
