@@ -88,7 +88,7 @@ Partial Public Class frm_StatusAjour
                     End If
 
                 End With
-                sTxt = sKode & strPasient & ", " & strKlinikk & ", " & VB6.Format(OpusDateTimePicker1.Text, "Short Date") & ", " & strDato & ", " & strWG & ", " & strBeh & ", " & strAnsBeh & ", " & strUG & ", " & strUG2
+                sTxt = sKode & strPasient & ", " & strKlinikk & ", " & VB6.Format(OpusDateTimePicker1.Text, "Short Date") & ", " & strDato & ", " & strStatus & ", " & strWG & ", " & strBeh & ", " & strAnsBeh & ", " & strUG & ", " & strUG2
                 OpusGlobal.Instance.DentalWebService.InsertRecord(Nothing, Nothing, pubWID, pubCID, GLBPID, System.DateTime.Now, Nothing, 21000, sTxt, True, "U", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, Nothing, Nothing, Nothing, 0, Nothing, 0, Nothing, Nothing, Nothing, 1)
             End If
         End If
@@ -345,7 +345,7 @@ Partial Public Class frm_StatusAjour
             If Not IsDBNull(dr("Prioritet")) Then dr1(1) = dr("Prioritet").ToString
             ' Keeps the highest priority seen over all rows, which cmdRegret uses to reset cboPR.
             ' iMaxPri is not reset here, so a higher value from an earlier call stays in effect.
-            If dr("Prioritet").ToString > iMaxPri Then iMaxPri = dr("Prioritet").ToString
+            If Not IsDBNull(dr("Prioritet")) AndAlso dr("Prioritet").ToString > iMaxPri Then iMaxPri = dr("Prioritet").ToString
             If Not IsDBNull(dr("KID")) Then dr1(2) = FinnKlinikkNavn(CInt(CStr(dr("KID").ToString)))
 
             If Not IsDBNull(dr("Status")) Then dr1(3) = PStatusNumToTxt(dr("Status").ToString)
@@ -536,6 +536,9 @@ ErrorCollection:
                 RemoveHandler .ActiveCustomerChanged, AddressOf CustomerChanged
                 RemoveHandler .OKToChangeActiveCustomer, AddressOf CustomerChanged
             End With
+            If rsMain IsNot Nothing AndAlso (rsMain.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                rsMain.Close()
+            End If
             rsMain = Nothing
         End If
 
