@@ -127,7 +127,11 @@ Partial Public Class frm_StatusAjour
             ' A right-click does not change the selection by itself. The clicked row is selected
             ' and its ID stored so that menu actions apply to it.
             SS.Rows(e.RowIndex).Selected = True
-            selectedSSRow = CInt(SS.Rows(e.RowIndex).Cells("lnkKPID").Value)
+            If Not IsDBNull(SS.Rows(e.RowIndex).Cells("lnkKPID").Value) Then
+                selectedSSRow = CInt(SS.Rows(e.RowIndex).Cells("lnkKPID").Value)
+            Else
+                selectedSSRow = 0
+            End If
             ' The cursor position is converted to form coordinates because the menu is shown
             ' relative to the form.
             mnuRightClick.Show(Me, Me.PointToClient(MousePosition))
