@@ -46,6 +46,7 @@ Partial Friend Class frm_Tekniker
         Else
             FinnTeknikerNavn = ""
         End If
+        RsTeknikerNavn.Close()
 	End Function
 	
 	
@@ -61,8 +62,8 @@ Partial Friend Class frm_Tekniker
 	Public Function LagDatabase(ByRef KID As Integer) As String 'Create a new database
 		Dim Filnavn As String
 		Filnavn = MainOpus.GlbPrnLn(1)
-		' Strips spaces and / & @ ? * # so the text can sit inside a file name. / ? and * are not
-		' allowed in Windows file names.
+		' Strips spaces and / \ : " | & @ ? * # so the text can sit inside a file name. / \ : " | ?
+		' and * are not allowed in Windows file names.
 		Filnavn = Replace(Filnavn, " ", "", 1, -1, CompareMethod.Text)
 		Filnavn = Replace(Filnavn, "/", "", 1, -1, CompareMethod.Text)
 		Filnavn = Replace(Filnavn, "&", "", 1, -1, CompareMethod.Text)
@@ -70,6 +71,10 @@ Partial Friend Class frm_Tekniker
 		Filnavn = Replace(Filnavn, "?", "", 1, -1, CompareMethod.Text)
 		Filnavn = Replace(Filnavn, "*", "", 1, -1, CompareMethod.Text)
 		Filnavn = Replace(Filnavn, "#", "", 1, -1, CompareMethod.Text)
+		Filnavn = Replace(Filnavn, "\", "", 1, -1, CompareMethod.Text)
+		Filnavn = Replace(Filnavn, ":", "", 1, -1, CompareMethod.Text)
+		Filnavn = Replace(Filnavn, """", "", 1, -1, CompareMethod.Text)
+		Filnavn = Replace(Filnavn, "|", "", 1, -1, CompareMethod.Text)
         ' Name is "OT" + ddMMyyyyHHmmss + cleaned text + clinic ID padded to 8 digits. For
         ' example, at 14:03:09 on 5 March 2021 with pubCID 42 and text "Tann Lab" the name is
         ' "OT05032021140309TannLab00000042.mdb". Two exports for the same clinic in the same
@@ -152,6 +157,9 @@ Partial Friend Class frm_Tekniker
 			' The source is filtered on ID, so this loop normally runs once.
 			Do While rsKildeSkjema.EOF = False
 				rsTannSkjema.AddNew()
+				' The export file's TSkjema holds fewer columns than OPUS's (no PID, PKlokke, Kjonn, chkI*,
+				' chkP*), so a field it cannot take is skipped and the rest of the order is still copied.
+				On Error Resume Next
 				For i = 0 To List1.Items.Count - 1
                     ' Text is copied only when non-empty, so empty text keeps the target's
                     ' default. A date column that holds no valid date is written as Null. Every
@@ -170,6 +178,7 @@ Partial Friend Class frm_Tekniker
                         rsTannSkjema.Fields(VB6.GetItemString(List1, i)).Value = BNum(rsKildeSkjema.Fields(VB6.GetItemString(List1, i)).Value)
                     End If
                 Next i
+                On Error GoTo ErrHandler
                 ' JobbNr is always exported as 0, whatever the source holds.
                 rsTannSkjema.Fields("JobbNr").Value = 0
 				rsTannSkjema.Update()
@@ -193,6 +202,8 @@ Partial Friend Class frm_Tekniker
 
 					Do While rsTann.EOF = False
                         RstSkjema.AddNew()
+						' As above, a field the export file's table cannot take is skipped.
+						On Error Resume Next
 						For i = 0 To List1.Items.Count - 1
                             ' SkjemaID is not copied from the source; it takes the ID of the
                             ' TSkjema row just written at 177, so the exported notes point at the
@@ -213,6 +224,7 @@ Partial Friend Class frm_Tekniker
                                 RstSkjema.Fields(VB6.GetItemString(List1, i)).Value = BNum(rsTann.Fields(VB6.GetItemString(List1, i)).Value)
                             End If
                         Next i
+                        On Error GoTo ErrHandler
                         RstSkjema.Update()
 
                         rsTann.MoveNext()
@@ -224,13 +236,30 @@ Partial Friend Class frm_Tekniker
 				System.Windows.Forms.Application.DoEvents()
 			Loop
 		End If
+        LukkEksport(cnParadox, Rstopus, RstSkjema, rsTann, rsKildeSkjema, rsTannSkjema)
         UserMessage.ShowInformation(Me, LoadResString(7232) & vbCrLf & vbCrLf & LoadResString(7233) & vbCrLf & Filnavn)
 		Exit Sub
-' Every error is cleared and execution resumes at the next statement, so the export carries on
-' past a failed step and the message at 223 is still shown with the file path.
+' Any other error stops the export: the error is shown and the export database and recordsets are
+' closed.
 ErrHandler:
-        Err.Clear()
-        Resume Next
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
+        LukkEksport(cnParadox, Rstopus, RstSkjema, rsTann, rsKildeSkjema, rsTannSkjema)
+	End Sub
+
+	Private Sub LukkEksport(ByVal cn As ADODB.Connection, ByVal ParamArray rs() As ADODB.Recordset)
+		For Each r As ADODB.Recordset In rs
+			Try
+				If r.State <> ADODB.ObjectStateEnum.adStateClosed Then
+					If r.EditMode <> ADODB.EditModeEnum.adEditNone Then r.CancelUpdate()
+					r.Close()
+				End If
+			Catch
+			End Try
+		Next
+		Try
+			If cn.State <> ADODB.ObjectStateEnum.adStateClosed Then cn.Close()
+		Catch
+		End Try
 	End Sub
 	
 	
