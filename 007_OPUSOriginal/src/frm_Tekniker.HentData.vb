@@ -21,7 +21,10 @@ Partial Friend Class frm_Tekniker
             rsS.Open("Select * From TSkjema Where ID=" & ID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             If Not rsS.EOF Then
-                Me.Text = LoadResString(7234)
+                Me.Text = LoadResString(7234) & _
+                BStr(objPas.PasENavn) & _
+                ", " & BStr(objPas.PasFNavn) & _
+                " - " & dFormat(objPas.PasFDato) & "]"
 
 
 
