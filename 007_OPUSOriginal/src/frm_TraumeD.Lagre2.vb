@@ -2,10 +2,10 @@ Partial Friend Class frm_TraumeD
     Inherits OPUS.UI.General.frmBase
 
     Private Sub Lagre2()
-        ' Under On Error Resume Next a failing assignment is skipped and the next one runs, so a
-        ' missing column, a rejected value or an unset rs gives no error and leaves a partial
-        ' copy. This method only assigns field values; rs is not committed here.
-        On Error Resume Next
+        ' A failing assignment raises its error to the caller, so a missing column, a rejected
+        ' value or an unset rs is not passed over. This method only assigns field values; rs is
+        ' not committed here.
+        On Error GoTo 0
 		' Each value is written only when its control has content. Clearing a box therefore leaves
 		' the stored value unchanged rather than blanking the column.
 		If TDato.Text <> "" Then
