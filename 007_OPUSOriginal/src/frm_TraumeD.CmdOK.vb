@@ -16,7 +16,7 @@ Partial Friend Class frm_TraumeD
         Dim ck As SnomedCTStat
 
         'OK pressed, update tables
-        On Error Resume Next
+        On Error GoTo ErrHandler
 
         ' An existing record is changed in place only when its date is today; any other case
         ' creates a new record and journal entry. Both dates are reduced to the short date, so the
@@ -88,5 +88,8 @@ Partial Friend Class frm_TraumeD
         Next I
         Global.OPUS.Global.OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
         MyBase.Close()
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 End Class
