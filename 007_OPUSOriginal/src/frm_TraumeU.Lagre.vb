@@ -29,7 +29,7 @@ Partial Friend Class frm_TraumeU
     '**************************************************************************
     Private Sub ArrayToDisk()
         Dim Index1 As Short
-        ' Any failing step is skipped and the next one still runs. A failed MaxOfID lookup
+        ' Any failing step is skipped and the next one still runs. A failed read of the new ID
         ' therefore leaves tmpID at its previous value, with no error raised.
         On Error Resume Next
 
@@ -43,13 +43,9 @@ Partial Friend Class frm_TraumeU
                 rs.Fields("PID").Value = GLBPID
                 rs.Fields("RID").Value = pubCID
                 rs.Update()
+                ' Takes the ID of the row just added from the recordset that added it.
+                tmpID = rs.Fields("ID").Value
 
-                If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
-                ' Finds the ID of the row just added by taking the highest ID among rows with the
-                ' same BID, PID and RID. If another row with the same three keys is added in
-                ' between, this picks up that row instead.
-                rs.Open("SELECT Max(TraumeU.ID) AS MaxOfID From TraumeU WHERE (((TraumeU.BID)=" & pubWID & ") AND ((TraumeU.PID)=" & GLBPID & ") AND ((TraumeU.RID)=" & pubCID & "));", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                tmpID = rs.Fields("MaxOfID").Value
                 If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
                 rs.Open("Select * From TraumeU Where ID=" & tmpID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             ElseIf Index1 = 2 Then
