@@ -35,21 +35,21 @@ Partial Friend Class frm_TraumeU
                 
                 ' Formatting as Short Date and storing as Date drops the time part, so 14:30 on a
                 ' day becomes midnight of that day.
-                If IsDate(rs.Fields("Dato0").Value) Then aDato0(i) = VB6.Format(rs.Fields("Dato0").Value, "Short Date") Else aDato0(i) = CDate("")
+                If IsDate(rs.Fields("Dato0").Value) Then aDato0(i) = VB6.Format(rs.Fields("Dato0").Value, "Short Date") Else aDato0(i) = Nothing
                 
-                If IsDate(rs.Fields("Dato1").Value) Then aDato1(i) = VB6.Format(rs.Fields("Dato1").Value, "Short Date") Else aDato1(i) = CDate("")
+                If IsDate(rs.Fields("Dato1").Value) Then aDato1(i) = VB6.Format(rs.Fields("Dato1").Value, "Short Date") Else aDato1(i) = Nothing
                 
-                If IsDate(rs.Fields("Dato2").Value) Then aDato2(i) = VB6.Format(rs.Fields("Dato2").Value, "Short Date") Else aDato2(i) = CDate("")
+                If IsDate(rs.Fields("Dato2").Value) Then aDato2(i) = VB6.Format(rs.Fields("Dato2").Value, "Short Date") Else aDato2(i) = Nothing
                 
-                If IsDate(rs.Fields("Dato3").Value) Then aDato3(i) = VB6.Format(rs.Fields("Dato3").Value, "Short Date") Else aDato3(i) = CDate("")
+                If IsDate(rs.Fields("Dato3").Value) Then aDato3(i) = VB6.Format(rs.Fields("Dato3").Value, "Short Date") Else aDato3(i) = Nothing
 			
-				If IsDate(rs.Fields("Dato4").Value) Then aDato4(i) = VB6.Format(rs.Fields("Dato4").Value, "Short Date") Else aDato4(i) = CDate("")
+				If IsDate(rs.Fields("Dato4").Value) Then aDato4(i) = VB6.Format(rs.Fields("Dato4").Value, "Short Date") Else aDato4(i) = Nothing
 				
-				If IsDate(rs.Fields("Dato5").Value) Then aDato5(i) = VB6.Format(rs.Fields("Dato5").Value, "Short Date") Else aDato5(i) = CDate("")
+				If IsDate(rs.Fields("Dato5").Value) Then aDato5(i) = VB6.Format(rs.Fields("Dato5").Value, "Short Date") Else aDato5(i) = Nothing
 				
-				If IsDate(rs.Fields("Dato6").Value) Then aDato6(i) = VB6.Format(rs.Fields("Dato6").Value, "Short Date") Else aDato6(i) = CDate("")
+				If IsDate(rs.Fields("Dato6").Value) Then aDato6(i) = VB6.Format(rs.Fields("Dato6").Value, "Short Date") Else aDato6(i) = Nothing
 				
-                If IsDate(rs.Fields("Dato7").Value) Then aDato7(i) = VB6.Format(rs.Fields("Dato7").Value, "Short Date") Else aDato7(i) = CDate("")
+                If IsDate(rs.Fields("Dato7").Value) Then aDato7(i) = VB6.Format(rs.Fields("Dato7").Value, "Short Date") Else aDato7(i) = Nothing
 					
 				aTenner(i) = BStr(rs.Fields("Tenner").Value)
 				aLukasjon(i) = BStr(rs.Fields("Lukasjon").Value)
