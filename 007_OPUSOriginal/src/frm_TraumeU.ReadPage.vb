@@ -218,19 +218,19 @@ Partial Friend Class frm_TraumeU
                 Select Case i
                     Case 0
                         cboDato0.Value = Now
-                    Case 1
-                        cboDato1.Value = Now
-                    Case 2
-                        cboDato2.Value = Now
-                    Case 3
-                        cboDato3.Value = Now
-                    Case 4
-                        cboDato4.Value = Now
-                    Case 5
-                        cboDato5.Value = Now
                     Case 6
+                        cboDato1.Value = Now
+                    Case 12
+                        cboDato2.Value = Now
+                    Case 18
+                        cboDato3.Value = Now
+                    Case 24
+                        cboDato4.Value = Now
+                    Case 30
+                        cboDato5.Value = Now
+                    Case 36
                         cboDato6.Value = Now
-                    Case 7
+                    Case 42
                         cboDato7.Value = Now
                 End Select
                 Select Case i
