@@ -19,12 +19,10 @@ Partial Friend Class frm_TraumeU
 				rs.Fields("PID").Value = GLBPID
 				rs.Fields("RID").Value = pubCID
 				rs.Update()
+                ' The new row's ID is taken from the recordset that added it. Page 2 rows point
+                ' back to it through RefID, so page 1 must be written before page 2.
+                ID = rs.Fields("ID").Value
 				If rs.State Then rs.Close()
-                ' The new row's ID is taken as the largest ID for this BID, PID and RID. Page 2
-                ' rows point back to it through RefID, so page 1 must be written before page 2.
-                rs.Open("SELECT Max(TraumeU.ID) AS MaxOfID From TraumeU WHERE (((TraumeU.BID)=" & pubWID & ") AND ((TraumeU.PID)=" & GLBPID & ") AND ((TraumeU.RID)=" & pubCID & "));", UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                ID = rs.Fields("MaxOfID").Value
-                If rs.State Then rs.Close()
 				rs.Open("Select * From TraumeU Where ID=" & ID, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 			End If
 		ElseIf Page = 2 Then 
@@ -123,6 +121,7 @@ err_Renamed:
 			txtRontgen(0).Text = rsD.Fields("Rontgen").Value
 			Tann(0).Focus()
 		End If
+		If rsD.State Then rsD.Close()
 	End Sub
 
 	Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
@@ -267,7 +266,7 @@ err_Renamed:
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		'connect to journal
         Dim i As Short 
-		On Error Resume Next
+		On Error GoTo ErrHandler
 		'... lagre dataene
 
         PutArray(CShort(SideScroll.Value))
@@ -324,6 +323,9 @@ err_Renamed:
 
         OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
 		Me.Close()
+		Exit Sub
+ErrHandler:
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
 	End Sub
 End Class
