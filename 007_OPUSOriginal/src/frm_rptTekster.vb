@@ -10,8 +10,12 @@ Partial Friend Class frm_rptTekster
         Try
             ' The text boxes are not bound, so the current record is written back before closing;
             ' if that throws, the form stays open with rs still open.
-            UpdateRS()
-            rs.Close()
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If Not (rs.EOF OrElse rs.BOF) Then
+                    UpdateRS()
+                End If
+                rs.Close()
+            End If
             rs = Nothing
             Me.Close()
         Catch eventException As Exception
