@@ -176,7 +176,7 @@ Partial Friend Class frmRptTHD
             arrGrid.ReDim(0, 0, 0, maxCol)
             ' The bound is the smaller of maxCol and the grid's real column count, minus one, so
             ' it never indexes past the last column.
-            For Col As Integer = 0 To Math.Min(maxCol, C1TDBGrid1.Columns.Count) - 1
+            For Col As Integer = 0 To Math.Min(maxCol, C1TDBGrid1.Columns.Count - 1)
                 C1TDBGrid1.Columns(Col).FooterText = ""
             Next
         End If
@@ -279,6 +279,7 @@ Partial Friend Class frmRptTHD
                                     ' Svenske regler
                                     On Error Resume Next
                                     arrGrid(LastRow, 3) = Svensk.SkapaPnr(CDate(VB6.Format(BirthDate, "Short Date")), PersonalNo, True, True)
+                                    On Error GoTo ErrorHandler
                                 Case Else
                                     ' Dots are removed from the birth date, and the personal
                                     ' number, when present, is joined with a hyphen. Example:
@@ -448,9 +449,9 @@ BlindRecallStudent:
                             Dim alderUS As Integer = 0
                             ' On the Libretto tab, this check decides whether SjekkPasient runs.
                             ' It also sets alderUS, which is used later for the oral-health
-                            ' column. CDate throws on a null birth date.
+                            ' column.
                             If SSTab.SelectedTab.Name = _SSTab_TabPage3.Name Then
-                                chkFirst = CheckPatientStatForLibretto(Dato1, Dato2, CDate(BirthDate), alderUS)
+                                chkFirst = CheckPatientStatForLibretto(Dato1, Dato2, TT, alderUS)
                             End If
 
                             If chkFirst Then
@@ -1027,6 +1028,7 @@ BlindRecallStudent:
 
             C1TDBGrid0(iRow, 0) = "Y"
             C1TDBGrid0(iRow, 1) = LoadResString(4564) & ":"
+            iRow = C1TDBGrid0.AddRows(1)
             C1TDBGrid0(iRow, 1) = LoadResString(4565)
             ' Example: 60 DMFT plus 10 ST over 50 patients gives 1.4.
             C1TDBGrid0(iRow, 2) = CStr(THStatBas.DT + THStatBas.MT + THStatBas.FT + THStatBas.ST)
