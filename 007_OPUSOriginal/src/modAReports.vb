@@ -46,12 +46,12 @@ Partial Module modAReports
         Dim eDate As DateTime
         Dim OneAbRepWak As New rptAbonnemang
 
-        sSQL = "SELECT Abonnement.*, (Pasient.Navn + ' ' + Pasient.Fornavn) AS Namn, Pasient_1.Navn as wNavn, Pasient.Adr1 as pAdr1, "
-        sSQL = sSQL & "Pasient.Postnr as pPostnr, Pasient.TlfPrivat, Pasient.FDato, Pasient.PersNr, Pasient_1.Adr1 as wAdr1, "
-        sSQL = sSQL & "Pasient_1.Postnr as wPostnr, Pasient_1.TlfArbeid, Pasient_1.Fax, Company.Adr1 as cAdr1, Company.Navn as cNavn, Company.PostNr as cPostnr "
+        sSQL = "SELECT Abonnement.*, (Pasient.Navn + ' ' + Pasient.Fornavn) AS Namn, Pasient_2.Navn as wNavn, Pasient.Adr1 as pAdr1, "
+        sSQL = sSQL & "Pasient.Postnr as pPostnr, Pasient.TlfPrivat, Pasient.FDato, Pasient.PersNr, Pasient_2.Adr1 as wAdr1, "
+        sSQL = sSQL & "Pasient_2.Postnr as wPostnr, Pasient_2.TlfArbeid, Pasient_2.Fax, Company.Adr1 as cAdr1, Company.Navn as cNavn, Company.PostNr as cPostnr "
         ' Inner joins mean a missing company, patient, worker or archive row gives no result, so
         ' nothing is printed. Name, phone, fax and address for the dentist fields come from
-        ' Pasient_1, the record linked via Company.IDArkiv.
+        ' Pasient_2, the record linked via Worker.IDArkiv.
         sSQL = sSQL & "FROM ((((Abonnement INNER JOIN Company ON Abonnement.RID = Company.ID) INNER JOIN Pasient ON Abonnement.PID = Pasient.ID) INNER JOIN Worker ON Abonnement.BID = Worker.ID) INNER JOIN Pasient AS Pasient_1 ON Company.IDArkiv = Pasient_1.ID) INNER JOIN Pasient AS Pasient_2 ON Worker.IDArkiv = Pasient_2.ID "
         sSQL = sSQL & "Where Abonnement.AbID = " & AbID
         rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
