@@ -114,6 +114,7 @@ Partial Module modCAT
             'in the database
             GLBPayTerminalType = 0
         End If
+        If IREC.State <> ObjectStateEnum.adStateClosed Then IREC.Close()
 
         '-----Empty GlobalTerminalID is a mis-configuration ==> return 0.
         If GLBPayTerminalID <= 0 Then
@@ -271,6 +272,7 @@ ErrHandler:
             'in the database
             result = False
         End If
+        If IREC.State <> ObjectStateEnum.adStateClosed Then IREC.Close()
         Return result
     End Function
 
