@@ -119,6 +119,7 @@ Partial Module modCtakt
             Else
                 CTaktInstalled = False
             End If
+            If LinkKey IsNot Nothing Then LinkKey.Close()
         End If
     End Function
 
@@ -176,6 +177,7 @@ Partial Module modCtakt
             MyRegistry = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\Link.exe", False)
             If Not (MyRegistry Is Nothing) Then
                 CtaktBane = CStr(MyRegistry.GetValue("", ""))
+                MyRegistry.Close()
             End If
 
             If Dir(CtaktBane) = "" Then
@@ -232,8 +234,8 @@ Partial Module modCtakt
         Select Case Mode
             Case 2
                 PrintLine(intFFSource, "<Newcase>")
-                PrintLine(intFFSource, "<PatientFirstName>" & objPas.PasFNavn & "</PatientFirstName>")
-                PrintLine(intFFSource, "<PatientLastName>" & objPas.PasENavn & "</PatientLastName>")
+                PrintLine(intFFSource, "<PatientFirstName>" & System.Security.SecurityElement.Escape(objPas.PasFNavn) & "</PatientFirstName>")
+                PrintLine(intFFSource, "<PatientLastName>" & System.Security.SecurityElement.Escape(objPas.PasENavn) & "</PatientLastName>")
                 ' With a personal number, languages 1 to 4 build the id through
                 ' CreatePersonalNumber. Others use DDMMYY-number, e.g. 5 March 1980 and 12345 give
                 ' 050380-12345.
@@ -258,12 +260,15 @@ Partial Module modCtakt
         PrintLine(intFFSource, "</Envelope>")
         ' The file is closed before Ctakt is started so the tool reads a complete file.
         FileClose(intFFSource)
+        intFFSource = 0
 
         'opens the LIFF file in Ctakt:
-        bq = Shell(CtaktExe() & " path=" & tmpLinkFileName & " version=2 removefiles=1", AppWinStyle.NormalFocus)
+        bq = Shell("""" & CtaktExe() & """ path=""" & tmpLinkFileName & """ version=2 removefiles=1", AppWinStyle.NormalFocus)
+        StartCtakt = True
         Exit Function
 
 ErrorHandler:
+        If intFFSource <> 0 Then FileClose(intFFSource)
         VisErr("Ctakt.StartCtakt")
     End Function
 End Module
