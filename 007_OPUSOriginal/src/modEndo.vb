@@ -25,8 +25,8 @@ Partial Module modEndo
 				If IsDBNull(rs1.Fields("Address1").Value) = False Then
 					adr = rs1.Fields("Address1").Value
 				End If
-				If IsDBNull(rs1.Fields("Address2").Value) = False Then
-					adr += ", " & rs1.Fields("Address2").Value
+				If IsDBNull(rs1.Fields("Address2").Value) = False AndAlso CStr(rs1.Fields("Address2").Value) <> "" Then
+					adr = If(adr = "", "", adr & ", ") & rs1.Fields("Address2").Value
 				End If
 				rpt.S3.Text = adr
 				If IsDBNull(rs1.Fields("PostalCode").Value) = False Then
@@ -126,8 +126,8 @@ Partial Module modEndo
 					If IsDate(DataKonv.IkkeNullDato(rs2.Fields("Dato").Value)) = True Then
 						rpt1.Dato.Text = Format(rs2.Fields("Dato").Value, "Short Date")
 					End If
-					rs2.Close()
 				End If
+				rs2.Close()
 				If rs3.EOF = False Then
 					rpt1.Pasientnr.Text = CType(rs3.Fields("Code1").Value, String)
 
@@ -165,8 +165,8 @@ Partial Module modEndo
 								rpt1.FDato.Text = CType(rs3.Fields("FDato").Value, String)
 						End Select
 					End If
-					rs3.Close()
 				End If
+				rs3.Close()
 				' Trauma reports show the clinical text in place of a tooth name.
 				If Traume = True Then
 					rpt1.tTann.Text = CType(rs1.Fields("Klinisk").Value, String)
