@@ -36,9 +36,9 @@ Partial Module modFaktura
         strGiro = Replace(strGiro, "-", "")
         If Len(strOCR) = 0 Then
             strOCRID = Left(strOCRID, 5)
-            ' The five-character prefix plus the invoice number padded to nine digits, e.g.
-            ' "12345" & "000000042".
-            strDummy = strOCRID & VB6.Format(strFakt, "000000000")
+            ' The five-character prefix plus the invoice number padded to nine digits (ten for
+            ' type 75), e.g. "12345" & "000000042".
+            strDummy = strOCRID & VB6.Format(strFakt, If(Multiplikator = "75", "0000000000", "000000000"))
 
             intVekt = 2
 
