@@ -224,9 +224,10 @@ Partial Public Module modFaktura
                     strOCR = MakeDKOCR(WkrPrint.OCRID, .lblInvNrData.Text & .lblTermin.Text, WkrPrint.KtoNr, strOCR, WkrPrint.InvoiceType)
                 End If
                 .lblOCR.Text = strOCR
-                ' Stores the 15 characters from position 6 of the generated OCR line back on the
-                ' reminder item, which is then handed to the report.
-                objReminderItem.OCR = Mid(strOCR, 6, 15)
+                ' Stores the reference from position 6 of the generated OCR line (15 characters,
+                ' up to the "+" for type 75) back on the reminder item, which is then handed to the
+                ' report.
+                objReminderItem.OCR = Mid(strOCR, 6, If(WkrPrint.InvoiceType = InvoiceDesignType.OpusDK75, InStr(6, strOCR, "+") - 6, 15))
             End If
 
             .C1.Text = WkrPrint.PrintLine_Renamed(1)
@@ -327,6 +328,7 @@ Partial Public Module modFaktura
                 Case 3
                     PrintFInvoice(lngInvoiceID, opEnumInvoiceType, opEnumPaymentType, tmpAdoCon, objReminderItem)
                     prnFaktId = 0
+                    PrintInvoice = True
                 Case Else
                     ' Do nothing
             End Select
