@@ -318,9 +318,9 @@ Partial Public Module modFaktura
                         ReceiptID = DataKonv.IkkeNull(Catrs.Fields("ShopReceipt").Value)
 
                         .txtTerminalReceipt.Text = Kvitto
-                        Catrs.Close()
-                        Catrs = Nothing
                     End If
+                    Catrs.Close()
+                    Catrs = Nothing
 
                 End If
 
@@ -398,7 +398,7 @@ Partial Public Module modFaktura
                                 End If
                                 iOCRToInt = iOCRToInt - 5
                             Loop
-                            If iOCRToInt < 1 Then
+                            If iOCRToInt > -4 Then
                                 If OCRStr = "" Then
                                     OCRStr = Mid(OCRToLong, 1, iOCRToInt + 4)
                                 Else
@@ -435,7 +435,7 @@ Partial Public Module modFaktura
                                 End If
                                 iOCRToInt = iOCRToInt - 5
                             Loop
-                            If iOCRToInt < 1 Then
+                            If iOCRToInt > -4 Then
                                 If OCRStr = "" Then
                                     OCRStr = Mid(OCRToLong, 1, iOCRToInt + 4)
                                 Else
