@@ -205,6 +205,7 @@ VisFeil:
 
 VisFeil:
         VisErr("modFaktura, CreateInterestRecord")
+        If rsJournal.State <> ADODB.ObjectStateEnum.adStateClosed Then rsJournal.Close()
         Err.Clear()
     End Function
     Public Sub CreateInterestInvoice(ByRef bAutoReader As Boolean, ByRef arrBet() As Rallavik.AutoReader.clsUOAutoReader.InterestInvoice2)
