@@ -250,9 +250,9 @@ PROC_ERR:
                         newForfall = CType(rsDF.Fields("OriginalDueDate").Value, Date)
                     End If
 
-                    ' This replaces the invoice date set above with the record date, also when
-                    ' prnFaktId is negative.
-                    .FakturaDato.Text = CStr(newDueDate)
+                    ' This replaces the invoice date set above with the record date, only when
+                    ' prnFaktId is positive.
+                    If prnFaktId > 0 Then .FakturaDato.Text = CStr(newDueDate)
 
                     .Forfallsdato.Text = newForfall.ToShortDateString
 
