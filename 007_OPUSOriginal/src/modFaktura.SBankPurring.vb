@@ -73,6 +73,7 @@ Partial Public Module modFaktura
                     '            Skriver ut teksten:
                     .Tekst.Text = IkkeNull(rsTemp.Fields("Tekst").Value)
                 End If
+                rsTemp.Close()
                 ' WkrPrint must be initialised for this BID and RID before its print lines and
                 ' logo are read.
                 WkrPrint.IniWorker(objReminderItem.BID, objReminderItem.RID)
