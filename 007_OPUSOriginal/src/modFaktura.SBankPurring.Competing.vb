@@ -82,6 +82,7 @@ Partial Public Module modFaktura
                     End If
                     .Tekst.Text = DataKonv.IkkeNull(DataSet.Fields("Tekst").Value)
                 End If
+                DataSet.Close()
 
                 WkrPrint.IniWorker(objReminderItem.BID, objReminderItem.RID)
 
@@ -105,7 +106,7 @@ Partial Public Module modFaktura
                 If pasientSimple.ActorID Then
                     .Pasientnr.Text = pasientSimple.CustomerNumber
                     .PNavn.Text = pasientSimple.DisplayedName
-                    .PNavn.Text = pasientSimple.FirstName & " " & pasientSimple.LastName
+                    If .PNavn.Text = "" Then .PNavn.Text = pasientSimple.FirstName & " " & pasientSimple.LastName
                     .PAdr1.Text = pasientSimple.Address1
                     .PAdr2.Text = pasientSimple.Address2
                     .PPost.Text = DataKonv.settPostNr(pasientSimple.PostalCode)
