@@ -322,6 +322,10 @@ Partial Public Module modFaktura
             If rs11.State <> 0 Then rs11.Close()
             rs11 = Nothing
         End If
+        If rs Is Nothing = False Then
+            If rs.State <> 0 Then rs.Close()
+            rs = Nothing
+        End If
     End Sub
 
 End Module
