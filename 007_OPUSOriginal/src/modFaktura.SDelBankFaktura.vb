@@ -458,6 +458,10 @@ Partial Public Module modFaktura
                 End If
                 .objReminderItem = objReminderItem
             End With
+            If tmpRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                Call tmpRs.Close()
+            End If
+            tmpRs = Nothing
             Cursor.Current = Cursors.Default
             PrintUI.PrintReport(rptDelKi, PrintType.Prompt)
             prnFaktId = 0
