@@ -207,6 +207,12 @@ Partial Public Module modFaktura
 
             RsJ = Nothing
         End If
+        If Not Rs Is Nothing Then
+            If Rs.State <> 0 Then
+                Rs.Close()
+            End If
+            Rs = Nothing
+        End If
         If Not Rc Is Nothing Then
             If Rc.State <> 0 Then
                 Rc.Close()
@@ -305,7 +311,7 @@ Partial Public Module modFaktura
                 ' Betaling row, so objPasRS must already hold that patient.
                 If objPasRS.ActorID <> 0 Then
                     .Pasientnr.Text = CStr(objPasRS.Code1)
-                    .Kennitala.Text = Format(objPasRS.PasFDato, "MMddyy") & "-" & objPasRS.PasPersNr
+                    .Kennitala.Text = Format(objPasRS.PasFDato, "ddMMyy") & "-" & objPasRS.PasPersNr
                     If DateAdd(DateInterval.Year, 18, CDate(objPasRS.PasFDato)) > Today() Then
                         If objPasRS.PasAdr2 = "" Then
                             .PNavn.Text = "Til forráðamans aðstandanda fyrir:"
@@ -330,21 +336,19 @@ Partial Public Module modFaktura
                             If Len(.PNavn.Text) <= 40 Then
                                 .GNavn.Text = .PNavn.Text
                             Else
-                                .GNavn.Text = Left(objPasRS.PasENavn, 40)
-                                ' The payer name fits in 40 characters by keeping the whole
-                                ' surname and cutting the first name, e.g. a 30-character surname
-                                ' leaves 40 - 30 = 10 for the first name; the prefix is added on
-                                ' top of that limit.
-                                .GNavn.Text = "Til forráðamanns: " & Left(objPasRS.PasFNavn, 40 - Len(.GNavn.Text)) & " " & .GNavn.Text
+                                .GNavn.Text = Left(objPasRS.PasENavn, 39 - Len("Til forráðamanns: "))
+                                ' The payer name fits in 40 characters: the prefix, the first name
+                                ' cut to what the surname leaves, a space and the surname.
+                                .GNavn.Text = "Til forráðamanns: " & Left(objPasRS.PasFNavn, 39 - Len("Til forráðamanns: ") - Len(.GNavn.Text)) & " " & .GNavn.Text
                             End If
                         Else
                             If Len(.PNavn.Text) <= 40 Then
                                 .GNavn.Text = .PNavn.Text
                             Else
-                                .GNavn.Text = Left(objPasRS.PasENavn, 40)
-                                ' With a surname of 40 or more characters, Left(first name, 0) is
+                                .GNavn.Text = Left(objPasRS.PasENavn, 39)
+                                ' With a surname of 39 or more characters, Left(first name, 0) is
                                 ' empty and only " " plus the cut surname remains.
-                                .GNavn.Text = Left(objPasRS.PasFNavn, 40 - Len(.GNavn.Text)) & " " & .GNavn.Text
+                                .GNavn.Text = Left(objPasRS.PasFNavn, 39 - Len(.GNavn.Text)) & " " & .GNavn.Text
                             End If
                         End If
                         .GAdr1.Text = .PAdr1.Text
@@ -378,9 +382,11 @@ Partial Public Module modFaktura
                         ' invoice's PurreStatus, so reminders print their own wording.
                         .Tekst.Text = FinnTekst(CType(Rs.Fields("PurreStatus").Value, Short))
                     End If
-                    ' This overwrites the due date on every row with a patient, including the 1980
-                    ' check above.
-                    .Forfallsdato.Text = VB6.Format(Rs.Fields("Forfall").Value, "Short Date")
+                    ' The due date is set again for rows with a patient, with the same 1980 check
+                    ' as above.
+                    If CDate(Rs.Fields("Forfall").Value).Year > 1980 Then
+                        .Forfallsdato.Text = VB6.Format(Rs.Fields("Forfall").Value, "Short Date")
+                    End If
                     If .FakturaDato.Text = "" Then
                         .FakturaDato.Text = VB6.Format(Rs.Fields("Dato").Value, "Short Date")
                     End If
@@ -388,8 +394,8 @@ Partial Public Module modFaktura
                     .gFakturaDato.Text = VB6.Format(Rs.Fields("Dato").Value, "Short Date")
                     .gForfall.Text = VB6.Format(Rs.Fields("Forfall").Value, "Short Date")
 
-                    ' The Betaling recordset is closed only when a patient was found; otherwise it
-                    ' stays open.
+                    ' The Betaling recordset is closed here when a patient was found; otherwise it
+                    ' is closed at the end.
                     Rs.Close()
                     Rs = Nothing
                 End If
@@ -409,6 +415,12 @@ Partial Public Module modFaktura
                 RsJ.Close()
             End If
             RsJ = Nothing
+        End If
+        If Not Rs Is Nothing Then
+            If Rs.State <> 0 Then
+                Rs.Close()
+            End If
+            Rs = Nothing
         End If
         If Not Rc Is Nothing Then
             If Rc.State <> 0 Then
