@@ -19,9 +19,8 @@ Partial Public Module modFaktura
 		Dim objRptRs As ADODB.Recordset = Nothing
 		Dim StrSQL As String = ""
 		
-		' Any runtime error skips to the next statement, so a failed query or a missing field
-		' leaves report fields blank and the report still prints.
-		On Error Resume Next
+		' Any runtime error stops the print, shows the error and runs the final cleanup.
+		On Error GoTo PrintFakturaErr
 		
 		Dim rsNTH As New ADODB.Recordset
 		Dim sqlNTH As String = ""
@@ -273,7 +272,7 @@ Partial Public Module modFaktura
 					.txtAccountNr.Visible = True
 					.txtAccountNr.Text = accountnr
 					.gPasientnr.Text = patientCustomer.CustomerNumber()
-					' The invoice recordset is closed only on the customer path. Every field must
+					' The invoice recordset is closed here on the customer path. Every field must
 					' be read before this point.
 					objPasRS.Close()
 					objPasRS = Nothing
@@ -311,6 +310,7 @@ Partial Public Module modFaktura
 			UserMessage.ShowInformation(LoadResString(4008))
 		End If
 
+PrintFakturaExit:
 		' The State check avoids closing a recordset that was already closed.
 		If Not objRptRs Is Nothing Then
 			If objRptRs.State <> 0 Then
@@ -325,5 +325,17 @@ Partial Public Module modFaktura
 			End If
 			rsNTH = Nothing
 		End If
+
+		If Not objPasRS Is Nothing Then
+			If objPasRS.State <> 0 Then
+				objPasRS.Close()
+			End If
+			objPasRS = Nothing
+		End If
+		Exit Sub
+
+PrintFakturaErr:
+		UserMessage.ShowInformation(Err.Description)
+		Resume PrintFakturaExit
 	End Sub
 End Module
