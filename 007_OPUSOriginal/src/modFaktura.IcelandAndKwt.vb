@@ -210,6 +210,11 @@ Partial Module modFaktura
             UserMessage.ShowInformation(LoadResString(4008))
         End If
 
+        If Not rsBet Is Nothing Then
+            If rsBet.State <> 0 Then rsBet.Close()
+            rsBet = Nothing
+        End If
+
         If Not drHoved Is Nothing Then
             If drHoved.State <> 0 Then drHoved.Close()
             drHoved = Nothing
@@ -303,14 +308,14 @@ Partial Module modFaktura
 
                 ForfallConvertDate = rsBet.Fields("Forfall").Value
                 ' Due dates in 1980 or earlier leave this field blank. When a patient is loaded,
-                ' Forfallsdato is set again further down without this check.
+                ' Forfallsdato is set again further down with the same check.
                 If ForfallConvertDate.Year > 1980 Then
                     .Forfallsdato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Forfall").Value, "Short Date")
                 End If
                 .FakturaDato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Dato").Value, "Short Date")
 
                 ' objPasRS must already hold this invoice's patient. When ActorID is zero, the
-                ' patient block, giro recipient, texts and the close of rsBet are all skipped, but
+                ' patient block, giro recipient and texts are all skipped, but
                 ' the slip still prints.
                 If objPasRS.ActorID Then            ' Customer_ID
 
@@ -344,22 +349,21 @@ Partial Module modFaktura
 
                         If (DateAdd(DateInterval.Year, 18, objPasRS.PasFDato) > Today) Then
                             ' The giro name field takes 40 characters. For a longer name the
-                            ' surname is cut to 40 and the first name gets 40 minus the surname
-                            ' length. With a 30-character surname, 10 first-name characters, a
-                            ' space and the surname give 41. With a surname of 40 or more, the
-                            ' first name is empty.
+                            ' surname is cut so that any prefix, the first name, a space and the
+                            ' surname fit in 40, and the first name gets what is left. With a
+                            ' surname that fills the room left, the first name is empty.
                             If Len(.PNavn.Text) <= 40 Then
                                 .GNavn.Text = .PNavn.Text
                             Else
-                                .GNavn.Text = Left$(objPasRS.PasENavn, 40)
-                                .GNavn.Text = "Til forráðamanns: " & Left$(objPasRS.PasFNavn, 40 - Len(.GNavn.Text)) & " " & .GNavn.Text
+                                .GNavn.Text = Left$(objPasRS.PasENavn, 39 - Len("Til forráðamanns: "))
+                                .GNavn.Text = "Til forráðamanns: " & Left$(objPasRS.PasFNavn, 39 - Len("Til forráðamanns: ") - Len(.GNavn.Text)) & " " & .GNavn.Text
                             End If
                         Else
                             If Len(.PNavn.Text) <= 40 Then
                                 .GNavn.Text = .PNavn.Text
                             Else
-                                .GNavn.Text = Left$(objPasRS.PasENavn, 40)
-                                .GNavn.Text = Left$(objPasRS.PasFNavn, 40 - Len(.GNavn.Text)) & " " & .GNavn.Text
+                                .GNavn.Text = Left$(objPasRS.PasENavn, 39)
+                                .GNavn.Text = Left$(objPasRS.PasFNavn, 39 - Len(.GNavn.Text)) & " " & .GNavn.Text
                             End If
                         End If
                         .GAdr1.Text = .PAdr1.Text
@@ -392,7 +396,9 @@ Partial Module modFaktura
                         .Tekst.Text = FinnTekst(0)
                         .Tekst.Text = FinnTekst(rsBet.Fields("PurreStatus").Value)
                     End If
-                    .Forfallsdato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Forfall").Value, "Short Date")
+                    If ForfallConvertDate.Year > 1980 Then
+                        .Forfallsdato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Forfall").Value, "Short Date")
+                    End If
 
                     If .FakturaDato.Text = "" Then
                         .FakturaDato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Dato").Value, "Short Date")
@@ -400,7 +406,7 @@ Partial Module modFaktura
                     .gFakturaDato.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Dato").Value, "Short Date")
                     .gForfall.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(rsBet.Fields("Forfall").Value, "Short Date")
 
-                    ' rsBet is closed only on this path.
+                    ' rsBet is closed here, or at the end when this path is skipped.
                     rsBet.Close()
                     rsBet = Nothing
                 End If
@@ -411,6 +417,11 @@ Partial Module modFaktura
             End With
         Else
             UserMessage.ShowInformation(LoadResString(4008))
+        End If
+
+        If Not rsBet Is Nothing Then
+            If rsBet.State <> 0 Then rsBet.Close()
+            rsBet = Nothing
         End If
 
         If Not drHoved Is Nothing Then
