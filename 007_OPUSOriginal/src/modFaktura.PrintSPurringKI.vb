@@ -73,6 +73,7 @@ Partial Public Module modFaktura
                     End Select
 
                     .Tekst.Text = DataKonv.IkkeNull(rs.Fields("tekst"))
+                    rs.Close()
 
                     .lblBusinessName.Text = OpusGlobal.Instance.ActiveBusiness.CompanyName
                     .lblBusinessAddress1.Text = OpusGlobal.Instance.ActiveBusiness.Address1
