@@ -32,6 +32,7 @@ Partial Public Module modFaktura
         ' Side DESC groups each claim's rows together.
         sSQL = "SELECT FKassen.* FROM FKassen INNER JOIN journal ON FKassen.FKID = journal.TVRID WHERE journal.FaktID = " & prnFaktId & " AND FKassen.RID = Journal.RID order by FKID, Side DESC"
         rs.Open(sSQL, AdoCon)
+        Try
         lngID = 0
         Dim sFil As String
         Dim sMemo, kunIdjmf As String
@@ -153,6 +154,9 @@ Partial Public Module modFaktura
             End If
             rs.MoveNext()
         End While
+        Finally
+            rs.Close()
+        End Try
     End Sub
 
     Public Sub PrintMiniKvitteringIs(ByRef sTyp As String, ByRef Spes As Boolean, ByRef kopia As Boolean)
