@@ -189,7 +189,9 @@ Partial Public Module modFaktura
                         ' for example after a reminder moved it.
                         forfallsdato = rs.Fields("OriginalDueDate").Value
                     End If
-                    .FakturaDato.Text = lagringsdato
+                    If prnFaktId > 0 Then
+                        .FakturaDato.Text = lagringsdato
+                    End If
                     .Forfallsdato.Text = forfallsdato.ToShortDateString
                     ' Stored due dates in 1980 or earlier are kept out of the giro part. This only
                     ' applies to invoices with a positive id.
