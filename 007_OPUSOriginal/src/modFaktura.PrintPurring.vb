@@ -91,6 +91,7 @@ Partial Public Module modFaktura
                 End Select
 
                 .Tekst.Text = IkkeNull(objRs.Fields("tekst").Value)
+                objRs.Close()
 
                 .C1.Text = WkrPrint.PrintLine_Renamed(1)
                 .C2.Text = WkrPrint.PrintLine_Renamed(2)
@@ -318,6 +319,7 @@ Partial Public Module modFaktura
 
                 ' IkkeNull keeps a database null in Tekst from failing the assignment.
                 .Tekst.Text = IkkeNull(objRs.Fields("Tekst").Value)
+                objRs.Close()
 
                 .C1.Text = WkrPrint.PrintLine_Renamed(1)
                 .C2.Text = WkrPrint.PrintLine_Renamed(2)
