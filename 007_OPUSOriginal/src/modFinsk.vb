@@ -215,6 +215,7 @@ Partial Module modFinsk
                                 End If
                             Loop
                         End If
+                        rsSubJournal.Close()
                         criteria = " AND (Fordeling = '0' OR Fordeling IS NULL)"
                         sSubSQL = "SELECT * FROM Journal WHERE RID = " & pubCID & " " &
                                 "AND PID = " & GLBPID & " " &
@@ -239,6 +240,7 @@ Partial Module modFinsk
                             Loop
                         End If
                     End If
+                    rsSubJournal.Close()
                     ' Mixed years and Kela-only years both produce a single Kela entry for the
                     ' year. Their row IDs stay in s, so the later NoKela entry leaves them out.
                     If bHasKelaInvoices And bHasNoKelaInvoices Then
@@ -284,6 +286,7 @@ Partial Module modFinsk
             Else
                 KELAInvoiceTypeOptions = Nothing
             End If
+            rs.Close()
             GetKELAInvoiceType = KELAInvoiceTypeOptions
         End If
     End Function
@@ -1569,6 +1572,7 @@ ErrHandler:
         Else
             GetFIInsuranceListInsuranceSystem = Now.Year
         End If
+        rsWorking.Close()
     End Function
 
     ''' <summary>
@@ -1584,6 +1588,7 @@ ErrHandler:
         Else
             GetFIInsuranceListGUIDFromDate = Nothing
         End If
+        rsWorking.Close()
     End Function
 
     ''' <summary>
@@ -1750,6 +1755,7 @@ ErrHandler:
                 rs2.CursorLocation = CursorLocationEnum.adUseClient
                 rs2.Open("SELECT Dato FROM Journal WHERE RefTBID = " & rs.Fields("rptFDoctorCertID").Value & "AND Kode=" & CStr(22303), AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
                 .txtSign1.Text = strAddress & " " & VB6.Format(Date.Parse(rs2.Fields("Dato").Value), "short date")
+                rs2.Close()
 
                 ' Print sign and provider id
                 .txtSign2.Text = FinnBehandlerNavn(WkrPrint.ID, False)
