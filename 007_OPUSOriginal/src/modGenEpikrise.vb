@@ -41,7 +41,7 @@ Partial Module modGenEpikrise
                 Dim Row2 As String = ""
 
                 If Not IsDBNull(rs.Fields("Address1").Value) Then Row2 = rs.Fields("Address1").Value
-                If Not IsDBNull(rs.Fields("Address2").Value) Then Row2 += ", " & rs.Fields("Address2").Value
+                If Not IsDBNull(rs.Fields("Address2").Value) AndAlso CStr(rs.Fields("Address2").Value) <> "" Then Row2 = If(Row2 = "", "", Row2 & ", ") & rs.Fields("Address2").Value
 
                 rpt.S3.Text = Row2
                 If Not IsDBNull(rs.Fields("PostalCode").Value) Then rpt.S4.Text = rs.Fields("PostalCode").Value & " " & rs.Fields("City").Value
