@@ -36,7 +36,14 @@ Partial Module modGeneral
             rpt.Run()
             Dim printer As New DataDynamics.ActiveReports.Interop.SystemPrinter()
             Dim f As New frmPrintPreview(rpt, rpt.Document.Name, printer)
-            f.ShowDialog()
+            Try
+                f.ShowDialog()
+            Finally
+                f.Dispose()
+                rpt.Dispose()
+                Dim printerDisposable As IDisposable = TryCast(CObj(printer), IDisposable)
+                If printerDisposable IsNot Nothing Then printerDisposable.Dispose()
+            End Try
         Else
             PrintUI.PrintReport(rpt, PrintType.reportFios)
         End If
