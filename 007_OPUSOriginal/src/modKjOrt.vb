@@ -162,6 +162,7 @@ Partial Module modKjOrt
                     Else
                         XID = 0
                     End If
+                    rsF.Close()
 
 
                     '*
@@ -174,6 +175,7 @@ Partial Module modKjOrt
 
                     If Not rslkjo.EOF Then
                         XX = 0 'Counter
+                        ReDim DF(0)
                         sumMoms = 0
                         'Det finnes gebyr. Vi må regne av en "forenklet renteandel"
                         Do While Not rslkjo.EOF
@@ -219,7 +221,7 @@ Partial Module modKjOrt
                                         Else
                                             sumMoms = sumMoms + rslkjo.Fields("Bel").Value
                                             If BNum(rsT.Fields("Rentesats").Value) > 0 Then
-                                                DF(XX).Rente = ((BNum(rsT.Fields("AvtBel").Value) - (BNum(rsT.Fields("AvtBel").Value) / lAntAvdrag) * (rslkjo.Fields("NoX").Value - 1)) * rsT.Fields("Rentesats").Value / 100) / 360 * 360 / lAntAvdragAar
+                                                lRenteDiff = lRenteDiff + ((BNum(rsT.Fields("AvtBel").Value) - (BNum(rsT.Fields("AvtBel").Value) / lAntAvdrag) * (rslkjo.Fields("NoX").Value - 1)) * rsT.Fields("Rentesats").Value / 100) / 360 * 360 / lAntAvdragAar
                                             End If
                                         End If
                                     ElseIf lTermLoop = 0 Then 'Terminering er avsluttet.
@@ -241,7 +243,7 @@ Partial Module modKjOrt
                                         Else
                                             sumMoms = sumMoms + rslkjo.Fields("Bel").Value
                                             If BNum(rsT.Fields("Rentesats").Value) > 0 Then
-                                                DF(XX).Rente = ((BNum(rsT.Fields("AvtBel").Value) - (BNum(rsT.Fields("AvtBel").Value) / lAntAvdrag) * (rslkjo.Fields("NoX").Value - 1)) * rsT.Fields("Rentesats").Value / 100) / 360 * 360 / lAntAvdragAar
+                                                lRenteDiff = lRenteDiff + ((BNum(rsT.Fields("AvtBel").Value) - (BNum(rsT.Fields("AvtBel").Value) / lAntAvdrag) * (rslkjo.Fields("NoX").Value - 1)) * rsT.Fields("Rentesats").Value / 100) / 360 * 360 / lAntAvdragAar
                                             End If
                                         End If
 
@@ -310,6 +312,7 @@ Partial Module modKjOrt
                                         rsF.Fields("Hon").Value = VB6.Format(lRenteDiff, "####0.00")
                                         rsF.Update()
                                     End If
+                                    rsF.Close()
                                 End If
 
                             Else
@@ -347,6 +350,7 @@ Partial Module modKjOrt
                         Loop
 
                     End If
+                    rslkjo.Close()
                 End If
                 rsT.Update()
                 rsT.MoveNext()
@@ -371,7 +375,7 @@ Partial Module modKjOrt
 ERR_Renamed:
         OPUS.UI.General.UserMessage.ShowError(Err.Number & " " & Err.Description)
         Err.Clear()
-        Resume
+        Exit Sub
 
 
     End Sub
@@ -429,6 +433,7 @@ ERR_Renamed:
         Else
             HentSisteKasus = ""
         End If
+        rsK.Close()
 
     End Function
 
@@ -684,9 +689,9 @@ ERR_Renamed:
         On Error Resume Next
 
         If JID = 0 Then
-            strSQL = "Select * From Journal Where Kode = " & 29398 & " Order By Dato;"
+            strSQL = "Select * From Journal Where Kode = " & 29398 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato;"
         Else
-            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29398 & " Order By Dato DESC;"
+            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29398 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato DESC;"
         End If
         rs = New ADODB.Recordset
 
@@ -737,6 +742,7 @@ ERR_Renamed:
 
         End If
         ' The header and the marker journal text use different resource strings.
+        rs.Close()
         PrintJournalList(JID, VB6.LoadResString(2293), strSQL, 29398, VB6.LoadResString(2396))
 
     End Sub
@@ -752,10 +758,10 @@ ERR_Renamed:
 
         rs = New ADODB.Recordset
         If JID = 0 Then
-            strSQL = "Select * From Journal Where Kode = " & 29388 & " Order By Dato;"
+            strSQL = "Select * From Journal Where Kode = " & 29388 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato;"
 
         Else
-            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29388 & " Order By Dato DESC;"
+            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29388 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato DESC;"
         End If
         rs = New ADODB.Recordset
         rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -805,6 +811,7 @@ ERR_Renamed:
 
         End If
 
+        rs.Close()
         PrintJournalList(JID, VB6.LoadResString(2391), strSQL, 29388, VB6.LoadResString(2391))
 
     End Sub
@@ -822,9 +829,9 @@ ERR_Renamed:
         ' JID 0 prints entries since the newest list marker (29389). Otherwise it reprints the
         ' entries between JID and the marker before it.
         If JID = 0 Then
-            strSQL = "Select * From Journal Where Kode = " & 29389 & " Order By Dato;"
+            strSQL = "Select * From Journal Where Kode = " & 29389 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato;"
         Else
-            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29389 & " Order By Dato DESC;"
+            strSQL = "Select * From Journal Where ID < " & JID & " And Kode = " & 29389 & " And PID = " & glbPID & " And BID = " & pubWID & " Order By Dato DESC;"
         End If
         rs = New ADODB.Recordset
         rs.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -876,6 +883,7 @@ ERR_Renamed:
             End If
 
         End If
+        rs.Close()
         PrintJournalList(JID, VB6.LoadResString(2392), strSQL, 29389, VB6.LoadResString(2392))
 
     End Sub
@@ -925,10 +933,9 @@ ERR_Renamed:
             .lblForfall.Text = VB6.LoadResString(9)
             .lblPasientnr.Text = VB6.LoadResString(11)
             If IsDate(objPas.PasFDato) Then
-                ' DateDiff in years counts calendar-year changes, not birthdays, so a patient
-                ' turning 18 later this year already gets the adult header. A missing birth date
+                ' The adult header is used from the 18th birthday. A missing birth date
                 ' also gives the adult header.
-                If DateDiff(DateInterval.Year, objPas.PasFDato, Now) >= 18 Then
+                If DateAdd(DateInterval.Year, 18, objPas.PasFDato) <= Today Then
                     .lblHeader.Text = VB6.LoadResString(9349)
                 Else
                     .lblHeader.Text = VB6.LoadResString(6352)
@@ -981,6 +988,7 @@ ERR_Renamed:
             fKjeveOrt.kode = kode
             fKjeveOrt.oID = Flipp
             fKjeveOrt.ShowDialog()
+            fKjeveOrt.Dispose()
             ' Runs whenever the dialog closes, whether or not anything was saved.
             JOURNAL1.GLBJrOppdatert = True
             OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
