@@ -151,7 +151,7 @@ RunTimeError:
             sql.AppendLine("; SELECT CAST(scope_identity() AS int);")
 
             Dim conStr = OpusGlobal.Instance.LoginInfo.GetConnectionString
-            Dim myConnection As New SqlConnection(conStr)
+            Using myConnection As New SqlConnection(conStr)
             myConnection.Open()
             Dim myCommand As New SqlCommand
             myCommand = myConnection.CreateCommand
@@ -159,6 +159,7 @@ RunTimeError:
             myCommand.CommandText = sql.ToString()
             retval = myCommand.ExecuteScalar()
             myCommand.Dispose()
+            End Using
         Catch ex As Exception
             retval = 0
         End Try
