@@ -127,9 +127,19 @@ Public Sub Sjekk_Pasient_Worker()
     UI.General.UserMessage.ShowInformation("Ferdig!")
 
     Exit Sub
-' Open recordsets are not closed on this path.
+' Open recordsets are closed on this path.
 ErrorHandler:
     System.Windows.Forms.Cursor.Current = Cursors.Default
     VisErr("modOrg, Sjekk_Pasient_Worker")
+    If Not rs Is Nothing AndAlso rs.State <> 0 Then
+        If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+        rs.Close()
+    End If
+    rs = Nothing
+    If Not rs2 Is Nothing AndAlso rs2.State <> 0 Then
+        If rs2.EditMode <> ADODB.EditModeEnum.adEditNone Then rs2.CancelUpdate()
+        rs2.Close()
+    End If
+    rs2 = Nothing
 End Sub
 End Module
