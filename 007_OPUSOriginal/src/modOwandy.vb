@@ -13,7 +13,7 @@ Partial Module modOwandy
 
         Do
             If IsWindow(hWndQV) = 0 Then
-                hWndQV = FindWindow(Nothing, szClass)
+                hWndQV = FindWindow(szClass, Nothing)
             End If
 
             If IsWindow(hWndQV) <> 0 Then
