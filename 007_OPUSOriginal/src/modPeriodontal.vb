@@ -162,6 +162,7 @@ Module modPeriodontal
         Dim r As New ADODB.Recordset
         Dim cn As New ADODB.Connection
         cn.ConnectionString = objUOPeriodontal.Con
+        Try
         cn.Open()
         r.Open(strSQL, cn, 0, 1)
 
@@ -188,7 +189,7 @@ Module modPeriodontal
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         i = r.Fields("SettingValue").Value
                     Else
-                        i = r.Fields("DefaultValue").Value
+                        i = ifIntNull(r.Fields("DefaultValue").Value)
                     End If
                     ' A value of 0 leaves the report's existing margin unchanged. The same rule
                     ' applies to the other three margins.
@@ -197,7 +198,7 @@ Module modPeriodontal
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         i = r.Fields("SettingValue").Value
                     Else
-                        i = r.Fields("DefaultValue").Value
+                        i = ifIntNull(r.Fields("DefaultValue").Value)
                     End If
                     If Not i = 0 Then rpt.PageLeftMargin = i
 
@@ -205,7 +206,7 @@ Module modPeriodontal
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         i = r.Fields("SettingValue").Value
                     Else
-                        i = r.Fields("DefaultValue").Value
+                        i = ifIntNull(r.Fields("DefaultValue").Value)
                     End If
                     If Not i = 0 Then rpt.PageBottomMargin = i
 
@@ -213,20 +214,20 @@ Module modPeriodontal
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         i = r.Fields("SettingValue").Value
                     Else
-                        i = r.Fields("DefaultValue").Value
+                        i = ifIntNull(r.Fields("DefaultValue").Value)
                     End If
                     If Not i = 0 Then rpt.PageRightMargin = i
 
                 Case 63
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         rpt.Printer.PaperSize = r.Fields("SettingValue").Value
-                    Else
+                    ElseIf Not r.Fields("DefaultValue").Value Is System.DBNull.Value Then
                         rpt.Printer.PaperSize = r.Fields("DefaultValue").Value
                     End If
                 Case 64
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         rpt.Printer.PaperBin = r.Fields("SettingValue").Value
-                    Else
+                    ElseIf Not r.Fields("DefaultValue").Value Is System.DBNull.Value Then
                         rpt.Printer.PaperBin = r.Fields("DefaultValue").Value
                     End If
                 Case 58
@@ -234,7 +235,7 @@ Module modPeriodontal
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         lOrient = r.Fields("SettingValue").Value
                     Else
-                        lOrient = r.Fields("DefaultValue").Value
+                        lOrient = ifIntNull(r.Fields("DefaultValue").Value)
                     End If
                     ' A true setting maps to orientation 2 and a false one to 1.
                     If lOrient = True Then
@@ -245,17 +246,19 @@ Module modPeriodontal
                 Case 57 'Aantal Copies
                     If Not r.Fields("SettingValue").Value Is System.DBNull.Value Then
                         rpt.Printer.Copies = r.Fields("SettingValue").Value
-                    Else
+                    ElseIf Not r.Fields("DefaultValue").Value Is System.DBNull.Value Then
                         rpt.Printer.Copies = r.Fields("DefaultValue").Value
                     End If
             End Select
             r.MoveNext()
         End While
 
-        r.Close()
-        r = Nothing
-        cn.Close()
-        cn = Nothing
+        Finally
+            If r.State <> ADODB.ObjectStateEnum.adStateClosed Then r.Close()
+            r = Nothing
+            If cn.State <> ADODB.ObjectStateEnum.adStateClosed Then cn.Close()
+            cn = Nothing
+        End Try
 
     End Sub
 
