@@ -111,6 +111,7 @@ Partial Module modTestFile
     Private Function GetPath(ByRef intSystem As Int16) As String
         On Error GoTo ErrPath
         Dim dlg As New OpenFileDialog
+        dlg.CheckFileExists = False
 
         If dlg.ShowDialog = DialogResult.OK Then
             Return dlg.FileName
