@@ -33,7 +33,9 @@ Module modZLib
         DestLen = DestLen + (DestLen * 1.01) + 12
         ReDim Dest(DestLen)
 
-        uncompress(Dest(0), DestLen, Bytes(0), UBound(Bytes) + 1)
+        If uncompress(Dest(0), DestLen, Bytes(0), UBound(Bytes) + 1) <> 0 Then
+            Throw New System.IO.InvalidDataException("Compressed data could not be decompressed.")
+        End If
 
         ReDim Bytes(DestLen - 1)
         CopyMemory(Bytes(0), Dest(0), DestLen)
@@ -47,8 +49,10 @@ Module modZLib
 
         File1 = FreeFile
         FileOpen(File1, Src, OpenMode.Binary, OpenAccess.Read)
+        Try
 
         File2 = FreeFile
+        System.IO.File.Delete(Dest)
         FileOpen(File2, Dest, OpenMode.Binary, OpenAccess.ReadWrite)
 
         Longueur = LOF(File1)
@@ -63,27 +67,33 @@ Module modZLib
         FilePut(File2, Longueur)
         FilePut(File2, Data)
 
-        FileClose(File1)
-        FileClose(File2)
+        Finally
+            FileClose(File1)
+            If File2 <> 0 Then FileClose(File2)
+        End Try
     End Sub
 
     Sub UnCompressFile(ByRef Src As String, ByRef Dest As String)
         Dim Longueur As Integer
         Dim Data() As Byte
 
+        Try
         FileOpen(1, Src, OpenMode.Binary, OpenAccess.Read)
+        System.IO.File.Delete(Dest)
         FileOpen(2, Dest, OpenMode.Binary, OpenAccess.Write)
 
         FileGet(1, Longueur)
-        ReDim Data(Longueur - 1)
+        ReDim Data(LOF(1) - 5)
 
         FileGet(1, Data)
         UnCompressBytes(Data, Longueur)
 
         FilePut(2, Data)
 
+        Finally
         ' With no arguments this closes every open file, not just 1 and 2.
         FileClose()
+        End Try
 
     End Sub
 End Module
