@@ -94,6 +94,9 @@ Module mod_Tekniker
         Call CreateTable_TJournal(Cat)
         Call CreateTable_TSkjema(Cat)
 
+        Cat.ActiveConnection.Close()
+        Cat = Nothing
+
     End Sub
 
     ''' <summary>
