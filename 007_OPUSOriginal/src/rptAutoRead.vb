@@ -1111,7 +1111,7 @@ Imports OPUS.BusinessLogic
         Me.Field8.Name = "Field8"
         Me.Field8.Style = "ddo-char-set: 1; text-align: right; font-size: 8pt; vertical-align: middle"
         Me.Field8.SummaryGroup = "GroupHeader2"
-        Me.Field8.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
+        Me.Field8.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.None
         Me.Field8.SummaryType = DataDynamics.ActiveReports.SummaryType.SubTotal
         Me.Field8.Text = "RecAmount"
         Me.Field8.Top = 0.04652778!
@@ -1140,7 +1140,7 @@ Imports OPUS.BusinessLogic
         Me.Field19.Name = "Field19"
         Me.Field19.Style = "ddo-char-set: 1; text-align: right; font-size: 8pt; vertical-align: middle"
         Me.Field19.SummaryGroup = "GroupHeader2"
-        Me.Field19.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
+        Me.Field19.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.None
         Me.Field19.SummaryType = DataDynamics.ActiveReports.SummaryType.SubTotal
         Me.Field19.Text = "AgainstDeposit"
         Me.Field19.Top = 0.04652778!
@@ -1154,7 +1154,7 @@ Imports OPUS.BusinessLogic
         Me.Field20.Name = "Field20"
         Me.Field20.Style = "ddo-char-set: 1; text-align: right; font-size: 8pt; vertical-align: middle"
         Me.Field20.SummaryGroup = "GroupHeader2"
-        Me.Field20.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
+        Me.Field20.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.None
         Me.Field20.SummaryType = DataDynamics.ActiveReports.SummaryType.SubTotal
         Me.Field20.Text = "AgainstInvoice"
         Me.Field20.Top = 0.04652778!
@@ -1168,7 +1168,7 @@ Imports OPUS.BusinessLogic
         Me.Field28.Name = "Field28"
         Me.Field28.Style = "ddo-char-set: 1; text-align: right; font-size: 8pt; vertical-align: middle"
         Me.Field28.SummaryGroup = "GroupHeader2"
-        Me.Field28.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
+        Me.Field28.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.None
         Me.Field28.SummaryType = DataDynamics.ActiveReports.SummaryType.SubTotal
         Me.Field28.Text = "LossInvoice"
         Me.Field28.Top = 0.04652778!
@@ -1210,7 +1210,7 @@ Imports OPUS.BusinessLogic
         Me.Field30.Name = "Field30"
         Me.Field30.Style = "ddo-char-set: 1; text-align: right; font-size: 8pt; vertical-align: middle"
         Me.Field30.SummaryGroup = "GroupHeader2"
-        Me.Field30.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.All
+        Me.Field30.SummaryRunning = DataDynamics.ActiveReports.SummaryRunning.None
         Me.Field30.SummaryType = DataDynamics.ActiveReports.SummaryType.SubTotal
         Me.Field30.Text = "RolledBack"
         Me.Field30.Top = 0.04652778!
@@ -1502,7 +1502,7 @@ Imports OPUS.BusinessLogic
         ' in FetchData.
         Dim strOCRID As String = " BA.OCRID = SUBSTRING(I.RecordText, 8, 2) "
         Dim strRefNo As String = " SUBSTRING(I.RecordText, 10, 16) = P.InvoicingRefNo "
-        Dim strCustNo As String = " CONVERT(Int, REPLACE(' ', '', SUBSTRING(I.RecordText, 16, 8))) = P.CustomerNo "
+        Dim strCustNo As String = " CASE WHEN REPLACE(SUBSTRING(I.RecordText, 16, 8), ' ', '') NOT LIKE '%[^0-9]%' THEN CONVERT(Int, REPLACE(SUBSTRING(I.RecordText, 16, 8), ' ', '')) END = P.CustomerNo "
 
         ' strWhere is used only by the not-found query. Those records have no Betaling_ID, so the
         ' invoice must be found from the OCR text inside the record.
@@ -1523,7 +1523,7 @@ Imports OPUS.BusinessLogic
                 strWhere = " B.OCR = RTRIM(LTRIM(SUBSTRING(I.RecordText, 3, 25))) "
                 strOCRID = " BA.OCRID = SUBSTRING(I.RecordText, 18, 2) "
                 strRefNo = " SUBSTRING(I.RecordText, 20, 16) = P.InvoicingRefNo "
-                strCustNo = " CONVERT(Int, REPLACE(' ', '', SUBSTRING(I.RecordText, 28, 5))) = P.CustomerNo "
+                strCustNo = " CASE WHEN REPLACE(SUBSTRING(I.RecordText, 28, 5), ' ', '') NOT LIKE '%[^0-9]%' THEN CONVERT(Int, REPLACE(SUBSTRING(I.RecordText, 28, 5), ' ', '')) END = P.CustomerNo "
             Case 8
                 strWhere = " B.OCR = RTRIM(LTRIM(SUBSTRING(I.RecordText, 3, 35)))  AND B.OCR <> '' "
             Case 9
@@ -1769,6 +1769,8 @@ ErrorHandler:
                             End Select
                         Case Rallavik.AutoReader.modAutoReader.PaymentFileSystem.Bitterna
                             strTmp = Mid(strTmp, 20, 5)
+                        Case Else
+                            strTmp = ""
                     End Select
                 End If
             End If
@@ -2037,11 +2039,11 @@ ErrorHandler:
     End Sub
     Private Sub GroupFooter2_Format(ByVal sender As Object, ByVal eArgs As System.EventArgs) Handles GroupFooter2.Format
         On Error Resume Next
-        If IsDBNull(Me.Field28.Text) Then Me.Field28.Text = "0,00"
-        If IsDBNull(Me.Field30.Text) Then Me.Field30.Text = "0,00"
-        If IsDBNull(Me.Field8.Text) Then Me.Field8.Text = "0,00"
-        If IsDBNull(Me.Field19.Text) Then Me.Field19.Text = "0,00"
-        If IsDBNull(Me.Field20.Text) Then Me.Field20.Text = "0,00"
+        If String.IsNullOrEmpty(Me.Field28.Text) Then Me.Field28.Text = "0,00"
+        If String.IsNullOrEmpty(Me.Field30.Text) Then Me.Field30.Text = "0,00"
+        If String.IsNullOrEmpty(Me.Field8.Text) Then Me.Field8.Text = "0,00"
+        If String.IsNullOrEmpty(Me.Field19.Text) Then Me.Field19.Text = "0,00"
+        If String.IsNullOrEmpty(Me.Field20.Text) Then Me.Field20.Text = "0,00"
         If IsDBNull(Me.Field9.Text) Then Me.Field9.Text = "0"
         ' Only this visible count gets the unit text. The hidden txtNoOf summarises the same
         ' column and keeps the bare number for GroupFooter2_BeforePrint.
