@@ -875,6 +875,9 @@ Friend Class rptDKKommune
     ' Errors in the lookups below are skipped rather than raised.
     On Error Resume Next
     If Not Me.DataSource.Recordset.eof Then
+      txtRegnnr1.Text = ""
+      txtPersonnr1.Text = ""
+      txtTandl.Text = ""
       ' Bill number is the prefix plus the last 8 digits of the zero-padded number, so prefix F
       ' with number 1234 prints F00001234. Longer numbers lose their leading digits.
       txtRegnnr1.Text = Me.DataSource.Recordset("Prefix") & (Right(("00000000" & Me.DataSource.Recordset("FaktNr")), 8))
@@ -956,14 +959,14 @@ Friend Class rptDKKommune
 
     ' Uses the same bill selection as ReportStart but is grouped only by dentist. Change both
     ' queries together.
-    SQL = "(select journal.BID,SUM(TransHon) as HON from journal inner join Pasient on journal.PID = pasient.ID " & _
+    SQL = "select BID, SUM(HON) as HON from ((select journal.BID,SUM(TransHon) as HON from journal inner join Pasient on journal.PID = pasient.ID " & _
           "where not TransHon is NULL AND journal.FaktID in (Select Betaling.ID FROM Betaling right join (Journal as JOS inner join journal as JPas on JOS.anbetid = JPas.anbetid) " & _
           "on betaling.ID = jPas.faktid " & _
           "where JOS.Kode <> 22000 And JOS.FaktID = " & CStr(Me.lngID) & " and JOS.id <> JPas.id) Group By Journal.BID) " & _
-          "Union " & _
+          "Union All " & _
           "(select journal.BID,SUM(journal.TransHon) as HON from journal inner join Pasient on journal.PID = pasient.ID " & _
           "where not TransHon is NULL AND journal.BetID in (Select JPas.BetID from Journal as JOS inner join journal as JPas on JOS.anbetid = JPas.anbetid " & _
-          "where JOS.Kode <> 22000 And JOS.FaktID = " & CStr(Me.lngID) & "  and JOS.id <> JPas.id) Group By Journal.BID) "
+          "where JOS.Kode <> 22000 And JOS.FaktID = " & CStr(Me.lngID) & "  and JOS.id <> JPas.id) Group By Journal.BID)) as T Group By BID"
     RS = New Recordset
     RS.Open(SQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
     Do Until RS.EOF
@@ -971,6 +974,7 @@ Friend Class rptDKKommune
       Me.txtWkrHon1.Text = Me.txtWkrHon1.Text & Format(RS.Fields("Hon").Value, "standard") & Chr(13) & Chr(10)
       RS.MoveNext()
     Loop
+    RS.Close()
   End Sub
 
   Private Sub PageFooter_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles PageFooter.Format
@@ -987,10 +991,10 @@ Friend Class rptDKKommune
   ''' </summary>
   Private Sub PageHeader_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles PageHeader.Format
     If Me.PageNumber = 1 Then
-      lngPageHeaderHeight = Me.PageHeader.Height
+      lngPageHeaderHeight = Me.PageHeader.Height * 1440
       Me.PageHeader.Height = 0
     Else
-      Me.PageHeader.Height = lngPageHeaderHeight
+      Me.PageHeader.Height = lngPageHeaderHeight / 1440
     End If
 
   End Sub
