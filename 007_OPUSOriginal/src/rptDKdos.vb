@@ -34,6 +34,7 @@ Public Class rptDKdos
             Me.DataSource = lcon
         Else
             Cancel()
+            Exit Sub
         End If
         rs = New Recordset
         rs.CursorLocation = CursorLocationEnum.adUseClient
@@ -55,7 +56,7 @@ Public Class rptDKdos
         End If
         lblDate1.Text = "Udskriftsdato: " & Format(Today, "Short date")
         lblDate2.Text = "Udskriftsdato: " & Format(Today, "Short date")
-        lblSelection.Text = "Sygesikringsoppgrelse for " & Format(rs1.Fields("Dato").Value, "Short date") & " - "
+        If Not rs1.EOF Then lblSelection.Text = "Sygesikringsoppgrelse for " & Format(rs1.Fields("Dato").Value, "Short date") & " - "
         rs.Close()
         rs = Nothing
         ' Rows are ordered by date, so the last row closes the date range.
