@@ -635,6 +635,10 @@ Friend Class rptDPurring
 
     End Sub
 
+    Private Sub rptDPurring_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        ActiveReport_QueryClose(0, 0)
+    End Sub
+
     Private Sub rptDPurring_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
         Dim tmpIdFirstDay As Long
 
@@ -675,6 +679,8 @@ Friend Class rptDPurring
                 DBelop.Text = Format(rs.Fields("Hon").Value, "#,##0.00")
             ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
                 DBelop.Text = Format(rs.Fields("FaktHon").Value, "#,##0.00")
+            Else
+                DBelop.Text = Format(0, "#,##0.00")
             End If
 
             ' The printed text is parsed back, so the total matches the two-decimal amounts shown
@@ -685,11 +691,11 @@ Friend Class rptDPurring
 
             'legge på neste linje i detail
             If rs.EOF Then
-                ' After the last journal line, the layout still asks for another record, so one
+                ' After the last journal line, the layout does not take the next record, so one
                 ' more detail pass runs and prints the reminder fee line.
-                Me.LayoutAction = LayoutAction.MoveLayout Or LayoutAction.NextRecord Or LayoutAction.PrintSection
+                Me.LayoutAction = LayoutAction.MoveLayout Or LayoutAction.PrintSection
             Else
-                Me.LayoutAction = LayoutAction.MoveLayout Or LayoutAction.NextRecord
+                Me.LayoutAction = LayoutAction.MoveLayout Or LayoutAction.PrintSection
             End If
         Else
             'skriver ut en purring.
