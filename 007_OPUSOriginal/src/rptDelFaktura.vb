@@ -1127,6 +1127,11 @@ Public Class rptDelFaktura
         bMainInvoice = False
     End Sub
 
+    Private Sub rptDelFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     Private Sub rptDelFaktura_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
         ' Opens every payment line for the id. FaktSum and bRptEnd are reset so each run starts
         ' from zero.
@@ -1250,11 +1255,12 @@ Public Class rptDelFaktura
                 ' The due date is today plus DgForfall days, so 14 gives two weeks from the print
                 ' date.
                 Me.gForfall.Text = Format(DateAdd("d", UpgradeSupport.objWkr.DgForfall, Now), "Short Date")
-                Me.GBelop2.Text = -1 * AKontoBelop
+                Me.GBelop2.Text = Left$(Format(-1 * AKontoBelop, "###0.00"), Len(Format(-1 * AKontoBelop, "###0.00")) - 3)
+                Me.gOre2.Text = Microsoft.VisualBasic.Right$(Format(-1 * AKontoBelop, "#,##0.00"), 2)
                 Me.GBelop1.Text = Format(-1 * AKontoBelop, "#,##0.00")
             End If
             ' A negative kroner amount switches the header to the credit note text.
-            If Me.GBelop.Text < 0 Then
+            If Val(Me.GBelop.Text) < 0 Or Val(Me.GBelop2.Text) < 0 Then
                 lblHeader.Text = ProjectResources.rpt_CreditInoivce_Text
             End If
         Else
@@ -1286,8 +1292,8 @@ Public Class rptDelFaktura
         gFakturanr.Visible = bShowInvoice
         Label9.Visible = bShowInvoice
         gFakturaDato.Visible = bShowInvoice
-        glblTermin.Visible = bShowInvoice
-        gTermin.Visible = bShowInvoice
+        glblTermin.Visible = bShowInvoice And Len(gTermin.Text) > 0
+        gTermin.Visible = bShowInvoice And Len(gTermin.Text) > 0
         mKonto.Visible = bShowInvoice
         GBelop1.Visible = bShowInvoice
         GForfallsdato.Visible = bShowInvoice
