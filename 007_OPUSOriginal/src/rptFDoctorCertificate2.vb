@@ -239,7 +239,7 @@ Partial Friend Class rptFDoctorCertificate2
                 chkTrafficAccident.Checked = CBool(rs.Fields("ConcernAccidentTraffic").Value)
                 chkAccidentOther.Checked = CBool(rs.Fields("ConcernAccidentOther").Value)
                 chkDiseaseWork.Checked = CBool(rs.Fields("ConcernOccupationalDisease").Value)
-                txtDiseaseWork.Text = rs.Fields("ConcernOccupationalDiseaseDescription").Value
+                txtDiseaseWork.Text = IkkeNull(rs.Fields("ConcernOccupationalDiseaseDescription").Value)
                 chkDonation.Checked = CBool(rs.Fields("ConcernDonation").Value)
 
                 ' Optional free-text fields are copied only when not DBNull, so their boxes stay
@@ -265,7 +265,9 @@ Partial Friend Class rptFDoctorCertificate2
                 TrySetDateString(rs.Fields("IncapacityPeriodStart").Value, txtDisabilityStartYear, txtDisabilityStartMonth, txtDisabilityStartDay)
                 TrySetDateString(rs.Fields("IncapacityPeriodEnd").Value, txtDisabilityEndYear, txtDisabilityEndMonth, txtDisabilityEndDay)
 
-                TrySetDateString(rs.Fields("WorkCapicityDate").Value, txtDisabilityDiagnosisYear, txtDisabilityDiagnosisMonth, txtDisabilityDiagnosisDay)
+                If Not IsDBNull(rs.Fields("WorkCapicityDate").Value) Then
+                    TrySetDateString(rs.Fields("WorkCapicityDate").Value, txtDisabilityDiagnosisYear, txtDisabilityDiagnosisMonth, txtDisabilityDiagnosisDay)
+                End If
 
                 ' The rehabilitation boxes are set independently, so the stored flags decide any
                 ' combination that is printed.
@@ -288,7 +290,7 @@ Partial Friend Class rptFDoctorCertificate2
         Finally
             ' Runs on both success and failure, so the recordset is closed even when filling
             ' aborts midway.
-            If Not rs Is Nothing Then rs.Close() : rs = Nothing
+            If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close() : rs = Nothing
         End Try
     End Sub
 
