@@ -38,6 +38,11 @@ Partial Public Class rptFaktura
         bMainInvoice = False
     End Sub
 
+    Private Sub rptFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     Private Sub rptFaktura_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 Dim sqlCmd As string
 
@@ -61,6 +66,7 @@ Dim sqlCmd As string
             End If
             sqlCmd &= " ORDER BY Dato"
 
+            rs.Close()
             rs = New Recordset
             rs.Open(sqlCmd, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
         Else
