@@ -149,9 +149,9 @@ Partial Public Class rptFiKelaSV126
                 ' A print text (UtskTekst) that is not null takes priority over the standard text
                 ' (Tekst).
                 If IsDBNull(rsXRay.Fields("UtskTekst").Value) Then
-                    Me.txtTextUs1.Text = rsXRay.Fields("Tekst").Value
+                    Me.txtTextUs1.Text = Trim(Me.txtTextUs1.Text & " " & rsXRay.Fields("Tekst").Value)
                 Else
-                    Me.txtTextUs1.Text = rsXRay.Fields("UtskTekst").Value
+                    Me.txtTextUs1.Text = Trim(Me.txtTextUs1.Text & " " & rsXRay.Fields("UtskTekst").Value)
                 End If
                 Me.txtMeasureUS1.Text = IkkeNull(rsXRay.Fields("TakstIDText").Value)
                 Me.txtUSCost1.Text = VB6.Format(IkkeNullTall(rsXRay.Fields("Hon").Value), "Standard")
@@ -166,9 +166,9 @@ Partial Public Class rptFiKelaSV126
                 End If
                 Me.txtTextUs2.Text = IkkeNull(rsXRay.Fields("Tann").Value)
                 If IsDBNull(rsXRay.Fields("UtskTekst").Value) Then
-                    Me.txtTextUs2.Text = rsXRay.Fields("Tekst").Value
+                    Me.txtTextUs2.Text = Trim(Me.txtTextUs2.Text & " " & rsXRay.Fields("Tekst").Value)
                 Else
-                    Me.txtTextUs2.Text = rsXRay.Fields("UtskTekst").Value
+                    Me.txtTextUs2.Text = Trim(Me.txtTextUs2.Text & " " & rsXRay.Fields("UtskTekst").Value)
                 End If
                 Me.txtMeasureUS2.Text = IkkeNull(rsXRay.Fields("TakstIDText").Value)
 
