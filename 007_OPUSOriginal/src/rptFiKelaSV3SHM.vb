@@ -1,7 +1,7 @@
 Imports OPUS.Data.Main
 
 ''' <summary>
-''' A fixed one-page form, laid out in inches on a letter-size page, that overlays tick images on
+''' A fixed one-page form, laid out in inches on an A4 page, that overlays tick images on
 ''' drawn boxes and fills text fields from one dental examination form.
 ''' </summary>
 Public Class rptFiKelaSV3SHM
@@ -1498,8 +1498,8 @@ Public Class rptFiKelaSV3SHM
         Me.PageSettings.Margins.Left = 0.0!
         Me.PageSettings.Margins.Right = 0.003472222!
         Me.PageSettings.Margins.Top = 0.00388889!
-        Me.PageSettings.PaperHeight = 11.0!
-        Me.PageSettings.PaperWidth = 8.5!
+        Me.PageSettings.PaperHeight = 11.69291!
+        Me.PageSettings.PaperWidth = 8.267716!
         Me.PrintWidth = 7.874016!
         Me.Sections.Add(Me.Detail)
         Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-style: normal; text-decoration: none; font-weight: norma" & _
