@@ -163,10 +163,10 @@ Partial Public Class rptFiKelaSV3SHS
         ' breaks fall only where NewLine is appended.
         txtSection1.Text = "Arvodena antecknas per åtgärd." & Environment.NewLine
         txtSection1.Text = txtSection1.Text & "För ansökan om ersättning ska originalexemplaret av tandläkarens undersöknings- och behandlingsordination fogas till utredningen." & Environment.NewLine
-		txtSection1.Text = txtSection1.Text & "Ersättning kan sökas för alla ordinerade besök på en och samma gång eller separat för ett eller flera besök. Ersättningen ska sökas"
+		txtSection1.Text = txtSection1.Text & "Ersättning kan sökas för alla ordinerade besök på en och samma gång eller separat för ett eller flera besök. Ersättningen ska sökas "
         txtSection1.Text = txtSection1.Text & "inom sex månader efter det att behandlingen betalades. Vårdgivaren ska ansöka om direktersättning inom sex månader efter det att" & Environment.NewLine
         txtSection1.Text = txtSection1.Text & "behandlingen gavs." & Environment.NewLine
-		txtSection1.Text = txtSection1.Text & "Om ersättning söks för en del av de besök som ordinerats ska undersöknings- och behandlingsordinationen i original fogas till den"
+		txtSection1.Text = txtSection1.Text & "Om ersättning söks för en del av de besök som ordinerats ska undersöknings- och behandlingsordinationen i original fogas till den "
         txtSection1.Text = txtSection1.Text & "första utredning som lämnas in till FPA. För de följande besöken redogörs på en ny blankett." & Environment.NewLine
 
 		' PAGE 2
@@ -215,15 +215,15 @@ Partial Public Class rptFiKelaSV3SHS
 		' The signature caption under the authorization block is left empty in Swedish.
 		lblProviderPatSign.Text = ""
         txtFooterText.Text = "Ni kan lämna in Er ansökan om ersättning till FPA efter att kostnaderna har betalats." & Environment.NewLine
-        txtFooterText.Text = txtFooterText.Text & "Bifoga läkarens eller tandläkarens utredning över behandlingen och de arvoden som uppburits. Bifoga också undersöknings- och"
+        txtFooterText.Text = txtFooterText.Text & "Bifoga läkarens eller tandläkarens utredning över behandlingen och de arvoden som uppburits. Bifoga också undersöknings- och "
         txtFooterText.Text = txtFooterText.Text & "behandlingsordinationerna och utredningarna över de behandlingar och undersökningar som utförts på basis av dem." & Environment.NewLine
         txtFooterText.Text = txtFooterText.Text & "Bifoga apotekets utredning om Era läkemedelskostnader ifall Ni inte har fått ersättning på apoteket." & Environment.NewLine
-        txtFooterText.Text = txtFooterText.Text & "Om Ni ansöker om ersättning för kostnader som uppkommit utomlands ska Ni som bilaga till ansökan även lämna in betalningskvitto i"
+        txtFooterText.Text = txtFooterText.Text & "Om Ni ansöker om ersättning för kostnader som uppkommit utomlands ska Ni som bilaga till ansökan även lämna in betalningskvitto i "
         txtFooterText.Text = txtFooterText.Text & "original eller annan tillförlitlig utredning om betalningen." & Environment.NewLine
 		txtFooterText.Text = txtFooterText.Text & "För ansökan om resekostnadsersättning används särskilda reseersättningsblanketter." & Environment.NewLine
-        txtFooterText.Text = txtFooterText.Text & "Om Ni behöver kopior av de utredningar som Ni lämnar in, t.ex. för försäkringsbolag, ska Ni skaffa kopiorna innan Ni lämnar in"
+        txtFooterText.Text = txtFooterText.Text & "Om Ni behöver kopior av de utredningar som Ni lämnar in, t.ex. för försäkringsbolag, ska Ni skaffa kopiorna innan Ni lämnar in "
 		txtFooterText.Text = txtFooterText.Text & "utredningarna till FPA-byrån eller arbetsplatskassan." & Environment.NewLine
-		txtFooterText.Text = txtFooterText.Text & "Kostnader för privat hälso- och sjukvård och läkemedelskostnader som uppkommit under den tid en person vårdats på ett offentligt"
+		txtFooterText.Text = txtFooterText.Text & "Kostnader för privat hälso- och sjukvård och läkemedelskostnader som uppkommit under den tid en person vårdats på ett offentligt "
 		txtFooterText.Text = txtFooterText.Text & "sjukhus, ålderdomshem eller en annan motsvarande inrättning ersätts inte." & Environment.NewLine
 		lblKelaAcceptedFormP2.Text = "SV 3SHSr sida 2 01.12"
 		lblURL.Text = "www.fpa.fi"
