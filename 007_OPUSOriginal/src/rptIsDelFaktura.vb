@@ -28,6 +28,11 @@ Public Class rptIsDelFaktura
         bMainInvoice = False
     End Sub
 
+    Private Sub rptDelFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     Private Sub rptDelFaktura_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
         rs = New ADODB.Recordset
         Dim cmd As New ADODB.Command
@@ -123,12 +128,18 @@ Public Class rptIsDelFaktura
                 gFakturaDato.Text = FakturaDato.Text
                 ' The prepayment due date is today plus DgForfall days.
                 gForfall.Text = Format(DateAdd("d", objWkr.DgForfall, Now), "Short Date")
-                GBelop2.Text = -1 * AKontoBelop
+                If WkrPrint.UseOCR Then
+                    GBelop.Text = Left(Format(-1 * AKontoBelop, "###0.00"), Len(Format(-1 * AKontoBelop, "###0.00")) - 3)
+                    gOre.Text = Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
+                Else
+                    GBelop2.Text = Left(Format(-1 * AKontoBelop, "###0.00"), Len(Format(-1 * AKontoBelop, "###0.00")) - 3)
+                    gOre2.Text = Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
+                End If
                 GBelop1.Text = Format$(-1 * AKontoBelop, "#,##0.00")
             End If
 
-            ' The title becomes a credit note when the kroner amount in GBelop is negative.
-            If CDbl(GBelop.Text) < 0 Then lblHeader.Text = ProjectResources.rpt_CreditInoivce_Text
+            ' The title becomes a credit note when the slip amount is negative.
+            If (prnFaktId > 0 And FaktSum < 0) Or (prnFaktId < 0 And -1 * AKontoBelop < 0) Then lblHeader.Text = ProjectResources.rpt_CreditInoivce_Text
         Else
             SwitchForm(False)
         End If
@@ -154,8 +165,8 @@ Public Class rptIsDelFaktura
         Label9.Visible = bShowInvoice
         gFakturaDato.Visible = bShowInvoice
 
-        glblTermin.Visible = bShowInvoice
-        gTermin.Visible = bShowInvoice
+        glblTermin.Visible = bShowInvoice And Len(gTermin.Text) > 0
+        gTermin.Visible = bShowInvoice And Len(gTermin.Text) > 0
         mKonto.Visible = bShowInvoice
         GBelop1.Visible = bShowInvoice
         GForfallsdato.Visible = bShowInvoice
