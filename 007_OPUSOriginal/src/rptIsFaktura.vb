@@ -36,6 +36,11 @@ Public Class rptIsFaktura
 		bMainInvoice = False
 	End Sub
 	
+	Private Sub rptIsFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+		If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+		rs = Nothing
+	End Sub
+	
 	Private Sub rptIsFaktura_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 		Dim SQLStart As String
 		
@@ -409,7 +414,10 @@ Public Class rptIsFaktura
             Dim data As Byte() = CType(dta.Rows(0)("SignatureData"), Byte())
             Dim mstream As New System.IO.MemoryStream(data, 0, data.Length)
             mstream.Write(data, 0, data.Length)
-            Me.imgSignature.Image = System.Drawing.Image.FromStream(mstream)
+            mstream.Position = 0
+            Using img As System.Drawing.Image = System.Drawing.Image.FromStream(mstream)
+                Me.imgSignature.Image = New System.Drawing.Bitmap(img)
+            End Using
             mstream.Dispose()
         Else
             Me.imgSignature.Visible = False
