@@ -134,6 +134,10 @@ Public Class rptIsKvittering
 
                 rs.MoveNext()
             End While
+            If bDelbet = True Or bBetFakt = True Then
+                TotalSum = TotalSum * -1
+                TkSum = TkSum * -1
+            End If
             dDato.Text = Format(dtmPrintingDate, "Short Date")
             If UpgradeSupport.WkrPrint.KjOrt Then
                 dTekst.Text = UpgradeSupport.LoadResString(9072)
@@ -141,14 +145,14 @@ Public Class rptIsKvittering
                 dTekst.Text = UpgradeSupport.LoadResString(9088)
             End If
             If bBetFakt = True Then
-                dArvode.Text = Format(TotalSum * -1, "#,##0.00")
+                dArvode.Text = Format(TotalSum, "#,##0.00")
             Else
                 dArvode.Text = Format(TotalSum, "#,##0.00")
             End If
             ' Only part payments take the total from the summed rows. Otherwise the total is the
             ' negated Hon of the current journal row read at report start.
             If bDelbet Then
-                lblPatAvg.Text = Format(TotalSum * -1, "#,##0.00")
+                lblPatAvg.Text = Format(TotalSum, "#,##0.00")
             ElseIf bBetFakt Then
                 lblPatAvg.Text = Format(Kvittoarvode * -1, "#,##0.00")
             Else
