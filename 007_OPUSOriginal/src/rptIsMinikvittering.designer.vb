@@ -130,8 +130,8 @@ Partial Public Class rptIsMinikvittering
         Me.Line3.Name = "Line3"
         Me.Line3.X1 = 0.0!
         Me.Line3.X2 = 3.002083!
-        Me.Line3.Y1 = 0.8861111!
-        Me.Line3.Y2 = 0.8861111!
+        Me.Line3.Y1 = 0.1979167!
+        Me.Line3.Y2 = 0.1979167!
         '
         'lblTannbehandling
         '
