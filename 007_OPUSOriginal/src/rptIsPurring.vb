@@ -1107,6 +1107,7 @@ Public Class rptIsPurring
         rs.Open("SELECT Dato,Hon,FaktHon,Tekst From Journal WHERE (((Journal.FaktID)=" & prnFaktId & ") AND ((Journal.Kode)=2000 Or (Journal.Kode)=2100 Or (Journal.Kode)=2200 Or (Journal.Kode)=2300 Or (Journal.Kode)=3200 Or (Journal.Kode)=22000 Or (Journal.Kode)=22001) AND ((Journal.Id)>=" & JournalFaktId & ")) Order By Dato;", tmpADOCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         ' Reset here so a rerun of the report does not add to the previous total.
         FaktSum = 0
+        RptEnd = False
     End Sub
 
 
@@ -1140,11 +1141,12 @@ Public Class rptIsPurring
                     BOK = True
                 End If
             End If
+            If Not BOK Then DBelop.Text = ""
 
             If rs.EOF() Then
-                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
+                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             Else
-                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             End If
             rs.MoveNext()
         ElseIf Not RptEnd Then
