@@ -493,7 +493,7 @@ Public Class rptJourLabel
         ' The layout action is changed only while rows remain, so printing stops after _rowCount
         ' rows. With 3 pages that is 15 rows, or 30 labels.
         If _currentRowNumber < _rowCount Then
-            LayoutAction = LayoutAction.MoveLayout
+            LayoutAction = LayoutAction.MoveLayout Or LayoutAction.PrintSection
         End If
     End Sub
 End Class
