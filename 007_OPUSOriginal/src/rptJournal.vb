@@ -197,7 +197,7 @@ Public Class rptJournal
                         d_DGB.Visible = True
                         d_Tekst.Width = VB6.TwipsToPixelsX(26)
                         lblF.Visible = True
-                        d_F.Width = 750
+                        d_F.Width = 750 / 1440
                         d_F.Visible = True
                         lblFSigns.Visible = True
 
@@ -605,9 +605,9 @@ Public Class rptJournal
 
 
                     If DataKonv.IkkeNull(journal_rs.Fields("MaterialText").Value) = "" Then
-                        d_Tekst.Text = journal_rs.Fields("Tekst").Value
+                        d_Tekst.Text = DataKonv.IkkeNull(journal_rs.Fields("Tekst").Value)
                     Else
-                        d_Tekst.Text = journal_rs.Fields("Tekst").Value & Environment.NewLine & journal_rs.Fields("MaterialText").Value
+                        d_Tekst.Text = DataKonv.IkkeNull(journal_rs.Fields("Tekst").Value) & Environment.NewLine & DataKonv.IkkeNull(journal_rs.Fields("MaterialText").Value)
                     End If
                     ' Only called when ReportStart found original-text rows, so the table is known
                     ' to exist here.
@@ -719,12 +719,15 @@ Public Class rptJournal
 
         ' GroupValue is an Integer, so the ID goes into the query text as a plain number.
         objRs.Open("Select Code1,Fornavn,Navn,Adr1,Adr2,Pasient.Postnr,FDato,Persnr,Poststedsnavn from Pasient left join Postadresseregister on Pasient.Postnr =  Postadresseregister.postnr where ID = " & GroupValue, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, -1)
+        Try
         P1.Text = Trim(DataKonv.IkkeNull(objRs.Fields("Fornavn").Value) & " " & DataKonv.IkkeNull(objRs.Fields("Navn").Value))
         P2.Text = DataKonv.IkkeNull(objRs.Fields("Adr1").Value)
         P3.Text = DataKonv.IkkeNull(objRs.Fields("Adr2").Value)
-        ' With no postcode, P4 keeps the text it already had.
+        ' With no postcode, P4 is left empty.
         If Not (IsDBNull(objRs.Fields("Postnr").Value)) Then
             P4.Text = objRs.Fields("Postnr").Value & " " & DataKonv.IkkeNull(objRs.Fields("Poststedsnavn").Value)
+        Else
+            P4.Text = ""
         End If
         Dato.Text = UpgradeSupport.LoadResString(3606) & Format(Now, "Short Date")
         If bInternal Then
@@ -746,8 +749,10 @@ Public Class rptJournal
         Else
             Fodt.Text = ""
         End If
-        objRs.Close()
-        objRs = Nothing
+        Finally
+            objRs.Close()
+            objRs = Nothing
+        End Try
     End Sub
 
     Private Sub GroupFooter1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooter1.Format
