@@ -67,10 +67,10 @@ Public Class rptJournalLists
         'This call is required by the ActiveReport Designer.
         InitializeComponent()
         'Add any initialization after the InitializeComponent() call.
-        Me.PageSettings.Margins.Left = 720
-        Me.PageSettings.Margins.Top = 720
-        Me.PageSettings.Margins.Right = 720
-        Me.PageSettings.Margins.Bottom = 300
+        Me.PageSettings.Margins.Left = 720 / 1440
+        Me.PageSettings.Margins.Top = 720 / 1440
+        Me.PageSettings.Margins.Right = 720 / 1440
+        Me.PageSettings.Margins.Bottom = 300 / 1440
     End Sub
 
     Private Sub InitializeComponent()
@@ -862,13 +862,13 @@ Public Class rptJournalLists
                         Case Else
                             d_Takst.Text = IkkeNull(journal_rs.Fields("TakstID").Value)
                     End Select
-                    If Not IsDBNull(journal_rs.Fields("TidsDebTid").Value) Or journal_rs.Fields("TidsDebTid").Value > 0 Then
+                    If Not IsDBNull(journal_rs.Fields("TidsDebTid").Value) Or IkkeNullTall(journal_rs.Fields("TidsDebTid").Value) > 0 Then
                         d_Min.Text = journal_rs.Fields("TidsDebTid").Value
                     Else
                         d_Min.Text = ""
                     End If
-                    d_Tekst.Text = journal_rs.Fields("Tekst").Value
-                    If Not IsDBNull(journal_rs.Fields("Hon").Value) Or journal_rs.Fields("Hon").Value > 0 Then
+                    d_Tekst.Text = IkkeNull(journal_rs.Fields("Tekst").Value)
+                    If Not IsDBNull(journal_rs.Fields("Hon").Value) Or IkkeNullTall(journal_rs.Fields("Hon").Value) > 0 Then
                         d_Hon.Text = Format(journal_rs.Fields("Hon").Value, "Fixed")
                     Else
                         d_Hon.Text = ""
@@ -936,13 +936,16 @@ Public Class rptJournalLists
         ' Loads the header for the patient in GroupValue, which is set from the first row at
         ' ReportStart and then kept current by Detail_Format.
         rs.Open("Select Code1,Fornavn,Navn,Adr1,Adr2,Pasient.Postnr,FDato,Persnr,Poststedsnavn from Pasient left join Postadresseregister on Pasient.Postnr =  Postadresseregister.postnr where ID = " & GroupValue, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Try
         P1.Text = Trim(IkkeNull(rs.Fields("Fornavn").Value) & " " & IkkeNull(rs.Fields("Navn").Value))
         P2.Text = IkkeNull(rs.Fields("Adr1").Value)
         P3.Text = IkkeNull(rs.Fields("Adr2").Value)
-        ' The postal line is only filled when a postal number exists. Otherwise P4 keeps its
-        ' earlier text.
+        ' The postal line is only filled when a postal number exists. Otherwise P4 is
+        ' cleared.
         If Not IsDBNull(rs.Fields("Postnr").Value) Then
             P4.Text = rs.Fields("Postnr").Value & " " & IkkeNull(rs.Fields("Poststedsnavn").Value)
+        Else
+            P4.Text = ""
         End If
         Dato.Text = LoadResString(3606) + Format(Now, "Short Date")
         PatNo.Text = LoadResString(11) & ": " & IkkeNull(rs.Fields("Code1").Value)
@@ -958,9 +961,11 @@ Public Class rptJournalLists
         Else
             Fodt.Text = ""
         End If
-        ' Close the recordset
-        rs.Close()
-        rs = Nothing
+        Finally
+            ' Close the recordset
+            rs.Close()
+            rs = Nothing
+        End Try
     End Sub
 
     Private Sub PageFooter_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles PageFooter.Format
