@@ -802,9 +802,10 @@ Public Class rptKjOrtBehAvtalCalc
             End If
             intTerms = intTerms + 1
             ' intTerms has already moved past the current entry, so this tests whether any entries
-            ' remain. Only the last entry adds PrintSection.
+            ' remain. Every entry prints; only the last moves on to the next record, so the
+            ' others format Detail again for the same record.
             If intTerms < TermList.Count Then
-                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             Else
                 Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             End If
