@@ -20,6 +20,8 @@ Public Class rptKjOrtBehAvtale
     Private Sub rptKjOrtBehAvtale_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
         i = 1
         RepEnd = False
+        prnDiag = True
+        prnBeh = True
     End Sub
 
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
@@ -32,7 +34,8 @@ Public Class rptKjOrtBehAvtale
                         prnDiag = False
                         dOverskrift.Text = "Diagnose"
                         dTekst.Text = strDiagnose
-                        LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                        ' Without NextRecord Detail formats again for the same record, for the plan.
+                        LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                     End If
                 Case 2
                     If prnBeh = True Then
