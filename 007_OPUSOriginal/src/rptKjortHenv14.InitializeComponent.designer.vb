@@ -1488,7 +1488,7 @@ Private Sub InitializeComponent()
         Me.TextBox45.Left = 0.2291339!
         Me.TextBox45.Name = "TextBox45"
         Me.TextBox45.Style = "font-size: 9pt; font-weight: bold"
-        Me.TextBox45.Text = "Punkt 4: Merknader:"
+        Me.TextBox45.Text = "Punkt 5: Merknader:"
         Me.TextBox45.Top = 17.54331!
         Me.TextBox45.Width = 2.875197!
         '
