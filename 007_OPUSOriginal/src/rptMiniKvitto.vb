@@ -917,7 +917,7 @@ Public Class rptMiniKvitto
 
 
                 If (DataKonv.IkkeNullTall(rs.Fields("RefHon").Value) > 0) OrElse (DataKonv.IkkeNullTall(rs.Fields("RefTB").Value) > 0) _
-                    OrElse (DataKonv.IkkeNullTall(rs.Fields("FKHon1").Value > 0) <> 0) Then
+                    OrElse (DataKonv.IkkeNullTall(rs.Fields("FKHon1").Value) > 0) Then
 
                     ATB = ATB + rs.Fields("RefHon").Value
                     STB += rs.Fields("RefTB").Value
@@ -1025,7 +1025,7 @@ Public Class rptMiniKvitto
 
                     If (DataKonv.IkkeNull(rs.Fields("RefHon").Value) > 0) _
                         OrElse (DataKonv.IkkeNull(rs.Fields("RefTB").Value) > 0) _
-                        OrElse (DataKonv.IkkeNullTall(rs.Fields("FKHon1").Value > 0) <> 0) Then
+                        OrElse (DataKonv.IkkeNullTall(rs.Fields("FKHon1").Value) > 0) Then
 
                         ATB = ATB + rs.Fields("RefHon").Value
                         STB += rs.Fields("RefTB").Value
@@ -1056,7 +1056,7 @@ Public Class rptMiniKvitto
             lblSTE.Text = Format(STE, "#,##0.00")
 
             ' The sign flips only for display; TotalSum itself stays unflipped.
-            If bBetFakt Then
+            If bBetFakt Or bDelbet Then
                 DTotal.Text = Format(TotalSum * -1, "#,##0.00")
                 dArvode.Text = Format(TotalSum * -1, "#,##0.00")
             Else
@@ -1098,7 +1098,7 @@ Public Class rptMiniKvitto
     ''' spacing.
     ''' </summary>
     Private Sub ResizePageHeader()
-        Dim x As Integer
+        Dim x As Single
         x = C7.Height
         lblFee.Top = lblFee.Top - x
         lblNo.Top = lblNo.Top - x
