@@ -457,8 +457,8 @@ Public Class rptMiniResept
 
         Dim dt As New DataTable("Resepter")
         Dim dc As New DataColumn("Resept", GetType(System.String))
-        ' A Resept longer than 75 characters makes the row assignment throw.
-        dc.MaxLength = 75
+        ' A Resept of any length is accepted by the row assignment.
+        dc.MaxLength = -1
         dt.Columns.Add(dc)
 
         dc = New DataColumn("Dssn", GetType(System.String))
