@@ -1032,7 +1032,7 @@ Public Class rptMinikvittering
                     lblTannbehandling.Text = LoadResString(9088)
                 End If
 
-                If bBetFakt Then
+                If bBetFakt Or bDelbet Then
                     dArvode.Text = Format(TotalSum * -1, "#,##0.00")
                 Else
                     dArvode.Text = Format(TotalSum, "#,##0.00")
@@ -1166,7 +1166,7 @@ Public Class rptMinikvittering
             UpdateVatSummary()
         End If
 
-        If RptEnd Then
+        If Not rs Is Nothing Then
 
             If rs.State <> 0 Then
                 rs.Close()
@@ -1245,10 +1245,11 @@ Public Class rptMinikvittering
     End Function
 
     ''' <summary>
-    ''' A null or unparsable amount or rate leaves the caller's variable as it was. In the loop
-    ''' below, that is the previous row's value.
+    ''' A null or unparsable amount or rate counts as zero.
     ''' </summary>
     Private Sub GetAmountDetails(ByVal dbAmount As Object, ByVal dbVatRate As Object, ByRef amount As Double, ByRef vat As Double, ByRef vatRate As Double)
+        amount = 0
+        vatRate = 0
         If Not IsDBNull(dbAmount) Then
             Double.TryParse(dbAmount, amount)
         End If
