@@ -1345,7 +1345,7 @@ Partial Public Class rptNAV080704_2019D2
         '
         'chkField_13_5_2
         '
-        Me.chkField_13_5_2.DataField = "chkField_13_5_2"
+        Me.chkField_13_5_2.DataField = "Field_13_5_2"
         Me.chkField_13_5_2.Height = 0.205!
         Me.chkField_13_5_2.Left = 3.518!
         Me.chkField_13_5_2.Name = "chkField_13_5_2"
