@@ -1065,7 +1065,7 @@ Public Class rptPaymentView
                         tempItem2.Font = New Font(col.HeadingStyle.Font, FontStyle.Bold)
 
                         setLine(ColCaption, ColCaption, 0, Me.GroupFooter1.Height, Me.GroupFooter1)
-                        setLine(tempItem2.Left, tempItem2.Width, Me.GroupFooter1.Height, Me.GroupFooter1.Height, Me.GroupFooter1)
+                        setLine(tempItem2.Left, tempItem2.Left + tempItem2.Width, Me.GroupFooter1.Height, Me.GroupFooter1.Height, Me.GroupFooter1)
                     End If
 
                     tempItem = New DataDynamics.ActiveReports.Label
@@ -1113,7 +1113,7 @@ Public Class rptPaymentView
                     If ColCaption > PrintWidth Then
                         PrintWidth = ColCaption + 0.006
                     End If
-                    setLine(ColCaption, col.Width, Me.GroupFooter1.Height, Me.GroupFooter1.Height, Me.GroupFooter1)
+                    setLine(ColCaption - ToInch(col.Width + 0.141), ColCaption, Me.GroupFooter1.Height, Me.GroupFooter1.Height, Me.GroupFooter1)
                 End If
             Next
 
@@ -1212,14 +1212,14 @@ Public Class rptPaymentView
                 If Me.m_grid.Parent.Name = "frmPrintPrisListe" And part.Tag = "0" Then
                     ' strCategoryText keeps the last value printed, so repeated values print
                     ' blank.
-                    If m_grid.Columns(part.Tag).Text <> Me.strCategoryText Then
-                        Me.strCategoryText = m_grid.Columns(part.Tag).Text
+                    If m_grid.Splits(0).DisplayColumns(CInt(part.Tag)).DataColumn.Text <> Me.strCategoryText Then
+                        Me.strCategoryText = m_grid.Splits(0).DisplayColumns(CInt(part.Tag)).DataColumn.Text
                         Me.Fields.Item(part.Name).Value = Me.strCategoryText
                     Else
                         Me.Fields.Item(part.Name).Value = ""
                     End If
                 Else
-                    Me.Fields.Item(part.Name).Value = Me.m_grid.Columns(CInt(part.Tag)).Text
+                    Me.Fields.Item(part.Name).Value = Me.m_grid.Splits(0).DisplayColumns(CInt(part.Tag)).DataColumn.Text
                 End If
             End If
         Next
@@ -1424,8 +1424,8 @@ ingen_flere_rader_eller_feil:
 
     ''' <summary>
     ''' Untagged vertical lines are stretched to the current Detail height, and horizontal lines not
-    ''' at the top are moved to the bottom edge. The loop stops at the first vertical line that is
-    ''' already full height, so lines after it are left unchanged.
+    ''' at the top are moved to the bottom edge. A vertical line already at full height is left as
+    ''' it is, and the loop goes on to the next line.
     ''' </summary>
     Public Sub Detail_BeforePrint(ByVal sender As Object, ByVal e As EventArgs) Handles Detail.BeforePrint
         ' Members are late bound on every control. Any error is skipped and the next statement
@@ -1436,10 +1436,10 @@ ingen_flere_rader_eller_feil:
             If objandre.Tag = Nothing Then
                 If TypeOf (objandre) Is DataDynamics.ActiveReports.Line Then
                     If objandre.Y1 <> objandre.Y2 Then
-                        If objandre.Y2 - objandre.Y1 < Me.Detail.Height Then
+                        If objandre.Y2 - objandre.Y1 <> Me.Detail.Height Then
                             objandre.Y2 = Me.Detail.Height
                         Else
-                            Exit Sub
+                            Continue For
                         End If
                     Else
                         If objandre.X1 <> objandre.X2 And objandre.Y1 <> 0 Then
