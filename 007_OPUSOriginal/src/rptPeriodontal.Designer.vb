@@ -256,7 +256,7 @@ Partial Public Class rptPeriodontal
         Me.lblDateDataListLeft.HyperLink = Nothing
         Me.lblDateDataListLeft.Left = 0!
         Me.lblDateDataListLeft.Name = "lblDateDataListLeft"
-        Me.lblDateDataListLeft.Style = ProjectResources.frm_StatusAjour_cboBeh_Text
+        Me.lblDateDataListLeft.Style = "font-size: 9.75pt; font-weight: normal"
         Me.lblDateDataListLeft.Text = ProjectResources.frm_StatusAjour_cboBeh_Text
         Me.lblDateDataListLeft.Top = 0!
         Me.lblDateDataListLeft.Width = 1.03125!
@@ -267,7 +267,7 @@ Partial Public Class rptPeriodontal
         Me.lblNrLeft.HyperLink = Nothing
         Me.lblNrLeft.Left = 0!
         Me.lblNrLeft.Name = "lblNrLeft"
-        Me.lblNrLeft.Style = ProjectResources.frm_StatusAjour_cboBeh_Text
+        Me.lblNrLeft.Style = "font-size: 9.75pt; font-weight: normal"
         Me.lblNrLeft.Text = ProjectResources.frm_StatusAjour_cboBeh_Text
         Me.lblNrLeft.Top = 0!
         Me.lblNrLeft.Width = 1.03125!
@@ -287,7 +287,7 @@ Partial Public Class rptPeriodontal
         Me.lblDateDataListRight.HyperLink = Nothing
         Me.lblDateDataListRight.Left = 0!
         Me.lblDateDataListRight.Name = "lblDateDataListRight"
-        Me.lblDateDataListRight.Style = ProjectResources.frm_StatusAjour_cboBeh_Text
+        Me.lblDateDataListRight.Style = "font-size: 9.75pt; font-weight: normal"
         Me.lblDateDataListRight.Text = ProjectResources.frm_StatusAjour_cboBeh_Text
         Me.lblDateDataListRight.Top = 0!
         Me.lblDateDataListRight.Width = 1.03125!
@@ -298,7 +298,7 @@ Partial Public Class rptPeriodontal
         Me.Label4.HyperLink = Nothing
         Me.Label4.Left = 0!
         Me.Label4.Name = "Label4"
-        Me.Label4.Style = ProjectResources.frm_StatusAjour_cboBeh_Text
+        Me.Label4.Style = "font-size: 9.75pt; font-weight: normal"
         Me.Label4.Text = ProjectResources.frm_StatusAjour_cboBeh_Text
         Me.Label4.Top = 0!
         Me.Label4.Width = 1.03125!
@@ -326,7 +326,7 @@ Partial Public Class rptPeriodontal
         Me.lblPage.HyperLink = Nothing
         Me.lblPage.Left = 5.313!
         Me.lblPage.Name = "lblPage"
-        Me.lblPage.Style = ProjectResources.frm_StatusAjour_cboBeh_Text
+        Me.lblPage.Style = "font-size: 9.75pt; font-weight: normal"
         Me.lblPage.Text = ProjectResources.frm_StatusAjour_cboBeh_Text
         Me.lblPage.Top = 0!
         Me.lblPage.Width = 1.03125!
