@@ -294,8 +294,8 @@ Public Class rptSDelfaktura
             Plusgiro.artxtKronor.Text = Left(Format(FaktSum, "#,##0.00"), Len(Format(FaktSum, "#,##0.00")) - 3)
             Plusgiro.artxtOre.Text = Right(Format(FaktSum, "#,##0.00"), 2)
         Else
-            Plusgiro.artxtKronor.Text = -1 * AKontoBelop
-            Plusgiro.artxtOre.Text = Right(Format(0, "#,##0.00"), 2)
+            Plusgiro.artxtKronor.Text = Left(Format(-1 * AKontoBelop, "#,##0.00"), Len(Format(-1 * AKontoBelop, "#,##0.00")) - 3)
+            Plusgiro.artxtOre.Text = Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
             Plusgiro.artxtInvoicenumber.Visible = False
             Plusgiro.arlblInvoicenumber.Visible = False
             lblFakturanr.Visible = False
