@@ -151,6 +151,10 @@ Public Class rptSDelfaktura_KI
         FaktSum = 0
     End Sub
 
+    Private Sub rptSDelfaktura_ReportEnd(ByVal sender As Object, ByVal eArgs As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then rs.Close()
+    End Sub
+
     Private Sub Detail1_Format(ByVal sender As System.Object, ByVal eArgs As System.EventArgs) Handles Detail1.Format
         If Not rs.EOF Then
             If dTap <> 0 Then
