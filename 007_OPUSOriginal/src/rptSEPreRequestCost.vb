@@ -2270,9 +2270,9 @@ Public Class rptSEPreRequestCost
 
                         Select Case lngRateNo
                             Case "681"
-                                ' Priced at the 2 900 cap from footnote 1) per component, whatever
-                                ' Amount says. Example: 2 x 2900 = 5800.
-                                dblSum = intNoOf * 2900.0
+                                ' Priced at Amount, at most the 2 900 cap from footnote 1) per
+                                ' component. Example: 2 x 2900 = 5800.
+                                dblSum = intNoOf * Math.Min(dblAmount, 2900.0)
                                 ' Row 10 is used only when empty or holding the same amount. A
                                 ' different amount falls through to the search over rows 1–9.
                                 If txtAmount10.Text = "" Then
@@ -2283,9 +2283,9 @@ Public Class rptSEPreRequestCost
                                     bFound = True
                                 End If
                             Case "682"
-                                ' Priced at the 3 200 cap from footnote 2). Example: 3 x 3200 =
-                                ' 9600.
-                                dblSum = intNoOf * 3200.0
+                                ' Priced at Amount, at most the 3 200 cap from footnote 2).
+                                ' Example: 3 x 3200 = 9600.
+                                dblSum = intNoOf * Math.Min(dblAmount, 3200.0)
                                 If txtAmount11.Text = "" Then
                                     intRow = 11
                                     bFound = True
@@ -2382,9 +2382,9 @@ Public Class rptSEPreRequestCost
                     End If
                     Field4.Text = "7700"
                     txtSumSum.Text = Format(dblSumSum, "Fixed")
-                    ' No floor is applied, so a sum below 7700 prints a negative total. Example:
+                    ' A sum below 7700 prints a total of 0. Example:
                     ' 5800 + 4500 = 10300 gives 2600.
-                    txtTotal.Text = Format(dblSumSum - 7700, "Fixed")
+                    txtTotal.Text = Format(Math.Max(dblSumSum - 7700, 0), "Fixed")
                 Else
                     rsCost.MoveNext()
                 End If
