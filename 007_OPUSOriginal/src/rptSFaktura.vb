@@ -191,6 +191,7 @@ Partial Public Class rptSFaktura
 
            dblPatAvg = 0
            ATB = 0
+           STB = 0
            STE = 0
            FKArvode = 0
            i = 0
@@ -263,7 +264,7 @@ Partial Public Class rptSFaktura
                ' print no treatment line of their own.
                If DataKonv.IkkeNull(rs.Fields("Kode").Value) = 32001 AndAlso DataKonv.IkkeNull(rs.Fields("InsuranceSystem").Value) = "200807" Then
                    If DataKonv.IkkeNullTall(rs.Fields("RefHon").Value) > 0 _
-                       OrElse DataKonv.IkkeNullTall(rs.Fields("RefTB").Value > 0) <> 0 _
+                       OrElse DataKonv.IkkeNullTall(rs.Fields("RefTB").Value) > 0 _
                        OrElse DataKonv.IkkeNullTall(rs.Fields("FKHon1").Value) > 0 Then 'Vid förlängningsrecept skall inte statligt tandvårdsstöd tas med. 
                        'Det skall ligga till grund för några ersättningar för faktura. Den kopplas till ett annat recept.
                        ATB = ATB + rs.Fields("RefHon").Value
