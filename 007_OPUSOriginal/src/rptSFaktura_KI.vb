@@ -406,9 +406,9 @@ Public Class rptSFaktura_KI
 
     Private Sub Detail1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail1.Format
         ' Code 32001 rows, which are also excluded from the totals, get the layout action reduced
-        ' to PrintSection alone.
+        ' to PrintSection and NextRecord.
         If bSkip Then
-            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.PrintSection
+            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.PrintSection Or DataDynamics.ActiveReports.LayoutAction.NextRecord
         End If
 
 
