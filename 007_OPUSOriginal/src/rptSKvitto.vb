@@ -998,6 +998,10 @@ Public Class rptSKvitto
 		rs = Nothing
 	End Sub
 
+	Private Sub rptSKvitto_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportEnd
+		ActiveReport_QueryClose(0, 0)
+	End Sub
+
 	Public lblHeader As DataDynamics.ActiveReports.Label = Nothing
 	Public Label1 As DataDynamics.ActiveReports.Label = Nothing
 	Public Label2 As DataDynamics.ActiveReports.Label = Nothing
@@ -1316,7 +1320,7 @@ Public Class rptSKvitto
 		ElseIf Not (rs.EOF) And Spes = False Then
 			Do While Not rs.EOF
 				If (IkkeNull(rs.Fields("Kode").Value) = 32001 AndAlso IkkeNull(rs.Fields("InsuranceSystem").Value) = "200807") Then
-					If (IkkeNull(rs.Fields("RefHon").Value) > 0) Or (IkkeNull(rs.Fields("RefTB").Value) > 0) Then
+					If (IkkeNull(rs.Fields("RefHon").Value) > 0) Or (IkkeNull(rs.Fields("RefTB").Value) > 0) Or (IkkeNullTall(rs.Fields("FKHon1").Value) > 0) Then
 
 
 						ATB = ATB + rs.Fields("RefHon").Value
