@@ -797,6 +797,10 @@ Friend Class rptSPurring
     rs = Nothing
   End Sub
 
+  Private Sub rptSPurring_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+    ActiveReport_QueryClose(0, 0)
+  End Sub
+
 
   Private Sub rptSPurring_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
     ' In internal mode the rich-text contact block and logo are shown and the C1 to C8 labels are
@@ -890,8 +894,7 @@ Friend Class rptSPurring
       End If
       If Not IsDBNull(rs.Fields("Hon").Value) Then
         FaktSum = FaktSum + rs.Fields("Hon").Value
-      End If
-      If Not IsDBNull(rs.Fields("FaktHon").Value) Then
+      ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
         FaktSum = FaktSum + rs.Fields("FaktHon").Value
       End If
       '****Summera totalbelopp - slutar******************************************************
