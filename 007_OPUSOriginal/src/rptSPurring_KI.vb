@@ -641,6 +641,10 @@ Friend Class rptSPurring_KI
 
     End Sub
 
+    Private Sub rptSPurring_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        ActiveReport_QueryClose(0, 0)
+    End Sub
+
     Private Sub rptSPurring_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 
         rs = New ADODB.Recordset
@@ -672,13 +676,13 @@ Friend Class rptSPurring_KI
                 DBelop.Text = Format(rs.Fields("Hon").Value, "#,##0.00")
             ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
                 DBelop.Text = Format(rs.Fields("FaktHon").Value, "#,##0.00")
+            Else
+                DBelop.Text = ""
             End If
-            ' The sum adds Hon and FaktHon independently whenever each is non-null. The amount
-            ' shown above prefers Hon and falls back to FaktHon.
+            ' The sum, like the amount shown above, prefers Hon and falls back to FaktHon.
             If Not IsDBNull(rs.Fields("Hon").Value) Then
                 FaktSum = FaktSum + rs.Fields("Hon").Value
-            End If
-            If Not IsDBNull(rs.Fields("FaktHon").Value) Then
+            ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
                 FaktSum = FaktSum + rs.Fields("FaktHon").Value
             End If
 
