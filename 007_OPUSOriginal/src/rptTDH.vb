@@ -256,7 +256,7 @@ Partial Public Class rptTDH
                         ' changes, so a repeated category shows once. strCategoryText carries that
                         ' value from one row to the next.
                         If (m_grid.Parent.Name = "frmPrintPrisListe") And ctl.Tag = "0" Then
-                            If m_grid.Columns.Item(ctl.Tag) <> strCategoryText Then
+                            If m_grid.Columns.Item(ctl.Tag).Text <> strCategoryText Then
                                 strCategoryText = m_grid.Columns.Item(ctl.Tag).Text
                                 Me.Fields.Item(ctl.Name).Value = strCategoryText
                             Else
@@ -398,9 +398,9 @@ CheckForNextRow:
                 If TypeOf ctl Is DataDynamics.ActiveReports.Line Then
                     With ctl
                         If Not .Y1 = .Y2 Then
-                            ' A vertical line is stretched to the current section height. A line
-                            ' that already reaches that height ends the pass.
-                            If (.Y2 - .Y1) < Detail.Height Then
+                            ' A vertical line is set to the current section height. A line
+                            ' that already has that height ends the pass.
+                            If (.Y2 - .Y1) <> Detail.Height Then
                                 .Y2 = Detail.Height
                             Else
                                 Exit Sub
