@@ -105,16 +105,15 @@ Partial Public Class rptTVR99
                 pPersNr.Text = DataKonv.IkkeNull(rs.Fields("pPersNr").Value)
                 pNavn.Text = DataKonv.IkkeNull(rs.Fields("PNavn").Value)
                 tFSkattText.Text = DataKonv.IkkeNull(rs.Fields("tFSkattText").Value)
-                ' SettX takes a Boolean. A null flag field fails that conversion, and the box then
-                ' keeps its previous text.
-                FSkatt.Text = SettX(rs.Fields("tFSkatt").Value)
-                ForProv.Text = SettX(rs.Fields("ForProv").Value)
-                Par9.Text = SettX(rs.Fields("Par9").Value)
-                Konven.Text = SettX(rs.Fields("Konvpass").Value)
-                EUESS.Text = SettX(rs.Fields("EUESS").Value)
-                txtHogKostnadsskydd.Text = SettX(rs.Fields("HogKostnadsSkydd").Value)
-                txtLAF.Text = SettX(rs.Fields("LAF").Value)
-                txtLSP.Text = SettX(rs.Fields("LSP").Value)
+                ' SettX takes a Boolean. A null flag field is printed as an empty box.
+                FSkatt.Text = SettXFelt(rs.Fields("tFSkatt").Value)
+                ForProv.Text = SettXFelt(rs.Fields("ForProv").Value)
+                Par9.Text = SettXFelt(rs.Fields("Par9").Value)
+                Konven.Text = SettXFelt(rs.Fields("Konvpass").Value)
+                EUESS.Text = SettXFelt(rs.Fields("EUESS").Value)
+                txtHogKostnadsskydd.Text = SettXFelt(rs.Fields("HogKostnadsSkydd").Value)
+                txtLAF.Text = SettXFelt(rs.Fields("LAF").Value)
+                txtLSP.Text = SettXFelt(rs.Fields("LSP").Value)
                 txtFHP.Text = DataKonv.IkkeNull(rs.Fields("FHPNo").Value)
                 SenasteReknDatum.Text = DataKonv.IkkeNull(rs.Fields("SenasteRaknDatum").Value)
                 ' Both boxes are cleared first so that at most one gets an X: pRem 1 marks Till, 2
@@ -152,9 +151,9 @@ Partial Public Class rptTVR99
                     Else
                         CType(Detail.Controls("dBesk" & CStr(nn)), DataDynamics.ActiveReports.TextBox).Text = rs.Fields("dBesk" & CStr(nn)).Value
                     End If
-                    ' A local declared inside the loop without an initializer is not reset on each
-                    ' pass. If the lookup below fails, the previous line's tooth text is reused.
-                    Dim tannstxt As String
+                    ' The local is reset on each pass. If the lookup below fails, the tooth text is
+                    ' empty rather than the previous line's.
+                    Dim tannstxt As String = ""
                     tannstxt = JOURNAL1.GetToothNoJaw(CInt(DataKonv.IkkeNullTall(rs.Fields("dKode" & CStr(nn)).Value)), CShort(DataKonv.IkkeNullTall(rs.Fields("Jaw" & CStr(nn)).Value)), CShort(DataKonv.IkkeNullStringTall(rs.Fields("dTann" & CStr(nn)).Value)))
 
                     ' For codes 34 and 35 the stored dTann is printed as is, unless int34 or int35
@@ -219,13 +218,13 @@ Partial Public Class rptTVR99
                 ' whether this was the claim's last row.
                 rs.MoveNext()
 
-                ' Only the very last page, with no further row and no further claim, adds
-                ' PrintSection to the layout action.
+                ' Every page adds PrintSection. Only the very last page, with no further row and
+                ' no further claim, adds NextRecord to the layout action.
                 If rs.EOF Then
                     If bPrintAll Then
                         rsFakt.MoveNext()
                         If Not rsFakt.EOF Then
-                            LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                            LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                             ' The next claim's rows replace rs here, so the following Format pass
                             ' starts on that claim.
                             OpenRS(rsFakt.Fields("TVRID").Value, 0)
@@ -236,7 +235,7 @@ Partial Public Class rptTVR99
                         LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                     End If
                 Else
-                    LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                    LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                 End If
                 Exit Do
             End If
@@ -268,6 +267,11 @@ Partial Public Class rptTVR99
             SettX = ""
         End If
 
+    End Function
+
+    Private Function SettXFelt(ByVal Felt As Object) As String
+        If IsDBNull(Felt) Then Return ""
+        Return SettX(CBool(Felt))
     End Function
 
 End Class
