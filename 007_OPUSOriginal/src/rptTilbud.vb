@@ -34,11 +34,16 @@ Public Class rptTilbud
         lblPrintOutCaption.Text = UpgradeSupport.LoadResString(4861)
         lblPrintOut.Text = Format(Today(), UpgradeSupport.GLBDateFormat)
 
+        Err.Clear()
         rs.Open(GenerateReportTextQuery(470, UpgradeSupport.objWkr), UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
         ' Only the first matching row is read; with no row, the heading and body keep their
         ' designer values.
-        If Not rs.EOF Then
+        If Err.Number <> 0 Then
+            ErrMod.VisErr("rptTilbud, ReportStart")
+            txtText.Text = ""
+            lblHeader.Text = ""
+        ElseIf Not rs.EOF Then
             txtText.Text = DataKonv.IkkeNull(rs.Fields("Tekst").Value)
             lblHeader.Text = DataKonv.IkkeNull(rs.Fields("Overskrift").Value)
         End If
