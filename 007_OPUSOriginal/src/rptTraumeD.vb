@@ -1713,7 +1713,7 @@ Public Class rptTraumeD
             If Not blnEmptySection Then
                 ' LayoutAction is changed only when a section was filled. When every remaining
                 ' section is empty, it is left untouched.
-                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             End If
         Loop
 
