@@ -981,9 +981,8 @@ NoMoreData:
             PageFooter.Height = 0
         End If
 
-        ' Only the first signature's visibility is checked. A report with just lblSign2 shown and
-        ' no footer text loses its footer.
-        If lblReportFooter.Text = "" And lblSign.Visible = False Then
+        ' The report footer is collapsed only when it has no text and no signature is shown.
+        If lblReportFooter.Text = "" And txtReportFooter1.Text = "" And txtReportFooter2.Text = "" And lblSign.Visible = False And lblSign2.Visible = False Then
             ReportFooter.Height = 0
         End If
 
@@ -1057,7 +1056,7 @@ NoMoreData:
     ''' <summary>
     ''' Cells with CanGrow can make the row taller than designed. Vertical borders are stretched to
     ''' the new height and the bottom line is moved to the new bottom. The loop stops at the first
-    ''' vertical line that is already tall enough.
+    ''' vertical line that already has the row height.
     ''' </summary>
     Public Sub Detail_BeforePrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.BeforePrint
         On Error Resume Next
@@ -1068,7 +1067,7 @@ NoMoreData:
                 If TypeOf ctrl Is DataDynamics.ActiveReports.Line Then
                     With CType(ctrl, DataDynamics.ActiveReports.Line)
                         If .Y1 <> .Y2 Then
-                            If (.Y2 - .Y1) < Me.Detail.Height Then
+                            If (.Y2 - .Y1) <> Me.Detail.Height Then
                                 .Y2 = Me.Detail.Height
                             Else
                                 Exit For
