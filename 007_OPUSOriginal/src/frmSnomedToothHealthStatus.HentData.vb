@@ -570,6 +570,7 @@ Partial Friend Class frmSnomedToothHealthStatus
                             On Error Resume Next
 
                             arrGrid(CInt(returnGrense), 3) = Svensk.SkapaPnr(CDate(Microsoft.VisualBasic.Compatibility.VB6.Format(rstPasienter.Fields("BirthDate").Value, "Short Date")), rstPasienter.Fields("PersonalNo").Value, True, True)
+                            On Error GoTo ErrorHandler
                         Case Else
                             arrGrid(CInt(returnGrense), 3) = sDate1.Replace(".", "") & IIf(S3 <> "", "-" & S3, "")
                     End Select
@@ -907,6 +908,7 @@ Partial Friend Class frmSnomedToothHealthStatus
             ' value, 6 formula text. "Y" in column 0 marks a heading row.
             gridSNOMEDStatistics(TabRad, 0) = CStr("Y")
             gridSNOMEDStatistics(TabRad, 1) = CStr(UpgradeSupport.LoadResString(4564) & ":")
+            TabRad = gridSNOMEDStatistics.AddRows(1)
             gridSNOMEDStatistics(TabRad, 1) = CStr(UpgradeSupport.LoadResString(4565)) 'Fremmøtte
             ' All four tooth counts summed, over completed patients. Example: 150 teeth over 30
             ' patients gives "5.0".
