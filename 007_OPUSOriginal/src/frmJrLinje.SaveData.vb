@@ -978,6 +978,7 @@ Partial Public Class frmJrLinje
                 ' material item. Rows with items are numbered in order starting at 1.
                 For Each gridRow As UltraGridRow In grdTTekst.Rows
                     materialItems = New ArrayList()
+                    materialColor = ""
                     materialAmount = ""
                     materialMeasurement = -1
                     For Each cell As UltraGridCell In gridRow.Cells
