@@ -2045,6 +2045,7 @@ Partial Public Class frmJrLinje
 
                 For Each row As UltraWinGrid.UltraGridRow In grdTTekst.Rows
                     materialItemsTextList = New ArrayList
+                    clr = ""
                     amt = ""
                     meas = -1
                     For Each cell As UltraWinGrid.UltraGridCell In row.Cells
