@@ -91,4 +91,33 @@ Public Class ReportFamilyTests
         Assert.Equal(1, rpt.Sections.Count)
     End Sub
 
+    ' Norway, orthodontics: the agreement's two reports print their unbound Detail once per text or instalment; only the
+    ' last pass may move on to the next (and only) record, or the diagnosis, the plan or the other instalments are lost
+    ' (rptKjOrtBehAvtale.Detail_Format, rptKjOrtBehAvtalCalc.Detail_Format).
+    <Fact>
+    Public Sub OrthodonticAgreementReportsPrintBothTextsAndEveryInstalment()
+        Dim agreement As New rptKjOrtBehAvtale()
+        agreement.strDiagnose = "Klasse II"
+        agreement.strBehPlan = "Aktiv plate"
+        agreement.Run()
+        Dim texts = PageTexts(agreement)
+        Assert.Contains("Klasse II", texts)
+        Assert.Contains("Aktiv plate", texts)
+
+        Dim dates = {New Date(2026, 2, 15), New Date(2026, 3, 15), New Date(2026, 4, 15)}.Select(Function(d) d.ToShortDateString()).ToArray()
+        Dim calc As New rptKjOrtBehAvtalCalc()
+        calc.TermList = New ArrayList(dates.Select(Function(d, n) New String() {CStr(n + 1), d, "1000"}).ToArray())
+        ' Its ReportStart prints the date in the program's date format (OpusApp's culture).
+        Dim app = OPUS.Global.OpusGlobal.Instance().App
+        Dim kept = app.RegSettingCultureInfo
+        app.RegSettingCultureInfo = Globalization.CultureInfo.CurrentCulture
+        Try
+            calc.Run()
+        Finally
+            app.RegSettingCultureInfo = kept
+        End Try
+        texts = PageTexts(calc)
+        Assert.All(dates, Sub(d) Assert.Contains(d, texts))
+    End Sub
+
 End Class
