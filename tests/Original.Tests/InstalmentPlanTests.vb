@@ -62,4 +62,28 @@ Public Class InstalmentPlanTests
         End Using
     End Sub
 
+    ' The orthodontic agreement's plan (frm_KjOrtBehAvtale.SettGrid2): an empty first-payment field is no first payment, so
+    ' no term of nothing but interest and fee is built before the equal ones.
+    <Fact>
+    Public Sub OrthodonticPlanWithoutAFirstPaymentSplitsTheAmountEqually()
+        Using f As New frm_KjOrtBehAvtale()
+            CallPrivate(f, "IniTDBGrid")
+            f.ds = New System.Data.DataSet()
+            f.ds.Tables.Add().Columns.AddRange({New System.Data.DataColumn("ID"), New System.Data.DataColumn("TerminID"), New System.Data.DataColumn("Date"), New System.Data.DataColumn("Amount")})
+            f.cboFDato.Value = New Date(2026, 1, 15)
+            f.RentesatsT.Text = "0"
+            f.TermingebyrT.Text = "50"
+            f.AntAvdragT.Text = "3"
+            f.AvdrHyppighetT.Text = "12"
+            f.MndForfDatoT.Text = "15"
+            f.tAvtBel.Text = "3000"
+            f.Honorar.Text = "3000"
+            f.TerminA.Text = "0"
+            f.Termin1.Text = ""
+            CallPrivate(f, "SettGrid2")
+
+            Assert.Equal({1000.0, 1000.0, 1000.0}, f.ds.Tables(0).Rows.Cast(Of System.Data.DataRow)().Select(Function(r) CDbl(r("Amount"))).ToArray())
+        End Using
+    End Sub
+
 End Class
