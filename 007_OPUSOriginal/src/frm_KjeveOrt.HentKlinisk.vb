@@ -22,6 +22,7 @@ Partial Friend Class frm_KjeveOrt
 		' unchanged and does not stop the load.
 		On Error Resume Next
 		
+		If rsKlinisk IsNot Nothing AndAlso (rsKlinisk.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsKlinisk.Close()
 		rsKlinisk = New ADODB.Recordset
 		rsKlinisk.Open("Select * From kjoKlinisk Where ID=" & ID, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 		' When no row has this ID, no control is touched and the form keeps whatever it showed
