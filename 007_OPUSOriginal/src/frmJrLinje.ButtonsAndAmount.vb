@@ -151,6 +151,7 @@ Partial Public Class frmJrLinje
                 frm_KjeveOrt.DefInstance.kode = GrpCode
                 frm_KjeveOrt.DefInstance.oID = 2 ' Forhåndslagring
                 frm_KjeveOrt.DefInstance.ShowDialog()
+                frm_KjeveOrt.DefInstance.Dispose()
                 frm_KjeveOrt.DefInstance = Nothing
                 If MainOpus.GLBLong > 0 Then
                     Lagre(0)
