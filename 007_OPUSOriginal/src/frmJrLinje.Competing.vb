@@ -5523,6 +5523,7 @@ Exit_Sub:
                 frm_KjeveOrt.DefInstance.kode = GrpCode
                 frm_KjeveOrt.DefInstance.oID = 2
                 frm_KjeveOrt.DefInstance.ShowDialog()
+                frm_KjeveOrt.DefInstance.Dispose()
                 frm_KjeveOrt.DefInstance = Nothing
                 If GLBLong > 0 Then
                     Lagre(0)
