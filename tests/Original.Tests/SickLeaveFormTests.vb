@@ -33,4 +33,19 @@ Public Class SickLeaveFormTests
         End Using
     End Sub
 
+    ' The printed page D2 ticks the answer to question 13.5 that the saved form holds, "No" as well as "Yes".
+    <Fact>
+    Public Sub PageD2TicksTheSavedAnswerTo13_5()
+        Dim t As New System.Data.DataTable()
+        t.Columns.Add("Field_13_5_1", GetType(Boolean))
+        t.Columns.Add("Field_13_5_2", GetType(Boolean))
+        t.Rows.Add(False, True)
+        Dim rpt As New rptNAV080704_2019D2()
+        rpt.DataSource = t
+        rpt.Run()
+        Dim box = Function(name As String) DirectCast(GetType(rptNAV080704_2019D2).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(rpt), DataDynamics.ActiveReports.CheckBox).Checked
+        Assert.False(box("chkField_13_5_1"))
+        Assert.True(box("chkField_13_5_2"))
+    End Sub
+
 End Class
