@@ -40,4 +40,14 @@ Public Class KjeveOrtFacadTests
         End Using
     End Sub
 
+    ' Releasing a mouse button on the form leaves its title as it is (frm_KjeveOrt_MouseUp).
+    <Fact>
+    Public Sub MouseUpOnTheFormKeepsItsTitle()
+        Using f As New frm_KjeveOrt()
+            f.Text = "Kjeveortopedi"
+            GetType(System.Windows.Forms.Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 10, 10, 0)})
+            Assert.Equal("Kjeveortopedi", f.Text)
+        End Using
+    End Sub
+
 End Class
