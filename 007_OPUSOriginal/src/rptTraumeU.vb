@@ -1516,7 +1516,7 @@ Public Class rptTraumeU
           Next
           ' Set only for blocks whose first tooth is filled; empty blocks keep the default layout
           ' action.
-          Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+          Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
         End If
       End With
       i = i + 6
@@ -1602,7 +1602,7 @@ Public Class rptTraumeU
             If i = 42 Then Rontgen1.Text = .txtRontgen.Item(7).Text
 
           Next
-          Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+          Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
         End If
       End With
       i = i + 6
