@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports OPUS.Original
 Imports Xunit
 
@@ -17,5 +18,40 @@ Public Class TraumaFormTests
             Assert.Equal("11", f.dTann(2).Text)
         End Using
     End Sub
+
+    ' The printed trauma diagnosis chart (rptTraumeD, an unbound one-record report) shows every filled free-text
+    ' section, each in its own pass of the detail, not only the first.
+    <Fact>
+    Public Sub PrintedDiagnosisChartShowsEveryFilledTextSection()
+        Dim rpt As New rptTraumeD()
+        rpt.strPresent = "Falt fra sykkel"
+        rpt.strNote = "Kontroll om en uke"
+        rpt.Run()
+        Dim texts = ReportTexts(rpt)
+        Assert.Contains("Falt fra sykkel", texts)
+        Assert.Contains("Kontroll om en uke", texts)
+    End Sub
+
+    ' Its twin, the printed trauma treatment chart (rptTraumeU), prints every examination block of frm_TraumeU whose
+    ' first tooth is filled.
+    <Fact>
+    Public Sub PrintedTreatmentChartShowsEveryFilledExaminationBlock()
+        Dim f As frm_TraumeU = frm_TraumeU.DefInstance
+        Try
+            f.Tann(0).Text = "11"
+            f.Tann(6).Text = "21"
+            Dim rpt As New rptTraumeU()
+            rpt.Run()
+            Dim texts = ReportTexts(rpt)
+            Assert.Contains("11", texts)
+            Assert.Contains("21", texts)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function ReportTexts(ByVal rpt As DataDynamics.ActiveReports.ActiveReport) As String()
+        Return rpt.Document.Pages.Cast(Of DataDynamics.ActiveReports.Document.Page)().SelectMany(Function(p) p.Texts).Select(Function(t) t.Text).ToArray()
+    End Function
 
 End Class
