@@ -154,9 +154,9 @@ Partial Public Module modFaktura
                 lngPos = lngPos - 5
             Loop
 
-            ' This is always true after the loop. Mid with lngPos + 4 picks up the leading
-            ' characters that are left, so "12" at -2 gives "12 34567 89012".
-            If lngPos < 1 Then
+            ' Mid with lngPos + 4 picks up the leading characters that are left, so "12" at -2
+            ' gives "12 34567 89012". At -4 none are left.
+            If lngPos > -4 Then
                 If strFI = "" Then
                     strFI = Mid(str1, 1, lngPos + 4)
                 Else : strFI = Mid(str1, 1, lngPos + 4) & " " & strFI
