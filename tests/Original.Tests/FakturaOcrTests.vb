@@ -21,4 +21,12 @@ Public Class FakturaOcrTests
         Assert.Equal("79927398713", modFaktura.AddNOCRCheckDigit("7992739871"))
     End Sub
 
+    ' The Danish payment line (modFaktura.MakeDKOCR, used by PrintDPurring): OCRID "12345", invoice number 42, giro
+    ' "1234 5678". Type 71 takes a 15-digit reference, type 75 a 16-digit one, each ending in its MOD10 digit.
+    <Fact>
+    Public Sub DanishPaymentLineHasTheReferenceLengthOfItsType()
+        Assert.Equal("+71< 123450000000421+12345678<", modFaktura.MakeDKOCR("12345", "42", "1234 5678", "", OPUS.Main.InvoiceDesignType.OpusDK71))
+        Assert.Equal("+75< 1234500000000427+12345678<", modFaktura.MakeDKOCR("12345", "42", "1234 5678", "", OPUS.Main.InvoiceDesignType.OpusDK75))
+    End Sub
+
 End Class
