@@ -372,7 +372,14 @@ Partial Module modAutoReader
 
             Dim objForm As New frmPrintPreview(objrpt, objrpt.Document.Name, objPrinter)
 
-            objForm.ShowDialog()
+            Try
+                objForm.ShowDialog()
+            Finally
+                objForm.Dispose()
+                objrpt.Dispose()
+                Dim printerDisposable As IDisposable = TryCast(CObj(objPrinter), IDisposable)
+                If printerDisposable IsNot Nothing Then printerDisposable.Dispose()
+            End Try
         End If
 
         objHeaders = Nothing
