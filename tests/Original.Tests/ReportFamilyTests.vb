@@ -78,6 +78,30 @@ Public Class ReportFamilyTests
         End Using
     End Sub
 
+    ' The price list (a grid on the form frmPrintPrisListe) printed through rptTDH: every row prints, and the category
+    ' column shows each category once (rptTDH.FetchData).
+    <Fact>
+    Public Sub PriceListPrintsEveryRowWithEachCategoryOnce()
+        Dim table As New System.Data.DataTable()
+        table.Columns.Add("Kategori", GetType(String))
+        table.Columns.Add("Behandling", GetType(String))
+        table.Rows.Add("Fyllning", "Amalgam")
+        table.Rows.Add("Fyllning", "Komposit")
+        table.Rows.Add("Krona", "Guldkrona")
+        Using form As New System.Windows.Forms.Form() With {.Name = "frmPrintPrisListe"}
+            Dim grid As New C1.Win.C1TrueDBGrid.C1TrueDBGrid()
+            form.Controls.Add(grid)
+            grid.DataSource = table
+            form.CreateControl()
+            Dim rpt As New rptTDH()
+            rpt.Grid = grid
+            rpt.Run()
+            Dim texts = PageTexts(rpt)
+            Assert.Equal({"Amalgam", "Komposit", "Guldkrona"}, texts.Where(Function(t) {"Amalgam", "Komposit", "Guldkrona"}.Contains(t)).ToArray())
+            Assert.Equal({"Fyllning", "Krona"}, texts.Where(Function(t) t = "Fyllning" OrElse t = "Krona").ToArray())
+        End Using
+    End Sub
+
     ' Norway: the blank work-injury claim NAV 13-00.08 (Service.PrintIA130008) is laid out by its designer parts: the
     ' form's texts print at their places and its yes/no ticks stay hidden until the claim's answers show one.
     <Fact>
