@@ -102,6 +102,15 @@ Public Class ReportFamilyTests
         End Using
     End Sub
 
+    ' The label sheet (frm_RptJourLabel): one page of journal labels prints its five rows, a label on the left and one on
+    ' the right of each (rptJourLabel.Detail_Format).
+    <Fact>
+    Public Sub LabelSheetPrintsEveryRowOfItsPage()
+        Dim rpt As New rptJourLabel(1, "Kontroll", 1)
+        rpt.Run()
+        Assert.Equal(10, PageTexts(rpt).Count(Function(t) t = "Tekst   : Kontroll"))
+    End Sub
+
     ' Norway: the blank work-injury claim NAV 13-00.08 (Service.PrintIA130008) is laid out by its designer parts: the
     ' form's texts print at their places and its yes/no ticks stay hidden until the claim's answers show one.
     <Fact>
