@@ -824,6 +824,11 @@ Public Class rptDFaktura
         rs = Nothing
     End Sub
 
+    Private Sub rptDFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     Public Sub rptDFaktura_ReportStart(sender As Object, e As EventArgs) Handles MyBase.ReportStart
         Dim strSQL As String = ""
         ' This local shadows the class-level rs, so the report's row source is always addressed as
