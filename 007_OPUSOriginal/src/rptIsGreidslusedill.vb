@@ -19,6 +19,11 @@ Public Class rptIsGreidslusedill
 
     End Sub
 
+    Private Sub rptIsFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     Private Sub rptIsFaktura_ReportStart(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 
         rs = New ADODB.Recordset
