@@ -53,6 +53,11 @@ Public Class rptSDelfaktura
         bMainInvoice = False
     End Sub
 
+    Private Sub rptSDelfaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     ''' <summary>
     ''' Sets up the data before any section formats. The Journal row decides whether the invoice is
     ''' written off, and the Betaling rows drive the detail lines.
