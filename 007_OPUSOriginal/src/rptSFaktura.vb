@@ -62,6 +62,11 @@ Partial Public Class rptSFaktura
 
        End Sub
 
+       Private Sub rptSFaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+           If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+           rs = Nothing
+       End Sub
+
        Private Sub rptSFaktura_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart
 
 
