@@ -265,8 +265,8 @@ Public Class rptSDelfaktura_KI
             subrapport.artxtKronor.Text = Left(Format(FaktSum, "#,##0.00"), Len(Format(FaktSum, "#,##0.00")) - 3)
             subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(FaktSum, "#,##0.00"), 2)
         Else
-            subrapport.artxtKronor.Text = -1 * AKontoBelop
-            subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(0, "#,##0.00"), 2)
+            subrapport.artxtKronor.Text = Left(Format(-1 * AKontoBelop, "#,##0.00"), Len(Format(-1 * AKontoBelop, "#,##0.00")) - 3)
+            subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
             subrapport.artxtInvoicenumber.Visible = False
             subrapport.arlblInvoicenumber.Visible = False
             lblInvoiceNumber.Visible = False
