@@ -163,9 +163,9 @@ Partial Public Class rptFiKelaSV126_1015
                 End If
                 txtTextUs1.Text = CStr(IkkeNull(rsXRay.Fields("Tann").Value))
                 If IsDBNull(rsXRay.Fields("UtskTekst").Value) Then
-                    txtTextUs1.Text = rsXRay.Fields("Tekst").Value
+                    txtTextUs1.Text = Trim(txtTextUs1.Text & " " & rsXRay.Fields("Tekst").Value)
                 Else
-                    txtTextUs1.Text = rsXRay.Fields("UtskTekst").Value
+                    txtTextUs1.Text = Trim(txtTextUs1.Text & " " & rsXRay.Fields("UtskTekst").Value)
                 End If
                 txtMeasureUS1.Text = CStr(IkkeNull(rsXRay.Fields("TakstIDText").Value))
                 txtUSCost1.Text = VB6.Format(IkkeNullTall(rsXRay.Fields("Hon").Value), "Standard")
@@ -181,9 +181,9 @@ Partial Public Class rptFiKelaSV126_1015
                 End If
                 txtTextUs2.Text = CStr(IkkeNull(rsXRay.Fields("Tann").Value))
                 If IsDBNull(rsXRay.Fields("UtskTekst").Value) Then
-                    txtTextUs2.Text = rsXRay.Fields("Tekst").Value
+                    txtTextUs2.Text = Trim(txtTextUs2.Text & " " & rsXRay.Fields("Tekst").Value)
                 Else
-                    txtTextUs2.Text = rsXRay.Fields("UtskTekst").Value
+                    txtTextUs2.Text = Trim(txtTextUs2.Text & " " & rsXRay.Fields("UtskTekst").Value)
                 End If
                 txtMeasureUS2.Text = CStr(IkkeNull(rsXRay.Fields("TakstIDText").Value))
                 txtUSCost2.Text = VB6.Format(IkkeNullTall(rsXRay.Fields("Hon").Value), "Standard")
