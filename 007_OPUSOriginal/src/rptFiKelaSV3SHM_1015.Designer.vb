@@ -1464,8 +1464,8 @@ Partial Public Class rptFiKelaSV3SHM_1015
         Me.PageSettings.Margins.Left = 0.0!
         Me.PageSettings.Margins.Right = 0.003472222!
         Me.PageSettings.Margins.Top = 0.00388889!
-        Me.PageSettings.PaperHeight = 11.0!
-        Me.PageSettings.PaperWidth = 8.5!
+        Me.PageSettings.PaperHeight = 11.69291!
+        Me.PageSettings.PaperWidth = 8.267716!
         Me.PrintWidth = 7.874016!
         Me.Sections.Add(Me.Detail)
         Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-style: normal; text-decoration: none; font-we" & _
