@@ -126,6 +126,10 @@ Public Class rptIsMinikvittering
                 End If
                 rs.MoveNext()
             Loop
+            If bDelbet Or bBetFakt Then
+                TotalSum = TotalSum * -1
+                TkSum = TkSum * -1
+            End If
             If WkrPrint.KjOrt Then
                 lblTannbehandling.Text = LoadResString(9072)
             Else
@@ -133,7 +137,7 @@ Public Class rptIsMinikvittering
             End If
 
             If bBetFakt Then
-                dArvode.Text = Format(TotalSum * -1, "#,##0.00")
+                dArvode.Text = Format(TotalSum, "#,##0.00")
             Else
                 dArvode.Text = Format(TotalSum, "#,##0.00")
             End If
@@ -141,7 +145,7 @@ Public Class rptIsMinikvittering
             ' Only a part payment takes the total from the summed rows; the other cases show the
             ' journal row's Hon from ReportStart, negated.
             If bDelbet Then
-                lblPatAvg.Text = Format(TotalSum * -1, "#,##0.00")
+                lblPatAvg.Text = Format(TotalSum, "#,##0.00")
             ElseIf bBetFakt Then
                 lblPatAvg.Text = Format(Kvittoarvode * -1, "#,##0.00")
             Else
