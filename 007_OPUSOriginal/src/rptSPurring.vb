@@ -829,6 +829,7 @@ Friend Class rptSPurring
     ' FaktSum is shared module state and is added to in Detail_Format, so it must be zeroed here
     ' or a second reminder would carry the previous total.
     modFaktura.FaktSum = 0
+    RptEnd = False
   End Sub
 
   ''' <summary>
@@ -891,6 +892,8 @@ Friend Class rptSPurring
         '****Summera totalbelopp - börjar******************************************************
       ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
         DBelop.Text = Format(rs.Fields("FaktHon").Value, "#,##0.00")
+      Else
+        DBelop.Text = ""
       End If
       If Not IsDBNull(rs.Fields("Hon").Value) Then
         FaktSum = FaktSum + rs.Fields("Hon").Value
@@ -899,7 +902,7 @@ Friend Class rptSPurring
       End If
       '****Summera totalbelopp - slutar******************************************************
       rs.MoveNext()
-      LayoutAction = LayoutAction.MoveLayout Or LayoutAction.NextRecord
+      LayoutAction = LayoutAction.MoveLayout Or LayoutAction.PrintSection
     ElseIf Not RptEnd Then
       DDato.Text = Format(Now, "Short Date")
       DBesk.Text = objReminderItem.JournalText
