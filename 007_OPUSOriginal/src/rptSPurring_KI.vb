@@ -659,6 +659,7 @@ Friend Class rptSPurring_KI
         ' FaktSum is only accumulated in Detail_Format and is read by the giro slips. It must be
         ' zeroed here before the first row is formatted.
         FaktSum = 0
+        RptEnd = False
     End Sub
 
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
@@ -688,9 +689,9 @@ Friend Class rptSPurring_KI
 
             'Move to the next record
             rs.MoveNext()
-            ' The rows come from rs rather than a bound data source, so advancing the report is
-            ' done by hand with NextRecord after each MoveNext.
-            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+            ' The rows come from rs rather than a bound data source, so the report stays on its
+            ' one record and each pass reads the row after MoveNext; the fee line takes NextRecord.
+            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
         ElseIf Not RptEnd Then
             DDato.Text = Format(Now, "Short Date")
             DBesk.Text = objReminderItem.JournalText
