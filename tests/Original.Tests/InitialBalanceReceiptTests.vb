@@ -64,4 +64,40 @@ Public Class InitialBalanceReceiptTests
         Assert.Equal("0.00", rpt.lblFKArvode.Text)
         Assert.Equal("700.00", rpt.lblPatAvg.Text)
     End Sub
+
+    <Fact>
+    Public Sub IcelandicSummedReceiptOfAPartPaymentTakesTheInsurersShareOff()
+        ' PrintKvitteringIs's and PrintMiniKvitteringIs's reports, unspecified, for a part payment: its journal row
+        ' (Hon -1000, the insurer's share FKHon -400, stored negative) sums to one line, then the share line.
+        Dim t As New DataTable()
+        For Each c In {"Hon", "FKHon", "FKHon1"}
+            t.Columns.Add(c, GetType(Double))
+        Next
+        t.Rows.Add(-1000, -400, DBNull.Value)
+        Dim lines = Function(rpt As DataDynamics.ActiveReports.ActiveReport, arvode As Func(Of String), total As Func(Of String)) As String()
+                        Dim rs As New ADODB.Recordset
+                        rs.GetType().GetMethod("OpenFromTable", Flags).Invoke(rs, {t, Nothing, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockBatchOptimistic, ""})
+                        rpt.GetType().GetField("rs", Flags).SetValue(rpt, rs)
+                        rpt.GetType().GetField("bDelbet", Flags).SetValue(rpt, True)
+                        Dim texts As New List(Of String)
+                        Dim saved = Thread.CurrentThread.CurrentCulture
+                        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+                        Try
+                            For i = 1 To 2
+                                rpt.GetType().GetMethod("Detail_Format", Flags).Invoke(rpt, {rpt, EventArgs.Empty})
+                                texts.Add(arvode())
+                                texts.Add(total())
+                            Next
+                        Finally
+                            Thread.CurrentThread.CurrentCulture = saved
+                        End Try
+                        Return texts.ToArray()
+                    End Function
+        ' The paid 1000 and the share -400 as lines, the patient's 600 as the total.
+        Dim full As New rptIsKvittering With {.Spes = False}
+        Assert.Equal({"1,000.00", "1,000.00", "-400.00", "600.00"}, lines(full, Function() full.dArvode.Text, Function() full.lblPatAvg.Text))
+        Dim mini As New rptIsMinikvittering
+        mini.SetSpes(False)
+        Assert.Equal({"1,000.00", "1,000.00", "-400.00", "600.00"}, lines(mini, Function() mini.dArvode.Text, Function() mini.lblPatAvg.Text))
+    End Sub
 End Class
