@@ -29,4 +29,26 @@ Public Class FakturaOcrTests
         Assert.Equal("+75< 1234500000000427+12345678<", modFaktura.MakeDKOCR("12345", "42", "1234 5678", "", OPUS.Main.InvoiceDesignType.OpusDK75))
     End Sub
 
+    ' The plain (no OCR) giro slip of an on-account invoice, as rptDelFaktura's last page fills it (PageFooter_Format): the
+    ' amount 150.25 is split into kroner and øre as for an invoice.
+    <Fact>
+    Public Sub OnAccountSlipSplitsItsAmountIntoKronerAndOre()
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim savedId = modFaktura.prnFaktId, savedAKonto = modFaktura.AKontoBelop
+        Dim saved = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+            modFaktura.prnFaktId = -7
+            modFaktura.AKontoBelop = -150.25
+            Dim rpt As New rptDelFaktura
+            rpt.GetType().GetField("bRptEnd", flags).SetValue(rpt, True)
+            rpt.GetType().GetMethod("PageFooter_Format", flags).Invoke(rpt, {rpt, EventArgs.Empty})
+            Assert.Equal({"150", "25", "150.25"}, {rpt.GBelop2.Text, rpt.gOre2.Text, rpt.GBelop1.Text})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+            modFaktura.prnFaktId = savedId
+            modFaktura.AKontoBelop = savedAKonto
+        End Try
+    End Sub
+
 End Class
