@@ -5,7 +5,7 @@ Imports System.Threading
 Imports OPUS.Original
 Imports Xunit
 
-' The initial balance saved (Balanse.Lagre's journal line) and the Swedish receipt of a payment.
+' The initial balance saved (Balanse.Lagre's journal line) and the receipts of a payment.
 Public Class InitialBalanceReceiptTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -99,5 +99,31 @@ Public Class InitialBalanceReceiptTests
         Dim mini As New rptIsMinikvittering
         mini.SetSpes(False)
         Assert.Equal({"1,000.00", "1,000.00", "-400.00", "600.00"}, lines(mini, Function() mini.dArvode.Text, Function() mini.lblPatAvg.Text))
+    End Sub
+
+    <Fact>
+    Public Sub MiniReceiptSummaryCountsALineWithoutFeeAsNothing()
+        ' The Norwegian mini receipt, unspecified: a line of 100 at 25% VAT, then a line with no fee. The second line
+        ' adds nothing to the total or to the VAT summary.
+        Dim t As New DataTable()
+        For Each c In {"Hon", "MvaSats", "FKHon", "FKHon1"}
+            t.Columns.Add(c, GetType(Double))
+        Next
+        t.Rows.Add(100, 25, DBNull.Value, DBNull.Value)
+        t.Rows.Add(DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value)
+        Dim rs As New ADODB.Recordset
+        rs.GetType().GetMethod("OpenFromTable", Flags).Invoke(rs, {t, Nothing, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockBatchOptimistic, ""})
+        Dim rpt As New rptMinikvittering
+        rpt.GetType().GetField("rs", Flags).SetValue(rpt, rs)
+        Dim saved = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Try
+            rpt.GetType().GetMethod("Detail_Format", Flags).Invoke(rpt, {rpt, EventArgs.Empty})
+            Assert.Equal("125.00", rpt.dArvode.Text)
+        Finally
+            Thread.CurrentThread.CurrentCulture = saved
+        End Try
+        Dim summary = rpt.GetType().GetField("_vatSummary", Flags).GetValue(rpt)
+        Assert.Equal(100.0, CDbl(summary.GetType().GetProperty("Amount25").GetValue(summary)))
     End Sub
 End Class
