@@ -355,9 +355,9 @@ Partial Class InngGiro2
 
             If Not Rs.EOF Then
                 ' Due dates cannot be changed at reminder status 3 or 4; only a warning is shown.
-                If Rs.Fields("PurreStatus").Value = 3 Then
+                If DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value) = 3 Then
                     UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
-                ElseIf Rs.Fields("PurreStatus").Value = 4 Then
+                ElseIf DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value) = 4 Then
                     UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
                 Else
                     ' The dialog returns its result through dtmForFall and bCancel on this form,
