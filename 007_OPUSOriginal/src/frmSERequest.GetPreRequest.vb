@@ -237,7 +237,12 @@ Partial Friend Class frmSERequest
         Else   'Fylla formulär med data
             rstemp = New ADODB.Recordset
             lstrSQL = "SELECT * FROM SEPrerequest WHERE SEPrerequestID = " & lngPRID
+            Err.Clear()
             rstemp.Open(lstrSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+            If Err.Number <> 0 Then
+                rstemp = Nothing
+                Exit Sub
+            End If
 
             If Not rstemp.EOF Then
 
