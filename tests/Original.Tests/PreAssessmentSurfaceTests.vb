@@ -25,4 +25,19 @@ Public Class PreAssessmentSurfaceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EarlierCareWhoseQueryCannotOpenIsLeftEmpty()
+        ' No database here, as on a lost connection: neither the journal query of a new request (GetToothInfo) nor the
+        ' saved request's query (GetPreRequest) opens, and the reading stops instead of looping for ever.
+        Using f As New frmSERequest()
+            Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+            For Each read As Action In {Sub() GetType(frmSERequest).GetMethod("GetToothInfo", flags).Invoke(f, Nothing),
+                                        Sub() GetType(frmSERequest).GetMethod("GetPreRequest", flags).Invoke(f, New Object() {7})}
+                Dim t As New Threading.Thread(Sub() read()) With {.IsBackground = True}
+                t.Start()
+                Assert.True(t.Join(TimeSpan.FromSeconds(30)))
+            Next
+        End Using
+    End Sub
+
 End Class
