@@ -2045,6 +2045,7 @@ Partial Public Class frmJrLinje
 
                 For Each row As UltraWinGrid.UltraGridRow In grdTTekst.Rows
                     materialItemsTextList = New ArrayList
+                    clr = ""
                     amt = ""
                     meas = -1
                     For Each cell As UltraWinGrid.UltraGridCell In row.Cells
@@ -5522,6 +5523,7 @@ Exit_Sub:
                 frm_KjeveOrt.DefInstance.kode = GrpCode
                 frm_KjeveOrt.DefInstance.oID = 2
                 frm_KjeveOrt.DefInstance.ShowDialog()
+                frm_KjeveOrt.DefInstance.Dispose()
                 frm_KjeveOrt.DefInstance = Nothing
                 If GLBLong > 0 Then
                     Lagre(0)

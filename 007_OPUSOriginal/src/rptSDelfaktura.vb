@@ -53,6 +53,11 @@ Public Class rptSDelfaktura
         bMainInvoice = False
     End Sub
 
+    Private Sub rptSDelfaktura_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        rs = Nothing
+    End Sub
+
     ''' <summary>
     ''' Sets up the data before any section formats. The Journal row decides whether the invoice is
     ''' written off, and the Betaling rows drive the detail lines.
@@ -294,8 +299,8 @@ Public Class rptSDelfaktura
             Plusgiro.artxtKronor.Text = Left(Format(FaktSum, "#,##0.00"), Len(Format(FaktSum, "#,##0.00")) - 3)
             Plusgiro.artxtOre.Text = Right(Format(FaktSum, "#,##0.00"), 2)
         Else
-            Plusgiro.artxtKronor.Text = -1 * AKontoBelop
-            Plusgiro.artxtOre.Text = Right(Format(0, "#,##0.00"), 2)
+            Plusgiro.artxtKronor.Text = Left(Format(-1 * AKontoBelop, "#,##0.00"), Len(Format(-1 * AKontoBelop, "#,##0.00")) - 3)
+            Plusgiro.artxtOre.Text = Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
             Plusgiro.artxtInvoicenumber.Visible = False
             Plusgiro.arlblInvoicenumber.Visible = False
             lblFakturanr.Visible = False

@@ -151,6 +151,10 @@ Public Class rptSDelfaktura_KI
         FaktSum = 0
     End Sub
 
+    Private Sub rptSDelfaktura_ReportEnd(ByVal sender As Object, ByVal eArgs As System.EventArgs) Handles MyBase.ReportEnd
+        If rs IsNot Nothing AndAlso rs.State <> 0 Then rs.Close()
+    End Sub
+
     Private Sub Detail1_Format(ByVal sender As System.Object, ByVal eArgs As System.EventArgs) Handles Detail1.Format
         If Not rs.EOF Then
             If dTap <> 0 Then
@@ -261,8 +265,8 @@ Public Class rptSDelfaktura_KI
             subrapport.artxtKronor.Text = Left(Format(FaktSum, "#,##0.00"), Len(Format(FaktSum, "#,##0.00")) - 3)
             subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(FaktSum, "#,##0.00"), 2)
         Else
-            subrapport.artxtKronor.Text = -1 * AKontoBelop
-            subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(0, "#,##0.00"), 2)
+            subrapport.artxtKronor.Text = Left(Format(-1 * AKontoBelop, "#,##0.00"), Len(Format(-1 * AKontoBelop, "#,##0.00")) - 3)
+            subrapport.artxtOre.Text = Microsoft.VisualBasic.Right(Format(-1 * AKontoBelop, "#,##0.00"), 2)
             subrapport.artxtInvoicenumber.Visible = False
             subrapport.arlblInvoicenumber.Visible = False
             lblInvoiceNumber.Visible = False

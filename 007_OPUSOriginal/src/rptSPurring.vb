@@ -797,6 +797,10 @@ Friend Class rptSPurring
     rs = Nothing
   End Sub
 
+  Private Sub rptSPurring_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+    ActiveReport_QueryClose(0, 0)
+  End Sub
+
 
   Private Sub rptSPurring_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
     ' In internal mode the rich-text contact block and logo are shown and the C1 to C8 labels are
@@ -825,6 +829,7 @@ Friend Class rptSPurring
     ' FaktSum is shared module state and is added to in Detail_Format, so it must be zeroed here
     ' or a second reminder would carry the previous total.
     modFaktura.FaktSum = 0
+    RptEnd = False
   End Sub
 
   ''' <summary>
@@ -887,16 +892,17 @@ Friend Class rptSPurring
         '****Summera totalbelopp - börjar******************************************************
       ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
         DBelop.Text = Format(rs.Fields("FaktHon").Value, "#,##0.00")
+      Else
+        DBelop.Text = ""
       End If
       If Not IsDBNull(rs.Fields("Hon").Value) Then
         FaktSum = FaktSum + rs.Fields("Hon").Value
-      End If
-      If Not IsDBNull(rs.Fields("FaktHon").Value) Then
+      ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
         FaktSum = FaktSum + rs.Fields("FaktHon").Value
       End If
       '****Summera totalbelopp - slutar******************************************************
       rs.MoveNext()
-      LayoutAction = LayoutAction.MoveLayout Or LayoutAction.NextRecord
+      LayoutAction = LayoutAction.MoveLayout Or LayoutAction.PrintSection
     ElseIf Not RptEnd Then
       DDato.Text = Format(Now, "Short Date")
       DBesk.Text = objReminderItem.JournalText

@@ -641,6 +641,10 @@ Friend Class rptSPurring_KI
 
     End Sub
 
+    Private Sub rptSPurring_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportEnd
+        ActiveReport_QueryClose(0, 0)
+    End Sub
+
     Private Sub rptSPurring_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
 
         rs = New ADODB.Recordset
@@ -655,6 +659,7 @@ Friend Class rptSPurring_KI
         ' FaktSum is only accumulated in Detail_Format and is read by the giro slips. It must be
         ' zeroed here before the first row is formatted.
         FaktSum = 0
+        RptEnd = False
     End Sub
 
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
@@ -672,21 +677,21 @@ Friend Class rptSPurring_KI
                 DBelop.Text = Format(rs.Fields("Hon").Value, "#,##0.00")
             ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
                 DBelop.Text = Format(rs.Fields("FaktHon").Value, "#,##0.00")
+            Else
+                DBelop.Text = ""
             End If
-            ' The sum adds Hon and FaktHon independently whenever each is non-null. The amount
-            ' shown above prefers Hon and falls back to FaktHon.
+            ' The sum, like the amount shown above, prefers Hon and falls back to FaktHon.
             If Not IsDBNull(rs.Fields("Hon").Value) Then
                 FaktSum = FaktSum + rs.Fields("Hon").Value
-            End If
-            If Not IsDBNull(rs.Fields("FaktHon").Value) Then
+            ElseIf Not IsDBNull(rs.Fields("FaktHon").Value) Then
                 FaktSum = FaktSum + rs.Fields("FaktHon").Value
             End If
 
             'Move to the next record
             rs.MoveNext()
-            ' The rows come from rs rather than a bound data source, so advancing the report is
-            ' done by hand with NextRecord after each MoveNext.
-            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+            ' The rows come from rs rather than a bound data source, so the report stays on its
+            ' one record and each pass reads the row after MoveNext; the fee line takes NextRecord.
+            Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
         ElseIf Not RptEnd Then
             DDato.Text = Format(Now, "Short Date")
             DBesk.Text = objReminderItem.JournalText
