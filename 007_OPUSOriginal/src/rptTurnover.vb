@@ -726,6 +726,7 @@ Public Class rptTurnover
                 txtFooter.OutputFormat = "0.00"
                 txtFooter.Border.Style = DataDynamics.ActiveReports.BorderLineStyle.Solid
                 txtFooter.Alignment = DataDynamics.ActiveReports.TextAlignment.Center
+                txtFooter.Tag = Me._grid.Splits(0).DisplayColumns(Integer.Parse(CStr(Me._textBoxes0(i).Tag))).DataColumn.DataField
                 txtFooter.BackColor = Drawing.Color.Yellow
 
                 Dim column As C1.Win.C1TrueDBGrid.C1DataColumn
