@@ -17,6 +17,7 @@ Partial Public Class rpt_TSkjema
 
 		' When no TSkjema row matches, no tooth image is set at all.
 		If accRs.EOF Then
+			accRs.Close()
 			Exit Sub
 		End If
 
@@ -88,12 +89,14 @@ Partial Public Class rpt_TSkjema
 		Else
 			Me.Tann2_4.Image = LoadResPicture(171, 0)
 		End If
+		accRs.Close()
 		Exit Sub
 
 ' Any failure ends the method silently, so teeth after the failing position keep whatever image
 ' they had before.
 errHandler: 
 		Err.Clear()
+		If accRs.State = ADODB.ObjectStateEnum.adStateOpen Then accRs.Close()
 	End Sub
 
 	Private Sub Translate()
@@ -309,6 +312,7 @@ errHandler:
         Dim strSQL As String
         ' PID must be read here, because the next line replaces rsTemp with the journal query.
         strSQL = "SELECT BID, RID FROM Journal WHERE Kode = " & 32100 & " AND PID = " & rsTemp.Fields("PID").Value & " AND RefTBID = " & TSkjemaID
+        rsTemp.Close()
         rsTemp = New ADODB.Recordset()
         rsTemp.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -321,6 +325,7 @@ errHandler:
         End If
 
         'Leser inn data
+        rsTemp.Close()
         rsTemp = New ADODB.Recordset()
         ' The form row is opened again because rsTemp now holds the journal result, and optValg
         ' and the text fields are read from it below.
@@ -374,6 +379,7 @@ errHandler:
             txtPasTel.Text = ""
             txtPasTelMobile.Text = ""
         End If
+        rsTemp.Close()
 
     End Sub
 
@@ -424,10 +430,10 @@ errHandler:
             intCount = intCount + 1
 
             If GopPrint Then
-                ' Only the last pass, when intCount reaches 5, adds PrintSection to the layout
+                ' Only the last pass, when intCount reaches 5, adds NextRecord to the layout
                 ' action.
                 If intCount < 5 Then
-                    Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                    Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                 Else
                     Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
                 End If
