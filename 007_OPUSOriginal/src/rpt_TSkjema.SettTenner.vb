@@ -12,6 +12,7 @@ Partial Public Class rpt_TSkjema
         ' call runs last, while a marker moved by any earlier row stays moved. An empty result
         ' leaves the whole form as designed.
         RS.Open("Select * From TJournal Where SkjemaID=" & TSkjemaID & " Order By Tann", UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        Try
         Do While RS.EOF = False
             ' Only the 32 numbers 11–18, 21–28, 31–38 and 41–48 have controls. Any other tooth
             ' number matches no Case, and its row is skipped without error. CInt throws on a Null
@@ -195,6 +196,9 @@ Partial Public Class rpt_TSkjema
             ' Without this step the loop never reaches EOF and repeats the same row.
             RS.MoveNext()
         Loop
+        Finally
+            RS.Close()
+        End Try
 
     End Sub
 
