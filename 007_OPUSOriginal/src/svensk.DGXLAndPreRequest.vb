@@ -605,6 +605,7 @@ ErrorHandler:
         Dim regkey As Microsoft.Win32.RegistryKey
         regkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\EvlevanLT.exe", False)
         s = regkey.GetValue("Path", "")
+        regkey.Close()
 
         On Error GoTo ErrHandler
         If s = "" Then
