@@ -387,6 +387,7 @@ Public Class DBAutoRead
         End If
 
         If Not blnFound Then
+            rsFound.Close()
             Select Case FileType
 
 
@@ -937,7 +938,7 @@ ErrorHandler:
                                 If rsBetaling.Fields("RestBel").Value >= rsData.Fields("Hon").Value Then
                                     rsBetaling.Fields("RestBel").Value = rsBetaling.Fields("RestBel").Value - rsData.Fields("Hon").Value
                                 End If
-                                If rsBetaling.Fields("RestBel").Value <= 0 Then
+                                If rsBetaling.Fields("RestBel").Value > 0 Then
                                     rsBetaling.Fields("Betalt").Value = 0
                                 End If
                             Else
@@ -1021,7 +1022,7 @@ ErrorHandler:
                                 If rsBetaling.Fields("RestBel").Value >= rsData.Fields("Hon").Value Then
                                     rsBetaling.Fields("RestBel").Value = rsBetaling.Fields("RestBel").Value - rsData.Fields("Hon").Value
                                 End If
-                                If rsBetaling.Fields("RestBel").Value <= 0 Then
+                                If rsBetaling.Fields("RestBel").Value > 0 Then
                                     rsBetaling.Fields("Betalt").Value = 0
                                 End If
                                 rsBetaling.Update()
@@ -1186,6 +1187,8 @@ ErrorHandler:
                 rsIdent.Close()
                 rsIdent = Nothing
                 AdoCon.CommitTrans()
+                AdoCon.Close()
+                AdoCon = Nothing
 
                 If OpusLang = 2 Then
                     ' OpusLang 2 copies the original's DKdanmarkJournal rows to the reversal
@@ -1234,6 +1237,8 @@ ErrorHandler:
             If IkkeNullTall(rsData.Fields("DgPurr1TilPurr2").Value) > 0 Then DgPurr1TilPurr2 = rsData.Fields("DgPurr1TilPurr2").Value
             If IkkeNullTall(rsData.Fields("DgTilInkasso").Value) > 0 Then DgTilInkasso = rsData.Fields("DgTilInkasso").Value
         End If
+        rsData.Close()
+        rsData = Nothing
 
     End Sub
 
@@ -1349,6 +1354,16 @@ ErrorHandler:
                     ' setting it to 0, so that branch runs once per record. In the split branch,
                     ' each pass must lower it by what it posted.
                     While Not dblDepositAmount = 0
+                        lngCodeY = 0
+                        intNoX = 0
+                        lngBetID = 0
+                        lngPID = 0
+                        lngBID = 0
+                        lngRID = 0
+                        dblBel = 0
+                        intPL = 0
+                        intPurreStatus = 0
+                        strCustomerCode = ""
                         If enFileSystem = modAutoReader.PaymentFileSystem.opSEBGMAX Then
 
                             If Trim(partialClaimMatch) = "" Then
@@ -1582,9 +1597,10 @@ ErrorHandler:
 
                                 Else
                                     If blnIsFound Then
-                                        ' The whole file amount goes on account here, with no
+                                        ' The unapplied amount goes on account here, with no
                                         ' FaktID, CodeY 1 and Fakturert False.
-                                        dblAmount = rsData.Fields("Amount").Value
+                                        dblAmount = dblDepositAmount
+                                        dblDepositAmount = dblDepositAmount - dblAmount
 
                                         strText = GetRecordText(PaymentType.opAKonto, rsData.Fields("Code").Value) & ", " & strDato
                                         lngNewJournalIdentity = AddToJournal(1, rsData.Fields("Code").Value, False, lngBID, lngRID, PayDate, dblAmount, lngPID, DBNull.Value, strText)
@@ -1595,9 +1611,9 @@ ErrorHandler:
                                         End If
 
                                     Else
-                                        ' On the first pass dblBel is still 0 when no invoice was
-                                        ' found, so the whole file amount is the on-account part.
-                                        lngActualBelFromFile = rsData.Fields("Amount").Value - dblBel
+                                        ' The part of the file amount not yet applied is the
+                                        ' on-account part.
+                                        lngActualBelFromFile = dblDepositAmount
                                         dblDepositAmount = dblDepositAmount - lngActualBelFromFile
 
                                         ' The on-account entry is written only when a customer was
@@ -1703,8 +1719,8 @@ ErrorHandler:
 
 
                                         'Payment amount is less than the invoice amount
-                                        lngActualBelFromFile = rsData.Fields("Amount").Value
-                                        ' The whole file amount is applied. Example: RestBel 300
+                                        lngActualBelFromFile = dblDepositAmount
+                                        ' The whole unapplied amount is applied. Example: RestBel 300
                                         ' and amount 200 leaves RestBel 100.
                                         dblBel = dblBel - lngActualBelFromFile
                                         dblDepositAmount = dblDepositAmount - lngActualBelFromFile
@@ -1749,7 +1765,7 @@ ErrorHandler:
                                         ' Journal_ID therefore ends on the invoice entry, and
                                         ' AmountAgainstDeposit holds 200.
                                         lngActualBelFromFile = dblBel
-                                        dblAmount = rsData.Fields("Amount").Value - dblBel
+                                        dblAmount = dblDepositAmount - dblBel
                                         strText = GetRecordText(PaymentType.opAKonto, rsData.Fields("Code").Value) & ", " & strDato
                                         lngNewJournalIdentity = AddToJournal(1, rsData.Fields("Code").Value, False, lngBID, lngRID, PayDate, dblAmount, lngPID, DBNull.Value, strText)
 
@@ -1808,7 +1824,7 @@ ErrorHandler:
                                 Else
 
                                     If blnIsFound Then
-                                        dblAmount = rsData.Fields("Amount").Value
+                                        dblAmount = dblDepositAmount
 
                                         strText = GetRecordText(PaymentType.opAKonto, rsData.Fields("Code").Value) & ", " & strDato
                                         lngNewJournalIdentity = AddToJournal(1, rsData.Fields("Code").Value, False, lngBID, lngRID, PayDate, dblAmount, lngPID, DBNull.Value, strText)
@@ -2194,7 +2210,8 @@ ErrorHandler:
         Else
             drows = PaymentRejectionDates.Tables(0).Select("BusinessLicenseID = " & businessLicenseId.ToString)
             ' drows(0) needs the business to be in the cached set. A business with no
-            ' EconomySettingActor row gives an empty array, and then an IndexOutOfRangeException.
+            ' EconomySettingActor row gives an empty array, and then False.
+            If drows.Length = 0 Then Return False
             If DataKonv.IkkeNullBool(drows(0)("PaymentReject")) Then
                 Dim RejectDate As Date = Convert.ToDateTime(drows(0)("PaymentRejectDate"))
                 Return paymentDate < RejectDate
