@@ -191,7 +191,7 @@ Public Class OptinAutoReader
         Catch ex As Exception
             LogError("Cannot find settings for Mobile payment.")
         End Try
-        rsTmp.Close()
+        If rsTmp.State = ADODB.ObjectStateEnum.adStateOpen Then rsTmp.Close()
         rsTmp = Nothing
 
     End Sub
