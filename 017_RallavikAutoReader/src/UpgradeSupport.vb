@@ -97,7 +97,7 @@ Module UpgradeSupport
         Exit Function
 Feil:
         If bErrorHandler Then
-            For Each objError As ADODB.Error In AdoCon.Errors
+            For Each objError As ADODB.Error In If(_adoCon, AdoCon).Errors
                 DisplayErrorMessage(objError.Description & vbLf & objError.Number & vbLf & objError.SQLState, True, AutoReadStatusType.Failed)
             Next
         End If
@@ -134,7 +134,7 @@ Feil:
 Feil:
         If bErrorHandler Then
             If Not IsReference(tmpADOCon) Or tmpADOCon Is Nothing Then
-                For Each objError As ADODB.Error In AdoCon.Errors
+                For Each objError As ADODB.Error In If(_adoCon, AdoCon).Errors
                     DisplayErrorMessage(objError.Description & vbLf & objError.Number & vbLf & objError.SQLState, True, AutoReadStatusType.Failed)
                 Next
             Else
