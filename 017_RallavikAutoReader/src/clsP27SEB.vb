@@ -53,9 +53,10 @@ Public Class clsP27SEB
     End Class
     Public Class Dt
         ''' <summary>
-        ''' The serializer binds by field name, so only a child element named "a" fills this;
-        ''' otherwise it stays Date.MinValue.
+        ''' Bound to the child element named "Dt"; if that element is absent this stays
+        ''' Date.MinValue.
         ''' </summary>
+        <XmlElement("Dt")>
         Public a As Date
     End Class
     Public Class NtryDtls
