@@ -359,7 +359,7 @@ Public Module modAutoReader
 
                 finalStatusDescription = "Finished"
                 _currentObjHeaders.StatusType = AutoReadStatusType.Ok
-                _currentObjHeaders.ReadStatus = LoadResString(10016)
+                _currentObjHeaders.ReadStatus = If(BackgroundMode, LoadResString(10016), "")
                 If NumberOfWarnings > 0 Then
                     LogStep(infoLog, "[ERR] " & String.Format(LoadResString2("frmAutoRead_PaymentsNotRegisteredKIDID"), NumberOfWarnings))
 
