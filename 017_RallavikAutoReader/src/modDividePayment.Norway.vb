@@ -359,11 +359,11 @@ Partial Public Module modDividePayment
 
         Exit Sub
 
-' Resume Next continues after any error, so one failed statement does not stop the remaining
-' allocations.
+' Any error is shown and the remaining allocations are stopped.
 ErrorHandler:
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        If Not rsFind Is Nothing AndAlso rsFind.State = ObjectStateEnum.adStateOpen Then rsFind.Close()
+        Exit Sub
 
     End Sub
 
