@@ -255,7 +255,7 @@ Redo_Dividepayment:
                                 End Select
                             End If
                         Case Is = 2400
-                            If Not (intBolRunTeknik = 7) Then
+                            If Not (intBolRunTeknik = 7 Or intBolRunTeknik = 6) Then
                                 ' 2400 lines are booked in full with no cap: CodeX 2 as Type 3 and
                                 ' CodeX 3 as Type 5. Any other CodeX is left unbooked.
                                 Select Case IkkeNullTall(rs.Fields("CodeX").Value)
@@ -290,7 +290,7 @@ Redo_Dividepayment:
                         ' Booked in full as Type 4 with no cap, so dblHonLeft can go negative
                         ' here.
                         Case Is = 3300
-                            If Not (intBolRunTeknik = 7) Then
+                            If Not (intBolRunTeknik = 7 Or intBolRunTeknik = 6) Then
                                 dblHov = IkkeNullTall(rs.Fields("Hon").Value)
                                 dblHonLeft = dblHonLeft - dblHov
 
