@@ -440,12 +440,12 @@ DividePaymentHon5End:
 
         Exit Sub
 
-' VisErr reports the error and Resume Next carries on at the following statement. A failed query
-' or insert therefore does not stop the later inserts.
+' VisErr reports the error and the routine then returns. A failed query or insert therefore stops
+' the later inserts.
 DividePaymentError:
 
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        Exit Sub
     End Sub
 
 #End Region
