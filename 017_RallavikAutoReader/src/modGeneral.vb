@@ -161,8 +161,8 @@ Module modGeneral
 
         AdoCon.Execute(_sbSQL.ToString)
 
-        rsSQL = AdoCon.Execute("SELECT @@IDENTITY")
-        ' _id stays -1 when the identity query returns no rows.
+        rsSQL = AdoCon.Execute("SELECT UserId FROM [User] WHERE [Username] = 'Message Service' AND ShortName = 'MsgSer'")
+        ' _id stays -1 when the user query returns no rows.
         If Not (rsSQL.EOF And rsSQL.BOF) Then _id = CInt(rsSQL.Fields(0).Value)
         rsSQL.Close()
         rsSQL = Nothing
