@@ -103,7 +103,7 @@ Public Module modP27Norway
                                     Else
                                         IsSepa = False
                                     End If
-                                    objRecord = BAutoReadRecord.CreateRecord(dblAmount, dtPaymentDate, strVoucherNo, False, nameDebitor, txtDebitor, postCodeDebitor, placeDebitor, objDBAutoRead)
+                                    objRecord = BAutoReadRecord.CreateRecord(dblAmount, dtPaymentDate, strVoucherNo, IsSepa, nameDebitor, txtDebitor, postCodeDebitor, placeDebitor, objDBAutoRead)
                                     objHdr.Add(objRecord)
                                 End If
                             End If
