@@ -35,6 +35,9 @@ Public Module modP27SEB
                         ' RltdPties and Dbtr must be present. Only the postal address is checked
                         ' for Nothing.
                         customerName = TxDtl.RltdPties.Dbtr.Nm
+                        customerAddress = Nothing
+                        customerPostalCode = Nothing
+                        customerCity = Nothing
                         If Not IsNothing(TxDtl.RltdPties.Dbtr.PostalAddress) Then
                             customerAddress = TxDtl.RltdPties.Dbtr.PostalAddress.StrtNm
                             customerPostalCode = TxDtl.RltdPties.Dbtr.PostalAddress.PstCd
