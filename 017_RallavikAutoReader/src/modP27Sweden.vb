@@ -19,10 +19,10 @@ Public Module modP27Sweden
                 Dim dtDate As Date = Ntry.BookgDt.h
                 For Each NtryDtls In Ntry.NtryDtls
                     For Each TxDtls In NtryDtls.TxDtls
-                        Dim strName As String
-                        Dim strAdress As String
-                        Dim strZipCode As String
-                        Dim strCity As String
+                        Dim strName As String = Nothing
+                        Dim strAdress As String = Nothing
+                        Dim strZipCode As String = Nothing
+                        Dim strCity As String = Nothing
                         If Not IsNothing(TxDtls.RltdPties) Then
                             If Not IsNothing(TxDtls.RltdPties.Dbtr) Then
                                 strName = GetText(TxDtls.RltdPties.Dbtr.Nm)
