@@ -63,13 +63,16 @@ Public Class XMLClass
         Con = _Con
         Dim strSQL As String
 
+        If rsFakt IsNot Nothing AndAlso rsFakt.State <> ADODB.ObjectStateEnum.adStateClosed Then rsFakt.Close()
         rsFakt = New ADODB.Recordset
         rsFakt.Open("Select * From Betaling Where ID=" & _FaktID, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If Not rsFakt.EOF Then
             BID = rsFakt.Fields("BID").Value
             PID = rsFakt.Fields("PID").Value
             RID = rsFakt.Fields("RID").Value
+            rsFakt.Close()
 
+            If rsTVRID IsNot Nothing AndAlso rsTVRID.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTVRID.Close()
             rsTVRID = New ADODB.Recordset
             ' This gives one row per distinct TVRID on the invoice, leaving out Kode 22000 rows.
             ' CreateBehandlerKrav reads this field and makes one Enkeltregning per row, so it must
@@ -116,6 +119,7 @@ Public Class XMLClass
                     bankAccount = Replace(bankAccount, " ", "", 1, -1, CompareMethod.Text)
                 End If
             End If
+            rs.Close()
 
             Dim MsgHead As MsgHeadHandler
             Dim behandlerKravHandler As BehandlerKravHandler
@@ -142,6 +146,7 @@ Public Class XMLClass
                 rs.Fields("MessageGuid").Value = cGuid
                 rs.Update()
             End If
+            rs.Close()
 
             MsgHead.AddDocumentTarget(Nothing, Nothing, Nothing, Nothing, Nothing, Date.Now, Date.Now, Nothing, Nothing)
             MsgHead.AddRefDocTarget(Date.Now, "XML", _FaktID, Nothing, Nothing, Nothing, Nothing)
@@ -200,6 +205,8 @@ Public Class XMLClass
             End Try
 
 
+        Else
+            rsFakt.Close()
         End If
     End Sub
 
@@ -269,10 +276,10 @@ Public Class XMLClass
                     pasientDOB = EDIDato(rsPasient.Fields("BirthDate").Value)
                     If Not IsDBNull(rsPasient.Fields("PersonalNo").Value) Then
                         PersidType = "FNR"
-                        ' The identifier is the birth date as ddMMyyyy followed by PersonalNo, so
-                        ' 1990-05-01 and "12345" give "0105199012345". It, the type and the sex
+                        ' The identifier is the birth date as ddMMyy followed by PersonalNo, so
+                        ' 1990-05-01 and "12345" give "01059012345". It, the type and the sex
                         ' are set only when BirthDate is a date and PersonalNo is not null.
-                        PersID = Format(rsPasient.Fields("BirthDate").Value, "ddMMyyyy") & BStr(rsPasient.Fields("PersonalNo").Value)
+                        PersID = Format(rsPasient.Fields("BirthDate").Value, "ddMMyy") & BStr(rsPasient.Fields("PersonalNo").Value)
                         PersSex = BNum(rsPasient.Fields("Sex").Value)
                     Else
                         PersidType = Nothing
@@ -311,12 +318,13 @@ Public Class XMLClass
             Dim KravGroupText As String = Nothing   'Small text explaining the KravGroupCode
 
             ' The sibling code is set only for an ortho record with OrthoRefund 4 or 5.
-            If rsPasient.Fields("OrthoRecord").Value = True Then
+            If Not rsPasient.EOF AndAlso rsPasient.Fields("OrthoRecord").Value = True Then
                 If BNum(rsPasient.Fields("OrthoRefund").Value) = 4 Or BNum(rsPasient.Fields("OrthoRefund").Value) = 5 Then
                     KravGroupCode = "S"
                     KravGroupText = "Søskenmoderasjon"
                 End If
             End If
+            rsPasient.Close()
 
             Dim jlRS As ADODB.Recordset
 
@@ -342,6 +350,7 @@ Public Class XMLClass
             Dim BeløpHobet As Double
 
             While Not jlRS.EOF
+                ANTALL = 1
                 If IsNumeric(jlRS.Fields("CodeX").Value) Then
                     If BNum(jlRS.Fields("CodeX").Value) = 0 Then
                         ANTALL = 1
@@ -371,10 +380,12 @@ Public Class XMLClass
             Dim TannStr(2) As String
             Dim i As Integer
 
+            jlRS.Close()
             jlRS = New ADODB.Recordset
             jlRS.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             While Not jlRS.EOF 'Journalrader
+                ANTALL = 1
                 If IsNumeric(jlRS.Fields("CodeX").Value) Then
                     If BNum(jlRS.Fields("CodeX").Value) = 0 Then
                         ANTALL = 1
@@ -403,9 +414,11 @@ Public Class XMLClass
 
                 jlRS.MoveNext()
             End While
+            jlRS.Close()
             behandlerKravHandler.StepOut()
             behandlerKravHandler.StepOut()
         End If
+        rs.Close()
         Return BeløpSum
     End Function
     ''' <summary>
@@ -880,10 +893,11 @@ Public Class XMLClass
 
         rs.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If Not rs.EOF Then
-            Return rs.Fields("Tekst").Value
+            GetBehFormTekstFraKode = rs.Fields("Tekst").Value
         Else
-            Return 0
+            GetBehFormTekstFraKode = 0
         End If
+        rs.Close()
     End Function
     ''' <summary>
     ''' This returns the first column of the first row, or "" when there are no rows or an error
