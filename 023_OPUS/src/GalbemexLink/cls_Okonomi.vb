@@ -186,8 +186,21 @@ Public Class cls_Okonomi
             ' The exception is not passed on. Callers only see False.
             TransCon.RollbackTrans()
             KreditEnkeltregning = False
+        Finally
+            CloseRecordset(RsKassen)
+            CloseRecordset(RsKassenTo)
+            CloseRecordset(rs)
+            CloseRecordset(Rsorg)
         End Try
     End Function
+
+    Private Sub CloseRecordset(ByVal rsTmp As ADODB.Recordset)
+        If rsTmp Is Nothing Then Exit Sub
+        If (rsTmp.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+            If Not rsTmp.EOF AndAlso Not rsTmp.BOF AndAlso rsTmp.EditMode <> ADODB.EditModeEnum.adEditNone Then rsTmp.CancelUpdate()
+            rsTmp.Close()
+        End If
+    End Sub
 
     ''' <summary>
     ''' Returns the first column of the first row. Returns "" when there are no rows or when an
