@@ -34,6 +34,10 @@ Public Class frm_FakeAppRec
 #Region " Private HentData() "
 
     Private Sub HentData()
+        If rsAppRec IsNot Nothing AndAlso rsAppRec.State <> ObjectStateEnum.adStateClosed Then
+            If rsAppRec.EditMode <> EditModeEnum.adEditNone Then rsAppRec.CancelUpdate()
+            rsAppRec.Close()
+        End If
         rsAppRec = New Recordset
         ' The inner join returns rows only when a reply exists. Keyset and optimistic locking let
         ' cmdApprecSett update this same recordset.
@@ -55,11 +59,12 @@ Public Class frm_FakeAppRec
             Else
                 txtGuid.Text = ""
             End If
+            rsTmp.Close()
         Else
             txtFaktNr.Text = FaktNrAvID(FaktID)
             txtGuid.Text = mod_Misc.BStr(rsAppRec.Fields("MessageGUID").Value)
             ' Codes 1, 2 and 3 match the values written in cmdApprecSett.
-            Select Case rsAppRec.Fields("ApprecStatus").Value
+            Select Case IIf(IsDBNull(rsAppRec.Fields("ApprecStatus").Value), 0, rsAppRec.Fields("ApprecStatus").Value)
                 Case 1
                     opt_OK.Checked = True
                 Case 2
@@ -80,6 +85,7 @@ Public Class frm_FakeAppRec
             ' Returns 0 when no invoice has this ID.
             FaktNrAvID = 0
         End If
+        rs.Close()
     End Function
 
 #End Region
@@ -105,7 +111,9 @@ Public Class frm_FakeAppRec
                     HentData()
                 End If
             End If
+            rsTmp.Close()
         Catch ex As Exception
+            UserMessage.ShowInformation(ex.Message)
         End Try
     End Sub
 
@@ -120,6 +128,7 @@ Public Class frm_FakeAppRec
             ' edits that row instead of adding another.
             If rsAppRec.EOF Then
                 'Legg til i rsAppRec
+                rsAppRec.Close()
                 rsAppRec = New Recordset
                 rsAppRec.Open("Select * From NoNAVResponseMessage Where RefToParentGUID='" & Replace(txtGuid.Text, "'", "''") & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 rsAppRec.AddNew()
@@ -141,6 +150,7 @@ Public Class frm_FakeAppRec
             'Oppfrisk:
             HentData()
         Catch ex As Exception
+            UserMessage.ShowInformation(ex.Message)
         End Try
     End Sub
 
