@@ -126,6 +126,7 @@ Partial Public Class cls_HELFO
                     Rs.Close()
                 Else
                     VB.Format(RsBetaling.Fields("Dato").Value, "mmyy")
+                    Rs.Close()
                 End If
             Else
                 'Finner ingen betaling på fakturaen 
@@ -133,6 +134,7 @@ Partial Public Class cls_HELFO
                 RID = pubCID
                 VB.Format(Date.Today, "mmyy")
             End If
+            RsBetaling.Close()
 
             Dim Rs1 As ADODB.Recordset
             Rs1 = New ADODB.Recordset
@@ -317,6 +319,7 @@ Partial Public Class cls_HELFO
                 End If
                 Rs1.MoveNext()
             End While
+            Rs1.Close()
             Rs1 = Nothing
             Dim strNOref As String
             strNOref = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
