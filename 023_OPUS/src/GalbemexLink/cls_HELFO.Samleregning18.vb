@@ -33,6 +33,7 @@ Namespace GalbemexLink
             Dim BID As Long
             Dim RID As Long
             Dim KabCntCID, KabCntWID As Long
+            Dim rstTK As ADODB.Recordset = Nothing
 
             I15a = 0 : I15b = 0 : I15c = 0 : I15d = 0 : I15e = 0 : I15f = 0 : I15g = 0 : I15h = 0
             I15i = 0 : I15j = 0 : I25 = 0 : I15k = 0 : I15l = 0 : I15m = 0 : I15n = 0
@@ -75,18 +76,19 @@ Namespace GalbemexLink
                         Else
                             TilDato = Nothing
                         End If
-                        rstJ.Close()
                     Else
                         Call Format(rstF.Fields("Dato").Value, "mmyy")
                     End If
+                    rstJ.Close()
                 Else
                     KabCntWID = pubWID
                     KabCntCID = pubCID
                     Call Format(Date.Today, "mmyy")
                 End If
+                rstF.Close()
 
 
-                Dim rstTK As New ADODB.Recordset
+                rstTK = New ADODB.Recordset
                 ' Each TKassen row carries the line's reimbursement type, free-card date and
                 ' orthodontic refund class. Journal.* supplies Hon, ID and the other journal
                 ' fields for that line.
@@ -269,6 +271,7 @@ Namespace GalbemexLink
                     End If
                     rstTK.MoveNext()
                 End While
+                rstTK.Close()
                 rstTK = Nothing
 
                 H_19 = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & CStr(FaktID), True, Nothing))
@@ -284,6 +287,7 @@ Namespace GalbemexLink
             Return BehandlerKrav
 
 Err_:
+            LukkRecordset(rstTK)
             Err.Clear()
             Exit Function
 
