@@ -84,10 +84,9 @@ Partial Public Class cls_HELFO
                     RID = BNum(.Fields("RID").Value)
                     With New Recordset
                         ' The period comes from the first and last rows in this order. Rows sort
-                        ' by Dato before BehDato, so FraDato is not always the earliest BehDato.
-                        ' For example, with rows (Dato 1 Mar, BehDato 5 Mar) and (Dato 2 Mar,
-                        ' BehDato 4 Mar), FraDato is 5 Mar and TilDato is 4 Mar.
-                        .Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje " & "INNER JOIN Journal JLinje ON " & "FaktLinje.TVRID = JLinje.TVRID " & "WHERE (FaktLinje.FaktID = " & FaktID & ") " & "ORDER BY JLinje.Dato, JLinje.BehDato", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                        ' by BehDato before Dato, so FraDato is the earliest BehDato and TilDato
+                        ' the latest.
+                        .Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje " & "INNER JOIN Journal JLinje ON " & "FaktLinje.TVRID = JLinje.TVRID " & "WHERE (FaktLinje.FaktID = " & FaktID & ") " & "ORDER BY JLinje.BehDato, JLinje.Dato", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If Not .EOF Then
                             If IsDate(.Fields("BehDato").Value) Then
                                 FraDato = .Fields("BehDato").Value
@@ -105,11 +104,11 @@ Partial Public Class cls_HELFO
                             Else
                                 TilDato = Date.MinValue
                             End If
-                            .Close()
                         Else
                             'Datoen BUDT kommer fra datofeltet i journal for alle FaktID linjene.
                             Format(rsJournal.Fields("Dato").Value, "mmyy")
                         End If
+                        .Close()
                     End With
                 Else
                     ' With no Kode 22000 row, the IDs fall back to pubWID for BID and pubCID for
@@ -119,6 +118,7 @@ Partial Public Class cls_HELFO
                     Format(Date.Today, "mmyy")
                 End If
             End With
+            rsJournal.Close()
 
 
             Dim sMerk As String
@@ -244,6 +244,7 @@ Partial Public Class cls_HELFO
                     End Select
                     .MoveNext()
                 Loop
+                .Close()
             End With
 
 
