@@ -35,6 +35,7 @@ Namespace GalbemexLink
             Dim JournalRID As Long
 
             Dim Rs As ADODB.Recordset = Nothing
+            Dim RsF As ADODB.Recordset = Nothing
 
             If FaktID > 0 Then
                 Rs = New ADODB.Recordset
@@ -45,7 +46,7 @@ Namespace GalbemexLink
                     JournalBID = BNum(Rs.Fields("BID").Value)
                     JournalRID = BNum(Rs.Fields("RID").Value)
 
-                    Dim RsF As New ADODB.Recordset
+                    RsF = New ADODB.Recordset
                     ' Ordering by Dato, then BehDato, makes the first row the start of the
                     ' treatment period and the last row its end.
                     RsF.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.Dato, JLinje.BehDato", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -68,6 +69,7 @@ Namespace GalbemexLink
                         End If
                         RsF.Close()
                     Else
+                        RsF.Close()
                         Format(Rs.Fields("Dato").Value, "mmyy")
                     End If
                 Else
@@ -78,6 +80,7 @@ Namespace GalbemexLink
                     Format(Today, "mmyy")
                 End If
 
+                Rs.Close()
                 Rs = New ADODB.Recordset
                 ' Kode 22000 is excluded so the header row is not summed as a fee line. The LEFT
                 ' JOIN keeps TKassen rows without a Journal match, but the FaktID and Kode filters
@@ -197,6 +200,7 @@ Namespace GalbemexLink
                     End If
                     Rs.MoveNext()
                 End While
+                Rs.Close()
                 Rs = Nothing
                 Dim No As String
 
@@ -216,6 +220,8 @@ Namespace GalbemexLink
             Return BehandlerKrav
 
 Error_Handler:
+            If Not Rs Is Nothing AndAlso (Rs.State And ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+            If Not RsF Is Nothing AndAlso (RsF.State And ObjectStateEnum.adStateOpen) <> 0 Then RsF.Close()
             Err.Clear()
         End Function
 
