@@ -112,12 +112,14 @@ Partial Public Class cls_HELFO
                     L.Close()
                 Else
                     TempPerioDato = Format(J.Fields("Dato").Value, "mmyy")
+                    L.Close()
                 End If
             Else
                 BID = pubWID
                 RID = pubCID
                 TempPerioDato = Format(Today, "mmyy")
             End If
+            J.Close()
 
             Dim O As New ADODB.Recordset
             ' Kode 22000 is excluded so the header row is not counted as a treatment line.
@@ -287,6 +289,7 @@ Partial Public Class cls_HELFO
 NestePost:
                 O.MoveNext()
             Loop
+            O.Close()
             O = Nothing
             Nr = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & CStr(FaktID), True, Nothing))
         End If
