@@ -85,11 +85,14 @@ Partial Public Class cls_HELFO
                     RS2a.Close()
                 Else
                     Dim trash As String = Format(RS2.Fields("Dato").Value, "mmyy")
+                    RS2a.Close()
                 End If
 
             Else
                 Dim trash As String = pubWID & pubCID & Format(Date.Today, "mmyy")
             End If
+
+            RS2.Close()
 
             Dim RS3 As New ADODB.Recordset
             ' LEFT JOIN keeps every TKassen row of the invoice even without a matching journal
@@ -341,6 +344,7 @@ NextRS3:
 
             Loop
 
+            RS3.Close()
             RS3 = Nothing
 
 
