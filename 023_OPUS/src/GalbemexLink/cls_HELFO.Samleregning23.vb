@@ -65,6 +65,7 @@ Partial Public Class cls_HELFO
                     If IsDate(rsJ.Fields("BehDato").Value) Then TilDato = rsJ.Fields("BehDato").Value Else TilDato = #12:00:00 AM#
                     rsJ.Close()
                 Else
+                    rsJ.Close()
                     RegnString = Format(rsL.Fields("Dato").Value, "mmyy")
                 End If
             Else
@@ -75,6 +76,7 @@ Partial Public Class cls_HELFO
                 RegnString = Format(DateTime.Today, "mmyy")
             End If
             '---Tidligere sumert!---
+            rsL.Close()
             rsL = New ADODB.Recordset
             ' The ORDER BY groups lines by RegningType and then RefusjonOrto. FaktID and Kode are
             ' tested in the WHERE clause after the LEFT JOIN, so TKassen rows without a matching
@@ -194,6 +196,7 @@ Partial Public Class cls_HELFO
                 End If
                 rsL.MoveNext()
             Loop
+            rsL.Close()
             rsL = Nothing
             strEpost = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         End If
