@@ -129,6 +129,7 @@ Partial Public Class cls_HELFO
                     rsTemp.Close()
                 Else
                     currFraDato = Format(rs.Fields("Dato").Value, "mmyy")
+                    rsTemp.Close()
                 End If
             Else
                 ' With no Kode 22000 row, the class-level WID and CID and the current month are
@@ -138,6 +139,7 @@ Partial Public Class cls_HELFO
                 currFraDato = Format(Date.Today, "mmyy")
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' The WHERE clause filters on Journal columns, so TKassen rows with no matching
             ' Journal line drop out despite the LEFT JOIN. The 22000 line is left out so it is not
@@ -317,6 +319,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             ' The invoice number is read from Betaling using the same FaktID.
