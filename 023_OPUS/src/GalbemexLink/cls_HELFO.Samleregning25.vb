@@ -61,14 +61,16 @@ Partial Public Class cls_HELFO
                     End If
                     rsFaktLinje.Close()
                 Else
-                    GiroID = Format(rsJournal("Dato").Value, "mmyy")
+                    rsFaktLinje.Close()
+                    GiroID = Format(rsJournal("Dato").Value, "MMyy")
                 End If
             Else
                 ' Without a header row, the class-level pubWID and pubCID are used instead.
                 myBID = pubWID
                 myRID = pubCID
-                GiroID = Format(Date.Today, "mmyy")
+                GiroID = Format(Date.Today, "MMyy")
             End If
+            rsJournal.Close()
             rsJournal = New ADODB.Recordset
             ' Code 22000 is excluded so the header row is not counted as a fee line. The LEFT JOIN
             ' keeps TKassen rows that have no Journal match.
@@ -186,6 +188,7 @@ Partial Public Class cls_HELFO
                 End If
                 rsJournal.MoveNext()
             Loop
+            rsJournal.Close()
             rsJournal = Nothing
             BMnavn = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & (FaktID), True, Nothing))
         End If
@@ -205,6 +208,9 @@ SkrivNoSamleregning_Error:
         ' Execution falls through to End Function, so the result is Nothing rather than
         ' BehandlerKrav.
         Err.Clear()
+        If Not rsJournal Is Nothing Then
+            If rsJournal.State = ADODB.ObjectStateEnum.adStateOpen Then rsJournal.Close()
+        End If
 
     End Function
 
