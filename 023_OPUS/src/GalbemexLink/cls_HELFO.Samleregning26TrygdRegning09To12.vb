@@ -57,12 +57,14 @@ Partial Public Class cls_HELFO
                     ' Reached only when the invoice has no joined journal lines, so the period
                     ' dates keep whatever values they held before.
                     OpprDato = Format(rsOpen.Fields("Dato").Value, "mmyy")
+                    rsJrnl.Close()
                 End If
             Else
                 OpprBID = pubWID
                 OpprRID = pubCID
                 OpprDato = Format(Date.Today, "mmyy")
             End If
+            rsOpen.Close()
 
             Dim rs As ADODB.Recordset
             rs = New ADODB.Recordset
@@ -229,6 +231,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             kroneDelen = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
 
@@ -246,6 +249,7 @@ Partial Public Class cls_HELFO
 ' Any runtime error lands here and is cleared, and execution reaches End Function without a
 ' Return, so the caller gets Nothing instead of the handler.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         Err.Clear()
     End Function
 
@@ -282,6 +286,7 @@ ErrorHandler:
                 ' Regningtype 0 returns Nothing, so callers must handle a Nothing result. A null
                 ' Regningtype makes CInt fail, and the error path also returns Nothing.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
+                    rs.Close()
                     Return Nothing
                 Else
                     ' Whether KredittGuid holds a value becomes the last argument, marking a
@@ -296,10 +301,12 @@ ErrorHandler:
         Else
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 ErrorHandler:
+        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
     End Function
 
     ''' <summary>
@@ -327,6 +334,7 @@ ErrorHandler:
             If jrID > 0 Then
                 ' Regningtype 0 returns Nothing, as does a null value through the error path.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
+                    rs.Close()
                     Return Nothing
                 Else
                     ' A non-null KredittGuid is passed as True, marking a credit reference.
@@ -340,10 +348,12 @@ ErrorHandler:
         Else
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 ErrorHandler:
+        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
     End Function
 
     ''' <summary>
@@ -371,6 +381,7 @@ ErrorHandler:
             If jrID > 0 Then
                 ' Regningtype 0 returns Nothing, as does a null value through the error path.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
+                    rs.Close()
                     Return Nothing
                 Else
                     ' A non-null KredittGuid is passed as True, marking a credit reference.
@@ -384,10 +395,12 @@ ErrorHandler:
         Else
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 ErrorHandler:
+        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
     End Function
 
 End Class
