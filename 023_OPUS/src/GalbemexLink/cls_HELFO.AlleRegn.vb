@@ -75,6 +75,8 @@ Partial Public Class cls_HELFO
                         '' #Fnr <> D-nummer
                         If Not IsDate(rsEmp.Fields("Birthdate").Value) Or Not Len(BStr(rsEmp.Fields("PersonalNo").Value)) = 5 Then
                             UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                            rsEmp.Close()
+                            rs.Close()
                             Exit Sub
                         End If
                         ' For a D-number the date part comes from BuildDNumber, followed by the
@@ -84,6 +86,8 @@ Partial Public Class cls_HELFO
                     Else
                         If Not IsDate(rsEmp.Fields("Birthdate").Value) Or Not Len(BStr(rsEmp.Fields("PersonalNo").Value)) = 5 Then
                             UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                            rsEmp.Close()
+                            rs.Close()
                             Exit Sub
                         End If
                         ' Example: birth date 5 March 1980 and personal number "12345" give
@@ -97,6 +101,7 @@ Partial Public Class cls_HELFO
                     PersNr = ""
                     PersNrIdent = ""
                 End If
+                rsEmp.Close()
             End If
 
             OrgName = LTStrTrim(rs.Fields("DisplayedName").Value)
@@ -116,6 +121,7 @@ Partial Public Class cls_HELFO
                 BankAccount = Replace(BankAccount, " ", "", , , CompareMethod.Text)
             End If
         End If
+        rs.Close()
 
 
         Cursor.Current = Cursors.WaitCursor '15.08.2022
@@ -430,6 +436,7 @@ Partial Public Class cls_HELFO
                     If _WriteToFile Then rs.Fields("ToDisk").Value = 1
                     rs.Update()
                 End If
+                rs.Close()
 
                 'Serialiser meldinger til FileStream og legg ved melding/signer melding
                 Dim bStream As MemoryStream = msg.SerializeMessage
