@@ -54,6 +54,7 @@ Partial Public Class cls_HELFO
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema13(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -65,15 +66,17 @@ Partial Public Class cls_HELFO
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
 
         ' A run with no error returns the BehandlerKrav passed in, whether or not a settlement row
         ' was found.
         Return BehandlerKrav
 
-' No statement follows the label, so an error ends the function with its default return value,
+' After the recordset is closed, an error ends the function with its default return value,
 ' Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -115,6 +118,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema14(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -126,10 +130,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -170,6 +176,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema15(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -181,10 +188,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -225,6 +234,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema16(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -236,10 +246,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -280,6 +292,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema17(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -291,10 +304,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -335,6 +350,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema18(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -346,10 +362,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -390,6 +408,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema19(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -401,10 +420,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -444,6 +465,7 @@ ErrorHandler:
 
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema20(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -455,10 +477,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -499,6 +523,7 @@ ErrorHandler:
             sID = 0
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema21(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -510,10 +535,12 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
@@ -553,6 +580,7 @@ ErrorHandler:
             sID = 0
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
+                    tRS.Close()
                     Return Nothing
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema22(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
@@ -564,12 +592,14 @@ ErrorHandler:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        tRS.Close()
         tRS = Nothing
 
         Return BehandlerKrav
 
 ' Falling to End Function after an error returns Nothing.
 ErrorHandler:
+        LukkRecordset(tRS)
 
     End Function
 
