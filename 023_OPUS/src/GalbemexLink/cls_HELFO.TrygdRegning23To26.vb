@@ -15,8 +15,8 @@ Partial Public Class cls_HELFO
     ''' here is usually needed in all four.
     ''' </summary>
     Public Function SkrivNoTrygdRegning23(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
-        ' Any runtime error in the lookups or in the form writer jumps to L0, and the function
-        ' ends with no message.
+        ' Any runtime error in the lookups or in the form writer jumps to L0, which shows the
+        ' error and hands back the handler.
         On Error GoTo L0
         Dim rsTkassen As ADODB.Recordset
 
@@ -47,6 +47,8 @@ Partial Public Class cls_HELFO
             If jrID > 0 Then
                 ' Bills of type 0 never reach a form writer.
                 If CInt(rsTkassen.Fields("Regningtype").Value) = 0 Then
+                    rsTkassen.Close()
+                    SkrivNoTrygdRegning23 = BehandlerKrav
                     Exit Function
                 End If
 
@@ -63,11 +65,15 @@ Partial Public Class cls_HELFO
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rsTkassen.Close()
         rsTkassen = Nothing
 
         SkrivNoTrygdRegning23 = BehandlerKrav
         Exit Function
 L0:
+        UserMessage.ShowError(Err.Description)
+        If Not rsTkassen Is Nothing AndAlso rsTkassen.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTkassen.Close()
+        SkrivNoTrygdRegning23 = BehandlerKrav
     End Function
     ''' <summary>
     ''' Same steps as SkrivNoTrygdRegning23, but it writes through SkrivNoTrygdSkjema24.
@@ -98,6 +104,8 @@ L0:
 
             If jrID > 0 Then
                 If CInt(rsTkassen.Fields("Regningtype").Value) = 0 Then
+                    rsTkassen.Close()
+                    SkrivNoTrygdRegning24 = BehandlerKrav
                     Exit Function
                 End If
 
@@ -113,11 +121,15 @@ L0:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rsTkassen.Close()
         rsTkassen = Nothing
 
         SkrivNoTrygdRegning24 = BehandlerKrav
         Exit Function
 L0:
+        UserMessage.ShowError(Err.Description)
+        If Not rsTkassen Is Nothing AndAlso rsTkassen.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTkassen.Close()
+        SkrivNoTrygdRegning24 = BehandlerKrav
     End Function
     ''' <summary>
     ''' Same steps as SkrivNoTrygdRegning23, but it writes through SkrivNoTrygdSkjema25.
@@ -148,6 +160,8 @@ L0:
 
             If jrID > 0 Then
                 If CInt(rsTkassen.Fields("Regningtype").Value) = 0 Then
+                    rsTkassen.Close()
+                    SkrivNoTrygdRegning25 = BehandlerKrav
                     Exit Function
                 End If
 
@@ -163,11 +177,15 @@ L0:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rsTkassen.Close()
         rsTkassen = Nothing
 
         SkrivNoTrygdRegning25 = BehandlerKrav
         Exit Function
 L0:
+        UserMessage.ShowError(Err.Description)
+        If Not rsTkassen Is Nothing AndAlso rsTkassen.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTkassen.Close()
+        SkrivNoTrygdRegning25 = BehandlerKrav
     End Function
     ''' <summary>
     ''' Same steps as SkrivNoTrygdRegning23, but it writes through SkrivNoTrygdSkjema26.
@@ -198,6 +216,8 @@ L0:
 
             If jrID > 0 Then
                 If CInt(rsTkassen.Fields("Regningtype").Value) = 0 Then
+                    rsTkassen.Close()
+                    SkrivNoTrygdRegning26 = BehandlerKrav
                     Exit Function
                 End If
 
@@ -213,11 +233,15 @@ L0:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rsTkassen.Close()
         rsTkassen = Nothing
 
         SkrivNoTrygdRegning26 = BehandlerKrav
         Exit Function
 L0:
+        UserMessage.ShowError(Err.Description)
+        If Not rsTkassen Is Nothing AndAlso rsTkassen.State <> ADODB.ObjectStateEnum.adStateClosed Then rsTkassen.Close()
+        SkrivNoTrygdRegning26 = BehandlerKrav
     End Function
 
 End Class
