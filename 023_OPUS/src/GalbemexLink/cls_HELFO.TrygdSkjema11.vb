@@ -84,6 +84,7 @@ Partial Public Class cls_HELFO
 
 
                 'hvis det er gjort foreløpige endringer så vis den nyeste
+                LukkRecordset(Rs2)
                 Rs2 = New ADODB.Recordset
                 ' MAX always returns one row. With no BehDato on any line, the journal date of
                 ' line jrID is used. An empty or invalid date makes CDate below throw, and the
@@ -199,6 +200,7 @@ Partial Public Class cls_HELFO
                         ' Runs the jrID query again to read the settlement flags, and TVRID gets
                         ' the same value. If no row is found, every flag keeps its default and all
                         ' lines are priced as not settled directly.
+                        LukkRecordset(Rs2)
                         Rs2 = New ADODB.Recordset
                         SQLS = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " & _
                             "FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID " & _
@@ -252,6 +254,7 @@ Partial Public Class cls_HELFO
                     End If
 
 
+                    LukkRecordset(Rs2)
                     Rs2 = New ADODB.Recordset
                     ' Journal lines with these three codes are never priced, totalled or sent.
                     SQLS = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -338,7 +341,7 @@ Partial Public Class cls_HELFO
                         TmpInfo(4) = BStr(Rs2.Fields("TakstIDRef").Value)
 
                         If RegType = OpusNRefType09.PerioB Then
-                            Select Case RefBelTakstPerio(TakstID)
+                            Select Case TmpInfo(4)
                                 Case "1", "2", "3", "4"
                                     AttestPerio = True
                             End Select
@@ -412,7 +415,7 @@ Partial Public Class cls_HELFO
                                     If Rs2.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
                                         If RegType = OpusNRefType09.PerioB Then
-                                            Select Case RefBelTakstPerio(TakstID)
+                                            Select Case TmpInfo(4)
                                                 Case "1", "2", "3", "4"
                                                     ' Keeps only what rounding removes from FKHon2.
                                                     ' Decimal.Round takes halves to even: 250.40 leaves
@@ -546,7 +549,7 @@ Partial Public Class cls_HELFO
                                         If SvarDirekteOppgjor = True Then
                                             TmpInfo(6) = CStr(BNum(Rs2.Fields("FKHon2").Value) / 100 * 80)
                                             If RegType = OpusNRefType09.PerioB Then
-                                                Select Case RefBelTakstPerio(TakstID)
+                                                Select Case TmpInfo(4)
                                                     Case "1", "2", "3", "4"
                                                         TmpInfo(7) = CStr(BNum(Rs2.Fields("FKHon2").Value) / 100 * 20)
                                                 End Select
@@ -663,6 +666,7 @@ Partial Public Class cls_HELFO
                         TakstID += 1
                         Rs2.MoveNext()
                     Loop
+                    LukkRecordset(Rs2)
                     Rs2 = Nothing
                     RegType = RegTypeOppgj
 
@@ -824,11 +828,19 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             'Hvis vi feiler, returner nothing
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(Rs2)
+            LukkRecordset(rsPat)
+            LukkRecordset(Rs1)
         End Try
 
         Return BehandlerKrav
 
     End Function
+
+    Private Sub LukkRecordset(ByVal rs As ADODB.Recordset)
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+    End Sub
 
 End Class
 End Namespace
