@@ -15,6 +15,7 @@ Partial Public Class cls_HELFO
         Dim s As String
         Dim rsTvr As ADODB.Recordset
         Dim rsKasse As ADODB.Recordset
+        Dim rsPat As ADODB.Recordset
         Dim tvrDato As String
         Dim tvrNyPasient As Boolean
         Dim tvrForrigeTann As String
@@ -77,6 +78,7 @@ Partial Public Class cls_HELFO
                     strRegningDato = EDIDato(rsTvr.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rsTvr)
                 rsTvr = New ADODB.Recordset
                 ' The treatment date is the latest BehDato among the bill's journal lines. MAX
                 ' yields a NULL row when none has one, and the bill date is used instead.
@@ -104,7 +106,7 @@ Partial Public Class cls_HELFO
                         BehandlerKrav.AddEnkeltregningTarget(CheckGuid(rsKasse.Fields("RegningGuid").Value), BBoolToStr(_kredit), rsKasse.Fields("ID").Value, strBehandlingsDato, Nothing)
                     End If
 
-                    Dim rsPat As ADODB.Recordset = New ADODB.Recordset
+                    rsPat = New ADODB.Recordset
                     Dim strOpusPatSex As String
                     Dim patBirthDate As Date
                     Dim strPatIdNoSource As String
@@ -195,6 +197,7 @@ Partial Public Class cls_HELFO
                         strKodeverkKDTekst = GetBehFormTekstFraKode(strKodeverkKD)
                     End If
 
+                    LukkRecordset(rsTvr)
                     rsTvr = New ADODB.Recordset
                     s = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato" &
                         " FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID" &
@@ -259,6 +262,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' PRISOPPLYSNINGER:
+                    LukkRecordset(rsTvr)
                     rsTvr = New ADODB.Recordset
                     ' Codes 32000, 32001 and 22400 never become fee lines or count toward the
                     ' totals.
@@ -266,6 +270,7 @@ Partial Public Class cls_HELFO
                         " AND Kode NOT IN (32000,32001,22400)"
                     rsTvr.Open(s, Con, 0, 1)
                     Dim i_Index As Long
+                    Dim i_Tann As Integer
                     TotHonFrikort = 0
                     TotHonEgenandel = 0
                     ' Per-line slots: 0 line number, 1 date, 4 fee code, 5 non-refund takst, 6
@@ -302,9 +307,9 @@ Partial Public Class cls_HELFO
                         ' Skrivning av linjebeskrivelse:
                         If BNum(rsTvr.Fields("Tann").Value) > 0 Then
                             arrTann = Flater(rsTvr.Fields("Tann").Value, rsTvr.Fields("FL1").Value, rsTvr.Fields("FL2").Value, rsTvr.Fields("FL3").Value, rsTvr.Fields("FL4").Value, rsTvr.Fields("FL5").Value, 0, 0)
-                            For i_Index = 0 To arrTann.Count - 1
+                            For i_Tann = 0 To arrTann.Count - 1
                                 Dim tmpArrTann As String()
-                                tmpArrTann = arrTann(i_Index)
+                                tmpArrTann = arrTann(i_Tann)
                                 ' Only Flater entries whose first element is a positive number are
                                 ' kept. Elements 0 to 2 go into slots 1 to 3, after the entry's
                                 ' index.
@@ -313,7 +318,7 @@ Partial Public Class cls_HELFO
                                     ' for every entry, so each item in ArrSkriftligeArbeider is
                                     ' separate.
                                     sTmpSkriftligeArbeider = New String(3) {}
-                                    sTmpSkriftligeArbeider(0) = CStr(i_Index)
+                                    sTmpSkriftligeArbeider(0) = CStr(i_Tann)
                                     sTmpSkriftligeArbeider(1) = tmpArrTann(0)
                                     sTmpSkriftligeArbeider(2) = tmpArrTann(1)
                                     sTmpSkriftligeArbeider(3) = tmpArrTann(2)
@@ -329,9 +334,9 @@ Partial Public Class cls_HELFO
                                     Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
                                         If IsNumeric(Regel201DagarTilKupering) Then
                                             arrTann = Region(Regel201DagarTilKupering)
-                                            For i_Index = 0 To arrTann.Count - 1
+                                            For i_Tann = 0 To arrTann.Count - 1
                                                 Dim tmpArrTann As String()
-                                                tmpArrTann = arrTann(i_Index)
+                                                tmpArrTann = arrTann(i_Tann)
                                                 If tmpArrTann(2) = "J" Then
                                                     sTmpSkriftligeArbeider = New String(3) {}
                                                     sTmpSkriftligeArbeider(0) = 0
@@ -401,6 +406,10 @@ Partial Public Class cls_HELFO
                         Else
                             ' TUFKjort lines carry their takst in slot 5 and no refund amount.
                             If OpusNRefType = OpusNRefType09.TUFKjort Then
+                                If i_Index > UBound(sTakst) Then
+                                    ReDim Preserve sTakst(CInt(i_Index))
+                                    ReDim Preserve sHonorar(CInt(i_Index))
+                                End If
                                 If tvrDirekteOppgjor Then
                                     sTakst(i_Index) = BNum(rsTvr.Fields("FKHon").Value) ' Ikke-refusjonsgiv takst
                                     sBehandling(5) = BNum(rsTvr.Fields("FKHon").Value) ' Ikke-refusjonsgiv takst
@@ -430,7 +439,7 @@ Partial Public Class cls_HELFO
                                                 ' with count 1 gives 62.5, which is stored as 62.
                                                 sBehandling(6) = Decimal.Round(CDec(BNum(rsTvr.Fields("RefBel").Value) * BNum(sBehandling(8)) / 2))   ' Refusjonsgiv takst
                                             Else
-                                                sBehandling(6) = BNum(rsTvr.Fields("FKHon2").Value) * BNum(sRefBelop(i_Index))   ' Refusjonsgiv takst
+                                                sBehandling(6) = BNum(rsTvr.Fields("FKHon2").Value) * BNum(sBehandling(8))   ' Refusjonsgiv takst
                                             End If
                                         Else
                                             If rsTvr.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -458,7 +467,7 @@ Partial Public Class cls_HELFO
                                     If rsTvr.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         sBehandling(6) = Decimal.Round(CDec(BNum(rsTvr.Fields("RefHon").Value) * BNum(sBehandling(8)) / 2))   ' Refusjonsgiv takst
                                     ElseIf CDbl(sBehandling(5)) < BNum(rsTvr.Fields("RefHon").Value) Then
-                                        sBehandling(5) = BNum(rsTvr.Fields("FKHon1").Value)
+                                        sBehandling(6) = BNum(rsTvr.Fields("FKHon1").Value)   ' Refusjonsgiv takst
                                     Else
                                         sBehandling(6) = (BNum(rsTvr.Fields("RefHon").Value) * BNum(sBehandling(8)))   ' Refusjonsgiv takst
                                     End If
@@ -609,6 +618,7 @@ Partial Public Class cls_HELFO
                         i_Index = i_Index + 1
                         rsTvr.MoveNext()
                     Loop
+                    LukkRecordset(rsTvr)
                     rsTvr = Nothing
                     OpusNRefType = OpusNRefTypeOppgj
 
@@ -674,7 +684,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(rsKasse.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rsKasse.Fields("ID").Value & ", pas. " & rsPat.Fields("CustomerNo").Value & " " & rsPat.Fields("Displayedname").Value & vbNewLine &
+                            UserMessage.ShowError("Oppgjør " & rsKasse.Fields("ID").Value & If(rsPat.EOF, "", ", pas. " & rsPat.Fields("CustomerNo").Value & " " & rsPat.Fields("Displayedname").Value) & vbNewLine &
         "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine & ex.Message)
                             HasError = False
                         End Try
@@ -775,6 +785,10 @@ Partial Public Class cls_HELFO
             End If
         Catch ex As Exception
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rsTvr)
+            LukkRecordset(rsPat)
+            LukkRecordset(rsKasse)
         End Try
         Return BehandlerKrav
     End Function
