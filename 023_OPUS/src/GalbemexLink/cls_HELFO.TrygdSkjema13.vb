@@ -28,6 +28,7 @@ Partial Public Class cls_HELFO
       Dim strSQL As String
       Dim RS As ADODB.Recordset
       Dim RSKassen As ADODB.Recordset
+      Dim Pat0 As ADODB.Recordset = Nothing
       Dim strEnhetsID As String
       Dim decSumNetto As Decimal
       Dim decSumRefusjon As Decimal
@@ -179,6 +180,7 @@ Partial Public Class cls_HELFO
             End If
 
             'Hente TDato fra Journal i gamle tilfeller hvor det ikke finnes
+            RS.Close()
             RS = New Recordset
             ' The claim date is the latest BehDato across all journal lines of the settlement.
             ' When every BehDato is null, the journal Dato is used, in the format EDIDato gives
@@ -212,7 +214,6 @@ Partial Public Class cls_HELFO
                                BBoolToStr(_kredit), RSKassen.Fields("ID").Value, CType(sDate, DateTime), Nothing)
 
                'Patient info
-               Dim Pat0 As ADODB.Recordset
                Pat0 = New Recordset
                Pat0.Open("Select * From Patient Where ActorID=" & RSKassen.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                If Not Pat0.EOF Then
@@ -296,6 +297,7 @@ Partial Public Class cls_HELFO
                strTransaksjoneType = Nothing
 
                '** Txt fra journal hvis behandlingsskjema
+               RS.Close()
                RS = New ADODB.Recordset
                ' This reads the same settlement row again for the diagnosis, free-card,
                ' direct-settlement and refund fields used in the line loop below.
@@ -359,6 +361,7 @@ Partial Public Class cls_HELFO
                End If
 
                '*** Takstsetninger - Frikort
+               RS.Close()
                RS = New ADODB.Recordset
                ' Journal lines with codes 32000, 32001 and 22400 are never sent as rate lines.
                strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & lngOppgNr & " AND Kode NOT IN (32000,32001,22400)"
@@ -399,11 +402,11 @@ Partial Public Class cls_HELFO
                      ' Only tooth entries whose first element is above zero are kept for the
                      ' claim.
                      aRegion = Flater(CShort(RS.Fields("Tann").Value), RS.Fields("FL1").Value, RS.Fields("FL2").Value, RS.Fields("FL3").Value, RS.Fields("FL4").Value, RS.Fields("FL5").Value, 0, 0)
-                     For lngCounter = 0 To aRegion.Count - 1
-                        aPat = aRegion.Item(lngCounter)
+                     For iRegionIdx As Integer = 0 To aRegion.Count - 1
+                        aPat = aRegion.Item(iRegionIdx)
                         If CDbl(aPat(0)) > 0 Then
                            strDBText5 = New String(3) {}
-                           strDBText5(0) = CStr(lngCounter)
+                           strDBText5(0) = CStr(iRegionIdx)
                            strDBText5(1) = aPat(0)
                            strDBText5(2) = aPat(1)
                            strDBText5(3) = aPat(2)
@@ -413,8 +416,8 @@ Partial Public Class cls_HELFO
                   ElseIf Not IsDBNull(RS.Fields("Jaw").Value) Then
                      If IsNumeric(RS.Fields("Jaw").Value) Then
                         aRegion = Region(CInt(RS.Fields("Jaw").Value))
-                        For lngCounter = 0 To aRegion.Count - 1
-                           aPat = aRegion.Item(lngCounter)
+                        For iRegionIdx As Integer = 0 To aRegion.Count - 1
+                           aPat = aRegion.Item(iRegionIdx)
                            If aPat(2) = "J" Then
                               strDBText5 = New String(3) {}
                               strDBText5(0) = CStr(0)
@@ -533,6 +536,10 @@ Partial Public Class cls_HELFO
                         End If
                      End If
                   ElseIf iRegType = OpusNRefType13.TUFKjort Then
+                     If lngCounter > UBound(strLinjeBelop) Then
+                        ReDim Preserve strLinjeBelop(lngCounter)
+                        ReDim Preserve strLinjeRefusjon(lngCounter)
+                     End If
                      If bDirekteOppgjor Then
                         strLinjeBelop(lngCounter) = BNum(RS.Fields("FKHon").Value)
                         strDBText4(5) = BNum(RS.Fields("FKHon").Value)
@@ -695,6 +702,7 @@ Partial Public Class cls_HELFO
 
                   RS.MoveNext()
                Loop
+               RS.Close()
                RS = Nothing
                iRegType = iRegTypeOppgj
 
@@ -848,6 +856,10 @@ Partial Public Class cls_HELFO
          ' Every failure, including a bad date or a missing field, ends up here, and the whole
          ' claim is dropped rather than partly written.
          BehandlerKrav = Nothing
+      Finally
+         If RS IsNot Nothing AndAlso RS.State <> ObjectStateEnum.adStateClosed Then RS.Close()
+         If RSKassen IsNot Nothing AndAlso RSKassen.State <> ObjectStateEnum.adStateClosed Then RSKassen.Close()
+         If Pat0 IsNot Nothing AndAlso Pat0.State <> ObjectStateEnum.adStateClosed Then Pat0.Close()
       End Try
 
       Return BehandlerKrav
