@@ -23,6 +23,7 @@ Partial Public Class cls_HELFO
         Dim TVRFile As ADODB.Recordset
         Dim TVRID As Long
         Dim rsTKassen As ADODB.Recordset
+        Dim rsPatient As Recordset = Nothing
         Dim Filnavn As String
         Dim Total As Decimal
         Dim TotalRabatt As Decimal
@@ -134,6 +135,7 @@ Partial Public Class cls_HELFO
                     TVRdato = EDIDato(TVRFile.Fields("Dato").Value)
                 End If
 
+                TVRFile.Close()
                 TVRFile = New ADODB.Recordset
                 ' The latest treatment date across all journal lines of this bill is used. MAX
                 ' returns a single NULL row when there are none, so the fallback is the journal
@@ -164,7 +166,6 @@ Partial Public Class cls_HELFO
                     End If
 
                     'Create pasient
-                    Dim rsPatient As Recordset
                     rsPatient = New Recordset
                     rsPatient.Open("Select * From Patient Where ActorID=" & rsTKassen.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     If rsPatient.EOF = False Then
@@ -255,6 +256,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     'Get values from Kassenotat
+                    TVRFile.Close()
                     TVRFile = New ADODB.Recordset
                     strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     TVRFile.Open(strSQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -317,17 +319,14 @@ Partial Public Class cls_HELFO
                         If BNum(TVRFile.Fields("DelOppgjorNr").Value) > 0 Then DelOppgjorNr = BStr(TVRFile.Fields("DelOppgjorNr").Value)
                     End If
 
+                    TVRFile.Close()
                     TVRFile = New ADODB.Recordset
                     ' Lines with these codes are excluded from all amounts, totals and tooth
                     ' lists.
                     strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
                     TVRFile.Open(strSQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-                    ' r numbers the lines from 1, but the surface and region loops below reuse it
-                    ' as their loop index. After a line with teeth, r holds the count of surface
-                    ' entries, and r = r + 1 then adds one to that. So arrTilskudd(0) and the
-                    ' Totalox and Rabatt slots written for TUFKjort lines follow that value, not a
-                    ' plain line count. Those arrays have 31 slots, so an index above 30 throws,
-                    ' and the outer handler then returns Nothing.
+                    ' r numbers the lines from 1. arrTilskudd(0) and the Totalox and Rabatt slots
+                    ' written for TUFKjort lines follow it; those two arrays grow with it.
                     r = 1
                     Total = 0
                     TotalRabatt = 0
@@ -365,11 +364,11 @@ Partial Public Class cls_HELFO
                             ' Only surface entries whose first field is positive are kept. arrTann
                             ' collects them across all lines without removing duplicates.
                             arrFlate = Flater(TVRFile.Fields("Tann").Value, TVRFile.Fields("FL1").Value, TVRFile.Fields("FL2").Value, TVRFile.Fields("FL3").Value, TVRFile.Fields("FL4").Value, TVRFile.Fields("FL5").Value, 0, 0)
-                            For r = 0 To arrFlate.Count - 1
-                                Dim arrDetail As String() = CType(arrFlate(r), String())
+                            For f As Integer = 0 To arrFlate.Count - 1
+                                Dim arrDetail As String() = CType(arrFlate(f), String())
                                 If arrDetail(0) > 0 Then
                                     Dim dd = New String(3) {}
-                                    dd(0) = r
+                                    dd(0) = f
                                     dd(1) = arrDetail(0)
                                     dd(2) = arrDetail(1)
                                     dd(3) = arrDetail(2)
@@ -381,8 +380,8 @@ Partial Public Class cls_HELFO
                             ' entries marked "J" are kept.
                             If IsDBNull(TVRFile.Fields("Jaw").Value) = False AndAlso IsNumeric(TVRFile.Fields("Jaw").Value) Then
                                 arrFlate = Region(TVRFile.Fields("Jaw").Value)
-                                For r = 0 To arrFlate.Count - 1
-                                    Dim arrDetail As String() = CType(arrFlate(r), String())
+                                For f As Integer = 0 To arrFlate.Count - 1
+                                    Dim arrDetail As String() = CType(arrFlate(f), String())
                                     If arrDetail(2) = "J" Then
                                         Dim dd = New String(3) {}
                                         dd(0) = 0
@@ -468,7 +467,7 @@ Partial Public Class cls_HELFO
                                                     arrTilskudd(6) = System.Decimal.Round(New Decimal(BNum(TVRFile.Fields("RefHon").Value) * BNum(arrTilskudd(8)) / 2))
                                                     Exit Select
                                                 End If
-                                                arrTilskudd(6) = BNum(TVRFile.Fields("RefHon").Value) * BNum(Takst(r)) 'Ref grunnhon
+                                                arrTilskudd(6) = BNum(TVRFile.Fields("RefHon").Value) * BNum(arrTilskudd(8)) 'Ref grunnhon
                                                 Exit Select
                                             End If
                                             If TVRFile.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -500,11 +499,12 @@ Partial Public Class cls_HELFO
                                         Exit Select
                                     End If
                                     If arrTilskudd(5) < BNum(TVRFile.Fields("RefHon").Value) Then
-                                        arrTilskudd(5) = BNum(TVRFile.Fields("FKHon1").Value)
+                                        arrTilskudd(6) = BNum(TVRFile.Fields("FKHon1").Value)
                                     Else
                                         arrTilskudd(6) = BNum(TVRFile.Fields("RefHon").Value) * BNum(arrTilskudd(8)) 'Ref grunnhon
                                     End If
                                 Case OpusNRefType14.TUFKjort
+                                    If r > UBound(Totalox) Then ReDim Preserve Totalox(r), Rabatt(r)
                                     If blnTVRDirekteOppgjor = True Then
                                         Totalox(r) = BNum(TVRFile.Fields("FKHon").Value)
                                         arrTilskudd(5) = BNum(TVRFile.Fields("FKHon").Value)
@@ -694,6 +694,7 @@ Partial Public Class cls_HELFO
                         TVRFile.MoveNext()
                     Loop
 
+                    TVRFile.Close()
                     TVRFile = Nothing
                     refType = refTypeOppgj
 
@@ -744,7 +745,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(rsTKassen.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value & vbNewLine &
+                            UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & If(rsPatient.EOF, "", rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value) & vbNewLine &
                                "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine &
                                ex.Message)
                             HasError = False
@@ -835,6 +836,10 @@ Partial Public Class cls_HELFO
             ' On any error the partly built handler is discarded and Nothing is returned, so
             ' callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            If Not TVRFile Is Nothing AndAlso TVRFile.State = ObjectStateEnum.adStateOpen Then TVRFile.Close()
+            If Not rsPatient Is Nothing AndAlso rsPatient.State = ObjectStateEnum.adStateOpen Then rsPatient.Close()
+            If Not rsTKassen Is Nothing AndAlso rsTKassen.State = ObjectStateEnum.adStateOpen Then rsTKassen.Close()
         End Try
         SkrivNoTrygdSkjema14 = BehandlerKrav
     End Function
