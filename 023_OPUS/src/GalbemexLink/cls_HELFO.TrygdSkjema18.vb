@@ -81,6 +81,7 @@ Partial Public Class cls_HELFO
           _journalDato = EDIDato(R1("Dato").Value)
         End If
         ' Første regning eller kredit
+        R1.Close()
         R1 = New ADODB.Recordset
         ' MAX without GROUP BY always returns exactly one row. When every BehDato is null, the
         ' journal's Dato is used as the claim date.
@@ -93,6 +94,7 @@ Partial Public Class cls_HELFO
             _srsdato_pas = _journalDato
           End If
         End If
+        R1.Close()
 
         Dim R As New ADODB.Recordset
         R.Open("Select * From TKassen Where ID=" & TKassenID, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -103,6 +105,7 @@ Partial Public Class cls_HELFO
             BehandlerKrav.AddEnkeltregningTarget(CheckGuid(R("KredittGuid").Value), BBoolToStr(_kredit), R("ID").Value, _srsdato_pas, BStr(R("Merknad").Value))
 
             BehandlerKrav.StepOut()
+            R.Close()
             Return BehandlerKrav
           End If
 
@@ -433,7 +436,7 @@ Partial Public Class cls_HELFO
                       mCols(6) = Decimal.Round(CDec(BNum(R2("RefHon").Value) * BNum(mCols(8)) / 2))
                     Else
                       If BNum(mCols(5)) < BNum(R2("RefHon").Value) Then
-                        mCols(5) = BNum(R2("FKHon1").Value)
+                        mCols(6) = BNum(R2("FKHon1").Value)
                       Else
                         mCols(6) = BNum(R2("RefHon").Value) * BNum(mCols(8))
                       End If
@@ -441,6 +444,7 @@ Partial Public Class cls_HELFO
                   End If
 
                 Case OpusNRefType15.TUFKjort
+                  If i > UBound(mLokaleEgenandelTekst) Then ReDim Preserve mLokaleEgenandelTekst(i), mLokaleRefusjonTekst(i)
 
                   If mDirekteOppgjor = True Then
                     mLokaleEgenandelTekst(i) = BNum(R2("FKHon").Value)
@@ -622,6 +626,7 @@ Partial Public Class cls_HELFO
             i = i + 1
             R2.MoveNext()
           Loop
+          R2.Close()
           R2 = Nothing
           mRef = mRefOppgj
           ' The patient share total ends at 0 for these cases: types outside IsRefTakst17, PerioB,
@@ -746,8 +751,11 @@ Partial Public Class cls_HELFO
 
           BehandlerKrav.StepOut()
           BehandlerKrav.StepOut()
+          RPas.Close()
+          R1_1.Close()
 
         End If
+        R.Close()
 
       End If
       ' When jrID is 0 or less or no invoice row is found, the builder is returned unchanged.
