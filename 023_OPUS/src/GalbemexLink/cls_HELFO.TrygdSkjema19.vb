@@ -351,15 +351,15 @@ Namespace GalbemexLink
                                 FlList = Flater(CShort(DR.Fields("Tann").Value), CBool(DR.Fields("FL1").Value), CBool(DR.Fields("FL2").Value), CBool(DR.Fields("FL3").Value), CBool(DR.Fields("FL4").Value), CBool(DR.Fields("FL5").Value), 0, 0)
 
                                 Dim linje2 As String()
-                                For i = 0 To FlList.Count - 1
-                                    linje2 = FlList(i)
+                                For j As Integer = 0 To FlList.Count - 1
+                                    linje2 = FlList(j)
                                     If CDbl(linje2(0)) > 0 Then
                                         ' ReDim without Preserve creates a new four-element array,
                                         ' so the entries already added to TannList are not
                                         ' overwritten.
                                         ReDim _Tannliste(3)
 
-                                        _Tannliste(0) = CStr(i) ' Loop index used as list index 
+                                        _Tannliste(0) = CStr(j) ' Loop index used as list index 
                                         _Tannliste(1) = linje2(0) ' Tooth Number
                                         _Tannliste(2) = linje2(1) ' Tooth Surface
                                         _Tannliste(3) = linje2(2) ' Extraction
@@ -373,8 +373,8 @@ Namespace GalbemexLink
                                 If IsNumeric(DR.Fields("Jaw").Value) Then
                                     FlList = Region(DR.Fields("Jaw").Value)
                                     Dim linje2 As String()
-                                    For i = 0 To FlList.Count - 1
-                                        linje2 = FlList(i)
+                                    For j As Integer = 0 To FlList.Count - 1
+                                        linje2 = FlList(j)
                                         If linje2(2) = "J" Then
                                             ReDim _Tannliste(3)
                                             _Tannliste(0) = CStr(0)
@@ -445,6 +445,7 @@ Namespace GalbemexLink
 
                                 Select Case RHullType
                                     Case OpusNRefType15.TUFKjort ' TUF
+                                        If i > UBound(TakstArray) Then ReDim Preserve TakstArray(i), ProsArray(i)
                                         If bDirOpp = True Then
                                             TakstArray(i) = CStr(BNum(DR.Fields("FKHon").Value))
                                             linje(5) = CStr(BNum(DR.Fields("FKHon").Value))
@@ -468,7 +469,7 @@ Namespace GalbemexLink
                                                     If DR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         ' Math.Floor drops the øre, so 50 % lines are
                                                         ' claimed in whole kroner.
-                                                        linje(6) = CStr(Math.Floor(CDec(BNum(DR.Fields("FKHon").Value * BNum(linje(8))))))
+                                                        linje(6) = CStr(Math.Floor(CDec(BNum(DR.Fields("FKHon").Value) * BNum(linje(8)))))
                                                     Else
                                                         linje(6) = CStr(BNum(DR.Fields("FKHon").Value) * BNum(linje(8)))
                                                     End If
@@ -503,7 +504,7 @@ Namespace GalbemexLink
                                                 linje(6) = CStr(Math.Floor(CDec(BNum(DR.Fields("RefHon").Value) * BNum(linje(8)) / 2)))
                                             Else
                                                 If CDbl(linje(5)) < BNum(DR.Fields("RefHon").Value) Then
-                                                    linje(5) = CStr(BNum(DR.Fields("FKHon1").Value))
+                                                    linje(6) = CStr(BNum(DR.Fields("FKHon1").Value))
                                                 Else
                                                     linje(6) = CStr(BNum(DR.Fields("RefHon").Value) * BNum(linje(8)))
                                                 End If
@@ -766,7 +767,7 @@ Namespace GalbemexLink
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(rsRegning.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
-                                UserMessage.ShowError("Oppgjør " & rsRegning.Fields("ID").Value & ", pas. " & rsPas.Fields("CustomerNo").Value & " " & rsPas.Fields("Displayedname").Value & vbNewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine & ex.Message)
+                                UserMessage.ShowError("Oppgjør " & rsRegning.Fields("ID").Value & ", pas. " & If(rsPas.EOF, "", rsPas.Fields("CustomerNo").Value & " " & rsPas.Fields("Displayedname").Value) & vbNewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine & ex.Message)
                                 HasError = False
                             End Try
                         End If
