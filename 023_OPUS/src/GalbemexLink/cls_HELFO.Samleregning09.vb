@@ -134,6 +134,7 @@ Partial Public Class cls_HELFO
 
                 Else
 
+                    RsR.Close()
                     Periode = Format(Rs.Fields("Dato").Value, "mmyy")
 
                 End If
@@ -149,6 +150,7 @@ Partial Public Class cls_HELFO
 
             End If
 
+            Rs.Close()
             Rs = New Recordset
             Rs.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.*  " & _
                     "FROM TKassen LEFT JOIN Journal ON Journal.TVRID = TKassen.ID " & _
@@ -394,6 +396,7 @@ Partial Public Class cls_HELFO
                 Rs.MoveNext()
 
             End While
+            Rs.Close()
             Rs = Nothing
 
             X = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -417,6 +420,9 @@ Partial Public Class cls_HELFO
         Return BehandlerKrav
 
 errh:
+        If Not Rs Is Nothing Then
+            If Rs.State = ObjectStateEnum.adStateOpen Then Rs.Close()
+        End If
         Err.Clear()
 
     End Function
