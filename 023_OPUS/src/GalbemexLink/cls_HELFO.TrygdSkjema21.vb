@@ -38,14 +38,16 @@ Partial Public Class cls_HELFO
         Dim sSoskentypeKode As String = Nothing
         Dim sSoskentypeTekst As String = Nothing
         Dim sRefusjonType As String = Nothing
+        Dim Rs As ADODB.Recordset = Nothing, rsTKasse As ADODB.Recordset = Nothing, rsPatient As ADODB.Recordset = Nothing
 
         Try
             If jrID > 0 Then
                 ' Get File from database
-                Dim Rs As New ADODB.Recordset
+                Rs = New ADODB.Recordset
                 Dim strSQL As String
 
                 Dim cR As Long
+                Dim cJ As Long
 
                 Dim dtTreatmentDate As String
 
@@ -72,6 +74,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'Requesting treatmentdate from TKassen
+                LukkRecordset(Rs)
                 Rs = New ADODB.Recordset
                 ' MAX always yields one row. It is NULL when no journal row of the settlement has
                 ' BehDato, and then the Dato of the selected row is used. If the first query found
@@ -87,7 +90,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
-                Dim rsTKasse As New ADODB.Recordset(), rsPatient As ADODB.Recordset
+                rsTKasse = New ADODB.Recordset()
                 strSQL = "Select * From TKassen Where ID=" & conId
 
                 rsTKasse.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -188,6 +191,7 @@ Partial Public Class cls_HELFO
                             FormTekst = GetBehFormTekstFraKode(FormKode)
                         End If
 
+                        LukkRecordset(Rs)
                         Rs = New ADODB.Recordset
                         strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & CStr(jrID)
                         Rs.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -247,6 +251,7 @@ Partial Public Class cls_HELFO
                         End If
 
                         ' Copy contents of the important information into second temporary (separated) validation record set
+                        LukkRecordset(Rs)
                         Rs = New ADODB.Recordset
 
                         ' These three codes never become treatment rows.
@@ -298,31 +303,31 @@ Partial Public Class cls_HELFO
                                 ' tooth data.
                                 alJawReg = Flater(Rs.Fields("Tann").Value, Rs.Fields("FL1").Value, Rs.Fields("FL2").Value, Rs.Fields("FL3").Value, Rs.Fields("FL4").Value, Rs.Fields("FL5").Value, 0, 0)
 
-                                For cR = 0 To alJawReg.Count - 1
+                                For cJ = 0 To alJawReg.Count - 1
 
-                                    aArray = alJawReg(cR)
+                                    aArray = alJawReg(cJ)
 
                                     If aArray(0) > 0 Then
                                         ' ReDim makes a new four-element array for each entry,
                                         ' because alTotResults stores references.
                                         ReDim aTotArray(3)
-                                        aTotArray(0) = CStr(cR)
+                                        aTotArray(0) = CStr(cJ)
                                         aTotArray(1) = aArray(0)
                                         aTotArray(2) = aArray(1)
                                         aTotArray(3) = aArray(2)
                                         alTotResults.Add(aTotArray)
                                     End If
 
-                                Next cR
+                                Next cJ
 
                             ElseIf Not IsDBNull(Rs.Fields("Jaw").Value) AndAlso
                                     IsNumeric(Rs.Fields("Jaw").Value) Then
 
                                 alJawReg = Region(CInt(Rs.Fields("Jaw").Value))
 
-                                For cR = 0 To alJawReg.Count - 1
+                                For cJ = 0 To alJawReg.Count - 1
 
-                                    aArray = alJawReg(cR)
+                                    aArray = alJawReg(cJ)
 
                                     ' From a jaw region, only entries flagged "J" are kept.
                                     If aArray(2) = "J" Then
@@ -334,7 +339,7 @@ Partial Public Class cls_HELFO
                                         alTotResults.Add(aTotArray)
                                     End If
 
-                                Next cR
+                                Next cJ
                             End If
 
                             ' Get the takst id of the journal row
@@ -464,7 +469,7 @@ Partial Public Class cls_HELFO
                                                 aTreatmentRow(6) = Decimal.Floor(BNum(Rs.Fields("RefHon").Value) * BNum(aTreatmentRow(8)) / 2)
                                             Else
                                                 If aTreatmentRow(5) < BNum(Rs.Fields("RefHon").Value) Then
-                                                    aTreatmentRow(5) = BNum(Rs.Fields("FKHon1").Value)
+                                                    aTreatmentRow(6) = BNum(Rs.Fields("FKHon1").Value)
                                                 Else
                                                     aTreatmentRow(6) = BNum(Rs.Fields("RefHon").Value) * BNum(aTreatmentRow(8))
                                                 End If
@@ -473,6 +478,10 @@ Partial Public Class cls_HELFO
 
                                     ' TUFKjort rows carry no refund. Only the fee is filled.
                                     Case OpusNRefType15.TUFKjort
+                                        If cR > UBound(ArrTotalAmounts) Then
+                                            ReDim Preserve ArrTotalAmounts(cR)
+                                            ReDim Preserve ArrAvvis_ikke_yrkesgr(cR)
+                                        End If
                                         If DirekteOppgjaer Then
                                             ArrTotalAmounts(cR) = BNum(Rs.Fields("FKHon").Value)
                                             aTreatmentRow(5) = BNum(Rs.Fields("FKHon").Value)
@@ -680,6 +689,7 @@ Partial Public Class cls_HELFO
 
                         Loop
 
+                        LukkRecordset(Rs)
                         Rs = Nothing
                         TretmentRef = TretmentRefOppgj
                         ' Behandelte with Flate ikke refusjonsberettiget
@@ -834,6 +844,10 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             ' The caller gets Nothing and must not send a claim in that case.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(Rs)
+            LukkRecordset(rsTKasse)
+            LukkRecordset(rsPatient)
         End Try
 
         Return BehandlerKrav
