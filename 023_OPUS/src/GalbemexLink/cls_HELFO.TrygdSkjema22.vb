@@ -25,8 +25,9 @@ Partial Public Class cls_HELFO
         Dim InsFnr As String
         Dim InsFdato As Date
         Dim Sex As String
-        Dim objTKassen As ADODB.Recordset
-        Dim objPne As ADODB.Recordset
+        Dim objTKassen As ADODB.Recordset = Nothing
+        Dim objPne As ADODB.Recordset = Nothing
+        Dim rsTKassen As ADODB.Recordset = Nothing
         Dim sbSQL As String
         Dim lJID As Long
         Dim FGodkjentDato As String
@@ -67,6 +68,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'Lastest treatment
+                objTKassen.Close()
                 objTKassen = New ADODB.Recordset
                 ' The latest BehDato over all journal lines of the settlement. If every line has
                 ' none, the journal date from the first query is used.
@@ -79,7 +81,7 @@ Partial Public Class cls_HELFO
                         bBehDato = bDato
                     End If
                 End If
-                Dim rsTKassen As ADODB.Recordset
+                objTKassen.Close()
                 rsTKassen = New ADODB.Recordset
                 sbSQL = "Select * From TKassen Where ID=" & lJID
                 rsTKassen.Open(sbSQL, Con, 1, 3)
@@ -251,6 +253,7 @@ Partial Public Class cls_HELFO
 
                         End If
 
+                        objTKassen.Close()
                         objTKassen = New ADODB.Recordset
                         ' Journal lines with these three codes never become claim lines, though
                         ' they still count toward the latest treatment date above.
@@ -423,7 +426,7 @@ Partial Public Class cls_HELFO
                                         tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("RefHon").Value) * BNum(tmpArray(8)) / 2)
                                     Else
                                         If tmpArray(5) < BNum(objTKassen.Fields("RefHon").Value) Then
-                                            tmpArray(5) = BNum(objTKassen.Fields("FKHon1").Value)
+                                            tmpArray(6) = BNum(objTKassen.Fields("FKHon1").Value)
                                         Else
                                             tmpArray(6) = BNum(objTKassen.Fields("RefHon").Value) * BNum(tmpArray(8))
                                         End If
@@ -636,6 +639,7 @@ Partial Public Class cls_HELFO
                             objTKassen.MoveNext()
                         Loop
 
+                        objTKassen.Close()
                         objTKassen = Nothing
                         OpusNRegistration = OpusNRegistrationOppgj
                         ' ReVal is a Decimal, so setting it to Nothing further down stores 0, the
@@ -781,6 +785,10 @@ Partial Public Class cls_HELFO
             ' Any exception makes the method return Nothing instead of a partly built claim, so
             ' callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(objTKassen)
+            LukkRecordset(rsTKassen)
+            LukkRecordset(objPne)
         End Try
 
         Return BehandlerKrav
