@@ -69,6 +69,7 @@ Partial Public Class cls_HELFO
                     sUDato = EDIDato(rs.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rs)
                 rs = New Recordset
                 ' Earliest treatment date across all journal lines of the settlement. MIN still
                 ' returns a row when nothing matches, so a NULL falls back to the journal date.
@@ -200,6 +201,7 @@ Partial Public Class cls_HELFO
                         Dim sHPR As String
                         Dim sOppgjorNr As String
 
+                        LukkRecordset(rs)
                         rs = New Recordset
                         sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen " &
                                 "LEFT JOIN Journal ON TKassen.ID = Journal.TVRID " &
@@ -267,6 +269,7 @@ Partial Public Class cls_HELFO
                             End If
                         End If
 
+                        LukkRecordset(rs)
                         rs = New Recordset
                         ' Journal codes 32000, 32001 and 22400 are never claimed as fee lines.
                         sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & lID & " AND Kode NOT IN (32000,32001,22400)"
@@ -284,6 +287,7 @@ Partial Public Class cls_HELFO
                         Dim Linje As Long
                         Dim yr() As String
                         Dim x As Integer
+                        Dim nReg As Integer
                         Dim sDec As String
                         Dim cls_FagSystem As String
 
@@ -319,17 +323,17 @@ Partial Public Class cls_HELFO
                             ' kept entry is stored as {index, value 0, value 1, value 2}.
                             If BNum(rs.Fields("Tann").Value) > 0 Then
                                 sReg = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
-                                For Linje = 0 To sReg.Count - 1
-                                    yr = CType(sReg.Item(Linje), String())
+                                For nReg = 0 To sReg.Count - 1
+                                    yr = CType(sReg.Item(nReg), String())
                                     If CDbl(yr(0)) > 0 Then
-                                        byr = New String() {CStr(Linje), yr(0), yr(1), yr(2)}
+                                        byr = New String() {CStr(nReg), yr(0), yr(1), yr(2)}
                                         Tann1.Add(byr)
                                     End If
                                 Next
                             ElseIf Not IsDBNull(rs.Fields("Jaw").Value) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                                 sReg = Region(rs.Fields("Jaw").Value)
-                                For Linje = 0 To sReg.Count - 1
-                                    yr = CType(sReg.Item(Linje), String())
+                                For nReg = 0 To sReg.Count - 1
+                                    yr = CType(sReg.Item(nReg), String())
                                     If yr(2) = "J" Then
                                         byr = New String() {CStr(0), yr(0), yr(1), yr(2)}
                                         Tann1.Add(byr)
@@ -443,7 +447,7 @@ Partial Public Class cls_HELFO
                                                 behT(6) = Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(behT(8)) / 2))
                                             Else
                                                 If CDbl(behT(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                                    behT(5) = BNum(rs.Fields("FKHon1").Value)
+                                                    behT(6) = BNum(rs.Fields("FKHon1").Value)
                                                 Else
                                                     behT(6) = BNum(rs.Fields("RefHon").Value) * BNum(behT(8))
                                                 End If
@@ -682,6 +686,7 @@ Partial Public Class cls_HELFO
                             Linje += 1
                             rs.MoveNext()
                         Loop
+                        LukkRecordset(rs)
                         rs = Nothing
                         eRefType = eRefTypeOppgj
 
@@ -721,7 +726,7 @@ Partial Public Class cls_HELFO
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(rsPattron.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
-                                UserMessage.ShowError("Oppgjør " & rsPattron.Fields("ID").Value & ", pas. " & rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                                UserMessage.ShowError("Oppgjør " & rsPattron.Fields("ID").Value & ", pas. " & If(rsPatient.EOF, "", CStr(rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value)) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                                 HasError = False
                             End Try
                         End If
@@ -817,6 +822,10 @@ Partial Public Class cls_HELFO
             End If
         Catch ex As Exception
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rsPattron)
+            LukkRecordset(rsPatient)
         End Try
 
         Return BehandlerKrav
