@@ -79,6 +79,7 @@ Partial Public Class cls_HELFO
                     dato = mod_Misc.EDIDato(CDate(rs.Fields("Dato").Value))
                 End If
 
+                rs.Close()
                 rs = New ADODB.Recordset
                 ' The claim's start date is the earliest treatment date over all journal lines of
                 ' the settlement, falling back to the journal line's own date.
@@ -92,6 +93,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
+                rs.Close()
                 rsOppgjor = New ADODB.Recordset
                 sql = "Select * From TKassen Where ID=" & CStr(tvrId)
                 rsOppgjor.Open(sql, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -242,6 +244,7 @@ Partial Public Class cls_HELFO
                         End If
                     End If
 
+                    rs.Close()
                     rs = New ADODB.Recordset
                     ' Journal lines with these three codes are left out of the claim.
                     sql = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(tvrId) & " AND Kode NOT IN (32000,32001,22400)"
@@ -278,11 +281,11 @@ Partial Public Class cls_HELFO
                             ' Each surface entry is copied into a new tann array; only entries
                             ' whose first element is above 0 become teeth.
                             flateListe = mod_Misc.Flater(CShort(rs.Fields("Tann").Value), CBool(rs.Fields("FL1").Value), CBool(rs.Fields("FL2").Value), CBool(rs.Fields("FL3").Value), CBool(rs.Fields("FL4").Value), CBool(rs.Fields("FL5").Value), 0, 0)
-                            For i = 0 To flateListe.Count - 1
-                                Dim flate As String() = CType(flateListe(i), String())
+                            For j As Integer = 0 To flateListe.Count - 1
+                                Dim flate As String() = CType(flateListe(j), String())
                                 If CDbl(flate(0)) > 0 Then
                                     ReDim tann(3)
-                                    tann(0) = CStr(i)
+                                    tann(0) = CStr(j)
                                     tann(1) = flate(0)
                                     tann(2) = flate(1)
                                     tann(3) = flate(2)
@@ -291,8 +294,8 @@ Partial Public Class cls_HELFO
                             Next
                         ElseIf Not IsDBNull(rs.Fields("Jaw").Value) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                             flateListe = mod_Misc.Region(CInt(rs.Fields("Jaw").Value))
-                            For i = 0 To flateListe.Count - 1
-                                Dim kjeve As String() = CType(flateListe(i), String())
+                            For j As Integer = 0 To flateListe.Count - 1
+                                Dim kjeve As String() = CType(flateListe(j), String())
                                 If kjeve(2) = "J" Then
                                     ReDim tann(3)
                                     tann(0) = CStr(0)
@@ -388,7 +391,7 @@ Partial Public Class cls_HELFO
                                     ElseIf rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         linje(6) = CStr(Decimal.Floor(CDec(mod_Misc.BNum(rs.Fields("RefHon").Value) * mod_Misc.BNum(linje(8)) / 2)))
                                     ElseIf CDbl(linje(5)) < mod_Misc.BNum(rs.Fields("RefHon").Value) Then
-                                        linje(5) = CStr(mod_Misc.BNum(rs.Fields("FKHon1").Value))
+                                        linje(6) = CStr(mod_Misc.BNum(rs.Fields("FKHon1").Value))
                                     Else
                                         linje(6) = CStr(mod_Misc.BNum(rs.Fields("RefHon").Value) * mod_Misc.BNum(linje(8)))
                                     End If
@@ -580,6 +583,7 @@ Partial Public Class cls_HELFO
                         i += 1
                         rs.MoveNext()
                     Loop
+                    rs.Close()
                     rs = Nothing
                     refType = refTypeOppgj
 
@@ -611,7 +615,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(mod_Misc.BStr(rsOppgjor.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rsOppgjor.Fields("ID").Value & ", pas. " & rsPasient.Fields("CustomerNo").Value & " " & rsPasient.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                            UserMessage.ShowError("Oppgjør " & rsOppgjor.Fields("ID").Value & ", pas. " & If(rsPasient.EOF, "", rsPasient.Fields("CustomerNo").Value & " " & rsPasient.Fields("Displayedname").Value) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
                         End Try
                     End If
@@ -692,6 +696,10 @@ Partial Public Class cls_HELFO
             ' Any failure above drops the whole claim: the caller gets Nothing instead of a partly
             ' built handler.
             BehandlerKrav = Nothing
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+            If rsOppgjor IsNot Nothing AndAlso rsOppgjor.State = ADODB.ObjectStateEnum.adStateOpen Then rsOppgjor.Close()
+            If rsPasient IsNot Nothing AndAlso rsPasient.State = ADODB.ObjectStateEnum.adStateOpen Then rsPasient.Close()
         End Try
         Return BehandlerKrav
     End Function
