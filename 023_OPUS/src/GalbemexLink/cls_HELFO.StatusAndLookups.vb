@@ -84,6 +84,7 @@ Partial Public Class cls_HELFO
         rs.Open("SELECT lnkBetalingEDI.* FROM lnkBetalingEDI INNER JOIN NoNAVResponseMessage ON lnkBetalingEDI.MessageGUID = NoNAVResponseMessage.RefToParentGUID WHERE (lnkBetalingEDI.BetalingID = " & _FaktID & ") Order By lnkBetalingEDI.ID DESC", Con, CursorTypeEnum.adOpenKeyset, _
            LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
+            rs.Close()
             rs = New Recordset
             rs.Open("SELECT lnkBetalingEDI.* FROM lnkBetalingEDI " & _
                      "WHERE (lnkBetalingEDI.BetalingID = " & _FaktID & ") " & _
@@ -93,11 +94,13 @@ Partial Public Class cls_HELFO
             Else
                 SjekkRegningStatus = -1
             End If
+            rs.Close()
         Else
             rsAppRec = New Recordset
             rsAppRec.Open("Select * From NoNAVResponseMessage Where RefToParentGUID='" & rs.Fields("MessageGUID").Value & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rsAppRec.EOF Then
                 SjekkRegningStatus = -1
+                rsAppRec.Close()
             Else
                 Select Case rsAppRec.Fields("ApprecStatus").Value
                     Case 1
@@ -110,7 +113,7 @@ Partial Public Class cls_HELFO
                                     For i = 0 To tmpStr.Count - 1
                                         SjekkRegningStatus = 1
                                         Dim tmpArr() As String = tmpStr.Item(i)
-                                        If tmpArr(1) <> Nothing And CDbl(tmpArr(1)) = _TVRID Then
+                                        If tmpArr(1) <> Nothing AndAlso CDbl(tmpArr(1)) = _TVRID Then
                                             If CDbl(tmpArr(3)) = 531 Then
                                                 SjekkRegningStatus = 3
                                                 Exit For
@@ -179,8 +182,8 @@ Partial Public Class cls_HELFO
             Else
                 SjekkEnkelRegningStatus = 0
             End If
-            rs.Close()
         End If
+        rs.Close()
     End Function
 
     Public Function SjekkFakturaEDI(_FaktID As Long) As Boolean
@@ -199,10 +202,12 @@ Partial Public Class cls_HELFO
                 Else
                     SjekkFakturaEDI = False
                 End If
+                tmpADORs.Close()
             End If
         Else
             SjekkFakturaEDI = False
         End If
+        rs.Close()
     End Function
 
     Public Function EDIOppgjør(TVRID As Integer) As Boolean
@@ -218,6 +223,7 @@ Partial Public Class cls_HELFO
                     EDIOppgjør = True
                 End If
             End If
+            rsTK.Close()
         Catch ex As Exception
 
         End Try
@@ -232,14 +238,17 @@ Partial Public Class cls_HELFO
             If Not rsTK.EOF Then
                 Dim strGUID As String
                 strGUID = BStr(rsTK.Fields("RegningGuid").Value)
+                rsTK.Close()
                 If strGUID = "" Then
                     Return True
                 Else
                     rsTK = New Recordset
                     rsTK.Open("Select * From TKassen Where KredittGuid='" & Replace(strGUID, "'", "''") & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     If rsTK.EOF Then
+                        rsTK.Close()
                         Return False
                     Else
+                        rsTK.Close()
                         Return True
                     End If
                 End If
@@ -249,8 +258,10 @@ Partial Public Class cls_HELFO
                 rsTK = New Recordset
                 rsTK.Open("Select * From TKassen Where ID=" & TVRID & " AND NOT (KredittGuid IS NULL)", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rsTK.EOF Then
+                    rsTK.Close()
                     Return False
                 Else
+                    rsTK.Close()
                     Return True
                 End If
             End If
@@ -266,30 +277,33 @@ Partial Public Class cls_HELFO
         rs = New Recordset
         rs.Open("Select * From NoBehForm Where ID=" & _ID, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If Not rs.EOF Then
-            Return rs.Fields("Kode").Value
+            GetBehFormKodeFraID = rs.Fields("Kode").Value
         Else
-            Return ""
+            GetBehFormKodeFraID = ""
         End If
+        rs.Close()
     End Function
     Public Function GetBehFormIDFraKode(_kode As String) As Long
         Dim rs As Recordset
         rs = New Recordset
         rs.Open("Select * From NoBehForm Where Kode='" & Replace(_kode, "'", "''") & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If Not rs.EOF Then
-            Return rs.Fields("ID").Value
+            GetBehFormIDFraKode = rs.Fields("ID").Value
         Else
-            Return 0
+            GetBehFormIDFraKode = 0
         End If
+        rs.Close()
     End Function
     Public Function GetBehFormTekstFraKode(_kode As String) As String
         Dim rs As Recordset
         rs = New Recordset
         rs.Open("Select * From NoBehForm Where Kode='" & Replace(_kode, "'", "''") & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If Not rs.EOF Then
-            Return rs.Fields("Tekst").Value
+            GetBehFormTekstFraKode = rs.Fields("Tekst").Value
         Else
-            Return 0
+            GetBehFormTekstFraKode = 0
         End If
+        rs.Close()
     End Function
 
     Public Function sqlGet(strSQL As String, Optional bErrorHandler As Boolean = True, Optional tmpADOCon As ADODB.Connection = Nothing) As Object
