@@ -37,9 +37,13 @@ Partial Public Class cls_HELFO
             Dim frm As New frmViewHuman(Con, CType(_type, frmViewHuman.AppRecSource))
             ' If a claim or sick note has several responses, only the first row returned is shown.
             frm._Guid = CStr(Rs("NoNAVResponseMessageGUID").Value)
+            Rs.Close()
             frm._TVRID = 0
             ' The dialog is modal, so this call blocks until the user closes the receipt.
             frm.ShowDialog()
+            frm.Dispose()
+        Else
+            Rs.Close()
         End If
     End Sub
 
@@ -222,7 +226,7 @@ Partial Public Class cls_HELFO
             Case OpusNRefType09.Allergi : Return "Allergiske reaksjoner mot tannrestaureringsmateriale"
             Case OpusNRefType09.Yrkesskade : Return "Yrkesskade"
             Case OpusNRefType09.Krigspensjon : Return "Krigspensjon"
-            Case OpusNRefType09.TannskadeA : Return "Tannskade ved godkjent yrkesskade"
+            Case OpusNRefType09.TannskadeA : Return "Tannskade - Omfattende tannskade ved ulykke"
             Case OpusNRefType09.TannskadeB : Return "Tannskade - Traumatiske tannskade ved fall, skade oppstått under anfall"
             Case OpusNRefType09.MEvne : Return "Sterkt nedsatt evne til egenomsorg ved varig sykdom eller ved varig nedsatt funksjonsevne"
             Case OpusNRefType09.ErklYrkesskade : Return "Tannlegeerklæring ved yrkesskade"
@@ -498,6 +502,7 @@ Partial Public Class cls_HELFO
         Rs.Open("Select ActorId from Business Where BusinessLicenseID=" & _rid, Me.Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         ' CInt raises an error if ActorId is null or larger than an Integer.
         If Not Rs.EOF Then myReturn = CInt(Rs.Fields("ActorID").Value)
+        Rs.Close()
         Return myReturn
     End Function
 
