@@ -120,13 +120,12 @@ Partial Public Class cls_HELFO
                 '**Begynner på minste BehDato i Journallinjene
                 '**Slutter på største BehDato i Journallinjene
                 rsJrnl = New ADODB.Recordset
-                ' The sort is by Dato first. The first and last rows therefore give the BehDato of
-                ' the earliest and latest Dato, which need not be the smallest and largest
-                ' BehDato.
+                ' The sort is by BehDato first. The first and last rows therefore give the
+                ' smallest and largest BehDato.
                 rsJrnl.Open("SELECT JLinje.Dato, JLinje.BehDato " & _
                         "FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID " & _
                         "WHERE (FaktLinje.FaktID = " & FaktID & ") " & _
-                        "ORDER BY JLinje.Dato, JLinje.BehDato", Con, 1, 3)
+                        "ORDER BY JLinje.BehDato, JLinje.Dato", Con, 1, 3)
 
                 If Not rsJrnl.EOF Then
                     If IsDate(rsJrnl.Fields("BehDato").Value) Then
@@ -149,15 +148,17 @@ Partial Public Class cls_HELFO
 
                     rsJrnl.Close()
                 Else
-                    tmpAAR = Format(rs.Fields("Dato").Value, "mmyy")
+                    rsJrnl.Close()
+                    tmpAAR = Format(rs.Fields("Dato").Value, "MMyy")
                 End If
 
             Else
                 tmpEID = pubWID
                 tmpRID = pubCID
-                tmpAAR = Format(Date.Today, "mmyy")
+                tmpAAR = Format(Date.Today, "MMyy")
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
 
             rs.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.*  " & _
@@ -292,6 +293,7 @@ Partial Public Class cls_HELFO
 NextTvrid:
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         End If
@@ -306,6 +308,8 @@ NextTvrid:
         BehandlerKrav.AddKrav(tmpAntall, tmpAllSum, "NOK")
         Return BehandlerKrav
 ErrExit:
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        If rsJrnl IsNot Nothing AndAlso rsJrnl.State <> ADODB.ObjectStateEnum.adStateClosed Then rsJrnl.Close()
         Err.Clear()
 
     End Function
