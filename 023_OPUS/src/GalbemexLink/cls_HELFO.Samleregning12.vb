@@ -139,6 +139,7 @@ Partial Public Class cls_HELFO
                     JournalLinje.Close()
                 Else
                     Dato = Format(Journal("Dato").Value, "mmyy")
+                    JournalLinje.Close()
                 End If
             Else
                 'Virksomhet og behandler
@@ -148,6 +149,7 @@ Partial Public Class cls_HELFO
                 Dato = Format(Date.Today, "mmyy")
 
             End If
+            Journal.Close()
 
             'Åpnes for gjennomgang av alle transer på fakturaen. Kast ut alt som er feilført
             SQL = "SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.*  " & _
@@ -282,6 +284,7 @@ Partial Public Class cls_HELFO
                 End If
                 Pasient.MoveNext()
             End While
+            Pasient.Close()
             Pasient = Nothing ' Ferdig med alle transer på fakturaen
 
             ' The bill number shown to the user comes from the Betaling row with the same ID as
@@ -309,6 +312,9 @@ VBErrorHandler:
         ' Any error is cleared and swallowed, and the function then returns Nothing instead of the
         ' handler, so callers must check for Nothing.
         VB.Err.Clear()
+        If Not Journal Is Nothing AndAlso Journal.State = ObjectStateEnum.adStateOpen Then Journal.Close()
+        If Not JournalLinje Is Nothing AndAlso JournalLinje.State = ObjectStateEnum.adStateOpen Then JournalLinje.Close()
+        If Not Pasient Is Nothing AndAlso Pasient.State = ObjectStateEnum.adStateOpen Then Pasient.Close()
         Exit Function
 
     End Function
