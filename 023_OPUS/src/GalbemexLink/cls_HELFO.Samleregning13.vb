@@ -73,6 +73,8 @@ Partial Public Class cls_HELFO
         ' This counts entries rather than amounts, and it only grows when EDI is False.
         Dim varHelORefusjonsposteringer As Long
         Dim varHelONettobeløp As Double
+        Dim Rs As New ADODB.Recordset
+        Dim Rs2 As New ADODB.Recordset
 
         ' Any runtime error jumps to ErrorHandler, which clears it and leaves without reaching
         ' Return, so the caller gets Nothing instead of the handler passed in.
@@ -82,7 +84,6 @@ Partial Public Class cls_HELFO
         ' entries and 0 NOK.
         If FaktID > 0 Then
           
-            Dim Rs As New ADODB.Recordset
             Dim VoucherNo As String = ""
 
 
@@ -94,8 +95,6 @@ Partial Public Class cls_HELFO
 
                 BID = BNum(Rs.Fields("BID").Value)
                 RID = BNum(Rs.Fields("RID").Value)
-
-                Dim Rs2 As New ADODB.Recordset
 
                 'Henter første og siste dag som det kreves for
                 Rs2.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN " & _
@@ -121,6 +120,8 @@ Partial Public Class cls_HELFO
 
                     Dato = Format(Rs.Fields("Dato").Value, "mmyy")
 
+                    Rs2.Close()
+
                 End If
 
             Else
@@ -135,6 +136,7 @@ Partial Public Class cls_HELFO
 
 
             'Henter posteringer som betal av faktura
+            Rs.Close()
             Rs = New ADODB.Recordset
             ' Kode 22000 is the invoice's own journal row read above, so it is excluded here.
             ' Without this it would be summed as an entry.
@@ -298,6 +300,7 @@ Partial Public Class cls_HELFO
                 Rs.MoveNext()
             End While
 
+            Rs.Close()
             Rs = Nothing
             VoucherNo = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         
@@ -317,6 +320,8 @@ Partial Public Class cls_HELFO
         Return BehandlerKrav
 
 ErrorHandler:
+        LukkRecordset(Rs)
+        LukkRecordset(Rs2)
         Err.Clear()
 
     End Function
