@@ -157,6 +157,7 @@ Partial Public Class cls_HELFO
                     End If
                     rsLine.Close()
                 Else
+                    rsLine.Close()
                     Dim MMYY As String = Format(rsJournal.Fields("Dato").Value, "mmyy")
                 End If
             Else
@@ -166,6 +167,7 @@ Partial Public Class cls_HELFO
                 KeepRID = pubCID
                 Dim MMYY As String = Format(DateTime.Today, "mmyy")
             End If
+            rsJournal.Close()
 
             Dim rs As New ADODB.Recordset
             ' Kode 22000 is the invoice header row read above. Excluding it keeps the header out
@@ -338,6 +340,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             ' The invoice note is the No column of the Betaling row whose ID equals FaktID.
             Regninganmerkning = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
