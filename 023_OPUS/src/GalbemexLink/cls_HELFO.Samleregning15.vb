@@ -27,6 +27,7 @@ Partial Public Class cls_HELFO
         Dim OriginalRID As Long
 
         Dim JRs As ADODB.Recordset
+        Dim _JLinjeRs As Recordset
 
         Dim LinePoint As Long
         Dim OrigJournalNr As String
@@ -105,7 +106,7 @@ Partial Public Class cls_HELFO
                 '1. Finne første dato samt siste dato blant tilhørende takseringer
                 '   Hvis takseringene utgjøres av enkeltdirekte levert takst (json)
                 '   skal primært BehDato på brukes som bestemmende (i følge Helfo)
-                Dim _JLinjeRs As Recordset = New Recordset
+                _JLinjeRs = New Recordset
                 ' Rows are ordered by Dato first, so FraDato is the BehDato of the earliest-Dato
                 ' row and TilDato that of the latest-Dato row. These are not necessarily the
                 ' smallest and largest BehDato.
@@ -128,15 +129,16 @@ Partial Public Class cls_HELFO
                     Else
                         TilDato = Nothing
                     End If
-                    _JLinjeRs.Close()
                 Else
                     Dim _Dato As String
                     _Dato = Format(_rs.Fields("Dato").Value, "mmyy")
                 End If
+                _JLinjeRs.Close()
             Else
                 Dim _Dato As String
                 _Dato = Format(Date.Today, "mmyy")
             End If
+            _rs.Close()
 
             JRs = New ADODB.Recordset
             ' Although this is a LEFT JOIN, the FaktID and Kode filters apply to Journal columns,
@@ -306,6 +308,7 @@ Partial Public Class cls_HELFO
                 JRs.MoveNext()
             Loop
 
+            JRs.Close()
             JRs = Nothing
 
             OrigJournalNr = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -327,6 +330,8 @@ Partial Public Class cls_HELFO
 ' Any runtime error lands here. The error is cleared and the function ends without reaching
 ' Return, so the caller gets Nothing instead of the claim handler.
 Feil:
+        LukkRecordset(JRs)
+        LukkRecordset(_JLinjeRs)
         VB.Err.Clear()
 
     End Function
