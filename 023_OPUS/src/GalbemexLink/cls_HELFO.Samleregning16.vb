@@ -123,6 +123,7 @@ Partial Public Class cls_HELFO
                     rsLinje.Close()
                 Else
                     BehDato = Format(rs.Fields("Dato").Value, "mmyy")
+                    rsLinje.Close()
                 End If
             Else
 
@@ -133,6 +134,7 @@ Partial Public Class cls_HELFO
 
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
             'store Journal poster
             rs.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.*  FROM TKassen LEFT JOIN Journal ON Journal.TVRID = TKassen.ID WHERE FaktID = " & FaktID & " AND Kode NOT IN (22000) ORDER BY RegningType, RefusjonOrto", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -317,6 +319,7 @@ Partial Public Class cls_HELFO
 
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
 
             Sign = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
