@@ -42,6 +42,8 @@ Partial Public Class cls_HELFO
         Dim m_FlateArray As New ArrayList()
 
         Dim rs As Recordset
+        Dim i_tkassen As Recordset = Nothing
+        Dim i_patient As Recordset = Nothing
         Dim bOrto As Boolean = False
         Dim mRefOrto As Short = 0
         Dim OpusNRef As OpusNRefType15
@@ -69,8 +71,10 @@ Partial Public Class cls_HELFO
                     iRekvId = BNum(rJ.Fields("ID").Value)
                     bDato = EDIDato(DateValue(rJ.Fields("Dato").Value))
                 Else
+                    rJ.Close()
                     Return BehandlerKrav
                 End If
+                rJ.Close()
                 rJ = New ADODB.Recordset
                 ' MAX covers all journal lines of the claim. If none has a date it yields NULL,
                 ' and the Dato of the first query is used instead.
@@ -84,7 +88,9 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
-                Dim i_tkassen As New Recordset
+                rJ.Close()
+
+                i_tkassen = New Recordset
                 i_tkassen.Open("Select * From TKassen Where ID=" & iRekvId, Con, adOpenKeyset, adLockOptimistic)
                 If Not i_tkassen.EOF Then
                     ' A credit claim writes only the target with KredittGuid and returns. No
@@ -99,7 +105,7 @@ Partial Public Class cls_HELFO
                         BehandlerKrav.AddEnkeltregningTarget(CheckGuid(i_tkassen.Fields("RegningGuid").Value),
                        BBoolToStr(_kredit),
                        i_tkassen.Fields("ID").Value, BehDato)
-                        Dim i_patient As New Recordset
+                        i_patient = New Recordset
                         i_patient.Open("Select * From Patient Where ActorID=" & i_tkassen.Fields("PID").Value, Con, adOpenKeyset, adLockOptimistic)
                         Dim sex As String
                         Dim dtmFoedselsdato As Date
@@ -266,6 +272,7 @@ Partial Public Class cls_HELFO
                         'Skriv flateposter
                         sSql = "SELECT * FROM Journal WHERE Journal.TVRID = " & iRekvId _
                         & " AND Kode NOT IN (32000,32001,22400)"
+                        rs.Close()
                         rs = New ADODB.Recordset
                         rs.Open(sSql, Con, adOpenForwardOnly, adLockReadOnly)
                         Dim ii, j As Long
@@ -486,7 +493,7 @@ Partial Public Class cls_HELFO
                                             Else
 
                                                 If BNum(sKonsultasjon(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                                    sKonsultasjon(5) = BNum(rs.Fields("FKHon1").Value)
+                                                    sKonsultasjon(6) = BNum(rs.Fields("FKHon1").Value)
 
                                                 Else
                                                     sKonsultasjon(6) = BNum(rs.Fields("RefHon").Value) * BNum(sKonsultasjon(8))
@@ -730,6 +737,7 @@ Partial Public Class cls_HELFO
                             rs.MoveNext()
                         End While
 
+                        rs.Close()
                         rs = Nothing
                         OpusNRef = OpusNRefOppgj
 
@@ -893,6 +901,10 @@ Partial Public Class cls_HELFO
             ' Any exception returns Nothing instead of the handler, so callers must check the
             ' result.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(i_patient)
+            LukkRecordset(i_tkassen)
         End Try
 
         Return BehandlerKrav
