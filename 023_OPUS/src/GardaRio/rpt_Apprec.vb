@@ -12,6 +12,7 @@ Partial Public Class rpt_Apprec
     Private lastShownLable As Label
     Private lastShownTextBox As TextBox
     Private numberOfCuts As Integer = 1
+    Private detailHeights As Dictionary(Of TextBox, Single)
 
 
     ''' <summary>
@@ -42,9 +43,11 @@ Partial Public Class rpt_Apprec
         Next
 
         detailLabels = New List(Of TextBox)
+        detailHeights = New Dictionary(Of TextBox, Single)
         For Each con As Object In Detail1.Controls
             If TypeOf con Is TextBox Then
                 detailLabels.Add(CType(con, TextBox))
+                detailHeights(CType(con, TextBox)) = CType(con, TextBox).Height
             End If
         Next
     End Sub
@@ -140,8 +143,8 @@ Partial Public Class rpt_Apprec
     End Function
 
     ''' <summary>
-    ''' Gives every textbox the tallest height so the row borders line up. Heights are never reset,
-    ''' so they only grow from row to row.
+    ''' Gives every textbox the tallest height so the row borders line up. Heights are set back to
+    ''' their designer values in Detail1_Format before each row.
     ''' </summary>
     Private Sub Detail1_BeforePrint(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detail1.BeforePrint
         Dim height As Single = 0
@@ -158,6 +161,9 @@ Partial Public Class rpt_Apprec
     End Sub
 
     Private Sub Detail1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detail1.Format
+        For Each dtl As TextBox In detailLabels
+            dtl.Height = detailHeights(dtl)
+        Next
     End Sub
 End Class
 End Namespace
