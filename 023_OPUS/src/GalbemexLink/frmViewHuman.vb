@@ -102,6 +102,7 @@ Public Class frmViewHuman
                                     dr.Item("Pasnavn") = rs1.Fields("DisplayedName").Value
                                     dr.Item("ActorID") = rs1.Fields("ActorID").Value
                                 End If
+                                rs1.Close()
 
                             Case AppRecSource.Sykemelding
                                 dr.Item("ID") = 0
@@ -123,6 +124,7 @@ Public Class frmViewHuman
                                     dr.Item("Pasnavn") = rs1.Fields("DisplayedName").Value
                                     dr.Item("ActorID") = rs1.Fields("ActorID").Value
                                 End If
+                                rs1.Close()
                         End Select
 
                         dt.Rows.Add(dr)
@@ -144,6 +146,7 @@ Public Class frmViewHuman
             Else
                 DV.DataSource = ""
             End If
+            rs.Close()
         End If
 
     End Sub
@@ -192,6 +195,7 @@ Public Class frmViewHuman
 
     End Sub
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+        If _dsAppRec.Tables.Count = 0 Then Exit Sub
         Dim _font As New Font("Microsoft Sans Serif", 10)
         Cursor.Current = Cursors.WaitCursor
         Dim _printDate = OPUS.UI.General.Properties.Resources.ResText_PrintDate & ": " & DateTime.Now.ToShortDateString
