@@ -440,7 +440,7 @@ Partial Public Class cls_HELFO
                                             inData(6) = Decimal.Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2))
                                         Else
                                             If inData(5) < BNum(rs.Fields("RefHon").Value) Then
-                                                inData(5) = BNum(rs.Fields("FKHon1").Value)
+                                                inData(6) = BNum(rs.Fields("FKHon1").Value)
                                             Else
                                                 inData(6) = BNum(rs.Fields("RefHon").Value) * BNum(inData(8))
                                             End If
@@ -681,7 +681,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(rs2.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rs2.Fields("ID").Value & ", pas. " & rsP.Fields("CustomerNo").Value & " " & rsP.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                            UserMessage.ShowError("Oppgjør " & rs2.Fields("ID").Value & ", pas. " & If(rsP.EOF, "", BStr(rsP.Fields("CustomerNo").Value) & " " & BStr(rsP.Fields("Displayedname").Value)) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
                         End Try
                     End If
