@@ -414,6 +414,10 @@ Error_Renamed:
         ' Any failure stops the load at that point. Fields filled before the error keep their new
         ' values, and the rest keep their old ones.
         MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "FEL - Avstämning")
+        If Not rs Is Nothing Then
+            If rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
+            rs = Nothing
+        End If
 
     End Sub
 End Class
