@@ -85,6 +85,7 @@ Partial Friend Class frmAvstämning
                 Else
                     txtOpptaltKasse.Focus()
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    cmdSparaSkriv.Enabled = True
                     Exit Sub
                 End If
             End If
