@@ -334,6 +334,10 @@ ERR_Renamed:
 		' Any error stops the load at that point. Fields already filled keep their new values, and
 		' the rest keep whatever they showed before.
 		MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), "FEL - Avstämning")
+		If Not ra Is Nothing Then
+			If ra.State = ObjectStateEnum.adStateOpen Then ra.Close()
+			ra = Nothing
+		End If
 		
 	End Sub
 End Class
