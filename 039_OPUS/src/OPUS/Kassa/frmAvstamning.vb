@@ -95,6 +95,7 @@ Partial Friend Class frmAvstämning
                 ' The period is the from-date text, a spaced dash, then the text shown in
                 ' SSDateComboTom.
                 .txtPeriod.Text = txtAvstDatum.Text & " - " & SSDateComboTom.Text
+                .Run()
 
             End With
 
@@ -158,7 +159,7 @@ L1:
         ' The message shows the error number and description, with the function name as its title.
         MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.ApplicationModal, "fSkrivAvstämning")
         fSkrivAvstämning = False
-        Resume L0
+        Exit Function
 
     End Function
 
@@ -202,7 +203,7 @@ L1:
         ' Same read as above, but limited to the current Business_ID, so each business numbers its
         ' reconciliations separately.
         RsTemp.Open(sSQL, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly, -1)
-        If RsTemp.EOF Then
+        If RsTemp.EOF OrElse IsDBNull(RsTemp.Fields(0).Value) Then
             nHögstaAvstID = 0
         Else
             If RsTemp.Fields(0).Value <> 0 Then
@@ -299,7 +300,7 @@ L1:
 
 L1:
         MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.ApplicationModal, LoadResString(125))
-        RsTemp.Close()
+        If Not RsTemp Is Nothing AndAlso RsTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then RsTemp.Close()
         'UPGRADE_NOTE: Object RsTemp may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
         RsTemp = Nothing
         Return -1
@@ -537,7 +538,7 @@ L1:
 
 L2:
         MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1 + MsgBoxStyle.ApplicationModal, LoadResString(125))
-        RsTemp.Close()
+        If Not RsTemp Is Nothing AndAlso RsTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then RsTemp.Close()
         'UPGRADE_NOTE: Object RsTemp may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
         RsTemp = Nothing
         Return -1
@@ -586,7 +587,7 @@ L2:
         End If
 ' The success path also falls through to L0, so the recordset is closed on both paths.
 L0:
-        RsTemp.Close()
+        If Not RsTemp Is Nothing AndAlso RsTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then RsTemp.Close()
         'UPGRADE_NOTE: Object RsTemp may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
         RsTemp = Nothing
         Exit Function
