@@ -137,8 +137,9 @@ Partial Friend Class frmImport
         OngoingTransaction = True
 
         ' A second connection with the same connection string holds the transaction. All inserts
-        ' go through ConnTemp so that a rollback removes them. The lookups and the SELECT
-        ' max(TransID) queries run on ConnOpus, outside that transaction.
+        ' go through ConnTemp so that a rollback removes them. The lookups run on ConnOpus,
+        ' outside that transaction. The reads of TransReg (the duplicate check and the SELECT
+        ' max(TransID) queries) run on ConnTemp, so they see the postings of this run.
         Evlevan.ConnTemp = New ADODB.Connection
         With Evlevan.ConnTemp
             .ConnectionString = Evlevan.ConnOpus.ConnectionString
@@ -153,8 +154,19 @@ Partial Friend Class frmImport
             ' as a yyyymmdd text literal, the same format the inserts write.
             s = "SELECT OverforingsID from transreg where OverforingsID = " & Source.Fields("OverforingsID").Value & " AND Datum = '" & VB6.Format(Source.Fields("Datum").Value, "yyyymmdd") & "'"
             a = New ADODB.Recordset
-            a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+            a.Open(s, Evlevan.ConnTemp, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             If a.EOF Then
+                a.Close()
+                a = Nothing
+                ' The loop postings continue from the highest TransID in TransReg.
+                s = "SELECT max(TransID)FROM TransReg"
+                a = New ADODB.Recordset
+                a.Open(s, Evlevan.ConnTemp, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If Not IsDBNull(a.Fields(0).Value) AndAlso a.Fields(0).Value <> 0 Then
+                    lTransID = a.Fields(0).Value
+                Else
+                    lTransID = 0
+                End If
                 a.Close()
                 a = Nothing
                 ' Fields 4 and 16 are left out of the loop because they are posted after it with
@@ -191,7 +203,7 @@ Partial Friend Class frmImport
                             a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
                             ' With no account, the field is skipped and the import goes on, but
                             ' the progress bar still advances.
-                            If a.Fields(0).Value <> 0 Then
+                            If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                                 lAccount_InternNo = a.Fields(0).Value
                                 a.Close()
                                 a = Nothing
@@ -258,6 +270,7 @@ Partial Friend Class frmImport
                                 ' found, so zero fields leave no row in TransReg.
                                 If i <> 15 And lPris <> 0 And lAccount_InternNo <> 0 Then
                                     Evlevan.ConnTemp.Execute(s)
+                                    lTransID = lTransID + 1
                                     ' For PTJC/PTJL, each posted field in the list below gets a
                                     ' mirror posting on the account with InternNo 320. It uses
                                     ' code 9000, the next TransID and the opposite sign. For
@@ -274,9 +287,11 @@ Partial Friend Class frmImport
                                                 If a.Fields(0).Value <> 0 Then
                                                     lAccount_InternNo = a.Fields(0).Value
                                                 End If
+                                                a.Close()
+                                                a = Nothing
                                                 s = "INSERT INTO TransReg ([TransID],[Status] ,[KvittoID],[KontoID] ,[Belopp] ,[Kod] ,[AvstamningsID] ,[ExportID] ,[ImportID],"
                                                 s = s & "[BehandlarID] ,[Business_ID] ,[Text] ,[Datum] ,[OverforingsID] ,[KontoBenamning] ,[Kvittointervall] ,[Account_InternNo]) "
-                                                s = s & "VALUES( " & Str(lTransID + 2) & ", "
+                                                s = s & "VALUES( " & Str(lTransID + 1) & ", "
                                                 s = s & "'Ö', "
                                                 s = s & "0, "
                                                 s = s & Str(lAccount_InternNo) & ", "
@@ -305,6 +320,7 @@ Partial Friend Class frmImport
                                                 s = s & Source.Fields("OverforingsID").Value & ", '" & "Patientarvode" & "', '"
                                                 s = s & Source.Fields("KvittoNr").Value & "')"
                                                 Evlevan.ConnTemp.Execute(s)
+                                                lTransID = lTransID + 1
                                             Case 4
                                                 'Kundfordringar 20120221 förändringar av fordran fk skall gå tillbaka till HO-konto 321
                                                 s = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CType(OpusGlobal.Instance().ActiveBusiness, BusinessBase).BLID & "' AND "
@@ -401,8 +417,8 @@ Partial Friend Class frmImport
                 ' returns 0, numbering starts at 1.
                 s = "SELECT max(TransID)FROM TransReg"
                 a = New ADODB.Recordset
-                a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                If a.Fields(0).Value <> 0 Then
+                a.Open(s, Evlevan.ConnTemp, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If Not IsDBNull(a.Fields(0).Value) AndAlso a.Fields(0).Value <> 0 Then
                     lTransID = a.Fields(0).Value
                 Else
                     lTransID = 0
@@ -420,7 +436,7 @@ Partial Friend Class frmImport
                     'Check if ExternNo/IntNo exists
                     a = New ADODB.Recordset
                     a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                         lAccount_InternNo = a.Fields(0).Value
                         a.Close()
                         a = Nothing
@@ -460,7 +476,7 @@ Partial Friend Class frmImport
                     'Check if ExternNo/IntNo exists
                     a = New ADODB.Recordset
                     a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                         lAccount_InternNo = a.Fields(0).Value
                         a.Close()
                         a = Nothing
@@ -502,10 +518,11 @@ Partial Friend Class frmImport
                 s = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CType(OpusGlobal.Instance().ActiveBusiness, BusinessBase).BLID & "' AND "
                 'Obs! Namn måste vara korrekt för att rätt data skall tas med i loopen.
                 s = s & "AccountName = '" & v(16) & "'"
+                lAccount_InternNo = 0
                 'Check if ExternNo/IntNo exists
                 a = New ADODB.Recordset
                 a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                If a.Fields(0).Value <> 0 Then
+                If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                     lAccount_InternNo = a.Fields(0).Value
                     a.Close()
                     a = Nothing
@@ -589,9 +606,10 @@ Partial Friend Class frmImport
 
                 s = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CType(OpusGlobal.Instance().ActiveBusiness, BusinessBase).BLID & "' AND "
                 s = s & "AccountName = '" & v(4) & "'"
+                lAccount_InternNo = 0
                 a = New ADODB.Recordset
                 a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                If a.Fields(0).Value <> 0 Then
+                If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                     lAccount_InternNo = a.Fields(0).Value
                     a.Close()
                     a = Nothing
@@ -686,8 +704,8 @@ Partial Friend Class frmImport
                     a = Nothing
                     s = "SELECT max(TransID)FROM TransReg"
                     a = New ADODB.Recordset
-                    a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    a.Open(s, Evlevan.ConnTemp, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    If Not IsDBNull(a.Fields(0).Value) AndAlso a.Fields(0).Value <> 0 Then
                         lTransID = a.Fields(0).Value
                     Else
                         lTransID = 0
@@ -700,7 +718,7 @@ Partial Friend Class frmImport
                     s = s & "AccountName = '" & v(8) & "'"
                     a = New ADODB.Recordset
                     a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                         lAccount_InternNo = a.Fields(0).Value
                         a.Close()
                         a = Nothing
@@ -742,6 +760,8 @@ Partial Friend Class frmImport
                             If a.Fields(0).Value <> 0 Then
                                 lAccount_InternNo = a.Fields(0).Value
                             End If
+                            a.Close()
+                            a = Nothing
                             s = "INSERT INTO TransReg ([TransID],[Status] ,[KvittoID],[KontoID] ,[Belopp] ,[Kod] ,[AvstamningsID] ,[ExportID] ,[ImportID],"
                             s = s & "[BehandlarID] ,[Business_ID] ,[Text] ,[Datum] ,[OverforingsID] ,[KontoBenamning] ,[Kvittointervall] ,[Account_InternNo]) "
                             s = s & "VALUES( " & Str(lTransID + 2) & ", "
@@ -792,8 +812,8 @@ Partial Friend Class frmImport
                     a = Nothing
                     s = "SELECT max(TransID)FROM TransReg"
                     a = New ADODB.Recordset
-                    a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    a.Open(s, Evlevan.ConnTemp, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    If Not IsDBNull(a.Fields(0).Value) AndAlso a.Fields(0).Value <> 0 Then
                         lTransID = a.Fields(0).Value
                     Else
                         lTransID = 0
@@ -806,7 +826,7 @@ Partial Friend Class frmImport
                     s = s & "AccountName = '" & v(12) & "'"
                     a = New ADODB.Recordset
                     a.Open(s, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    If a.Fields(0).Value <> 0 Then
+                    If Not a.EOF AndAlso a.Fields(0).Value <> 0 Then
                         lAccount_InternNo = a.Fields(0).Value
                         a.Close()
                         a = Nothing
@@ -849,6 +869,8 @@ Partial Friend Class frmImport
                             If a.Fields(0).Value <> 0 Then
                                 lAccount_InternNo = a.Fields(0).Value
                             End If
+                            a.Close()
+                            a = Nothing
                             s = "INSERT INTO TransReg ([TransID],[Status] ,[KvittoID],[KontoID] ,[Belopp] ,[Kod] ,[AvstamningsID] ,[ExportID] ,[ImportID],"
                             s = s & "[BehandlarID] ,[Business_ID] ,[Text] ,[Datum] ,[OverforingsID] ,[KontoBenamning] ,[Kvittointervall] ,[Account_InternNo]) "
                             s = s & "VALUES( " & Str(lTransID + 2) & ", "
@@ -920,8 +942,13 @@ Partial Friend Class frmImport
 ErrHandler:
         ' All postings of the run are rolled back together, not one summary at a time.
         If OngoingTransaction Then
-            Evlevan.ConnTemp.RollbackTrans()
+            EndConnection(Evlevan.ConnTemp)
+            Evlevan.ConnTemp = Nothing
             OngoingTransaction = False
+        End If
+        If Not Source Is Nothing Then
+            If Source.State = ADODB.ObjectStateEnum.adStateOpen Then Source.Close()
+            Source = Nothing
         End If
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
         Select Case Err.Number
