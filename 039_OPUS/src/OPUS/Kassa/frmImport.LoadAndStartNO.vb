@@ -36,7 +36,7 @@ Partial Friend Class frmImport
 	''' </summary>
 	Private Function CheckSetSparr() As Boolean
 		Dim bTemp As Boolean
-		Dim bBelopp As Integer
+		Dim bBelopp As Decimal
 		Dim rstCheck As ADODB.Recordset
 		Dim strSQL As String
 		
@@ -190,6 +190,7 @@ Partial Friend Class frmImport
                 End If
             End If
 
+            rstDBTmp.Close()
             rstDBTmp = Nothing
 
         End If
@@ -258,21 +259,23 @@ Partial Friend Class frmImport
 
             ' Setting TransEvlevan_ID takes the item out of the "TransEvlevan_ID is null" filter, so a
             ' later run skips it. This update runs for every row, whichever Case matched, and goes
-            ' through objTransaction while the insert went through ConnTemp.
+            ' through ConnTemp, the same transaction as the insert.
             strInsertSQL = "UPDATE EcoExportItem SET TransEvlevan_ID = " & nextTransID & " where EcoExportItemID = " & rstSourceRec.Fields("EcoExportItemID").Value
-            objTransaction.Execute(strInsertSQL)
+            ConnTemp.Execute(strInsertSQL)
 
 
             nextTransID = nextTransID + 1
 
+            ProgressBar1.Value = ProgressBar1.Value + 1
             rstSourceRec.MoveNext()
 
         Loop
         rstSourceRec.Close()
+        ProgressBar1.Visible = False
 
         exitall = True
-        ' ConnTemp, which holds the TransReg inserts, commits before objTransaction, which holds
-        ' the EcoExportItem updates. These are two transactions, not one.
+        ' ConnTemp, which holds both the TransReg inserts and the EcoExportItem updates, commits
+        ' before objTransaction.
         ConnTemp.CommitTrans()
         objTransaction.CommitTrans()
         ConnTemp.Close()
@@ -287,11 +290,17 @@ Partial Friend Class frmImport
 
 TheErrorHandler:
         If OngoingTransaction = True Then
-            ConnTemp.RollbackTrans()
-            objTransaction.RollbackTrans()
+            EndConnection(ConnTemp)
+            EndConnection(objTransaction)
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
+        If Not rstSourceRec Is Nothing Then
+            If rstSourceRec.State <> ADODB.ObjectStateEnum.adStateClosed Then rstSourceRec.Close()
+            rstSourceRec = Nothing
+        End If
 
+        ProgressBar1.Visible = False
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Select Case Err.Number
 
