@@ -88,9 +88,6 @@ Partial Friend Class frmImport
         End If
 
 
-        ' This flag is set before the connections open, so the error handler knows there is
-        ' something to roll back.
-        OngoingTransaction = True
         Dim tmpConnection As New ADODB.Connection
         tmpConnection.ConnectionString = ConnOpus.ConnectionString
         tmpConnection.Open()
@@ -102,6 +99,10 @@ Partial Friend Class frmImport
         ConnTemp.Open()
 
         ConnTemp.BeginTrans()
+
+        ' This flag is set once both transactions have begun, so the error handler knows there is
+        ' something to roll back.
+        OngoingTransaction = True
 
         Do While (Not EcoExportItem.EOF)
             tmpSQL = ""
@@ -137,13 +138,12 @@ Partial Friend Class frmImport
                     ConnTemp.Execute(tmpSQL)
             End Select
 
-            ' The marker update goes through tmpConnection, not ConnTemp, so it commits or rolls
-            ' back separately from the TransReg insert. The error handler undoes both, which keeps
-            ' a marked row from losing its transaction.
+            ' The marker update goes through ConnTemp, together with the TransReg insert, so both
+            ' commit or roll back as one, which keeps a marked row from losing its transaction.
             tmpSQL = "UPDATE EcoExportItem SET TransEvlevan_ID = " & CStr(tmpNextID) & " where EcoExportItemID = " & EcoExportItem.Fields("EcoExportItemID").Value
             ' Setting TransEvlevan_ID to the TransID just written takes the row out of the
             ' "TransEvlevan_ID is null" filter, so a later run does not import it again.
-            tmpConnection.Execute(tmpSQL)
+            ConnTemp.Execute(tmpSQL)
 
             tmpNextID = tmpNextID + 1
             EcoExportItem.MoveNext()
@@ -153,8 +153,8 @@ Partial Friend Class frmImport
 
         bOK = True
 
-        ' ConnTemp is committed first, so the TransReg rows are saved before the markers that
-        ' point to them.
+        ' ConnTemp holds both the TransReg rows and the markers that point to them, so they are
+        ' saved together.
         ConnTemp.CommitTrans()
 
         tmpConnection.CommitTrans()
@@ -176,10 +176,12 @@ Partial Friend Class frmImport
 Errorhandler:
         If OngoingTransaction = True Then
             ' Ångra transaktionen.
-            ConnTemp.RollbackTrans()
-            tmpConnection.RollbackTrans()
+            EndConnection(ConnTemp)
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
+        EndConnection(tmpConnection)
+        If Not EcoExportItem Is Nothing AndAlso EcoExportItem.State = ADODB.ObjectStateEnum.adStateOpen Then EcoExportItem.Close()
 
         ' Normal hantering.
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -195,6 +197,26 @@ Errorhandler:
 
         Exit Function
     End Function
+
+    ''' <summary>
+    ''' This rolls back and closes a connection that is still open, and keeps the current Err values.
+    ''' </summary>
+    Private Sub EndConnection(ByVal conn As ADODB.Connection)
+        Dim tmpNumber As Integer = Err.Number
+        Dim tmpDescription As String = Err.Description
+        If Not conn Is Nothing AndAlso conn.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            Try
+                conn.RollbackTrans()
+            Catch
+            End Try
+            Try
+                conn.Close()
+            Catch
+            End Try
+        End If
+        Err.Number = tmpNumber
+        Err.Description = tmpDescription
+    End Sub
 
     ''' <summary>
     ''' This returns max(TransID) + 1, or 1 when the table is empty, the maximum is null, or the
@@ -267,7 +289,6 @@ Errorhandler:
         ' The first TransID is read before either connection opens its transaction.
         tmpTransID = GetTransID()
 
-        OngoingTransaction = True
         Dim tmpConnection As New ADODB.Connection
         tmpConnection.ConnectionString = ConnOpus.ConnectionString
         tmpConnection.Open()
@@ -279,6 +300,8 @@ Errorhandler:
         ConnTemp.Open()
 
         ConnTemp.BeginTrans()
+
+        OngoingTransaction = True
 
         Dim tmpRID As Long ' Inrapporteringsid.
         Dim tmpBelopp As String
@@ -328,7 +351,7 @@ Errorhandler:
             ConnTemp.Execute(tmpSQL)
 
             tmpSQL = "UPDATE EcoExportItem SET TransEvlevan_ID = " & CStr(tmpTransID) & " where EcoExportItemID = " & EcoExportItem.Fields("EcoExportItemID").Value
-            tmpConnection.Execute(tmpSQL)
+            ConnTemp.Execute(tmpSQL)
 
             ' Each row uses up one TransID, so the IDs in the batch run consecutively from the
             ' first one.
@@ -359,10 +382,12 @@ Errorhandler:
 Errorhandler:
         If OngoingTransaction = True Then
             ' Ångra transaktionen.
-            ConnTemp.RollbackTrans()
-            tmpConnection.RollbackTrans()
+            EndConnection(ConnTemp)
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
+        EndConnection(tmpConnection)
+        If Not EcoExportItem Is Nothing AndAlso EcoExportItem.State = ADODB.ObjectStateEnum.adStateOpen Then EcoExportItem.Close()
         ' Normal hantering.
         Cursor.Current = System.Windows.Forms.Cursors.Default
         Select Case Err.Number
