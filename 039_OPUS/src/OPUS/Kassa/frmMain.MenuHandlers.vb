@@ -238,7 +238,7 @@ Partial Friend Class frmMain
 UtskriftErr: 
 187:   System.Windows.Forms.Cursor.Current = Cursors.Default
 188:   MsgBox(Evlevan.LoadResString(916) & ":" & Str(Err.Number) & " - " & Err.Description, MsgBoxStyle.OkOnly, Evlevan.LoadResString(917))
-189:   rdoRSutskrift.Close()
+189:   If Not rdoRSutskrift Is Nothing AndAlso (rdoRSutskrift.State And ADODB.ObjectStateEnum.adStateOpen) = ADODB.ObjectStateEnum.adStateOpen Then rdoRSutskrift.Close()
     rdoRSutskrift = Nothing
 	End Sub
 End Class
