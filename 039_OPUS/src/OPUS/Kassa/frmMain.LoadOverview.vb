@@ -232,7 +232,7 @@ err_LaddaÖversikt:
         dgvJournal.Visible = True
         Me.Cursor = System.Windows.Forms.Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), LoadResString(917))
-        Rs.Close()
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
         Rs = Nothing
 
     End Sub
@@ -371,7 +371,7 @@ err_LaddaÖversikt:
         dgvJournal.Visible = True
         Me.Cursor = System.Windows.Forms.Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), LoadResString(917))
-        Rs.Close()
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
         Rs = Nothing
 
     End Sub
