@@ -184,7 +184,7 @@ LadaInköp_Error:
         Me.Cursor = System.Windows.Forms.Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, 8 + 3, Evlevan.LoadResString(917))
 
-        rs.Close()
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         rs = Nothing
     End Sub
     Private Sub LaddaFörsäljning()
@@ -237,9 +237,8 @@ LadaInköp_Error:
         End If
         ProgressBar1.Value = 0
 
-        ' Short tops out at 32767. Past about 32765 rows the increment below overflows and jumps
-        ' to the error handler.
-        Dim lRad4 As Short
+        ' Counts the rows as they are read.
+        Dim lRad4 As Integer
         lRad4 = 1
         ProgressBar1.Visible = True
         lRad4 = lRad4 + 1
@@ -307,7 +306,7 @@ LadaFörsäljning_Error:
         Me.Cursor = System.Windows.Forms.Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, 8 + 3, Evlevan.LoadResString(917))
 
-        rs.Close()
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         rs = Nothing
 
     End Sub
@@ -359,9 +358,8 @@ LadaFörsäljning_Error:
         i = 0
         lRad = 1
 
-        ' Short tops out at 32767. Past about 32765 rows the increment below overflows and jumps
-        ' to the error handler.
-        Dim lRad4 As Short
+        ' Counts the rows as they are read.
+        Dim lRad4 As Integer
         lRad4 = 1
         ProgressBar1.Visible = True
         lRad4 = lRad4 + 1
@@ -463,7 +461,7 @@ LadaCentralt_Error:
         Me.Cursor = System.Windows.Forms.Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, 8 + 3, Evlevan.LoadResString(917))
 
-        rs.Close()
+        If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         rs = Nothing
 
     End Sub
