@@ -156,7 +156,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
         End Sub
 
@@ -180,6 +180,7 @@ Error_Renamed:
 
             ' visa formulär för val av ÖverföringsID-bunten
             frmOverforingsval_undefined.ShowDialog()
+            frmOverforingsval_undefined.Dispose()
             'UPGRADE_WARNING: Couldn't resolve default property of object iOverforingsID. Klicka här för mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If iOverforingsID < 0 Then
                 ' A negative id means no batch was chosen. The overview is shown instead, and the
@@ -198,7 +199,7 @@ Error_Renamed:
             ' A positive id limits the rows to that one batch. Zero takes every row that belongs
             ' to any batch.
             If _iOverforingsID > 0 Then
-                DbSelection = DbSelection & "OverforingsID = " & _iOverforingsID & "and "
+                DbSelection = DbSelection & "OverforingsID = " & _iOverforingsID & " and "
             Else
                 DbSelection = DbSelection & "OverforingsID > 0 and "
             End If
@@ -325,7 +326,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
         End Sub
 
@@ -587,7 +588,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
 
         End Sub
