@@ -191,6 +191,7 @@ kontroll_err:
             End If
         End If
 
+        rs.Close()
         rs = Nothing
 
         ' From here the error handler rolls back ConnTemp.
@@ -276,7 +277,7 @@ kontroll_err:
                 sSQL = sSQL & "'" & VB6.Format(yymmdd, "yyyymmdd") & "', "
                 sSQL = sSQL & rs.Fields("OverforingsID").Value & ", "
                 ' Null becomes an empty string, and single quotes are doubled.
-                sSQL = sSQL & "'" & Replace(rs.Fields("Kontobenamning").Value & "", "'", "''") & "', NULL )"
+                sSQL = sSQL & "'" & Replace(rs.Fields("Kontobenamning").Value & "", "'", "''") & "', NULL, NULL )"
 
                 ConnTemp.Execute(sSQL)
 
@@ -371,6 +372,8 @@ Makulera_Err:
         ' Rolls back only while the transaction flag is set.
         If OngoingTransaction = True Then
             ConnTemp.RollbackTrans()
+            ConnTemp.Close()
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
