@@ -97,8 +97,8 @@ Friend Class frmRegistervård
 
             Case "NO"
                 ' Deletion is refused once any TransReg row of the business refers to this number.
-                ' Val reads the leading digits, and an empty box gives 0.
-                If KontoUsed(CInt(Val(txtKontoNr.Text))) Then
+                ' Val reads the leading digits, and an empty number gives 0.
+                If KontoUsed(CInt(Val(Me._txtKontoNrOriginal))) Then
                     MsgBox(LoadResString(1953) & vbCrLf & LoadResString(1954), MsgBoxStyle.Information, LoadResString(1102))
                     ' Resets the form so the refused account is no longer loaded for editing.
                     cmdCancel_Click(cmdCancel, New System.EventArgs())
@@ -122,7 +122,7 @@ Friend Class frmRegistervård
         End If
         ' The delete is scoped to the active business's BLID, so the same ExternNo in another
         ' business is untouched.
-        sSQL = "DELETE from Account " & "where Accounting_ID = '" & OpusGlobal.Instance.ActiveBusiness.BLID & "' AND " & "ExternNo = " & nKontoID(dgvKonto.SelectedRows(0).Cells("KontoID").Value)
+        sSQL = "DELETE from Account " & "where Accounting_ID = '" & OpusGlobal.Instance.ActiveBusiness.BLID & "' AND " & "ExternNo = " & dgvKonto.SelectedRows(0).Cells("ExternNo").Value
         ConnOpus.Execute(sSQL)
 
         ' Reload before refilling, because FyllKontoFält reads and selects rows from the grid.
@@ -203,6 +203,8 @@ ERRHand:
 		sSQL = "SELECT Max(KontoID) FROM Account"
 		rs.Open(sSQL, ConnOpus, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         MinID = rs.Fields(0).Value + 1
+        rs.Close()
+        rs = Nothing
 
         ' Accounts added on this path get AccountType 3 and AccountOwner 2. Owner bit 2 is one of
         ' the bits LaddaKonton filters on, so the new row shows up in the list. Doubling the
@@ -718,6 +720,9 @@ UpdateErr:
 
         Dim objTable As DataTable = GetDataTable(rs)
         dgvKonto.DataSource = objTable
+        If Not (rs.BOF And rs.EOF) Then
+            rs.MoveFirst()
+        End If
 
 		Do While Not rs.EOF
 			If I > UBound(nEgen) Then
@@ -800,7 +805,7 @@ UpdateErr:
 		rs.Close()
 		rs = Nothing
 		
-		sSQL = "INSERT INTO Saldo ([Business_ID]] ,[Datum],[Kontant] ,[Betalkort] ,[Cashkort] ,[Postgiro] ,[Bankgiro]) ValueS ("
+		sSQL = "INSERT INTO Saldo ([Business_ID] ,[Datum],[Kontant] ,[Betalkort] ,[Cashkort] ,[Postgiro] ,[Bankgiro]) ValueS ("
         sSQL = sSQL & Val(gsBusiness_ID) & ", "
 
 		sSQL = sSQL & "'" & VB6.Format(Now, "yyyymmdd") & "',"
@@ -993,6 +998,8 @@ UpdateErr:
                     sSQL = sSQL & AccountTypeEnum.Asset
                 Case LoadResString("AccountType_Revenue")
                     sSQL = sSQL & AccountTypeEnum.Revenue
+                Case LoadResString("AccountType_Debt")
+                    sSQL = sSQL & AccountTypeEnum.Debt
                 Case Else
                     sSQL = sSQL & AccountTypeEnum.None
             End Select
@@ -1029,11 +1036,11 @@ InsertErr:
         On Error GoTo DeleteErr
 
 
-        ' Removes every row of this business with the typed ExternNo. KontoUsed must be checked
-        ' before calling this.
+        ' Removes every row of this business with the ExternNo of the clicked row. KontoUsed must
+        ' be checked before calling this.
         sSQL = "DELETE FROM Account " _
             & "WHERE Accounting_ID = '" & OpusGlobal.Instance.ActiveBusiness.BLID & "' AND " _
-            & "ExternNo = " & Val(txtKontoNr.Text)
+            & "ExternNo = " & Val(Me._txtKontoNrOriginal)
 
         ConnOpus.Execute(sSQL)
 
@@ -1203,13 +1210,13 @@ UpdateErr:
             cboKontoTyp.SelectedIndex = -1
 
             sTemp = NotDBNullString(dgvKonto.Rows(e.RowIndex).Cells("AccountType").Value)
-            ' Asset maps to item 0 and Expense to item 1. Any other type leaves the box empty but
+            ' Asset maps to item 0 and Expense to the last item. Any other type leaves the box empty but
             ' enabled, and UpdateKonto will not save until a type is chosen.
             Select Case sTemp
                 Case AccountTypeEnum.Asset
                     cboKontoTyp.SelectedIndex = 0
                 Case AccountTypeEnum.Expense
-                    cboKontoTyp.SelectedIndex = 1
+                    cboKontoTyp.SelectedIndex = cboKontoTyp.Items.Count - 1
                 Case Else
                     cboKontoTyp.SelectedIndex = -1
                     cboKontoTyp.Text = ""
