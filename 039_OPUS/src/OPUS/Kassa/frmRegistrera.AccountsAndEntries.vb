@@ -329,7 +329,9 @@ ErrHandler:
                 MsgBox(Str(Err.Number) & " " & Err.Description, 11, LoadResString(805))
         End Select
 
-        rsTemp.Close()
+        If Not rsTemp Is Nothing AndAlso rsTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            rsTemp.Close()
+        End If
         rsTemp = Nothing
     End Sub
 
@@ -342,7 +344,8 @@ ErrHandler:
         Dim sSql As String
         Dim dbKontant As Double
         Dim dbSumma As Double
-        Dim iTransID As Short
+        Dim iTransID As Integer
+        Dim bTransStarted As Boolean
 
         On Error GoTo CancelTransaction
 
@@ -352,6 +355,7 @@ ErrHandler:
             .Open()
         End With
         ConnTemp.BeginTrans() 'Start Transaction
+        bTransStarted = True
 
 
         'Spara ingångssaldot
@@ -364,10 +368,9 @@ ErrHandler:
         recTemp.Open(sSql, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         If Not IsDBNull(recTemp.Fields("TransID").Value) Then
-            ' CShort raises an overflow error for values above 32767. That error goes to
-            ' CancelTransaction before anything is written.
-            iTransID = CShort(recTemp.Fields("TransID").Value)
-            iTransID = CShort(iTransID + 1)
+            ' A conversion error here goes to CancelTransaction before anything is written.
+            iTransID = CInt(recTemp.Fields("TransID").Value)
+            iTransID = CInt(iTransID + 1)
         Else
             iTransID = 1
         End If
@@ -426,8 +429,10 @@ ErrHandler:
         ConnTemp.Execute(sSql)
 
         ConnTemp.CommitTrans() 'Commit Transaction
+        bTransStarted = False
         ConnTemp.Close()
         ConnTemp = Nothing
+        InngaendeSaldo = True
 
 Noerror:
         Exit Function
@@ -436,6 +441,13 @@ CancelTransaction:
         ' After the message the handler resumes at Noerror and leaves the function, so the
         ' transaction on ConnTemp is not committed.
         MsgBox(LoadResString(1937) & vbCrLf & Str(Err.Number) & " " & ErrorToString(), MsgBoxStyle.Critical, LoadResString(1170))
+        If bTransStarted Then
+            ConnTemp.RollbackTrans()
+        End If
+        If Not ConnTemp Is Nothing AndAlso ConnTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            ConnTemp.Close()
+        End If
+        ConnTemp = Nothing
 
         Resume Noerror
 
