@@ -573,7 +573,7 @@ Partial Public Class rpt_NAV080704
         Me.Label50.Left = 6.456944!
         Me.Label50.Name = "Label50"
         Me.Label50.Style = "font-family: Calibri; font-size: 8pt; ddo-char-set: 1"
-        Me.Label50.Text = "f. o. m."
+        Me.Label50.Text = "t. o. m."
         Me.Label50.Top = 5.669445!
         Me.Label50.Width = 1.0625!
         '
