@@ -66,4 +66,24 @@ Public Class TeknikerFormTests
         End Using
     End Sub
 
+    ' The printed order (rpt_TSkjema, one record) gives the attachment, the job, the colour and the comments a page each,
+    ' as the report engine runs its detail: the printed passes, until one takes the next record.
+    <Fact>
+    Public Sub PrintedOrderPrintsEachOfItsTexts()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim rpt As New rpt_TSkjema()
+        For Each name In {"strAttach", "strJobDescription", "strColour", "strComments"}
+            GetType(rpt_TSkjema).GetField(name, flags).SetValue(rpt, name.Substring(3))
+        Next
+        GetType(rpt_TSkjema).GetField("intCount", flags).SetValue(rpt, 1)
+        Dim printed As New List(Of String)
+        For i = 1 To 6
+            rpt.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
+            GetType(rpt_TSkjema).GetMethod("Detail_Format", flags).Invoke(rpt, New Object() {rpt, EventArgs.Empty})
+            If (rpt.LayoutAction And DataDynamics.ActiveReports.LayoutAction.PrintSection) <> 0 Then printed.Add(rpt.txtData.Text)
+            If (rpt.LayoutAction And DataDynamics.ActiveReports.LayoutAction.NextRecord) <> 0 Then Exit For
+        Next
+        Assert.Equal({"Attach", "JobDescription", "Colour", "Comments"}, printed)
+    End Sub
+
 End Class
