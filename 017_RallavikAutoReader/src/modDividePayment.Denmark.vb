@@ -14,8 +14,8 @@ Partial Public Module modDividePayment
     ''' Type 7.
     ''' </summary>
     Private Sub DividePaymentDk(ByVal jrID As Long, ByVal dblHon As Double, ByVal Kode As Long, ByVal lngTriggerID As Long, Optional ByVal FaktID As Long = 0, Optional ByVal lngAnBetID As Long = 0, Optional ByVal InsuranceSystem As Long = 0, Optional ByVal isRegress As Boolean = False)
-        ' Any error goes to VisErr, and Resume Next continues with the statement after the failing
-        ' one, so the loop and later inserts still run after a failed insert or read.
+        ' Any error goes to VisErr and ends the routine, so a failed insert or read stops the loop
+        ' and the later inserts.
         On Error GoTo DividePaymenterr
         Dim rs As ADODB.Recordset = Nothing
         Dim strSQL As String = ""
@@ -521,7 +521,7 @@ exit_dividepayment:
         Exit Sub
 DividePaymenterr:
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        Exit Sub
     End Sub
 
 End Module
