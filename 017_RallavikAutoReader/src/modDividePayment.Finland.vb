@@ -15,8 +15,8 @@ Partial Public Module modDividePayment
                                 Optional ByVal FaktID As Long = 0,
                                 Optional ByVal lngAnBetID As Long = 0, Optional ByVal InsuranceSystem As Long = 0,
                                 Optional ByVal isRegress As Boolean = False)
-        ' Any runtime error is reported through VisErr, and execution resumes at the next
-        ' statement, so a failing query or insert does not stop the later allocations.
+        ' Any runtime error is reported through VisErr and ends the routine, so a failing query
+        ' or insert stops the later allocations.
         On Error GoTo ErrorHandler
         Dim rs As ADODB.Recordset = Nothing
         Dim SQL As String = ""
@@ -488,7 +488,7 @@ Partial Public Module modDividePayment
 
 ErrorHandler:
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        Exit Sub
     End Sub
 
 End Module
