@@ -11,8 +11,8 @@ Partial Public Module modDividePayment
     ''' recorded against jrID.
     ''' </summary>
     Private Sub DividePaymentEng(ByVal jrID As Long, ByVal dblHon As Double, ByVal Kode As Long, ByVal lngTriggerID As Long, Optional ByVal FaktID As Long = 0, Optional ByVal lngAnBetID As Long = 0, Optional ByVal InsuranceSystem As Long = 0, Optional ByVal isRegress As Boolean = False)
-        ' SaveErr logs the error and resumes at the next statement, so a failed query or
-        ' insert does not stop the remaining inserts.
+        ' SaveErr logs the error and returns, so a failed query or insert stops the remaining
+        ' inserts.
         On Error GoTo SaveErr
 
         Dim utgNetto As Double
@@ -563,7 +563,7 @@ CloseRecordset:
         Exit Sub
 SaveErr:
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        Exit Sub
 
     End Sub
 End Module
