@@ -515,9 +515,7 @@ eofset:
         Exit Sub
 ErrorHandler:
         Call VisErr("modFaktura,DividePayments")
-        ' Resume Next continues with the statement after the failing one. dblRest may already have
-        ' been reduced for a share whose insert failed, so the remaining shares and the closing
-        ' row still follow that reduced rest.
-        Resume Next
+        ' The routine ends here, so no later share or closing row follows a failed query or insert.
+        Exit Sub
     End Sub
 End Module
