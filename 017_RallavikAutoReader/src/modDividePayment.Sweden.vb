@@ -265,8 +265,8 @@ m2:
                             End If
                         Case 2400
                             ' These codes are booked only in the non-expert passes, so the first
-                            ' pass never books them.
-                            If intTraceType <> 7 And intTraceType <> 17 Then
+                            ' pass never books them, and not again in the extra type 6 pass.
+                            If intTraceType <> 7 And intTraceType <> 17 And intTraceType <> 6 Then
                                 ' A CodeX of 2 books the full Hon as type 3 and a CodeX of 3 as
                                 ' type 5. Any other CodeX books nothing, and neither case is
                                 ' capped at the rest.
@@ -297,7 +297,7 @@ m2:
                                 End If
                             End If
                         Case 3300
-                            If intTraceType <> 7 And intTraceType <> 17 Then
+                            If intTraceType <> 7 And intTraceType <> 17 And intTraceType <> 6 Then
                                 dblTemp = DataKonv.IkkeNullTall(RS.Fields("Hon").Value)
                                 dblRest = dblRest - dblTemp
                                 Call sqlExecute("Insert into payments (Journal_ID,Hon,Trigger_ID,Payment_ID,Type) values(" & RS.Fields("ID").Value & "," & Replace(CStr(dblTemp), ",", ".") & "," & lngTriggerID & "," & jrID & ",4)")
