@@ -62,4 +62,24 @@ Public Class Camt054Tests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DebtorWithoutAddressGetsNoAddressOfTheDebtorBefore()
+        Dim tx As String = "<TxDtls><RltdPties><Dbtr><Nm>{0}</Nm>{1}</Dbtr></RltdPties>" &
+            "<RmtInf><Strd><RfrdDocAmt><RmtdAmt>100</RmtdAmt></RfrdDocAmt><CdtrRefInf><Ref>{2}</Ref></CdtrRefInf></Strd></RmtInf></TxDtls>"
+        Dim xml As String = "<Document><BkToCstmrDbtCdtNtfctn><Ntfctn><Ntry><BookgDt><Dt>2024-03-14</Dt></BookgDt><NtryDtls>" &
+            String.Format(tx, "Anna Andersson", "<PostalAddress><StrtNm>Storgatan 1</StrtNm><PstCd>11122</PstCd><TwnNm>Stockholm</TwnNm></PostalAddress>", "100234") &
+            String.Format(tx, "Bo Berg", "", "100257") & "</NtryDtls></Ntry></Ntfctn></BkToCstmrDbtCdtNtfctn></Document>"
+        Dim p27File As clsP27SEBCamt054.P27Camt054 = CType(New XmlSerializer(GetType(clsP27SEBCamt054.P27Camt054)).Deserialize(New StringReader(xml)), clsP27SEBCamt054.P27Camt054)
+
+        Dim headers As New BAutoReadHeaders
+        Assert.True(modP27SEB.ProcessP27File(headers, p27File))
+
+        ' The second debtor has no postal address: the first one's must not stand on its record.
+        Dim second As BAutoReadRecord = headers.Item(1).Item(2)
+        Assert.Equal("Bo Berg", second.CustomerName)
+        Assert.Null(second.CustomerAddress)
+        Assert.Null(second.CustomerPostalCode)
+        Assert.Null(second.CustomerCity)
+    End Sub
+
 End Class
