@@ -82,4 +82,23 @@ Public Class Camt054Tests
         Assert.Null(second.CustomerCity)
     End Sub
 
+    <Fact>
+    Public Sub SwedishTransactionWithoutDebtorGetsNoDebtorOfTheOneBefore()
+        ' Payments without a reference: the reader makes no database look-up for them.
+        Dim tx As String = "<TxDtls><AmtDtls><TxAmt><Amt>{0}</Amt></TxAmt></AmtDtls>{1}<RmtInf></RmtInf></TxDtls>"
+        Dim xml As String = "<Document><BkToCstmrDbtCdtNtfctn><Ntfctn><Ntry><BookgDt><Dt>2024-03-14</Dt></BookgDt><NtryDtls>" &
+            String.Format(tx, "100", "<RltdPties><Dbtr><Nm>Anna Andersson</Nm><PostalAddress><StrtNm>Storgatan 1</StrtNm><PstCd>11122</PstCd><TwnNm>Stockholm</TwnNm></PostalAddress></Dbtr></RltdPties>") &
+            String.Format(tx, "200", "") & "</NtryDtls></Ntry></Ntfctn></BkToCstmrDbtCdtNtfctn></Document>"
+        Dim p27File As clsP27SwedenCamt054.P27Camt054 = CType(New XmlSerializer(GetType(clsP27SwedenCamt054.P27Camt054)).Deserialize(New StringReader(xml)), clsP27SwedenCamt054.P27Camt054)
+
+        Dim headers As New BAutoReadHeaders
+        Assert.True(modP27Sweden.ProcessP27File(headers, p27File))
+
+        Dim second As BAutoReadRecord = headers.Item(1).Item(2)
+        Assert.Equal(200.0, second.Amount)
+        Assert.Null(second.CustomerName)
+        Assert.Null(second.CustomerAddress)
+        Assert.Null(second.CustomerCity)
+    End Sub
+
 End Class
