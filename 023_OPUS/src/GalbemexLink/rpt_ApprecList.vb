@@ -16,6 +16,7 @@ Public Class rpt_ApprecList
     Private lastShownLable As Label
     Private lastShownTextBox As TextBox
     Private numberOfCuts As Integer = 1
+    Private detailHeights As New Dictionary(Of TextBox, Single)
 
     Public Sub New(ByVal source As DataSet, ByVal dataMember As String, ByVal rowStyles As List(Of RowStyle))
         MyBase.New()
@@ -49,6 +50,7 @@ Public Class rpt_ApprecList
         For Each section As ARControl In Detail1.Controls
             If TypeOf section Is TextBox Then
                 detailLabels.Add(DirectCast(section, TextBox))
+                detailHeights(DirectCast(section, TextBox)) = section.Height
             End If
         Next
     End Sub
@@ -158,7 +160,9 @@ Public Class rpt_ApprecList
     End Sub
 
     Private Sub Detail1_Format(ByVal sender As Object, ByVal e As EventArgs) Handles Detail1.Format
-
+        For Each l As TextBox In detailLabels
+            l.Height = detailHeights(l)
+        Next
     End Sub
 End Class
 End Namespace
