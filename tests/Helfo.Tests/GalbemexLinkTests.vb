@@ -16,4 +16,13 @@ Public Class GalbemexLinkTests
         Assert.Equal("Tannskade - Omfattende tannskade ved ulykke", helfo.NoRefTypeLangTekst13(cls_HELFO.OpusNRefType09.TannskadeA))
         Assert.Equal("Yrkesskade", helfo.NoRefTypeLangTekst13(cls_HELFO.OpusNRefType09.Yrkesskade))
     End Sub
+
+    <Fact>
+    Public Sub Print_in_a_receipt_window_without_a_receipt_prints_nothing()
+        ' No GUID: Load reads nothing, so the window has no rows to print.
+        Using frm As New frmViewHuman(Nothing, frmViewHuman.AppRecSource.BehandlerKrav)
+            frm.Show()
+            frm.cmdPrint.PerformClick()
+        End Using
+    End Sub
 End Class
