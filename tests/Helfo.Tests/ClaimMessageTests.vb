@@ -71,4 +71,25 @@ Public Class ClaimMessageTests
 
         Assert.Equal({"Feltet mangler", "Ugyldig dato"}, rows.Cast(Of String()).Select(Function(r) r(0)).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Collective_claim_of_2026_that_fails_tells_the_user_why()
+        ' 023's claim writer on a database it cannot reach: the claim is lost (Nothing), and the user is shown the error.
+        Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.GalbemexLink.cls_HELFO)), OPUS.GalbemexLink.cls_HELFO)
+        Dim shown As New List(Of String)
+        Dim result As BehandlerKravHandler
+        Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            If text IsNot Nothing Then shown.Add(CStr(text.GetValue(f))) : f.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            result = helfo.SkrivNoSamleregning26(New BehandlerKravHandler, 17, OPUS.GalbemexLink.cls_HELFO.OpusNInsuranceSystem.IS2026, False)
+        End Using
+
+        Assert.Null(result)
+        Assert.Contains("connection", Assert.Single(shown))
+    End Sub
 End Class
