@@ -107,11 +107,10 @@ Partial Public Class cls_HELFO
                 RID = BNum(rsc("RID").Value)
                 rs = New Recordset
                 ' Journal is joined to itself on TVRID to reach every journal line of the invoice.
-                ' The rows are ordered by Dato first, so FraDato and TilDato are the BehDato
-                ' values of the first and last row in that order, not necessarily the earliest and
-                ' latest BehDato.
+                ' The rows are ordered by BehDato first, so FraDato and TilDato are the earliest
+                ' and latest BehDato.
                 rs.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID " & _
-                "WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.Dato, JLinje.BehDato", Me.Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                "WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.BehDato, JLinje.Dato", Me.Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If Not rs.EOF Then
                     ' A BehDato that is not a date leaves the bound as Nothing, which for Date is
                     ' 01.01.0001.
