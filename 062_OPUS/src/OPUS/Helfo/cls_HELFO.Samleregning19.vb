@@ -45,9 +45,9 @@ Partial Public Class cls_HELFO
 
                 Dim QLinje As New ADODB.Recordset
                 ' Joining on TVRID reaches every journal line that shares a TVRID with the
-                ' invoice. Sorting by Dato, then BehDato, makes the first row the period start and
-                ' the last row the period end.
-                QLinje.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.Dato, JLinje.BehDato", Con, adOpenKeyset, adLockOptimistic)
+                ' invoice. Sorting by BehDato, then Dato, makes the first row the period start
+                ' (earliest BehDato) and the last row the period end (latest BehDato).
+                QLinje.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.BehDato, JLinje.Dato", Con, adOpenKeyset, adLockOptimistic)
 
                 If Not QLinje.EOF Then
                     ' Assigning Nothing to a Date gives its default value, not a null, so callers
