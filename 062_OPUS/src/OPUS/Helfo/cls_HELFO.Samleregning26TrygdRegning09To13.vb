@@ -81,7 +81,7 @@ Namespace OPUS.Helfo
 
 			Debug.Print(Now.ToLongTimeString & " SkrivNoSamleregning Starter")
 
-			' Any runtime error is cleared and the function exits without setting its result, so
+			' Any runtime error is shown and cleared, and the function exits without setting its result, so
 			' the caller then gets Nothing, not the handler it passed in.
 			On Error GoTo PROC_ERR
 
@@ -344,6 +344,7 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			UserMessage.ShowError(Err.Description)
 			Err.Clear()
 			GoTo PROC_EXIT
 
