@@ -53,7 +53,7 @@ Namespace OPUS.Kassa
             rsSource.Open(DbSelection, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
 
             ' The grid is bound to this table before the totals are added up. The loop below reads
@@ -170,7 +170,7 @@ Error_Renamed:
             'UPGRADE_WARNING: Couldn't resolve default property of object iOverforingsID. Klicka här för mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             Dim DbSelection As String
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
 
             On Error GoTo Error_Renamed
@@ -488,7 +488,7 @@ Error_Renamed:
             ProgressBar1.Value = 0
 
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
             intCnt = 0
             intRad = 1
