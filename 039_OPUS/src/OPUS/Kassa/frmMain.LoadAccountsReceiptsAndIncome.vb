@@ -67,7 +67,7 @@ Partial Friend Class frmMain
         Dim tblIDen As Short = 0
         Dim lngRowNr As Object
         lngRowNr = 1
-        Dim i As Short = 1
+        Dim i As Integer = 1
         Dim sDatum As String
 
         ProgressBar1.Visible = True
@@ -180,7 +180,7 @@ LaddaKontoError:
         ' The progress bar is hidden and the cursor restored before the message box, so neither is
         ' left in its loading state while the error shows.
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), Evlevan.LoadResString(917))
-        oRs.Close()
+        If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         oRs = Nothing
 
     End Sub
@@ -234,7 +234,7 @@ LaddaKontoError:
         Dim tblIDen As Short = 0
         Dim lngRowNr As Object
         lngRowNr = 1
-        Dim i As Short = 1
+        Dim i As Integer = 1
 
         ProgressBar1.Visible = True
         i = i + 1
@@ -294,7 +294,7 @@ LaddaKvittoError:
         ProgressBar1.Visible = False
         Me.Cursor = Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), Evlevan.LoadResString(917))
-        oRs.Close()
+        If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         oRs = Nothing
 
     End Sub
@@ -353,7 +353,7 @@ LaddaKvittoError:
         Dim tblIDen As Short = 0
         Dim lngRowNr As Object
         lngRowNr = 1
-        Dim i As Short = 1
+        Dim i As Integer = 1
         Dim sDatum As String
 
         ProgressBar1.Visible = True
@@ -448,7 +448,7 @@ LaddaIntäkterError:
         dgvJournal.Visible = True
         Me.Cursor = Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), Evlevan.LoadResString(917))
-        oRs.Close()
+        If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         oRs = Nothing
 
     End Sub
