@@ -70,4 +70,37 @@ Public Class KassaRulesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Cancelling_the_empty_till_question_leaves_the_reconciliation_savable()
+        ' Norway, nothing counted: saving asks whether to reconcile an empty till; Cancel goes back to the count.
+        gsKund = "NO"
+        Dim shown As New List(Of String)
+        Using frm As New frmAvstämning
+            frm.txtOpptaltKasse.Text = "0"
+            Using closer As New System.Windows.Forms.Timer With {.Interval = 300}
+                AddHandler closer.Tick, Sub()
+                                            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                If text IsNot Nothing Then
+                                                    shown.Add(CStr(text.GetValue(f)))
+                                                    f.Close()
+                                                End If
+                                            Next
+                                        End Sub
+                closer.Start()
+                GetType(System.Windows.Forms.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.cmdSparaSkriv, New Object() {EventArgs.Empty})
+            End Using
+            Assert.Equal({LoadResString("Avstämning_Message_AggregateCash")}, shown)
+            Assert.True(frm.cmdSparaSkriv.Enabled)
+        End Using
+    End Sub
+
+                closer.Start()
+                frm.ChkBtnBuy.Checked = True
+            End Using
+            Assert.Single(shown)
+            Assert.False(frm.ProgressBar1.Visible)
+        End Using
+    End Sub
+
 End Class
