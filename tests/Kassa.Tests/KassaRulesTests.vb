@@ -95,6 +95,21 @@ Public Class KassaRulesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub A_purchase_list_that_cannot_be_read_shows_the_error_and_the_day_book_goes_on()
+        ' No server: the purchase query cannot open, so the load ends in its error message.
+        Dim shown As New List(Of String)
+        Using frm As New frmMain
+            Using closer As New System.Windows.Forms.Timer With {.Interval = 300}
+                AddHandler closer.Tick, Sub()
+                                            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                If text IsNot Nothing Then
+                                                    shown.Add(CStr(text.GetValue(f)))
+                                                    f.Close()
+                                                End If
+                                            Next
+                                        End Sub
                 closer.Start()
                 frm.ChkBtnBuy.Checked = True
             End Using
