@@ -29,4 +29,24 @@ Public Class RegistervardEventsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Clicking_an_expense_account_selects_expense_where_debt_and_revenue_are_listed()
+        gsKund = "NO"
+        Dim app = OPUS.Global.OpusGlobal.Instance.App
+        Dim economy = app.EconomyType
+        app.EconomyType = OPUS.Main.EconomyType.CompanyOwner
+        Try
+            Using frm As New frmRegistervård
+                ' The load fills the type list (Asset, Debt, Revenue, Expense) and the grid's columns, then stops at the
+                ' account query (no server).
+                Assert.ThrowsAny(Of Exception)(Sub() GetType(frmRegistervård).GetMethod("frmRegistervård_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {frm, EventArgs.Empty}))
+                frm.dgvKonto.Rows.Add(Nothing, 4010, "Material", DBNull.Value, CInt(AccountTypeEnum.Expense))
+                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.dgvKonto, New Object() {New DataGridViewCellEventArgs(1, 0)})
+                Assert.Equal(LoadResString("AccountType_Expense"), frm.cboKontoTyp.Text)
+            End Using
+        Finally
+            app.EconomyType = economy
+        End Try
+    End Sub
+
 End Class
