@@ -84,6 +84,7 @@ Partial Friend Class frmImport
                     tmpNextID = 1
                 End If
             End If
+            rsSQL.Close()
             rsSQL = Nothing
         End If
 
@@ -240,6 +241,7 @@ Errorhandler:
             End If
         End If
 
+        rsSQL.Close()
         rsSQL = Nothing
 
         Return tmpResult
