@@ -350,6 +350,8 @@ Partial Friend Class frmImport
                                         If RSTemp.Fields(0).Value <> 0 Then
                                             LSavstNr = RSTemp.Fields(0).Value
                                         End If
+                                        RSTemp.Close()
+                                        RSTemp = Nothing
 
                                         lSokText = "INSERT INTO TransReg" & _
                                                " ([TransID]" & _
@@ -984,6 +986,8 @@ Partial Friend Class frmImport
                         If RSTemp.Fields(0).Value <> 0 Then
                             LSavstNr = RSTemp.Fields(0).Value
                         End If
+                        RSTemp.Close()
+                        RSTemp = Nothing
 
                         lSokText = "INSERT INTO TransReg" & _
                                " ([TransID]" & _
@@ -1161,6 +1165,8 @@ Partial Friend Class frmImport
                         If RSTemp.Fields(0).Value <> 0 Then
                             LSavstNr = RSTemp.Fields(0).Value
                         End If
+                        RSTemp.Close()
+                        RSTemp = Nothing
 
                         lSokText = "INSERT INTO TransReg" & _
                                " ([TransID]" & _
@@ -1274,9 +1280,11 @@ ErrorHandler:
         ' TransReg insert of the run. An error raised inside the loop occurs before any sexport
         ' row is flagged.
         If OngoingTransaction Then
-            ConnTemp.RollbackTrans()
+            EndConnection(ConnTemp)
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
+        If Not RSavst Is Nothing AndAlso RSavst.State = ADODB.ObjectStateEnum.adStateOpen Then RSavst.Close()
         Cursor.Current = System.Windows.Forms.Cursors.Default
         Select Case Err.Number
             ' For error 40009 the message shows the last SQL text built, to help locate the
