@@ -151,6 +151,7 @@ Partial Friend Class frmImport
                     lNextID = 1
                 End If
             End If
+            RSTemp.Close()
             RSTemp = Nothing
         End If
 
