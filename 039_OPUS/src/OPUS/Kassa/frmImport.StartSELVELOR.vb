@@ -153,6 +153,7 @@ Partial Friend Class frmImport
                     ii = 1
                 End If
             End If
+            j.Close()
             j = Nothing
         End If
 
