@@ -908,9 +908,11 @@ Err_Handler:
 
         ' Any error after OngoingTransaction is set undoes every posting made in this run.
         If OngoingTransaction = True Then
-            ConnTemp.RollbackTrans()
+            EndConnection(ConnTemp)
+            ConnTemp = Nothing
             OngoingTransaction = False
         End If
+        If Not i Is Nothing AndAlso i.State = ADODB.ObjectStateEnum.adStateOpen Then i.Close()
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
