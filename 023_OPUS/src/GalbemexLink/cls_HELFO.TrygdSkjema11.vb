@@ -266,6 +266,7 @@ Partial Public Class cls_HELFO
                     Dim InfoTann(2) As String
                     Dim Tann As Integer
                     Dim TakstID As Long
+                    Dim FlateID As Integer
                     TakstID = 1
                     Dim RegTypeOppgj As OpusNRefType09 = RegType
 
@@ -301,16 +302,11 @@ Partial Public Class cls_HELFO
                         ' followed by the three Flater fields.
                         If BNum(Rs2.Fields("Tann").Value) > 0 Then
                             arrTmp = Flater(Rs2.Fields("Tann").Value, Rs2.Fields("FL1").Value, Rs2.Fields("FL2").Value, Rs2.Fields("FL3").Value, Rs2.Fields("FL4").Value, Rs2.Fields("FL5").Value, 0, 0)
-                            ' TakstID is also the counter of this loop, so afterwards it holds the
-                            ' number of entries Flater returned. The per-line arrays indexed by
-                            ' TakstID and slot 0 of the next line follow that value. Arrays
-                            ' declared with 30 hold indexes 0 to 30, and a larger TakstID throws,
-                            ' so the function returns Nothing.
-                            For TakstID = 0 To arrTmp.Count - 1
-                                Info = arrTmp(CInt(TakstID))
+                            For FlateID = 0 To arrTmp.Count - 1
+                                Info = arrTmp(FlateID)
                                 If CDbl(Info(0)) > 0 Then
                                     InfoTann = New String(3) {}
-                                    InfoTann(0) = CStr(TakstID)
+                                    InfoTann(0) = CStr(FlateID)
                                     InfoTann(1) = Info(0)
                                     InfoTann(2) = Info(1)
                                     InfoTann(3) = Info(2)
@@ -323,8 +319,8 @@ Partial Public Class cls_HELFO
 
                                     If IsNumeric(Tann) Then
                                         arrTmp = Region(Tann)
-                                        For TakstID = 0 To arrTmp.Count - 1
-                                            Info = arrTmp(CInt(TakstID))
+                                        For FlateID = 0 To arrTmp.Count - 1
+                                            Info = arrTmp(FlateID)
                                             If Info(2) = "J" Then
                                                 InfoTann = New String(3) {}
                                                 InfoTann(0) = CStr(0)
@@ -401,6 +397,10 @@ Partial Public Class cls_HELFO
                         Else
                             Select Case RegType
                                 Case OpusNRefType09.TUFKjort
+                                    If TakstID > UBound(FradragPerTakst) Then
+                                        ReDim Preserve FradragPerTakst(CInt(TakstID))
+                                        ReDim Preserve RefBelTakst(CInt(TakstID))
+                                    End If
                                     If SvarDirekteOppgjor Then
                                         FradragPerTakst(TakstID) = CStr(BNum(Rs2.Fields("FKHon").Value))
                                         TmpInfo(5) = CStr(BNum(Rs2.Fields("FKHon").Value))
@@ -440,7 +440,7 @@ Partial Public Class cls_HELFO
                                                     ' 153 with count 1 gives 76.5, which is sent as 76.
                                                     TmpInfo(6) = CStr(Decimal.Round(CDec(BNum(Rs2.Fields("RefBel").Value) * BNum(TmpInfo(8)) / 2)))
                                                 Else
-                                                    TmpInfo(6) = CStr(BNum(Rs2.Fields("FKHon2").Value) * BNum(AntallPerTakst(TakstID)))
+                                                    TmpInfo(6) = CStr(BNum(Rs2.Fields("FKHon2").Value) * BNum(TmpInfo(8)))
                                                 End If
                                             Else
                                                 If Rs2.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -471,7 +471,7 @@ Partial Public Class cls_HELFO
                                             TmpInfo(6) = CStr(Decimal.Round(CDec(BNum(Rs2.Fields("RefHon").Value) * BNum(TmpInfo(8)) / 2)))
                                         Else
                                             If CDbl(TmpInfo(5)) < BNum(Rs2.Fields("RefHon").Value) Then
-                                                TmpInfo(5) = CStr(BNum(Rs2.Fields("FKHon1").Value))
+                                                TmpInfo(6) = CStr(BNum(Rs2.Fields("FKHon1").Value))
                                             Else
                                                 TmpInfo(6) = CStr(BNum(Rs2.Fields("RefHon").Value) * BNum(TmpInfo(8)))
                                             End If
@@ -734,7 +734,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(Rs1.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UI.General.UserMessage.ShowError("Oppgjør " & Rs1.Fields("ID").Value & ", pas. " & rsPat.Fields("CustomerNo").Value & " " & rsPat.Fields("Displayedname").Value & vbCrLf & _
+                            UI.General.UserMessage.ShowError("Oppgjør " & Rs1.Fields("ID").Value & If(rsPat.EOF, "", ", pas. " & rsPat.Fields("CustomerNo").Value & " " & rsPat.Fields("Displayedname").Value) & vbCrLf & _
                                                              "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & _
                                                              "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
