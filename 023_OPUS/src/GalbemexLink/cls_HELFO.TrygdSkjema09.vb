@@ -304,7 +304,7 @@ Partial Public Class cls_HELFO
 
                         BrRefArr(4) = BStr(RsK.Fields("TakstIDRef").Value)
                         If cRef = OpusNRefType09.PerioB Then
-                            Select Case FlTilst(CInt(CountLopL))
+                            Select Case BrRefArr(4)
                                 Case "1", "2", "3", "4"
                                     PerioBsdler = True
                             End Select
@@ -377,7 +377,7 @@ Partial Public Class cls_HELFO
                                 Case OpusNRefType09.PerioB, OpusNRefType09.PerioA, OpusNRefType09.SAMK, OpusNRefType09.Attrisjon, OpusNRefType09.Hypo, OpusNRefType09.Allergi, OpusNRefType09.TannskadeA, OpusNRefType09.MEvne, OpusNRefType09.RøntgenLege
                                     If RsK.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         If cRef = OpusNRefType09.PerioB Then
-                                            Select Case FlTilst(CInt(CountLopL))
+                                            Select Case BrRefArr(4)
                                                 Case "1", "2", "3", "4"
                                                     ' This keeps only the fractional part of FKHon2.
                                                     ' Math.Round on Decimal rounds halves to even, so
@@ -513,7 +513,7 @@ Partial Public Class cls_HELFO
                                         If RefProsent = True Then
                                             BrRefArr(6) = BNum(RsK.Fields("FKHon2").Value) / 100 * 75
                                             If cRef = OpusNRefType09.PerioB Then
-                                                Select Case FlTilst(CInt(CountLopL))
+                                                Select Case BrRefArr(4)
                                                     Case "1", "2", "3", "4"
                                                         BrRefArr(7) = BNum(RsK.Fields("FKHon2").Value) / 100 * 25
                                                 End Select
