@@ -364,6 +364,10 @@ Partial Public Class cls_HELFO
                         Else
                             Select Case cRef
                                 Case OpusNRefType09.TUFKjort
+                                    If CountLopL > UBound(Takster) Then
+                                        ReDim Preserve Takster(CInt(CountLopL))
+                                        ReDim Preserve FlTakst(CInt(CountLopL))
+                                    End If
                                     If RefProsent Then
                                         Takster(CInt(CountLopL)) = BNum(RsK.Fields("FKHon").Value)
                                         BrRefArr(5) = BNum(RsK.Fields("FKHon").Value)
@@ -401,7 +405,7 @@ Partial Public Class cls_HELFO
                                                     ' gives 600.
                                                     BrRefArr(6) = Math.Round(CDec(BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8)) / 2))
                                                 Else
-                                                    BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(FlAntall(CInt(CountLopL)))
+                                                    BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8))
                                                 End If
                                             Else
                                                 If RsK.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -430,7 +434,7 @@ Partial Public Class cls_HELFO
                                             BrRefArr(6) = Math.Round(CDec(BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8)) / 2))
                                         Else
                                             If CDbl(BrRefArr(5)) < BNum(RsK.Fields("RefHon").Value) Then
-                                                BrRefArr(5) = BNum(RsK.Fields("FKHon1").Value)
+                                                BrRefArr(6) = BNum(RsK.Fields("FKHon1").Value)
                                             Else
                                                 BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8))
                                             End If
@@ -680,9 +684,9 @@ Partial Public Class cls_HELFO
                             ' Catch and returns Nothing.
                             BehandlerKrav.AddDiagnose(BStr(TrRs.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & TrRs.Fields("ID").Value & ", pas. " & _
+                            UserMessage.ShowError("Oppgjør " & TrRs.Fields("ID").Value & If(pasientRs.EOF, "", ", pas. " & _
                                              pasientRs.Fields("CustomerNo").Value & " " & _
-                                             pasientRs.Fields("Displayedname").Value & vbCrLf & _
+                                             pasientRs.Fields("Displayedname").Value) & vbCrLf & _
                                              "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & _
                                              "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
