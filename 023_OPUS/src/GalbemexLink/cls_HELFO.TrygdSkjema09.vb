@@ -17,6 +17,8 @@ Partial Public Class cls_HELFO
     ''' </summary>
     Public Function SkrivNoTrygdSkjema09(ByVal BehandlerKrav As Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav.BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav.BehandlerKravHandler
         Dim RsK As ADODB.Recordset
+        Dim TrRs As ADODB.Recordset
+        Dim pasientRs As ADODB.Recordset
         Dim Sql As String
         Dim KassID As Long
         Dim FlTilst(30) As String
@@ -62,6 +64,7 @@ Partial Public Class cls_HELFO
                     registreringsDato = EDIDato(CDate(RsK.Fields("Dato").Value))
                 End If
                 '---------------------
+                LukkRecordset(RsK)
                 RsK = New ADODB.Recordset
                 'Finne siste Behdato som settes som behandlingsdato
                 Sql = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & KassID & ")"
@@ -75,7 +78,6 @@ Partial Public Class cls_HELFO
                 End If
                 '----------------------------Innledende Oppgjøropplysninger----------------------------
 
-                Dim TrRs As ADODB.Recordset
                 TrRs = New ADODB.Recordset
 
                 Sql = "Select * From TKassen Where ID=" & KassID
@@ -94,7 +96,6 @@ Partial Public Class cls_HELFO
 
                     BehandlerKrav.AddEnkeltregningTarget(CheckGuid(CStr(TrRs.Fields("RegningGuid").Value)), CBool(BBoolToStr(_kredit)), TrRs.Fields("ID").Value, CDate(behandlingsDato), Nothing)
                     '----------------------------Pasientopplysninger-------------------------------------
-                    Dim pasientRs As ADODB.Recordset
                     pasientRs = New ADODB.Recordset
                     pasientRs.Open("Select * From Patient Where ActorID=" & TrRs.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
                     If Not pasientRs.EOF Then 'Finner pas.
@@ -171,6 +172,7 @@ Partial Public Class cls_HELFO
 
                     '----------------------------Foreskrevne Behandlinger--------------------------------------
 
+                    LukkRecordset(RsK)
                     RsK = New ADODB.Recordset
                     ' This reads the same row as the first query, now for the settlement fields.
                     ' KassID gets the same value again.
@@ -220,6 +222,7 @@ Partial Public Class cls_HELFO
                         End If
                     End If
 
+                    LukkRecordset(RsK)
                     RsK = New ADODB.Recordset
                     ' Journal rows with Kode 32000, 32001 or 22400 produce no fee line and no
                     ' teeth.
@@ -631,6 +634,7 @@ Partial Public Class cls_HELFO
                         RsK.MoveNext()
                     End While
 
+                    LukkRecordset(RsK)
                     RsK = Nothing
                     cRef = cRefOppgj
                     ' For types that are not refund-rate types, the patient share total is
@@ -787,6 +791,10 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             ' Discards the partly built claim so that no incomplete message is returned.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(RsK)
+            LukkRecordset(TrRs)
+            LukkRecordset(pasientRs)
         End Try
         Return BehandlerKrav
     End Function
