@@ -17,7 +17,9 @@ Partial Public Class cls_HELFO
         ' Fills BehandlerKrav from the bill linked to journal row jrID and returns the same
         ' handler. It adds nothing when jrID is 0 or less, or when the bill is not found. If
         ' anything throws, it returns Nothing instead of a partly built claim.
-        Dim Rs As ADODB.Recordset
+        Dim Rs As ADODB.Recordset = Nothing
+        Dim rsTKassen As ADODB.Recordset = Nothing
+        Dim rsPatient As ADODB.Recordset = Nothing
         Dim SQL As String
 
         Dim lTVRid As Long
@@ -100,6 +102,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
                 'Behovsdato'
+                LukkRecordset(Rs)
                 Rs = New ADODB.Recordset
                 ' The needed-by date is the earliest treatment date across all journal lines of
                 ' the bill. If there is none, it falls back to the journal row's Dato as formatted
@@ -113,7 +116,6 @@ Partial Public Class cls_HELFO
                         sBehovsdato = sEttersendelsesType
                     End If
                 End If
-                Dim rsTKassen As ADODB.Recordset
                 rsTKassen = New ADODB.Recordset
                 SQL = "Select * From TKassen Where ID=" & lTVRid
                 rsTKassen.Open(SQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -134,7 +136,7 @@ Partial Public Class cls_HELFO
                                      sBehovsdato, BStr(rsTKassen("Merknad").Value))
 
                         BehandlerKrav.AddBetaltEgenandel(False, True)
-                        Dim rsPatient As New ADODB.Recordset
+                        rsPatient = New ADODB.Recordset
                         rsPatient.Open("Select * From Patient Where ActorID=" & rsTKassen("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                         'HENT PASIENTENES INFORMASJON HER'
                         If rsPatient.EOF = False Then
@@ -245,6 +247,7 @@ Partial Public Class cls_HELFO
                             BehForm = Trim(BStr(rsTKassen("BehForm").Value))
                             BehFormFritekst = GetBehFormTekstFraKode(BehForm)
                         End If
+                        LukkRecordset(Rs)
                         Rs = New ADODB.Recordset
                         ' This is the same join as the first read, now used for diagnosis,
                         ' frikort, settlement and orthodontic fields. sEttersendelsesType is
@@ -306,6 +309,7 @@ Partial Public Class cls_HELFO
                                 DelOppgjorNr = BStr(Rs("DelOppgjorNr").Value)
                             End If
                         End If
+                        LukkRecordset(Rs)
                         Rs = New ADODB.Recordset
                         ' Journal lines with codes 32000, 32001 and 22400 are never priced or
                         ' sent.
@@ -325,6 +329,7 @@ Partial Public Class cls_HELFO
                         Dim TakstX As String
                         Dim intRefusjon As Integer
                         Dim strTypeJaw As String
+                        Dim iTannNr As Integer
                         Dim ReftypeYtelseOppgj As OpusNRefType15 = ReftypeYtelse
                         While Rs.EOF = False
                             ' Each journal line needs a fresh array. arrTakst stores references,
@@ -352,27 +357,27 @@ Partial Public Class cls_HELFO
                                 'Tabellet brukt for alle yrkesgruppene'
                                 ArrBTtableInnhold = Flater(CShort(Rs("Tann").Value), CBool(Rs("FL1").Value), CBool(Rs("FL2").Value), CBool(Rs("FL3").Value), CBool(Rs("FL4").Value), CBool(Rs("FL5").Value), 0, 0)
                                 'FL bør være innom her'
-                                For JPKnr = 0 To ArrBTtableInnhold.Count - 1
-                                    ArrayLineData = ArrBTtableInnhold.Item(CInt(JPKnr))
+                                For iTannNr = 0 To ArrBTtableInnhold.Count - 1
+                                    ArrayLineData = ArrBTtableInnhold.Item(iTannNr)
                                     ' Only entries with a positive first value become teeth.
                                     If CDbl(ArrayLineData(0)) > 0 Then
                                         ' ReDim gives each tooth entry its own four-slot array,
                                         ' for the same reason as BTrad. The earlier New String(2)
                                         ' is too small for index 3.
                                         ReDim BTTan(3)
-                                        BTTan(0) = JPKnr
+                                        BTTan(0) = iTannNr
                                         BTTan(1) = ArrayLineData(0)
                                         BTTan(2) = ArrayLineData(1)
                                         BTTan(3) = ArrayLineData(2)
                                         arrTann.Add(BTTan)
                                     End If
-                                Next JPKnr
+                                Next iTannNr
                             ElseIf IsDBNull(Rs("Jaw").Value) = False Then
                                 If IsNumeric(Rs("Jaw").Value) Then
                                     'Hvis kjeven ikke er en stabel'
                                     ArrBTtableInnhold = Region(CInt(Rs("Jaw").Value))
-                                    For JPKnr = 0 To ArrBTtableInnhold.Count - 1
-                                        ArrayToothData = ArrBTtableInnhold.Item(CInt(JPKnr))
+                                    For iTannNr = 0 To ArrBTtableInnhold.Count - 1
+                                        ArrayToothData = ArrBTtableInnhold.Item(iTannNr)
                                         ' Only regions marked "J" are added for a jaw line.
                                         If ArrayToothData(2) = "J" Then 'Kun kjeve som ortho skal legges inn'
                                             ReDim BTTan(3)
@@ -382,7 +387,7 @@ Partial Public Class cls_HELFO
                                             BTTan(3) = ArrayToothData(2)
                                             arrTann.Add(BTTan)
                                         End If
-                                    Next JPKnr
+                                    Next iTannNr
                                 End If
                             End If
                             'Legger til ReferansetabellNr'
@@ -510,10 +515,11 @@ Partial Public Class cls_HELFO
                                                 'og denne skal ikke RED. Således vil det funke å benytte 8 = tabellX (mengde)'
                                             End If
                                         End If
-                                    ' arrDato has slots 0 to 30. If JPKnr goes above 30 the
-                                    ' assignment throws, and the outer Catch returns Nothing for
-                                    ' the whole claim.
+                                    ' arrDato and arrVirksomhetsAvslagsDiagnose start with slots 0
+                                    ' to 30 and are grown when JPKnr goes above the last slot.
                                     Case OpusNRefType15.TUFKjort
+                                        If JPKnr > UBound(arrDato) Then ReDim Preserve arrDato(CInt(JPKnr))
+                                        If JPKnr > UBound(arrVirksomhetsAvslagsDiagnose) Then ReDim Preserve arrVirksomhetsAvslagsDiagnose(CInt(JPKnr))
                                         If Direkteoppgjor = True Then
                                             arrDato(JPKnr) = BNum(Rs("FKHon").Value)
                                             BTrad(5) = BNum(Rs("FKHon").Value)
@@ -759,6 +765,7 @@ Partial Public Class cls_HELFO
                             JPKnr = JPKnr + 1
                             Rs.MoveNext()
                         End While
+                        LukkRecordset(Rs)
                         Rs = Nothing
                         ReftypeYtelse = ReftypeYtelseOppgj
                         'dette vil ikke si noe! Derfor har vi flere IF'er her'
@@ -792,7 +799,7 @@ Partial Public Class cls_HELFO
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(rsTKassen("PasICD10").Value), "7110")
                             Catch ex As System.Exception
-                                UI.General.UserMessage.ShowError("Oppgjør " & rsTKassen("ID").Value & ", pas. " & rsPatient("CustomerNo").Value & " " & rsPatient("Displayedname").Value & vbCrLf _
+                                UI.General.UserMessage.ShowError("Oppgjør " & rsTKassen("ID").Value & ", pas. " & If(rsPatient.EOF, "", rsPatient("CustomerNo").Value & " " & rsPatient("Displayedname").Value) & vbCrLf _
                                                                  & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." _
                                                                  & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                                 HasError = False
@@ -883,6 +890,10 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             ' Any failure drops the whole handler, so callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(Rs)
+            LukkRecordset(rsTKassen)
+            LukkRecordset(rsPatient)
         End Try
         Return BehandlerKrav
     End Function
