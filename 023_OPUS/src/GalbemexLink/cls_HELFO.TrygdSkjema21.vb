@@ -738,7 +738,7 @@ Partial Public Class cls_HELFO
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(rsTKasse.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
-                                OPUS.UI.General.UserMessage.ShowError("Oppgjør " & rsTKasse.Fields("ID").Value & ", pas. " & rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value & vbCrLf &
+                                OPUS.UI.General.UserMessage.ShowError("Oppgjør " & rsTKasse.Fields("ID").Value & ", pas. " & If(rsPatient.EOF, "", rsPatient.Fields("CustomerNo").Value & " " & rsPatient.Fields("Displayedname").Value) & vbCrLf &
                                         "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                                 HasError = False
                             End Try
