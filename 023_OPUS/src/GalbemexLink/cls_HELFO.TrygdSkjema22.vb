@@ -261,6 +261,7 @@ Partial Public Class cls_HELFO
                         objTKassen.Open(sbSQL, Con, 0, 1)
                         Dim iMyTeller As Decimal = 0
                         Dim teller As Long = 1
+                        Dim iReg As Integer
                         Dim ReVal As Decimal = 0
                         Dim ReVal1 As Decimal = 0
                         Dim OpusNRegistrationOppgj As OpusNRefType15 = OpusNRegistration
@@ -297,13 +298,13 @@ Partial Public Class cls_HELFO
                             ' Only entries whose first value is positive are kept.
                             If BNum(objTKassen.Fields("Tann").Value) > 0 Then
                                 ArrRegningLines = Flater(objTKassen.Fields("Tann").Value, objTKassen.Fields("FL1").Value, objTKassen.Fields("FL2").Value, objTKassen.Fields("FL3").Value, objTKassen.Fields("FL4").Value, objTKassen.Fields("FL5").Value, 0, 0)
-                                For teller = 0 To ArrRegningLines.Count - 1
-                                    Dim iTemp() As String = ArrRegningLines(teller)
+                                For iReg = 0 To ArrRegningLines.Count - 1
+                                    Dim iTemp() As String = ArrRegningLines(iReg)
                                     If CDbl(iTemp(0)) > 0 Then
                                         ' A new four-slot array is made for each entry because
                                         ' ArrReg keeps a reference to every one.
                                         ReDim ArrFlate(3)
-                                        ArrFlate(0) = teller
+                                        ArrFlate(0) = iReg
                                         ArrFlate(1) = iTemp(0)
                                         ArrFlate(2) = iTemp(1)
                                         ArrFlate(3) = iTemp(2)
@@ -316,8 +317,8 @@ Partial Public Class cls_HELFO
                                 If Not IsDBNull(objTKassen.Fields("Jaw").Value) Then
                                     If IsNumeric(objTKassen.Fields("Jaw").Value) Then
                                         ArrRegningLines = Region(objTKassen.Fields("Jaw").Value)
-                                        For teller = 0 To ArrRegningLines.Count - 1
-                                            Dim regTemp() As String = ArrRegningLines(teller)
+                                        For iReg = 0 To ArrRegningLines.Count - 1
+                                            Dim regTemp() As String = ArrRegningLines(iReg)
                                             If regTemp(2) = "J" Then
                                                 ReDim ArrFlate(3)
                                                 ArrFlate(0) = 0
@@ -434,9 +435,12 @@ Partial Public Class cls_HELFO
                                 End If
                             ElseIf OpusNRegistration = OpusNRefType15.TUFKjort Then
                                 ' TUFKjort claims nothing; the whole fee is the line amount.
-                                ' ArrTotal and ArrRegningTotal have slots 0 to 30 only. A teller
-                                ' above 30 throws, and the outer Catch makes the method return
-                                ' Nothing.
+                                ' ArrTotal and ArrRegningTotal start with slots 0 to 30 and are
+                                ' grown when teller goes above the last slot.
+                                If teller > UBound(ArrTotal) Then
+                                    ReDim Preserve ArrTotal(teller)
+                                    ReDim Preserve ArrRegningTotal(teller)
+                                End If
                                 If DirekteOppgjor = True Then
                                     ArrTotal(teller) = BNum(objTKassen.Fields("FKHon").Value)
                                     tmpArray(5) = BNum(objTKassen.Fields("FKHon").Value)
