@@ -694,7 +694,7 @@ Partial Public Class cls_HELFO
                                 BehandlerKrav.AddDiagnose(BStr(rsTKassen.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
 
-                                UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & objPne.Fields("CustomerNo").Value & " " & objPne.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                                UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & If(objPne.EOF, "", objPne.Fields("CustomerNo").Value & " " & objPne.Fields("Displayedname").Value) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                                 HasError = False
                             End Try
                         End If
