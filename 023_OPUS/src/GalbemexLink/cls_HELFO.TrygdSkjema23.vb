@@ -455,6 +455,10 @@ Partial Public Class cls_HELFO
                                         End If
 
                                     Case OpusNRefType15.TUFKjort
+                                        If Linje > UBound(TKHon) Then
+                                            ReDim Preserve TKHon(Linje)
+                                            ReDim Preserve TKPas(Linje)
+                                        End If
                                         If bDirekteOppgjor Then
                                             TKHon(Linje) = BNum(rs.Fields("FKHon").Value)
                                             behT(5) = BNum(rs.Fields("FKHon").Value)
