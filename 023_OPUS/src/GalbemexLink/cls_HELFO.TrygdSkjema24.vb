@@ -29,8 +29,7 @@ Partial Public Class cls_HELFO
         Dim rs As ADODB.Recordset
         Dim sumRefusjon As Decimal
         Dim sumEgenandel As Decimal
-        ' Indexed by i in the TufKjort case; an index above 30 throws and the outer Catch returns
-        ' Nothing.
+        ' Indexed by i in the TufKjort case; grown there when i goes above the last slot.
         Dim honorarer(30) As String
         Dim egenandeler(30) As String
         Dim regningTekst As String = ""
@@ -396,6 +395,10 @@ Partial Public Class cls_HELFO
                                         linje(6) = CStr(mod_Misc.BNum(rs.Fields("RefHon").Value) * mod_Misc.BNum(linje(8)))
                                     End If
                                 Case OpusNRefType15.TUFKjort
+                                    If i > UBound(honorarer) Then
+                                        ReDim Preserve honorarer(CInt(i))
+                                        ReDim Preserve egenandeler(CInt(i))
+                                    End If
                                     If direkteOppgjor Then
                                         honorarer(i) = CStr(mod_Misc.BNum(rs.Fields("FKHon").Value))
                                         linje(5) = CStr(mod_Misc.BNum(rs.Fields("FKHon").Value))
