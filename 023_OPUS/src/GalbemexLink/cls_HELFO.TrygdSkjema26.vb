@@ -504,10 +504,9 @@ Partial Public Class cls_HELFO
                                             BTrad(6) = System.Math.Floor(CDec(BNum(Rs("RefHon").Value) * BNum(BTrad(8)) / 2)) 'Refusjonsberettiget honorartakst redusert 50%'
                                         Else  'Power of Attorney 0%'
                                             ' Under power of attorney at 0 %, a fee below RefHon
-                                            ' is replaced by FKHon1 and the refund column is not
-                                            ' set here.
+                                            ' gets FKHon1 as its refund.
                                             If BTrad(5) < BNum(Rs("RefHon").Value) Then
-                                                BTrad(5) = BNum(Rs("FKHon1").Value) 'Sum taksttrinn 1 (Full takst Prosj.tilskudd, Reh.refusj)
+                                                BTrad(6) = BNum(Rs("FKHon1").Value) 'Sum taksttrinn 1 (Full takst Prosj.tilskudd, Reh.refusj)
                                             Else
                                                 'Mins takst for pasienter som ikke har rett på frikort og 20% utgift vises som 0% refusjon'
                                                 BTrad(6) = BNum(Rs("RefHon").Value) * BNum(BTrad(8)) 'Galbemex0117
