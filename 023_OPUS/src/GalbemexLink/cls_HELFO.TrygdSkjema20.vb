@@ -105,6 +105,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'Find date from KASSE FORK
+                LukkRecordset(Rs4)
                 Rs4 = New ADODB.Recordset
                 SQL = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & BesteforingNr & ")"
                 Rs4.Open(SQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -199,6 +200,7 @@ Partial Public Class cls_HELFO
                         BehFormText = Trim(BStr(Rs3.Fields("BehForm").Value))
                         BehFormLangTekst = GetBehFormTekstFraKode(BehFormText)
                     End If
+                    LukkRecordset(Rs4)
                     Rs4 = New ADODB.Recordset
                     SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     Rs4.Open(SQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -253,6 +255,7 @@ Partial Public Class cls_HELFO
                         End If
                     End If
 
+                    LukkRecordset(Rs4)
                     Rs4 = New ADODB.Recordset
                     SQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & BesteforingNr & " AND Kode NOT IN (32000,32001,22400)"
                     Rs4.Open(SQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -286,11 +289,11 @@ Partial Public Class cls_HELFO
                                 Rs4.Fields("FL3").Value,
                                 Rs4.Fields("FL4").Value,
                                 Rs4.Fields("FL5").Value, 0, 0)
-                            For idx = 0 To TannListe.Count - 1
-                                Teller = TannListe.Item(idx)
+                            For iTann As Integer = 0 To TannListe.Count - 1
+                                Teller = TannListe.Item(iTann)
                                 If Teller(0) > 0 Then
                                     LinjeTan = New String() {Nothing, Nothing, Nothing, Nothing}
-                                    LinjeTan(0) = idx
+                                    LinjeTan(0) = iTann
                                     LinjeTan(1) = Teller(0)
                                     LinjeTan(2) = Teller(1)
                                     LinjeTan(3) = Teller(2)
@@ -301,8 +304,8 @@ Partial Public Class cls_HELFO
                         ElseIf (IsDBNull(Rs4.Fields("Jaw").Value) = False) Then
                             If IsNumeric(Rs4.Fields("Jaw").Value) = True Then
                                 TannListe = Region(CInt(Rs4.Fields("Jaw").Value))
-                                For idx = 0 To TannListe.Count - 1
-                                    Teller = TannListe.Item(idx)
+                                For iTann As Integer = 0 To TannListe.Count - 1
+                                    Teller = TannListe.Item(iTann)
                                     If Teller(2) = "J" Then
                                         LinjeTan = New String() {Nothing, Nothing, Nothing, Nothing}
                                         LinjeTan(0) = 0
@@ -403,13 +406,17 @@ Partial Public Class cls_HELFO
                                             LinjeRef(6) = Int(CDec(BNum(Rs4.Fields("RefHon").Value) * BNum(LinjeRef(8)) / 2))
                                         Else
                                             If LinjeRef(5) < BNum(Rs4.Fields("RefHon").Value) Then
-                                                LinjeRef(5) = BNum(Rs4.Fields("FKHon1").Value)
+                                                LinjeRef(6) = BNum(Rs4.Fields("FKHon1").Value)
                                             Else
                                                 LinjeRef(6) = BNum(Rs4.Fields("RefHon").Value) * BNum(LinjeRef(8))
                                             End If
                                         End If
                                     End If
                                 Case OpusNRefType15.TUFKjort
+                                    If idx > UBound(LinjeHonorar) Then
+                                        ReDim Preserve LinjeHonorar(CInt(idx))
+                                        ReDim Preserve LinjeRefusjon(CInt(idx))
+                                    End If
                                     If Direkte Then
                                         LinjeHonorar(idx) = BNum(Rs4.Fields("FKHon").Value)
                                         LinjeRef(5) = BNum(Rs4.Fields("FKHon").Value)
@@ -584,6 +591,7 @@ Partial Public Class cls_HELFO
                         idx = idx + 1
                         Rs4.MoveNext()
                     End While
+                    LukkRecordset(Rs4)
                     Rs4 = Nothing
                     Refusjon15 = Refusjon15Oppgj
 
@@ -717,6 +725,10 @@ Partial Public Class cls_HELFO
 
         Catch ex As Exception
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(Rs4)
+            LukkRecordset(Rs3)
+            LukkRecordset(rsX)
         End Try
 
         Return BehandlerKrav
