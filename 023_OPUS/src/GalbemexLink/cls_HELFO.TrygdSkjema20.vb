@@ -640,7 +640,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(Rs3.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & Rs3.Fields("ID").Value & ", pas. " & rsX.Fields("CustomerNo").Value & " " & rsX.Fields("Displayedname").Value & vbNewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine & ex.Message)
+                            UserMessage.ShowError("Oppgjør " & Rs3.Fields("ID").Value & ", pas. " & If(rsX.EOF, "", rsX.Fields("CustomerNo").Value & " " & rsX.Fields("Displayedname").Value) & vbNewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbNewLine & ex.Message)
                             HasError = False
                         End Try
                     End If
