@@ -32,7 +32,7 @@ Partial Public Class cls_HELFO
         Dim OppsettListe As New ArrayList
         Dim aRegion As New ArrayList
         Dim sSex As String
-        Dim rsTVR, rspas As ADODB.Recordset
+        Dim rs, rsTVR, rspas As ADODB.Recordset
         Dim HPR As String
         Dim OPPnr As String
         Dim DirGiro As Boolean
@@ -66,7 +66,7 @@ Partial Public Class cls_HELFO
         Try
             If jrID > 0 Then
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 ' Filtering on Journal.ID drops settlements with no matching journal line. TVRID
                 ' then stays 0, rsTVR finds no row and the handler is returned without additions.
                 sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato, Journal.BehDato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE " & _
@@ -79,6 +79,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'sjekker minste behandlingsdato på oppgjører
+                LukkRecordset(rs)
                 rs = New ADODB.Recordset
                 ' The claim date is the earliest treatment date over all journal lines of the
                 ' settlement. MIN over no rows or only NULLs still returns one NULL row, so the
@@ -194,6 +195,7 @@ Partial Public Class cls_HELFO
                         sBehandlingstype = GetBehFormTekstFraKode(sBehandlingstypeTekst)
                     End If
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE " & _
                         "Journal.ID = " & jrID
@@ -262,6 +264,7 @@ Partial Public Class cls_HELFO
 
                     End If
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     ' Lines with these three codes are kept out of the claim lines and all totals.
                     sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -305,14 +308,14 @@ Partial Public Class cls_HELFO
                         ' Each entry is [index, tooth or region name, surface or region, flag].
                         If BNum(rs.Fields("Tann").Value) > 0 Then
                             aRegion = Flater(CShort(rs.Fields("Tann").Value), CBool(rs.Fields("FL1").Value), CBool(rs.Fields("FL2").Value), CBool(rs.Fields("FL3").Value), CBool(rs.Fields("FL4").Value), CBool(rs.Fields("FL5").Value), 0, 0)
-                            For i = 0 To aRegion.Count - 1
-                                Dim FLater As String() = CType(aRegion.Item(i), String())
+                            For iTann As Integer = 0 To aRegion.Count - 1
+                                Dim FLater As String() = CType(aRegion.Item(iTann), String())
 
                                 If CDbl(FLater(0)) > 0 Then
                                     ' A new array per entry is needed because OppsettListe keeps
                                     ' references.
                                     RegneLinje = New String(3) {}
-                                    RegneLinje(0) = CStr(i)
+                                    RegneLinje(0) = CStr(iTann)
                                     RegneLinje(1) = FLater(0) 'Tann
                                     RegneLinje(2) = FLater(1) 'Flate
                                     RegneLinje(3) = FLater(2) 'J/N
@@ -323,8 +326,8 @@ Partial Public Class cls_HELFO
                         ElseIf Not IsDBNull(rs.Fields("Jaw").Value) Then
                             If IsNumeric(rs.Fields("Jaw").Value) Then
                                 aRegion = Region(CInt(rs.Fields("Jaw").Value))
-                                For i = 0 To aRegion.Count - 1
-                                    Dim Region As String() = CType(aRegion.Item(i), String())
+                                For iTann As Integer = 0 To aRegion.Count - 1
+                                    Dim Region As String() = CType(aRegion.Item(iTann), String())
                                     'Regionnavn, region, breieflag
 
                                     If Region(2) = "J" Then
@@ -445,13 +448,17 @@ Partial Public Class cls_HELFO
                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         FRegnLinje(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(FRegnLinje(8)) / 2)))
                                     ElseIf CDbl(FRegnLinje(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                        FRegnLinje(5) = CStr(BNum(rs.Fields("FKHon1").Value))
+                                        FRegnLinje(6) = CStr(BNum(rs.Fields("FKHon1").Value))
                                     Else
                                         FRegnLinje(6) = CStr(BNum(rs.Fields("RefHon").Value) * BNum(FRegnLinje(8)))
                                     End If
 
                                 End If
                             ElseIf RefusjonsType15 = OpusNRefType15.TUFKjort Then
+                                If i > UBound(Verdi) Then
+                                    ReDim Preserve Verdi(CInt(i))
+                                    ReDim Preserve ddSend(CInt(i))
+                                End If
                                 If DirOpp Then
                                     Verdi(i) = CStr(BNum(rs.Fields("FKHon").Value))
                                     FRegnLinje(5) = CStr(BNum(rs.Fields("FKHon").Value))
@@ -690,6 +697,7 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     End While
 
+                    LukkRecordset(rs)
                     rs = Nothing
                     RefusjonsType15 = RefusjonsType15Oppgj
 
@@ -830,6 +838,10 @@ Partial Public Class cls_HELFO
             ' Any exception on the way, including conversion and index errors, returns Nothing
             ' with no message. Callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rsTVR)
+            LukkRecordset(rspas)
         End Try
         Return BehandlerKrav
     End Function
