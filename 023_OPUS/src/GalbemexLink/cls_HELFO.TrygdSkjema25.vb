@@ -736,7 +736,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(rsTVR.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rsTVR.Fields("ID").Value & ", pas. " & rspas.Fields("CustomerNo").Value & " " & rspas.Fields("Displayedname").Value & ControlChars.NewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & ControlChars.NewLine & ex.Message)
+                            UserMessage.ShowError("Oppgjør " & rsTVR.Fields("ID").Value & ", pas. " & If(rspas.EOF, "", rspas.Fields("CustomerNo").Value & " " & rspas.Fields("Displayedname").Value) & ControlChars.NewLine & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & ControlChars.NewLine & ex.Message)
                             HasError = False
                         End Try
                     End If
