@@ -526,10 +526,8 @@ Partial Public Class cls_HELFO
                         If RS.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                            strDBText4(6) = Math.Round(CDec(BNum(RS.Fields("RefHon").Value) * BNum(strDBText4(8)) / 2))
                         Else
-                           ' When the fee is below RefHon, the fee is replaced by FKHon1 and no
-                           ' refund is set on this path.
                            If CDbl(strDBText4(5)) < BNum(RS.Fields("RefHon").Value) Then
-                              strDBText4(5) = BNum(RS.Fields("FKHon1").Value)
+                              strDBText4(6) = BNum(RS.Fields("FKHon1").Value)
                            Else
                               strDBText4(6) = BNum(RS.Fields("RefHon").Value) * BNum(strDBText4(8))
                            End If
@@ -762,7 +760,7 @@ Partial Public Class cls_HELFO
                   Try
                      BehandlerKrav.AddDiagnose(BStr(RSKassen.Fields("PasICD10").Value), "7110")
                   Catch ex As Exception
-                     UserMessage.ShowError("Oppgjør " & RSKassen.Fields("ID").Value & ", pas. " & Pat0.Fields("CustomerNo").Value & " " & Pat0.Fields("Displayedname").Value & vbNewLine &
+                     UserMessage.ShowError("Oppgjør " & RSKassen.Fields("ID").Value & ", pas. " & If(Pat0.EOF, "", Pat0.Fields("CustomerNo").Value & " " & Pat0.Fields("Displayedname").Value) & vbNewLine &
                                            "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." &
                                            "Diagnose blir ikke skrevet til xml." & vbNewLine &
                                            ex.Message)
