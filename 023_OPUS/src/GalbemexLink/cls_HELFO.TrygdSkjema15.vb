@@ -41,6 +41,7 @@ Partial Public Class cls_HELFO
 		Dim PatFødt As Date
 		Dim Sig As String
 		Dim tRs As ADODB.Recordset
+		Dim PatTest As ADODB.Recordset = Nothing
 		Dim DirekteOppgjor As Boolean
 		Dim DelOppgjor As Boolean
 		Dim OrtoTrans As Boolean = False
@@ -80,6 +81,7 @@ Partial Public Class cls_HELFO
 					JrDato = EDIDato(CDate(tRs.Fields("Dato").Value))
 				End If
 
+				LukkRecordset(tRs)
 				tRs = New ADODB.Recordset
 				' The claim date is the latest BehDato across all journal lines of the settlement.
 				' It falls back to the journal date when none is set.
@@ -107,7 +109,7 @@ Partial Public Class cls_HELFO
 					Else
 						BehandlerKrav.AddEnkeltregningTarget(CheckGuid(RsJr.Fields("RegningGuid").Value), BBoolToStr(_kredit), CStr(RsJr.Fields("ID").Value), CDate(BEDato))
 
-						Dim PatTest As New ADODB.Recordset
+						PatTest = New ADODB.Recordset
 						PatTest.Open("Select * From Patient Where ActorID=" & RsJr.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 						If Not PatTest.EOF Then
 							If PatTest.Fields("OrthoRecord").Value = True Then
@@ -191,6 +193,7 @@ Partial Public Class cls_HELFO
 						'sjekker direkteoppgjør på oppgjøret
 						'sjekker rettighet elle refusjon på oppgjørdelen
 						'sjekker refuadsjetak på regningstypen på recepsjonsenheten.
+						LukkRecordset(tRs)
 						tRs = New ADODB.Recordset
 						sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
 						tRs.Open(sSQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -255,6 +258,7 @@ Partial Public Class cls_HELFO
 							End If
 						End If
 
+						LukkRecordset(tRs)
 						tRs = New ADODB.Recordset
 						' These codes are left out of the claim lines and of every sum.
 						sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & tvrID & " AND Kode NOT IN (32000,32001,22400)"
@@ -617,6 +621,7 @@ Partial Public Class cls_HELFO
 							Teller1 = Teller1 + 1
 							tRs.MoveNext()
 						End While
+						LukkRecordset(tRs)
 						tRs = Nothing
 						_RefType = _RefTypeOppgj
 
@@ -657,8 +662,6 @@ Partial Public Class cls_HELFO
 							SumEgenAndel = Nothing
 
 						End If
-						' Amounts and type checks before this call use _RefType as the last
-						' journal row left it.
 						BehandlerKrav.AddBehandlingTarget(Faktura,
 														  "1",
 														  Trim(BStr(RsJr.Fields("Sykdomslistepunkt").Value)),
@@ -781,6 +784,10 @@ Partial Public Class cls_HELFO
 		Catch ex As Exception
 			' Any exception discards the whole claim, and the caller receives Nothing.
 			BehandlerKrav = Nothing
+		Finally
+			LukkRecordset(tRs)
+			LukkRecordset(RsJr)
+			LukkRecordset(PatTest)
 		End Try
 		Return BehandlerKrav
 	End Function
