@@ -285,9 +285,7 @@ Partial Public Class cls_HELFO
 							Else
 								_RefType = _RefTypeOppgj
 							End If
-							' Teller1 is also the loop variable of the tooth and region loops
-							' below and of the fKH/fRef indexes. The value written here depends on
-							' where those loops left it.
+							' Teller1 numbers the rows from 1; fKH and fRef of TUFKjort rows grow with it.
 							trTullArray(0) = Teller1
 							If Not IsDBNull(tRs.Fields("BehDato").Value) Then
 								trTullArray(1) = Format(BStr(tRs.Fields("BehDato").Value), "Short Date")
@@ -297,26 +295,26 @@ Partial Public Class cls_HELFO
 
 							If BNum(tRs.Fields("Tann").Value) > 0 Then
 								FlaterList = Flater(tRs.Fields("Tann").Value, tRs.Fields("FL1").Value, tRs.Fields("FL2").Value, tRs.Fields("FL3").Value, tRs.Fields("FL4").Value, tRs.Fields("FL5").Value, 0, 0)
-								For Teller1 = 0 To FlaterList.Count - 1
-									tRecord = FlaterList.Item(Teller1)
+								For iTann As Integer = 0 To FlaterList.Count - 1
+									tRecord = FlaterList.Item(iTann)
 									If tRecord(0) > 0 Then
 										' A new tArray is needed for every entry, because TannList
 										' keeps references. Index 0 is the position, 1 is the
 										' tooth, 2 is the surface value, and 3 is the marker,
 										' which is "J" for jaw regions.
 										ReDim tArray(3)
-										tArray(0) = Teller1
+										tArray(0) = iTann
 										tArray(1) = tRecord(0)
 										tArray(2) = tRecord(1)
 										tArray(3) = tRecord(2)
 										TannList.Add(tArray)
 									End If
-								Next Teller1
+								Next iTann
 							ElseIf Not IsDBNull(tRs.Fields("Jaw").Value) Then
 								If IsNumeric(tRs.Fields("Jaw").Value) Then
 									FlaterList = Region(tRs.Fields("Jaw").Value)
-									For Teller1 = 0 To FlaterList.Count - 1
-										tRecord = FlaterList.Item(Teller1)
+									For iTann As Integer = 0 To FlaterList.Count - 1
+										tRecord = FlaterList.Item(iTann)
 										If tRecord(2) = "J" Then
 											ReDim tArray(3)
 											tArray(0) = 0
@@ -325,7 +323,7 @@ Partial Public Class cls_HELFO
 											tArray(3) = tRecord(2)
 											TannList.Add(tArray)
 										End If
-									Next Teller1
+									Next iTann
 								End If
 							End If
 							trTullArray(4) = BStr(tRs.Fields("TakstIDRef").Value)
@@ -433,7 +431,7 @@ Partial Public Class cls_HELFO
 												Exit Select
 											Else
 												If trTullArray(5) < BNum(tRs.Fields("RefHon").Value) Then
-													trTullArray(5) = BNum(tRs.Fields("FKHon1").Value)
+													trTullArray(6) = BNum(tRs.Fields("FKHon1").Value)
 													Exit Select
 												Else
 													trTullArray(6) = BNum(tRs.Fields("RefHon").Value) * BNum(trTullArray(8))
@@ -442,6 +440,7 @@ Partial Public Class cls_HELFO
 											End If
 										End If
 									Case OpusNRefType15.TUFKjort
+										If Teller1 > UBound(fKH) Then ReDim Preserve fKH(Teller1), fRef(Teller1)
 										If DirekteOppgjor Then
 											fKH(Teller1) = BNum(tRs.Fields("FKHon").Value)
 											trTullArray(5) = BNum(tRs.Fields("FKHon").Value)
@@ -686,7 +685,7 @@ Partial Public Class cls_HELFO
 							Try
 								BehandlerKrav.AddDiagnose(BStr(RsJr.Fields("PasICD10").Value), "7110")
 							Catch ex As Exception
-								UserMessage.ShowError("Oppgjør " & RsJr.Fields("ID").Value & ", pas. " & PatTest.Fields("CustomerNo").Value & " " & PatTest.Fields("Displayedname").Value & vbCrLf &
+								UserMessage.ShowError("Oppgjør " & RsJr.Fields("ID").Value & ", pas. " & If(PatTest.EOF, "", PatTest.Fields("CustomerNo").Value & " " & PatTest.Fields("Displayedname").Value) & vbCrLf &
 													  "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." &
 													  "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
 
