@@ -447,7 +447,7 @@ Partial Public Class cls_HELFO
 
                                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
-                                                        sKonsultasjon(6) = decimal.Round(BNum(rs.Fields("FKHon").Value * BNum(sKonsultasjon(8))))
+                                                        sKonsultasjon(6) = decimal.Round(BNum(rs.Fields("FKHon").Value) * BNum(sKonsultasjon(8)))
                                                     Else
 
                                                         sKonsultasjon(6) = BNum(rs.Fields("FKHon").Value) * BNum(sKonsultasjon(8))
