@@ -793,7 +793,7 @@ Partial Public Class cls_HELFO
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(i_tkassen.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
-                                UserMessage.ShowError("Oppgjør " & i_tkassen.Fields("ID").Value & ", pas. " & i_patient.Fields("CustomerNo").Value & " " & i_patient.Fields("Displayedname").Value & vbCrLf & _
+                                UserMessage.ShowError("Oppgjør " & i_tkassen.Fields("ID").Value & ", pas. " & If(i_patient.EOF, "", i_patient.Fields("CustomerNo").Value & " " & i_patient.Fields("Displayedname").Value) & vbCrLf & _
                                                       "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & _
                                                       "Diagnose blir ikke skrevet til xml." & vbCrLf & _
                                                       ex.Message)
