@@ -303,14 +303,14 @@ Partial Public Class cls_HELFO
                         '- Tann
                         If BNum(rs.Fields("Tann").Value) > 0 Then
                             FlateArr = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
-                            For i = 0 To FlateArr.Count - 1
-                                Dim strField() As String = FlateArr(i)
+                            For iTann As Integer = 0 To FlateArr.Count - 1
+                                Dim strField() As String = FlateArr(iTann)
                                 If strField(0) > 0 Then
                                     ' A new array per entry is needed because FlateArrRes stores
                                     ' references; refilling one array would leave every entry
                                     ' equal to the last.
                                     regionInfo = New String(3) {}
-                                    regionInfo(0) = CStr(i)
+                                    regionInfo(0) = CStr(iTann)
                                     regionInfo(1) = strField(0)
                                     regionInfo(2) = strField(1)
                                     regionInfo(3) = strField(2)
@@ -323,8 +323,8 @@ Partial Public Class cls_HELFO
                             If Not IsDBNull(rs.Fields("Jaw").Value) Then
                                 If IsNumeric(rs.Fields("Jaw").Value) Then
                                     FlateArr = Region(rs.Fields("Jaw").Value)
-                                    For i = 0 To FlateArr.Count - 1
-                                        Dim aj As String() = FlateArr(i)
+                                    For iTann As Integer = 0 To FlateArr.Count - 1
+                                        Dim aj As String() = FlateArr(iTann)
                                         If aj(2) = "J" Then
                                             regionInfo = New String(3) {}
                                             regionInfo(0) = CStr(0)
@@ -389,6 +389,7 @@ Partial Public Class cls_HELFO
                         Else
                             Select Case RefType
                                 Case OpusNRefType15.TUFKjort
+                                    If i > UBound(_FKHon) Then ReDim Preserve _FKHon(i), _Takst(i)
                                     If DirekteOppgjor Then
                                         _FKHon(i) = BNum(rs.Fields("FKHon").Value)
                                         inData(5) = BNum(rs.Fields("FKHon").Value)
