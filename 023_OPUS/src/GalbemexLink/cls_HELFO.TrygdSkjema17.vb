@@ -410,7 +410,7 @@ Partial Public Class cls_HELFO
                                         If FrikortDato Then
                                             If BNum(inData(5)) < BNum(rs.Fields("RefHon").Value) Then
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                    inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(inData(8)))))
+                                                    inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon").Value) * BNum(inData(8))))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("FKHon").Value) * BNum(inData(8))
                                                 End If
