@@ -405,7 +405,7 @@ Partial Public Class cls_HELFO
                         If R2("Refusjon").Value = OpusNRefusion.Ref50 Then
                           ' Decimal.Round without a mode rounds halves to even, so 150.5 becomes
                           ' 150 and 151.5 becomes 152.
-                          mCols(6) = Decimal.Round(CDec(BNum(R2("FKHon").Value * BNum(mCols(8)))))
+                          mCols(6) = Decimal.Round(CDec(BNum(R2("FKHon").Value) * BNum(mCols(8))))
                         Else
                           mCols(6) = BNum(R2("FKHon").Value) * BNum(mCols(8))
                         End If
