@@ -664,7 +664,7 @@ Partial Public Class cls_HELFO
             Try
               BehandlerKrav.AddDiagnose(BStr(R("PasICD10").Value), "7110") 'start endring xml 080213
             Catch ex As Exception
-              OPUS.UI.General.UserMessage.ShowError("Oppgjør " & R.Fields("ID").Value & ", pas. " & RPas("CustomerNo").Value & " " & RPas("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+              OPUS.UI.General.UserMessage.ShowError("Oppgjør " & R.Fields("ID").Value & ", pas. " & If(RPas.EOF, "", RPas("CustomerNo").Value & " " & RPas("Displayedname").Value) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
               HasError = False
               ' avbryter ikke utskrift, men diagnosen blir ikke skrevet til xml
             End Try
