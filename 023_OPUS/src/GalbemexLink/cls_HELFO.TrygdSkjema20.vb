@@ -375,7 +375,7 @@ Partial Public Class cls_HELFO
                                         If FriKortVed15 = True Then
                                             If BNum(LinjeRef(5)) < BNum(Rs4.Fields("RefHon").Value) Then
                                                 If Rs4.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                    LinjeRef(6) = Int(CDec(BNum(Rs4.Fields("FKHon").Value * BNum(LinjeRef(8))))) 'dette vil bare være 1. takst
+                                                    LinjeRef(6) = Int(CDec(BNum(Rs4.Fields("FKHon").Value) * BNum(LinjeRef(8)))) 'dette vil bare være 1. takst
                                                 Else
                                                     LinjeRef(6) = BNum(Rs4.Fields("FKHon").Value) * BNum(LinjeRef(8))
                                                 End If
