@@ -412,7 +412,7 @@ Partial Public Class cls_HELFO
                                     If bFrikort Then
                                         If BNum(FRegnLinje(5)) < BNum(rs.Fields("RefHon").Value) Then
                                             If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                FRegnLinje(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(FRegnLinje(8))))))
+                                                FRegnLinje(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(FRegnLinje(8)))))
                                             Else
                                                 FRegnLinje(6) = CStr(BNum(rs.Fields("FKHon").Value) * BNum(FRegnLinje(8)))
                                             End If
