@@ -26,8 +26,7 @@ Partial Public Class cls_HELFO
                                          InsuranceSystem As OpusNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False) As BehandlerKravHandler
 
         ' These arrays hold indexes 0 to 30. iEgenandel and iDirekteOppgjør are indexed by line
-        ' number, so a TUFKjort line at index 31 or above raises an index error that ends in the
-        ' catch at the bottom.
+        ' number and grow for a TUFKjort line at index 31 or above.
         Dim id() As String = New String(30) {}
         Dim Dato() As String = New String(30) {}
         Dim Takst() As String = New String(30) {}
@@ -505,6 +504,7 @@ Partial Public Class cls_HELFO
                                     ' TUFKjort lines carry no reimbursement; the whole fee stays
                                     ' with the line.
                                     Case OpusNRefType15.TUFKjort
+                                        If ii > UBound(iEgenandel) Then ReDim Preserve iEgenandel(ii), iDirekteOppgjør(ii)
                                         If bIsRettighetsbekreftelse Then
                                             iEgenandel(ii) = BNum(rs.Fields("FKHon").Value)
                                             sKonsultasjon(5) = BNum(rs.Fields("FKHon").Value)
