@@ -98,6 +98,7 @@ Partial Public Class cls_HELFO
                     FlaterTekst = EDIDato(CDate(rs.Fields("Dato").Value))
                 End If
 
+                LukkRecordset(rs)
                 rs = New ADODB.Recordset
                 ' MAX returns one row even when no lines match, so the fallback to the invoice
                 ' date covers both a missing line and a null BehDato.
@@ -211,6 +212,7 @@ Partial Public Class cls_HELFO
 
 
                     '- Løper igjennom regningene
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     lText = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     rs.Open(lText, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -271,6 +273,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     '- Takstliste
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     ' Codes 32000, 32001 and 22400 never become fee lines.
                     lText = "SELECT * FROM Journal WHERE Journal.TVRID = " & IID & " AND Kode NOT IN (32000,32001,22400)"
@@ -638,6 +641,7 @@ Partial Public Class cls_HELFO
                         i = i + 1
                         rs.MoveNext()
                     Loop
+                    LukkRecordset(rs)
                     rs = Nothing
                     RefType = RefTypeOppgj
 
@@ -784,6 +788,10 @@ Partial Public Class cls_HELFO
             ' Any failure discards the partly built claim, and callers get Nothing instead of the
             ' handler, so they must check for it.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rs2)
+            LukkRecordset(rsP)
         End Try
 
         '- Returnering
