@@ -95,6 +95,7 @@ Namespace GalbemexLink
 
 
                     'Find the date of treatment for the specific Journal (Get the BehDato of the NoneZeroLine)
+                    LukkRecordset(DR)
                     DR = New ADODB.Recordset
                     ' The claim date is the latest BehDato across all journal lines of the
                     ' invoice. When every BehDato is empty, it falls back to the journal's Dato in
@@ -218,6 +219,7 @@ Namespace GalbemexLink
                             officeText = GetBehFormTekstFraKode(officeCode)
                         End If
 
+                        LukkRecordset(DR)
                         DR = New ADODB.Recordset
                         langline = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato" _
                                     & " FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID" _
@@ -303,6 +305,7 @@ Namespace GalbemexLink
                         End If
 
                         'Takstnumre mer enn 75% refusjon
+                        LukkRecordset(DR)
                         DR = New ADODB.Recordset
                         ' Journal lines with Kode 32000, 32001 or 22400 are not sent as fee lines.
                         langline = "SELECT * FROM Journal WHERE Journal.TVRID = " & RegningID & " AND Kode NOT IN (32000,32001,22400)"
@@ -708,6 +711,7 @@ Namespace GalbemexLink
                             DR.MoveNext()
 
                         End While
+                        LukkRecordset(DR)
                         DR = Nothing
                         RHullType = RHullTypeOppgj
 
@@ -872,6 +876,10 @@ Namespace GalbemexLink
                 ' Any failure makes the method return Nothing, so callers must check for it before
                 ' using the handler.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(DR)
+                LukkRecordset(rsRegning)
+                LukkRecordset(rsPas)
             End Try
             Return BehandlerKrav
         End Function
