@@ -433,7 +433,7 @@ Partial Public Class cls_HELFO
                                                 If BNum(aTreatmentRow(5)) < BNum(Rs.Fields("RefHon").Value) Then
 
                                                     If Rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                        aTreatmentRow(6) = Decimal.Floor(BNum(Rs.Fields("FKHon").Value * BNum(aTreatmentRow(8))))
+                                                        aTreatmentRow(6) = Decimal.Floor(BNum(Rs.Fields("FKHon").Value) * BNum(aTreatmentRow(8)))
                                                     Else
                                                         aTreatmentRow(6) = BNum(Rs.Fields("FKHon").Value) * BNum(aTreatmentRow(8))
                                                     End If
