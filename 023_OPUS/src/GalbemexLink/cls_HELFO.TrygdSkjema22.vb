@@ -392,7 +392,7 @@ Partial Public Class cls_HELFO
                                     If Frikort = True Then
                                         If BNum(tmpArray(5)) < BNum(objTKassen.Fields("RefHon").Value) Then
                                             If objTKassen.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("FKHon").Value * BNum(tmpArray(8))))
+                                                tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("FKHon").Value) * BNum(tmpArray(8)))
                                             Else
                                                 tmpArray(6) = BNum(objTKassen.Fields("FKHon").Value) * BNum(tmpArray(8))
                                             End If
