@@ -416,7 +416,7 @@ Partial Public Class cls_HELFO
                                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         ' Decimal.Floor drops the fraction, so Ref50 shares
                                                         ' are whole kroner rounded down.
-                                                        behT(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(behT(8)))))
+                                                        behT(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(behT(8))))
                                                     Else
                                                         behT(6) = BNum(rs.Fields("FKHon").Value) * BNum(behT(8))
                                                     End If
