@@ -367,7 +367,7 @@ Partial Public Class cls_HELFO
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     ' Half-rate refunds are floored to whole kroner,
                                                     ' e.g. 250.50 becomes 250.
-                                                    linje(6) = CStr(Decimal.Floor(CDec(mod_Misc.BNum(rs.Fields("FKHon").Value * mod_Misc.BNum(linje(8))))))
+                                                    linje(6) = CStr(Decimal.Floor(CDec(mod_Misc.BNum(rs.Fields("FKHon").Value) * mod_Misc.BNum(linje(8)))))
                                                 Else
                                                     linje(6) = CStr(mod_Misc.BNum(rs.Fields("FKHon").Value) * mod_Misc.BNum(linje(8)))
                                                 End If
