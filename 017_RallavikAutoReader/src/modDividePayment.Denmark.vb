@@ -14,8 +14,8 @@ Partial Public Module modDividePayment
     ''' Type 7.
     ''' </summary>
     Private Sub DividePaymentDk(ByVal jrID As Long, ByVal dblHon As Double, ByVal Kode As Long, ByVal lngTriggerID As Long, Optional ByVal FaktID As Long = 0, Optional ByVal lngAnBetID As Long = 0, Optional ByVal InsuranceSystem As Long = 0, Optional ByVal isRegress As Boolean = False)
-        ' Any error goes to VisErr, and Resume Next continues with the statement after the failing
-        ' one, so the loop and later inserts still run after a failed insert or read.
+        ' Any error goes to VisErr and ends the routine, so a failed insert or read stops the loop
+        ' and the later inserts.
         On Error GoTo DividePaymenterr
         Dim rs As ADODB.Recordset = Nothing
         Dim strSQL As String = ""
@@ -255,7 +255,7 @@ Redo_Dividepayment:
                                 End Select
                             End If
                         Case Is = 2400
-                            If Not (intBolRunTeknik = 7) Then
+                            If Not (intBolRunTeknik = 7 Or intBolRunTeknik = 6) Then
                                 ' 2400 lines are booked in full with no cap: CodeX 2 as Type 3 and
                                 ' CodeX 3 as Type 5. Any other CodeX is left unbooked.
                                 Select Case IkkeNullTall(rs.Fields("CodeX").Value)
@@ -290,7 +290,7 @@ Redo_Dividepayment:
                         ' Booked in full as Type 4 with no cap, so dblHonLeft can go negative
                         ' here.
                         Case Is = 3300
-                            If Not (intBolRunTeknik = 7) Then
+                            If Not (intBolRunTeknik = 7 Or intBolRunTeknik = 6) Then
                                 dblHov = IkkeNullTall(rs.Fields("Hon").Value)
                                 dblHonLeft = dblHonLeft - dblHov
 
@@ -521,7 +521,7 @@ exit_dividepayment:
         Exit Sub
 DividePaymenterr:
         VisErr("modFaktura,DividePayments")
-        Resume Next
+        Exit Sub
     End Sub
 
 End Module

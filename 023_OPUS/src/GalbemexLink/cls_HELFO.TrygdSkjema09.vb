@@ -17,6 +17,8 @@ Partial Public Class cls_HELFO
     ''' </summary>
     Public Function SkrivNoTrygdSkjema09(ByVal BehandlerKrav As Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav.BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav.BehandlerKravHandler
         Dim RsK As ADODB.Recordset
+        Dim TrRs As ADODB.Recordset
+        Dim pasientRs As ADODB.Recordset
         Dim Sql As String
         Dim KassID As Long
         Dim FlTilst(30) As String
@@ -62,6 +64,7 @@ Partial Public Class cls_HELFO
                     registreringsDato = EDIDato(CDate(RsK.Fields("Dato").Value))
                 End If
                 '---------------------
+                LukkRecordset(RsK)
                 RsK = New ADODB.Recordset
                 'Finne siste Behdato som settes som behandlingsdato
                 Sql = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & KassID & ")"
@@ -75,7 +78,6 @@ Partial Public Class cls_HELFO
                 End If
                 '----------------------------Innledende Oppgjøropplysninger----------------------------
 
-                Dim TrRs As ADODB.Recordset
                 TrRs = New ADODB.Recordset
 
                 Sql = "Select * From TKassen Where ID=" & KassID
@@ -94,7 +96,6 @@ Partial Public Class cls_HELFO
 
                     BehandlerKrav.AddEnkeltregningTarget(CheckGuid(CStr(TrRs.Fields("RegningGuid").Value)), CBool(BBoolToStr(_kredit)), TrRs.Fields("ID").Value, CDate(behandlingsDato), Nothing)
                     '----------------------------Pasientopplysninger-------------------------------------
-                    Dim pasientRs As ADODB.Recordset
                     pasientRs = New ADODB.Recordset
                     pasientRs.Open("Select * From Patient Where ActorID=" & TrRs.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
                     If Not pasientRs.EOF Then 'Finner pas.
@@ -171,6 +172,7 @@ Partial Public Class cls_HELFO
 
                     '----------------------------Foreskrevne Behandlinger--------------------------------------
 
+                    LukkRecordset(RsK)
                     RsK = New ADODB.Recordset
                     ' This reads the same row as the first query, now for the settlement fields.
                     ' KassID gets the same value again.
@@ -220,6 +222,7 @@ Partial Public Class cls_HELFO
                         End If
                     End If
 
+                    LukkRecordset(RsK)
                     RsK = New ADODB.Recordset
                     ' Journal rows with Kode 32000, 32001 or 22400 produce no fee line and no
                     ' teeth.
@@ -304,7 +307,7 @@ Partial Public Class cls_HELFO
 
                         BrRefArr(4) = BStr(RsK.Fields("TakstIDRef").Value)
                         If cRef = OpusNRefType09.PerioB Then
-                            Select Case FlTilst(CInt(CountLopL))
+                            Select Case BrRefArr(4)
                                 Case "1", "2", "3", "4"
                                     PerioBsdler = True
                             End Select
@@ -364,6 +367,10 @@ Partial Public Class cls_HELFO
                         Else
                             Select Case cRef
                                 Case OpusNRefType09.TUFKjort
+                                    If CountLopL > UBound(Takster) Then
+                                        ReDim Preserve Takster(CInt(CountLopL))
+                                        ReDim Preserve FlTakst(CInt(CountLopL))
+                                    End If
                                     If RefProsent Then
                                         Takster(CInt(CountLopL)) = BNum(RsK.Fields("FKHon").Value)
                                         BrRefArr(5) = BNum(RsK.Fields("FKHon").Value)
@@ -377,7 +384,7 @@ Partial Public Class cls_HELFO
                                 Case OpusNRefType09.PerioB, OpusNRefType09.PerioA, OpusNRefType09.SAMK, OpusNRefType09.Attrisjon, OpusNRefType09.Hypo, OpusNRefType09.Allergi, OpusNRefType09.TannskadeA, OpusNRefType09.MEvne, OpusNRefType09.RøntgenLege
                                     If RsK.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         If cRef = OpusNRefType09.PerioB Then
-                                            Select Case FlTilst(CInt(CountLopL))
+                                            Select Case BrRefArr(4)
                                                 Case "1", "2", "3", "4"
                                                     ' This keeps only the fractional part of FKHon2.
                                                     ' Math.Round on Decimal rounds halves to even, so
@@ -401,7 +408,7 @@ Partial Public Class cls_HELFO
                                                     ' gives 600.
                                                     BrRefArr(6) = Math.Round(CDec(BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8)) / 2))
                                                 Else
-                                                    BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(FlAntall(CInt(CountLopL)))
+                                                    BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8))
                                                 End If
                                             Else
                                                 If RsK.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -430,7 +437,7 @@ Partial Public Class cls_HELFO
                                             BrRefArr(6) = Math.Round(CDec(BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8)) / 2))
                                         Else
                                             If CDbl(BrRefArr(5)) < BNum(RsK.Fields("RefHon").Value) Then
-                                                BrRefArr(5) = BNum(RsK.Fields("FKHon1").Value)
+                                                BrRefArr(6) = BNum(RsK.Fields("FKHon1").Value)
                                             Else
                                                 BrRefArr(6) = BNum(RsK.Fields("RefHon").Value) * BNum(BrRefArr(8))
                                             End If
@@ -513,7 +520,7 @@ Partial Public Class cls_HELFO
                                         If RefProsent = True Then
                                             BrRefArr(6) = BNum(RsK.Fields("FKHon2").Value) / 100 * 75
                                             If cRef = OpusNRefType09.PerioB Then
-                                                Select Case FlTilst(CInt(CountLopL))
+                                                Select Case BrRefArr(4)
                                                     Case "1", "2", "3", "4"
                                                         BrRefArr(7) = BNum(RsK.Fields("FKHon2").Value) / 100 * 25
                                                 End Select
@@ -627,6 +634,7 @@ Partial Public Class cls_HELFO
                         RsK.MoveNext()
                     End While
 
+                    LukkRecordset(RsK)
                     RsK = Nothing
                     cRef = cRefOppgj
                     ' For types that are not refund-rate types, the patient share total is
@@ -680,9 +688,9 @@ Partial Public Class cls_HELFO
                             ' Catch and returns Nothing.
                             BehandlerKrav.AddDiagnose(BStr(TrRs.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & TrRs.Fields("ID").Value & ", pas. " & _
+                            UserMessage.ShowError("Oppgjør " & TrRs.Fields("ID").Value & If(pasientRs.EOF, "", ", pas. " & _
                                              pasientRs.Fields("CustomerNo").Value & " " & _
-                                             pasientRs.Fields("Displayedname").Value & vbCrLf & _
+                                             pasientRs.Fields("Displayedname").Value) & vbCrLf & _
                                              "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & _
                                              "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
@@ -783,6 +791,10 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             ' Discards the partly built claim so that no incomplete message is returned.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(RsK)
+            LukkRecordset(TrRs)
+            LukkRecordset(pasientRs)
         End Try
         Return BehandlerKrav
     End Function

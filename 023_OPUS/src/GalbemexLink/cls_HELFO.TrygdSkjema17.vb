@@ -98,6 +98,7 @@ Partial Public Class cls_HELFO
                     FlaterTekst = EDIDato(CDate(rs.Fields("Dato").Value))
                 End If
 
+                LukkRecordset(rs)
                 rs = New ADODB.Recordset
                 ' MAX returns one row even when no lines match, so the fallback to the invoice
                 ' date covers both a missing line and a null BehDato.
@@ -211,6 +212,7 @@ Partial Public Class cls_HELFO
 
 
                     '- Løper igjennom regningene
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     lText = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     rs.Open(lText, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -271,6 +273,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     '- Takstliste
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     ' Codes 32000, 32001 and 22400 never become fee lines.
                     lText = "SELECT * FROM Journal WHERE Journal.TVRID = " & IID & " AND Kode NOT IN (32000,32001,22400)"
@@ -303,14 +306,14 @@ Partial Public Class cls_HELFO
                         '- Tann
                         If BNum(rs.Fields("Tann").Value) > 0 Then
                             FlateArr = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
-                            For i = 0 To FlateArr.Count - 1
-                                Dim strField() As String = FlateArr(i)
+                            For iTann As Integer = 0 To FlateArr.Count - 1
+                                Dim strField() As String = FlateArr(iTann)
                                 If strField(0) > 0 Then
                                     ' A new array per entry is needed because FlateArrRes stores
                                     ' references; refilling one array would leave every entry
                                     ' equal to the last.
                                     regionInfo = New String(3) {}
-                                    regionInfo(0) = CStr(i)
+                                    regionInfo(0) = CStr(iTann)
                                     regionInfo(1) = strField(0)
                                     regionInfo(2) = strField(1)
                                     regionInfo(3) = strField(2)
@@ -323,8 +326,8 @@ Partial Public Class cls_HELFO
                             If Not IsDBNull(rs.Fields("Jaw").Value) Then
                                 If IsNumeric(rs.Fields("Jaw").Value) Then
                                     FlateArr = Region(rs.Fields("Jaw").Value)
-                                    For i = 0 To FlateArr.Count - 1
-                                        Dim aj As String() = FlateArr(i)
+                                    For iTann As Integer = 0 To FlateArr.Count - 1
+                                        Dim aj As String() = FlateArr(iTann)
                                         If aj(2) = "J" Then
                                             regionInfo = New String(3) {}
                                             regionInfo(0) = CStr(0)
@@ -389,6 +392,7 @@ Partial Public Class cls_HELFO
                         Else
                             Select Case RefType
                                 Case OpusNRefType15.TUFKjort
+                                    If i > UBound(_FKHon) Then ReDim Preserve _FKHon(i), _Takst(i)
                                     If DirekteOppgjor Then
                                         _FKHon(i) = BNum(rs.Fields("FKHon").Value)
                                         inData(5) = BNum(rs.Fields("FKHon").Value)
@@ -409,7 +413,7 @@ Partial Public Class cls_HELFO
                                         If FrikortDato Then
                                             If BNum(inData(5)) < BNum(rs.Fields("RefHon").Value) Then
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                    inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(inData(8)))))
+                                                    inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon").Value) * BNum(inData(8))))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("FKHon").Value) * BNum(inData(8))
                                                 End If
@@ -440,7 +444,7 @@ Partial Public Class cls_HELFO
                                             inData(6) = Decimal.Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2))
                                         Else
                                             If inData(5) < BNum(rs.Fields("RefHon").Value) Then
-                                                inData(5) = BNum(rs.Fields("FKHon1").Value)
+                                                inData(6) = BNum(rs.Fields("FKHon1").Value)
                                             Else
                                                 inData(6) = BNum(rs.Fields("RefHon").Value) * BNum(inData(8))
                                             End If
@@ -637,6 +641,7 @@ Partial Public Class cls_HELFO
                         i = i + 1
                         rs.MoveNext()
                     Loop
+                    LukkRecordset(rs)
                     rs = Nothing
                     RefType = RefTypeOppgj
 
@@ -681,7 +686,7 @@ Partial Public Class cls_HELFO
                         Try
                             BehandlerKrav.AddDiagnose(BStr(rs2.Fields("PasICD10").Value), "7110")
                         Catch ex As Exception
-                            UserMessage.ShowError("Oppgjør " & rs2.Fields("ID").Value & ", pas. " & rsP.Fields("CustomerNo").Value & " " & rsP.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                            UserMessage.ShowError("Oppgjør " & rs2.Fields("ID").Value & ", pas. " & If(rsP.EOF, "", BStr(rsP.Fields("CustomerNo").Value) & " " & BStr(rsP.Fields("Displayedname").Value)) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                             HasError = False
                         End Try
                     End If
@@ -783,6 +788,10 @@ Partial Public Class cls_HELFO
             ' Any failure discards the partly built claim, and callers get Nothing instead of the
             ' handler, so they must check for it.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rs2)
+            LukkRecordset(rsP)
         End Try
 
         '- Returnering

@@ -25,8 +25,9 @@ Partial Public Class cls_HELFO
         Dim InsFnr As String
         Dim InsFdato As Date
         Dim Sex As String
-        Dim objTKassen As ADODB.Recordset
-        Dim objPne As ADODB.Recordset
+        Dim objTKassen As ADODB.Recordset = Nothing
+        Dim objPne As ADODB.Recordset = Nothing
+        Dim rsTKassen As ADODB.Recordset = Nothing
         Dim sbSQL As String
         Dim lJID As Long
         Dim FGodkjentDato As String
@@ -67,6 +68,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'Lastest treatment
+                objTKassen.Close()
                 objTKassen = New ADODB.Recordset
                 ' The latest BehDato over all journal lines of the settlement. If every line has
                 ' none, the journal date from the first query is used.
@@ -79,7 +81,7 @@ Partial Public Class cls_HELFO
                         bBehDato = bDato
                     End If
                 End If
-                Dim rsTKassen As ADODB.Recordset
+                objTKassen.Close()
                 rsTKassen = New ADODB.Recordset
                 sbSQL = "Select * From TKassen Where ID=" & lJID
                 rsTKassen.Open(sbSQL, Con, 1, 3)
@@ -251,6 +253,7 @@ Partial Public Class cls_HELFO
 
                         End If
 
+                        objTKassen.Close()
                         objTKassen = New ADODB.Recordset
                         ' Journal lines with these three codes never become claim lines, though
                         ' they still count toward the latest treatment date above.
@@ -258,6 +261,7 @@ Partial Public Class cls_HELFO
                         objTKassen.Open(sbSQL, Con, 0, 1)
                         Dim iMyTeller As Decimal = 0
                         Dim teller As Long = 1
+                        Dim iReg As Integer
                         Dim ReVal As Decimal = 0
                         Dim ReVal1 As Decimal = 0
                         Dim OpusNRegistrationOppgj As OpusNRefType15 = OpusNRegistration
@@ -294,13 +298,13 @@ Partial Public Class cls_HELFO
                             ' Only entries whose first value is positive are kept.
                             If BNum(objTKassen.Fields("Tann").Value) > 0 Then
                                 ArrRegningLines = Flater(objTKassen.Fields("Tann").Value, objTKassen.Fields("FL1").Value, objTKassen.Fields("FL2").Value, objTKassen.Fields("FL3").Value, objTKassen.Fields("FL4").Value, objTKassen.Fields("FL5").Value, 0, 0)
-                                For teller = 0 To ArrRegningLines.Count - 1
-                                    Dim iTemp() As String = ArrRegningLines(teller)
+                                For iReg = 0 To ArrRegningLines.Count - 1
+                                    Dim iTemp() As String = ArrRegningLines(iReg)
                                     If CDbl(iTemp(0)) > 0 Then
                                         ' A new four-slot array is made for each entry because
                                         ' ArrReg keeps a reference to every one.
                                         ReDim ArrFlate(3)
-                                        ArrFlate(0) = teller
+                                        ArrFlate(0) = iReg
                                         ArrFlate(1) = iTemp(0)
                                         ArrFlate(2) = iTemp(1)
                                         ArrFlate(3) = iTemp(2)
@@ -313,8 +317,8 @@ Partial Public Class cls_HELFO
                                 If Not IsDBNull(objTKassen.Fields("Jaw").Value) Then
                                     If IsNumeric(objTKassen.Fields("Jaw").Value) Then
                                         ArrRegningLines = Region(objTKassen.Fields("Jaw").Value)
-                                        For teller = 0 To ArrRegningLines.Count - 1
-                                            Dim regTemp() As String = ArrRegningLines(teller)
+                                        For iReg = 0 To ArrRegningLines.Count - 1
+                                            Dim regTemp() As String = ArrRegningLines(iReg)
                                             If regTemp(2) = "J" Then
                                                 ReDim ArrFlate(3)
                                                 ArrFlate(0) = 0
@@ -388,7 +392,7 @@ Partial Public Class cls_HELFO
                                     If Frikort = True Then
                                         If BNum(tmpArray(5)) < BNum(objTKassen.Fields("RefHon").Value) Then
                                             If objTKassen.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("FKHon").Value * BNum(tmpArray(8))))
+                                                tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("FKHon").Value) * BNum(tmpArray(8)))
                                             Else
                                                 tmpArray(6) = BNum(objTKassen.Fields("FKHon").Value) * BNum(tmpArray(8))
                                             End If
@@ -423,7 +427,7 @@ Partial Public Class cls_HELFO
                                         tmpArray(6) = Decimal.Floor(BNum(objTKassen.Fields("RefHon").Value) * BNum(tmpArray(8)) / 2)
                                     Else
                                         If tmpArray(5) < BNum(objTKassen.Fields("RefHon").Value) Then
-                                            tmpArray(5) = BNum(objTKassen.Fields("FKHon1").Value)
+                                            tmpArray(6) = BNum(objTKassen.Fields("FKHon1").Value)
                                         Else
                                             tmpArray(6) = BNum(objTKassen.Fields("RefHon").Value) * BNum(tmpArray(8))
                                         End If
@@ -431,9 +435,12 @@ Partial Public Class cls_HELFO
                                 End If
                             ElseIf OpusNRegistration = OpusNRefType15.TUFKjort Then
                                 ' TUFKjort claims nothing; the whole fee is the line amount.
-                                ' ArrTotal and ArrRegningTotal have slots 0 to 30 only. A teller
-                                ' above 30 throws, and the outer Catch makes the method return
-                                ' Nothing.
+                                ' ArrTotal and ArrRegningTotal start with slots 0 to 30 and are
+                                ' grown when teller goes above the last slot.
+                                If teller > UBound(ArrTotal) Then
+                                    ReDim Preserve ArrTotal(teller)
+                                    ReDim Preserve ArrRegningTotal(teller)
+                                End If
                                 If DirekteOppgjor = True Then
                                     ArrTotal(teller) = BNum(objTKassen.Fields("FKHon").Value)
                                     tmpArray(5) = BNum(objTKassen.Fields("FKHon").Value)
@@ -636,6 +643,7 @@ Partial Public Class cls_HELFO
                             objTKassen.MoveNext()
                         Loop
 
+                        objTKassen.Close()
                         objTKassen = Nothing
                         OpusNRegistration = OpusNRegistrationOppgj
                         ' ReVal is a Decimal, so setting it to Nothing further down stores 0, the
@@ -686,7 +694,7 @@ Partial Public Class cls_HELFO
                                 BehandlerKrav.AddDiagnose(BStr(rsTKassen.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
 
-                                UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & objPne.Fields("CustomerNo").Value & " " & objPne.Fields("Displayedname").Value & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
+                                UserMessage.ShowError("Oppgjør " & rsTKassen.Fields("ID").Value & ", pas. " & If(objPne.EOF, "", objPne.Fields("CustomerNo").Value & " " & objPne.Fields("Displayedname").Value) & vbCrLf & "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & "Diagnose blir ikke skrevet til xml." & vbCrLf & ex.Message)
                                 HasError = False
                             End Try
                         End If
@@ -781,6 +789,10 @@ Partial Public Class cls_HELFO
             ' Any exception makes the method return Nothing instead of a partly built claim, so
             ' callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(objTKassen)
+            LukkRecordset(rsTKassen)
+            LukkRecordset(objPne)
         End Try
 
         Return BehandlerKrav

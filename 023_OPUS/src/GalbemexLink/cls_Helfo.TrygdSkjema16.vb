@@ -26,8 +26,7 @@ Partial Public Class cls_HELFO
                                          InsuranceSystem As OpusNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False) As BehandlerKravHandler
 
         ' These arrays hold indexes 0 to 30. iEgenandel and iDirekteOppgjør are indexed by line
-        ' number, so a TUFKjort line at index 31 or above raises an index error that ends in the
-        ' catch at the bottom.
+        ' number and grow for a TUFKjort line at index 31 or above.
         Dim id() As String = New String(30) {}
         Dim Dato() As String = New String(30) {}
         Dim Takst() As String = New String(30) {}
@@ -42,6 +41,8 @@ Partial Public Class cls_HELFO
         Dim m_FlateArray As New ArrayList()
 
         Dim rs As Recordset
+        Dim i_tkassen As Recordset = Nothing
+        Dim i_patient As Recordset = Nothing
         Dim bOrto As Boolean = False
         Dim mRefOrto As Short = 0
         Dim OpusNRef As OpusNRefType15
@@ -69,8 +70,10 @@ Partial Public Class cls_HELFO
                     iRekvId = BNum(rJ.Fields("ID").Value)
                     bDato = EDIDato(DateValue(rJ.Fields("Dato").Value))
                 Else
+                    rJ.Close()
                     Return BehandlerKrav
                 End If
+                rJ.Close()
                 rJ = New ADODB.Recordset
                 ' MAX covers all journal lines of the claim. If none has a date it yields NULL,
                 ' and the Dato of the first query is used instead.
@@ -84,7 +87,9 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
-                Dim i_tkassen As New Recordset
+                rJ.Close()
+
+                i_tkassen = New Recordset
                 i_tkassen.Open("Select * From TKassen Where ID=" & iRekvId, Con, adOpenKeyset, adLockOptimistic)
                 If Not i_tkassen.EOF Then
                     ' A credit claim writes only the target with KredittGuid and returns. No
@@ -99,7 +104,7 @@ Partial Public Class cls_HELFO
                         BehandlerKrav.AddEnkeltregningTarget(CheckGuid(i_tkassen.Fields("RegningGuid").Value),
                        BBoolToStr(_kredit),
                        i_tkassen.Fields("ID").Value, BehDato)
-                        Dim i_patient As New Recordset
+                        i_patient = New Recordset
                         i_patient.Open("Select * From Patient Where ActorID=" & i_tkassen.Fields("PID").Value, Con, adOpenKeyset, adLockOptimistic)
                         Dim sex As String
                         Dim dtmFoedselsdato As Date
@@ -266,6 +271,7 @@ Partial Public Class cls_HELFO
                         'Skriv flateposter
                         sSql = "SELECT * FROM Journal WHERE Journal.TVRID = " & iRekvId _
                         & " AND Kode NOT IN (32000,32001,22400)"
+                        rs.Close()
                         rs = New ADODB.Recordset
                         rs.Open(sSql, Con, adOpenForwardOnly, adLockReadOnly)
                         Dim ii, j As Long
@@ -440,7 +446,7 @@ Partial Public Class cls_HELFO
 
                                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
-                                                        sKonsultasjon(6) = decimal.Round(BNum(rs.Fields("FKHon").Value * BNum(sKonsultasjon(8))))
+                                                        sKonsultasjon(6) = decimal.Round(BNum(rs.Fields("FKHon").Value) * BNum(sKonsultasjon(8)))
                                                     Else
 
                                                         sKonsultasjon(6) = BNum(rs.Fields("FKHon").Value) * BNum(sKonsultasjon(8))
@@ -486,7 +492,7 @@ Partial Public Class cls_HELFO
                                             Else
 
                                                 If BNum(sKonsultasjon(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                                    sKonsultasjon(5) = BNum(rs.Fields("FKHon1").Value)
+                                                    sKonsultasjon(6) = BNum(rs.Fields("FKHon1").Value)
 
                                                 Else
                                                     sKonsultasjon(6) = BNum(rs.Fields("RefHon").Value) * BNum(sKonsultasjon(8))
@@ -498,6 +504,7 @@ Partial Public Class cls_HELFO
                                     ' TUFKjort lines carry no reimbursement; the whole fee stays
                                     ' with the line.
                                     Case OpusNRefType15.TUFKjort
+                                        If ii > UBound(iEgenandel) Then ReDim Preserve iEgenandel(ii), iDirekteOppgjør(ii)
                                         If bIsRettighetsbekreftelse Then
                                             iEgenandel(ii) = BNum(rs.Fields("FKHon").Value)
                                             sKonsultasjon(5) = BNum(rs.Fields("FKHon").Value)
@@ -730,6 +737,7 @@ Partial Public Class cls_HELFO
                             rs.MoveNext()
                         End While
 
+                        rs.Close()
                         rs = Nothing
                         OpusNRef = OpusNRefOppgj
 
@@ -785,7 +793,7 @@ Partial Public Class cls_HELFO
                             Try
                                 BehandlerKrav.AddDiagnose(BStr(i_tkassen.Fields("PasICD10").Value), "7110")
                             Catch ex As Exception
-                                UserMessage.ShowError("Oppgjør " & i_tkassen.Fields("ID").Value & ", pas. " & i_patient.Fields("CustomerNo").Value & " " & i_patient.Fields("Displayedname").Value & vbCrLf & _
+                                UserMessage.ShowError("Oppgjør " & i_tkassen.Fields("ID").Value & ", pas. " & If(i_patient.EOF, "", i_patient.Fields("CustomerNo").Value & " " & i_patient.Fields("Displayedname").Value) & vbCrLf & _
                                                       "Feil i diagnose - vanligste feil er at kapittel er valgt som diagnose." & _
                                                       "Diagnose blir ikke skrevet til xml." & vbCrLf & _
                                                       ex.Message)
@@ -893,6 +901,10 @@ Partial Public Class cls_HELFO
             ' Any exception returns Nothing instead of the handler, so callers must check the
             ' result.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(i_patient)
+            LukkRecordset(i_tkassen)
         End Try
 
         Return BehandlerKrav

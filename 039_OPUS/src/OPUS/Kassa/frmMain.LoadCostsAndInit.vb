@@ -53,7 +53,7 @@ Namespace OPUS.Kassa
             rsSource.Open(DbSelection, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
 
             ' The grid is bound to this table before the totals are added up. The loop below reads
@@ -156,7 +156,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
         End Sub
 
@@ -170,7 +170,7 @@ Error_Renamed:
             'UPGRADE_WARNING: Couldn't resolve default property of object iOverforingsID. Klicka här för mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             Dim DbSelection As String
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
 
             On Error GoTo Error_Renamed
@@ -180,6 +180,7 @@ Error_Renamed:
 
             ' visa formulär för val av ÖverföringsID-bunten
             frmOverforingsval_undefined.ShowDialog()
+            frmOverforingsval_undefined.Dispose()
             'UPGRADE_WARNING: Couldn't resolve default property of object iOverforingsID. Klicka här för mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If iOverforingsID < 0 Then
                 ' A negative id means no batch was chosen. The overview is shown instead, and the
@@ -198,7 +199,7 @@ Error_Renamed:
             ' A positive id limits the rows to that one batch. Zero takes every row that belongs
             ' to any batch.
             If _iOverforingsID > 0 Then
-                DbSelection = DbSelection & "OverforingsID = " & _iOverforingsID & "and "
+                DbSelection = DbSelection & "OverforingsID = " & _iOverforingsID & " and "
             Else
                 DbSelection = DbSelection & "OverforingsID > 0 and "
             End If
@@ -325,7 +326,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
         End Sub
 
@@ -487,7 +488,7 @@ Error_Renamed:
             ProgressBar1.Value = 0
 
             Dim vDatum, intRad As Object
-            Dim intCnt, intKod As Short
+            Dim intCnt, intKod As Integer
             Dim lngColor As Integer
             intCnt = 0
             intRad = 1
@@ -587,7 +588,7 @@ Error_Renamed:
             MsgBox(Str(Err.Number) & " " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, LoadResString(917))
 
             ' Stäng databasen
-            rsSource.Close()
+            If Not rsSource Is Nothing AndAlso rsSource.State <> ADODB.ObjectStateEnum.adStateClosed Then rsSource.Close()
             rsSource = Nothing
 
         End Sub
