@@ -77,17 +77,7 @@ Public Class KassaRulesTests
         Dim shown As New List(Of String)
         Using frm As New frmAvstämning
             frm.txtOpptaltKasse.Text = "0"
-            Using closer As New System.Windows.Forms.Timer With {.Interval = 300}
-                AddHandler closer.Tick, Sub()
-                                            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
-                                                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                                If text IsNot Nothing Then
-                                                    shown.Add(CStr(text.GetValue(f)))
-                                                    f.Close()
-                                                End If
-                                            Next
-                                        End Sub
-                closer.Start()
+            Using closer = MessageBoxCloser(shown)
                 GetType(System.Windows.Forms.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.cmdSparaSkriv, New Object() {EventArgs.Empty})
             End Using
             Assert.Equal({LoadResString("Avstämning_Message_AggregateCash")}, shown)
@@ -100,22 +90,28 @@ Public Class KassaRulesTests
         ' No server: the purchase query cannot open, so the load ends in its error message.
         Dim shown As New List(Of String)
         Using frm As New frmMain
-            Using closer As New System.Windows.Forms.Timer With {.Interval = 300}
-                AddHandler closer.Tick, Sub()
-                                            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
-                                                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                                If text IsNot Nothing Then
-                                                    shown.Add(CStr(text.GetValue(f)))
-                                                    f.Close()
-                                                End If
-                                            Next
-                                        End Sub
-                closer.Start()
+            Using closer = MessageBoxCloser(shown)
                 frm.ChkBtnBuy.Checked = True
             End Using
             Assert.Single(shown)
             Assert.False(frm.ProgressBar1.Visible)
         End Using
     End Sub
+
+    ' Closes each message box that a step shows, keeping its text.
+    Private Shared Function MessageBoxCloser(ByVal shown As List(Of String)) As System.Windows.Forms.Timer
+        Dim closer As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                        Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                        If text IsNot Nothing Then
+                                            shown.Add(CStr(text.GetValue(f)))
+                                            f.Close()
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        Return closer
+    End Function
 
 End Class
