@@ -9,8 +9,8 @@ Friend Class frmReimport
 	Inherits OPUS.UI.General.frmBase
 	
 	''' <summary>
-	''' The error handler rolls back only while this is True. It is set once rows are about to be
-	''' posted and cleared after commit or rollback.
+	''' The error handler rolls back only while this is True. It is set once the transaction has begun
+	''' and cleared after commit or rollback.
 	''' </summary>
 	Dim OngoingTransaction As Boolean
 	''' <summary>
@@ -155,6 +155,7 @@ Friend Class frmReimport
         If (rsMal.EOF <> True) Then
             If Not IsDBNull(rsMal.Fields("NextID").Value) AndAlso rsMal.Fields("NextID").Value > 0 Then nextID = rsMal.Fields("NextID").Value + 1 Else nextID = 1
         End If
+        rsMal.Close()
         rsMal = Nothing
 
         ConnTemp = New ADODB.Connection
@@ -166,6 +167,7 @@ Friend Class frmReimport
         ' reads go through ConnOpus and are not part of it. Nothing is committed until all
         ' selected days have been posted.
         ConnTemp.BeginTrans()
+        OngoingTransaction = True
         ' Starts at 1 because slot 0 of both arrays is the placeholder left by KontrollOk.
         For iMaxSvar = 1 To UBound(sDatum)
             ' Selects the summary for one date, the current business license and one transfer ID.
@@ -333,6 +335,8 @@ Friend Class frmReimport
                                                 If rsMal.Fields(0).Value <> 0 Then
                                                     account_intern = CInt(rsMal.Fields(0).Value)
                                                 End If
+                                                rsMal.Close()
+                                                rsMal = Nothing
                                                 sqm = "INSERT INTO TransReg "
                                                 sqm = sqm & "([TransID],"
                                                 sqm = sqm & "[Status] ,"
@@ -392,6 +396,8 @@ Friend Class frmReimport
                                                 If rsMal.Fields(0).Value <> 0 Then
                                                     account_intern = CInt(rsMal.Fields(0).Value)
                                                 End If
+                                                rsMal.Close()
+                                                rsMal = Nothing
                                                 sqm = "INSERT INTO TransReg "
                                                 sqm = sqm & "([TransID],"
                                                 sqm = sqm & "[Status] ,"
@@ -511,7 +517,7 @@ Friend Class frmReimport
                     sqm = sqm & recTemp.Fields(0).Value & ", "
                     sqm = sqm & "0, "
                     sqm = sqm & CStr(Business_ID) & ", "
-                    sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                    sqm = sqm & "'" & LoadResString(1934) & ", " & descr(16) & "', "
                     sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                     sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                     sqm = sqm & descr(16) & "', '"
@@ -520,6 +526,10 @@ Friend Class frmReimport
                         ConnTemp.Execute(sqm)
                         nextID = nextID + 1
                     End If
+                Else
+                    account_intern = 0
+                    rsMal.Close()
+                    rsMal = Nothing
                 End If
                 ' The mirror row is written only when the Fordran patient conditions held. For
                 ' example, 650 on the patient receivable gives -650 on the InternNo 320 account.
@@ -578,6 +588,9 @@ Friend Class frmReimport
                             sqm = sqm & SqlString(recTemp.Fields("KvittoNr").Value) & "')"
                             ConnTemp.Execute(sqm)
                             nextID = nextID + 1
+                        Else
+                            rsMal.Close()
+                            rsMal = Nothing
                         End If
                     End If
                 End If
@@ -629,7 +642,7 @@ Friend Class frmReimport
                     sqm = sqm & recTemp.Fields(0).Value & ", "
                     sqm = sqm & "0, "
                     sqm = sqm & CStr(Business_ID) & ", "
-                    sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                    sqm = sqm & "'" & LoadResString(1934) & ", " & descr(4) & "', "
                     sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                     sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                     sqm = sqm & descr(4) & "', '"
@@ -638,6 +651,10 @@ Friend Class frmReimport
                         ConnTemp.Execute(sqm)
                         nextID = nextID + 1
                     End If
+                Else
+                    account_intern = 0
+                    rsMal.Close()
+                    rsMal = Nothing
                 End If
                 ' For PTJC and PTJL the FK receivable is mirrored to InternNo 321 with the
                 ' opposite sign, for example 300 becomes -300.
@@ -696,6 +713,9 @@ Friend Class frmReimport
                             sqm = sqm & SqlString(recTemp.Fields("KvittoNr").Value) & "')"
                             ConnTemp.Execute(sqm)
                             nextID = nextID + 1
+                        Else
+                            rsMal.Close()
+                            rsMal = Nothing
                         End If
                     End If
                 End If
@@ -759,7 +779,7 @@ Friend Class frmReimport
                         sqm = sqm & recTemp.Fields(0).Value & ", "
                         sqm = sqm & "0, "
                         sqm = sqm & CStr(Business_ID) & ", "
-                        sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                        sqm = sqm & "'" & LoadResString(1934) & ", " & descr(8) & "', "
                         sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                         sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                         sqm = sqm & descr(8) & "', '"
@@ -776,6 +796,8 @@ Friend Class frmReimport
                             If rsMal.Fields(0).Value <> 0 Then
                                 account_intern = CInt(rsMal.Fields(0).Value)
                             End If
+                            rsMal.Close()
+                            rsMal = Nothing
                             sqm = "INSERT INTO TransReg "
                             sqm = sqm & "([TransID],"
                             sqm = sqm & "[Status] ,"
@@ -814,7 +836,7 @@ Friend Class frmReimport
                             sqm = sqm & recTemp.Fields(0).Value & ", "
                             sqm = sqm & "0, "
                             sqm = sqm & CStr(Business_ID) & ", "
-                            sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                            sqm = sqm & "'" & LoadResString(1934) & ", " & descr(8) & "', "
                             sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                             sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                             sqm = sqm & "Patientarvode', '"
@@ -822,6 +844,9 @@ Friend Class frmReimport
                             ConnTemp.Execute(sqm)
                             nextID = nextID + 1
                         End If
+                    Else
+                        rsMal.Close()
+                        rsMal = Nothing
                     End If
                 End If
 
@@ -884,7 +909,7 @@ Friend Class frmReimport
                         sqm = sqm & recTemp.Fields(0).Value & ", "
                         sqm = sqm & "0, "
                         sqm = sqm & CStr(Business_ID) & ", "
-                        sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                        sqm = sqm & "'" & LoadResString(1934) & ", " & descr(12) & "', "
                         sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                         sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                         sqm = sqm & descr(12) & "', '"
@@ -902,6 +927,8 @@ Friend Class frmReimport
                             If rsMal.Fields(0).Value <> 0 Then
                                 account_intern = CInt(rsMal.Fields(0).Value)
                             End If
+                            rsMal.Close()
+                            rsMal = Nothing
                             sqm = "INSERT INTO TransReg "
                             sqm = sqm & "([TransID],"
                             sqm = sqm & "[Status] ,"
@@ -937,7 +964,7 @@ Friend Class frmReimport
                             sqm = sqm & recTemp.Fields(0).Value & ", "
                             sqm = sqm & "0, "
                             sqm = sqm & CStr(Business_ID) & ", "
-                            sqm = sqm & "'" & LoadResString(1934) & ", " & descr(ingangsNr) & "', "
+                            sqm = sqm & "'" & LoadResString(1934) & ", " & descr(12) & "', "
                             sqm = sqm & "'" & VB6.Format(recTemp.Fields("Datum").Value, "yyyymmdd") & "', "
                             sqm = sqm & recTemp.Fields("OverforingsID").Value & ", '"
                             sqm = sqm & "Patientarvode', '"
@@ -945,6 +972,9 @@ Friend Class frmReimport
                             ConnTemp.Execute(sqm)
                             nextID = nextID + 1
                         End If
+                    Else
+                        rsMal.Close()
+                        rsMal = Nothing
                     End If
                 End If
 
@@ -960,6 +990,7 @@ Friend Class frmReimport
         ' leads to the handler, which rolls all of them back.
         ConnTemp.CommitTrans()
         OngoingTransaction = False
+        ConnTemp.Close()
 
         ' Both the commit and the message come before the form closes, so the message is shown
         ' even if closing is cancelled.
@@ -969,12 +1000,13 @@ Friend Class frmReimport
         Me.Close()
         bLaddaÖversikt = True
         Exit Sub
-' This is reached from any failure after On Error. The rollback runs only if posting had started.
+' This is reached from any failure after On Error. The rollback runs only once the transaction has begun.
 err_Renamed: 
         If OngoingTransaction Then
             ConnTemp.RollbackTrans()
             OngoingTransaction = False
         End If
+        If Not ConnTemp Is Nothing AndAlso ConnTemp.State <> ObjectStateEnum.adStateClosed Then ConnTemp.Close()
         Cursor.Current = System.Windows.Forms.Cursors.Default
         Select Case Err.Number
             ' sqm holds the last statement that was built. That may be a SELECT, or an INSERT that
