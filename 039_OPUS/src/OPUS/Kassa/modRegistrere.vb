@@ -24,6 +24,11 @@ Module modRegistrere
     Dim internTransID As Integer
     Dim externTransID As Integer
 
+    ' Change from . to , in amount
+    If InStr(amount, ".") <> 0 Then
+      amount = Replace(amount, ".", ",")
+    End If
+
     ' Save the account line intern
     internTransID = LagreKontoLinjenIntern("100", text, amount * -1, 10001)
 
@@ -74,13 +79,13 @@ feil:
     Dim internTransID As Integer
     Dim externTransID As Integer
 
-    ' Save the account line intern
-    internTransID = LagreKontoLinjenIntern("100", text, CStr(CDbl(amount)), 10001)
-
     ' Change from . to , in amount
     If InStr(amount, ".") <> 0 Then
       amount = Replace(amount, ".", ",")
     End If
+
+    ' Save the account line intern
+    internTransID = LagreKontoLinjenIntern("100", text, CStr(CDbl(amount)), 10001)
 
     ' A blank or whitespace internalAccountNo sends the counter line to the external account;
     ' otherwise it goes to that internal account.
@@ -541,9 +546,11 @@ Do_err:
     ConnTemp.CommitTrans()
   End Sub
   Private Sub RollbackTransaction()
+    If ConnTemp Is Nothing OrElse (ConnTemp.State And ObjectStateEnum.adStateOpen) = 0 Then Exit Sub
     ConnTemp.RollbackTrans()
   End Sub
   Private Sub CloseConnection()
+    If Not ConnTemp Is Nothing AndAlso (ConnTemp.State And ObjectStateEnum.adStateOpen) <> 0 Then ConnTemp.Close()
     ConnTemp = Nothing
   End Sub
 End Module
