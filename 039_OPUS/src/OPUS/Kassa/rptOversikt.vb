@@ -31,7 +31,7 @@ Partial Public Class rptOversikt
         On Error Resume Next
         If rdoRSutskrift.EOF = False Then
             txtID.Text = Format(rdoRSutskrift.Fields("OverforingsID").Value, "#")
-            dStatus.Text = CStr(rdoRSutskrift.Fields("Status").Value)
+            dStatus.Text = Convert.ToString(rdoRSutskrift.Fields("Status").Value)
             If economyType = EconomyTypeEnum.economyLANVIVIO Then
                 dDatum.Text = Format(rdoRSutskrift.Fields("Datum").Value, "yyyy-MM-dd")
             Else
@@ -39,7 +39,7 @@ Partial Public Class rptOversikt
             End If
             dKonto.Text = Format(rdoRSutskrift.Fields("KontoID").Value, "#")
             dKvitto.Text = Format(rdoRSutskrift.Fields("KvittoID").Value, "#")
-            dText.Text = CStr(rdoRSutskrift.Fields("Text").Value)
+            dText.Text = Convert.ToString(rdoRSutskrift.Fields("Text").Value)
             ' A zero amount goes to the debit column.
             If rdoRSutskrift.Fields("Belopp").Value >= 0 Then
                 dBeloppPlus.Text = Format(rdoRSutskrift.Fields("Belopp").Value, "### ### ### ##0.00")
@@ -68,7 +68,7 @@ Partial Public Class rptOversikt
             rdoRSutskrift.MoveNext()
 
             If rdoRSutskrift.EOF = False Then
-                LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             Else
                 LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             End If
