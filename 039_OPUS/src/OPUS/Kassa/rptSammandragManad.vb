@@ -99,9 +99,9 @@ Partial Public Class rptSammandragManad
             dTotalMinus.Text = Format(-nSummaMinus, "### ### ### ##0.00")
             rdoRS.MoveNext()
             If Not rdoRS.EOF Then
-                ' Each Format call prints one recordset row and advances by hand. The last row
-                ' adds PrintSection so it is printed before the cursor reaches EOF.
-                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord
+                ' Each Format call prints one recordset row and advances by hand. Without
+                ' NextRecord the section formats again, for the next row; the last row ends it.
+                Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             Else
                 Me.LayoutAction = DataDynamics.ActiveReports.LayoutAction.MoveLayout Or DataDynamics.ActiveReports.LayoutAction.NextRecord Or DataDynamics.ActiveReports.LayoutAction.PrintSection
             End If
