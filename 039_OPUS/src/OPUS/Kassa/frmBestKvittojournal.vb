@@ -25,14 +25,15 @@ Friend Class frmBestKvittojournal
 		' text into the date range.
 		sDatumFrom = SSDateComboFrom.Text
 		sDatumTom = SSDateComboTom.Text
+		If Not IsDate(sDatumFrom) OrElse Not IsDate(sDatumTom) Then Exit Sub
 		' Customers PTJC and PTJL get the separate LANVIVIO layout, which shows the period as one text
 		' and also the date the report was produced.
 		Select Case gsKund
 			Case "PTJC", "PTJL"
                 ReportKvittojournalLANVIVIO.Restart()
                 ReportKvittojournalLANVIVIO.txtPeriod.Text = sDatumFrom & " - " & sDatumTom
-                ' CDate parses the picker text in the current culture and raises an error if the
-                ' text is empty or not a date.
+                ' CDate parses the picker text in the current culture; an empty picker has left
+                ' the handler above.
                 ReportKvittojournalLANVIVIO.sDatumFrom = CDate(sDatumFrom)
                 ReportKvittojournalLANVIVIO.sDatumTom = CDate(sDatumTom)
                 ReportKvittojournalLANVIVIO.Kstansvar.Text = gsCostCenter
@@ -75,6 +76,7 @@ Friend Class frmBestKvittojournal
 		
 		sDatumFrom = SSDateComboFrom.Text
 		sDatumTom = SSDateComboTom.Text
+		If Not IsDate(sDatumFrom) OrElse Not IsDate(sDatumTom) Then Exit Sub
 		Select Case gsKund
 			Case "PTJC", "PTJL"
                 ReportKvittojournalLANVIVIO.Restart()
