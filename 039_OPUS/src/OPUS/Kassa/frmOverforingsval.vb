@@ -18,8 +18,13 @@ Friend Class frmOverforingsval
         If txtOverforing.Text = "" Then
             _iOverforingsID = 0
         Else
-            ' Values above 32767 overflow Short and throw, since the field has no length limit.
-            _iOverforingsID = CShort(txtOverforing.Text)
+            ' OverforingsID is an int column; a value too long for Integer leaves the dialog open.
+            Dim iID As Integer
+            If Not Integer.TryParse(txtOverforing.Text, iID) Then
+                txtOverforing.Focus()
+                Exit Sub
+            End If
+            _iOverforingsID = iID
         End If
         Me.Close()
 	End Sub
