@@ -366,6 +366,7 @@ Public Class BOpusDatabaseTool
                 KillConnection(sqlConnection)
             End If
         Catch ex As System.Exception
+            KillConnection(sqlConnection)
             sqlConnection = Nothing
             Trace.WriteLine(String.Format("Exception: {0}", ex.Message))
             Throw
@@ -480,7 +481,7 @@ Public Class BOpusDatabaseTool
         strSqldeletejobschedule = "sp_delete_jobschedule @job_id = '" & jobID.ToString() & "', @name = '" & Replace(jobName, "'", "''") & "'"
         strSqldeletejobsteps = "sp_delete_jobstep @job_id = '" & jobID.ToString() & "', @step_ID = 1"
         strSqldeletejob = "sp_delete_job @job_id = '" & jobID.ToString() & "'"
-        strSqlDeviceQuery = "sp_dropdevice ['" & Replace(jobName, "]", "]]") & "']"
+        strSqlDeviceQuery = "sp_dropdevice [" & Replace(jobName, "]", "]]") & "]"
         If MakeConnection(sqlConnection, "msdb", True) Then
             result = _dbOpusDatabaseTool.Execute(sqlConnection, strSqldeletejobschedule)
             If result Then
@@ -592,6 +593,7 @@ Public Class BOpusDatabaseTool
                                             result = DBCreateResult.Succeeded
                                         Else
                                             result = DBCreateResult.Failed
+                                            Exit For
                                         End If
                                     Next
                                 Else
@@ -715,6 +717,7 @@ Public Class BOpusDatabaseTool
                                                         result = DBCreateResult.Succeeded
                                                     Else
                                                         result = DBCreateResult.Failed
+                                                        Exit For
                                                     End If
                                                 Else
                                                     infoText = My.Resources.str304 & vbCrLf & "(" & locationTmp & ")"
@@ -813,6 +816,7 @@ eHandler:
             On Error Resume Next
             FileClose(1)
         End If
+        KillConnection(sqlConnection)
         ' Put the source back if the error happened while it was detached.
         If blnIsDatabaseDetached Then AttachDB(strSourceDatabase, strSourceFile, strSourceLogFile)
         Return result
