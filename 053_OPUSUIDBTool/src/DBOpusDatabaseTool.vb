@@ -240,14 +240,15 @@ Public Class DBOpusDatabaseTool
             cmd.Connection = sqlConnection
             cmd.CommandText = sqlCommandText
             ' The connection is used as given and is neither opened nor closed here, so it must
-            ' already be open for ExecuteNonQuery. On an exception the result stays None, never
-            ' Failed or AlreadyExists, and only a trace line is written.
+            ' already be open for ExecuteNonQuery. On an exception the result is Failed, never
+            ' AlreadyExists, and a trace line is written.
             cmd.ExecuteNonQuery()
 
             eResult = DBOpusDatabaseTool.DBCreateDatatablesResult.Succeeded
 
         Catch ex As Exception
             Trace.WriteLine(String.Format("Exception: {0}", ex.Message))
+            eResult = DBOpusDatabaseTool.DBCreateDatatablesResult.Failed
         End Try
         Return eResult
     End Function
@@ -265,12 +266,13 @@ Public Class DBOpusDatabaseTool
             Dim cmd As SqlCommand = New SqlCommand
             cmd.Connection = sqlConnection
             cmd.CommandText = sqlCommandText
-            ' Failures are traced and swallowed, and with no return value the caller cannot tell
-            ' whether the device script ran.
+            ' Failures are traced and rethrown, so the caller learns when the device script did
+            ' not run.
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
             Trace.WriteLine(String.Format("Exception: {0}", ex.Message))
+            Throw
         End Try
     End Sub
 
