@@ -98,6 +98,7 @@ Public Class frmMain
 
         aboutForm = New DBTools.frmAbout(_bRallavikDatabaseTool.LoginInfo, DatabaseTool.App)
         aboutForm.ShowDialog(Me)
+        aboutForm.Dispose()
         Me.Refresh()
 
     End Sub
@@ -353,6 +354,7 @@ ErrorHandler:
             Dim result As DialogResult = System.Windows.Forms.DialogResult.None
 
             result = frmDatabaseManager.ShowDialog
+            frmDatabaseManager.Dispose()
 
             Me.Refresh()
 
@@ -360,7 +362,7 @@ ErrorHandler:
                 ' Database created
                 blnCreateDatabase = True
             Else
-                blnCreateDatabase = True
+                blnCreateDatabase = False
             End If
 
         Catch ex As Exception
@@ -387,15 +389,15 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Restore opens only when the server instance name starts with this machine's name, compared
-    ''' without regard to case. For example "PC1\SQLEXPRESS" passes on machine "PC1". Only a prefix
-    ''' is compared.
+    ''' Restore opens only when the host part of the server instance name is this machine's name or a
+    ''' local alias, compared without regard to case. For example "PC1\SQLEXPRESS" passes on machine "PC1".
     ''' </summary>
     Private Sub mnuRestoreDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRestoreDatabase.Click
         Me.Refresh()
 
         ' Show database restore form
-        If _bRallavikDatabaseTool.LoginInfo.ServerInstanceName.ToUpper.StartsWith(Environment.MachineName.ToUpper) Then
+        Dim strHost As String = _bRallavikDatabaseTool.LoginInfo.ServerInstanceName.Split("\"c, ","c)(0).Trim.ToUpper
+        If strHost = Environment.MachineName.ToUpper OrElse strHost = "." OrElse strHost = "(LOCAL)" OrElse strHost = "LOCALHOST" Then
 
             Dim frm As New frmRestore(_bRallavikDatabaseTool.LoginInfo)
 
@@ -450,6 +452,7 @@ ErrorHandler:
                 Dim strUserText As String = My.Resources.str326 & vbNewLine & My.Resources.str335 & vbNewLine & strResult & vbNewLine & My.Resources.str272
                 General.UserMessage.ShowWarning(Me, strUserText)
                 Me.Refresh()
+                rallavikTool.EraseConnection()
                 Exit Sub
             End If
 
@@ -502,6 +505,8 @@ ErrorHandler:
             End If
 
 
+        Else
+            rallavikTool.EraseConnection()
         End If
     End Sub
 
@@ -606,10 +611,9 @@ ErrorHandler:
         'This piece of codes checks Microsoft.SqlServer.Smo.dll assembly version before proceeding to other forms.
         services = New OPUS.DataAccess.DBManager(loginInfo)
 
-        ' The first two characters of the version string are taken as the major version, e.g.
-        ' "10.50.1600" gives 10. A one-digit major version leaves a dot in the two characters, and
-        ' Convert.ToInt32 then throws. That exception is not caught here.
-        Dim sqlVersion As Integer = Convert.ToInt32(services.GetSQLServerVersion.Substring(0, 2))
+        ' The part of the version string before the first dot is taken as the major version, e.g.
+        ' "10.50.1600" gives 10.
+        Dim sqlVersion As Integer = Convert.ToInt32(services.GetSQLServerVersion.Split("."c)(0))
         Dim smoAssembly As SmoAssemblyService = New SmoAssemblyService
 
         'check SMO assembly version
