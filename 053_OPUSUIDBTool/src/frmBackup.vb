@@ -23,6 +23,10 @@ Public Class frmBackup
     ''' Smart option are enabled.
     ''' </summary>
     Private _scheduledTask As OPUS.Data.DBTool.ScheduledTask = Nothing
+    ''' <summary>
+    ''' Set by BackupDatabase when the folder dialog is cancelled.
+    ''' </summary>
+    Private _backupCancelled As Boolean = False
 
 #Region " Windows Form Designer generated code "
 
@@ -170,6 +174,7 @@ Public Class frmBackup
                     If Not _scheduledTask Is Nothing Then
                         Dim configureBackupForm As New frmConfigureBackup(_bOpusDatabaseTool.LoginInfo, _scheduledTask, True)
                         Dim dialogResult As DialogResult = configureBackupForm.ShowDialog()
+                        configureBackupForm.Dispose()
                         If dialogResult = Windows.Forms.DialogResult.OK Then
                             FillDatabaseInformation()
                         Else
@@ -275,6 +280,7 @@ Public Class frmBackup
         Try
             Dim configureBackupForm As New frmConfigureBackup(_bOpusDatabaseTool.LoginInfo, _scheduledTask)
             Dim dialogResult As DialogResult = configureBackupForm.ShowDialog()
+            configureBackupForm.Dispose()
             If dialogResult = Windows.Forms.DialogResult.OK Then
                 FillDatabaseInformation()
             End If
@@ -328,7 +334,7 @@ Public Class frmBackup
                         Me.lblBackupPercent.Text = ""
                         UserMessage.ShowInformation(Me, message)
                         Me.Refresh()
-                    Else
+                    ElseIf Not _backupCancelled Then
                         Dim message As String = String.Format(My.Resources.resBackupFailed, databaseName)
                         UserMessage.ShowError(Me, message)
                         Me.Refresh()
@@ -358,6 +364,7 @@ Public Class frmBackup
     ''' </summary>
     Private Function BackupDatabase(ByVal database As Database, ByVal backupType As SmoFunctions.BackupType) As Boolean
         Dim ok As Boolean = False
+        _backupCancelled = False
         Dim tmpCursor As Cursor = Me.Cursor
 
         Try
@@ -399,6 +406,8 @@ Public Class frmBackup
                             ' Transaction log backup not possible if database has no backup
                             ok = False
                         End If
+                    Else
+                        _backupCancelled = True
                     End If
                 End If
                 ' The panel and _scheduledTask are reloaded even when the folder dialog was
@@ -432,8 +441,8 @@ Public Class frmBackup
 
     ''' <summary>
     ''' Reports server messages raised during a manual backup. A VB Case does not fall through, so
-    ''' 944, 951 and 4035 have empty branches and are neither traced nor shown. Every other number,
-    ''' listed or not, is traced and shown in an error box.
+    ''' 944, 951 and 4035 have empty branches and are neither traced nor shown. Every other number
+    ''' is traced. Listed numbers, and unlisted ones above severity 10, are shown in an error box.
     ''' </summary>
     Private Sub Backup_Information(ByVal sender As Object, ByVal e As ServerMessageEventArgs)
         Dim sqlError As Microsoft.Data.SqlClient.SqlError = e.Error
@@ -463,7 +472,9 @@ Public Class frmBackup
                 MessageBox.Show(Me, message, Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case Else
                 Trace.WriteLine(message)
-                MessageBox.Show(Me, message, Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If sqlError.Class > 10 Then
+                    MessageBox.Show(Me, message, Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
         End Select
     End Sub
 
@@ -752,10 +763,10 @@ Public Class frmBackup
     ''' FinishedBackup, then saving the task. The button is hidden in the designer.
     ''' </summary>
     Private Sub cmdSimulate_service_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSimulate_service.Click
+        Dim tmpCursor As Cursor = Me.Cursor
         Try
             Dim message As String = ""
             Dim database As Database = Nothing
-            Dim tmpCursor As Cursor = Me.Cursor
 
             If Me.cboDatabases.SelectedIndex <> -1 Then
                 ' change cursor to hourglass
@@ -768,10 +779,9 @@ Public Class frmBackup
                         If scheduledTask.TimeToRun() Then
                             scheduledTask.StartBackup()
                             Try
-                                ' The run is recorded as failed only when BackupDatabase throws.
-                                ' Its Boolean result is not consulted.
-                                BackupDatabase(database, SmoFunctions.BackupType.Smart)
-                                scheduledTask.FinishedBackup(True)
+                                ' The run is recorded as failed when BackupDatabase throws or
+                                ' returns False.
+                                scheduledTask.FinishedBackup(BackupDatabase(database, SmoFunctions.BackupType.Smart))
                             Catch ex As Exception
                                 scheduledTask.FinishedBackup(False)
                             End Try
@@ -787,6 +797,7 @@ Public Class frmBackup
             End If
             SetControls()
         Catch ex As Exception
+            Me.Cursor = tmpCursor
             MyBase.HandleError(ex)
         End Try
     End Sub
