@@ -294,8 +294,8 @@ Partial Public Class frmConfigureBackup
                     ' their earlier values.
                     dtpStartTime.Value = DateTime.Parse(_scheduledTask.Trigger.StartTimeString)
                     If Not _scheduledTask.Trigger.EndTime Is Nothing Then
-                        dtpEndTime.Value = DateTime.Parse(_scheduledTask.Trigger.EndTimeString)
                         chkUseEndTime.Checked = True
+                        dtpEndTime.Value = DateTime.Parse(_scheduledTask.Trigger.EndTimeString)
                     Else
                         dtpEndTime.Value = DateTime.Parse("00:00")
                         ' Same toggle as in Clear: it forces the handler to run so the end time
