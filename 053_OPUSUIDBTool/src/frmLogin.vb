@@ -178,10 +178,10 @@ Public Class frmLogin
 
                 If primaryKeyValue <> "" Then
                     Dim index As Integer
-                    ' FindString matches the first item whose text starts with the value,
+                    ' FindStringExact matches the first item whose whole text equals the value,
                     ' ignoring case, so the previously typed name is reselected after the list
                     ' is rebuilt.
-                    index = cboServers.FindString(primaryKeyValue)
+                    index = cboServers.FindStringExact(primaryKeyValue)
                     If index <> -1 Then
                         cci = index
                     End If
@@ -313,7 +313,7 @@ Public Class frmLogin
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             Else
-                UserMessage.ShowError(Me, My.Resources.resLoginFailed)
+                UserMessage.ShowError(Me, String.Format(My.Resources.resLoginFailed, g_connection.ServerInstanceName))
                 Me.Refresh()
             End If
         Catch ex As SqlClient.SqlException
@@ -325,7 +325,7 @@ Public Class frmLogin
             ' server-not-found message; every other number is shown along with its text.
             If ex.Number = 18456 Then
                 Dim message As String = String.Format(My.Resources.resLoginFailed, serverName)
-                Trace.WriteLine("Exception: {0}", message)
+                Trace.WriteLine(String.Format("Exception: {0}", message))
                 UserMessage.ShowError(Me, message)
                 Me.Refresh()
             Else
@@ -345,7 +345,7 @@ Public Class frmLogin
             Dim serverName As String = g_connection.ServerInstanceName
             Dim message As String = String.Format(My.Resources.resLoginFailed, serverName)
             message = message & String.Format("{0}{1}", vbCrLf, ex.Message)
-            Trace.WriteLine("Exception: {0}", message)
+            Trace.WriteLine(String.Format("Exception: {0}", message))
             UserMessage.ShowError(Me, message)
             Me.Refresh()
         Finally
@@ -376,7 +376,7 @@ Public Class frmLogin
         If Not optWindowsLogin.Checked Then
             g_connection.LoginInfo.IntegratedSecurity = False
             g_connection.LoginInfo.DbUserName = txtUsername.Text.Trim
-            g_connection.LoginInfo.DbPassword = txtPassword.Text.Trim
+            g_connection.LoginInfo.DbPassword = txtPassword.Text
         Else
             'Windows login
             g_connection.LoginInfo.IntegratedSecurity = True
@@ -440,6 +440,7 @@ Public Class frmLogin
         Dim frmChangePassword As New frmChangePassword(g_connection.LoginInfo, _bOpusDatabaseTool)
         Dim result As DialogResult
         result = frmChangePassword.ShowDialog(Me)
+        frmChangePassword.Dispose()
         If result = DialogResult.OK Then
             ' After a successful change the old password is cleared so the new one is typed
             ' in.
