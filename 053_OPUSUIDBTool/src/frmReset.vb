@@ -172,8 +172,8 @@ Public Class frmReset
             End Select
 
         Catch exp As System.Data.SqlClient.SqlException
-            ' SQL errors are shown with their number. Any other exception is only traced, so the
-            ' user sees no message.
+            ' SQL errors are shown with their number. Any other exception is shown with its
+            ' message only.
             Dim Message As String = "Reset failed." & vbCrLf
             Message &= String.Format("Exception: {0} ({1})", exp.Message(), exp.Number)
             Trace.WriteLine(Message)
@@ -181,7 +181,11 @@ Public Class frmReset
             Me.Refresh()
 
         Catch exp As Exception
-            Trace.WriteLine(String.Format("Exception: {0}", exp.Message))
+            Dim Message As String = "Reset failed." & vbCrLf
+            Message &= String.Format("Exception: {0}", exp.Message)
+            Trace.WriteLine(Message)
+            ShowError(Me, Message)
+            Me.Refresh()
         Finally
             ' The list is refilled after every attempt, including the early returns.
             FillList()
