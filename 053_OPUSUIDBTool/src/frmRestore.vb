@@ -825,8 +825,8 @@ Partial Public Class frmRestore
         Dim sqlError As Microsoft.Data.SqlClient.SqlError = e.Error
         Dim log As String = String.Format("Information: {0} ({1})", sqlError.Message, sqlError.Number)
 
-        ' Messages 944, 951 and 4035 are ignored. Every other number is traced and shown as an
-        ' error box.
+        ' Messages 944, 951 and 4035 are ignored. Every other number is traced, and shown as an
+        ' error box when its severity is above the informational range.
         Select Case sqlError.Number
             Case 913
                 Trace.WriteLine(log)
@@ -857,8 +857,10 @@ Partial Public Class frmRestore
                     MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case Else
                 Trace.WriteLine(log)
-                MessageBox.Show(Me, log, Application.ProductName, _
-                    MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If sqlError.Class > 10 Then
+                    MessageBox.Show(Me, log, Application.ProductName, _
+                        MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
         End Select
     End Sub
 
