@@ -47,9 +47,11 @@ Public Class HelfoReports
             rs = New ADODB.Recordset
             rs.Open("Select MessageGuid From MessageCentral Where Record_ID=" & CInt(_messageguid), Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
             If rs.EOF Then
+                rs.Close()
                 Exit Sub
             End If
             _messageguid = rs.Fields("MessageGuid").Value
+            rs.Close()
         End If
 
         rs = New ADODB.Recordset
@@ -126,7 +128,7 @@ Public Class HelfoReports
                     RecCustomer.Open("Select * From Customer Where CompanyName='" & SqlText(Msg.Element(Ns + "Message").Element(Ns + "ServReq").Element(Ns + "ServProvider").Element(Ns + "HCP").Element(Ns + "Inst").Element(Ns + "Name").Value) & "' And OrgNo='" & SqlText(Msg.Element(Ns + "Message").Element(Ns + "ServReq").Element(Ns + "ServProvider").Element(Ns + "HCP").Element(Ns + "Inst").Element(Ns + "Id").Value) & "'", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
                 End If
             End If
-            If Not RecCustomer.EOF Then
+            If RecCustomer.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not RecCustomer.EOF Then
                 ReDim vals(3)
                 vals(0) = BStr(RecCustomer.Fields("DisplayedName").Value)
                 vals(1) = BStr(RecCustomer.Fields("Address1").Value)
@@ -139,6 +141,8 @@ Public Class HelfoReports
 
                 copyDestAddresses.Add(vals)
             End If
+
+            If RecCustomer.State = ADODB.ObjectStateEnum.adStateOpen Then RecCustomer.Close()
 
             ' An empty list is set to Nothing so the single-copy branch below runs.
             If copyDest.Count = 0 Then copyDest = Nothing
@@ -154,6 +158,7 @@ Public Class HelfoReports
                     If Not RecCustomer.EOF Then
                         addrs(i) = BStr(RecCustomer.Fields("DisplayedName").Value)
                     End If
+                    RecCustomer.Close()
                 Next
                 ' This is the sender copy. vals stays Nothing when no registry row matched the
                 ' addressee.
@@ -182,6 +187,7 @@ Public Class HelfoReports
                         scanRpt.Run()
                         If IsNothing(scanMain) Then scanMain = scanRpt Else scanMain.Document.Pages.InsertRange(scanMain.Document.Pages.Count, scanRpt.Document.Pages)
                     End If
+                    RecCustomer.Close()
                 Next
 
             Else
@@ -196,6 +202,7 @@ Public Class HelfoReports
                 UI.General.PrintUI.PrintReport(scanMain, OPUS.UI.General.PrintType.HelfoKbKopi)
             End If
         End If
+        rs.Close()
     End Sub
 #End Region
 End Class
