@@ -8,6 +8,7 @@ Public Class RuleEngine
   Dim pubCID As Long
   Dim pubWID As Long
   Dim Con As ADODB.Connection
+  Dim komListSystem As OpusNInsuranceSystem = OpusNInsuranceSystem.IS2025
 
   ''' <summary>
   ''' Each value is the year times 100 plus 1, so the order of the numbers follows the years. The
@@ -79,6 +80,7 @@ Public Class RuleEngine
           .MoveNext()
         Loop
       End If
+      .Close()
     End With
     Return (sMsg)
 
@@ -141,6 +143,7 @@ Public Class RuleEngine
             Try
               ' Any error in this loop ends the combination check quietly. Messages already
               ' gathered are kept.
+              komListSystem = _InsuranceSystem
               ussArr = Split(Build_komList(.Fields("ugyldigKombinasjon").Value, _Takstnr), "|")
               For i = 0 To UBound(ussArr)
                 Sql = "SELECT ID, BID, RID, PID, TVRID, TakstIDRef, BehDato, InsuranceSystem, Debitering, FKHon "
@@ -175,6 +178,7 @@ Public Class RuleEngine
                       sMsg = sMsg & eMessage & ussArr(i) & ". " & vbNewLine
                     End If
                   End If
+                  .Close()
                 End With
               Next i
             Catch ex As Exception
@@ -214,6 +218,7 @@ Public Class RuleEngine
                     sMsg = "Takst " & _Takstnr & " ugyldig med alle takster. "
                   End If
                 End If
+                .Close()
               End With
 
             Else
@@ -243,6 +248,7 @@ Public Class RuleEngine
                       sMsg = sMsg & eMessage & ussArr(i) & ". " & vbNewLine
                     End If
                   End If
+                  .Close()
                 End With
               Next i
 
@@ -277,6 +283,7 @@ Public Class RuleEngine
                 sMsg = sMsg & "Takst " & _Takstnr & " kan kun brukes på pasienten " & BNum(Rs.Fields("maksRepetisjoner").Value) + 1 & " ganger pr. oppgjør. "
               End If
             End If
+            .Close()
           End With
         ElseIf _Takstnr = "207" And _InsuranceSystem >= OpusNInsuranceSystem.IS2022 Then
           ' Check for tilfelle der maksRepetisjoner er 0 (ikke fraværande) men siste gyldige forrekomst ikke er det
@@ -297,6 +304,7 @@ Public Class RuleEngine
                 sMsg = sMsg & "Takst " & _Takstnr & " kan kun brukes på pasienten " & BNum(Rs.Fields("maksRepetisjoner").Value) + 1 & " gang den " & checkDateLongFormat & ". "
               End If
             End If
+            .Close()
           End With
         End If
 
@@ -334,12 +342,14 @@ Public Class RuleEngine
                 End If
               End If
             End If
+            .Close()
           End With
         End If
       Else
         ' If no rate row is valid on the date, the code is not checked and no message is given.
         sMsg = ""
       End If
+      .Close()
 
     End With
 
@@ -349,7 +359,7 @@ Public Class RuleEngine
 
   ''' <summary>
   ''' Turns an "Alle|..." exception list into a pipe-separated list of every other code, ordered by
-  ''' SortIndex. The codes are read from InsuranceSystem 202501 only.
+  ''' SortIndex. The codes are read from the InsuranceSystem of the entry being checked.
   ''' </summary>
   Private Function Build_komList(ByVal _ugyldigKombinasjon As String, ByVal _Takstnr As String) As String
     Dim retVal As String = ""
@@ -357,7 +367,7 @@ Public Class RuleEngine
     Dim _rs As ADODB.Recordset
 
     Dim sDef As String
-    sDef = "Select InsuranceCode From NoInsuranceRates Where InsuranceSystem = 202501 ORDER BY SortIndex"
+    sDef = "Select InsuranceCode From NoInsuranceRates Where InsuranceSystem = " & komListSystem & " ORDER BY SortIndex"
     Try
       ' Replacing "Alle" with the code itself also leaves that code out of the result. Example:
       ' for 705, "Alle|701" becomes "705|701", and the result is every code except 705 and 701.
@@ -386,6 +396,7 @@ Public Class RuleEngine
         ' Removes the leading pipe. When no codes remain, the result is an empty string.
         retVal = Mid(retVal, 2, Len(retVal))
       End If
+      _rs.Close()
     Catch ex As Exception
       ' Any error gives an empty string. The caller then splits it into one empty code and runs
       ' one query for it.
