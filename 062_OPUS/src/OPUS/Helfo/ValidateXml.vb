@@ -20,6 +20,7 @@ Namespace OPUS.Helfo
             xml = xmlMessage.GetXml.ToString
 
             validationErrors = xsdValidateXml(xml)
+            isValid = String.IsNullOrEmpty(validationErrors)
             Dim msg As String
             ' In Visual Basic an empty string compares equal to Nothing, so an empty error text
             ' shows the pass message.
@@ -71,6 +72,7 @@ Namespace OPUS.Helfo
 
             ' With a handler, each schema error is collected instead of the first one throwing an
             ' exception.
+            validationErrors = ""
             doc.Validate(AddressOf ValidationEventHandler)
             Return validationErrors
         End Function
