@@ -80,6 +80,7 @@ Partial Public Class cls_HELFO
         Dim IncludeFrikort As Boolean
 
         Dim FrikortBelop As Double
+        Dim rsDate As ADODB.Recordset
 
         If FaktID > 0 Then
 
@@ -103,7 +104,6 @@ Partial Public Class cls_HELFO
                 BID = BNum(rs.Fields("BID").Value)
                 RID = BNum(rs.Fields("RID").Value)
 
-                Dim rsDate As ADODB.Recordset
                 rsDate = New ADODB.Recordset
                 ' Invoice lines are joined to their journal lines through TVRID. Rows are sorted
                 ' by Dato first, so the first and last rows are those with the earliest and latest
@@ -132,9 +132,11 @@ Partial Public Class cls_HELFO
                 Else
                     'Avr.Dato will always be less than JLinje, so show only avr. dato
                     fakturaInfo = Format(rs.Fields("Dato").Value, "mmyy")
+                    rsDate.Close()
                 End If
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
 
             ' Because NULL Kode is never NOT IN a list, TKassen rows with no matching Journal row
@@ -322,6 +324,7 @@ Partial Public Class cls_HELFO
 
             End While
 
+            rs.Close()
             rs = Nothing
 
             Dim factnumber As String = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True))
@@ -345,6 +348,7 @@ Partial Public Class cls_HELFO
 ' Reached only on a runtime error. The error is cleared here, so it never reaches the caller.
 SkrivFEJL:
         Err.Clear()
+        LukkRecordset(rsDate)
     End Function
 
 End Class
