@@ -101,10 +101,12 @@ Partial Public Class cls_HELFO
 
               Else
                   Call Format(RsI!Dato, "mmyy")
+                  rsFL.Close()
               End If
           Else
               Call Format(Today, "mmyy")
           End If
+          RsI.Close()
 
           'Lager behandlerkrav
           FRa = New ADODB.Recordset
@@ -273,6 +275,7 @@ Partial Public Class cls_HELFO
               End If
               FRa.MoveNext()
           Loop
+          FRa.Close()
           FRa = Nothing
 
           BNo = BStr(Me.sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -292,6 +295,8 @@ Partial Public Class cls_HELFO
 ' already been changed.
 ErrorHandler:
           Err.Clear()
+          LukkRecordset(FRa)
+          LukkRecordset(RsI)
 
       End Function
 
