@@ -51,7 +51,8 @@ Partial Public Class cls_HELFO
             If jrID > 0 Then
                 ' Regningtype 0 ends the method here, before any claim is written.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 ' Any non-null KredittGuid, whatever its value, marks the invoice as credited, and
                 ' True is passed on. Only a database null gives False.
@@ -65,11 +66,15 @@ Partial Public Class cls_HELFO
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -97,7 +102,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema15(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -109,11 +115,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -141,7 +151,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema16(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -153,11 +164,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -185,7 +200,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema17(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -197,11 +213,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -229,7 +249,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema18(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -241,11 +262,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -273,7 +298,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema19(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -285,11 +311,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -317,7 +347,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema20(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -329,11 +360,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -361,7 +396,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema21(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -373,11 +409,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -405,7 +445,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema22(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -417,11 +458,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -449,7 +494,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema23(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -461,11 +507,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -493,7 +543,8 @@ Feil:
 
             If jrID > 0 Then
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
-                    Exit Function
+                    rs.Close()
+                    Return BehandlerKrav
                 End If
                 If Not IsDBNull(rs.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema24(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
@@ -505,11 +556,15 @@ Feil:
             UserMessage.ShowError("Fant ikke tilhørende regning")
         End If
 
+        rs.Close()
         rs = Nothing
 
         Return BehandlerKrav
 
 Feil:
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
 End Class
