@@ -36,6 +36,8 @@ Partial Public Class cls_HELFO
         Dim lID As Long
         Dim sSQLMstr As String
         Dim rsMstr As ADODB.Recordset
+        Dim rsRef As ADODB.Recordset = Nothing
+        Dim rsPas As ADODB.Recordset = Nothing
         Dim nTotHonorar As Decimal
         Dim nTotFrikort As Decimal
         Dim nTotRefusjon As Decimal
@@ -88,6 +90,7 @@ Partial Public Class cls_HELFO
 
                 '<Referisjons Dato til XML
                 '*****************************************************
+                rsMstr.Close()
                 rsMstr = New ADODB.Recordset
                 ' The claim date is the latest BehDato over all journal lines of the invoice. A
                 ' null maximum falls back to the attested date.
@@ -102,8 +105,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
                 '*****************************************************
-
-                Dim rsRef As ADODB.Recordset
+                rsMstr.Close()
 
                 rsRef = New ADODB.Recordset
                 sSQLMstr = "Select * From TKassen Where ID=" & lID
@@ -120,6 +122,7 @@ Partial Public Class cls_HELFO
                         ' steps out once. It has no patient, teeth, lines or sums.
                         BehandlerKrav.AddEnkeltregningTarget(CheckGuid(rsRef.Fields("KredittGuid").Value), BBoolToStr(_kredit), rsRef.Fields("ID").Value, CDate(strBehDato), Nothing)
                         BehandlerKrav.StepOut()
+                        rsRef.Close()
                         Return BehandlerKrav
                     End If
                     ' An ordinary invoice uses RegningGuid. Its element stays open until the two
@@ -127,8 +130,6 @@ Partial Public Class cls_HELFO
                     BehandlerKrav.AddEnkeltregningTarget(CheckGuid(rsRef.Fields("RegningGuid").Value), BBoolToStr(_kredit), rsRef.Fields("ID").Value, CDate(strBehDato), Nothing)
 
                     'Pasient
-                    Dim rsPas As ADODB.Recordset
-
                     rsPas = New ADODB.Recordset
                     rsPas.Open("Select * From Patient Where ActorID=" & rsRef.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
@@ -182,6 +183,7 @@ Partial Public Class cls_HELFO
 
                     End If
                     BehandlerKrav.StepOut()
+                    rsPas.Close()
 
 
                     ' Regningtype 5 gives "K" and 4 gives "Y"; other values leave the type
@@ -249,6 +251,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     '<<RefTakster
+                    rsMstr.Close()
 
                     rsMstr = New ADODB.Recordset
                     ' Codes 32000, 32001 and 22400 are left out of the claim lines and of every
@@ -300,14 +303,14 @@ Partial Public Class cls_HELFO
                         If BNum(rsMstr.Fields("Tann").Value) > 0 Then
                             aTanndkr = Flater(rsMstr.Fields("Tann").Value, rsMstr.Fields("FL1").Value, rsMstr.Fields("FL2").Value, rsMstr.Fields("FL3").Value, rsMstr.Fields("FL4").Value, rsMstr.Fields("FL5").Value, 0, 0)
 
-                            For nLinje = 0 To aTanndkr.Count - 1
-                                Dim a() As String = aTanndkr(nLinje)
+                            For iTann As Integer = 0 To aTanndkr.Count - 1
+                                Dim a() As String = aTanndkr(iTann)
                                 ' Only entries with a non-zero first element are kept. Index 0 of
                                 ' aRefTanndkr holds the entry's position, and indexes 1 to 3 copy
                                 ' a(0) to a(2).
                                 If a(0) > 0 Then
                                     aRefTanndkr = New String(3) {}
-                                    aRefTanndkr(0) = CStr(nLinje)
+                                    aRefTanndkr(0) = CStr(iTann)
                                     aRefTanndkr(1) = a(0)
                                     aRefTanndkr(2) = a(1)
                                     aRefTanndkr(3) = a(2)
@@ -321,11 +324,12 @@ Partial Public Class cls_HELFO
                             Select Case InsuranceSystem
 
                                 Case OpusNInsuranceSystem.IS2010
+                                    iRegion = CInt(BNum(rsMstr.Fields("Jaw").Value))
                                     If IsNumeric(iRegion) Then
 
                                         aTanndkr = Region(iRegion)
-                                        For nLinje = 0 To aTanndkr.Count - 1
-                                            Dim a() As String = aTanndkr(nLinje)
+                                        For iTann As Integer = 0 To aTanndkr.Count - 1
+                                            Dim a() As String = aTanndkr(iTann)
                                             ' Only region entries marked "J" are kept.
                                             If a(2) = "J" Then
                                                 aRefTanndkr = New String(3) {}
@@ -344,7 +348,7 @@ Partial Public Class cls_HELFO
 
                         If nRefType = OpusNRefType09.PerioB Then
                             'Bare et tilfelle per takst av A og B
-                            Select Case strRefusjon(nLinje)
+                            Select Case RefTakster(4)
                                 Case "1", "2", "3", "4"
                                     bHarPerioB = True
                             End Select
@@ -426,7 +430,7 @@ Partial Public Class cls_HELFO
                                  OpusNRefType09.RøntgenLege
                                         If rsMstr.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             If nRefType = OpusNRefType09.PerioB Then
-                                                Select Case strRefusjon(nLinje)
+                                                Select Case RefTakster(4)
                                                     Case "1", "2", "3", "4"
                                                         ' FKHon2 minus its rounded value keeps only the
                                                         ' rounding remainder. With half-to-even rounding,
@@ -569,7 +573,7 @@ Partial Public Class cls_HELFO
                                             RefTakster(6) = BNum(rsMstr.Fields("FKHon2").Value) / 100 * 75
 
                                             If nRefType = OpusNRefType09.PerioB Then
-                                                Select Case strRefusjon(nLinje)
+                                                Select Case RefTakster(4)
                                                     Case "1", "2", "3", "4"
                                                         RefTakster(7) = BNum(rsMstr.Fields("FKHon2").Value) / 100 * 25
                                                 End Select
@@ -682,6 +686,7 @@ Partial Public Class cls_HELFO
                         nLinje += 1
                         rsMstr.MoveNext()
                     End While
+                    rsMstr.Close()
                     rsMstr = Nothing
                     nRefType = nRefTypeOppgj
 
@@ -848,6 +853,7 @@ Partial Public Class cls_HELFO
                     BehandlerKrav.StepOut()
                     BehandlerKrav.StepOut()
                 End If
+                rsRef.Close()
 
 
             End If
@@ -858,6 +864,10 @@ Partial Public Class cls_HELFO
             ' jrID is 0 or less, or the TKassen row is missing, the builder comes back unchanged.
             BehandlerKrav = Nothing
 
+        Finally
+            LukkRecordset(rsMstr)
+            LukkRecordset(rsRef)
+            LukkRecordset(rsPas)
         End Try
 
         Return BehandlerKrav
