@@ -58,17 +58,20 @@ Partial Public Class cls_HELFO
         Dim bleIsOrtho As Boolean = False
         Dim toidentItem As Short = 0
         Dim totalNFK As Double = 0
+        Dim tvRec As Recordset = Nothing
+        Dim regn_tvRec As Recordset = Nothing
+        Dim rs_Pasient As Recordset = Nothing
+        Dim rJ As Recordset = Nothing
         Try
 
             Dim tvID As Long
             Dim inDato As String
 
-            Dim regn_tvRec As Recordset
 
             ' Only a positive jrID is looked up; otherwise the handler is returned with nothing
             ' added.
             If jrID > 0 Then
-                Dim tvRec As New Recordset
+                tvRec = New Recordset
                 strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato, Journal.BehDato " _
                 & "FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                 tvRec.Open(strSQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -78,6 +81,7 @@ Partial Public Class cls_HELFO
                 End If
 
 
+                tvRec.Close()
                 tvRec = New Recordset
 
                 ' The invoice's treatment date is the latest BehDato over all its journal lines.
@@ -95,6 +99,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
+                tvRec.Close()
                 regn_tvRec = New Recordset
                 strSQL = "Select * From TKassen Where ID=" & tvID
                 regn_tvRec.Open(strSQL, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -105,6 +110,7 @@ Partial Public Class cls_HELFO
                     If _kredit Then
                         BehandlerKrav.AddEnkeltregningTarget(CheckGuid(regn_tvRec.Fields("KredittGuid").Value), BBoolToStr(_kredit), regn_tvRec.Fields("ID").Value, CDate(strBehDato), Nothing)
                         BehandlerKrav.StepOut()
+                        regn_tvRec.Close()
                         Return BehandlerKrav
                     End If
 
@@ -113,7 +119,7 @@ Partial Public Class cls_HELFO
                     BehandlerKrav.AddEnkeltregningTarget(CheckGuid(regn_tvRec.Fields("RegningGuid").Value), BBoolToStr(_kredit), regn_tvRec.Fields("ID").Value, CDate(strBehDato), Nothing)
 
                     'Hent ut informasjon om pasient..
-                    Dim rs_Pasient As New Recordset
+                    rs_Pasient = New Recordset
                     rs_Pasient.Open("Select * From Patient Where ActorID=" & regn_tvRec.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     If rs_Pasient.EOF = False Then
                         If rs_Pasient.Fields("OrthoRecord").Value = True Then
@@ -184,6 +190,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     BehandlerKrav.StepOut()
+                    rs_Pasient.Close()
 
                     ' Regningtype 5 gives "K" and 4 gives "Y"; any other type leaves Regningform
                     ' as Nothing. A PasFrikortDato that parses as a date is checked last and
@@ -217,7 +224,7 @@ Partial Public Class cls_HELFO
                     End If
 
 
-                    Dim rJ As New Recordset
+                    rJ = New Recordset
                     strSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " _
                     & "FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
 
@@ -264,6 +271,7 @@ Partial Public Class cls_HELFO
                     strSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & tvID & " AND Kode NOT IN (32000,32001,22400)"
 
                     ' Journal lines with codes 32000, 32001 and 22400 are not claimed.
+                    rJ.Close()
                     rJ = New Recordset
                     rJ.Open(strSQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
                     Dim totFKH As Decimal = 0
@@ -305,11 +313,11 @@ Partial Public Class cls_HELFO
                         ' and only under IS2011 and IS2012.
                         If BNum(rJ.Fields("Tann").Value) > 0 Then
                             aPL = Flater(rJ.Fields("Tann").Value, rJ.Fields("FL1").Value, rJ.Fields("FL2").Value, rJ.Fields("FL3").Value, rJ.Fields("FL4").Value, rJ.Fields("FL5").Value, 0, 0)
-                            For newIndex = 0 To aPL.Count - 1
-                                varArray = CType(aPL(newIndex), String())
+                            For i As Integer = 0 To aPL.Count - 1
+                                varArray = CType(aPL(i), String())
                                 If varArray(0) > 0 Then 'Kan være 00 med flatene..Skal ikke til..
                                     Dim varArray1(3) As String
-                                    varArray1(0) = newIndex
+                                    varArray1(0) = i
                                     varArray1(1) = varArray(0)
                                     varArray1(2) = varArray(1)
                                     varArray1(3) = varArray(2)
@@ -323,8 +331,8 @@ Partial Public Class cls_HELFO
                                         ' typeBehandlingsSett stays 0, so each jaw-only line adds
                                         ' the same region entries as the fallback after the loop.
                                         aPL = mod_Misc.Region(typeBehandlingsSett)
-                                        For newIndex = 0 To aPL.Count - 1
-                                            varArray = CType(aPL(newIndex), String())
+                                        For i As Integer = 0 To aPL.Count - 1
+                                            varArray = CType(aPL(i), String())
                                             If varArray(2) = "J" Then
                                                 Dim varArray1(3) As String
                                                 varArray1(0) = 0
@@ -453,7 +461,7 @@ Partial Public Class cls_HELFO
                                                     ' 224.5, stored as 224.
                                                     takstArray(6) = Decimal.Round(CDec(BNum(rJ.Fields("RefBel").Value) * BNum(takstArray(8)) / 2))
                                                 Else
-                                                    takstArray(6) = BNum(rJ.Fields("FKHon2").Value) * BNum(RefBel(newIndex))
+                                                    takstArray(6) = BNum(rJ.Fields("FKHon2").Value) * BNum(takstArray(8))
                                                 End If
                                             Else
                                                 If rJ.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
@@ -482,7 +490,7 @@ Partial Public Class cls_HELFO
                                             takstArray(6) = Decimal.Round(CDec(BNum(rJ.Fields("RefHon").Value) * BNum(takstArray(8)) / 2))
                                         Else
                                             If takstArray(5) < BNum(rJ.Fields("RefHon").Value) Then
-                                                takstArray(5) = BNum(rJ.Fields("FKHon1").Value)
+                                                takstArray(6) = BNum(rJ.Fields("FKHon1").Value)
                                             Else
                                                 takstArray(6) = BNum(rJ.Fields("RefHon").Value) * BNum(takstArray(8))
                                             End If
@@ -678,6 +686,7 @@ Partial Public Class cls_HELFO
                         rJ.MoveNext()
 
                     End While
+                    rJ.Close()
                     rJ = Nothing
                     bvType = bvTypeOppgj
 
@@ -840,6 +849,7 @@ Partial Public Class cls_HELFO
 
                     BehandlerKrav.StepOut()
                     BehandlerKrav.StepOut()
+                    regn_tvRec.Close()
 
                 End If
 
@@ -850,6 +860,11 @@ Partial Public Class cls_HELFO
             ' Any failure, such as a NULL in a field read without BNum, ends here, and the method
             ' returns Nothing rather than a partly built claim.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(tvRec)
+            LukkRecordset(regn_tvRec)
+            LukkRecordset(rs_Pasient)
+            LukkRecordset(rJ)
         End Try
         Return BehandlerKrav
     End Function
