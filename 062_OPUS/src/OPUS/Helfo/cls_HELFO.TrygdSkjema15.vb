@@ -18,6 +18,8 @@ Partial Public Class cls_HELFO
 		Dim i As Long
 		Dim sSql As String
 		Dim rs As ADODB.Recordset
+		Dim rsTKassen As ADODB.Recordset = Nothing
+		Dim rsPat As ADODB.Recordset = Nothing
 		Dim Hon1 As Decimal
 		Dim Hon2 As Decimal
 		Dim HonTUF As Decimal
@@ -83,6 +85,7 @@ Partial Public Class cls_HELFO
 					CopyID = BNum(rs("ID").Value)
 					inaktivBasert = EDIDato(rs("Dato").Value)
 				End If
+				rs.Close()
 				' *FE-43316 Get BehDato
 				rs = New ADODB.Recordset
 				' MAX returns one row even when there are no matches, with a NULL value. In that
@@ -98,8 +101,9 @@ Partial Public Class cls_HELFO
 						behDato = inaktivBasert
 					End If
 				End If
+				rs.Close()
 				' Start bygging av avdivk
-				Dim rsTKassen As New ADODB.Recordset
+				rsTKassen = New ADODB.Recordset
 				sSql = "Select * From TKassen Where ID=" & CopyID
 				rsTKassen.Open(sSql, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 				If rsTKassen.EOF = False Then
@@ -108,12 +112,13 @@ Partial Public Class cls_HELFO
 					If _kredit Then
 						BehandlerKrav.AddEnkeltregningTarget(CheckGuid(rsTKassen("KredittGuid").Value), BBoolToStr(_kredit), rsTKassen("ID").Value, behDato, Nothing)
 						BehandlerKrav.StepOut()
+						rsTKassen.Close()
 						Return BehandlerKrav
 					Else
 						BehandlerKrav.AddEnkeltregningTarget(CheckGuid(rsTKassen("RegningGuid").Value), BBoolToStr(_kredit), rsTKassen("ID").Value, behDato, Nothing)
 					End If
 
-					Dim rsPat As New ADODB.Recordset
+					rsPat = New ADODB.Recordset
 					rsPat.Open("Select * From Patient Where ActorID=" & rsTKassen("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 					If rsPat.EOF = False Then
 						If rsPat("OrthoRecord").Value = True Then
@@ -165,6 +170,7 @@ Partial Public Class cls_HELFO
 						' still holds a patient element.
 						BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116", DateTime.Parse("1990-05-01"), "1", Nothing)
 					End If
+					rsPat.Close()
 					BehandlerKrav.StepOut()
 
 					If rsTKassen("Regningtype").Value = 5 Then
@@ -249,6 +255,7 @@ Partial Public Class cls_HELFO
 							Dim DelOppgjorAvRegning As String = BStr(rs("DelOppgjorNr").Value)
 						End If
 					End If
+					rs.Close()
 
 					rs = New ADODB.Recordset
 
@@ -290,14 +297,14 @@ Partial Public Class cls_HELFO
 						If BNum(rs.Fields("Tann").Value) > 0 Then
 							itemTAnn = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
 
-							For i = 0 To itemTAnn.Count - 1
-								TAnnTakst = itemTAnn(i)
+							For j As Integer = 0 To itemTAnn.Count - 1
+								TAnnTakst = itemTAnn(j)
 								If TAnnTakst(0) > 0 Then
 
 									' This holds four slots: the running index, then the three
 									' values taken from the Flater or Region entry.
 									arrTAnn = New String(3) {}
-									arrTAnn(0) = i
+									arrTAnn(0) = j
 									arrTAnn(1) = TAnnTakst(0)
 									arrTAnn(2) = TAnnTakst(1)
 									arrTAnn(3) = TAnnTakst(2)
@@ -309,8 +316,8 @@ Partial Public Class cls_HELFO
 							If Not IsDBNull(rs.Fields("Jaw").Value) Then
 								If IsNumeric(rs("Jaw").Value) Then
 									itemTAnn = Region(rs.Fields("Jaw").Value)
-									For i = 0 To itemTAnn.Count - 1
-										TAnnTakst = itemTAnn(i)
+									For j As Integer = 0 To itemTAnn.Count - 1
+										TAnnTakst = itemTAnn(j)
 										If TAnnTakst(2) = "J" Then
 											arrTAnn = New String(3) {}
 											arrTAnn(0) = 0
@@ -426,7 +433,7 @@ Partial Public Class cls_HELFO
 														Tannmerking(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(Tannmerking(8)) / 2))
 
 													Else
-														Tannmerking(6) = BNum(rs("RefHon").Value) * BNum(sRef(i))
+														Tannmerking(6) = BNum(rs("RefHon").Value) * BNum(Tannmerking(8))
 
 													End If
 
@@ -459,7 +466,7 @@ Partial Public Class cls_HELFO
 												Tannmerking(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(Tannmerking(8)) / 2))
 											Else
 												If Tannmerking(5) < BNum(rs("RefHon").Value) Then
-													Tannmerking(5) = BNum(rs("FKHon1").Value)
+													Tannmerking(6) = BNum(rs("FKHon1").Value)
 												Else
 													Tannmerking(6) = BNum(rs("RefHon").Value) * BNum(Tannmerking(8))
 												End If
@@ -634,6 +641,7 @@ Partial Public Class cls_HELFO
 						i = i + 1
 						rs.MoveNext()
 					End While
+					rs.Close()
 					rs = Nothing
 					UtgiftType = UtgiftTypeOppgj
 
@@ -759,11 +767,16 @@ Partial Public Class cls_HELFO
 					BehandlerKrav.StepOut()
 
 				End If
+				rsTKassen.Close()
 			End If
 
 		Catch ex As Exception
 			' Any error discards the whole claim, so callers must check for Nothing.
 			BehandlerKrav = Nothing
+		Finally
+			LukkRecordset(rs)
+			LukkRecordset(rsTKassen)
+			LukkRecordset(rsPat)
 		End Try
 
 		Return BehandlerKrav
