@@ -103,6 +103,8 @@ Partial Public Class cls_HELFO
 
         Dim mInfo As String
         Dim RegionInfo As ArrayList
+        Dim NotaRS As ADODB.Recordset = Nothing
+        Dim oRS As Recordset = Nothing
 
 
         Try
@@ -122,6 +124,7 @@ Partial Public Class cls_HELFO
                     behh_hpr = EDIDato(CDate(JournalRS.Fields("Dato").Value))
                 End If
 
+                LukkRecordset(JournalRS)
                 JournalRS = New ADODB.Recordset
                 ' MAX returns one row even when nothing matches, with a null value. That is why
                 ' the journal date is the fallback below.
@@ -137,8 +140,9 @@ Partial Public Class cls_HELFO
                     End If
                 End If
                 '--- Tar ID ut fra journalradien
+                LukkRecordset(JournalRS)
 
-                Dim NotaRS As ADODB.Recordset = New ADODB.Recordset
+                NotaRS = New ADODB.Recordset
                 strSQL = "Select * From TKassen Where ID=" & ID
                 NotaRS.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -154,7 +158,7 @@ Partial Public Class cls_HELFO
 
                         BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(NotaRS.Fields("RegningGuid").Value), BBoolToStr(_kredit), NotaRS.Fields("ID").Value, mD, BStr(NotaRS.Fields("Merknad").Value), True, False)
 
-                        Dim oRS As Recordset = New ADODB.Recordset
+                        oRS = New ADODB.Recordset
                         oRS.Open("Select * From Patient Where ActorID=" & CLng(NotaRS.Fields("PID").Value), Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If oRS.EOF = False Then
                             If oRS.Fields("OrthoRecord").Value = True Then
@@ -297,6 +301,7 @@ Partial Public Class cls_HELFO
                             End If
 
                         End If
+                        LukkRecordset(JournalRS)
                         JournalRS = New ADODB.Recordset
                         ' These three Kode values never become fee lines. The query has no ORDER
                         ' BY, so row order follows the database.
@@ -444,7 +449,7 @@ Partial Public Class cls_HELFO
                                                 If BNum(behh_inp(5)) < BNum(JournalRS.Fields("RefHon").Value) Then
                                                     If JournalRS.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         'UFB - Plutselig. 
-                                                        behh_inp(6) = Math.Floor(CDec(BNum(JournalRS.Fields("FKHon").Value * BNum(behh_inp(8)))))
+                                                        behh_inp(6) = Math.Floor(CDec(BNum(JournalRS.Fields("FKHon").Value) * BNum(behh_inp(8))))
                                                     Else
                                                         'UFB - Plutselig.
                                                         behh_inp(6) = BNum(JournalRS.Fields("FKHon").Value) * BNum(behh_inp(8))
@@ -698,6 +703,7 @@ Partial Public Class cls_HELFO
                             i += 1
                             JournalRS.MoveNext()
                         Loop
+                        LukkRecordset(JournalRS)
                         JournalRS = Nothing
                         GjlRefType = GjlRefTypeOppgj
 
@@ -831,6 +837,10 @@ Partial Public Class cls_HELFO
             ' Any failure, such as a missing field, a non-numeric amount or a database error,
             ' returns Nothing. Callers must check for it.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(JournalRS)
+            LukkRecordset(NotaRS)
+            LukkRecordset(oRS)
         End Try
 
         Return BehandlerKrav
