@@ -28,7 +28,7 @@ Partial Public Class cls_HELFO
     ''' practitioner license _BID and the business of _RID, appends every treatment bill linked to
     ''' FaktID for the given insurance system, and records the message GUID in lnkBetalingEDI. It
     ''' then either saves the XML to a file (_WriteToFile) or signs it with the smart card and sends
-    ''' it. When signing, writing, sending through the web service or an unexpected error fails, the
+    ''' it. When signing, writing, sending or an unexpected error fails, the
     ''' lnkBetalingEDI row is deleted again.
     ''' </summary>
     Public Sub SkrivNoAlleRegn(ByVal FaktID As Integer, ByVal _RID As Integer, ByVal _BID As Integer, ByVal Dato As Date, ByVal InsuranceSystem As OpusNInsuranceSystem, ByVal _Con As ADODB.Connection, Optional ByVal _WriteToFile As Boolean = False)
@@ -84,6 +84,8 @@ Partial Public Class cls_HELFO
                     If RsEmp!HasDNumber <> 0 Then
                         If Not IsDate(RsEmp!Birthdate) Or Not Len(BStr(RsEmp!PersonalNo)) = 5 Then
                             UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbCrLf & "før innsending kan utføres!")
+                            RsEmp.Close()
+                            RsTVR.Close()
                             Exit Sub
                         End If
                         ' With a D-number the first six digits come from BuildDNumber instead of
@@ -94,6 +96,8 @@ Partial Public Class cls_HELFO
                     Else
                         If Not IsDate(RsEmp!Birthdate) Or Not Len(BStr(RsEmp!PersonalNo)) = 5 Then
                             UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbCrLf & "før innsending kan utføres!")
+                            RsEmp.Close()
+                            RsTVR.Close()
                             Exit Sub
                         End If
                         ' For a birth date of 7 March 1985 with PersonalNo "12345" this gives
@@ -107,6 +111,7 @@ Partial Public Class cls_HELFO
                     PersNr = ""
                     PersNrIdent = ""
                 End If
+                RsEmp.Close()
             End If
 
             orgName = LTStrTrim(RsTVR!DisplayedName)
@@ -126,6 +131,7 @@ Partial Public Class cls_HELFO
                 bankAccount = Replace(bankAccount, " ", "", 1, -1, CompareMethod.Text)
             End If
         End If
+        RsTVR.Close()
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -426,6 +432,9 @@ Partial Public Class cls_HELFO
             PList.Close()
         Else
             UserMessage.ShowWarning("Fant ikke bilag til samleregning")
+            RsTVR.Close()
+            Cursor.Current = Cursors.Default
+            Exit Sub
         End If
         ' The recordset is closed here so the variable can be reused for the lnkBetalingEDI
         ' lookup.
@@ -457,6 +466,7 @@ Partial Public Class cls_HELFO
 
                 RsTVR.Update()
             End If
+            RsTVR.Close()
 
             ' The order matters. The claim body is serialized first, then the document and
             ' reference targets are added. The two StepOut calls return to the parent element
@@ -582,6 +592,7 @@ Partial Public Class cls_HELFO
                             ' otherwise.
                             If _err <> "" Then
                                 UserMessage.ShowError("Feil ved sending til HELFO" & vbCrLf & _err)
+                                Con.Execute("Delete From lnkBetalingEDI Where MessageGuid='" & MyMessageID & "'")
                                 Exit Sub
                             End If
 
@@ -603,6 +614,7 @@ Partial Public Class cls_HELFO
 
                                 If _opusSetting.IsValueEmpty Or _opusSetting.Value = "" Then
                                     UserMessage.ShowError("Innstillinger ikke angitt, sending avbrytes!")
+                                    Con.Execute("Delete From lnkBetalingEDI Where MessageGuid='" & MyMessageID & "'")
                                     Exit Sub
                                 End If
                             End If
@@ -630,6 +642,10 @@ Partial Public Class cls_HELFO
                                 Con.Execute("Delete From lnkBetalingEDI Where MessageGuid='" & MyMessageID & "'")
                                 Exit Sub
                             End Try
+                        Else
+                            UserMessage.ShowError("Innstillinger ikke angitt, sending avbrytes!")
+                            Con.Execute("Delete From lnkBetalingEDI Where MessageGuid='" & MyMessageID & "'")
+                            Exit Sub
                         End If
 
                     Catch ex As Exception
