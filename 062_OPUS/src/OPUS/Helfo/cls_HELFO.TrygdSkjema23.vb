@@ -41,6 +41,8 @@ Namespace OPUS.Helfo
             Const PF4 As Integer = 5
             Const PF5 As Integer = 6
             Dim sTbl As Recordset
+            Dim RRh2 As Recordset = Nothing
+            Dim RRpat As Recordset = Nothing
             Dim TVRID As Long
             Dim Total1 As Decimal
             Dim NyPasient As Boolean, DirekteOppgjor As Boolean, DirekteGiro As Boolean, Rettighet As Boolean, FrikortBruktForrige As Boolean
@@ -96,6 +98,7 @@ Namespace OPUS.Helfo
                         TVRID = BNum(sTbl("ID").Value)
                         dVitjenesteDato = EDIDato(sTbl("Dato").Value)
                     End If
+                    sTbl.Close()
 
                     'First find the first treatment date
                     sTbl = New Recordset
@@ -111,7 +114,8 @@ Namespace OPUS.Helfo
 
                     End If
 
-                    Dim RRh2 As Recordset = New Recordset
+                    sTbl.Close()
+                    RRh2 = New Recordset
                     sSQL = "Select * From TKassen Where ID=" & TVRID
                     RRh2.Open(sSQL, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     ' If the bill row is missing, nothing is added and BehandlerKrav is returned
@@ -124,13 +128,14 @@ Namespace OPUS.Helfo
                             ' The credit claim carries no patient or fee lines, so its level is
                             ' closed here before returning.
                             BehandlerKrav.StepOut()
+                            RRh2.Close()
                             Return BehandlerKrav
                         Else
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(RRh2!RegningGuid.Value), CType(BBoolToStr(_kredit), Boolean), CType(RRh2!Id.Value, String), CDate(dFørsteBehandlingsDato), CType(BStr(RRh2!Merknad.Value), String), True, False)
                         End If
 
                         'Hente pasient for å sjekke om det finnes rett på semo refusjon for barn
-                        Dim RRpat As Recordset = New Recordset
+                        RRpat = New Recordset
                         'Pasient:
                         RRpat.Open("Select * From Patient Where ActorID=" & RRh2!PID.Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If Not RRpat.EOF Then
@@ -188,6 +193,7 @@ Namespace OPUS.Helfo
                             ' the patient.
                             BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116", DateTime.Parse("1990-05-01"), "1", Nothing)
                         End If
+                        RRpat.Close()
 
                         BehandlerKrav.StepOut()
 
@@ -305,6 +311,7 @@ Namespace OPUS.Helfo
                         ' Behandling Regel:
 
                         ' Behandling Regel2:
+                        sTbl.Close()
                         sTbl = New Recordset
                         ' Journal lines with codes 32000, 32001 and 22400 are not claimed.
                         sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -344,11 +351,11 @@ Namespace OPUS.Helfo
                                 ' only jaw entries flagged "J". Each entry is stored as its
                                 ' position followed by its three values.
                                 Regions = Flater(sTbl("Tann").Value, sTbl("FL1").Value, sTbl("FL2").Value, sTbl("FL3").Value, sTbl("FL4").Value, sTbl("FL5").Value, 0, 0)
-                                For col = 0 To Regions.Count - 1
-                                    tValues = Regions(col)
+                                For reg As Integer = 0 To Regions.Count - 1
+                                    tValues = Regions(reg)
                                     If tValues(0) > 0.0 Then
                                         lineDataNum = New String(3) {}
-                                        lineDataNum(0) = col
+                                        lineDataNum(0) = reg
                                         lineDataNum(1) = tValues(0)
                                         lineDataNum(2) = tValues(1)
                                         lineDataNum(3) = tValues(2)
@@ -357,8 +364,8 @@ Namespace OPUS.Helfo
                                 Next
                             ElseIf Not IsDBNull(sTbl.Fields("Jaw").Value) AndAlso IsNumeric(sTbl.Fields("Jaw").Value) Then
                                 Regions = Region(sTbl.Fields("Jaw").Value)
-                                For col = 0 To Regions.Count - 1
-                                    tValues = Regions(col)
+                                For reg As Integer = 0 To Regions.Count - 1
+                                    tValues = Regions(reg)
                                     If tValues(2) = "J" Then
                                         lineDataNum = New String(3) {}
                                         lineDataNum(0) = 0
@@ -500,6 +507,10 @@ Namespace OPUS.Helfo
                                             End If
                                         End If
                                     Case OpusNRefType15.TUFKjort
+                                        If col > UBound(RadVerdi5) Then
+                                            ReDim Preserve RadVerdi5(CInt(col))
+                                            ReDim Preserve RadVerdi6(CInt(col))
+                                        End If
                                         If DirekteOppgjor Then
                                             ' TUFKjort sends the whole fee with a refund of 0.
                                             RadVerdi5(col) = BNum(sTbl("FKHon").Value)
@@ -705,6 +716,7 @@ Namespace OPUS.Helfo
                             sTbl.MoveNext()
 
                         End While
+                        sTbl.Close()
                         sTbl = Nothing
 
                         If Not IsRefTakst17(Regningtype15) Then
@@ -812,6 +824,7 @@ Namespace OPUS.Helfo
                         BehandlerKrav.AddEnkeltregningSumKrav(CDbl(Total3), "NOK", OwnRefund, "NOK")
                         BehandlerKrav.StepOut()
                         BehandlerKrav.StepOut()
+                        RRh2.Close()
 
 
                     End If
@@ -823,6 +836,10 @@ Namespace OPUS.Helfo
                 ' DirekteOppgjor, NyPasient, Rettighet or DirekteGiro, which cannot be assigned to
                 ' a Boolean.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(sTbl)
+                LukkRecordset(RRh2)
+                LukkRecordset(RRpat)
             End Try
 
 
