@@ -19,6 +19,8 @@ Namespace OPUS.Helfo
 
             Dim StrSQL As String
             Dim rs As ADODB.Recordset
+            Dim ownRs As ADODB.Recordset = Nothing
+            Dim ownRs0 As ADODB.Recordset = Nothing
             Dim amount As Decimal
             Dim direkteOppgjor As Boolean
             Dim pasHarTrygd As Boolean
@@ -76,7 +78,6 @@ Namespace OPUS.Helfo
                         rs = Nothing
                     End If
 
-                    Dim ownRs As ADODB.Recordset
 
                     ownRs = New ADODB.Recordset
                     StrSQL = "Select * From TKassen Where ID=" & TKassenID
@@ -90,12 +91,12 @@ Namespace OPUS.Helfo
                         If _kredit Then
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(ownRs.Fields("KredittGuid").Value), BBoolToStr(_kredit), ownRs.Fields("ID").Value, CDate(itemDate), BStr(ownRs.Fields("Merknad").Value), True, False)
                             BehandlerKrav.StepOut()
+                            ownRs.Close()
                             Return BehandlerKrav
                         Else
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(ownRs.Fields("RegningGuid").Value), BBoolToStr(_kredit), ownRs.Fields("ID").Value, CDate(itemDate), BStr(ownRs.Fields("Merknad").Value), True, False)
                         End If
 
-                        Dim ownRs0 As ADODB.Recordset
                         ownRs0 = New ADODB.Recordset
                         ownRs0.Open("Select * From Patient Where ActorID=" & ownRs.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                         If Not ownRs0.EOF Then
@@ -160,6 +161,7 @@ Namespace OPUS.Helfo
                             ' the StepOut below.
                             BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116", Date.Parse("1990-05-01"), "1", Nothing)
                         End If
+                        ownRs0.Close()
                         BehandlerKrav.StepOut() 'PASIENT
                         If ownRs.Fields("Regningtype").Value = 5 Then
                             DenA = "K"
@@ -390,7 +392,7 @@ Namespace OPUS.Helfo
                                             If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 ' Decimal.Floor drops the fraction downward, so
                                                 ' 1234.75 becomes 1234.
-                                                Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(Txt(8)))))
+                                                Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(Txt(8))))
                                             Else
                                                 Txt(6) = BNum(rs.Fields("FKHon").Value) * BNum(Txt(8))
                                             End If
@@ -420,7 +422,7 @@ Namespace OPUS.Helfo
                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Txt(8)) / 2))
                                     ElseIf Txt(5) < BNum(rs.Fields("RefHon").Value) Then
-                                        Txt(5) = BNum(rs.Fields("FKHon1").Value)
+                                        Txt(6) = BNum(rs.Fields("FKHon1").Value)
                                     Else
                                         Txt(6) = BNum(rs.Fields("RefHon").Value) * BNum(Txt(8))
                                     End If
@@ -634,6 +636,7 @@ Namespace OPUS.Helfo
                             rs.MoveNext()
                         End While
 
+                        rs.Close()
                         rs = Nothing
                         RefType = RefTypeOppgj
 
@@ -753,9 +756,14 @@ Namespace OPUS.Helfo
                         BehandlerKrav.StepOut() 'Enkeltregning
                         BehandlerKrav.StepOut() 'Behandling
                     End If
+                    ownRs.Close()
                 End If
             Catch ex As Exception
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(rs)
+                LukkRecordset(ownRs)
+                LukkRecordset(ownRs0)
             End Try
 
             Return BehandlerKrav
