@@ -141,6 +141,7 @@ Partial Public Class cls_HELFO
         If RsData.EOF Then
             ' Hvis ikke EDI er sendt
             'Sjekk krav om dette er inn eller utbet.
+            RsData.Close()
             RsData = New Recordset
             RsData.Open("SELECT lnkBetalingEDI.* FROM lnkBetalingEDI WHERE (lnkBetalingEDI.BetalingID = " & _FaktID & ") Order By ID DESC", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
@@ -189,7 +190,7 @@ Partial Public Class cls_HELFO
                                         Dim tmpArr() As String = AppRecList(iNr)
 
                                         'undersøk om tmpArr er ok, sjekk arr(0), arr(1)
-                                        If (tmpArr(1) <> Nothing) And CDbl(tmpArr(1)) = _TVRID Then
+                                        If (tmpArr(1) <> Nothing) AndAlso CDbl(tmpArr(1)) = _TVRID Then
                                             'Den aktuelle linja ligger i xmlMessae, sjekk hvilken status den har, arr(3)
                                             If CDbl(tmpArr(3)) = 531 Then
                                                 SjekkRegningStatus = AppRecStatus.EDIGodkjent
@@ -233,7 +234,7 @@ Partial Public Class cls_HELFO
                                         Dim tmpArr() As String = AppRecList(iNr)
 
                                         'undersøk om tmpArr er ok, sjekk arr(0), arr(1)
-                                        If (tmpArr(1) <> Nothing) And CDbl(tmpArr(1)) = _TVRID Then
+                                        If (tmpArr(1) <> Nothing) AndAlso CDbl(tmpArr(1)) = _TVRID Then
                                             'Den aktuelle linja ligger i xmlMessae, sjekk hvilken status den har, arr(3)
                                             If CDbl(tmpArr(3)) = 531 Then
                                                 SjekkRegningStatus = AppRecStatus.EDIGodkjent
@@ -257,10 +258,10 @@ Partial Public Class cls_HELFO
 
                 End Select
 
-                AppRecMsg.Close()
             End If
-            RsData.Close()
+            AppRecMsg.Close()
         End If
+        RsData.Close()
 
     End Function
 
@@ -280,8 +281,8 @@ Partial Public Class cls_HELFO
             Else
                 SjekkEnkelRegningStatus = 0
             End If
-            rsFakt.Close()
         End If
+        rsFakt.Close()
     End Function
 
     'Sjekker om de kan betale, sjekk regningung krav og kredittering
@@ -293,19 +294,24 @@ Partial Public Class cls_HELFO
         If Not rsT.EOF Then
             ' Type 50 bills are accepted without checking treatment lines.
             If rsT.Fields("Type").Value = 50 Then
+                rsT.Close()
                 Return True
             End If
+            rsT.Close()
 
             rsTemp = New ADODB.Recordset
             ' Otherwise the bill needs at least one journal line linked to a TKassen row with a
             ' treatment form (BehForm).
             rsTemp.Open("SELECT Betaling.ID, Betaling.Type, TKassen.BehForm FROM Betaling INNER JOIN Journal ON Betaling.ID = Journal.FaktID INNER JOIN TKassen ON Journal.TVRID = TKassen.ID GROUP BY Betaling.ID, Betaling.Type, TKassen.BehForm HAVING (NOT (TKassen.BehForm IS NULL)) AND (Betaling.ID = " & _FaktID & ")", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If Not rsTemp.EOF Then
+                rsTemp.Close()
                 Return True
             Else
+                rsTemp.Close()
                 Return False
             End If
         Else
+            rsT.Close()
             Return False
         End If
     End Function
@@ -325,6 +331,7 @@ Partial Public Class cls_HELFO
                     EDIOppgjør = True
                 End If
             End If
+            Rs.Close()
         Catch ex As Exception
 
         End Try
@@ -344,6 +351,7 @@ Partial Public Class cls_HELFO
                 If strguid = "" Then
                     Return True
                 Else
+                    Rs.Close()
                     Rs = New Recordset
                     Rs.Open("Select * From TKassen Where KredittGuid='" & strguid & "'", Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     If Rs.EOF Then
@@ -353,6 +361,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
             Else
+                Rs.Close()
                 Rs = New Recordset
                 ' The row has a KredittGuid, so it is itself a credit and returns True; a missing
                 ' TVRID returns False.
@@ -367,6 +376,8 @@ Partial Public Class cls_HELFO
             Call OPUS.UI.General.UserMessage.ShowError("Sjekk kreditert: " & vbCrLf & ex.ToString)
             ' On error the user is shown the exception and the line is treated as credited.
             Return True
+        Finally
+            Call LukkRecordset(Rs)
         End Try
     End Function
 
@@ -375,10 +386,11 @@ Partial Public Class cls_HELFO
         Rs.Open("Select * From NoBehForm Where ID=" & _ID, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If Not Rs.EOF Then
             ' The first matching row decides; a missing ID returns "".
-            Return Rs.Fields("Kode").Value
+            GetBehFormKodeFraID = Rs.Fields("Kode").Value
         Else
-            Return ""
+            GetBehFormKodeFraID = ""
         End If
+        Rs.Close()
     End Function
 
     Function GetBehFormIDFraKode(ByVal _kode As String) As Long
@@ -387,22 +399,23 @@ Partial Public Class cls_HELFO
         Rs.Open("Select * From NoBehForm Where Kode='" & Replace(_kode, "'", "''") & "'", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If Not Rs.EOF Then
             ' A missing code returns 0.
-            Return Rs.Fields("ID").Value
+            GetBehFormIDFraKode = Rs.Fields("ID").Value
         Else
-            Return 0
+            GetBehFormIDFraKode = 0
         End If
+        Rs.Close()
     End Function
 
     Function GetBehFormTekstFraKode(ByVal _kode As String) As String
         Dim Rs As New ADODB.Recordset
         Rs.Open("Select * From NoBehForm Where Kode='" & Replace(_kode, "'", "''") & "'", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If Not Rs.EOF Then
-            Return Rs.Fields("Tekst").Value
+            GetBehFormTekstFraKode = Rs.Fields("Tekst").Value
         Else
-            ' A missing code returns the number 0, which Option Strict Off turns into the string
-            ' "0", not an empty string.
-            Return 0
+            ' A missing code returns an empty string.
+            GetBehFormTekstFraKode = ""
         End If
+        Rs.Close()
     End Function
 
     ''' <summary>
