@@ -471,6 +471,8 @@ Partial Public Class cls_HELFO
                 SettRefProsent = 60
             Case OpusNRefusion.Ref75 '75 %
                 SettRefProsent = 75
+            Case OpusNRefusion.Ref80 '80 %
+                SettRefProsent = 80
             Case OpusNRefusion.Ref90 '90 %
                 SettRefProsent = 90
             Case OpusNRefusion.Ref100 '100 %
@@ -517,6 +519,7 @@ Partial Public Class cls_HELFO
         If Not rs.EOF Then
             res = rs("ActorID").Value
         End If
+        rs.Close()
         Return res
     End Function
 
