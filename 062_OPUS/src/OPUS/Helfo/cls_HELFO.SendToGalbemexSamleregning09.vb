@@ -130,6 +130,7 @@ Partial Public Class cls_HELFO
                     ' With no treatment lines joined to the invoice, the period is formatted from
                     ' the invoice's Dato instead.
                     periode = Format(f.Fields("Dato").Value, "mmyy")
+                    g.Close()
                 End If
             Else
                 ' Without an invoice entry, the ids fall back to pubWID and pubCID and the period
@@ -139,6 +140,7 @@ Partial Public Class cls_HELFO
                 periode = Format(Date.Today, "mmyy")
             End If
 
+            f.Close()
             f = New ADODB.Recordset
             ' Code 22000 is left out so the invoice entry itself is never counted as a claim line.
             f.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.*  FROM TKassen LEFT JOIN Journal ON Journal.TVRID = TKassen.ID WHERE FaktID = " & FaktID & " AND Kode NOT IN (22000) ORDER BY RegningType, RefusjonOrto", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -303,6 +305,7 @@ Partial Public Class cls_HELFO
                 End If
                 f.MoveNext()
             Loop
+            f.Close()
             f = Nothing
 
             betalingNo = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
