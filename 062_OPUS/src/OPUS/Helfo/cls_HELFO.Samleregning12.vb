@@ -193,6 +193,7 @@ Partial Public Class cls_HELFO
 
                 Else
                     Format(rstFakt.Fields("Dato").Value, "mmyy")
+                    rstJournal.Close()
                 End If
 
             Else
@@ -204,6 +205,7 @@ Partial Public Class cls_HELFO
 
             End If
 
+            rstFakt.Close()
             rstFakt = New ADODB.Recordset
             ' This query runs whether or not the 22000 header row was found. It excludes that
             ' header row, so only the invoice's fee lines are summed.
@@ -369,6 +371,7 @@ Partial Public Class cls_HELFO
             End While
 
 
+            rstFakt.Close()
             rstFakt = Nothing
 
             FakturaID = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
