@@ -31,6 +31,7 @@ Partial Public Class cls_HELFO
 
         Dim Sum As Double
         Dim Count As Long
+        Dim Rp As New ADODB.Recordset
 
         ' With FaktID zero or negative, nothing is read, and a claim is still registered with
         ' Count 0 and Sum 0.
@@ -44,7 +45,6 @@ Partial Public Class cls_HELFO
                 Dim tmpBID As Long = BNum(Rs.Fields("BID").Value)
                 Dim tmpRID As Long = BNum(Rs.Fields("RID").Value)
 
-                Dim Rp As New ADODB.Recordset
                 ' The self-join on TVRID takes every Journal line that shares a TVRID with a line
                 ' of this invoice, so the date range can include lines carrying another FaktID.
                 Rp.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID WHERE (FaktLinje.FaktID = " & FaktID & ") ORDER BY JLinje.Dato, JLinje.BehDato", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -57,15 +57,16 @@ Partial Public Class cls_HELFO
                     ' above allows it, a forward-only one would not.
                     Rp.MoveLast()
                     If IsDate(Rp.Fields("BehDato").Value) Then TilDato = CDate(Rp.Fields("BehDato").Value) Else TilDato = Nothing
-                    Rp.Close()
                 Else
                     Dim tmpPeriod As String = Format(Rs.Fields("Dato").Value, "mmyy")
                 End If
+                Rp.Close()
             Else
                 Dim tmpBID As Long = pubWID
                 Dim tmpRID As Long = pubCID
                 Dim tmpPeriod As String = Format(Today, "mmyy")
             End If
+            Rs.Close()
 
             Dim Rv As New ADODB.Recordset
             ' Only TKassen rows with a matching Journal line pass, because the WHERE tests the
@@ -289,6 +290,7 @@ Partial Public Class cls_HELFO
                 End If
                 Rv.MoveNext()
             Loop
+            Rv.Close()
             Rv = Nothing
 
             Dim MyFaktID As String = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -312,6 +314,7 @@ ErrorHandler:
         ' then skipped, so the caller gets Nothing instead of the handler it passed in and must
         ' check for that.
         Err.Clear()
+        LukkRecordset(Rp)
 
     End Function
 
