@@ -34,12 +34,12 @@ Partial Public Class cls_HELFO
 
         Dim SumAnm As Long
         Dim SumKrav As Double
+        Dim RS = New ADODB.Recordset
 
         ' With a FaktID of zero or below, no rows are read, so the claim is still created but
         ' carries a count of 0 and a sum of 0.
         If FaktID > 0 Then
 
-            Dim RS = New ADODB.Recordset
             ' Only the Journal row with Kode 22000 for this invoice is read here. The line query
             ' below excludes that Kode, so this row is never counted as a treatment line.
             RS.Open("SELECT BID, RID, Dato FROM Journal WHERE Kode = 22000 AND FaktID = " & FaktID, Con, 1, 3)
@@ -69,6 +69,7 @@ Partial Public Class cls_HELFO
                     ' whatever values they held before this call.
                     RS2.Close()
                 Else
+                    RS2.Close()
                     Dim KravMnd As String = Format(RS.Fields("Dato").Value, "mmyy")
                 End If
             Else
@@ -77,6 +78,7 @@ Partial Public Class cls_HELFO
                 Dim KravMnd As String = Format(Date.Today, "mmyy")
             End If
 
+            RS.Close()
             RS = New ADODB.Recordset
             ' The LEFT JOIN keeps TKassen rows that have no Journal match. Their Journal columns
             ' come back as null.
@@ -314,6 +316,7 @@ Partial Public Class cls_HELFO
                 RS.MoveNext()
             End While
 
+            RS.Close()
             RS = Nothing
 
             Dim BehNr As String = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -336,6 +339,7 @@ Partial Public Class cls_HELFO
 ' without a Return, callers receive Nothing.
 ErrM:
         Err.Clear()
+        LukkRecordset(RS)
     End Function
 
 End Class
