@@ -50,6 +50,7 @@ Partial Public Class cls_HELFO
                     rs2.Close()
                 Else
                     Dim avDato As String = Format(rs.Fields("Dato").Value, "mmyy")
+                    rs2.Close()
                 End If
             Else
                 Dim BKodid As Long = pubWID
@@ -58,6 +59,7 @@ Partial Public Class cls_HELFO
 
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' Kode 22000 is excluded so the invoice row itself is not counted as a fee line. The
             ' ORDER BY does not change the totals.
@@ -288,6 +290,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             Dim NO_InvoiceNo As String = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         End If
