@@ -119,6 +119,7 @@ Partial Public Class cls_HELFO
                     rsDato.Close()
 
                 Else
+                    rsDato.Close()
                     Dim serialID As String
 
                     Format(FrR.Fields("Dato").Value, "mmyy")
@@ -135,6 +136,7 @@ Partial Public Class cls_HELFO
 
             End If
 
+            FrR.Close()
             FrR = New ADODB.Recordset
 
 
@@ -315,6 +317,7 @@ Partial Public Class cls_HELFO
             End While
 
 
+            FrR.Close()
             FrR = Nothing
 
             Dim sql As String = "SELECT [No] FROM Betaling WHERE ID = " & FaktID
