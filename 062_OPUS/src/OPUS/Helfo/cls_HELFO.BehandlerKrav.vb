@@ -22,11 +22,12 @@ Partial Public Class cls_HELFO
 
     ' Returns the handler it was given, or Nothing when any step throws. When jrID is 0 or below
     ' it is returned with nothing added.
+    Dim rsTKassen As ADODB.Recordset = Nothing
+    Dim rsTR As ADODB.Recordset = Nothing
+    Dim rsJ As ADODB.Recordset = Nothing, rsr As ADODB.Recordset = Nothing
+    Dim rsPid As ADODB.Recordset = Nothing
     Try
       If jrID <= 0 Then Exit Try
-      Dim rsTKassen As ADODB.Recordset
-      Dim rsTR As ADODB.Recordset
-      Dim rsJ, rsr As ADODB.Recordset
       Dim TKID As Long
       Dim sSQL As String
 
@@ -115,7 +116,6 @@ Partial Public Class cls_HELFO
         End If
 
         Call BehandlerKrav.AddEnkeltregningTarget(mod_Misc.CheckGuid(rsTR.Fields("RegningGuid").Value), BBoolToStr(_kredit), rsTR.Fields("ID").Value, sTerminationDate, Nothing)
-        Dim rsPid As ADODB.Recordset
         rsPid = New Recordset
         rsPid.Open("Select * From Patient Where ActorID=" & rsTR.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         If Not rsPid.EOF Then
@@ -202,6 +202,7 @@ Partial Public Class cls_HELFO
           sTreatmentText = GetBehFormTekstFraKode(sTreatment)
         End If
 
+        Call LukkRecordset(rsTKassen)
         rsTKassen = New Recordset
         sSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
         rsTKassen.Open(sSQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -268,6 +269,7 @@ Partial Public Class cls_HELFO
         Dim LArray(11) As String
         Dim LKort(2) As String
         Dim Lines As Long = 1
+        Dim iDel As Integer
         While Not rsr.EOF
           LArray = New String(11) {}
           ' Any journal row with a refund of 75 or more switches RefType to TUFKjort for that row,
@@ -289,8 +291,8 @@ Partial Public Class cls_HELFO
           ' regions, and only entries marked "J" are kept.
           If BNum(rsr.Fields("Tann").Value) > 0 Then
             TanndelArray = Flater(rsr.Fields("Tann").Value, rsr.Fields("FL1").Value, rsr.Fields("FL2").Value, rsr.Fields("FL3").Value, rsr.Fields("FL4").Value, rsr.Fields("FL5").Value, 0, 0)
-            For Lines = 0 To TanndelArray.Count - 1
-              TempArr = TanndelArray(Lines)
+            For iDel = 0 To TanndelArray.Count - 1
+              TempArr = TanndelArray(iDel)
               If TempArr(0) > 0 Then
                 LKort = New String(3) {}
                 LKort(0) = CStr(Lines)
@@ -304,8 +306,8 @@ Partial Public Class cls_HELFO
             If IsNumeric(rsr.Fields("Jaw").Value) Then
 
               TanndelArray = Region(rsr.Fields("Jaw").Value)
-              For Lines = 0 To TanndelArray.Count - 1
-                aTemp = TanndelArray(Lines)
+              For iDel = 0 To TanndelArray.Count - 1
+                aTemp = TanndelArray(iDel)
                 If aTemp(2) = "J" Then
                   LKort = New String(3) {}
                   LKort(0) = CStr(0)
@@ -382,6 +384,7 @@ Partial Public Class cls_HELFO
                         ' 451.5 → 452; with count 1 it gives 150.5 → 150.
                         LArray(6) = CStr(Decimal.Round(CDec((BNum(rsr.Fields("RefBel").Value) * BNum(LArray(8))) / 2)))
                       Else
+                        If Lines > UBound(TakstRefArr) Then ReDim Preserve TakstRefArr(CInt(Lines))
                         LArray(6) = CStr(BNum(rsr.Fields("FKHon2").Value) * BNum(TakstRefArr(Lines)))
                       End If
                     Else
@@ -410,12 +413,14 @@ Partial Public Class cls_HELFO
                   If rsr.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                     LArray(6) = CStr(Decimal.Round(CDec((BNum(rsr.Fields("RefHon").Value) * BNum(LArray(8))) / 2)))
                   ElseIf LArray(5) < BNum(rsr.Fields("RefHon").Value) Then
-                    LArray(5) = CStr(BNum(rsr.Fields("FKHon1").Value))
+                    LArray(6) = CStr(BNum(rsr.Fields("FKHon1").Value))
                   Else
                     LArray(6) = CStr(BNum(rsr.Fields("RefHon").Value) * BNum(LArray(8)))
                   End If
                 End If
               Case OpusNRefType09.TUFKjort
+                If Lines > UBound(HonorarArr) Then ReDim Preserve HonorarArr(CInt(Lines))
+                If Lines > UBound(RefusjonArr) Then ReDim Preserve RefusjonArr(CInt(Lines))
                 If [DO] = True Then
                   HonorarArr(Lines) = CStr(BNum(rsr.Fields("FKHon").Value))
                   LArray(5) = CStr(BNum(rsr.Fields("FKHon").Value))
@@ -572,6 +577,7 @@ Partial Public Class cls_HELFO
           rsr.MoveNext()
         End While
 
+        Call LukkRecordset(rsr)
         rsr = Nothing
 
         ' The share total is kept only for the 13 types and is cleared again for the listed types.
@@ -682,10 +688,20 @@ Partial Public Class cls_HELFO
 
     Catch ex As Exception
       BehandlerKrav = Nothing
+    Finally
+      Call LukkRecordset(rsTKassen)
+      Call LukkRecordset(rsJ)
+      Call LukkRecordset(rsTR)
+      Call LukkRecordset(rsPid)
+      Call LukkRecordset(rsr)
     End Try
 
     Return BehandlerKrav
   End Function
+
+  Private Sub LukkRecordset(ByVal rs As ADODB.Recordset)
+    If rs IsNot Nothing AndAlso (rs.State And ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+  End Sub
 
 #End Region
 End Class
