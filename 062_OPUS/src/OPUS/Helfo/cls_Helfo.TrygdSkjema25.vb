@@ -45,6 +45,7 @@ Partial Public Class cls_HELFO
         Dim PatSex As String
         Dim sqlStr As String
         Dim rs2 As Recordset
+        Dim rs As Recordset = Nothing
         Dim Refusion As Boolean = False
         Dim TotRefusion As Double = 0
         Dim nRefusja As OpusNRefusion = Nothing
@@ -75,6 +76,7 @@ Partial Public Class cls_HELFO
                     nRec = BNum(oRs.Fields("ID").Value)
                     nBehDato = EDIDato(oRs.Fields("Dato").Value)
                 End If
+                LukkRecordset(oRs)
                 oRs = New Recordset
                 ' MIN always returns one row, so when every BehDato is NULL, the journal row's
                 ' Dato is used as the bill's treatment date.
@@ -88,7 +90,8 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
-                Dim rs As New Recordset
+                LukkRecordset(oRs)
+                rs = New Recordset
 
                 'Modified to fetch record from TKassen directly. Bugzilla #954 and if else code added to address the issue
                 sSQL = "Select * From TKassen Where ID=" & nRec
@@ -170,6 +173,7 @@ Partial Public Class cls_HELFO
                             BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116",
                                                            Date.Parse("1990-05-01"), "1", Nothing)
                         End If
+                        LukkRecordset(rs4)
 
                         BehandlerKrav.StepOut()
 
@@ -278,6 +282,7 @@ Partial Public Class cls_HELFO
 
                     End If 'Legg tilbake for original drift
                     'diagnoser:
+                    LukkRecordset(oRs)
                     oRs = New Recordset
                     ' Journal rows with the excluded codes never become fee lines or teeth.
                     sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & nRec & " AND Kode NOT IN (32000,32001,22400)"
@@ -453,16 +458,20 @@ Partial Public Class cls_HELFO
                                     refunded(6) = Math.Floor(CDec(BNum(oRs.Fields("RefHon").Value) * BNum(refunded(8)) / 2))
                                 Else
                                     If CDbl(refunded(5)) < BNum(oRs.Fields("RefHon").Value) Then
-                                        refunded(5) = BNum(oRs.Fields("FKHon1").Value)
+                                        refunded(6) = BNum(oRs.Fields("FKHon1").Value)
                                     Else
                                         refunded(6) = BNum(oRs.Fields("RefHon").Value) * BNum(refunded(8))
                                     End If
                                 End If
                             End If
                         ElseIf iFrikort = OpusNRefType15.TUFKjort Then
+                            If iCount > UBound(amts) Then
+                                ReDim Preserve amts(iCount)
+                                ReDim Preserve kms(iCount)
+                            End If
                             If bDirect = True Then
-                                ' amts and kms hold indices 0 to 30. On a TUFKjort bill, a line
-                                ' past the 30th raises an error and the function returns Nothing.
+                                ' amts and kms start with indices 0 to 30 and grow when a
+                                ' TUFKjort bill has more lines.
                                 amts(iCount) = BNum(oRs.Fields("FKHon").Value)
                                 refunded(5) = BNum(oRs.Fields("FKHon").Value)
                             Else
@@ -671,6 +680,7 @@ Partial Public Class cls_HELFO
                     End While
 
 
+                    LukkRecordset(oRs)
                     oRs = Nothing
                     iFrikort = iFrikortOppgj
                     ' dFull survives only for refund-rate types outside the lists below and
@@ -804,6 +814,9 @@ Partial Public Class cls_HELFO
             ' This clears only the local ByVal reference. The caller's builder keeps whatever was
             ' added before the error, so a Nothing result means it may hold a partial claim.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(oRs)
+            LukkRecordset(rs)
         End Try
 
         Return BehandlerKrav
