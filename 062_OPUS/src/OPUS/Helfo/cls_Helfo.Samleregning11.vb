@@ -130,6 +130,7 @@ Partial Public Class cls_HELFO
                     rs.Close()
                 Else
                     Format(rsc("Dato").Value, "mmyy")
+                    rs.Close()
                 End If
             Else
                 BID = pubWID
@@ -137,6 +138,7 @@ Partial Public Class cls_HELFO
                 Format(Today, "mmyy")
             End If
 
+            rsc.Close()
             rsc = New Recordset
             ' Kode 22000 is left out so the invoice header line is not counted as a treatment.
             ' FaktID and Kode are Journal columns, so TKassen rows without a matching Journal line
@@ -306,6 +308,7 @@ Partial Public Class cls_HELFO
                 End If
                 rsc.MoveNext()
             End While
+            rsc.Close()
             rsc = Nothing
             tNo = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         End If
@@ -322,6 +325,7 @@ Partial Public Class cls_HELFO
 
 err_:
         Err.Clear()
+        LukkRecordset(rsc)
     End Function
 
 End Class
