@@ -67,10 +67,10 @@ Partial Public Class cls_HELFO
                     If IsDate(rsDatoer.Fields("BehDato").Value) Then FraDato = rsDatoer.Fields("BehDato").Value Else FraDato = Date.MinValue
                     rsDatoer.MoveLast()
                     If IsDate(rsDatoer.Fields("BehDato").Value) Then TilDato = rsDatoer.Fields("BehDato").Value Else TilDato = Date.MinValue
-                    rsDatoer.Close()
                 Else
                     FakturaDato = Format(rs.Fields("Dato").Value, "mmyy")
                 End If
+                rsDatoer.Close()
             Else
                 ' Without a header row the IDs fall back to pubWID and pubCID, and today's date
                 ' stands in for the invoice date.
@@ -79,6 +79,7 @@ Partial Public Class cls_HELFO
                 FakturaDato = Format(Date.Today, "mmyy")
             End If
 
+            rs.Close()
             rs = New ADODB.Recordset
             ' Journal.* supplies Hon and ID for each line. The ORDER BY only affects the order of
             ' the loop; the totals come out the same either way.
@@ -197,6 +198,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             Loop
+            rs.Close()
             rs = Nothing
             rsNo = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
         End If
@@ -213,6 +215,8 @@ Partial Public Class cls_HELFO
 
         Return BehandlerKrav
 Oops:
+        LukkRecordset(rsDatoer)
+        LukkRecordset(rs)
         Err.Clear()
 
     End Function
