@@ -15,7 +15,7 @@ Public Class frm_Settings
 
     ''' <summary>
     ''' Only the group of the chosen system is written, so the other system's stored values stay as
-    ''' they were. Any exception is swallowed and the form closes anyway.
+    ''' they were. On an exception the error is shown and the form stays open.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim oSetting As OPUS.General.Setting = Nothing
@@ -77,7 +77,8 @@ Public Class frm_Settings
                 _opusSettings.SaveSettingGroup(_Settings)
             End If
         Catch ex As System.Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Me.Close()
     End Sub
@@ -228,7 +229,8 @@ Public Class frm_Settings
             End If
 
         Catch ex As System.Exception
-
+            Me.cmdOK.Enabled = False
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
