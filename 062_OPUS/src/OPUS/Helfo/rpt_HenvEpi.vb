@@ -213,6 +213,7 @@ Public Class rpt_HenvEpi
 
 		'Hent avsender **************************************
 		adrInfo1 = DA.DatabaseFactory.ExecuteDataSet("SELECT ActorType FROM MainActor WHERE OrgNo = '" & Replace(remInfo.InstNumber, "'", "''") & "'")
+		myTypeId = Nothing
 
 		If adrInfo1.Tables(0).Rows.Count > 0 Then myTypeId = adrInfo1.Tables(0).Rows(0)(0).ToString
 
