@@ -33,12 +33,16 @@ Namespace OPUS.Helfo
                 rsh = New ADODB.Recordset
                 ' CInt throws for numbers outside the Int32 range.
                 rsh.Open("Select MessageGuid From MessageCentral Where Record_ID=" & CInt(_messageguid), Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                If Not rsh.EOF Then
-                    _messageguid = CStr(rsh("MessageGuid").Value)
-                Else
-                    ' No matching message means no report and no error.
-                    Exit Sub
-                End If
+                Try
+                    If Not rsh.EOF Then
+                        _messageguid = CStr(rsh("MessageGuid").Value)
+                    Else
+                        ' No matching message means no report and no error.
+                        Exit Sub
+                    End If
+                Finally
+                    rsh.Close()
+                End Try
             End If
 
             rptLD = New rpt_HenvEpiSE(_messageguid, Con, False, Nothing, Nothing)
