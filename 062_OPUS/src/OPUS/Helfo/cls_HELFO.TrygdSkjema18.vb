@@ -28,6 +28,8 @@ Partial Public Class cls_HELFO
 
         Dim Where As String
         Dim RS As ADODB.Recordset
+        Dim rsTkassen As ADODB.Recordset = Nothing
+        Dim rsPatient As ADODB.Recordset = Nothing
         Dim TvrPostID As Long, TVTxt As String, Text As String
 
         Dim TknrTot As Decimal
@@ -83,6 +85,7 @@ Partial Public Class cls_HELFO
                     CatBehDato = mod_Misc.EDIDato(CDate(RS.Fields("Dato").Value))
                 End If
 
+                LukkRecordset(RS)
                 RS = New ADODB.Recordset
                 Where = "SELECT MAX(BehDato) AS Behdato" & _
                         " FROM Journal" & _
@@ -102,7 +105,6 @@ Partial Public Class cls_HELFO
                 'Flerbehandler - Rallavik TKnr knyttet til regningen - Mrk Bitt - Alle poster tas med..
                 'Regningsnr er tildelt - Regningen skrives ut etc...
 
-                Dim rsTkassen As ADODB.Recordset
                 rsTkassen = New ADODB.Recordset
                 Where = "Select * From TKassen Where ID=" & TvrPostID
                 rsTkassen.Open(Where, Con, adOpenKeyset, adLockOptimistic)
@@ -124,7 +126,6 @@ Partial Public Class cls_HELFO
                     End If
 
 
-                    Dim rsPatient As ADODB.Recordset
                     rsPatient = New ADODB.Recordset
                     Where = "Select * From Patient Where ActorID=" & rsTkassen.Fields("PID").Value
                     rsPatient.Open(Where, Con, adOpenKeyset, adLockOptimistic)
@@ -240,6 +241,7 @@ Partial Public Class cls_HELFO
                     '--------------------------------------------------------------------------------------------------
 
 
+                    LukkRecordset(RS)
                     RS = New ADODB.Recordset
                     Where = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato" & _
                             " FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID" & _
@@ -340,6 +342,7 @@ Partial Public Class cls_HELFO
                     Dim HentetPasAntBeh As Boolean = False
 
                     Dim ii As Long
+                    Dim jj As Long
 
                     Dim HelfoMode As cls_HELFO.OpusNRefType15 = aREFTYPE
 
@@ -385,13 +388,13 @@ Partial Public Class cls_HELFO
                         If BNum(RS1.Fields("Tann").Value) > 0 Then
                             Regioner = Flater(CShort(RS1.Fields("Tann").Value), CBool(RS1.Fields("FL1").Value), CBool(RS1.Fields("FL2").Value), CBool(RS1.Fields("FL3").Value), CBool(RS1.Fields("FL4").Value), CBool(RS1.Fields("FL5").Value), 0, 0)
 
-                            For ii = 0 To Regioner.Count - 1
-                                Teta = Regioner.Item(ii)
+                            For jj = 0 To Regioner.Count - 1
+                                Teta = Regioner.Item(jj)
                                 If Teta(0) > 0 Then
                                     ' A fresh array for each entry, since TannMap keeps the
                                     ' reference.
                                     ReDim TxtT2(3)
-                                    TxtT2(0) = ii
+                                    TxtT2(0) = jj
                                     TxtT2(1) = Teta(0) 'tann
                                     TxtT2(2) = Teta(1) 'flate
                                     TxtT2(3) = Teta(2) 'Utbyttkarie
@@ -402,8 +405,8 @@ Partial Public Class cls_HELFO
                             If IsDBNull(RS1.Fields("Jaw").Value) = False Then
                                 If IsNumeric(RS1.Fields("Jaw").Value) Then
                                     Regioner = Region(RS1.Fields("Jaw").Value)
-                                    For ii = 0 To Regioner.Count - 1
-                                        Teta = Regioner.Item(ii)
+                                    For jj = 0 To Regioner.Count - 1
+                                        Teta = Regioner.Item(jj)
                                         If Teta(2) = "J" Then
                                             ' A fresh array for each entry, since TannMap keeps
                                             ' the reference.
@@ -551,7 +554,7 @@ Partial Public Class cls_HELFO
                                     TxtTA(6) = Decimal.Round((BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))) / 2)
                                 Else
                                     If TxtTA(5) < BNum(RS1.Fields("RefHon").Value) Then
-                                        TxtTA(5) = BNum(RS1.Fields("FKHon1").Value)
+                                        TxtTA(6) = BNum(RS1.Fields("FKHon1").Value)
                                     Else
                                         TxtTA(6) = BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))
 
@@ -813,6 +816,7 @@ Partial Public Class cls_HELFO
                         ii = ii + 1
                         RS1.MoveNext()
                     Loop
+                    LukkRecordset(RS1)
                     RS1 = Nothing
                     HelfoMode = aREFTYPE
 
@@ -960,6 +964,11 @@ Partial Public Class cls_HELFO
             ' Any exception returns Nothing instead of the partly built claim, so callers must
             ' check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(RS)
+            LukkRecordset(RS1)
+            LukkRecordset(rsPatient)
+            LukkRecordset(rsTkassen)
         End Try
 
         ' Returns the same BehandlerKrav that was passed in.
