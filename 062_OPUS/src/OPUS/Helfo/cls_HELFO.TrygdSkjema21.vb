@@ -59,6 +59,8 @@ Partial Public Class cls_HELFO
         Dim AvdelingStr As String = Nothing
 
         Dim ReferanseBelop As Double = 0
+        Dim rsKasse As ADODB.Recordset = Nothing, rsPID As ADODB.Recordset = Nothing
+        Dim rsTmp18 As ADODB.Recordset = Nothing, rsTmp20 As ADODB.Recordset = Nothing
         Try
 
             ' TVRID17 stays 0 when the entry has no voucher, so the following queries then look up
@@ -79,6 +81,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 ' Get the max(BehDato) of the claim
+                rsTmp17.Close()
                 rsTmp17 = New ADODB.Recordset
                 sql = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & CStr(TVRID17) & ")"
                 rsTmp17.Open(sql, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -92,8 +95,9 @@ Partial Public Class cls_HELFO
                     End If
 
                 End If
+                rsTmp17.Close()
 
-                Dim rsKasse As New ADODB.Recordset
+                rsKasse = New ADODB.Recordset
                 sql = "Select * From TKassen Where ID=" & TVRID17
                 rsKasse.Open(sql, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -126,7 +130,7 @@ Partial Public Class cls_HELFO
                                               True, False
                                               )
 
-                        Dim rsPID As New ADODB.Recordset
+                        rsPID = New ADODB.Recordset
                         Dim FirstName As String
                         Dim LastName As String
                         Dim PNoLen As Integer
@@ -236,7 +240,7 @@ Partial Public Class cls_HELFO
                         End If
 
                         '-- # Behandlinger # --'
-                        Dim rsTmp18 As New ADODB.Recordset
+                        rsTmp18 = New ADODB.Recordset
                         ' The same voucher row is read again for the fields below, so TVRID17 gets
                         ' the same ID again.
                         Dim sql18 As String = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
@@ -321,7 +325,7 @@ Partial Public Class cls_HELFO
                         End If
 
                         'HENT HONORARET ITEM, BEREGN FV TJENESTER SPESIELT
-                        Dim rsTmp20 As New ADODB.Recordset
+                        rsTmp20 = New ADODB.Recordset
                         ' Journal lines with codes 32000, 32001 and 22400 never become rate lines
                         ' and never count in any total.
                         Dim sql20 As String = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(TVRID17) & " AND Kode NOT IN (32000,32001,22400)"
@@ -381,15 +385,15 @@ Partial Public Class cls_HELFO
 
 
                                 Dim MyArray3(3) As String
-                                For i = 0 To RegionMatrix.Count - 1
-                                    Dim rg As String() = RegionMatrix(i)
+                                For iReg As Integer = 0 To RegionMatrix.Count - 1
+                                    Dim rg As String() = RegionMatrix(iReg)
 
                                     If rg(0) > 0 Then
                                         ' A fresh array is needed for each tooth entry because
                                         ' TanntypeMatrix keeps a reference, just as PerioMatrix
                                         ' does for MyArray.
                                         ReDim MyArray3(3)
-                                        MyArray3(0) = i
+                                        MyArray3(0) = iReg
                                         MyArray3(1) = rg(0)
                                         MyArray3(2) = rg(1)
                                         MyArray3(3) = rg(2)
@@ -402,8 +406,8 @@ Partial Public Class cls_HELFO
                                 If IsNumeric(rsTmp20.Fields("Jaw").Value) Then
                                     RegionMatrix = Region(rsTmp20.Fields("Jaw").Value)
                                     Dim MyArray3(3) As String
-                                    For i = 0 To RegionMatrix.Count - 1
-                                        Dim rg As String() = RegionMatrix(i)
+                                    For iReg As Integer = 0 To RegionMatrix.Count - 1
+                                        Dim rg As String() = RegionMatrix(iReg)
 
                                         If rg(2) = "J" Then
                                             ReDim MyArray3(3)
@@ -743,6 +747,7 @@ Partial Public Class cls_HELFO
                             rsTmp20.MoveNext()
                         End While
 
+                        LukkRecordset(rsTmp20)
                         rsTmp20 = Nothing
                         RefType17 = RefType17Oppgj
 
@@ -925,6 +930,11 @@ Partial Public Class cls_HELFO
             End If
         Catch ex As Exception
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rsKasse)
+            LukkRecordset(rsPID)
+            LukkRecordset(rsTmp18)
+            LukkRecordset(rsTmp20)
         End Try
 
         Return BehandlerKrav
