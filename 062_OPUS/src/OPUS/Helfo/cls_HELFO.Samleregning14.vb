@@ -132,6 +132,7 @@ Partial Public Class cls_HELFO
                     RsTmp.Close()
                 Else
                     TreatDate = Format(Rs("Dato").Value, "mmyy")
+                    RsTmp.Close()
                 End If
             Else
                 ' With no 22000 row, the module-level pubWID and pubCID stand in for BID and RID.
@@ -140,6 +141,7 @@ Partial Public Class cls_HELFO
                 TreatDate = Format(Date.Today, "mmyy")
             End If
 
+            Rs.Close()
             Rs = New ADODB.Recordset
             ' Kode 22000 is left out so the row read above never adds to the fee total or the line
             ' count.
@@ -361,6 +363,7 @@ Partial Public Class cls_HELFO
                 Rs.MoveNext()
             End While
 
+            Rs.Close()
             Rs = Nothing
             BetalingFakt = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & CStr(FaktID), True, Nothing))
         End If
@@ -379,6 +382,7 @@ ExitSub:
 
 ErrorHandler:
         Err.Clear()
+        LukkRecordset(RsTmp)
     End Function
 
 End Class
