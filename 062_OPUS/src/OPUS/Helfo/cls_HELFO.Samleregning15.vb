@@ -17,6 +17,8 @@ Namespace OPUS.Helfo
             Dim GodkjentBelop As Double
             Dim GodkjentAntall As Long
             Dim Wild As Boolean
+            Dim rs2 As New ADODB.Recordset
+            Dim rsFeil As New ADODB.Recordset
             On Error GoTo feil
 
             ' When FaktID is zero or negative no rows are read, so the claim is still created but
@@ -25,7 +27,6 @@ Namespace OPUS.Helfo
                 Dim BID, RID, bhID, fhID As Long
                 Dim behDato As Date
                 Dim tilPeriode As String
-                Dim rs2 As New ADODB.Recordset
                 ' The line with Kode 22000 is the invoice's own entry. It only supplies BID, RID
                 ' and Dato here, and the summing query below leaves it out so it is not counted as
                 ' a treatment.
@@ -33,7 +34,6 @@ Namespace OPUS.Helfo
                 If Not rs2.EOF Then
                     BID = BNum(rs2.Fields("BID").Value)
                     RID = BNum(rs2.Fields("RID").Value)
-                    Dim rsFeil As New ADODB.Recordset
                     ' Keyset cursor (1) with optimistic locking (3) gives a scrollable recordset,
                     ' which MoveLast below needs.
                     rsFeil.Open("SELECT JLinje.Dato, JLinje.BehDato FROM Journal FaktLinje INNER JOIN Journal JLinje ON FaktLinje.TVRID = JLinje.TVRID " & _
@@ -54,10 +54,10 @@ Namespace OPUS.Helfo
                         Else
                             TilDato = Date.MinValue
                         End If
-                        rsFeil.Close()
                     Else
                         tilPeriode = Format(rs2.Fields("Dato").Value, "mmyy")
                     End If
+                    rsFeil.Close()
                 Else
                     ' If the invoice has no Kode 22000 line, the defaults come from the class
                     ' fields and today's date.
@@ -68,6 +68,7 @@ Namespace OPUS.Helfo
                 End If
 
                 ' Alle linjer som har samme REgningstype og RefusjonOrto summeres
+                rs2.Close()
                 rs2 = New ADODB.Recordset
                 ' Every journal line on the invoice except the 22000 entry. Sorting only groups
                 ' the rows; the sums would be the same in any order.
@@ -285,6 +286,7 @@ Namespace OPUS.Helfo
                     End If
                     rs2.MoveNext()
                 Loop
+                rs2.Close()
                 rs2 = Nothing
 
                 ' Reads the payment number for the invoice from Betaling with the same ID.
@@ -309,6 +311,8 @@ feil:
             ' Clearing the error here hides the failure from the caller. The only sign of it is
             ' the Nothing result.
             Call Err.Clear()
+            LukkRecordset(rsFeil)
+            LukkRecordset(rs2)
         End Function
 
 #End Region
