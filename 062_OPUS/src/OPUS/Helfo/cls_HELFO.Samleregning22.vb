@@ -65,14 +65,15 @@ Namespace OPUS.Helfo
                         Else
                             TilDato = Nothing
                         End If
-                        jourRec.Close()
                     Else
                         strBetalingsNo = Format(pasRec.Fields("Dato").Value, "mmyy")
                     End If
+                    jourRec.Close()
                 Else
                     intBetalingID = pubWID : intBetalingID = pubCID
                     strBetalingsNo = Format(Date.Today, "mmyy")
                 End If
+                pasRec.Close()
 
                 tKassenRec = New ADODB.Recordset
                 ' The WHERE clause tests FaktID and Kode, which are Journal columns. TKassen rows
@@ -191,6 +192,7 @@ Namespace OPUS.Helfo
 NextRec:
                     tKassenRec.MoveNext()
                 Loop
+                tKassenRec.Close()
                 tKassenRec = Nothing
 
 
@@ -210,6 +212,9 @@ NextRec:
 ' path, the function yields Nothing, and callers must handle that case.
 Error_:
             Err.Clear()
+            LukkRecordset(pasRec)
+            LukkRecordset(jourRec)
+            LukkRecordset(tKassenRec)
         End Function
     End Class
 End Namespace
