@@ -117,15 +117,16 @@ Partial Public Class cls_HELFO
                     Else
                         TilDato = Nothing
                     End If
-                    rs2.Close()
                 Else
                     Format(rs.Fields("Dato").Value, "mmyy")
                 End If
+                rs2.Close()
             Else
                 If pubWID <> 0 And pubCID <> 0 Then
                     Format(Date.Today, "mmyy")
                 End If
             End If
+            rs.Close()
 
 
             Tk_neste = 0
@@ -309,6 +310,7 @@ Partial Public Class cls_HELFO
                     End If
                     .MoveNext()
                 Loop
+                .Close()
             End With
 
 
