@@ -112,10 +112,10 @@ Partial Public Class cls_HELFO
                     Else
                         TilDato = Nothing
                     End If
-                    rsL.Close()
                 Else
                     Format(rsO.Fields("Dato").Value, "mmyy")
                 End If
+                rsL.Close()
 
             Else
                 ' With no code 22000 row, BID and RID fall back to the class fields pubWID and
@@ -124,6 +124,7 @@ Partial Public Class cls_HELFO
                 RID = pubCID
                 Format(Date.Today, "mmyy")
             End If
+            rsO.Close()
             rs = New ADODB.Recordset
             'ONR15387 - 01 08 60 R - Like refusjonssatser i samme xml og samme to-siders a4 regning
             rs.Open("SELECT TKassen.RegningType, TKassen.PasFrikortDato, TKassen.RefusjonOrto, Journal.* " & _
@@ -360,6 +361,7 @@ Partial Public Class cls_HELFO
                 End If
                 rs.MoveNext()
             End While
+            rs.Close()
             rs = Nothing
             ' The invoice number comes from the Betaling row whose ID equals FaktID.
             InvNo = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -382,6 +384,8 @@ Errtyp:
         ' Any runtime error above jumps here, and the error is cleared without a message. The
         ' return value was never assigned, so the caller gets Nothing instead of the handler and
         ' must check for it.
+        LukkRecordset(rs)
+        LukkRecordset(rsL)
         Err.Clear()
     End Function
 
