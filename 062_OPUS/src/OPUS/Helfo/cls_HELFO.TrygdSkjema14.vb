@@ -86,6 +86,7 @@ Namespace OPUS.Helfo
                         DialogID = EDIDato(CDate(rs("Dato").Value))
                     End If
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     ' This is the latest treatment date over all journal lines of the bill. It is
                     ' NULL when no line has BehDato, and then the journal date is used instead.
@@ -227,6 +228,7 @@ Namespace OPUS.Helfo
 
                         ' The bill is read again. TVRID is reloaded and DialogID is replaced by
                         ' the short-date text of Dato.
+                        LukkRecordset(rs)
                         rs = New ADODB.Recordset
                         sqlStr = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " & _
                                  "FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
@@ -319,6 +321,7 @@ Namespace OPUS.Helfo
 
                         'bruken varierer i HELFO regi, er ikke fast med ei tann pr linje. vi styrer selv her hvordan vi vil gjøre det.
 
+                        LukkRecordset(rs)
                         rs = New ADODB.Recordset
                         ' Codes 32000, 32001 and 22400 never become rate lines.
                         sqlStr = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -365,13 +368,13 @@ Namespace OPUS.Helfo
                                 ' Only Flater entries whose first value is above 0 are kept as
                                 ' teeth.
                                 Tannliste = Flater(rs("Tann").Value, rs("FL1").Value, rs("FL2").Value, rs("FL3").Value, rs("FL4").Value, rs("FL5").Value, 0, 0)
-                                For i = 0 To Tannliste.Count - 1
-                                    Dim sTmp2() As String = CType(Tannliste(i), String())
+                                For iTann As Integer = 0 To Tannliste.Count - 1
+                                    Dim sTmp2() As String = CType(Tannliste(iTann), String())
                                     If CDbl(sTmp2(0)) > 0 Then
                                         ' A fresh array is made for each tooth for the same
                                         ' reason: Tannoversikt holds references, not copies.
                                         ReDim _tmpArrUP(3)  'Mulig den må styres idet vi i noen regninger også vil ha sumLinjen.....
-                                        _tmpArrUP(0) = CStr(i)
+                                        _tmpArrUP(0) = CStr(iTann)
                                         _tmpArrUP(1) = sTmp2(0)
                                         _tmpArrUP(2) = sTmp2(1)
                                         _tmpArrUP(3) = sTmp2(2)
@@ -384,8 +387,8 @@ Namespace OPUS.Helfo
                                 If IsDBNull(rs("Jaw").Value) = False Then
                                     If IsNumeric(rs("Jaw").Value) Then
                                         Tannliste = Region(rs("Jaw").Value)
-                                        For i = 0 To Tannliste.Count - 1
-                                            Dim sTmp2() As String = CType(Tannliste(i), String())
+                                        For iTann As Integer = 0 To Tannliste.Count - 1
+                                            Dim sTmp2() As String = CType(Tannliste(iTann), String())
                                             If sTmp2(2) = "J" Then
                                                 ReDim _tmpArrUP(3)  'Mulig den må styres idet vi i noen regninger også vil ha sumLinjen.....
 
@@ -500,6 +503,10 @@ Namespace OPUS.Helfo
                                     ' share becomes the full fee.
                                     If RefType14 = OpusNRefType14.TUFKjort Then
 
+                                        If i > UBound(sTekst) Then
+                                            ReDim Preserve sTekst(CInt(i))
+                                            ReDim Preserve sTekst2(CInt(i))
+                                        End If
                                         If DirekteOppgjør = True Then
                                             sTekst(i) = BNum(rs("FKHon").Value)
                                             _tmpArr(5) = BNum(rs("FKHon").Value)
@@ -814,6 +821,7 @@ Namespace OPUS.Helfo
                             rs.MoveNext()
                         Loop
 
+                        LukkRecordset(rs)
                         rs = Nothing
                         RefType14 = RefType14Oppgj
 
@@ -993,6 +1001,10 @@ Namespace OPUS.Helfo
                 BehandlerKrav = Nothing
 
 
+            Finally
+                LukkRecordset(rs)
+                LukkRecordset(RSPas)
+                LukkRecordset(RsP)
             End Try
 
 
