@@ -115,10 +115,14 @@ Public Class rpt_HenvEpiSE
     Dim aTyp As String
     Dim i As Integer
 
-    ' Expects a MainActor row for the receiver's org number. Rows(0) is read without a count
-    ' check.
+    ' Looks up the MainActor row for the receiver's org number. Without a row, the enterprise
+    ' address is used.
     ds = ExecuteWithValue("SELECT ActorType FROM MainActor WHERE OrgNo = ", remInfo.ReciverInstNumber)
-    aTyp = ds.Tables(0).Rows(0)(0).ToString
+    If ds.Tables(0).Rows.Count > 0 Then
+      aTyp = ds.Tables(0).Rows(0)(0).ToString
+    Else
+      aTyp = "0"
+    End If
 
     ' For actor types -12 and -11 with a department type id, the address is taken from the
     ' department instead of the enterprise.
@@ -179,7 +183,11 @@ Public Class rpt_HenvEpiSE
 
     'Afsender
     ds = ExecuteWithValue("SELECT ActorType FROM MainActor WHERE OrgNo = ", remInfo.InstNumber)
-    aTyp = ds.Tables(0).Rows(0)(0).ToString
+    If ds.Tables(0).Rows.Count > 0 Then
+      aTyp = ds.Tables(0).Rows(0)(0).ToString
+    Else
+      aTyp = "0"
+    End If
     If aTyp = -12 Or aTyp = -11 Then
       If Not String.IsNullOrEmpty(remInfo.DepartmentTypeId) Then
         Dim [ctype] As String = remInfo.DepartmentTypeId
@@ -237,30 +245,30 @@ Public Class rpt_HenvEpiSE
     MedList = New ArrayList
     ' Each section that is present becomes one row, and the group header repeats its heading. The
     ' "CAVE" text must match GroupHeader1_Format exactly for the warning to print in red.
-    If Not IsNothing(xDoc.Root.Element("Diagnoses")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Diagnoser", xDoc.Root.Element("Diagnoses")))
+    If Not IsNothing(xDoc.Root.Element(ns + "Diagnoses")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Diagnoser", xDoc.Root.Element(ns + "Diagnoses")))
     End If
-    If Not IsNothing(xDoc.Root.Element("Cave")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "CAVE", xDoc.Root.Element("Cave")))
+    If Not IsNothing(xDoc.Root.Element(ns + "Cave")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "CAVE", xDoc.Root.Element(ns + "Cave")))
     End If
-    If Not IsNothing(xDoc.Root.Element("CurrentProblem")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Orsak till remittering", xDoc.Root.Element("CurrentProblem")))
+    If Not IsNothing(xDoc.Root.Element(ns + "CurrentProblem")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Orsak till remittering", xDoc.Root.Element(ns + "CurrentProblem")))
     End If
-    If Not IsNothing(xDoc.Root.Element("PreferredTreatment")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Svar", xDoc.Root.Element("PreferredTreatment")))
+    If Not IsNothing(xDoc.Root.Element(ns + "PreferredTreatment")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Svar", xDoc.Root.Element(ns + "PreferredTreatment")))
     End If
 
-    If Not IsNothing(xDoc.Root.Element("Medications")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Medicin", xDoc.Root.Element("Medications")))
+    If Not IsNothing(xDoc.Root.Element(ns + "Medications")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Medicin", xDoc.Root.Element(ns + "Medications")))
     End If
-    If Not IsNothing(xDoc.Root.Element("Findings")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Anamnes och status", xDoc.Root.Element("Findings")))
+    If Not IsNothing(xDoc.Root.Element(ns + "Findings")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Anamnes och status", xDoc.Root.Element(ns + "Findings")))
     End If
-    If Not IsNothing(xDoc.Root.Element("PreviousDisease")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Tidigare sjukdomar", xDoc.Root.Element("PreviousDisease")))
+    If Not IsNothing(xDoc.Root.Element(ns + "PreviousDisease")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Tidigare sjukdomar", xDoc.Root.Element(ns + "PreviousDisease")))
     End If
-    If Not IsNothing(xDoc.Root.Element("OtherInformation")) Then
-      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Övrigt", xDoc.Root.Element("OtherInformation")))
+    If Not IsNothing(xDoc.Root.Element(ns + "OtherInformation")) Then
+      dt.Rows.Add(CreateRowToAdd(dt.NewRow, "Övrigt", xDoc.Root.Element(ns + "OtherInformation")))
     End If
 
     Dim dv As DataView = dt.DefaultView
@@ -301,14 +309,14 @@ Public Class rpt_HenvEpiSE
   Private Function CreateRowToAdd(ByVal newRow As DataRow, ByVal heading As String, ByVal element As XElement) As DataRow
     Dim s As String = ""
     newRow.Item("Heading") = heading
-    If element.Name = "Medications" Or element.Name = "Diagnoses" Then
+    If element.Name.LocalName = "Medications" Or element.Name.LocalName = "Diagnoses" Then
       For Each tmpElement As XElement In element.Elements
         If s <> "" Then
           s &= System.Environment.NewLine
         End If
         For Each tmpElement2 As XElement In tmpElement.Elements
-          If tmpElement2.Name <> "Name" And tmpElement2.Value <> "" Then
-            If tmpElement2.Name = "Unit" Then
+          If tmpElement2.Name.LocalName <> "Name" And tmpElement2.Value <> "" Then
+            If tmpElement2.Name.LocalName = "Unit" Then
               s &= " "
             Else
               s &= ", "
