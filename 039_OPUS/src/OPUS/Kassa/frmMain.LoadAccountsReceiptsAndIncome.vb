@@ -168,7 +168,7 @@ Partial Friend Class frmMain
         ' Stored only after every row has been read; the error path skips this, so a failed load
         ' never replaces the last completed query.
         sSenasteSql = strSQL
-        sUrval = "Konto - " & Str(iKontoNr)
+        sUrval = "Konto - " & Str(modUpdate._iKontoNr)
 
         Exit Sub
 
@@ -292,6 +292,7 @@ LaddaKontoError:
 
 LaddaKvittoError:
         ProgressBar1.Visible = False
+        dgvJournal.Visible = True
         Me.Cursor = Cursors.Default
         MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), Evlevan.LoadResString(917))
         If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
@@ -439,7 +440,7 @@ LaddaKvittoError:
         oRs = Nothing
 
         sSenasteSql = strSQL
-        sUrval = "Kvitto - " & Str(iKvittoNr)
+        sUrval = "Intäkter"
 
         Exit Sub
 
