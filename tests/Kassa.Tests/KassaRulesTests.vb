@@ -98,6 +98,22 @@ Public Class KassaRulesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub A_booking_whose_connection_cannot_open_shows_the_error_and_is_not_saved()
+        ' No server: the booking's own connection cannot open, so no transaction was begun to roll back.
+        Dim opus = ConnOpus
+        ConnOpus = New ADODB.Connection With {.ConnectionString = "Provider=SQLOLEDB;Data Source=127.0.0.1,1;Initial Catalog=OPUS;User ID=opus;Password=a;Connect Timeout=1"}
+        Dim shown As New List(Of String)
+        Try
+            Using closer = MessageBoxCloser(shown)
+                Assert.False(LagreChange("Växel", "100"))
+            End Using
+        Finally
+            ConnOpus = opus
+        End Try
+        Assert.Single(shown)
+    End Sub
+
     ' Closes each message box that a step shows, keeping its text.
     Private Shared Function MessageBoxCloser(ByVal shown As List(Of String)) As System.Windows.Forms.Timer
         Dim closer As New System.Windows.Forms.Timer With {.Interval = 300}
