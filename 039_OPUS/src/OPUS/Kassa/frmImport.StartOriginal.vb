@@ -467,6 +467,9 @@ Partial Friend Class frmImport
                         If vBeloppFak <> 0 And lAccount_InternNo <> 0 Then
                             Evlevan.ConnTemp.Execute(s)
                         End If
+                    Else
+                        a.Close()
+                        a = Nothing
                     End If
 
 
@@ -510,6 +513,9 @@ Partial Friend Class frmImport
                         If vFK_Andel <> 0 And lAccount_InternNo <> 0 Then
                             Evlevan.ConnTemp.Execute(s)
                         End If
+                    Else
+                        a.Close()
+                        a = Nothing
                     End If
 
                 End If
@@ -556,6 +562,9 @@ Partial Friend Class frmImport
                     If vBeloppKvitt <> 0 And lAccount_InternNo <> 0 Then
                         Evlevan.ConnTemp.Execute(s)
                     End If
+                Else
+                    a.Close()
+                    a = Nothing
                 End If
 
 
@@ -599,6 +608,9 @@ Partial Friend Class frmImport
 
 
                             Evlevan.ConnTemp.Execute(s)
+                        Else
+                            a.Close()
+                            a = Nothing
                         End If
                     End If
                 End If
@@ -641,6 +653,9 @@ Partial Friend Class frmImport
                     If vFinAvg_Andel <> 0 And lAccount_InternNo <> 0 Then
                         Evlevan.ConnTemp.Execute(s)
                     End If
+                Else
+                    a.Close()
+                    a = Nothing
                 End If
 
 
@@ -684,6 +699,9 @@ Partial Friend Class frmImport
                             s = s & Source.Fields("KvittoNr").Value & "')"
 
                             Evlevan.ConnTemp.Execute(s)
+                        Else
+                            a.Close()
+                            a = Nothing
                         End If
                     End If
                 End If
@@ -794,6 +812,9 @@ Partial Friend Class frmImport
 
                         End If
 
+                    Else
+                        a.Close()
+                        a = Nothing
                     End If
                 End If
 
@@ -903,6 +924,9 @@ Partial Friend Class frmImport
 
                         End If
 
+                    Else
+                        a.Close()
+                        a = Nothing
                     End If
                 End If
 
