@@ -469,7 +469,7 @@ Namespace OPUS.Helfo
                                                 Beh(6) = Math.Round(CDec(BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2)) ' FrikortTilfelle
                                             Else
                                                 If Beh(5) < BNum(tempRS("RefHon").Value) Then
-                                                    Beh(5) = BNum(tempRS("FKHon1").Value)
+                                                    Beh(6) = BNum(tempRS("FKHon1").Value)
                                                 Else
                                                     Beh(6) = BNum(tempRS("RefHon").Value) * BNum(Beh(8))
                                                 End If
