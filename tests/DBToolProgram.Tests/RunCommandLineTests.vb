@@ -52,4 +52,38 @@ Public Class RunCommandLineTests
         End Try
     End Sub
 
+    ' Two form rules that need no server: the backup dialog loads a task's stored end time, and the
+    ' login hands the typed SQL password on as typed.
+    Private Shared Function FormControl(ByVal form As Object, ByVal name As String) As Object
+        Return form.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form, Nothing)
+    End Function
+
+    <Fact>
+    Public Sub ConfigureBackupKeepsStoredEndTime()
+        Dim trigger As New OPUS.Data.DBTool.ScheduledTaskTrigger(Nothing)
+        trigger.StartTime = 700
+        trigger.EndTime = 1830
+        Dim task As New OPUS.Data.DBTool.ScheduledTask(Nothing, trigger)
+        Using form As New frmConfigureBackup(New OPUS.General.LoginInfo(), task)
+            GetType(frmConfigureBackup).GetMethod("Initialize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, Nothing)
+
+            Assert.True(FormControl(form, "chkUseEndTime").Checked)
+            Dim endTime As DateTime = FormControl(form, "dtpEndTime").Value
+            Assert.Equal(New TimeSpan(18, 30, 0), endTime.TimeOfDay)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LoginKeepsSpacesOfSqlPassword()
+        NewConnection()
+        If DatabaseTool.App Is Nothing Then DatabaseTool.App = New OpusApp()
+        Using form As New frmLogin(New OPUS.General.LoginInfo(), False)
+            FormControl(form, "optSqlLogin").Checked = True
+            FormControl(form, "txtPassword").Text = " secret "
+            GetType(frmLogin).GetMethod("SetOpusGlobal", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, Nothing)
+
+            Assert.Equal(" secret ", DatabaseTool.g_connection.LoginInfo.DbPassword)
+        End Using
+    End Sub
+
 End Class
