@@ -563,6 +563,7 @@ Partial Public Class cls_HELFO
                             End If
 
                         ElseIf HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort Then
+                            If ii > UBound(Bruker) Then ReDim Preserve Bruker(CInt(ii)), TvrRefusjon(CInt(ii))
                             If Direkteoppgjor Then
                                 ' TUFKjort lines put the whole fee on the user and claim no
                                 ' refund.
