@@ -554,6 +554,7 @@ Partial Public Class cls_HELFO
                                     ' for direct settlement and from FKHon1 otherwise.
                                     Case OpusNRefType15.TUFKjort
 
+                                        If i > UBound(sHonorar) Then ReDim Preserve sHonorar(CInt(i)), sRefusjon(CInt(i))
                                         If DirekteOppgjor Then
                                             sHonorar(i) = BNum(rsTmp20.Fields("FKHon").Value)
                                             MyArray(5) = BNum(rsTmp20.Fields("FKHon").Value)
