@@ -579,12 +579,12 @@ Namespace OPUS.Helfo
                                         Else
 
                                             ' Without direct settlement, Ref50 halves RefHon times
-                                            ' count. A fee below RefHon is replaced by FKHon1 and
-                                            ' no refund is set.
+                                            ' count. A fee below RefHon gives FKHon1 as the
+                                            ' refund.
                                             If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 _tmpArr(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(_tmpArr(8)) / 2))
                                             ElseIf CDbl(_tmpArr(5)) < BNum(rs("RefHon").Value) Then
-                                                _tmpArr(5) = BNum(rs("FKHon1").Value)
+                                                _tmpArr(6) = BNum(rs("FKHon1").Value)
                                             Else
                                                 _tmpArr(6) = BNum(rs("RefHon").Value) * BNum(_tmpArr(8))
                                             End If
