@@ -541,9 +541,8 @@ Partial Public Class cls_HELFO
                                             Else
                                                 If BNum(MyArray(5)) < BNum(rsTmp20.Fields("RefHon").Value) Then
                                                     ' Without direct settlement and when the fee is
-                                                    ' below RefHon, the fee is replaced by FKHon1 and no
-                                                    ' refund is set on this path.
-                                                    MyArray(5) = BNum(rsTmp20.Fields("FKHon1").Value)
+                                                    ' below RefHon, the refund is FKHon1.
+                                                    MyArray(6) = BNum(rsTmp20.Fields("FKHon1").Value)
                                                 Else
                                                     MyArray(6) = BNum(rsTmp20.Fields("RefHon").Value) * BNum(MyArray(8))
                                                 End If
