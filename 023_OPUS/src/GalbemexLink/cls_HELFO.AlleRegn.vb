@@ -396,9 +396,11 @@ Partial Public Class cls_HELFO
                 Loop
                 ProgressFrm.Close()
             Else
-                ' Even with no vouchers, the method goes on below and still builds, saves or sends
-                ' the header and an empty body.
+                ' With no vouchers, nothing is recorded, saved or sent.
                 UserMessage.ShowWarning("Fant ikke bilag til samleregning")
+                rs.Close()
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
             ' State is nonzero while the recordset is open, so Close is only called on an open
             ' recordset.
