@@ -417,9 +417,10 @@ Partial Public Class cls_HELFO
             Case OpusNRefusion.Ref50 : Return 50.0
             Case OpusNRefusion.Ref60 : Return 60.0
             Case OpusNRefusion.Ref75 : Return 75.0
+            Case OpusNRefusion.Ref80 : Return 80.0
             Case OpusNRefusion.Ref90 : Return 90.0
             Case OpusNRefusion.Ref100 : Return 100.0
-            ' Ref80 and the four Min members are not listed, so they return 0.0 here.
+            ' The four Min members are not listed, so they return 0.0 here.
             Case Else : Return 0.0
         End Select
     End Function
