@@ -301,7 +301,7 @@ Partial Public Class cls_HELFO
         If Not rs.EOF Then
             GetBehFormTekstFraKode = rs.Fields("Tekst").Value
         Else
-            GetBehFormTekstFraKode = 0
+            GetBehFormTekstFraKode = ""
         End If
         rs.Close()
     End Function
