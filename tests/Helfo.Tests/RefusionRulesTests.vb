@@ -25,6 +25,14 @@ Public Class RefusionRulesTests
     End Sub
 
     <Fact>
+    Public Sub Refund_code_80_gives_80_percent()
+        ' The percentage needs no connection; the constructor reads the settings, so the object is made without it.
+        Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(cls_HELFO)), cls_HELFO)
+
+        Assert.Equal(80.0, helfo.SettRefProsent(cls_HELFO.OpusNRefusion.Ref80))
+    End Sub
+
+    <Fact>
     Public Sub Receipt_errors_of_one_settlement_keep_only_those_naming_a_bill()
         Dim xml = "<AppRec><Status V=""2""/>" &
                   "<Error V=""X99"" DN=""Feil i regning"" OT=""17"" S=""2.16.578.1.12.4.1.1.8221""/>" &
