@@ -497,10 +497,8 @@ Namespace OPUS.Helfo
                                             If rsPat.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 sTakstManuell(6) = CStr(Math.Round(CDec(BNum(rsPat.Fields("RefHon").Value) * BNum(sTakstManuell(8)) / 2)))
                                             Else
-                                                ' When the fee is below RefHon, the fee is replaced
-                                                ' by FKHon1 and the refund slot is not set here.
                                                 If CDbl(sTakstManuell(5)) < BNum(rsPat.Fields("RefHon").Value) Then
-                                                    sTakstManuell(5) = CStr(BNum(rsPat.Fields("FKHon1").Value))
+                                                    sTakstManuell(6) = CStr(BNum(rsPat.Fields("FKHon1").Value))
                                                 Else
                                                     sTakstManuell(6) = CStr(BNum(rsPat.Fields("RefHon").Value) * BNum(sTakstManuell(8)))
                                                 End If
