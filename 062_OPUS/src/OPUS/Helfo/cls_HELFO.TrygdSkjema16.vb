@@ -491,7 +491,7 @@ Partial Public Class cls_HELFO
                                             Takst(6) = Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2))
                                         Else
                                             If Takst(5) < BNum(rs.Fields("RefHon").Value) Then
-                                                Takst(5) = BNum(rs.Fields("FKHon1").Value)
+                                                Takst(6) = BNum(rs.Fields("FKHon1").Value)
 
                                             Else
                                                 Takst(6) = BNum(rs.Fields("RefHon").Value) * BNum(Takst(8))
