@@ -543,10 +543,8 @@ Partial Public Class cls_HELFO
                                 If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2))
                                 Else
-                                    ' When the fee is below RefHon, the fee is replaced by FKHon1
-                                    ' and the refund is left unset for this line.
                                     If djrRow(5) < BNum(rcJR.Fields("RefHon").Value) Then
-                                        djrRow(5) = BNum(rcJR.Fields("FKHon1").Value)
+                                        djrRow(6) = BNum(rcJR.Fields("FKHon1").Value)
                                     Else
                                         djrRow(6) = BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8))
                                     End If
