@@ -470,12 +470,10 @@ Partial Public Class cls_HELFO
                                             End If
                                         End If
                                     Else
-                                        ' In this branch, when the fee is below RefHon the fee is
-                                        ' switched to FKHon1 and slot 6 is left unset.
                                         If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)))
                                         ElseIf CDbl(BehTakst(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                            BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
+                                            BehTakst(6) = CStr(BNum(rs.Fields("FKHon1").Value))
                                         Else
                                             BehTakst(6) = CStr(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)))
                                         End If
