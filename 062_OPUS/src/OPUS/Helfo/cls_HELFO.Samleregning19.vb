@@ -69,6 +69,7 @@ Partial Public Class cls_HELFO
                     QLinje.Close()
                 Else
                     FraDate = VB.Format(QBID!Dato, "mmyy")
+                    QLinje.Close()
                 End If
             Else
                 ' With no Kode 22000 row, the IDs come from pubWID and pubCID and the period from
@@ -77,6 +78,7 @@ Partial Public Class cls_HELFO
                 RID = pubCID
                 FraDate = VB.Format(DateTime.Today, "mmyy")
             End If
+            QBID.Close()
 
             Dim A16 As Double
             Dim A17 As Double
@@ -315,6 +317,7 @@ Partial Public Class cls_HELFO
 
                 RQ.MoveNext()
             End While
+            RQ.Close()
             RQ = Nothing
 
             Dim InvoiceNo As String = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
