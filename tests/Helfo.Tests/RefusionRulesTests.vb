@@ -45,4 +45,19 @@ Public Class RefusionRulesTests
         Assert.Equal(New String() {"Feil i regning", "17", "2.16.578.1.12.4.1.1.8221", "X99"}, DirectCast(forSettlement(0), String()))
         Assert.Equal(2, all.Count)
     End Sub
+
+    <Fact>
+    Public Sub Referral_medications_in_a_namespaced_message_print_one_per_line()
+        ' A Swedish referral (rpt_HenvEpiSE) whose root declares a default namespace, so its sections carry it.
+        Dim meds = XElement.Parse("<Medications xmlns=""urn:remiss""><Medication><Name>Ibuprofen</Name><Strength>400</Strength><Unit>mg</Unit></Medication>" &
+                                  "<Medication><Name>Paracetamol</Name><Strength>500</Strength><Unit>mg</Unit></Medication></Medications>")
+        Dim rpt = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(rpt_HenvEpiSE)), rpt_HenvEpiSE)
+        Dim table As New DataTable
+        table.Columns.Add("Heading", GetType(String))
+        table.Columns.Add("Tekst", GetType(String))
+
+        Dim row = CType(GetType(rpt_HenvEpiSE).GetMethod("CreateRowToAdd", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rpt, New Object() {table.NewRow, "Medicin", meds}), DataRow)
+
+        Assert.Equal("Ibuprofen, 400 mg" & Environment.NewLine & "Paracetamol, 500 mg", row("Tekst"))
+    End Sub
 End Class
