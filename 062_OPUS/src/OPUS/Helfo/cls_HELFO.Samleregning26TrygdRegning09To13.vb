@@ -81,8 +81,8 @@ Namespace OPUS.Helfo
 
 			Debug.Print(Now.ToLongTimeString & " SkrivNoSamleregning Starter")
 
-			' Any runtime error is shown and cleared, and the function exits without setting its result, so
-			' the caller then gets Nothing, not the handler it passed in.
+			' Any runtime error is shown and cleared, and the function exits returning the handler it was
+			' passed.
 			On Error GoTo PROC_ERR
 
 			' When FaktID is zero or negative nothing is read, and the claim is still created with
@@ -120,6 +120,7 @@ Namespace OPUS.Helfo
 						rs2.Close() : rs2 = Nothing
 					Else
 						UtskrDato = Format((Rs("Dato").Value), "mmyy")
+						rs2.Close() : rs2 = Nothing
 
 					End If
 				Else
@@ -133,6 +134,7 @@ Namespace OPUS.Helfo
 
 				End If
 
+				Rs.Close()
 				Rs = New ADODB.Recordset
 				' The header line is excluded by Kode. Journal.* supplies the ID and Hon fields
 				' read below.
@@ -321,7 +323,7 @@ Namespace OPUS.Helfo
 
 
 				End While
-				Rs = Nothing
+				Rs.Close() : Rs = Nothing
 
 				Dim IgangsettingsKonto As String
 				IgangsettingsKonto = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -346,6 +348,7 @@ PROC_EXIT:
 PROC_ERR:
 			UserMessage.ShowError(Err.Description)
 			Err.Clear()
+			SkrivNoSamleregning26 = BehandlerKrav
 			GoTo PROC_EXIT
 
 		End Function
@@ -398,6 +401,7 @@ PROC_ERR:
 					' handle a Nothing result.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
 						BehandlerKrav = Nothing
+						Rs.Close()
 						Return Nothing
 					End If
 
@@ -414,7 +418,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -422,6 +426,7 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			LukkRecordset(Rs)
 			Resume PROC_EXIT
 
 		End Function
@@ -466,6 +471,7 @@ PROC_ERR:
 					' Regningtype 0 returns Nothing, unlike the not-found paths.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
 						BehandlerKrav = Nothing
+						Rs.Close()
 						Return Nothing
 					End If
 
@@ -480,7 +486,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -488,6 +494,7 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			LukkRecordset(Rs)
 			Resume PROC_EXIT
 
 		End Function
@@ -532,6 +539,7 @@ PROC_ERR:
 					' Regningtype 0 returns Nothing, unlike the not-found paths.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
 						BehandlerKrav = Nothing
+						Rs.Close()
 						Return Nothing
 					End If
 
@@ -546,7 +554,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -554,6 +562,7 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			LukkRecordset(Rs)
 			Resume PROC_EXIT
 
 		End Function
@@ -598,6 +607,7 @@ PROC_ERR:
 					' Regningtype 0 returns Nothing, unlike the not-found paths.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
 						BehandlerKrav = Nothing
+						Rs.Close()
 						Return Nothing
 					End If
 
@@ -612,7 +622,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -620,6 +630,7 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			LukkRecordset(Rs)
 			Resume PROC_EXIT
 
 		End Function
