@@ -356,7 +356,7 @@ PROC_ERR:
 		''' <summary>
 		''' Resolves journal line jrID to its settlement (TVRID), then hands the settlement's claim
 		''' line to SkrivNoTrygdSkjema09. It returns the handler unchanged when something is not
-		''' found, and Nothing when Regningtype is 0 or an error occurs.
+		''' found, when Regningtype is 0 or when an error occurs.
 		''' </summary>
 		Public Function SkrivNoTrygdRegning09(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As cls_HELFO.OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -397,12 +397,10 @@ PROC_ERR:
 				' shown.
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths, so callers must
-					' handle a Nothing result.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
 						Rs.Close()
-						Return Nothing
+						Return BehandlerKrav
 					End If
 
 					' A stored KredittGuid makes the last argument True, which selects the credit
@@ -426,7 +424,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
 			LukkRecordset(Rs)
+			SkrivNoTrygdRegning09 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -468,11 +468,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
 						Rs.Close()
-						Return Nothing
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -494,7 +493,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
 			LukkRecordset(Rs)
+			SkrivNoTrygdRegning11 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -536,11 +537,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
 						Rs.Close()
-						Return Nothing
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -562,7 +562,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
 			LukkRecordset(Rs)
+			SkrivNoTrygdRegning12 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -604,11 +606,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
 						Rs.Close()
-						Return Nothing
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -630,7 +631,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
 			LukkRecordset(Rs)
+			SkrivNoTrygdRegning13 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
