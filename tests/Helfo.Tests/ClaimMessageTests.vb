@@ -92,4 +92,43 @@ Public Class ClaimMessageTests
         Assert.Null(result)
         Assert.Contains("connection", Assert.Single(shown))
     End Sub
+    <Fact>
+    Public Sub Bill_of_2014_that_fails_keeps_the_collected_claim()
+        ' 062's bill writer on a database it cannot reach: the user is shown the error, and the claim passed in comes back.
+        Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Helfo.cls_HELFO)), OPUS.Helfo.cls_HELFO)
+        Dim cBK As New BehandlerKravHandler
+        Dim result As BehandlerKravHandler = Nothing
+        Dim shown = CloseMessages(Sub() result = helfo.SkrivNoTrygdRegning14(cBK, 17, False, OPUS.Helfo.cls_HELFO.OpusNInsuranceSystem.IS2014))
+
+        Assert.Same(cBK, result)
+        Assert.Single(shown)
+    End Sub
+
+    <Fact>
+    Public Sub Collective_claim_of_2026_in_062_that_fails_keeps_the_claim()
+        ' 062's collective claim writer on a database it cannot reach: the user is shown the error, and the claim passed in comes back.
+        Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.Helfo.cls_HELFO)), OPUS.Helfo.cls_HELFO)
+        Dim cBK As New BehandlerKravHandler
+        Dim result As BehandlerKravHandler = Nothing
+        Dim shown = CloseMessages(Sub() result = helfo.SkrivNoSamleregning26(cBK, 17, OPUS.Helfo.cls_HELFO.OpusNInsuranceSystem.IS2026, False))
+
+        Assert.Same(cBK, result)
+        Assert.Single(shown)
+    End Sub
+
+    ' Runs the call while closing each message box it shows; gives back the texts shown.
+    Private Shared Function CloseMessages(ByVal run As Action) As List(Of String)
+        Dim shown As New List(Of String)
+        Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            If text IsNot Nothing Then shown.Add(CStr(text.GetValue(f))) : f.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            run()
+        End Using
+        Return shown
+    End Function
 End Class
