@@ -47,9 +47,8 @@ Namespace OPUS.Helfo
                 ' If no claim entry exists, nothing is shown and BehandlerKrav goes back
                 ' unchanged.
                 If jrID > 0 Then
-                    ' Bill type 0 gets no claim. The return value is not assigned on this path, so
-                    ' callers receive Nothing.
-                    If CInt(rsTmp.Fields("Regningtype").Value) = 0 Then Exit Function
+                    ' Bill type 0 gets no claim, and BehandlerKrav goes back unchanged.
+                    If CInt(rsTmp.Fields("Regningtype").Value) = 0 Then rsTmp.Close() : Return BehandlerKrav
                     ' A non-null KredittGuid means the settlement is credited, so the claim is
                     ' built as a credit note.
                     If Not IsDBNull(rsTmp.Fields("KredittGuid").Value) Then
@@ -61,11 +60,15 @@ Namespace OPUS.Helfo
             Else
                 UserMessage.ShowError("Fant ikke tilhørende regning")
             End If
+            rsTmp.Close()
             rsTmp = Nothing
             SkrivNoTrygdRegning25 = BehandlerKrav
             Exit Function
-' Any runtime error ends here silently, and Nothing is returned.
+' Any runtime error is shown here, and BehandlerKrav goes back.
 errHandler:
+            UserMessage.ShowError(Err.Description)
+            LukkRecordset(rsTmp)
+            SkrivNoTrygdRegning25 = BehandlerKrav
         End Function
 
 
@@ -88,7 +91,7 @@ errHandler:
                 sSQL = "SELECT ID FROM Journal WHERE Kode IN (32000, 32001,22400) AND TVRID = " & TvrID & " AND PID <> " & FinnTVRPID(-32000)
                 jrID = BNum(sqlGetNumber(sSQL, True, Nothing))
                 If jrID > 0 Then
-                    If CInt(rsTmp.Fields("Regningtype").Value) = 0 Then Exit Function
+                    If CInt(rsTmp.Fields("Regningtype").Value) = 0 Then rsTmp.Close() : Return BehandlerKrav
                     If Not IsDBNull(rsTmp.Fields("KredittGuid").Value) Then
                         BehandlerKrav = SkrivNoTrygdSkjema26(BehandlerKrav, jrID, PrintRpt, InsuranceSystem, bForce, True)
                     Else
@@ -98,10 +101,14 @@ errHandler:
             Else
                 UserMessage.ShowError("Fant ikke tilhørende regning")
             End If
+            rsTmp.Close()
             rsTmp = Nothing
             SkrivNoTrygdRegning26 = BehandlerKrav
             Exit Function
 errHandler:
+            UserMessage.ShowError(Err.Description)
+            LukkRecordset(rsTmp)
+            SkrivNoTrygdRegning26 = BehandlerKrav
         End Function
 
     End Class
