@@ -246,17 +246,18 @@ Partial Public Class cls_HELFO
         BehandlerKrav.AddKrav(SamlegAnt26, Koder26, "NOK")
 
         Return BehandlerKrav
-' Any runtime error lands here and is cleared, and execution reaches End Function without a
-' Return, so the caller gets Nothing instead of the handler.
+' Any runtime error lands here, is shown and cleared, and the caller gets the handler it passed
+' in.
 ErrorHandler:
         UserMessage.ShowError(Err.Description)
         Err.Clear()
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
     ''' Finds the bill behind journal entry jrID and passes its claim journal row to
     ''' SkrivNoTrygdSkjema09. It returns the handler unchanged when no bill or claim row is found,
-    ''' and Nothing when Regningtype is 0 or an error occurs.
+    ''' when Regningtype is 0 or when an error occurs.
     ''' </summary>
     Public Function SkrivNoTrygdRegning09(BehandlerKrav As BehandlerKravHandler, jrID As Int32, PrintRpt As Boolean, InsuranceSystem As OpusNInsuranceSystem, Optional bForce As Boolean = False) As BehandlerKravHandler
         On Error GoTo ErrorHandler
@@ -283,11 +284,11 @@ ErrorHandler:
             jrID = BNum(sqlGetNumber(SQ, True, Nothing))
             ' No qualifying row returns the handler unchanged without a message.
             If jrID > 0 Then
-                ' Regningtype 0 returns Nothing, so callers must handle a Nothing result. A null
-                ' Regningtype makes CInt fail, and the error path also returns Nothing.
+                ' Regningtype 0 returns the handler unchanged. A null Regningtype makes CInt fail,
+                ' and the error path shows the error and also returns the handler.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
                     rs.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 Else
                     ' Whether KredittGuid holds a value becomes the last argument, marking a
                     ' credit reference for the form.
@@ -306,7 +307,9 @@ ErrorHandler:
 
         Return BehandlerKrav
 ErrorHandler:
-        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -332,10 +335,11 @@ ErrorHandler:
             SQ = "SELECT ID FROM Journal WHERE Kode IN (32000, 32001,22400) AND TVRID = " & TVRID & " AND PID <> " & FinnTVRPID(-32000)
             jrID = BNum(sqlGetNumber(SQ, True, Nothing))
             If jrID > 0 Then
-                ' Regningtype 0 returns Nothing, as does a null value through the error path.
+                ' Regningtype 0 returns the handler unchanged, as does a null value through the
+                ' error path.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
                     rs.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 Else
                     ' A non-null KredittGuid is passed as True, marking a credit reference.
                     If IsDBNull(rs.Fields("KredittGuid").Value) = False Then
@@ -353,7 +357,9 @@ ErrorHandler:
 
         Return BehandlerKrav
 ErrorHandler:
-        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
     ''' <summary>
@@ -379,10 +385,11 @@ ErrorHandler:
             SQ = "SELECT ID FROM Journal WHERE Kode IN (32000, 32001,22400) AND TVRID = " & TVRID & " AND PID <> " & FinnTVRPID(-32000)
             jrID = BNum(sqlGetNumber(SQ, True, Nothing))
             If jrID > 0 Then
-                ' Regningtype 0 returns Nothing, as does a null value through the error path.
+                ' Regningtype 0 returns the handler unchanged, as does a null value through the
+                ' error path.
                 If CInt(rs.Fields("Regningtype").Value) = 0 Then
                     rs.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 Else
                     ' A non-null KredittGuid is passed as True, marking a credit reference.
                     If IsDBNull(rs.Fields("KredittGuid").Value) = False Then
@@ -400,7 +407,9 @@ ErrorHandler:
 
         Return BehandlerKrav
 ErrorHandler:
-        If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+        UserMessage.ShowError(Err.Description)
+        LukkRecordset(rs)
+        Return BehandlerKrav
     End Function
 
 End Class
