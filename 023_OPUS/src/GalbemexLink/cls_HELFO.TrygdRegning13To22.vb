@@ -11,8 +11,8 @@ Partial Public Class cls_HELFO
     ''' </summary>
     Public Function SkrivNoTrygdRegning13(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
-        ' Any runtime error jumps to ErrorHandler and the function returns Nothing, not the
-        ' BehandlerKrav passed in. Callers must check for Nothing.
+        ' Any runtime error jumps to ErrorHandler, which shows the error and returns the
+        ' BehandlerKrav passed in.
         On Error GoTo ErrorHandler
         Dim SQLStr As String
         Dim TVRID As Double  ' id i kassen
@@ -55,7 +55,7 @@ Partial Public Class cls_HELFO
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema13(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -73,16 +73,18 @@ Partial Public Class cls_HELFO
         ' was found.
         Return BehandlerKrav
 
-' After the recordset is closed, an error ends the function with its default return value,
-' Nothing.
+' After an error the user is shown it, the recordset is closed and the BehandlerKrav passed in
+' is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
     ''' <summary>
     ''' Same lookup as SkrivNoTrygdRegning13, for form 14. It returns BehandlerKrav on normal paths
-    ''' and Nothing after any runtime error.
+    ''' and after any runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning14(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -119,7 +121,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema14(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -133,15 +135,17 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 15. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 15. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning15(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -177,7 +181,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema15(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -191,15 +195,17 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 16. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 16. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning16(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -235,7 +241,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema16(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -249,16 +255,18 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 17. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 17. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning17(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -293,7 +301,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema17(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -307,16 +315,18 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 18. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 18. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning18(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -351,7 +361,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema18(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -365,16 +375,18 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 19. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 19. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning19(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -409,7 +421,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema19(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -423,15 +435,17 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 20. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 20. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning20(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -466,7 +480,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema20(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -480,16 +494,18 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 21. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 21. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning21(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -524,7 +540,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema21(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -538,16 +554,18 @@ ErrorHandler:
         tRS.Close()
         tRS = Nothing
         Return BehandlerKrav
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
 
     ''' <summary>
-    ''' Same lookup as SkrivNoTrygdRegning13, for form 22. It returns Nothing after any runtime
-    ''' error.
+    ''' Same lookup as SkrivNoTrygdRegning13, for form 22. It returns BehandlerKrav after any
+    ''' runtime error.
     ''' </summary>
     Public Function SkrivNoTrygdRegning22(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -581,7 +599,7 @@ ErrorHandler:
             If sID > 0 Then
                 If tRS.Fields("Regningtype").Value = 0 Then
                     tRS.Close()
-                    Return Nothing
+                    Return BehandlerKrav
                 ElseIf Not IsDBNull(tRS.Fields("KredittGuid").Value) Then
                     BehandlerKrav = SkrivNoTrygdSkjema22(BehandlerKrav, kredNr, PrintRpt, InsuranceSystem, bForce, True)
                 Else
@@ -597,9 +615,11 @@ ErrorHandler:
 
         Return BehandlerKrav
 
-' Falling to End Function after an error returns Nothing.
+' After an error the user is shown it and BehandlerKrav is returned.
 ErrorHandler:
+        UserMessage.ShowError(Err.Description)
         LukkRecordset(tRS)
+        Return BehandlerKrav
 
     End Function
 
