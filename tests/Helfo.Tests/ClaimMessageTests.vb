@@ -74,9 +74,10 @@ Public Class ClaimMessageTests
 
     <Fact>
     Public Sub Collective_claim_of_2026_that_fails_tells_the_user_why()
-        ' 023's claim writer on a database it cannot reach: the claim is lost (Nothing), and the user is shown the error.
+        ' 023's claim writer on a database it cannot reach: the claim passed in comes back, and the user is shown the error.
         Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.GalbemexLink.cls_HELFO)), OPUS.GalbemexLink.cls_HELFO)
         Dim shown As New List(Of String)
+        Dim cBK As New BehandlerKravHandler
         Dim result As BehandlerKravHandler
         Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -86,10 +87,10 @@ Public Class ClaimMessageTests
                                         Next
                                     End Sub
             closer.Start()
-            result = helfo.SkrivNoSamleregning26(New BehandlerKravHandler, 17, OPUS.GalbemexLink.cls_HELFO.OpusNInsuranceSystem.IS2026, False)
+            result = helfo.SkrivNoSamleregning26(cBK, 17, OPUS.GalbemexLink.cls_HELFO.OpusNInsuranceSystem.IS2026, False)
         End Using
 
-        Assert.Null(result)
+        Assert.Same(cBK, result)
         Assert.Contains("connection", Assert.Single(shown))
     End Sub
     <Fact>
