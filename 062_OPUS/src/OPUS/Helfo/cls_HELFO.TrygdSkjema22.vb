@@ -62,7 +62,11 @@ Partial Public Class cls_HELFO
         Dim pFodselsNRType As String
         Dim pBirthDate As Date
         Dim pSex As String
-        Dim pPatientRS As ADODB.Recordset
+        Dim pPatientRS As ADODB.Recordset = Nothing
+        Dim pRsTKassen As ADODB.Recordset = Nothing
+        Dim pRsTakster As ADODB.Recordset = Nothing
+        Dim tKasse As ADODB.Recordset = Nothing
+        Dim pRsKrav As ADODB.Recordset = Nothing
         Dim pTannLegeRS() As String
         Dim OrthoRec As Boolean = False
         Dim OrthoRefusion As OpusNRefusion
@@ -82,7 +86,7 @@ Partial Public Class cls_HELFO
 
         Try
             If jrID > 0 Then
-                Dim pRsTKassen As New ADODB.Recordset
+                pRsTKassen = New ADODB.Recordset
                 Dim pSQL As String = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato, Journal.BehDato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                 pRsTKassen.Open(pSQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not pRsTKassen.EOF Then
@@ -93,7 +97,7 @@ Partial Public Class cls_HELFO
                 End If
 
                 'get last claim date
-                Dim pRsTakster As New ADODB.Recordset
+                pRsTakster = New ADODB.Recordset
                 ' MAX always returns one row. It is NULL when the invoice has no dated rows, and
                 ' the date then falls back to Dato of this journal entry, not BehDato.
                 pSQL = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & pTKassenR23 & ")"
@@ -106,7 +110,7 @@ Partial Public Class cls_HELFO
                     End If
                 End If
 
-                Dim tKasse As New ADODB.Recordset
+                tKasse = New ADODB.Recordset
                 pSQL = "Select * From TKassen Where ID=" & pTKassenR23
                 tKasse.Open(pSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not tKasse.EOF Then
@@ -205,7 +209,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' Reads the same invoice row again, this time for the claim fields.
-                    Dim pRsKrav As New ADODB.Recordset
+                    pRsKrav = New ADODB.Recordset
                     pSQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     pRsKrav.Open(pSQL, Con, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                     If Not pRsKrav.EOF Then
@@ -281,6 +285,7 @@ Partial Public Class cls_HELFO
 
                     End If
 
+                    LukkRecordset(pRsKrav)
                     pRsKrav = New ADODB.Recordset
                     Dim dLinje As Long
 
@@ -421,7 +426,7 @@ Partial Public Class cls_HELFO
                                         If pPasFrikortDato = True Then
                                             If BNum(vData(5)) < BNum(pRsKrav.Fields("RefHon").Value) Then
                                                 If pRsKrav.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                    vData(6) = Decimal.Floor(BNum(pRsKrav.Fields("FKHon").Value * BNum(vData(8))))
+                                                    vData(6) = Decimal.Floor(BNum(pRsKrav.Fields("FKHon").Value) * BNum(vData(8)))
                                                 Else
                                                     vData(6) = BNum(pRsKrav.Fields("FKHon").Value) * BNum(vData(8))
                                                 End If
@@ -452,7 +457,7 @@ Partial Public Class cls_HELFO
                                             vData(6) = Decimal.Floor(BNum(pRsKrav.Fields("RefHon").Value) * BNum(vData(8)) / 2)
                                         Else
                                             If vData(5) < BNum(pRsKrav.Fields("RefHon").Value) Then
-                                                vData(5) = BNum(pRsKrav.Fields("FKHon1").Value)
+                                                vData(6) = BNum(pRsKrav.Fields("FKHon1").Value)
                                             Else
                                                 vData(6) = BNum(pRsKrav.Fields("RefHon").Value) * BNum(vData(8))
                                             End If
@@ -660,6 +665,7 @@ Partial Public Class cls_HELFO
                         dLinje = dLinje + 1
                         pRsKrav.MoveNext()
                     End While
+                    LukkRecordset(pRsKrav)
                     pRsKrav = Nothing
                     lRefTypeX = lRefTypeXOppgj
 
@@ -779,6 +785,12 @@ Partial Public Class cls_HELFO
         Catch ex As Exception
             ' Discards any partly built claim.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(pRsTKassen)
+            LukkRecordset(pRsTakster)
+            LukkRecordset(tKasse)
+            LukkRecordset(pPatientRS)
+            LukkRecordset(pRsKrav)
         End Try
 
         Return BehandlerKrav
