@@ -479,7 +479,7 @@ Partial Public Class cls_HELFO
                                                 RefTakster(6) = Math.Round(CDec(BNum(rsMstr.Fields("RefHon").Value) * BNum(RefTakster(8)) / 2))
                                             Else
                                                 If (RefTakster(5) < BNum(rsMstr.Fields("RefHon").Value)) Then
-                                                    RefTakster(5) = BNum(rsMstr.Fields("FKHon1").Value)
+                                                    RefTakster(6) = BNum(rsMstr.Fields("FKHon1").Value)
                                                 Else
                                                     RefTakster(6) = BNum(rsMstr.Fields("RefHon").Value) * BNum(RefTakster(8))
                                                 End If
