@@ -488,9 +488,7 @@ Partial Public Class cls_HELFO
                                             Else
                                                 'Skal man utbetale egen pasientandel?
                                                 If CDbl(behh_inp(5)) < BNum(JournalRS.Fields("RefHon").Value) Then
-                                                    ' The fee is replaced by FKHon1 here, and the
-                                                    ' insurer share is not set on this path.
-                                                    behh_inp(5) = BNum(JournalRS.Fields("FKHon1").Value)
+                                                    behh_inp(6) = BNum(JournalRS.Fields("FKHon1").Value)
                                                 Else
                                                     behh_inp(6) = BNum(JournalRS.Fields("RefHon").Value) * BNum(behh_inp(8))
                                                 End If
