@@ -499,7 +499,7 @@ Namespace OPUS.Helfo
                                             Else
                                                 If LineStringData(5) < BNum(sTbl("RefHon").Value) Then
                                                     ' Radverdier[5, X] = sTbl!FKHon1
-                                                    LineStringData(5) = BNum(sTbl("FKHon1").Value)
+                                                    LineStringData(6) = BNum(sTbl("FKHon1").Value)
                                                 Else
                                                     LineStringData(6) = BNum(sTbl("RefHon").Value) * BNum(LineStringData(8))
 
