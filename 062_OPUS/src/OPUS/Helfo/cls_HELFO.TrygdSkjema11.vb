@@ -353,7 +353,7 @@ Partial Public Class cls_HELFO
 
                         If bvType = OpusNRefType09.PerioB Then
 
-                            Select Case PeriSats(newIndex)
+                            Select Case takstArray(4)
                                 Case "1", "2", "3", "4"
                                     PeriRegn = True
                             End Select
@@ -439,7 +439,7 @@ Partial Public Class cls_HELFO
                                 OpusNRefType09.TannskadeA, OpusNRefType09.MEvne, OpusNRefType09.RøntgenLege
                                     If rJ.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         If bvType = OpusNRefType09.PerioB Then
-                                            Select Case PeriSats(newIndex)
+                                            Select Case takstArray(4)
                                                 Case "1", "2", "3", "4"
                                                     takstArray(7) = BNum(rJ.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rJ.Fields("FKHon2").Value)))
                                             End Select
@@ -560,7 +560,7 @@ Partial Public Class cls_HELFO
                                         If DirOpp Then
                                             takstArray(6) = BNum(rJ.Fields("FKHon2").Value) / 100 * 80
                                             If bvType = OpusNRefType09.PerioB Then
-                                                Select Case PeriSats(newIndex)
+                                                Select Case takstArray(4)
                                                     Case "1", "2", "3", "4"
                                                         takstArray(7) = BNum(rJ.Fields("FKHon2").Value) / 100 * 20
                                                 End Select
