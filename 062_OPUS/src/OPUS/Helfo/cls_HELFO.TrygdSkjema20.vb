@@ -348,11 +348,11 @@ Partial Public Class cls_HELFO
                             ' region.
                             If BNum(JournalRS.Fields("Tann").Value) > 0 Then
                                 GjeldendeRegionsArrayList = Flater(CShort(JournalRS.Fields("Tann").Value), CBool(JournalRS.Fields("FL1").Value), CBool(JournalRS.Fields("FL2").Value), CBool(JournalRS.Fields("FL3").Value), CBool(JournalRS.Fields("FL4").Value), CBool(JournalRS.Fields("FL5").Value), 0, 0)
-                                For i = 0 To GjeldendeRegionsArrayList.Count - 1
-                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(CInt(i)), String())
+                                For iTann As Integer = 0 To GjeldendeRegionsArrayList.Count - 1
+                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(iTann), String())
                                     If CDbl(RegionArr(0)) > 0 Then
                                         ReDim strTann(3)
-                                        strTann(0) = i
+                                        strTann(0) = iTann
                                         strTann(1) = RegionArr(0)
                                         strTann(2) = RegionArr(1)
                                         strTann(3) = RegionArr(2)
@@ -362,8 +362,8 @@ Partial Public Class cls_HELFO
                             ElseIf IsDBNull(JournalRS.Fields("Jaw").Value) = False AndAlso IsNumeric(JournalRS.Fields("Jaw").Value) Then
 
                                 GjeldendeRegionsArrayList = Region(CInt(JournalRS.Fields("Jaw").Value))
-                                For i = 0 To GjeldendeRegionsArrayList.Count - 1
-                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(CInt(i)), String())
+                                For iTann As Integer = 0 To GjeldendeRegionsArrayList.Count - 1
+                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(iTann), String())
                                     ' Only entries marked "J" are kept from the jaw regions.
                                     If RegionArr(2) = "J" Then
                                         ReDim strTann(3)
