@@ -327,11 +327,8 @@ Partial Public Class cls_HELFO
                         End If
                         If BNum(pRsKrav.Fields("Tann").Value) > 0 Then
                             aRegion = Flater(pRsKrav.Fields("Tann").Value, pRsKrav.Fields("FL1").Value, pRsKrav.Fields("FL2").Value, pRsKrav.Fields("FL3").Value, pRsKrav.Fields("FL4").Value, pRsKrav.Fields("FL5").Value, 0, 0)
-                            ' This loop reuses dLinje as its counter. On exit dLinje equals
-                            ' aRegion.Count, so the fee-line counter and the TUFKjort array index
-                            ' carry on from the tooth count, not from the row count.
-                            For dLinje = 0 To aRegion.Count - 1
-                                pTannInfo = aRegion(dLinje)
+                            For iTann As Integer = 0 To aRegion.Count - 1
+                                pTannInfo = aRegion(iTann)
 
                                 'OP.1197
                                 If pTannInfo(0) > 0 Then
@@ -339,7 +336,7 @@ Partial Public Class cls_HELFO
                                     ' The Dim above has only three slots, and aTann keeps
                                     ' references, so each tooth needs its own array.
                                     ReDim vVTann(3)
-                                    vVTann(0) = dLinje
+                                    vVTann(0) = iTann
                                     vVTann(1) = pTannInfo(0)
                                     vVTann(2) = pTannInfo(1)
                                     vVTann(3) = pTannInfo(2)
@@ -350,8 +347,8 @@ Partial Public Class cls_HELFO
                             If Not IsDBNull(pRsKrav.Fields("Jaw").Value) Then
                                 If IsNumeric(pRsKrav.Fields("Jaw").Value) Then
                                     aRegion = Region(pRsKrav.Fields("Jaw").Value)
-                                    For dLinje = 0 To aRegion.Count - 1
-                                        pTannID = aRegion(dLinje)
+                                    For iTann As Integer = 0 To aRegion.Count - 1
+                                        pTannID = aRegion(iTann)
                                         If pTannID(2) = "J" Then
                                             ReDim vVTann(3)
                                             vVTann(0) = 0
