@@ -291,31 +291,28 @@ Namespace OPUS.Helfo
                             If BNum(rs.Fields("Tann").Value) > 0 Then
                                 RegionBuffer = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
                                 Dim _cnt As Int64 = RegionBuffer.Count - 1
-                                ' This loop reuses i, which is also the fee line number written to
-                                ' Txt(0). When the loop ends, i equals RegionBuffer.Count, so the
-                                ' next fee line continues numbering from there plus one.
-                                i = 0
-                                Do While i <= _cnt
-                                    Dim SurfaceBuffer As String() = RegionBuffer(i)
+                                Dim iTann As Long = 0
+                                Do While iTann <= _cnt
+                                    Dim SurfaceBuffer As String() = RegionBuffer(iTann)
                                     If BNum(SurfaceBuffer(0)) > 0 Then
                                         ' ReDim creates a new array for each entry, because
                                         ' tann.Add keeps a reference to it.
                                         ReDim TAtext1(3)
-                                        TAtext1(0) = i
+                                        TAtext1(0) = iTann
                                         TAtext1(1) = SurfaceBuffer(0)
                                         TAtext1(2) = SurfaceBuffer(1)
                                         TAtext1(3) = SurfaceBuffer(2)
                                         tann.Add(TAtext1)
 
                                     End If
-                                    i += 1
+                                    iTann += 1
                                 Loop
                             ElseIf Not (IsDBNull(rs.Fields("Jaw").Value)) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                                 RegionBuffer = Region(CInt(rs.Fields("Jaw").Value))
                                 Dim _cnt As Int64 = RegionBuffer.Count - 1
-                                i = 0
-                                Do While i <= _cnt
-                                    Dim SurfaceBuffer As String() = RegionBuffer(i)
+                                Dim iTann As Long = 0
+                                Do While iTann <= _cnt
+                                    Dim SurfaceBuffer As String() = RegionBuffer(iTann)
                                     If BStr(SurfaceBuffer(2)) = "J" Then
                                         ReDim TAtext1(3)
                                         TAtext1(0) = 0
@@ -324,7 +321,7 @@ Namespace OPUS.Helfo
                                         TAtext1(3) = SurfaceBuffer(2)
                                         tann.Add(TAtext1)
                                     End If
-                                    i += 1
+                                    iTann += 1
                                 Loop
                             End If
                             'Type RFF+33....:Forsyningsoverordnet id
