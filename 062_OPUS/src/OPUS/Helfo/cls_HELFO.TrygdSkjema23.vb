@@ -326,16 +326,19 @@ Namespace OPUS.Helfo
                         Dim LineStringData(11) As String
                         Dim lineDataNum(2) As String
                         Dim col As Long = 1
+                        Dim Regningtype15Oppgj As OpusNRefType15 = Regningtype15
+                        Dim RefusionOppgj As Integer = Refusion
                         While Not sTbl.EOF
                             LineStringData = New String(11) {}
-                            ' A line whose Refusjon is 75 or more has 75 taken off and switches
-                            ' the bill to TUFKjort. For example, 85 becomes 10. Regningtype15 and
-                            ' Refusion are not reset per line, so every later line in the loop is
-                            ' also priced as TUFKjort. Refusion holds the bill's RefusjonOrto
-                            ' until such a line replaces it.
+                            ' A line whose Refusjon is 75 or more has 75 taken off and is priced
+                            ' as TUFKjort. For example, 85 becomes 10. Other lines and the totals
+                            ' after the loop keep the bill's type and RefusjonOrto.
                             If BNum(sTbl("Refusjon").Value) >= 75 Then
                                 Refusion = BNum(sTbl("Refusjon").Value) - 75
                                 Regningtype15 = OpusNRefType15.TUFKjort
+                            Else
+                                Refusion = RefusionOppgj
+                                Regningtype15 = Regningtype15Oppgj
                             End If
                             LineStringData(0) = col  'lnr
                             'Dato
@@ -718,6 +721,7 @@ Namespace OPUS.Helfo
                         End While
                         sTbl.Close()
                         sTbl = Nothing
+                        Regningtype15 = Regningtype15Oppgj
 
                         If Not IsRefTakst17(Regningtype15) Then
                             Total3 = 0
