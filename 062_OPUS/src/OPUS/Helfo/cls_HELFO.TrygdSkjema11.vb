@@ -327,9 +327,8 @@ Partial Public Class cls_HELFO
                         ElseIf IsDBNull(rJ.Fields("Jaw").Value) = False Then
                             Select Case InsuranceSystem
                                 Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
+                                    typeBehandlingsSett = CInt(BNum(rJ.Fields("Jaw").Value))
                                     If IsNumeric(typeBehandlingsSett) = True Then
-                                        ' typeBehandlingsSett stays 0, so each jaw-only line adds
-                                        ' the same region entries as the fallback after the loop.
                                         aPL = mod_Misc.Region(typeBehandlingsSett)
                                         For i As Integer = 0 To aPL.Count - 1
                                             varArray = CType(aPL(i), String())
