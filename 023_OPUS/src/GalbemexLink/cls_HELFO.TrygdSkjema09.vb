@@ -282,11 +282,12 @@ Partial Public Class cls_HELFO
                             Next CountLopL
                         Else
                             ' A row with no tooth but with a jaw adds, for IS2010 only, the teeth
-                            ' flagged "J" from Region. TempInt is only ever 0 here.
+                            ' flagged "J" from Region of the row's Jaw.
                             If IsDBNull(RsK.Fields("Jaw").Value) = False Then
                                 'Hvis det ikke er satt tenner må alle faste tenner på Overkjeve sjekkes av.
                                 Select Case InsuranceSystem
                                     Case OpusNInsuranceSystem.IS2010
+                                        TempInt = CInt(BNum(RsK.Fields("Jaw").Value))
                                         If IsNumeric(TempInt) Then
                                             TannR = Region(TempInt)
                                             For CountLopL = 0 To TannR.Count - 1
