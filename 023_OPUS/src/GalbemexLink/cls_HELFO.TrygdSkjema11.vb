@@ -317,6 +317,7 @@ Partial Public Class cls_HELFO
                             Select Case InsuranceSystem
                                 Case OpusNInsuranceSystem.IS2011
 
+                                    Tann = CInt(BNum(Rs2.Fields("Jaw").Value))
                                     If IsNumeric(Tann) Then
                                         arrTmp = Region(Tann)
                                         For FlateID = 0 To arrTmp.Count - 1
