@@ -269,17 +269,17 @@ Partial Public Class cls_HELFO
                             ' ReDim gives each entry its own array for the same reason as
                             ' BrRefArr.
                             TannR = Flater(CShort(RsK.Fields("Tann").Value), CBool(RsK.Fields("FL1").Value), CBool(RsK.Fields("FL2").Value), CBool(RsK.Fields("FL3").Value), CBool(RsK.Fields("FL4").Value), CBool(RsK.Fields("FL5").Value), 0, 0)
-                            For CountLopL = 0 To TannR.Count - 1
-                                FlTannF = TannR(CInt(CountLopL))
+                            For iTann As Integer = 0 To TannR.Count - 1
+                                FlTannF = TannR(iTann)
                                 If CDbl(FlTannF(0)) > 0 Then
                                     ReDim tempTSort(3)
-                                    tempTSort(0) = CountLopL
+                                    tempTSort(0) = iTann
                                     tempTSort(1) = FlTannF(0)
                                     tempTSort(2) = FlTannF(1)
                                     tempTSort(3) = FlTannF(2)
                                     aTenner.Add(tempTSort)
                                 End If
-                            Next CountLopL
+                            Next iTann
                         Else
                             ' A row with no tooth but with a jaw adds, for IS2010 only, the teeth
                             ' flagged "J" from Region of the row's Jaw.
@@ -290,8 +290,8 @@ Partial Public Class cls_HELFO
                                         TempInt = CInt(BNum(RsK.Fields("Jaw").Value))
                                         If IsNumeric(TempInt) Then
                                             TannR = Region(TempInt)
-                                            For CountLopL = 0 To TannR.Count - 1
-                                                FlTannF = TannR(CInt(CountLopL))
+                                            For iTann As Integer = 0 To TannR.Count - 1
+                                                FlTannF = TannR(iTann)
                                                 If FlTannF(2) = "J" Then
                                                     ReDim tempTSort(3)
                                                     tempTSort(0) = 0
@@ -300,7 +300,7 @@ Partial Public Class cls_HELFO
                                                     tempTSort(3) = FlTannF(2)
                                                     aTenner.Add(tempTSort)
                                                 End If
-                                            Next CountLopL
+                                            Next iTann
                                         End If
                                 End Select
                             End If
