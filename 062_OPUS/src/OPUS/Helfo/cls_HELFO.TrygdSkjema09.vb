@@ -405,10 +405,13 @@ Partial Public Class cls_HELFO
                             Else
 
                                 ' TUFKjort pays the whole fee as index 5 and nothing as index 6.
-                                ' BelopRef and BelopRefPerB hold indexes 0 to 30, so an nLinje
-                                ' above 30 throws and the method returns Nothing.
+                                ' BelopRef and BelopRefPerB are grown when nLinje goes past 30.
                                 Select Case nRefType
                                     Case OpusNRefType09.TUFKjort
+                                        If nLinje > UBound(BelopRef) Then
+                                            ReDim Preserve BelopRef(CInt(nLinje))
+                                            ReDim Preserve BelopRefPerB(CInt(nLinje))
+                                        End If
                                         If blnDirOpp = True Then
                                             BelopRef(nLinje) = BNum(rsMstr.Fields("FKHon").Value)
                                             RefTakster(5) = BNum(rsMstr.Fields("FKHon").Value)
