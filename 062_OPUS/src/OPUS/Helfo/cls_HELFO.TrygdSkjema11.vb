@@ -421,6 +421,10 @@ Partial Public Class cls_HELFO
                                 ' TUFKjort bills FKHon, or FKHon1 without direct settlement, and
                                 ' claims no refund.
                                 Case OpusNRefType09.TUFKjort
+                                    If newIndex > UBound(TakstListe) Then
+                                        ReDim Preserve TakstListe(CInt(newIndex))
+                                        ReDim Preserve TakstType(CInt(newIndex))
+                                    End If
 
                                     If DirOpp Then
                                         TakstListe(newIndex) = BNum(rJ.Fields("FKHon").Value)
