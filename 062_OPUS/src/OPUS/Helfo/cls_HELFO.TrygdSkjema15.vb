@@ -397,6 +397,7 @@ Partial Public Class cls_HELFO
 
 								Select Case UtgiftType
 									Case OpusNRefType15.TUFKjort
+										If i > UBound(sHon) Then ReDim Preserve sHon(CInt(i)), sSumRef(CInt(i))
 										If Direkte Then
 
 											sHon(i) = BNum(rs("FKHon").Value)
