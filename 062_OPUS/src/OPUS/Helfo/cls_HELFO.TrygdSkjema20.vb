@@ -496,6 +496,10 @@ Partial Public Class cls_HELFO
                                         End If
 
                                     Case OpusNRefType15.TUFKjort
+                                        If i > UBound(strRefHon) Then
+                                            ReDim Preserve strRefHon(CInt(i))
+                                            ReDim Preserve strResHon(CInt(i))
+                                        End If
                                         If bolineDekk Then
                                             strRefHon(i) = BNum(JournalRS.Fields("FKHon").Value)
                                             behh_inp(5) = BNum(JournalRS.Fields("FKHon").Value)
