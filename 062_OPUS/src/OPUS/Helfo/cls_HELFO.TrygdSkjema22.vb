@@ -461,10 +461,11 @@ Partial Public Class cls_HELFO
                                         End If
                                     End If
                                 Case OpusNRefType15.TUFKjort
+                                    If dLinje > UBound(pFKTHBArray) Then
+                                        ReDim Preserve pFKTHBArray(CInt(dLinje))
+                                        ReDim Preserve pLegeHonorarArray(CInt(dLinje))
+                                    End If
                                     If pDirekteOppgjor = True Then
-                                        ' dLinje must stay within 0 to 30 for these arrays. A
-                                        ' higher value throws, and the claim comes back as
-                                        ' Nothing.
                                         pFKTHBArray(dLinje) = BNum(pRsKrav.Fields("FKHon").Value)
                                         vData(5) = BNum(pRsKrav.Fields("FKHon").Value)
                                     Else
