@@ -426,10 +426,11 @@ Namespace OPUS.Helfo
                                 End If
                             ElseIf RefType = OpusNRefType15.TUFKjort Then
                                 'Korriger
+                                If i > UBound(belopPerSkjema) Then
+                                    ReDim Preserve belopPerSkjema(CInt(i))
+                                    ReDim Preserve TilskuddPerSkjema(CInt(i))
+                                End If
                                 If direkteOppgjor Then   'Bask refusjon
-                                    ' belopPerSkjema and TilskuddPerSkjema have indexes 0 to 30.
-                                    ' An i above 30 raises an exception here, and the Catch then
-                                    ' returns Nothing.
                                     belopPerSkjema(i) = BNum(rs.Fields("FKHon").Value)
                                     Txt(5) = BNum(rs.Fields("FKHon").Value)
                                 Else
