@@ -423,9 +423,9 @@ Namespace OPUS.Helfo
                             Else
                                 Select Case regtype
                                     Case OpusNRefType09.TUFKjort
+                                        ' sHon and sBet are grown when i goes past 30.
+                                        If i > UBound(sBet) Then ReDim Preserve sBet(i), sHon(i)
                                         If direkteOppgjor Then
-                                            ' sHon and sBet take indexes 0 to 30. A higher i
-                                            ' raises an exception, which is caught at 695.
                                             sBet(i) = CStr(BNum(rsPat.Fields("FKHon").Value))
                                             sTakstManuell(5) = CStr(BNum(rsPat.Fields("FKHon").Value))
                                         Else
