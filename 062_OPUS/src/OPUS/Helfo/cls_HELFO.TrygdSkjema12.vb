@@ -333,25 +333,25 @@ Namespace OPUS.Helfo
                             End If
                             If BNum(rsPat.Fields("Tann").Value) > 0 Then
                                 aFlater = Flater(rsPat.Fields("Tann").Value, rsPat.Fields("FL1").Value, rsPat.Fields("FL2").Value, rsPat.Fields("FL3").Value, rsPat.Fields("FL4").Value, rsPat.Fields("FL5").Value, 0, 0)
-                                For i = 0 To aFlater.Count - 1
-                                    Dim sTann As String() = aFlater(i)
+                                For iFlate As Integer = 0 To aFlater.Count - 1
+                                    Dim sTann As String() = aFlater(iFlate)
                                     ' Only entries with a tooth number above 0 are kept.
                                     If BNum(sTann(0)) > 0 Then
                                         ReDim sTannManuell(3)
-                                        sTannManuell(0) = CStr(i)
+                                        sTannManuell(0) = CStr(iFlate)
                                         sTannManuell(1) = sTann(0)
                                         sTannManuell(2) = sTann(1)
                                         sTannManuell(3) = sTann(2)
                                         aTann.Add(sTannManuell)
                                     End If
-                                Next i
+                                Next iFlate
                             ElseIf Not IsDBNull(rsPat.Fields("Jaw").Value) Then
                                 Select Case InsuranceSystem
                                     Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
                                         If IsNumeric(iTann) Then
                                             aFlater = mod_Misc.Region(iTann)
-                                            For i = 0 To aFlater.Count - 1
-                                                Dim sTann As String() = aFlater(i)
+                                            For iFlate As Integer = 0 To aFlater.Count - 1
+                                                Dim sTann As String() = aFlater(iFlate)
                                                 ' Only region entries flagged "J" are kept.
                                                 If sTann(2) = "J" Then
                                                     ReDim sTannManuell(3)
@@ -361,7 +361,7 @@ Namespace OPUS.Helfo
                                                     sTannManuell(3) = sTann(2)
                                                     aTann.Add(sTannManuell)
                                                 End If
-                                            Next i
+                                            Next iFlate
                                         End If
                                 End Select
                             End If
