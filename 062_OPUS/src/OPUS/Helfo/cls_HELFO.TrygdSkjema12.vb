@@ -348,6 +348,7 @@ Namespace OPUS.Helfo
                             ElseIf Not IsDBNull(rsPat.Fields("Jaw").Value) Then
                                 Select Case InsuranceSystem
                                     Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
+                                        iTann = CInt(BNum(rsPat.Fields("Jaw").Value))
                                         If IsNumeric(iTann) Then
                                             aFlater = mod_Misc.Region(iTann)
                                             For iFlate As Integer = 0 To aFlater.Count - 1
