@@ -51,6 +51,7 @@ Namespace OPUS.Helfo
             Dim BehandlerFødselsnummer As String, PersonalNo As String
             Dim Sex As String
             Dim rsPat As ADODB.Recordset
+            Dim patRsTmp As ADODB.Recordset = Nothing
             Dim OKMoms As String
             Dim applSenderTypeCode As String = Nothing, applCommentCode As String = Nothing
             Dim applComment As String = Nothing, bFritekst As String = Nothing
@@ -71,6 +72,7 @@ Namespace OPUS.Helfo
                         BehandlerFødselsnummer = EDIDato(CType(tvrRs.Fields("Dato").Value, Date))
                     End If
 
+                    LukkRecordset(tvrRs)
                     tvrRs = New ADODB.Recordset
                     ' MAX always returns one row, so the EOF test does not skip. The value is NULL
                     ' when no journal row of the bill has BehDato set, and the journal date is
@@ -106,7 +108,7 @@ Namespace OPUS.Helfo
                         Dim orthoRefType As OpusNRefusion
 
                         '2016 - oppdager her om søsken har ortho
-                        Dim patRsTmp As ADODB.Recordset = New ADODB.Recordset
+                        patRsTmp = New ADODB.Recordset
                         patRsTmp.Open("Select * From Patient Where ActorID=" & bvrRs.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If Not patRsTmp.EOF Then
                             ' A patient OrthoRecord marks sibling ortho treatment. The refund type
@@ -210,6 +212,7 @@ Namespace OPUS.Helfo
                         Dim bPasFrikortDato As Boolean = False
                         Dim refusjonOrto As OpusNRefusion = 0
 
+                        LukkRecordset(tvrRs)
                         tvrRs = New ADODB.Recordset
                         ' This reads the same bill again to get its claim fields. tvrID comes out
                         ' the same as before.
@@ -669,6 +672,7 @@ Namespace OPUS.Helfo
                             rsPat.MoveNext()
                         End While ' End Loop Takster (Journalen)
 
+                        LukkRecordset(rsPat)
                         rsPat = Nothing
                         regtype = regtypeOppgj
 
@@ -819,6 +823,11 @@ Namespace OPUS.Helfo
                 ' so the caller's own reference still points to the builder, which may be partly
                 ' filled.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(tvrRs)
+                LukkRecordset(bvrRs)
+                LukkRecordset(patRsTmp)
+                LukkRecordset(rsPat)
             End Try
 
             Return BehandlerKrav
