@@ -502,9 +502,9 @@ Partial Public Class cls_HELFO
                                     End If
                                 Case OpusNRefType15.TUFKjort
 
+                                    ' FKHonFK and RefHonFR are grown when j goes past 30.
+                                    If j > UBound(FKHonFK) Then ReDim Preserve FKHonFK(CInt(j)), RefHonFR(CInt(j))
                                     If DirekteOppgjor = True Then
-                                        ' FKHonFK and RefHonFR only have indices 0 to 30. A higher
-                                        ' j throws here, and the method returns Nothing.
                                         FKHonFK(j) = BNum(rs.Fields("FKHon").Value)
                                         Takst(5) = BNum(rs.Fields("FKHon").Value)
                                     Else
