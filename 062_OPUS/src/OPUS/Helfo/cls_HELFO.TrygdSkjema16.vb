@@ -354,14 +354,14 @@ Partial Public Class cls_HELFO
                                             CType(rs.Fields("FL5").Value, Boolean), _
                                             0, _
                                             0)
-                            For j = 0 To Flater.Count - 1
-                                Flatetakst = CType(Flater(j), String())
+                            For iFlate As Integer = 0 To Flater.Count - 1
+                                Flatetakst = CType(Flater(iFlate), String())
 
                                 ' Flater returns strings, and under Option Strict Off this
                                 ' compares them as numbers.
                                 If Flatetakst(0) > 0 Then
                                     aLong = New String(3) {}
-                                    aLong(0) = j
+                                    aLong(0) = iFlate
                                     aLong(1) = Flatetakst(0)
                                     aLong(2) = Flatetakst(1)
                                     aLong(3) = Flatetakst(2)
@@ -374,8 +374,8 @@ Partial Public Class cls_HELFO
                             If IsNumeric(rs.Fields("Jaw").Value) Then
                                 Flater = mod_Misc.Region(rs.Fields("Jaw").Value)
 
-                                For j = 0 To Flater.Count - 1
-                                    Flatetakst = CType(Flater(j), String())
+                                For iFlate As Integer = 0 To Flater.Count - 1
+                                    Flatetakst = CType(Flater(iFlate), String())
                                     If Flatetakst(2) = "J" Then
                                         aLong = New String(3) {}
                                         aLong(0) = 0
