@@ -456,7 +456,7 @@ Partial Public Class cls_HELFO
                                             If (BNum(Takst(5)) < BNum(rs.Fields("RefHon").Value)) Then
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
-                                                    Takst(6) = Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(Takst(8)))))
+                                                    Takst(6) = Round(CDec(BNum(rs.Fields("FKHon").Value) * BNum(Takst(8))))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("FKHon").Value) * BNum(Takst(8))
                                                 End If
