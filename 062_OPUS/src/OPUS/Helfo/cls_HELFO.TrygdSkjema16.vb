@@ -52,7 +52,7 @@ Partial Public Class cls_HELFO
         Dim PasID As String
         Dim PasDato As Date
         Dim Kjonn As String
-        Dim rs1, rs2 As Recordset
+        Dim rs, rs1, rs2 As Recordset
         Dim RefTypeTekst As String = ""
         Dim Takster As New ArrayList
         Dim Tanngrupper As New ArrayList
@@ -66,7 +66,7 @@ Partial Public Class cls_HELFO
         Dim DentistBehDato As String = Nothing
         Try
             If jrID > 0 Then
-                Dim rs As New adodb.Recordset
+                rs = New adodb.Recordset
                 SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato, Journal.BehDato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                 rs.Open(SQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
                 If Not rs.EOF Then
@@ -76,6 +76,7 @@ Partial Public Class cls_HELFO
                     sparDato = EDIDato(rs.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rs)
                 rs = New Recordset
                 ' Get greatest behdate for the invoice
                 SQL = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & TKasseID & ")"
@@ -228,6 +229,7 @@ Partial Public Class cls_HELFO
 
 
                     ' First use journaLink in order to find all records for the entire session / dentist claim
+                    LukkRecordset(rs)
                     rs = New Recordset
                     SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     rs.Open(SQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -302,6 +304,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' Now append all matching journal records for the entire claim, given that TVRID = TKassen.ID
+                    LukkRecordset(rs)
                     rs = New Recordset
                     ' Journal lines with Kode 32000, 32001 or 22400 never become claim lines and
                     ' add nothing to the sums.
@@ -711,6 +714,7 @@ Partial Public Class cls_HELFO
                         j += 1
                         rs.MoveNext()
                     Loop
+                    LukkRecordset(rs)
                     rs = Nothing
                     Behandlingstype = BehandlingstypeOppgj
 
@@ -867,6 +871,10 @@ Partial Public Class cls_HELFO
             ' Setting the ByVal parameter to Nothing only changes the value returned. The caller's
             ' own reference still points to the partly built claim.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rs1)
+            LukkRecordset(rs2)
         End Try
         Return BehandlerKrav
     End Function
