@@ -478,6 +478,7 @@ Namespace OPUS.Helfo
 
                                     ' TUFKjort lines never carry a refund.
                                     Case OpusNRefType15.TUFKjort
+                                        If I > UBound(DpKode) Then ReDim Preserve DpKode(CInt(I)), DpRef(CInt(I))
                                         If Direkte Then
                                             DpKode(I) = BNum(tempRS("FKHon").Value)
                                             Beh(5) = BNum(tempRS("FKHon").Value)
