@@ -343,15 +343,15 @@ Namespace OPUS.Helfo
                             ' a tooth use a numeric Jaw, and only its "J" entries are kept.
                             If BNum(tempRS("Tann").Value) > 0 Then
                                 RegionListe = Flater(tempRS("Tann").Value, tempRS("FL1").Value, tempRS("FL2").Value, tempRS("FL3").Value, tempRS("FL4").Value, tempRS("FL5").Value, 0, 0)
-                                For I = 0 To RegionListe.Count - 1
-                                    Regionen = RegionListe.Item(I)
+                                For iFlate As Integer = 0 To RegionListe.Count - 1
+                                    Regionen = RegionListe.Item(iFlate)
                                     If Regionen(0) > 0 Then
                                         ' A new TidBeh array is needed for each region for the
                                         ' same reason: TakstListe keeps a reference, so reusing
                                         ' one array would leave every entry showing the last
                                         ' region.
                                         ReDim TidBeh(0 To 3)
-                                        TidBeh(0) = I
+                                        TidBeh(0) = iFlate
                                         TidBeh(1) = Regionen(0)
                                         TidBeh(2) = Regionen(1)
                                         TidBeh(3) = Regionen(2)
@@ -361,8 +361,8 @@ Namespace OPUS.Helfo
                             ElseIf Not IsDBNull(tempRS("Jaw").Value) Then
                                 If IsNumeric(tempRS("Jaw").Value) Then
                                     RegionListe = Region(tempRS("Jaw").Value)
-                                    For I = 0 To RegionListe.Count - 1
-                                        Regionen = RegionListe.Item(I)
+                                    For iFlate As Integer = 0 To RegionListe.Count - 1
+                                        Regionen = RegionListe.Item(iFlate)
                                         If Regionen(2) = "J" Then
                                             ReDim TidBeh(0 To 3)
                                             TidBeh(0) = 0
