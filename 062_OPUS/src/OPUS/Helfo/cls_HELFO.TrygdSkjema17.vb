@@ -438,7 +438,7 @@ Namespace OPUS.Helfo
                                             If PasMedFrikort Then
                                                 If BNum(Beh(5)) < BNum(tempRS("RefHon").Value) Then
                                                     If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                        Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon").Value * BNum(Beh(8)))))
+                                                        Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon").Value) * BNum(Beh(8))))
                                                     Else
                                                         Beh(6) = BNum(tempRS("FKHon").Value) * BNum(Beh(8))
                                                     End If
