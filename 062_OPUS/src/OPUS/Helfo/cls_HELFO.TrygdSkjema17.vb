@@ -102,6 +102,7 @@ Namespace OPUS.Helfo
                     End If
 
                     ' Så må vi finne siste behandlingsdato, men hvis det ikke er finnes så bruker vi kasseregningsdatoen
+                    LukkRecordset(tempRS)
                     tempRS = New ADODB.Recordset
                     ' MAX always returns one row, even with no matches. The null check is
                     ' therefore what picks the invoice date as fallback.
@@ -236,6 +237,7 @@ Namespace OPUS.Helfo
                         '---------------
                         ' Hent behandling for journalen
                         '---------------
+                        LukkRecordset(tempRS)
                         tempRS = New ADODB.Recordset
                         ' The same invoice is read again here to get the diagnosis, frikort,
                         ' settlement and refund fields.
@@ -300,6 +302,7 @@ Namespace OPUS.Helfo
                         '================
                         ' Lese datalinjene
                         '================
+                        LukkRecordset(tempRS)
                         tempRS = New ADODB.Recordset
                         ' The excluded codes never reach the line sums or the rates in the claim.
                         SQLStr = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(TKrID) & " AND Kode NOT IN (32000,32001,22400)"
@@ -695,6 +698,7 @@ Namespace OPUS.Helfo
                             tempRS.MoveNext()
                         Loop
 
+                        LukkRecordset(tempRS)
                         tempRS = Nothing
                         RefType = RefTypeOppgj
 
@@ -830,6 +834,10 @@ Namespace OPUS.Helfo
                 ' A failure anywhere discards the partly built claim, so the caller receives
                 ' Nothing rather than an incomplete one.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(tempRS)
+                LukkRecordset(tRs)
+                LukkRecordset(tempRS2)
             End Try
 
             Return BehandlerKrav
