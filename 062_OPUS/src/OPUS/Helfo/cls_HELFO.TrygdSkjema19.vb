@@ -30,9 +30,8 @@ Partial Public Class cls_HELFO
 
             Dim DebugCounter As Long
 
-            ' HonK and RefK have slots 0 to 30 and are indexed by tLinjeNr, which starts at 1. A
-            ' 31st TUFKjort line would index past the end, throw, and make the whole method return
-            ' Nothing.
+            ' HonK and RefK start with slots 0 to 30 and are indexed by tLinjeNr, which starts at
+            ' 1. They are grown when tLinjeNr goes past 30.
             Dim HonK(30) As String
             Dim RefK(30) As String
 
@@ -555,6 +554,7 @@ Partial Public Class cls_HELFO
 
                         ElseIf RefType = OpusNRefType15.TUFKjort Then
 
+                            If tLinjeNr > UBound(HonK) Then ReDim Preserve HonK(tLinjeNr), RefK(tLinjeNr)
                             If DirekteOpp Then
                                 ' TUFKjort lines always carry a refund of 0, so they reach the
                                 ' claim only through their fee at 784.
@@ -916,8 +916,7 @@ Partial Public Class cls_HELFO
             End If
         Catch ex As Exception
             ' Partly built content is discarded for the caller, who receives Nothing on any
-            ' failure. This includes database errors, date conversion errors and the HonK index
-            ' overflow.
+            ' failure. This includes database errors and date conversion errors.
             BehandlerKrav = Nothing
         End Try
         Return BehandlerKrav
