@@ -510,7 +510,7 @@ Partial Public Class cls_HELFO
                                         If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Decimal.Floor drops the fractional part. Example:
                                             ' 250.75 becomes 250.
-                                            djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon").Value * BNum(djrRow(8)))))
+                                            djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon").Value) * BNum(djrRow(8))))
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value) * BNum(djrRow(8))
                                         End If
