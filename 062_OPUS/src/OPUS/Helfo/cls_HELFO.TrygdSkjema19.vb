@@ -26,6 +26,9 @@ Partial Public Class cls_HELFO
     ''' </summary>
     Public Function SkrivNoTrygdSkjema19(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, _
                                           ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Object
+        Dim rcJR As ADODB.Recordset = Nothing
+        Dim rcTKas As ADODB.Recordset = Nothing
+        Dim rcPatient As ADODB.Recordset = Nothing
         Try
 
             Dim DebugCounter As Long
@@ -36,8 +39,6 @@ Partial Public Class cls_HELFO
             Dim RefK(30) As String
 
             Dim i As Integer
-            Dim rcJR As ADODB.Recordset
-            Dim rcTKas As ADODB.Recordset
             Dim SQLStr As String
             Dim tLinjeNr As Integer
             Dim UtBets As Integer
@@ -110,6 +111,7 @@ Partial Public Class cls_HELFO
                     Dato = EDIDato(rcJR.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rcJR)
                 rcJR = New ADODB.Recordset
                 ' The claim date is the latest BehDato across all journal lines of the bill. If
                 ' that is null, the journal Dato in EDI form is used. MAX always returns one row,
@@ -145,7 +147,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' Start <patient>
-                    Dim rcPatient As New ADODB.Recordset
+                    rcPatient = New ADODB.Recordset
                     rcPatient.Open("Select * From Patient Where ActorID=" & rcTKas.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                     If rcPatient.EOF = False Then
 
@@ -252,6 +254,7 @@ Partial Public Class cls_HELFO
 
                     ' <treatment >
 
+                    LukkRecordset(rcJR)
                     rcJR = New ADODB.Recordset
                     ' The same bill row is read again for the treatment fields. Dato is
                     ' overwritten here in short-date form, but Behdato was already fixed above and
@@ -334,6 +337,7 @@ Partial Public Class cls_HELFO
 
                     End If
 
+                    LukkRecordset(rcJR)
                     rcJR = New ADODB.Recordset
                     ' The claim lines are all journal lines of the bill. Codes 32000, 32001 and
                     ' 22400 are excluded here, so they never reach the claim or its totals.
@@ -774,6 +778,7 @@ Partial Public Class cls_HELFO
 
                         rcJR.MoveNext()
                     End While
+                    LukkRecordset(rcJR)
                     rcJR = Nothing
                     RefType = RefTypeOppgj
 
@@ -918,6 +923,10 @@ Partial Public Class cls_HELFO
             ' Partly built content is discarded for the caller, who receives Nothing on any
             ' failure. This includes database errors and date conversion errors.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rcJR)
+            LukkRecordset(rcTKas)
+            LukkRecordset(rcPatient)
         End Try
         Return BehandlerKrav
     End Function
