@@ -482,6 +482,7 @@ Partial Public Class cls_HELFO
                                 ' TUFKjort rows never carry a refund. Only the fee is reported,
                                 ' from FKHon with direct settlement and from FKHon1 without it.
                                 Case OpusNRefType15.TUFKjort
+                                    If i > UBound(BehandlingsTekst) Then ReDim Preserve BehandlingsTekst(CInt(i)), RefHonorarERef(CInt(i))
                                     If DirekteOppgjorTVR = True Then
                                         BehandlingsTekst(i) = CStr(BNum(rs.Fields("FKHon").Value))
                                         BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
