@@ -353,11 +353,11 @@ Partial Public Class cls_HELFO
                             ' Only surfaces whose first field is above 0 are kept. A row with no
                             ' tooth number falls back to a numeric Jaw region.
                             arrTann = mod_Misc.Flater(CType(rs.Fields("Tann").Value, Int16), CBool(rs.Fields("FL1").Value), CBool(rs.Fields("FL2").Value), CBool(rs.Fields("FL3").Value), CBool(rs.Fields("FL4").Value), CBool(rs.Fields("FL5").Value), 0, 0)
-                            For i = 0 To arrTann.Count - 1
-                                sTann = CType(arrTann(i), String())
+                            For iFlate As Integer = 0 To arrTann.Count - 1
+                                sTann = CType(arrTann(iFlate), String())
                                 If sTann(0) > 0 Then
                                     ReDim TannNr(3)
-                                    TannNr(0) = CStr(i)
+                                    TannNr(0) = CStr(iFlate)
                                     TannNr(1) = sTann(0)
                                     TannNr(2) = sTann(1)
                                     TannNr(3) = sTann(2)
@@ -366,8 +366,8 @@ Partial Public Class cls_HELFO
                             Next
                         ElseIf (Not IsDBNull(rs.Fields("Jaw").Value)) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                             arrTann = mod_Misc.Region(CType(rs.Fields("Jaw").Value, Integer))
-                            For i = 0 To arrTann.Count - 1
-                                sTann = CType(arrTann(i), String())
+                            For iFlate As Integer = 0 To arrTann.Count - 1
+                                sTann = CType(arrTann(iFlate), String())
                                 If sTann(2) = "J" Then
                                     ReDim TannNr(3)
                                     TannNr(0) = CStr(0)
