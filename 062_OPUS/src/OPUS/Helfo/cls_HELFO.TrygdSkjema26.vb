@@ -443,7 +443,7 @@ Partial Public Class cls_HELFO
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     ' Decimal.Floor drops the øre on half refunds.
                                                     ' RefHon 455 with count 1 gives 227.
-                                                    BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(BehTakst(8))))))
+                                                    BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(BehTakst(8)))))
                                                 Else
                                                     BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value) * BNum(BehTakst(8)))
                                                 End If
