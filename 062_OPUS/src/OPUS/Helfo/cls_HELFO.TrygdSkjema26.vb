@@ -107,6 +107,7 @@ Partial Public Class cls_HELFO
 
                 End If
 
+                LukkRecordset(rs)
                 rs = New ADODB.Recordset
                 ' MIN always returns one row. When no journal row of the claim has a BehDato, the
                 ' journal date of the first query is used.
@@ -242,6 +243,7 @@ Partial Public Class cls_HELFO
                         behandlerFormText = GetBehFormTekstFraKode(behandlerFormCode)
                     End If
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     sSql =
                       "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " &
@@ -309,6 +311,7 @@ Partial Public Class cls_HELFO
                     End If
 
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     sSql =
                       "SELECT * FROM Journal " &
@@ -702,6 +705,7 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     End While
 
+                    LukkRecordset(rs)
                     rs = Nothing
                     RefTyp = RefTypOppgj
 
@@ -825,6 +829,10 @@ Partial Public Class cls_HELFO
             ' Any exception, including a failed field conversion, returns Nothing instead of a
             ' partly filled claim, so callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rsTK)
+            LukkRecordset(rsP)
         End Try
         Return (BehandlerKrav)
 
