@@ -25,6 +25,14 @@ Public Class RefusionRulesTests
     End Sub
 
     <Fact>
+    Public Sub Refund_code_80_gives_80_percent()
+        ' The percentage needs no connection; the constructor reads the settings, so the object is made without it.
+        Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(cls_HELFO)), cls_HELFO)
+
+        Assert.Equal(80.0, helfo.SettRefProsent(cls_HELFO.OpusNRefusion.Ref80))
+    End Sub
+
+    <Fact>
     Public Sub Receipt_errors_of_one_settlement_keep_only_those_naming_a_bill()
         Dim xml = "<AppRec><Status V=""2""/>" &
                   "<Error V=""X99"" DN=""Feil i regning"" OT=""17"" S=""2.16.578.1.12.4.1.1.8221""/>" &
@@ -36,5 +44,20 @@ Public Class RefusionRulesTests
         Assert.Single(forSettlement)
         Assert.Equal(New String() {"Feil i regning", "17", "2.16.578.1.12.4.1.1.8221", "X99"}, DirectCast(forSettlement(0), String()))
         Assert.Equal(2, all.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Referral_medications_in_a_namespaced_message_print_one_per_line()
+        ' A Swedish referral (rpt_HenvEpiSE) whose root declares a default namespace, so its sections carry it.
+        Dim meds = XElement.Parse("<Medications xmlns=""urn:remiss""><Medication><Name>Ibuprofen</Name><Strength>400</Strength><Unit>mg</Unit></Medication>" &
+                                  "<Medication><Name>Paracetamol</Name><Strength>500</Strength><Unit>mg</Unit></Medication></Medications>")
+        Dim rpt = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(rpt_HenvEpiSE)), rpt_HenvEpiSE)
+        Dim table As New DataTable
+        table.Columns.Add("Heading", GetType(String))
+        table.Columns.Add("Tekst", GetType(String))
+
+        Dim row = CType(GetType(rpt_HenvEpiSE).GetMethod("CreateRowToAdd", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rpt, New Object() {table.NewRow, "Medicin", meds}), DataRow)
+
+        Assert.Equal("Ibuprofen, 400 mg" & Environment.NewLine & "Paracetamol, 500 mg", row("Tekst"))
     End Sub
 End Class

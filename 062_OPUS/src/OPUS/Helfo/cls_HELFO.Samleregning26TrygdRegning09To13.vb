@@ -81,8 +81,8 @@ Namespace OPUS.Helfo
 
 			Debug.Print(Now.ToLongTimeString & " SkrivNoSamleregning Starter")
 
-			' Any runtime error is shown and cleared, and the function exits without setting its result, so
-			' the caller then gets Nothing, not the handler it passed in.
+			' Any runtime error is shown and cleared, and the function exits returning the handler it was
+			' passed.
 			On Error GoTo PROC_ERR
 
 			' When FaktID is zero or negative nothing is read, and the claim is still created with
@@ -120,6 +120,7 @@ Namespace OPUS.Helfo
 						rs2.Close() : rs2 = Nothing
 					Else
 						UtskrDato = Format((Rs("Dato").Value), "mmyy")
+						rs2.Close() : rs2 = Nothing
 
 					End If
 				Else
@@ -133,6 +134,7 @@ Namespace OPUS.Helfo
 
 				End If
 
+				Rs.Close()
 				Rs = New ADODB.Recordset
 				' The header line is excluded by Kode. Journal.* supplies the ID and Hon fields
 				' read below.
@@ -321,7 +323,7 @@ Namespace OPUS.Helfo
 
 
 				End While
-				Rs = Nothing
+				Rs.Close() : Rs = Nothing
 
 				Dim IgangsettingsKonto As String
 				IgangsettingsKonto = BStr(sqlGet("SELECT [No] FROM Betaling WHERE ID = " & FaktID, True, Nothing))
@@ -346,6 +348,7 @@ PROC_EXIT:
 PROC_ERR:
 			UserMessage.ShowError(Err.Description)
 			Err.Clear()
+			SkrivNoSamleregning26 = BehandlerKrav
 			GoTo PROC_EXIT
 
 		End Function
@@ -353,7 +356,7 @@ PROC_ERR:
 		''' <summary>
 		''' Resolves journal line jrID to its settlement (TVRID), then hands the settlement's claim
 		''' line to SkrivNoTrygdSkjema09. It returns the handler unchanged when something is not
-		''' found, and Nothing when Regningtype is 0 or an error occurs.
+		''' found, when Regningtype is 0 or when an error occurs.
 		''' </summary>
 		Public Function SkrivNoTrygdRegning09(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As cls_HELFO.OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
 
@@ -394,11 +397,10 @@ PROC_ERR:
 				' shown.
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths, so callers must
-					' handle a Nothing result.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
-						Return Nothing
+						Rs.Close()
+						Return BehandlerKrav
 					End If
 
 					' A stored KredittGuid makes the last argument True, which selects the credit
@@ -414,7 +416,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -422,6 +424,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
+			LukkRecordset(Rs)
+			SkrivNoTrygdRegning09 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -463,10 +468,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
-						Return Nothing
+						Rs.Close()
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -480,7 +485,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -488,6 +493,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
+			LukkRecordset(Rs)
+			SkrivNoTrygdRegning11 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -529,10 +537,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
-						Return Nothing
+						Rs.Close()
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -546,7 +554,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -554,6 +562,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
+			LukkRecordset(Rs)
+			SkrivNoTrygdRegning12 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function
@@ -595,10 +606,10 @@ PROC_ERR:
 
 				If jrID > 0 Then
 
-					' Regningtype 0 returns Nothing, unlike the not-found paths.
+					' Regningtype 0 returns the handler unchanged, as the not-found paths do.
 					If CInt(Rs.Fields("Regningtype").Value) = 0 Then
-						BehandlerKrav = Nothing
-						Return Nothing
+						Rs.Close()
+						Return BehandlerKrav
 					End If
 
 					If Not IsDBNull(Rs.Fields("KredittGuid").Value) Then
@@ -612,7 +623,7 @@ PROC_ERR:
 			Else
 				Call UserMessage.ShowError("Fant ikke tilhørende regning")
 			End If
-			Rs = Nothing
+			Rs.Close() : Rs = Nothing
 
 			Return BehandlerKrav
 
@@ -620,6 +631,9 @@ PROC_EXIT:
 			Exit Function
 
 PROC_ERR:
+			Call UserMessage.ShowError(Err.Description)
+			LukkRecordset(Rs)
+			SkrivNoTrygdRegning13 = BehandlerKrav
 			Resume PROC_EXIT
 
 		End Function

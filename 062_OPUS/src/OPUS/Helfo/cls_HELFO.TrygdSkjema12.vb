@@ -51,6 +51,7 @@ Namespace OPUS.Helfo
             Dim BehandlerFødselsnummer As String, PersonalNo As String
             Dim Sex As String
             Dim rsPat As ADODB.Recordset
+            Dim patRsTmp As ADODB.Recordset = Nothing
             Dim OKMoms As String
             Dim applSenderTypeCode As String = Nothing, applCommentCode As String = Nothing
             Dim applComment As String = Nothing, bFritekst As String = Nothing
@@ -71,6 +72,7 @@ Namespace OPUS.Helfo
                         BehandlerFødselsnummer = EDIDato(CType(tvrRs.Fields("Dato").Value, Date))
                     End If
 
+                    LukkRecordset(tvrRs)
                     tvrRs = New ADODB.Recordset
                     ' MAX always returns one row, so the EOF test does not skip. The value is NULL
                     ' when no journal row of the bill has BehDato set, and the journal date is
@@ -106,7 +108,7 @@ Namespace OPUS.Helfo
                         Dim orthoRefType As OpusNRefusion
 
                         '2016 - oppdager her om søsken har ortho
-                        Dim patRsTmp As ADODB.Recordset = New ADODB.Recordset
+                        patRsTmp = New ADODB.Recordset
                         patRsTmp.Open("Select * From Patient Where ActorID=" & bvrRs.Fields("PID").Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If Not patRsTmp.EOF Then
                             ' A patient OrthoRecord marks sibling ortho treatment. The refund type
@@ -210,6 +212,7 @@ Namespace OPUS.Helfo
                         Dim bPasFrikortDato As Boolean = False
                         Dim refusjonOrto As OpusNRefusion = 0
 
+                        LukkRecordset(tvrRs)
                         tvrRs = New ADODB.Recordset
                         ' This reads the same bill again to get its claim fields. tvrID comes out
                         ' the same as before.
@@ -333,25 +336,26 @@ Namespace OPUS.Helfo
                             End If
                             If BNum(rsPat.Fields("Tann").Value) > 0 Then
                                 aFlater = Flater(rsPat.Fields("Tann").Value, rsPat.Fields("FL1").Value, rsPat.Fields("FL2").Value, rsPat.Fields("FL3").Value, rsPat.Fields("FL4").Value, rsPat.Fields("FL5").Value, 0, 0)
-                                For i = 0 To aFlater.Count - 1
-                                    Dim sTann As String() = aFlater(i)
+                                For iFlate As Integer = 0 To aFlater.Count - 1
+                                    Dim sTann As String() = aFlater(iFlate)
                                     ' Only entries with a tooth number above 0 are kept.
                                     If BNum(sTann(0)) > 0 Then
                                         ReDim sTannManuell(3)
-                                        sTannManuell(0) = CStr(i)
+                                        sTannManuell(0) = CStr(iFlate)
                                         sTannManuell(1) = sTann(0)
                                         sTannManuell(2) = sTann(1)
                                         sTannManuell(3) = sTann(2)
                                         aTann.Add(sTannManuell)
                                     End If
-                                Next i
+                                Next iFlate
                             ElseIf Not IsDBNull(rsPat.Fields("Jaw").Value) Then
                                 Select Case InsuranceSystem
                                     Case OpusNInsuranceSystem.IS2011, OpusNInsuranceSystem.IS2012
+                                        iTann = CInt(BNum(rsPat.Fields("Jaw").Value))
                                         If IsNumeric(iTann) Then
                                             aFlater = mod_Misc.Region(iTann)
-                                            For i = 0 To aFlater.Count - 1
-                                                Dim sTann As String() = aFlater(i)
+                                            For iFlate As Integer = 0 To aFlater.Count - 1
+                                                Dim sTann As String() = aFlater(iFlate)
                                                 ' Only region entries flagged "J" are kept.
                                                 If sTann(2) = "J" Then
                                                     ReDim sTannManuell(3)
@@ -361,7 +365,7 @@ Namespace OPUS.Helfo
                                                     sTannManuell(3) = sTann(2)
                                                     aTann.Add(sTannManuell)
                                                 End If
-                                            Next i
+                                            Next iFlate
                                         End If
                                 End Select
                             End If
@@ -423,9 +427,9 @@ Namespace OPUS.Helfo
                             Else
                                 Select Case regtype
                                     Case OpusNRefType09.TUFKjort
+                                        ' sHon and sBet are grown when i goes past 30.
+                                        If i > UBound(sBet) Then ReDim Preserve sBet(i), sHon(i)
                                         If direkteOppgjor Then
-                                            ' sHon and sBet take indexes 0 to 30. A higher i
-                                            ' raises an exception, which is caught at 695.
                                             sBet(i) = CStr(BNum(rsPat.Fields("FKHon").Value))
                                             sTakstManuell(5) = CStr(BNum(rsPat.Fields("FKHon").Value))
                                         Else
@@ -497,10 +501,8 @@ Namespace OPUS.Helfo
                                             If rsPat.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 sTakstManuell(6) = CStr(Math.Round(CDec(BNum(rsPat.Fields("RefHon").Value) * BNum(sTakstManuell(8)) / 2)))
                                             Else
-                                                ' When the fee is below RefHon, the fee is replaced
-                                                ' by FKHon1 and the refund slot is not set here.
                                                 If CDbl(sTakstManuell(5)) < BNum(rsPat.Fields("RefHon").Value) Then
-                                                    sTakstManuell(5) = CStr(BNum(rsPat.Fields("FKHon1").Value))
+                                                    sTakstManuell(6) = CStr(BNum(rsPat.Fields("FKHon1").Value))
                                                 Else
                                                     sTakstManuell(6) = CStr(BNum(rsPat.Fields("RefHon").Value) * BNum(sTakstManuell(8)))
                                                 End If
@@ -670,6 +672,7 @@ Namespace OPUS.Helfo
                             rsPat.MoveNext()
                         End While ' End Loop Takster (Journalen)
 
+                        LukkRecordset(rsPat)
                         rsPat = Nothing
                         regtype = regtypeOppgj
 
@@ -820,6 +823,11 @@ Namespace OPUS.Helfo
                 ' so the caller's own reference still points to the builder, which may be partly
                 ' filled.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(tvrRs)
+                LukkRecordset(bvrRs)
+                LukkRecordset(patRsTmp)
+                LukkRecordset(rsPat)
             End Try
 
             Return BehandlerKrav

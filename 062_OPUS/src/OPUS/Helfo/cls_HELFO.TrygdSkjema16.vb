@@ -52,7 +52,7 @@ Partial Public Class cls_HELFO
         Dim PasID As String
         Dim PasDato As Date
         Dim Kjonn As String
-        Dim rs1, rs2 As Recordset
+        Dim rs, rs1, rs2 As Recordset
         Dim RefTypeTekst As String = ""
         Dim Takster As New ArrayList
         Dim Tanngrupper As New ArrayList
@@ -66,7 +66,7 @@ Partial Public Class cls_HELFO
         Dim DentistBehDato As String = Nothing
         Try
             If jrID > 0 Then
-                Dim rs As New adodb.Recordset
+                rs = New adodb.Recordset
                 SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato, Journal.BehDato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                 rs.Open(SQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
                 If Not rs.EOF Then
@@ -76,6 +76,7 @@ Partial Public Class cls_HELFO
                     sparDato = EDIDato(rs.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rs)
                 rs = New Recordset
                 ' Get greatest behdate for the invoice
                 SQL = "SELECT MAX(BehDato) AS Behdato FROM Journal WHERE (TVRID = " & TKasseID & ")"
@@ -228,6 +229,7 @@ Partial Public Class cls_HELFO
 
 
                     ' First use journaLink in order to find all records for the entire session / dentist claim
+                    LukkRecordset(rs)
                     rs = New Recordset
                     SQL = "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato FROM TKassen LEFT JOIN Journal ON TKassen.ID = Journal.TVRID WHERE Journal.ID = " & jrID
                     rs.Open(SQL, Con, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -302,6 +304,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' Now append all matching journal records for the entire claim, given that TVRID = TKassen.ID
+                    LukkRecordset(rs)
                     rs = New Recordset
                     ' Journal lines with Kode 32000, 32001 or 22400 never become claim lines and
                     ' add nothing to the sums.
@@ -354,14 +357,14 @@ Partial Public Class cls_HELFO
                                             CType(rs.Fields("FL5").Value, Boolean), _
                                             0, _
                                             0)
-                            For j = 0 To Flater.Count - 1
-                                Flatetakst = CType(Flater(j), String())
+                            For iFlate As Integer = 0 To Flater.Count - 1
+                                Flatetakst = CType(Flater(iFlate), String())
 
                                 ' Flater returns strings, and under Option Strict Off this
                                 ' compares them as numbers.
                                 If Flatetakst(0) > 0 Then
                                     aLong = New String(3) {}
-                                    aLong(0) = j
+                                    aLong(0) = iFlate
                                     aLong(1) = Flatetakst(0)
                                     aLong(2) = Flatetakst(1)
                                     aLong(3) = Flatetakst(2)
@@ -374,8 +377,8 @@ Partial Public Class cls_HELFO
                             If IsNumeric(rs.Fields("Jaw").Value) Then
                                 Flater = mod_Misc.Region(rs.Fields("Jaw").Value)
 
-                                For j = 0 To Flater.Count - 1
-                                    Flatetakst = CType(Flater(j), String())
+                                For iFlate As Integer = 0 To Flater.Count - 1
+                                    Flatetakst = CType(Flater(iFlate), String())
                                     If Flatetakst(2) = "J" Then
                                         aLong = New String(3) {}
                                         aLong(0) = 0
@@ -456,7 +459,7 @@ Partial Public Class cls_HELFO
                                             If (BNum(Takst(5)) < BNum(rs.Fields("RefHon").Value)) Then
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
-                                                    Takst(6) = Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(Takst(8)))))
+                                                    Takst(6) = Round(CDec(BNum(rs.Fields("FKHon").Value) * BNum(Takst(8))))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("FKHon").Value) * BNum(Takst(8))
                                                 End If
@@ -491,7 +494,7 @@ Partial Public Class cls_HELFO
                                             Takst(6) = Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2))
                                         Else
                                             If Takst(5) < BNum(rs.Fields("RefHon").Value) Then
-                                                Takst(5) = BNum(rs.Fields("FKHon1").Value)
+                                                Takst(6) = BNum(rs.Fields("FKHon1").Value)
 
                                             Else
                                                 Takst(6) = BNum(rs.Fields("RefHon").Value) * BNum(Takst(8))
@@ -502,9 +505,9 @@ Partial Public Class cls_HELFO
                                     End If
                                 Case OpusNRefType15.TUFKjort
 
+                                    ' FKHonFK and RefHonFR are grown when j goes past 30.
+                                    If j > UBound(FKHonFK) Then ReDim Preserve FKHonFK(CInt(j)), RefHonFR(CInt(j))
                                     If DirekteOppgjor = True Then
-                                        ' FKHonFK and RefHonFR only have indices 0 to 30. A higher
-                                        ' j throws here, and the method returns Nothing.
                                         FKHonFK(j) = BNum(rs.Fields("FKHon").Value)
                                         Takst(5) = BNum(rs.Fields("FKHon").Value)
                                     Else
@@ -711,6 +714,7 @@ Partial Public Class cls_HELFO
                         j += 1
                         rs.MoveNext()
                     Loop
+                    LukkRecordset(rs)
                     rs = Nothing
                     Behandlingstype = BehandlingstypeOppgj
 
@@ -867,6 +871,10 @@ Partial Public Class cls_HELFO
             ' Setting the ByVal parameter to Nothing only changes the value returned. The caller's
             ' own reference still points to the partly built claim.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rs1)
+            LukkRecordset(rs2)
         End Try
         Return BehandlerKrav
     End Function

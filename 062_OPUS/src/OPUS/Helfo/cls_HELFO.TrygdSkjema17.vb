@@ -102,6 +102,7 @@ Namespace OPUS.Helfo
                     End If
 
                     ' Så må vi finne siste behandlingsdato, men hvis det ikke er finnes så bruker vi kasseregningsdatoen
+                    LukkRecordset(tempRS)
                     tempRS = New ADODB.Recordset
                     ' MAX always returns one row, even with no matches. The null check is
                     ' therefore what picks the invoice date as fallback.
@@ -236,6 +237,7 @@ Namespace OPUS.Helfo
                         '---------------
                         ' Hent behandling for journalen
                         '---------------
+                        LukkRecordset(tempRS)
                         tempRS = New ADODB.Recordset
                         ' The same invoice is read again here to get the diagnosis, frikort,
                         ' settlement and refund fields.
@@ -300,6 +302,7 @@ Namespace OPUS.Helfo
                         '================
                         ' Lese datalinjene
                         '================
+                        LukkRecordset(tempRS)
                         tempRS = New ADODB.Recordset
                         ' The excluded codes never reach the line sums or the rates in the claim.
                         SQLStr = "SELECT * FROM Journal WHERE Journal.TVRID = " & CStr(TKrID) & " AND Kode NOT IN (32000,32001,22400)"
@@ -343,15 +346,15 @@ Namespace OPUS.Helfo
                             ' a tooth use a numeric Jaw, and only its "J" entries are kept.
                             If BNum(tempRS("Tann").Value) > 0 Then
                                 RegionListe = Flater(tempRS("Tann").Value, tempRS("FL1").Value, tempRS("FL2").Value, tempRS("FL3").Value, tempRS("FL4").Value, tempRS("FL5").Value, 0, 0)
-                                For I = 0 To RegionListe.Count - 1
-                                    Regionen = RegionListe.Item(I)
+                                For iFlate As Integer = 0 To RegionListe.Count - 1
+                                    Regionen = RegionListe.Item(iFlate)
                                     If Regionen(0) > 0 Then
                                         ' A new TidBeh array is needed for each region for the
                                         ' same reason: TakstListe keeps a reference, so reusing
                                         ' one array would leave every entry showing the last
                                         ' region.
                                         ReDim TidBeh(0 To 3)
-                                        TidBeh(0) = I
+                                        TidBeh(0) = iFlate
                                         TidBeh(1) = Regionen(0)
                                         TidBeh(2) = Regionen(1)
                                         TidBeh(3) = Regionen(2)
@@ -361,8 +364,8 @@ Namespace OPUS.Helfo
                             ElseIf Not IsDBNull(tempRS("Jaw").Value) Then
                                 If IsNumeric(tempRS("Jaw").Value) Then
                                     RegionListe = Region(tempRS("Jaw").Value)
-                                    For I = 0 To RegionListe.Count - 1
-                                        Regionen = RegionListe.Item(I)
+                                    For iFlate As Integer = 0 To RegionListe.Count - 1
+                                        Regionen = RegionListe.Item(iFlate)
                                         If Regionen(2) = "J" Then
                                             ReDim TidBeh(0 To 3)
                                             TidBeh(0) = 0
@@ -438,7 +441,7 @@ Namespace OPUS.Helfo
                                             If PasMedFrikort Then
                                                 If BNum(Beh(5)) < BNum(tempRS("RefHon").Value) Then
                                                     If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                                        Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon").Value * BNum(Beh(8)))))
+                                                        Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon").Value) * BNum(Beh(8))))
                                                     Else
                                                         Beh(6) = BNum(tempRS("FKHon").Value) * BNum(Beh(8))
                                                     End If
@@ -469,7 +472,7 @@ Namespace OPUS.Helfo
                                                 Beh(6) = Math.Round(CDec(BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2)) ' FrikortTilfelle
                                             Else
                                                 If Beh(5) < BNum(tempRS("RefHon").Value) Then
-                                                    Beh(5) = BNum(tempRS("FKHon1").Value)
+                                                    Beh(6) = BNum(tempRS("FKHon1").Value)
                                                 Else
                                                     Beh(6) = BNum(tempRS("RefHon").Value) * BNum(Beh(8))
                                                 End If
@@ -478,6 +481,7 @@ Namespace OPUS.Helfo
 
                                     ' TUFKjort lines never carry a refund.
                                     Case OpusNRefType15.TUFKjort
+                                        If I > UBound(DpKode) Then ReDim Preserve DpKode(CInt(I)), DpRef(CInt(I))
                                         If Direkte Then
                                             DpKode(I) = BNum(tempRS("FKHon").Value)
                                             Beh(5) = BNum(tempRS("FKHon").Value)
@@ -694,6 +698,7 @@ Namespace OPUS.Helfo
                             tempRS.MoveNext()
                         Loop
 
+                        LukkRecordset(tempRS)
                         tempRS = Nothing
                         RefType = RefTypeOppgj
 
@@ -829,6 +834,10 @@ Namespace OPUS.Helfo
                 ' A failure anywhere discards the partly built claim, so the caller receives
                 ' Nothing rather than an incomplete one.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(tempRS)
+                LukkRecordset(tRs)
+                LukkRecordset(tempRS2)
             End Try
 
             Return BehandlerKrav

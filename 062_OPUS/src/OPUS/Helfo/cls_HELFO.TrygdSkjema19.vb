@@ -26,19 +26,19 @@ Partial Public Class cls_HELFO
     ''' </summary>
     Public Function SkrivNoTrygdSkjema19(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, _
                                           ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Object
+        Dim rcJR As ADODB.Recordset = Nothing
+        Dim rcTKas As ADODB.Recordset = Nothing
+        Dim rcPatient As ADODB.Recordset = Nothing
         Try
 
             Dim DebugCounter As Long
 
-            ' HonK and RefK have slots 0 to 30 and are indexed by tLinjeNr, which starts at 1. A
-            ' 31st TUFKjort line would index past the end, throw, and make the whole method return
-            ' Nothing.
+            ' HonK and RefK start with slots 0 to 30 and are indexed by tLinjeNr, which starts at
+            ' 1. They are grown when tLinjeNr goes past 30.
             Dim HonK(30) As String
             Dim RefK(30) As String
 
             Dim i As Integer
-            Dim rcJR As ADODB.Recordset
-            Dim rcTKas As ADODB.Recordset
             Dim SQLStr As String
             Dim tLinjeNr As Integer
             Dim UtBets As Integer
@@ -111,6 +111,7 @@ Partial Public Class cls_HELFO
                     Dato = EDIDato(rcJR.Fields("Dato").Value)
                 End If
 
+                LukkRecordset(rcJR)
                 rcJR = New ADODB.Recordset
                 ' The claim date is the latest BehDato across all journal lines of the bill. If
                 ' that is null, the journal Dato in EDI form is used. MAX always returns one row,
@@ -146,7 +147,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' Start <patient>
-                    Dim rcPatient As New ADODB.Recordset
+                    rcPatient = New ADODB.Recordset
                     rcPatient.Open("Select * From Patient Where ActorID=" & rcTKas.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                     If rcPatient.EOF = False Then
 
@@ -253,6 +254,7 @@ Partial Public Class cls_HELFO
 
                     ' <treatment >
 
+                    LukkRecordset(rcJR)
                     rcJR = New ADODB.Recordset
                     ' The same bill row is read again for the treatment fields. Dato is
                     ' overwritten here in short-date form, but Behdato was already fixed above and
@@ -335,6 +337,7 @@ Partial Public Class cls_HELFO
 
                     End If
 
+                    LukkRecordset(rcJR)
                     rcJR = New ADODB.Recordset
                     ' The claim lines are all journal lines of the bill. Codes 32000, 32001 and
                     ' 22400 are excluded here, so they never reach the claim or its totals.
@@ -511,7 +514,7 @@ Partial Public Class cls_HELFO
                                         If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Decimal.Floor drops the fractional part. Example:
                                             ' 250.75 becomes 250.
-                                            djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon").Value * BNum(djrRow(8)))))
+                                            djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon").Value) * BNum(djrRow(8))))
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value) * BNum(djrRow(8))
                                         End If
@@ -543,10 +546,8 @@ Partial Public Class cls_HELFO
                                 If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2))
                                 Else
-                                    ' When the fee is below RefHon, the fee is replaced by FKHon1
-                                    ' and the refund is left unset for this line.
                                     If djrRow(5) < BNum(rcJR.Fields("RefHon").Value) Then
-                                        djrRow(5) = BNum(rcJR.Fields("FKHon1").Value)
+                                        djrRow(6) = BNum(rcJR.Fields("FKHon1").Value)
                                     Else
                                         djrRow(6) = BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8))
                                     End If
@@ -557,6 +558,7 @@ Partial Public Class cls_HELFO
 
                         ElseIf RefType = OpusNRefType15.TUFKjort Then
 
+                            If tLinjeNr > UBound(HonK) Then ReDim Preserve HonK(tLinjeNr), RefK(tLinjeNr)
                             If DirekteOpp Then
                                 ' TUFKjort lines always carry a refund of 0, so they reach the
                                 ' claim only through their fee at 784.
@@ -776,6 +778,7 @@ Partial Public Class cls_HELFO
 
                         rcJR.MoveNext()
                     End While
+                    LukkRecordset(rcJR)
                     rcJR = Nothing
                     RefType = RefTypeOppgj
 
@@ -918,9 +921,12 @@ Partial Public Class cls_HELFO
             End If
         Catch ex As Exception
             ' Partly built content is discarded for the caller, who receives Nothing on any
-            ' failure. This includes database errors, date conversion errors and the HonK index
-            ' overflow.
+            ' failure. This includes database errors and date conversion errors.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rcJR)
+            LukkRecordset(rcTKas)
+            LukkRecordset(rcPatient)
         End Try
         Return BehandlerKrav
     End Function

@@ -103,6 +103,8 @@ Partial Public Class cls_HELFO
 
         Dim mInfo As String
         Dim RegionInfo As ArrayList
+        Dim NotaRS As ADODB.Recordset = Nothing
+        Dim oRS As Recordset = Nothing
 
 
         Try
@@ -122,6 +124,7 @@ Partial Public Class cls_HELFO
                     behh_hpr = EDIDato(CDate(JournalRS.Fields("Dato").Value))
                 End If
 
+                LukkRecordset(JournalRS)
                 JournalRS = New ADODB.Recordset
                 ' MAX returns one row even when nothing matches, with a null value. That is why
                 ' the journal date is the fallback below.
@@ -137,8 +140,9 @@ Partial Public Class cls_HELFO
                     End If
                 End If
                 '--- Tar ID ut fra journalradien
+                LukkRecordset(JournalRS)
 
-                Dim NotaRS As ADODB.Recordset = New ADODB.Recordset
+                NotaRS = New ADODB.Recordset
                 strSQL = "Select * From TKassen Where ID=" & ID
                 NotaRS.Open(strSQL, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -154,7 +158,7 @@ Partial Public Class cls_HELFO
 
                         BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(NotaRS.Fields("RegningGuid").Value), BBoolToStr(_kredit), NotaRS.Fields("ID").Value, mD, BStr(NotaRS.Fields("Merknad").Value), True, False)
 
-                        Dim oRS As Recordset = New ADODB.Recordset
+                        oRS = New ADODB.Recordset
                         oRS.Open("Select * From Patient Where ActorID=" & CLng(NotaRS.Fields("PID").Value), Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If oRS.EOF = False Then
                             If oRS.Fields("OrthoRecord").Value = True Then
@@ -297,6 +301,7 @@ Partial Public Class cls_HELFO
                             End If
 
                         End If
+                        LukkRecordset(JournalRS)
                         JournalRS = New ADODB.Recordset
                         ' These three Kode values never become fee lines. The query has no ORDER
                         ' BY, so row order follows the database.
@@ -343,11 +348,11 @@ Partial Public Class cls_HELFO
                             ' region.
                             If BNum(JournalRS.Fields("Tann").Value) > 0 Then
                                 GjeldendeRegionsArrayList = Flater(CShort(JournalRS.Fields("Tann").Value), CBool(JournalRS.Fields("FL1").Value), CBool(JournalRS.Fields("FL2").Value), CBool(JournalRS.Fields("FL3").Value), CBool(JournalRS.Fields("FL4").Value), CBool(JournalRS.Fields("FL5").Value), 0, 0)
-                                For i = 0 To GjeldendeRegionsArrayList.Count - 1
-                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(CInt(i)), String())
+                                For iTann As Integer = 0 To GjeldendeRegionsArrayList.Count - 1
+                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(iTann), String())
                                     If CDbl(RegionArr(0)) > 0 Then
                                         ReDim strTann(3)
-                                        strTann(0) = i
+                                        strTann(0) = iTann
                                         strTann(1) = RegionArr(0)
                                         strTann(2) = RegionArr(1)
                                         strTann(3) = RegionArr(2)
@@ -357,8 +362,8 @@ Partial Public Class cls_HELFO
                             ElseIf IsDBNull(JournalRS.Fields("Jaw").Value) = False AndAlso IsNumeric(JournalRS.Fields("Jaw").Value) Then
 
                                 GjeldendeRegionsArrayList = Region(CInt(JournalRS.Fields("Jaw").Value))
-                                For i = 0 To GjeldendeRegionsArrayList.Count - 1
-                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(CInt(i)), String())
+                                For iTann As Integer = 0 To GjeldendeRegionsArrayList.Count - 1
+                                    RegionArr = CType(GjeldendeRegionsArrayList.Item(iTann), String())
                                     ' Only entries marked "J" are kept from the jaw regions.
                                     If RegionArr(2) = "J" Then
                                         ReDim strTann(3)
@@ -444,7 +449,7 @@ Partial Public Class cls_HELFO
                                                 If BNum(behh_inp(5)) < BNum(JournalRS.Fields("RefHon").Value) Then
                                                     If JournalRS.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         'UFB - Plutselig. 
-                                                        behh_inp(6) = Math.Floor(CDec(BNum(JournalRS.Fields("FKHon").Value * BNum(behh_inp(8)))))
+                                                        behh_inp(6) = Math.Floor(CDec(BNum(JournalRS.Fields("FKHon").Value) * BNum(behh_inp(8))))
                                                     Else
                                                         'UFB - Plutselig.
                                                         behh_inp(6) = BNum(JournalRS.Fields("FKHon").Value) * BNum(behh_inp(8))
@@ -483,9 +488,7 @@ Partial Public Class cls_HELFO
                                             Else
                                                 'Skal man utbetale egen pasientandel?
                                                 If CDbl(behh_inp(5)) < BNum(JournalRS.Fields("RefHon").Value) Then
-                                                    ' The fee is replaced by FKHon1 here, and the
-                                                    ' insurer share is not set on this path.
-                                                    behh_inp(5) = BNum(JournalRS.Fields("FKHon1").Value)
+                                                    behh_inp(6) = BNum(JournalRS.Fields("FKHon1").Value)
                                                 Else
                                                     behh_inp(6) = BNum(JournalRS.Fields("RefHon").Value) * BNum(behh_inp(8))
                                                 End If
@@ -493,6 +496,10 @@ Partial Public Class cls_HELFO
                                         End If
 
                                     Case OpusNRefType15.TUFKjort
+                                        If i > UBound(strRefHon) Then
+                                            ReDim Preserve strRefHon(CInt(i))
+                                            ReDim Preserve strResHon(CInt(i))
+                                        End If
                                         If bolineDekk Then
                                             strRefHon(i) = BNum(JournalRS.Fields("FKHon").Value)
                                             behh_inp(5) = BNum(JournalRS.Fields("FKHon").Value)
@@ -698,6 +705,7 @@ Partial Public Class cls_HELFO
                             i += 1
                             JournalRS.MoveNext()
                         Loop
+                        LukkRecordset(JournalRS)
                         JournalRS = Nothing
                         GjlRefType = GjlRefTypeOppgj
 
@@ -831,6 +839,10 @@ Partial Public Class cls_HELFO
             ' Any failure, such as a missing field, a non-numeric amount or a database error,
             ' returns Nothing. Callers must check for it.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(JournalRS)
+            LukkRecordset(NotaRS)
+            LukkRecordset(oRS)
         End Try
 
         Return BehandlerKrav

@@ -41,6 +41,8 @@ Namespace OPUS.Helfo
             Const PF4 As Integer = 5
             Const PF5 As Integer = 6
             Dim sTbl As Recordset
+            Dim RRh2 As Recordset = Nothing
+            Dim RRpat As Recordset = Nothing
             Dim TVRID As Long
             Dim Total1 As Decimal
             Dim NyPasient As Boolean, DirekteOppgjor As Boolean, DirekteGiro As Boolean, Rettighet As Boolean, FrikortBruktForrige As Boolean
@@ -96,6 +98,7 @@ Namespace OPUS.Helfo
                         TVRID = BNum(sTbl("ID").Value)
                         dVitjenesteDato = EDIDato(sTbl("Dato").Value)
                     End If
+                    sTbl.Close()
 
                     'First find the first treatment date
                     sTbl = New Recordset
@@ -111,7 +114,8 @@ Namespace OPUS.Helfo
 
                     End If
 
-                    Dim RRh2 As Recordset = New Recordset
+                    sTbl.Close()
+                    RRh2 = New Recordset
                     sSQL = "Select * From TKassen Where ID=" & TVRID
                     RRh2.Open(sSQL, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     ' If the bill row is missing, nothing is added and BehandlerKrav is returned
@@ -124,13 +128,14 @@ Namespace OPUS.Helfo
                             ' The credit claim carries no patient or fee lines, so its level is
                             ' closed here before returning.
                             BehandlerKrav.StepOut()
+                            RRh2.Close()
                             Return BehandlerKrav
                         Else
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(RRh2!RegningGuid.Value), CType(BBoolToStr(_kredit), Boolean), CType(RRh2!Id.Value, String), CDate(dFørsteBehandlingsDato), CType(BStr(RRh2!Merknad.Value), String), True, False)
                         End If
 
                         'Hente pasient for å sjekke om det finnes rett på semo refusjon for barn
-                        Dim RRpat As Recordset = New Recordset
+                        RRpat = New Recordset
                         'Pasient:
                         RRpat.Open("Select * From Patient Where ActorID=" & RRh2!PID.Value, Con, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         If Not RRpat.EOF Then
@@ -188,6 +193,7 @@ Namespace OPUS.Helfo
                             ' the patient.
                             BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116", DateTime.Parse("1990-05-01"), "1", Nothing)
                         End If
+                        RRpat.Close()
 
                         BehandlerKrav.StepOut()
 
@@ -305,6 +311,7 @@ Namespace OPUS.Helfo
                         ' Behandling Regel:
 
                         ' Behandling Regel2:
+                        sTbl.Close()
                         sTbl = New Recordset
                         ' Journal lines with codes 32000, 32001 and 22400 are not claimed.
                         sSQL = "SELECT * FROM Journal WHERE Journal.TVRID = " & TVRID & " AND Kode NOT IN (32000,32001,22400)"
@@ -319,16 +326,19 @@ Namespace OPUS.Helfo
                         Dim LineStringData(11) As String
                         Dim lineDataNum(2) As String
                         Dim col As Long = 1
+                        Dim Regningtype15Oppgj As OpusNRefType15 = Regningtype15
+                        Dim RefusionOppgj As Integer = Refusion
                         While Not sTbl.EOF
                             LineStringData = New String(11) {}
-                            ' A line whose Refusjon is 75 or more has 75 taken off and switches
-                            ' the bill to TUFKjort. For example, 85 becomes 10. Regningtype15 and
-                            ' Refusion are not reset per line, so every later line in the loop is
-                            ' also priced as TUFKjort. Refusion holds the bill's RefusjonOrto
-                            ' until such a line replaces it.
+                            ' A line whose Refusjon is 75 or more has 75 taken off and is priced
+                            ' as TUFKjort. For example, 85 becomes 10. Other lines and the totals
+                            ' after the loop keep the bill's type and RefusjonOrto.
                             If BNum(sTbl("Refusjon").Value) >= 75 Then
                                 Refusion = BNum(sTbl("Refusjon").Value) - 75
                                 Regningtype15 = OpusNRefType15.TUFKjort
+                            Else
+                                Refusion = RefusionOppgj
+                                Regningtype15 = Regningtype15Oppgj
                             End If
                             LineStringData(0) = col  'lnr
                             'Dato
@@ -344,11 +354,11 @@ Namespace OPUS.Helfo
                                 ' only jaw entries flagged "J". Each entry is stored as its
                                 ' position followed by its three values.
                                 Regions = Flater(sTbl("Tann").Value, sTbl("FL1").Value, sTbl("FL2").Value, sTbl("FL3").Value, sTbl("FL4").Value, sTbl("FL5").Value, 0, 0)
-                                For col = 0 To Regions.Count - 1
-                                    tValues = Regions(col)
+                                For reg As Integer = 0 To Regions.Count - 1
+                                    tValues = Regions(reg)
                                     If tValues(0) > 0.0 Then
                                         lineDataNum = New String(3) {}
-                                        lineDataNum(0) = col
+                                        lineDataNum(0) = reg
                                         lineDataNum(1) = tValues(0)
                                         lineDataNum(2) = tValues(1)
                                         lineDataNum(3) = tValues(2)
@@ -357,8 +367,8 @@ Namespace OPUS.Helfo
                                 Next
                             ElseIf Not IsDBNull(sTbl.Fields("Jaw").Value) AndAlso IsNumeric(sTbl.Fields("Jaw").Value) Then
                                 Regions = Region(sTbl.Fields("Jaw").Value)
-                                For col = 0 To Regions.Count - 1
-                                    tValues = Regions(col)
+                                For reg As Integer = 0 To Regions.Count - 1
+                                    tValues = Regions(reg)
                                     If tValues(2) = "J" Then
                                         lineDataNum = New String(3) {}
                                         lineDataNum(0) = 0
@@ -492,7 +502,7 @@ Namespace OPUS.Helfo
                                             Else
                                                 If LineStringData(5) < BNum(sTbl("RefHon").Value) Then
                                                     ' Radverdier[5, X] = sTbl!FKHon1
-                                                    LineStringData(5) = BNum(sTbl("FKHon1").Value)
+                                                    LineStringData(6) = BNum(sTbl("FKHon1").Value)
                                                 Else
                                                     LineStringData(6) = BNum(sTbl("RefHon").Value) * BNum(LineStringData(8))
 
@@ -500,6 +510,10 @@ Namespace OPUS.Helfo
                                             End If
                                         End If
                                     Case OpusNRefType15.TUFKjort
+                                        If col > UBound(RadVerdi5) Then
+                                            ReDim Preserve RadVerdi5(CInt(col))
+                                            ReDim Preserve RadVerdi6(CInt(col))
+                                        End If
                                         If DirekteOppgjor Then
                                             ' TUFKjort sends the whole fee with a refund of 0.
                                             RadVerdi5(col) = BNum(sTbl("FKHon").Value)
@@ -705,7 +719,9 @@ Namespace OPUS.Helfo
                             sTbl.MoveNext()
 
                         End While
+                        sTbl.Close()
                         sTbl = Nothing
+                        Regningtype15 = Regningtype15Oppgj
 
                         If Not IsRefTakst17(Regningtype15) Then
                             Total3 = 0
@@ -812,6 +828,7 @@ Namespace OPUS.Helfo
                         BehandlerKrav.AddEnkeltregningSumKrav(CDbl(Total3), "NOK", OwnRefund, "NOK")
                         BehandlerKrav.StepOut()
                         BehandlerKrav.StepOut()
+                        RRh2.Close()
 
 
                     End If
@@ -823,6 +840,10 @@ Namespace OPUS.Helfo
                 ' DirekteOppgjor, NyPasient, Rettighet or DirekteGiro, which cannot be assigned to
                 ' a Boolean.
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(sTbl)
+                LukkRecordset(RRh2)
+                LukkRecordset(RRpat)
             End Try
 
 

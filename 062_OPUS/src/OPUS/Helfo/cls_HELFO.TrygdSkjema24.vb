@@ -19,6 +19,8 @@ Namespace OPUS.Helfo
 
             Dim StrSQL As String
             Dim rs As ADODB.Recordset
+            Dim ownRs As ADODB.Recordset = Nothing
+            Dim ownRs0 As ADODB.Recordset = Nothing
             Dim amount As Decimal
             Dim direkteOppgjor As Boolean
             Dim pasHarTrygd As Boolean
@@ -76,7 +78,6 @@ Namespace OPUS.Helfo
                         rs = Nothing
                     End If
 
-                    Dim ownRs As ADODB.Recordset
 
                     ownRs = New ADODB.Recordset
                     StrSQL = "Select * From TKassen Where ID=" & TKassenID
@@ -90,12 +91,12 @@ Namespace OPUS.Helfo
                         If _kredit Then
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(ownRs.Fields("KredittGuid").Value), BBoolToStr(_kredit), ownRs.Fields("ID").Value, CDate(itemDate), BStr(ownRs.Fields("Merknad").Value), True, False)
                             BehandlerKrav.StepOut()
+                            ownRs.Close()
                             Return BehandlerKrav
                         Else
                             BehandlerKrav.AddEnkeltregningTarget17(CheckGuid(ownRs.Fields("RegningGuid").Value), BBoolToStr(_kredit), ownRs.Fields("ID").Value, CDate(itemDate), BStr(ownRs.Fields("Merknad").Value), True, False)
                         End If
 
-                        Dim ownRs0 As ADODB.Recordset
                         ownRs0 = New ADODB.Recordset
                         ownRs0.Open("Select * From Patient Where ActorID=" & ownRs.Fields("PID").Value, Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                         If Not ownRs0.EOF Then
@@ -160,6 +161,7 @@ Namespace OPUS.Helfo
                             ' the StepOut below.
                             BehandlerKrav.AddPatientTarget("family", "middle", "given", "0", "NO", "00000000000", "XXX", "8116", Date.Parse("1990-05-01"), "1", Nothing)
                         End If
+                        ownRs0.Close()
                         BehandlerKrav.StepOut() 'PASIENT
                         If ownRs.Fields("Regningtype").Value = 5 Then
                             DenA = "K"
@@ -289,31 +291,28 @@ Namespace OPUS.Helfo
                             If BNum(rs.Fields("Tann").Value) > 0 Then
                                 RegionBuffer = Flater(rs.Fields("Tann").Value, rs.Fields("FL1").Value, rs.Fields("FL2").Value, rs.Fields("FL3").Value, rs.Fields("FL4").Value, rs.Fields("FL5").Value, 0, 0)
                                 Dim _cnt As Int64 = RegionBuffer.Count - 1
-                                ' This loop reuses i, which is also the fee line number written to
-                                ' Txt(0). When the loop ends, i equals RegionBuffer.Count, so the
-                                ' next fee line continues numbering from there plus one.
-                                i = 0
-                                Do While i <= _cnt
-                                    Dim SurfaceBuffer As String() = RegionBuffer(i)
+                                Dim iTann As Long = 0
+                                Do While iTann <= _cnt
+                                    Dim SurfaceBuffer As String() = RegionBuffer(iTann)
                                     If BNum(SurfaceBuffer(0)) > 0 Then
                                         ' ReDim creates a new array for each entry, because
                                         ' tann.Add keeps a reference to it.
                                         ReDim TAtext1(3)
-                                        TAtext1(0) = i
+                                        TAtext1(0) = iTann
                                         TAtext1(1) = SurfaceBuffer(0)
                                         TAtext1(2) = SurfaceBuffer(1)
                                         TAtext1(3) = SurfaceBuffer(2)
                                         tann.Add(TAtext1)
 
                                     End If
-                                    i += 1
+                                    iTann += 1
                                 Loop
                             ElseIf Not (IsDBNull(rs.Fields("Jaw").Value)) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                                 RegionBuffer = Region(CInt(rs.Fields("Jaw").Value))
                                 Dim _cnt As Int64 = RegionBuffer.Count - 1
-                                i = 0
-                                Do While i <= _cnt
-                                    Dim SurfaceBuffer As String() = RegionBuffer(i)
+                                Dim iTann As Long = 0
+                                Do While iTann <= _cnt
+                                    Dim SurfaceBuffer As String() = RegionBuffer(iTann)
                                     If BStr(SurfaceBuffer(2)) = "J" Then
                                         ReDim TAtext1(3)
                                         TAtext1(0) = 0
@@ -322,7 +321,7 @@ Namespace OPUS.Helfo
                                         TAtext1(3) = SurfaceBuffer(2)
                                         tann.Add(TAtext1)
                                     End If
-                                    i += 1
+                                    iTann += 1
                                 Loop
                             End If
                             'Type RFF+33....:Forsyningsoverordnet id
@@ -390,7 +389,7 @@ Namespace OPUS.Helfo
                                             If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 ' Decimal.Floor drops the fraction downward, so
                                                 ' 1234.75 becomes 1234.
-                                                Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(Txt(8)))))
+                                                Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(Txt(8))))
                                             Else
                                                 Txt(6) = BNum(rs.Fields("FKHon").Value) * BNum(Txt(8))
                                             End If
@@ -420,17 +419,18 @@ Namespace OPUS.Helfo
                                     If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         Txt(6) = Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Txt(8)) / 2))
                                     ElseIf Txt(5) < BNum(rs.Fields("RefHon").Value) Then
-                                        Txt(5) = BNum(rs.Fields("FKHon1").Value)
+                                        Txt(6) = BNum(rs.Fields("FKHon1").Value)
                                     Else
                                         Txt(6) = BNum(rs.Fields("RefHon").Value) * BNum(Txt(8))
                                     End If
                                 End If
                             ElseIf RefType = OpusNRefType15.TUFKjort Then
                                 'Korriger
+                                If i > UBound(belopPerSkjema) Then
+                                    ReDim Preserve belopPerSkjema(CInt(i))
+                                    ReDim Preserve TilskuddPerSkjema(CInt(i))
+                                End If
                                 If direkteOppgjor Then   'Bask refusjon
-                                    ' belopPerSkjema and TilskuddPerSkjema have indexes 0 to 30.
-                                    ' An i above 30 raises an exception here, and the Catch then
-                                    ' returns Nothing.
                                     belopPerSkjema(i) = BNum(rs.Fields("FKHon").Value)
                                     Txt(5) = BNum(rs.Fields("FKHon").Value)
                                 Else
@@ -634,6 +634,7 @@ Namespace OPUS.Helfo
                             rs.MoveNext()
                         End While
 
+                        rs.Close()
                         rs = Nothing
                         RefType = RefTypeOppgj
 
@@ -753,9 +754,14 @@ Namespace OPUS.Helfo
                         BehandlerKrav.StepOut() 'Enkeltregning
                         BehandlerKrav.StepOut() 'Behandling
                     End If
+                    ownRs.Close()
                 End If
             Catch ex As Exception
                 BehandlerKrav = Nothing
+            Finally
+                LukkRecordset(rs)
+                LukkRecordset(ownRs)
+                LukkRecordset(ownRs0)
             End Try
 
             Return BehandlerKrav

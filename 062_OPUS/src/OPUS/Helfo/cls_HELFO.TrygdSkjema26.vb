@@ -107,6 +107,7 @@ Partial Public Class cls_HELFO
 
                 End If
 
+                LukkRecordset(rs)
                 rs = New ADODB.Recordset
                 ' MIN always returns one row. When no journal row of the claim has a BehDato, the
                 ' journal date of the first query is used.
@@ -242,6 +243,7 @@ Partial Public Class cls_HELFO
                         behandlerFormText = GetBehFormTekstFraKode(behandlerFormCode)
                     End If
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     sSql =
                       "SELECT TKassen.*, Journal.BID, Journal.RID, Journal.Dato " &
@@ -309,6 +311,7 @@ Partial Public Class cls_HELFO
                     End If
 
 
+                    LukkRecordset(rs)
                     rs = New ADODB.Recordset
                     sSql =
                       "SELECT * FROM Journal " &
@@ -353,11 +356,11 @@ Partial Public Class cls_HELFO
                             ' Only surfaces whose first field is above 0 are kept. A row with no
                             ' tooth number falls back to a numeric Jaw region.
                             arrTann = mod_Misc.Flater(CType(rs.Fields("Tann").Value, Int16), CBool(rs.Fields("FL1").Value), CBool(rs.Fields("FL2").Value), CBool(rs.Fields("FL3").Value), CBool(rs.Fields("FL4").Value), CBool(rs.Fields("FL5").Value), 0, 0)
-                            For i = 0 To arrTann.Count - 1
-                                sTann = CType(arrTann(i), String())
+                            For iFlate As Integer = 0 To arrTann.Count - 1
+                                sTann = CType(arrTann(iFlate), String())
                                 If sTann(0) > 0 Then
                                     ReDim TannNr(3)
-                                    TannNr(0) = CStr(i)
+                                    TannNr(0) = CStr(iFlate)
                                     TannNr(1) = sTann(0)
                                     TannNr(2) = sTann(1)
                                     TannNr(3) = sTann(2)
@@ -366,8 +369,8 @@ Partial Public Class cls_HELFO
                             Next
                         ElseIf (Not IsDBNull(rs.Fields("Jaw").Value)) AndAlso IsNumeric(rs.Fields("Jaw").Value) Then
                             arrTann = mod_Misc.Region(CType(rs.Fields("Jaw").Value, Integer))
-                            For i = 0 To arrTann.Count - 1
-                                sTann = CType(arrTann(i), String())
+                            For iFlate As Integer = 0 To arrTann.Count - 1
+                                sTann = CType(arrTann(iFlate), String())
                                 If sTann(2) = "J" Then
                                     ReDim TannNr(3)
                                     TannNr(0) = CStr(0)
@@ -443,7 +446,7 @@ Partial Public Class cls_HELFO
                                                 If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     ' Decimal.Floor drops the øre on half refunds.
                                                     ' RefHon 455 with count 1 gives 227.
-                                                    BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(BehTakst(8))))))
+                                                    BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value) * BNum(BehTakst(8)))))
                                                 Else
                                                     BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value) * BNum(BehTakst(8)))
                                                 End If
@@ -470,12 +473,10 @@ Partial Public Class cls_HELFO
                                             End If
                                         End If
                                     Else
-                                        ' In this branch, when the fee is below RefHon the fee is
-                                        ' switched to FKHon1 and slot 6 is left unset.
                                         If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)))
                                         ElseIf CDbl(BehTakst(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                            BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
+                                            BehTakst(6) = CStr(BNum(rs.Fields("FKHon1").Value))
                                         Else
                                             BehTakst(6) = CStr(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)))
                                         End If
@@ -484,6 +485,7 @@ Partial Public Class cls_HELFO
                                 ' TUFKjort rows never carry a refund. Only the fee is reported,
                                 ' from FKHon with direct settlement and from FKHon1 without it.
                                 Case OpusNRefType15.TUFKjort
+                                    If i > UBound(BehandlingsTekst) Then ReDim Preserve BehandlingsTekst(CInt(i)), RefHonorarERef(CInt(i))
                                     If DirekteOppgjorTVR = True Then
                                         BehandlingsTekst(i) = CStr(BNum(rs.Fields("FKHon").Value))
                                         BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
@@ -703,6 +705,7 @@ Partial Public Class cls_HELFO
                         rs.MoveNext()
                     End While
 
+                    LukkRecordset(rs)
                     rs = Nothing
                     RefTyp = RefTypOppgj
 
@@ -826,6 +829,10 @@ Partial Public Class cls_HELFO
             ' Any exception, including a failed field conversion, returns Nothing instead of a
             ' partly filled claim, so callers must check for Nothing.
             BehandlerKrav = Nothing
+        Finally
+            LukkRecordset(rs)
+            LukkRecordset(rsTK)
+            LukkRecordset(rsP)
         End Try
         Return (BehandlerKrav)
 
