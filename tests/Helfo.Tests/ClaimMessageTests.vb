@@ -76,23 +76,14 @@ Public Class ClaimMessageTests
     Public Sub Collective_claim_of_2026_that_fails_tells_the_user_why()
         ' 023's claim writer on a database it cannot reach: the claim passed in comes back, and the user is shown the error.
         Dim helfo = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(OPUS.GalbemexLink.cls_HELFO)), OPUS.GalbemexLink.cls_HELFO)
-        Dim shown As New List(Of String)
         Dim cBK As New BehandlerKravHandler
-        Dim result As BehandlerKravHandler
-        Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
-            AddHandler closer.Tick, Sub()
-                                        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
-                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                            If text IsNot Nothing Then shown.Add(CStr(text.GetValue(f))) : f.Close()
-                                        Next
-                                    End Sub
-            closer.Start()
-            result = helfo.SkrivNoSamleregning26(cBK, 17, OPUS.GalbemexLink.cls_HELFO.OpusNInsuranceSystem.IS2026, False)
-        End Using
+        Dim result As BehandlerKravHandler = Nothing
+        Dim shown = CloseMessages(Sub() result = helfo.SkrivNoSamleregning26(cBK, 17, OPUS.GalbemexLink.cls_HELFO.OpusNInsuranceSystem.IS2026, False))
 
         Assert.Same(cBK, result)
         Assert.Contains("connection", Assert.Single(shown))
     End Sub
+
     <Fact>
     Public Sub Bill_of_2014_that_fails_keeps_the_collected_claim()
         ' 062's bill writer on a database it cannot reach: the user is shown the error, and the claim passed in comes back.
