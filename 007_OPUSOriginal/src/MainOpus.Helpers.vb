@@ -429,7 +429,7 @@ L0:
 			thePayTerminal = "None"
 		End If
 
-		If Rs.State = CInt(ObjectStateEnum.adStateOpen) Then Rs.Close()
+		If Rs.State = ObjectStateEnum.adStateOpen Then Rs.Close()
 		Return thePayTerminal
 
 	End Function
