@@ -229,9 +229,9 @@ Partial Public Class frmJrLinje
         patient.LastName = customer.LastName
         patient.PatientId = customer.ActorID
         patient.PostalCode = customer.PostalCode
-        patient.RegDeceased = If(IsDate(customer.RegDeceased) AndAlso CDate(customer.RegDeceased) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegDeceased)), New Nullable(Of Date)())
-        patient.RegMoved = If(IsDate(customer.RegMoved) AndAlso CDate(customer.RegMoved) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegMoved)), New Nullable(Of Date)())
-        patient.RegQuitted = If(IsDate(customer.RegQuitted) AndAlso CDate(customer.RegQuitted) <> Date.MinValue, New Nullable(Of Date)(CDate(customer.RegQuitted)), New Nullable(Of Date)())
+        patient.RegDeceased = If(IsDate(customer.RegDeceased) AndAlso customer.RegDeceased <> Date.MinValue, New Nullable(Of Date)(customer.RegDeceased), New Nullable(Of Date)())
+        patient.RegMoved = If(IsDate(customer.RegMoved) AndAlso customer.RegMoved <> Date.MinValue, New Nullable(Of Date)(customer.RegMoved), New Nullable(Of Date)())
+        patient.RegQuitted = If(IsDate(customer.RegQuitted) AndAlso customer.RegQuitted <> Date.MinValue, New Nullable(Of Date)(customer.RegQuitted), New Nullable(Of Date)())
         patient.SSN = customer.DisplayedPersonalNo
         patient.Sex = customer.Sex
         patient.BirthDate = customer.BirthDate
