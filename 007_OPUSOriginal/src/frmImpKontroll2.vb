@@ -106,7 +106,7 @@ Friend Class frmImpKontroll2
 					' On a personal-number hit the remaining rows are not listed, and that item is
 					' preselected instead of the first.
 					Exit Do
-				ElseIf Not CBool(((Len(PersNrT_0.Text) > 0) And (Len(CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value))) > 0)) And CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value)) <> PersNrT_0.Text) Then 
+				ElseIf Not (((Len(PersNrT_0.Text) > 0) And (Len(CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value))) > 0)) And CStr(DataKonv.IkkeNull(rs.Fields("Persnr").Value)) <> PersNrT_0.Text) Then 
 					intEksStatus = - 1
 				End If
 				rs.MoveNext()
