@@ -20,7 +20,7 @@ Public Class frmDxImageViewer
         btnSplitterHor.Visible = False
         btnZoomOut.Enabled = True
         cbScalingChoices.Items.AddRange(New Object() {"12%", "25%", "50%", "100%", "150%", "200%", "400%", "800%"})
-        ' CStr puts no leading space before a non-negative number, so 1.5 becomes "150%".
+        ' The scaling is shown as a whole percentage with no leading space: 1.5 becomes "150%".
         cbScalingChoices.Text = CStr(CInt(initialScaling * 100)) & "%"
     End Sub
 
