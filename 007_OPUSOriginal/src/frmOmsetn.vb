@@ -266,7 +266,7 @@ Partial Public Class frmOmsetn
                     ' The first split is just wide enough for column 2 plus a margin of 35, and
                     ' the second split takes the rest of the grid width.
                     SS.Splits(0).SplitSize = SS.Splits(0).DisplayColumns(2).Width + 35
-                    SS.Splits(1).SplitSize = CInt(SS.Width - SS.Splits(0).SplitSize)
+                    SS.Splits(1).SplitSize = SS.Width - SS.Splits(0).SplitSize
 
                     SS.Splits(0).DisplayColumns(3).Visible = False
 
