@@ -317,11 +317,11 @@ VisFeil:
 		' CPIindex packs one decimal digit per sextant, starting with 18-14 as the highest digit.
 		' For example, 102030 selects 1,0,2,0,3,0. A value of 0 leaves all six combos unchanged.
 		If CPIindex > 0 Then
-			Me.cboUpperJaw1814.SelectedIndex = CInt(CPIindex \ 100000)
-			Me.cboUpperJaw1323.SelectedIndex = CInt(CPIindex \ 10000 Mod 10)
-			Me.cboUpperJaw2428.SelectedIndex = CInt(CPIindex \ 1000 Mod 10)
-			Me.cboLowerJaw4844.SelectedIndex = CInt(CPIindex \ 100 Mod 10)
-			Me.cboLowerJaw4333.SelectedIndex = CInt(CPIindex \ 10 Mod 10)
+			Me.cboUpperJaw1814.SelectedIndex = CPIindex \ 100000
+			Me.cboUpperJaw1323.SelectedIndex = CPIindex \ 10000 Mod 10
+			Me.cboUpperJaw2428.SelectedIndex = CPIindex \ 1000 Mod 10
+			Me.cboLowerJaw4844.SelectedIndex = CPIindex \ 100 Mod 10
+			Me.cboLowerJaw4333.SelectedIndex = CPIindex \ 10 Mod 10
 			Me.cboLowerJaw3438.SelectedIndex = CPIindex Mod 10
 		End If
 		' Group and age are computed against today, not the chosen end date.
