@@ -511,7 +511,7 @@ PROC_ERR:
 PROC_ERR:
         VisErr("frmQueryAuditDB, GetAuditData")
         Err.Clear()
-        If rs IsNot Nothing AndAlso CInt(rs.State) = CInt(ObjectStateEnum.adStateOpen) Then rs.Close()
+        If rs IsNot Nothing AndAlso rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
         rs = Nothing
 
     End Sub
