@@ -27,7 +27,7 @@ Partial Public Class rptIsUmsoknTR
     ''' Runs once per report run, before any page is rendered, so the stamp reflects when the
     ''' run started rather than a field from the data.
     ''' </summary>
-    Private Sub rptIsUmsoknTR_ReportEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
+    Private Sub rptIsUmsoknTR_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
         ' The dot separators are fixed and do not follow the machine's culture; day and month are
         ' not zero-padded, so day 5 of month 3 prints as 5.3. followed by the year.
         arlblDate.Text = Today.Day.ToString + "." + Today.Month.ToString + "." + Today.Year.ToString
