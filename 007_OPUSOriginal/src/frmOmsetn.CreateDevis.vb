@@ -29,7 +29,7 @@ Partial Public Class frmOmsetn
     Public Function CreateDevis(ByVal overforingsID As Integer, ByVal dtmDate As Date) As Integer
         'Skapar skrivning till fakturasystemet
         Dim strInnehall As String = ""
-        Dim lngAnvandarnummer As String = ""
+        Dim strAnvandarnummer As String = ""
         Dim lngKundnummer As Long
         Dim sSumma As Double = 0
         ' Counts written account lines, not an amount. It becomes the line count in the trailer.
@@ -62,7 +62,7 @@ Partial Public Class frmOmsetn
             MsgBox("Det saknas ett ansvarsnummer på företages registerkort.", MsgBoxStyle.Exclamation)
             Return 0
         End If
-        lngAnvandarnummer = CType(OPUS.Global.OpusGlobal.Instance().ActiveBusiness, Opus.Data.Main.BusinessBase).ResponsibilityNo
+        strAnvandarnummer = CType(OPUS.Global.OpusGlobal.Instance().ActiveBusiness, Opus.Data.Main.BusinessBase).ResponsibilityNo
         'felroutin.
         On Error GoTo ErrorHandler
 
@@ -178,7 +178,7 @@ Partial Public Class frmOmsetn
                         ' zero padding (1234 gives "001234"). Next come a two-digit year and
                         ' month, "00", and a two-digit day. The responsibility number follows,
                         ' left-aligned in 10 characters, then 10 spaces.
-                        Dim strRadStart As String = "20098010000000000780780780" & Strings.Right(New String("0", 6) & lngKundnummer, 6) & Strings.Right("00" & Year(dtmDate), 2) & Strings.Right("00" & Month(dtmDate), 2) & "00" & Strings.Right("00" & Microsoft.VisualBasic.Day(dtmDate), 2) & Strings.Left(lngAnvandarnummer & Space(10), 10) & Space(10)
+                        Dim strRadStart As String = "20098010000000000780780780" & Strings.Right(New String("0", 6) & lngKundnummer, 6) & Strings.Right("00" & Year(dtmDate), 2) & Strings.Right("00" & Month(dtmDate), 2) & "00" & Strings.Right("00" & Microsoft.VisualBasic.Day(dtmDate), 2) & Strings.Left(strAnvandarnummer & Space(10), 10) & Space(10)
 
                         ' Every date block writes all 14 account lines, zero amounts included, and
                         ' each is counted in sumStartAmount and added to sSumma. Layout:
