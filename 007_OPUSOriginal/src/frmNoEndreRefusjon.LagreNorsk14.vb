@@ -69,8 +69,8 @@ Partial Friend Class frmNoEndreRefusjon
 				MainOpus.objJr.rs.Fields("CodeX").Value = cboAntall.Text
 				' Multiplies the fee boxes on the form by the count before they are read below, so
 				' stored amounts are totals: 250 with count 3 becomes 750.
-				If IsNumeric(txtDKdanmark.Text) Then txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(CStr(cboAntall.Text))
-				If IsNumeric(txtDKSFU.Text) Then txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(CStr(cboAntall.Text))
+				If IsNumeric(txtDKdanmark.Text) Then txtDKdanmark.Text = CDbl(txtDKdanmark.Text) * CDbl(cboAntall.Text)
+				If IsNumeric(txtDKSFU.Text) Then txtDKSFU.Text = CDbl(txtDKSFU.Text) * CDbl(cboAntall.Text)
 			End If
 
 			m_lNoRefType = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
