@@ -377,7 +377,7 @@ Partial Module modAutoReader
             Finally
                 objForm.Dispose()
                 objrpt.Dispose()
-                Dim printerDisposable As IDisposable = TryCast(CObj(objPrinter), IDisposable)
+                Dim printerDisposable As IDisposable = TryCast(objPrinter, IDisposable)
                 If printerDisposable IsNot Nothing Then printerDisposable.Dispose()
             End Try
         End If

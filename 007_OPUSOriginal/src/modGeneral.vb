@@ -41,7 +41,7 @@ Partial Module modGeneral
             Finally
                 f.Dispose()
                 rpt.Dispose()
-                Dim printerDisposable As IDisposable = TryCast(CObj(printer), IDisposable)
+                Dim printerDisposable As IDisposable = TryCast(printer, IDisposable)
                 If printerDisposable IsNot Nothing Then printerDisposable.Dispose()
             End Try
         Else
