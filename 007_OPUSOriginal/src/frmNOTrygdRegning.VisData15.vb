@@ -953,7 +953,7 @@ Partial Friend Class frmNOTrygdRegning
                                 ' share becomes (FKHon2 - refund) × count and overwrites column 11.
                                 ' Example: RefBel 500, RefHon 300, count 2 gives a threshold of
                                 ' 400; with Hon 350, FKHon2 450 and FKHon 300 the share is 150 × 2
-                                ' = 300. If the line already added a share at 762, this amount
+                                ' = 300. If the line already added a share above, this amount
                                 ' replaces it in m_Egen.
                                 If BNum(RsJ.Fields("Hon").Value) < (RsJ.Fields("RefBel").Value - RsJ.Fields("RefHon").Value) * lAntall Then
                                     '-Klarer ikke å summere de forskjellige dekningsgrader for en takst
