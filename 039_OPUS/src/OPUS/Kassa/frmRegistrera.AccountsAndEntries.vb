@@ -370,7 +370,7 @@ ErrHandler:
         If Not IsDBNull(recTemp.Fields("TransID").Value) Then
             ' A conversion error here goes to CancelTransaction before anything is written.
             iTransID = CInt(recTemp.Fields("TransID").Value)
-            iTransID = CInt(iTransID + 1)
+            iTransID = iTransID + 1
         Else
             iTransID = 1
         End If
