@@ -6,7 +6,7 @@ Imports Xunit
 ' Reports (ActiveReports stand-in): one report of each country family run through its own event code.
 Public Class ReportFamilyTests
 
-    Private Shared Function PageTexts(ByVal rpt As ActiveReport) As String()
+    Friend Shared Function PageTexts(ByVal rpt As ActiveReport) As String()
         Return rpt.Document.Pages.Cast(Of Document.Page)().SelectMany(Function(p) p.Texts).Select(Function(t) t.Text).ToArray()
     End Function
 

@@ -1,4 +1,3 @@
-Imports System.Linq
 Imports OPUS.Original
 Imports Xunit
 
@@ -27,7 +26,7 @@ Public Class TraumaFormTests
         rpt.strPresent = "Falt fra sykkel"
         rpt.strNote = "Kontroll om en uke"
         rpt.Run()
-        Dim texts = ReportTexts(rpt)
+        Dim texts = ReportFamilyTests.PageTexts(rpt)
         Assert.Contains("Falt fra sykkel", texts)
         Assert.Contains("Kontroll om en uke", texts)
     End Sub
@@ -42,16 +41,12 @@ Public Class TraumaFormTests
             f.Tann(6).Text = "21"
             Dim rpt As New rptTraumeU()
             rpt.Run()
-            Dim texts = ReportTexts(rpt)
+            Dim texts = ReportFamilyTests.PageTexts(rpt)
             Assert.Contains("11", texts)
             Assert.Contains("21", texts)
         Finally
             f.Dispose()
         End Try
     End Sub
-
-    Private Shared Function ReportTexts(ByVal rpt As DataDynamics.ActiveReports.ActiveReport) As String()
-        Return rpt.Document.Pages.Cast(Of DataDynamics.ActiveReports.Document.Page)().SelectMany(Function(p) p.Texts).Select(Function(t) t.Text).ToArray()
-    End Function
 
 End Class
