@@ -15,8 +15,8 @@ namespace Rallavik.Backup
                                       ExecutionDays = task.Trigger.RunAtDay,
                                       EndTime = task.Trigger.EndTime2,
                                       StartTime = task.Trigger.StartTime2,
-                                      TaskIntervalInMinutes = (int)task.Trigger.EveryMinuteRepeat.Value
-                                    };
+                                      TaskIntervalInMinutes = task.Trigger.EveryMinuteRepeat.Value
+      };
       var backupConfiguration = new BackupConfiguration
       {
         BackupSchedule = scheduleConfiguration,

@@ -563,14 +563,14 @@ namespace Rallavik.Backup
                     _dataRow["Status"] = _status;
                     // Zero counts, empty text and marker dates are written back as DBNull, so a
                     // load followed by a save gives the same row.
-                    _dataRow["StartTime"] = _startTime != _firstBackupDate ? _startTime : (object)DBNull.Value;
-                    _dataRow["NextRunTime"] = _nextRunTime != _firstBackupDate ? _nextRunTime : (object)DBNull.Value;
-                    _dataRow["LastRunTime"] = _lastRunTime != _firstBackupDate ? _lastRunTime : (object)DBNull.Value;
-                    _dataRow["LastSuccessfullRuntime"] = _lastSuccessfulRuntime != _firstBackupDate ? _lastSuccessfulRuntime : (object)DBNull.Value;
-                    _dataRow["ExitCode"] = _exitCode != 0 ? _exitCode : (object)DBNull.Value;
-                    _dataRow["NoOfFailure"] = _noOfFailure != 0 ? _noOfFailure : (object)DBNull.Value;
-                    _dataRow["ResultDescription"] = _resultDescription != "" ? _resultDescription : (object)DBNull.Value;
-                    _dataRow["WorkingFolder"] = _workingFolder != "" ? _workingFolder : (object)DBNull.Value;
+                    _dataRow["StartTime"] = _startTime != _firstBackupDate ? _startTime : DBNull.Value;
+                    _dataRow["NextRunTime"] = _nextRunTime != _firstBackupDate ? _nextRunTime : DBNull.Value;
+                    _dataRow["LastRunTime"] = _lastRunTime != _firstBackupDate ? _lastRunTime : DBNull.Value;
+                    _dataRow["LastSuccessfullRuntime"] = _lastSuccessfulRuntime != _firstBackupDate ? _lastSuccessfulRuntime : DBNull.Value;
+                    _dataRow["ExitCode"] = _exitCode != 0 ? _exitCode : DBNull.Value;
+                    _dataRow["NoOfFailure"] = _noOfFailure != 0 ? _noOfFailure : DBNull.Value;
+                    _dataRow["ResultDescription"] = _resultDescription != "" ? _resultDescription : DBNull.Value;
+                    _dataRow["WorkingFolder"] = _workingFolder != "" ? _workingFolder : DBNull.Value;
                     _dataRow["Type"] = _type;
                 }
             }

@@ -286,8 +286,8 @@ namespace Rallavik.Backup
                     _dataRow["StartDate"] = _startDate;
                     _dataRow["RunAtDay"] = _runAtDay;
                     _dataRow["StartTime"] = _startTime;
-                    _dataRow["EndTime"] = _endTime != null ? _endTime : (object)DBNull.Value;
-                    _dataRow["EveryMinuteRepeat"] = _everyMinuteRepeat != null ? _everyMinuteRepeat : (object)DBNull.Value;
+                    _dataRow["EndTime"] = _endTime != null ? _endTime : DBNull.Value;
+                    _dataRow["EveryMinuteRepeat"] = _everyMinuteRepeat != null ? _everyMinuteRepeat : DBNull.Value;
                 }
             }
             catch (Exception ex)
