@@ -37,14 +37,14 @@ namespace Rallavik.UI.Wpf.Reports
             Translate();
 
             //Now populate the fields with the data
-            this.txtEmployee.Text = ((OPUS.Data.Main.MainActor)OPUS.Global.OpusGlobal.Instance().ActiveEmployee).DisplayedName;
+            this.txtEmployee.Text = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.DisplayedName;
             // The business shown is the company name of the active business cast to MainActor. The
             // same cast rule applies here.
-            this.txtBusiness.Text = ((OPUS.Data.Main.MainActor)OPUS.Global.OpusGlobal.Instance().ActiveBusiness).CompanyName;
+            this.txtBusiness.Text = OPUS.Global.OpusGlobal.Instance().ActiveBusiness.CompanyName;
             // The customer number is printed with the default ToString formatting of the current
             // culture.
             this.txtCustomerNo.Text = OPUS.Global.OpusGlobal.Instance().ActiveCustomer.CustomerNumber.ToString();
-            this.txtPatientName.Text = ((OPUS.Data.Main.MainActor)OPUS.Global.OpusGlobal.Instance().ActiveCustomer).DisplayedName;
+            this.txtPatientName.Text = OPUS.Global.OpusGlobal.Instance().ActiveCustomer.DisplayedName;
 
             //Now fill the fields
             this.chkboxFillingDroppedFractured.Checked = dev.FillingDroppedFractured;

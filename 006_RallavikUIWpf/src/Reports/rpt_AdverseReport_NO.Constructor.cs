@@ -33,19 +33,19 @@ namespace Rallavik.UI.Wpf.Reports
             // report therefore reflects whoever is logged in and the active business at print
             // time, not at the time the form was filled. Each cast throws InvalidCastException if
             // the active object is not of the expected type.
-            this.txtName.Text = ((MainActor)OpusGlobal.Instance().ActiveEmployee).DisplayedName;
+            this.txtName.Text = OpusGlobal.Instance().ActiveEmployee.DisplayedName;
 
-            this.txtAddress.Text = ((Actor)OpusGlobal.Instance().ActiveBusiness).Address1;
-            this.txtPostalCode.Text = ((Actor)OpusGlobal.Instance().ActiveBusiness).PostalCode;
-            this.txtCity.Text = ((Actor)OpusGlobal.Instance().ActiveBusiness).City;
+            this.txtAddress.Text = OpusGlobal.Instance().ActiveBusiness.Address1;
+            this.txtPostalCode.Text = OpusGlobal.Instance().ActiveBusiness.PostalCode;
+            this.txtCity.Text = OpusGlobal.Instance().ActiveBusiness.City;
 
 
-            this.txtPhone.Text = ((Actor)OpusGlobal.Instance().ActiveBusiness).PhoneWork;
-            this.txtEmail.Text = ((Actor)OpusGlobal.Instance().ActiveBusiness).Email;
+            this.txtPhone.Text = OpusGlobal.Instance().ActiveBusiness.PhoneWork;
+            this.txtEmail.Text = OpusGlobal.Instance().ActiveBusiness.Email;
 
             // The patient is likewise the active customer from the global session. The caller must
             // make sure it matches the patient the report adv was recorded for.
-            DateTime birthdate = ((MainActor)OpusGlobal.Instance().ActiveCustomer).BirthDate;
+            DateTime birthdate = OpusGlobal.Instance().ActiveCustomer.BirthDate;
 
             // -1 is the sentinel for an unknown age. It is written to the report as the text "-1",
             // not left blank.
@@ -67,11 +67,11 @@ namespace Rallavik.UI.Wpf.Reports
             this.txtAge.Text = age.ToString();
             // Sex is compared to the byte value of the enum, so the enum must keep its male and
             // female values in step with the stored bytes.
-            if (((MainActor)OpusGlobal.Instance().ActiveCustomer).Sex.Equals((Byte)OpusEnums.Gender.male))
+            if (OpusGlobal.Instance().ActiveCustomer.Sex.Equals((Byte)OpusEnums.Gender.male))
             {
                 this.chkGenderMan.Checked = true;
             }
-            else if (((MainActor)OpusGlobal.Instance().ActiveCustomer).Sex.Equals((Byte)OpusEnums.Gender.female))
+            else if (OpusGlobal.Instance().ActiveCustomer.Sex.Equals((Byte)OpusEnums.Gender.female))
             {
                 this.chkGenderWoman.Checked = true;
             }

@@ -63,7 +63,7 @@ namespace Rallavik.UI.Wpf.ViewModel
         /// </summary>
         internal object GetId()
         {
-            return (this.HasGuidId ? (object)this.GuidId : this.IntegerId);
+            return (this.HasGuidId ? GuidId : this.IntegerId);
         }
     }
 }

@@ -303,7 +303,7 @@ namespace Rallavik.UI.Wpf.ViewModel
 
                 // Exceptions from building or printing are shown to the user as a message box, not
                 // rethrown.
-                PrintUI.PrintReport((ActiveReport)r, PrintType.ThermalPrint);
+                PrintUI.PrintReport(r, PrintType.ThermalPrint);
             }
             catch (Exception e)
             {

@@ -59,7 +59,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                 foreach (DataRow group in _ds.Tables["UserGroup"].Rows)
                 {
                     bool has = (GroupRights(id, (Guid)group["UserGroupGUID"]) & (int)right.Key) != 0;
-                    row[group["UserGroupName"].ToString()] = excel ? (object)(has ? "X" : "") : has;
+                    row[group["UserGroupName"].ToString()] = excel ? has ? "X" : "" : has;
                 }
                 rows.Add(row);
                 categoryName = "";

@@ -155,7 +155,7 @@ namespace Rallavik.UI.Wpf.Windows
                     cboEmployee.DisplayMemberPath = "EmployeeKiName";
                     // In remittance mode the preselection follows the active employee instead of
                     // the employee passed in, and items are sorted by EmployeeKiName.
-                    selectedEmployeeId = ((Actor)opusGlobal.ActiveEmployee).ActorID;
+                    selectedEmployeeId = opusGlobal.ActiveEmployee.ActorID;
 
                     employees = employees.OrderBy(row => row["EmployeeKiName"]);
                 }

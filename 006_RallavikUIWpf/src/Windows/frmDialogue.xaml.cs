@@ -138,7 +138,7 @@ namespace Rallavik.UI.Wpf.Windows
         private void QuestionUpdateFromSfm(OpenDialogueEventArgs e)
         {
             var sfmValueInQuestion = "";
-            var messageType = ((ExternalMessage)_dc.Dialogue).MessageType;
+            var messageType = _dc.Dialogue.MessageType;
 
             if (messageType == ExternalMessageTypesEnum.DIALOGUE_QUESTION ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
             {
@@ -222,7 +222,7 @@ namespace Rallavik.UI.Wpf.Windows
         private void QuestionUpdateFromFm(OpenDialogueEventArgs e)
         {
             var contentFromFmInQuestion = "";
-            var messageType = ((ExternalMessage)_dc.Dialogue).MessageType;
+            var messageType = _dc.Dialogue.MessageType;
 
             if (messageType == ExternalMessageTypesEnum.DIALOGUE_QUESTION ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
             {

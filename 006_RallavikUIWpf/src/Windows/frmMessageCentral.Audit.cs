@@ -11,9 +11,9 @@ namespace Rallavik.UI.Wpf.Windows
         {
             var global = OpusGlobal.Instance();
 
-            global.AuditAddRecord(null, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID,
-                                                               ((Actor)global.ActiveBusiness).ActorID,
-                                                               ((Actor)global.ActiveCustomer).ActorID,
+            global.AuditAddRecord(null, new OpusAuditEventArgs(global.ActiveEmployee.ActorID,
+                                                               global.ActiveBusiness.ActorID,
+                                                               global.ActiveCustomer.ActorID,
                                                                OPUS.Main.AuditTable.UNKNOWN,
                                                                0, 0,
                                                                OPUS.Main.AuditType.Update,

@@ -201,7 +201,7 @@ namespace Rallavik.UI.Wpf.Windows
                     // with its actor ID.
                     if(businessID == -2)
                     {
-                        businessID = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                        businessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
                     }
                 
                     GetDataBusiness(businessID, false);

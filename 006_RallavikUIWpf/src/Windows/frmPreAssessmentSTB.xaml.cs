@@ -36,7 +36,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         public void BindData(OpenPreAssessmentSTBEventArgs e)
         {
-            Patient = (MainActor)e.Patient;
+            Patient = e.Patient;
             // Zero or less means no group was chosen before, so the combo is left unselected.
             if (e.STBPatientGroupID > 0)
             {

@@ -213,12 +213,12 @@ namespace Rallavik.UI.Wpf.Windows
         if (IsSwedishRemittance())
         {
           // Here the active user, not a journal row, decides whether the sender is a student.
-          bool isSenderStudent = (((EmployeeBase)opusGlobal.ActiveEmployee).EmployeeType == EmployeeType.STUDENT);
+          bool isSenderStudent = (opusGlobal.ActiveEmployee.EmployeeType == EmployeeType.STUDENT);
           bool hasPermissionToSendStuffFromStudents = opusGlobal.Permission.HasAccess(OPUS.Main.Entity.Journal_SignStudentDentalrecords, OPUS.Main.Permission.Yes);
           ctrlMessageHeader.SendAllowed = !isSenderStudent || hasPermissionToSendStuffFromStudents;
         }
 
-        this.Toggle(RemittanceResponseFormModesEnum.Create, record_ID, ((Actor)opusGlobal.ActiveCustomer).ActorID);
+        this.Toggle(RemittanceResponseFormModesEnum.Create, record_ID, opusGlobal.ActiveCustomer.ActorID);
       }
       else
       {
@@ -1020,9 +1020,9 @@ namespace Rallavik.UI.Wpf.Windows
         CodeX = 1,
         CodeY = statusCheck,
         Status = status,
-        BusinessLicenseID = ((BusinessBase)global.ActiveBusiness).BLID,
-        CustomerID = ((Actor)global.ActiveCustomer).ActorID,
-        EmployeeLicenseID = ((EmployeeBase)global.ActiveEmployee).ELID,
+        BusinessLicenseID = global.ActiveBusiness.BLID,
+        CustomerID = global.ActiveCustomer.ActorID,
+        EmployeeLicenseID = global.ActiveEmployee.ELID,
         RecordText = text,
         Amount = null,
         Invoiced = false
@@ -1030,9 +1030,9 @@ namespace Rallavik.UI.Wpf.Windows
 
       // Rows created by a student also carry the student's ELID, which is what makes them student
       // rows.
-      if (((EmployeeBase)global.ActiveEmployee).EmployeeType == OPUS.Main.EmployeeType.STUDENT)
+      if (global.ActiveEmployee.EmployeeType == OPUS.Main.EmployeeType.STUDENT)
       {
-        record.StudentActorId = ((EmployeeBase)global.ActiveEmployee).ELID;
+        record.StudentActorId = global.ActiveEmployee.ELID;
       }
 
       DataSet ds = global.InsertRecord(this, record);
@@ -1500,7 +1500,7 @@ namespace Rallavik.UI.Wpf.Windows
 
       if (this.remittanceResponse != null)
       {
-        MessageBroker.Instance().PostMessage((object)this, (EventArgs)new RequestPrintExternalMessageEventArgs((ExternalMessage)this.remittanceResponse, OpusGlobal.Instance().App.Country), MessageQueues.IndividualQueue3);
+        MessageBroker.Instance().PostMessage(this, new RequestPrintExternalMessageEventArgs(remittanceResponse, OpusGlobal.Instance().App.Country), MessageQueues.IndividualQueue3);
       }
     }
 
@@ -1529,7 +1529,7 @@ namespace Rallavik.UI.Wpf.Windows
         try
         {
           MessageHeaderInfo msgHeaderInfo = (MessageHeaderInfo)(ctrlMessageHeader.DataContext);
-          OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage((object)this, (EventArgs)e, OPUS.BusinessLogic.Coordinators.MessageQueues.IndividualQueue3);
+          OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this, e, OPUS.BusinessLogic.Coordinators.MessageQueues.IndividualQueue3);
 
           OpusGlobal global = OpusGlobal.Instance();
 
@@ -1635,9 +1635,9 @@ namespace Rallavik.UI.Wpf.Windows
     {
       var global = OpusGlobal.Instance();
 
-      global.AuditAddRecord(null, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID,
-                                                         ((Actor)global.ActiveBusiness).ActorID,
-                                                         ((Actor)global.ActiveCustomer).ActorID,
+      global.AuditAddRecord(null, new OpusAuditEventArgs(global.ActiveEmployee.ActorID,
+                                                         global.ActiveBusiness.ActorID,
+                                                         global.ActiveCustomer.ActorID,
                                                          OPUS.Main.AuditTable.UNKNOWN,
                                                          0, 0,
                                                          OPUS.Main.AuditType.AddRow,
@@ -1650,9 +1650,9 @@ namespace Rallavik.UI.Wpf.Windows
     {
       var global = OpusGlobal.Instance();
 
-      global.AuditAddRecord(null, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID,
-                                                         ((Actor)global.ActiveBusiness).ActorID,
-                                                         ((Actor)global.ActiveCustomer).ActorID,
+      global.AuditAddRecord(null, new OpusAuditEventArgs(global.ActiveEmployee.ActorID,
+                                                         global.ActiveBusiness.ActorID,
+                                                         global.ActiveCustomer.ActorID,
                                                          OPUS.Main.AuditTable.UNKNOWN,
                                                          0, 0,
                                                          OPUS.Main.AuditType.AddRow,
@@ -1665,9 +1665,9 @@ namespace Rallavik.UI.Wpf.Windows
     {
       var global = OpusGlobal.Instance();
 
-      global.AuditAddRecord(null, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID,
-                                                         ((Actor)global.ActiveBusiness).ActorID,
-                                                         ((Actor)global.ActiveCustomer).ActorID,
+      global.AuditAddRecord(null, new OpusAuditEventArgs(global.ActiveEmployee.ActorID,
+                                                         global.ActiveBusiness.ActorID,
+                                                         global.ActiveCustomer.ActorID,
                                                          OPUS.Main.AuditTable.UNKNOWN,
                                                          0, 0,
                                                          OPUS.Main.AuditType.AddRow,
