@@ -554,7 +554,7 @@ namespace OPUS.UI.Components {
 					OPUS.UI.General.UserMessage.ShowInformation(_searchWindow,Properties.Resources.frmRecordTexts_printoutText_MaxLength300);
 				}
 				else if(_ultraGrid1.ActiveCell!=null)
-					_ultraGrid1.ActiveCell.Value=(object)_workField.Text;
+					_ultraGrid1.ActiveCell.Value= _workField.Text;
 				else
 					_workField.Text="";
 			}
@@ -570,7 +570,7 @@ namespace OPUS.UI.Components {
 		private void _workField_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e) {
 			try{
 				if(_ultraGrid1.ActiveCell!=null)
-					_ultraGrid1.ActiveCell.Value=(object)(_workField.Text);
+					_ultraGrid1.ActiveCell.Value= _workField.Text;
 				else
 					_workField.Text="";
 

@@ -482,7 +482,7 @@ namespace OPUS.UI.Components
             {
                 foreach (UltraExplorerBarItem item in group.Items)
                 {
-                    Infragistics.Win.Appearance appearance = item.Settings.AppearancesLarge.Appearance as Infragistics.Win.Appearance;
+                    Infragistics.Win.Appearance appearance = item.Settings.AppearancesLarge.Appearance;
                     if (appearance != null)
                     {
                         if (appearance.Image != null)
@@ -497,7 +497,7 @@ namespace OPUS.UI.Components
                         appearance.Dispose();
                         item.Settings.AppearancesLarge.Appearance = null;
                     }
-                    appearance = item.Settings.AppearancesSmall.Appearance as Infragistics.Win.Appearance;
+                    appearance = item.Settings.AppearancesSmall.Appearance;
                     if (appearance != null)
                     {
                         if (appearance.Image != null)

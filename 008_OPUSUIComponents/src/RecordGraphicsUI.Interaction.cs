@@ -543,13 +543,13 @@ namespace OPUS.UI.Components
 						// Surface types 0-12 are crown surfaces and types 13 and up are root
 						// surfaces. Each group is drawn only while its area flag is set in
 						// _visibleAreas.
-						if ((int)toothSurface.SurfaceType <= 12 && (this._visibleAreas & RecordGraphicAreas.CROWNS) != (RecordGraphicAreas)0)
+						if ((int)toothSurface.SurfaceType <= 12 && (this._visibleAreas & RecordGraphicAreas.CROWNS) != 0)
 						{
 							toothSurface.DrawSurface(ref this._graphics, ref pen);
 						}
 						else
 						{
-							if ((int)toothSurface.SurfaceType >= 13 && (this._visibleAreas & RecordGraphicAreas.ROOTS) != (RecordGraphicAreas)0)
+							if ((int)toothSurface.SurfaceType >= 13 && (this._visibleAreas & RecordGraphicAreas.ROOTS) != 0)
 							{
 								toothSurface.DrawSurface(ref this._graphics, ref pen);
 							}
@@ -611,7 +611,7 @@ namespace OPUS.UI.Components
 			{
 				this._graphics.FillRectangle(solidBrush, rectangle);
 			}
-			this._graphics.DrawString(perioValue.ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
+			this._graphics.DrawString(perioValue.ToString(), font, Brushes.Black, rectangle.X + 3, rectangle.Y, StringFormat.GenericDefault);
 			this._graphics.DrawEllipse(pen, rectangle);
 			// The value is also stored on the displayer so the tooth keeps the number, not just
 			// its picture.
@@ -935,7 +935,7 @@ namespace OPUS.UI.Components
 						PeriodontalDeepestPocket.ToothRow toothRow = childRows[i];
 						int toothNo = toothRow.ToothNo;
 						short deep = toothRow.Deep;
-						deepestPockets[toothNo] = (int)deep;
+						deepestPockets[toothNo] = deep;
 					}
 				}
 			}
@@ -952,11 +952,11 @@ namespace OPUS.UI.Components
 				Rectangle rectangle = tooth.PerioDisplayer.GetRectangle();
 				if (GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio)
 				{
-					deepestPockets[(int)tooth.ToothNumber] = 0;
+					deepestPockets[tooth.ToothNumber] = 0;
 				}
 				GraphicsHelper.TeethCollection[tooth.ToothNumber].HidePerio = false;
 				// Depths above 4 are filled IndianRed. For example, 5 is red and 4 is white.
-				if (deepestPockets[(int)tooth.ToothNumber] > 4)
+				if (deepestPockets[tooth.ToothNumber] > 4)
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.IndianRed), rectangle);
 				}
@@ -964,7 +964,7 @@ namespace OPUS.UI.Components
 				{
 					this._graphics.FillEllipse(new SolidBrush(Color.White), rectangle);
 				}
-				this._graphics.DrawString(deepestPockets[(int)tooth.ToothNumber].ToString(), font, Brushes.Black, (float)(rectangle.X + 3), (float)rectangle.Y, StringFormat.GenericDefault);
+				this._graphics.DrawString(deepestPockets[tooth.ToothNumber].ToString(), font, Brushes.Black, rectangle.X + 3, rectangle.Y, StringFormat.GenericDefault);
 				this._graphics.DrawEllipse(pen, rectangle);
 				if (toothNumber == 41)
 				{

@@ -510,7 +510,7 @@ namespace OPUS.UI.Components
 
             // Tooth 17's triangle box is x 54 to 85 around the centre (69, 89). The (byte) cast
             // and OpusBitConverter.ToByte both give the tooth number here.
-            StartTriangleSurface startflattop5 = new StartTriangleSurface((byte)17);
+            StartTriangleSurface startflattop5 = new StartTriangleSurface(17);
             startflattop5.SurfaceGraphicsPath.AddPolygon(new System.Drawing.Point[] { new System.Drawing.Point(85, 82), new System.Drawing.Point(54, 82), new System.Drawing.Point(69, 89) });
             startflattop5.SurfaceType = SurfaceTypes.FlatTop;
 
@@ -1176,7 +1176,7 @@ namespace OPUS.UI.Components
                 }
             }
 
-            StartTriangleSurface startflattop8 = new StartTriangleSurface((byte)47);
+            StartTriangleSurface startflattop8 = new StartTriangleSurface(47);
             startflattop8.SurfaceGraphicsPath.AddPolygon(new System.Drawing.Point[] { new System.Drawing.Point(50, 231 + _extraHeight), new System.Drawing.Point(68, 239 + _extraHeight), new System.Drawing.Point(87, 231 + _extraHeight) });
             startflattop8.SurfaceType = SurfaceTypes.FlatTop;
 
@@ -1376,7 +1376,7 @@ namespace OPUS.UI.Components
                 }
             }
 
-            StartTriangleSurface startflattop9 = new StartTriangleSurface((byte)46);
+            StartTriangleSurface startflattop9 = new StartTriangleSurface(46);
             startflattop9.SurfaceGraphicsPath.AddPolygon(new System.Drawing.Point[] { new System.Drawing.Point(102, 232 + _extraHeight), new System.Drawing.Point(120, 239 + _extraHeight), new System.Drawing.Point(138, 232 + _extraHeight) });
             startflattop9.SurfaceType = SurfaceTypes.FlatTop;
 
@@ -2612,7 +2612,7 @@ namespace OPUS.UI.Components
             // = 14 becomes 662 and x = 335 becomes 341. The y values are untouched, so the upper
             // and lower jaw rows keep their heights, _extraHeight included.
             Matrix mirrormatrix100 = new Matrix();
-            mirrormatrix100.Translate((float)(_graphicsForm.PictureBox1.Image.Width-4), 0);
+            mirrormatrix100.Translate(_graphicsForm.PictureBox1.Image.Width - 4, 0);
             mirrormatrix100.Scale(-1, 1);
 
             ToothSurface tmpsurface;
@@ -2623,7 +2623,7 @@ namespace OPUS.UI.Components
             // anchor at x = 4 goes to 663 while its outline edge at x = 3 goes to 673. Changing
             // either the 4 or the 13 shifts the two mirrors against each other.
             Matrix mirrormatrix200 = new Matrix();
-            mirrormatrix200.Translate((float)(_graphicsForm.PictureBox1.Image.Width - 13), 0);
+            mirrormatrix200.Translate(_graphicsForm.PictureBox1.Image.Width - 13, 0);
             mirrormatrix200.Scale(-1, 1);
 
             #region Mirror 28 --> 21

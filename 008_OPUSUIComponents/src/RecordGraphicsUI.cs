@@ -397,7 +397,7 @@ namespace OPUS.UI.Components
 					else if(xs is MissingSurfaceCodeX0 || xs is EXCodeX3Surface)
 					{
 						// special handling, need to track internally
-						GraphicsHelper.ToothIsMissingOrExtracted[(int)ts.ToothNumber] = true;
+						GraphicsHelper.ToothIsMissingOrExtracted[ts.ToothNumber] = true;
 						teethCollection[ts.ToothNumber].IsMissingOrExt = true;
 					}
 

@@ -101,11 +101,11 @@ namespace OPUS.UI.Components
             //Right clicky
             InitContextMenuStrip();
 
-            ((Control)this.rtbHeader).MouseUp += new MouseEventHandler(rtbHeader_MouseUp);
-            ((Control)this.rtbAddress).MouseUp += new MouseEventHandler(rtbAddress_MouseUp);
-            ((Control)this.rtbContent).MouseUp += new MouseEventHandler(rtbContent_MouseUp);
-            ((Control)this.rtbFooter).MouseUp += new MouseEventHandler(rtbFooter_MouseUp);
-            ((Control)this.rtbContent).KeyDown += new KeyEventHandler(rtbContent_KeyDown);
+            rtbHeader.MouseUp += new MouseEventHandler(rtbHeader_MouseUp);
+            rtbAddress.MouseUp += new MouseEventHandler(rtbAddress_MouseUp);
+            rtbContent.MouseUp += new MouseEventHandler(rtbContent_MouseUp);
+            rtbFooter.MouseUp += new MouseEventHandler(rtbFooter_MouseUp);
+            rtbContent.KeyDown += new KeyEventHandler(rtbContent_KeyDown);
 
             _editing = false;
             _new = false;
