@@ -90,7 +90,7 @@ namespace OPUS.Global
 				{
 					if (_simpleActor == null)
 						_simpleActor = new CustomerSimple(drActor);
-					return (CustomerSimple)_simpleActor;
+					return _simpleActor;
 				}
 				else
 				{

@@ -1680,7 +1680,7 @@ namespace OPUS.Global
             if (country == OpusCountry.Sweden || country == OpusCountry.Norway)
             {
                 OpusSetting oSetting = new OpusSetting(false);
-                object v8CustomerChangeDisabled = oSetting.GetSetting(1000, (byte)13);
+                object v8CustomerChangeDisabled = oSetting.GetSetting(1000, 13);
 
                 if (v8CustomerChangeDisabled != null && (bool)v8CustomerChangeDisabled)
                     return true;

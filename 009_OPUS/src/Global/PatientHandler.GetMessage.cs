@@ -69,7 +69,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V2(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -77,7 +77,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V3(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -85,7 +85,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V4(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -93,7 +93,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V5(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -101,7 +101,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V6(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -109,7 +109,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V7(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -117,7 +117,7 @@ namespace OPUS.Global
                     {
                         count = ADC.DentalWebService.TandenGetMessage_V8(
                                 ADC.ActiveBusiness.ActorID,
-                                ((OPUS.Data.Main.MainActor)ADC.ActiveBusiness).OrgNo,
+                                ADC.ActiveBusiness.OrgNo,
                                 ADC.ActiveBusiness.ClinicNo,
                                 requestID);
                     }
@@ -166,7 +166,7 @@ namespace OPUS.Global
                 DataSet patientAnswerArgs =
                 opusGlobal.DentalWebService.TandenCheckPatient_V2(
                         opusGlobal.ActiveBusiness.ActorID,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -181,7 +181,7 @@ namespace OPUS.Global
                 DataSet patientAnswerArgs =
                 opusGlobal.DentalWebService.TandenCheckPatient_V3(
                         opusGlobal.ActiveBusiness.ActorID,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -196,7 +196,7 @@ namespace OPUS.Global
                 DataSet patientAnswerArgs =
                 opusGlobal.DentalWebService.TandenCheckPatient_V4(
                         opusGlobal.ActiveBusiness.ActorID,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -211,7 +211,7 @@ namespace OPUS.Global
                 DataSet patientAnswerArgs =
                 opusGlobal.DentalWebService.TandenCheckPatient_V5(
                         opusGlobal.ActiveBusiness.ActorID,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -229,7 +229,7 @@ namespace OPUS.Global
                 opusGlobal.DentalWebService.TandenCheckPatient_V6(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -245,7 +245,7 @@ namespace OPUS.Global
                 opusGlobal.DentalWebService.TandenCheckPatient_V7(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }
@@ -261,7 +261,7 @@ namespace OPUS.Global
                 opusGlobal.DentalWebService.TandenCheckPatient_V8(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
-                        ((OPUS.Data.Main.MainActor)opusGlobal.ActiveBusiness).OrgNo,
+                        opusGlobal.ActiveBusiness.OrgNo,
                         opusGlobal.ActiveCustomer.ActorID,
                         opusGlobal.ActiveCustomer.DisplayedPersonalNo, currentPatient.CountryCode, currentPatient.EUCertificateNo, currentPatient.PassportNo, true);
             }

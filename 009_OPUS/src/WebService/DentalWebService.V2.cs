@@ -181,7 +181,7 @@ namespace OPUS.WebService
             // throws InvalidCastException before the facade is reached. Business ID and
             // organization number come from the session here, not from the caller, unlike the
             // DataSet overload above.
-            var orgNo = ((MainActor)OpusGlobal.Instance().ActiveBusiness).OrgNo;
+            var orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
             var businessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
            
             svFacade.TandenCheckPatients_V2(actors, businessID, svUser, orgNo);

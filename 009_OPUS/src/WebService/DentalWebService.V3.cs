@@ -370,10 +370,10 @@ namespace OPUS.WebService
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
             // The active business must be a MainActor; otherwise this cast throws
             // InvalidCastException.
-            string orgNo = ((MainActor)OpusGlobal.Instance().ActiveBusiness).OrgNo;
+            string orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
             // The ActorID is taken from the same active business as the org number, so both values
             // belong to the same business.
-            int businessID = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+            int businessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             dental.TandenCheckPatients_V3(actors, businessID, personalIdentityNumber, orgNo);
         }
 

@@ -68,7 +68,7 @@ namespace OPUS.WebService
             service.LoginInfo = this.LoginInfo;
 
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            int businessLicenseID = ((OData.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+            int businessLicenseID = OpusGlobal.Instance().ActiveBusiness.ActorID;
 
             return service.TandenSubmitDentalCareContract_V4(contractRow, diagnosisList, personalIdentityNumber, businessLicenseID, country, displayedPersonalNo, euCertificate, passportNo);
         }
@@ -342,9 +342,9 @@ namespace OPUS.WebService
             service.LoginInfo = this.LoginInfo;
 
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            string orgno = ((OData.Main.MainActor)OpusGlobal.Instance().ActiveBusiness).OrgNo;
+            string orgno = OpusGlobal.Instance().ActiveBusiness.OrgNo;
 
-            int businessID = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+            int businessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
 
             service.TandenCheckPatients_V4(actors, businessID, personalIdentityNumber, orgno, alwaysCheck);
         }
@@ -617,7 +617,7 @@ namespace OPUS.WebService
             service.LoginInfo = this.LoginInfo;
 
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            int businessLicenseID = ((OData.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+            int businessLicenseID = OpusGlobal.Instance().ActiveBusiness.ActorID;
 
             return service.TandenModifyDentalCareContract_V4(contractRow, personalIdentityNumber, businessLicenseID, country, displayedPersonalNo, euCertificate, passportNo);
         }

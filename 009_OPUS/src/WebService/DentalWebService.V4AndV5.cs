@@ -719,7 +719,7 @@ namespace OPUS.WebService
             // The organisation number and business ID come from the active business, not from the
             // caller. The cast throws InvalidCastException if the active business is not a
             // MainActor, and it does so before the facade is reached.
-            String organizationNo = ((Data.Main.MainActor)OpusGlobal.Instance().ActiveBusiness).OrgNo;
+            String organizationNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
             int businessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             // The argument order differs from the DataSet overload: the actor list and business ID
             // come before the identity number, and alwaysCheck is passed through unchanged.

@@ -478,7 +478,7 @@ namespace OPUS.WebService
 				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
 				// The same Actor cast as in the submit method applies. It runs before the facade
 				// call, so a wrong business type fails early.
-				int actorID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+				int actorID = _opusGlb.ActiveBusiness.ActorID;
 
 				return facade.TandenModifyDentalCareContract_V7(contractRow, _personalIdentityNumber, actorID, country, displayedPersonalNo, euCertificate, passportNo);
 			}
@@ -493,7 +493,7 @@ namespace OPUS.WebService
 				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
 				// The actor ID comes from the active business cast to Actor. It throws if that
 				// business is not an Actor.
-				int actorID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+				int actorID = _opusGlb.ActiveBusiness.ActorID;
 
 				return facade.TandenSubmitDentalCareContract_V7(contractRow, diagnosisList, _personalIdentityNumber, actorID, country, displayedPersonalNo, euCertificate, passportNo);
 			}
@@ -923,11 +923,11 @@ namespace OPUS.WebService
 				// The active business is cast three ways: MainActor, Actor and BusinessBase. If it
 				// is not a MainActor, this cast throws InvalidCastException before the facade is
 				// called.
-				string _mainOrgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				string _mainOrgNo = _opusGlb.ActiveBusiness.OrgNo;
 				// The same object is cast to Actor for its ActorID, so it must satisfy all three
 				// types at once.
-				int _activeID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
-				string _clinicNo = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+				int _activeID = _opusGlb.ActiveBusiness.ActorID;
+				string _clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
 				// The argument order here is actors, actor ID, clinic, identity number,
 				// organization, flag. It differs from the order in which the values are read, so
 				// keep the positions if this call changes.

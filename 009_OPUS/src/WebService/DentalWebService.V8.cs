@@ -519,7 +519,7 @@ namespace OPUS.WebService
             int businessID = _opusGlb.ActiveBusiness.ActorID;
             // The cast throws InvalidCastException if the active business is not a BusinessBase;
             // ClinicNo is only reachable through that type.
-            String clinicID = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+            String clinicID = _opusGlb.ActiveBusiness.ClinicNo;
 
             // alwaysCheck is passed through to the facade unchanged.
             dental.TandenCheckPatients_V8(actors, businessID, clinicID, performedByPersonalNo, organizationNumber, alwaysCheck);

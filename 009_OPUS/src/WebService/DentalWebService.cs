@@ -597,9 +597,9 @@ namespace OPUS.WebService
             // The active business is cast to three different types here, so it must be a
             // MainActor, an Actor and a BusinessBase all at once; any other type throws
             // InvalidCastException before the facade is called.
-            string organizationNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
-            int businessID        = ((Actor)_opusGlb.ActiveBusiness).ActorID;
-            string clinicID       = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+            string organizationNo = _opusGlb.ActiveBusiness.OrgNo;
+            int businessID        = _opusGlb.ActiveBusiness.ActorID;
+            string clinicID       = _opusGlb.ActiveBusiness.ClinicNo;
 
             // The facade argument order differs from this method's: the actor list comes first,
             // then business, clinic, person identity number and organization number, and
