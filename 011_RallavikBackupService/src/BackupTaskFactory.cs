@@ -70,8 +70,8 @@ namespace Rallavik.Backup.Service
 			// UseDbToolSchedule chooses a task whose schedule and run state come from the database
 			// instead of an in-memory interval.
 			return configuration.UseDbToolSchedule ?
-				(IScheduledTask)new DBToolScheduledBackupTask(configuration, timeProvider)
-				: new BackupTask(configuration, timeProvider);
+                new DBToolScheduledBackupTask(configuration, timeProvider)
+                : new BackupTask(configuration, timeProvider);
 		}
 
 		/// <summary>
