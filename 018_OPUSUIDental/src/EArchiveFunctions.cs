@@ -62,7 +62,7 @@ namespace OPUS.UI.Dental
             _eraController.IsSyncronizing = true;
             try
             {
-                DataSet ds = _dataController.GetUnsentHealthSchemes(global.ActiveCustomer.ActorID, ((Actor)global.ActiveEmployee).ActorID);
+                DataSet ds = _dataController.GetUnsentHealthSchemes(global.ActiveCustomer.ActorID, global.ActiveEmployee.ActorID);
                 if (ds != null)
                 {
                     foreach (DataRow row in ds.Tables[0].Rows)

@@ -56,7 +56,7 @@ public partial class UISeTVR2008 : BaseUI
             }
 
 		return OpusGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V2(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
-             patient.Data.CountryCode, (patient.Data as MainActor).DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo, claimMode);
+             patient.Data.CountryCode, patient.Data.DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo, claimMode);
         }
         return null;
     }
@@ -133,7 +133,7 @@ public partial class UISeTVR2008 : BaseUI
             }
             // Index 0 points the service at the first claim row.
             dsToValidate = OpusGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V2(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, 
-                patient.Data.CountryCode, (patient.Data as MainActor).DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
+                patient.Data.CountryCode, patient.Data.DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
         }
         else
         {
@@ -156,9 +156,9 @@ public partial class UISeTVR2008 : BaseUI
 
         var diagnosisCode = new List<string>();
 
-        string orgNo = (_opusGlb.ActiveBusiness as MainActor).OrgNo;
+        string orgNo = _opusGlb.ActiveBusiness.OrgNo;
         // int.Parse throws if ClinicNo is not numeric.
-        int clinicID = int.Parse((_opusGlb.ActiveBusiness as BusinessBase).ClinicNo);
+        int clinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
         int clinicIDInDataRow = 0;
         int actorIDInDataRow = 0;
         for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
@@ -195,7 +195,7 @@ public partial class UISeTVR2008 : BaseUI
                     diagnosisCode.Add(row["DiagnosisCode"].ToString());
                 }
 
-                OpusGlobal.Instance().DentalWebService.TandenSubmitDentalCareContract_V2(contractRow, diagnosisCode, patient.Data.CountryCode, (patient.Data as MainActor).DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
+                OpusGlobal.Instance().DentalWebService.TandenSubmitDentalCareContract_V2(contractRow, diagnosisCode, patient.Data.CountryCode, patient.Data.DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
             }
             else if (contractRow["SubmitDate"] == DBNull.Value && contractRow["DentalCareContractID"] != DBNull.Value)//Resend
             {
@@ -206,7 +206,7 @@ public partial class UISeTVR2008 : BaseUI
 
                 // Business_ID comes from the contract row, not from the active business.
                 OpusGlobal.Instance().DentalWebService.TandenUpdateSubscription_V2(int.Parse(contractRow["Business_ID"].ToString()), orgNo, ref contracts,
-                    patient.Data.CountryCode, (patient.Data as MainActor).DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
+                    patient.Data.CountryCode, patient.Data.DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
             }
             // Cleared each pass so one contract's diagnosis codes are not sent with the next.
             diagnosisCode.Clear();
@@ -265,7 +265,7 @@ public partial class UISeTVR2008 : BaseUI
             }
 
             return OpusGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V2(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
-             patient.Data.CountryCode, (patient.Data as MainActor).DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
+             patient.Data.CountryCode, patient.Data.DisplayedPersonalNo, patient.Data.EUCertificateNo, patient.Data.PassportNo);
         }
         return Guid.Empty;
     }
@@ -290,8 +290,8 @@ public partial class UISeTVR2008 : BaseUI
         // Returns null when no patient is selected.
         if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient)) // 1 - Patient
         {
-            return _opusGlb.DentalWebService.TandenCheckPatient_V2(_opusGlb.ActiveBusiness.ActorID, (_opusGlb.ActiveBusiness as MainActor).OrgNo,
-                _opusGlb.ActiveCustomer.ActorID, (_opusGlb.ActiveCustomer as MainActor).DisplayedPersonalNo, (_opusGlb.ActiveCustomer as Patient).CountryCode,
+            return _opusGlb.DentalWebService.TandenCheckPatient_V2(_opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveBusiness.OrgNo,
+                _opusGlb.ActiveCustomer.ActorID, _opusGlb.ActiveCustomer.DisplayedPersonalNo, (_opusGlb.ActiveCustomer as Patient).CountryCode,
                 (_opusGlb.ActiveCustomer as Patient).EUCertificateNo, (_opusGlb.ActiveCustomer as Patient).PassportNo, false);
         }
         return null;
@@ -433,14 +433,14 @@ public partial class UISeTVR2008 : BaseUI
         var frmStatus = new OPUS.UI.General.frmSynchronousStatusInfo(1);
         try
         {
-            string clinicID = (_opusGlb.ActiveBusiness as BusinessBase).ClinicNo;
-			string providerSocialInsuranceNo = (_opusGlb.ActiveEmployee as MainActor).DisplayedPersonalNo.Replace("-", "");
+            string clinicID = _opusGlb.ActiveBusiness.ClinicNo;
+			string providerSocialInsuranceNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
             // An empty country code is treated like SE. Any other code sends OrgNo in place of the
             // personal number.
-            if ((_opusGlb.ActiveEmployee as EmployeeBase).CountryCode != "" && (_opusGlb.ActiveEmployee as EmployeeBase).CountryCode != "SE")
+            if (_opusGlb.ActiveEmployee.CountryCode != "" && _opusGlb.ActiveEmployee.CountryCode != "SE")
             {
                 // OPOR-951: Vi skall skicka {OrgNo} i {socialInsuranceNo}, om anställd är registrerad med annan nationalitet än svensk
-                providerSocialInsuranceNo = (_opusGlb.ActiveEmployee as MainActor).OrgNo;
+                providerSocialInsuranceNo = _opusGlb.ActiveEmployee.OrgNo;
             }
             // With no claim rows, nothing is sent, no message is shown and null is returned.
             if (dsClaim.Tables["SeClaimMessage"].Rows.Count > 0)
@@ -472,7 +472,7 @@ public partial class UISeTVR2008 : BaseUI
 						p["PlannedTreatmentDate"] = plannedTreatmentDate; }});
 				}
 
-                var orgNo = (_opusGlb.ActiveBusiness as MainActor).OrgNo;
+                var orgNo = _opusGlb.ActiveBusiness.OrgNo;
                 // The service may replace dsClaim through ref, so the caller's variable then
                 // refers to the returned dataset.
                 validateClaimResponseType = TandenValidateClaimRequest_V2(orgNo, ref dsClaim, claimMode);

@@ -198,7 +198,7 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
             PatientHandler ph = null;
             DataRow drContract = null;
             List<string> codes = new List<string>();
-            string businessOrgNo = ((MainActor)opusGlb.ActiveBusiness).OrgNo;
+            string businessOrgNo = opusGlb.ActiveBusiness.OrgNo;
             int businessClinicID = int.Parse(opusGlb.ActiveBusiness.ClinicNo);
             int clinicID = 0;
             int patientActorID = 0;
@@ -425,8 +425,8 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
             {
                 Patient p = (Patient)_opusGlb.ActiveCustomer;
                 return _opusGlb.DentalWebService.TandenCheckPatient_V6(_opusGlb.ActiveBusiness.ActorID
-                    , _opusGlb.ActiveBusiness.ClinicNo, ((MainActor)_opusGlb.ActiveBusiness).OrgNo
-                    , _opusGlb.ActiveCustomer.ActorID, ((MainActor)_opusGlb.ActiveCustomer).DisplayedPersonalNo, p.CountryCode
+                    , _opusGlb.ActiveBusiness.ClinicNo, _opusGlb.ActiveBusiness.OrgNo
+                    , _opusGlb.ActiveCustomer.ActorID, _opusGlb.ActiveCustomer.DisplayedPersonalNo, p.CountryCode
                     , p.EUCertificateNo, p.PassportNo, false);
             }
             else
@@ -684,7 +684,7 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
                 // country code other than SE, the organisation number is used instead.
                 string socialInsuranceNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
                 if (_opusGlb.ActiveEmployee.CountryCode != "" && _opusGlb.ActiveEmployee.CountryCode != "SE")
-                    socialInsuranceNo = ((MainActor)_opusGlb.ActiveEmployee).OrgNo;
+                    socialInsuranceNo = _opusGlb.ActiveEmployee.OrgNo;
 
                 // With no claim row the method returns null without showing the status form or
                 // calling the validation.
@@ -734,7 +734,7 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
                             }
                         }
                     }
-                    string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+                    string orgNo = _opusGlb.ActiveBusiness.OrgNo;
                     claimQuery = this.TandenValidateClaimRequest_V6(orgNo, ref dsClaim, claimMode);
                     frm.Close();
                     if (claimQuery == null)

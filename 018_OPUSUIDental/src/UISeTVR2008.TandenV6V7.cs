@@ -103,10 +103,10 @@ namespace OPUS.UI.Dental
             DataRow dr = null;
             List<string> clinicIDs = new List<string>();
 
-            string currentOrgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+            string currentOrgNo = _opusGlb.ActiveBusiness.OrgNo;
             // int.Parse throws if the active business has a ClinicNo that is not numeric, before
             // any contract is touched.
-            int currentClinicID = int.Parse(((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            int currentClinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
             int soapOrgID = 0;
             int patienctActorID = 0;
 
@@ -437,9 +437,9 @@ namespace OPUS.UI.Dental
                 Patient ptHandler = (Patient)_opusGlb.ActiveCustomer;
                 return _opusGlb.DentalWebService.TandenCheckPatient_V7(_opusGlb.ActiveBusiness.ActorID,
                                                                        _opusGlb.ActiveBusiness.ClinicNo,
-                                                                       ((MainActor)_opusGlb.ActiveBusiness).OrgNo,
+                                                                       _opusGlb.ActiveBusiness.OrgNo,
                                                                        _opusGlb.ActiveCustomer.ActorID,
-                                                                       ((MainActor)_opusGlb.ActiveCustomer).DisplayedPersonalNo,
+                                                                       _opusGlb.ActiveCustomer.DisplayedPersonalNo,
                                                                        ptHandler.CountryCode,
                                                                        ptHandler.EUCertificateNo,
                                                                        ptHandler.PassportNo,
@@ -583,8 +583,8 @@ namespace OPUS.UI.Dental
             DataRow dr = null;
             List<string> clinicIDs = new List<string>();
 
-            string currentOrgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
-            int currentClinicID = int.Parse(((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            string currentOrgNo = _opusGlb.ActiveBusiness.OrgNo;
+            int currentClinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
             int soapOrgID = 0;
             int patienctActorID = 0;
 
@@ -905,7 +905,7 @@ namespace OPUS.UI.Dental
                         }
                     }
 
-                    string organizationNumber = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+                    string organizationNumber = _opusGlb.ActiveBusiness.OrgNo;
                     // dsClaim is passed by ref, so the validation may replace it. The call returns
                     // null when no patient is selected.
                     validateResponse = TandenValidateClaimRequest_V7(organizationNumber,

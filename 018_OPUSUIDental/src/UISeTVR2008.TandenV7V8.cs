@@ -558,21 +558,21 @@ namespace OPUS.UI.Dental
             dentistRoleType = DentistRoleType.Behörig_tandläkare;
 
             byte treatmentPerformed = Functions.NotDBNullByte(dr["TreatmentPerformed"]);
-            if (treatmentPerformed == (byte)1)
+            if (treatmentPerformed == 1)
                 treatmentPerformedType = TreatmentPerformedType.Kontroll;
-            if (treatmentPerformed == (byte)2)
+            if (treatmentPerformed == 2)
                 treatmentPerformedType = TreatmentPerformedType.Akut_behandling;
-            if (treatmentPerformed == (byte)3)
+            if (treatmentPerformed == 3)
                 treatmentPerformedType = TreatmentPerformedType.Ej_undersökning_behandling_provtagning;
 
             byte providerRole = Functions.NotDBNullByte(dr["ProviderRole"]);
-            if (providerRole == (byte)1)
+            if (providerRole == 1)
                 dentistRoleType = DentistRoleType.Behörig_tandläkare;
-            if (providerRole == (byte)2)
+            if (providerRole == 2)
                 dentistRoleType = DentistRoleType.Specialisttandläkare;
-            if (providerRole == (byte)3)
+            if (providerRole == 3)
                 dentistRoleType = DentistRoleType.Legitimerad_tandhygienist;
-            if (providerRole == (byte)4)
+            if (providerRole == 4)
                 dentistRoleType = DentistRoleType.Student;
         }
 

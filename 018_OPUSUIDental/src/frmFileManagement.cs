@@ -119,7 +119,7 @@ namespace OPUS.UI.Dental
             {
                 if (dialog.ShowDialog(this) != DialogResult.OK)
                     return;
-                OPUS.Data.Main.MainActor employee = OpusGlobal.Instance().ActiveEmployee as OPUS.Data.Main.MainActor;
+                OPUS.Data.Main.MainActor employee = OpusGlobal.Instance().ActiveEmployee;
                 FileData file = new FileData
                 {
                     FileTitle = Path.GetFileNameWithoutExtension(dialog.FileName),

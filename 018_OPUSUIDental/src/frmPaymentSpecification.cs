@@ -1024,13 +1024,13 @@ namespace OPUS.UI.Dental
                 if (OpusGlobal.Instance().ActiveCustomer.ActorID == patientActorID)
                 {
                     strPatientID = OpusGlobal.Instance().ActiveCustomer.CustomerNumber.ToString();
-                    strPatientName = ((MainActor)OpusGlobal.Instance().ActiveCustomer).DisplayedName;
+                    strPatientName = OpusGlobal.Instance().ActiveCustomer.DisplayedName;
                 }
                 else
                 {
                     PatientHandler patientHandler = new PatientHandler(patientActorID);
-                    strPatientID = ((Customer)patientHandler.Data).CustomerNumber.ToString();
-                    strPatientName = ((MainActor)patientHandler.Data).DisplayedName;
+                    strPatientID = patientHandler.Data.CustomerNumber.ToString();
+                    strPatientName = patientHandler.Data.DisplayedName;
                 }
 
                 OpusGlobal.Instance().MainWebService.StartTransaction(ref cn, ref tran);
@@ -1043,8 +1043,8 @@ namespace OPUS.UI.Dental
                     ,patientActorID
                     ,System.DateTime.Now
                     ,seClaimMessageID
-                    ,(short)32010
-                    ,"[a]Rättning ersättningsbegäran " + strText
+                    , 32010
+                    , "[a]Rättning ersättningsbegäran " + strText
                     ,IsClosed
                     ,"U"
                     ,irelaAmount
@@ -1088,8 +1088,8 @@ namespace OPUS.UI.Dental
                     , patientActorID
                     , System.DateTime.Now
                     , seClaimMessageID
-                    ,(short)32010
-                    ,"[a]Rättning ersättningsbegäran från patient " + strPatientID + " - " + strPatientName + " " + strText
+                    , 32010
+                    , "[a]Rättning ersättningsbegäran från patient " + strPatientID + " - " + strPatientName + " " + strText
                     ,IsClosed
                     ,"U"
                     ,irelaAmount
@@ -1183,13 +1183,13 @@ namespace OPUS.UI.Dental
                 if (OpusGlobal.Instance().ActiveCustomer.ActorID == patientActorID)
                 {
                     strPatientID = OpusGlobal.Instance().ActiveCustomer.CustomerNumber.ToString();
-                    strPatientName = ((MainActor)OpusGlobal.Instance().ActiveCustomer).DisplayedName;
+                    strPatientName = OpusGlobal.Instance().ActiveCustomer.DisplayedName;
                 }
                 else
                 {
                     PatientHandler patientHandler = new PatientHandler(patientActorID);
-                    strPatientID = ((Customer)patientHandler.Data).CustomerNumber.ToString();
-                    strPatientName = ((MainActor)patientHandler.Data).DisplayedName;
+                    strPatientID = patientHandler.Data.CustomerNumber.ToString();
+                    strPatientName = patientHandler.Data.DisplayedName;
                 }
 
                 OpusGlobal.Instance().MainWebService.StartTransaction(ref cn, ref tran);
@@ -1206,8 +1206,8 @@ namespace OPUS.UI.Dental
                     ,patientActorID
                     ,System.DateTime.Now
                     ,seClaimMessageID
-                    ,(short)32001
-                    ,"[a] Ersättningsbegäran, "  + strText
+                    , 32001
+                    , "[a] Ersättningsbegäran, "  + strText
                     ,IsClosed
                     ,"U"
                     ,(irelaAmount * -1)
@@ -1249,8 +1249,8 @@ namespace OPUS.UI.Dental
                     , patientActorID
                     , System.DateTime.Now
                     , seClaimMessageID
-                    ,(short)32001
-                    ,"[a] Ersättningsbegäran från patient " + strPatientID + " - " + strPatientName + " " + strText
+                    , 32001
+                    , "[a] Ersättningsbegäran från patient " + strPatientID + " - " + strPatientName + " " + strText
                     ,IsClosed
                     ,"U"
                     ,irelaAmount

@@ -140,7 +140,7 @@ namespace OPUS.UI.Dental {
 		/// </summary>
 		private void GetData() {
 			try {
-				_dsContract = _opusGlobal.DentalWebService.GetSePreDefDentalContractByBusinessID(((Actor)_opusGlobal.ActiveBusiness).ActorID);
+				_dsContract = _opusGlobal.DentalWebService.GetSePreDefDentalContractByBusinessID(_opusGlobal.ActiveBusiness.ActorID);
 				int rownr = _dsContract.Tables["SePreDefDentalContract"].Rows.Count;
 				// The checks below run from slot 10 down to slot 2. Slot 1 is never disabled
 				// because it always has a row.
@@ -168,7 +168,7 @@ namespace OPUS.UI.Dental {
 					// When no contracts exist, one blank row is added so that slot 1 has a parent
 					// row for condition codes. This row exists only locally until Save sends it.
 					DataRow drContract = _dsContract.Tables["SePreDefDentalContract"].NewRow();
-					drContract["BusinessActor_ID"] = ((Actor)_opusGlobal.ActiveBusiness).ActorID;
+					drContract["BusinessActor_ID"] = _opusGlobal.ActiveBusiness.ActorID;
 					drContract["Name"] = "";
 					drContract["Description"] = "";
 					_dsContract.Tables["SePreDefDentalContract"].Rows.Add(drContract);
@@ -227,7 +227,7 @@ namespace OPUS.UI.Dental {
                 DataRow dr;
                 if (blNewContract) {
                     dr = _dsContract.Tables["SePreDefDentalContract"].NewRow();
-                    dr["BusinessActor_ID"] = ((Actor)_opusGlobal.ActiveBusiness).ActorID;
+                    dr["BusinessActor_ID"] = _opusGlobal.ActiveBusiness.ActorID;
                 }
                 else {
                     dr = _dsContract.Tables["SePreDefDentalContract"].Rows[index - 1];
@@ -338,7 +338,7 @@ namespace OPUS.UI.Dental {
                 if (name.TextLength != 0 && description.TextLength != 0) {
                     groupContract.Enabled = true;
                     DataRow dr = _dsContract.Tables["SePreDefDentalContract"].NewRow();
-                    dr["BusinessActor_ID"] = ((Actor)_opusGlobal.ActiveBusiness).ActorID;
+                    dr["BusinessActor_ID"] = _opusGlobal.ActiveBusiness.ActorID;
                     dr["Name"] = "";
                     dr["Description"] = "";
                     _dsContract.Tables["SePreDefDentalContract"].Rows.Add(dr);

@@ -847,7 +847,7 @@ namespace OPUS.UI.Dental
             if (this.gridContracts.CurrentCell == null)
                 return;
 
-            DataGridViewCell currentCell = this.gridContracts["PatientActor_ID", gridContracts.CurrentCell.OwningRow.Index] as DataGridViewCell;
+            DataGridViewCell currentCell = this.gridContracts["PatientActor_ID", gridContracts.CurrentCell.OwningRow.Index];
             OpusGlobal.Instance().ChangeActiveCustomer(this, (int)currentCell.Value, false, false, false);
         }
     }

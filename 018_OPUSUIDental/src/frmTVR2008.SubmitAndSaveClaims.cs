@@ -68,7 +68,7 @@ namespace OPUS.UI.Dental
 		{
 			string result = "";
 			if (_opusGlb.ActiveCustomer.ActorID == actorID)
-				result = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveCustomer).DisplayedPersonalNo.Replace("-","");
+				result = _opusGlb.ActiveCustomer.DisplayedPersonalNo.Replace("-","");
 			else
 				result = _opusGlb.MainWebService.GetMainActorDisplayedPersonalNo(actorID);
 			return result;
@@ -272,10 +272,10 @@ namespace OPUS.UI.Dental
 			if (!_claim.HasClaim) return;
 			if (!Check14DayRule()) return;
 
-			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			string ClaimPersNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
 			// ClinicNo must hold an integer string; int.Parse throws on an empty or non-numeric
 			// value before any check runs.
-			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+			int clinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
             DateTime claimDate = DateTime.Now;
 			// A claim that already has a creation date keeps its stored date, patient number and
 			// clinic. An empty PatientID or a ClinicID of zero or less falls back to the active
@@ -318,7 +318,7 @@ namespace OPUS.UI.Dental
 				// The status window is shown only around the blocking call and closed right after
 				// it. An exception from the call leaves it open.
 				frm.Show();
-				string orgNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveBusiness).OrgNo;
+				string orgNo = _opusGlb.ActiveBusiness.OrgNo;
 				DataSet dsTVR = _claim.dsTVR;
 				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V6(orgNo, ref dsTVR);
 				_claim.dsTVR = dsTVR;
@@ -365,8 +365,8 @@ namespace OPUS.UI.Dental
 			if (!_claim.HasClaim) return;
 			if (!Check14DayRule()) return;
 
-			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
-			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+			string ClaimPersNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+			int clinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
             DateTime claimDate = DateTime.Now;
 			if (_claim.CreatedDate > DateTime.MinValue)
 			{
@@ -400,7 +400,7 @@ namespace OPUS.UI.Dental
 			if (_claim.SeClaimMessageID > 0)
 			{
 				frm.Show();
-				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				string orgNo = _opusGlb.ActiveBusiness.OrgNo;
 				DataSet dsTVR = _claim.dsTVR;
 				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V7(orgNo, ref dsTVR);
 				_claim.dsTVR = dsTVR;
@@ -565,8 +565,8 @@ namespace OPUS.UI.Dental
 			if (!_claim.HasClaim) return;
 			if (!Check14DayRule()) return;
 
-			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
-			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+			string ClaimPersNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+			int clinicID = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
             DateTime claimDate = DateTime.Now;
 			if (_claim.CreatedDate > DateTime.MinValue)
 			{
@@ -598,7 +598,7 @@ namespace OPUS.UI.Dental
 			if (_claim.SeClaimMessageID > 0)
 			{
 				frm.Show();
-				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				string orgNo = _opusGlb.ActiveBusiness.OrgNo;
 				DataSet dsTVR = _claim.dsTVR;
 				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V8(orgNo, ref dsTVR);
 				_claim.dsTVR = dsTVR;

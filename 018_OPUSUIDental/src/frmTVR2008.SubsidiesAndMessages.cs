@@ -260,7 +260,7 @@ namespace OPUS.UI.Dental
                 // 600 cap below, and Rows[0] throws if the patient row is missing.
                 if (dsFkPatient is null)
                 {
-                    dsFkPatient = _opusGlb.DentalWebService.GetSeFKPatientByActorID(((Actor)_ph.Data).ActorID);
+                    dsFkPatient = _opusGlb.DentalWebService.GetSeFKPatientByActorID(_ph.Data.ActorID);
                     if (dsFkPatient.Tables["SeFkPatientActor"].Rows[0]["StbAmountAvailable"] != DBNull.Value)
                 {
                         _STBamountAvailable = (decimal)dsFkPatient.Tables["SeFkPatientActor"].Rows[0]["StbAmountAvailable"];
@@ -517,31 +517,31 @@ namespace OPUS.UI.Dental
 
             if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi52)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi521SP1)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi524SP1)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi4250)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi610)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi74)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
             else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi80)
             {
-                result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+                result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, false);
             }
 
             return result;
@@ -553,31 +553,31 @@ namespace OPUS.UI.Dental
             switch (_opusGlb.App.FKServiceVersion)
             {
                 case FKServiceVersion.FKServiceVersionFi52:
-                    result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V2(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi521SP1:
-                    result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi524SP1:
-                    result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V4(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi4250:
-                    result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi610:
-                    result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V6(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi74:
-                    result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
                     break;
                 case FKServiceVersion.FKServiceVersionFi80:
-                    result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, _opusGlb.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
                     break;
             }
@@ -609,9 +609,9 @@ namespace OPUS.UI.Dental
 
             Guid tempRequestID = _claim.RequestID;
             int tandvardsIntygsID = _claim.SeClaimMessageID;
-            int businessID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
-            string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
-            string clinicID = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+            int businessID = _opusGlb.ActiveBusiness.ActorID;
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            string clinicID = _opusGlb.ActiveBusiness.ClinicNo;
 
             // The first call passes false and only reads the current result. The full fetch and
             // response processing run only when the result differs from what is stored.
@@ -650,7 +650,7 @@ namespace OPUS.UI.Dental
             var currentCustomer = _opusGlb.ActiveCustomerHandler;
             // Customers outside the IsCompentation67 range skip external validation and count as
             // success.
-            if (!SioValidatorHelper.IsCompentation67(((MainActor)currentCustomer.Data).BirthDate))
+            if (!SioValidatorHelper.IsCompentation67(currentCustomer.Data.BirthDate))
             {
                 return true;
             }
@@ -679,13 +679,13 @@ namespace OPUS.UI.Dental
 
             // Age is the difference in calendar years only, so it can be one higher than the real
             // age before the birthday.
-            var age = DateTime.Now.Year - ((MainActor)currentCustomer.Data).BirthDate.Year;
+            var age = DateTime.Now.Year - currentCustomer.Data.BirthDate.Year;
             var succeed = false;
             Cursor = Cursors.WaitCursor;
             try
             {
                 var sioClient = new SioValidationHttpClient();
-                _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, ((MainActor)currentCustomer.Data).BirthDate, treatments);
+                _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, currentCustomer.Data.BirthDate, treatments);
                 succeed = true;
             }
             catch

@@ -587,11 +587,11 @@ namespace OPUS.UI.Dental
         {
             if (IsFKServiceVersion4_OrAbove())
             {
-                return (short)2;
+                return 2;
             }
             else
             {
-                return (short)1;
+                return 1;
             }
         }
 

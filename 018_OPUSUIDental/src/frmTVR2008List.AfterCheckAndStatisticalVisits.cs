@@ -58,7 +58,7 @@ namespace OPUS.UI.Dental
         {
            if(claimID.Trim() == "")
            {
-              return ((OPUS.Data.Main.EmployeeBase) OPUS.Global.OpusGlobal.Instance().ActiveEmployee).ELID;
+              return OpusGlobal.Instance().ActiveEmployee.ELID;
            }
 
            DataSet dsTmp = OpusGlobal.Instance().DentalWebService.GetSeClaimMessageOwnerInfo(claimID);
@@ -69,7 +69,7 @@ namespace OPUS.UI.Dental
            }
            else
            {
-              return ((OPUS.Data.Main.EmployeeBase) OPUS.Global.OpusGlobal.Instance().ActiveEmployee).ELID;
+              return OpusGlobal.Instance().ActiveEmployee.ELID;
            }
         }
 
@@ -352,7 +352,7 @@ namespace OPUS.UI.Dental
 
             Debug.WriteLine(DateTime.Now + ":" + DateTime.Now.Millisecond);
             PerformanceLogger.Instance.LogPerformance("DB select", "Start", "btnCreateStatisticalVisits_Click");
-            DataSet dsElderly = DatabaseFactory.ExecuteDataSet(eldLimit.ToString(), (SqlTransaction)null, eldParameters, (string)null, 30, CommandType.Text);
+            DataSet dsElderly = DatabaseFactory.ExecuteDataSet(eldLimit.ToString(), null, eldParameters, null, 30, CommandType.Text);
             Debug.WriteLine(DateTime.Now + ":" + DateTime.Now.Millisecond);
             int unTreatTeeth = 0;
             int actTreatTeeth = 0;

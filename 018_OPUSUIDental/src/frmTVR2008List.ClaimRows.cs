@@ -277,7 +277,7 @@ namespace OPUS.UI.Dental
 				List<SqlParameter> stbParameters = new List<SqlParameter>();
 				stbParameters.Add(new SqlParameter("@Code", SqlDbType.Int) { Value = stbPatientGroup_Code });
 
-				DataSet dsTempSTB = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT STBPatientGroupsID FROM STBPatientGroups WHERE Code = @Code", (SqlTransaction)null, stbParameters, (string)null, 30, CommandType.Text);
+				DataSet dsTempSTB = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT STBPatientGroupsID FROM STBPatientGroups WHERE Code = @Code", null, stbParameters, null, 30, CommandType.Text);
 				if (dsTempSTB.Tables[0].Rows.Count > 0)
 				{
 					stbPatientGroup_ID = int.Parse(dsTempSTB.Tables[0].Rows[0]["STBPatientGroupsID"].ToString());
@@ -445,7 +445,7 @@ namespace OPUS.UI.Dental
 
 						break;
 					case "submitted":
-						if ((byte)e.Value == (byte)1)
+						if ((byte)e.Value == 1)
 						{
 							e.Value = "Ja";
 						}
@@ -606,7 +606,7 @@ namespace OPUS.UI.Dental
 
 		private void mnuChangeTVRStatus_Click(object sender, System.EventArgs e)
 		{
-			FKResponseResultType response = (FKResponseResultType)0;
+			FKResponseResultType response = 0;
 
 			if (gridTVRRows.CurrentCell == null)
 			{

@@ -429,11 +429,11 @@ namespace OPUS.UI.Dental
             this.gridTVRRows.DataSource = viewClaimMessage;
             // The label shows the clinic number used in the query above, so staff can see which
             // clinic the list covers.
-            lblFilterInfo.Text = "Listan filtreras på klinikid: " + OpusGlobal.Instance().ActiveBusiness.ClinicNo.ToString() + "  (" + ((MainActor)(OpusGlobal.Instance().ActiveBusiness)).DisplayedName + ")";
+            lblFilterInfo.Text = "Listan filtreras på klinikid: " + OpusGlobal.Instance().ActiveBusiness.ClinicNo.ToString() + "  (" + OpusGlobal.Instance().ActiveBusiness.DisplayedName + ")";
 
             // The clinic number is kept in a field so later code can use the clinic this list was
             // loaded for.
-            _clinicNo = (OpusGlobal.Instance().ActiveBusiness as BusinessBase).ClinicNo;
+            _clinicNo = OpusGlobal.Instance().ActiveBusiness.ClinicNo;
 
             // Runs after the DataSource is bound, so it acts on the columns of the freshly
             // filtered grid.

@@ -62,7 +62,7 @@ namespace OPUS.UI.Dental
             // Create a correction row
             int correctionRow = g.DentalWebService.InsertRecord(ref sqlConn, ref sqlTransaction,
                 bid, userId, patientId, DateTime.Now, tvrId,
-                (short)32010, "[a] Rättning från lista " + descText, amountToAddVAT, "U", partialAmount,
+                32010, "[a] Rättning från lista " + descText, amountToAddVAT, "U", partialAmount,
                 null, null, null, null, null, null, null,
                 oldRegOldATB, yearMonthPrice, claimAmount, claimAmountResult,
                 claimStatus, 0, null, 0, null,
@@ -74,7 +74,7 @@ namespace OPUS.UI.Dental
             // caller through the out parameter.
             sioCorrectionRow = g.DentalWebService.InsertRecord(ref sqlConn, ref sqlTransaction,
                 bid, userId, sioId, DateTime.Now, tvrId,
-                (short)32010, "[a] Rättning ersättningsbegäran från patient " + patCustId + " - " + patName + " " + descText, amountToAddVAT, "U", partialAmount,
+                32010, "[a] Rättning ersättningsbegäran från patient " + patCustId + " - " + patName + " " + descText, amountToAddVAT, "U", partialAmount,
                 null, null, null, null, null, null, null,
                 oldRegOldATB, yearMonthPrice, claimAmount, claimAmountResult,
                 claimStatus, 0, null, 0, null,

@@ -485,42 +485,42 @@ namespace OPUS.UI.Dental
                 OpusGlobal g = OpusGlobal.Instance();
                 DataRowView drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
                 Guid requestID = new Guid(drv["RequestID"].ToString());
-                int activeActorID = ((Actor)g.ActiveBusiness).ActorID;
-                string orgNo = ((MainActor)g.ActiveBusiness).OrgNo;
+                int activeActorID = g.ActiveBusiness.ActorID;
+                string orgNo = g.ActiveBusiness.OrgNo;
                 string clinicNo = (g.ActiveBusiness).ClinicNo;
                 if (g.App.FKServiceVersion == FKServiceVersion.Gruppl5)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V2(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl7)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V3(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl10)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V4(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl13)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V5(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl16)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V6(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl19)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V7(activeActorID, clinicNo, requestID);
                 }
                 else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl22)
                 {
-                    _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, g.ActiveBusiness.ActorID, requestID, true);
                     _uiTVR2008Dental.ProcessClaimResponses_V8(activeActorID, clinicNo, requestID);
                 }
                 fillFormData();

@@ -22,21 +22,21 @@ namespace OPUS.UI.Dental
             // With an unmatched FKServiceVersion, _dsPayments keeps its earlier value. It is then
             // used below without a null check.
             if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
-                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V2(((Actor)global.ActiveBusiness).ActorID);
+                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V2(global.ActiveBusiness.ActorID);
             else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
-                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V3(((Actor)global.ActiveBusiness).ActorID);
+                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V3(global.ActiveBusiness.ActorID);
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
-                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V4(((Actor)global.ActiveBusiness).ActorID);
+                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V4(global.ActiveBusiness.ActorID);
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
-                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V5(((Actor)global.ActiveBusiness).ActorID);
+                _dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V5(global.ActiveBusiness.ActorID);
 			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
-				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V6(((Actor)global.ActiveBusiness).ActorID);
+				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V6(global.ActiveBusiness.ActorID);
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
-				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V7(((Actor)global.ActiveBusiness).ActorID);
+				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V7(global.ActiveBusiness.ActorID);
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
-				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V8(((Actor)global.ActiveBusiness).ActorID);
+				_dsPayments = _uiTVR2008Dental.TandenGetPaymentSpecificationResponse_V8(global.ActiveBusiness.ActorID);
 			gridPayments.DataSource = _dsPayments.Tables["PaymentSpecificationResponse"];
-			_clinicNo = ((BusinessBase)global.ActiveBusiness).ClinicNo;
+			_clinicNo = global.ActiveBusiness.ClinicNo;
             // Payment specifications listed in MissingXML are not shown in the grid, so the user
             // is warned to handle them elsewhere. The row count passed to Format is not used by
             // the message text.
@@ -49,7 +49,7 @@ namespace OPUS.UI.Dental
 
 			// An empty or null clinic number falls back to the active business's clinic.
 			if (clinicNo == "" || clinicNo == null)
-				clinicNo = ((BusinessBase)OpusGlobal.Instance().ActiveBusiness).ClinicNo;
+				clinicNo = OpusGlobal.Instance().ActiveBusiness.ClinicNo;
             _dsStatisticalVisits = _uiTVR2008Dental.GetStatisticalVisits(clinicNo);
             gridStatisticalVisits.DataSource = _dsStatisticalVisits.Tables[0].DefaultView;
 
@@ -365,50 +365,50 @@ namespace OPUS.UI.Dental
             PerformanceLogger.Instance.LogPerformance("Update from SIO", "Start", "updateFromFK");
 
             OpusGlobal global = OpusGlobal.Instance();
-            int ActorID = ((Actor)global.ActiveBusiness).ActorID;
-            string orgNo = ((MainActor)global.ActiveBusiness).OrgNo;
-            string clinicNo = ((BusinessBase)global.ActiveBusiness).ClinicNo;
+            int ActorID = global.ActiveBusiness.ActorID;
+            string orgNo = global.ActiveBusiness.OrgNo;
+            string clinicNo = global.ActiveBusiness.ClinicNo;
 
             if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
             {                    
-                _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, global.ActiveBusiness.ActorID);
                 _uiTVR2008Dental.ProcessClaimResponses_V2(ActorID, clinicNo);
             }
             else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
             {
-                _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, global.ActiveBusiness.ActorID);
                 _uiTVR2008Dental.ProcessClaimResponses_V3(ActorID, clinicNo);
             }
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
             {
-                _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, global.ActiveBusiness.ActorID);
                 _uiTVR2008Dental.ProcessClaimResponses_V4(ActorID, clinicNo);
             }
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
             {
                 PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-                _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, global.ActiveBusiness.ActorID);
                 PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
                 _uiTVR2008Dental.ProcessClaimResponses_V5(ActorID, clinicNo); 
             }
 			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
 			{
 				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				_uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, global.ActiveBusiness.ActorID);
 				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
 				_uiTVR2008Dental.ProcessClaimResponses_V6(ActorID, clinicNo);
 			}
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
 			{
 				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				_uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, global.ActiveBusiness.ActorID);
 				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
 				_uiTVR2008Dental.ProcessClaimResponses_V7(ActorID, clinicNo);
 			}
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
 			{
 				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				_uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, global.ActiveBusiness.ActorID);
 				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
 				_uiTVR2008Dental.ProcessClaimResponses_V8(ActorID, clinicNo);
 			}
@@ -461,19 +461,19 @@ namespace OPUS.UI.Dental
             // The version branches are exclusive. If the configured FKServiceVersion matches none
             // of them, nothing is sent and dsWithErrors is left unchanged.
             if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
-                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V2(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V2(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
             else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
-                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V3(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V3(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
-                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V4(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V4(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
             else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
-                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V5(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+                dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V5(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
 			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
-				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V6(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V6(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
-				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V7(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V7(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
-				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V8(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
+				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V8(global.ActiveBusiness.OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
 		}
 
         private void btnHandlePayment_Click(object sender, EventArgs e)

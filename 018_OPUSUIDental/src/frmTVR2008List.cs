@@ -208,7 +208,7 @@ namespace OPUS.UI.Dental
       bool enable = false;
       // The active business is cast to Actor before the clinic check, so a non-Actor business
       // throws here even when the clinic numbers differ.
-      int activeActor = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+      int activeActor = OpusGlobal.Instance().ActiveBusiness.ActorID;
       // Submission and handling are enabled only when this list's clinic equals the active
       // business's clinic. Any other clinic leaves every control disabled, whatever the user's
       // rights.

@@ -240,7 +240,7 @@ namespace OPUS.UI.Dental
 			// room for the 7.23-inch print width: 0.4 + 7.23 is about 7.63, under 8.27.
 			this.PageSettings.Margins.Left = (float)0.4;
 			this.PageSettings.Margins.Top = (float)0.4;
-			this.PageSettings.Margins.Right = (float) 0;
+			this.PageSettings.Margins.Right = 0;
 			this.PageSettings.Margins.Bottom = (float)0.3;
 
             string delimiter = "";

@@ -156,12 +156,12 @@ namespace OPUS.UI.Dental
 			// A note prints only if it is not null and longer than one character; a
 			// single-character note counts as empty, and detail_Format repeats the same length
 			// test.
-			if(((Field)this.Fields["PropNB"]).Value != System.DBNull.Value && this.Fields["PropNB"].ToString().Length > 1)
+			if(this.Fields["PropNB"].Value != System.DBNull.Value && this.Fields["PropNB"].ToString().Length > 1)
 			{
 				// PropCode must parse as an int or the fetch throws. The name gets ": " appended
 				// even when GetPropName finds no match, so an unknown code prints as ": ".
-				_propName = GetPropName((int.Parse(((Field)this.Fields["PropCode"]).Value.ToString()))) + ": ";
-				_propNB = ((Field)this.Fields["PropNB"]).Value.ToString();
+				_propName = GetPropName((int.Parse(this.Fields["PropCode"].Value.ToString()))) + ": ";
+				_propNB = this.Fields["PropNB"].Value.ToString();
 			}
 			else			
 			{

@@ -33,7 +33,7 @@ namespace OPUS.UI.Dental.Health
                 gridFields.EndEdit();
                 DataSet changes = _dsHealthField.GetChanges();
                 if (changes != null)
-                    OpusGlobal.Instance().DentalWebService.UpdateHealthField(changes, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID);
+                    OpusGlobal.Instance().DentalWebService.UpdateHealthField(changes, OpusGlobal.Instance().ActiveEmployee.ActorID);
                 DialogResult = DialogResult.OK;
             }
             catch (System.Exception ex)

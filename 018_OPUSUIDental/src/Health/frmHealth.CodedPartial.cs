@@ -237,7 +237,7 @@ namespace OPUS.UI.Dental.Health
                     chk.Checked = !chk.Checked;
                     DataRow r = _dsHealth.Tables["Health"].Rows.Find(this._selectedHealthID);
                     if (r != null)
-                        r["MedicalTreatment"] = (bool)chk.Checked;
+                        r["MedicalTreatment"] = chk.Checked;
 
                     if (_dsHealth.HasChanges())
                         SetModified(true);
@@ -275,7 +275,7 @@ namespace OPUS.UI.Dental.Health
 
                     DataRow r = _dsHealth.Tables["Health"].Rows.Find(this._selectedHealthID);
                     if (r != null)
-                        r["Cave"] = (bool)chk.Checked;
+                        r["Cave"] = chk.Checked;
 
                     if (_dsHealth.HasChanges())
                         SetModified(true);

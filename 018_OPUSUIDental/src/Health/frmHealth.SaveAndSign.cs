@@ -55,8 +55,8 @@ namespace OPUS.UI.Dental.Health
                 dvUseOfMedicament.RowFilter = "False = True";
             }
 
-            healthRow["Patient_ID"] = ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID;
-            healthRow["Employee_ID"] = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            healthRow["Patient_ID"] = OpusGlobal.Instance().ActiveCustomer.ActorID;
+            healthRow["Employee_ID"] = OpusGlobal.Instance().ActiveEmployee.ActorID;
             healthRow["User_ID"] = OpusGlobal.Instance().ActiveUser.UserID;
             healthRow["RegDate"] = DateTime.Now;
             healthRow["Invalid"] = 0;
@@ -311,7 +311,7 @@ namespace OPUS.UI.Dental.Health
                 {
                     // A stored declaration is deleted on the server with a reason and then
                     // reloaded. Signed declarations never reach this point.
-                    OpusGlobal.Instance().DentalWebService.DeleteHealth(healthID, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, reason);
+                    OpusGlobal.Instance().DentalWebService.DeleteHealth(healthID, OpusGlobal.Instance().ActiveEmployee.ActorID, reason);
                     GetHealthByID(_patientID, chkShowDeleted.Checked);
                     _saveType = SaveType.Deleted;
 
@@ -326,18 +326,18 @@ namespace OPUS.UI.Dental.Health
         {
             if (_saveType == SaveType.New)
             {
-                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID,
-                    ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.InsertHealthData, AuditSeverity.Information, "Insert New Health Declaration PatientID " + ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID.ToString(), false));
+                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID, OpusGlobal.Instance().ActiveBusiness.ActorID,
+                    OpusGlobal.Instance().ActiveCustomer.ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.InsertHealthData, AuditSeverity.Information, "Insert New Health Declaration PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false));
             }
             else if (_saveType == SaveType.Deleted)
             {
-                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID,
-                    ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.DeleteHealthData, AuditSeverity.Information, "Deleted Health Declaration PatientID " + ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID.ToString(), false));
+                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID, OpusGlobal.Instance().ActiveBusiness.ActorID,
+                    OpusGlobal.Instance().ActiveCustomer.ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.DeleteHealthData, AuditSeverity.Information, "Deleted Health Declaration PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false));
             }
             else if (_saveType == SaveType.Modified)
             {
-                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID,
-                    ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.UpdateHealthData, AuditSeverity.Information, "Updated Health Declaration PatientID " + ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID.ToString(), false));
+                OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID, OpusGlobal.Instance().ActiveBusiness.ActorID,
+                    OpusGlobal.Instance().ActiveCustomer.ActorID, AuditTable.HealthNameTable, _selectedHealthID, 0, AuditType.Manuelly, AuditEvent.UpdateHealthData, AuditSeverity.Information, "Updated Health Declaration PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false));
             }
             // Reset after each audit so the same event is not recorded twice.
             _saveType = SaveType.None;
@@ -434,8 +434,8 @@ namespace OPUS.UI.Dental.Health
                 signHealthDeclaration = false;
 
                 if (
-                ((EmployeeBase)OpusGlobal.Instance().ActiveEmployee).EmployeeType != EmployeeType.Student
-                && ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID == OpusGlobal.Instance().ActiveUser.Employee_ID)
+                OpusGlobal.Instance().ActiveEmployee.EmployeeType != EmployeeType.Student
+                && OpusGlobal.Instance().ActiveEmployee.ActorID == OpusGlobal.Instance().ActiveUser.Employee_ID)
                 {
                     signHealthDeclaration = true;
                 }
@@ -461,14 +461,14 @@ namespace OPUS.UI.Dental.Health
                         {
                             //set signed and date
                             healthRow["SignDate"] = DateTime.Now;
-                            healthRow["SignEmployee_ID"] = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+                            healthRow["SignEmployee_ID"] = OpusGlobal.Instance().ActiveEmployee.ActorID;
                             healthRow["locked"] = true;
 
                             Save(true, true);
                         }
                         else
                         {
-                            OpusGlobal.Instance().DentalWebService.SignHealth(healthID, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID);
+                            OpusGlobal.Instance().DentalWebService.SignHealth(healthID, OpusGlobal.Instance().ActiveEmployee.ActorID);
                             GetHealthByID(_patientID, chkShowDeleted.Checked);
                         }
                     }
