@@ -90,7 +90,7 @@ namespace OPUS.BusinessLogic
         {
             // Only the table name is checked, not the schema, so an existing table with other
             // columns is left as it is.
-            var tableExists = (int) DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM sys.tables WHERE name = '" + PerformanceTableName + "'");
+            var tableExists = DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM sys.tables WHERE name = '" + PerformanceTableName + "'");
             if (tableExists == 0)
             {
                 DatabaseFactory.ExecuteNonQuery(@"CREATE TABLE [dbo].[PerformanceAudit](

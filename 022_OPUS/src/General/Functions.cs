@@ -28,7 +28,7 @@ namespace OPUS.General
 
 		public static int Asc(char ch)
 		{
-			int i = (int)(ch);
+			int i = ch;
 			return i;
 		}
 

@@ -171,7 +171,7 @@ namespace OPUS.General
             try
             {
                 if (sid != null)
-                    accountName = ((IdentityReference)sid).Translate(typeof(System.Security.Principal.NTAccount)).Value;
+                    accountName = sid.Translate(typeof(System.Security.Principal.NTAccount)).Value;
                 else
                     accountName = "";
             }

@@ -728,7 +728,7 @@ namespace OPUS.BusinessLogic.Controllers
                                     // UpdateTypes. Example: UpdateTypes 276 (256+16+4) with reason
                                     // 256 gives 276 & 256 = 256, so the type is 1. Any other
                                     // result gives type 2.
-                                    if ((_updateTypes & (int)_announcementRow.Reason1) == (int)_announcementRow.Reason1)
+                                    if ((_updateTypes & _announcementRow.Reason1) == _announcementRow.Reason1)
                                         _announcementRow.ProcessType = 1;
                                     else
                                         _announcementRow.ProcessType = 2;
@@ -747,7 +747,7 @@ namespace OPUS.BusinessLogic.Controllers
                     _announcementRow.RegDate = DateTime.Now;
                     if (_announcement.AnnouncmentDateString == "") _announcementRow.AnnouncementDate = DateTime.Now;
                     else _announcementRow.AnnouncementDate = ConvertStringToDate(_announcement.AnnouncmentDateString);
-                    _announcementRow.Reason1 = (int)_announcement.Reason;
+                    _announcementRow.Reason1 = _announcement.Reason;
                     _announcementRow.ProcessResult = 0;
                     _announcementRow.Customer_ID = _patientId;
                     _announcementRow.BirthDate = ConvertStringToDate(_announcement.PersonalNo);
@@ -868,7 +868,7 @@ namespace OPUS.BusinessLogic.Controllers
                     _announcementRow.GuardianPersonalNo = _announcement.GuardianPersonalNo;
                     _announcementRow.GuardianPostalCode = _announcement.GuardianPostalCode;
                     // Reason 0 always gives ProcessType 1, because 0 & mask equals 0.
-                    if ((_updateTypes & (int)_announcement.Reason) == (int)_announcement.Reason)
+                    if ((_updateTypes & _announcement.Reason) == _announcement.Reason)
                         _announcementRow.ProcessType = 1;
                     else
                         _announcementRow.ProcessType = 2;
@@ -912,7 +912,7 @@ namespace OPUS.BusinessLogic.Controllers
                                 _announcementRow.GuardianName = _announcement.FirstName + ' ' + _announcement.LastName;
                                 _announcementRow.GuardianPersonalNo = _announcement.PersonalNo;
                                 _announcementRow.GuardianPostalCode = _announcement.PostalCode;
-                                if ((_updateTypes & (int)_announcement.Reason) == (int)_announcement.Reason)
+                                if ((_updateTypes & _announcement.Reason) == _announcement.Reason)
                                     _announcementRow.ProcessType = 1;
                                 else
                                     _announcementRow.ProcessType = 2;

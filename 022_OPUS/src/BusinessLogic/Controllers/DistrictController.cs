@@ -153,7 +153,7 @@ namespace OPUS.BusinessLogic.Controllers
 
             List<SqlParameter> param = new List<SqlParameter>();
             param.Add(new SqlParameter("@DistrictID", DistrictID));
-            DatabaseFactory.ExecuteNonQuery(b.ToString(), (SqlTransaction)null, param, 30);
+            DatabaseFactory.ExecuteNonQuery(b.ToString(), null, param, 30);
         }
     }
 }

@@ -22,7 +22,7 @@ namespace OPUS.BusinessLogic.Controllers
         /// </summary>
         public void FillEmptyTableSeFkFileDescription()
         {
-            int count = (int)DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM SeFkFileDescription");
+            int count = DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM SeFkFileDescription");
 
             if (count == 0)
             {

@@ -46,7 +46,7 @@ namespace OPUS.BusinessLogic.Controllers
                 List<SqlParameter> sqlParmsn = new List<SqlParameter>();
                 sqlParmsn = new List<SqlParameter>();
                 sqlParmsn.Add(new SqlParameter("Fordeling", FORDELING));
-                DataSet fordeltX = DatabaseFactory.ExecuteDataSet(sql, (SqlTransaction)null, sqlParmsn, null);
+                DataSet fordeltX = DatabaseFactory.ExecuteDataSet(sql, null, sqlParmsn, null);
 
                 // Only the first NoBehForm match by SortKey is used. With no match, Code stays
                 // empty and the row's own Tekst is copied into TreatmentForm.
@@ -513,7 +513,7 @@ FROM Journal WHERE FaktID = @FaktID
                 List<SqlParameter> parms = new List<SqlParameter>() { new SqlParameter("PID", p) };
                 // Only the latest 5000/5001 entry counts. A later 5000 overrides an earlier 5001,
                 // and no entry at all gives false.
-                DataSet ds = DatabaseFactory.ExecuteDataSet("SELECT Top(1) Kode FROM Journal WHERE Kode IN (5001, 5000) AND PID = @PID ORDER BY Dato DESC", (SqlTransaction)null, parms, null);
+                DataSet ds = DatabaseFactory.ExecuteDataSet("SELECT Top(1) Kode FROM Journal WHERE Kode IN (5001, 5000) AND PID = @PID ORDER BY Dato DESC", null, parms, null);
                 if (ds.Tables[0].Rows.Count > 0)
                 {
                     if (ds.Tables[0].Rows[0]["Kode"].ToString() == "5001") return true;
@@ -556,7 +556,7 @@ FROM Journal WHERE FaktID = @FaktID
                 parms.Add(new SqlParameter("StudentId", studentRecordId));
                 // Runs without a transaction, so the first UPDATE stays in place if the second
                 // fails.
-                DatabaseFactory.ExecuteDataSet(sql, (SqlTransaction)null, parms, null);
+                DatabaseFactory.ExecuteDataSet(sql, null, parms, null);
             }
             catch (Exception ex)
             {
@@ -582,7 +582,7 @@ FROM Journal WHERE FaktID = @FaktID
                 parms.Add(new SqlParameter("CodeY", codeY));
 
                 string sql = "SELECT ICD10Code FROM ICD10Diagnosis WHERE Code = @Code AND CodeX = @CodeX AND CodeY = @CodeY";
-                DataSet ds = DatabaseFactory.ExecuteDataSet(sql, (SqlTransaction)null, parms, null);
+                DataSet ds = DatabaseFactory.ExecuteDataSet(sql, null, parms, null);
 
                 // Zero matches or more than one match both give an empty string. Any database
                 // error is also swallowed and returns an empty string.

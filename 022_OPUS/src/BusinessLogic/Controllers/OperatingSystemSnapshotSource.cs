@@ -102,7 +102,7 @@ namespace OPUS.BusinessLogic.Controllers
             object value = source[property];
             // Convert.ToInt32 accepts the unsigned integer types WMI returns for ProductType; a
             // direct cast would throw.
-            return value == null ? (int?)null : Convert.ToInt32(value);
+            return value == null ? null : Convert.ToInt32(value);
         }
 
         /// <summary>Trims captured strings.</summary>

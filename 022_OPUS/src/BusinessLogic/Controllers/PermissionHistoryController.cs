@@ -90,7 +90,7 @@ namespace OPUS.BusinessLogic.Controllers
                                 new SqlParameter("Permission", oldPermission)                                
                             };
 
-            DatabaseFactory.ExecuteNonQuery(sqlCmd, (SqlTransaction)null, sqlParameterList, 30);
+            DatabaseFactory.ExecuteNonQuery(sqlCmd, null, sqlParameterList, 30);
         }
     }
 }

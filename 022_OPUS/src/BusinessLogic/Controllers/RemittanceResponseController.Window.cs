@@ -59,12 +59,12 @@ namespace OPUS.BusinessLogic.Controllers
                 new SqlParameter("RemittanceResponseStatus", message.Status.ToString()),
                 new SqlParameter("MessageRoutingType", message.MessageRoutingType.ToString())
             };
-            parameters.Add(new SqlParameter("Enterprise_ID", message.Enterprise_ID == 0 ? (object)DBNull.Value : message.Enterprise_ID));
-            parameters.Add(new SqlParameter("Business_ID", message.Business_ID == 0 ? (object)DBNull.Value : message.Business_ID));
-            parameters.Add(new SqlParameter("Customer_ID", message.Customer_ID == 0 ? (object)DBNull.Value : message.Customer_ID));
-            parameters.Add(new SqlParameter("Employee_ID", message.Employee_ID == 0 ? (object)DBNull.Value : message.Employee_ID));
-            parameters.Add(new SqlParameter("User_ID", message.User_ID == 0 ? (object)DBNull.Value : message.User_ID));
-            parameters.Add(new SqlParameter("Record_ID", message.Record_ID == 0 ? (object)DBNull.Value : message.Record_ID));
+            parameters.Add(new SqlParameter("Enterprise_ID", message.Enterprise_ID == 0 ? DBNull.Value : message.Enterprise_ID));
+            parameters.Add(new SqlParameter("Business_ID", message.Business_ID == 0 ? DBNull.Value : message.Business_ID));
+            parameters.Add(new SqlParameter("Customer_ID", message.Customer_ID == 0 ? DBNull.Value : message.Customer_ID));
+            parameters.Add(new SqlParameter("Employee_ID", message.Employee_ID == 0 ? DBNull.Value : message.Employee_ID));
+            parameters.Add(new SqlParameter("User_ID", message.User_ID == 0 ? DBNull.Value : message.User_ID));
+            parameters.Add(new SqlParameter("Record_ID", message.Record_ID == 0 ? DBNull.Value : message.Record_ID));
             return parameters;
         }
 

@@ -127,16 +127,16 @@ namespace OPUS.BusinessLogic.Controllers
             long pixelBytes = stride * Math.Abs((long)pBIH.biHeight);
 
             if (pBIH.biSizeImage == 0)
-                pBIH.biSizeImage = (uint)((((int)pBIH.biWidth * pBIH.biBitCount + 0x1f & ~0x1f) >> 3) *
-                    Math.Abs((int)pBIH.biHeight));
+                pBIH.biSizeImage = (uint)(((pBIH.biWidth * pBIH.biBitCount + 0x1f & ~0x1f) >> 3) *
+                    Math.Abs(pBIH.biHeight));
 
             // An indexed image with biClrUsed 0 has the full palette; at 8 bpp that is 256 entries
             // of 4 bytes each.
             if (pBIH.biClrUsed == 0 && pBIH.biBitCount < 16)
                 pBIH.biClrUsed = (uint)(1 << (byte)pBIH.biBitCount);
 
-            long pixelOffset = (long)pBIH.biSize + (long)pBIH.biClrUsed * 4;
-            long requiredBytes = pBIH.biCompression == 0 ? pixelBytes : (long)pBIH.biSizeImage;
+            long pixelOffset = pBIH.biSize + (long)pBIH.biClrUsed * 4;
+            long requiredBytes = pBIH.biCompression == 0 ? pixelBytes : pBIH.biSizeImage;
             // Makes sure the header, palette and pixel data all fit inside the bytes the sender
             // declared.
             if (pixelOffset + requiredBytes > Cds.cbData)

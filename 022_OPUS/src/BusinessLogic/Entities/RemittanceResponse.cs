@@ -1826,7 +1826,7 @@ namespace OPUS.BusinessLogic.Entities
 
             foreach (Guid fileId in _remittanceResponse.AttachementIds)
             {
-                fileController.LinkToDentalRecord(fileId, (long)Record_ID);
+                fileController.LinkToDentalRecord(fileId, Record_ID);
             }
         }
 

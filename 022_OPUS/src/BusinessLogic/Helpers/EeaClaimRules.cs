@@ -74,8 +74,8 @@ namespace OPUS.BusinessLogic.Helpers
                 EeaId = shown(EeaField.EeaId) ? ValueOrNull(document.EeaId) : null,
                 InstitutionName = shown(EeaField.InstitutionName) ? ValueOrNull(document.InstitutionName) : null,
                 InstitutionNo = shown(EeaField.InstitutionNo) ? ValueOrNull(document.InstitutionNo) : null,
-                ValidFrom = shown(EeaField.ValidFrom) ? document.ValidFrom : (System.DateTime?)null,
-                ValidTo = shown(EeaField.ValidTo) ? document.ValidTo : (System.DateTime?)null,
+                ValidFrom = shown(EeaField.ValidFrom) ? document.ValidFrom : null,
+                ValidTo = shown(EeaField.ValidTo) ? document.ValidTo : null,
             };
 
             // The document type is sent for any type but NONE when there is data to send or

@@ -341,7 +341,7 @@ namespace OPUS.BusinessLogic.Presenters
 			// A given selection is used even if it is not first in the order.
 			Entry selection = select ?? ordered.FirstOrDefault();
 
-			_view.ShowDocuments(ordered.Select(e => ToRow(e)).ToList(), selection == null ? (int?)null : selection.Key);
+			_view.ShowDocuments(ordered.Select(e => ToRow(e)).ToList(), selection == null ? null : selection.Key);
 			_view.ShowLastChanged(GetLastChanged());
 			Select(selection);
 		}
@@ -504,7 +504,7 @@ namespace OPUS.BusinessLogic.Presenters
 			}
 			return new EeaFieldStates
 			{
-				NationCategory = nation == null ? (InsuringNationCategory?)null : nation.Category,
+				NationCategory = nation == null ? null : nation.Category,
 				Fields = fields,
 				InfoMessage = EeaRules.GetInfoMessage(documentType, nationCode, _idStatus)
 			};

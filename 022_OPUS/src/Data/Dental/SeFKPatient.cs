@@ -26,7 +26,7 @@ namespace OPUS.Data.Dental
         public bool ATB2Reserved { get; set; }
 
         public DateTime? LastCheckedDate { get { return Date("LastCheckedDate"); } }
-        public bool? EligibilityStatus { get { return Value("EligibilityStatus") == null ? (bool?)null : Convert.ToBoolean(Value("EligibilityStatus")); } }
+        public bool? EligibilityStatus { get { return Value("EligibilityStatus") == null ? null : Convert.ToBoolean(Value("EligibilityStatus")); } }
         public decimal HighCostAmount { get { return Amount("HighCostAmount"); } }
         public DateTime? HighCostStartDate { get { return Date("HighCostStartDate"); } }
         public DateTime? LastTreatmentDate { get { return Date("LastTreatmentDate"); } }
@@ -46,7 +46,7 @@ namespace OPUS.Data.Dental
         private DateTime? Date(string column)
         {
             object value = Value(column);
-            return value == null ? (DateTime?)null : Convert.ToDateTime(value);
+            return value == null ? null : Convert.ToDateTime(value);
         }
 
         private decimal Amount(string column)

@@ -249,7 +249,7 @@ namespace OPUS.Data.Main
                     return (OPUS.Main.eInvoiceExportType)invoiceExportType;
                 }
                 else
-                    return (OPUS.Main.eInvoiceExportType)0;
+                    return 0;
             }
         }
         public string DisplayedName

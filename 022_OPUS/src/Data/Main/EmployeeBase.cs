@@ -90,7 +90,7 @@ namespace OPUS.Data.Main
 
         public int ELID
         {
-            get { return drActor != null ? (int)OpusConvertDBNull.NullToInt(drActor["EmployeeLicenseID"]) : 0; }
+            get { return drActor != null ? OpusConvertDBNull.NullToInt(drActor["EmployeeLicenseID"]) : 0; }
             set { drActor["EmployeeLicenseID"] = value; }
         }
 

@@ -114,7 +114,7 @@ namespace OPUS.Data.Main
         public decimal MinLoss
         {
             // Stored as Int16 and widened to decimal; a decimal column value would fail the cast.
-            get { return drActor != null ? (drActor["MinLoss"] == DBNull.Value ? (decimal)Int16.Parse(getDefaultValue(EnterpriseDefaultProperty.MinLoss)) : (decimal)(Int16)drActor["MinLoss"]) : (decimal)Int16.Parse(getDefaultValue(EnterpriseDefaultProperty.MinLoss)); }
+            get { return drActor != null ? (drActor["MinLoss"] == DBNull.Value ? Int16.Parse(getDefaultValue(EnterpriseDefaultProperty.MinLoss)) : (Int16)drActor["MinLoss"]) : Int16.Parse(getDefaultValue(EnterpriseDefaultProperty.MinLoss)); }
             set { drActor["MinLoss"] = value; }
         }
         public decimal ReminderFee2

@@ -293,7 +293,7 @@ namespace OPUS.Data.Main
             }
             set
             {
-                drActor["FreeCardCheckDate"] = value.HasValue ? (object)value.Value : DBNull.Value;
+                drActor["FreeCardCheckDate"] = value.HasValue ? value.Value : DBNull.Value;
             }
         }
         public short HandleInsurance

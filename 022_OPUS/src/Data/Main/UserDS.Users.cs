@@ -73,7 +73,7 @@ namespace OPUS.Data.Main
                 row["Username"] = username;
                 row["DisplayName"] = displayName;
                 row["Password"] = (object)password ?? DBNull.Value;
-                row["ADUser_ID"] = adUser_ID != null ? (object)adUser_ID.ToString() : DBNull.Value;
+                row["ADUser_ID"] = adUser_ID != null ? adUser_ID.ToString() : DBNull.Value;
                 row["ASPUser_ID"] = aspUser_ID ?? DBNull.Value;
                 Rows.Add(row);
                 return row;

@@ -29,20 +29,20 @@ namespace OPUS.DataAccess.Dental
       {
         case "A":
         case "1":
-          return (short)1;
+          return 1;
         case "D":
         case "2":
-          return (short)2;
+          return 2;
         case "3":
-          return (short)3;
+          return 3;
         case "P":
-          return (short)5;
+          return 5;
         case "M":
-          return (short)4;
+          return 4;
         case "S":
-          return (short)6;
+          return 6;
         default:
-          return (short)0;
+          return 0;
       }
 
     }

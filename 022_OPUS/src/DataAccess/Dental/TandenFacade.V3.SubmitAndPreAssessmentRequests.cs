@@ -632,7 +632,7 @@ namespace OPUS.DataAccess.Dental
                 req.date = DateTime.Parse(row["TreatmentDate"].ToString());
                 // Enum value 0 of the identity choice counts as an EU patient. This depends on the
                 // member order of ItemChoiceType9.
-                req.eupatient = (((int)itemChoiceType) == 0) ? true : false;
+                req.eupatient = (itemChoiceType == 0) ? true : false;
 
                 // Sex 1 is sent as F, and any other value as M.
                 req.gender = ((int.Parse(row["Sex"].ToString())) == 1) ? OPUS.DataAccess.Dental.TandenV3.Gender.F : OPUS.DataAccess.Dental.TandenV3.Gender.M;

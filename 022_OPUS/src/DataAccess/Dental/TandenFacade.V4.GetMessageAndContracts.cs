@@ -490,7 +490,7 @@ namespace OPUS.DataAccess.Dental {
                 submitDentalCareContractRequest.Item1 = submitDentalCareContractXSubscriptionDefinition;
 
 
-                tandenResponse = (TandenV4.ResponseType)ws.FKTVSubscriptionDentalCarev4(submitDentalCareContractRequest);
+                tandenResponse = ws.FKTVSubscriptionDentalCarev4(submitDentalCareContractRequest);
 
                 if (tandenResponse == null) {
                     o = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);

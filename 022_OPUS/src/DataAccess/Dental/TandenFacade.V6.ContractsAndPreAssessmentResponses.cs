@@ -606,7 +606,7 @@ namespace OPUS.DataAccess.Dental
 					for (var i = 0; i < subscription.diagnosis.Length; i++)
 					{
 						// A diagnosis entry that is not a string becomes null in the list.
-						listDiagnosis.Add(subscription.diagnosis[i] as string);
+						listDiagnosis.Add(subscription.diagnosis[i]);
 					}
 				}
 

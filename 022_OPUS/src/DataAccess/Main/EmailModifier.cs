@@ -142,7 +142,7 @@ namespace OPUS.DataAccess.Main
             paramList.Add(new SqlParameter("@Status", status));
 
             // update e-mail info to database
-            DatabaseFactory.ExecuteNonQuery(updateString, (SqlTransaction)null, paramList, 30);
+            DatabaseFactory.ExecuteNonQuery(updateString, null, paramList, 30);
         }
 
         /// <summary>
@@ -168,7 +168,7 @@ namespace OPUS.DataAccess.Main
             paramList.Add(new SqlParameter("@ID", emailId));
 
             // delete e-mail info from database
-            DatabaseFactory.ExecuteNonQuery(deleteStatement.ToString(), (SqlTransaction)null, paramList, 30);
+            DatabaseFactory.ExecuteNonQuery(deleteStatement.ToString(), null, paramList, 30);
         }
 
         /// <summary>
@@ -208,7 +208,7 @@ namespace OPUS.DataAccess.Main
             paramList.Add(new SqlParameter("@Status", status));
             paramList.Add(new SqlParameter("@BookingID", deletedBookingId));
 
-            DatabaseFactory.ExecuteNonQuery(updateStatement.ToString(), (SqlTransaction)null, paramList, 30);
+            DatabaseFactory.ExecuteNonQuery(updateStatement.ToString(), null, paramList, 30);
         }
     }
 }

@@ -397,22 +397,22 @@ namespace OPUS.DataAccess.Main
 
         public bool UpdateExaminationDate(int actorID, DateTime newDate, bool setDateToNull)
         {
-            return UpdatePatientValue("PatientActor", "ExaminationDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+            return UpdatePatientValue("PatientActor", "ExaminationDate", actorID, setDateToNull ? DBNull.Value : newDate);
         }
 
         public bool UpdateOPGDate(int actorID, DateTime newDate, bool setDateToNull)
         {
-            return UpdatePatientValue("PatientActor", "OPGDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+            return UpdatePatientValue("PatientActor", "OPGDate", actorID, setDateToNull ? DBNull.Value : newDate);
         }
 
         public bool UpdateXRayDate(int actorID, DateTime newDate, bool setDateToNull)
         {
-            return UpdatePatientValue("PatientActor", "XRayDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+            return UpdatePatientValue("PatientActor", "XRayDate", actorID, setDateToNull ? DBNull.Value : newDate);
         }
 
         public bool UpdateBWDate(int actorID, DateTime newDate, bool setDateToNull)
         {
-            return UpdatePatientValue("PatientActor", "BWDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+            return UpdatePatientValue("PatientActor", "BWDate", actorID, setDateToNull ? DBNull.Value : newDate);
         }
 
         /// <summary>

@@ -735,7 +735,7 @@ namespace OPUS.DataAccess.Main
 
       CmdType = CommandType.Text;
       selectParamsArrList = new ArrayList();
-      selectParamsArrList.Add(new SqlParameter("@TreatmentGUID", TreatmentGuid.HasValue ? (object)TreatmentGuid.Value : DBNull.Value));
+      selectParamsArrList.Add(new SqlParameter("@TreatmentGUID", TreatmentGuid.HasValue ? TreatmentGuid.Value : DBNull.Value));
       SetLnkTreatmentListTableMapArray();
       try
       {

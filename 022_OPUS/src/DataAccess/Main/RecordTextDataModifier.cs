@@ -339,7 +339,7 @@ namespace OPUS.DataAccess.Main
             var pars = new List<SqlParameter>();
             pars.Add(new SqlParameter("@MaterialItemGUID", guid));
             pars.Add(new SqlParameter("@DentalRecord_ID", journalID));
-            pars.Add(new SqlParameter("@OpusArticleType", (object)1));
+            pars.Add(new SqlParameter("@OpusArticleType", 1));
             pars.Add(new SqlParameter("@LineNo", LineNo));
             pars.Add(new SqlParameter("@ColourCode", ColourCode));
             pars.Add(new SqlParameter("@Amount", amount));

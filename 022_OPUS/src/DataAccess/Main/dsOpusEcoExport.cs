@@ -137,7 +137,7 @@ SELECT CAST(SCOPE_IDENTITY() AS INT);
             SqlCommand command = new SqlCommand(SelectUnexportedItems + SelectExportTables);
             command.Parameters.Add("@Company_ID", SqlDbType.Int).Value = company_ID;
             command.Parameters.Add("@FinancialYearFrom", SqlDbType.DateTime).Value = financialYearFrom;
-            command.Parameters.Add("@FinancialYearTo", SqlDbType.DateTime).Value = financialYearTo == DateTime.MinValue ? (object)DBNull.Value : financialYearTo;
+            command.Parameters.Add("@FinancialYearTo", SqlDbType.DateTime).Value = financialYearTo == DateTime.MinValue ? DBNull.Value : financialYearTo;
 
             Fill(connectionString, command);
             return this;
@@ -275,7 +275,7 @@ WHERE FileEcoExportID = @FileEcoExportID", conn, transaction);
             command.Parameters.Add("@FileDate", SqlDbType.DateTime).Value = fileDate;
             command.Parameters.Add("@ClinicID", SqlDbType.Int).Value = clinicID;
             command.Parameters.Add("@OutputFile", SqlDbType.VarBinary, -1).Value = ToOutputFile(xmlFile);
-            command.Parameters.Add("@RequestID", SqlDbType.UniqueIdentifier).Value = Guid.TryParse(requestID, out request) ? (object)request : DBNull.Value;
+            command.Parameters.Add("@RequestID", SqlDbType.UniqueIdentifier).Value = Guid.TryParse(requestID, out request) ? request : DBNull.Value;
             command.Parameters.Add("@ResponseMessage", SqlDbType.VarChar, -1).Value = ToText(responseMessage);
             command.Parameters.Add("@RequestXML", SqlDbType.VarChar, -1).Value = ToText(encryptedRequestXml);
             command.Parameters.Add("@ResponseXML", SqlDbType.VarChar, -1).Value = ToText(encryptedResponseXml);
@@ -452,12 +452,12 @@ WHERE EcoExport_ID = @EcoExportID AND (Exported_ID IS NULL OR Exported_ID = 0);
         /// </summary>
         private static object ToOutputFile(string xmlFile)
         {
-            return string.IsNullOrEmpty(xmlFile) ? (object)DBNull.Value : Encoding.Default.GetBytes(xmlFile);
+            return string.IsNullOrEmpty(xmlFile) ? DBNull.Value : Encoding.Default.GetBytes(xmlFile);
         }
 
         private static object ToText(string text)
         {
-            return string.IsNullOrEmpty(text) ? (object)DBNull.Value : text;
+            return string.IsNullOrEmpty(text) ? DBNull.Value : text;
         }
 
         #endregion

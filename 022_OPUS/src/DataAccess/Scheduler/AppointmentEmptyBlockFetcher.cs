@@ -46,7 +46,7 @@ namespace OPUS.DataAccess.Scheduler
 		public DataSet GetDataForSearchFreeBooking(DateTime from, DateTime to, int excludeBookingID, int EmployeeID, int ResourceID)
 		{
       // Each single ID becomes a one-element list for the list-based overload.
-      return this.GetDataForSearchFreeBooking(from, to, (long)excludeBookingID, EmployeeID.ToString(), ResourceID.ToString());
+      return this.GetDataForSearchFreeBooking(from, to, excludeBookingID, EmployeeID.ToString(), ResourceID.ToString());
 		}
 
     // keeps only the numeric ids of a comma separated id list

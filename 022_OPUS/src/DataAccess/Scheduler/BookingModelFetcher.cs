@@ -23,7 +23,7 @@ namespace OPUS.DataAccess.Scheduler
             // Bit test: true only when the Period flag is set in the combined selection.
             if (((int)BookingModelDataSelection.Period & (int)DS) == (int)BookingModelDataSelection.Period)
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", (object)1));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", 1));
             }
             else
             {
@@ -31,7 +31,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             if (((int)BookingModelDataSelection.Treatment & (int)DS) == (int)BookingModelDataSelection.Treatment)
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", (object)1));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", 1));
             }
             else
             {
@@ -45,7 +45,7 @@ namespace OPUS.DataAccess.Scheduler
 
             if (((int)BookingModelDataSelection.Period & (int)DS) == (int)BookingModelDataSelection.Period)
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", (object)1));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Period", 1));
             }
             else
             {
@@ -53,7 +53,7 @@ namespace OPUS.DataAccess.Scheduler
             }
             if (((int)BookingModelDataSelection.Treatment & (int)DS) == (int)BookingModelDataSelection.Treatment)
             {
-                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", (object)1));
+                selectParamsArrList.Add(new System.Data.SqlClient.SqlParameter("@Treatment", 1));
             }
             else
             {

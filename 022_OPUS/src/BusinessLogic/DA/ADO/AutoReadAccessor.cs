@@ -85,10 +85,10 @@ WHERE InvoicePaymentFileID = @InvoicePaymentFileID AND (StatusType IS NULL OR (S
 
             sqlParameters.Add(new SqlParameter("@SystemType", (int)systemType));
             sqlParameters.Add(new SqlParameter("@Action", action ?? string.Empty));
-            sqlParameters.Add(new SqlParameter("@BusinessID", businessId > 0 ? (object)businessId : DBNull.Value));
+            sqlParameters.Add(new SqlParameter("@BusinessID", businessId > 0 ? businessId : DBNull.Value));
             sqlParameters.Add(new SqlParameter("@Message", message ?? (object)DBNull.Value));
-            sqlParameters.Add(new SqlParameter("@UserID", userId > 0 ? (object)userId : DBNull.Value));
-            sqlParameters.Add(new SqlParameter("@InvoicePaymentFileID", invoicePaymentFileId > 0 ? (object)invoicePaymentFileId : DBNull.Value));
+            sqlParameters.Add(new SqlParameter("@UserID", userId > 0 ? userId : DBNull.Value));
+            sqlParameters.Add(new SqlParameter("@InvoicePaymentFileID", invoicePaymentFileId > 0 ? invoicePaymentFileId : DBNull.Value));
             sqlParameters.Add(new SqlParameter("@FileName", fileName ?? (object)DBNull.Value));
             sqlParameters.Add(new SqlParameter("@StatusType", (int)statusType));
 

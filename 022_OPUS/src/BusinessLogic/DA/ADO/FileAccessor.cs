@@ -196,7 +196,7 @@ namespace OPUS.BusinessLogic.DA.ADO
 
             // The count comes back from the database as int. A match count of zero or less means
             // the file does not exist.
-            r = (int)DatabaseFactory.ExecuteScalar(sql, null, new List<SqlParameter> { param });
+            r = DatabaseFactory.ExecuteScalar(sql, null, new List<SqlParameter> { param });
 
             return (0 >= r ? false : true);
         }

@@ -46,7 +46,7 @@ ORDER BY Name");
                 new SqlParameter("@PatientID", patientId),
                 new SqlParameter("@InsurerID", insurerId),
                 new SqlParameter("@StartDate", from.Date),
-                new SqlParameter("@EndDate", to.HasValue ? (object)to.Value.Date : DBNull.Value),
+                new SqlParameter("@EndDate", to.HasValue ? to.Value.Date : DBNull.Value),
                 new SqlParameter("@PolicyNumber", (object)trimmedPolicyNumber ?? DBNull.Value)
             };
 

@@ -85,7 +85,7 @@ namespace OPUS.BusinessLogic.DA.ADO
             return new List<SqlParameter>
             {
                 new SqlParameter("@s", snapshot),
-                new SqlParameter("@c", computerId.HasValue ? (object)computerId.Value : System.DBNull.Value)
+                new SqlParameter("@c", computerId.HasValue ? computerId.Value : System.DBNull.Value)
             };
         }
     }

@@ -160,7 +160,7 @@ namespace OPUS.BusinessLogic.DA.ADO
             row["AccountIsExternal"] = isExternal || _isExternal;
             row["InternalAccount"] = account.InternNo;
             int externNo;
-            row["ExternalAccount"] = int.TryParse(Convert.ToString(account["ExternNo"]).Trim(), out externNo) ? (object)externNo : DBNull.Value;
+            row["ExternalAccount"] = int.TryParse(Convert.ToString(account["ExternNo"]).Trim(), out externNo) ? externNo : DBNull.Value;
             row["Amount"] = amount;
             row["RegDate"] = DateTime.Now;
             row["RegBy"] = regBy;

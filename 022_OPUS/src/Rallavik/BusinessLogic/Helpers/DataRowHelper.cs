@@ -33,7 +33,7 @@ namespace Rallavik.BusinessLogic.Helpers {
             object o = r[col];
             // Convert.ToInt32 rounds fractional values to the nearest even number, so 2.5 gives 2
             // and 3.5 gives 4. Values outside the Int32 range throw OverflowException.
-            return (o != DBNull.Value) ? (Int32?)Convert.ToInt32(o) : null;
+            return (o != DBNull.Value) ? Convert.ToInt32(o) : null;
         }
 
         /// <summary>
@@ -62,7 +62,7 @@ namespace Rallavik.BusinessLogic.Helpers {
         /// </summary>
         public static DateTime? GetDate(DataRow r, string col) {
             object o = r[col];
-            return (o != DBNull.Value) ? (DateTime?)Convert.ToDateTime(o) : null;
+            return (o != DBNull.Value) ? Convert.ToDateTime(o) : null;
         }
 
         /// <summary>
@@ -73,7 +73,7 @@ namespace Rallavik.BusinessLogic.Helpers {
             object o = r[col];
             // The unboxing cast needs the stored value to be exactly a Guid. A string or byte[]
             // column throws InvalidCastException, unlike the Convert calls in the other getters.
-            return (o != DBNull.Value) ? (Guid?)((Guid)o) : null;
+            return (o != DBNull.Value) ? (Guid)o : null;
         }
 
         /// <summary>

@@ -726,7 +726,7 @@ WHERE IsClaimApplicationID = @IsClaimApplicationID ";
                 SqlParameter[] parameters = new SqlParameter[]
                 { 
                     new SqlParameter("@IsClaimApplicationID", applicationID),
-                    new SqlParameter("@Journal_ID", application.JournalID != -1 ? (object)application.JournalID : DBNull.Value),
+                    new SqlParameter("@Journal_ID", application.JournalID != -1 ? application.JournalID : DBNull.Value),
                     new SqlParameter("@ApplicationType", application.ApplicationType),
                     new SqlParameter("@Test", application.Test),
                     new SqlParameter("@ApplicationDate", application.ApplicationDate),

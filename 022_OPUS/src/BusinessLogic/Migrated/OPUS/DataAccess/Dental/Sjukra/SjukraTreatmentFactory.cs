@@ -42,7 +42,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
 
             // The stored short is cast straight to the enum; a value with no matching member still
             // casts and falls to the default of 0 percent.
-            sjukraTreatment.CompensationCategory = treatmentRow["PatientClass"] == DBNull.Value ? (PatientClassIs?)null : (PatientClassIs)((short)treatmentRow["PatientClass"]);
+            sjukraTreatment.CompensationCategory = treatmentRow["PatientClass"] == DBNull.Value ? null : (PatientClassIs)((short)treatmentRow["PatientClass"]);
             if (sjukraTreatment.CompensationCategory != null) {
                 sjukraTreatment.CompensationPercentage = GetCompensationPercentage(ref sjukraTreatment);
             }
