@@ -7,17 +7,17 @@ namespace Rallavik.Privilix
         public static object FromString(string value)
         {
             // Empty strings are stored as database null as well as null ones.
-            return !string.IsNullOrEmpty(value) ? (object)value : DBNull.Value;
+            return !string.IsNullOrEmpty(value) ? value : DBNull.Value;
         }
 
         public static object FromDate(DateTime? value)
         {
-            return value.HasValue ? (object)value.Value : DBNull.Value;
+            return value.HasValue ? value.Value : DBNull.Value;
         }
 
         public static DateTime? ToNullableDate(object value)
         {
-            return value != null && value != DBNull.Value ? Convert.ToDateTime(value) : (DateTime?)null;
+            return value != null && value != DBNull.Value ? Convert.ToDateTime(value) : null;
         }
 
         public static bool ToBool(object value)

@@ -57,7 +57,7 @@ namespace Rallavik.Privilix.Commands
 
             dynamic bssu = addressData["basicStatisticalUnit"];
             // Convert.ToInt32 throws if the statistical unit is present but not numeric.
-            basicStatisticalUnit = bssu != null && !String.IsNullOrEmpty(bssu.ToString()) ? (Nullable<int>)Convert.ToInt32(bssu) : (Nullable<int>)null;
+            basicStatisticalUnit = bssu != null && !String.IsNullOrEmpty(bssu.ToString()) ? (Nullable<int>)Convert.ToInt32(bssu) : null;
 
             schoolDistrict = GetSchoolDistrict(bssu);
         }

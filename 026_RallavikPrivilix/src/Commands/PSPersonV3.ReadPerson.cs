@@ -34,7 +34,7 @@ namespace Rallavik.Privilix.Commands
             {
                 person.RegStatus = (int)RegistrationStatus.Status.Deceased;
                 string deathDate = Convert.ToString(death["deathDate"]);
-                person.DateStatus = string.IsNullOrEmpty(deathDate) ? (DateTime?)null : Convert.ToDateTime(deathDate);
+                person.DateStatus = string.IsNullOrEmpty(deathDate) ? null : Convert.ToDateTime(deathDate);
             }
             return person;
         }
