@@ -124,7 +124,7 @@ namespace OPUS.UI.Main
 		{
 			string retVal = "";
 			// Joins areas with ";" in table order; an empty table gives "".
-			foreach (dsAnnouncementSettings.AnnouncementAreaRow areaRow in ((DataTable)ds.AnnouncementArea).Rows)
+			foreach (dsAnnouncementSettings.AnnouncementAreaRow areaRow in ds.AnnouncementArea.Rows)
 			{
 				if (retVal == "")
 				{
@@ -141,7 +141,7 @@ namespace OPUS.UI.Main
 
 		internal bool SameArea(dsAnnouncementSettings ds, string area)
 		{
-			foreach (dsAnnouncementSettings.AnnouncementAreaRow areaRow in ((DataTable)ds.AnnouncementArea).Rows)
+			foreach (dsAnnouncementSettings.AnnouncementAreaRow areaRow in ds.AnnouncementArea.Rows)
 			{
 				if (area == areaRow.Area) return true;
 			}
@@ -151,12 +151,12 @@ namespace OPUS.UI.Main
 		internal int GetUpdateTypes(dsAnnouncementSettings ds)
 		{
 			// Reads the first row only; an empty table throws.
-			return ((dsAnnouncementSettings.AnnouncementSettingRow)((DataTable)ds.AnnouncementSetting).Rows[0]).UpdateTypes;
+			return ((dsAnnouncementSettings.AnnouncementSettingRow)ds.AnnouncementSetting.Rows[0]).UpdateTypes;
 		}
 
 		internal short GetAreatype(dsAnnouncementSettings ds)
 		{
-			return Convert.ToInt16(((dsAnnouncementSettings.AnnouncementAreaRow)((DataTable)ds.AnnouncementArea).Rows[0]).AreaType);
+			return Convert.ToInt16(((dsAnnouncementSettings.AnnouncementAreaRow)ds.AnnouncementArea.Rows[0]).AreaType);
 		}		
 
 		internal DateTime GetFDato(string personalNo)

@@ -1496,7 +1496,7 @@ namespace OPUS.UI.Main
             sql += " AND ActorType = -7";
             sql += " ORDER BY DisplayedName";
 
-            DataSet ds = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(sql, (SqlTransaction)null, (List<SqlParameter>)null, (string)null, 30, CommandType.Text);
+            DataSet ds = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(sql, null, null, null, 30, CommandType.Text);
             this.frmBusiness.cboSpecialCounty.Items.Add(new CboItemOpus(0, "Inget"));
             foreach (DataRow dr in ds.Tables[0].Rows)
             {
@@ -2139,7 +2139,7 @@ namespace OPUS.UI.Main
                                 if (dv.Count > 0)
                                 {
                                     DataRowView drvCertificate = dv[0];
-                                    drvCertificate["Certificate"] = (byte[])Buffer;
+                                    drvCertificate["Certificate"] = Buffer;
                                     if (drvCertificate["PasswordKey"] != DBNull.Value)
                                     {
                                         byte[] buffer = (byte[])drvCertificate["PasswordKey"];
@@ -2208,7 +2208,7 @@ namespace OPUS.UI.Main
                                 string password = this.frmBusiness.txtCertificatePasswordKey.Text;
                                 password = Convert.ToString(OPUS.Crypto.Blowfish.Encrypt("CRYPTO_KEY_PLACEHOLDER", password));
                                 byte[] buffer = System.Text.Encoding.Default.GetBytes(password);
-                                drvCertificate["PasswordKey"] = (byte[])buffer;
+                                drvCertificate["PasswordKey"] = buffer;
                             }
                             else
                             {
@@ -2271,7 +2271,7 @@ namespace OPUS.UI.Main
         #region Export
         private void setBusinessExportPermission()
         {
-            this.frmBusiness.grpExport.Visible = ((OPUS.Global.BusinessHandlerBase)OpusGlobal.Instance().ActiveBusinessHandler).Permission.HasAccess(OPUS.Main.Entity.BusinessBase, Permission.Allow);
+            this.frmBusiness.grpExport.Visible = OpusGlobal.Instance().ActiveBusinessHandler.Permission.HasAccess(OPUS.Main.Entity.BusinessBase, Permission.Allow);
         }
         #endregion Export
 

@@ -38,7 +38,7 @@ namespace OPUS.UI.Main
 
             // The setting is read from the SMSSettings of the active business. A missing row or a
             // DBNull value means the feature is off.
-            int actorID = ((Actor)_opusGlobal.ActiveBusiness).ActorID;
+            int actorID = _opusGlobal.ActiveBusiness.ActorID;
             DataRowCollection rows = new SMSFetcher().GetSMSSettingsByBusinessID(actorID).Tables["SMSSettings"].Rows;
             if (rows.Count == 0) return false;
             object value = rows[0]["MultipleAppointmentReminder"];
@@ -55,7 +55,7 @@ namespace OPUS.UI.Main
                 CultureInfo culture = System.Globalization.CultureInfo.CurrentUICulture;
                 string today = DateTime.Today.ToString("dddd d MMMM yyyy", culture);
                 string appointmentList = " 1. 09:00 – Prophylaxis, Anna Hansen\n 2. 11:00 – Check-up, Erik Larsen";
-                string companyName = ((MainActor)opusGlobal.ActiveBusiness).CompanyName;
+                string companyName = opusGlobal.ActiveBusiness.CompanyName;
                 return string.Format(Resources.frmSMS_MultipleAppointmentsReminder, new object[]
                 {
                     "John Doe",
@@ -105,7 +105,7 @@ namespace OPUS.UI.Main
                     return string.Format(" {0}. {1:HH:mm}{2}", i + 1, a.Time, details);
                 });
                 string companyName =
-                    ((MainActor) _opusGlobal.ActiveBusiness).CompanyName;
+                    _opusGlobal.ActiveBusiness.CompanyName;
                 return string.Format(Resources.frmSMS_MultipleAppointmentsReminder,
                     name, list.Count, date, string.Join("\n", values), companyName);
             }

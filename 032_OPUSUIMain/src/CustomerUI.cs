@@ -1153,12 +1153,12 @@ namespace OPUS.UI.Main
                 // The CTakt row is keyed by the actor ID, so a new customer must already hold its
                 // ID when this runs.
                 tmpDR["PID"] = (int)drv["ActorID"];
-                tmpDR["USerName"] = (string)frmCustomer.txtCTaktUsername.Text.Trim();
+                tmpDR["USerName"] = frmCustomer.txtCTaktUsername.Text.Trim();
                 _dsCTakt.Tables["CTaktPasient"].Rows.Add(tmpDR);
             }
             else
             {
-                _dsCTakt.Tables["CTaktPasient"].Rows[0]["UserName"] = (string)frmCustomer.txtCTaktUsername.Text.Trim();
+                _dsCTakt.Tables["CTaktPasient"].Rows[0]["UserName"] = frmCustomer.txtCTaktUsername.Text.Trim();
             }
 
             OPUS.Global.OpusGlobal.Instance().MainWebService.SaveCTakt(_dsCTakt);

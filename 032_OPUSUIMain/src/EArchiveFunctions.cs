@@ -2534,7 +2534,7 @@ namespace OPUS.UI.Main
             }
             else
             {
-                _codeX = (int)((short)dr["CodeX"]);
+                _codeX = (short)dr["CodeX"];
             }
             if (dr.IsNull("BehDato"))
             {

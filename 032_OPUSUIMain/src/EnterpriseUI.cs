@@ -82,7 +82,7 @@ namespace OPUS.UI.Main
         internal frmEnterprise frmEnterprise
         {
             get { return (frmEnterprise)frm; }
-            set { frm = (OPUS.UI.General.frmBase)value; }
+            set { frm = value; }
         }
         public void Display(bool showModal)
         {
@@ -325,7 +325,7 @@ namespace OPUS.UI.Main
                         global.RefreshEnterprises(this);
                         // Refreshes assume an active business exists; the cast fails if
                         // ActiveBusiness is not an Actor.
-                        global.RefreshActiveBusiness(this, ((Actor)global.ActiveBusiness).ActorID);
+                        global.RefreshActiveBusiness(this, global.ActiveBusiness.ActorID);
                         global.RefreshBusinesses(this);
                     }
                     else
@@ -541,64 +541,64 @@ namespace OPUS.UI.Main
 
             if (rowView["DaysToDue"] == DBNull.Value)
             {
-                rowView["DaysToDue"] = ((EnterpriseBase)entHdl.Data).DaysToDue;
+                rowView["DaysToDue"] = entHdl.Data.DaysToDue;
             }
             if (rowView["DaysDueToReminder1"] == DBNull.Value)
             {
-                rowView["DaysDueToReminder1"] = ((EnterpriseBase)entHdl.Data).DaysDueToReminder1;
+                rowView["DaysDueToReminder1"] = entHdl.Data.DaysDueToReminder1;
             }
             if (rowView["DaysDueToReminder2"] == DBNull.Value)
             {
-                rowView["DaysDueToReminder2"] = ((EnterpriseBase)entHdl.Data).DaysDueToReminder2;
+                rowView["DaysDueToReminder2"] = entHdl.Data.DaysDueToReminder2;
             }
             if (rowView["DaysToDeptRecovery"] == DBNull.Value)
             {
-                rowView["DaysToDeptRecovery"] = ((EnterpriseBase)entHdl.Data).DaysToDeptRecovery;
+                rowView["DaysToDeptRecovery"] = entHdl.Data.DaysToDeptRecovery;
             }
             if (rowView["DaysReminder"] == DBNull.Value)
             {
-                rowView["DaysReminder"] = ((EnterpriseBase)entHdl.Data).DaysReminder;
+                rowView["DaysReminder"] = entHdl.Data.DaysReminder;
             }
             if (rowView["DaysBeforeInterest"] == DBNull.Value)
             {
-                rowView["DaysBeforeInterest"] = ((EnterpriseBase)entHdl.Data).DaysBeforeInterest;
+                rowView["DaysBeforeInterest"] = entHdl.Data.DaysBeforeInterest;
             }
             if (rowView["InvoiceFee"] == DBNull.Value)
             {
-                rowView["InvoiceFee"] = ((EnterpriseBase)entHdl.Data).InvoiceFee;
+                rowView["InvoiceFee"] = entHdl.Data.InvoiceFee;
             }
             if (rowView["ReminderFee"] == DBNull.Value)
             {
-                rowView["ReminderFee"] = ((EnterpriseBase)entHdl.Data).ReminderFee;
+                rowView["ReminderFee"] = entHdl.Data.ReminderFee;
             }
             if (rowView["ReminderFee2"] == DBNull.Value)
             {
-                rowView["ReminderFee2"] = ((EnterpriseBase)entHdl.Data).ReminderFee2;
+                rowView["ReminderFee2"] = entHdl.Data.ReminderFee2;
             }
             if (rowView["DeptRecoveryFee"] == DBNull.Value)
             {
-                rowView["DeptRecoveryFee"] = ((EnterpriseBase)entHdl.Data).DeptRecoveryFee;
+                rowView["DeptRecoveryFee"] = entHdl.Data.DeptRecoveryFee;
             }
             if (rowView["MinInterestFee"] == DBNull.Value)
             {
-                rowView["MinInterestFee"] = ((EnterpriseBase)entHdl.Data).MinInterestFee;
+                rowView["MinInterestFee"] = entHdl.Data.MinInterestFee;
             }
 
             if (rowView["AbsenteeFee"] == DBNull.Value)
             {
-                rowView["AbsenteeFee"] = ((EnterpriseBase)entHdl.Data).AbsenteeFee;
+                rowView["AbsenteeFee"] = entHdl.Data.AbsenteeFee;
             }
             if (rowView["InterestRate"] == DBNull.Value)
             {
-                rowView["InterestRate"] = ((EnterpriseBase)entHdl.Data).InterestRate;
+                rowView["InterestRate"] = entHdl.Data.InterestRate;
             }
             if (rowView["MinLoss"] == DBNull.Value)
             {
-                rowView["MinLoss"] = ((EnterpriseBase)entHdl.Data).MinLoss;
+                rowView["MinLoss"] = entHdl.Data.MinLoss;
             }
             if (rowView["StandardAdminFee"] == DBNull.Value)
             {
-                rowView["StandardAdminFee"] = ((EnterpriseBase)entHdl.Data).StandardAdminFee;
+                rowView["StandardAdminFee"] = entHdl.Data.StandardAdminFee;
             }
         }
 

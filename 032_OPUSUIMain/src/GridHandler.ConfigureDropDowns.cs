@@ -53,7 +53,7 @@ namespace OPUS.UI.Main
             
             // The grid's TopFilling_GUID column shows TopFillingName while storing TopFillingGUID.
             this._recTextForm.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["TopFilling_GUID"].ValueList = this._recTextForm.TopFillingDropDown;
-            ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.TopFillingDropDown.DisplayLayout.Bands[0].Columns["TopFillingName"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_TopFillingNameHeader;
+            _recTextForm.TopFillingDropDown.DisplayLayout.Bands[0].Columns["TopFillingName"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_TopFillingNameHeader;
             this._recTextForm.TopFillingDropDown.DisplayLayout.Bands[0].Columns["TopFillingName"].Width = 200;
         }
 
@@ -91,7 +91,7 @@ namespace OPUS.UI.Main
 
             // The grid's Bonding_GUID column shows BondingName while storing BondingGUID.
             this._recTextForm.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["Bonding_GUID"].ValueList = this._recTextForm.BondingDropDown;
-            ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.BondingDropDown.DisplayLayout.Bands[0].Columns["BondingName"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_BondingNameHeader;
+            _recTextForm.BondingDropDown.DisplayLayout.Bands[0].Columns["BondingName"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_BondingNameHeader;
             this._recTextForm.BondingDropDown.DisplayLayout.Bands[0].Columns["BondingName"].Width = 200;
         }
 
@@ -129,7 +129,7 @@ namespace OPUS.UI.Main
 
             // The grid's Etch_GUID column shows EtchName while storing EtchGUID.
             this._recTextForm.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["Etch_GUID"].ValueList = this._recTextForm.EtchDropDown;
-            ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.EtchDropDown.DisplayLayout.Bands[0].Columns["EtchName"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_EtchlNameHeader;
+            _recTextForm.EtchDropDown.DisplayLayout.Bands[0].Columns["EtchName"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_EtchlNameHeader;
             this._recTextForm.EtchDropDown.DisplayLayout.Bands[0].Columns["EtchName"].Width = 200;
         }
 
@@ -167,7 +167,7 @@ namespace OPUS.UI.Main
             this._recTextForm.MeasurementDropDown.DisplayLayout.Bands[0].Columns["MeasurementID"].Hidden = true;
 
             this._recTextForm.RecordTextGrid.UltraGrid.DisplayLayout.Bands[0].Columns["Measurement_ID"].ValueList = this._recTextForm.MeasurementDropDown;
-            ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.MeasurementDropDown.DisplayLayout.Bands[0].Columns["MeasurementName"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_MeasurementNameHeader;
+            _recTextForm.MeasurementDropDown.DisplayLayout.Bands[0].Columns["MeasurementName"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_MeasurementNameHeader;
             this._recTextForm.MeasurementDropDown.DisplayLayout.Bands[0].Columns["MeasurementName"].Width = 200;
         }
 
@@ -274,19 +274,19 @@ namespace OPUS.UI.Main
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Description"].Width = 200;
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["SurfaceView"].Width = 40;
 
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Description"].Header)).Caption = this._recTextForm.COL_Description;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["PriceCode"].Header)).Caption = this._recTextForm.COL_Pricecode;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate1"].Header)).Caption = this._recTextForm.COL_Low;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Description"].Header.Caption = this._recTextForm.COL_Description;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["PriceCode"].Header.Caption = this._recTextForm.COL_Pricecode;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate1"].Header.Caption = this._recTextForm.COL_Low;
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate1"].CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate2"].Header)).Caption = this._recTextForm.COL_Medium;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate2"].Header.Caption = this._recTextForm.COL_Medium;
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate2"].CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate3"].Header)).Caption = this._recTextForm.COL_High;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate3"].Header.Caption = this._recTextForm.COL_High;
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate3"].CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate4"].Header)).Caption = this._recTextForm.COL_Own;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate4"].Header.Caption = this._recTextForm.COL_Own;
                 this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["Rate4"].CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["IsPerHour"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Isperhour;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["SurfaceView"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Surfaces;
-                ((Infragistics.Win.UltraWinGrid.HeaderBase)(this._recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["VatName"].Header)).Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Vat;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["IsPerHour"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Isperhour;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["SurfaceView"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Surfaces;
+                _recTextForm.PriceDropDown.DisplayLayout.Bands[0].Columns["VatName"].Header.Caption = OPUS.UI.Main.Properties.Resources.frmRecordTexts_Col_Vat;
 
                 // PriceCode is text, so a numeric text comparer is used to order the codes by
                 // number rather than character by character.

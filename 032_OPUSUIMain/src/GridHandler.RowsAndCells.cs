@@ -235,7 +235,7 @@ namespace OPUS.UI.Main
             // was DBNull has no Tag and is treated as having no flags set.
             SurfacePickerTypes surf = RecordTextGrid.UltraGrid.ActiveCell.Tag is SurfacePickerTypes
                 ? (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag
-                : (SurfacePickerTypes)0;
+                : 0;
             // Flag One to Four map to list positions 0 to 3, so the list order must match the
             // enum.
             if ((surf & SurfacePickerTypes.One) != 0)

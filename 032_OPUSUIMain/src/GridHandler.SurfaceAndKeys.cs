@@ -46,7 +46,7 @@ namespace OPUS.UI.Main
 
                     SurfacePickerTypes spTypes = RecordTextGrid.UltraGrid.ActiveCell.Tag is SurfacePickerTypes
                         ? (SurfacePickerTypes)RecordTextGrid.UltraGrid.ActiveCell.Tag
-                        : (SurfacePickerTypes)0;
+                        : 0;
 
                     //From (spTypes == True) to (spTypes == False)
                     if (e.NewValue != CheckState.Checked)

@@ -80,7 +80,7 @@ namespace OPUS.UI.Main
             _frmEvents.CmdCancel.Click += new EventHandler(CmdCancel_Click);
             _frmEvents.Closing += new System.ComponentModel.CancelEventHandler(_frmEvents_Closing);
 
-            ((UltraGridBase)form.RecordTextGrid.UltraGrid).AfterSortChange += new BandEventHandler(RecordTextGrid_AfterSortChange);
+            form.RecordTextGrid.UltraGrid.AfterSortChange += new BandEventHandler(RecordTextGrid_AfterSortChange);
 
             _recTextForm.RecordTextGrid.UltraGrid.AfterRowActivate += new EventHandler(RecordTextGrid_AfterRowActivate);
             _recTextForm.RecordTextGrid.UltraGrid.Resize+= new EventHandler(RecordTextGrid_Resize);

@@ -158,7 +158,7 @@ namespace OPUS.UI.Main
         private bool IsPatientAdult(int patientId)
         {
             PatientHandler patientHandler = new PatientHandler(_patientID);
-            MainActor p = (MainActor)patientHandler.Data;
+            MainActor p = patientHandler.Data;
 
             // The adult threshold depends on the application's configured country.
             return OPUS.General.Functions.IsAdult(p.BirthDate, OpusGlobal.Instance().App.Country);

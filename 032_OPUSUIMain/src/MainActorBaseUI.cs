@@ -583,7 +583,7 @@ namespace OPUS.UI.Main
 		public Bitmap ResizeBitmap(Bitmap b, int nWidth, int nHeight)
 		{
 			Bitmap bmp = new Bitmap(nWidth, nHeight);
-			using (Graphics g = Graphics.FromImage((Image)bmp))
+			using (Graphics g = Graphics.FromImage(bmp))
 				g.DrawImage(b, 0, 0, nWidth, nHeight);
 			return bmp;
 		}

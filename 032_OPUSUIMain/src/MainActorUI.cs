@@ -525,7 +525,7 @@ namespace OPUS.UI.Main
                 else
                 {
                     // save
-                    if ((bool)(OpusGlobal.Instance()).Setting.GetSetting(9000, (byte)15))
+                    if ((bool)(OpusGlobal.Instance()).Setting.GetSetting(9000, 15))
                     {
                         //Check for social security number usage
                         if( frmMainActor.opusSSN.txtSSNYear.TextLength == 2 && frmMainActor.opusSSN.txtSSNMonth.TextLength == 2 &&

@@ -597,7 +597,7 @@ namespace OPUS.UI.Main
                     }
                     int patientID = ((Patient)global.ActiveCustomer).ActorID;
                     string reasonStr = reason;
-                    global.AuditAddRecord(this.frmPatient, new OpusAuditEventArgs(((Actor)global.ActiveEmployee).ActorID, ((Actor)global.ActiveBusiness).ActorID, patientID, AuditTable.Actor, patientID, 0, AuditType.Change, AuditEvent.SSNChanged, AuditSeverity.Warning, reasonStr, false));
+                    global.AuditAddRecord(this.frmPatient, new OpusAuditEventArgs(global.ActiveEmployee.ActorID, global.ActiveBusiness.ActorID, patientID, AuditTable.Actor, patientID, 0, AuditType.Change, AuditEvent.SSNChanged, AuditSeverity.Warning, reasonStr, false));
                     allowUpdate = true;
                 }
                 else

@@ -440,7 +440,7 @@ namespace OPUS.UI.Main
         {
           Save(); //save the patient
                   //and get the current patient after the save (in order to get the patientID into the dsActor
-          int iPatientID = ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID;
+          int iPatientID = OpusGlobal.Instance().ActiveCustomer.ActorID;
           GetActor(iPatientID); //get "saved" patient/actor
         }
         if (drv.Row.RowState != DataRowState.Unchanged) return;
@@ -489,7 +489,7 @@ namespace OPUS.UI.Main
       //someone else has changed selected partient - get that patient
       activateMode = false;
       var opusGlobal = OpusGlobal.Instance();
-      GetActor(((Actor)opusGlobal.ActiveCustomer).ActorID);
+      GetActor(opusGlobal.ActiveCustomer.ActorID);
     }
 
 

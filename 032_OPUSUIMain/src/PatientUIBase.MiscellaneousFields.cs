@@ -72,7 +72,7 @@ namespace OPUS.UI.Main
         private static object ItemID(ComboBox box)
         {
             CboItemOpus item = box.SelectedItem as CboItemOpus;
-            return item == null || item.ID == 0 ? (object)DBNull.Value : item.ID;
+            return item == null || item.ID == 0 ? DBNull.Value : item.ID;
         }
 
         private static CountySettings County(object countyID)
@@ -107,7 +107,7 @@ namespace OPUS.UI.Main
         private void cboCountryCode_SelectedIndexChanged(object sender, EventArgs e)
         {
             CboItemOpus item = frmPatient.cboCountryCode.SelectedItem as CboItemOpus;
-            SetPatientValue("CountryCode", item == null || item.IdHelpString == "" ? (object)DBNull.Value : item.IdHelpString);
+            SetPatientValue("CountryCode", item == null || item.IdHelpString == "" ? DBNull.Value : item.IdHelpString);
         }
 
         /// <summary>
@@ -129,7 +129,7 @@ namespace OPUS.UI.Main
         private void cboCareModel_SelectedIndexChanged(object sender, EventArgs e)
         {
             string careModel = Convert.ToString(frmPatient.cboCareModel.SelectedItem);
-            SetPatientValue("CareModel", careModel.Length == 0 ? (object)DBNull.Value : careModel);
+            SetPatientValue("CareModel", careModel.Length == 0 ? DBNull.Value : careModel);
         }
 
         private void cboPatientCategory_SelectedIndexChanged(object sender, EventArgs e)
@@ -174,7 +174,7 @@ namespace OPUS.UI.Main
         private void FreeCard_Leave(object sender, EventArgs e)
         {
             if (sender == frmPatient.txtFreeCard)
-                SetPatientValue("FreePrescriptionCardNo", frmPatient.txtFreeCard.Text.Trim().Length == 0 ? (object)DBNull.Value : frmPatient.txtFreeCard.Text.Trim());
+                SetPatientValue("FreePrescriptionCardNo", frmPatient.txtFreeCard.Text.Trim().Length == 0 ? DBNull.Value : frmPatient.txtFreeCard.Text.Trim());
             else if (sender == frmPatient.dtmFreeCard)
                 SetPatientValue("FreePrescriptionCardDate", frmPatient.dtmFreeCard.Value ?? DBNull.Value);
             else if (sender == frmPatient.dtmFreeCardEnd)
@@ -196,7 +196,7 @@ namespace OPUS.UI.Main
                 frmPatient.txtCertificateNr.Text = Value(((DataRowView)bmActor.Current).Row, "CertificateNr").ToString();
                 return;
             }
-            SetPatientValue("CertificateNr", number.Length == 0 ? (object)DBNull.Value : number);
+            SetPatientValue("CertificateNr", number.Length == 0 ? DBNull.Value : number);
         }
     }
 }

@@ -89,7 +89,7 @@ namespace OPUS.UI.Main
                         _patientFromPRIVILIX = true;
 
                         // Only fill guardians for child patients
-                        if (!IsPatientAdult(((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID))
+                        if (!IsPatientAdult(OpusGlobal.Instance().ActiveCustomer.ActorID))
                         {
                             // If parental responsibility is known, only the responsible guardians
                             // are used. Otherwise both parents are used.
@@ -413,7 +413,7 @@ namespace OPUS.UI.Main
                             }
                         }
 
-                        var currentPatientId = ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID;
+                        var currentPatientId = OpusGlobal.Instance().ActiveCustomer.ActorID;
                         //show guardians only if found in privilix and has prot. address als do not have data from common kontakt/reserve register
                         if (dsGuardins.Tables["Guardian"].Rows.Count == 0 && hasAddressProtection)
                         {

@@ -189,7 +189,7 @@ namespace OPUS.UI.Main
                     row["GuardianEmail"] = parent["Email"];
                     row["GuardianReservation"] = parent["Reservation"];
                     row["GuardianHasCommonContactRegisterInformation"] = parent["HasCommonContactRegisterInformation"];
-                    row["GuardianHasParentalResponsibility"] = known ? (object)true : DBNull.Value;
+                    row["GuardianHasParentalResponsibility"] = known ? true : DBNull.Value;
                     row["GuardianHasTestNumber"] = false;
                     row["GuardianHasTestNumber65"] = false;
                     row["GuardianToRemove"] = person.RegStatus == Deceased;

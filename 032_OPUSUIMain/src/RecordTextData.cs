@@ -225,7 +225,7 @@ namespace OPUS.UI.Main
             listBox.Items.Clear();
             int num = 0;
             DataTable table = new DataTable();
-            table.Columns.Add("EventID", ((IConvertible) num).GetType());
+            table.Columns.Add("EventID", num.GetType());
             table.Columns.Add("EventName", "".GetType());
             if (this._form.RecTextUI.Category == eTreatmentCodeType.Treat)
             {

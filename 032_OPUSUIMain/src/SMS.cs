@@ -96,10 +96,10 @@ namespace OPUS.UI.Main
     {
       SMS_State smsState = SMS_State.Blocked;
       // Without an active business, SMS is reported as Blocked.
-      if (((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID > 0)
+      if (OpusGlobal.Instance().ActiveBusiness.ActorID > 0)
       {
         DataSet dsSMSSettings;
-        dsSMSSettings = GetSMSSettings(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID);
+        dsSMSSettings = GetSMSSettings(OpusGlobal.Instance().ActiveBusiness.ActorID);
 
         if (dsSMSSettings.Tables["SMSSettings"].Rows.Count > 0)
         {
@@ -281,7 +281,7 @@ namespace OPUS.UI.Main
 
       if (objSMSItem.SMSExpire != default(DateTime))
       {
-        drSMS["Expire"] = (DateTime)objSMSItem.SMSExpire;
+        drSMS["Expire"] = objSMSItem.SMSExpire;
       }
       else
       {
@@ -289,7 +289,7 @@ namespace OPUS.UI.Main
       }
       if (objSMSItem.SMSSent != default(DateTime))
       {
-        drSMS["Sent"] = (DateTime)objSMSItem.SMSSent;
+        drSMS["Sent"] = objSMSItem.SMSSent;
       }
       else
       {
@@ -521,7 +521,7 @@ namespace OPUS.UI.Main
       bool result = false;
       if (TestSMS() == SMS_State.Enabled)
       {
-        SMS_HandleSMSReminder handleReminderSMS = HandleSMSReminder(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID);
+        SMS_HandleSMSReminder handleReminderSMS = HandleSMSReminder(OpusGlobal.Instance().ActiveBusiness.ActorID);
         string strMsg = "";
 
         switch (handleReminderSMS)
@@ -2205,11 +2205,11 @@ namespace OPUS.UI.Main
 
         if (customerID == 0)
         {
-          OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, customerID, AuditTable.SMS, smsID, 0, AuditType.System, AuditEvent.SMSDelete, AuditSeverity.Low, "Delete SMS not patient" , false));
+          OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID, OpusGlobal.Instance().ActiveBusiness.ActorID, customerID, AuditTable.SMS, smsID, 0, AuditType.System, AuditEvent.SMSDelete, AuditSeverity.Low, "Delete SMS not patient" , false));
         }
         else
         {
-              OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, customerID, AuditTable.SMS, smsID, 0, AuditType.System, AuditEvent.SMSDelete, AuditSeverity.Low, "Delete SMS PatientID " + Convert.ToString(customerID) , false));
+              OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID, OpusGlobal.Instance().ActiveBusiness.ActorID, customerID, AuditTable.SMS, smsID, 0, AuditType.System, AuditEvent.SMSDelete, AuditSeverity.Low, "Delete SMS PatientID " + Convert.ToString(customerID) , false));
           }
       }
       return success;

@@ -452,7 +452,7 @@ namespace OPUS.UI.Main
                 {
                     // This setting decides whether activation goes straight to editing the
                     // registration.
-                    bool checkPopupRegistration = (bool)new OpusSetting(false).GetSetting(3000, (byte)27);
+                    bool checkPopupRegistration = (bool)new OpusSetting(false).GetSetting(3000, 27);
                     if (checkPopupRegistration)
                     {
                         directEditRegistration = true;
@@ -601,29 +601,29 @@ namespace OPUS.UI.Main
             arrCondition = new Conditions();
             if (SSN.Length != 0)
             {
-                arrCondition.Add(new Condition("SSN", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (SSN + "%")));
+                arrCondition.Add(new Condition("SSN", CondCompareType.Text, 0, CondOperandType.LIKE, viewSuffix, "", (SSN + "%")));
             }
             if (familySSN.Length != 0)
             {
-                arrCondition.Add(new Condition("FamilySSN", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (familySSN + "%")));
+                arrCondition.Add(new Condition("FamilySSN", CondCompareType.Text, 0, CondOperandType.LIKE, viewSuffix, "", (familySSN + "%")));
             }
             if (lastName.Length != 0)
             {
-                arrCondition.Add(new Condition("LastName", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (lastName + "%")));
+                arrCondition.Add(new Condition("LastName", CondCompareType.Text, 0, CondOperandType.LIKE, viewSuffix, "", (lastName + "%")));
             }
             if (firstName.Length != 0)
             {
-                arrCondition.Add(new Condition("FirstName", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (firstName + "%")));
+                arrCondition.Add(new Condition("FirstName", CondCompareType.Text, 0, CondOperandType.LIKE, viewSuffix, "", (firstName + "%")));
             }
             if (address.Length != 0)
             {
                 // Address and postal code are matched on the Address table; the other fields use
                 // the NatReg view.
-                arrCondition.Add(new Condition("Address", CondCompareType.Text, (short)0, CondOperandType.LIKE, "Address", "", (address + "%")));
+                arrCondition.Add(new Condition("Address", CondCompareType.Text, 0, CondOperandType.LIKE, "Address", "", (address + "%")));
             }
             if (postalCode.Length != 0)
             {
-                arrCondition.Add(new Condition("PostalCode", CondCompareType.Text, (short)0, CondOperandType.LIKE, "Address", "", (postalCode + "%")));
+                arrCondition.Add(new Condition("PostalCode", CondCompareType.Text, 0, CondOperandType.LIKE, "Address", "", (postalCode + "%")));
             }
             // SSN control conditions are added after the text fields and combined with them.
             foreach (Condition cond in arrCond)

@@ -26,8 +26,8 @@ namespace OPUS.UI.Main
         {
             Text = Resources.frmSecraPacs_lblAccessionNumber_Text;
             OpusSetting setting = new OpusSetting(false);
-            txtPrefix.Text = Convert.ToString(setting.GetSetting(SectraPacsGroup, (byte)1));
-            txtStartNumber.Text = Convert.ToString(setting.GetSetting(SectraPacsGroup, (byte)2));
+            txtPrefix.Text = Convert.ToString(setting.GetSetting(SectraPacsGroup, 1));
+            txtStartNumber.Text = Convert.ToString(setting.GetSetting(SectraPacsGroup, 2));
             PivotDialogLayout.Build(this, new Control[] { PivotDialogLayout.Label(Resources.frmSecraPacs_lblAccessionNumber_Text), txtPrefix, txtStartNumber });
             FormClosing += frmSecraPacs_FormClosing;
         }
@@ -44,8 +44,8 @@ namespace OPUS.UI.Main
                 return;
             }
             OpusSetting setting = new OpusSetting(false);
-            setting.SaveSetting(SectraPacsGroup, (byte)1, txtPrefix.Text.Trim());
-            setting.SaveSetting(SectraPacsGroup, (byte)2, txtStartNumber.Text.Trim());
+            setting.SaveSetting(SectraPacsGroup, 1, txtPrefix.Text.Trim());
+            setting.SaveSetting(SectraPacsGroup, 2, txtStartNumber.Text.Trim());
         }
     }
 

@@ -48,7 +48,7 @@ namespace OPUS.UI.Main
             {
                 case OpusPWType.Employee: 
                     EmployeeHandler employeeHandler = new EmployeeHandler(actorID);
-                    actorName = ((MainActor)employeeHandler.Data).DisplayedName;
+                    actorName = employeeHandler.Data.DisplayedName;
                     break;
                 case OpusPWType.Business:
                 // All business-related password types share one name lookup through
@@ -57,7 +57,7 @@ namespace OPUS.UI.Main
                 case OpusPWType.Business4:
                 case OpusPWType.BusinessEmployee:
                     BusinessHandler businessHandler = new BusinessHandler(actorID);
-                    actorName = ((MainActor)businessHandler.Data).DisplayedName;
+                    actorName = businessHandler.Data.DisplayedName;
                     break;
                 case OpusPWType.Login:
                     DataTable userTable = opusGlobal.MainWebService.GetUserById(actorID).Tables["User"];

@@ -415,7 +415,7 @@ namespace OPUS.UI.Main
 				if (this._dataViewRoom != null)
 				{
 					// A missing room leaves the room list unfiltered, so any room can be picked.
-					int? roomId = (row["Room_ID"] == DBNull.Value ? (int?)null : (int)row["Room_ID"]);
+					int? roomId = (row["Room_ID"] == DBNull.Value ? null : (int)row["Room_ID"]);
 
 					if (roomId.HasValue)
 					{

@@ -379,7 +379,7 @@ namespace OPUS.UI.Main
                 newRow["ActorId"] = actorId;
                 // The dialog's table may have no AddressProtection column; the row then gets
                 // DBNull.
-                newRow["AddressProtection"] = selected.Table.Columns.Contains("AddressProtection") ? selected["AddressProtection"] : (object)DBNull.Value;
+                newRow["AddressProtection"] = selected.Table.Columns.Contains("AddressProtection") ? selected["AddressProtection"] : DBNull.Value;
                 dt.Rows.Add(newRow);
             }
             UpdateWizardButtons();

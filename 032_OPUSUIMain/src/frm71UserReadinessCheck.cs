@@ -237,7 +237,7 @@ namespace OPUS.UI.Main
                 userGroupLookup.TryGetValue(userId, out List<string> groups);
 
                 // A missing employee is stored as -1 and shows an empty name.
-                int? employeeId = dr["Employee_ID"] == DBNull.Value ? (int?)null : (int?)dr["Employee_ID"];
+                int? employeeId = dr["Employee_ID"] == DBNull.Value ? null : (int?)dr["Employee_ID"];
 
                 UserItem item = new UserItem
                 {
@@ -253,7 +253,7 @@ namespace OPUS.UI.Main
                     Email = dr["Email"] as string ?? string.Empty,
                     ForceUpdatePassword = dr["ForceUpdatePassword"] != DBNull.Value && (bool)dr["ForceUpdatePassword"],
                     Expires = dr["Expires"] != DBNull.Value && (bool)dr["Expires"],
-                    ExpiryDate = dr["ExpiryDate"] == DBNull.Value ? (DateTime?)null : ((DateTime)dr["ExpiryDate"]).Date,
+                    ExpiryDate = dr["ExpiryDate"] == DBNull.Value ? null : ((DateTime)dr["ExpiryDate"]).Date,
                     UserGroups = groups != null ? string.Join(", ", groups) : string.Empty,
                     AnonymizedTimebook = dr["AnonymizedTimebook"] != DBNull.Value && (bool)dr["AnonymizedTimebook"],
                     UsePKILogin = dr["UsePKILogin"] != DBNull.Value && (bool)dr["UsePKILogin"],

@@ -24,7 +24,7 @@ namespace OPUS.UI.Main
         {
             Lock = lockCustomer;
             OPUS.Data.Main.Customer customer = new CustomerHandler(actorID).Data;
-            OPUS.Data.Main.MainActor person = customer as OPUS.Data.Main.MainActor;
+            OPUS.Data.Main.MainActor person = customer;
             Text = lockCustomer ? "Lock" : "Unlock";
             FormBorderStyle = FormBorderStyle.FixedDialog;
             MaximizeBox = false;

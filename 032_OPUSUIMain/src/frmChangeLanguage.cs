@@ -241,7 +241,7 @@ namespace OPUS.UI.Main
                 {
                     // Det er valgt et nyt sprog:
                     string mes = String.Format(_resContinueQuestion, cboLanguage.Text);
-                    DialogResult dlgRes = UserMessage.ShowWarningQuestionCancel((IWin32Window)this, mes);
+                    DialogResult dlgRes = UserMessage.ShowWarningQuestionCancel(this, mes);
                     // Repaints the form after the message box closes so no leftover image of the
                     // box remains.
                     this.Refresh();

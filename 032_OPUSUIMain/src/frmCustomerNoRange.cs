@@ -39,8 +39,8 @@ namespace OPUS.UI.Main
         /// Evaluated before the constructor body runs, so ActiveEmployee must already be set when
         /// the form is created.
         /// </summary>
-        string _strDisplayActiveEmployee = ((EmployeeBase)OpusGlobal.Instance().ActiveEmployee).DisplayedEmployeeNo +
-            " " + ((EmployeeBase)OpusGlobal.Instance().ActiveEmployee).DisplayedTitleFirstNameLastName;
+        string _strDisplayActiveEmployee = OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo +
+            " " + OpusGlobal.Instance().ActiveEmployee.DisplayedTitleFirstNameLastName;
             
         public frmCustomerNoRange()
         {
@@ -142,7 +142,7 @@ namespace OPUS.UI.Main
                 // The instance is fetched here before ActiveEmployee is read below.
                 OpusGlobal.Instance();
 
-                int iActiveEmployee = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+                int iActiveEmployee = OpusGlobal.Instance().ActiveEmployee.ActorID;
                 int iEmployee = iActiveEmployee;
                 int iUseEmployee = iActiveEmployee;
 

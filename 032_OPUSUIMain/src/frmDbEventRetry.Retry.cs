@@ -100,7 +100,7 @@ namespace OPUS.UI.Main
                         _dataRow["EventSucceed"] = eventSucceed;
                         if (_skipStatus == false)
                         {
-                            DBEventStatus status = (DBEventStatus)0;
+                            DBEventStatus status = 0;
                             status = (DBEventStatus)(Convert.ToInt32(_dataRow["Status"]) | (int)DBEventStatus.RETRY);
                             _dataRow["Status"] = status;
                         }

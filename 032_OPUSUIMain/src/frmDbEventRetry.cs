@@ -183,7 +183,7 @@ namespace OPUS.UI.Main
                     string TargetName = _dataRow["TargetName"].ToString();
                     DBEventType eventType = (DBEventType)_dataRow["EventCode"];
                     bool eventSucceed = (bool)_dataRow["EventSucceed"];
-                    DBEventStatus status = (DBEventStatus)0;
+                    DBEventStatus status = 0;
                     if (_skipStatus == false)
                     {
                         try
@@ -193,7 +193,7 @@ namespace OPUS.UI.Main
                         catch (Exception ex)
                         {
                             Trace.WriteLine("Exception: " + ex.Message);
-                            status = (DBEventStatus)0;
+                            status = 0;
                             _skipStatus = true;
                         }
                     }

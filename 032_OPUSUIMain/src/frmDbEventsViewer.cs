@@ -955,7 +955,7 @@ namespace OPUS.UI.Main
                                     if (!_skipStatus)
                                     {
                                         eventStatus = eventStatus | DBEventStatus.EventSolved;
-                                        dataRow["Status"] = (object)eventStatus;
+                                        dataRow["Status"] = eventStatus;
                                     }
                                     // Set DbGenerate row data
                                     UpdateDbGenerate(dataRow);
@@ -1013,7 +1013,7 @@ namespace OPUS.UI.Main
                                         if (!_skipStatus)
                                         {
                                             eventStatus = eventStatus & ~DBEventStatus.EventSolved;
-                                            dataRow["Status"] = (object)eventStatus;
+                                            dataRow["Status"] = eventStatus;
                                         }
                                         // Set DbGenerate row data
                                         UpdateDbGenerate(dataRow);
@@ -1343,11 +1343,11 @@ namespace OPUS.UI.Main
 
                                 if (dbGenerateStatusNew != dbGenerateStatus)
                                 {
-                                    dataRow["Status"] = (object)dbGenerateStatusNew;
+                                    dataRow["Status"] = dbGenerateStatusNew;
 
                                     if (selectedRowDbGenerate != null)
                                     {
-                                        selectedRowDbGenerate.Cells[colDBGenerateStatus.Name].Value = (object)dbGenerateStatusNew;
+                                        selectedRowDbGenerate.Cells[colDBGenerateStatus.Name].Value = dbGenerateStatusNew;
                                     }
                                 }
                             }

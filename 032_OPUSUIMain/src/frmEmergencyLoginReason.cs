@@ -54,7 +54,7 @@ namespace OPUS.UI.Main
             string address3 = (customerHandler.Data.PostalCode + " ") + customerHandler.Data.City;
 
             lblPatientNo.Text = customerHandler.Data.CustomerNumber.ToString();
-            lblName.Text = ((OPUS.Data.Main.MainActor) customerHandler.Data).FirstName + " " + ((OPUS.Data.Main.MainActor)customerHandler.Data).LastName;
+            lblName.Text = customerHandler.Data.FirstName + " " + customerHandler.Data.LastName;
             lblAddress1.Text = customerHandler.Data.Address1;
 
             // With no second address line, postal code and city move up into its label, so no

@@ -333,7 +333,7 @@ namespace OPUS.UI.Main
         public Bitmap ResizeBitmap(Bitmap b, int nWidth, int nHeight)
 		{
 			Bitmap result = new Bitmap(nWidth, nHeight);
-			using (Graphics g = Graphics.FromImage((Image)result))
+			using (Graphics g = Graphics.FromImage(result))
 				g.DrawImage(b, 0, 0, nWidth, nHeight);
 			return result;
         }

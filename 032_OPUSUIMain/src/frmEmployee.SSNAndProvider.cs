@@ -526,7 +526,7 @@ namespace OPUS.UI.Main
 			// GetBirthDate is only called when the cleaned number is non-empty. DateTime.MinValue
 			// stands for "no birth date" and becomes null.
 			DateTime dob = string.IsNullOrEmpty(ssn) ? DateTime.MinValue : opusSSN.GetBirthDate();
-			DateTime? birthDate = dob == DateTime.MinValue ? (DateTime?)null : dob;
+			DateTime? birthDate = dob == DateTime.MinValue ? null : dob;
 
 			if (presenter.Sync(row, ssn, birthDate))
 			{

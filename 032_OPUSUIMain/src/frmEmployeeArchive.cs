@@ -825,7 +825,7 @@ namespace OPUS.UI.Main
             try
             {
                 Global.OpusSetting opusSetting = new Global.OpusSetting(false);
-                object maxNoofEmployees = opusSetting.GetSetting(1000, (byte)9);
+                object maxNoofEmployees = opusSetting.GetSetting(1000, 9);
                 // A missing setting returns 0 (no limit). A value that cannot be parsed is
                 // reported through HandleError and also returns 0.
                 if (maxNoofEmployees != null)

@@ -466,7 +466,7 @@ namespace OPUS.UI.Main
             // Get the Class from StudentActor.
             List<SqlParameter> parameters = new List<SqlParameter>();
             parameters.Add(new SqlParameter("@ActorID", _employeeID));
-            DataSet ds = DatabaseFactory.ExecuteDataSet("SELECT Class FROM StudentActor WHERE ActorID=@ActorID", (SqlTransaction)null, parameters, (string)null, 30, CommandType.Text);
+            DataSet ds = DatabaseFactory.ExecuteDataSet("SELECT Class FROM StudentActor WHERE ActorID=@ActorID", null, parameters, null, 30, CommandType.Text);
 
             // Add the Class parameter to the Employee table.
             if (ds.Tables[0].Rows.Count > 0)

@@ -992,7 +992,7 @@ namespace OPUS.UI.Main
             // at that index is only the matching batch while invoiceBatches and the table rows
             // share one order, because the grid sort reorders the view and not the table.
             InvoiceBatch invoiceBatch = invoiceBatches[rowIndex];
-            currentBatch = (ExportedInvoiceBatchEntity)invoiceBatch;
+            currentBatch = invoiceBatch;
             FillExportInvoiceGrid(currentBatch._ExportedInvoiceBatchGUID, null);
             setTextBoxValues(invoiceBatch);
             SetPermission(currentBatch);

@@ -271,7 +271,7 @@ namespace OPUS.UI.Main
 
                 // Rounds up. For example, 55 matches with a page size of 27 gives 55/27 = 2.04,
                 // which becomes 3 pages. Zero matches shows "Page 1 of 0".
-                this.lblPage.Text = "Page " + (this._pageIndex + 1).ToString() + " of " + Math.Ceiling((double)numOfRec / (double)_pageSize).ToString();
+                this.lblPage.Text = "Page " + (this._pageIndex + 1).ToString() + " of " + Math.Ceiling(numOfRec / (double)_pageSize).ToString();
 
             }
             catch (Exception exception)

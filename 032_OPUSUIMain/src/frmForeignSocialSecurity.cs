@@ -385,7 +385,7 @@ namespace OPUS.UI.Main
                 _presenter.SelectDocument(
                     gridDocuments.SelectedRows.Count > 0
                         ? (int?)gridDocuments.SelectedRows[0].Tag
-                        : (int?)null);
+                        : null);
             }
             catch (Exception ex)
             {

@@ -323,7 +323,7 @@ namespace OPUS.UI.Main
                     // birth date.
                     r["BirthDate"] = new DateTime(int.Parse(psn.Substring(0, 4)), int.Parse(psn.Substring(4, 2)), int.Parse(psn.Substring(6, 2)));
                     r["Reason1"] = (byte)AnnouncementReason.MovedOut;
-                    r["Company_ID"] = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                    r["Company_ID"] = OpusGlobal.Instance().ActiveBusiness.ActorID;
                     r["RegDate"] = System.DateTime.Now;
                     r["AnnouncementDate"] = System.DateTime.Now;
                     r["ProcessResult"] = 0;
@@ -404,7 +404,7 @@ namespace OPUS.UI.Main
                         r["PersonalNo"] = row["PersonNr"];
                         r["BirthDate"] = new DateTime(int.Parse(row["PersonNr"].ToString().Substring(0, 4)),
                                 int.Parse(row["PersonNr"].ToString().Substring(4, 2)), int.Parse(row["PersonNr"].ToString().Substring(6, 2)));
-                        r["Company_ID"] = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                        r["Company_ID"] = OpusGlobal.Instance().ActiveBusiness.ActorID;
                         r["RegDate"] = System.DateTime.Now;
                         // UppdDatum is read as yyyyMMdd. For example, "20240315" becomes 15 March
                         // 2024 at midnight.
@@ -461,7 +461,7 @@ namespace OPUS.UI.Main
                         r["PersonalNo"] = row["PersonNr"];
                         r["BirthDate"] = new DateTime(int.Parse(row["PersonNr"].ToString().Substring(0, 4)),
                                                 int.Parse(row["PersonNr"].ToString().Substring(4, 2)), int.Parse(row["PersonNr"].ToString().Substring(6, 2)));
-                        r["Company_ID"] = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                        r["Company_ID"] = OpusGlobal.Instance().ActiveBusiness.ActorID;
                         r["RegDate"] = System.DateTime.Now;
                         r["AnnouncementDate"] = new DateTime(int.Parse(row["UppdDatum"].ToString().Substring(0, 4)),
                                                 int.Parse(row["UppdDatum"].ToString().Substring(4, 2)), int.Parse(row["UppdDatum"].ToString().Substring(6, 2)));
@@ -598,7 +598,7 @@ namespace OPUS.UI.Main
                         r["BirthDate"] = new DateTime(int.Parse(row["PersonNr"].ToString().Substring(0, 4)),
                                                 int.Parse(row["PersonNr"].ToString().Substring(4, 2)), int.Parse(row["PersonNr"].ToString().Substring(6, 2)));
                         r["Reason1"] = (byte)AnnouncementReason.Deceased;
-                        r["Company_ID"] = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                        r["Company_ID"] = OpusGlobal.Instance().ActiveBusiness.ActorID;
                         r["RegDate"] = System.DateTime.Now;
                         // The notice date is the processing date (Bearbdat), not the
                         // deregistration date.

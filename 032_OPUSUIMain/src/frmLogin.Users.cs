@@ -26,7 +26,7 @@ namespace OPUS.UI.Main
                 if (opusGlobal.LoginInfo != null)
                 {
                     frmUser usr = new frmUser(true);
-                    usr.ShowDialog((IWin32Window)this);
+                    usr.ShowDialog(this);
                     this.Refresh();
                     if (opusGlobal.App.UsesActiveDirectory)
                     {

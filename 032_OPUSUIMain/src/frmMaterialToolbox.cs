@@ -59,8 +59,8 @@ namespace OPUS.UI.Main
         private void InitData()
         {
             // Both settings are read for the active business's ActorID as user-specific values.
-            object value = OpusGlobal.Instance().MainWebService.GetRegSetting(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, 215, SettingType.User);
-            object Value = OpusGlobal.Instance().MainWebService.GetRegSetting(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, 216, SettingType.User);
+            object value = OpusGlobal.Instance().MainWebService.GetRegSetting(OpusGlobal.Instance().ActiveBusiness.ActorID, 215, SettingType.User);
+            object Value = OpusGlobal.Instance().MainWebService.GetRegSetting(OpusGlobal.Instance().ActiveBusiness.ActorID, 216, SettingType.User);
 
             if (value == null)
                 value = "42315";
@@ -153,8 +153,8 @@ namespace OPUS.UI.Main
             // means every box is filled. The digits themselves are not range-checked here.
             if (strOrder.Length == 5)
             {
-                OpusGlobal.Instance().MainWebService.UpdateRegSetting(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, 215, SettingType.User, strOrder);
-                OpusGlobal.Instance().MainWebService.UpdateRegSetting(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, 216, SettingType.User, this.MaterialData.ToString());
+                OpusGlobal.Instance().MainWebService.UpdateRegSetting(OpusGlobal.Instance().ActiveBusiness.ActorID, 215, SettingType.User, strOrder);
+                OpusGlobal.Instance().MainWebService.UpdateRegSetting(OpusGlobal.Instance().ActiveBusiness.ActorID, 216, SettingType.User, this.MaterialData.ToString());
                 // The form closes only after both settings are written. If validation fails, it
                 // stays open.
                 this.Dispose();

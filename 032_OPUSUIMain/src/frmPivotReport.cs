@@ -845,7 +845,7 @@ namespace OPUS.UI.Main
       lblReportName.Text = Resources.frmPivotReport_lblReportName;
       lblSavedReports.Text = Resources.frmPivotReport_lblSavedReports;
       devExPopup.ToolTip = Resources.frmPivotReport_devExPopup_Tooltip;
-      ((RepositoryItemButtonEdit)devExPopup.Properties).Buttons[0].ToolTip = Resources.frmPivotReport_devExPopup_Tooltip;
+            devExPopup.Properties.Buttons[0].ToolTip = Resources.frmPivotReport_devExPopup_Tooltip;
       devExPopup.Text = Resources.frmPivotReport_devExPopup_Text;
       #endregion
     }

@@ -574,7 +574,7 @@ namespace OPUS.UI.Main
                 // Assumes the settings query returns at least one row for the active business, and
                 // that ActiveBusiness is an Actor. The mobile number is prefilled only for
                 // HandleSMSReminder values 0, 1 and 2. For any other value it stays empty.
-                short handleSmsReminder = Functions.NotDBNullShort(opg.MainWebService.GetSMSSettingsByBusinessID(((Actor)opg.ActiveBusiness).ActorID).Tables[0].Rows[0]["HandleSMSReminder"]);
+                short handleSmsReminder = Functions.NotDBNullShort(opg.MainWebService.GetSMSSettingsByBusinessID(opg.ActiveBusiness.ActorID).Tables[0].Rows[0]["HandleSMSReminder"]);
                 if (handleSmsReminder == 0 || handleSmsReminder == 1 || handleSmsReminder == 2)
                     customerMobile = customer.PhoneMobile;
                 // CheckMobile may rewrite the number through ref. Whatever it returns is shown,

@@ -392,7 +392,7 @@ namespace OPUS.UI.Main
                     itemName = OPUS.UI.General.Properties.Resources.ResText_All_;
                 }
 
-                OPUS.UI.General.CboItemOpus item = new OPUS.UI.General.CboItemOpus((int)i, itemName);
+                OPUS.UI.General.CboItemOpus item = new OPUS.UI.General.CboItemOpus(i, itemName);
                 items.Add(item);
             }
 
@@ -433,7 +433,7 @@ namespace OPUS.UI.Main
 
                     case OPUS.Main.SMS_Patient.Active:
                         int cusId = app.ActiveCustomer.ActorID;
-                        if (cusId != 0) receiverActorId = (int?)cusId;
+                        if (cusId != 0) receiverActorId = cusId;
                         else receiverActorId = -(int)recipient;
                         break;
 

@@ -78,7 +78,7 @@ namespace OPUS.UI.Main
         {
             try
             {
-                _dsSettings = _sms.GetSMSSettings(((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID);
+                _dsSettings = _sms.GetSMSSettings(OpusGlobal.Instance().ActiveBusiness.ActorID);
                 DataTable table = _dsSettings.Tables["SMSSettings"];
                 if (table.Rows.Count == 0)
                     return;
@@ -109,7 +109,7 @@ namespace OPUS.UI.Main
             if (table.Rows.Count == 0)
             {
                 row = table.NewRow();
-                row["Business_ID"] = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+                row["Business_ID"] = OpusGlobal.Instance().ActiveBusiness.ActorID;
                 row["Created"] = DateTime.Now;
                 table.Rows.Add(row);
             }

@@ -736,9 +736,9 @@ namespace OPUS.UI.Main
                         foreach (DataRow dr in dtEmailHistory.Rows)
                         {
                             int emailID = (int)dr["ID"];
-                            int? businessId = dr["Business_ID"] == DBNull.Value ? (int?)null : (int?)dr["Business_ID"];
-                            int? patientId = dr["Customer_ID"] == DBNull.Value ? (int?)null : (int?)dr["Customer_ID"];
-                            int? employeeNo = dr["EmployeeNo"] == DBNull.Value ? (int?)null : (int?)dr["EmployeeNo"];
+                            int? businessId = dr["Business_ID"] == DBNull.Value ? null : (int?)dr["Business_ID"];
+                            int? patientId = dr["Customer_ID"] == DBNull.Value ? null : (int?)dr["Customer_ID"];
+                            int? employeeNo = dr["EmployeeNo"] == DBNull.Value ? null : (int?)dr["EmployeeNo"];
                             string receiverTo = dr["ReceiverTo"] != DBNull.Value ? (string)dr["ReceiverTo"] : null;
                             string receiverCc = dr["ReceiverCc"] != DBNull.Value ? (string)dr["ReceiverCc"] : null;
                             string receiverBcc = dr["ReceiverBcc"] != DBNull.Value ? (string)dr["ReceiverBcc"] : null;
@@ -758,15 +758,15 @@ namespace OPUS.UI.Main
                                 }
                                 receiver += ")";
                             }
-                            int? patientNo = dr["CustomerNo"] == DBNull.Value ? (int?)null : (int?)dr["CustomerNo"];
+                            int? patientNo = dr["CustomerNo"] == DBNull.Value ? null : (int?)dr["CustomerNo"];
                             string lastName = dr["LastName"] != DBNull.Value ? (string)dr["LastName"] : "";
                             string firstName = dr["FirstName"] != DBNull.Value ? (string)dr["FirstName"] : "";
                             Email_Type type = dr["Type"] != DBNull.Value ? (Email_Type)dr["Type"] : Email_Type.All;
                             string shortTypeText = GetShortTypeText(type);
                             Email_Status status = (Email_Status)dr["Status"];
                             string shortStatusText = GetShortEmailStatusText(status);
-                            DateTime? created = dr["Created"] == DBNull.Value ? (DateTime?)null : (DateTime?)dr["Created"];
-                            DateTime? sent = dr["Sent"] == DBNull.Value ? (DateTime?)null : (DateTime?)dr["Sent"];
+                            DateTime? created = dr["Created"] == DBNull.Value ? null : (DateTime?)dr["Created"];
+                            DateTime? sent = dr["Sent"] == DBNull.Value ? null : (DateTime?)dr["Sent"];
                             string subject      = dr["Subject"] != DBNull.Value ? ((string)dr["Subject"]).Trim() : null;
                             string message      = dr["Message"] != DBNull.Value ? ((string)dr["Message"]).Trim() : null;
                             int attachCount     = (int)dr["AttachmentCount"];
@@ -882,7 +882,7 @@ namespace OPUS.UI.Main
                 if ((patientID != null) && (patientID != 0))
                 {
                     OpusSetting opusSetting = new OpusSetting(false);
-                    bool showWarningsIfNotCustomer = (bool)opusSetting.GetSetting(3000, (byte)27);  
+                    bool showWarningsIfNotCustomer = (bool)opusSetting.GetSetting(3000, 27);  
                     bool showMessageIfNoAccess = false;
 
                     _opusGlobal.ChangeActiveCustomer(this, patientID.Value, showWarningsIfNotCustomer, showMessageIfNoAccess, false);
@@ -961,7 +961,7 @@ namespace OPUS.UI.Main
                 DataRow dr = GetDataRow(emailID);
                 if (dr != null)
                 {
-                    patientID = dr["Customer_ID"] == DBNull.Value ? (int?)null : (int?)dr["Customer_ID"];
+                    patientID = dr["Customer_ID"] == DBNull.Value ? null : (int?)dr["Customer_ID"];
                     if (patientID == 0)
                         patientID = null;
                 }

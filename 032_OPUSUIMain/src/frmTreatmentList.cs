@@ -428,9 +428,9 @@ namespace OPUS.UI.Main
                         treatmentListGUID = (Guid)dataRow["TreatmentListGUID"];
                         listName = (string)dataRow["ListName"];
                         ownedBy = "";
-                        enterpriseID = (dataRow["Enterprise_ID"] == DBNull.Value ? (int?)null : (int?)dataRow["Enterprise_ID"]);
-                        employeeID = (dataRow["Employee_ID"] == DBNull.Value ? (int?)null : (int?)dataRow["Employee_ID"]);
-                        businessID = (dataRow["Business_ID"] == DBNull.Value ? (int?)null : (int?)dataRow["Business_ID"]);
+                        enterpriseID = (dataRow["Enterprise_ID"] == DBNull.Value ? null : (int?)dataRow["Enterprise_ID"]);
+                        employeeID = (dataRow["Employee_ID"] == DBNull.Value ? null : (int?)dataRow["Employee_ID"]);
+                        businessID = (dataRow["Business_ID"] == DBNull.Value ? null : (int?)dataRow["Business_ID"]);
                         // An owner column exists only when exactly one ID is set. Three nulls mean
                         // "All". Any other mix is shown as "n/a".
                         if ((enterpriseID == null) && (employeeID == null) && (businessID == null))
@@ -1422,9 +1422,9 @@ namespace OPUS.UI.Main
                 int? employeeID;
 
                 dataRowView = (DataRowView)_bindingManager.Current;
-                enterpriseID = (dataRowView["Enterprise_ID"] == DBNull.Value ? (int?)null : (int?)dataRowView["Enterprise_ID"]);
-                businessID = (dataRowView["Business_ID"] == DBNull.Value ? (int?)null : (int?)dataRowView["Business_ID"]);
-                employeeID = (dataRowView["Employee_ID"] == DBNull.Value ? (int?)null : (int?)dataRowView["Employee_ID"]);
+                enterpriseID = (dataRowView["Enterprise_ID"] == DBNull.Value ? null : (int?)dataRowView["Enterprise_ID"]);
+                businessID = (dataRowView["Business_ID"] == DBNull.Value ? null : (int?)dataRowView["Business_ID"]);
+                employeeID = (dataRowView["Employee_ID"] == DBNull.Value ? null : (int?)dataRowView["Employee_ID"]);
 
                 // All options are cleared first so that only the option matching the row ends up
                 // checked.
@@ -1582,23 +1582,23 @@ namespace OPUS.UI.Main
                 if (ctrlInternalActor.EnterpriseSelected)
                 {
                     treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.Enterprise;
-                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
+                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
                     businessID = default(int?);
                     employeeID = default(int?);
                 }
                 else if (ctrlInternalActor.BusinessSelected)
                 {
                     treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.Business;
-                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
-                    businessID = (ctrlInternalActor.cboBusiness.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboBusiness.SelectedValue);
+                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
+                    businessID = (ctrlInternalActor.cboBusiness.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboBusiness.SelectedValue);
                     employeeID = default(int?);
                 }
                 else if (ctrlInternalActor.EmployeeSelected)
                 {
                     treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.Employee;
-                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
-                    businessID = (ctrlInternalActor.cboBusiness.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboBusiness.SelectedValue);
-                    employeeID = (ctrlInternalActor.cboEmployee.SelectedValue == DBNull.Value ? (int?)null : (int?)ctrlInternalActor.cboEmployee.SelectedValue);
+                    enterpriseID = (ctrlInternalActor.cboEnterprise.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboEnterprise.SelectedValue);
+                    businessID = (ctrlInternalActor.cboBusiness.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboBusiness.SelectedValue);
+                    employeeID = (ctrlInternalActor.cboEmployee.SelectedValue == DBNull.Value ? null : (int?)ctrlInternalActor.cboEmployee.SelectedValue);
                 }
                 else
                 {
@@ -1628,7 +1628,7 @@ namespace OPUS.UI.Main
                 txtPrintoutTextNotSelected.Clear();
                 txtTreatmentTextSelected.Clear();
                 txtPrintoutTextSelected.Clear();
-                int? treatmentCodeID = (cboGroup.SelectedValue == DBNull.Value ? (int?)null : (int?)cboGroup.SelectedValue);
+                int? treatmentCodeID = (cboGroup.SelectedValue == DBNull.Value ? null : (int?)cboGroup.SelectedValue);
                 int? internalCode = null;
                 int? regionCode = null;
 
@@ -1708,7 +1708,7 @@ namespace OPUS.UI.Main
                 txtPrintoutTextNotSelected.Clear();
                 txtTreatmentTextSelected.Clear();
                 txtPrintoutTextSelected.Clear();
-                int? treatmentCodeID = (cboGroup.SelectedValue == DBNull.Value ? (int?)null : (int?)cboGroup.SelectedValue);
+                int? treatmentCodeID = (cboGroup.SelectedValue == DBNull.Value ? null : (int?)cboGroup.SelectedValue);
 
                 if (((_bindingManager != null) && (_bindingManager.Position != -1)) && (treatmentCodeID != null))
                 {

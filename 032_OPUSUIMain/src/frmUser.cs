@@ -560,17 +560,17 @@ namespace OPUS.UI.Main
                     ctrlUserGroups.ValueMember = "UserGroupGUID";
                     // Each checked list reads and writes the link rows whose base column matches
                     // ForeignBaseValue. That value is set per user in SetControls.
-                    ctrlUserGroups.ForeignDataTable = (DataTable)this._dsUser.lnkUserUserGroup;
+                    ctrlUserGroups.ForeignDataTable = _dsUser.lnkUserUserGroup;
                     ctrlUserGroups.ForeignValueColumn = "UserGroup_GUID";
                     ctrlUserGroups.ForeignBaseColumn = "User_ID";
 
                     General.LoadComboBox.LoadCtrlCheckedLstBusiness(ref ctrlBusinesses);
-                    ctrlBusinesses.ForeignDataTable = (DataTable)this._dsUser.lnkPermissionUserBusiness;
+                    ctrlBusinesses.ForeignDataTable = _dsUser.lnkPermissionUserBusiness;
                     ctrlBusinesses.ForeignValueColumn = "Business_ID";
                     ctrlBusinesses.ForeignBaseColumn = "User_ID";
 
                     General.LoadComboBox.LoadCtrlCheckedLstEmployee(ref ctrlEmployees, 0, 0);
-                    ctrlEmployees.ForeignDataTable = (DataTable)this._dsUser.lnkPermissionUserEmployee;
+                    ctrlEmployees.ForeignDataTable = _dsUser.lnkPermissionUserEmployee;
                     ctrlEmployees.ForeignValueColumn = "Employee_ID";
                     ctrlEmployees.ForeignBaseColumn = "User_ID";
 

@@ -896,7 +896,7 @@ namespace OPUS.UI.Main
                                         UserGroupDS.UserGroupRow userGroupRow = (UserGroupDS.UserGroupRow)((DataRowView)_bindingManager.Current).Row;
                                         Guid userGroupId = userGroupRow.UserGroupGUID;
 
-                                        OpusGlobal.Instance().MainWebService.InsertAuthorizationRecord(int.Parse(dr["User_ID"].ToString()), OpusGlobal.Instance().MainWebService.GetUserById(int.Parse(dr["User_ID"].ToString())).Tables["User"].Rows[0]["UserName"].ToString(), opGlobal.ActiveUser.UserID, opGlobal.ActiveUser.UserName, userGroupRow.UserGroupName, new Guid(dr["UserGroup_GUID"].ToString()), "", -1, DateTime.Now, DateTime.MaxValue, (int)AuditEvent.UserRoleAdded, ((Actor)opGlobal.ActiveBusiness).ActorID, 1);
+                                        OpusGlobal.Instance().MainWebService.InsertAuthorizationRecord(int.Parse(dr["User_ID"].ToString()), OpusGlobal.Instance().MainWebService.GetUserById(int.Parse(dr["User_ID"].ToString())).Tables["User"].Rows[0]["UserName"].ToString(), opGlobal.ActiveUser.UserID, opGlobal.ActiveUser.UserName, userGroupRow.UserGroupName, new Guid(dr["UserGroup_GUID"].ToString()), "", -1, DateTime.Now, DateTime.MaxValue, (int)AuditEvent.UserRoleAdded, opGlobal.ActiveBusiness.ActorID, 1);
 
                                         break;
                                     case DataRowState.Deleted:
@@ -1045,7 +1045,7 @@ namespace OPUS.UI.Main
                                 opusGlobal.MainWebService.DeletePermissionList(dsPermission);
                             }
 
-                            ((DataRow)currentRow).Delete();
+                            currentRow.Delete();
 
                             // The audit text reads the Original version, because the row is
                             // already marked deleted at this point.
@@ -1077,7 +1077,7 @@ namespace OPUS.UI.Main
                         }
                         else
                         {
-                            ((DataRow)currentRow).Delete();
+                            currentRow.Delete();
                         }
                         this.FillUserGroupList();
 

@@ -530,11 +530,11 @@ namespace OPUS.UI.Main.ExternalService {
                     ret = OPUS.UI.Main.Properties.Resources.frmLogin_lblDatabase_Text + SEPARATOR + OpusGlobal.Instance().LoginInfo.DatabaseName;
                     break;
                 case ExternalServiceValidFor.Business:
-                    ret = OPUS.UI.Main.Properties.Resources.ctrlWebServiceTabBusiness + SEPARATOR + ((OPUS.Data.Main.MainActor)OpusGlobal.Instance().ActiveBusiness).CompanyName;
+                    ret = OPUS.UI.Main.Properties.Resources.ctrlWebServiceTabBusiness + SEPARATOR + OpusGlobal.Instance().ActiveBusiness.CompanyName;
                     break;
                 case ExternalServiceValidFor.Employee:
-                    ret = OPUS.UI.Main.Properties.Resources.ctrlWebServiceTabEmployee + SEPARATOR + ((OPUS.Data.Main.MainActor)OpusGlobal.Instance().ActiveEmployee).FirstName + " " + 
-                        ((OPUS.Data.Main.MainActor)OpusGlobal.Instance().ActiveEmployee).LastName;
+                    ret = OPUS.UI.Main.Properties.Resources.ctrlWebServiceTabEmployee + SEPARATOR + OpusGlobal.Instance().ActiveEmployee.FirstName + " " + 
+                        OpusGlobal.Instance().ActiveEmployee.LastName;
                     break;
                 case ExternalServiceValidFor.AppLoggedOnUser:
                     ret = OPUS.UI.Main.Properties.Resources.ctrlWebServiceTabUser + SEPARATOR + OpusGlobal.Instance().ActiveUser.FullName;

@@ -16,16 +16,16 @@ namespace OPUS.UI.Main.Helper
 
         public FMOrganization GetFMOrganization()
         {
-            string orgNo = ((MainActor)_opusGlobal.ActiveBusiness).OrgNo;
+            string orgNo = _opusGlobal.ActiveBusiness.OrgNo;
             // Strips separators so the organisation number reaches the service as digits only, for
             // example "123 456 789" becomes "123456789".
             orgNo = Regex.Replace(orgNo, "[^0-9]", ""); //remove non-numeric stuff from the OrgNo.
             FMOrganization fmOrgData = new FMOrganization
             {
-                HerId = ((MainActor)_opusGlobal.ActiveBusiness).EmailExtranet,
-                OrganizationName = ((MainActor)_opusGlobal.ActiveBusiness).CompanyName,
+                HerId = _opusGlobal.ActiveBusiness.EmailExtranet,
+                OrganizationName = _opusGlobal.ActiveBusiness.CompanyName,
                 ReshId = orgNo,
-                SubunitNumber = ((Actor)_opusGlobal.ActiveBusiness).drActor["SubunitNumber"].ToString()
+                SubunitNumber = _opusGlobal.ActiveBusiness.drActor["SubunitNumber"].ToString()
             };
 
             return fmOrgData;
@@ -33,7 +33,7 @@ namespace OPUS.UI.Main.Helper
 
         public FMOrganization GetFMOrganizationActiveUser()
         {
-            string orgNo = ((MainActor)_opusGlobal.ActiveBusiness).OrgNo;
+            string orgNo = _opusGlobal.ActiveBusiness.OrgNo;
             orgNo = Regex.Replace(orgNo, "[^0-9]", ""); //remove non-numeric stuff from the OrgNo.
             
             DataSet dsEmployeeHerIds = _opusGlobal.MainWebService.GetHerIdsForActiveUserBusinessByEmployeeId(_opusGlobal.ActiveUser.Employee_ID);
@@ -54,9 +54,9 @@ namespace OPUS.UI.Main.Helper
             FMOrganization fmOrgData = new FMOrganization
             {
                 HerId = herId,
-                OrganizationName = ((MainActor)_opusGlobal.ActiveBusiness).CompanyName,
+                OrganizationName = _opusGlobal.ActiveBusiness.CompanyName,
                 ReshId = orgNo,
-                SubunitNumber = ((Actor)_opusGlobal.ActiveBusiness).drActor["SubunitNumber"].ToString()
+                SubunitNumber = _opusGlobal.ActiveBusiness.drActor["SubunitNumber"].ToString()
             };
 
             return fmOrgData;

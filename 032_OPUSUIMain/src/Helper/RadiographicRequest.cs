@@ -110,7 +110,7 @@ namespace OPUS.UI.Main.Helper
 				_opusGlobal.ActiveCustomer.LastName,
 				_opusGlobal.ActiveCustomer.BirthDate,
 				_opusGlobal.ActiveCustomer.DisplayedPersonalNo,
-				(int)_opusGlobal.ActiveCustomer.Sex,
+                _opusGlobal.ActiveCustomer.Sex,
 				ref priorSSN);
 		}
 
@@ -119,7 +119,7 @@ namespace OPUS.UI.Main.Helper
             Customer customer = _opusGlobal.ActiveCustomer;
             User user = _opusGlobal.ActiveUser;
 
-            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, (int)customer.Sex);
+            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, customer.Sex);
             _controller.SetUserData(user.UserID, user.FullName);
             _controller.SetOpusData(_opusGlobal.ActiveBusiness.CompanyName, Application.ProductName, Application.ProductVersion);
             _controller.StalsaNixData(_opusGlobal.ActiveBusiness.BLID, _opusGlobal.ActiveEmployee.ELID);
@@ -172,7 +172,7 @@ namespace OPUS.UI.Main.Helper
         private void SendUpdatePatient()
         {
             Customer customer = _opusGlobal.ActiveCustomer;
-            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, (int)customer.Sex);
+            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, customer.Sex);
             _controller.SetOpusData(_opusGlobal.ActiveBusiness.CompanyName, Application.ProductName, Application.ProductVersion);
             // The user and journal data set earlier for an order are not reset here and may still
             // be held by the shared controller.
@@ -191,7 +191,7 @@ namespace OPUS.UI.Main.Helper
         private void SendMergePatient(string priorSSN)
         {
             Customer customer = _opusGlobal.ActiveCustomer;
-            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, (int)customer.Sex);
+            _controller.SetPatientData(customer.ActorID, customer.FirstName, customer.LastName, customer.BirthDate, customer.DisplayedPersonalNo, customer.Sex);
             _controller.SetOpusData(_opusGlobal.ActiveBusiness.CompanyName, Application.ProductName, Application.ProductVersion);
             _controller.SaveInitialRecord();
 

@@ -32,13 +32,13 @@ namespace OPUS.UI.Main.Helper
             {
                 return;
             }
-            int patientActorId = ((Actor)_opusGlobal.ActiveCustomer).ActorID;
+            int patientActorId = _opusGlobal.ActiveCustomer.ActorID;
             if (_sfmController.HasMedicationCheckedToday(patientActorId, providerSecurityId))
             {
                 return;
             }
             string rootnote = string.Format(Resources.SfmJournalHelper_MedicationsCheckedInSfm, _sfmController.ProviderTokenInfo.DisplayedName);
-            _sfmController.SaveMedicationChecked(patientActorId, _opusGlobal.ActiveUser.UserID, providerSecurityId, ((BusinessBase)_opusGlobal.ActiveBusiness).BLID, rootnote);
+            _sfmController.SaveMedicationChecked(patientActorId, _opusGlobal.ActiveUser.UserID, providerSecurityId, _opusGlobal.ActiveBusiness.BLID, rootnote);
         }
 
         private bool IsPatientPortalOpen()
@@ -53,7 +53,7 @@ namespace OPUS.UI.Main.Helper
                 return false;
             }
             int? actorId = _sfmController.GetPatientActorId();
-            int patientActorId = ((Actor)_opusGlobal.ActiveCustomer).ActorID;
+            int patientActorId = _opusGlobal.ActiveCustomer.ActorID;
             // A null id would default to 0, so HasValue also guards against a patient whose
             // ActorID is 0.
             return actorId.GetValueOrDefault() == patientActorId && actorId.HasValue;

@@ -32,7 +32,7 @@ namespace OPUS.UI.Main.Tanden
 
             var drContract = dtContract.Rows[0];
 
-            var organizationNumber = ((MainActor) (og.ActiveBusiness)).OrgNo;
+            var organizationNumber = og.ActiveBusiness.OrgNo;
             // int.Parse throws when the active business has a non-numeric clinic number.
             var clinicNumber = int.Parse(og.ActiveBusiness.ClinicNo);
 

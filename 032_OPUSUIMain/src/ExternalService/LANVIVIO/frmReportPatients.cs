@@ -40,7 +40,7 @@ namespace OPUS.UI.Main.ExternalService.LANVIVIO
             // Appends to the designer text, so the label reads e.g. "Antal patienter:42"; calling
             // this twice would append the count again.
             lblTotalAmountPatients.Text += DSPatients.Tables["Patient"].Rows.Count;
-            lblPatientReportInformation.Text = "Visar aktiva patienter för " + ((OPUS.Data.Main.MainActor)Global.OpusGlobal.Instance().ActiveBusiness).DisplayedName;
+            lblPatientReportInformation.Text = "Visar aktiva patienter för " + Global.OpusGlobal.Instance().ActiveBusiness.DisplayedName;
             this.Text = "Rapportera patienter till Drataren";
         }
 
