@@ -516,7 +516,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             }
             
             CultureInfo culture = CultureInfo.GetCultureInfo(this.CurrentCulture);
-            short? smsReminders = dsms.Tables["Table"].Rows[0]["HandleSMSReminder"] == DBNull.Value ? (short?)null : (short)dsms.Tables["Table"].Rows[0]["HandleSMSReminder"];
+            short? smsReminders = dsms.Tables["Table"].Rows[0]["HandleSMSReminder"] == DBNull.Value ? null : (short)dsms.Tables["Table"].Rows[0]["HandleSMSReminder"];
 
             bool sendPatientReminders = false;
             bool sendGuardian1Reminders = false;

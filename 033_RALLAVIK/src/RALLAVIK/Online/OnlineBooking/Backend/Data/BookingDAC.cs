@@ -207,7 +207,7 @@ SELECT b.*, bm.BookingModelID, bm.UseInCancelInWeb, bc.Description AS CategoryDe
                 new SqlParameter("@AnnouncedDidNotTurnedUp", DBNull.Value),
                 new SqlParameter("@QuickCallSystem", false),
                 new SqlParameter("@PatientHasArrived", DBNull.Value),
-                new SqlParameter("@DeliveryMessageType", (short)0),
+                new SqlParameter("@DeliveryMessageType", 0),
                 new SqlParameter("@CreatedInWorkScheduleMode", false),
                 new SqlParameter("@Deleted_ID", DBNull.Value),
                 new SqlParameter("@SMSReminder", DBNull.Value),

@@ -90,7 +90,7 @@ SELECT B.ID AS Id, ISNULL(B.No, 0) AS Number, B.PID AS CustomerId, ISNULL(ba.Act
         public List<InvoiceOnlineReference> GetExportableInvoicesForClinic(InvoiceExportListCriteria criteria, IEnumerable<ClinicSetting> invoiceExportSettings, bool isInternalDatabase)
         {
             var startupSetting = invoiceExportSettings?.FirstOrDefault(s => s.SettingType == SettingType.OptinStartupDate)?.SettingValue;
-            DateTime? startupDate = DateTime.TryParse(startupSetting, out var parsed) ? parsed : (DateTime?)null;
+            DateTime? startupDate = DateTime.TryParse(startupSetting, out var parsed) ? parsed : null;
 
             var rows = Select<InvoiceRow>(@" AND ba.ActorID = @ClinicId" + NotExported + @"
    AND (@DueAfter IS NULL OR B.Forfall >= @DueAfter) AND (@DueBefore IS NULL OR B.Forfall <= @DueBefore)

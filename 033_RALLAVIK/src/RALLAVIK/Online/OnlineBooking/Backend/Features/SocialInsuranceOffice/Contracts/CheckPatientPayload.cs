@@ -44,7 +44,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.C
             // than zero.
             decimal? stbAmount = decimal.TryParse(response.stbamountavailable, out tmpAmount)
                 ? tmpAmount
-                : (decimal?)null;
+                : null;
             // The code assumes at least two entries. After sorting by start date, the earliest
             // becomes ATB1 and the next ATB2; fewer than two throws.
             var atbs = response.atb.OrderBy(a => a.startdate)
@@ -99,7 +99,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.C
                 ContractId = response.subscription.contractid,
                 Owner = response.subscription.careproviderid,
                 Price = parsedPrice ? price : 0m,
-                ClinicNumber = parsedClinic ? clinicId : (int?)null,
+                ClinicNumber = parsedClinic ? clinicId : null,
                 Type = SubscriptionCreationType.New
             };
             // Each diagnosis string becomes its own SubscriptionDiagnosis entry.
