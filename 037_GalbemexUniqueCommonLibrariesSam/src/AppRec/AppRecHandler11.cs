@@ -103,7 +103,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// </summary>
         internal AppRecHandler11(Stream xmlStream, bool verifySchema)
         {
-            _appRec = (AppRec)DeserializeMessage<AppRec>(xmlStream, verifySchema, false);
+            _appRec = DeserializeMessage<AppRec>(xmlStream, verifySchema, false);
             PushAppRec();
         }
 

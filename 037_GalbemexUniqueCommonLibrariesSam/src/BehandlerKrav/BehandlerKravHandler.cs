@@ -196,9 +196,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             var enkeltregning = CurrentEnkeltregning();
             guid = enkeltregning.__Guid;
-            kreditering = enkeltregning.__KrediteringSpecified ? enkeltregning.__Kreditering : (bool?)null;
+            kreditering = enkeltregning.__KrediteringSpecified ? enkeltregning.__Kreditering : null;
             regningNr = enkeltregning.__RegningNr;
-            datoTid = enkeltregning.__DatoTidSpecified ? enkeltregning.__DatoTid : (DateTime?)null;
+            datoTid = enkeltregning.__DatoTidSpecified ? enkeltregning.__DatoTid : null;
             merknad = enkeltregning.__Merknad;
         }
 
@@ -268,7 +268,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             ident = patient.__Ident == null ? null : patient.__Ident.__Id;
             identType = patient.__Ident == null || patient.__Ident.__TypeId == null ? null : patient.__Ident.__TypeId.__V;
             identTypeKodeverk = patient.__Ident == null || patient.__Ident.__TypeId == null ? null : patient.__Ident.__TypeId.__S;
-            dateOfBirth = patient.__DateOfBirthSpecified ? patient.__DateOfBirth : (DateTime?)null;
+            dateOfBirth = patient.__DateOfBirthSpecified ? patient.__DateOfBirth : null;
             arbeidstagerNorge = patient.__ArbeidstagerNorge == null ? null : patient.__ArbeidstagerNorge.__V;
             phone = patient.__Phone;
         }
@@ -302,8 +302,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             eeaId = eea == null ? null : eea.__Id;
             eeaTrygdekontorNavn = eea == null ? null : eea.__TrygdekontorNavn;
             eeaTrygdekontorNr = eea == null ? null : eea.__TrygdekontorNr;
-            eeaGyldighetFra = eea != null && eea.__GyldighetFraSpecified ? eea.__GyldighetFra : (DateTime?)null;
-            eeaGyldighet = eea != null && eea.__GyldighetSpecified ? eea.__Gyldighet : (DateTime?)null;
+            eeaGyldighetFra = eea != null && eea.__GyldighetFraSpecified ? eea.__GyldighetFra : null;
+            eeaGyldighet = eea != null && eea.__GyldighetSpecified ? eea.__Gyldighet : null;
             return eea != null;
         }
 
@@ -355,17 +355,17 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             kodeEgenandel = behandling.__KodeEgenandel == null ? null : behandling.__KodeEgenandel.__V;
             tilsagnTK = behandling.__TilsagnTK == null ? null : behandling.__TilsagnTK.__V;
             sykdomListepunkt = behandling.__Sykdomslistepunkt;
-            henvisningsDato = behandling.__HenvisningsDatoSpecified ? behandling.__HenvisningsDato : (DateTime?)null;
+            henvisningsDato = behandling.__HenvisningsDatoSpecified ? behandling.__HenvisningsDato : null;
             henvisningsId = behandling.__HenvisningsId;
-            operasjonsDato = behandling.__OperasjonsDatoSpecified ? behandling.__OperasjonsDato : (DateTime?)null;
-            behandlingsNr = behandling.__BehandlingsNrSpecified ? behandling.__BehandlingsNr : (int?)null;
+            operasjonsDato = behandling.__OperasjonsDatoSpecified ? behandling.__OperasjonsDato : null;
+            behandlingsNr = behandling.__BehandlingsNrSpecified ? behandling.__BehandlingsNr : null;
             relatertBehandler = behandling.__RelatertBehandler;
             moderasjonskode = behandling.__Moderasjonskode == null ? null : behandling.__Moderasjonskode.__V;
             moderasjonskodeDN = behandling.__Moderasjonskode == null ? null : behandling.__Moderasjonskode.__DN;
             behandlingsform = behandling.__Behandlingsform == null ? null : behandling.__Behandlingsform.__V;
             behandlingsformDN = behandling.__Behandlingsform == null ? null : behandling.__Behandlingsform.__DN;
             var sumKrav = behandling.__SumKrav;
-            egenandelHonorar = sumKrav == null || sumKrav.__EgenandelHonorar == null ? (double?)null : sumKrav.__EgenandelHonorar.__V;
+            egenandelHonorar = sumKrav == null || sumKrav.__EgenandelHonorar == null ? null : sumKrav.__EgenandelHonorar.__V;
             egenandelHonorarUnit = sumKrav == null || sumKrav.__EgenandelHonorar == null ? null : sumKrav.__EgenandelHonorar.__U;
             refusjon = sumKrav == null || sumKrav.__Refusjon == null ? 0 : sumKrav.__Refusjon.__V;
             refusjonUnit = sumKrav == null || sumKrav.__Refusjon == null ? null : sumKrav.__Refusjon.__U;

@@ -88,7 +88,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         public static decimal? GetMOValue(MO mo)
         {
-            return mo == null || !mo.__VSpecified ? (decimal?)null : mo.__V;
+            return mo == null || !mo.__VSpecified ? null : mo.__V;
         }
 
         public static string GetMOUnit(MO mo)

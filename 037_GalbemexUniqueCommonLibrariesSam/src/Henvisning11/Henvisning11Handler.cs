@@ -1456,7 +1456,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 				consentStatus = GetCVValue(consentParent.Consent.__ConsentStatus);
 				// ConsentDate is read only when its Specified flag is set. When the flag is unset,
 				// null is returned.
-				consentDate = consentParent.Consent.__ConsentDateSpecified ? consentParent.Consent.__ConsentDate : (DateTime?)null;
+				consentDate = consentParent.Consent.__ConsentDateSpecified ? consentParent.Consent.__ConsentDate : null;
 				merknad = consentParent.Consent.__Merknad;
 			}
 		}

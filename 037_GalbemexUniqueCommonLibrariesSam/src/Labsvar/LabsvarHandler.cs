@@ -276,7 +276,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                     // is none, the message id from the root is used.
                     foreach(var item in _labsvar.__ServReportCollection)
                     {
-                        ServReport sr = item as ServReport;
+                        ServReport sr = item;
                         if (sr != null && !String.IsNullOrEmpty(sr.__ServProvId))
                         {
                             return sr.__ServProvId;

@@ -107,7 +107,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             typeOffId = null;
             relation = null;
             // If no Patient is on top of the stack, every output stays null rather than throwing.
-            Patient patient = (Patient) GetTarget<Patient>();
+            Patient patient = GetTarget<Patient>();
             if (patient == null)
             {
                 return;

@@ -159,8 +159,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 			// A value-type element counts only when its Specified flag is set. An unset flag reads
 			// as null, not as false.
-			forbeholdOmVideresending = target.__ForbeholdOmVideresendingSpecified ? (bool?)target.__ForbeholdOmVideresending : null;
-			svarPaaForesporsel = target.__SvarPaaForesporselSpecified ? (bool?)target.__SvarPaaForesporsel : null;
+			forbeholdOmVideresending = target.__ForbeholdOmVideresendingSpecified ? target.__ForbeholdOmVideresending : null;
+			svarPaaForesporsel = target.__SvarPaaForesporselSpecified ? target.__SvarPaaForesporsel : null;
 			forsendelsesstatus = GetCSValue(target.__Forsendelsesstatus);
 			has_Foresporsel = target.__Foresporsel != null;
 		}
@@ -220,8 +220,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			typeJournalinfo = GetCVValue(target.__TypeJournalinfo);
 			sporsmal = target.Sporsmal;
 			begrunnelse = target.Begrunnelse;
-			fraDato = target.__FraDatoSpecified ? (DateTime?)target.__FraDato : null;
-			tilDato = target.__TilDatoSpecified ? (DateTime?)target.__TilDato : null;
+			fraDato = target.__FraDatoSpecified ? target.__FraDato : null;
+			tilDato = target.__TilDatoSpecified ? target.__TilDato : null;
 			refDokIdForesp = target.RefDokIdForesp;
 		}
 
@@ -284,7 +284,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 			sivilStatus = GetCSValue(target.__SivilStatus);
 			// Read only when the Specified flag is set, so an omitted element comes back as null.
-			borAlene = target.__BorAleneSpecified ? (bool?)target.__BorAlene : null;
+			borAlene = target.__BorAleneSpecified ? target.__BorAlene : null;
 			sprak = GetCSValue(target.__Sprak);
 
 			return true;
@@ -477,7 +477,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			merknad = target.__Merknad;
 			navnMottager = target.__NavnMottaker;
 			typeMottager = GetCVValue(target.__TypeMottaker);
-			datoSendt = target.__DatoSendtSpecified ? (DateTime?)target.__DatoSendt : null;
+			datoSendt = target.__DatoSendtSpecified ? target.__DatoSendt : null;
 			// An unflagged jaNei reads as false. Absent and false cannot be told apart here.
 			jaNei = target.__JaNeiSpecified ? target.__JaNei : false;
 			opplysning = GetCVValue(target.__Opplysning);
@@ -527,8 +527,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			if (nextTarget == null) {merknad = null; sluttDato = null; startDato = null; enhet = null; antallEnheter = null; opplysningerOmTjenesten = null; tjenestenLevertAv = null; privatTjeneste = false; betegnelseTjeneste = null; iPlosTjenestetype = null; return false;}
 
 			merknad = nextTarget.__Merknad;
-			sluttDato = nextTarget.__SluttdatoSpecified ? (DateTime?)nextTarget.__Sluttdato : null;
-			startDato = nextTarget.__StartdatoSpecified ? (DateTime?)nextTarget.__Startdato : null;
+			sluttDato = nextTarget.__SluttdatoSpecified ? nextTarget.__Sluttdato : null;
+			startDato = nextTarget.__StartdatoSpecified ? nextTarget.__Startdato : null;
 			enhet = nextTarget.__Enhet;
 			// The decimal is returned as a string through GetDecimal, and only when flagged.
 			// Otherwise the output is null.
@@ -593,7 +593,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			OpplysningerTilSoknad target = info.__OpplysningerTilSoknad;
 			legemiddellisteVedlagt = target.__LegemiddellisteVedlagt;
 			egensoknadSendt = target.__EgensoknadSendt;
-			legemiddlerMedPasient = target.__LegemidlerMedPasientenSpecified ? (bool?)target.__LegemidlerMedPasienten : null;
+			legemiddlerMedPasient = target.__LegemidlerMedPasientenSpecified ? target.__LegemidlerMedPasienten : null;
 			merknad = target.__Merknad;
 		}
 
@@ -2427,8 +2427,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			}
 
 			// Unflagged impairments read as null.
-			horselsvikt = target.__HorselsviktSpecified ? (bool?)target.__Horselsvikt : null;
-			synsvikt = target.__SynsviktSpecified ? (bool?)target.__Synsvikt : null;
+			horselsvikt = target.__HorselsviktSpecified ? target.__Horselsvikt : null;
+			synsvikt = target.__SynsviktSpecified ? target.__Synsvikt : null;
 			behovTolkSprak = GetCSValue(target.__BehovTolkSprak);
 			behovOpphortDato = GetTSValue(target.__BehovOpphortDato);
 			merknad = target.__Merknad;
@@ -2526,7 +2526,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 			merknad = target.__Merknad;
 			// The proposal date is read without its Specified flag.
-			trukketTilbakeDato = target.__TrukketTilbakeDatoSpecified ? (DateTime?)target.__TrukketTilbakeDato : null;
+			trukketTilbakeDato = target.__TrukketTilbakeDatoSpecified ? target.__TrukketTilbakeDato : null;
 			framsattDato = target.__FramsattDato;
 			gjelder = target.__Gjelder;
 		}

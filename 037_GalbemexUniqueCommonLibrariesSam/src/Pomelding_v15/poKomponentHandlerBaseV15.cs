@@ -195,8 +195,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			// An optional XML bool is modelled as a value plus a *Specified flag. Only the flag
 			// tells whether the element was present, so it is mapped to null here instead of
 			// returning the default false.
-			forbeholdOmVideresending = !info.__ForbeholdOmVideresendingSpecified ? (bool?)null : (bool?)info.__ForbeholdOmVideresending;
-			svarPaaForesporsel = !info.__SvarPaaForesporselSpecified ? (bool?)null : (bool?)info.__SvarPaaForesporsel;
+			forbeholdOmVideresending = !info.__ForbeholdOmVideresendingSpecified ? null : info.__ForbeholdOmVideresending;
+			svarPaaForesporsel = !info.__SvarPaaForesporselSpecified ? null : info.__SvarPaaForesporsel;
 			forsendelsesstatus = GetCSValue(info.__Forsendelsesstatus);
 			has_Foresporsel = (info.__Foresporsel != null);
 		}
@@ -291,8 +291,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			GetCV(foresp.__TypeJournalinfo, out typeJournalinfo, out typeJournalinfoKodeverk);
 			sporsmal = foresp.Sporsmal;
 			begrunnelse = foresp.Begrunnelse;
-			fraDato = !foresp.__FraDatoSpecified ? (DateTime?)null : foresp.__FraDato;
-			tilDato = !foresp.__TilDatoSpecified ? (DateTime?)null : foresp.__TilDato;
+			fraDato = !foresp.__FraDatoSpecified ? null : foresp.__FraDato;
+			tilDato = !foresp.__TilDatoSpecified ? null : foresp.__TilDato;
 			refDokIdForesp = foresp.RefDokIdForesp;
 
 			return true;
@@ -379,7 +379,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			sivilStatus = GetCSValue(pasient.__SivilStatus);
 			// __BorAlene is read only when __BorAleneSpecified is set, so an absent element reads
 			// as null.
-			borAlene = pasient.__BorAleneSpecified ? (bool?)pasient.__BorAlene : null;
+			borAlene = pasient.__BorAleneSpecified ? pasient.__BorAlene : null;
 			sprak = GetCSValue(pasient.__Sprak);
 
 			return true;
@@ -615,7 +615,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			merknad = dok.__Merknad;
 			navnMottager = dok.__NavnMottaker;
 			typeMottager = GetCVValue(dok.__TypeMottaker);
-			datoSendt = !dok.__DatoSendtSpecified ? (DateTime?)null : dok.__DatoSendt;
+			datoSendt = !dok.__DatoSendtSpecified ? null : dok.__DatoSendt;
 			// A missing JaNei element reads as false, the same as an explicit no.
 			jaNei = !dok.__JaNeiSpecified ? false : dok.__JaNei;
 			opplysning = GetCVValue(dok.__Opplysning);
@@ -704,8 +704,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			}
 
 			merknad = tj.__Merknad;
-			sluttDato = !tj.__SluttdatoSpecified ? (DateTime?)null : tj.__Sluttdato;
-			startDato = !tj.__StartdatoSpecified ? (DateTime?)null : tj.__Startdato;
+			sluttDato = !tj.__SluttdatoSpecified ? null : tj.__Sluttdato;
+			startDato = !tj.__StartdatoSpecified ? null : tj.__Startdato;
 			enhet = tj.__Enhet;
 			// The count is a decimal in the XML and a string in the API. GetDecimal converts it
 			// only when the element was present, otherwise the out value is null.
@@ -3101,7 +3101,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 			ReservasjonOnske onske = GetTarget<ReservasjonOnske>();
 			merknad = onske.__Merknad;
 			// The proposal date is read without its Specified flag.
-			trukketTilbakeDato = onske.__TrukketTilbakeDatoSpecified ? (DateTime?)onske.__TrukketTilbakeDato : null;
+			trukketTilbakeDato = onske.__TrukketTilbakeDatoSpecified ? onske.__TrukketTilbakeDato : null;
 			framsattDato = onske.__FramsattDato;
 			gjelder = onske.__Gjelder;
 		}
@@ -4255,7 +4255,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
 			startdatoDiagnose = diagnose.__StartdatoDiagnose;
 			// The flag, not the stored value, decides whether an end date exists.
-			sluttdatoDiagnose = diagnose.__SluttdatoDiagnoseSpecified ? diagnose.__SluttdatoDiagnose : (DateTime?)null;
+			sluttdatoDiagnose = diagnose.__SluttdatoDiagnoseSpecified ? diagnose.__SluttdatoDiagnose : null;
 		}
 
 		#endregion

@@ -226,11 +226,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             var informasjonOmForsendelsen = GetTarget<InformasjonOmForsendelsen>();
 
             forbeholdOmVideresending = informasjonOmForsendelsen.__ForbeholdOmVideresendingSpecified
-                ? (bool?)informasjonOmForsendelsen.__ForbeholdOmVideresending
+                ? informasjonOmForsendelsen.__ForbeholdOmVideresending
                 : null;
 
             svarPaaForesporsel = informasjonOmForsendelsen.__SvarPaaForesporselSpecified
-                ? (bool?)informasjonOmForsendelsen.__SvarPaaForesporsel
+                ? informasjonOmForsendelsen.__SvarPaaForesporsel
                 : null;
 
             forsendelsesstatus = MessageHandlerTargetingBase.GetCSValue(informasjonOmForsendelsen.__Forsendelsesstatus);
@@ -313,11 +313,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             // Dates are returned only when their Specified marker is set. Otherwise they are null.
             fraDato = foresporsel.__FraDatoSpecified
-                ? (DateTime?)foresporsel.__FraDato
+                ? foresporsel.__FraDato
                 : null;
 
             tilDato = foresporsel.__TilDatoSpecified
-                ? (DateTime?)foresporsel.__TilDato
+                ? foresporsel.__TilDato
                 : null;
 
             refDokIdForesp = foresporsel.RefDokIdForesp;
@@ -388,7 +388,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             sivilStatus = MessageHandlerTargetingBase.GetCSValue(t.__SivilStatus);
             // This reads the value only when BorAleneSpecified is set, so an unset flag comes
             // back as null.
-            borAlene = t.__BorAleneSpecified ? (bool?)t.__BorAlene : null;
+            borAlene = t.__BorAleneSpecified ? t.__BorAlene : null;
             sprak = MessageHandlerTargetingBase.GetCSValue(t.__Sprak);
 
             return true;
@@ -2532,8 +2532,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             // An unspecified flag is reported as null, so a caller can tell "not given" apart
             // from "no" for hearing or vision loss.
-            horselsvikt = assistertKommunikasjon.__HorselsviktSpecified ? (bool?)assistertKommunikasjon.__Horselsvikt : null;
-            synsvikt = assistertKommunikasjon.__SynsviktSpecified ? (bool?)assistertKommunikasjon.__Synsvikt : null;
+            horselsvikt = assistertKommunikasjon.__HorselsviktSpecified ? assistertKommunikasjon.__Horselsvikt : null;
+            synsvikt = assistertKommunikasjon.__SynsviktSpecified ? assistertKommunikasjon.__Synsvikt : null;
 
             behovTolkSprak = MessageHandlerTargetingBase.GetCSValue(assistertKommunikasjon.__BehovTolkSprak);
             behovOpphortDato = MessageHandlerTargetingBase.GetTSValue(assistertKommunikasjon.__BehovOpphortDato);            
@@ -2637,7 +2637,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         {
             var parent = GetTarget<ReservasjonOnske>();
             merknad = parent.__Merknad;
-            trukketTilbakeDato = parent.__TrukketTilbakeDatoSpecified ? (DateTime?)parent.__TrukketTilbakeDato : null;
+            trukketTilbakeDato = parent.__TrukketTilbakeDatoSpecified ? parent.__TrukketTilbakeDato : null;
             framsattDato = parent.__FramsattDato;
             gjelder = parent.__Gjelder;
         }
@@ -3439,7 +3439,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             // A stored end date is returned only when its Specified flag is set. Otherwise the
             // caller gets null instead of the default DateTime placed there by
             // AddTidsperiodeDiagnoseTarget.
-            sluttdatoDiagnose = tidsperiodeDiagnose.__SluttdatoDiagnoseSpecified ? tidsperiodeDiagnose.__SluttdatoDiagnose : (DateTime?)null;
+            sluttdatoDiagnose = tidsperiodeDiagnose.__SluttdatoDiagnoseSpecified ? tidsperiodeDiagnose.__SluttdatoDiagnose : null;
         }
 
         /// <summary>

@@ -58,7 +58,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     [EditorBrowsableAttribute(EditorBrowsableState.Advanced)] public class ProsedyrekodeCollection : System.Collections.ArrayList {
         
         public Prosedyrekode Add(Prosedyrekode obj) {
-            base.Add(((object)(obj)));
+            base.Add(obj);
             return obj;
         }
         
@@ -70,11 +70,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
         
         public void Insert(int index, Prosedyrekode obj) {
-            base.Insert(index, ((object)(obj)));
+            base.Insert(index, obj);
         }
         
         public void Remove(Prosedyrekode obj) {
-            base.Remove(((object)(obj)));
+            base.Remove(obj);
         }
         
         public new Prosedyrekode this[int index] {

@@ -47,7 +47,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 if (value is HealthcareProfessional || value == null)
                     __HealthcareProfessional = value as HealthcareProfessional;
                 else
-                    __HealthcareProfessional = ((Messages.Common.Interfaces.IConvertToType)value).ConvertToType<HealthcareProfessional>();
+                    __HealthcareProfessional = value.ConvertToType<HealthcareProfessional>();
             }
         }
 

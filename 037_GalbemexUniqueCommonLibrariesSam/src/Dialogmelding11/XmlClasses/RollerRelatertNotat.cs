@@ -36,7 +36,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		public IHealthcareProfessional HealthcareProfessional
 		{
 			get { return __HealthcareProfessional; }
-			set { if (value is HealthcareProfessional || value == null) __HealthcareProfessional = value as HealthcareProfessional; else __HealthcareProfessional = ((Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces.IConvertToType) value).ConvertToType<HealthcareProfessional>(); }
+			set { if (value is HealthcareProfessional || value == null) __HealthcareProfessional = value as HealthcareProfessional; else __HealthcareProfessional = value.ConvertToType<HealthcareProfessional>(); }
 		}
 
 		/// <summary>

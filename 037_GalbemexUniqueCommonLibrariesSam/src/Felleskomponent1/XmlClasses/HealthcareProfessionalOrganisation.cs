@@ -74,7 +74,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         [XmlIgnore]
         public DateTime? DateOfBirth
         {
-            get { return __DateOfBirthSpecified ? __DateOfBirth : (DateTime?)null; }
+            get { return __DateOfBirthSpecified ? __DateOfBirth : null; }
             set { __DateOfBirthSpecified = value.HasValue; __DateOfBirth = value ?? default(DateTime); }
         }
         [XmlIgnore] public CS Sex { get { return __Sex; } set { __Sex = value; } }

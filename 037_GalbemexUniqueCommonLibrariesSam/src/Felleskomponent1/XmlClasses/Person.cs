@@ -209,7 +209,7 @@ using System.ComponentModel;
             }
             else
             {
-                this.__Address = ((Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces.IConvertToType) value).ConvertToType<Address>();
+                this.__Address = value.ConvertToType<Address>();
             }
         }
     }
@@ -299,7 +299,7 @@ using System.ComponentModel;
                 }
                 else
                 {
-                    this.__TeleAddress = ((Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces.IConvertToType) value).ConvertToType<Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.URL>();
+                    this.__TeleAddress = value.ConvertToType<Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses.URL>();
                 }
             }
         }

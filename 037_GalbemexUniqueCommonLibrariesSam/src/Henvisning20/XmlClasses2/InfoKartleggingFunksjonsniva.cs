@@ -65,7 +65,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 		}
 
 		public void Remove(object obj) {
-			((ArrayList) FunksjonsbeskrivelseCollection).Remove(obj);
+            FunksjonsbeskrivelseCollection.Remove(obj);
 		}
 
 

@@ -12,7 +12,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
     public class UtbetalingCollection : System.Collections.ArrayList {
 
         public Utbetaling Add(Utbetaling obj) {
-            base.Add((object) obj);
+            base.Add(obj);
             return obj;
         }
 
@@ -25,11 +25,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         public void Insert(int index, Utbetaling obj) {
-            base.Insert(index, ((object) (obj)));
+            base.Insert(index, obj);
         }
 
         public void Remove(Utbetaling obj) {
-            base.Remove(((object) (obj)));
+            base.Remove(obj);
         }
 
         public new Utbetaling this[int index] {

@@ -15,16 +15,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// Returns the same string so calls can be chained; null entries are accepted.
         /// </summary>
         public string Add(string obj) {
-            base.Add((object) obj);
+            base.Add(obj);
             return obj;
         }
 
         public void Insert(int index, string obj) {
-            base.Insert(index, ((object) (obj)));
+            base.Insert(index, obj);
         }
 
         public void Remove(string obj) {
-            base.Remove(((object) (obj)));
+            base.Remove(obj);
         }
 
         public new string this[int index] {

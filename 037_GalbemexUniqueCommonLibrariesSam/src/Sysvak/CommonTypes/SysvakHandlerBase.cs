@@ -46,7 +46,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             IEnumerator enumerator = result.ValideringsmeldingCollectionEnum;
             Valideringsmelding melding = GetNext<Valideringsmelding>(result.__ValideringsmeldingCollection, ref enumerator);
             arsak = GetCSValue(melding?.__Arsak);
-            type = melding != null && melding.__ValideringsmeldingTypeSpecified ? melding.__ValideringsmeldingType : (ValideringsmeldingType?)null;
+            type = melding != null && melding.__ValideringsmeldingTypeSpecified ? melding.__ValideringsmeldingType : null;
             felt = melding?.__Felt;
             return melding != null;
         }

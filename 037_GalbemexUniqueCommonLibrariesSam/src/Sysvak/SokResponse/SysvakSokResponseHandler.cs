@@ -59,7 +59,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
             id = target.__Ident?.Id;
             idType = GetCVValue(target.__Ident?.TypeId);
-            fodselsdato = target.__FodselsdatoSpecified ? target.__Fodselsdato : (DateTime?)null;
+            fodselsdato = target.__FodselsdatoSpecified ? target.__Fodselsdato : null;
             kjonn = GetCSValue(target.__Kjonn);
             fornavn = target.__Fornavn;
             mellomnavn = target.__Mellomnavn;

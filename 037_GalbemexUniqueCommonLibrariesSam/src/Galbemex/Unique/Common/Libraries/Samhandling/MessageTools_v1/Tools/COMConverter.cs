@@ -58,7 +58,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
         {
             // Boxing a null string or an empty bool? both give null, so either form of "no value"
             // returns null.
-            if ((Object)obj == null)
+            if (obj == null)
                 return null;
 
             if (typeof(BOOLNULL) == typeof(bool?))
@@ -119,7 +119,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 
         public double? convertDOUBLENULL(DOUBLENULL obj)
         {
-            if ((Object)obj == null)
+            if (obj == null)
                 return null;
 
             if (typeof(DOUBLENULL) == typeof(double?))
@@ -182,7 +182,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 
         public DateTime? convertDATETIMENULL(DATETIMENULL obj)
         {
-            if ((Object)obj == null)
+            if (obj == null)
                 return null;
 
             if (typeof(DATETIMENULL) == typeof(DateTime?))

@@ -241,7 +241,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
             {
                 XmlDsigXPathTransform xpath2 = new XmlDsigXPathTransform();
                 XmlDocument xpathDoc = new XmlDocument();
-                XmlElement xpathElem = (XmlElement)xpathDoc.CreateElement("XPath");
+                XmlElement xpathElem = xpathDoc.CreateElement("XPath");
                 // The SOAP prefix used in the expression must be declared on the XPath element
                 // itself. Verification adds that declaration when it is missing.
                 XmlAttribute namespaceSOAP = xpathDoc.CreateAttribute("xmlns:SOAP");
