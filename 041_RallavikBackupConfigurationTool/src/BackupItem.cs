@@ -147,7 +147,7 @@ namespace Rallavik.Backup.ConfigurationTool
 		/// Measured against the local clock at read time, so it changes without LastBackupDate
 		/// changing. Example: a backup at 08:00 read at 10:30 gives 02:30:00.
 		/// </summary>
-		public TimeSpan? TimeSinceLastBackup { get { return this.LastBackupDate.HasValue ? DateTime.Now.Subtract(this.LastBackupDate.Value) : (TimeSpan?)null; } }
+		public TimeSpan? TimeSinceLastBackup { get { return this.LastBackupDate.HasValue ? DateTime.Now.Subtract(this.LastBackupDate.Value) : null; } }
 		public ICommand ViewBackupHistoryCommand { get { return new RelayCommand(this.ViewBackupHistoryTaskExecute); } }
 
 		public void Refresh()
