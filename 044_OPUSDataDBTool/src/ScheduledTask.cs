@@ -21,39 +21,39 @@ namespace OPUS.Data.DBTool
             /// <summary>
             /// The None
             /// </summary>
-            None = (byte)0,
+            None = 0,
             /// <summary>
             /// The Ready
             /// </summary>
-            Ready = (byte)1,
+            Ready = 1,
             /// <summary>
             /// The Running
             /// </summary>
-            Running = (byte)2,
+            Running = 2,
             /// <summary>
             /// The Disabled
             /// </summary>
-            Disabled = (byte)3,
+            Disabled = 3,
             /// <summary>
             /// The HasNotRun
             /// </summary>
-            HasNotRun = (byte)4,
+            HasNotRun = 4,
             /// <summary>
             /// The NoMoreRuns
             /// </summary>
-            NoMoreRuns = (byte)5,
+            NoMoreRuns = 5,
             /// <summary>
             /// The NotScheduled
             /// </summary>
-            NotScheduled = (byte)6,
+            NotScheduled = 6,
             /// <summary>
             /// The Terminated
             /// </summary>
-            Terminated = (byte)7,
+            Terminated = 7,
             /// <summary>
             /// The NoValidTriggers
             /// </summary>
-            NoValidTriggers = (byte)8
+            NoValidTriggers = 8
         }
 
         /// <summary>
@@ -64,15 +64,15 @@ namespace OPUS.Data.DBTool
             /// <summary>
             /// The none.
             /// </summary>
-            None = (byte)0,
+            None = 0,
             /// <summary>
             /// The backup.
             /// </summary>
-            Backup = (byte)1,
+            Backup = 1,
             /// <summary>
             /// The SMS. for the SMS Service
             /// </summary>
-            SMSService = (byte)2
+            SMSService = 2
         }
 
         #endregion Public Enums
@@ -463,14 +463,14 @@ namespace OPUS.Data.DBTool
                             break;
 
                         DateTime checkDateTime = DateTime.Today;
-                        checkDateTime = checkDateTime.Date.AddDays((double)i);
+                        checkDateTime = checkDateTime.Date.AddDays(i);
                         // StartTime is an HHmm number, so 1730 splits into HH = 17 and mm = 30. A
                         // minute part of 60 or more is not rejected here and simply rolls into the
                         // next hour.
                         short HH = (short)(_scheduledTaskTrigger.StartTime / 100);
                         short mm = (short)(_scheduledTaskTrigger.StartTime - (HH * 100));
-                        checkDateTime = checkDateTime.AddHours((double)HH);
-                        checkDateTime = checkDateTime.AddMinutes((double)mm);
+                        checkDateTime = checkDateTime.AddHours(HH);
+                        checkDateTime = checkDateTime.AddMinutes(mm);
 
                         if (_scheduledTaskTrigger.RunsAtDayOfWeek(checkDateTime.DayOfWeek))
                         {
@@ -492,8 +492,8 @@ namespace OPUS.Data.DBTool
                                         endDateTime = DateTime.Today;
                                         HH = (short)(_scheduledTaskTrigger.EndTime / 100);
                                         mm = (short)(_scheduledTaskTrigger.EndTime - (HH * 100));
-                                        endDateTime = endDateTime.AddHours((double)HH);
-                                        endDateTime = endDateTime.AddMinutes((double)mm);
+                                        endDateTime = endDateTime.AddHours(HH);
+                                        endDateTime = endDateTime.AddMinutes(mm);
                                     }
                                     else
                                     {
@@ -514,7 +514,7 @@ namespace OPUS.Data.DBTool
                                         // step by step. With start 08:00, interval 15 and now
                                         // 08:40, the candidates are 08:00, 08:15, 08:30, 08:45,
                                         // and 08:45 is chosen.
-                                        newCheckDateTime = checkDateTime.AddMinutes((double)j);
+                                        newCheckDateTime = checkDateTime.AddMinutes(j);
                                         if ((newCheckDateTime.Ticks > endDateTime.Ticks) || 
                                             (newCheckDateTime.DayOfWeek != checkDateTime.DayOfWeek))
                                             break;
@@ -762,16 +762,16 @@ namespace OPUS.Data.DBTool
                     // MinValue, 0 and "" stand for "no value" and are stored as DBNull. This
                     // mirrors how SetDataRow reads them, so a real exit code or failure count of 0
                     // is also saved as DBNull.
-                    _dataRow["StartTime"] = (_startTime != DateTime.MinValue ? (object)_startTime : System.DBNull.Value);
-                    _dataRow["NextRunTime"] = (_nextRunTime != DateTime.MinValue ? (object)_nextRunTime : System.DBNull.Value);
-                    _dataRow["LastRunTime"] = (_lastRunTime != DateTime.MinValue ? (object)_lastRunTime : System.DBNull.Value);
-                    _dataRow["LastSuccessfullRuntime"] = (_lastSuccessfulRuntime != DateTime.MinValue ? (object)_lastSuccessfulRuntime : System.DBNull.Value);
-                    _dataRow["ExitCode"] = (_exitCode != 0 ? (object)_exitCode : System.DBNull.Value);
-                    _dataRow["NoOfFailure"] = (_noOfFailure != 0 ? (object)_noOfFailure : System.DBNull.Value);
-                    _dataRow["ResultDescription"] = (_resultDescription != "" ? (object)_resultDescription : System.DBNull.Value);
+                    _dataRow["StartTime"] = (_startTime != DateTime.MinValue ? _startTime : System.DBNull.Value);
+                    _dataRow["NextRunTime"] = (_nextRunTime != DateTime.MinValue ? _nextRunTime : System.DBNull.Value);
+                    _dataRow["LastRunTime"] = (_lastRunTime != DateTime.MinValue ? _lastRunTime : System.DBNull.Value);
+                    _dataRow["LastSuccessfullRuntime"] = (_lastSuccessfulRuntime != DateTime.MinValue ? _lastSuccessfulRuntime : System.DBNull.Value);
+                    _dataRow["ExitCode"] = (_exitCode != 0 ? _exitCode : System.DBNull.Value);
+                    _dataRow["NoOfFailure"] = (_noOfFailure != 0 ? _noOfFailure : System.DBNull.Value);
+                    _dataRow["ResultDescription"] = (_resultDescription != "" ? _resultDescription : System.DBNull.Value);
                     // A null working folder is not equal to "", so it is written as a null object,
                     // not as DBNull.
-                    _dataRow["WorkingFolder"] = (_workingFolder != "" ? (object)_workingFolder : System.DBNull.Value);
+                    _dataRow["WorkingFolder"] = (_workingFolder != "" ? _workingFolder : System.DBNull.Value);
                     _dataRow["Type"] = _type;
                 }
             }

@@ -21,18 +21,18 @@ namespace OPUS.Data.DBTool
         [Flags]
         public enum RunAtDayFlags : byte
         {
-            None = (byte)0,
+            None = 0,
             /// <summary>
             /// These are bit flags. Days combine with OR, so Monday | Friday = 17 and Saturday |
             /// Sunday = 96.
             /// </summary>
-            Monday = (byte)1,
-            Tuesday = (byte)2,
-            Wednesday = (byte)4,
-            Thursday = (byte)8,
-            Friday = (byte)16,
-            Saturday = (byte)32,
-            Sunday = (byte)64
+            Monday = 1,
+            Tuesday = 2,
+            Wednesday = 4,
+            Thursday = 8,
+            Friday = 16,
+            Saturday = 32,
+            Sunday = 64
         }
 
         #endregion Public Enums
@@ -133,8 +133,8 @@ namespace OPUS.Data.DBTool
                     // date at midnight.
                     short hour = (short)(_startTime / 100);
                     short minute = (short)(_startTime - (hour * 100));
-                    returnDateTime = returnDateTime.AddHours((double)hour);
-                    returnDateTime = returnDateTime.AddMinutes((double)minute);
+                    returnDateTime = returnDateTime.AddHours(hour);
+                    returnDateTime = returnDateTime.AddMinutes(minute);
                 }
                 else
                 {
@@ -475,8 +475,8 @@ namespace OPUS.Data.DBTool
                     _startDate = (DateTime)dataRow["StartDate"];
                     _runAtDay = (RunAtDayFlags)dataRow["RunAtDay"];
                     _startTime = (short)dataRow["StartTime"];
-                    _endTime = (dataRow["EndTime"] == System.DBNull.Value ? (short?)null : (short?)dataRow["EndTime"]);
-                    _everyMinuteRepeat = (dataRow["EveryMinuteRepeat"] == System.DBNull.Value ? (byte?)null : (byte?)dataRow["EveryMinuteRepeat"]);
+                    _endTime = (dataRow["EndTime"] == System.DBNull.Value ? null : (short?)dataRow["EndTime"]);
+                    _everyMinuteRepeat = (dataRow["EveryMinuteRepeat"] == System.DBNull.Value ? null : (byte?)dataRow["EveryMinuteRepeat"]);
 
                     retVal = true;
                 }
@@ -510,8 +510,8 @@ namespace OPUS.Data.DBTool
                     _dataRow["StartDate"] = _startDate;
                     _dataRow["RunAtDay"] = _runAtDay;
                     _dataRow["StartTime"] = _startTime;
-                    _dataRow["EndTime"] = (_endTime != null ? (object)_endTime : System.DBNull.Value);
-                    _dataRow["EveryMinuteRepeat"] = (_everyMinuteRepeat != null ? (object)_everyMinuteRepeat : System.DBNull.Value);
+                    _dataRow["EndTime"] = (_endTime != null ? _endTime : System.DBNull.Value);
+                    _dataRow["EveryMinuteRepeat"] = (_everyMinuteRepeat != null ? _everyMinuteRepeat : System.DBNull.Value);
                 }
             }
             catch (Exception e)
