@@ -23,12 +23,12 @@ namespace OPUS.Rome.Service
         {
             // The cast uses "as". If the active handler is not a BusinessHandlerBase, the call
             // throws NullReferenceException rather than InvalidCastException.
-            return (OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler as OPUS.Global.BusinessHandlerBase).GetAndUpdateNextTVRNo();
+            return OpusGlobal.Instance().ActiveBusinessHandler.GetAndUpdateNextTVRNo();
 		}
 
         public void UpdateLogoType(byte[] image)
         {
-            (OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler as OPUS.Global.BusinessHandlerBase).UpdateLogoType(image);
+            OpusGlobal.Instance().ActiveBusinessHandler.UpdateLogoType(image);
         }
 
 		#endregion methods
