@@ -51,9 +51,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Service
                 .Build();
 
             var jobData = new JobDataMap();
-            jobData.Put("DatabaseConnectionString", (object)connectionString);
+            jobData.Put("DatabaseConnectionString", connectionString);
             jobData.Put("DatabaseId", databaseId);
-            jobData.Put("HelseNorgeClient", (object)_helseNorgeClient);
+            jobData.Put("HelseNorgeClient", _helseNorgeClient);
 
             // Both keys contain the database id, so each database has at most one job. Scheduling
             // an id whose job still exists makes Quartz throw ObjectAlreadyExistsException.
