@@ -13,7 +13,7 @@ namespace Rallavik.Online.OnlineBooking.Model
             if (string.IsNullOrWhiteSpace(clinicId)) return null;
             var dash = clinicId.IndexOf('-');
             var actor = dash < 0 ? clinicId : clinicId.Substring(0, dash);
-            return int.TryParse(actor, NumberStyles.Integer, CultureInfo.InvariantCulture, out var id) ? id : (int?)null;
+            return int.TryParse(actor, NumberStyles.Integer, CultureInfo.InvariantCulture, out var id) ? id : null;
         }
     }
 }

@@ -44,7 +44,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Journal
         public NTHFPrintoutRow(NTHFRecordRow record, string culture) : base(record)
         {
             ClinicianInsuranceId = record.ClinicianInsuranceId;
-            RecordGroup = new JournalGroupStrategyFactory(culture).Execute((int)record.RecordEntryType);
+            RecordGroup = new JournalGroupStrategyFactory(culture).Execute(record.RecordEntryType);
             // Needs ShareType, which the base constructor is expected to set from the record.
             ShareTypeDescription =  GetNorwegianShareTypeDescritption(ShareType);
         }
@@ -62,7 +62,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Journal
 
             // Numbers outside the enum, e.g. 6, give an empty string instead of the bare number
             // from ToString.
-            if (!Enum.IsDefined(typeof(NorwegianShareTypeDescription), (Int32)temp))
+            if (!Enum.IsDefined(typeof(NorwegianShareTypeDescription), temp))
             {
                 return "";
             }
