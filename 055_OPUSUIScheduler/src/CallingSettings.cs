@@ -40,7 +40,7 @@ namespace OPUS.UI.Scheduler
 
             // The active business is cast to Actor only to read its ActorID; an ID above zero
             // selects the owner-scoped lookup, anything else falls back to the global setting.
-            _ownerID = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+            _ownerID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             if (_ownerID > 0)
             {
                 // The stored value is cast straight to DeliveryMessageType, so it must hold a

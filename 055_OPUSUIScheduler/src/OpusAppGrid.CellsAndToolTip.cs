@@ -458,7 +458,7 @@ namespace OPUS.UI.Scheduler
                 // The row is scaled by TimeUnit into five-minute rows times their pixel height,
                 // minus the scroll offset.
                 TmpRect.Y = _cell.Row * _rowHeight5 * (int)_cell.TimeUnit - ImageY; //for every 5-min-row move down 1 pixel
-                TmpRect.Height = (int)_rowHeight5;
+                TmpRect.Height = _rowHeight5;
 			}
 			catch(Exception ex)
 			{
@@ -524,7 +524,7 @@ namespace OPUS.UI.Scheduler
 		{
             // Only X and width come from the parent slot. Y and height are recomputed from the
             // period itself, and no addY offset is applied.
-            Rectangle TmpRect = GetRectangleFromTimeSlot((TimeSlot)period.Parent, 0, 0, width);
+            Rectangle TmpRect = GetRectangleFromTimeSlot(period.Parent, 0, 0, width);
             try
 			{
 				TmpRect.Y = (period.RowStart)*_rowHeight5 / 5; // for every 5 min row move 1 row;
@@ -641,7 +641,7 @@ namespace OPUS.UI.Scheduler
 			{
 				foreach (PreBlock _timeSlot in this._columns[col].PreBlocks)
 				{
-					Rectangle tmpRect = GetRectangleFromTimeSlot((TimeSlot)_timeSlot, _columns[col].Rect.X, -this.ImageY + _columns[col].Rect.Y);
+					Rectangle tmpRect = GetRectangleFromTimeSlot(_timeSlot, _columns[col].Rect.X, -this.ImageY + _columns[col].Rect.Y);
 					if (tmpRect.Contains(x, y))
 					{
 						selPreBlock = _timeSlot;
@@ -941,7 +941,7 @@ namespace OPUS.UI.Scheduler
 
             // The view mode is read only when the parent is an frmScheduler. Otherwise it stays
             // normal.
-            if (((object)this.ParentForm).GetType() == typeof(frmScheduler))
+            if (ParentForm.GetType() == typeof(frmScheduler))
                 schedulerView = ((frmScheduler)this.ParentForm).SchedulerView;
 
             // In service request view only non-deleted bookings with ActorID 0 are hit. If none is

@@ -525,7 +525,7 @@ namespace OPUS.UI.Scheduler
                 // rowTime divided by the row time. For example, a height of 30 at 10 minutes gives
                 // 3. Scrolling and GoToTimeSlot work in these units, so _rowHeight has to be
                 // settled before this line runs.
-                this._rowHeight5 = (byte)((int)this._rowHeight / (int)RowTime);
+                this._rowHeight5 = (byte)(_rowHeight / (int)RowTime);
 
                 // This is the number of minimal rows visible on one page: the pixel height divided
                 // by the row height gives the number of rowTime slots, and multiplying by the row
@@ -950,7 +950,7 @@ namespace OPUS.UI.Scheduler
                 {
                     OpusPaintBooking(this.Columns[this._searchBooking.Col].Rect, this._searchBooking, grfx, true);
                     OpusPaintSelectedBooking(grfx, this._searchBooking, new Pen(Color.Black, 4));
-                    MarkTimeslotInTimeArea(grfx, (TimeSlot)this._searchBooking);
+                    MarkTimeslotInTimeArea(grfx, _searchBooking);
                 }
             }
             catch (Exception ex)

@@ -695,9 +695,9 @@ namespace OPUS.UI.Scheduler
                 // More than five columns get the smaller booking font. The original font is put
                 // back in finally.
                 if (cols.Count > 5)
-                    fFontSize = (float)12;
+                    fFontSize = 12;
                 else
-                    fFontSize = (float)14;
+                    fFontSize = 14;
                 _fontBooking = new Font(_fontBooking.FontFamily, fFontSize);
 
                 bool firstTimeToPaint = true;

@@ -365,7 +365,7 @@ namespace OPUS.UI.Scheduler
             SetDataBoundControls();
             // The binding manager is taken again after each rebind, because a new DataSet gives a
             // new manager; the handler is attached to that new one.
-            bmPlannerNote = ((Form)frmPlannerNote).BindingContext[dsPlannerNote, "PlannerNote"];
+            bmPlannerNote = frmPlannerNote.BindingContext[dsPlannerNote, "PlannerNote"];
 
           
             bmPlannerNote.PositionChanged += new EventHandler(this.Position_Changed);

@@ -229,7 +229,7 @@ namespace OPUS.UI.Scheduler
     // The settings group SchedulerUI.NewPreblock reads the preblock division from: the planner's group (070 seeds it as 3000).
     public enum eFeatures
     {
-        DayCard = (int)OPUS.Main.SettingGroup.Scheduler
+        DayCard = OPUS.Main.SettingGroup.Scheduler
     }
 
     // The employee's preblock division settings that NewPreblock reads: 070 seeds them in group 3000 as 44 ("If pre block

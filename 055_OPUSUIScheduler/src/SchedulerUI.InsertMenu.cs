@@ -52,7 +52,7 @@ namespace OPUS.UI.Scheduler
                 _mnuTimeChecked.Checked = true;
                 // The Tag must be an eTimeUnit. The value is copied to objUI so it stays equal to
                 // the grid's row time.
-                _appGrid.RowTime = (eTimeUnit)((ToolStripItem)_mnuTimeChecked).Tag;
+                _appGrid.RowTime = (eTimeUnit)_mnuTimeChecked.Tag;
                 objUI.timeUnit = _appGrid.RowTime;
             }
             catch (Exception ex)
@@ -76,7 +76,7 @@ namespace OPUS.UI.Scheduler
                 _mnuTimeStartChecked.Checked = true;
                 // The Tag holds minutes since midnight and is passed as the second argument, with
                 // 0 as the first, for example 540 for "09:00".
-                _appGrid.MinRow = new Time(0, (int)((ToolStripItem)_mnuTimeStartChecked).Tag);
+                _appGrid.MinRow = new Time(0, (int)_mnuTimeStartChecked.Tag);
             }
             catch (Exception ex)
             {
@@ -97,7 +97,7 @@ namespace OPUS.UI.Scheduler
                     _mnuRowHeightChecked.Checked = false;
                 _mnuRowHeightChecked = (ToolStripMenuItem)sender;
                 _mnuRowHeightChecked.Checked = true;
-                _appGrid.RowHeight = (eRowHeight)((ToolStripItem)_mnuRowHeightChecked).Tag;
+                _appGrid.RowHeight = (eRowHeight)_mnuRowHeightChecked.Tag;
             }
             catch (Exception ex)
             {
@@ -114,7 +114,7 @@ namespace OPUS.UI.Scheduler
         private void IniInsertMenu() 
         {
             OpusGlobal opusGlobal = OpusGlobal.Instance();
-            object bookingListID = opusGlobal.Setting.GetSetting(LoadComboBox.BookingModelListGroupcode, (byte)1);
+            object bookingListID = opusGlobal.Setting.GetSetting(LoadComboBox.BookingModelListGroupcode, 1);
 
             // A null setting, "-1" or "0" means no list is chosen. Equals compares against
             // strings, so these two values match only when the setting comes back as a string.
@@ -219,109 +219,109 @@ namespace OPUS.UI.Scheduler
             {
                 EventHandler rowHeight = new EventHandler(this.mnuXheight_Click);
                 ToolStripMenuItem curr = new ToolStripMenuItem(_resRowHeight);
-                ((ToolStripItem)curr).Tag = "Rowheight";
+                curr.Tag = "Rowheight";
                 ToolStripMenuItem mnu = new ToolStripMenuItem(GetString("ResText_Auto", "Auto"), null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.heightAuto;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(new ToolStripSeparator());
+                mnu.Tag = eRowHeight.heightAuto;
+                curr.DropDownItems.Add(mnu);
+                curr.DropDownItems.Add(new ToolStripSeparator());
                 mnu = new ToolStripMenuItem(_resRowHeight + " 1", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height1;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height1;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 2", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height2;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height2;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 3", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height3;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height3;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 4", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height4;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height4;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 5", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height5;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height5;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 6", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height6;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height6;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 7", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height7;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height7;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 8", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height8;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height8;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 9", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height9;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = eRowHeight.height9;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem(_resRowHeight + " 10", null, rowHeight);
-                ((ToolStripItem)mnu).Tag = eRowHeight.height10;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+                mnu.Tag = eRowHeight.height10;
+                curr.DropDownItems.Add(mnu);
+                frmScheduler.cmnu.Items.Add(curr);
                 // Runs after the row height items are added, so the item for the current height
                 // can be found and checked.
                 SetMenuRowHeightChecked(null, new EventArgs());
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(new ToolStripSeparator());
+                frmScheduler.cmnu.Items.Add(new ToolStripSeparator());
 
                 EventHandler minutes = new EventHandler(this.mnuXmin_Click);
                 mnu = new ToolStripMenuItem("5 " + _resMinutesPerRow, null, minutes);
-                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes05;
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu.Tag = eTimeUnit.minutes05;
+                frmScheduler.cmnu.Items.Add(mnu);
                 mnu = new ToolStripMenuItem("10 " + _resMinutesPerRow, null, minutes);
-                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes10;
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu.Tag = eTimeUnit.minutes10;
+                frmScheduler.cmnu.Items.Add(mnu);
                 mnu = new ToolStripMenuItem("15 " + _resMinutesPerRow, null, minutes);
-                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes15;
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu.Tag = eTimeUnit.minutes15;
+                frmScheduler.cmnu.Items.Add(mnu);
 			    mnu = new ToolStripMenuItem("30 " + _resMinutesPerRow, null, minutes);
-                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes30;
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu.Tag = eTimeUnit.minutes30;
+                frmScheduler.cmnu.Items.Add(mnu);
             
                 // Runs after all four minute items are added, so the one for the current row time
                 // can be checked.
                 SetMenuTimeChecked(null, new EventArgs());
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(new ToolStripSeparator());
+                frmScheduler.cmnu.Items.Add(new ToolStripSeparator());
 
                 EventHandler start = new EventHandler(this.mnuStart_Click);
                 curr = new ToolStripMenuItem(_resStartTime);
-                ((ToolStripItem)curr).Tag = "Start time";
+                curr.Tag = "Start time";
                 mnu = new ToolStripMenuItem("00:00", null, start);
-                ((ToolStripItem)mnu).Tag = 0;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 0;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("01:00", null, start);
-                ((ToolStripItem)mnu).Tag = 60;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 60;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("02:00", null, start);
-                ((ToolStripItem)mnu).Tag = 120;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 120;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("03:00", null, start);
-                ((ToolStripItem)mnu).Tag = 180;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 180;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("04:00", null, start);
-                ((ToolStripItem)mnu).Tag = 240;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 240;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("05:00", null, start);
-                ((ToolStripItem)mnu).Tag = 300;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 300;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("06:00", null, start);
-                ((ToolStripItem)mnu).Tag = 360;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 360;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("07:00", null, start);
-                ((ToolStripItem)mnu).Tag = 420;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 420;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("08:00", null, start);
-                ((ToolStripItem)mnu).Tag = 480;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 480;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("09:00", null, start);
-                ((ToolStripItem)mnu).Tag = 540;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 540;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("10:00", null, start);
-                ((ToolStripItem)mnu).Tag = 600;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 600;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("11:00", null, start);
-                ((ToolStripItem)mnu).Tag = 660;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 660;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("12:00", null, start);
-                ((ToolStripItem)mnu).Tag = 720;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+                mnu.Tag = 720;
+                curr.DropDownItems.Add(mnu);
+                frmScheduler.cmnu.Items.Add(curr);
 
                 // The start submenu holds only menu items and no separators, so the typed foreach
                 // and the int cast on Tag hold. Tags are minutes since midnight, so "09:00" is 9 *
@@ -342,44 +342,44 @@ namespace OPUS.UI.Scheduler
 
                 EventHandler end = new EventHandler(this.mnuEnd_Click);
                 curr = new ToolStripMenuItem(_resEndTime);
-                ((ToolStripItem)curr).Tag = "End time";
+                curr.Tag = "End time";
                 mnu = new ToolStripMenuItem("13:00", null, end);
-                ((ToolStripItem)mnu).Tag = 780;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 780;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("14:00", null, end);
-                ((ToolStripItem)mnu).Tag = 840;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 840;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("15:00", null, end);
-                ((ToolStripItem)mnu).Tag = 900;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 900;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("16:00", null, end);
-                ((ToolStripItem)mnu).Tag = 960;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 960;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("17:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1020;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1020;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("18:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1080;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1080;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("19:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1140;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1140;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("20:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1200;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1200;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("21:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1260;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1260;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("22:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1320;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1320;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("23:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1380;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu.Tag = 1380;
+                curr.DropDownItems.Add(mnu);
                 mnu = new ToolStripMenuItem("24:00", null, end);
-                ((ToolStripItem)mnu).Tag = 1440;
-                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
-                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+                mnu.Tag = 1440;
+                curr.DropDownItems.Add(mnu);
+                frmScheduler.cmnu.Items.Add(curr);
 
                 // Same as the start submenu. "24:00" is 24 * 60 = 1440, the end of the day. An
                 // item is checked only when MaxRow in minutes matches an hour exactly.
@@ -457,7 +457,7 @@ namespace OPUS.UI.Scheduler
         private void IniInsertMenuPreblock()
         {
             OpusGlobal opusGlobal = OpusGlobal.Instance();
-            object preBlockListID = opusGlobal.Setting.GetSetting(LoadComboBox.PreblockmodellistGroupcode, (byte)1);
+            object preBlockListID = opusGlobal.Setting.GetSetting(LoadComboBox.PreblockmodellistGroupcode, 1);
 
             if (preBlockListID == null || preBlockListID.Equals("-1") || preBlockListID.Equals("0"))
                 IniInsertMenuPreblockOld();

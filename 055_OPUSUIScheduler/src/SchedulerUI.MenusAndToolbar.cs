@@ -54,12 +54,12 @@ namespace OPUS.UI.Scheduler
                             allowInsertBooking = false;
                     }
                     frmScheduler.mnuInsertBooking.Enabled = allowInsertBooking;
-                    ((ContextMenu)frmScheduler.cmnuGrid).Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
+                    frmScheduler.cmnuGrid.Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
                 }
                 else if (frmScheduler.SchedulerView == eSchedulerView.SchedulerWorkingHours)
                 {
                     frmScheduler.mnuInsertBooking.Visible = false;
-                    ((ContextMenu)frmScheduler.cmnuGrid).Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
+                    frmScheduler.cmnuGrid.Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
                 }
             }
         }

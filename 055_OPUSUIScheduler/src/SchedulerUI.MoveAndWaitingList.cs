@@ -53,7 +53,7 @@ public partial class SchedulerUI : BaseUI
 		frmScheduler.toolStripButtonCancelMovement.Visible = false;
 		// Clearing the tag ends the "movement" marker set when a move starts.
 		frmScheduler.toolStripButtonSearch.Tag = "";
-		((Control)_appGrid).Refresh();
+        _appGrid.Refresh();
 	}
 
     /// <summary>
@@ -110,7 +110,7 @@ public partial class SchedulerUI : BaseUI
 	/// </summary>
 	private Column? GetDragColumn(System.Drawing.Point screenPt)
 	{
-		System.Drawing.Point clientPt = ((Control)_appGrid).PointToClient(screenPt);
+		System.Drawing.Point clientPt = _appGrid.PointToClient(screenPt);
 		for (int i = 0; i < _appGrid.Columns.Count; i++)
 		{
 			System.Drawing.Rectangle rect = _appGrid.Columns[i].Rect;
@@ -136,13 +136,13 @@ public partial class SchedulerUI : BaseUI
 		if (_moveAllOverlay != null)
 		{
 			_moveAllOverlay.Close();
-			((Component)_moveAllOverlay).Dispose();
+            _moveAllOverlay.Dispose();
 			_moveAllOverlay = null;
 		}
 		if (_dropBlockOverlay != null)
 		{
 			_dropBlockOverlay.Close();
-			((Component)_dropBlockOverlay).Dispose();
+            _dropBlockOverlay.Dispose();
 			_dropBlockOverlay = null;
 		}
 	}
@@ -335,7 +335,7 @@ public partial class SchedulerUI : BaseUI
 								// Clearing first leaves the found booking as the only selection.
 								_appGrid.SelectedTimeSlots.Clear();
 								_appGrid.SelectedTimeSlots.Add(booking);
-								((Control)_appGrid).Refresh();
+                                _appGrid.Refresh();
 							}
 						}
 						else
@@ -346,7 +346,7 @@ public partial class SchedulerUI : BaseUI
 							booking.Column = column;
 							_appGrid.SelectedTimeSlots.Clear();
 							_appGrid.SelectedTimeSlots.Add(booking);
-							((Control)_appGrid).Refresh();
+                            _appGrid.Refresh();
 						}
 					}
 				}
@@ -358,7 +358,7 @@ public partial class SchedulerUI : BaseUI
 					{
 						// The sender is cast to a Form for the message owner, so this handler
 						// expects to be raised by a form.
-						UserMessage.ShowInformation((IWin32Window)(Form)sender, "The searched appointment can not be shown in current view of the appointmentbook!");
+						UserMessage.ShowInformation((Form)sender, "The searched appointment can not be shown in current view of the appointmentbook!");
 						break;
 					}
 					else
@@ -379,8 +379,8 @@ public partial class SchedulerUI : BaseUI
 
 	private void OpenEmpDay(object sender, EventArgs e)
 	{
-		((Control)frmScheduler).Top = 0;
-		((Control)frmScheduler).Left = 205;
+        frmScheduler.Top = 0;
+        frmScheduler.Left = 205;
 		objUI.OpenEmployeeDay(frmScheduler);
 	}
 
@@ -446,14 +446,14 @@ public partial class SchedulerUI : BaseUI
 	{
 		ArrayList arrayList = new ArrayList();
 		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
-		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeekNotWithinWeekend, arrayList);
+		_objUI.CopyWorkingHour(frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeekNotWithinWeekend, arrayList);
 	}
 
 	private void Repeat(object sender, EventArgs e)
 	{
 		ArrayList arrayList = new ArrayList();
 		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
-		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeek, arrayList);
+		_objUI.CopyWorkingHour(frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeek, arrayList);
 	}
 
 	/// <summary>
@@ -479,7 +479,7 @@ public partial class SchedulerUI : BaseUI
 	private void cmdDeleteWeek(object sender, EventArgs e)
 	{
 		// The default button is the second one, so pressing Enter does not confirm the delete.
-		if (UserMessage.ShowWarningQuestion((IWin32Window)frmScheduler, Properties.Resources.frmSchedulerSetting_msgDeleteWeek_Text, MessageBoxDefaultButton.Button2) != DialogResult.Yes)
+		if (UserMessage.ShowWarningQuestion(frmScheduler, Properties.Resources.frmSchedulerSetting_msgDeleteWeek_Text, MessageBoxDefaultButton.Button2) != DialogResult.Yes)
 		{
 			return;
 		}
@@ -505,12 +505,12 @@ public partial class SchedulerUI : BaseUI
 		}
 		// By default the delete is limited to the active business's ID. Answering Yes to the
 		// second question clears this, and the empty string is what is passed on in that case.
-		string respEmployeeIncludeID = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID.ToString();
-		if (UserMessage.ShowWarningQuestion((IWin32Window)frmScheduler, Properties.Resources.schedulerDeleteAllBusinesses, MessageBoxDefaultButton.Button2) == DialogResult.Yes)
+		string respEmployeeIncludeID = OpusGlobal.Instance().ActiveBusiness.ActorID.ToString();
+		if (UserMessage.ShowWarningQuestion(frmScheduler, Properties.Resources.schedulerDeleteAllBusinesses, MessageBoxDefaultButton.Button2) == DialogResult.Yes)
 		{
 			respEmployeeIncludeID = "";
 		}
-		OpusGlobal.Instance().SchedulerWebService.DeleteWorkPeriodByOpusWeek(false, OpusGlobal.Instance().ActiveUser.UserID, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, opusWeek.ToString(), resourceIDs, respEmployeeIncludeID, false);
+		OpusGlobal.Instance().SchedulerWebService.DeleteWorkPeriodByOpusWeek(false, OpusGlobal.Instance().ActiveUser.UserID, OpusGlobal.Instance().ActiveEmployee.ActorID, opusWeek.ToString(), resourceIDs, respEmployeeIncludeID, false);
 		// The form is refreshed before the schema batch and last-work-period info are reloaded, so
 		// both read the state after the delete.
 		RefreshForm(sender, e);
@@ -522,39 +522,39 @@ public partial class SchedulerUI : BaseUI
 	{
 		// Only a selected customer-type actor gets a list. Any other actor clears the label and
 		// the grid and allows the layout to be set up again.
-		if (((Actor)OpusGlobal.Instance().ActiveCustomer).ActorType == ActorType.Customer)
+		if (OpusGlobal.Instance().ActiveCustomer.ActorType == ActorType.Customer)
 		{
 			if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer))
 			{
-				_dsWaitingList = OpusGlobal.Instance().SchedulerWebService.GetGhostBookingDynamic(WaitingListDataSelection.OnlyForProvidingResource, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, 0, ((Actor)OpusGlobal.Instance().ActiveCustomer).ActorID, showPatientAccompanyingPerson: false);
+				_dsWaitingList = OpusGlobal.Instance().SchedulerWebService.GetGhostBookingDynamic(WaitingListDataSelection.OnlyForProvidingResource, OpusGlobal.Instance().ActiveBusiness.ActorID, 0, OpusGlobal.Instance().ActiveCustomer.ActorID, showPatientAccompanyingPerson: false);
 				_dsWaitingList = _objUI.CreatePrideStringOnGhostBookingDataSets(_dsWaitingList);
 				DataView defaultView = _dsWaitingList.Tables["GhostBooking"].DefaultView;
-				((UltraGridBase)frmScheduler.gridWaitingList).DataSource = (object)defaultView;
-				((UltraGridBase)frmScheduler.gridWaitingList).DisplayLayout.Bands[1].Hidden = true;
+                frmScheduler.gridWaitingList.DataSource = defaultView;
+                frmScheduler.gridWaitingList.DisplayLayout.Bands[1].Hidden = true;
 				string text = OpusGlobal.Instance().ActiveCustomer.CustomerNumber.ToString();
-				text = text + "\n" + ((MainActor)OpusGlobal.Instance().ActiveCustomer).DisplayedName;
+				text = text + "\n" + OpusGlobal.Instance().ActiveCustomer.DisplayedName;
 				// Each phone line is added only when the number is not empty. The label holds the
 				// customer number, the name, then the home, mobile and work lines in that order.
-				if (((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneHome.Length != 0)
+				if (OpusGlobal.Instance().ActiveCustomer.PhoneHome.Length != 0)
 				{
-					text = text + "\n" + GetString("ResText_Home", "Home") + ": " + ((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneHome;
+					text = text + "\n" + GetString("ResText_Home", "Home") + ": " + OpusGlobal.Instance().ActiveCustomer.PhoneHome;
 				}
-				if (((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneMobile.Length != 0)
+				if (OpusGlobal.Instance().ActiveCustomer.PhoneMobile.Length != 0)
 				{
-					text = text + "\n" + GetString("ResText_Mobile", "Mobile") + ": " + ((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneMobile;
+					text = text + "\n" + GetString("ResText_Mobile", "Mobile") + ": " + OpusGlobal.Instance().ActiveCustomer.PhoneMobile;
 				}
-				if (((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneWork.Length != 0)
+				if (OpusGlobal.Instance().ActiveCustomer.PhoneWork.Length != 0)
 				{
-					text = text + "\n" + GetString("ResText_Work", "Work") + ": " + ((Actor)OpusGlobal.Instance().ActiveCustomer).PhoneWork;
+					text = text + "\n" + GetString("ResText_Work", "Work") + ": " + OpusGlobal.Instance().ActiveCustomer.PhoneWork;
 				}
-				((Control)frmScheduler.lblPatientInfo).Text = text;
+                frmScheduler.lblPatientInfo.Text = text;
 				_initWaitingList = true;
 			}
 		}
 		else
 		{
-			((Control)frmScheduler.lblPatientInfo).Text = "";
-			((UltraGridBase)frmScheduler.gridWaitingList).DataSource = null;
+            frmScheduler.lblPatientInfo.Text = "";
+            frmScheduler.gridWaitingList.DataSource = null;
 			_initWaitingList = false;
 		}
 	}
@@ -570,11 +570,11 @@ public partial class SchedulerUI : BaseUI
 		// a byte.
 		if ((bool)e.Row.Cells["ShortNotice"].Value)
 		{
-			e.Row.Cells["ShortNoticeText"].Value = (object)"Yes";
+			e.Row.Cells["ShortNoticeText"].Value = "Yes";
 		}
 		else
 		{
-			e.Row.Cells["ShortNoticeText"].Value = (object)"";
+			e.Row.Cells["ShortNoticeText"].Value = "";
 		}
 		byte ghostType = (byte)e.Row.Cells["GhostType"].Value;
 		string text = "";
@@ -600,7 +600,7 @@ public partial class SchedulerUI : BaseUI
 			text = "n/a";
 			break;
 		}
-		e.Row.Cells["ListType"].Value = (object)text;
+		e.Row.Cells["ListType"].Value = text;
 	}
 
 	private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)
@@ -614,11 +614,11 @@ public partial class SchedulerUI : BaseUI
 		}
 		if (e.ActivateProvider)
 		{
-			int actorID = ((Actor)instance.ActiveEmployee).ActorID;
+			int actorID = instance.ActiveEmployee.ActorID;
 			int respEmployee_ID = instance.ActiveCustomer.RespEmployee_ID;
 			// The offer to switch provider applies only when the customer's responsible employee
 			// differs from the active one and the actor is a customer.
-			if (actorID != respEmployee_ID && ((Actor)instance.ActiveCustomer).ActorType == ActorType.Customer)
+			if (actorID != respEmployee_ID && instance.ActiveCustomer.ActorType == ActorType.Customer)
 			{
 				bool employeeActive = instance.DSControlFiller.IsEmployeeActive(respEmployee_ID);
 				string employeeDisplayedNameByEmployeeID = instance.DSControlFiller.GetEmployeeDisplayedNameByEmployeeID(respEmployee_ID);
@@ -642,7 +642,7 @@ public partial class SchedulerUI : BaseUI
 					if (!e.V8CustomerChange)
 					{
 						string text = string.Format(Properties.Resources.frmScheduler_msgActivateProvider_Text, employeeDisplayedNameByEmployeeID);
-						answer = UserMessage.ShowQuestion((IWin32Window)base.frm, text);
+						answer = UserMessage.ShowQuestion(frm, text);
 					}
 					if (answer == DialogResult.Yes)
 					{

@@ -643,7 +643,7 @@ namespace OPUS.UI.Scheduler {
 						// _selectedTimeSlot.
 						this._selectedTimeSlot = book;
 						
-						if (((PatientBase)book.Patient).SMS) {
+						if (book.Patient.SMS) {
 							book.SMS = 4;
 						}
 

@@ -316,7 +316,7 @@ namespace OPUS.UI.Scheduler
                         // Sunday 64. Example: mask 31 starting from Monday with moveNo -1 steps to
                         // Sunday (64 & 31 = 0), then Saturday (32 & 31 = 0), then stops on Friday
                         // (16 & 31 = 16).
-                        while ((((int)UIScheduler.GetWeekDay(startDate.DayOfWeek)) & (int)_appGrid.ObjUI.drPlanner.ShowWeekDay) == 0)
+                        while ((((int)UIScheduler.GetWeekDay(startDate.DayOfWeek)) & _appGrid.ObjUI.drPlanner.ShowWeekDay) == 0)
                         {
                             // A Sunday that fails the test is still kept when ShowWeekday is
                             // above 64.

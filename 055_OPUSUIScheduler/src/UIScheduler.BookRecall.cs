@@ -134,7 +134,7 @@ namespace OPUS.UI.Scheduler
                         DateTime _start = (DateTime)dr["Start"];
                         // The column holds a boxed int. It must be unboxed as int before widening
                         // to long, because unboxing straight to long throws InvalidCastException.
-                        Booking b = new Booking((byte[])dr["TS_Booking"], new OPUS.Data.Main.Patient(), (long)(int)dr["BookingID"], 0, 0, _start.Hour, _start.Minute, (int)dr["Duration"], "", "", "", "", Color.White, true, dr["RespEmployee_ID"].ToString());
+                        Booking b = new Booking((byte[])dr["TS_Booking"], new OPUS.Data.Main.Patient(), (int)dr["BookingID"], 0, 0, _start.Hour, _start.Minute, (int)dr["Duration"], "", "", "", "", Color.White, true, dr["RespEmployee_ID"].ToString());
                         b.Date = _start;
                         if (dr["Resource_ID"].ToString() != "")
                         {

@@ -422,7 +422,7 @@ namespace OPUS.UI.Scheduler
         /// <param name="status">Here you can specify that you only want working hours with a given status</param>
         internal TimeSlots ConvertDataToWorkingHours(DataSet dsTempWorkPeriod, Columns columns, bool renewData, bool repopulateWorkingHours, eWorkingHourStatus status, Form parentForm)
         {
-            int personalEmployeeID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            int personalEmployeeID = OpusGlobal.Instance().ActiveEmployee.ActorID;
             TimeSlots workingHours;
             // Unless renewData is set, the slots cached by the last frmScheduler call are reused
             // and updated in place. Each incoming row first removes any slot with its ID and then
@@ -605,7 +605,7 @@ namespace OPUS.UI.Scheduler
 
         internal TimeSlots ConvertDataToPreblocks(DataSet dsPreblock, bool renewData, bool repopulatePreblocks, Form parentForm)
 		{
-            int personalEmployeeID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            int personalEmployeeID = OpusGlobal.Instance().ActiveEmployee.ActorID;
 			TimeSlots preblocks;
 			if(renewData || _fetchedPreblocks == null)
 			{
@@ -630,7 +630,7 @@ namespace OPUS.UI.Scheduler
 					string name = this.GetPreblockName(drPreblock);
 					decimal amountEachHour = 0;
 					// ValidFor defaults to 1 when the column is null.
-					short validFor = (short)1;
+					short validFor = 1;
 					bool useAccumulatedAmount = false; ;
 					bool allowAllReschedule = false;
 					if (drPreblock["UseAccumulatedAmount"] != System.DBNull.Value)
@@ -673,7 +673,7 @@ namespace OPUS.UI.Scheduler
 						newPreblock.Colour = Color.FromArgb((int)drPreblock["Colour"]);
 					// Preblocks with ValidFor 2 always go to the Personal column. All others are
 					// placed by resource.
-					if (validFor == (short)2)
+					if (validFor == 2)
 					{
 						newPreblock.Resource = resources["Personal"];
 					}
@@ -742,7 +742,7 @@ namespace OPUS.UI.Scheduler
                     //If it is web prebloc we need to add an extra preblock for each of the other resources. 
                     if (newPreblock.ValidFor == 2 && newPreblock.RespEmployeeID == personalEmployeeID && newPreblock.Deleted_ID == 0)
                     {
-                        DataSet dsEmployeeResource = OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceByEmployeeID(((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID);
+                        DataSet dsEmployeeResource = OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceByEmployeeID(OpusGlobal.Instance().ActiveEmployee.ActorID);
                         if (dsEmployeeResource != null)
                         {
                             // The counter runs across every matching resource of this preblock and

@@ -650,7 +650,7 @@ namespace OPUS.UI.Scheduler
                       // that is not a valid GUID throws.
                       if ((booking.BookingCategoryGUID != ""))
                       {
-                        dra["BookingCategory_GUID"] = (Guid)(new Guid(booking.BookingCategoryGUID));
+                        dra["BookingCategory_GUID"] = new Guid(booking.BookingCategoryGUID);
                       }
 
                       dra["AllDayEvent"] = booking.AllDayEvent;
@@ -665,11 +665,11 @@ namespace OPUS.UI.Scheduler
                       }
                       if (booking.Recall_GUID != "")
                       {
-                        dra["Recall_GUID"] = (Guid)(new Guid(booking.Recall_GUID));
+                        dra["Recall_GUID"] = new Guid(booking.Recall_GUID);
                       }
                       if (booking.RecallBatch_GUID != "")
                       {
-                        dra["RecallBatch_GUID"] = (Guid)(new Guid(booking.RecallBatch_GUID));
+                        dra["RecallBatch_GUID"] = new Guid(booking.RecallBatch_GUID);
                       }
                       dra["Status"] = booking.Status;
                       dra["SetToBeCalled"] = booking.SetToBeCalled;

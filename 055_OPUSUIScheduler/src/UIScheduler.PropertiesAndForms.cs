@@ -865,7 +865,7 @@ namespace OPUS.UI.Scheduler
                     regDataRecord.CustomerID = (int)dr["ActorID"];
                     regDataRecord.EmployeeLicenseID = OpusGlobal.Instance().ActiveEmployee.ELID;
                     regDataRecord.RecordText = Properties.Resources.RecordText_SentReminderRecall + " " + DateTime.Today.ToShortDateString();
-                    records.Add((DataRecord)regDataRecord);
+                    records.Add(regDataRecord);
                 }
 
                 if (records.Count > 0)

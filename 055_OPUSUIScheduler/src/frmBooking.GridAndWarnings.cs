@@ -32,7 +32,7 @@ namespace OPUS.UI.Scheduler
                 }
 
                 // pres booking on passed customer - CPR-969 6.3
-                if (((Customer)_booking.Patient).HasDeceased)
+                if (_booking.Patient.HasDeceased)
                 {
                     UserMessage.ShowInformation(Properties.Resources.frmScheduler_ChangeBookingPatientHasDeceased);
                     return;
@@ -209,7 +209,7 @@ namespace OPUS.UI.Scheduler
             }
 
             // pres booking on passed customer - CPR-969 6.3
-            if (((Customer)_booking.Patient).HasDeceased)
+            if (_booking.Patient.HasDeceased)
             {
                 UserMessage.ShowInformation(Properties.Resources.frmScheduler_ChangeBookingPatientHasDeceased);
                 return;
@@ -428,7 +428,7 @@ namespace OPUS.UI.Scheduler
                     }
 
                     // pres booking on passed customer - CPR-969 6.3
-                    if (((Customer)_booking.Patient).HasDeceased)
+                    if (_booking.Patient.HasDeceased)
                     {
                         UserMessage.ShowInformation(Properties.Resources.frmScheduler_ChangeBookingPatientHasDeceased);
                         return;

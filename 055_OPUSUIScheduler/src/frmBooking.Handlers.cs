@@ -328,7 +328,7 @@ namespace OPUS.UI.Scheduler
                                         // Keeps the previous booking date so that a move to
                                         // another day cancels the consolidated message on the old
                                         // date before the new one is queued.
-                                        DateTime? prevBookingDate = dr["BookingDate"] != DBNull.Value ? ((DateTime)dr["BookingDate"]).Date : (DateTime?)null;
+                                        DateTime? prevBookingDate = dr["BookingDate"] != DBNull.Value ? ((DateTime)dr["BookingDate"]).Date : null;
 
                                         _objSMS.UpdateSMS(_dsSMS.Clone(), sms);
                                         if (prevBookingDate.HasValue && prevBookingDate.Value != sms.ActivityStart.Date)

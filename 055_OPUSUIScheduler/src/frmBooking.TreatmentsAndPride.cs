@@ -366,7 +366,7 @@ namespace OPUS.UI.Scheduler
 			}
 			else
 			{
-				cboEmployee.DataSource = ((DataTable) OpusGlobal.Instance().DSControlFiller.Employee).Select(
+				cboEmployee.DataSource = OpusGlobal.Instance().DSControlFiller.Employee.Select(
 					"ActorID IN (" + where + ")");
 				cboEmployee.DisplayMember = "DisplayedName";
 				cboEmployee.ValueMember = "ActorID";

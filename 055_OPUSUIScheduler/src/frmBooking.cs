@@ -464,12 +464,12 @@ namespace OPUS.UI.Scheduler
                     // empIds must be a comma-separated list of integer IDs; an empty string here
                     // would make the filter "ActorID IN ()", which is why the empty case is
                     // resolved above before reaching this line.
-                    cboEmployee.DataSource = ((DataTable) DB.DSControlFiller.Employee).Select("ActorID IN (" + empIds + ")");
+                    cboEmployee.DataSource = DB.DSControlFiller.Employee.Select("ActorID IN (" + empIds + ")");
                 }
                 else
                 {
                     // Show the current but disable changes
-                    cboEmployee.DataSource = ((DataTable)DB.DSControlFiller.Employee).Select("ActorID IN (" + _booking.RespEmployeeID.ToString() + ")");
+                    cboEmployee.DataSource = DB.DSControlFiller.Employee.Select("ActorID IN (" + _booking.RespEmployeeID.ToString() + ")");
                     cboEmployee.Enabled = false;
                     cboStart.Enabled = false;
                     cboEnd.Enabled = false;
@@ -569,11 +569,11 @@ namespace OPUS.UI.Scheduler
                 _loadingData = true;
             }
 
-            this.cboPrideProvider1.DataSource = new DataView((DataTable)(OpusGlobal.Instance().DSControlFiller.Employee));
+            this.cboPrideProvider1.DataSource = new DataView(OpusGlobal.Instance().DSControlFiller.Employee);
             this.cboPrideProvider1.DisplayMember = "DisplayedName";
             this.cboPrideProvider1.ValueMember = "ActorID";
 
-            this.cboPrideProvider2.DataSource = new DataView((DataTable)(OpusGlobal.Instance().DSControlFiller.Employee));
+            this.cboPrideProvider2.DataSource = new DataView(OpusGlobal.Instance().DSControlFiller.Employee);
             this.cboPrideProvider2.DisplayMember = "DisplayedName";
             this.cboPrideProvider2.ValueMember = "ActorID";
 

@@ -3257,20 +3257,20 @@ namespace OPUS.UI.Scheduler
         private void SavePrintRecallSettings()
         {
             var setting = new OpusSetting(false);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)0, DontCheckRecall);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)1, chkCardAlways.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)2, chkSMSAlways.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)3, chkEmailAlways.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)4, chkSMS2DeliveryFailed.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)5, chkSMS3DeliveryFailed.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)6, chkEmail2DeliveryFailed.Checked);
-            setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)7, chkEmail3DeliveryFailed.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 0, DontCheckRecall);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 1, chkCardAlways.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 2, chkSMSAlways.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 3, chkEmailAlways.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 4, chkSMS2DeliveryFailed.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 5, chkSMS3DeliveryFailed.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 6, chkEmail2DeliveryFailed.Checked);
+            setting.SaveSetting((int)SettingGroup.PrintRecallCard, 7, chkEmail3DeliveryFailed.Checked);
             // The template is saved only when one is selected, so clearing the choice keeps the
             // previous saved value.
             if (cboComTemplate.SelectedValue != null)
             {
                 var selectedTemplate = (Guid)cboComTemplate.SelectedValue;
-                setting.SaveSetting((int)SettingGroup.PrintRecallCard, (byte)8, selectedTemplate.ToString());
+                setting.SaveSetting((int)SettingGroup.PrintRecallCard, 8, selectedTemplate.ToString());
             }
         }
 

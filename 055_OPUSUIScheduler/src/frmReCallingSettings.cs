@@ -138,7 +138,7 @@ namespace OPUS.UI.Scheduler
                 case UpdateForType.Provider:
                     // The active employee is cast to Actor. If it is any other type, this cast
                     // throws InvalidCastException.
-                    result = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.UpdateRecallSettingForPatient((short)_callingSettings.StandardNotification, _callingSettings.OwnerID, ((OPUS.Data.Main.Actor)OPUS.Global.OpusGlobal.Instance().ActiveEmployee).ActorID);
+                    result = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.UpdateRecallSettingForPatient((short)_callingSettings.StandardNotification, _callingSettings.OwnerID, Global.OpusGlobal.Instance().ActiveEmployee.ActorID);
                     break;
                 default:
                     break;
@@ -197,7 +197,7 @@ namespace OPUS.UI.Scheduler
                 }
                 else
                 {
-                    _callingSettings.Setting.SaveSetting((int)RecallType.NotificationType, (byte)SettingCode.Notification, (object)((short)_callingSettings.StandardNotification).ToString());
+                    _callingSettings.Setting.SaveSetting((int)RecallType.NotificationType, (byte)SettingCode.Notification, ((short)_callingSettings.StandardNotification).ToString());
                 }
                 return true;
             }
@@ -243,7 +243,7 @@ namespace OPUS.UI.Scheduler
                     result = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.UpdateRecallSettingForNewPatient((short)_callingSettings.StandardNotification, _callingSettings.OwnerID);
                     break;
                 case UpdateForType.Provider:
-                    result = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.UpdateRecallSettingForNewPatient((short)_callingSettings.StandardNotification, _callingSettings.OwnerID, ((OPUS.Data.Main.Actor)OPUS.Global.OpusGlobal.Instance().ActiveEmployee).ActorID);
+                    result = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.UpdateRecallSettingForNewPatient((short)_callingSettings.StandardNotification, _callingSettings.OwnerID, Global.OpusGlobal.Instance().ActiveEmployee.ActorID);
                     break;
 
             }

@@ -328,7 +328,7 @@ namespace OPUS.UI.Scheduler
                     Booking tempBooking = new Booking((byte[])row["TS_Booking"],
                                                     this.booking.Resource,
                                                     this.booking.Patient,
-                                                    (long)(int)row["BookingID"],
+                                                    (int)row["BookingID"],
                                                     this.booking.RespEmployeeID, this.booking.BusinessID,
                                                     this.booking.Recall_GUID,
                                                     this.booking.RecallBatch_GUID, (DateTime)row["Start"],

@@ -683,25 +683,25 @@ namespace OPUS.UI.Scheduler
 				select = (short)(select + 1);
 
 				bool assigned = false;
-				if ((object)txt != (object)this.txtName) {
+				if (txt != txtName) {
 					//If another textbox have this number assigned then continue
 					if (System.Convert.ToInt16(this.txtName.Text) == select) {
 						assigned = true;
 					}
 				}
-				if ((object)txt != (object)this.txtPatientNo) {
+				if (txt != txtPatientNo) {
 					//If another textbox have this number assigned then continue
 					if (System.Convert.ToInt16(this.txtPatientNo.Text) == select) {
 						assigned = true;
 					}
 				}
-				if ((object)txt != (object)this.txtBirthDate) {
+				if (txt != txtBirthDate) {
 					//If another textbox have this number assigned then continue
 					if (System.Convert.ToInt16(this.txtBirthDate.Text) == select) {
 						assigned = true;
 					}
 				}
-				if ((object)txt != (object)this.txtEmployeeNo) {
+				if (txt != txtEmployeeNo) {
 					//If another textbox have this number assigned then continue
 					if (System.Convert.ToInt16(this.txtEmployeeNo.Text) == select) {
 						assigned = true;
@@ -725,24 +725,24 @@ namespace OPUS.UI.Scheduler
 			//Remove when selected number
 			short firstStep = (short)(System.Convert.ToInt16(10) + System.Convert.ToInt16(txt.Text) - System.Convert.ToInt16(txtName.Text) - System.Convert.ToInt16(txtPatientNo.Text) - System.Convert.ToInt16(this.txtBirthDate.Text) - System.Convert.ToInt16(this.txtEmployeeNo.Text));
 			//First reset another controls to fit with 
-			if ((object)txt != (object)this.txtName) {
+			if (txt != txtName) {
 				if (textPos == System.Convert.ToInt16(txtName.Text)) {
 					txtName.Text = firstStep.ToString();
 				}
 			}
-			if ((object)txt != (object)this.txtPatientNo) {
+			if (txt != txtPatientNo) {
 				//If another textbox have this number assigned then continue
 				if (textPos == System.Convert.ToInt16(txtPatientNo.Text)) {
 					txtPatientNo.Text = firstStep.ToString();
 				}
 			}
-			if ((object)txt != (object)this.txtBirthDate) {
+			if (txt != txtBirthDate) {
 				//If another textbox have this number assigned then continue
 				if (textPos == System.Convert.ToInt16(this.txtBirthDate.Text)) {
 					txtBirthDate.Text = firstStep.ToString();
 				}
 			}
-			if ((object)txt != (object)this.txtEmployeeNo) {
+			if (txt != txtEmployeeNo) {
 				//If another textbox have this number assigned then continue
 				if (textPos == System.Convert.ToInt16(this.txtEmployeeNo.Text)) {
 					txtEmployeeNo.Text = firstStep.ToString();

@@ -1856,7 +1856,7 @@ namespace OPUS.UI.Scheduler
                 {
                     // Short date text when a birth date exists. Otherwise DBNull, so the cell
                     // shows empty.
-                    gbRow["BirthDateText"] = (gbRow["BirthDate"] != DBNull.Value ? (object)Convert.ToDateTime(gbRow["BirthDate"]).ToString("d") : DBNull.Value);
+                    gbRow["BirthDateText"] = (gbRow["BirthDate"] != DBNull.Value ? Convert.ToDateTime(gbRow["BirthDate"]).ToString("d") : DBNull.Value);
                 }
             }
         }
@@ -2858,7 +2858,7 @@ namespace OPUS.UI.Scheduler
                             if (rowPeriod["PeriodStart"] != DBNull.Value)
                             {
                                 // Get the original booking
-                                DataSet dsBooking = _opusGlb.SchedulerWebService.GetBookingDynamicById(BookingDataSelection.GetBooking | BookingDataSelection.GetProvidedProcedure | BookingDataSelection.GetTreatmentNote, (long)(int)row.Cells["OriginalBooking_ID"].Value);
+                                DataSet dsBooking = _opusGlb.SchedulerWebService.GetBookingDynamicById(BookingDataSelection.GetBooking | BookingDataSelection.GetProvidedProcedure | BookingDataSelection.GetTreatmentNote, (int)row.Cells["OriginalBooking_ID"].Value);
 
                                 DataRow[] rowArray = dsBooking.Tables["Booking"].Select("BookingID = " + ((int)row.Cells["OriginalBooking_ID"].Value).ToString());
 

@@ -71,7 +71,7 @@ namespace OPUS.UI.Scheduler.Reports
             arlblTodayDate.Text = DateTime.Today.ToShortDateString();
 
             /* Printing info */
-            OPUS.Global.OpusGlobal.GetPrintInfo prInfo = new OPUS.Global.OpusGlobal.GetPrintInfo(((OPUS.Data.Main.Actor)OPUS.Global.OpusGlobal.Instance().ActiveBusiness).ActorID);
+            OPUS.Global.OpusGlobal.GetPrintInfo prInfo = new OPUS.Global.OpusGlobal.GetPrintInfo(Global.OpusGlobal.Instance().ActiveBusiness.ActorID);
 
             arlblPrintInfo1.Text = prInfo.Line1;
             arlblPrintInfo2.Text = prInfo.Line2;

@@ -310,7 +310,7 @@ namespace OPUS.UI.Scheduler.Reports
 		{
 			// Print details are fetched for the active business when the report starts. The cast
 			// assumes ActiveBusiness is an Opus.Actor.
-			OpusGlobal.GetPrintInfo print = new OpusGlobal.GetPrintInfo(((Opus.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID);
+			OpusGlobal.GetPrintInfo print = new OpusGlobal.GetPrintInfo(OpusGlobal.Instance().ActiveBusiness.ActorID);
 
 			arlblPrintInfo1.Text = print.Line1;
 			arlblPrintInfo2.Text = print.Line2;

@@ -59,7 +59,7 @@ namespace OPUS.UI.Scheduler.Reports
         {
             ReCalculateDetailHeight();
 
-            OPUS.Global.OpusGlobal.GetPrintInfo pi = new OPUS.Global.OpusGlobal.GetPrintInfo(((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID);
+            OPUS.Global.OpusGlobal.GetPrintInfo pi = new OPUS.Global.OpusGlobal.GetPrintInfo(OpusGlobal.Instance().ActiveBusiness.ActorID);
             artxtPrintInfo1.Text = pi.Line1;
             StringBuilder sb = new StringBuilder();
             sb.AppendLine(pi.Line2);

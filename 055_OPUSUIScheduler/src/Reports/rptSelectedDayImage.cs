@@ -18,7 +18,7 @@ namespace OPUS.UI.Scheduler.Reports
         public rptSelectedDayImage(ref System.Drawing.Bitmap bmp, string day, string PlannerNote)
         {
             InitializeComponent();
-            this.pic.Image = (System.Drawing.Image)bmp;
+            this.pic.Image = bmp;
             this.arlblDate.Text = day;
             // Reads the active employee at construction, so a later change of employee does not
             // update this report.

@@ -17,7 +17,7 @@ namespace OPUS.UI.Scheduler.Reports
         public rptSelectedViewImage(ref System.Drawing.Bitmap bmp)
         {
             InitializeComponent();
-            this.pic.Image = (System.Drawing.Image)bmp;
+            this.pic.Image = bmp;
             this.arlblProvider.Text = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + " " + OPUS.Global.OpusGlobal.Instance().ActiveEmployee.DisplayedName;
             Translate();
         }
