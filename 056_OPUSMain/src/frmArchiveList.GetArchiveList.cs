@@ -282,7 +282,7 @@ namespace OPUS.Main
 
             ADOX.TableClass table = new ADOX.TableClass();
             // The parent catalog must be set before the columns are appended.
-            table.ParentCatalog = (ADOX.Catalog)catalog;
+            table.ParentCatalog = catalog;
             
             //create the table to the file as an access database
             table.Name = "Customer";
@@ -563,7 +563,7 @@ namespace OPUS.Main
             bool bShow = false;
 
             // Ortho filters also need the active employee to be an orthodontist.
-            if (((int)_appModules & (int)OpusModulesKASTAS.Orthodontia) == (int)OpusModulesKASTAS.Orthodontia && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist && ((OPUS.Global.EmployeeHandlerBase)OpusGlobal.Instance().ActiveEmployeeHandler).Orthodontist)
+            if (((int)_appModules & (int)OpusModulesKASTAS.Orthodontia) == (int)OpusModulesKASTAS.Orthodontia && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist && OpusGlobal.Instance().ActiveEmployeeHandler.Orthodontist)
             {
                 bShow = true;
             }

@@ -346,7 +346,7 @@ namespace OPUS.Main
             // Marketing SMS can only be chosen when the selection has consent to marketing. Its
             // tag combines the custom and marketing flags.
             mnuMarketingSMS.Enabled = _selectedConsentToMarketing;
-            mnuMarketingSMS.Tag = (SMS_Type)(SMS_Type.CustomSMS | SMS_Type.MarketingSMS);
+            mnuMarketingSMS.Tag = SMS_Type.CustomSMS | SMS_Type.MarketingSMS;
             mnuGeneralSMS.Tag = SMS_Type.CustomSMS;
             // Check if there are selected rows in the grid
             if (this.gridList.Selected.Rows.Count == 0)
@@ -666,9 +666,9 @@ namespace OPUS.Main
                 rowStyle.DataField = grdCol.ToString();
                 //lage kolonner bredere på bakgrunn av verdier i kolonnen, utifra kolonneverdien med flest antall tegn.
                 if(AllCapitals(rowStyle.HeaderText))
-                    headerWidth = (float)(((float)rowStyle.HeaderText.Length)* 0.2) ;
+                    headerWidth = (float)(rowStyle.HeaderText.Length * 0.2) ;
                 else
-                    headerWidth = (float)(((float)rowStyle.HeaderText.Length)* 0.1);
+                    headerWidth = (float)(rowStyle.HeaderText.Length * 0.1);
                 
                 if(headerWidth > minWidth)
                     rowStyle.Width = headerWidth;

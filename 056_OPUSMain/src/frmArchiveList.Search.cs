@@ -76,8 +76,8 @@ namespace OPUS.Main
 			}
 			if (chkRecallProvider.Checked)
 			{
-				RecallProvEmpID = (((CboItemOpus)cboRecallProvider.SelectedItem).ID == 0 || ((CboItemOpus)cboRecallProvider.SelectedItem).ID == 1 ? ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID : -1);
-				activeEmployeeBusinessID = (((CboItemOpus)cboRecallProvider.SelectedItem).ID == 0 || ((CboItemOpus)cboRecallProvider.SelectedItem).ID == 2 ? ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID : -1);
+				RecallProvEmpID = (((CboItemOpus)cboRecallProvider.SelectedItem).ID == 0 || ((CboItemOpus)cboRecallProvider.SelectedItem).ID == 1 ? OpusGlobal.Instance().ActiveEmployee.ActorID : -1);
+				activeEmployeeBusinessID = (((CboItemOpus)cboRecallProvider.SelectedItem).ID == 0 || ((CboItemOpus)cboRecallProvider.SelectedItem).ID == 2 ? OpusGlobal.Instance().ActiveBusiness.ActorID : -1);
 				dtmRecallProvFrom = this.dtmRecallProvFrom.Value;
 				dtmRecallProvTo = this.dtmRecallProvTo.Value;
 			}
@@ -183,11 +183,11 @@ namespace OPUS.Main
 			}
 			if (chkAssignedprovider.Checked)
 			{
-				activeEmployeeID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+				activeEmployeeID = OpusGlobal.Instance().ActiveEmployee.ActorID;
 			}
 			if (chkAssignedBusiness.Checked)
 			{
-				activeBusinessID = ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+				activeBusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
 			}
 			if (chkPatientCall.Checked)
 			{
@@ -285,7 +285,7 @@ namespace OPUS.Main
 				dtmPatientCategoryTo = this.dtmPatientCategoryTo.Value;
 			}
 			ActorType selectedActor = (ActorType)((CboItemOpus)cboActor.SelectedItem).ID;
-			_lastSearchedActorID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+			_lastSearchedActorID = OpusGlobal.Instance().ActiveEmployee.ActorID;
 			bool showInKeyOfQueue = OpusGlobal.Instance().App.MinorType == MinorApplicationType.KeyPort;
 			string queueAndLevelFilter = "";
 
@@ -373,7 +373,7 @@ namespace OPUS.Main
 			int nextAppType = cboNextAppointmentType.SelectedIndex;
 			ArchiveListSelection columnsSelection = GetSelectedColumns(selectedActor);
 			DateTime prefsStart = DateTime.Now;
-			_dsSearchResult = OpusGlobal.Instance().MainWebService.GetArchiveList(columnsSelection, isResponsibleActorArchiveOnly, selectedActor, dtmRegToData1, dtmRegToData2, dtmDateOfBirthFrom, dtmDateOfBirthTo, dtmHealthGroupFrom, dtmHealthGroupTo, dtmNextAppointment, chkRecallData.Checked, chkRecallNotes.Checked, chkRelative.Checked, dtmRecallProvFrom, dtmRecallProvTo, chkReg.Checked, chkDateOfBirth.Checked, chkActive.Checked, chkQuitted.Checked, chkDeceased.Checked, chkMoved.Checked, chkRegNo.Checked, chkRegWithoutNo.Checked, activeEmployeeID, activeBusinessID, chkNextAppointment.Checked, chkRecallProvider.Checked, chkWithoutRecall.Checked, optCustNo.Checked, hasPatientCall, hasOrthoTreat, chkPatientCategory.Checked, RecallProvEmpID, ptCatList, municipalities, studyPlacesList, emnList, chkCPTG.Checked, cariesCategories, periodontitisCategories, technicalCategories, generalCategories, hasHealthgroup, hasSchool, txtClass.Text, healthgroupfilter, chkSubscription.Checked, chkUnsigned.Checked, ((EmployeeBase)OpusGlobal.Instance().ActiveEmployee).ELID, ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID, dtmRetWithoutCancFromData, dtmRetWithoutCancToData, affiliateWithPatientCategory, chkEndedInPeriod.Checked, studyPlaceHelpStringsList, lstClassCode, chkSIO.Checked, excludeAppointment, nextAppType, ((Actor)OpusGlobal.Instance().ActiveBusiness).ActorID, activeEmployeeBusinessID, showInKeyOfQueue, dtmPatientCategoryFrom, dtmPatientCategoryTo, queueAndLevelFilter, chkHome.Checked, homeActorID, chkOrgNo.Checked, chkSTBPatientGroup.Checked, chkSTB.Checked, chkConsentToMarketing.Checked, chkExcludeSelfCallers.Checked);
+			_dsSearchResult = OpusGlobal.Instance().MainWebService.GetArchiveList(columnsSelection, isResponsibleActorArchiveOnly, selectedActor, dtmRegToData1, dtmRegToData2, dtmDateOfBirthFrom, dtmDateOfBirthTo, dtmHealthGroupFrom, dtmHealthGroupTo, dtmNextAppointment, chkRecallData.Checked, chkRecallNotes.Checked, chkRelative.Checked, dtmRecallProvFrom, dtmRecallProvTo, chkReg.Checked, chkDateOfBirth.Checked, chkActive.Checked, chkQuitted.Checked, chkDeceased.Checked, chkMoved.Checked, chkRegNo.Checked, chkRegWithoutNo.Checked, activeEmployeeID, activeBusinessID, chkNextAppointment.Checked, chkRecallProvider.Checked, chkWithoutRecall.Checked, optCustNo.Checked, hasPatientCall, hasOrthoTreat, chkPatientCategory.Checked, RecallProvEmpID, ptCatList, municipalities, studyPlacesList, emnList, chkCPTG.Checked, cariesCategories, periodontitisCategories, technicalCategories, generalCategories, hasHealthgroup, hasSchool, txtClass.Text, healthgroupfilter, chkSubscription.Checked, chkUnsigned.Checked, OpusGlobal.Instance().ActiveEmployee.ELID, OpusGlobal.Instance().ActiveEmployee.ActorID, dtmRetWithoutCancFromData, dtmRetWithoutCancToData, affiliateWithPatientCategory, chkEndedInPeriod.Checked, studyPlaceHelpStringsList, lstClassCode, chkSIO.Checked, excludeAppointment, nextAppType, OpusGlobal.Instance().ActiveBusiness.ActorID, activeEmployeeBusinessID, showInKeyOfQueue, dtmPatientCategoryFrom, dtmPatientCategoryTo, queueAndLevelFilter, chkHome.Checked, homeActorID, chkOrgNo.Checked, chkSTBPatientGroup.Checked, chkSTB.Checked, chkConsentToMarketing.Checked, chkExcludeSelfCallers.Checked);
 			DateTime prefsEnd = DateTime.Now;
 			int serverDuration = (int)_dsSearchResult.Tables["SQLServerInfo"].Rows[0]["Duration"];
 			PerformanceLoggerHelper.AddSQLServerExecutionTime(prefsStart, prefsEnd, serverDuration, "GetArchiveList");

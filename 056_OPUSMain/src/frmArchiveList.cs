@@ -436,7 +436,7 @@ namespace OPUS.Main
                 // Fill in queuecategories
                 gridList.DisplayLayout.ValueLists.Add("QueueCategoryList");
                 gridList.DisplayLayout.ValueLists["QueueCategoryList"].ValueListItems.Clear();
-                gridList.DisplayLayout.ValueLists["QueueCategoryList"].ValueListItems.Add((object)DBNull.Value, "");
+                gridList.DisplayLayout.ValueLists["QueueCategoryList"].ValueListItems.Add(DBNull.Value, "");
 
                 foreach (DataRow row in new ScheduleController().GetQueueCategories().Tables[0].Rows)
                 {
@@ -583,7 +583,7 @@ namespace OPUS.Main
 
             for (short index = 0; index <= 10; index++)
             {
-                items.Add(new CboItemOpus((int)index, index.ToString()));
+                items.Add(new CboItemOpus(index, index.ToString()));
             }
 
             cboAbRisk.DataSource = items;

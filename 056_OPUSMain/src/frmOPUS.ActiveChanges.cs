@@ -380,20 +380,20 @@ namespace OPUS.Main
         {
             InternetBookingPatientInfoAccessor _internetBookingPatientInfo = new InternetBookingPatientInfoAccessor(opusGlobal.App.Country);
 
-            String patientId = ((MainActor)opusGlobal.ActiveCustomer).DisplayedPersonalNo;
+            String patientId = opusGlobal.ActiveCustomer.DisplayedPersonalNo;
             Customer customer = opusGlobal.ActiveCustomer;
             InternetPatientSearchCriteria patientCriteria = new InternetPatientSearchCriteria
             {
-                BirthDate = ((MainActor)customer).BirthDate,
-                ExtraDigits = ((MainActor)customer).PersonalNo,
-                FirstName = ((MainActor)customer).FirstName,
-                LastName = ((MainActor)customer).LastName,
-                Email = ((Actor)customer).Email,
-                Address1 = ((Actor)customer).Address1,
-                Address2 = ((Actor)customer).Address2,
-                PostalCode = ((Actor)customer).PostalCode,
-                MobilePhoneNumber = ((Actor)customer).PhoneMobile,
-                DisplayedPersonalNumber = ((MainActor)customer).DisplayedPersonalNo
+                BirthDate = customer.BirthDate,
+                ExtraDigits = customer.PersonalNo,
+                FirstName = customer.FirstName,
+                LastName = customer.LastName,
+                Email = customer.Email,
+                Address1 = customer.Address1,
+                Address2 = customer.Address2,
+                PostalCode = customer.PostalCode,
+                MobilePhoneNumber = customer.PhoneMobile,
+                DisplayedPersonalNumber = customer.DisplayedPersonalNo
             };
 
             InternetPatientRegistration patientRegistration = _internetBookingPatientInfo.GetRegistration(patientCriteria);
@@ -494,7 +494,7 @@ namespace OPUS.Main
                 {
                     if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
                     {
-                        _dentalInfoController.SelectPatient(((MainActor)_objGlobal.ActiveCustomer).DisplayedName);
+                        _dentalInfoController.SelectPatient(_objGlobal.ActiveCustomer.DisplayedName);
                     }
                     else
                     {
@@ -529,7 +529,7 @@ namespace OPUS.Main
             // Remember-notes pop up only on a normal change, not one flagged as V8CustomerChange.
             if (OpusGlobal.Instance().ActiveCustomer.HasRememberNotes && !v8CustomerChange)
             {
-                bool askAutomaticallyWhenChangePatient = (bool)new SettingController().GetSetting(9000, (byte)18);
+                bool askAutomaticallyWhenChangePatient = (bool)new SettingController().GetSetting(9000, 18);
                 if (OpusGlobal.Instance().ActiveCustomer.PopupRememberNotes || askAutomaticallyWhenChangePatient)
                 {
                     if (DialogResult.Yes == UserMessage.ShowWarningQuestion(Properties.Resources.frmOpus_ImportantNoteRegisteredOnPatient))

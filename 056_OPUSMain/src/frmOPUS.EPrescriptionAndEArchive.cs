@@ -418,7 +418,7 @@ namespace OPUS.Main
                 // redraw the form. The value is stored as the checked state, "True" or "False".
                 GUISettings.Reset();
                 objSetting.SaveSetting(10000,
-                    (byte)2,
+                    2,
                     objGlobal.ActiveComputer.ComputerID,
                     SettingType.BackColorFromFormSettings,
                     mnuGradientGUI.Checked.ToString());

@@ -454,7 +454,7 @@ namespace OPUS.Main
                 // Cancelling writes nothing and returns false.
                 if (objForm.DialogResult == DialogResult.OK)
                 {
-                    new OPUS.Original.Service().UpdateJournalAlert((long)LID, (long)PID, (long)BID, (long)RID, objForm.Reason);
+                    new OPUS.Original.Service().UpdateJournalAlert(LID, PID, BID, RID, objForm.Reason);
                     bRetVal = true;
                 }
             }

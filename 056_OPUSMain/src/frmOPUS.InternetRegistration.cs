@@ -55,12 +55,12 @@ namespace OPUS.Main
 
                         if (row["Kommunekode"] != DBNull.Value)
                         {
-                            patientDynamic.Tables["Patient"].Rows[0]["MunicipalityCode"] = (string)row["Kommunekode"].ToString();
+                            patientDynamic.Tables["Patient"].Rows[0]["MunicipalityCode"] = row["Kommunekode"].ToString();
                         }
 
                         if (row["Poststedsnavn"] != DBNull.Value)
                         {
-                            patientDynamic.Tables["Patient"].Rows[0]["City"] = (string)row["Poststedsnavn"].ToString();
+                            patientDynamic.Tables["Patient"].Rows[0]["City"] = row["Poststedsnavn"].ToString();
                         }
                     }
 
@@ -121,51 +121,51 @@ namespace OPUS.Main
             // The personal-number line compares PatientId with the displayed number, unlike
             // IsInternetRegistrationDifferent which compares PersonalNumber with PersonalNo, so
             // the two may disagree.
-            if (patientRegistration.PatientId != ((MainActor)selectedCustomer).DisplayedPersonalNo)
+            if (patientRegistration.PatientId != selectedCustomer.DisplayedPersonalNo)
             {
-                result += string.Format("{0}: {1} -> {2}", OPUS.Main.Properties.Resources.ResText_SSN, ((MainActor)selectedCustomer).DisplayedPersonalNo, patientRegistration.PatientId);
+                result += string.Format("{0}: {1} -> {2}", OPUS.Main.Properties.Resources.ResText_SSN, selectedCustomer.DisplayedPersonalNo, patientRegistration.PatientId);
                 result += Environment.NewLine;
             }
 
-            if (patientRegistration.Name != ((MainActor)selectedCustomer).FirstName
-                || patientRegistration.LastName != ((MainActor)selectedCustomer).LastName)
+            if (patientRegistration.Name != selectedCustomer.FirstName
+                || patientRegistration.LastName != selectedCustomer.LastName)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.PatientName, ((MainActor)selectedCustomer).LastName, ((MainActor)selectedCustomer).FirstName, patientRegistration.Name, patientRegistration.LastName);
+                result += string.Format(OPUS.Main.Properties.Resources.PatientName, selectedCustomer.LastName, selectedCustomer.FirstName, patientRegistration.Name, patientRegistration.LastName);
                 result += Environment.NewLine;
             }
 
             if (!string.IsNullOrEmpty(patientRegistration.Email)
-                && patientRegistration.Email != ((Actor)selectedCustomer).Email)
+                && patientRegistration.Email != selectedCustomer.Email)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.Email, ((Actor)selectedCustomer).Email, patientRegistration.Email);
+                result += string.Format(OPUS.Main.Properties.Resources.Email, selectedCustomer.Email, patientRegistration.Email);
                 result += Environment.NewLine;
             }
 
             if (!string.IsNullOrEmpty(patientRegistration.MobileNr)
-                && patientRegistration.MobileNr != ((Actor)selectedCustomer).PhoneMobile)
+                && patientRegistration.MobileNr != selectedCustomer.PhoneMobile)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.MobilePhone, ((Actor)selectedCustomer).PhoneMobile, patientRegistration.MobileNr);
+                result += string.Format(OPUS.Main.Properties.Resources.MobilePhone, selectedCustomer.PhoneMobile, patientRegistration.MobileNr);
                 result += Environment.NewLine;
             }
 
             if (!string.IsNullOrEmpty(patientRegistration.Address1)
-                && patientRegistration.Address1 != ((Actor)selectedCustomer).Address1)
+                && patientRegistration.Address1 != selectedCustomer.Address1)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.Address, "1", ((Actor)selectedCustomer).Address1, patientRegistration.Address1);
+                result += string.Format(OPUS.Main.Properties.Resources.Address, "1", selectedCustomer.Address1, patientRegistration.Address1);
                 result += Environment.NewLine;
             }
 
             if (!string.IsNullOrEmpty(patientRegistration.Address2)
-                && patientRegistration.Address2 != ((Actor)selectedCustomer).Address2)
+                && patientRegistration.Address2 != selectedCustomer.Address2)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.Address, "2", ((Actor)selectedCustomer).Address2, patientRegistration.Address2);
+                result += string.Format(OPUS.Main.Properties.Resources.Address, "2", selectedCustomer.Address2, patientRegistration.Address2);
                 result += Environment.NewLine;
             }
 
             if (!string.IsNullOrEmpty(patientRegistration.PostalCode)
-                && patientRegistration.PostalCode != ((Actor)selectedCustomer).PostalCode)
+                && patientRegistration.PostalCode != selectedCustomer.PostalCode)
             {
-                result += string.Format(OPUS.Main.Properties.Resources.PostalCode, ((Actor)selectedCustomer).PostalCode, patientRegistration.PostalCode);
+                result += string.Format(OPUS.Main.Properties.Resources.PostalCode, selectedCustomer.PostalCode, patientRegistration.PostalCode);
                 result += Environment.NewLine;
 
                 // The postal code is parsed as an integer for the lookup; a non-numeric code from
@@ -178,7 +178,7 @@ namespace OPUS.Main
 
                     if (row["Poststedsnavn"] != DBNull.Value)
                     {
-                        result += string.Format(OPUS.Main.Properties.Resources.City, ((Actor)selectedCustomer).City, row["Poststedsnavn"]);
+                        result += string.Format(OPUS.Main.Properties.Resources.City, selectedCustomer.City, row["Poststedsnavn"]);
                         result += Environment.NewLine;
                     }
                 }
@@ -189,41 +189,41 @@ namespace OPUS.Main
 
         private bool ConfirmRegisterCardImport(InternetPatientRegistration registrationFromInternet, Customer selectedCustomer, OpusGlobal opusGlobal)
         {
-            string message = string.Format(OPUS.Main.Properties.Resources.ConfirmRegisterCardImportBody, ((MainActor)selectedCustomer).DisplayedName, GetReadableRegistrationInfo(registrationFromInternet, selectedCustomer, opusGlobal));
+            string message = string.Format(OPUS.Main.Properties.Resources.ConfirmRegisterCardImportBody, selectedCustomer.DisplayedName, GetReadableRegistrationInfo(registrationFromInternet, selectedCustomer, opusGlobal));
             // Button2 is the default, so pressing Enter declines the import.
             return DialogResult.Yes == UserMessage.ShowQuestion(this, message, MessageBoxDefaultButton.Button2);
         }
 
         private bool IsInternetRegistrationDifferent(InternetPatientRegistration patientRegistration, Customer selectedCustomer)
         {
-            if (patientRegistration.Name != ((MainActor)selectedCustomer).FirstName
-                || patientRegistration.LastName != ((MainActor)selectedCustomer).LastName)
+            if (patientRegistration.Name != selectedCustomer.FirstName
+                || patientRegistration.LastName != selectedCustomer.LastName)
                 return true;
 
             // Empty fields in the registration never count as a difference, so a blank value
             // cannot wipe stored data; first and last name are compared even when empty.
             if (!string.IsNullOrEmpty(patientRegistration.Email) 
-                && patientRegistration.Email != ((Actor)selectedCustomer).Email)
+                && patientRegistration.Email != selectedCustomer.Email)
                 return true;
 
             if (!string.IsNullOrEmpty(patientRegistration.MobileNr) 
-                && patientRegistration.MobileNr != ((Actor)selectedCustomer).PhoneMobile)
+                && patientRegistration.MobileNr != selectedCustomer.PhoneMobile)
                 return true;
 
             if (!string.IsNullOrEmpty(patientRegistration.Address1) 
-                && patientRegistration.Address1 != ((Actor)selectedCustomer).Address1)
+                && patientRegistration.Address1 != selectedCustomer.Address1)
                 return true;
 
             if (!string.IsNullOrEmpty(patientRegistration.Address2) 
-                && patientRegistration.Address2 != ((Actor)selectedCustomer).Address2)
+                && patientRegistration.Address2 != selectedCustomer.Address2)
                 return true;
 
             if (!string.IsNullOrEmpty(patientRegistration.PostalCode) 
-                && patientRegistration.PostalCode != ((Actor)selectedCustomer).PostalCode)
+                && patientRegistration.PostalCode != selectedCustomer.PostalCode)
                 return true;
 
             if (!string.IsNullOrEmpty(patientRegistration.PersonalNumber) 
-                && patientRegistration.PersonalNumber != ((MainActor)selectedCustomer).PersonalNo)
+                && patientRegistration.PersonalNumber != selectedCustomer.PersonalNo)
                 return true;
 
             return false;

@@ -665,9 +665,9 @@ namespace OPUS.Main
 
             // Setting 9005/4 is filled from the registry only when it is still empty, so a value
             // already stored in the setting is never overwritten.
-            if (setting.GetSetting(9005, (byte)4).ToString() == "")
+            if (setting.GetSetting(9005, 4).ToString() == "")
             {
-                setting.SaveSetting(9005, (byte)4, ReadRegistryText("Galbemex", "Window"));
+                setting.SaveSetting(9005, 4, ReadRegistryText("Galbemex", "Window"));
             }
 
             // The periodontal chart settings are a separate setting group (12000) and are migrated
@@ -1207,7 +1207,7 @@ namespace OPUS.Main
 
                     // Dashes are removed before the length test, so a formatted number such as
                     // "010190-12345" counts as 11 digits.
-                    string customerPersonalNo = ((OPUS.Data.Main.MainActor)(_objGlobal.ActiveCustomer)).DisplayedPersonalNo.Replace("-", "");
+                    string customerPersonalNo = _objGlobal.ActiveCustomer.DisplayedPersonalNo.Replace("-", "");
                     if (customerPersonalNo.Length < 11)
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(OPUS.Main.Properties.Resources.OPUS_Helfo_CompletePersonalNoRequired);
@@ -1217,7 +1217,7 @@ namespace OPUS.Main
 
                     // The logged-in employee also needs a full personal number of at least 11
                     // digits before the request is built.
-                    if (((OPUS.Data.Main.MainActor)(_objGlobal.ActiveEmployee)).DisplayedPersonalNo.Replace("-", "").Length < 11)
+                    if (_objGlobal.ActiveEmployee.DisplayedPersonalNo.Replace("-", "").Length < 11)
                     {
                         OPUS.UI.General.UserMessage.ShowInformation(OPUS.Main.Properties.Resources.OPUS_Helfo_EmployeeCompletePersonalNoRequired);
                         this.cmdHelfoInfo.Enabled = true;

@@ -193,7 +193,7 @@ namespace OPUS.Main
                 if (result == DialogResult.OK)
                 {
                     //open the database manager form
-                    OPUS.UI.DBManager.frmDatabaseManager create = new OPUS.UI.DBManager.frmDatabaseManager(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString }, (OpusApplication)this._objGlobal.App);
+                    OPUS.UI.DBManager.frmDatabaseManager create = new OPUS.UI.DBManager.frmDatabaseManager(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString }, _objGlobal.App);
 
                     this.OpenForm(create, false, false, true);
                     //cleanup again

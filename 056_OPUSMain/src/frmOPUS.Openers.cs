@@ -364,7 +364,7 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                this.OpenForm(new OPUS.UI.DBManager.frmDatabaseManager(_objGlobal.LoginInfo, (OPUS.General.OpusApplication)_objGlobal.App), false, false, true);
+                this.OpenForm(new OPUS.UI.DBManager.frmDatabaseManager(_objGlobal.LoginInfo, _objGlobal.App), false, false, true);
             }
             catch (Exception ex)
             {
@@ -383,7 +383,7 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                using (var frm = new OPUS.UI.DBTools.frmAbout(_objGlobal.LoginInfo, (OPUS.General.OpusApplication)_objGlobal.App))
+                using (var frm = new OPUS.UI.DBTools.frmAbout(_objGlobal.LoginInfo, _objGlobal.App))
                 {
                     frm.ShowDialog(this);
                 }
@@ -440,7 +440,7 @@ namespace OPUS.Main
         private void DeletePatient()
         {
             string question = string.Format("{0} {1}\n{2}\n{3}", Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration1_Text,
-                ((MainActor)_objGlobal.ActiveCustomer).DisplayedName, Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration2_Text,
+                _objGlobal.ActiveCustomer.DisplayedName, Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration2_Text,
                 Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration3_Text);
             if (UI.General.UserMessage.ShowQuestion(question) != DialogResult.Yes)
                 return;
@@ -465,7 +465,7 @@ namespace OPUS.Main
             System.Data.DataTable table = actors.Tables.Add("Actors");
             table.Columns.Add("ActorID", typeof(int));
             table.Columns.Add("DisplayedName", typeof(string));
-            table.Rows.Add(_objGlobal.ActiveCustomer.ActorID, ((MainActor)_objGlobal.ActiveCustomer).DisplayedName);
+            table.Rows.Add(_objGlobal.ActiveCustomer.ActorID, _objGlobal.ActiveCustomer.DisplayedName);
             using (var frm = new frmExport(actors))
             {
                 frm.ShowDialog(this);

@@ -21,8 +21,8 @@ namespace OPUS.Main
         private void GetPatientInfoForUnLock(int patientId, out int customerNumber, out string firstName, out string lastName, out bool locked)
         {
             var customer = new OPUS.Global.CustomerHandler(patientId).Data;
-            firstName = (customer as OPUS.Data.Main.MainActor).FirstName;
-            lastName = (customer as OPUS.Data.Main.MainActor).LastName;
+            firstName = customer.FirstName;
+            lastName = customer.LastName;
             customerNumber = customer.CustomerNumber;
             locked = customer.Locked;
         }
@@ -74,7 +74,7 @@ namespace OPUS.Main
 
         private void SetTHInsurance()
         {
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType != OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType != OPUS.Data.Main.ActorType.Patient)
             {
                 cmdTHInsurance.Visible = false;
             }
@@ -117,7 +117,7 @@ namespace OPUS.Main
         }
         private void AlertActiveProvider()
         {
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType == OPUS.Data.Main.ActorType.Patient)
             {
                 UserMessage.ShowInformation(global::OPUS.Main.Properties.Resources.OPUS_msgActiveProvider_Text);
                 _AlertActiveProviderExecutedForActivePatient = true;
@@ -242,7 +242,7 @@ namespace OPUS.Main
         private void AlertHealth()
         {
             //Alert if first visit in 1Year regarding health.
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType == OPUS.Data.Main.ActorType.Patient)
             {
                 if (_cmdHealth.Enabled)
                 {
@@ -269,10 +269,10 @@ namespace OPUS.Main
 
         private void AlertXray()
         {
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType == OPUS.Data.Main.ActorType.Patient)
             {
                 string xraySettingMonth = (OpusGlobal.Instance().Setting.GetSetting(5000, (byte)RecordSettings.AlertXrayNumberOfWeeks)).ToString();
-                UserMessage.ShowInformation(string.Format(global::OPUS.Main.Properties.Resources.frmOPUSGlobalEventsXrayWarningMessage, xraySettingMonth, (_objGlobal.ActiveCustomer as OPUS.Data.Main.MainActor).DisplayedName));
+                UserMessage.ShowInformation(string.Format(global::OPUS.Main.Properties.Resources.frmOPUSGlobalEventsXrayWarningMessage, xraySettingMonth, _objGlobal.ActiveCustomer.DisplayedName));
                 _xrayWarningExecutedForActivePatient = true;
             }
         }
@@ -290,7 +290,7 @@ namespace OPUS.Main
                         OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureStarted("SelectPatient_RecentPatients");
                         this.Refresh();
                         CustomerMenuObject cmo = (CustomerMenuObject)mn.Tag;
-                        bool NPatientInfoVisible = Convert.ToBoolean(new OpusSetting(false).GetSetting(3000, (byte)27));
+                        bool NPatientInfoVisible = Convert.ToBoolean(new OpusSetting(false).GetSetting(3000, 27));
                         _objGlobal.ChangeActiveCustomer(this, cmo.CustomerID, NPatientInfoVisible, false, false);
                         OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureEnded();
                     }
@@ -334,21 +334,21 @@ namespace OPUS.Main
             {
                 int passiveCustomerInt = passiveCus.CustomerNumber;
                 string passiveCustomerString = passiveCustomerInt.ToString();
-                if ((passiveCus as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.TPFK)
+                if (passiveCus.ActorType == OPUS.Data.Main.ActorType.TPFK)
                     passiveCustomerString = passiveCustomerString + " FOLKETRYGDEN -";
 
-                string passiveCustomerName = passiveCustomerString + " " + (passiveCus as OPUS.Data.Main.MainActor).DisplayedName;
+                string passiveCustomerName = passiveCustomerString + " " + passiveCus.DisplayedName;
 
-                if ((passiveCus as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+                if (passiveCus.ActorType == OPUS.Data.Main.ActorType.Patient)
                 {
                     #region Show date of birth or personal number
 
-                    if ((passiveCus as OPUS.Data.Main.MainActor).BirthDate > DateTime.MinValue)
+                    if (passiveCus.BirthDate > DateTime.MinValue)
                     {
-                        if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber"]))
+                        if (Convert.ToBoolean(passiveCus.drActor["HasTestNumber"]))
                         {
 
-                            string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                            string birthDate = passiveCus.BirthDate.ToShortDateString();
 
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
@@ -369,15 +369,15 @@ namespace OPUS.Main
                             }
                             passiveCustomerName = passiveCustomerName + " " + birthDate;
 
-                            if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                            if (passiveCus.PersonalNo != "")
                             {
-                                passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                passiveCustomerName = passiveCustomerName + "-" + passiveCus.PersonalNo;
                             }
                         }
-                        else if (Convert.ToBoolean((passiveCus as OPUS.Data.Main.Actor).drActor["HasTestNumber65"]))
+                        else if (Convert.ToBoolean(passiveCus.drActor["HasTestNumber65"]))
                         {
 
-                            string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                            string birthDate = passiveCus.BirthDate.ToShortDateString();
 
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
@@ -398,9 +398,9 @@ namespace OPUS.Main
                             }
                             passiveCustomerName = passiveCustomerName + " " + birthDate;
 
-                            if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                            if (passiveCus.PersonalNo != "")
                             {
-                                passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                passiveCustomerName = passiveCustomerName + "-" + passiveCus.PersonalNo;
                             }
                         }
                         else
@@ -408,7 +408,7 @@ namespace OPUS.Main
                             if ((passiveCus as OPUS.Data.Main.Patient).HasDNumber)
                             {
                                 int isNumber = 0;
-                                string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                string birthDate = passiveCus.BirthDate.ToShortDateString();
                                 if (int.TryParse(birthDate.Substring(0, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
@@ -417,15 +417,15 @@ namespace OPUS.Main
                                 }
                                 passiveCustomerName = passiveCustomerName + " " + birthDate;
 
-                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                if (passiveCus.PersonalNo != "")
                                 {
-                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                    passiveCustomerName = passiveCustomerName + "-" + passiveCus.PersonalNo;
                                 }
                             }
                             else if ((passiveCus as OPUS.Data.Main.Patient).HasHNumber)
                             {
                                 int isNumber = 0;
-                                string birthDate = (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
+                                string birthDate = passiveCus.BirthDate.ToShortDateString();
                                 if (int.TryParse(birthDate.Substring(3, 1), out isNumber))
                                 {
                                     isNumber = isNumber + 4;
@@ -434,24 +434,24 @@ namespace OPUS.Main
                                 }
                                 passiveCustomerName = passiveCustomerName + " " + birthDate;
 
-                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                if (passiveCus.PersonalNo != "")
                                 {
-                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                    passiveCustomerName = passiveCustomerName + "-" + passiveCus.PersonalNo;
                                 }
                             }
                             else
                             {
-                                passiveCustomerName = passiveCustomerName + " " + (passiveCus as OPUS.Data.Main.MainActor).BirthDate.ToShortDateString();
-                                if ((passiveCus as OPUS.Data.Main.MainActor).PersonalNo != "")
+                                passiveCustomerName = passiveCustomerName + " " + passiveCus.BirthDate.ToShortDateString();
+                                if (passiveCus.PersonalNo != "")
                                 {
-                                    passiveCustomerName = passiveCustomerName + "-" + (passiveCus as OPUS.Data.Main.MainActor).PersonalNo;
+                                    passiveCustomerName = passiveCustomerName + "-" + passiveCus.PersonalNo;
                                 }
                             }
                         }
                     }
                     else if ((passiveCus as OPUS.Data.Main.Patient).HasFHNumber)
                     {
-                        var dNumber = (passiveCus as OPUS.Data.Main.MainActor).DisplayedPersonalNo;
+                        var dNumber = passiveCus.DisplayedPersonalNo;
                         passiveCustomerName = passiveCustomerName + " " + dNumber;
                     }
                     OPUS.Data.Main.Patient cusPatient = passiveCus as OPUS.Data.Main.Patient;
@@ -496,12 +496,12 @@ namespace OPUS.Main
                     SetPatientLabelStyle(lblPatient, System.Drawing.Color.Blue);
                 }
 
-                if (Convert.ToBoolean(_objGlobal.Setting.GetSetting(9000, (byte)1)))
+                if (Convert.ToBoolean(_objGlobal.Setting.GetSetting(9000, 1)))
                 {
                     if (_objGlobal.App.MajorType == MajorApplicationType.TannhelseSky)
                     {
                         int age = -1;
-                        age = OPUS.General.Functions.CalculateAgeGroup((passiveCus as OPUS.Data.Main.MainActor).BirthDate);
+                        age = OPUS.General.Functions.CalculateAgeGroup(passiveCus.BirthDate);
                         string gr = "";
                         if (age != -1)
                         {
@@ -516,7 +516,7 @@ namespace OPUS.Main
                     else
                     {
                         int age = -1;
-                        age = OPUS.General.Functions.CalculateAge((passiveCus as OPUS.Data.Main.MainActor).BirthDate);
+                        age = OPUS.General.Functions.CalculateAge(passiveCus.BirthDate);
                         string gr = "";
                         if (age != -1)
                         {
@@ -545,11 +545,11 @@ namespace OPUS.Main
             if (passiveCus.HaveNBActor == true)
             {
                 NBActorVisible = true;
-                toolTip.SetToolTip(_cmdPatient, (passiveCus as OPUS.Data.Main.Actor).Notes);
+                toolTip.SetToolTip(_cmdPatient, passiveCus.Notes);
             }
 
             #region Customer is Patient
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType == OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType == OPUS.Data.Main.ActorType.Patient)
             {
                 if (_objGlobal.App.Country == OpusCountry.Finland && activeCustomerChanged == false)
                 {
@@ -558,24 +558,24 @@ namespace OPUS.Main
                 OPUS.Data.Main.Patient cusPatient = (OPUS.Data.Main.Patient)_objGlobal.ActiveCustomer;
 
 
-                if ((cusPatient as OPUS.Data.Main.PatientBase).NBHealth == true)
+                if (cusPatient.NBHealth == true)
                 {
                     this.NBHealthVisible = true;
                 }
-                if ((cusPatient as OPUS.Data.Main.PatientBase).AnaesthesiaWanted == true)
+                if (cusPatient.AnaesthesiaWanted == true)
                 {
                     cmdNBAnaesthesiaWanted.Visible = true;
                 }
-                if ((cusPatient as OPUS.Data.Main.Customer).HasDeceased == true)
+                if (cusPatient.HasDeceased == true)
                 {
                     cmdNBDeceased.Visible = true;
-                    toolTip.SetToolTip(cmdNBDeceased, (cusPatient as OPUS.Data.Main.Customer).RegDeceased.ToString());
+                    toolTip.SetToolTip(cmdNBDeceased, cusPatient.RegDeceased.ToString());
                 }
-                if ((cusPatient as OPUS.Data.Main.Customer).HasRememberNotes == true)
+                if (cusPatient.HasRememberNotes == true)
                 {
                     cmdNBNote.Visible = true;
                 }
-                if ((cusPatient as OPUS.Data.Main.Customer).HasTextRecord == true)
+                if (cusPatient.HasTextRecord == true)
                 {
                     cmdNBTextRecord.Visible = true;
                 }
@@ -707,7 +707,7 @@ namespace OPUS.Main
                 }
             }
 
-            if ((_objGlobal.ActiveCustomer as OPUS.Data.Main.Actor).ActorType != OPUS.Data.Main.ActorType.Patient)
+            if (_objGlobal.ActiveCustomer.ActorType != OPUS.Data.Main.ActorType.Patient)
             {
                 cmdFKPatientInfo.Visible = false;
                 cmdHelfoInfo.Visible = false;
@@ -728,7 +728,7 @@ namespace OPUS.Main
                     }
                     var actorId = OpusGlobal.Instance().ActiveCustomer.ActorID;
 
-                    if (UserMessage.ShowWarningQuestion(string.Format(global::OPUS.Main.Properties.Resources.frmOpus_LockPatientDentalRecord, OpusGlobal.Instance().ActiveCustomer.CustomerNumber, (OpusGlobal.Instance().ActiveCustomer as OPUS.Data.Main.MainActor).FirstName, (OpusGlobal.Instance().ActiveCustomer as OPUS.Data.Main.MainActor).LastName)) == System.Windows.Forms.DialogResult.Yes)
+                    if (UserMessage.ShowWarningQuestion(string.Format(global::OPUS.Main.Properties.Resources.frmOpus_LockPatientDentalRecord, OpusGlobal.Instance().ActiveCustomer.CustomerNumber, OpusGlobal.Instance().ActiveCustomer.FirstName, OpusGlobal.Instance().ActiveCustomer.LastName)) == System.Windows.Forms.DialogResult.Yes)
                     {
                         var frm = new OPUS.UI.Main.frmActivateCustomerLock(actorId) as System.Windows.Forms.Form;
                         frm.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;

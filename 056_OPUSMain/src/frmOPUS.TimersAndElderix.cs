@@ -86,7 +86,7 @@ namespace OPUS.Main
 
             // The setting is written only when at least one employee was matched. With no match it
             // keeps its current value.
-            if (wasSnomedSent) { new OpusSetting(false).SaveSetting(9000, (byte)35, false); }
+            if (wasSnomedSent) { new OpusSetting(false).SaveSetting(9000, 35, false); }
         }
 
 
@@ -249,7 +249,7 @@ namespace OPUS.Main
         {
             // This needs both an active business and an active customer, each cast to Actor for
             // its ActorID and ActorType.
-            new OptinHelper().SetInvoiceButton(((OPUS.Data.Main.Actor)_objGlobal.ActiveBusiness).ActorID, ((OPUS.Data.Main.Actor)_objGlobal.ActiveCustomer).ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
+            new OptinHelper().SetInvoiceButton(_objGlobal.ActiveBusiness.ActorID, _objGlobal.ActiveCustomer.ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
         }
 
 
@@ -1230,7 +1230,7 @@ namespace OPUS.Main
             {
                 // This needs an active customer for its ActorID. ShowDialog blocks until the mail
                 // form is closed, and only then is the window minimized.
-                DataSet ds = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(OPUS.Data.Main.PatientDataSelection.AllDirections, ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveCustomer).ActorID);
+                DataSet ds = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(OPUS.Data.Main.PatientDataSelection.AllDirections, OpusGlobal.Instance().ActiveCustomer.ActorID);
                 frmSendMail myfrmSendMail = new OPUS.UI.Main.frmSendMail(ref ds, "Patient", "Email", -1);
                 myfrmSendMail.ShowDialog();
                 ElderixMinimizeToTaskBar();

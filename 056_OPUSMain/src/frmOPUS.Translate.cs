@@ -368,7 +368,7 @@ namespace OPUS.Main
                 // zeros to the configured digit count. For example, with 3 digits the sample is
                 // "001". With a count of 1 or less no padding is added. A negative count makes
                 // PadLeft throw, which is caught below and leaves the rest untranslated.
-                string text = string.Format(FRes.OPUS_cboEmployee_ToolTip, Conversions.ToString(1).PadLeft((int)this._empNoDigits, Conversions.ToChar("0")));
+                string text = string.Format(FRes.OPUS_cboEmployee_ToolTip, Conversions.ToString(1).PadLeft(_empNoDigits, Conversions.ToChar("0")));
                 this.toolTip.SetToolTip(this.cboEmployee, text);
                 this.toolTip.SetToolTip(this.cmdBusiness, Functions.GetRightText(FRes.OPUS_cmdBusiness_Text));
                 // These cached strings are used by other members of the form. They are refreshed

@@ -435,7 +435,7 @@ namespace OPUS.Main
                 if (_objGlobal.ActiveBusiness.ActorID > 0) {
                     // Assumes ActiveBusiness is a MainActor whenever its ActorID is positive; an
                     // InvalidCastException would be swallowed by the catch below.
-                    string compName = ((MainActor)_objGlobal.ActiveBusiness).CompanyName;
+                    string compName = _objGlobal.ActiveBusiness.CompanyName;
                     Text = string.Format("{0}{1} - <{2}> {3}", strTest, appName, compName, strDate);
                 } else {
                     Text = string.Format("{0}{1} - {2}", strTest, appName, strDate);

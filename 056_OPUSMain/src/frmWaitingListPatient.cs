@@ -43,7 +43,7 @@ namespace OPUS.Main
         {
             OpusGlobal global = OpusGlobal.Instance();
             DataSet ds = global.SchedulerWebService.GetGhostBookingDynamic(WaitingListDataSelection.OnlyForProvidingResource,
-                ((Actor)global.ActiveBusiness).ActorID, 0, ((Actor)global.ActiveCustomer).ActorID, showPatientAccompanyingPerson: false);
+                global.ActiveBusiness.ActorID, 0, global.ActiveCustomer.ActorID, showPatientAccompanyingPerson: false);
             ds = _ui.CreatePrideStringOnGhostBookingDataSets(ds);
             gridWaitingList.DataSource = ds.Tables["GhostBooking"].DefaultView;
         }
