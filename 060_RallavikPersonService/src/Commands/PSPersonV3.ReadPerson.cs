@@ -107,7 +107,7 @@ namespace Rallavik.PersonService.Commands
         private static DateTime? ToDate(object data)
         {
             var text = Convert.ToString(data);
-            return string.IsNullOrEmpty(text) ? (DateTime?)null : Convert.ToDateTime(data);
+            return string.IsNullOrEmpty(text) ? null : Convert.ToDateTime(data);
         }
     }
 }
