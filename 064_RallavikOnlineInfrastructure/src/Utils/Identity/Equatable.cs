@@ -29,7 +29,7 @@ namespace Rallavik.Online.Infrastructure.Utils.Identity
             if (((object)first == null) || ((object)second == null))
                 return Equals(first, second);
 
-            return ((object)first).Equals(second);
+            return first.Equals(second);
         }
 
         public static bool operator !=(Equatable<T> first, Equatable<T> second)
