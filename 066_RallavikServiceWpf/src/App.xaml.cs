@@ -167,7 +167,7 @@ public partial class App : Application
         if (AlreadyRunning())
         {
             //Brings the other instance to the forefront...
-            SingleInstance.PostMessage((IntPtr)SingleInstance.HWND_BROADCAST, SingleInstance.WM_SHOWME, IntPtr.Zero, IntPtr.Zero);
+            SingleInstance.PostMessage(SingleInstance.HWND_BROADCAST, SingleInstance.WM_SHOWME, IntPtr.Zero, IntPtr.Zero);
 
             Shutdown();
             return;
