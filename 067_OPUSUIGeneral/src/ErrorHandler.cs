@@ -42,7 +42,7 @@ namespace OPUS.UI.General
         /// <summary>
         /// Creates a new instance of ErrorHandler without a parent window.
         /// </summary>
-        public ErrorHandler() : this ((IWin32Window)null)
+        public ErrorHandler() : this (null)
         {
         }
 
@@ -286,7 +286,7 @@ namespace OPUS.UI.General
                                 _errorMessage += "\n";
                             _errorMessage += Functions.NotDBNullString(opusEx.ErrorTable.Rows[0]["Errortext"])
                                           + "\n" + Functions.NotDBNullString(opusEx.ErrorTable.Rows[0]["Errordetail"])
-                                          + "\nErrorCode: " + Functions.NotDBNullString((object)(opusEx.ErrorTable.Rows[0]["Errorcode"]?.ToString() + "\n\n"));
+                                          + "\nErrorCode: " + Functions.NotDBNullString(opusEx.ErrorTable.Rows[0]["Errorcode"]?.ToString() + "\n\n");
 
                             // The table text is complete on its own, so the exception name, reason
                             // and stack trace are hidden.

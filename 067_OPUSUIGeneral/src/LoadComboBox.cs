@@ -48,9 +48,9 @@ namespace OPUS.UI.General
             DataTable cboTable = null;
             // Clone copies the schema but no rows, so the cached table is never changed when
             // pseudo rows are added.
-            cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Enterprise).Clone();
+            cboTable = OPUSGlobal.DSControlFiller.Enterprise.Clone();
 
-            foreach (DSControlFiller.EnterpriseRow enterpriseRow in ((DataTable)OPUSGlobal.DSControlFiller.Enterprise).Rows)
+            foreach (DSControlFiller.EnterpriseRow enterpriseRow in OPUSGlobal.DSControlFiller.Enterprise.Rows)
             {
                 cboTable.ImportRow(enterpriseRow);
             }
@@ -93,9 +93,9 @@ namespace OPUS.UI.General
 
             OpusGlobal OPUSGlobal = OpusGlobal.Instance();
             DataTable cboTable = null;
-            cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Business).Clone();
+            cboTable = OPUSGlobal.DSControlFiller.Business.Clone();
 
-            foreach (DSControlFiller.BusinessRow businessRow in ((DataTable)OPUSGlobal.DSControlFiller.Business).Rows)
+            foreach (DSControlFiller.BusinessRow businessRow in OPUSGlobal.DSControlFiller.Business.Rows)
             {
                 if (businessRow.Active && businessRow.ActiveLicense)
                 {
@@ -165,8 +165,8 @@ namespace OPUS.UI.General
             if (businessID == 0)
             {
                 idCol = "ActorID";
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Employee).Clone();
-                foreach (DSControlFiller.EmployeeRow employeeRow in ((DataTable)OPUSGlobal.DSControlFiller.Employee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.Employee.Clone();
+                foreach (DSControlFiller.EmployeeRow employeeRow in OPUSGlobal.DSControlFiller.Employee.Rows)
                 {
                     // The non-short-circuit | makes ShowAll override the Active and ActiveLicense
                     // filter. Both sides are cheap bool reads.
@@ -179,8 +179,8 @@ namespace OPUS.UI.General
             else
             {
                 idCol = "Employee_ID";
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Clone();
-                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.BusinessEmployee.Clone();
+                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in OPUSGlobal.DSControlFiller.BusinessEmployee.Rows)
                 {
                     // Rows without a Business_ID are skipped before the unboxing cast, which would
                     // otherwise throw InvalidCastException on DBNull.
@@ -265,9 +265,9 @@ namespace OPUS.UI.General
 
             cbo.DataSource = null; cbo.Items.Clear();
 
-            DataTable cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Business).Clone();
+            DataTable cboTable = OPUSGlobal.DSControlFiller.Business.Clone();
             cboTable.DefaultView.Sort = "CompanyName";
-            foreach (DSControlFiller.BusinessRow businessRow in ((DataTable)OPUSGlobal.DSControlFiller.Business).Rows)
+            foreach (DSControlFiller.BusinessRow businessRow in OPUSGlobal.DSControlFiller.Business.Rows)
             {
                 if (businessRow.Active && businessRow.ActiveLicense)
                 {
@@ -284,9 +284,9 @@ namespace OPUS.UI.General
             // Unlike LoadLstBusiness, Items is not cleared here; only the DataSource is reset.
             cbo.DataSource = null;
 
-            DataTable cboTable = ((DataTable)OpusGlobal.Instance().DSControlFiller.Business).Clone();
+            DataTable cboTable = OpusGlobal.Instance().DSControlFiller.Business.Clone();
 
-            foreach (DSControlFiller.BusinessRow businessRow in ((DataTable)OpusGlobal.Instance().DSControlFiller.Business).Rows)
+            foreach (DSControlFiller.BusinessRow businessRow in OpusGlobal.Instance().DSControlFiller.Business.Rows)
             {
                 if (businessRow.Active && businessRow.ActiveLicense)
                 {
@@ -315,8 +315,8 @@ namespace OPUS.UI.General
 
             if (officeID != 0)
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.OfficeEmployee).Clone();
-                foreach (DSControlFiller.OfficeEmployeeRow officeEmployeeRow in ((DataTable)OPUSGlobal.DSControlFiller.OfficeEmployee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.OfficeEmployee.Clone();
+                foreach (DSControlFiller.OfficeEmployeeRow officeEmployeeRow in OPUSGlobal.DSControlFiller.OfficeEmployee.Rows)
                 {
                     // The DBNull check must come before reading the typed Office_ID property,
                     // which throws on a null column.
@@ -329,8 +329,8 @@ namespace OPUS.UI.General
             }
             else if (businessID != 0)
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Clone();
-                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.BusinessEmployee.Clone();
+                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in OPUSGlobal.DSControlFiller.BusinessEmployee.Rows)
                 {
                     if (businessEmployeeRow["Business_ID"] is System.DBNull) { continue; }
                     if (businessEmployeeRow.Active && businessEmployeeRow.ActiveLicense && (int)businessEmployeeRow["Business_ID"] == businessID)
@@ -342,8 +342,8 @@ namespace OPUS.UI.General
             }
             else
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Employee).Clone();
-                foreach (DSControlFiller.EmployeeRow employeeRow in ((DataTable)OPUSGlobal.DSControlFiller.Employee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.Employee.Clone();
+                foreach (DSControlFiller.EmployeeRow employeeRow in OPUSGlobal.DSControlFiller.Employee.Rows)
                 {
                     if (employeeRow.Active && employeeRow.ActiveLicense)
                     {
@@ -371,8 +371,8 @@ namespace OPUS.UI.General
 
             if (officeID != 0)
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.OfficeEmployee).Clone();
-                foreach (DSControlFiller.OfficeEmployeeRow officeEmployeeRow in ((DataTable)OPUSGlobal.DSControlFiller.OfficeEmployee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.OfficeEmployee.Clone();
+                foreach (DSControlFiller.OfficeEmployeeRow officeEmployeeRow in OPUSGlobal.DSControlFiller.OfficeEmployee.Rows)
                 {
                     if (officeEmployeeRow["Office_ID"] is System.DBNull) { continue; }
                     if (officeEmployeeRow.Active && officeEmployeeRow.ActiveLicense && officeEmployeeRow.Office_ID == officeID)
@@ -383,8 +383,8 @@ namespace OPUS.UI.General
             }
             else if (businessID != 0)
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Clone();
-                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in ((DataTable)OPUSGlobal.DSControlFiller.BusinessEmployee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.BusinessEmployee.Clone();
+                foreach (DSControlFiller.BusinessEmployeeRow businessEmployeeRow in OPUSGlobal.DSControlFiller.BusinessEmployee.Rows)
                 {
                     if (businessEmployeeRow["Business_ID"] is System.DBNull) { continue; }
                     if (businessEmployeeRow.Active && businessEmployeeRow.ActiveLicense && (int)businessEmployeeRow["Business_ID"] == businessID)
@@ -396,8 +396,8 @@ namespace OPUS.UI.General
             }
             else
             {
-                cboTable = ((DataTable)OPUSGlobal.DSControlFiller.Employee).Clone();
-                foreach (DSControlFiller.EmployeeRow employeeRow in ((DataTable)OPUSGlobal.DSControlFiller.Employee).Rows)
+                cboTable = OPUSGlobal.DSControlFiller.Employee.Clone();
+                foreach (DSControlFiller.EmployeeRow employeeRow in OPUSGlobal.DSControlFiller.Employee.Rows)
                 {
                     if (employeeRow.Active && employeeRow.ActiveLicense)
                     {
@@ -491,7 +491,7 @@ namespace OPUS.UI.General
         /// </summary>
         public static void LoadCboTreatmentList(OpusComboBox cbo, bool setDefault)
         {
-            int actorID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            int actorID = OpusGlobal.Instance().ActiveEmployee.ActorID;
             LoadCboTreatmentList(cbo, TreatmentListSelection.Active_for_business, SettingType.QuickPlanTreatmentList, actorID, GetBusinesses(actorID), setDefault);
 
         }
@@ -560,7 +560,7 @@ namespace OPUS.UI.General
                             currentGUID = SanitizeDbNull(setting.GetSetting(TREATMENTLIST_GROUPCODE, 1, settingType));
                             break;
                         case SettingType.BusinessQuickPlanTreatmentList:
-                            currentGUID = SanitizeDbNull(setting.GetSetting(TREATMENTLIST_GROUPCODE, 1, actorID, ((Actor)OPUSGlobal.ActiveBusiness).ActorID, settingType));
+                            currentGUID = SanitizeDbNull(setting.GetSetting(TREATMENTLIST_GROUPCODE, 1, actorID, OPUSGlobal.ActiveBusiness.ActorID, settingType));
                             break;
                         default:
                             currentGUID = SanitizeDbNull(setting.GetSetting(TREATMENTLIST_GROUPCODE, 1));
@@ -628,7 +628,7 @@ namespace OPUS.UI.General
         {
             OpusSetting setting = new OpusSetting(false);
             OpusGlobal OPUSGlobal = OpusGlobal.Instance();
-            int actorID = ((OPUS.Data.Main.Actor)OPUSGlobal.ActiveEmployee).ActorID;
+            int actorID = OPUSGlobal.ActiveEmployee.ActorID;
 
             DataTable priceLists = null;
 
@@ -693,7 +693,7 @@ namespace OPUS.UI.General
         {
             OpusSetting setting = new OpusSetting(false);
             OpusGlobal OPUSGlobal = OpusGlobal.Instance();
-            int actorID = ((OPUS.Data.Main.Actor)OPUSGlobal.ActiveEmployee).ActorID;
+            int actorID = OPUSGlobal.ActiveEmployee.ActorID;
 
             DataTable priceLists = null;
 
@@ -741,7 +741,7 @@ namespace OPUS.UI.General
         /// </summary>
         public static void LoadCboInsuranceList(OpusComboBox cbo, bool setDefault)
         {
-            int actorID = ((Actor)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            int actorID = OpusGlobal.Instance().ActiveEmployee.ActorID;
 
             try
             {
@@ -782,7 +782,7 @@ namespace OPUS.UI.General
         public static void LoadCboInsuranceList(OpusComboBox cbo, Guid insuranceListGuid)
         {
             OpusGlobal OPUSGlobal = OpusGlobal.Instance();
-            int actorID = ((OPUS.Data.Main.Actor)OPUSGlobal.ActiveEmployee).ActorID;
+            int actorID = OPUSGlobal.ActiveEmployee.ActorID;
             int opusLanguageID = OPUSGlobal.GetOpusLanguage();
 
             try
@@ -922,7 +922,7 @@ namespace OPUS.UI.General
         static private List<int> GetBusinesses(int employeeID)
         {
             List<int> businessList = new List<int>();
-            DataView dataview = ((DataTable)OpusGlobal.Instance().DSControlFiller.BusinessEmployee).DefaultView;
+            DataView dataview = OpusGlobal.Instance().DSControlFiller.BusinessEmployee.DefaultView;
             dataview.RowFilter = String.Format("Employee_ID = {0}", employeeID);
 
             foreach (DataRowView row in dataview)
@@ -1059,7 +1059,7 @@ namespace OPUS.UI.General
                             currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1, settingType));
                             break;
                         case SettingType.BusinessQuickPlanBookingModelList:
-                            currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType));
+                            currentGUID = Convert.ToString(setting.GetSetting(settingGroupcode, 1, actorID, opusGlobal.ActiveBusiness.ActorID, settingType));
                             break;
                         default:
                             // A null setting result becomes an empty string.
@@ -1135,7 +1135,7 @@ namespace OPUS.UI.General
                             currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1, settingType));
                             break;
                         case SettingType.BusinessQuickPlanPreblockModelList:
-                            currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1, actorID, ((Actor)opusGlobal.ActiveBusiness).ActorID, settingType));
+                            currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1, actorID, opusGlobal.ActiveBusiness.ActorID, settingType));
                             break;
                         default:
                             currentGUID = Convert.ToString(setting.GetSetting(PreblockmodellistGroupcode, 1));

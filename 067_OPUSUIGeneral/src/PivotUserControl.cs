@@ -251,7 +251,7 @@ namespace OPUS.UI.General
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)3);
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)1);
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)2);
-            PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)0);
+            PivotGridLocalizer.Active.GetLocalizedString(0);
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)27);
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)22);
             PivotGridLocalizer.Active.GetLocalizedString((PivotGridStringId)23);

@@ -827,7 +827,7 @@ namespace OPUS.UI.General {
             newDataViewRow[_foreignBaseColumn] = _foreignBaseValue;
             newDataViewRow[_foreignValueColumn] = key;
             if (_foreignSortColumn != "") {
-              decimal? foreignKeySortOrder = newDataViewRow[_foreignSortColumn] == DBNull.Value ? (decimal?)null : (decimal?)newDataViewRow[_foreignSortColumn];
+              decimal? foreignKeySortOrder = newDataViewRow[_foreignSortColumn] == DBNull.Value ? null : (decimal?)newDataViewRow[_foreignSortColumn];
               // Places the new row after every existing chosen row. For example, with a maximum of
               // 3 the new row gets 4.
               decimal newKeySortOrder = this.GetMaxForeignSortOrder() + 1.0M;
@@ -917,7 +917,7 @@ namespace OPUS.UI.General {
           DataRow foreignDataRow = _hashtable.ContainsKey(foreignKeyValue.GetHashCode()) ? _hashtable[foreignKeyValue.GetHashCode()] : null;
           if (foreignDataRow != null) {
             if (this._foreignSortColumn != "") {
-              decimal? foreignKeySortOrder = foreignDataRow[_foreignSortColumn] == DBNull.Value ? (decimal?)null : (decimal?)foreignDataRow[_foreignSortColumn];
+              decimal? foreignKeySortOrder = foreignDataRow[_foreignSortColumn] == DBNull.Value ? null : (decimal?)foreignDataRow[_foreignSortColumn];
               // Removed rows get sort value 0 before deletion, so rows still chosen can be
               // renumbered from 1 without a gap.
               decimal? newKeySortOrder = 0.0M;
@@ -941,7 +941,7 @@ namespace OPUS.UI.General {
             // Removing the key lets a later Add create a fresh foreign row for this value.
             _hashtable.Remove(foreignKeyValue.GetHashCode());
             if (this.RemoveClick != null) {
-              this.RemoveClick(foreignDataRow as DataRow);
+              this.RemoveClick(foreignDataRow);
             }
           }
         }
@@ -973,8 +973,8 @@ namespace OPUS.UI.General {
           DataRow foreignDataRow = _hashtable.ContainsKey(foreignKeyValue.GetHashCode()) ? _hashtable[foreignKeyValue.GetHashCode()] : null;
 
           if (foreignDataRow != null) {
-            decimal? foreignKeySortOrder = foreignDataRow[_foreignSortColumn] == DBNull.Value ? (decimal?)null : (decimal?)foreignDataRow[_foreignSortColumn];
-            decimal newKeySortOrder = (decimal)item.Index + 1.0M;
+            decimal? foreignKeySortOrder = foreignDataRow[_foreignSortColumn] == DBNull.Value ? null : (decimal?)foreignDataRow[_foreignSortColumn];
+            decimal newKeySortOrder = item.Index + 1.0M;
             if (foreignKeySortOrder != null && foreignKeySortOrder == newKeySortOrder) {
               continue;
             }

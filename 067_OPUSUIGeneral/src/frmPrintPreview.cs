@@ -176,17 +176,17 @@ namespace OPUS.UI.General
             DataDynamics.ActiveReports.Toolbar.Button alternativePrint = new DataDynamics.ActiveReports.Toolbar.Button();
             alternativePrint.Caption = "PRINT2";
             alternativePrint.ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.Normal;
-            alternativePrint.Id = (long)1010;
+            alternativePrint.Id = 1010;
             arv.Toolbar.Tools.Insert(0, alternativePrint);
 
             DataDynamics.ActiveReports.Toolbar.Separator separator = new DataDynamics.ActiveReports.Toolbar.Separator();
-            separator.Id = (long)1013;
+            separator.Id = 1013;
             arv.Toolbar.Tools.Insert(1, separator);
 
             DataDynamics.ActiveReports.Toolbar.Button printsetup = new DataDynamics.ActiveReports.Toolbar.Button();
             printsetup.Caption = "Settings";
             printsetup.ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.Normal;
-            printsetup.Id = (long)1015;
+            printsetup.Id = 1015;
             arv.Toolbar.Tools.Insert(2, printsetup);
 
             // Runs after the three inserts, so index 4 is counted with PRINT2, its separator and
@@ -286,19 +286,19 @@ namespace OPUS.UI.General
             // is not assigned in this class. Other tool ids fall through untouched.
             switch (e.Tool.Id)
             {
-                case (long)1010:
+                case 1010:
                     AlternativePrint();
                     break;
-                case (long)1015:
+                case 1015:
                     _systemPrinter.SetupDialog();
                     break;
-                case (long)994:
+                case 994:
                     Close();
                     break;
-                case (long)996:
+                case 996:
                     exportPdf(true);
                     break;
-                case (long)998:
+                case 998:
                     exportPdf(false);
                     break;
             }
@@ -398,7 +398,7 @@ namespace OPUS.UI.General
             arv.Toolbar.Images.Images.Add(imageList1.Images[1]);
 
             DataDynamics.ActiveReports.Toolbar.Separator separator1 = new DataDynamics.ActiveReports.Toolbar.Separator();
-            separator1.Id = (long)999;
+            separator1.Id = 999;
             // Inserted after the Ctrl branch, so when Ctrl is held the extra separator at index 3
             // is pushed to 4 and the export group still starts at 3.
             arv.Toolbar.Tools.Insert(3, separator1);
@@ -411,11 +411,11 @@ namespace OPUS.UI.General
             // between them and here breaks both indexes.
             exportbuttonpdf.ImageIndex = arv.Toolbar.Images.Images.Count -2;       //vises når toolbar style shows picture
             exportbuttonpdf.ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.ToggleButton;
-            exportbuttonpdf.Id = (long)998;
+            exportbuttonpdf.Id = 998;
             arv.Toolbar.Tools.Insert(4, exportbuttonpdf);
 
             DataDynamics.ActiveReports.Toolbar.Separator separator2 = new DataDynamics.ActiveReports.Toolbar.Separator();
-            separator2.Id = (long)997;
+            separator2.Id = 997;
             arv.Toolbar.Tools.Insert(5, separator2);
             
             DataDynamics.ActiveReports.Toolbar.Button exportbuttonzip = new DataDynamics.ActiveReports.Toolbar.Button();
@@ -423,7 +423,7 @@ namespace OPUS.UI.General
             exportbuttonzip.ToolTip = "Export zipped PDF";
             exportbuttonzip.ImageIndex = arv.Toolbar.Images.Images.Count - 1;
             exportbuttonzip.ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.ToggleButton;
-            exportbuttonzip.Id = (long)996;
+            exportbuttonzip.Id = 996;
             arv.Toolbar.Tools.Insert(6, exportbuttonzip);
         }
 	}
