@@ -85,7 +85,7 @@ namespace OPUS.DataAccess
 		
 		public static int Asc(char ch)
 		{
-			return (int)ch;
+			return ch;
 		}
 	 
 		/// <summary>

@@ -126,7 +126,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		internal int ExecuteSQL(string sql)
 		{
-			return ExecuteSQL(sql, (SqlParameter[])null);
+			return ExecuteSQL(sql, null);
 		}
 
 		internal int ExecuteSQL(string sql, params SqlParameter[] parameters)

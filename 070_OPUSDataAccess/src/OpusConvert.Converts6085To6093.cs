@@ -64,7 +64,7 @@ namespace OPUS.DataAccess
             // The remainder gives 0 to WeekType-1, so a count that is an exact multiple of
             // WeekType maps to WeekType. With WeekType 3, week counts 1, 2, 3 and 4 give indexes
             // 1, 2, 3 and 1. A WeekType of 0 makes Decimal.Remainder throw.
-            weekIndex = (short)Decimal.Remainder((decimal)weekIndex, (decimal)(short)drScheme["WeekType"]);
+            weekIndex = (short)Decimal.Remainder(weekIndex, (short)drScheme["WeekType"]);
             if (weekIndex == 0)
             {
                 weekIndex = (short)drScheme["WeekType"];

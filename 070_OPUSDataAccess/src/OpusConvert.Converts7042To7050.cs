@@ -276,7 +276,7 @@ namespace OPUS.DataAccess
                                     DateTime d = (DateTime)drPeriod["Start"];
                                     // Each period starts where the previous one ended, measured
                                     // from the booking start by the total minutes already written.
-                                    DateTime n = d.AddMinutes((double)intTotDuration);
+                                    DateTime n = d.AddMinutes(intTotDuration);
                                     int nPride = 1;
 
                                     if (strPSign != "" && Functions.Asc(char.Parse(strPSign)) == 183)

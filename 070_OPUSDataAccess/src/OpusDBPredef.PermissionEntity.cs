@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
         /// own version and build, separate from the per-row values passed to AddPermissionEntityRow
         /// below.
         /// </summary>
-        [OpusDB("PermissionEntity", (short) 50, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("PermissionEntity", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public DSPermissionEntity.PermissionEntityDataTable PopulatePermissionEntity()
         {
             // This has to run before any Resources lookup. Every label below is read through

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         /// Method to populate the TreatmentCode Table
         /// </summary>
         /// <returns>DataTable</returns>
-        [OpusDB("TreatmentCode", (short)74, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("TreatmentCode", 74, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public DSItemCode.TreatmentCodeDataTable PopulateTreatmentCode()
         {
             // Resources.Culture is a static setting on the generated resource class, so it must be

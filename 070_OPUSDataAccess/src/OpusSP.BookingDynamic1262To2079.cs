@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		/// The attribute and the SP constructor below carry the same version range, so an edit to
 		/// one of them has to be made in the other as well.
 		/// </summary>
-		[OpusDB("SelectGhostBookingDynamic", (short) 2630, OpusAppVer.Opus60, (short) 1256, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short) 1262)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1256, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1262)]
 		public SP SelectGhostBookingDynamic1262()
 		{
 			// The range runs from build 1256 to build 1262 of Opus60, and the method name takes
@@ -150,7 +150,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The range runs from build 1199 to build 1276 of Opus60.
 		/// </summary>
-		[OpusDB("SelectBookingDynamicByID", (short) 1780, OpusAppVer.Opus60, (short) 1199, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short) 1276)]
+		[OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1199, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1276)]
 		public SP SelectBookingDynamicByID1276()
 		{
 			SP sp = new SP("SelectBookingDynamicByID", OpusAppVer.Opus60, 1199, "", OpusAppVer.Opus60, 1276);
@@ -265,7 +265,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This range starts at build 0 of Opus60 and ends at build 1276 of Opus71.
 		/// </summary>
-		[OpusDB("SelectBookingModelDynamic", (short) 1980, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 1276)]
+		[OpusDB("SelectBookingModelDynamic", 1980, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1276)]
 		public SP SelectBookingModelDynamic2052()
 		{
 			SP sp = new SP("SelectBookingModelDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1276);
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This version takes over at build 2052 of Opus71 and runs to build 2079.
 		/// </summary>
-		[OpusDB("SelectBookingModelDynamic", (short) 1980, OpusAppVer.Opus71, (short) 2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2079)]
+		[OpusDB("SelectBookingModelDynamic", 1980, OpusAppVer.Opus71, 2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2079)]
 		public SP SelectBookingModelDynamic2079()
 		{
 			SP sp = new SP("SelectBookingModelDynamic", OpusAppVer.Opus71, 2052, "", OpusAppVer.Opus71, 2079);

@@ -5,10 +5,10 @@ namespace OPUS.DataAccess
 {
 	internal partial class OpusSP
 	{
-		[OpusDB("Createpedstatistics", (short)6000, OpusAppVer.Opus71, (short)2611, OPUS.Main.OpusBuild.General)]
+		[OpusDB("Createpedstatistics", 6000, OpusAppVer.Opus71, 2611, OPUS.Main.OpusBuild.General)]
 		public SP Createpedstatistics()
 		{
-			SP s = new SP("Createpedstatistics", OpusAppVer.Opus71, (short)2611, "");
+			SP s = new SP("Createpedstatistics", OpusAppVer.Opus71, 2611, "");
 			var sb = new StringBuilder();
 			// The generated text is stored on the returned SP as its CommandLine; nothing here
 			// runs it. Lines are joined with '\n', so a line-end comment in the T-SQL ends at its

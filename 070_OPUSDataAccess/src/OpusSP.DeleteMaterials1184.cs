@@ -9,10 +9,10 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Installed with the same version range as the other Material procedures.
 		/// </summary>
-		[OpusDB("DeleteMaterials", (Int16)2167, OpusAppVer.Opus60, (Int16)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16)1184)]
+		[OpusDB("DeleteMaterials", 2167, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1184)]
 		public SP DeleteMaterials1184()
 		{
-			SP SPrec = new SP("DeleteMaterials", OpusAppVer.Opus60, (Int16)0, "", OpusAppVer.Opus60, (Int16)1184);
+			SP SPrec = new SP("DeleteMaterials", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1184);
 			_commandLine = "";
 
 			_commandLine += "CREATE PROCEDURE [dbo].[DeleteMaterials]\n";

@@ -9,13 +9,13 @@ namespace OPUS.DataAccess
 		/// 1315, so the two InsertEmployee scripts form a continuous chain. If either boundary
 		/// changes, the other script must change with it, or a gap or overlap appears.
 		/// </summary>
-		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1315)]
+		[OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1315)]
 		public SP InsertEmployee1315()
 		{
 			// The SP carries the same name and version bounds as the attribute above. Keep the two
 			// in step when the range changes.
 			SP result =
-				new SP("InsertEmployee", OpusAppVer.Opus60, (short)1251, "", OpusAppVer.Opus60, (short)1315);
+				new SP("InsertEmployee", OpusAppVer.Opus60, 1251, "", OpusAppVer.Opus60, 1315);
 			// _commandLine is a shared field and is reset here. Without this reset, text from a
 			// previously built script would be prepended to this one.
 			_commandLine = "";
@@ -124,11 +124,11 @@ namespace OPUS.DataAccess
 		/// This range, build 1315 to 1434, follows straight on from InsertEmployee1315. The script
 		/// is the same except for the two new parameters, Specialist and ServicePermission.
 		/// </summary>
-		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1315, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1434)]
+		[OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1315, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1434)]
 		public SP InsertEmployee1434()
 		{
 			SP result =
-				new SP("InsertEmployee", OpusAppVer.Opus60, (short)1315, "", OpusAppVer.Opus60, (short)1434);
+				new SP("InsertEmployee", OpusAppVer.Opus60, 1315, "", OpusAppVer.Opus60, 1434);
 			_commandLine = "";
 			_commandLine += "CREATE PROCEDURE dbo.InsertEmployee\n";
 			_commandLine += "(\t\n";
@@ -227,11 +227,11 @@ namespace OPUS.DataAccess
 		/// InsertEmployee1315. The parameter lists of the two procedures must stay aligned for the
 		/// same build.
 		/// </summary>
-		[OpusDB("UpdateEmployee", (short)700, OpusAppVer.Opus60, (short)1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1315)]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1315)]
 		public SP UpdateEmployee1315()
 		{
 			SP result =
-				new SP("UpdateEmployee", OpusAppVer.Opus60, (short)1251, "", OpusAppVer.Opus60, (short)1315);
+				new SP("UpdateEmployee", OpusAppVer.Opus60, 1251, "", OpusAppVer.Opus60, 1315);
 			_commandLine = "";
 			_commandLine += " CREATE PROCEDURE dbo.UpdateEmployee \n";
 			_commandLine += "( \n";

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         /// Address row and extra MainActor flags. It then returns the new employee through
         /// SelectEmployeeByID inside the same transaction.
         /// </summary>
-        [OpusDB("InsertEmployee", (short)0170, OpusAppVer.Opus71, 3085, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3087)]
+        [OpusDB("InsertEmployee", 0170, OpusAppVer.Opus71, 3085, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3087)]
         public SP InsertEmployee3087()
         {
             // The version and build pairs here must equal those in the OpusDB attribute above,
@@ -140,7 +140,7 @@ COMMIT TRAN
         /// Covers Opus60 build 1434 up to Opus62 build 1500. The next definition starts at 1500, so
         /// the ranges chain without a gap. Any new version must start where the last one ends.
         /// </summary>
-        [OpusDB("UpdateEmployee", (short)0700, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
+        [OpusDB("UpdateEmployee", 0700, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP UpdateEmployee1500()
         {
             // The range passed here must match the OpusDB attribute on this method.
@@ -315,7 +315,7 @@ COMMIT TRAN
             return sp;
         }
 
-        [OpusDB("UpdateEmployee", (short)0700, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
+        [OpusDB("UpdateEmployee", 0700, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
         public SP UpdateEmployee1646()
         {
             SP sp = new SP("UpdateEmployee", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus62, 1646);
@@ -404,7 +404,7 @@ COMMIT TRAN
             return sp;
         }
 
-        [OpusDB("UpdateEmployee", (short)0700, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
+        [OpusDB("UpdateEmployee", 0700, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
         public SP UpdateEmployee1795()
         {
             SP sp = new SP("UpdateEmployee", OpusAppVer.Opus62, 1646, "", OpusAppVer.Opus70, 1795);

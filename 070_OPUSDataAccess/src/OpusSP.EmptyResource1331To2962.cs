@@ -9,10 +9,10 @@ namespace OPUS.DataAccess
 		/// The attribute and the SP constructor carry the same name and version and build range, so
 		/// they must be changed together.
 		/// </summary>
-		[OpusDB("SelectWorkPeriodListCallcenter", (short)2251, OpusAppVer.Opus70, (short)1753, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2962)]
+		[OpusDB("SelectWorkPeriodListCallcenter", 2251, OpusAppVer.Opus70, 1753, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2962)]
 		public SP SelectWorkPeriodListCallcenter2962()
 		{
-			SP sp = new SP("SelectWorkPeriodListCallcenter", OpusAppVer.Opus70, (short)1753, "", OpusAppVer.Opus71, (short)2962);
+			SP sp = new SP("SelectWorkPeriodListCallcenter", OpusAppVer.Opus70, 1753, "", OpusAppVer.Opus71, 2962);
 			
 			// _commandLine is a shared field, so it is cleared here before each definition is
 			// built. Otherwise text from the previous call would be prepended.
@@ -106,10 +106,10 @@ namespace OPUS.DataAccess
 		/// This definition, like the others, is tagged with the application version and build range
 		/// it applies to.
 		/// </summary>
-		[OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)1290, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1331)]
+		[OpusDB("SelectEmptyEmployee", 2297, OpusAppVer.Opus60, 1290, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1331)]
 		public SP SelectEmptyEmployee1331()
 		{
-			SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, (short)1290, "", OpusAppVer.Opus60, (short)1331);
+			SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 1290, "", OpusAppVer.Opus60, 1331);
 			
 			_commandLine = "";
 
@@ -274,10 +274,10 @@ namespace OPUS.DataAccess
 
 		}
 
-		[OpusDB("SelectEmptyResource", (short)2295, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1331)]
+		[OpusDB("SelectEmptyResource", 2295, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1331)]
 		public SP SelectEmptyResource1331()
 		{
-			SP sp = new SP("SelectEmptyResource", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1331);
+			SP sp = new SP("SelectEmptyResource", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1331);
 			
 			_commandLine = "";
 
@@ -402,10 +402,10 @@ namespace OPUS.DataAccess
 		/// This definition starts at build 1331 of Opus60, which is where SelectEmptyResource1331
 		/// ends.
 		/// </summary>
-		[OpusDB("SelectEmptyResource", (short)2295, OpusAppVer.Opus60, (short)1331, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2097)]
+		[OpusDB("SelectEmptyResource", 2295, OpusAppVer.Opus60, 1331, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2097)]
 		public SP SelectEmptyResource()
 		{
-			SP sp = new SP("SelectEmptyResource", OpusAppVer.Opus60, (short)1331, "", OpusAppVer.Opus71, (short)2097);
+			SP sp = new SP("SelectEmptyResource", OpusAppVer.Opus60, 1331, "", OpusAppVer.Opus71, 2097);
 			
 			_commandLine = "";
 

@@ -26,14 +26,14 @@ namespace OPUS.DataAccess
         /// optionally with their periods, appointments, treatments, records,
         /// booking history and execute orders.
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamicWithinDates", (short)2631, OpusAppVer.Opus71, (short)2941, OPUS.Main.OpusBuild.General)]
+        [OpusDB("SelectGhostBookingDynamicWithinDates", 2631, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
         
         public SP SelectGhostBookingDynamicWithinDates()
         {
             // The procedure name passed here must match the name in the CREATE PROCEDURE line
             // below and in the attribute above, because the SP object and the script describe the
             // same procedure.
-            SP sp = new SP("SelectGhostBookingDynamicWithinDates", OpusAppVer.Opus71, (short)2941, "");
+            SP sp = new SP("SelectGhostBookingDynamicWithinDates", OpusAppVer.Opus71, 2941, "");
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectGhostBookingDynamicWithinDates\n";
             _commandLine += "@Business_ID int,\n";
@@ -280,14 +280,14 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectGhostBookingByID", (short)2635, OpusAppVer.Opus60, (short)1183, OPUS.Main.OpusBuild.General)]
+        [OpusDB("SelectGhostBookingByID", 2635, OpusAppVer.Opus60, 1183, OPUS.Main.OpusBuild.General)]
         public SP SelectGhostBookingByID()
         {
             // This procedure always returns three result sets: the ghost booking, its periods
             // ordered by start time, and its treatment links. Each set can be empty when the id
             // does not match. InsertGhostBooking calls this procedure at its end, so it must be
             // created first.
-            SP sp = new SP("SelectGhostBookingByID", OpusAppVer.Opus60, (short)1183, "");
+            SP sp = new SP("SelectGhostBookingByID", OpusAppVer.Opus60, 1183, "");
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectGhostBookingByID\n";
             _commandLine += "@GhostBookingID int\n";
@@ -328,12 +328,12 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertGhostBooking", (short) 2640, OpusAppVer.Opus71, (short) 2598, OPUS.Main.OpusBuild.General)]
+        [OpusDB("InsertGhostBooking", 2640, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General)]
         public SP InsertGhostBooking()
         {
             // Builds an insert that writes one BaseBookingObject row and then the matching
             // GhostBookingObject row, both inside one transaction.
-            SP sp = new SP("InsertGhostBooking", OpusAppVer.Opus71, (short)2598, "");
+            SP sp = new SP("InsertGhostBooking", OpusAppVer.Opus71, 2598, "");
             System.Text.StringBuilder _commandLineStringBuilder = new System.Text.StringBuilder();
 
             _commandLineStringBuilder.Append("CREATE PROCEDURE [dbo].[Insertghostbooking] (@Business_ID              INT, \n");

@@ -2,10 +2,10 @@ namespace OPUS.DataAccess
 {
 internal partial class OpusSP
 {
-[OpusDB("InsertGhostBooking", (short)2640, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2598)]
+[OpusDB("InsertGhostBooking", 2640, OpusAppVer.Opus71, 1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
 public SP InsertGhostBooking2598()
 {
-	SP sp = new SP("InsertGhostBooking", OpusAppVer.Opus71, (short)1820, "", OpusAppVer.Opus71, (short)2598);
+	SP sp = new SP("InsertGhostBooking", OpusAppVer.Opus71, 1820, "", OpusAppVer.Opus71, 2598);
 
 	System.Text.StringBuilder sb = new System.Text.StringBuilder();
 	// The procedure runs in two modes. With @TS_Booking NULL it inserts unconditionally; with a
@@ -188,10 +188,10 @@ public SP InsertGhostBooking2598()
 	return sp;
 }
         
-[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1820)]
+[OpusDB("UpdateGhostBooking", 2641, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1820)]
 public SP UpdateGhostBooking1820()
 {
-	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, (short)1820);
+	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1820);
 
 	// _commandLine is a shared member. It is reset here so that text from a previously built
 	// procedure is not carried into this one.
@@ -253,10 +253,10 @@ public SP UpdateGhostBooking1820()
 	return sp;
 }
             		
-[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2598)]
+[OpusDB("UpdateGhostBooking", 2641, OpusAppVer.Opus71, 1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
 public SP UpdateGhostBooking2598()
 {
-	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus71, (short)1820, "", OpusAppVer.Opus71, (short)2598);
+	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus71, 1820, "", OpusAppVer.Opus71, 2598);
 
 	_commandLine = "";
 	_commandLine += "CREATE PROCEDURE dbo.UpdateGhostBooking\n";
@@ -320,10 +320,10 @@ public SP UpdateGhostBooking2598()
 /// #EmptyBlocksEmployee. The procedure does not create that table (the CREATE TABLE is commented
 /// out), so it must already exist in the calling session. Otherwise every INSERT fails.
 /// </summary>
-[OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)1122, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1290)]
+[OpusDB("SelectEmptyEmployee", 2297, OpusAppVer.Opus60, 1122, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1290)]
 public SP SelectEmptyEmployee1290()
 {
-	SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, (short)1290);
+	SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1290);
 
 	_commandLine = "";
 	_commandLine += "            CREATE PROCEDURE dbo.SelectEmptyEmployee\n";
@@ -495,10 +495,10 @@ public SP SelectEmptyEmployee1290()
 /// Builds SelectBusinessByID, which returns two result sets: the business row(s) first, then the
 /// matching ImageActor rows.
 /// </summary>
-[OpusDB("SelectBusinessByID", (short)270, OpusAppVer.Opus60, (short)1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1305)]
+[OpusDB("SelectBusinessByID", 270, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1305)]
 public SP SelectBusinessByID1305()
 {
-	SP sp = new SP("SelectBusinessByID", OpusAppVer.Opus60, (short)1144, "", OpusAppVer.Opus60, (short)1305);
+	SP sp = new SP("SelectBusinessByID", OpusAppVer.Opus60, 1144, "", OpusAppVer.Opus60, 1305);
 
 	_commandLine = "";
 	_commandLine += "CREATE PROCEDURE dbo.SelectBusinessByID \n";

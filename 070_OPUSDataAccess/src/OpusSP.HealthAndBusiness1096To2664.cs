@@ -11,13 +11,13 @@ namespace OPUS.DataAccess
         /// The method name carries the closing build, so each script version of the same procedure
         /// needs its own method.
         /// </summary>
-        [OpusDB("UpdateHealthProp", (short)730, OpusAppVer.Opus71, (short)2426, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2664)]
+        [OpusDB("UpdateHealthProp", 730, OpusAppVer.Opus71, 2426, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2664)]
         public SP UpdateHealthProp2664()
         {
             // Per the header, the script is added at build 2426 and superseded at build 2664 of
             // the same release. It is stored under the unqualified procedure name, so every
             // version of it shares one name.
-            SP sp = new SP("UpdateHealthProp", OpusAppVer.Opus71, (short)2426, "", OpusAppVer.Opus71, (short)2664);
+            SP sp = new SP("UpdateHealthProp", OpusAppVer.Opus71, 2426, "", OpusAppVer.Opus71, 2664);
             // _commandLine is a shared field that every script method resets and rebuilds.
             // Clearing it first keeps text from a previously built script out of this one.
             _commandLine = "";
@@ -74,10 +74,10 @@ namespace OPUS.DataAccess
         /// This is the first script for UpdateUseOfMedicament, starting at build 0 and superseded
         /// at build 1239.
         /// </summary>
-        [OpusDB("UpdateUseOfMedicament", (short)734, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1239)]
+        [OpusDB("UpdateUseOfMedicament", 734, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1239)]
         public SP UpdateUseOfMedicament1239()
         {
-            SP sp = new SP("UpdateUseOfMedicament", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1239);
+            SP sp = new SP("UpdateUseOfMedicament", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1239);
             _commandLine = "";
             _commandLine += "create PROCEDURE dbo.UpdateUseOfMedicament\n";
             _commandLine += "(\n";
@@ -112,10 +112,10 @@ namespace OPUS.DataAccess
         /// This is the first UpdateBusiness script, valid from build 0 until 1096. The next version
         /// below starts at 1096, so the two ranges meet with no gap.
         /// </summary>
-        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1096)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1096)]
         public SP UpdateBusiness1096()
         {
-            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1096);
+            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1096);
             _commandLine = "";
             _commandLine += "        CREATE PROCEDURE dbo.UpdateBusiness\n";
             _commandLine += "(\n";
@@ -346,10 +346,10 @@ namespace OPUS.DataAccess
         /// This version replaces the 1096 script and is valid from build 1096 until 1144. The only
         /// difference is three new BusinessActor columns.
         /// </summary>
-        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)1096, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1144)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1096, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1144)]
         public SP UpdateBusiness1144()
         {
-            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, (short)1096, "", OpusAppVer.Opus60, (short)1144);
+            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, 1096, "", OpusAppVer.Opus60, 1144);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdateBusiness\n";
             _commandLine += "(\n";

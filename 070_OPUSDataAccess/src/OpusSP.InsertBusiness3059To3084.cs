@@ -11,13 +11,13 @@ namespace OPUS.DataAccess
         /// takes over at 3059, so each range must begin where the previous one ends. The upgrader
         /// relies on that chain to apply the versions in order.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 2998, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3059)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2998, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3059)]
         public SP InsertBusiness3059()
         {
             // The version range given to SP repeats the attribute's range. When the procedure is
             // moved to a new build, change both together.
-            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, (short)2998, "", 
-                OpusAppVer.Opus71, (short)3059);
+            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 2998, "", 
+                OpusAppVer.Opus71, 3059);
 		
             // _commandLine is a shared field, so it is reset here. Without the reset, text left by
             // another builder would be placed in front of CREATE PROCEDURE.
@@ -185,12 +185,12 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Covers builds 3059 to 3083. It continues the chain from InsertBusiness3059.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3059, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3083)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3083)]
         public SP InsertBusiness3083()
         {            
              // Like the attribute, this range must stay in line with the one above.
-             SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, (short)3059, "", 
-                OpusAppVer.Opus71, (short)3083);
+             SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 3059, "", 
+                OpusAppVer.Opus71, 3083);
             // This is a verbatim string, so line breaks carry over into the SQL as written. A
             // double quote inside it has to be written twice. Compared with the 3059 version, the
             // new parameters are @PaymentRejectDate and @PaymentReject, which are stored in
@@ -329,12 +329,12 @@ Exec SelectBusinessByID @ActorID
         /// <summary>
         /// Covers builds 3083 to 3084 and continues the chain from InsertBusiness3083.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3083, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3084)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 3083, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3084)]
         public SP InsertBusiness3084()
         {            
              // Like the attribute, this range must stay in line with the one above.
-             SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, (short)3083, "", 
-                OpusAppVer.Opus71, (short)3084);
+             SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 3083, "", 
+                OpusAppVer.Opus71, 3084);
             // Compared with the 3083 version, this adds @NationalRegistryId, varchar(31), stored
             // in BusinessActor. It is declared before the PaymentReject parameters. Callers that
             // pass arguments by name are not affected by that, but callers that pass them by

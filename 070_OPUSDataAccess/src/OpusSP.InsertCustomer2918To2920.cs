@@ -18,11 +18,11 @@ namespace OPUS.DataAccess {
     /// both in step when the range changes, because the range decides which databases get this
     /// script.
     /// </summary>
-    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2918)]
+    [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2918)]
     public SP InsertCustomer2918() {
       // The empty string is passed in the same position in both versions of this script. Leave it
       // as it is, because its effect is not shown here.
-      var sp = new SP("InsertCustomer", OpusAppVer.Opus71, (short) 2357, "", OpusAppVer.Opus71, (short) 2918);
+      var sp = new SP("InsertCustomer", OpusAppVer.Opus71, 2357, "", OpusAppVer.Opus71, 2918);
       var content = new StringBuilder();
       // The script is a CREATE PROCEDURE, so it can only run when no procedure with this name
       // exists. Any removal of an older version has to happen before this script runs.
@@ -283,11 +283,11 @@ namespace OPUS.DataAccess {
     /// method's upper build. A newer InsertCustomer script would start at 2920 the same way, so
     /// that each database build matches exactly one script.
     /// </summary>
-    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2918, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2920)]
+    [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2920)]
     public SP InsertCustomer2920() {
       // The builds here must match the attribute above, 2918 to 2920. If they differ, the script
       // recorded for a database version and the script that actually runs drift apart.
-      var sp = new SP("InsertCustomer", OpusAppVer.Opus71, (short) 2918, "", OpusAppVer.Opus71, (short) 2920);
+      var sp = new SP("InsertCustomer", OpusAppVer.Opus71, 2918, "", OpusAppVer.Opus71, 2920);
       var content = new StringBuilder();
       content.Append("CREATE PROCEDURE dbo.Insertcustomer (@ActorType                    INT, \n");
       content.Append("                                     @ClassicID                    INT, \n");

@@ -17,13 +17,13 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Anmaler/informant registreras via sköterskans sida och ska visas i listan över Anmälare.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2445, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2460)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71, 2445, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2460)]
         public SP InsertGuardian2460()
         {
             // The first two versions give the build range this script covers, 2445 up to 2460.
             // Each later version starts at the build where the one before it ends, so the range
             // boundaries must stay in step when a version is added.
-            SP _SP= new SP("InsertGuardian", OpusAppVer.Opus71, (short)2445, "", OpusAppVer.Opus71, (short)2460);
+            SP _SP= new SP("InsertGuardian", OpusAppVer.Opus71, 2445, "", OpusAppVer.Opus71, 2460);
             // _commandLine is a shared field, so it is reset here. Without the reset, this script
             // would be appended to the text left by whichever script was built before it.
             _commandLine = "";
@@ -127,10 +127,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version starts at 2460, where the previous one ends, and covers up to 2555.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2460, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2555)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71, 2460, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2555)]
         public SP InsertGuardian2555()
         {
-            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, (short)2460, "", OpusAppVer.Opus71, (short)2555);
+            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, 2460, "", OpusAppVer.Opus71, 2555);
             _commandLine = "";
 
             _commandLine += "CREATE PROCEDURE dbo.InsertGuardian\n";
@@ -207,11 +207,11 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes D-nummer ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2555, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2798)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71, 2555, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2798)]
         public SP InsertGuardian2798()
         {
             // This version covers builds 2555 to 2798.
-            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, (short)2555, "", OpusAppVer.Opus71, (short)2798);
+            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, 2555, "", OpusAppVer.Opus71, 2798);
             _commandLine = "";
 
             _commandLine += "CREATE PROCEDURE dbo.InsertGuardian\n";
@@ -297,11 +297,11 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes testnummer ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2798, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2874)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71, 2798, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2874)]
         public SP InsertGuardian2874()
         {
             // This version covers builds 2798 to 2874.
-            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, (short)2798, "", OpusAppVer.Opus71, (short)2874);
+            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, 2798, "", OpusAppVer.Opus71, 2874);
             _commandLine = "";
 
             _commandLine += "CREATE PROCEDURE dbo.InsertGuardian\n";
@@ -386,11 +386,11 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes &amp;apos;65+ Test nr&amp;apos; ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3096)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71, 2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3096)]
         public SP InsertGuardian3108()
         {
             // This version starts at 2874, where the previous one ends.
-            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, (short)2874, "", OpusAppVer.Opus71, (short)3096);
+            SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, 2874, "", OpusAppVer.Opus71, 3096);
             _commandLine = "";
 
             _commandLine += "CREATE PROCEDURE dbo.InsertGuardian\n";

@@ -11,10 +11,10 @@ namespace OPUS.DataAccess
 		/// them together. Only the last argument differs in type here: a plain Int16 in both
 		/// places.
 		/// </summary>
-		[OpusDB("InsertMaterials", (Int16)2163, OpusAppVer.Opus60, (Int16) 0, OPUS.Main.OpusBuild.General , OpusAppVer.Opus60, (Int16)1184)]
+		[OpusDB("InsertMaterials", 2163, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General , OpusAppVer.Opus60, 1184)]
 		public SP InsertMaterials1184()
 		{
-			SP SPrec = new SP("InsertMaterials", OpusAppVer.Opus60, (Int16) 0, "" ,  OpusAppVer.Opus60 , (Int16) 1184);
+			SP SPrec = new SP("InsertMaterials", OpusAppVer.Opus60, 0, "" ,  OpusAppVer.Opus60 , 1184);
 			// The script is built in a shared field, so it must be reset first or text from the
 			// previously built procedure would be prepended.
 			_commandLine = "";

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
 		// The following stored procedures have been modified and created after: OPUS (7.1) 2475	base version.
 		/************************************************************************/
 
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2475,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2478)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71,2475,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2478)]
 		public SP InsertPatientNo2478()
 		{
 			/*
@@ -96,7 +96,7 @@ namespace OPUS.DataAccess
 				/// this value will have to be added as a parameter
 				/// </summary>
 				/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2478,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2490)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71,2478,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2490)]
 		public SP InsertPatientNo2490()
 		{
 			/*
@@ -159,7 +159,7 @@ namespace OPUS.DataAccess
 				/// In this way default value on the table wont give any problems.
 				/// </summary>
 				/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2490,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2546)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71,2490,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2546)]
 		public SP InsertPatientNo2546()
 		{
 			/*
@@ -222,7 +222,7 @@ namespace OPUS.DataAccess
 			/// from the ImportedPRIVILIX (from the PRIVILIX web service call) will get save to the NoPatientActor table every time a Norwegian patient is save/update.
 			/// </summary>
 			/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2546,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,2554)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71,2546,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,2554)]
 		public SP InsertPatientNo2554()
 		{
 			/*
@@ -290,7 +290,7 @@ namespace OPUS.DataAccess
 		/// This version runs from 2554 to 2742. Its only change is giving the two school-district
 		/// parameters a NULL default.
 		/// </summary>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2554,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2742)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71,2554,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2742)]
 		public SP InsertPatientNo2742()
 		{
 			/*
@@ -353,7 +353,7 @@ namespace OPUS.DataAccess
         /// and added this value to the insertstatement for the NoPatientActor table.
         /// </summary>
         /// <returns></returns>
-        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2742, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2758)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2742, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2758)]
         public SP InsertPatientNo2758()
         {
             /*
@@ -422,7 +422,7 @@ namespace OPUS.DataAccess
         /// FreeCardCheckDate default and in the non-empty description passed to SP.
         /// </summary>
         [OpusDB(
-            "InsertPatientNo", (short)486, OpusAppVer.Opus71, 2758, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2795)]
+            "InsertPatientNo", 486, OpusAppVer.Opus71, 2758, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2795)]
         public SP InsertPatientNo2795()
         {
             /*
@@ -486,7 +486,7 @@ namespace OPUS.DataAccess
         /// 1) Added a new parameter called @HasTestNumber
         /// </summary>
         /// <returns></returns>
-        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2810)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2810)]
         public SP InsertPatientNo2810()
         {
             /*

@@ -16,7 +16,7 @@ namespace OPUS.DataAccess
         /// The version arguments here match the ones passed to the SP constructor below; both must
         /// be changed together.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus71, (short)2911, OPUS.Main.OpusBuild.General)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
         public SP SelectRecordTextTables()
         {
             // The empty last argument is passed the same way by every builder in this class.
@@ -195,7 +195,7 @@ namespace OPUS.DataAccess
         /// Returns every Material row for one treatment code; an unknown code gives an empty result
         /// set.
         /// </summary>
-        [OpusDB("SelectMaterialsForOCode", (short)2162, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("SelectMaterialsForOCode", 2162, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectMaterialsForOCode()
         {
             SP sp = new SP("SelectMaterialsForOCode", OpusAppVer.Opus60, 0, "");
@@ -217,7 +217,7 @@ namespace OPUS.DataAccess
         /// Adds one article to MaterialRegister. OpusArticleType decides which group (1 to 8) the
         /// article is listed under in the select procedures.
         /// </summary>
-        [OpusDB("InsertMaterials", (short)2163, OpusAppVer.Opus60, (short)1184, OPUS.Main.OpusBuild.General)]
+        [OpusDB("InsertMaterials", 2163, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public SP InsertMaterials()
         {
             SP sp = new SP("InsertMaterials", OpusAppVer.Opus60, 1184, "");
@@ -267,7 +267,7 @@ namespace OPUS.DataAccess
         /// Links one article to one treatment code; an article can carry several codes by calling
         /// this once per code.
         /// </summary>
-        [OpusDB("InsertlnkMaterialTreatmentCode", (short)2177, OpusAppVer.Opus60, (short)1184, OPUS.Main.OpusBuild.General)]
+        [OpusDB("InsertlnkMaterialTreatmentCode", 2177, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public SP InsertlnkMaterialTreatmentCode()
         {
             SP sp = new SP("InsertlnkMaterialTreatmentCode", OpusAppVer.Opus60, 1184, "");
@@ -295,7 +295,7 @@ namespace OPUS.DataAccess
         /// Removes only the single link matching both the article and the treatment code; the
         /// article itself stays.
         /// </summary>
-        [OpusDB("DeletelnkMaterialTreatmentCode", (short)2178, OpusAppVer.Opus60, (short)1184, OPUS.Main.OpusBuild.General)]
+        [OpusDB("DeletelnkMaterialTreatmentCode", 2178, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public SP DeletelnkMaterialTreatmentCode()
         {
             SP sp = new SP("DeletelnkMaterialTreatmentCode", OpusAppVer.Opus60, 1184, "");
@@ -321,7 +321,7 @@ namespace OPUS.DataAccess
         /// Writes to the separate Liner table, not to MaterialRegister where liner articles have
         /// OpusArticleType 2.
         /// </summary>
-        [OpusDB("InsertLiner", (short)2164, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("InsertLiner", 2164, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertLiner()
         {
             SP sp = new SP("InsertLiner", OpusAppVer.Opus60, 0, "");
@@ -348,7 +348,7 @@ namespace OPUS.DataAccess
         /// Returns eight result sets, one per article group, followed by colours and measurements,
         /// all for one treatment code. Only articles with InUse = 1 are listed.
         /// </summary>
-        [OpusDB("SelectMaterialbondingByOCode", (short)2165, OpusAppVer.Opus71, (short)2911, OPUS.Main.OpusBuild.General)]
+        [OpusDB("SelectMaterialbondingByOCode", 2165, OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
         public SP SelectMaterialbondingByOCode()
         {
             SP sp = new SP("SelectMaterialbondingByOCode", OpusAppVer.Opus71, 2911, "");
@@ -450,7 +450,7 @@ namespace OPUS.DataAccess
         /// Overwrites every editable field of one article; OpusRegDate, OpusArticleType and the
         /// timestamp are not touched. A GUID with no row updates nothing and raises no error.
         /// </summary>
-        [OpusDB("UpdateMaterials", (short)2166, OpusAppVer.Opus60, (short)1184, OPUS.Main.OpusBuild.General)]
+        [OpusDB("UpdateMaterials", 2166, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public SP UpdateMaterials()
         {
             SP sp = new SP("UpdateMaterials", OpusAppVer.Opus60, 1184, "");
@@ -494,7 +494,7 @@ namespace OPUS.DataAccess
         /// Deletes the treatment code links first, then the article, so no link row is left
         /// pointing at a removed article.
         /// </summary>
-        [OpusDB("DeleteMaterials", (short)2167, OpusAppVer.Opus60, (short)1184, OPUS.Main.OpusBuild.General)]
+        [OpusDB("DeleteMaterials", 2167, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public SP DeleteMaterials()
         {
             SP sp = new SP("DeleteMaterials", OpusAppVer.Opus60, 1184, "");
@@ -525,7 +525,7 @@ namespace OPUS.DataAccess
         /// Changes code, name and print text of one liner by GUID; the treatment code set at insert
         /// stays as it was.
         /// </summary>
-        [OpusDB("UpdateLiner", (short)2168, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("UpdateLiner", 2168, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateLiner()
         {
             SP sp = new SP("UpdateLiner", OpusAppVer.Opus60, 0, "");
@@ -555,7 +555,7 @@ namespace OPUS.DataAccess
         /// A liner is deleted only when both GUID and timestamp match, so a row changed since it
         /// was read is left in place and nothing is reported.
         /// </summary>
-        [OpusDB("DeleteLiner", (short)2169, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("DeleteLiner", 2169, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteLiner()
         {
             SP sp = new SP("DeleteLiner", OpusAppVer.Opus60, 0, "");

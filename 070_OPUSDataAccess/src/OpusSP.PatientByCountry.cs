@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// application version, a number and the build target. Only installations of the Norway
 		/// build receive it.
 		/// </summary>
-		[OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 3082, OpusBuild.Norway)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 3082, OpusBuild.Norway)]
 		public SP InsertPatientNo()
 		{
 			// The constructor repeats the procedure name, version and number given in the
@@ -90,7 +90,7 @@ Exec SelectPatientByID @PatientID
 		/// The RegionalSE target limits this definition to Swedish regional installations.
 		/// UpdatePatientSe calls it, so it must be installed alongside that procedure.
 		/// </summary>
-		[OpusDB("InsertPatientSe", (short)486, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
+		[OpusDB("InsertPatientSe", 486, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
 		public SP InsertPatientSe()
 		{
 			SP sp = new SP( "InsertPatientSe", OpusAppVer.Opus71, 2240, "");	
@@ -238,7 +238,7 @@ Exec SelectPatientByID @PatientID
 		/// <summary>
 		/// The RegionalFI target limits this definition to Finnish regional installations.
 		/// </summary>
-		[OpusDB("InsertPatientFi", (short)486, OpusAppVer.Opus71, 2683, OPUS.Main.OpusBuild.Finland)]
+		[OpusDB("InsertPatientFi", 486, OpusAppVer.Opus71, 2683, OPUS.Main.OpusBuild.Finland)]
 		public SP InsertPatientFi()
 		{
 			SP sp = new SP( "InsertPatientFi", OpusAppVer.Opus71, 2683, "");	
@@ -268,7 +268,7 @@ Exec SelectPatientByID @PatientID
 		/// OpusBuild.Both means this definition goes to every regional installation, not just one
 		/// country.
 		/// </summary>
-		[OpusDB("InsertPreLastName", (short)488, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.General)]
+		[OpusDB("InsertPreLastName", 488, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.General)]
 		public SP InsertPreLastName()
 		{
 			SP sp = new SP( "InsertPreLastName", OpusAppVer.Opus71, 2569, "");	
@@ -306,7 +306,7 @@ Exec SelectPatientByID @PatientID
 		/// The number in the attribute and the one passed to the SP constructor below are kept
 		/// equal, matching the pattern of every definition in this class.
 		/// </summary>
-		[OpusDB("UpdatePatientNo", (short)489, OpusAppVer.Opus71, 3082, OpusBuild.Norway)]
+		[OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 3082, OpusBuild.Norway)]
 		public SP UpdatePatientNo()
 		{
 			// The description is empty here, unlike InsertPatientNo.
@@ -440,7 +440,7 @@ CREATE PROCEDURE dbo.UpdatePatientNo(
 		/// This definition shares the number passed to its constructor with InsertPatientSe, and
 		/// both use the RegionalSE target.
 		/// </summary>
-		[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
+		[OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
 		public SP UpdatePatientSe()
 		{
 			SP sp = new SP( "UpdatePatientSe", OpusAppVer.Opus71, 2240, "");

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP SelectAvailablePayTerminals
         /// </summary>
-        [OpusDBAttribute("SelectAvailablePayTerminals", (short)5911, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("SelectAvailablePayTerminals", 5911, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectAvailablePayTerminals()
         {
             // Each method builds the CREATE PROCEDURE text for one stored procedure and returns it
@@ -53,7 +53,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP SelectPayTerminalLogicalList
         /// </summary>
-        [OpusDBAttribute("SelectPayTerminalLogicalList", (short)5912, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("SelectPayTerminalLogicalList", 5912, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPayTerminalLogicalList()
         {
             SP objSP = new SP("SelectPayTerminalLogicalList", OpusAppVer.Opus60, 0, "");
@@ -79,7 +79,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP DeletePayTerminalLogical
         /// </summary>
-        [OpusDBAttribute("DeletePayTerminalLogical", (short)5913, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("DeletePayTerminalLogical", 5913, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletePayTerminalLogical()
         {
             SP objSP = new SP("DeletePayTerminalLogical", OpusAppVer.Opus60, 0, "");
@@ -103,7 +103,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP InsertPayTerminalLogical
         /// </summary>
-        [OpusDBAttribute("InsertPayTerminalLogical", (short)5914, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("InsertPayTerminalLogical", 5914, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertPayTerminalLogical()
         {
             SP objSP = new SP("InsertPayTerminalLogical", OpusAppVer.Opus60, 0, "");
@@ -135,7 +135,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP UpdatePayTerminalLogical
         /// </summary>
-        [OpusDBAttribute("UpdatePayTerminalLogical", (short)5915, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("UpdatePayTerminalLogical", 5915, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdatePayTerminalLogical()
         {
             SP objSP = new SP("UpdatePayTerminalLogical", OpusAppVer.Opus60, 0, "");
@@ -172,7 +172,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP SelectPayTerminalLink
         /// </summary>
-        [OpusDBAttribute("SelectPayTerminalLink", (short)5920, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("SelectPayTerminalLink", 5920, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPayTerminalLink()
         {
             SP objSP = new SP("SelectPayTerminalLink", OpusAppVer.Opus60, 0, "");
@@ -203,7 +203,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP DeletePayTerminalLink
         /// </summary>
-        [OpusDBAttribute("DeletePayTerminalLink", (short)5921, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("DeletePayTerminalLink", 5921, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletePayTerminalLink()
         {
             SP objSP = new SP("DeletePayTerminalLink", OpusAppVer.Opus60, 0, "");
@@ -225,7 +225,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP InsertPayTerminalLink
         /// </summary>
-        [OpusDBAttribute("InsertPayTerminalLink", (short)5922, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("InsertPayTerminalLink", 5922, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertPayTerminalLink()
         {
             SP objSP = new SP("InsertPayTerminalLink", OpusAppVer.Opus60, 0, "");
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP UpdatePayTerminalLink
         /// </summary>
-        [OpusDBAttribute("UpdatePayTerminalLink", (short)5923, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("UpdatePayTerminalLink", 5923, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdatePayTerminalLink()
         {
             SP objSP = new SP("UpdatePayTerminalLink", OpusAppVer.Opus60, 0, "");
@@ -287,7 +287,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Run an SQL script for creating SP SelectPayTerminalLinksAll
         /// </summary>
-        [OpusDBAttribute("SelectPayTerminalLinksAll", (short)5924, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
+        [OpusDBAttribute("SelectPayTerminalLinksAll", 5924, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPayTerminalLinksAll()
         {
             SP objSP = new SP("SelectPayTerminalLinksAll", OpusAppVer.Opus60, 0, "");

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor carry the same name and version pairs; keep them in
         /// step when a new script replaces this one.
         /// </summary>
-        [OpusDB ("InsertRecordTextView", (short)2176, OpusAppVer.Opus60, 1470, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1895)]
+        [OpusDB ("InsertRecordTextView", 2176, OpusAppVer.Opus60, 1470, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1895)]
 		public SP InsertRecordTextView1895()
 		{
 			SP sp = new SP("InsertRecordTextView", OpusAppVer.Opus60, 1470, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1895);
@@ -82,7 +82,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=_commandLine;
             return sp;
 		}
-		[OpusDB ("UpdatePasswordActor", (short)5800, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1934)]
+		[OpusDB ("UpdatePasswordActor", 5800, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1934)]
 		public SP UpdatePasswordActor1934()
 		{
 			// The start version here is 0, so this script covers everything from Opus60 up to
@@ -125,7 +125,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=_commandLine;
             return sp;
 		}
-		[OpusDB ("GetRegSetting", (short)100, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2471)]
+		[OpusDB ("GetRegSetting", 100, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2471)]
 		public SP GetRegSetting2471()
 		{
 			// This and GetRegSettingGroup end at Opus71 but at different builds (2471 and 2134).
@@ -192,7 +192,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB ("GetRegSettingGroup", (short)110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2134)]
+		[OpusDB ("GetRegSettingGroup", 110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2134)]
 		public SP GetRegSettingGroup2134()
 		{
 			SP sp = new SP("GetRegSettingGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2134);

@@ -10,13 +10,13 @@ namespace OPUS.DataAccess
 		//==================================================================
 		// PreblockModel
 
-		[OpusDB("UpdatelnkPreblockModelItemCodeGroup", (short)2660, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockModelItemCodeGroup", 2660, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP UpdatelnkPreblockModelItemCodeGroup()
 		{
 			// The leading space before CREATE is part of the stored script text. The second
 			// version and build pair appears both here and in the attribute, so the two must be
 			// kept in step.
-			SP sp = new SP("UpdatelnkPreblockModelItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("UpdatelnkPreblockModelItemCodeGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.UpdatelnkPreblockModelItemCodeGroup\n";
 _commandLine += "( \n";
@@ -36,10 +36,10 @@ _commandLine += "\tUPDATE lnkPreblockModelItemCodeGroup SET AllowItem = @AllowIt
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockModelBookingCategory", (short)2666, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockModelBookingCategory", 2666, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP UpdatelnkPreblockModelBookingCategory()
 		{
-			SP sp = new SP("UpdatelnkPreblockModelBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("UpdatelnkPreblockModelBookingCategory", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.UpdatelnkPreblockModelBookingCategory\n";
 _commandLine += "( \n";
@@ -57,10 +57,10 @@ _commandLine += "\tUPDATE lnkPreblockModelBookingCategory SET AllowItem = @Allow
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockModelItemCodeGroup", (short)2661, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockModelItemCodeGroup", 2661, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP DeletelnkPreblockModelItemCodeGroup()
 		{
-			SP sp = new SP("DeletelnkPreblockModelItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("DeletelnkPreblockModelItemCodeGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.DeletelnkPreblockModelItemCodeGroup\n";
 _commandLine += "( \n";
@@ -75,10 +75,10 @@ _commandLine += "\tDELETE lnkPreblockModelItemCodeGroup WHERE PreblockModel_ID =
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockModelBookingCategory", (short)2667, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockModelBookingCategory", 2667, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP DeletelnkPreblockModelBookingCategory()
 		{
-			SP sp = new SP("DeletelnkPreblockModelBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("DeletelnkPreblockModelBookingCategory", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.DeletelnkPreblockModelBookingCategory\n";
 _commandLine += "( \n";
@@ -95,10 +95,10 @@ _commandLine += "\tDELETE lnkPreblockModelBookingCategory WHERE PreblockModel_ID
 
 		// Preblock
 
-		[OpusDB("InsertlnkPreblockItemCodeGroup", (short)2662, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("InsertlnkPreblockItemCodeGroup", 2662, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP InsertlnkPreblockItemCodeGroup()
 		{
-			SP sp = new SP("InsertlnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("InsertlnkPreblockItemCodeGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.InsertlnkPreblockItemCodeGroup\n";
 _commandLine += "( \n";
@@ -117,10 +117,10 @@ _commandLine += "\tVALUES(@Preblock_ID, @ItemCodeGroup_ID, @AllowItem)\n";
 			return sp;
 		}
 
-		[OpusDB("InsertlnkPreblockBookingCategory", (short)2668, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("InsertlnkPreblockBookingCategory", 2668, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP InsertlnkPreblockBookingCategory()
 		{
-			SP sp = new SP("InsertlnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("InsertlnkPreblockBookingCategory", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.InsertlnkPreblockBookingCategory\n";
 _commandLine += "( \n";
@@ -137,10 +137,10 @@ _commandLine += "\tVALUES(@Preblock_ID, @BookingCategory_GUID, @AllowItem)\n";
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockItemCodeGroup", (short)2663, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockItemCodeGroup", 2663, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP UpdatelnkPreblockItemCodeGroup()
 		{
-			SP sp = new SP("UpdatelnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("UpdatelnkPreblockItemCodeGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.UpdatelnkPreblockItemCodeGroup\n";
 _commandLine += "( \n";
@@ -156,10 +156,10 @@ _commandLine += "\tUPDATE lnkPreblockItemCodeGroup SET AllowItem = @AllowItem WH
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockBookingCategory", (short)2669, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockBookingCategory", 2669, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP UpdatelnkPreblockBookingCategory()
 		{
-			SP sp = new SP("UpdatelnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("UpdatelnkPreblockBookingCategory", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.UpdatelnkPreblockBookingCategory\n";
 _commandLine += "( \n";
@@ -175,10 +175,10 @@ _commandLine += "\tUPDATE lnkPreblockBookingCategory SET AllowItem = @AllowItem 
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockItemCodeGroup", (short)2664, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockItemCodeGroup", 2664, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP DeletelnkPreblockItemCodeGroup()
 		{
-			SP sp = new SP("DeletelnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("DeletelnkPreblockItemCodeGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.DeletelnkPreblockItemCodeGroup\n";
 _commandLine += "( \n";
@@ -193,10 +193,10 @@ _commandLine += "\tDELETE lnkPreblockItemCodeGroup WHERE Preblock_ID = @Preblock
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockBookingCategory", (short)2670, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockBookingCategory", 2670, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1872)]
 		public SP DeletelnkPreblockBookingCategory()
 		{
-			SP sp = new SP("DeletelnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
+			SP sp = new SP("DeletelnkPreblockBookingCategory", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 1872);
 			_commandLine = "";
 _commandLine += " CREATE PROCEDURE dbo.DeletelnkPreblockBookingCategory\n";
 _commandLine += "( \n";
@@ -213,13 +213,13 @@ _commandLine += "\tDELETE lnkPreblockBookingCategory WHERE Preblock_ID = @Preblo
 		
 		//======================================================================================
 
-		[OpusDB("UpdateSeFKPatient", (short)2680, OpusAppVer.Opus71, (short)2563, OpusBuild.Sweden)]
+		[OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus71, 2563, OpusBuild.Sweden)]
 		public SP UpdateSeFKPatient()
 		{
 			// This constructor has no second version and build number, unlike the preblock link
 			// procedures. The attribute also names the Sweden build, so this procedure is tied to
 			// that build.
-			SP sp = new SP("UpdateSeFKPatient", OpusAppVer.Opus71, (short)2563, "");
+			SP sp = new SP("UpdateSeFKPatient", OpusAppVer.Opus71, 2563, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.UpdateSeFKPatient(   \n";
 _commandLine += "	@PatientActorID int,   \n";
@@ -291,10 +291,10 @@ _commandLine += "RETURN\n";
 			return sp;
 		}
 
-		[OpusDB("InsertSeFKPatient", (short)2681, OpusAppVer.Opus71, (short)2563, OpusBuild.Sweden)]
+		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus71, 2563, OpusBuild.Sweden)]
 		public SP InsertSeFKPatient()
 		{
-			SP sp = new SP("InsertSeFKPatient", OpusAppVer.Opus71, (short)2563, "");
+			SP sp = new SP("InsertSeFKPatient", OpusAppVer.Opus71, 2563, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.InsertSeFKPatient(   \n";
 _commandLine += "	@PatientActorID int,   \n";
@@ -358,10 +358,10 @@ _commandLine += "RETURN\n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminals", (short)5900, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+		[OpusDB("SelectPayTerminals", 5900, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminals()
 		{
-			SP sp = new SP("SelectPayTerminals", OpusAppVer.Opus60, (short)0, "");
+			SP sp = new SP("SelectPayTerminals", OpusAppVer.Opus60, 0, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.SelectPayTerminals\n";
 // @PTPhysicalID is declared but never used. Both tables are returned in full whatever value is
@@ -383,10 +383,10 @@ _commandLine += "RETURN \n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalByID", (short)5901, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+		[OpusDB("SelectPayTerminalByID", 5901, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalByID()
 		{
-			SP sp = new SP("SelectPayTerminalByID", OpusAppVer.Opus60, (short)0, "");
+			SP sp = new SP("SelectPayTerminalByID", OpusAppVer.Opus60, 0, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.SelectPayTerminalByID \n";
 // With the default of 0, both result sets are normally empty. That holds as long as no terminal
@@ -409,10 +409,10 @@ _commandLine += "RETURN \n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalPhysicalList", (short)5902, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+		[OpusDB("SelectPayTerminalPhysicalList", 5902, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalPhysicalList()
 		{
-			SP sp = new SP("SelectPayTerminalPhysicalList", OpusAppVer.Opus60, (short)0, "");
+			SP sp = new SP("SelectPayTerminalPhysicalList", OpusAppVer.Opus60, 0, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.SelectPayTerminalPhysicalList\n";
 _commandLine += "AS \n";
@@ -431,10 +431,10 @@ _commandLine += "RETURN\n";
 			return sp;
 		}
 
-		[OpusDB("DeletePayTerminalPhysical", (short)5903, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+		[OpusDB("DeletePayTerminalPhysical", 5903, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP DeletePayTerminalPhysical()
 		{
-			SP sp = new SP("DeletePayTerminalPhysical", OpusAppVer.Opus60, (short)0, "");
+			SP sp = new SP("DeletePayTerminalPhysical", OpusAppVer.Opus60, 0, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.DeletePayTerminalPhysical\n";
 _commandLine += "( \n";
@@ -449,10 +449,10 @@ _commandLine += "DELETE FROM PayTerminalPhysical WHERE (PTPhysicalID = @PTPhysic
 			return sp;
 		}
 
-		[OpusDB("InsertPayTerminalPhysical", (short)5904, OpusAppVer.Opus71, (short)2963, OPUS.Main.OpusBuild.General)]
+		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus71, 2963, OPUS.Main.OpusBuild.General)]
 		public SP InsertPayTerminalPhysical()
 		{
-			SP sp = new SP("InsertPayTerminalPhysical", OpusAppVer.Opus71, (short)2963, "");
+			SP sp = new SP("InsertPayTerminalPhysical", OpusAppVer.Opus71, 2963, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.InsertPayTerminalPhysical\n";
 _commandLine += "(\n";
@@ -487,10 +487,10 @@ _commandLine += "SELECT * FROM PayTerminalPhysical WHERE PTPhysicalID = @@IDENTI
 			return sp;
 		}
 
-		[OpusDB("UpdatePayTerminalPhysical", (short)5905, OpusAppVer.Opus71, (short)2963, OPUS.Main.OpusBuild.General)]
+		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus71, 2963, OPUS.Main.OpusBuild.General)]
 		public SP UpdatePayTerminalPhysical()
 		{
-			SP sp = new SP("UpdatePayTerminalPhysical", OpusAppVer.Opus71, (short)2963, "");
+			SP sp = new SP("UpdatePayTerminalPhysical", OpusAppVer.Opus71, 2963, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.UpdatePayTerminalPhysical\n";
 _commandLine += "(\n";
@@ -529,10 +529,10 @@ _commandLine += "EXEC SelectPayTerminalPhysicalList\n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalLogicalByPhysID", (short)5910, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+		[OpusDB("SelectPayTerminalLogicalByPhysID", 5910, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalLogicalByPhysID()
 		{
-			SP sp = new SP("SelectPayTerminalLogicalByPhysID", OpusAppVer.Opus60, (short)0, "");
+			SP sp = new SP("SelectPayTerminalLogicalByPhysID", OpusAppVer.Opus60, 0, "");
 			_commandLine = "";
 _commandLine += "CREATE PROCEDURE dbo.SelectPayTerminalLogicalByPhysID \n";
 // With the default of 0, the result is normally empty, so callers are expected to always pass an

@@ -9,10 +9,10 @@ namespace OPUS.DataAccess
         /// Builds the SelectBookingModelDynamic script. The version values in the attribute and in
         /// the SP constructor are kept identical.
         /// </summary>
-        [OpusDB("SelectBookingModelDynamic", (short)1980, OpusAppVer.Opus71, (short)2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2120)]
+        [OpusDB("SelectBookingModelDynamic", 1980, OpusAppVer.Opus71, 2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
         public OPUS.DataAccess.SP SelectBookingModelDynamic2120()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectBookingModelDynamic", OpusAppVer.Opus71, (short)2079, "", OpusAppVer.Opus71, (short)2120);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectBookingModelDynamic", OpusAppVer.Opus71, 2079, "", OpusAppVer.Opus71, 2120);
             System.Text.StringBuilder builder = new System.Text.StringBuilder();
             // The procedure returns a variable number of result sets. Readers must consume them in
             // order: first the booking models, then periods if @Period = 1, then treatments if
@@ -212,10 +212,10 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectNewCustomerNo", (short)135, OpusAppVer.Opus60, (short)1140, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1282)]
+        [OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1140, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1282)]
         public OPUS.DataAccess.SP SelectNewCustomerNo1282()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectNewCustomerNo", OpusAppVer.Opus60, (short)1140, "", OpusAppVer.Opus60, (short)1282);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectNewCustomerNo", OpusAppVer.Opus60, 1140, "", OpusAppVer.Opus60, 1282);
             // The shared field is reset to empty before every build, so text from an earlier
             // method never leaks into this script.
             this._commandLine = "";
@@ -400,10 +400,10 @@ namespace OPUS.DataAccess
         /// PreblockModel is always returned, and the two flags each add one optional set in a fixed
         /// order.
         /// </summary>
-        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1283)]
+        [OpusDB("SelectPreblockModelDynamic", 2650, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1283)]
         public OPUS.DataAccess.SP SelectPreblockModelDynamic1283()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1283);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1283);
             this._commandLine = "";
             this._commandLine = this._commandLine + "CREATE PROCEDURE dbo.SelectPreblockModelDynamic\n";
             this._commandLine = this._commandLine + "@lnkPreblockModelItemCodeGroup bit = 0,\n";
@@ -439,10 +439,10 @@ namespace OPUS.DataAccess
         /// Builds the SelectPreblockModelDynamic script for the later version range. It matches the
         /// earlier script except for an extra set at the end.
         /// </summary>
-        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2120)]
+        [OpusDB("SelectPreblockModelDynamic", 2650, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
         public OPUS.DataAccess.SP SelectPreblockModelDynamic2120()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)2120);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, 1283, "", OpusAppVer.Opus71, 2120);
             this._commandLine = "";
             this._commandLine = this._commandLine + "CREATE PROCEDURE dbo.SelectPreblockModelDynamic\n";
             this._commandLine = this._commandLine + "@lnkPreblockModelItemCodeGroup bit = 0,\n";
@@ -483,10 +483,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Builds the InsertPreblockModel script. It inserts one template and returns that row.
         /// </summary>
-        [OpusDB("InsertPreblockModel", (short)2651, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2468)]
+        [OpusDB("InsertPreblockModel", 2651, OpusAppVer.Opus60, 1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
         public OPUS.DataAccess.SP InsertPreblockModel2468()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("InsertPreblockModel", OpusAppVer.Opus60, (short)1872, "", OpusAppVer.Opus71, (short)2468);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("InsertPreblockModel", OpusAppVer.Opus60, 1872, "", OpusAppVer.Opus71, 2468);
             this._commandLine = "";
             this._commandLine = this._commandLine + "            CREATE PROCEDURE dbo.InsertPreblockModel\n";
             this._commandLine = this._commandLine + "( \n";
@@ -524,10 +524,10 @@ namespace OPUS.DataAccess
         /// Builds the UpdatePreblockModel script. It updates one template under an optimistic
         /// timestamp check and returns that row.
         /// </summary>
-        [OpusDB("UpdatePreblockModel", (short)2652, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2468)]
+        [OpusDB("UpdatePreblockModel", 2652, OpusAppVer.Opus60, 1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
         public OPUS.DataAccess.SP UpdatePreblockModel2468()
         {
-            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("UpdatePreblockModel", OpusAppVer.Opus60, (short)1872, "", OpusAppVer.Opus71, (short)2468);
+            OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("UpdatePreblockModel", OpusAppVer.Opus60, 1872, "", OpusAppVer.Opus71, 2468);
             this._commandLine = "";
             this._commandLine = this._commandLine + "           CREATE PROCEDURE dbo.UpdatePreblockModel\n";
             this._commandLine = this._commandLine + "(\n";

@@ -120,12 +120,12 @@ _commandLine +=
 			iSP.CommandLine = _commandLine;
 			return iSP;
 		}
-		[OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, (short)1353)]
+		[OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, 1353)]
 		public SP UpdatePriceListView()
 		{
 			// The third argument is passed both to the attribute and to the SP constructor; the
 			// two values should stay equal.
-			SP iSP = new SP("UpdatePriceListView",OpusAppVer.Opus60, (short)1353); 
+			SP iSP = new SP("UpdatePriceListView",OpusAppVer.Opus60, 1353); 
 			_commandLine = "";
 
 // The insert branch writes @PriceGUID, not @Price_GUID, into Prices.Price_GUID, so the new row
@@ -397,10 +397,10 @@ _commandLine +=
 		/// The parameter holds a price list GUID despite its name. Only Type 1 lists and view rows
 		/// that have a Prices entry are returned.
 		/// </summary>
-		[OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, (short)1420)]
+		[OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, 1420)]
 		public SP SelectPriceListViewByPriceListID()
 		{
-			SP iSP = new SP("SelectPriceListViewByPriceListID",OpusAppVer.Opus60, (short)1420); 
+			SP iSP = new SP("SelectPriceListViewByPriceListID",OpusAppVer.Opus60, 1420); 
 			_commandLine = "";
 _commandLine += 
 "  CREATE PROCEDURE [dbo].[SelectPriceListViewByPriceListID]\n" +
@@ -434,10 +434,10 @@ _commandLine +=
 			iSP.CommandLine = _commandLine;
 			return iSP;
 		}
-		[OpusDB("DeletePriceListView", 1760, OpusAppVer.Opus60, (short)1259)]
+		[OpusDB("DeletePriceListView", 1760, OpusAppVer.Opus60, 1259)]
 		public SP DeletePriceListView()
 		{
-			SP iSP = new SP("DeletePriceListView",OpusAppVer.Opus60, (short)1259); 
+			SP iSP = new SP("DeletePriceListView",OpusAppVer.Opus60, 1259); 
 			_commandLine = "";
 // @@error is collected after every statement; the transaction is rolled back on any error or when
 // the final DELETE removes no row.
@@ -474,7 +474,7 @@ _commandLine +=
 			iSP.CommandLine = _commandLine;
 			return iSP;
 		}
-		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, (short)1347)]
+		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, 1347)]
 		public SP CreateNewPriceList()
 		{
 			// CreateNewPriceList copies every Prices row of the source list into a new list of
@@ -482,7 +482,7 @@ _commandLine +=
 			// @Rounding. Example: rate 100.00, @PercentIncrease 5 and @Rounding 0.5 give 100 *
 			// 1.05 = 105, 105 / 0.5 = 210, ROUND gives 210, times 0.5 is 105.00. With rate 101.30
 			// the same inputs give 106.365, 212.73 rounds to 213, so the rate is 106.50.
-			SP iSP = new SP("CreateNewPriceList",OpusAppVer.Opus60, (short)1347, "Creates a new pricelist which is a copy of an old with an certain percentincrease and rounding"); 
+			SP iSP = new SP("CreateNewPriceList",OpusAppVer.Opus60, 1347, "Creates a new pricelist which is a copy of an old with an certain percentincrease and rounding"); 
 			_commandLine = "";
 // The percentage is passed as a whole number and divided by 100 in the procedure, so 5 means five
 // percent. When it is zero the rates are copied unchanged and @Rounding is never used. When it is

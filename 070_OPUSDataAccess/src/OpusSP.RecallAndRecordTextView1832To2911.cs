@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "InsertRecall",
-          (short)5620,
+          5620,
           OpusAppVer.Opus60,
           0,
           (OpusBuild)Int16.MaxValue,
@@ -87,7 +87,7 @@ namespace OPUS.DataAccess
 
         [OpusDB(
           "InsertRecall",
-          (short)5620,
+          5620,
           OpusAppVer.Opus71,
           1832,
           (OpusBuild)Int16.MaxValue,
@@ -147,7 +147,7 @@ namespace OPUS.DataAccess
 
         [OpusDB(
           "InsertRecall",
-          (short)5620,
+          5620,
           OpusAppVer.Opus71,
           1913,
           (OpusBuild)Int16.MaxValue,
@@ -220,7 +220,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "UpdateRecall",
-          (short)5625,
+          5625,
           OpusAppVer.Opus60,
           0,
           (OpusBuild)Int16.MaxValue,
@@ -285,7 +285,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "UpdateRecall",
-          (short)5625,
+          5625,
           OpusAppVer.Opus71,
           1832,
           (OpusBuild)Int16.MaxValue,
@@ -345,7 +345,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "UpdateRecall",
-          (short)5625,
+          5625,
           OpusAppVer.Opus71,
           1913,
           (OpusBuild)Int16.MaxValue,
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "UpdateRecordTextView",
-          (short)2190,
+          2190,
           OpusAppVer.Opus70,
           1895,
           (OpusBuild)Int16.MaxValue,
@@ -498,7 +498,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "UpdateRecordTextView",
-          (short)2190,
+          2190,
           OpusAppVer.Opus60,
           1470,
           (OpusBuild)Int16.MaxValue,
@@ -573,7 +573,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB(
           "InsertRecordTextView",
-          (short)2176,
+          2176,
           OpusAppVer.Opus70,
           1895,
           (OpusBuild)Int16.MaxValue,

@@ -14,11 +14,11 @@ namespace OPUS.DataAccess
         /// The attribute's name and version values are the same ones passed to the SP constructor
         /// below. They should be changed together.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriods", (short)6500, OpusAppVer.Opus71, (short)2004)]
+        [OpusDB("SearchFreeWorkPeriods", 6500, OpusAppVer.Opus71, 2004)]
         public SP SearchFreeWorkPeriods()
         {
 
-            SP sp = new SP("SearchFreeWorkPeriods", OpusAppVer.Opus71, (short)2004);
+            SP sp = new SP("SearchFreeWorkPeriods", OpusAppVer.Opus71, 2004);
             // Every appended piece ends in a newline, so the script keeps its line breaks. Without
             // them, words would run together across pieces.
             StringBuilder cmdLine = new StringBuilder();

@@ -12,13 +12,13 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Stored procdure used by the internet timebook to retrieve free timeslots
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2127, OpusBuild.General, OpusAppVer.Opus71, (short)2148)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2127, OpusBuild.General, OpusAppVer.Opus71, 2148)]
         public SP SearchFreeWorkPeriodsBELSAVEL2148()
         {
             // The procedure name passed here has to match the name in the CREATE PROCEDURE text
             // below and in the OpusDB attribute, because the same procedure is registered under
             // that one name.
-            SP sp = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, (short)2127, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, (short)2148);
+            SP sp = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2127, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, 2148);
             sp.CommandLine = "CREATE PROCEDURE[dbo].[SearchFreeWorkPeriodsBELSAVEL] (@StartDate        DATETIME, \n";
             sp.CommandLine += "                                                  @EndDate          DATETIME, \n";
             sp.CommandLine += "                                                  @Weekdays         VARCHAR(MAX), \n";

@@ -8,12 +8,12 @@ namespace OPUS.DataAccess
         /// The procedure name and the Opus71 2309 and 2310 values repeat those passed to the SP
         /// constructor below. The method name ends in the last of these values.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2309, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2310)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2309, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2310)]
         public SP SearchFreeWorkPeriodsBELSAVEL2310()
         {
-            var sp = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, (short)2309
+            var sp = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2309
                 , "Stored procdure used by the internet timebook to retrieve free timeslots"
-                , OpusAppVer.Opus71, (short)2310);
+                , OpusAppVer.Opus71, 2310);
 #pragma warning disable CA2000 // Dispose objects before losing scope
             // When @BookingModelIDs is NULL, the setting 376 row is picked with ORDER BY
             // Employee_ID DESC, Business_ID DESC. SQL Server sorts NULL lowest, so an

@@ -20,9 +20,9 @@ namespace OPUS.DataAccess
         /// The pair before the build constant is the starting version and build (Opus60, 0). The
         /// last pair is the target (Opus60, 1126), which matches the method name suffix.
         /// </summary>
-        [OpusDB("InsertEnterprise", (short)1570, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1126)]
+        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1126)]
         public SP InsertEnterprise1126() {
-            SP sp = new SP("InsertEnterprise", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1126);
+            SP sp = new SP("InsertEnterprise", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1126);
                 _commandLine = "";
                 _commandLine += "CREATE PROCEDURE dbo.InsertEnterprise\n";
                 _commandLine += "( \n";
@@ -143,10 +143,10 @@ namespace OPUS.DataAccess
         /// Removes one price entry together with its Prices and lnkPriceTreatmentCode rows, all
         /// within one transaction.
         /// </summary>
-        [OpusDB("DeletePriceListView", (short)1760, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1259)]
+        [OpusDB("DeletePriceListView", 1760, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1259)]
         public SP DeletePriceListView1259()
         {
-            SP sp = new SP("DeletePriceListView", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1259);
+            SP sp = new SP("DeletePriceListView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1259);
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE [dbo].[DeletePriceListView]\n";
             _commandLine += "(\n";
@@ -186,11 +186,11 @@ namespace OPUS.DataAccess
         /// First SelectCustomer definition, starting from build 0. It returns a single result set
         /// from the Customer view.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1082)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1082)]
         public SP SelectCustomer1079()
         {
 
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1082);
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1082);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE [dbo].SelectCustomer\n";
             _commandLine += "@ActorID int\n";
@@ -211,10 +211,10 @@ namespace OPUS.DataAccess
         /// is dropped. A second result set with the actor's groups is added through
         /// SelectActorGroupsByActorID, so callers must read two result sets from here on.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus60, (short)1082, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1090)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus60, 1082, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1090)]
         public SP SelectCustomer1090()
         {
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, (short)1079, "", OpusAppVer.Opus60, (short)1090)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, 1079, "", OpusAppVer.Opus60, 1090)
             {
                 CommandLine =
                 "  CREATE PROCEDURE dbo.SelectCustomer\n" +
@@ -237,10 +237,10 @@ namespace OPUS.DataAccess
         /// Same procedure text as the 1090 definition. Only the target moves, to Opus62 build 1640,
         /// and it starts from 1090, the previous target.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus60, (short)1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1640)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1640)]
         public SP SelectCustomer1640()
         {
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, (short)1090, "", OpusAppVer.Opus62, (short)1640)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus62, 1640)
             {
                 CommandLine =
                 "  CREATE PROCEDURE dbo.SelectCustomer\n" +
@@ -263,10 +263,10 @@ namespace OPUS.DataAccess
         /// Adds DisplayedPersonalNo, SocialSecurityOfficeNo and InvoicingRefNo to the customer
         /// columns. It starts from 1640, the previous target.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus62, (short)1640, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1685)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1685)]
         public SP SelectCustomer1685()
         {
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus62, (short)1640, "", OpusAppVer.Opus62, (short)1685)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus62, 1640, "", OpusAppVer.Opus62, 1685)
             {
                 CommandLine =
                 "CREATE PROCEDURE dbo.SelectCustomer\n" +
@@ -288,10 +288,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds Locked. It spans Opus62 build 1685 to Opus70 build 1795.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus62, (short)1685, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, (short)1795)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
         public SP SelectCustomer1795()
         {
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus62, (short)1685, "", OpusAppVer.Opus70, (short)1795)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus62, 1685, "", OpusAppVer.Opus70, 1795)
             {
                 CommandLine =
                 "CREATE PROCEDURE dbo.SelectCustomer\n" +
@@ -313,10 +313,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds EmailExtranet. It spans Opus70 build 1795 to Opus71 build 1980.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus70, (short)1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1980)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1980)]
         public SP SelectCustomer1980()                                                              
         {
-                SP sp = new SP("SelectCustomer", OpusAppVer.Opus70, (short)1795, "", OpusAppVer.Opus71, (short)1980);
+                SP sp = new SP("SelectCustomer", OpusAppVer.Opus70, 1795, "", OpusAppVer.Opus71, 1980);
             sp.CommandLine =
                "CREATE PROCEDURE dbo.SelectCustomer\n" +
                 "@ActorID int\n" +
@@ -337,10 +337,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds AlternativeID. It spans Opus71 build 1980 to 2009.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus71, (short)1980, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2009)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 1980, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2009)]
         public SP SelectCustomer2009()
         {
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, (short)1980, "", OpusAppVer.Opus71, (short)2009);
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, 1980, "", OpusAppVer.Opus71, 2009);
             sp.CommandLine =
                "CREATE PROCEDURE dbo.SelectCustomer\n" +
                 "@ActorID int\n" +
@@ -361,7 +361,7 @@ namespace OPUS.DataAccess
         /// definition starts where the previous one ended, for example 1980 to 2009 and then 2009
         /// to 2184, so the chain of versions has no gaps.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus71, (short)2009, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2184)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2009, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2184)]
         public SP SelectCustomer2184()
         {
             StringBuilder commandLine = new StringBuilder();
@@ -438,7 +438,7 @@ namespace OPUS.DataAccess
             // resolves to the same procedure, because SQL Server name matching follows the
             // database collation, which is usually case-insensitive.
             commandLine.Append("    EXEC Selectactorgroupsbyactorid @ActorID ");
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, (short)2009, "", OpusAppVer.Opus71, (short)2184);
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, 2009, "", OpusAppVer.Opus71, 2184);
             sp.CommandLine = commandLine.ToString();
             return sp;
         }
@@ -448,7 +448,7 @@ namespace OPUS.DataAccess
         /// Same as the 2184 definition with InvoiceExportID added as the last column. It spans
         /// build 2184 to 2229.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus71, (short)2184, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2229)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2184, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2229)]
         public SP SelectCustomer2229()
         {
             StringBuilder commandLine = new StringBuilder();
@@ -519,7 +519,7 @@ namespace OPUS.DataAccess
             commandLine.Append("    WHERE  Customer.ActorID = @ActorID \n");
             commandLine.Append(" \n");
             commandLine.Append("    EXEC Selectactorgroupsbyactorid @ActorID ");
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, (short)2184, "", OpusAppVer.Opus71, (short)2229)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, 2184, "", OpusAppVer.Opus71, 2229)
             {
                 CommandLine = commandLine.ToString()
             };
@@ -530,7 +530,7 @@ namespace OPUS.DataAccess
         /// Same as the 2229 definition with DemandSpecialCondition added as the last column. It
         /// spans build 2229 to 2279.
         /// </summary>
-        [OpusDB("SelectCustomer", (short)2470, OpusAppVer.Opus71, (short)2229, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2279)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2229, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2279)]
         public SP SelectCustomer2279()
         {
             StringBuilder commandLine = new StringBuilder();
@@ -602,7 +602,7 @@ namespace OPUS.DataAccess
             commandLine.Append("    WHERE  Customer.ActorID = @ActorID \n");
             commandLine.Append(" \n");
             commandLine.Append("    EXEC Selectactorgroupsbyactorid @ActorID ");
-            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, (short)2229, "", OpusAppVer.Opus71, (short)2279)
+            SP sp = new SP("SelectCustomer", OpusAppVer.Opus71, 2229, "", OpusAppVer.Opus71, 2279)
             {
                 CommandLine = commandLine.ToString()
             };

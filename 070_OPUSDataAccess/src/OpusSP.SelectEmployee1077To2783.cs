@@ -14,16 +14,16 @@ namespace OPUS.DataAccess
 		/// The attribute and the SP constructor carry the same name and version bounds, and they
 		/// have to be kept equal when a new revision of this procedure is added.
 		/// </summary>
-		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2515, OPUS.Main.OpusBuild.General, 
-			OpusAppVer.Opus71, (short)2566)]
+		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2515, OPUS.Main.OpusBuild.General, 
+			OpusAppVer.Opus71, 2566)]
 		public SP SearchFreeWorkPeriodsBELSAVEL2566()
 		{ 
 
 			// The description text is the only non-empty one in this file. The other procedures
 			// pass "".
-			SP _theSP = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, (short)2515, 
+			SP _theSP = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2515, 
 				"Stored procedure used by the internet timebook to retrieve free timeslots", 
-				OpusAppVer.Opus71, (short)2566);
+				OpusAppVer.Opus71, 2566);
 
 			// The procedure narrows the result in stages: the booking models allowed for online
 			// booking, then the employee's busy periods and bookings per resource, then the gaps
@@ -372,11 +372,11 @@ AS
 		/// <summary>
 		/// This definition applies from 1125 up to 1150 of Opus60.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", (short)490, OpusAppVer.Opus60, (short)1125, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1150)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1125, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1150)]
 		public SP SelectEmployeeByID1150()
 		{ 
 
-			SP _theSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, (short)1125, "", OpusAppVer.Opus60, (short)1150);
+			SP _theSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1125, "", OpusAppVer.Opus60, 1150);
 			
 			_commandLine = ""; 
 			
@@ -418,12 +418,12 @@ AS
 		/// The lower bound is 0, so this definition applies from the first build of Opus60 up to
 		/// 1077.
 		/// </summary>
-		[OpusDB("SelectEmployeeDynamic", (short)500, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1077)]
+		[OpusDB("SelectEmployeeDynamic", 500, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1077)]
 		public SP SelectEmployeeDynamic1077()
 		{ 
 
 			SP _theSP = new SP("SelectEmployeeDynamic", OpusAppVer.Opus60, 0, 
-				"", OpusAppVer.Opus60, (short)1077);
+				"", OpusAppVer.Opus60, 1077);
 
 			_commandLine = "";
 			// The result sets come out in a fixed order: employees always first, then address,
@@ -474,12 +474,12 @@ AS
 
 		#region SelectEmployeeDynamicByID
 
-		[OpusDB("SelectEmployeeDynamicByID", (short)510, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1077)]
+		[OpusDB("SelectEmployeeDynamicByID", 510, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1077)]
 		public SP SelectEmployeeDynamicByID1077()
 		{
 
 			SP _theSP = new SP("SelectEmployeeDynamicByID", OpusAppVer.Opus60, 0, 
-				"", OpusAppVer.Opus60, (short)1077);
+				"", OpusAppVer.Opus60, 1077);
 
 			_commandLine = "";
 			_commandLine += "CREATE PROCEDURE dbo.SelectEmployeeDynamicByID\n";
@@ -535,12 +535,12 @@ AS
 		/// Versions 1112 to 1150 add AccountNumber and AccountType to the output.
 		/// SelectEmployeeByID returns these columns as well.
 		/// </summary>
-		[OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1150)]
+		[OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1150)]
 		public SP SelectEmployeeList1150()
 		{
 
 			SP _theSP = new SP("SelectEmployeeList", OpusAppVer.Opus60, 
-				(short)1112, "", OpusAppVer.Opus60, (short)1150);
+                1112, "", OpusAppVer.Opus60, 1150);
 
 			// The leading space in the procedure text does not matter to SQL Server.
 			_commandLine = " CREATE PROCEDURE dbo.SelectEmployeeList \n";
@@ -570,12 +570,12 @@ AS
         /// This is the earlier definition of SelectEmployeeList, covering 0 to 1112. Its range ends
         /// where SelectEmployeeList1150 begins, so only one of the two applies to any given build.
         /// </summary>
-        [OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1112)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1112)]
         public SP SelectEmployeeList1112()
         {
 
             SP _theSP = new SP("SelectEmployeeList", OpusAppVer.Opus60, 
-                (short)0, "", OpusAppVer.Opus60, (short)1112);
+                0, "", OpusAppVer.Opus60, 1112);
 
             _commandLine = " CREATE PROCEDURE dbo.SelectEmployeeList \n";
             _commandLine += "AS \n";
@@ -603,12 +603,12 @@ AS
 		/// <summary>
 		/// Up to 1230 every health field is returned. The next definition takes over from 1230.
 		/// </summary>
-		[OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1230)]
+		[OpusDB("SelectHealthField", 555, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1230)]
 		public SP SelectHealthField1230()
 		{ 
 
 			SP _theSP = new SP("SelectHealthField", OpusAppVer.Opus60, 
-				0, "", OpusAppVer.Opus60, (short)1230);
+				0, "", OpusAppVer.Opus60, 1230);
 
 			_commandLine = "";
 			_commandLine += "\t\t\t\n";
@@ -635,12 +635,12 @@ AS
         /// <summary>
         /// The range spans application versions, from Opus60 1230 to Opus71 2783.
         /// </summary>
-        [OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)1230, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2783)]
+        [OpusDB("SelectHealthField", 555, OpusAppVer.Opus60, 1230, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2783)]
         public SP SelectHealthField2783()
         {
 
-            SP _theSP = new SP("SelectHealthField", OpusAppVer.Opus60, (short)1230,
-                "", OpusAppVer.Opus71, (short)2783);
+            SP _theSP = new SP("SelectHealthField", OpusAppVer.Opus60, 1230,
+                "", OpusAppVer.Opus71, 2783);
 
             _commandLine = "";
             _commandLine += "\t\t\t\n";

@@ -10,10 +10,10 @@ namespace OPUS.DataAccess
 		/// Applies from version 1183 up to 1186, so it replaces an earlier script rather than being
 		/// a first install.
 		/// </summary>
-		[OpusDB("SelectGhostBookingDynamic", (Int16) 2630, OpusAppVer.Opus60, (Int16) 1183 , OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16) 1186)]			
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1183, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1186)]			
 		public SP SelectGhostBookingDynamic1186()
 		{		
-			SP SPrec = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, (Int16) 1183, ""  ,  OpusAppVer.Opus60 , (Int16) 1186 );         			
+			SP SPrec = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, 1183, ""  ,  OpusAppVer.Opus60 , 1186);         			
 			_commandLine = "";        							
       		
 			// The first result set is always returned. Each flag that is set appends one more set,

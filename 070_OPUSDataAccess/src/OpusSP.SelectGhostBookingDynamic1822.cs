@@ -3,9 +3,9 @@ using OPUS.Main;
 namespace OPUS.DataAccess {
 	internal partial class OpusSP {
 
-        [OpusDB("SelectGhostBookingDynamic",(short) 2630, OpusAppVer.Opus70, (short) 1851, OpusBuild.General, OpusAppVer.Opus71, (short) 1822)]
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus70, 1851, OpusBuild.General, OpusAppVer.Opus71, 1822)]
 		public SP SelectGhostBookingDynamic1822() { 
-			SP result = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, (short) 1851, "", OpusAppVer.Opus71, (short) 1822); 
+			SP result = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, 1851, "", OpusAppVer.Opus71, 1822); 
 			_commandLine = ""; 
 			// The script text is assembled line by line. Each fragment needs its own trailing
 			// newline or separating space, or it runs into the next fragment.

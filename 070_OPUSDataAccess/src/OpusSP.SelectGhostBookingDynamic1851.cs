@@ -11,10 +11,10 @@ namespace OPUS.DataAccess
     {
 		//################################################################################
 	/// <Version 70.1766.32767, 70.1851.0>
-	[OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus70, (short)1766, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, (short)1851)]
+	[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus70, 1766, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1851)]
 	public SP SelectGhostBookingDynamic1851()
 	{
-		SP stpSP = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, (short)1766, "", OpusAppVer.Opus70, (short)1851);
+		SP stpSP = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, 1766, "", OpusAppVer.Opus70, 1851);
 		_commandLine = "";
 		_commandLine += "\t\tCREATE PROCEDURE dbo.SelectGhostBookingDynamic\n";
 		_commandLine += "@Business_ID int,\n";

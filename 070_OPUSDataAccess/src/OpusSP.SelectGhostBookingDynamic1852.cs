@@ -9,14 +9,14 @@ namespace OPUS.DataAccess
         // Stored procedures
 
         #region SelectGhostBookingDynamic 1852
-        [OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)1822, OpusBuild.General, OpusAppVer.Opus71, (short)1852)]
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 1822, OpusBuild.General, OpusAppVer.Opus71, 1852)]
         public SP SelectGhostBookingDynamic1852()
         {
             // The attribute and the SP object carry the same name and version numbers, so change
             // them together when a new revision of this procedure is added.
             SP thisSP = new SP("SelectGhostBookingDynamic",
-                OpusAppVer.Opus71, (short)1822, "",
-                OpusAppVer.Opus71, (short)1852);
+                OpusAppVer.Opus71, 1822, "",
+                OpusAppVer.Opus71, 1852);
 
             // The field is shared by the class, so it is reset before each script is built;
             // otherwise text from an earlier procedure would be prepended.

@@ -9,10 +9,10 @@ namespace OPUS.DataAccess
     internal partial class OpusSP
     {
 
-        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)2751, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2917)]
+        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 2751, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2917)]
         public SP SelectGhostBookingDynamic2917()
         {
-            SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, (short)2751, "", OpusAppVer.Opus71, (short)2917);
+            SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 2751, "", OpusAppVer.Opus71, 2917);
             this._commandLine = "";
             // The field is reset first because every later line appends to it, so a second call
             // would otherwise yield the script twice.

@@ -13,10 +13,10 @@ namespace OPUS.DataAccess
 		/// Builds the lookup-table procedure; only the final insurance result set varies by country
 		/// edition, via the three strings chosen in the switch below.
 		/// </summary>
-		[OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1363, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1426)]
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1363, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1426)]
 		public SP SelectRecordTextTables1426()
 		{
-			SP sp = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1363, "", OpusAppVer.Opus60, (short)1426);
+			SP sp = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1363, "", OpusAppVer.Opus60, 1426);
 			string insuranceRateType = "";
 			string dentalRecordField = "";
 			string dentalRecordOrderBy = "";
@@ -162,10 +162,10 @@ namespace OPUS.DataAccess
 		/// Builds a procedure that assembles its query as text and runs it with sp_executesql, so
 		/// every value spliced into that text below becomes part of the SQL itself.
 		/// </summary>
-		[OpusDB("SelectWorkDayList", (short)2270, OpusAppVer.Opus60, (short)1222, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1253)]
+		[OpusDB("SelectWorkDayList", 2270, OpusAppVer.Opus60, 1222, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1253)]
 		public SP SelectWorkDayList1253()
 		{
-			SP sp = new SP("SelectWorkDayList", OpusAppVer.Opus60, (short)1222, "", OpusAppVer.Opus60, (short)1253);
+			SP sp = new SP("SelectWorkDayList", OpusAppVer.Opus60, 1222, "", OpusAppVer.Opus60, 1253);
 			_commandLine = "";
             _commandLine += "\n";
             _commandLine += "                 CREATE PROCEDURE dbo.SelectWorkDayList\n";
@@ -256,10 +256,10 @@ namespace OPUS.DataAccess
 		/// flag adds one more result set, in the order Period, Appointments, Treatment,
 		/// DentalRecord, BookingHistory, so callers must read the result sets in that fixed order.
 		/// </summary>
-		[OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus60, (short)1234, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1256)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1234, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1256)]
 		public SP SelectGhostBookingDynamic1256()
 		{
-			SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, (short)1234, "", OpusAppVer.Opus60, (short)1256);
+			SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, 1234, "", OpusAppVer.Opus60, 1256);
 			_commandLine = "";
 			_commandLine += "CREATE PROCEDURE dbo.SelectGhostBookingDynamic\n";
 			_commandLine += "@Business_ID int,\n";

@@ -13,15 +13,15 @@ namespace OPUS.DataAccess
         /// 1284 to 1330 for the FinlandR1 build. Change both together. The 1330 to 1332 method
         /// continues this chain, so the "to" value here must equal the "from" value there.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1284, OPUS.Main.OpusBuild.Finland, 
-            OpusAppVer.Opus60, (short)1330)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1284, OPUS.Main.OpusBuild.Finland, 
+            OpusAppVer.Opus60, 1330)]
         public SP SelectRecordTextTablesFi1330()
         {
             // The "from" and "to" versions passed here repeat the attribute's range. The empty
             // string argument is passed the same way in every version of this procedure.
             SP sp =
-                new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1284, "",
-                OpusAppVer.Opus60, (short)1330);
+                new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1284, "",
+                OpusAppVer.Opus60, 1330);
 
             // _commandLine is a field shared by every method in this class, not a local. It is
             // reset first so that text left by a previously built procedure is not prepended to
@@ -134,14 +134,14 @@ namespace OPUS.DataAccess
         /// This is the next step in the Finnish chain, from 1330 to 1332. Its "from" value must
         /// match the "to" value of the previous method.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1330, OPUS.Main.OpusBuild.Finland,
-            OpusAppVer.Opus60, (short)1332)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1330, OPUS.Main.OpusBuild.Finland,
+            OpusAppVer.Opus60, 1332)]
         public SP SelectRecordTextTablesFi1332()
         {
             // These constructor versions mirror the attribute's 1330 to 1332 range.
             SP sp =
-                new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1330, "",
-                OpusAppVer.Opus60, (short)1332);
+                new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1330, "",
+                OpusAppVer.Opus60, 1332);
 
             // The shared field is reset here for the same reason as in the earlier methods.
             _commandLine = "";
@@ -232,14 +232,14 @@ namespace OPUS.DataAccess
         /// The Norwegian chain starts at the same 1284 as the Finnish one but runs to 1286, under
         /// the Norway2011 build.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1284, 
-            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, (short)1286)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1284, 
+            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, 1286)]
             public SP SelectRecordTextTablesNo1286()
         {
             // These constructor versions mirror the attribute's 1284 to 1286 range.
             SP sp =
-                new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1284, "",
-                OpusAppVer.Opus60, (short)1286);
+                new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1284, "",
+                OpusAppVer.Opus60, 1286);
 
             // The shared field is reset here for the same reason as in the earlier methods.
             _commandLine = "";
@@ -327,14 +327,14 @@ namespace OPUS.DataAccess
         /// This continues the Norwegian chain from 1286 to 1330. Its "from" value must equal the
         /// "to" value of the previous Norwegian method.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1286,
-            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, (short)1330)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1286,
+            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, 1330)]
         public SP SelectRecordTextTablesNo1330()
         {
             // These constructor versions mirror the attribute's 1286 to 1330 range.
             SP sp =
-                new SP("SelectRecordTextTables", OpusAppVer.Opus60, (short)1286, "",
-                OpusAppVer.Opus60, (short)1330);
+                new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1286, "",
+                OpusAppVer.Opus60, 1330);
 
             // The shared field is reset here for the same reason as in the earlier methods.
             _commandLine = "";

@@ -9,11 +9,11 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The build value selects this variant for the same procedure id and version as No and Se.
 		/// </summary>
-		[OpusDB("SelectRecordTextTables", (Int16) 2200, OpusAppVer.Opus60, (Int16) 0, OpusBuild.Iceland, OpusAppVer.Opus60, (Int16) 1189)]			
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 0, OpusBuild.Iceland, OpusAppVer.Opus60, 1189)]			
 		public SP SelectRecordTextTablesIs1189()
 		{		
 			// The record name given here is the procedure name created by the script below.
-			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (Int16) 0, ""  ,  OpusAppVer.Opus60 , (Int16) 1189 );         			
+			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 0, ""  ,  OpusAppVer.Opus60 , 1189);         			
 			_commandLine = "";        							
         			
 						

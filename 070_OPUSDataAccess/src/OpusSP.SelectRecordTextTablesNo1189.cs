@@ -10,10 +10,10 @@ namespace OPUS.DataAccess
 		/// The three SelectRecordTextTables variants share id 2200 and version 1189. They differ
 		/// only in the build value, which selects which one a database gets.
 		/// </summary>
-		[OpusDB("SelectRecordTextTables", (Int16) 2200, OpusAppVer.Opus60, (Int16) 0, OpusBuild.Norway, OpusAppVer.Opus60, (Int16) 1189)]			
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 0, OpusBuild.Norway, OpusAppVer.Opus60, 1189)]			
 		public SP SelectRecordTextTablesNo1189()
 		{		
-			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (Int16) 0, ""  ,  OpusAppVer.Opus60 , (Int16) 1189 );         			
+			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 0, ""  ,  OpusAppVer.Opus60 , 1189);         			
 			// Resets the shared script field so text from the previous procedure is not carried
 			// over.
 			_commandLine = "";        							

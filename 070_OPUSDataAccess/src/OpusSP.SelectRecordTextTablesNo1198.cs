@@ -9,10 +9,10 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Replaces the 1189 No variant, as the range now starts at 1189.
 		/// </summary>
-		[OpusDB("SelectRecordTextTables", (Int16) 2200, OpusAppVer.Opus60, (Int16) 1189, OpusBuild.Norway, OpusAppVer.Opus60, (Int16) 1198)]			
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1189, OpusBuild.Norway, OpusAppVer.Opus60, 1198)]			
 		public SP SelectRecordTextTablesNo1198()
 		{		
-			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (Int16) 1189, ""  ,  OpusAppVer.Opus60 , (Int16) 1198 );         			
+			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1189, ""  ,  OpusAppVer.Opus60 , 1198);         			
 			_commandLine = "";        							
         			
 						

@@ -10,10 +10,10 @@ namespace OPUS.DataAccess
 		/// The build value picks this variant over the No and Is ones for the same procedure and
 		/// version.
 		/// </summary>
-		[OpusDB("SelectRecordTextTables", (Int16) 2200, OpusAppVer.Opus60, (Int16) 0, OpusBuild.Sweden, OpusAppVer.Opus60, (Int16) 1189)]			
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 0, OpusBuild.Sweden, OpusAppVer.Opus60, 1189)]			
 		public SP SelectRecordTextTablesSe1189()
 		{		
-			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, (Int16) 0, ""  ,  OpusAppVer.Opus60 , (Int16) 1189 );         			
+			SP SPrec = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 0, ""  ,  OpusAppVer.Opus60 , 1189);         			
 			_commandLine = "";        							
         			
 			// The result-set order must stay identical to the other variants, because readers

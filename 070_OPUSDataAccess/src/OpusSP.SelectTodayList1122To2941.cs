@@ -7,10 +7,10 @@ namespace OPUS.DataAccess
 {
     partial class OpusSP
     {
-        [OpusDB("SelectTodayList", (short)2240, OpusAppVer.Opus71, (short)2870, OpusBuild.General, OpusAppVer.Opus71, (short)2941)]
+        [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus71, 2870, OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public SP SelectTodayList2941()
         {
-            SP sp = new SP("SelectTodayList", OpusAppVer.Opus71, (short)2870, "", OpusAppVer.Opus71, (short)2941);
+            SP sp = new SP("SelectTodayList", OpusAppVer.Opus71, 2870, "", OpusAppVer.Opus71, 2941);
             StringBuilder cmd = new StringBuilder();
 
             cmd.Append("CREATE PROCEDURE [dbo].[Selecttodaylist] @GetDate        DATETIME = NULL, \n");
@@ -135,12 +135,12 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)0, OpusBuild.General, OpusAppVer.Opus60, (short)1122)]
+        [OpusDB("SelectEmptyEmployee", 2297, OpusAppVer.Opus60, 0, OpusBuild.General, OpusAppVer.Opus60, 1122)]
         public SP SelectEmptyEmployee1122()
         {
             // The command text is built in the shared _commandLine field, so this method changes
             // that field as a side effect.
-            SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, (short)0, "");
+            SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
             _commandLine += "   CREATE PROCEDURE dbo.SelectEmptyEmployee\n";
             _commandLine += "@StartDate smalldatetime,\n";

@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
 
 	   // *ADDED 2012.01.13 BEGIN*
       [OpusDB("SelectTodayList",
-            (short)2240, OpusAppVer.Opus60, 1275,	// Min Build to version 60
+            2240, OpusAppVer.Opus60, 1275,	// Min Build to version 60
             OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1943)]		// Max Build to 71 build 1943
        public SP SelectTodayList1943 ()
         {
@@ -147,7 +147,7 @@ namespace OPUS.DataAccess
 	    // *ADDED 2012.01.13 END*
 		// *ADDED 2014.01.16 BEGIN*
         [OpusDB("SelectTodayList",
-		    (short)2240, OpusAppVer.Opus71, 1943,	// Min Build to version 71 build 1943
+            2240, OpusAppVer.Opus71, 1943,	// Min Build to version 71 build 1943
             OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2803)]		// Max Build to 71 build 2803
         public SP SelectTodayList2803()
         {
@@ -239,7 +239,7 @@ namespace OPUS.DataAccess
 		// *ADDED 2014.01.16 END*
 		// *ADDED 2014.01.28 BEGIN*
 		[OpusDB("SelectTodayList",
-            (short)2240, OpusAppVer.Opus71, 2803,	// Min Build to version 71 build 2803
+            2240, OpusAppVer.Opus71, 2803,	// Min Build to version 71 build 2803
             OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2870)]		// Max Build to 71 build 2870
         public SP SelectTodayList2870()
         {

@@ -18,10 +18,10 @@ namespace OPUS.DataAccess
         /// for the same procedure ends, so a window changed here must also be changed in the
         /// neighbouring version.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1628)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1628)]
         public SP SelectUserByID1628()
         {
-            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1628);
+            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1628);
 
             // _commandLine is a field shared by every method in the class and is only ever
             // appended to. Clearing it first keeps text from the previous method out of this
@@ -48,10 +48,10 @@ namespace OPUS.DataAccess
         /// This version adds ForceUpdatePassword at the end of the column list. It starts at build
         /// 1628, where SelectUserByID1628 stops.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1693)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1693)]
         public SP SelectUserByID1693()
         {
-            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, (short) 1628, "", OpusAppVer.Opus62, (short) 1693);
+            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, 1628, "", OpusAppVer.Opus62, 1693);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByID \n";
@@ -70,10 +70,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds Expires and ExpiryDate.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2387)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus62, 1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2387)]
         public SP SelectUserByID2387()
         {
-            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2387);
+            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, 1693, "", OpusAppVer.Opus71, 2387);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByID \n";
@@ -95,10 +95,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds UsePKILogin and the two Eprescription columns.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus71, (short) 2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2583)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus71, 2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2583)]
         public SP SelectUserByID2583()
         {
-            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, (short) 2387, "", OpusAppVer.Opus71, (short) 2583);
+            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, 2387, "", OpusAppVer.Opus71, 2583);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByID \n";
@@ -124,10 +124,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds AnonymizedTimebook.
         /// </summary>
-        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2985)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus71, 2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2985)]
         public SP SelectUserByID2985()
         {
-            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, (short)2583, "", OpusAppVer.Opus71, (short)2985);
+            SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, 2583, "", OpusAppVer.Opus71, 2985);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByID \n";
@@ -151,10 +151,10 @@ namespace OPUS.DataAccess
         /// This version adds SFMAdmin. The window ends at build 2996, the same build at which
         /// SelectUserList3062 starts.
         /// </summary>
-        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserByID", 650, OpusAppVer.Opus71, 2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2996)]
         public SP SelectUserByID2996()
         {
-            SP aSP = new SP("SelectUserByID", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
+            SP aSP = new SP("SelectUserByID", OpusAppVer.Opus71, 2985, "", OpusAppVer.Opus71, 2996);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByID \n";
@@ -183,11 +183,11 @@ namespace OPUS.DataAccess
         /// This lists every access group, sorted by UserGroupName, with no filter. An empty table
         /// gives an empty result set.
         /// </summary>
-        [OpusDB("SelectUserGroupList", (short)1320, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1642)]
+        [OpusDB("SelectUserGroupList", 1320, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1642)]
         public SP SelectUserGroupList1642()
         {
 		
-            SP aSP =new SP("SelectUserGroupList", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
+            SP aSP =new SP("SelectUserGroupList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1642);
 
             _commandLine = "";
             // Brackets around the name allow the procedure to be created under a name that might
@@ -209,10 +209,10 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("SelectUserGroupById", (short) 1310, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1642)]
+        [OpusDB("SelectUserGroupById", 1310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1642)]
         public SP SelectUserGroupById1642()
         {
-            SP aSP =new SP("SelectUserGroupById", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
+            SP aSP =new SP("SelectUserGroupById", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1642);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[SelectUserGroupById] \n";
@@ -240,10 +240,10 @@ namespace OPUS.DataAccess
         /// This returns every user, sorted by Username, with the same columns that
         /// SelectUserByUsername2175 returns.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus62, (short)1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2145)]
+        [OpusDB("SelectUserList", 1340, OpusAppVer.Opus62, 1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2145)]
         public SP SelectUserList2145()
         {
-            SP aSP =new SP("SelectUserList", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2145);
+            SP aSP =new SP("SelectUserList", OpusAppVer.Opus62, 1693, "", OpusAppVer.Opus71, 2145);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[SelectUserList] \n";
@@ -261,10 +261,10 @@ namespace OPUS.DataAccess
         /// From this version on, users with IsOnlineBooking set are left out unless the caller asks
         /// for them.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2145, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2163)]
+        [OpusDB("SelectUserList", 1340, OpusAppVer.Opus71, 2145, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2163)]
         public SP SelectUserList2163()
         {
-            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2145, "", OpusAppVer.Opus71, (short)2163);
+            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, 2145, "", OpusAppVer.Opus71, 2163);
 
             _commandLine = "";
             // Here the name is written SelectUserlist, while the other versions use
@@ -305,10 +305,10 @@ namespace OPUS.DataAccess
         /// This version adds UsePKILogin, the Eprescription columns, AnonymizedTimebook and
         /// SFMAdmin. It has the same window as SelectUserByUsername2996 and SelectUserByID2996.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserList", 1340, OpusAppVer.Opus71, 2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2996)]
         public SP SelectUserList2996()
         {
-            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
+            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, 2985, "", OpusAppVer.Opus71, 2996);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
@@ -346,10 +346,10 @@ namespace OPUS.DataAccess
         /// collation, so SfmAdmin here and SFMAdmin in the other procedures refer to the same
         /// column only when that collation is case-insensitive.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2996, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3062)]
+        [OpusDB("SelectUserList", 1340, OpusAppVer.Opus71, 2996, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3062)]
         public SP SelectUserList3062()
         {
-            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2996, "", OpusAppVer.Opus71, (short)3062);
+            SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, 2996, "", OpusAppVer.Opus71, 3062);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE [dbo].[SelectUserlist] (@includeNonInteractiveUsers BIT = 0) \n";
@@ -387,10 +387,10 @@ namespace OPUS.DataAccess
         /// This is the lookup by login name, with the same column list as SelectUserByID1628. Both
         /// procedures change together at build 1628.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short) 1300, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1628)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1628)]
         public SP SelectUserByUsername1628()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1628);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1628);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -414,10 +414,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds ForceUpdatePassword.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1693)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1693)]
         public SP SelectUserByUsername1693()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, (short) 1628, "", OpusAppVer.Opus62, (short) 1693);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, 1628, "", OpusAppVer.Opus62, 1693);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -438,10 +438,10 @@ namespace OPUS.DataAccess
         /// procedure's versions begin to differ from SelectUserByID, which has no version boundary
         /// at 2175.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2175)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus62, 1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2175)]
         public SP SelectUserByUsername2175()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2175);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, 1693, "", OpusAppVer.Opus71, 2175);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -460,10 +460,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds UsePKILogin only. The Eprescription columns come one version later.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2175, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2387)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus71, 2175, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2387)]
         public SP SelectUserByUsername2387()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2175, "", OpusAppVer.Opus71, (short) 2387);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, 2175, "", OpusAppVer.Opus71, 2387);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -483,10 +483,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds EprescriptionAssistant and EprescriptionPrescriber.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2583)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus71, 2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2583)]
         public SP SelectUserByUsername2583()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2387, "", OpusAppVer.Opus71, (short) 2583);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, 2387, "", OpusAppVer.Opus71, 2583);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -509,10 +509,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds AnonymizedTimebook.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2985)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus71, 2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2985)]
         public SP SelectUserByUsername2985()
         {
-            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2583, "", OpusAppVer.Opus71, (short) 2985);	
+            SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, 2583, "", OpusAppVer.Opus71, 2985);	
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -534,10 +534,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds SFMAdmin, keeping the column list in step with SelectUserByID2996.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserByUsername", 1300, OpusAppVer.Opus71, 2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2996)]
         public SP SelectUserByUsername2996()
         {
-            SP aSP = new SP("SelectUserByUsername", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
+            SP aSP = new SP("SelectUserByUsername", OpusAppVer.Opus71, 2985, "", OpusAppVer.Opus71, 2996);
 
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.SelectUserByUsername\n";
@@ -559,10 +559,10 @@ namespace OPUS.DataAccess
         /// This is an optimistic update. The row changes only if both the GUID and the timestamp
         /// the caller read still match.
         /// </summary>
-        [OpusDB("UpdateUserGroup", (short)1430, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1642)]
+        [OpusDB("UpdateUserGroup", 1430, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1642)]
         public SP UpdateUserGroup1642()
         {
-            SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
+            SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1642);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[UpdateUserGroup]\n";
@@ -607,10 +607,10 @@ namespace OPUS.DataAccess
         /// parameters. It starts at build 1642, where UpdateUserGroup1642 and the first list and
         /// by-id procedures stop.
         /// </summary>
-        [OpusDB("UpdateUserGroup", (short) 1430, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2599)]
+        [OpusDB("UpdateUserGroup", 1430, OpusAppVer.Opus62, 1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2599)]
         public SP UpdateUserGroup2599()
         {
-            SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus62, (short) 1642, "", OpusAppVer.Opus71, (short) 2599);
+            SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus62, 1642, "", OpusAppVer.Opus71, 2599);
 			
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[UpdateUserGroup]\n";
@@ -653,10 +653,10 @@ namespace OPUS.DataAccess
         /// list because a timestamp column cannot be given an explicit value on insert; the server
         /// fills it.
         /// </summary>
-        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1642)]
+        [OpusDB("InsertUserGroup", 1120, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1642)]
         public SP InsertUserGroup1642()
         {
-            SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
+            SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1642);
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[InsertUserGroup]\n";
             _commandLine += "(\n";
@@ -696,10 +696,10 @@ namespace OPUS.DataAccess
         /// This version adds Expires and ExpiryDate, matching UpdateUserGroup2599. Both procedures
         /// share the window from 1642 to 2599.
         /// </summary>
-        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2599)]
+        [OpusDB("InsertUserGroup", 1120, OpusAppVer.Opus62, 1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2599)]
         public SP InsertUserGroup2599()
         {
-            SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus62, (short) 1642, "", OpusAppVer.Opus71, (short) 2599);
+            SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus62, 1642, "", OpusAppVer.Opus71, 2599);
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.[InsertUserGroup]\n";
             _commandLine += "(\n";

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// at 2454, and the next version starts at exactly 2454. A new version must start where the
         /// previous one ends, so no build is left without a definition and no build gets two.
         /// </summary>
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2120, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2454)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2120, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2454)]
         public SP UpdateBookingModel2448()
         {
             // The name and build bounds here repeat the attribute above. Keep both in step when a
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
             return SPClass;
         }
 
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2454, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2454, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
         public SP UpdateBookingModel2468()
         {
             SP SPClass = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2454, "", OpusAppVer.Opus71, 2468);
@@ -158,7 +158,7 @@ namespace OPUS.DataAccess
         /// Covers builds 2468 up to 2547. The script text is the same as in the 2468 version, so
         /// only the build range differs.
         /// </summary>
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2468, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2547)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2468, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2547)]
         public SP UpdateBookingModel2547()
         {
             SP SPClass = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2468, "", OpusAppVer.Opus71, 2547);
@@ -218,7 +218,7 @@ namespace OPUS.DataAccess
             return SPClass;
         }
 
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
         public SP UpdateBookingModel2598()
         {
             SP SPClass = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2547, "", OpusAppVer.Opus71, 2598);
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess
             return SPClass;
         }
 
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2645)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2645)]
         public SP UpdateBookingModel2645()
         {
             SP SPClass = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2598, "", OpusAppVer.Opus71, 2645);
@@ -340,7 +340,7 @@ namespace OPUS.DataAccess
             return SPClass;
         }
 
-        [OpusDB("UpdateBookingModel", (short)2010, OpusAppVer.Opus71, 2645, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2973)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2645, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2973)]
         public SP UpdateBookingModel2973()
         {
             SP SPClass = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2645, "", OpusAppVer.Opus71, 2973);

@@ -9,13 +9,13 @@ namespace OPUS.DataAccess
 		/// The attribute and the constructor below carry the same version pair, 2700 to 2747. Keep
 		/// both in step when this script is copied for a later version.
 		/// </summary>
-		[OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus71, (short)2700, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2747)]
+		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2700, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2747)]
 		public SP UpdateBusiness2747()
 		{
 			// The first version pair is the starting point and the second is where this script
 			// applies. The empty string passes nothing between them.
-			SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, (short)2700, "",
-			OpusAppVer.Opus71, (short)2747);
+			SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2700, "",
+			OpusAppVer.Opus71, 2747);
 			// _commandLine is a shared class field, so it is reset here before the procedure text
 			// is built up again.
 			_commandLine = "";

@@ -9,11 +9,11 @@ namespace OPUS.DataAccess
         /// The attribute and the constructor carry the same version pair, 2747 to 2972. This script
         /// takes over from the 2747 one, so the two ranges must meet without a gap.
         /// </summary>
-        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus71, (short)2747, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2972)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2747, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2972)]
 		public SP UpdateBusiness2972()
 		{
-			SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, (short)2747, "",
-			OpusAppVer.Opus71, (short)2972);
+			SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2747, "",
+			OpusAppVer.Opus71, 2972);
 			// _commandLine is a shared class field, so it is reset here before the procedure text
 			// is built up again.
 			_commandLine = "";

@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
 		/// definition covers Opus71 builds 2279 up to 2357, and the next definition starts at 2357,
 		/// so the ranges chain together without a gap.
 		/// </summary>
-		[OpusDB("UpdateCustomer", (short)2541, OpusAppVer.Opus71, (short)2279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2357)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2357)]
 		public SP UpdateCustomer2357()
 		{
 			// The empty string argument and the two version/build pairs set the range this script
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess
 		/// previous one ends, and runs to 2918. Keep the start equal to the previous definition's
 		/// end so that upgrading in order never leaves a build without a definition.
 		/// </summary>
-		[OpusDB("UpdateCustomer", (short)2541, OpusAppVer.Opus71, (short)2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2918)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2918)]
 		public SP UpdateCustomer2918()
 		{
 			// The range passed here must match the attribute above, as in the earlier definition.

@@ -10,12 +10,12 @@ namespace OPUS.DataAccess
 		/// so the three versions form an unbroken chain. A new version should start where the last
 		/// one ends.
 		/// </summary>
-		[OpusDB("UpdateEmployee", (Int16)700, OpusAppVer.Opus60, (Int16)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16)1112 )]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1112)]
 		public SP UpdateEmployee1112()
 		{
 			// These version numbers repeat the ones in the attribute above, so the two must be
 			// changed together.
-			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (Int16)1112);
+			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1112);
 
 			// _commandLine is a shared field, so it is reset before building. Without the reset,
 			// text left by another procedure method would end up ahead of this CREATE.
@@ -185,10 +185,10 @@ _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 		/// <summary>
 		/// This version covers databases from version 1112 to 1150.
 		/// </summary>
-		[OpusDB("UpdateEmployee", (Int16)700, OpusAppVer.Opus60, (Int16)1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16)1150 )]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1150)]
 		public SP UpdateEmployee1150()
 		{
-			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, (short)1112, "", OpusAppVer.Opus60, (Int16)1150);
+			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, 1112, "", OpusAppVer.Opus60, 1150);
 
 			_commandLine = "";
 _commandLine += "  CREATE PROCEDURE dbo.UpdateEmployee \n";
@@ -339,10 +339,10 @@ _commandLine += "	Exec SelectEmployeeByID @EmployeeID\n";
 		/// <summary>
 		/// This version covers databases from version 1150 to 1195.
 		/// </summary>
-		[OpusDB("UpdateEmployee", (Int16)700, OpusAppVer.Opus60, (Int16)1150, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16)1195)]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1150, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1195)]
 		public SP UpdateEmployee1195()
 		{
-			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, (short)1150, "", OpusAppVer.Opus60, (Int16)1195);
+			SP updateEmployee = new SP("UpdateEmployee", OpusAppVer.Opus60, 1150, "", OpusAppVer.Opus60, 1195);
 
 			_commandLine = "";
 _commandLine += "  CREATE PROCEDURE dbo.UpdateEmployee \n";

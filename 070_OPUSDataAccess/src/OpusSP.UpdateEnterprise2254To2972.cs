@@ -15,10 +15,10 @@ namespace OPUS.DataAccess {
         /// and the two must stay equal. The next method starts at 2254, so each script picks up
         /// where the previous one ends.
         /// </summary>
-        [OPUS.DataAccess.OpusDB("UpdateEnterprise", (short)1560, OpusAppVer.Opus71, (short)1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2254)]
+        [OPUS.DataAccess.OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public SP UpdateEnterprise2254() {
 
-            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, (short)1972, "", OpusAppVer.Opus71, (short)2254);
+            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, 1972, "", OpusAppVer.Opus71, 2254);
 
             // _commandLine is shared by every method of this class, so each one rebuilds its
             // script from an empty string. Without this reset the text of an earlier call would
@@ -144,10 +144,10 @@ _commandLine += "exec SelectEnterpriseByID @EnterpriseID\n";
             return sp;
         }
 
-        [OPUS.DataAccess.OpusDB("UpdateEnterprise", (short)1560, OpusAppVer.Opus71, (short)2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2440)]
+        [OPUS.DataAccess.OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2440)]
         public SP UpdateEnterprise2440() {
 
-            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, (short)2254, "", OpusAppVer.Opus71, (short)2440);
+            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, 2254, "", OpusAppVer.Opus71, 2440);
 
             _commandLine = "";
 _commandLine += "   CREATE PROCEDURE dbo.UpdateEnterprise\n";
@@ -247,10 +247,10 @@ _commandLine += "exec SelectEnterpriseByID @EnterpriseID\n";
             return sp;
         }
 
-        [OPUS.DataAccess.OpusDB("UpdateEnterprise", (short)1560, OpusAppVer.Opus71, (short)2440, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2972)]
+        [OPUS.DataAccess.OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2972)]
         public SP UpdateEnterprise2972() {
 
-            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, (short)2440, "", OpusAppVer.Opus71, (short)2972);
+            SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, 2440, "", OpusAppVer.Opus71, 2972);
 
             _commandLine = "";
 _commandLine += "   CREATE PROCEDURE dbo.UpdateEnterprise\n";

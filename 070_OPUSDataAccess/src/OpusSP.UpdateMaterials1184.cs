@@ -10,10 +10,10 @@ namespace OPUS.DataAccess
 		/// Same version range as InsertMaterials, so both procedures are installed together with
 		/// the Material table layout they assume.
 		/// </summary>
-		[OpusDB("UpdateMaterials", (Int16) 2166, OpusAppVer.Opus60, (Int16) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16) 1184)]
+		[OpusDB("UpdateMaterials", 2166, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1184)]
 		public SP UpdateMaterials1184()
 		{
-			SP SPrec = new SP("UpdateMaterials", OpusAppVer.Opus60, (Int16) 0, "" ,  OpusAppVer.Opus60 , (Int16) 1184);
+			SP SPrec = new SP("UpdateMaterials", OpusAppVer.Opus60, 0, "" ,  OpusAppVer.Opus60 , 1184);
 			_commandLine = "";
 
 			_commandLine += "CREATE PROCEDURE [dbo].[UpdateMaterials]\n";

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         {
             // The version numbers here repeat those in the attribute above: start version 2795,
             // end version 2874.
-            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, (short)2795, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2874);
+            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2795, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2874);
             // _commandLine is a field shared by every script method in this partial class. It must
             // be reset here, or text left over from a previously built script would be prepended
             // to this one.
@@ -144,10 +144,10 @@ namespace OPUS.DataAccess
 
 
         #region 488 UpdatePatientNo 
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, (short)2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2941)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public SP UpdatePatientNo2941()
         {
-            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, (short)2874, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2941);
+            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2874, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";
@@ -253,10 +253,10 @@ namespace OPUS.DataAccess
         #endregion       
     
         #region 488 UpdatePatientNo 
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2982)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2982)]
         public SP UpdatePatientNo2982()
         {
-            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, (short)2941, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2982);
+            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2941, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2982);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";
@@ -366,10 +366,10 @@ namespace OPUS.DataAccess
         /// This step begins at 2982. It adds citizenship and residence-permit data to
         /// NoPatientActor.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, (short)2982, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2987)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2982, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2987)]
         public SP UpdatePatientNo2987()
         {
-            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, (short)2982, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2987);
+            SP thisSP = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2982, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2987);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";

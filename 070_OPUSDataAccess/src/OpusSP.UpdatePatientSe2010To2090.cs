@@ -16,12 +16,12 @@ using OPUS.DataAccess;
 /// This attribute registers the script as the UpdatePatientSe step that takes the schema from build
 /// 1870 to 2010 under Opus71. The SP constructor below must carry the same from/to pair.
 /// </summary>
-[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2010)]
+[OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2010)]
     public SP UpdatePatientSe2010()
     {
         // The from/to build numbers here mirror the attribute above. If they are changed
         // independently, the script will be matched to the wrong upgrade step.
-        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, (short)1870, "", OpusAppVer.Opus71, (short)2010);
+        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, 1870, "", OpusAppVer.Opus71, 2010);
 
         StringBuilder s = new StringBuilder();
         s.Append("CREATE PROCEDURE [dbo].[Updatepatientse] (@ActorID                     INT, \n");
@@ -205,10 +205,10 @@ using OPUS.DataAccess;
         /// This is the next step in the chain, from build 2010 to 2033. Its start build must equal
         /// the end build of UpdatePatientSe2010 so the versions apply in sequence.
         /// </summary>
-        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2033)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2033)]
     public SP UpdatePatientSe2033()
     {
-        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, (short)2010, "", OpusAppVer.Opus71, (short)2033);
+        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, 2010, "", OpusAppVer.Opus71, 2033);
 
         StringBuilder s = new StringBuilder();
         s.Append("CREATE PROCEDURE [dbo].[Updatepatientse] (@ActorID                     INT, \n");
@@ -361,10 +361,10 @@ using OPUS.DataAccess;
         sp.CommandLine = s.ToString();
         return sp;
     }
-        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2033, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2090)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 2033, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2090)]
     public SP UpdatePatientSe2090()
     {
-        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, (short)2033, "", OpusAppVer.Opus71, (short)2090);
+        SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, 2033, "", OpusAppVer.Opus71, 2090);
 
         StringBuilder s = new StringBuilder();
         s.Append("CREATE PROCEDURE [dbo].[Updatepatientse] (@ActorID                     INT, \n");

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
             /// <summary>
             /// Version of OpusDB
             /// </summary>
-            [OpusDB("SelectWorkPeriodDynamic", (short)2280, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1327)]
+            [OpusDB("SelectWorkPeriodDynamic", 2280, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1327)]
             public OPUS.DataAccess.SP SelectWorkPeriodDynamic1327()
 		    {
 			    SP o_sp = new SP("SelectWorkPeriodDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1327);            
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
     		/// <summary>
             /// Version of OpusDB
             /// </summary>
-            [OpusDB("SelectWorkPeriodDynamic", (short)2280, OpusAppVer.Opus60, (short)1327, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2958)]
+            [OpusDB("SelectWorkPeriodDynamic", 2280, OpusAppVer.Opus60, 1327, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2958)]
             public OPUS.DataAccess.SP SelectWorkPeriodDynamic2958()
 		    {
 			    SP o_sp = new SP("SelectWorkPeriodDynamic", OpusAppVer.Opus60, 1327, "", OpusAppVer.Opus71, 2958);            
@@ -175,10 +175,10 @@ namespace OPUS.DataAccess
     		/// <summary>
             /// Version of OpusDB
             /// </summary>
-            [OpusDB("SelectWorkPeriodDynamicCallcenter", (short)2283, OpusAppVer.Opus70, (short)1753, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2958)]
+            [OpusDB("SelectWorkPeriodDynamicCallcenter", 2283, OpusAppVer.Opus70, 1753, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2958)]
             public OPUS.DataAccess.SP SelectWorkPeriodDynamicCallcenter2958()
 		    {
-			    SP o_sp = new SP("SelectWorkPeriodDynamicCallcenter", OpusAppVer.Opus70, (short)1753, "", OpusAppVer.Opus71, (short)2958);            
+			    SP o_sp = new SP("SelectWorkPeriodDynamicCallcenter", OpusAppVer.Opus70, 1753, "", OpusAppVer.Opus71, 2958);            
     				_commandLine  = "";
 				    _commandLine += "CREATE PROCEDURE dbo.SelectWorkPeriodDynamicCallcenter\n";
 				    _commandLine += "@Resource bit = 0,\n";
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
     		/// <summary>
             /// Version of OpusDB
             /// </summary>
-            [OpusDB("SelectWorkPeriodList", (short)2250, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1327)]
+            [OpusDB("SelectWorkPeriodList", 2250, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1327)]
             public OPUS.DataAccess.SP SelectWorkPeriodList1327()
 		    {
 			    SP o_sp = new SP("SelectWorkPeriodList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1327);            
@@ -330,7 +330,7 @@ namespace OPUS.DataAccess
     		/// <summary>
             /// Version of OpusDB
             /// </summary>
-            [OpusDB("SelectWorkPeriodList", (short)2250, OpusAppVer.Opus60, (short)1327, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2962)]
+            [OpusDB("SelectWorkPeriodList", 2250, OpusAppVer.Opus60, 1327, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2962)]
             public OPUS.DataAccess.SP SelectWorkPeriodList2962()
 		    {
 			    SP o_sp = new SP("SelectWorkPeriodList", OpusAppVer.Opus60, 1327, "", OpusAppVer.Opus71, 2962);            

@@ -40,46 +40,46 @@ namespace OPUS.DataAccess
             TableExportedInvoices.Fields.Add("Betaling_ID", FieldType.opInt, false, OpusAppVer.Opus70, opusLineNo, "PK & FK to betaling");
             TableExportedInvoices.Fields.Add("BusinessActor_ID", FieldType.opInt, false, OpusAppVer.Opus70, opusLineNo, "FK to MainActor");
             TableExportedInvoices.Fields.Add("InvoiceNumber", FieldType.opInt, true, OpusAppVer.Opus70, opusLineNo, "Betaling.No");
-            TableExportedInvoices.Fields.Add("InvoiceOCR", FieldType.opVarchar, (short)25, true, OpusAppVer.Opus70, opusLineNo, "Betaling.OCR");
-            TableExportedInvoices.Fields.Add("CustomerSSN", FieldType.opVarchar, (short)20, false, OpusAppVer.Opus70, opusLineNo, "MainActor.DisplayedPersoanlNo");
-            TableExportedInvoices.Fields.Add("CustomerFirstName", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Firstname");
-            TableExportedInvoices.Fields.Add("CustomerLastName", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Lastname");
-            TableExportedInvoices.Fields.Add("CustomerAddress", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address1");
-            TableExportedInvoices.Fields.Add("CustomerAddress2", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address2");
-            TableExportedInvoices.Fields.Add("CustomerPostalCode", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus70, opusLineNo, "Address.Postalcode");
-            TableExportedInvoices.Fields.Add("CustomerCity", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.City");
-            TableExportedInvoices.Fields.Add("CustomerPhoneHome", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus70, opusLineNo, "Address.Home");
-            TableExportedInvoices.Fields.Add("CustomerFax", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus70, opusLineNo, "Address.Fax");
+            TableExportedInvoices.Fields.Add("InvoiceOCR", FieldType.opVarchar, 25, true, OpusAppVer.Opus70, opusLineNo, "Betaling.OCR");
+            TableExportedInvoices.Fields.Add("CustomerSSN", FieldType.opVarchar, 20, false, OpusAppVer.Opus70, opusLineNo, "MainActor.DisplayedPersoanlNo");
+            TableExportedInvoices.Fields.Add("CustomerFirstName", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Firstname");
+            TableExportedInvoices.Fields.Add("CustomerLastName", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Lastname");
+            TableExportedInvoices.Fields.Add("CustomerAddress", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address1");
+            TableExportedInvoices.Fields.Add("CustomerAddress2", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address2");
+            TableExportedInvoices.Fields.Add("CustomerPostalCode", FieldType.opVarchar, 10, true, OpusAppVer.Opus70, opusLineNo, "Address.Postalcode");
+            TableExportedInvoices.Fields.Add("CustomerCity", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.City");
+            TableExportedInvoices.Fields.Add("CustomerPhoneHome", FieldType.opVarchar, 30, true, OpusAppVer.Opus70, opusLineNo, "Address.Home");
+            TableExportedInvoices.Fields.Add("CustomerFax", FieldType.opVarchar, 30, true, OpusAppVer.Opus70, opusLineNo, "Address.Fax");
             // This column carries its own line number (1916) while its neighbours use 0, so it is
             // treated as added at a later line within Opus70 than the rest of the table.
-            TableExportedInvoices.Fields.Add("GuardianSSN", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus70, (short)1916, "MainActor.DisplayedPersoanlNo");
-            TableExportedInvoices.Fields.Add("GuardianFirstName", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Firstname");
-            TableExportedInvoices.Fields.Add("GuardianLastName", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Lastname");
-            TableExportedInvoices.Fields.Add("GuardianAddress", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address");
-            TableExportedInvoices.Fields.Add("GuardianAddress2", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address2");
-            TableExportedInvoices.Fields.Add("GuardianPostalCode", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus70, opusLineNo, "Address.PostalCode");
-            TableExportedInvoices.Fields.Add("GuardianCity", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "Address.City");
-            TableExportedInvoices.Fields.Add("GuardianPhoneHome", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus70, opusLineNo, "Address.Home");
+            TableExportedInvoices.Fields.Add("GuardianSSN", FieldType.opVarchar, 20, true, OpusAppVer.Opus70, 1916, "MainActor.DisplayedPersoanlNo");
+            TableExportedInvoices.Fields.Add("GuardianFirstName", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Firstname");
+            TableExportedInvoices.Fields.Add("GuardianLastName", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Lastname");
+            TableExportedInvoices.Fields.Add("GuardianAddress", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address");
+            TableExportedInvoices.Fields.Add("GuardianAddress2", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.Address2");
+            TableExportedInvoices.Fields.Add("GuardianPostalCode", FieldType.opVarchar, 10, true, OpusAppVer.Opus70, opusLineNo, "Address.PostalCode");
+            TableExportedInvoices.Fields.Add("GuardianCity", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "Address.City");
+            TableExportedInvoices.Fields.Add("GuardianPhoneHome", FieldType.opVarchar, 30, true, OpusAppVer.Opus70, opusLineNo, "Address.Home");
             TableExportedInvoices.Fields.Add("InvoiceDate", FieldType.opDateTime, true, OpusAppVer.Opus70, opusLineNo, "Betaling.Dato");
             TableExportedInvoices.Fields.Add("InvoiceOrgAmount", FieldType.opFloat, true, OpusAppVer.Opus70, opusLineNo, "Betaling.Bel");
             TableExportedInvoices.Fields.Add("InvoiceRemainingAmount", FieldType.opFloat, true, OpusAppVer.Opus70, opusLineNo, "Betaling.RestBel");
             TableExportedInvoices.Fields.Add("InvoiceDueDate", FieldType.opDateTime, true, OpusAppVer.Opus70, opusLineNo, "Betaling.Forfall");
             TableExportedInvoices.Fields.Add("InvoicePayedDate", FieldType.opDateTime, true, OpusAppVer.Opus70, opusLineNo, "Payed date");
             TableExportedInvoices.Fields.Add("InvoiceReminderDate", FieldType.opDateTime, true, OpusAppVer.Opus70, opusLineNo, "Betaling.Purr1Dto");
-            TableExportedInvoices.Fields.Add("Sender", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Orgnr");
-            TableExportedInvoices.Fields.Add("BusinessOCR", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus70, opusLineNo, "BusinessActor.OCRID");
+            TableExportedInvoices.Fields.Add("Sender", FieldType.opVarchar, 50, true, OpusAppVer.Opus70, opusLineNo, "MainActor.Orgnr");
+            TableExportedInvoices.Fields.Add("BusinessOCR", FieldType.opVarchar, 10, true, OpusAppVer.Opus70, opusLineNo, "BusinessActor.OCRID");
             TableExportedInvoices.Fields.Add("StatusBeforeExport", FieldType.opSmallInt, true, OpusAppVer.Opus70, opusLineNo, "Invoice reminder status");
             // CostCenter is tagged with line 1748 inside Opus70. The empty description is passed
             // as shown.
-            TableExportedInvoices.Fields.Add("CostCenter", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus70, (short)1748, "");
+            TableExportedInvoices.Fields.Add("CostCenter", FieldType.opVarchar, 20, true, OpusAppVer.Opus70, 1748, "");
             // These three columns share the Opus71/2405 tag and are nullable, so they can be added
             // to a table that already has exported invoices.
-            TableExportedInvoices.Fields.Add("CustomerPhoneMobile", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus71, (short)2405, "MainActor.Mobile");
-            TableExportedInvoices.Fields.Add("GuardianPhoneMobile", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus71, (short)2405, "MainActor.Mobile");
-            TableExportedInvoices.Fields.Add("CustomerPersonalNumber", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus71, (short)2405, "MainActor.DisplayedPersoanlNo");
+            TableExportedInvoices.Fields.Add("CustomerPhoneMobile", FieldType.opVarchar, 30, true, OpusAppVer.Opus71, 2405, "MainActor.Mobile");
+            TableExportedInvoices.Fields.Add("GuardianPhoneMobile", FieldType.opVarchar, 30, true, OpusAppVer.Opus71, 2405, "MainActor.Mobile");
+            TableExportedInvoices.Fields.Add("CustomerPersonalNumber", FieldType.opVarchar, 20, true, OpusAppVer.Opus71, 2405, "MainActor.DisplayedPersoanlNo");
             // This column is nullable because it was added in Opus71 at line 2640. Rows exported
             // before the upgrade have no insert time, which the description records as null.
-            TableExportedInvoices.Fields.Add("ExportedDate", FieldType.opDateTime, true, OpusAppVer.Opus71, (short)2640, "Date time when row was inserted, or null for old rows.");
+            TableExportedInvoices.Fields.Add("ExportedDate", FieldType.opDateTime, true, OpusAppVer.Opus71, 2640, "Date time when row was inserted, or null for old rows.");
 
             // The primary key is named first, and its column is added to it afterwards. The column
             // must already have been added to Fields above.
@@ -118,10 +118,10 @@ namespace OPUS.DataAccess
             TableAnsvar.Fields.Add("AnsvarID", FieldType.opBigInt, false, false, OpusAppVer.Opus62, opusLineNo, "");
             TableAnsvar.Fields.Add("Business_ID", FieldType.opInt, true, false, OpusAppVer.Opus62, opusLineNo, "");
             TableAnsvar.Fields.Add("RakenskapsID", FieldType.opBigInt, false, false, OpusAppVer.Opus62, opusLineNo, "");
-            TableAnsvar.Fields.Add("Namn", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableAnsvar.Fields.Add("Signatur", FieldType.opVarchar, (short)3, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableAnsvar.Fields.Add("Period", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableAnsvar.Fields.Add("RedovisningsEnhet", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableAnsvar.Fields.Add("Namn", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableAnsvar.Fields.Add("Signatur", FieldType.opVarchar, 3, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableAnsvar.Fields.Add("Period", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableAnsvar.Fields.Add("RedovisningsEnhet", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
 
             // Business_ID is nullable (true), so rows without a business pass this constraint; SQL
             // Server does not check a foreign key on a null value.
@@ -153,7 +153,7 @@ namespace OPUS.DataAccess
             TableCashBalance.Fields.Add("Buying", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Purchases");
             // ChangeAmount carries line 1662 within Opus62, while the other columns in this table
             // use 0.
-            TableCashBalance.Fields.Add("ChangeAmount", FieldType.opFloat, true, false, OpusAppVer.Opus62, (short)1662, "Deposits");
+            TableCashBalance.Fields.Add("ChangeAmount", FieldType.opFloat, true, false, OpusAppVer.Opus62, 1662, "Deposits");
             TableCashBalance.Fields.Add("CashInOut", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Withdrawals");
             TableCashBalance.Fields.Add("OtherRevenue", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Other revenue");
             TableCashBalance.Fields.Add("Keeping", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Keeping");
@@ -165,11 +165,11 @@ namespace OPUS.DataAccess
             TableCashBalance.Fields.Add("RegDate", FieldType.opDateTime, true, false, OpusAppVer.Opus62, opusLineNo, "Registration date");
             TableCashBalance.Fields.Add("PrintoutDate", FieldType.opDateTime, true, false, OpusAppVer.Opus62, opusLineNo, "Printout date");
 
-            TableCashBalance.Fields.Add("Signature", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "Performed by signature");
+            TableCashBalance.Fields.Add("Signature", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "Performed by signature");
 
             TableCashBalance.Fields.Add("ImportedOpusPaycard", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Paycard from Opus");
             TableCashBalance.Fields.Add("CountedKeeping", FieldType.opFloat, true, false, OpusAppVer.Opus62, opusLineNo, "Counted keeping");
-            TableCashBalance.Fields.Add("Comment", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "Comment");
+            TableCashBalance.Fields.Add("Comment", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "Comment");
 
             return TableCashBalance;
         }
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
             this.objDB.Tables.Add(TableTransReg);
 
             TableTransReg.Fields.Add("TransID", FieldType.opInt, false, false, OpusAppVer.Opus62, opusLineNo, "ID of the row");
-            TableTransReg.Fields.Add("Status", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "Status of the row");
+            TableTransReg.Fields.Add("Status", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "Status of the row");
             // KvittoID is declared NOT NULL with a default of "0", so rows without a receipt store
             // 0 instead of null. Code that reads this column should treat 0 as "no receipt".
             TableTransReg.Fields.Add("KvittoID", FieldType.opInt, false, false, OpusAppVer.Opus62, opusLineNo, "Optional receipt ID");
@@ -249,7 +249,7 @@ namespace OPUS.DataAccess
             TableTransReg.Fields.Add("BehandlarID", FieldType.opInt, false, false, OpusAppVer.Opus62, opusLineNo, "Not used.");
             TableTransReg.Fields.Add("AnsvarID", FieldType.opBigInt, true, false, OpusAppVer.Opus62, opusLineNo, "Not used.");
             TableTransReg.Fields.Add("Business_ID", FieldType.opInt, true, false, OpusAppVer.Opus62, opusLineNo, "Business ID");
-            TableTransReg.Fields.Add("Text", FieldType.opVarchar, (short)50, false, OpusAppVer.Opus62, opusLineNo, "Description for the row");
+            TableTransReg.Fields.Add("Text", FieldType.opVarchar, 50, false, OpusAppVer.Opus62, opusLineNo, "Description for the row");
             // Datum is NOT NULL, so every transaction row must be given a date on insert.
             TableTransReg.Fields.Add("Datum", FieldType.opDateTime, false, OpusAppVer.Opus62, opusLineNo, "Date for the row");
 
@@ -258,8 +258,8 @@ namespace OPUS.DataAccess
             TableTransReg.Fields.Add("OverforingsID", FieldType.opInt, false, false, OpusAppVer.Opus62, opusLineNo, "Reference to EcoExportID");
             TableTransReg.Fields["OverforingsID"].Default = "0";
 
-            TableTransReg.Fields.Add("KontoBenamning", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "Account name");
-            TableTransReg.Fields.Add("Kvittointervall", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "Not used ?");
+            TableTransReg.Fields.Add("KontoBenamning", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "Account name");
+            TableTransReg.Fields.Add("Kvittointervall", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "Not used ?");
             TableTransReg.Fields.Add("Account_InternNo", FieldType.opInt, true, false, OpusAppVer.Opus62, opusLineNo, "Internal account no");
 
             // Business_ID is nullable here, so transactions without a business are not checked
@@ -301,29 +301,29 @@ namespace OPUS.DataAccess
 
             TableNoNAV0807.Fields.Add("Field_0_2", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_0_3", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_1", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_2", FieldType.opVarchar, (short)12, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_1", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_2", FieldType.opVarchar, 12, true, OpusAppVer.Opus62, opusLineNo, "");
 
-            TableNoNAV0807.Fields.Add("Field_1_3", FieldType.opVarchar, (short)30, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_4", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_5_1", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_5_2", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_3", FieldType.opVarchar, 30, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_4", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_5_1", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_5_2", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
 
-            TableNoNAV0807.Fields.Add("Field_1_6", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_6", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_1_7", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_8", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_1_9", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_8", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_1_9", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
             // Each deprecated text column is declared twice under the same name. The first entry
             // is the opText column, marked "[Deprecated]" and carrying an extra Opus70/1934 pair.
             // The second entry, at Opus70/1934, is the opVarchar column with length 0. Both
             // entries must keep the same version and line pair, or the schema may hold both
             // definitions, or neither, at some version.
-            TableNoNAV0807.Fields.Add("Field_2_1", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
+            TableNoNAV0807.Fields.Add("Field_2_1", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
 
             // This replacement for the Field_2_1 text column follows right after its deprecated
             // entry. Its version and line match the extra Opus70/1934 pair on that entry.
-            TableNoNAV0807.Fields.Add("Field_2_1", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
-            TableNoNAV0807.Fields.Add("Field_2_2", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_2_1", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
+            TableNoNAV0807.Fields.Add("Field_2_2", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_2_3_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_2_3_2", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_2_4", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
@@ -341,44 +341,44 @@ namespace OPUS.DataAccess
             TableNoNAV0807.Fields.Add("Field_4_1a_1", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_4_1a_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_4_1a_3", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_4_1a_3", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_1b_1", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_1b_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_4_1b_3", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_4_1b_3", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_4_2_1", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_2_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_3_1", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_3_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_4_4_1", FieldType.opVarchar, (short)3, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_4_4_1", FieldType.opVarchar, 3, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_4_4_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_4_3", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_4_5", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             // This is the same deprecate-and-replace pair as Field_2_1. The opText entry and the
             // opVarchar length 0 entry share the Opus70/1934 pair.
-            TableNoNAV0807.Fields.Add("Field_5", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
+            TableNoNAV0807.Fields.Add("Field_5", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
 
-            TableNoNAV0807.Fields.Add("Field_5", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
+            TableNoNAV0807.Fields.Add("Field_5", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
             TableNoNAV0807.Fields.Add("Field_5_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_6_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_6_2", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
 
             // This is the same deprecate-and-replace pair as Field_2_1, at Opus70/1934.
-            TableNoNAV0807.Fields.Add("Field_6_3", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
-            TableNoNAV0807.Fields.Add("Field_6_3", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
+            TableNoNAV0807.Fields.Add("Field_6_3", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
+            TableNoNAV0807.Fields.Add("Field_6_3", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
             // These columns come later than the table itself (Opus70, line 2029). They are
             // nullable so they can be added to a table that already holds rows; in SQL Server, a
             // NOT NULL column without a default cannot be added to a populated table. Field_6_6_3
             // also uses opVarchar with length 0, like the replacement columns at line 1934.
-            TableNoNAV0807.Fields.Add("Field_6_4_1", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
-            TableNoNAV0807.Fields.Add("Field_6_4_2", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
-            TableNoNAV0807.Fields.Add("Field_6_5_1", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_4_1", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_4_2", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_5_1", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
 
-            TableNoNAV0807.Fields.Add("Field_6_5_2", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
-            TableNoNAV0807.Fields.Add("Field_6_6_1", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
-            TableNoNAV0807.Fields.Add("Field_6_6_2", FieldType.opBit, true, OpusAppVer.Opus70, (short)2029, "");
-            TableNoNAV0807.Fields.Add("Field_6_6_3", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_5_2", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_6_1", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_6_2", FieldType.opBit, true, OpusAppVer.Opus70, 2029, "");
+            TableNoNAV0807.Fields.Add("Field_6_6_3", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 2029, "");
             TableNoNAV0807.Fields.Add("Field_7_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_8_1_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
@@ -389,14 +389,14 @@ namespace OPUS.DataAccess
 
             TableNoNAV0807.Fields.Add("Field_8_1_6", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_1_7", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_8_1_8", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_8_1_8", FieldType.opVarchar, 20, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_8_3", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_8_3", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_8_4", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_5_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_5_2", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_8_5_3", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_8_5_3", FieldType.opVarchar, 10, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_6", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
 
             TableNoNAV0807.Fields.Add("Field_8_7_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
@@ -414,33 +414,33 @@ namespace OPUS.DataAccess
             TableNoNAV0807.Fields.Add("Field_8_13_2", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_14_1", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
             TableNoNAV0807.Fields.Add("Field_8_14_2", FieldType.opBit, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_8_15", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_1", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_8_15", FieldType.opVarchar, 20, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_1", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
 
-            TableNoNAV0807.Fields.Add("Field_C_2", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_3", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_4", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_5", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_6", FieldType.opVarchar, (short)100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_2", FieldType.opVarchar, 20, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_3", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_4", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_5", FieldType.opVarchar, 20, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_6", FieldType.opVarchar, 100, true, OpusAppVer.Opus62, opusLineNo, "");
 
-            TableNoNAV0807.Fields.Add("Field_C_7", FieldType.opVarchar, (short)50, true, OpusAppVer.Opus62, opusLineNo, "");
-            TableNoNAV0807.Fields.Add("Field_C_8", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_7", FieldType.opVarchar, 50, true, OpusAppVer.Opus62, opusLineNo, "");
+            TableNoNAV0807.Fields.Add("Field_C_8", FieldType.opVarchar, 20, true, OpusAppVer.Opus62, opusLineNo, "");
             // This is the same deprecate-and-replace pair as Field_2_1, at Opus70/1934.
-            TableNoNAV0807.Fields.Add("Field_C_9", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
-            TableNoNAV0807.Fields.Add("Field_C_9", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
+            TableNoNAV0807.Fields.Add("Field_C_9", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
+            TableNoNAV0807.Fields.Add("Field_C_9", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
             TableNoNAV0807.Fields.Add("Field_C_10", FieldType.opSmallDateTime, true, OpusAppVer.Opus62, opusLineNo, "");
 
             // Field_C_11 and Field_C_12 follow the same pattern as Field_2_1. Each name appears
             // twice, first as the deprecated opText column and then as the opVarchar length 0
             // column, both at Opus70/1934.
-            TableNoNAV0807.Fields.Add("Field_C_11", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
-            TableNoNAV0807.Fields.Add("Field_C_11", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
-            TableNoNAV0807.Fields.Add("Field_C_12", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, (short)1934);
-            TableNoNAV0807.Fields.Add("Field_C_12", FieldType.opVarchar, (short)0, true, OpusAppVer.Opus70, (short)1934, "");
+            TableNoNAV0807.Fields.Add("Field_C_11", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
+            TableNoNAV0807.Fields.Add("Field_C_11", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
+            TableNoNAV0807.Fields.Add("Field_C_12", FieldType.opText, true, OpusAppVer.Opus62, opusLineNo, "[Deprecated]", OpusAppVer.Opus70, 1934);
+            TableNoNAV0807.Fields.Add("Field_C_12", FieldType.opVarchar, 0, true, OpusAppVer.Opus70, 1934, "");
 
             // MsgId arrives in Opus71 at line 2223 and is nullable, so rows written before that
             // version keep a null MsgId.
-            TableNoNAV0807.Fields.Add("MsgId", FieldType.opUniqueidentifier, true, OpusAppVer.Opus71, (short)2223, "");
+            TableNoNAV0807.Fields.Add("MsgId", FieldType.opUniqueidentifier, true, OpusAppVer.Opus71, 2223, "");
 
             // The primary key is declared only after all the fields, so NoNAV0807ID already exists
             // when it is referenced.
@@ -450,7 +450,7 @@ namespace OPUS.DataAccess
             // The index uses the same Opus71/2223 tag as the MsgId column it covers. If the tags
             // differed, the index could be created at a version where the column does not exist
             // yet. The false flag is passed as shown; its meaning belongs to Indexes.Add.
-            TableNoNAV0807.Indexes.Add("IX_NoNAV0807_MsgId", false, OpusAppVer.Opus71, (short)2223, new string[] { "MsgId" });
+            TableNoNAV0807.Indexes.Add("IX_NoNAV0807_MsgId", false, OpusAppVer.Opus71, 2223, new string[] { "MsgId" });
 
             // Each of these foreign keys points at another table (User, BusinessActor,
             // EmployeeActor, PatientActor). Those tables must exist in the schema by Opus62 for

@@ -270,8 +270,8 @@ namespace OPUS.DataAccess
 			table.ForeignKeys.Add("FK_User_Employee_ID", "Employee_ID", "EmployeeActor", "ActorID", OpusAppVer.Opus60, intSince, "");
 			// The since-version is passed as (short?)0 here and on the next key, while other keys
 			// pass intSince. Both evaluate to 0.
-			table.ForeignKeys.Add("FK_User_ADUser_ID", "ADUser_ID", "ADUser", "ADUserID", OpusAppVer.Opus60, (short)0, "[Deprecated]", OpusAppVer.Opus60, 571);
-			table.ForeignKeys.Add("FK_User_ExternalUser_ID", "ExternalUser_ID", "ExternalUser", "ExternalUserID", OpusAppVer.Opus60, (short)0, "");
+			table.ForeignKeys.Add("FK_User_ADUser_ID", "ADUser_ID", "ADUser", "ADUserID", OpusAppVer.Opus60, 0, "[Deprecated]", OpusAppVer.Opus60, 571);
+			table.ForeignKeys.Add("FK_User_ExternalUser_ID", "ExternalUser_ID", "ExternalUser", "ExternalUserID", OpusAppVer.Opus60, 0, "");
 			// Unique index, so two users can never share a Username. ExternalUser has the same
 			// rule on its own Username through IX_ExternalUser_Username.
 			table.Indexes.Add("IX_User_Username", true, OpusAppVer.Opus60, intSince, "Username");

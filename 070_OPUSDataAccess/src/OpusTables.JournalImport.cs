@@ -3,7 +3,7 @@ namespace OPUS.DataAccess
     /// <summary> Create the SQL statements for the opus database</summary>
     internal partial class OpusTables
     {
-        [OpusDB("JournalImport", (short)29020, OpusAppVer.Opus61, (short)0, OpusTableType.Import)]
+        [OpusDB("JournalImport", 29020, OpusAppVer.Opus61, 0, OpusTableType.Import)]
         public Table JournalImport()
         {
             short tnumber = 0;
@@ -25,15 +25,15 @@ namespace OPUS.DataAccess
             tbl.Fields.Add("BetID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("KretsID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("TidsDebTid", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("Takst", FieldType.opChar, (short)1, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("Takst", FieldType.opChar, 1, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Kode", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("CodeX", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("CodeY", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("TakstID", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("InternalCode", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("PriceCode", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("TakstID", FieldType.opVarchar, 10, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("InternalCode", FieldType.opVarchar, 10, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("PriceCode", FieldType.opVarchar, 10, true, OpusAppVer.Opus51, tnumber);
             // Tekst is the only nvarchar column in this table; the other text columns are varchar.
-            tbl.Fields.Add("Tekst", FieldType.opNvarchar, (short)4000, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("Tekst", FieldType.opNvarchar, 4000, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Tann", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             // Each non-nullable bit column gets its default right after it is added, so inserts
             // can leave it out.
@@ -53,7 +53,7 @@ namespace OPUS.DataAccess
             tbl.Fields.Add("Dato", FieldType.opDateTime, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Fakturert", FieldType.opBit, false, OpusAppVer.Opus51, tnumber);
             tbl.Fields["Fakturert"].Default = "0";
-            tbl.Fields.Add("Status", FieldType.opChar, (short)1, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("Status", FieldType.opChar, 1, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Hon", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("FkHon", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("RefHon", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
@@ -70,11 +70,11 @@ namespace OPUS.DataAccess
             tbl.Fields.Add("FaktHon", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Garanti", FieldType.opBit, false, OpusAppVer.Opus51, tnumber);
             tbl.Fields["Garanti"].Default = "0";
-            tbl.Fields.Add("Fordeling", FieldType.opVarchar, (short)2, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("Fordeling", FieldType.opVarchar, 2, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("TVRID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("RefDato", FieldType.opDateTime, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("SignDato", FieldType.opDateTime, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("Debitering", FieldType.opChar, (short)1, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("Debitering", FieldType.opChar, 1, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("MvaSats", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("FkHon2", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("TVR99", FieldType.opBit, false, OpusAppVer.Opus51, tnumber);
@@ -83,18 +83,18 @@ namespace OPUS.DataAccess
             tbl.Fields.Add("Refusjon", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("ForhojdErs", FieldType.opBit, false, OpusAppVer.Opus51, tnumber);
             tbl.Fields["ForhojdErs"].Default = "0";
-            tbl.Fields.Add("UtskTekst", FieldType.opVarchar, (short)300, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("UtskTekst", FieldType.opVarchar, 300, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("AID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("ICD10", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("NCSP", FieldType.opVarchar, (short)20, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("ICD10", FieldType.opVarchar, 20, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("NCSP", FieldType.opVarchar, 20, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("TransHon", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("RotFlate", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("TakstIDText", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("TakstIDText", FieldType.opVarchar, 10, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("PNoteID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("PNoteSubID", FieldType.opInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("Jaw", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("AdditionalCharge", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
-            tbl.Fields.Add("TakstIDRef", FieldType.opVarchar, (short)10, true, OpusAppVer.Opus51, tnumber);
+            tbl.Fields.Add("TakstIDRef", FieldType.opVarchar, 10, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("FkHon1", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("OrgKode", FieldType.opSmallInt, true, OpusAppVer.Opus51, tnumber);
             tbl.Fields.Add("FkHonTime", FieldType.opFloat, true, OpusAppVer.Opus51, tnumber);
@@ -103,28 +103,28 @@ namespace OPUS.DataAccess
             // Nullable EcoExport_ID from version 299 is retired at 322 and replaced by the next
             // line's non-nullable column with a "0" default. Existing rows then get 0 in place of
             // NULL.
-            tbl.Fields.Add("EcoExport_ID", FieldType.opInt, true, OpusAppVer.Opus51, (short)299, "", OpusAppVer.Opus51, (short)322);
+            tbl.Fields.Add("EcoExport_ID", FieldType.opInt, true, OpusAppVer.Opus51, 299, "", OpusAppVer.Opus51, 322);
             // The "0" string in this overload is the column default, given in place of a separate
             // Default assignment.
-            tbl.Fields.Add("EcoExport_ID", FieldType.opInt, false, "0", OpusAppVer.Opus51, (short)322);
+            tbl.Fields.Add("EcoExport_ID", FieldType.opInt, false, "0", OpusAppVer.Opus51, 322);
             // The number 304 falls between 299 and 322, so this column follows the first
             // EcoExport_ID definition.
-            tbl.Fields.Add("FaktKvittRecallIntervall", FieldType.opSmallInt, true, OpusAppVer.Opus51,  (short)304);
+            tbl.Fields.Add("FaktKvittRecallIntervall", FieldType.opSmallInt, true, OpusAppVer.Opus51, 304);
 
             // Columns from here on carry Opus60 and their own numbers, while the columns above are
             // all Opus51.
-            tbl.Fields.Add("EcoClosedToZero", FieldType.opBit, true, OpusAppVer.Opus60, (short)1160, "If the dentalrecord rows sum is Zero they are marked by true");
+            tbl.Fields.Add("EcoClosedToZero", FieldType.opBit, true, OpusAppVer.Opus60, 1160, "If the dentalrecord rows sum is Zero they are marked by true");
 
             // Non-nullable with a "0" default, so rows imported before this column existed get 0.
-            tbl.Fields.Add("InsuranceSystem", FieldType.opInt, false, "0", OpusAppVer.Opus60, (short)1329);
+            tbl.Fields.Add("InsuranceSystem", FieldType.opInt, false, "0", OpusAppVer.Opus60, 1329);
 
-            tbl.Fields.Add("RefBel", FieldType.opFloat, false, "0", OpusAppVer.Opus60, (short)1344);
+            tbl.Fields.Add("RefBel", FieldType.opFloat, false, "0", OpusAppVer.Opus60, 1344);
 
             // DiagnosisCode and ToothPosition share the number 1373 and are added together.
-            tbl.Fields.Add("DiagnosisCode", FieldType.opVarchar, (short)5, true, OpusAppVer.Opus60, (short)1373);
-            tbl.Fields.Add("ToothPosition", FieldType.opVarchar, (short)2, true, OpusAppVer.Opus60, (short)1373);
+            tbl.Fields.Add("DiagnosisCode", FieldType.opVarchar, 5, true, OpusAppVer.Opus60, 1373);
+            tbl.Fields.Add("ToothPosition", FieldType.opVarchar, 2, true, OpusAppVer.Opus60, 1373);
 
-            tbl.Fields.Add("TechnicanAmount", FieldType.opFloat, true, OpusAppVer.Opus60, (short)1376);
+            tbl.Fields.Add("TechnicanAmount", FieldType.opFloat, true, OpusAppVer.Opus60, 1376);
 
             // OldActorID and OldID use tnumber at Opus61, the version the table itself is created
             // with.

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// The attribute's build number matches buildInVersion below, so every column, the index
         /// and the foreign keys of this table carry one build value.
         /// </summary>
-        [OpusDB("NoNAV08072019", (short)12610, OpusAppVer.Opus71, (short)2750, OPUS.Main.OpusBuild.General)]
+        [OpusDB("NoNAV08072019", 12610, OpusAppVer.Opus71, 2750, OPUS.Main.OpusBuild.General)]
         public Table TableNoNAV08072019()
         {
             // Each Fields.Add, Indexes.Add and ForeignKeys.Add call below reuses this value. A
@@ -161,7 +161,7 @@ namespace OPUS.DataAccess
 
         #region 2018
 
-        [OpusDB("NoNAVResponseMessage", (short)12601, OpusAppVer.Opus62, (short)1556, OPUS.Main.OpusBuild.General)]
+        [OpusDB("NoNAVResponseMessage", 12601, OpusAppVer.Opus62, 1556, OPUS.Main.OpusBuild.General)]
         public Table TableNoNAVResponseMessage()
         {
             // This table gives its columns and indexes this local build value, not the build named
@@ -209,7 +209,7 @@ namespace OPUS.DataAccess
         /// FraDato and TilDato came in a later build, so databases created at the earlier build
         /// gain them in an upgrade. Rows that existed before then hold null in both.
         /// </summary>
-        [OpusDB("NoBehForm", (short)12602, OpusAppVer.Opus62, (short)1584, OPUS.Main.OpusBuild.General)]
+        [OpusDB("NoBehForm", 12602, OpusAppVer.Opus62, 1584, OPUS.Main.OpusBuild.General)]
         public Table TableNoBehForm()
         {
             short buildInVersion = 1584;
@@ -227,16 +227,16 @@ namespace OPUS.DataAccess
             objTable.Fields.Add("SortKey", FieldType.opInt, true, OpusAppVer.Opus62, buildInVersion);
             // The date columns and their indexes share the build number 2594. Keep those four
             // entries in step when editing.
-            objTable.Fields.Add("FraDato", FieldType.opDateTime, true, OpusAppVer.Opus71, (short)2594);
-            objTable.Fields.Add("TilDato", FieldType.opDateTime, true, OpusAppVer.Opus71, (short)2594);
+            objTable.Fields.Add("FraDato", FieldType.opDateTime, true, OpusAppVer.Opus71, 2594);
+            objTable.Fields.Add("TilDato", FieldType.opDateTime, true, OpusAppVer.Opus71, 2594);
 
             objTable.PrimaryKey.Add("PK_NoBehFormID");
             objTable.PrimaryKey.Fields.Add("ID");
 
             objTable.Indexes.Add("IX_NoBehForm_Kode", false, OpusAppVer.Opus62, buildInVersion, new string[] { "Kode" });
             objTable.Indexes.Add("IX_NoBehForm_SortKey", false, OpusAppVer.Opus62, buildInVersion, new string[] { "SortKey" });
-            objTable.Indexes.Add("IX_NoBehForm_FraDato", false, OpusAppVer.Opus71, (short)2594, new string[] { "FraDato" });
-            objTable.Indexes.Add("IX_NoBehForm_TilDato", false, OpusAppVer.Opus71, (short)2594, new string[] { "TilDato" });
+            objTable.Indexes.Add("IX_NoBehForm_FraDato", false, OpusAppVer.Opus71, 2594, new string[] { "FraDato" });
+            objTable.Indexes.Add("IX_NoBehForm_TilDato", false, OpusAppVer.Opus71, 2594, new string[] { "TilDato" });
 
             return objTable;
         }
@@ -245,7 +245,7 @@ namespace OPUS.DataAccess
         /// The attribute uses OpusBuild.Unknown here, whereas the tables above use
         /// OpusBuild.Current.
         /// </summary>
-        [OpusDB("lnkBetalingEDI", (short)12603, OpusAppVer.Opus62, (short)1584, OPUS.Main.OpusBuild.General)]
+        [OpusDB("lnkBetalingEDI", 12603, OpusAppVer.Opus62, 1584, OPUS.Main.OpusBuild.General)]
         public Table TablelnkBetalingEDI()
         {
             short buildInVersion = 1584;
@@ -266,9 +266,9 @@ namespace OPUS.DataAccess
             // RefID was added in a later build as a non-nullable column. The default of 0 gives
             // existing rows a value when the column is added, and 0 is also what later inserts get
             // if they leave it out.
-            objTable.Fields.Add("RefID", FieldType.opInt, false, OpusAppVer.Opus71, (short)2223);
+            objTable.Fields.Add("RefID", FieldType.opInt, false, OpusAppVer.Opus71, 2223);
             objTable.Fields["RefID"].Default = "0";
-            objTable.Fields.Add("ApprecSource", FieldType.opVarchar, 10, true, OpusAppVer.Opus71, (short)2223);
+            objTable.Fields.Add("ApprecSource", FieldType.opVarchar, 10, true, OpusAppVer.Opus71, 2223);
 
             objTable.PrimaryKey.Add("PK_lnkBetalingEDI_ID");
             objTable.PrimaryKey.Fields.Add("ID");
@@ -276,14 +276,14 @@ namespace OPUS.DataAccess
             // MessageGUID has a non-unique index, so one message can link to several payment rows.
             // BetalingID and RefID only gained indexes with the columns from build 2223.
             objTable.Indexes.Add("IX_lnkBetalingEDI_MessageGUID", false, OpusAppVer.Opus62, buildInVersion, new string[] { "MessageGUID" });
-            objTable.Indexes.Add("IX_lnkBetalingEDI_BetalingID", false, OpusAppVer.Opus71, (short)2223, new string[] { "BetalingID" });
-            objTable.Indexes.Add("IX_lnkBetalingEDI_RefID", false, OpusAppVer.Opus71, (short)2223, new string[] { "RefID" });
-            objTable.Indexes.Add("IX_lnkBetalingEDI_ApprecSource", false, OpusAppVer.Opus71, (short)2223, new string[] { "ApprecSource" });
+            objTable.Indexes.Add("IX_lnkBetalingEDI_BetalingID", false, OpusAppVer.Opus71, 2223, new string[] { "BetalingID" });
+            objTable.Indexes.Add("IX_lnkBetalingEDI_RefID", false, OpusAppVer.Opus71, 2223, new string[] { "RefID" });
+            objTable.Indexes.Add("IX_lnkBetalingEDI_ApprecSource", false, OpusAppVer.Opus71, 2223, new string[] { "ApprecSource" });
 
             return objTable;
         }
 
-        [OpusDB("CommunicationTemplate", (short)12604, OpusAppVer.Opus62, (short)1604, OPUS.Main.OpusBuild.General)]
+        [OpusDB("CommunicationTemplate", 12604, OpusAppVer.Opus62, 1604, OPUS.Main.OpusBuild.General)]
         public Table TableCommunicationTemplate()
         {
             short buildInVersion = 1604;
@@ -305,15 +305,15 @@ namespace OPUS.DataAccess
             // This overload takes a "1" between the nullable flag and the version. TemplateFormat
             // is non-nullable, and the description lists 1 as letter window on the left side.
             objTable.Fields.Add("TemplateFormat", FieldType.opTinyInt, false, "1", OpusAppVer.Opus62, buildInVersion, "Value for describing the printout format of the communicationtemplate: 1 - Letter window on left side, 2 - Letter window on right side, 3 - Standard, 4 - PM, 5 - Recall cards");
-            objTable.Fields.Add("TemplateNo", FieldType.opInt, true, OpusAppVer.Opus71, (short)2745, "Used for absentee letter to identify the template in the journal (in CodeY).");
+            objTable.Fields.Add("TemplateNo", FieldType.opInt, true, OpusAppVer.Opus71, 2745, "Used for absentee letter to identify the template in the journal (in CodeY).");
             // The trailing version and build pair marks TemplateContent as deprecated from Opus70
             // build 1724. Content after that lives in TemplateContentXML, so new code should read
             // and write the XML column.
-            objTable.Fields.Add("TemplateContent", FieldType.opVarbinary, 8000, true, OpusAppVer.Opus62, buildInVersion, "[Depreceated]", OpusAppVer.Opus70, (short)1724); //This column is no longer used since xml exists in TemplateContentXML Opus70 build 1724
-            objTable.Fields.Add("TemplateContentXML", FieldType.opXML, true, OpusAppVer.Opus70, (short)1724, "Template content in xml format");
+            objTable.Fields.Add("TemplateContent", FieldType.opVarbinary, 8000, true, OpusAppVer.Opus62, buildInVersion, "[Depreceated]", OpusAppVer.Opus70, 1724); //This column is no longer used since xml exists in TemplateContentXML Opus70 build 1724
+            objTable.Fields.Add("TemplateContentXML", FieldType.opXML, true, OpusAppVer.Opus70, 1724, "Template content in xml format");
             // Active is non-nullable with a default of 1. Templates that existed before this build
             // therefore stay visible when the column is added.
-            objTable.Fields.Add("Active", FieldType.opBit, false, OpusAppVer.Opus71, (short)2782, "Template visibility: 0 = inactive/hiden template, 1 = active template");
+            objTable.Fields.Add("Active", FieldType.opBit, false, OpusAppVer.Opus71, 2782, "Template visibility: 0 = inactive/hiden template, 1 = active template");
             objTable.Fields["Active"].Default = "1";
 
             objTable.PrimaryKey.Add("PK_CommunicationTemplateGUID");
@@ -321,7 +321,7 @@ namespace OPUS.DataAccess
             return objTable;
         }
 
-        [OpusDB("DentalRecordCommunicationItem", (short)12605, OpusAppVer.Opus62, (short)1604, OPUS.Main.OpusBuild.General)]
+        [OpusDB("DentalRecordCommunicationItem", 12605, OpusAppVer.Opus62, 1604, OPUS.Main.OpusBuild.General)]
         public Table TableDentalRecordCommunicationItem()
         {
             short buildInVersion = 1604;
@@ -343,7 +343,7 @@ namespace OPUS.DataAccess
             // Unlike TemplateContent, this deprecated column does not carry the trailing
             // deprecation version and build arguments, only the text marker.
             objTable.Fields.Add("CommunicationContent", FieldType.opVarbinary, 8000, true, OpusAppVer.Opus62, buildInVersion, "[Depreceated] Communication item"); //This column is no longer used since xml exists in CommunicationContentXML Opus70 build 1724
-            objTable.Fields.Add("CommunicationContentXML", FieldType.opXML, true, OpusAppVer.Opus70, (short)1724, "Communication item in xml format");
+            objTable.Fields.Add("CommunicationContentXML", FieldType.opXML, true, OpusAppVer.Opus70, 1724, "Communication item in xml format");
 
             objTable.PrimaryKey.Add("PK_DentalRecordCommunicationItemGUID");
             objTable.PrimaryKey.Fields.Add("DentalRecordCommunicationItemGUID");
@@ -355,7 +355,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The table id 15000 is outside the 126xx range used by the other tables in this file.
         /// </summary>
-        [OpusDB("AuthorizationAssignment", (short)15000, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General)]
+        [OpusDB("AuthorizationAssignment", 15000, OpusAppVer.Opus62, 1642, OPUS.Main.OpusBuild.General)]
         public Table TableAuthorizationAssignment()
         {
             short buildInVersion = 1642;

@@ -5,7 +5,7 @@ namespace OPUS.DataAccess
     {
         /// <summary>RecallImport</summary>
         /// <returns>A Table object for RecallImport</returns>
-        [OpusDB("RecallImport", (short)29010, OpusAppVer.Opus61, (short)0, OpusTableType.Import)]
+        [OpusDB("RecallImport", 29010, OpusAppVer.Opus61, 0, OpusTableType.Import)]
         public Table RecallImport()
         {
             short tnumber = 0;

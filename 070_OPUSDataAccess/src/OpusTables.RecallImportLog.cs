@@ -5,7 +5,7 @@ namespace OPUS.DataAccess
     {
         /// <summary>RecallImportLog</summary>
         /// <returns>A Table object for RecallImportLog</returns>
-        [OpusDB("RecallImportLog", (short)29011, OpusAppVer.Opus61, (short)0, OpusTableType.Import)]
+        [OpusDB("RecallImportLog", 29011, OpusAppVer.Opus61, 0, OpusTableType.Import)]
         public Table RecallImportLog()
         {
             short tnumber = 0;

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds a table of type import called RecallSettingImport to the Tables collection.
         /// </summary>
-        [OpusDB("RecallSettingImport", (short)29012, OpusAppVer.Opus61, (short)0, OpusTableType.Import)]
+        [OpusDB("RecallSettingImport", 29012, OpusAppVer.Opus61, 0, OpusTableType.Import)]
         public Table TableRecallSettingImport()
         {
             short tnumber = 0;

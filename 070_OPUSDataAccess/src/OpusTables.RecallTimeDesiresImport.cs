@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds a table of type import called RecallTimeDesiresImport to the Tables collection.
         /// </summary>
-        [OpusDB("RecallTimeDesiresImport", (short)29013, OpusAppVer.Opus62, (short)0, OpusTableType.Import)]
+        [OpusDB("RecallTimeDesiresImport", 29013, OpusAppVer.Opus62, 0, OpusTableType.Import)]
         public Table TableRecallTimeDesiresImport()
         {
             short tnumber = 0;

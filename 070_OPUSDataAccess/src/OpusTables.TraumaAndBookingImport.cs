@@ -4,7 +4,7 @@ namespace OPUS.DataAccess {
 		// Import tables 29000 - 29999, for translating data between different versions
 
 		// Trauma data export/import (old trauma)
-		[OpusDB("TraumeDImport", (short)29024, OpusAppVer.Opus61, 0, OpusTableType.Import)]
+		[OpusDB("TraumeDImport", 29024, OpusAppVer.Opus61, 0, OpusTableType.Import)]
 		public Table TraumeDImport() {
 			// Every column below is stamped with this order number 0; only the columns replaced at
 			// Opus70 carry their own order number, 1934.
@@ -148,7 +148,7 @@ namespace OPUS.DataAccess {
 		}
 
 		// Trauma chart export/import (old trauma)
-		[OpusDB("TraumeUImport", (short)29025, OpusAppVer.Opus61, 0, OpusTableType.Import)]
+		[OpusDB("TraumeUImport", 29025, OpusAppVer.Opus61, 0, OpusTableType.Import)]
 		public Table TraumeUImport() {
 			// Same layout as TraumeDImport: a fixed order number of 0, with only the replaced
 			// long-text columns at Opus70 and order 1934.
@@ -216,7 +216,7 @@ namespace OPUS.DataAccess {
 		}
 		
 		// booking import for import of old bookings
-		[OpusDB("BookingImport", (short)29026, OpusAppVer.Opus62, 0, OpusTableType.Import)]
+		[OpusDB("BookingImport", 29026, OpusAppVer.Opus62, 0, OpusTableType.Import)]
          public Table BookingImport()
 		{
 			// The columns below are stamped Opus60, although the table itself is stamped Opus62.

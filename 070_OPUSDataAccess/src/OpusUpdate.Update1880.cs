@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
         /// Attribute tags this method as database upgrade step 1880 for the OPUS70 application
         /// version and all builds. The runner that reads the attribute is not part of this file.
         /// </summary>
-        [OpusDB((short)1880, OpusAppVer.Opus70, (short)1880, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1880, OpusAppVer.Opus70, 1880, OPUS.Main.OpusBuild.General)]
         public void Update1880()
         {
             #region PIVOTDENTAL

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
     {
         // 7.1
         #region BEGIN Opus Server Version 7.1 ****
-        [OpusDB((short)2162, OpusAppVer.Opus71, 2162, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2162, OpusAppVer.Opus71, 2162, OPUS.Main.OpusBuild.General)]
         public void Update2162()
         {
             // Rewrites the help text of each permission row, matched by PermissionEntityID, when

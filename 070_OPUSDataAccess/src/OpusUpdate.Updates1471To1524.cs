@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
 
         #region Update1472
 
-        [OpusDB((short)1472, OpusAppVer.Opus60, (short)1472, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1472, OpusAppVer.Opus60, 1472, OPUS.Main.OpusBuild.General)]
         public void Update1472()
         {
             this.DM.CreateSP("SelectNewCustomerNo");
@@ -23,7 +23,7 @@ namespace OPUS.DataAccess
 
         #region Update1473
 
-        [OpusDB((short)1473, OpusAppVer.Opus60, (short)1473, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1473, OpusAppVer.Opus60, 1473, OPUS.Main.OpusBuild.General)]
         public void Update1473()
         {
             this.DM.CreateSP("CreateNewPriceList");
@@ -36,7 +36,7 @@ namespace OPUS.DataAccess
 
         #region Update1476
 
-        [OpusDB((short)1476, OpusAppVer.Opus60, (short)1476, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1476, OpusAppVer.Opus60, 1476, OPUS.Main.OpusBuild.General)]
         public void Update1476()
         {
         }
@@ -45,7 +45,7 @@ namespace OPUS.DataAccess
         #region Update1477
 
 
-        [OpusDB((short)1477, OpusAppVer.Opus60, (short)1477, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1477, OpusAppVer.Opus60, 1477, OPUS.Main.OpusBuild.General)]
         public void Update1477()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 102, true);
@@ -54,7 +54,7 @@ namespace OPUS.DataAccess
 
         #region Update1478
 
-        [OpusDB((short)1478, OpusAppVer.Opus60, (short)1478, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1478, OpusAppVer.Opus60, 1478, OPUS.Main.OpusBuild.General)]
         public void Update1478()
         {
         }
@@ -62,7 +62,7 @@ namespace OPUS.DataAccess
 
         #region Update1479
 
-        [OpusDB((short)1479, OpusAppVer.Opus60, (short)1479, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1479, OpusAppVer.Opus60, 1479, OPUS.Main.OpusBuild.General)]
         public void Update1479()
         {
             DM.CreateSP("UpdateEmployeeInt");
@@ -72,7 +72,7 @@ namespace OPUS.DataAccess
 
         #region Update1480
 
-        [OpusDB((short)1480, OpusAppVer.Opus60, (short)1480, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1480, OpusAppVer.Opus60, 1480, OPUS.Main.OpusBuild.General)]
         public void Update1480()
         {
             string sqlStatement = "";
@@ -86,7 +86,7 @@ namespace OPUS.DataAccess
 
         #region Update1482
 
-        [OpusDB((short)1482, OpusAppVer.Opus60, (short)1482, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1482, OpusAppVer.Opus60, 1482, OPUS.Main.OpusBuild.General)]
         public void Update1482()
         {
         }
@@ -94,7 +94,7 @@ namespace OPUS.DataAccess
 
         #region Update1483
 
-        [OpusDB((short)1483, OpusAppVer.Opus60, (short)1483, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1483, OpusAppVer.Opus60, 1483, OPUS.Main.OpusBuild.General)]
         public void Update1483()
         {
             DM.CreateSP("DeleteRecordTextView");
@@ -103,7 +103,7 @@ namespace OPUS.DataAccess
 
         #region Update1484
 
-        [OpusDB((short)1484, OpusAppVer.Opus60, (short)1484, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1484, OpusAppVer.Opus60, 1484, OPUS.Main.OpusBuild.General)]
         public void Update1484()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE InsuranceRatesNo SET Rate = 350 WHERE (PriceList_GUID = 'feead99c-76c3-4005-9cf1-9a22996406f3') AND (Insurance_GUID = 'db074d9a-0fc2-44a2-abdb-ff935f9d1ac8') ");
@@ -113,7 +113,7 @@ namespace OPUS.DataAccess
 
         #region Update1485
 
-        [OpusDB((short)1485, OpusAppVer.Opus60, (short)1485, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1485, OpusAppVer.Opus60, 1485, OPUS.Main.OpusBuild.General)]
         public void Update1485()
         {
             DM.CreateSP("SelectEmptyResource");
@@ -121,7 +121,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1486
 
-        [OpusDB((short)1486, OpusAppVer.Opus60, (short)1486, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1486, OpusAppVer.Opus60, 1486, OPUS.Main.OpusBuild.General)]
         public void Update1486()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CustomerActor", "ExternalXRayID"))
@@ -139,7 +139,7 @@ namespace OPUS.DataAccess
 
         #region Update1487
 
-        [OpusDB((short)1487, OpusAppVer.Opus60, (short)1487, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1487, OpusAppVer.Opus60, 1487, OPUS.Main.OpusBuild.General)]
         public void Update1487()
         {
             int recordAffected = 0;
@@ -150,7 +150,7 @@ namespace OPUS.DataAccess
 
         #region Update1488
 
-        [OpusDB((short)1488, OpusAppVer.Opus60, (short)1488, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1488, OpusAppVer.Opus60, 1488, OPUS.Main.OpusBuild.General)]
         public void Update1488()
         {
             int recordAffected = 0;
@@ -195,7 +195,7 @@ namespace OPUS.DataAccess
 
         #region Update1489
 
-        [OpusDB((short)1489, OpusAppVer.Opus60, (short)1489, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1489, OpusAppVer.Opus60, 1489, OPUS.Main.OpusBuild.General)]
         public void Update1489()
         {
             if (!DM.ObjectExist(ObjectType.Table, "Audit", "Audit"))
@@ -212,7 +212,7 @@ namespace OPUS.DataAccess
 
         #region Update1490
 
-        [OpusDB((short)1490, OpusAppVer.Opus60, (short)1490, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1490, OpusAppVer.Opus60, 1490, OPUS.Main.OpusBuild.General)]
         public void Update1490()
         {
             DM.CreateSP("SelectGhostBookingByID");
@@ -221,7 +221,7 @@ namespace OPUS.DataAccess
 
         #region Update1491
 
-        [OpusDB((short)1491, OpusAppVer.Opus60, (short)1491, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1491, OpusAppVer.Opus60, 1491, OPUS.Main.OpusBuild.General)]
         public void Update1491()
         {
             DM.UpdateField("TKassen", "PasDiagnose", FieldType.opVarchar, 255, true);
@@ -230,7 +230,7 @@ namespace OPUS.DataAccess
 
         #region Update1492
 
-        [OpusDB((short)1492, OpusAppVer.Opus60, (short)1492, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1492, OpusAppVer.Opus60, 1492, OPUS.Main.OpusBuild.General)]
         public void Update1492()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PayTerminalPhysical", "PayTerminalPhysical"))
@@ -268,7 +268,7 @@ namespace OPUS.DataAccess
 
         #region Update1493
 
-        [OpusDB((short)1493, OpusAppVer.Opus60, (short)1493, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1493, OpusAppVer.Opus60, 1493, OPUS.Main.OpusBuild.General)]
         public void Update1493()
         {
             DM.UpdateField("SeDentalCareContract", "DentalCareContractID", FieldType.opVarchar, 50, true);
@@ -277,7 +277,7 @@ namespace OPUS.DataAccess
 
         #region Update1494
 
-        [OpusDB((short)1494, OpusAppVer.Opus60, (short)1494, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1494, OpusAppVer.Opus60, 1494, OPUS.Main.OpusBuild.General)]
         public void Update1494()
         {
             string sqlStatement = "";
@@ -290,7 +290,7 @@ namespace OPUS.DataAccess
 
         #region Update1495
 
-        [OpusDB((short)1495, OpusAppVer.Opus60, (short)1495, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1495, OpusAppVer.Opus60, 1495, OPUS.Main.OpusBuild.General)]
         public void Update1495()
         {
             // Do not remove this dummy but deactive
@@ -299,7 +299,7 @@ namespace OPUS.DataAccess
 
         #region Update1496
 
-        [OpusDB((short)1496, OpusAppVer.Opus62, (short)1496, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1496, OpusAppVer.Opus62, 1496, OPUS.Main.OpusBuild.General)]
         public void Update1496()
         {
             //Claim Message
@@ -316,8 +316,8 @@ namespace OPUS.DataAccess
             DM.CreateField("SeClaimMessage", "ClaimType");
             DM.CreateField("SeClaimMessage", "PaymentResponseMessage_ID");
             DM.CreateField("SeClaimMessage", "PaymentSpecificationNo");
-            DM.RunConvert((short)6500);
-            DM.RunConvert((short)6510);
+            DM.RunConvert(6500);
+            DM.RunConvert(6510);
             this.MSSQLDM.ExecuteSQL("UPDATE SeClaimMessage SET ClaimType = 1"); // Not new normalfakture
 
             DM.CreateField("SeDentalCareContract", "CareProviderID");
@@ -328,7 +328,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update1497
-        [OpusDB((short)1497, OpusAppVer.Opus62, (short)1497, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1497, OpusAppVer.Opus62, 1497, OPUS.Main.OpusBuild.General)]
         public void Update1497()
         {
             // New proc names 26.3.2008
@@ -355,7 +355,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// NewChildsToEmployee
         /// </summary>
-        [OpusDB((short)1498, OpusAppVer.Opus62, (short)1498, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1498, OpusAppVer.Opus62, 1498, OPUS.Main.OpusBuild.General)]
         public void Update1498()
         {
             DM.CreateField("AnnouncementSetting", "NewChildsToEmployee_ID");
@@ -377,7 +377,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Phone type removed - all Phone type as own field
         /// </summary>
-        [OpusDB((short)1500, OpusAppVer.Opus62, (short)1500, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1500, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
         public void Update1500()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "Home"))
@@ -509,7 +509,7 @@ namespace OPUS.DataAccess
 
         #region Update1501
 
-        [OpusDB((short)1501, OpusAppVer.Opus60, (short)1501, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1501, OpusAppVer.Opus60, 1501, OPUS.Main.OpusBuild.General)]
         public void Update1501()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
@@ -518,7 +518,7 @@ namespace OPUS.DataAccess
 
         #region Update1502
 
-        [OpusDB((short)1502, OpusAppVer.Opus62, (short)1502, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1502, OpusAppVer.Opus62, 1502, OPUS.Main.OpusBuild.General)]
         public void Update1502()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "PaymentResponseMessage_ID"))
@@ -542,7 +542,7 @@ namespace OPUS.DataAccess
 
         #region Update1503
 
-        [OpusDB((short)1503, OpusAppVer.Opus60, (short)1503, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1503, OpusAppVer.Opus60, 1503, OPUS.Main.OpusBuild.General)]
         public void Update1503()
         {       
             this.MSSQLDM.ExecuteSQL("UPDATE TreatmentList SET ListName = 'FELLES' WHERE ListName = 'LISTAN'");
@@ -553,7 +553,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// UseOnlyActivePayTerminals
         /// </summary>
-        [OpusDB((short)1504, OpusAppVer.Opus62, (short)1504, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1504, OpusAppVer.Opus62, 1504, OPUS.Main.OpusBuild.General)]
         public void Update1504()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.Setting.ToString()], 214, true);
@@ -562,7 +562,7 @@ namespace OPUS.DataAccess
 
         #region Update1505
 
-        [OpusDB((short)1505, OpusAppVer.Opus62, (short)1505, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1505, OpusAppVer.Opus62, 1505, OPUS.Main.OpusBuild.General)]
         public void Update1505()
         {       
             if (!DM.ObjectExist(ObjectType.Column, "BookingObject", "DeliveryMessageType"))
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess
 
         #region Update1506
 
-        [OpusDB((short)1506, OpusAppVer.Opus62, (short)1506, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1506, OpusAppVer.Opus62, 1506, OPUS.Main.OpusBuild.General)]
         public void Update1506()
         {
             if (!DM.ObjectExist(ObjectType.Column, "lnkBookingNotification", "CallingCardError"))
@@ -606,7 +606,7 @@ namespace OPUS.DataAccess
 
         #region Update1507
 
-        [OpusDB((short)1507, OpusAppVer.Opus62, (short)1507, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1507, OpusAppVer.Opus62, 1507, OPUS.Main.OpusBuild.General)]
         public void Update1507()
         {
             // AutoSyncTime
@@ -624,7 +624,7 @@ namespace OPUS.DataAccess
 
         #region Update1508
 
-        [OpusDB((short)1508, OpusAppVer.Opus62, (short)1508, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1508, OpusAppVer.Opus62, 1508, OPUS.Main.OpusBuild.General)]
         public void Update1508()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "SenderEmail"))
@@ -656,7 +656,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// ReplaceApprovedPatient
         /// </summary>
-        [OpusDB((short)1509, OpusAppVer.Opus62, (short)1509, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1509, OpusAppVer.Opus62, 1509, OPUS.Main.OpusBuild.General)]
         public void Update1509()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.Setting.ToString()], 217, true);
@@ -665,7 +665,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1510
 
-        [OpusDB((short)1510, OpusAppVer.Opus62, (short)1510, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1510, OpusAppVer.Opus62, 1510, OPUS.Main.OpusBuild.General)]
         public void Update1510()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 103, true);
@@ -674,7 +674,7 @@ namespace OPUS.DataAccess
 
         #region Update1511
 
-        [OpusDB((short)1511, OpusAppVer.Opus62, (short)1511, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1511, OpusAppVer.Opus62, 1511, OPUS.Main.OpusBuild.General)]
         public void Update1511()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 104, true);
@@ -683,7 +683,7 @@ namespace OPUS.DataAccess
 
         #region Update1512
 
-        [OpusDB((short)1512, OpusAppVer.Opus62, (short)1512, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1512, OpusAppVer.Opus62, 1512, OPUS.Main.OpusBuild.General)]
         public void Update1512()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -692,7 +692,7 @@ namespace OPUS.DataAccess
 
         #region Update1513
 
-        [OpusDB((short)1513, OpusAppVer.Opus62, (short)1513, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1513, OpusAppVer.Opus62, 1513, OPUS.Main.OpusBuild.General)]
         public void Update1513()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CostEstimate", "ATB"))
@@ -704,7 +704,7 @@ namespace OPUS.DataAccess
 
         #region Update1514
 
-        [OpusDB((short)1514, OpusAppVer.Opus62, (short)1514, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1514, OpusAppVer.Opus62, 1514, OPUS.Main.OpusBuild.General)]
         public void Update1514()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE [dbo].[Ini] SET Audit = '1'");
@@ -713,7 +713,7 @@ namespace OPUS.DataAccess
 
         #region Update1515
 
-        [OpusDB((short)1515, OpusAppVer.Opus62, (short)1515, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1515, OpusAppVer.Opus62, 1515, OPUS.Main.OpusBuild.General)]
         public void Update1515()
         {
             DM.DeleteForeignKey("TreatmentCode", "FK_TreatmentCode_ItemCode_ID");
@@ -727,7 +727,7 @@ namespace OPUS.DataAccess
 
         #region Update1516
 
-        [OpusDB((short)1516, OpusAppVer.Opus60, (short)1516, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1516, OpusAppVer.Opus60, 1516, OPUS.Main.OpusBuild.General)]
         public void Update1516()
         {
         }
@@ -735,7 +735,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1517
 
-        [OpusDB((short)1517, OpusAppVer.Opus62, (short)1517, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1517, OpusAppVer.Opus62, 1517, OPUS.Main.OpusBuild.General)]
         public void Update1517()
         {
             LoginInfo loginInfo = new LoginInfo();
@@ -753,7 +753,7 @@ namespace OPUS.DataAccess
 
         #region Update1518
 
-        [OpusDB((short)1518, OpusAppVer.Opus62, (short)1518, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1518, OpusAppVer.Opus62, 1518, OPUS.Main.OpusBuild.General)]
         public void Update1518()
         {               
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.ItemCodeGroup.ToString()], 15, true);
@@ -767,7 +767,7 @@ namespace OPUS.DataAccess
 
         #region Update1519
 
-        [OpusDB((short)1519, OpusAppVer.Opus62, (short)1519, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1519, OpusAppVer.Opus62, 1519, OPUS.Main.OpusBuild.General)]
         public void Update1519()
         {
             if (DM.ObjectExist(ObjectType.Column, "BookingObject", "DeliveryMessageType"))
@@ -780,7 +780,7 @@ namespace OPUS.DataAccess
 
         #region Update1520
 
-        [OpusDB((short)1520, OpusAppVer.Opus62, (short)1520, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1520, OpusAppVer.Opus62, 1520, OPUS.Main.OpusBuild.General)]
         public void Update1520()
         {
             // Reserved
@@ -789,7 +789,7 @@ namespace OPUS.DataAccess
 
         #region Update1521
 
-        [OpusDB((short)1521, OpusAppVer.Opus62, (short)1521, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1521, OpusAppVer.Opus62, 1521, OPUS.Main.OpusBuild.General)]
         public void Update1521()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], (int)Entity.DiagnosisDentist, true);
@@ -819,7 +819,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Time reservation
         /// </summary>
-        [OpusDB((short)1522, OpusAppVer.Opus62, (short)1522, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1522, OpusAppVer.Opus62, 1522, OPUS.Main.OpusBuild.General)]
         public void Update1522()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Planner", "StartTime"))
@@ -844,13 +844,13 @@ namespace OPUS.DataAccess
 
         #region Update1524
 
-        [OpusDB((short)1524, OpusAppVer.Opus62, (short)1524, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1524, OpusAppVer.Opus62, 1524, OPUS.Main.OpusBuild.General)]
         public void Update1524()
         {
         }
         #endregion
 
-        [OpusDB((short)1523, OpusAppVer.Opus62, (short)1523, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1523, OpusAppVer.Opus62, 1523, OPUS.Main.OpusBuild.General)]
         public void Update1523()
         {
             DM.CreateView(TempTableType.RecordTextView.ToString());
@@ -860,7 +860,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Addresstype expand, Get rid of postalcode funktionality
         /// </summary>
-        [OpusDB((short)1499, OpusAppVer.Opus62, (short)1499, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1499, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General)]
         public void Update1499()
         {
             // Addresstype expand, Get rid of postalcode funktionality
@@ -880,7 +880,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
         /// </summary>
-        [OpusDB((short)1474, OpusAppVer.Opus60, (short)1474, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1474, OpusAppVer.Opus60, 1474, OPUS.Main.OpusBuild.General)]
         public void Update1474()
         {
             // The social insurance update runs only when the database started at a version above
@@ -895,7 +895,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
         /// </summary>
-        [OpusDB((short)1471, OpusAppVer.Opus60, (short)1471, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1471, OpusAppVer.Opus60, 1471, OPUS.Main.OpusBuild.General)]
         public void Update1471()
         {
             // The social insurance update runs only when the database started at a version above

@@ -33,7 +33,7 @@ namespace OPUS.DataAccess {
     /// same. Most steps test with ObjectExist before creating or dropping, so running the step
     /// again does not fail on objects already in place.
     /// </summary>
-    [OpusDB((short)1580, OpusAppVer.Opus62, (short)1580, OpusBuild.None)]
+    [OpusDB(1580, OpusAppVer.Opus62, 1580, OpusBuild.None)]
     public void Update1580()
     {
       if (!DM.ObjectExist(ObjectType.Column, "TKassen", "BID"))
@@ -69,7 +69,7 @@ namespace OPUS.DataAccess {
         DM.CreateIndex("TKassen", "IX_TKassen_RegningGuid");
     }
 
-    [OpusDB((short)1581, OpusAppVer.Opus62, (short)1581, OpusBuild.None)]
+    [OpusDB(1581, OpusAppVer.Opus62, 1581, OpusBuild.None)]
     public void Update1581()
     {
       if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -86,7 +86,7 @@ namespace OPUS.DataAccess {
       }
     }
 
-    [OpusDB((short)1582, OpusAppVer.Opus62, (short)1582, OpusBuild.None)]
+    [OpusDB(1582, OpusAppVer.Opus62, 1582, OpusBuild.None)]
     public void Update1582()
     {
       // The columns are dropped before SelectApplication and SaveApplication are rebuilt, so the
@@ -104,7 +104,7 @@ namespace OPUS.DataAccess {
       DM.CreateSP("SaveApplication");
     }
 
-    [OpusDB((short)1583, OpusAppVer.Opus62, (short)1583, OpusBuild.None)]
+    [OpusDB(1583, OpusAppVer.Opus62, 1583, OpusBuild.None)]
     public void Update1583()
     {
       // The column is added only when the table exists and the column is missing, so a rerun does
@@ -115,7 +115,7 @@ namespace OPUS.DataAccess {
       }
     }
 
-    [OpusDB((short)1584, OpusAppVer.Opus62, (short)1584, OpusBuild.None)]
+    [OpusDB(1584, OpusAppVer.Opus62, 1584, OpusBuild.None)]
     public void Update1584()
     {
       if (!DM.ObjectExist(ObjectType.Table, "NoBehForm", "NoBehForm"))
@@ -125,7 +125,7 @@ namespace OPUS.DataAccess {
         DM.CreateTable("lnkBetalingEDI");
     }
 
-    [OpusDB((short)1585, OpusAppVer.Opus62, (short)1585, OpusBuild.None)]
+    [OpusDB(1585, OpusAppVer.Opus62, 1585, OpusBuild.None)]
     public void Update1585()
     {
       if (!DM.ObjectExist(ObjectType.Column, "Medicament", "Active"))
@@ -136,7 +136,7 @@ namespace OPUS.DataAccess {
       DM.CreateSP("UpdateMedicament");
     }
 
-    [OpusDB((short)1586, OpusAppVer.Opus62, (short)1586, OpusBuild.None)]
+    [OpusDB(1586, OpusAppVer.Opus62, 1586, OpusBuild.None)]
     public void Update1586()
     {
       if (!DM.ObjectExist(ObjectType.Table, "NoNAV0807", "NoNAV0807"))
@@ -235,7 +235,7 @@ namespace OPUS.DataAccess {
       DM.CreateSP("InsertRecord");
     }
     
-    [OpusDB((short)1587, OpusAppVer.Opus62, (short)1587, OpusBuild.None)]
+    [OpusDB(1587, OpusAppVer.Opus62, 1587, OpusBuild.None)]
     public void Update1587()
     {
       // These calls have no existence check. They assume both tables and columns are already
@@ -246,7 +246,7 @@ namespace OPUS.DataAccess {
       DM.UpdateField("Announcement", "Address2", FieldType.opVarchar, 50);
     }
 
-    [OpusDB((short)1588, OpusAppVer.Opus62, (short)1588, OpusBuild.None)]
+    [OpusDB(1588, OpusAppVer.Opus62, 1588, OpusBuild.None)]
     public void Update1588()
     {
       // This adds TestMode again through the field definition, for databases where step 1583 did
@@ -256,20 +256,20 @@ namespace OPUS.DataAccess {
         DM.CreateField("RegExternalService", "TestMode");
     }
 
-    [OpusDB((short)1589, OpusAppVer.Opus70, (short)1589, OpusBuild.None)]
+    [OpusDB(1589, OpusAppVer.Opus70, 1589, OpusBuild.None)]
     public void Update1589()
     {
       DM.UpdateField("NoNAVResponseMessage", "MessageGUID", FieldType.opVarchar, 50);
     }
 
-    [OpusDB((short)1590, OpusAppVer.Opus70, (short)1590, OpusBuild.None)]
+    [OpusDB(1590, OpusAppVer.Opus70, 1590, OpusBuild.None)]
     public void Update1590()
     {
       if (!DM.ObjectExist(ObjectType.Column, "TKassen", "EDIDato"))
         DM.CreateField("TKassen", "EDIDato");
     }
 
-    [OpusDB((short)1591, OpusAppVer.Opus62, (short)1591, OpusBuild.None)]
+    [OpusDB(1591, OpusAppVer.Opus62, 1591, OpusBuild.None)]
     public void Update1591()
     {
       if (!DM.ObjectExist(ObjectType.Column, "Account", "Active"))
@@ -280,7 +280,7 @@ namespace OPUS.DataAccess {
       MSSQLDM.ExecuteSQL("UPDATE dbo.Account SET Active = 0 WHERE InternNo = 701");
     }
 
-    [OpusDB((short)1592, OpusAppVer.Opus62, (short)1592, OpusBuild.None)]
+    [OpusDB(1592, OpusAppVer.Opus62, 1592, OpusBuild.None)]
     public void Update1592()
     {
       if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess {
       }
     }
 
-    [OpusDB((short)1593, OpusAppVer.Opus62, (short)1593, OpusBuild.None)]
+    [OpusDB(1593, OpusAppVer.Opus62, 1593, OpusBuild.None)]
     public void Update1593()
     {
       DM.UpdateField("NoNAV0807", "Field_C_5", FieldType.opVarchar, 20);
@@ -303,7 +303,7 @@ namespace OPUS.DataAccess {
 
     }
 
-    [OpusDB((short)1594, OpusAppVer.Opus62, (short)1594, OpusBuild.None)]
+    [OpusDB(1594, OpusAppVer.Opus62, 1594, OpusBuild.None)]
     public void Update1594()
     {
       if (DM.ObjectExist(ObjectType.Table, "RegExternalService", "RegExternalService") && DM.ObjectExist(ObjectType.Column, "RegExternalService", "TestMode"))
@@ -314,14 +314,14 @@ namespace OPUS.DataAccess {
       }
     }
     
-    [OpusDB((short)1595, OpusAppVer.Opus62, (short)1595, OpusBuild.None)]
+    [OpusDB(1595, OpusAppVer.Opus62, 1595, OpusBuild.None)]
     public void Update1595()
     {
       if (DM.ObjectExist(ObjectType.ForeignKey, "lnkBookingTreatment", "FK_lnkBookingTreatment_PriceList_GUID"))
         MSSQLDM.ExecuteSQL("ALTER TABLE lnkBookingTreatment DROP FK_lnkBookingTreatment_PriceList_GUID ");
     }
 
-    [OpusDB((short)1596, OpusAppVer.Opus62, (short)1596, OpusBuild.None)]
+    [OpusDB(1596, OpusAppVer.Opus62, 1596, OpusBuild.None)]
     public void Update1596()
     {
       // The drop throws away every existing row, and the table is always recreated empty. Step
@@ -336,30 +336,30 @@ namespace OPUS.DataAccess {
     /// <summary>
     /// Empty step. It still counts as a version number in the sequence.
     /// </summary>
-    [OpusDB((short)1597, OpusAppVer.Opus62, (short)1597, OpusBuild.None)]
+    [OpusDB(1597, OpusAppVer.Opus62, 1597, OpusBuild.None)]
     public void Update1597()
     { }
 
-    [OpusDB((short)1598, OpusAppVer.Opus62, (short)1598, OpusBuild.None)]
+    [OpusDB(1598, OpusAppVer.Opus62, 1598, OpusBuild.None)]
     public void Update1598()
     { }
 
-    [OpusDB((short)1599, OpusAppVer.Opus62, (short)1599, OpusBuild.None)]
+    [OpusDB(1599, OpusAppVer.Opus62, 1599, OpusBuild.None)]
     public void Update1599()
     { }
 
-    [OpusDB((short)1600, OpusAppVer.Opus62, (short)1600, OpusBuild.None)]
+    [OpusDB(1600, OpusAppVer.Opus62, 1600, OpusBuild.None)]
     public void Update1600()
     {
       if (!DM.ObjectExist(ObjectType.Table, "NoNAVResponseMessage", "NoNAVResponseMessage"))
         DM.CreateTable("NoNAVResponseMessage");
     }
 
-    [OpusDB((short)1601, OpusAppVer.Opus62, (short)1601, OpusBuild.None)]
+    [OpusDB(1601, OpusAppVer.Opus62, 1601, OpusBuild.None)]
     public void Update1601()
     { }
 
-    [OpusDB((short)1602, OpusAppVer.Opus62, (short)1602, OpusBuild.None)]
+    [OpusDB(1602, OpusAppVer.Opus62, 1602, OpusBuild.None)]
     public void Update1602()
     {
       DM.UpdateField("NoNAVResponseMessage", "ExternalMessageTypeId", FieldType.opVarchar, 50);
@@ -375,7 +375,7 @@ namespace OPUS.DataAccess {
     }
 
     
-    [OpusDB((short)1604, OpusAppVer.Opus62, (short)1604, OpusBuild.None)]
+    [OpusDB(1604, OpusAppVer.Opus62, 1604, OpusBuild.None)]
     public void Update1604()
     {
       if (!DM.ObjectExist(ObjectType.Table, "CommunicationTemplate", "CommunicationTemplate"))
@@ -385,7 +385,7 @@ namespace OPUS.DataAccess {
         DM.CreateTable("DentalRecordCommunicationItem");
    }
 
-    [OpusDB((short)1605, OpusAppVer.Opus62, (short)1605, OpusBuild.None)]
+    [OpusDB(1605, OpusAppVer.Opus62, 1605, OpusBuild.None)]
     public void Update1605()
     {
       // No existence check here. This relies on step 1604 having created both tables.
@@ -393,32 +393,32 @@ namespace OPUS.DataAccess {
       DM.UpdateField("DentalRecordCommunicationItem", "CommunicationContent", FieldType.opVarbinary, 8000);
     }
 
-    [OpusDB((short)1606, OpusAppVer.Opus62, (short)1606, OpusBuild.None)]
+    [OpusDB(1606, OpusAppVer.Opus62, 1606, OpusBuild.None)]
     public void Update1606()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_Query, true);
     }
 
-    [OpusDB((short)1607, OpusAppVer.Opus62, (short)1607, OpusBuild.None)]
+    [OpusDB(1607, OpusAppVer.Opus62, 1607, OpusBuild.None)]
     public void Update1607()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_QueryConcerningPatient, true);
     }
 
-    [OpusDB((short)1608, OpusAppVer.Opus62, (short)1608, OpusBuild.None)]
+    [OpusDB(1608, OpusAppVer.Opus62, 1608, OpusBuild.None)]
     public void Update1608()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_QueryConcerningFinancials, true);
     }
 
-    [OpusDB((short)1609, OpusAppVer.Opus62, (short)1609, OPUS.Main.OpusBuild.General)]
+    [OpusDB(1609, OpusAppVer.Opus62, 1609, OPUS.Main.OpusBuild.General)]
     public void Update1609()
     {
       // The trailing true is passed through to UpdateField, as it is in steps 1613 and 1615.
       DM.UpdateField("TransReg", "AnsvarID", FieldType.opBigInt, true);
     }
 
-    [OpusDB((short)1610, OpusAppVer.Opus62, (short)1610, OpusBuild.None)]
+    [OpusDB(1610, OpusAppVer.Opus62, 1610, OpusBuild.None)]
     public void Update1610()
     {
       // Update fields of type varbinary for SQL server 2005 / 2008
@@ -450,25 +450,25 @@ namespace OPUS.DataAccess {
       }
     }
 
-    [OpusDB((short)1611, OpusAppVer.Opus62, (short)1611, OpusBuild.None)]
+    [OpusDB(1611, OpusAppVer.Opus62, 1611, OpusBuild.None)]
     public void Update1611()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_PR, true);
     }
 
-    [OpusDB((short)1612, OpusAppVer.Opus62, (short)1612, OpusBuild.None)]
+    [OpusDB(1612, OpusAppVer.Opus62, 1612, OpusBuild.None)]
     public void Update1612()
     {
       DM.CreateSP("SelectBookingModelDynamicByID");
     }
 
-    [OpusDB((short)1613, OpusAppVer.Opus62, (short)1613, OpusBuild.None)]
+    [OpusDB(1613, OpusAppVer.Opus62, 1613, OpusBuild.None)]
     public void Update1613()
     {
       DM.UpdateField("MaterialItem", "Amount", FieldType.opVarchar, 5, true);
     }
 
-    [OpusDB((short)1614, OpusAppVer.Opus62, (short)1614, OpusBuild.None)]
+    [OpusDB(1614, OpusAppVer.Opus62, 1614, OpusBuild.None)]
     public void Update1614()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_QueryPerformanceFinancial, true);
@@ -481,7 +481,7 @@ namespace OPUS.DataAccess {
       DM.DeletePreDefValue("PermissionEntity", (int)Entity.ep_TreatmentListFinancial);
     }
 
-    [OpusDB((short)1615, OpusAppVer.Opus62, (short)1615, OpusBuild.None)]
+    [OpusDB(1615, OpusAppVer.Opus62, 1615, OpusBuild.None)]
     public void Update1615()
     {
       DM.UpdateField("MaterialItem", "ArticleNumber", FieldType.opVarchar, 50, true);
@@ -493,13 +493,13 @@ namespace OPUS.DataAccess {
       DM.UpdateField("MaterialRegister", "PrintOutText", FieldType.opVarchar, 50, true);
     }
 
-    [OpusDB((short)1616, OpusAppVer.Opus62, (short)1616, OPUS.Main.OpusBuild.General)]
+    [OpusDB(1616, OpusAppVer.Opus62, 1616, OPUS.Main.OpusBuild.General)]
     public void Update1616()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_AdvFinInvoice, true);
     }
     
-    [OpusDB((short)1617, OpusAppVer.Opus62, (short)1617, OpusBuild.None)]
+    [OpusDB(1617, OpusAppVer.Opus62, 1617, OpusBuild.None)]
     public void Update1617()
     {
       // Nytt felt for prioritering av employee i mobil applikasjonen.
@@ -514,14 +514,14 @@ namespace OPUS.DataAccess {
       DM.CreateSP("UpdateEmployeeResource");
     }
     
-    [OpusDB((short)1618, OpusAppVer.Opus62, (short)1618, OpusBuild.None)]
+    [OpusDB(1618, OpusAppVer.Opus62, 1618, OpusBuild.None)]
     public void Update1618()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_Material, true);
     }
     
 
-    [OpusDB((short)1620, OpusAppVer.Opus62, (short)1620, OpusBuild.None)]
+    [OpusDB(1620, OpusAppVer.Opus62, 1620, OpusBuild.None)]
     public void Update1620()
     {
       if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "OutputFile2"))
@@ -540,7 +540,7 @@ namespace OPUS.DataAccess {
         DM.CreateField("FileEcoExport", "OutputFile6");
     }
 
-    [OpusDB((short)1621, OpusAppVer.Opus62, (short)1621, OpusBuild.None)]
+    [OpusDB(1621, OpusAppVer.Opus62, 1621, OpusBuild.None)]
     public void Update1621()
     {
       // Nye rettigheter for Lagerbevegelse og dens underrettigheter.
@@ -554,7 +554,7 @@ namespace OPUS.DataAccess {
     }
     
     
-    [OpusDB((short)1623, OpusAppVer.Opus62, (short)1623, OpusBuild.None)]
+    [OpusDB(1623, OpusAppVer.Opus62, 1623, OpusBuild.None)]
     public void Update1623()
     {
       // Renames one group by its fixed id. If the id does not exist, no row changes.
@@ -562,7 +562,7 @@ namespace OPUS.DataAccess {
     }
     
     
-    [OpusDB((short)1625, OpusAppVer.Opus62, (short)1625, OpusBuild.None)]
+    [OpusDB(1625, OpusAppVer.Opus62, 1625, OpusBuild.None)]
     public void Update1625()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_DentalRecordFinancialView, true);
@@ -575,7 +575,7 @@ namespace OPUS.DataAccess {
       DM.DeletePreDefValue("PermissionEntity", (int)Entity.ep_DentalRecordFinancial);
     }
 
-    [OpusDB((short)1626, OpusAppVer.Opus62, (short)1626, OpusBuild.None)]
+    [OpusDB(1626, OpusAppVer.Opus62, 1626, OpusBuild.None)]
     public void Update1626()
     {
       // GetHashCode on an int returns the int itself, so this inserts the entity id. The value 192
@@ -584,7 +584,7 @@ namespace OPUS.DataAccess {
       MSSQLDM.ExecuteSQL(String.Format("UPDATE Permission SET Permission = 192 WHERE PermissionEntity_ID = {0}", ((int)Entity.ep_QueryPerformanceFinancial).GetHashCode()));
     }
     
-    [OpusDB((short)1627, OpusAppVer.Opus62, (short)1627, OpusBuild.None)]
+    [OpusDB(1627, OpusAppVer.Opus62, 1627, OpusBuild.None)]
     public void Update1627()
     {
       // The column comes before its index, as in step 1580.
@@ -597,7 +597,7 @@ namespace OPUS.DataAccess {
     
     
     
-    [OpusDB((short)1630, OpusAppVer.Opus62, (short)1630, OpusBuild.None)]
+    [OpusDB(1630, OpusAppVer.Opus62, 1630, OpusBuild.None)]
     public void Update1630()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_CarePerformer, true);
@@ -606,7 +606,7 @@ namespace OPUS.DataAccess {
       MSSQLDM.ExecuteSQL(String.Format("UPDATE Permission SET Permission = 192 WHERE PermissionEntity_ID = {0}", ((int)Entity.ep_CarePerformer).GetHashCode()));
     }
     
-    [OpusDB((short)1631, OpusAppVer.Opus62, (short)1631, OpusBuild.None)]
+    [OpusDB(1631, OpusAppVer.Opus62, 1631, OpusBuild.None)]
     public void Update1631()
     {
       if(!DM.ObjectExist(ObjectType.Column, "Preblock", "Parent_PreblockID"))  
@@ -616,13 +616,13 @@ namespace OPUS.DataAccess {
       DM.CreateSP("InsertPreblock"); 
     }
     
-    [OpusDB((short)1632, OpusAppVer.Opus62, (short)1632, OpusBuild.None)]
+    [OpusDB(1632, OpusAppVer.Opus62, 1632, OpusBuild.None)]
     public void Update1632()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_Employee, true);
     }
     
-    [OpusDB((short)1633, OpusAppVer.Opus62, (short)1633, OpusBuild.None)]
+    [OpusDB(1633, OpusAppVer.Opus62, 1633, OpusBuild.None)]
     public void Update1633()
     {
       // Every payment that has at least one row in lnkBetalingEDI gets Type 50. Payments without a
@@ -630,13 +630,13 @@ namespace OPUS.DataAccess {
       MSSQLDM.ExecuteSQL("UPDATE Betaling SET Type = 50 WHERE (ID IN (SELECT BetalingID FROM lnkBetalingEDI WHERE (BetalingID = Betaling.ID)))");
     }
     
-    [OpusDB((short)1634, OpusAppVer.Opus62, (short)1634, OpusBuild.None)]
+    [OpusDB(1634, OpusAppVer.Opus62, 1634, OpusBuild.None)]
     public void Update1634()
     {
     }
     
     
-    [OpusDB((short)1636, OpusAppVer.Opus62, (short)1636, OpusBuild.None)]
+    [OpusDB(1636, OpusAppVer.Opus62, 1636, OpusBuild.None)]
     public void Update1636()
     {
        DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_CarePerformerPerformanceCredit, true);
@@ -644,13 +644,13 @@ namespace OPUS.DataAccess {
      }
     #endregion
 
-    [OpusDB((short)1635, OpusAppVer.Opus62, (short)1635, OpusBuild.None)]
+    [OpusDB(1635, OpusAppVer.Opus62, 1635, OpusBuild.None)]
     public void Update1635()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.SyncDBRequirePW, true);  
     }
 
-    [OpusDB((short)1629, OpusAppVer.Opus62, (short)1629, OpusBuild.None)]
+    [OpusDB(1629, OpusAppVer.Opus62, 1629, OpusBuild.None)]
     public void Update1629()
     {
       // These are the same three settings registered in step 1628, called again.
@@ -659,7 +659,7 @@ namespace OPUS.DataAccess {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.UserCheckRuleAgainstLastUsedPasswords, true);
     }
 
-    [OpusDB((short)1628, OpusAppVer.Opus62, (short)1628, OpusBuild.None)]
+    [OpusDB(1628, OpusAppVer.Opus62, 1628, OpusBuild.None)]
     public void Update1628()
     {
       if(!DM.ObjectExist(ObjectType.Column, "ExternalUser", "PasswordExpires"))
@@ -686,25 +686,25 @@ namespace OPUS.DataAccess {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.UserCheckRuleAgainstLastUsedPasswords, true);
     }
 
-    [OpusDB((short)1624, OpusAppVer.Opus62, (short)1624, OpusBuild.None)]
+    [OpusDB(1624, OpusAppVer.Opus62, 1624, OpusBuild.None)]
     public void Update1624()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.ePBMemoryOperatorLogon, true);
     }
 
-    [OpusDB((short)1622, OpusAppVer.Opus62, (short)1622, OpusBuild.None)]
+    [OpusDB(1622, OpusAppVer.Opus62, 1622, OpusBuild.None)]
     public void Update1622()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.EdiRefreshableTimePeriod, true);
     }
 
-    [OpusDB((short)1619, OpusAppVer.Opus62, (short)1619, OpusBuild.None)]
+    [OpusDB(1619, OpusAppVer.Opus62, 1619, OpusBuild.None)]
     public void Update1619()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSettings.CliPeriodicPrimeThreshold, true);
     }
 
-    [OpusDB((short)1603, OpusAppVer.Opus62, (short)1603, OpusBuild.None)]
+    [OpusDB(1603, OpusAppVer.Opus62, 1603, OpusBuild.None)]
     public void Update1603()
     {
       // The Supply object gets the culture and login of the running update, so the special

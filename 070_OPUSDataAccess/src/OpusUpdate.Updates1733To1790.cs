@@ -50,8 +50,8 @@ namespace OPUS.DataAccess
             // just created above.
             if (DM.ObjectExist(ObjectType.Table, "NoNAVResponseMessage", "NoNAVResponseMessage"))
             {
-                DM.UpdateField("NoNAVResponseMessage", "MessageGUID", FieldType.opVarchar, (short)50);
-                DM.UpdateField("NoNAVResponseMessage", "ExternalMessageTypeId", FieldType.opVarchar, (short)50);
+                DM.UpdateField("NoNAVResponseMessage", "MessageGUID", FieldType.opVarchar, 50);
+                DM.UpdateField("NoNAVResponseMessage", "ExternalMessageTypeId", FieldType.opVarchar, 50);
                 try
                 {
                     // The empty catch lets this step run again when the default constraint already
@@ -452,8 +452,8 @@ namespace OPUS.DataAccess
         [OpusDB(1772, OpusAppVer.Opus62, 1772, OPUS.Main.OpusBuild.General)]
         public void Update1772()
         {
-            DM.UpdateField("SMS", "Message", FieldType.opVarchar, (short)400);
-            DM.UpdateField("SMSText", "Text", FieldType.opVarchar, (short)400);
+            DM.UpdateField("SMS", "Message", FieldType.opVarchar, 400);
+            DM.UpdateField("SMSText", "Text", FieldType.opVarchar, 400);
         }
 
         [OpusDB(1773, OpusAppVer.Opus70, 1773, OPUS.Main.OpusBuild.General)]
@@ -587,8 +587,8 @@ namespace OPUS.DataAccess
             }
             if (DM.ObjectExist(ObjectType.Table, "NoNAVResponseMessage", "NoNAVResponseMessage"))
             {
-                DM.UpdateField("NoNAVResponseMessage", "MessageGUID", FieldType.opVarchar, (short)50);
-                DM.UpdateField("NoNAVResponseMessage", "ExternalMessageTypeId", FieldType.opVarchar, (short)50);
+                DM.UpdateField("NoNAVResponseMessage", "MessageGUID", FieldType.opVarchar, 50);
+                DM.UpdateField("NoNAVResponseMessage", "ExternalMessageTypeId", FieldType.opVarchar, 50);
                 try
                 {
                     MSSQLDM.ExecuteSQL("ALTER TABLE NoNAVResponseMessage ADD CONSTRAINT NoNAVResponseMessageGUID DEFAULT newid() FOR NoNAVResponseMessageGUID");

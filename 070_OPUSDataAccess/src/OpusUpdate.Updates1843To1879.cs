@@ -419,7 +419,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1866, OpusAppVer.Opus71, (short)1866, OPUS.Main.OpusBuild.General)]
+        [OpusDB(1866, OpusAppVer.Opus71, 1866, OPUS.Main.OpusBuild.General)]
         public void Update1866()
         {
             // Fixed text for the permission with ID 145. The text is stored in Norwegian.

@@ -19,7 +19,7 @@ namespace OPUS.DataAccess
 
             #region Updates
 
-            [OpusDB((short)2284, OpusAppVer.Opus71, (short)2284, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2284, OpusAppVer.Opus71, 2284, OPUS.Main.OpusBuild.General)]
             public void Update2284()
             {
                 // US #9087
@@ -30,17 +30,17 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2286, OpusAppVer.Opus71, (short)2286, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2286, OpusAppVer.Opus71, 2286, OPUS.Main.OpusBuild.General)]
             public void Update2286()
             {
             }
 
-            [OpusDB((short)2287, OpusAppVer.Opus71, (short)2287, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2287, OpusAppVer.Opus71, 2287, OPUS.Main.OpusBuild.General)]
             public void Update2287()
             {
             }
 
-            [OpusDB((short)2288, OpusAppVer.Opus71, (short)2288, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2288, OpusAppVer.Opus71, 2288, OPUS.Main.OpusBuild.General)]
             public void Update2288()
             {
                 // US #9322
@@ -55,7 +55,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2289, OpusAppVer.Opus71, (short)2289, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2289, OpusAppVer.Opus71, 2289, OPUS.Main.OpusBuild.General)]
             public void Update2289()
             {
                 // US #9087
@@ -65,12 +65,12 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2290, OpusAppVer.Opus71, (short)2290, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2290, OpusAppVer.Opus71, 2290, OPUS.Main.OpusBuild.General)]
             public void Update2290()
             {
             }
 
-            [OpusDB((short)2291, OpusAppVer.Opus71, (short)2291, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2291, OpusAppVer.Opus71, 2291, OPUS.Main.OpusBuild.General)]
             public void Update2291()
             {
                 // US #9323
@@ -90,7 +90,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2292, OpusAppVer.Opus71, (short)2292, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2292, OpusAppVer.Opus71, 2292, OPUS.Main.OpusBuild.General)]
             public void Update2292()
             {
                 // US #8956
@@ -105,7 +105,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET Description='Tilgang til å skrive en resept eller ikke.' WHERE PermissionEntityID=74");
             }
 
-            [OpusDB((short)2293, OpusAppVer.Opus71, (short)2293, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2293, OpusAppVer.Opus71, 2293, OPUS.Main.OpusBuild.General)]
             public void Update2293()
             {
                 // US #8956
@@ -116,7 +116,7 @@ namespace OPUS.DataAccess
                     Entity.CanSignPrescriptionListProposals.GetHashCode()));
             }
 
-            [OpusDB((short)2294, OpusAppVer.Opus71, (short)2294, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2294, OpusAppVer.Opus71, 2294, OPUS.Main.OpusBuild.General)]
             public void Update2294()
             {
             }
@@ -124,14 +124,14 @@ namespace OPUS.DataAccess
             // Hotfix
 
 
-            [OpusDB((short)2301, OpusAppVer.Opus71, (short)2301, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2301, OpusAppVer.Opus71, 2301, OPUS.Main.OpusBuild.General)]
             public void Update2301()
             {
                 // US 11216: new function
                 DM.CreateFunction("GetRefDateForHonRed");
             }
 
-            [OpusDB((short)2302, OpusAppVer.Opus71, (short)2302, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2302, OpusAppVer.Opus71, 2302, OPUS.Main.OpusBuild.General)]
             public void Update2302()
             {
                 // US 10960: new/update views
@@ -140,21 +140,21 @@ namespace OPUS.DataAccess
                 DM.CreateView("TreatmentInsuranceView2");
             }
 
-            [OpusDB((short)2308, OpusAppVer.Opus71, (short)2308, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2308, OpusAppVer.Opus71, 2308, OPUS.Main.OpusBuild.General)]
             public void Update2308()
             {
                 // US 11349 (force)
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2309, OpusAppVer.Opus71, (short)2309, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2309, OpusAppVer.Opus71, 2309, OPUS.Main.OpusBuild.General)]
             public void Update2309()
             {
                 // US 11349 (force)
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2310, OpusAppVer.Opus71, (short)2310, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2310, OpusAppVer.Opus71, 2310, OPUS.Main.OpusBuild.General)]
             public void Update2310()
             {
                 // US 11349 (force2)
@@ -163,7 +163,7 @@ namespace OPUS.DataAccess
 
             // New routine
 
-            [OpusDB((short)2315, OpusAppVer.Opus71, (short)2315, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2315, OpusAppVer.Opus71, 2315, OPUS.Main.OpusBuild.General)]
             public void Update2315()
             {
                 // US 11362: new index
@@ -173,7 +173,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2316, OpusAppVer.Opus71, (short)2316, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2316, OpusAppVer.Opus71, 2316, OPUS.Main.OpusBuild.General)]
             public void Update2316()
             {
                 // US 11362: new field
@@ -183,7 +183,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2317, OpusAppVer.Opus71, (short)2317, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2317, OpusAppVer.Opus71, 2317, OPUS.Main.OpusBuild.General)]
             public void Update2317()
             {
                 // US 11332: remove index
@@ -206,14 +206,14 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2318, OpusAppVer.Opus71, (short)2318, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2318, OpusAppVer.Opus71, 2318, OPUS.Main.OpusBuild.General)]
             public void Update2318()
             {
                 // US 9069: New permission for opening booking to it's full extent
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanOpenBookingToItsFullExtent.GetHashCode(), true);
             }
 
-            [OpusDB((short)2319, OpusAppVer.Opus71, (short)2319, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2319, OpusAppVer.Opus71, 2319, OPUS.Main.OpusBuild.General)]
             public void Update2319()
             {
                 // US 11262: fill new school_id field
@@ -222,19 +222,19 @@ namespace OPUS.DataAccess
 
             #region ???
 
-            [OpusDB((short)2324, OpusAppVer.Opus71, (short)2324, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2324, OpusAppVer.Opus71, 2324, OPUS.Main.OpusBuild.General)]
             public void Update2324()
             {
             }
 
             //Update Users Alpha
-            [OpusDB((short)2325, OpusAppVer.Opus71, (short)2325, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2325, OpusAppVer.Opus71, 2325, OPUS.Main.OpusBuild.General)]
             public void Update2325()
             {
                 DM.CreateSP("SelectUserPermissionList");
             }
 
-            [OpusDB((short)2326, OpusAppVer.Opus71, (short)2326, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2326, OpusAppVer.Opus71, 2326, OPUS.Main.OpusBuild.General)]
             public void Update2326()
             {
             }
@@ -242,17 +242,17 @@ namespace OPUS.DataAccess
             /// <summary>
             /// This edition-specific step does nothing, but its version number is still recorded.
             /// </summary>
-            [OpusDB((short)2327, OpusAppVer.Opus71, (short)2327, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2327, OpusAppVer.Opus71, 2327, OPUS.Main.OpusBuild.General)]
             public void Update2327()
             {
             }
 
-            [OpusDB((short)2328, OpusAppVer.Opus71, (short)2328, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2328, OpusAppVer.Opus71, 2328, OPUS.Main.OpusBuild.General)]
             public void Update2328()
             {
             }
 
-            [OpusDB((short)2329, OpusAppVer.Opus71, (short)2329, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2329, OpusAppVer.Opus71, 2329, OPUS.Main.OpusBuild.General)]
             public void Update2329()
             {
                 // US #9670
@@ -272,7 +272,7 @@ namespace OPUS.DataAccess
                 _objMSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET AlternativeDescription = '" + strDescriptionNO + "' WHERE PermissionEntityID = 197");
             }
 
-            [OpusDB((short)2330, OpusAppVer.Opus71, (short)2330, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2330, OpusAppVer.Opus71, 2330, OPUS.Main.OpusBuild.General)]
             public void Update2330()
             {
                 // US 12194
@@ -282,7 +282,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2331, OpusAppVer.Opus71, (short)2331, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2331, OpusAppVer.Opus71, 2331, OPUS.Main.OpusBuild.General)]
             public void Update2331()
             {
                 // US 12122
@@ -309,7 +309,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2332, OpusAppVer.Opus71, (short)2332, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2332, OpusAppVer.Opus71, 2332, OPUS.Main.OpusBuild.General)]
             public void Update2332()
             {
                 // US 12184
@@ -321,14 +321,14 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2337, OpusAppVer.Opus71, (short)2337, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2337, OpusAppVer.Opus71, 2337, OPUS.Main.OpusBuild.General)]
             public void Update2337()
             {
                 // US #12170
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanAddDayRecordsAfterSummation.GetHashCode(), true);
             }
 
-            [OpusDB((short)2338, OpusAppVer.Opus71, (short)2338, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2338, OpusAppVer.Opus71, 2338, OPUS.Main.OpusBuild.General)]
             public void Update2338()
             {
                 // The column is resized to VARCHAR(30) with no existence check, so this fails if
@@ -337,14 +337,14 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("ALTER TABLE [NoNAV0807] ALTER COLUMN [Field_1_3] VARCHAR (30);");
             }
 
-            [OpusDB((short)2339, OpusAppVer.Opus71, (short)2339, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2339, OpusAppVer.Opus71, 2339, OPUS.Main.OpusBuild.General)]
             public void Update2339()
             {
                 // US #10621
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeMedicationPrescriptionsOutsideClinic.GetHashCode(), true);
             }
 
-            [OpusDB((short)2340, OpusAppVer.Opus71, (short)2340, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2340, OpusAppVer.Opus71, 2340, OPUS.Main.OpusBuild.General)]
             public void Update2340()
             {
                 // Rows are matched by name, so both the name and the rate change together. A row
@@ -352,7 +352,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE VAT SET VATName = 'Moms 15', VATValue = 15 WHERE VATName = 'Moms 14';");
             }
 
-            [OpusDB((short)2341, OpusAppVer.Opus71, (short)2341, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2341, OpusAppVer.Opus71, 2341, OPUS.Main.OpusBuild.General)]
             public void Update2341()
             {
                 // The filter needs all of these to hold: status 'U', EcoExport_ID still 0, Hon
@@ -361,23 +361,23 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE Journal SET EcoExport_ID = -1 WHERE Status = 'U' AND EcoExport_ID = 0 AND (Hon IS NULL OR Hon = 0) AND TechnicanAmount IS NOT NULL; ");
             }
 
-            [OpusDB((short)2342, OpusAppVer.Opus71, (short)2342, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2342, OpusAppVer.Opus71, 2342, OPUS.Main.OpusBuild.General)]
             public void Update2342()
             {
                 DM.CreateView("ExternalMessageRecipientView");
             }
 
-            [OpusDB((short)2346, OpusAppVer.Opus71, (short)2346, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2346, OpusAppVer.Opus71, 2346, OPUS.Main.OpusBuild.General)]
             public void Update2346()
             {
             }
 
-            [OpusDB((short)2347, OpusAppVer.Opus71, (short)2347, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2347, OpusAppVer.Opus71, 2347, OPUS.Main.OpusBuild.General)]
             public void Update2347()
             {
             }
 
-            [OpusDB((short)2348, OpusAppVer.Opus71, (short)2348, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2348, OpusAppVer.Opus71, 2348, OPUS.Main.OpusBuild.General)]
             public void Update2348()
             {
                 // US #13621
@@ -389,14 +389,14 @@ namespace OPUS.DataAccess
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeFullPicturePatientStaff.GetHashCode(), true);
             }
 
-            [OpusDB((short)2349, OpusAppVer.Opus71, (short)2349, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2349, OpusAppVer.Opus71, 2349, OPUS.Main.OpusBuild.General)]
             public void Update2349()
             {
                 // US #13683
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.GeneralPageBELSAVEL.GetHashCode(), true);
             }
 
-            [OpusDB((short)2350, OpusAppVer.Opus71, (short)2350, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2350, OpusAppVer.Opus71, 2350, OPUS.Main.OpusBuild.General)]
             public void Update2350()
             {
                 // US #13827
@@ -407,7 +407,7 @@ namespace OPUS.DataAccess
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 120, true);
             }
 
-            [OpusDB((short)2351, OpusAppVer.Opus71, (short)2351, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2351, OpusAppVer.Opus71, 2351, OPUS.Main.OpusBuild.General)]
             public void Update2351()
             {
                 // US #14196
@@ -415,12 +415,12 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2353, OpusAppVer.Opus71, (short)2353, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2353, OpusAppVer.Opus71, 2353, OPUS.Main.OpusBuild.General)]
             public void Update2353()
             {
             }
 
-            [OpusDB((short)2354, OpusAppVer.Opus71, (short)2354, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2354, OpusAppVer.Opus71, 2354, OPUS.Main.OpusBuild.General)]
             public void Update2354()
             {
                 // US #14081
@@ -433,17 +433,17 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2355, OpusAppVer.Opus71, (short)2355, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2355, OpusAppVer.Opus71, 2355, OPUS.Main.OpusBuild.General)]
             public void Update2355()
             {
             }
 
-            [OpusDB((short)2356, OpusAppVer.Opus71, (short)2356, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2356, OpusAppVer.Opus71, 2356, OPUS.Main.OpusBuild.General)]
             public void Update2356()
             {
             }
 
-            [OpusDB((short)2357, OpusAppVer.Opus71, (short)2357, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2357, OpusAppVer.Opus71, 2357, OPUS.Main.OpusBuild.General)]
             public void Update2357()
             {
                 // US #12282
@@ -461,7 +461,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectCustomer");
             }
 
-            [OpusDB((short)2358, OpusAppVer.Opus71, (short)2358, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2358, OpusAppVer.Opus71, 2358, OPUS.Main.OpusBuild.General)]
             public void Update2358()
             {
             }
@@ -469,12 +469,12 @@ namespace OPUS.DataAccess
 
             //new routine
 
-            [OpusDB((short)2359, OpusAppVer.Opus71, (short)2359, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2359, OpusAppVer.Opus71, 2359, OPUS.Main.OpusBuild.General)]
             public void Update2359()
             {
             }
 
-            [OpusDB((short)2369, OpusAppVer.Opus71, (short)2369, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2369, OpusAppVer.Opus71, 2369, OPUS.Main.OpusBuild.General)]
             public void Update2369()
             {
                 // US #14684
@@ -489,7 +489,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL(strSQL);   
             }
 
-            [OpusDB((short)2370, OpusAppVer.Opus71, (short)2370, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2370, OpusAppVer.Opus71, 2370, OPUS.Main.OpusBuild.General)]
             public void Update2370()
             {
                 //US #11111
@@ -530,7 +530,7 @@ namespace OPUS.DataAccess
 
 
 
-            [OpusDB((short)2371, OpusAppVer.Opus71, (short)2371, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2371, OpusAppVer.Opus71, 2371, OPUS.Main.OpusBuild.General)]
             public void Update2371()
             {
                 // Only rows with ActorType = 1 are touched, so empty PersonalNo values on other
@@ -539,7 +539,7 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2372, OpusAppVer.Opus71, (short)2372, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2372, OpusAppVer.Opus71, 2372, OPUS.Main.OpusBuild.General)]
             public void Update2372()
             {
                 // Fix(es) of changes.
@@ -548,7 +548,7 @@ namespace OPUS.DataAccess
 
 
 
-            [OpusDB((short)2378, OpusAppVer.Opus71, (short)2378, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2378, OpusAppVer.Opus71, 2378, OPUS.Main.OpusBuild.General)]
             public void Update2378()
             {
                 // US #13661
@@ -587,7 +587,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2379, OpusAppVer.Opus71, (short)2379, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2379, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General)]
             public void Update2379()
             {
                 // US #14626 - employee tab ePrescription info
@@ -610,20 +610,20 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectEmployeeByID");
             }
 
-            [OpusDB((short)2380, OpusAppVer.Opus71, (short)2380, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2380, OpusAppVer.Opus71, 2380, OPUS.Main.OpusBuild.General)]
             public void Update2380()
             {
                 // US #11359
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeTotalESAmounts.GetHashCode(), true);
             }
 
-            [OpusDB((short)2381, OpusAppVer.Opus71, (short)2381, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2381, OpusAppVer.Opus71, 2381, OPUS.Main.OpusBuild.General)]
             public void Update2381()
             {
 
             }
 
-            [OpusDB((short)2387, OpusAppVer.Opus71, (short)2387, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2387, OpusAppVer.Opus71, 2387, OPUS.Main.OpusBuild.General)]
             public void Update2387()
             {
                 // US #14627 
@@ -643,7 +643,7 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2389, OpusAppVer.Opus71, (short)2389, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2389, OpusAppVer.Opus71, 2389, OPUS.Main.OpusBuild.General)]
             public void Update2389()
             {
                 // US #15711
@@ -657,17 +657,17 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2390, OpusAppVer.Opus71, (short)2390, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2390, OpusAppVer.Opus71, 2390, OPUS.Main.OpusBuild.General)]
             public void Update2390()
             {
             }
 
-            [OpusDB((short)2391, OpusAppVer.Opus71, (short)2391, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2391, OpusAppVer.Opus71, 2391, OPUS.Main.OpusBuild.General)]
             public void Update2391()
             {
             }
 
-            [OpusDB((short)2392, OpusAppVer.Opus71, (short)2392, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2392, OpusAppVer.Opus71, 2392, OPUS.Main.OpusBuild.General)]
             public void Update2392()
             {
 
@@ -676,7 +676,7 @@ namespace OPUS.DataAccess
             #endregion
             #region Fork
 
-            [OpusDB((short)2396, OpusAppVer.Opus71, (short)2396, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2396, OpusAppVer.Opus71, 2396, OPUS.Main.OpusBuild.General)]
             public void Update2396()
             {
                 // US #14172
@@ -686,7 +686,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2397, OpusAppVer.Opus71, (short)2397, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2397, OpusAppVer.Opus71, 2397, OPUS.Main.OpusBuild.General)]
             public void Update2397()
             {
                 // US #15751
@@ -696,13 +696,13 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2399, OpusAppVer.Opus71, (short)2399, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2399, OpusAppVer.Opus71, 2399, OPUS.Main.OpusBuild.General)]
             public void Update2399()
             {
             }
 
             // US #15761
-            [OpusDB((short)2400, OpusAppVer.Opus71, (short)2400, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2400, OpusAppVer.Opus71, 2400, OPUS.Main.OpusBuild.General)]
             public void Update2400()
             {
                 DM.CreateSP("SelectMainDataControlFiller");
@@ -710,7 +710,7 @@ namespace OPUS.DataAccess
             }
 
             // US #15776
-            [OpusDB((short)2405, OpusAppVer.Opus71, (short)2405, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2405, OpusAppVer.Opus71, 2405, OPUS.Main.OpusBuild.General)]
             public void Update2405()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "CustomerPhoneMobile"))
@@ -727,40 +727,40 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2406, OpusAppVer.Opus71, (short)2406, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2406, OpusAppVer.Opus71, 2406, OPUS.Main.OpusBuild.General)]
             public void Update2406()
             {
             }
 
-            [OpusDB((short)2407, OpusAppVer.Opus71, (short)2407, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2407, OpusAppVer.Opus71, 2407, OPUS.Main.OpusBuild.General)]
             public void Update2407()
             {
             }
 
-            [OpusDB((short)2413, OpusAppVer.Opus71, (short)2413, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2413, OpusAppVer.Opus71, 2413, OPUS.Main.OpusBuild.General)]
             public void Update2413()
             {
             }
 
-            [OpusDB((short)2414, OpusAppVer.Opus71, (short)2414, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2414, OpusAppVer.Opus71, 2414, OPUS.Main.OpusBuild.General)]
             public void Update2414()
             {
             }
 
             // US #15364
-            [OpusDB((short)2415, OpusAppVer.Opus71, (short)2415, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2415, OpusAppVer.Opus71, 2415, OPUS.Main.OpusBuild.General)]
             public void Update2415()
             {
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2416, OpusAppVer.Opus71, (short)2416, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2416, OpusAppVer.Opus71, 2416, OPUS.Main.OpusBuild.General)]
             public void Update2416()
             {
             }
 
             // US #16027
-            [OpusDB((short)2417, OpusAppVer.Opus71, (short)2417, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2417, OpusAppVer.Opus71, 2417, OPUS.Main.OpusBuild.General)]
             public void Update2417()
             {
                 if (DM.ObjectExist(ObjectType.Column, "Health", "Employee_ID"))
@@ -772,7 +772,7 @@ namespace OPUS.DataAccess
             }
 
             // US #16040
-            [OpusDB((short)2418, OpusAppVer.Opus71, (short)2418, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2418, OpusAppVer.Opus71, 2418, OPUS.Main.OpusBuild.General)]
             public void Update2418()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "KelaId"))
@@ -787,19 +787,19 @@ namespace OPUS.DataAccess
             #endregion
             #region ZetaUpdate
 
-            [OpusDB((short)2424, OpusAppVer.Opus71, (short)2424, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2424, OpusAppVer.Opus71, 2424, OPUS.Main.OpusBuild.General)]
             public void Update2424()
             {
             }
 
-            [OpusDB((short)2425, OpusAppVer.Opus71, (short)2425, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2425, OpusAppVer.Opus71, 2425, OPUS.Main.OpusBuild.General)]
             public void Update2425()
             {
             }
             #endregion
             #endregion
 
-            [OpusDB((short)2398, OpusAppVer.Opus71, (short)2398, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2398, OpusAppVer.Opus71, 2398, OPUS.Main.OpusBuild.General)]
             public void Update2398()
             {
                 //#15754
@@ -812,7 +812,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2388, OpusAppVer.Opus71, (short)2388, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2388, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General)]
             public void Update2388()
             {
                 // US #14635
@@ -830,21 +830,21 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectEmployeeByID");
             }
 
-            [OpusDB((short)2352, OpusAppVer.Opus71, (short)2352, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2352, OpusAppVer.Opus71, 2352, OPUS.Main.OpusBuild.General)]
             public void Update2352()
             {
                 // US #14315
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.SaveFullDataForEClaim, true);
             }
 
-            [OpusDB((short)2300, OpusAppVer.Opus71, (short)2300, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2300, OpusAppVer.Opus71, 2300, OPUS.Main.OpusBuild.General)]
             public void Update2300()
             {
                 // US 10975: new split preddefval
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PermissionToSeeMigratedData, true);
             }
 
-            [OpusDB((short)2285, OpusAppVer.Opus71, (short)2285, OPUS.Main.OpusBuild.General)]
+            [OpusDB(2285, OpusAppVer.Opus71, 2285, OPUS.Main.OpusBuild.General)]
             public void Update2285()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "InsuranceRatesNo", "repetisjoner_pa"))

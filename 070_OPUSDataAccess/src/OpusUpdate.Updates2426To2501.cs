@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         /// version sequence unbroken, so the recorded database version can advance through that
         /// number with no schema change.
         /// </summary>
-        [OpusDB((short)2426, OpusAppVer.Opus71, (short)2426, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2426, OpusAppVer.Opus71, 2426, OPUS.Main.OpusBuild.General)]
         public void Update2426()
         {
             // 24-06-22: Legge til ny helsefelt
@@ -41,17 +41,17 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateHealthProp");
         }
 
-        [OpusDB((short)2427, OpusAppVer.Opus71, (short)2427, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2427, OpusAppVer.Opus71, 2427, OPUS.Main.OpusBuild.General)]
         public void Update2427()
         {
         }
 
-        [OpusDB((short)2428, OpusAppVer.Opus71, (short)2428, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2428, OpusAppVer.Opus71, 2428, OPUS.Main.OpusBuild.General)]
         public void Update2428()
         {
         }
 
-        [OpusDB((short)2429, OpusAppVer.Opus71, (short)2429, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2429, OpusAppVer.Opus71, 2429, OPUS.Main.OpusBuild.General)]
         public void Update2429()
         {
             // All four form columns on Utskrifter are added independently. A database that already
@@ -69,7 +69,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Utskrifter", "FiAboutProhibitionOfRenewal");
         }
 
-        [OpusDB((short)2430, OpusAppVer.Opus71, (short)2430, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2430, OpusAppVer.Opus71, 2430, OPUS.Main.OpusBuild.General)]
         public void Update2430()
         {
             // 28-07-22: Retter opp etter trygdedataendring
@@ -87,17 +87,17 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2431, OpusAppVer.Opus71, (short)2431, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2431, OpusAppVer.Opus71, 2431, OPUS.Main.OpusBuild.General)]
         public void Update2431()
         {
         }
 
-        [OpusDB((short)2432, OpusAppVer.Opus71, (short)2432, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2432, OpusAppVer.Opus71, 2432, OPUS.Main.OpusBuild.General)]
         public void Update2432()
         {
         }
 
-        [OpusDB((short)2433, OpusAppVer.Opus71, (short)2433, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2433, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General)]
         public void Update2433()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmployeeActor", "IndependentPractitioner"))
@@ -115,19 +115,19 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2434, OpusAppVer.Opus71, (short)2434, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2434, OpusAppVer.Opus71, 2434, OPUS.Main.OpusBuild.General)]
         public void Update2434()
         {
         }
 
-        [OpusDB((short)2435, OpusAppVer.Opus71, (short)2435, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2435, OpusAppVer.Opus71, 2435, OPUS.Main.OpusBuild.General)]
         public void Update2435()
         {
             // 23-08-22
             DM.CreateSP("InsertRecord");
         }
 
-        [OpusDB((short)2440, OpusAppVer.Opus71, (short)2440, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2440, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General)]
         public void Update2440()
         {
             // 14-09-022: #11097L Setter til 2 for eksisterende databaser, da tilsvarer de synlig i Faktureringssjekken
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2441, OpusAppVer.Opus71, (short)2441, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2441, OpusAppVer.Opus71, 2441, OPUS.Main.OpusBuild.General)]
         public void Update2441()
         {
             // 04-10-22: #20022L Ny URL for eFaktura
@@ -169,7 +169,7 @@ namespace OPUS.DataAccess
                 "UPDATE ExternalService SET DefaultURL = 'https://s1.credicare.no/CCInvoiceSecureSer/US.USDF.WebAPIService.USDFService.svc', DefaultURLNHN = 'https://privilix.credicare.no/USDFWebServiceV2/US.USDF.WebAPIService.USDFService.svc' WHERE ExternalServiceGUID = '712F6397-C247-48EA-9AC3-74E2DD4888E8'");
         }
 
-        [OpusDB((short)2442, OpusAppVer.Opus71, (short)2442, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2442, OpusAppVer.Opus71, 2442, OPUS.Main.OpusBuild.General)]
         public void Update2442()
         {
             // 25-10-022: Oppdaterer historikktabeller etter innstillingen Behandlingsbegrep (null = udefinert, 2 = Pasient, Alt annet => "Helsehjelp")
@@ -199,7 +199,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(SptUpdate1.ToString());
         }
 
-        [OpusDB((short)2443, OpusAppVer.Opus71, (short)2443, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2443, OpusAppVer.Opus71, 2443, OPUS.Main.OpusBuild.General)]
         public void Update2443()
         {
             // 27-10-22: Guardian Access out of sync
@@ -211,7 +211,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("lnkPatientGuardian", "HasBeenSet");
         }
 
-        [OpusDB((short)2444, OpusAppVer.Opus71, (short)2444, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2444, OpusAppVer.Opus71, 2444, OPUS.Main.OpusBuild.General)]
         public void Update2444()
         {
 
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2445, OpusAppVer.Opus71, (short)2445, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2445, OpusAppVer.Opus71, 2445, OPUS.Main.OpusBuild.General)]
         public void Update2445()
         {
 
@@ -248,14 +248,14 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2446, OpusAppVer.Opus71, (short)2446, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2446, OpusAppVer.Opus71, 2446, OPUS.Main.OpusBuild.General)]
         public void Update2446()
         {
             // 12-11-2022: SearchFreeWorkPeriodsBELSAVEL
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB((short)2447, OpusAppVer.Opus71, (short)2447, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2447, OpusAppVer.Opus71, 2447, OPUS.Main.OpusBuild.General)]
         public void Update2447()
         {
 
@@ -272,7 +272,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2453, OpusAppVer.Opus71, (short)2453, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2453, OpusAppVer.Opus71, 2453, OPUS.Main.OpusBuild.General)]
         public void Update2453()
         {
 
@@ -287,7 +287,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2454, OpusAppVer.Opus71, (short)2454, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2454, OpusAppVer.Opus71, 2454, OPUS.Main.OpusBuild.General)]
         public void Update2454()
         {
 
@@ -304,7 +304,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2455, OpusAppVer.Opus71, (short)2455, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2455, OpusAppVer.Opus71, 2455, OPUS.Main.OpusBuild.General)]
         public void Update2455()
         {
 
@@ -313,12 +313,12 @@ namespace OPUS.DataAccess
                 DM.CreateField("TKassen", "Merknad");
         }
 
-        [OpusDB((short)2456, OpusAppVer.Opus71, (short)2456, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2456, OpusAppVer.Opus71, 2456, OPUS.Main.OpusBuild.General)]
         public void Update2456()
         {
         }
 
-        [OpusDB((short)2457, OpusAppVer.Opus71, (short)2457, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2457, OpusAppVer.Opus71, 2457, OPUS.Main.OpusBuild.General)]
         public void Update2457()
         {
             // The permission entity is written by its raw id, 206, rather than through a named
@@ -326,7 +326,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 206, true);
         }
 
-        [OpusDB((short)2460, OpusAppVer.Opus71, (short)2460, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2460, OpusAppVer.Opus71, 2460, OPUS.Main.OpusBuild.General)]
         public void Update2460()
         {
             // 06-02-23: Mottaksmelding til foresatte
@@ -346,7 +346,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGuardian");
         }
 
-        [OpusDB((short)2462, OpusAppVer.Opus71, (short)2462, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2462, OpusAppVer.Opus71, 2462, OPUS.Main.OpusBuild.General)]
         public void Update2462()
         {
             // 16-02-23: PaymentreaderCheck
@@ -362,7 +362,7 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB((short)2465, OpusAppVer.Opus71, (short)2465, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2465, OpusAppVer.Opus71, 2465, OPUS.Main.OpusBuild.General)]
         public void Update2465()
         {
 
@@ -389,7 +389,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "Guardian2Address2");
         }
 
-        [OpusDB((short)2466, OpusAppVer.Opus71, (short)2466, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2466, OpusAppVer.Opus71, 2466, OPUS.Main.OpusBuild.General)]
         public void Update2466()
         {
 
@@ -400,12 +400,12 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2467, OpusAppVer.Opus71, (short)2467, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2467, OpusAppVer.Opus71, 2467, OPUS.Main.OpusBuild.General)]
         public void Update2467()
         {
         }
 
-        [OpusDB((short)2468, OpusAppVer.Opus71, (short)2468, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2468, OpusAppVer.Opus71, 2468, OPUS.Main.OpusBuild.General)]
         public void Update2468()
         {
 
@@ -437,26 +437,26 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePreblock");
         }
 
-        [OpusDB((short)2469, OpusAppVer.Opus71, (short)2469, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2469, OpusAppVer.Opus71, 2469, OPUS.Main.OpusBuild.General)]
         public void Update2469()
         {
             // 27-04-2023: autotime.30682 SearchFreeWorkPeriodsBELSAVEL utbedring
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB((short)2470, OpusAppVer.Opus71, (short)2470, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2470, OpusAppVer.Opus71, 2470, OPUS.Main.OpusBuild.General)]
         public void Update2470()
         {
         }
 
-        [OpusDB((short)2471, OpusAppVer.Opus71, (short)2471, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2471, OpusAppVer.Opus71, 2471, OPUS.Main.OpusBuild.General)]
         public void Update2471()
         {
             // 20-04-2023: BELSAVEL2 - Regskjema - GetRegSetting try catch
             DM.CreateSP("GetRegSetting");
         }
 
-        [OpusDB((short)2475, OpusAppVer.Opus71, (short)2475, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2475, OpusAppVer.Opus71, 2475, OPUS.Main.OpusBuild.General)]
         public void Update2475()
         {
 
@@ -474,12 +474,12 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB((short)2476, OpusAppVer.Opus71, (short)2476, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2476, OpusAppVer.Opus71, 2476, OPUS.Main.OpusBuild.General)]
         public void Update2476()
         {
         }
 
-        [OpusDB((short)2477, OpusAppVer.Opus71, (short)2477, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2477, OpusAppVer.Opus71, 2477, OPUS.Main.OpusBuild.General)]
         public void Update2477()
         {
 
@@ -498,7 +498,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("AnnouncementArea", "LastNameStartsWithTo");
         }
 
-        [OpusDB((short)2478, OpusAppVer.Opus71, (short)2478, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2478, OpusAppVer.Opus71, 2478, OPUS.Main.OpusBuild.General)]
         public void Update2478()
         {
 
@@ -516,7 +516,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatientNo");
         }
 
-        [OpusDB((short)2479, OpusAppVer.Opus71, (short)2479, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2479, OpusAppVer.Opus71, 2479, OPUS.Main.OpusBuild.General)]
         public void Update2479()
         {
 
@@ -526,12 +526,12 @@ namespace OPUS.DataAccess
                 DM.CreateTable("PRIVILIXService");
         }
 
-        [OpusDB((short)2481, OpusAppVer.Opus71, (short)2481, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2481, OpusAppVer.Opus71, 2481, OPUS.Main.OpusBuild.General)]
         public void Update2481()
         {
         }
 
-        [OpusDB((short)2482, OpusAppVer.Opus71, (short)2482, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2482, OpusAppVer.Opus71, 2482, OPUS.Main.OpusBuild.General)]
         public void Update2482()
         {
 
@@ -540,7 +540,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)2484, OpusAppVer.Opus71, (short)2484, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2484, OpusAppVer.Opus71, 2484, OPUS.Main.OpusBuild.General)]
         public void Update2484()
         {
 
@@ -554,12 +554,12 @@ namespace OPUS.DataAccess
                 DM.CreateTable("JournalEArchiveFi");
         }
 
-        [OpusDB((short)2485, OpusAppVer.Opus71, (short)2485, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2485, OpusAppVer.Opus71, 2485, OPUS.Main.OpusBuild.General)]
         public void Update2485()
         {
         }
 
-        [OpusDB((short)2486, OpusAppVer.Opus71, (short)2486, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2486, OpusAppVer.Opus71, 2486, OPUS.Main.OpusBuild.General)]
         public void Update2486()
         {
             // 07-07-23: #24893L Faktureringsfeil 2203/2204 
@@ -573,7 +573,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE RegSetting SET SettingValue = 30 WHERE ISNUMERIC(SettingValue) = 0 AND Setting_ID = 296");
         }
 
-        [OpusDB((short)2487, OpusAppVer.Opus71, (short)2487, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2487, OpusAppVer.Opus71, 2487, OPUS.Main.OpusBuild.General)]
         public void Update2487()
         {
 
@@ -590,7 +590,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2488, OpusAppVer.Opus71, (short)2488, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2488, OpusAppVer.Opus71, 2488, OPUS.Main.OpusBuild.General)]
         public void Update2488()
         {
             
@@ -602,12 +602,12 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 402, true);
         }
 
-        [OpusDB((short)2489, OpusAppVer.Opus71, (short)2489, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2489, OpusAppVer.Opus71, 2489, OPUS.Main.OpusBuild.General)]
         public void Update2489()
         {
         }
 
-        [OpusDB((short)2490, OpusAppVer.Opus71, (short)2490, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2490, OpusAppVer.Opus71, 2490, OPUS.Main.OpusBuild.General)]
         public void Update2490()
         {
             /* 28-08-23: (#25992L) Ny dbg - kunne ikke gjennomføre PRIVILIX-import av en annotkontakt */
@@ -620,7 +620,7 @@ namespace OPUS.DataAccess
         /// Setting DefaultValue to NULL for ids 162 and 163 is what lets them be hidden in the
         /// settings view. Running it again gives the same result.
         /// </summary>
-        [OpusDB((short)2492, OpusAppVer.Opus71, (short)2492, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2492, OpusAppVer.Opus71, 2492, OPUS.Main.OpusBuild.General)]
         public void Update2492()
         {
             /* 25-09-23: (#26441L) Setter standardverdien til NULL for settingid 162 og 163, for å kunne skjule de i innstillingene */
@@ -628,7 +628,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE Setting SET DefaultValue = NULL WHERE SettingId IN (162, 163)");
         }
 
-        [OpusDB((short)2493, OpusAppVer.Opus71, (short)2493, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2493, OpusAppVer.Opus71, 2493, OPUS.Main.OpusBuild.General)]
         public void Update2493()
         {
         }
@@ -637,7 +637,7 @@ namespace OPUS.DataAccess
         /// The version numbers jump from 2493 to 2500. Only the numbers present here are defined as
         /// steps in this region.
         /// </summary>
-        [OpusDB((short)2500, OpusAppVer.Opus71, (short)2500, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2500, OpusAppVer.Opus71, 2500, OPUS.Main.OpusBuild.General)]
         public void Update2500()
         {
         }
@@ -646,7 +646,7 @@ namespace OPUS.DataAccess
         /// This step is limited to the Release32 build. It adds TreatmentPlanStatus to
         /// JournalEArchiveFi, the table created in Update2484.
         /// </summary>
-        [OpusDB((short)2501, OpusAppVer.Opus71, (short)2501, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2501, OpusAppVer.Opus71, 2501, OPUS.Main.OpusBuild.General)]
         public void Update2501()
         {
 
@@ -659,7 +659,7 @@ namespace OPUS.DataAccess
         }
         #endregion
 
-        [OpusDB((short)2491, OpusAppVer.Opus71, (short)2491, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2491, OpusAppVer.Opus71, 2491, OPUS.Main.OpusBuild.General)]
         public void Update2491()
         {
 
@@ -761,7 +761,7 @@ namespace OPUS.DataAccess
                         "Update Treatment Set Insurance_Guid='{45A4C499-BF20-4EC9-8709-7565D981BA97}' Where Insurance_Guid='{642D48F1-E073-4649-A585-7DC7B878EC29}'");
         }
 
-        [OpusDB((short)2483, OpusAppVer.Opus71, (short)2483, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2483, OpusAppVer.Opus71, 2483, OPUS.Main.OpusBuild.General)]
         public void Update2483()
         {
 
@@ -784,7 +784,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2464, OpusAppVer.Opus71, (short)2464, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2464, OpusAppVer.Opus71, 2464, OPUS.Main.OpusBuild.General)]
         public void Update2464()
         {
 
@@ -803,7 +803,7 @@ namespace OPUS.DataAccess
             S.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB((short)2463, OpusAppVer.Opus71, (short)2463, OPUS.Main.OpusBuild.General)]
+        [OpusDB(2463, OpusAppVer.Opus71, 2463, OPUS.Main.OpusBuild.General)]
         public void Update2463()
         {
             // 16-12-22: Regskjema

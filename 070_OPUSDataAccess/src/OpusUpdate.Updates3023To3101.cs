@@ -12,12 +12,12 @@ namespace OPUS.DataAccess
     {
 
 
-        [OpusDB((short)3033, OpusAppVer.Opus71, (short)3033, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3033, OpusAppVer.Opus71, 3033, OPUS.Main.OpusBuild.General)]
         public void Update3033()
         {
         }
 
-        [OpusDB((short)3034, OpusAppVer.Opus71, (short)3034, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3034, OpusAppVer.Opus71, 3034, OPUS.Main.OpusBuild.General)]
         public void Update3034()
         {
 
@@ -33,7 +33,7 @@ UPDATE Insurance
 
 
 
-        [OpusDB((short)3044, OpusAppVer.Opus71, (short)3044, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3044, OpusAppVer.Opus71, 3044, OPUS.Main.OpusBuild.General)]
         public void Update3044()
         {
             if (!DM.ObjectExist(ObjectType.Column, "TKassen", "HenvisningsDato"))
@@ -42,17 +42,17 @@ UPDATE Insurance
             }
         }
 
-        [OpusDB((short)3045, OpusAppVer.Opus71, (short)3045, OPUS.Main.OpusBuild.Iceland)]
+        [OpusDB(3045, OpusAppVer.Opus71, 3045, OPUS.Main.OpusBuild.Iceland)]
         public void Update3045()
         {
         }
 
-        [OpusDB((short)3046, OpusAppVer.Opus71, (short)3046, OPUS.Main.OpusBuild.Iceland)]
+        [OpusDB(3046, OpusAppVer.Opus71, 3046, OPUS.Main.OpusBuild.Iceland)]
         public void Update3046()
         {
         }
 
-        [OpusDB((short)3049, OpusAppVer.Opus71, (short)3049, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3049, OpusAppVer.Opus71, 3049, OPUS.Main.OpusBuild.General)]
         public void Update3049()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "ParentalResponsibilityType"))
@@ -68,7 +68,7 @@ UPDATE Insurance
 
 
 
-        [OpusDB((short)3054, OpusAppVer.Opus71, (short)3054, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3054, OpusAppVer.Opus71, 3054, OPUS.Main.OpusBuild.General)]
         public void Update3054()
         {
             //Leave this build Empty. Will be added if additional update is needed.
@@ -76,7 +76,7 @@ UPDATE Insurance
 
 
 
-        [OpusDB((short)3058, OpusAppVer.Opus71, (short)3058, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3058, OpusAppVer.Opus71, 3058, OPUS.Main.OpusBuild.General)]
         public void Update3058()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SMSSettings", "MultipleAppointmentReminder"))
@@ -128,7 +128,7 @@ UPDATE Insurance
         /// manager type.
         /// </summary>
 
-        [OpusDB((short)3023, OpusAppVer.Opus71, (short)3023, OPUS.Main.OpusBuild.Denmark)]
+        [OpusDB(3023, OpusAppVer.Opus71, 3023, OPUS.Main.OpusBuild.Denmark)]
         public void Update3023()
         {
             var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
@@ -147,7 +147,7 @@ UPDATE Insurance
             // same with two lists.
             supply.AdjustAfterUpdateOfFkPriceList(pricelist_guids, fee, treatment_guid);
         }
-        [OpusDB((short)3031, OpusAppVer.Opus71, (short)3031, OPUS.Main.OpusBuild.Denmark)]
+        [OpusDB(3031, OpusAppVer.Opus71, 3031, OPUS.Main.OpusBuild.Denmark)]
         public void Update3031()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kWeb_MaxNstAppointmentDuration, true);
@@ -156,7 +156,7 @@ UPDATE Insurance
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_StartDay, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_EndDay, true);
         }
-        [OpusDB((short)3038, OpusAppVer.Opus71, (short)3038, OPUS.Main.OpusBuild.Iceland)]
+        [OpusDB(3038, OpusAppVer.Opus71, 3038, OPUS.Main.OpusBuild.Iceland)]
         public void Update3038()
         {
             // The IF NOT EXISTS guard makes this insert repeatable. The price row must exist
@@ -190,22 +190,22 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
                 supply.SpecialFunctionAddNewTreatmentToNewPriceList("90293AE4-B4AC-4391-BFE4-0C2745FEDEC5", "F97C90F2-C514-4C16-B3C3-93E3461583BD");
             }
         }
-        [OpusDB((short)3050, OpusAppVer.Opus71, (short)3050, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3050, OpusAppVer.Opus71, 3050, OPUS.Main.OpusBuild.General)]
         public void Update3050()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_FollowUpProtocol, true);
         }
-        [OpusDB((short)3053, OpusAppVer.Opus71, (short)3053, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3053, OpusAppVer.Opus71, 3053, OPUS.Main.OpusBuild.General)]
         public void Update3053()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_ParentalResponsibilityType, true);
         }
-        [OpusDB((short)3055, OpusAppVer.Opus71, (short)3055, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3055, OpusAppVer.Opus71, 3055, OPUS.Main.OpusBuild.General)]
         public void Update3055()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_IsBookable, true);
         }
-        [OpusDB((short)3056, OpusAppVer.Opus71, (short)3056, OPUS.Main.OpusBuild.General)]
+        [OpusDB(3056, OpusAppVer.Opus71, 3056, OPUS.Main.OpusBuild.General)]
         public void Update3056()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_WorkInformation, true);

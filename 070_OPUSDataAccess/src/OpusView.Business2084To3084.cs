@@ -12,12 +12,12 @@ namespace OPUS.DataAccess
         /// attribute and the View constructor repeat the same range (here 2747 to 2984), so they
         /// must be changed together when a new version is added.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2747, OpusBuild.Norway, OpusAppVer.Opus71, (short)2984)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2747, OpusBuild.Norway, OpusAppVer.Opus71, 2984)]
         public View ViewBusinessNo2984()
         {
             // Column order in the SELECT sets the view's column order. Callers that read columns
             // by position will shift when a column is inserted anywhere but the end.
-            View view = new View("Business", OpusAppVer.Opus71, (short)2747, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)2984);
+            View view = new View("Business", OpusAppVer.Opus71, 2747, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2984);
             // _commandLine is a shared field that is built by appending. It must be reset here, or
             // this view's text would be appended to whatever the previous method left in it.
             _commandLine = "";
@@ -79,10 +79,10 @@ namespace OPUS.DataAccess
         /// This Norwegian version picks up at build 2984, where the previous one stopped. The
         /// ranges must stay contiguous so that every build maps to exactly one definition.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2984, OpusBuild.Norway, OpusAppVer.Opus71, (short)2998)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2984, OpusBuild.Norway, OpusAppVer.Opus71, 2998)]
         public View ViewBusinessNo2998()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)2984, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
+            View view = new View("Business", OpusAppVer.Opus71, 2984, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -119,10 +119,10 @@ namespace OPUS.DataAccess
         /// The Swedish definitions form their own chain of build ranges, starting at 1972, separate
         /// from the Norwegian numbering.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)1972, OpusBuild.Sweden, OpusAppVer.Opus71, (short)2084)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 1972, OpusBuild.Sweden, OpusAppVer.Opus71, 2084)]
         public View ViewBusinessSe2084()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)1972, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)2084);
+            View view = new View("Business", OpusAppVer.Opus71, 1972, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2084);
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -156,10 +156,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version differs from the 2084 one only by adding UseCompanySpecificReportTexts.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2084, OpusBuild.Sweden, OpusAppVer.Opus71, (short)2354)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2084, OpusBuild.Sweden, OpusAppVer.Opus71, 2354)]
         public View ViewBusinessSe2354()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)2084, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)2354);
+            View view = new View("Business", OpusAppVer.Opus71, 2084, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2354);
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -193,10 +193,10 @@ namespace OPUS.DataAccess
         /// This version adds MunterClinicId after UseCompanySpecificReportTexts. Everything else
         /// matches the 2354 definition.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2354, OpusBuild.Sweden, OpusAppVer.Opus71, (short)2389)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2354, OpusBuild.Sweden, OpusAppVer.Opus71, 2389)]
         public View ViewBusinessSe2389()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)2354, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)2389);
+            View view = new View("Business", OpusAppVer.Opus71, 2354, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2389);
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -229,10 +229,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds ChildAllowance directly after MunterClinicId.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2389, OpusBuild.Sweden, OpusAppVer.Opus71, (short)2700)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2389, OpusBuild.Sweden, OpusAppVer.Opus71, 2700)]
         public View ViewBusinessSe2700()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)2389, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)2700);
+            View view = new View("Business", OpusAppVer.Opus71, 2389, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2700);
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -264,10 +264,10 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds BellarenCostCenter at the very end of the column list.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2700, OpusBuild.Sweden, OpusAppVer.Opus71, (short)3083)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2700, OpusBuild.Sweden, OpusAppVer.Opus71, 3083)]
         public View ViewBusinessSe3083()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)2700, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)3083);
+            View view = new View("Business", OpusAppVer.Opus71, 2700, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 3083);
             _commandLine = "";
             _commandLine += "  CREATE VIEW dbo.Business\n";
             _commandLine += "AS\n";
@@ -302,10 +302,10 @@ namespace OPUS.DataAccess
         /// The range 3083 to 3084 spans a single build. This version adds NationalRegistryId after
         /// ChildAllowance.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)3083, OpusBuild.Sweden, OpusAppVer.Opus71, (short)3084)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 3083, OpusBuild.Sweden, OpusAppVer.Opus71, 3084)]
         public View ViewBusinessSe3084()
         {
-            View view = new View("Business", OpusAppVer.Opus71, (short)3083, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, (short)3084);
+            View view = new View("Business", OpusAppVer.Opus71, 3083, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 3084);
             // This version builds a local string with "\r\n" line breaks and does not use
             // _commandLine. The SQL is the same apart from whitespace and the new column, and the
             // shared field is left untouched.

@@ -16,12 +16,12 @@ namespace OPUS.DataAccess
         /// </summary>
         /// <returns>View</returns>
 
-        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus71, (short)1927, OpusBuild.Norway, OpusAppVer.Opus70, (short)1930)]
+        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus71, 1927, OpusBuild.Norway, OpusAppVer.Opus70, 1930)]
         public View ViewExternalMessageRecipientView1930()
         {
             // The attribute and this constructor carry the same name, versions and builds, so a
             // change to one must be made to the other as well.
-            var x = new View("ExternalMessageRecipientView", OpusAppVer.Opus71, (short)1927, "Selects all HER-ID (and equivalent) from DB as Recipient ID. Will exclude any IDs from KithRecipients", OpusAppVer.Opus70, (short)1930);
+            var x = new View("ExternalMessageRecipientView", OpusAppVer.Opus71, 1927, "Selects all HER-ID (and equivalent) from DB as Recipient ID. Will exclude any IDs from KithRecipients", OpusAppVer.Opus70, 1930);
 
             _commandLine = "";
             _commandLine += "CREATE VIEW [dbo].[ExternalMessageRecipientView] " + Environment.NewLine;
@@ -57,12 +57,12 @@ namespace OPUS.DataAccess
         /// </summary>
         /// <returns>View</returns>
 
-        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus70, (short)1930, OpusBuild.Norway, OpusAppVer.Opus71, (short)2342)]
+        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus70, 1930, OpusBuild.Norway, OpusAppVer.Opus71, 2342)]
         public View ViewExternalMessageRecipientView2342()
         {
             // The script is the same as in the 1930 definition; this entry only records the view
             // again under the 2342 version and build.
-            var x = new View("ExternalMessageRecipientView", OpusAppVer.Opus70, (short)1930, "Selects all HER-ID (and equivalent) from DB as Recipient ID. Will exclude any IDs from KithRecipients", OpusAppVer.Opus71, (short)2342);
+            var x = new View("ExternalMessageRecipientView", OpusAppVer.Opus70, 1930, "Selects all HER-ID (and equivalent) from DB as Recipient ID. Will exclude any IDs from KithRecipients", OpusAppVer.Opus71, 2342);
 
             _commandLine = "";
             _commandLine += "CREATE VIEW [dbo].[ExternalMessageRecipientView] " + Environment.NewLine;
@@ -89,11 +89,11 @@ namespace OPUS.DataAccess
         /// Applies to all builds, unlike the ExternalMessageRecipientView entries, which apply only
         /// to the Norway build.
         /// </summary>
-        [OpusDB("PatientNormalized", (short)650, OpusAppVer.Opus71, (short)3067, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3086)]
+        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3067, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3086)]
         public View ViewPatientNormalized3086()
         {
-            var x = new View("PatientNormalized", OpusAppVer.Opus71, (short)3067,
-                "Patient info used for patients merge feature.", OpusAppVer.Opus71, (short)3086);
+            var x = new View("PatientNormalized", OpusAppVer.Opus71, 3067,
+                "Patient info used for patients merge feature.", OpusAppVer.Opus71, 3086);
 
             // Names are trimmed, stripped of inner spaces and uppercased, so "  van Dyk" and
             // "VANDYK" both give the FN or LN value "VANDYK". SOUNDEX on the same value is a

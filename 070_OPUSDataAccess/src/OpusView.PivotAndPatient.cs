@@ -22,7 +22,7 @@ namespace OPUS.DataAccess
         /// The attribute values must match the View constructor arguments below (name, app version,
         /// build 2974), because both describe the same definition.
         /// </summary>
-        [OpusDB("PivotBooking", (short)506, OpusAppVer.Opus71, (short)2974, OPUS.Main.OpusBuild.General)]
+        [OpusDB("PivotBooking", 506, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotBooking()
         {
             View view;
@@ -99,7 +99,7 @@ namespace OPUS.DataAccess
         /// Same attribute-to-constructor pairing as PivotBooking: id 508, starting at build 2974,
         /// for all country builds.
         /// </summary>
-        [OpusDB("PivotPatient", (short)508, OpusAppVer.Opus71, (short)2974, OPUS.Main.OpusBuild.General)]
+        [OpusDB("PivotPatient", 508, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotPatient()
         {
             View view;

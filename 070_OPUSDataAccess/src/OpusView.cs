@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// and country. The build number appears here and again in the View constructor, and the
         /// two are kept equal.
         /// </summary>
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2084, OpusBuild.Denmark)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2084, OpusBuild.Denmark)]
         public View ViewBusinessDk()
         {
             // Base column list. The other countries repeat this FROM clause unchanged and only add
@@ -65,7 +65,7 @@ namespace OPUS.DataAccess
             return opusView;
         }
 
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2389, OpusBuild.Iceland)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2389, OpusBuild.Iceland)]
         public View ViewBusinessIs()
         {
             View opusView = new View("Business", OpusAppVer.Opus71, 2389, "[Country: Iceland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
@@ -100,7 +100,7 @@ namespace OPUS.DataAccess
             return opusView;
         }
 
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2998, OpusBuild.Norway)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2998, OpusBuild.Norway)]
         public View ViewBusinessNo()
         {
 
@@ -138,7 +138,7 @@ namespace OPUS.DataAccess
             return opusView;
         }
 
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)3084, OpusBuild.Sweden)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 3084, OpusBuild.Sweden)]
         public View ViewBusinessSe()
         {
 
@@ -223,7 +223,7 @@ FROM EconomySettingActor
             return opusView;
         }
 
-        [OpusDB("Business", (short)42, OpusAppVer.Opus71, (short)2447, OpusBuild.Finland)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2447, OpusBuild.Finland)]
         public View ViewBusinessFi()
         {
 
@@ -261,7 +261,7 @@ FROM EconomySettingActor
             return opusView;
         }
 
-        [OpusDB("Enterprise", (short)45, OpusAppVer.Opus71, (short)3059, OPUS.Main.OpusBuild.General)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General)]
         public View ViewEnterprise()
         {
 
@@ -292,13 +292,13 @@ FROM         MainActor INNER JOIN
             return opusView;
         }
 
-        [OpusDB("Contact", (short)50, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1886)]
+        [OpusDB("Contact", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1886)]
         public View ViewContact()
         {
             // The description marks this view obsolete. The second version and build pair is
             // passed here exactly as in the attribute. ActorID and TS_MainActor are exposed as
             // ContactID and TS_Contact, so readers of this view use those names.
-            View opusView = new View("Contact", OpusAppVer.Opus60, (short)0, "[Obsolete] Collects contact information for a MainActor by joining parts of ContactActor and MainActor", OpusAppVer.Opus71, 1886);
+            View opusView = new View("Contact", OpusAppVer.Opus60, 0, "[Obsolete] Collects contact information for a MainActor by joining parts of ContactActor and MainActor", OpusAppVer.Opus71, 1886);
 
             _commandLine = "";
             _commandLine += "CREATE VIEW dbo.Contact\n";
@@ -314,7 +314,7 @@ FROM         MainActor INNER JOIN
             return opusView;
         }
 
-        [OpusDB("Guardian", (short)90, OpusAppVer.Opus71, (short)3096, OPUS.Main.OpusBuild.General)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 3096, OPUS.Main.OpusBuild.General)]
         public View ViewGuardian()
         {
             // One row per patient and guardian link, so a MainActor who is guardian for two
@@ -343,11 +343,11 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("PriceListWithPriceView", (short)105, OpusAppVer.Opus60, (short)1343, OPUS.Main.OpusBuild.General)]
+        [OpusDB("PriceListWithPriceView", 105, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General)]
         public View PriceListWithPriceView()
         {
             // Only lists with Type = 1 take part.
-            View opusView = new View("PriceListWithPriceView", OpusAppVer.Opus60, (short)1343, "Returns every Pricelist with every Price in the database.");
+            View opusView = new View("PriceListWithPriceView", OpusAppVer.Opus60, 1343, "Returns every Pricelist with every Price in the database.");
             _commandLine = "";
             _commandLine += "CREATE VIEW dbo.PriceListWithPriceView\n";
             _commandLine += "AS\n";
@@ -364,12 +364,12 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("ViewPrices", (short)106, OpusAppVer.Opus60, (short)1343, OPUS.Main.OpusBuild.General)]
+        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General)]
         public View ViewPrices()
         {
             // Selects from PriceListWithPriceView, so that view has to exist before this one is
             // created. Renaming or removing any of its columns breaks this definition.
-            View opusView = new View("ViewPrices", OpusAppVer.Opus60, (short)1343, "Adds current rates and IsPerHour-state to PriceListWithPriceView");
+            View opusView = new View("ViewPrices", OpusAppVer.Opus60, 1343, "Adds current rates and IsPerHour-state to PriceListWithPriceView");
             _commandLine = "";
             _commandLine += "CREATE VIEW dbo.ViewPrices \n";
             _commandLine += "AS\n";
@@ -392,10 +392,10 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("PriceListView", (short)110, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
+        [OpusDB("PriceListView", 110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public View PriceListView()
         {
-            View opusView = new View("PriceListView", OpusAppVer.Opus60, (short)0, "");
+            View opusView = new View("PriceListView", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
             _commandLine += "\t\t\t\t\t\t\tCREATE VIEW dbo.PriceListView\n";
             _commandLine += "\t\t\t\t\t\t\tAS\n";
@@ -419,13 +419,13 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
         }
 
 
-        [OpusDB("PriceListView2", (short)111, OpusAppVer.Opus71, (short)2618, OpusBuild.Sweden)]
+        [OpusDB("PriceListView2", 111, OpusAppVer.Opus71, 2618, OpusBuild.Sweden)]
         public View PriceListView2()
         {
             // Same columns, in the same order, and the same rows as PriceListWithPriceView,
             // written with table aliases and without TOP 100 PERCENT. It is registered for the
             // Swedish build only.
-            View opusView = new View("PriceListView2", OpusAppVer.Opus71, (short)2618, "Optimized View for price list queries in the swedish version.");
+            View opusView = new View("PriceListView2", OpusAppVer.Opus71, 2618, "Optimized View for price list queries in the swedish version.");
 
             opusView.CommandLine = "CREATE VIEW\t[dbo].[PriceListView2]\n AS \n"
 + "SELECT \n"
