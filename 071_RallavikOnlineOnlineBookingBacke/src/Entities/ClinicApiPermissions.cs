@@ -91,7 +91,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
             get
             {
                 var value = GetOptinSettings(nameof(SettingType.OptinStartupDate)).SettingValue;
-                return DateTime.TryParse(value, CultureInfo.InvariantCulture, DateTimeStyles.None, out var date) ? date : (DateTime?)null;
+                return DateTime.TryParse(value, CultureInfo.InvariantCulture, DateTimeStyles.None, out var date) ? date : null;
             }
             set
             {
