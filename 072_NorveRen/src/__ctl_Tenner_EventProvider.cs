@@ -19,7 +19,7 @@ namespace NorveRen
             // sink list unset.
             m_ConnectionPointContainer.FindConnectionPoint(
                 ref g, out pCP);
-            m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            m_ConnectionPoint = pCP;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
