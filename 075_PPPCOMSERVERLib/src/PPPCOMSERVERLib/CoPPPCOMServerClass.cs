@@ -4,7 +4,7 @@ namespace PPPCOMSERVERLib;
 /// Runtime-callable wrapper for the component class; every member forwards to native code, so
 /// signatures must match the type library exactly.
 /// </summary>
-[System.Runtime.InteropServices.TypeLibType((short)2)]
+[System.Runtime.InteropServices.TypeLibType(2)]
 [System.Runtime.InteropServices.ComImport]
 [System.Runtime.InteropServices.Guid("63C8048D-7C6F-48CC-84E8-E2BD4B478004")]
 [System.Runtime.InteropServices.ClassInterface((short)0)]

@@ -2,7 +2,7 @@ namespace PPPCOMSERVERLib {
     using System.Runtime.InteropServices;
     
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4160)]
     [System.Runtime.InteropServices.GuidAttribute("33EF9EE2-6323-4F7A-918D-8A0DB4D72F44")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface ICoPPPCOMServer {
@@ -530,7 +530,7 @@ namespace PPPCOMSERVERLib {
     /// eventId, eventType, eventDescr, the same as in HandleEvent and the delegate below. Keep the
     /// three aligned so an event relayed from one to another keeps its fields in place.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4160)]
     [System.Runtime.InteropServices.GuidAttribute("D20C9C07-C8AB-4F24-B7D7-3D3D2636276B")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface IPPPServerFireEvent {
@@ -561,9 +561,9 @@ namespace PPPCOMSERVERLib {
     /// eventType are plain ints whose meaning is set by the server. Keep their values as received;
     /// this code assigns them no meaning.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4096)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4096)]
     [System.Runtime.InteropServices.GuidAttribute("3B2ECB1F-7E53-44A1-8A8D-7F384B8CF110")]
-    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(2)]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface _ICoPPPCOMServerEvents {
         
