@@ -24,7 +24,7 @@ namespace CTakt
     /// The events of the __BCTakt source interface as .NET events; a COM object's handlers go
     /// through __BCTakt_EventProvider.
     /// </summary>
-    [ComEventInterface(typeof(__BCTakt), typeof(__BCTakt_EventProvider)), TypeLibType((short)16), ComVisible(false)]
+    [ComEventInterface(typeof(__BCTakt), typeof(__BCTakt_EventProvider)), TypeLibType(16), ComVisible(false)]
     public interface __BCTakt_Event
     {
         event __BCTakt_CloseCtaktEventHandler CloseCtakt;

@@ -9,7 +9,7 @@ namespace CTakt
     /// COM coclass wrapper: every member is implemented by the registered COM server, so changing a
     /// GUID, DispId or signature here breaks binding to that server rather than altering behaviour.
     /// </summary>
-    [Guid("6D38BA4F-025F-4CAF-A15E-12A1A5A7566F"), TypeLibType((short) 2), ClassInterface((short) 0), ComImport]
+    [Guid("6D38BA4F-025F-4CAF-A15E-12A1A5A7566F"), TypeLibType(2), ClassInterface((short) 0), ComImport]
     public class DBCTaktClass : _DBCTakt, DBCTakt
     {
         /// <summary>
@@ -105,7 +105,7 @@ namespace CTakt
     /// Early-bound interface identified by its own GUID; v2 and v3 declare the same members and
     /// DispIds, so a caller can bind to either one, but neither may be edited once published.
     /// </summary>
-    [Guid("09BCA3C1-D8DD-407C-B0E3-B3132380BA65"), TypeLibType((short) 0x10), ComImport]
+    [Guid("09BCA3C1-D8DD-407C-B0E3-B3132380BA65"), TypeLibType(0x10), ComImport]
     public interface BCTakt___v2
     {
         /// <summary>
@@ -163,7 +163,7 @@ namespace CTakt
     /// Same member list and DispIds as v2 under a new GUID; keep the two in step so callers bound
     /// to either keep working.
     /// </summary>
-    [Guid("A4312B61-96DD-47DF-A5E0-44351B67D58D"), TypeLibType((short) 0x10), ComImport]
+    [Guid("A4312B61-96DD-47DF-A5E0-44351B67D58D"), TypeLibType(0x10), ComImport]
     public interface BCTakt___v3
     {
         [DispId(0x60030002), MethodImpl(MethodImplOptions.InternalCall)]

@@ -8,7 +8,7 @@ namespace CTakt
     /// calls by vtable slot. Members must stay in exactly this order, because inserting, removing
     /// or reordering one moves every later call onto the wrong method.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.GuidAttribute("3B1B1497-64F0-4800-B3AF-F8EC47B4FBCF")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface DBCTakt___v0

@@ -8,7 +8,7 @@ namespace CTakt
     /// answers to the other. With no InterfaceTypeAttribute the interface is dual and bound by
     /// vtable slot, so declaration order must match the component.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(16)]
     [System.Runtime.InteropServices.GuidAttribute("FFE44438-F300-40AF-9C14-78CA75ABC192")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface DBCTakt___v1

@@ -10,7 +10,7 @@ namespace CTakt {
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.GuidAttribute("A116D191-D287-4DE1-8096-31023AFACB5F")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4240)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4240)]
     public interface __BCTakt
     {
         /// <summary>
@@ -41,7 +41,7 @@ namespace CTakt {
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("583E0B03-60FD-4A08-89E3-01449B326699")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4304)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4304)]
     public interface _BCTakt
     {
         
@@ -171,7 +171,7 @@ namespace CTakt {
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("65E572F4-3F63-42CC-805D-E09917599A73")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4304)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4304)]
     public interface _DBCTakt
     {
         

@@ -15,7 +15,7 @@ namespace CTakt {
             // Interface ID of the event interface whose connection point is requested.
             System.Guid g = new System.Guid(new byte[] { 145, 209, 22, 161, 135, 210, 225, 77, 128, 150, 49, 2, 58, 250, 203, 95 });
             m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pCP;
+            m_ConnectionPoint = pCP;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         public void add_CloseCtakt(__BCTakt_CloseCtaktEventHandler handler) {
