@@ -24,7 +24,7 @@ namespace StatusCtrl
                 IConnectionPoint pConnectionPoint = null;
                 Guid IID_ICustomFormEvents = new Guid(0x7EA76148, unchecked((short)0xD0E7), 0x4F6A, 0x86, 0x83, 0x7B, 0x5B, 0x0C, 0x8D, 0xC4, 0x5B);
                 m_ConnectionPointContainer.FindConnectionPoint(ref IID_ICustomFormEvents, out pConnectionPoint);
-                m_ConnectionPoint = (IConnectionPoint) pConnectionPoint;
+                m_ConnectionPoint = pConnectionPoint;
                 m_aEventSinkHelpers = new ArrayList();
             }
 
