@@ -116,7 +116,7 @@ namespace ADODB
             {
                 CheckOpen();
                 CommitPending();
-                _filter = value is string && ((string)value).Length == 0 ? (object)(int)FilterGroupEnum.adFilterNone : value;
+                _filter = value is string && ((string)value).Length == 0 ? (int)FilterGroupEnum.adFilterNone : value;
                 Rebuild();
             }
         }

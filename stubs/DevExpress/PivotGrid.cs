@@ -580,12 +580,12 @@ namespace DevExpress.XtraPivotGrid
                             : df.SummaryDisplayType == PivotSummaryDisplayType.PercentOfColumn ? groups.Where(g => kc.Equals(g.Key.Item2, spec.Item1)).SelectMany(g => g.Value) : list;
                         var tot = Num(Summarise(df.SummaryType, whole.ToList(), df.SourceColumn));
                         var n = Num(v);
-                        shown = tot.HasValue && tot.Value != 0 && n.HasValue ? (object)(n.Value / tot.Value) : null;
+                        shown = tot.HasValue && tot.Value != 0 && n.HasValue ? n.Value / tot.Value : null;
                     }
                     else if (df.SummaryDisplayType == PivotSummaryDisplayType.AbsoluteVariation || df.SummaryDisplayType == PivotSummaryDisplayType.PercentVariation)
                     {
                         var n = Num(v); var p = Num(prev);
-                        shown = n.HasValue && p.HasValue ? (df.SummaryDisplayType == PivotSummaryDisplayType.AbsoluteVariation ? (object)(n.Value - p.Value) : p.Value != 0 ? (object)((n.Value - p.Value) / p.Value) : null) : null;
+                        shown = n.HasValue && p.HasValue ? (df.SummaryDisplayType == PivotSummaryDisplayType.AbsoluteVariation ? n.Value - p.Value : p.Value != 0 ? (n.Value - p.Value) / p.Value : null) : null;
                         prev = v;
                     }
                     bool percent = df.SummaryDisplayType == PivotSummaryDisplayType.PercentOfRow || df.SummaryDisplayType == PivotSummaryDisplayType.PercentOfColumn || df.SummaryDisplayType == PivotSummaryDisplayType.PercentOfGrandTotal || df.SummaryDisplayType == PivotSummaryDisplayType.PercentVariation;

@@ -93,7 +93,7 @@ namespace Infragistics.Win.UltraWinEditors
         /// <summary>The chosen date, or null when the editor allows none and is unchecked.</summary>
         public new object Value
         {
-            get { return ShowCheckBox && !Checked ? null : (object)base.Value; }
+            get { return ShowCheckBox && !Checked ? null : base.Value; }
             set
             {
                 if (value == null || value is DBNull) { if (AllowNull) { ShowCheckBox = true; Checked = false; } return; }

@@ -179,7 +179,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
             tree.MouseMove += (s, e) =>
             {
                 var n = tree.GetNodeAt(e.Location);
-                element.LastElementEntered = n == null ? (UIElement)element : new UIElement(element, this, n.Tag);
+                element.LastElementEntered = n == null ? element : new UIElement(element, this, n.Tag);
             };
             tree.MouseClick += (s, e) => OnMouseClick(e);
             tree.MouseDown += (s, e) => OnMouseDown(e);

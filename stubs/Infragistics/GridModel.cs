@@ -92,7 +92,7 @@ namespace Infragistics.Win.UltraWinGrid
         internal static object KeyOf(object item)
         {
             var drv = item as DataRowView;
-            return drv != null ? (object)drv.Row : item;
+            return drv != null ? drv.Row : item;
         }
 
         internal List<UltraGridRow> Rows

@@ -223,7 +223,7 @@ namespace Infragistics.Win.UltraWinGrid
             var item = list.AddNew();
             var e = item as IEditableObject;
             if (e != null) e.EndEdit();
-            int i = ((IList)list).IndexOf(item);
+            int i = list.IndexOf(item);
             return host.Model.GetRowAt(i);
         }
 
@@ -509,7 +509,7 @@ namespace Infragistics.Win.UltraWinGrid
     }
     public class HeaderUIElement : UIElement
     {
-        public HeaderUIElement(HeaderBase header) { Header = header; Context = header is ColumnHeader ? (object)((ColumnHeader)header).Column : header; }
+        public HeaderUIElement(HeaderBase header) { Header = header; Context = header is ColumnHeader ? ((ColumnHeader)header).Column : header; }
         public HeaderBase Header { get; private set; }
     }
     public class ColumnHeaderUIElement : HeaderUIElement { public ColumnHeaderUIElement(HeaderBase h) : base(h) { } }

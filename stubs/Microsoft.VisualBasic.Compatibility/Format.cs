@@ -53,7 +53,7 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
                     {
                         double? n = AsNumber(value);
                         if (!n.HasValue) return Convert.ToString(value, Ci);
-                        return NamedNumber(value is decimal ? (decimal)value : (object)n.Value, n.Value, named);
+                        return NamedNumber(value is decimal ? (decimal)value : n.Value, n.Value, named);
                     }
             }
 
@@ -61,7 +61,7 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
             if (kind == StyleKind.Number)
             {
                 double? n = AsNumber(value);
-                if (n.HasValue) return CustomNumber(value is decimal ? (decimal)value : (object)n.Value, style);
+                if (n.HasValue) return CustomNumber(value is decimal ? (decimal)value : n.Value, style);
                 return Convert.ToString(value, Ci);
             }
             if (kind == StyleKind.Date)
