@@ -15,8 +15,6 @@ using OPUS.UI.Main.TreatmentList;
 
 using OPUS.UI.Main.Properties;
 using OPUS.Main;
-using OPUS.UI.Main.TreatmentList;
-using OPUS.UI.Main;
 
 
 namespace OPUS.UI.Main

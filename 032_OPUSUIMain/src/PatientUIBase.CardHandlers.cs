@@ -17,7 +17,6 @@ using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.Components;
 using OPUS.UI.General;
-using OPUS.UI.Components;
 using System.Linq;
 
 #endregion

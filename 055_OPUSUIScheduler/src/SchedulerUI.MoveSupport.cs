@@ -17,7 +17,6 @@ namespace OPUS.UI.Scheduler
     using OPUS.UI.General;
     using OPUS.UI.Main;
     using BookingDataSelection = OPUS.Data.Scheduler.BookingDataSelection;
-    using DataAccess.Main;
     using IntPtr = System.IntPtr;
     using OpusBusiness = OPUS.Data.Main.Business;
     using Infragistics.Win;

@@ -3,8 +3,6 @@ using OPUS.BusinessLogic.Controllers;
 using Rallavik.DentalInfoIntegration.Server;
 using OPUS.BusinessLogic.Entities;
 using static OPUS.BusinessLogic.Facade;
-using OPUS.Global;
-using OPUS.BusinessLogic.Controllers;
 using System.IO;
 using System;
 

@@ -31,7 +31,6 @@ using OPUS.UI.Main;
 using OPUS.UI.Main.Helper;
 using System.Net.Http;
 using Newtonsoft.Json;
-using OPUS.BusinessLogic;
 
 namespace OPUS.Main
 {

@@ -21,12 +21,8 @@ using OPUS.DataAccess.Main;
 using Rallavik.UI.Wpf.Properties;
 using System.Windows.Resources;
 using OPUS.BusinessLogic.Helpers;
-using System.Collections.Generic;
 using System.Security.Cryptography;
 using System.Windows.Media;
-using Syncfusion.Windows.Controls.Grid;
-using System.Data;
-using System.Collections.ObjectModel;
 
 namespace Rallavik.UI.Wpf.Windows
 {

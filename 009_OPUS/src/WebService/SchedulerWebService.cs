@@ -9,7 +9,6 @@ using System.Data;
 using OPUS.Data.Scheduler;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Server.Facade;
-using System.Collections.Generic;
 
 namespace OPUS.WebService {
     /// <summary>
