@@ -605,29 +605,29 @@ namespace OPUS.UI.Components
         /// Only these eight codes have a ToothImg member. Casting any other PaintStyle code to
         /// ToothImg still compiles, but the result has no named member.
         /// </summary>
-        oKodeProtese = PaintStyle.oKodeProtese,
+        oKodeProtese = (int)PaintStyle.oKodeProtese,
         /// <summary>
         /// The member name is spelled differently from PaintStyle.oKodeBropilar, but the value is
         /// the same. Match on the value, not on the name text.
         /// </summary>
-        oKodeBropillar = PaintStyle.oKodeBropilar,
-        oKodeBroledd = PaintStyle.oKodeBroledd,
-        oKodeFissur = PaintStyle.oKodeFissur,
+        oKodeBropillar = (int)PaintStyle.oKodeBropilar,
+        oKodeBroledd = (int)PaintStyle.oKodeBroledd,
+        oKodeFissur = (int)PaintStyle.oKodeFissur,
         /// <summary>
         /// The lower-case name differs from PaintStyle.oKodeFasade, so parsing by name with a
         /// case-sensitive compare will not match. The numeric value (24500) does match.
         /// </summary>
-        okodefasade = PaintStyle.oKodeFasade,
+        okodefasade = (int)PaintStyle.oKodeFasade,
         /// <summary>
         /// oKodeFasadeT (20200) and okodefasade (24500) are separate codes with separate images,
         /// not aliases.
         /// </summary>
-        oKodeFasadeT = PaintStyle.oKodeFasadeT,
-        oKodeTraume = PaintStyle.oKodeTraume,
+        oKodeFasadeT = (int)PaintStyle.oKodeFasadeT,
+        oKodeTraume = (int)PaintStyle.oKodeTraume,
         /// <summary>
         /// This is the same code, 10300, as PaintStyle.oKodeManglende.
         /// </summary>
-        oKodeManglende = PaintStyle.oKodeManglende
+        oKodeManglende = (int)PaintStyle.oKodeManglende
         
     };
 }
