@@ -9,6 +9,8 @@ namespace OPUS.Main
 	using System.Windows.Forms;
 	using System.Data;
 	using System.Configuration;
+	using System.Reflection;
+	using System.Runtime.Serialization;
 	using System.Runtime.Serialization.Formatters.Soap;
 
 	using OPUS.Main;
@@ -130,6 +132,27 @@ namespace OPUS.Main
 			ReceivedMessage(this, new MessageArgs(objOM));
 		}
 
+		/// <summary>
+		/// Lets the receive loop build only the messenger's own message type and the enums and
+		/// simple values it holds; any other type named in the stream is refused.
+		/// </summary>
+		private sealed class MessengerBinder : SerializationBinder
+		{
+			private static readonly Type[] allowedTypes = { typeof(OpusMessengerObject), typeof(ParticipantType), typeof(MessageType), typeof(MessageSubType), typeof(string), typeof(int) };
+
+			public override Type BindToType(string assemblyName, string typeName)
+			{
+				foreach (Type type in allowedTypes)
+				{
+					if (type.FullName == typeName && type.Assembly.GetName().Name == new AssemblyName(assemblyName).Name)
+					{
+						return type;
+					}
+				}
+				throw new SerializationException("Unexpected type in a messenger message: " + typeName);
+			}
+		}
+
 		void ReceiveFromServer()
 		{
 			keepalive = true;
@@ -138,6 +161,7 @@ namespace OPUS.Main
 				try
 				{
 					SoapFormatter soapFormatter = new SoapFormatter();
+					soapFormatter.Binder = new MessengerBinder();
 					//Hent objektet
 					OpusMessengerObject opusMessengerObject = (OpusMessengerObject)soapFormatter.Deserialize(ns);
 
