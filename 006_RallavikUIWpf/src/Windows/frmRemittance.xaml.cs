@@ -1568,7 +1568,7 @@ namespace Rallavik.UI.Wpf.Windows
                     HideJournalRow(Rem.Record_ID);
                     // The value is wrapped in single quotes here, unlike the other
                     // UpdateJournalField calls. The date text is passed on inside quotes as given.
-                    UpdateJournalField("TeacherApprovedDate", "'" + DateTime.Now.ToString() + "'", Rem.Record_ID);
+                    UpdateJournalField("TeacherApprovedDate", DateTime.Now.ToString(), Rem.Record_ID);
                 }
 
                 // Only a non-student row is deleted after sending. A student row is hidden above

@@ -832,7 +832,7 @@ namespace Rallavik.UI.Wpf.Windows
           this.HideJournalRow(remittanceResponse.Record_ID);
 
           // add application/Li/sign-info to the journal
-          this.UpdateJournalField("TeacherApprovedDate", "'" + DateTime.Now.ToString() + "'", remittanceResponse.Record_ID);
+          this.UpdateJournalField("TeacherApprovedDate", DateTime.Now.ToString(), remittanceResponse.Record_ID);
         }
 
         if (cursenderNotTeacher == false)

@@ -290,7 +290,13 @@ namespace OPUS.BusinessLogic.DA.ADO
 
         internal void UpdateJournalField(String fieldname, String value, String id)
         {
-            DatabaseFactory.ExecuteNonQuery("UPDATE Journal SET " + fieldname + " = " + value + " WHERE ID = " + id);
+            List<SqlParameter> parameters = new List<SqlParameter>
+            {
+                new SqlParameter("Value", value),
+                new SqlParameter("ID", id)
+            };
+
+            DatabaseFactory.ExecuteNonQuery("UPDATE Journal SET " + fieldname + " = @Value WHERE ID = @ID", null, parameters, 30);
         }
 
         internal int InsertJournalSubscriptionRow(int rid, int bid, int pid, int userId, String journalText, int subscriptionId)
