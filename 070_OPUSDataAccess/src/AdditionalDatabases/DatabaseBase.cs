@@ -43,9 +43,10 @@ namespace OPUS.DataAccess.AdditionalDatabases
             fileStream.Close();
 
             // Plain text replacement, so every occurrence of each token in the script is replaced,
-            // including any inside literals or comments.
+            // including any inside literals or comments. T-SQL takes a file path only as a string
+            // literal, so a quote in the path is doubled.
             strText = strText.Replace("@strDatabase", databaseName);
-            strText = strText.Replace("@strPath", databasePath);
+            strText = strText.Replace("@strPath", databasePath.Replace("'", "''"));
             strText = strText.Replace("@strCollate", cboCollation);
 
             // The header script must return one int as its first column; any other type makes this
