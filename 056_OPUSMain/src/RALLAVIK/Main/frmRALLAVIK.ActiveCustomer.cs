@@ -498,10 +498,6 @@ namespace RALLAVIK.Main
             permissionProvider.SetState(mnuPatient, true);
 
             permissionProvider.ApplyPermissions();
-
-            // This is set after ApplyPermissions, so within this method it has the final say on
-            // Enabled.
-            mnuPatient.Enabled = true;
         }
 
         private void RallavikGlobal_FKCheckPatient(object sender, EventArgs e)
