@@ -21,10 +21,10 @@ Partial Friend Class frmDigitalNorrador
 
         FillDefaultCombo()
 
-        Dim lIdx As Integer = controlFindInCombo(cboDefault, lDefault, True, 0)
-        ' Index 0 is always "Ingen". A lost default falls back to the first enabled system, or to
-        ' "Ingen" when none is enabled.
-        If lIdx > 0 Then
+        Dim lIdx As Integer = controlFindInCombo(cboDefault, lDefault, True, -1)
+        ' Index 0 is always "Ingen", and a chosen "Ingen" stays chosen. A lost default falls back
+        ' to the first enabled system, or to "Ingen" when none is enabled.
+        If lIdx >= 0 Then
             cboDefault.SelectedIndex = lIdx
         ElseIf cboDefault.Items.Count > 1 Then
             cboDefault.SelectedIndex = 1

@@ -1,0 +1,22 @@
+Imports System.Reflection
+Imports OPUS.Original
+Imports Xunit
+
+' The X-ray link settings (frmDigitalNorrador): "Ingen" chosen as the default system stays the default when another
+' system is ticked and the default list is rebuilt.
+Public Class XRayLinkSettingsTests
+
+    <Fact>
+    Public Sub NoDefaultStaysWhenASystemIsTicked()
+        Dim update As MethodInfo = GetType(frmDigitalNorrador).GetMethod("UpdateDefaultCombo", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Using f As New frmDigitalNorrador()
+            f.chkSystem(1).Checked = True
+            update.Invoke(f, Nothing)
+            f.cboDefault.SelectedIndex = 0
+            f.chkSystem(2).Checked = True
+            update.Invoke(f, Nothing)
+            Assert.Equal(0, f.cboDefault.SelectedIndex)
+        End Using
+    End Sub
+
+End Class
