@@ -117,9 +117,6 @@ Friend Class frmHenvList
         If Not isKIversion() Then
             cmdSettings.Visible = False
             lblCount.Left = 8
-        ElseIf isKIversion() Then
-            cmdSettings.Visible = False
-            lblCount.Left = 8
         Else
             GetColumnSettings()
         End If
