@@ -227,8 +227,8 @@ Partial Friend Class frmDigitalNorrador
                 cboFormat.Items.Add("JPEG 75%")
                 cboFormat.Items.Add("JPEG 50%")
 
-                ' The format is read from GlbXRayLink(0), not from the VixWin entry.
-                cboFormat.SelectedIndex = XRayLinkFormatIndex(GlbXRayLink(0).ImgFormat)
+                ' The format is read from the VixWin entry, which UpdateXRayLink writes it back to.
+                cboFormat.SelectedIndex = XRayLinkFormatIndex(GlbXRayLink(idx).ImgFormat)
 
 
                 ' Entering patient ID via xml file instead of via activated patient search in external progam

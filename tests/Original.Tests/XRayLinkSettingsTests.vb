@@ -3,7 +3,7 @@ Imports OPUS.Original
 Imports Xunit
 
 ' The X-ray link settings (frmDigitalNorrador): "Ingen" chosen as the default system stays the default when another
-' system is ticked and the default list is rebuilt.
+' system is ticked and the default list is rebuilt; the VixWin tab shows the image format stored for VixWin.
 Public Class XRayLinkSettingsTests
 
     <Fact>
@@ -17,6 +17,21 @@ Public Class XRayLinkSettingsTests
             update.Invoke(f, Nothing)
             Assert.Equal(0, f.cboDefault.SelectedIndex)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub VixWinShowsItsOwnImageFormat()
+        Dim saved() As modDigitalNorrador.TImagingSystem = modDigitalNorrador.GlbXRayLink
+        ReDim modDigitalNorrador.GlbXRayLink(31)
+        modDigitalNorrador.GlbXRayLink(6).ImgFormat = "J"
+        Try
+            Using f As New frmDigitalNorrador()
+                GetType(frmDigitalNorrador).GetMethod("UpdateTab", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {6})
+                Assert.Equal("JFIF 100%", f.cboFormat.Text)
+            End Using
+        Finally
+            modDigitalNorrador.GlbXRayLink = saved
+        End Try
     End Sub
 
 End Class
