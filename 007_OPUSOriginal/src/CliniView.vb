@@ -3,7 +3,7 @@ Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Module CliniView
     ''' <summary>
-    ''' Returns 0 with no patient or on error, and 1 after the launch.
+    ''' Returns 0 with no patient, on error or when the program cannot be started, and 1 after the launch.
     ''' </summary>
     Public Function Start() As Short
         ' CliniView.ini är den filen Opus använder
@@ -167,9 +167,11 @@ Module CliniView
 
         ' The program starts with its own folder as the working directory, and the application
         ' path is restored afterwards.
+        ' A WinExec result of 31 or less (not started) is reported and returns 0.
         SetCurrentDirectory(sPath)
-        WinExec(strPath, AppWinStyle.NormalFocus)
-        If SetCurrentDirectory(VB6.GetPath) = 2 Then
+        Dim lRet As Integer = WinExec(strPath, AppWinStyle.NormalFocus)
+        SetCurrentDirectory(VB6.GetPath)
+        If lRet <= 31 Then
             OPUS.UI.General.UserMessage.ShowError("Kunne ikke starte CliniView, kontroller innstillingene for Digital norrador")
             Return 0
         End If
