@@ -73,11 +73,11 @@ Partial Friend Class InngGiro2
                 Case 0 'Norge
                     sSearch = VB6.Format(sSearch, "000 00000 00000")
                 Case 1 'Sverige
-                    sSearch = VB6.Format(sSearch, "000000 00000 00000 00000")
+                    sSearch = VB6.Format(CDec(sSearch), "000000 00000 00000 00000")
                 Case 2 'Danmark
                     sSearch = VB6.Format(sSearch, "00000 00000 00000")
                 Case 3 'Finland
-                    sSearch = VB6.Format(sSearch, "00000 00000 00000 00000")
+                    sSearch = VB6.Format(CDec(sSearch), "00000 00000 00000 00000")
             End Select
 
             ' Only the first row whose column 4 equals the grouped reference is selected and

@@ -183,7 +183,7 @@ Partial Friend Class InngGiro2
                     Case 1
                         OCR = IkkeNull(GiroRs("OCR").Value)
                         If OCR <> "" Then
-                            row.Cells(4).Value = VB6.Format(OCR, "000000 00000 00000 00000")
+                            row.Cells(4).Value = VB6.Format(CDec(OCR), "000000 00000 00000 00000")
                         End If
                     Case 2
                         OCR = IkkeNull(GiroRs("OCR").Value)
@@ -193,7 +193,7 @@ Partial Friend Class InngGiro2
                     Case 3
                         OCR = IkkeNull(GiroRs("OCR").Value)
                         If OCR <> "" Then
-                            row.Cells(4).Value = VB6.Format(OCR, "00000 00000 00000 00000")
+                            row.Cells(4).Value = VB6.Format(CDec(OCR), "00000 00000 00000 00000")
                         End If
                     Case 4
                 End Select
