@@ -219,7 +219,7 @@ ErrHandler:
             '  Set prarameters for updating user
             objDB.Update(objPerio.PeriodontalExID, objPerio.Employee_ID, objPerio.ExtOral, objPerio.IntOral, objPerio.Xray, objPerio.Diagnose, objPerio.TreatPlan, objPerio.Surgery, objPerio.MedTreat, objPerio.Prognose, objPerio.Comments, strInvBlood, strPLI, strInvPoc, strMob, strpocket, strStatus, strDepth, strBlood, objPerio.StatusType, strSuppuration, strSubscalc, strSupracalc)
 
-            RaiseEvent PerioUpdated(SaveData)
+            RaiseEvent PerioUpdated(objPerio.PeriodontalExID)
         End If
 
         objPerio = Nothing
