@@ -192,7 +192,7 @@ Partial Public Module Norsk
 			' rows of the form.
 			lIndex = 1
 			
-			Do While Not rs.EOF
+			Do While lTmp > 0 AndAlso Not rs.EOF
 				
 				' The form has only 14 rows. Lines after the 14th are not printed and are not
 				' added to the totals.
