@@ -140,7 +140,7 @@ Partial Public Module Norsk
             End If
             RsPeriod.Close()
             RsPeriod = Nothing
-            ' Loads objWkr for the invoice's provider. It must run before the provider labels are
+            ' Loads WkrPrint with the invoice's provider. It must run before the provider labels are
             ' filled below, and is undone at the end of the function.
             WkrPrint.IniWorker(WID, CID)
 
@@ -341,21 +341,21 @@ Partial Public Module Norsk
             If FaktID = 0 Or FaktID > 0 And RecNum > 0 Then
                 If FaktID > 0 Then
                     .ID = ID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 1 prints birth date as ddMMyy followed by the personal number, and 2
                     ' prints the organisation number. Any other value leaves the label blank.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     '---Perioden.
                     .lblPeriod.Text = Periods
 
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 ' RecNum is zero for a blank form, which leaves the attachment count empty instead
                 ' of printing 0.
@@ -417,12 +417,12 @@ Partial Public Module Norsk
                 If Val(NoAUX15C) <> 0 Then .lblCorr25.Text = Val(NoAUX15C)
                 If Val(NoSum) <> 0 Then .lblSumAmount.Text = Val(NoSum)
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
-                    If objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the postal number are doubled so the SQL string literal
                         ' stays closed. The municipality stays empty when the postal number is not
                         ' in the register.
-                        Dim postNoText As String = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Dim postNoText As String = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = postNoText
                     End If
                 End If

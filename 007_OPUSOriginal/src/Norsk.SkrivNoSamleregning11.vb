@@ -362,19 +362,19 @@ Partial Public Module Norsk
                 'NOT in outlays (divers utlegg).
                 If FaktID > 0 Then
                     .ID = CLng(ID)
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 picks the provider identifier. 1 gives the birth date as ddMMyy
                     ' followed by the personal number, and 2 gives the organisation number. Any
                     ' other value leaves the field blank.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = PeriodTxt
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
 
                 'Detail footer counters
@@ -575,13 +575,13 @@ Partial Public Module Norsk
                 If FaktID > 0 Then
                     ' Account and tax municipality belong only on invoice prints, like the header
                     ' fields above.
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
 
                     'Beskattingskommune
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' The tax municipality is looked up by the provider's postal code. Single
                         ' quotes are doubled so the code stays inside the SQL string literal.
-                        Poststeder = ikkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True))
+                        Poststeder = ikkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True))
                         .lblProviderTaxMunicipality.Text = Poststeder
                     End If
 

@@ -98,7 +98,7 @@ Partial Public Module Norsk
             rsJournal.Close()
             rsJournal = Nothing
 
-            ' The provider fields read from objWkr further down depend on this call. The same call
+            ' The provider fields read from WkrPrint further down depend on this call. The same call
             ' with pubWID and pubCID comes before the normal return.
             WkrPrint.IniWorker(BID, RID)
 
@@ -293,21 +293,21 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And AntallVedlegg > 0) Then
                 If FaktID > 0 Then
                     .ID = tmpID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
 
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 1 builds the number from the birth date as ddMMyy followed by
                     ' WkrPersNr, six digits plus the personal number. Utg1 2 uses the organisation
                     ' number. Any other value leaves the field blank.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = tmpPeriod
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
 
                 If AntallVedlegg > 0 Then
@@ -469,11 +469,11 @@ Partial Public Module Norsk
                 End If
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
-                    If objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in PostNo are doubled so the value stays one SQL string
                         ' literal. An unknown postal code leaves the municipality empty.
-                        noStr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        noStr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = noStr
                     End If
                 End If

@@ -180,7 +180,7 @@ Partial Public Module Norsk
             RS0.Close()
             RS0 = Nothing
 
-            ' This must run before any objWkr field is read below. The worker is set back to
+            ' This must run before any WkrPrint field is read below. The worker is set back to
             ' pubWID/pubCID at the end of the function.
             WkrPrint.IniWorker(Bid, CorrBid)
 
@@ -402,21 +402,21 @@ Partial Public Module Norsk
                 If FaktID > 0 Then
                     'Header
                     .ID = ID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
 
                     ' With Utg1 = 1 the identifier is the birth date as ddMMyy followed by
                     ' WkrPersNr. With Utg1 = 2 it is the organisation number. Any other value
                     ' leaves it empty.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = PeriodeStr
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
 
                 If RecCount > 0 Then
@@ -648,13 +648,13 @@ Partial Public Module Norsk
                 End If
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
 
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Apostrophes in the postcode are doubled so the value stays inside the
                         ' SQL string literal. An empty postcode leaves the municipality label
                         ' untouched.
-                        FN = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        FN = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = FN
                     End If
                 End If

@@ -169,7 +169,7 @@ Partial Public Module Norsk
             RFakt = Nothing
 
             ' This switches the worker context to the invoice's BID and RID before the provider
-            ' labels are read from objWkr. Row 405 switches it back on the normal return path.
+            ' labels are read from WkrPrint. Row 405 switches it back on the normal return path.
             WkrPrint.IniWorker(BID, RID)
 
             RFakt = New ADODB.Recordset
@@ -327,20 +327,20 @@ Partial Public Module Norsk
                 If FaktID > 0 Then
                     .ID = PostNr
                     '- Faste data om behandler/klinikk
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
 
                     ' Utg1 1 prints the birth date as ddMMyy followed by the personal number, and
                     ' Utg1 2 prints the organisation number. Any other value leaves the field
                     ' empty.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format$(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format$(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = FaktPeriode
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 ' A zero count leaves the label empty rather than showing 0.
                 If AntallVedlegg > 0 Then .lblAttachmentCount.Text = AntallVedlegg
@@ -433,13 +433,13 @@ Partial Public Module Norsk
                 ' RetSum above.
                 If Val(RetSum) <> 0 Then .lblSumAmount.Text = Val(RetSum)
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
                     ' The tax municipality is looked up only when the provider has a postcode.
                     ' Without one the label keeps its designer text.
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the postcode are doubled so the value stays inside the
                         ' SQL string literal.
-                        Kommune = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Kommune = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = Kommune
                     End If
                 End If

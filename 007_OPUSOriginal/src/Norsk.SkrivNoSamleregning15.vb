@@ -141,7 +141,7 @@ Namespace Global.OPUS.Original
                 End If
                 datTmp.Close()
                 datTmp = Nothing
-                ' Switches the worker to the invoice's BID/RID before any objWkr field is read
+                ' Switches the worker to the invoice's BID/RID before any WkrPrint field is read
                 ' below. The call after the report switches it back to pubWID/pubCID.
                 WkrPrint.IniWorker(lngUnit, lngTpa)
                 datTmp = New ADODB.Recordset
@@ -357,19 +357,19 @@ Namespace Global.OPUS.Original
                         ' If No is not numeric, CLng raises and control goes to Err_. The function
                         ' then returns the empty report.
                         .ID = CLng(strKID)
-                        .lblProviderName.Text = objWkr.WkrFullName
-                        .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                        .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                        .lblProviderName.Text = WkrPrint.WkrFullName
+                        .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                        .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                         ' Utg1 = 1 prints birth date (ddMMyy) followed by the personal number, and
                         ' 2 prints the organisation number. Any other value leaves the field
                         ' blank.
                         If objNet.Utg1 = 1 Then
-                            .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                            .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                         ElseIf objNet.Utg1 = 2 Then
-                            .lblProviderSSN.Text = objWkr.OrgNo
+                            .lblProviderSSN.Text = WkrPrint.OrgNo
                         End If
                         .lblPeriod.Text = strPeriode
-                        .lblHPRdata.Text = objWkr.ProviderID
+                        .lblHPRdata.Text = WkrPrint.ProviderID
                     End If
                     If lngAttachmentCount > 0 Then
                         .lblAttachmentCount.Text = CStr(lngAttachmentCount)
@@ -537,11 +537,11 @@ Namespace Global.OPUS.Original
                     End If
                     If FaktID > 0 Then
                         ' Våre opplysninger i Bunntekst
-                        .lblProviderAccount.Text = objWkr.KtoNr
+                        .lblProviderAccount.Text = WkrPrint.KtoNr
                         ' Single quotes are doubled so a quote in PostNo stays inside the SQL
                         ' literal. With no PostNo, the tax municipality stays blank.
-                        If objWkr.PostNo <> "" Then
-                            strTekst = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        If WkrPrint.PostNo <> "" Then
+                            strTekst = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                             .lblProviderTaxMunicipality.Text = strTekst
                         End If
                     End If

@@ -148,7 +148,7 @@ Partial Module Norsk
             End If
             objRs.Close()
             objRs = Nothing
-            ' Called with the chosen BID/RID before any objWkr field is read further down. 407
+            ' Called with the chosen BID/RID before any WkrPrint field is read further down. 407
             ' switches back to pubWID/pubCID.
             WkrPrint.IniWorker(tmpBID, tmpRID)
 
@@ -348,21 +348,21 @@ Partial Module Norsk
 
                 If FaktID > 0 Then
                     .ID = ID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 + " " + objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo + " " + objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 + " " + WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo + " " + WkrPrint.PostAdr
 
                     ' Utg1 = 1 prints the birth date as ddMMyy followed by the personal number.
                     ' Utg1 = 2 prints the organisation number, and any other value leaves the
                     ' field blank.
                     If (objNet.Utg1 = 1) Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") + objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") + WkrPrint.WkrPersNr
                     ElseIf (objNet.Utg1 = 2) Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = strPeriod
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 If fPeriodeAntall > 0 Then
                     ' The count is assigned as a number and turned into text by late binding.
@@ -426,13 +426,13 @@ Partial Module Norsk
 
                 If Val(fPeriodeSum) <> 0 Then .lblSumAmount.Text = Val(fPeriodeSum)
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
 
-                    If Not objWkr.PostNo = "" Then
+                    If Not WkrPrint.PostNo = "" Then
                         ' Apostrophes are doubled so the postcode fits in a SQL string literal,
                         ' e.g. 12'3 becomes '12''3'. An empty PostNo skips the lookup and leaves
                         ' the municipality blank.
-                        OrgNr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        OrgNr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = OrgNr
                     End If
                 End If

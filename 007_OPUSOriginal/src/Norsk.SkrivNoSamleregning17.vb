@@ -258,20 +258,20 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And lngAntV > 0) Then
                 If FaktID > 0 Then
                     .ID = FormertAv
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 = 1 prints birth date (ddMMyy) followed by the personal number. Utg1 =
                     ' 2 prints the organisation number. Any other value leaves the field blank.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = Periode
 
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 ' lngAntV counts journal rows, not patients or invoices.
                 If lngAntV > 0 Then .lblAttachmentCount.Text = lngAntV
@@ -336,13 +336,13 @@ Partial Public Module Norsk
                 If Val(RegType17Sum) <> 0 Then .lblSumAmount.Text = Val(RegType17Sum)
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
                     ' The tax municipality is looked up from the provider's postcode. It stays
                     ' blank when the postcode is empty.
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Doubling single quotes keeps a quote inside the postcode from ending the
                         ' SQL literal.
-                        Dim rPC As String = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Dim rPC As String = DataKonv.IkkeNull(modODBC.sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = rPC
                     End If
                 End If

@@ -321,21 +321,21 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And siF > 0) Then
                 If FaktID > 0 Then
                     .ID = sID
-                    .lblProviderName.Text = objWkr.WkrFullName
+                    .lblProviderName.Text = WkrPrint.WkrFullName
                     ' Address lines are joined with one space, and an empty Adr2 leaves a
                     ' trailing space.
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 = 1 prints birth date as ddMMyy followed by the personal number,
                     ' and Utg1 = 2 prints the organisation number. Any other value leaves the
                     ' field blank.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = sPeriode
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 ' The attachment count is the number of counted invoice lines, not the number
                 ' of categories.
@@ -401,12 +401,12 @@ Partial Public Module Norsk
                 If Val(SumBelop) <> 0 Then .lblSumAmount.Text = CStr(Val(SumBelop))
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
                     ' The municipality is looked up by postal code with quotes doubled. An
                     ' empty code, or a code not in Postadresseregister, leaves the field
                     ' empty.
-                    If objWkr.PostNo <> "" Then
-                        sBet = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                    If WkrPrint.PostNo <> "" Then
+                        sBet = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         '2013.03.08
                         .lblProviderTaxMunicipality.Text = sBet
                     End If

@@ -89,7 +89,7 @@ Partial Public Module Norsk
             rstRef.Close()
             rstRef = Nothing
 
-            ' Loads the provider that objWkr exposes for the header fields below. It is reset to
+            ' Loads the provider that WkrPrint exposes for the header fields below. It is reset to
             ' the session worker before the function returns.
             UpgradeSupport.WkrPrint.IniWorker(WID, CID)
 
@@ -254,18 +254,18 @@ Partial Public Module Norsk
                 ' Fyll ut header
                 If FaktID > 0 Then
                     .ID = strFaktID
-                    .lblProviderName.Text = UpgradeSupport.objWkr.WkrFullName ' Leverandør 
-                    .lblProviderAddress.Text = UpgradeSupport.objWkr.Adr1 & " " & UpgradeSupport.objWkr.Adr2 ' Adresse
-                    .lblProviderPostCodeOffice.Text = UpgradeSupport.objWkr.PostNo & " " & UpgradeSupport.objWkr.PostAdr ' Postnummer/sted
+                    .lblProviderName.Text = UpgradeSupport.WkrPrint.WkrFullName ' Leverandør 
+                    .lblProviderAddress.Text = UpgradeSupport.WkrPrint.Adr1 & " " & UpgradeSupport.WkrPrint.Adr2 ' Adresse
+                    .lblProviderPostCodeOffice.Text = UpgradeSupport.WkrPrint.PostNo & " " & UpgradeSupport.WkrPrint.PostAdr ' Postnummer/sted
                     ' Utg1 1 prints birth date (ddMMyy) followed by personal number. Utg1 2 prints
                     ' the organisation number. Any other value leaves the field blank.
                     If UpgradeSupport.objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = VB.Format(UpgradeSupport.objWkr.WkrFDato, "ddMMyy") & UpgradeSupport.objWkr.WkrPersNr 'Personnummer
+                        .lblProviderSSN.Text = VB.Format(UpgradeSupport.WkrPrint.WkrFDato, "ddMMyy") & UpgradeSupport.WkrPrint.WkrPersNr 'Personnummer
                     ElseIf UpgradeSupport.objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = UpgradeSupport.objWkr.OrgNo 'Orgnummer
+                        .lblProviderSSN.Text = UpgradeSupport.WkrPrint.OrgNo 'Orgnummer
                     End If
                     .lblPeriod.Text = strPeriode 'Periode
-                    .lblHPRdata.Text = UpgradeSupport.objWkr.ProviderID 'HPR nummer
+                    .lblHPRdata.Text = UpgradeSupport.WkrPrint.ProviderID 'HPR nummer
                 End If
                 If lngFaktCount > 0 Then
                     .lblAttachmentCount.Text = lngFaktCount ' Antall vedlegg (Journallinjer) totalt
@@ -325,11 +325,11 @@ Partial Public Module Norsk
                 If Val(KorrTanntap) <> 0 Then .lblCorr26.Text = Val(KorrTanntap)
                 If Val(LngFaktSum) <> 0 Then .lblSumAmount.Text = Val(LngFaktSum)
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = UpgradeSupport.objWkr.KtoNr
-                    If UpgradeSupport.objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = UpgradeSupport.WkrPrint.KtoNr
+                    If UpgradeSupport.WkrPrint.PostNo <> "" Then
                         ' Single quotes in the postcode are doubled so the value stays inside the
                         ' SQL string literal.
-                        Dim postnumerEtablert As String = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(UpgradeSupport.objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Dim postnumerEtablert As String = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(UpgradeSupport.WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = postnumerEtablert
                     End If
                 End If

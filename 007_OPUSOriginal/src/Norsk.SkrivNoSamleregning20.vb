@@ -252,22 +252,22 @@ Partial Public Module Norsk
                     .ID = pvID
 
                     'Utreder
-                    .lblProviderName.Text = objWkr.WkrFullName
+                    .lblProviderName.Text = WkrPrint.WkrFullName
                     ' The address is Adr1 and Adr2 joined by a space.
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
 
                     ' A person is identified by birth date (ddMMyy) followed by the personal
                     ' number, and a firm by its organisation number. Any other Utg1 value leaves
                     ' the field blank.
                     If objNet.Utg1 = 1 Then  'Utreder er personer
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then 'Utreder er firmaer
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = PeriodString
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
 
                 End If
 
@@ -365,14 +365,14 @@ Partial Public Module Norsk
 
                 If FaktID > 0 Then
                     'Dette skal komme fra Wkr tabellen (kontonummer)
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
 
                     'TAXMUNICIPALITY
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the post number are doubled so the value stays inside
                         ' the SQL string literal. The municipality is looked up only when a post
                         ' number exists.
-                        i = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        i = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = i
                     End If
 

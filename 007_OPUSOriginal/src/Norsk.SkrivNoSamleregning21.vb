@@ -338,23 +338,23 @@ Partial Public Module Norsk
                     .ID = sCCD
                     'Sende part
                     '02
-                    .lblProviderName.Text = UpgradeSupport.objWkr.WkrFullName
+                    .lblProviderName.Text = UpgradeSupport.WkrPrint.WkrFullName
                     '03
-                    .lblProviderAddress.Text = UpgradeSupport.objWkr.Adr1 & " " & UpgradeSupport.objWkr.Adr2
+                    .lblProviderAddress.Text = UpgradeSupport.WkrPrint.Adr1 & " " & UpgradeSupport.WkrPrint.Adr2
                     '04
-                    .lblProviderPostCodeOffice.Text = UpgradeSupport.objWkr.PostNo & " " & UpgradeSupport.objWkr.PostAdr
+                    .lblProviderPostCodeOffice.Text = UpgradeSupport.WkrPrint.PostNo & " " & UpgradeSupport.WkrPrint.PostAdr
                     '05
                     If UpgradeSupport.objNet.Utg1 = 1 Then
                         ' Utg1 1 prints the birth date as ddMMyy followed by WkrPersNr, and 2
                         ' prints the organisation number. Any other value leaves the field empty.
-                        .lblProviderSSN.Text = Format(UpgradeSupport.objWkr.WkrFDato, "ddMMyy") & UpgradeSupport.objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(UpgradeSupport.WkrPrint.WkrFDato, "ddMMyy") & UpgradeSupport.WkrPrint.WkrPersNr
                     ElseIf UpgradeSupport.objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = UpgradeSupport.objWkr.OrgNo
+                        .lblProviderSSN.Text = UpgradeSupport.WkrPrint.OrgNo
                     End If
                     '06
                     .lblPeriod.Text = strPeriode
                     '07
-                    .lblHPRdata.Text = UpgradeSupport.objWkr.ProviderID
+                    .lblHPRdata.Text = UpgradeSupport.WkrPrint.ProviderID
                 End If
 
                 If lngAntallVedlegg > 0 Then
@@ -424,12 +424,12 @@ Partial Public Module Norsk
 
                 If FaktID > 0 Then
                     'Kontonummer
-                    .lblProviderAccount.Text = UpgradeSupport.objWkr.KtoNr
+                    .lblProviderAccount.Text = UpgradeSupport.WkrPrint.KtoNr
 
-                    If UpgradeSupport.objWkr.PostNo <> "" Then
+                    If UpgradeSupport.WkrPrint.PostNo <> "" Then
                         ' Single quotes are doubled so the postcode stays inside the SQL string
                         ' literal. If the postcode is empty, the municipality field is left blank.
-                        strPostnr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(UpgradeSupport.objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        strPostnr = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(UpgradeSupport.WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = strPostnr
                     End If
                 End If

@@ -349,19 +349,19 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And wAntElign > 0) Then
                 If FaktID > 0 Then
                     .ID = wID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' A Utg1 of 1 prints the birth date as ddMMyy followed by the personal number,
                     ' for example 6 digits plus 5. A value of 2 prints the organisation number.
                     ' Any other value leaves the field empty.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = wPeriode
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 If wAntElign > 0 Then
                     .lblAttachmentCount.Text = wAntElign
@@ -531,11 +531,11 @@ Partial Public Module Norsk
                 End If
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
                     ' An empty postcode skips the municipality lookup and leaves that field blank.
                     ' Single quotes are doubled to keep the SQL string literal intact.
-                    If objWkr.PostNo <> "" Then
-                        Dim Kommune As String = CStr(DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing)))
+                    If WkrPrint.PostNo <> "" Then
+                        Dim Kommune As String = CStr(DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing)))
                         .lblProviderTaxMunicipality.Text = Kommune
                     End If
                 End If

@@ -136,7 +136,7 @@ Partial Public Module Norsk
             rs = Nothing
 
             ' The parentheses pass copies, so IniWorker cannot change BID or CID. This loads
-            ' objWkr and the other provider data that the labels below read.
+            ' the WkrPrint worker and the other provider data that the labels below read.
             WkrPrint.IniWorker((BID), (CID))
 
             rs = New ADODB.Recordset
@@ -336,19 +336,19 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And EHB_Sum > 0) Then
                 If FaktID > 0 Then
                     .ID = FakturaNo
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 1 prints birth date as six digits ddMMyy followed by the personal
                     ' number. Utg1 2 prints the organisation number. Any other value leaves the
                     ' field empty.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = Period
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 If EHB_Sum > 0 Then .lblAttachmentCount.Text = EHB_Sum
 
@@ -411,11 +411,11 @@ Partial Public Module Norsk
                 If Val(Sum) <> 0 Then .lblSumAmount.Text = Val(Sum)
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
-                    If objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
+                    If WkrPrint.PostNo <> "" Then
                         ' Quotes are doubled so a postcode containing ' cannot break the SQL
                         ' literal.
-                        Retur = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Retur = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = Retur
                     End If
                 End If

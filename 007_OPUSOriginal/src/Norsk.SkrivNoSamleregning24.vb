@@ -275,19 +275,19 @@ Partial Public Module Norsk
             If FaktID = 0 Or (FaktID > 0 And RP > 0) Then
                 If FaktID > 0 Then
                     .ID = B_ID
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 = 1 prints the birth date as six digits ddMMyy followed by WkrPersNr.
                     ' Utg1 = 2 prints the organisation number. Any other value leaves the field
                     ' empty.
                     If objNet.Utg1 = 1 Then
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
                     .lblPeriod.Text = Kvartal
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
                 End If
                 'Antall vedlegg
                 If RP > 0 Then
@@ -457,13 +457,13 @@ Partial Public Module Norsk
                     .lblSumAmount.Text = Val(TestSum)
                 End If
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
                     'Behandleradresse, kommune
-                    If objWkr.PostNo <> "" Then
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in PostNo are doubled so the value stays inside the SQL
                         ' string literal. The lookup is skipped when PostNo is empty, which leaves
                         ' the municipality field blank.
-                        Dim kommune As String = IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        Dim kommune As String = IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = kommune
                     End If
                 End If

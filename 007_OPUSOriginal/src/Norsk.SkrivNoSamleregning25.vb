@@ -298,22 +298,22 @@ Partial Public Module Norsk
                 If FaktID > 0 Then
 
                     .ID = NoBatch
-                    .lblProviderName.Text = objWkr.WkrFullName
-                    .lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                    .lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                    .lblProviderName.Text = WkrPrint.WkrFullName
+                    .lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                    .lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                     ' Utg1 selects the provider identifier. A value of 1 prints the birth date
                     ' plus personal number, 2 prints the organisation number, and any other value
                     ' leaves the field empty.
                     If objNet.Utg1 = 1 Then
                         ' "ddMMyy" gives six digits. A WkrFDato of 5 March 1970 prints as
                         ' "050370", followed directly by WkrPersNr.
-                        .lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                        .lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                     ElseIf objNet.Utg1 = 2 Then
-                        .lblProviderSSN.Text = objWkr.OrgNo
+                        .lblProviderSSN.Text = WkrPrint.OrgNo
                     End If
 
                     .lblPeriod.Text = DateOrderTxt
-                    .lblHPRdata.Text = objWkr.ProviderID
+                    .lblHPRdata.Text = WkrPrint.ProviderID
 
                 End If
 
@@ -379,11 +379,11 @@ Partial Public Module Norsk
                 If Val(HjSum) <> 0 Then .lblSumAmount.Text = Val(HjSum)
 
                 If FaktID > 0 Then
-                    .lblProviderAccount.Text = objWkr.KtoNr
-                    If objWkr.PostNo <> "" Then
+                    .lblProviderAccount.Text = WkrPrint.KtoNr
+                    If WkrPrint.PostNo <> "" Then
                         ' Single quotes in the post code are doubled so the value stays inside the
                         ' SQL string literal.
-                        PoststedNavn = IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                        PoststedNavn = IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                         .lblProviderTaxMunicipality.Text = PoststedNavn
                     End If
                 End If

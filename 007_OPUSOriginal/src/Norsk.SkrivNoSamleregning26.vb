@@ -87,7 +87,7 @@ Partial Public Module Norsk
             rsFaktNr.Close()
             rsFaktNr = Nothing
 
-            ' This loads the bill's provider into the shared worker data (objWkr) used by the
+            ' This loads the bill's provider into the print worker (WkrPrint) read by the
             ' header and footer. It is set back to pubWID/pubCID before the function returns, so
             ' the current clinic's values are restored.
             WkrPrint.IniWorker(WID, CID)
@@ -339,19 +339,19 @@ Partial Public Module Norsk
             If FaktID > 0 Then
                 'Header
                 rpt.ID = FaktNr
-                rpt.lblProviderName.Text = objWkr.WkrFullName
-                rpt.lblProviderAddress.Text = objWkr.Adr1 & " " & objWkr.Adr2
-                rpt.lblProviderPostCodeOffice.Text = objWkr.PostNo & " " & objWkr.PostAdr
+                rpt.lblProviderName.Text = WkrPrint.WkrFullName
+                rpt.lblProviderAddress.Text = WkrPrint.Adr1 & " " & WkrPrint.Adr2
+                rpt.lblProviderPostCodeOffice.Text = WkrPrint.PostNo & " " & WkrPrint.PostAdr
                 ' Utg1 decides the provider identifier: 1 prints birth date (ddMMyy) plus personal
                 ' number, 2 prints the organisation number. Any other value leaves the label as
                 ' designed.
                 If objNet.Utg1 = 1 Then
-                    rpt.lblProviderSSN.Text = Format(objWkr.WkrFDato, "ddMMyy") & objWkr.WkrPersNr
+                    rpt.lblProviderSSN.Text = Format(WkrPrint.WkrFDato, "ddMMyy") & WkrPrint.WkrPersNr
                 ElseIf objNet.Utg1 = 2 Then
-                    rpt.lblProviderSSN.Text = objWkr.OrgNo
+                    rpt.lblProviderSSN.Text = WkrPrint.OrgNo
                 End If
                 rpt.lblPeriod.Text = Dato
-                rpt.lblHPRdata.Text = objWkr.ProviderID
+                rpt.lblHPRdata.Text = WkrPrint.ProviderID
             End If
             If SumCount > 0 Then
                 ' The attachment count is the number of active entries added to the total. It
@@ -416,12 +416,12 @@ Partial Public Module Norsk
 
             'Footer
             If FaktID > 0 Then
-                rpt.lblProviderAccount.Text = objWkr.KtoNr
-                If objWkr.PostNo <> "" Then
+                rpt.lblProviderAccount.Text = WkrPrint.KtoNr
+                If WkrPrint.PostNo <> "" Then
                     ' The tax municipality is looked up from the provider's postcode. Quotes are
                     ' doubled so the postcode fits inside the SQL string literal. Without a
                     ' postcode the label stays blank.
-                    VK = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(objWkr.PostNo, "'", "''") & "'", True, Nothing))
+                    VK = DataKonv.IkkeNull(sqlGet("SELECT KommuneNavn FROM Postadresseregister WHERE postnr = '" & Replace(WkrPrint.PostNo, "'", "''") & "'", True, Nothing))
                     rpt.lblProviderTaxMunicipality.Text = VK
                 End If
             End If
