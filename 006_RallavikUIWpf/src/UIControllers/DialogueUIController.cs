@@ -339,18 +339,6 @@ namespace Rallavik.UI.Wpf.UIControllers
 
         internal void SendDialogue()
         {
-            // A saved draft is replaced, not updated. Its journal row and message-central row are
-            // removed first, and InsertDialogueToJournal later assigns a new Record_ID. Both
-            // deletes run before validation, so a failed validation still loses the draft rows.
-            if (_mode == DialogueFormModesEnum.SavedDialogue)
-            {
-                var journalCtrl = new JournalController();
-                var extCtrl = new ExternalMessageController();
-
-                journalCtrl.DeleteJournalRow(Dialogue.Record_ID);
-                extCtrl.DeleteMessageCentralRow(Dialogue.Record_ID);
-            }
-
             bool ok = false;
 
             if (_gui.cboDialogueType.SelectedValue != null)
@@ -361,6 +349,17 @@ namespace Rallavik.UI.Wpf.UIControllers
                 {
                     if (ValidateInput(messageType))
                     {
+                        // A saved draft is replaced, not updated. Its journal row and message-central
+                        // row are removed once the input is valid, and InsertDialogueToJournal later
+                        // assigns a new Record_ID.
+                        if (_mode == DialogueFormModesEnum.SavedDialogue)
+                        {
+                            var journalCtrl = new JournalController();
+                            var extCtrl = new ExternalMessageController();
+
+                            journalCtrl.DeleteJournalRow(Dialogue.Record_ID);
+                            extCtrl.DeleteMessageCentralRow(Dialogue.Record_ID);
+                        }
 
                         switch (messageType)
                         {
