@@ -94,7 +94,7 @@ Partial Friend Class frmRptTHD
 					lag = 1
                     Dim nullableSisteRecall As Nullable(Of Date)
                     Dim LagInMonths As Integer
-                    nullableSisteRecall = rs("SisteRecall").Value
+                    nullableSisteRecall = If(IsDBNull(rs("SisteRecall").Value), Nothing, CType(rs("SisteRecall").Value, Date?))
 					' Without a SisteRecall the patient still counts as lag but lands in no
 					' bucket, so the three buckets can add up to less than lag.
 					If nullableSisteRecall.HasValue Then

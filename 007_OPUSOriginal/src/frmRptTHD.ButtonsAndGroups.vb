@@ -85,7 +85,7 @@ Partial Friend Class frmRptTHD
             ' Lag is counted even when SisteRecall is empty, but then no month bucket is set.
             lag = 1
 
-            Dim _strRecall As Date? = rs.Fields("SisteRecall").Value
+            Dim _strRecall As Date? = If(IsDBNull(rs.Fields("SisteRecall").Value), Nothing, CType(rs.Fields("SisteRecall").Value, Date?))
             Dim lagInMonths As Integer = 0
 
             If _strRecall.HasValue Then

@@ -104,7 +104,7 @@ Partial Friend Class frmSnomedToothHealthStatus
 
             Dim sisteRecall As Date?
             Dim months As Integer = 0
-            sisteRecall = rs.Fields("SisteRecall").Value
+            sisteRecall = If(IsDBNull(rs.Fields("SisteRecall").Value), Nothing, CType(rs.Fields("SisteRecall").Value, Date?))
             If (sisteRecall IsNot Nothing) Then
                 months = GetLagInMonths(sisteRecall.Value)
                 ' Months are whole numbers, so the buckets are 0–2, 3–5 and 6 or more. For
