@@ -193,6 +193,8 @@ Partial Friend Class frmIsTrygdSoknad
     FilNavn = FilNavn & ", ID " & CStr(TSID)
 
     '-- Lager oppdragposten
+    ' The entry takes the application code 22301, which the print and the line lists look for.
+    OppdragsNr = "22301"
     SQL = "INSERT INTO Journal (Kode, Tekst, Fordeling, Debitering, Refusjon, Dato, TSID, BID, RID,User_ID, PID, FKHon1, Fakturert, Status) VALUES ("
     SQL = SQL & OppdragsNr & ", "
     SQL = SQL & "'" & SQLFix(FilNavn) & "', "
