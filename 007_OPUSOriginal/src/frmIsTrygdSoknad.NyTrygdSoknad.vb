@@ -289,6 +289,7 @@ Feil:
 
     ' The connection may be unopened or have no open transaction here, so errors from the cleanup
     ' are ignored.
+    On Error GoTo -1
     On Error Resume Next
     con.RollbackTrans()
     con.Close()
