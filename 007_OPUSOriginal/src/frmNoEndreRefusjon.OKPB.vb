@@ -194,6 +194,14 @@ Partial Friend Class frmNoEndreRefusjon
 
         bStartup = False
 
+        ' Each save routine above (from 2014 on run only in Undefined mode) warns and stops when a
+        ' coverage has no public tariff number. Then nothing is saved: what it wrote is cancelled and
+        ' the dialog stays open for the number.
+        If cboDekning.SelectedIndex > 0 AndAlso lblRefTakstVerdi.Text = "" AndAlso editMode = _editMode.Undefined Then
+            objJr.rs.CancelUpdate()
+            Exit Sub
+        End If
+
         ' The treatment date is rewritten only after the date or time was edited. It joins the
         ' picker's date part with the time text.
         If isDirtyDatoTid Then

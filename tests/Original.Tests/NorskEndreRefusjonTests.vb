@@ -107,4 +107,51 @@ Public Class NorskEndreRefusjonTests
         Assert.Equal(250.5, CDbl(journal.Rows(0)("FKHon1")))
     End Sub
 
+    ' A 2007 line's editor with a coverage chosen (no tariff list asked for) over a saved line of fee 500.
+    Private Shared Function Editor(journal As DataTable, tariff As String) As frmNoEndreRefusjon
+        For Each c As String In "ID Hon InsuranceSystem TakstIDRef Takst TidsDebTid CodeX Fordeling Refusjon Debitering ForhojdErs AdditionalCharge FKHon FKHon1 FKHon2 BehDato".Split(" "c)
+            journal.Columns.Add(c, GetType(Object))
+        Next
+        journal.Rows.Add(7, 500.0)
+        journal.AcceptChanges()
+        Dim rs As New ADODB.Recordset()
+        GetType(ADODB.Recordset).GetMethod("OpenFromTable", Flags).Invoke(rs, {journal, Nothing, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, "Journal"})
+        MainOpus.objJr = New Jr With {.rs = rs}
+        Dim f As New frmNoEndreRefusjon With {.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2007}
+        GetType(frmNoEndreRefusjon).GetField("bSettPriser", Flags).SetValue(f, True)
+        GetType(frmNoEndreRefusjon).GetField("bStartup", Flags).SetValue(f, True)
+        Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
+        f.lblRefTakstVerdi.Text = tariff
+        f.cboDekning.SelectedIndex = 1
+        f.cboRef.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem("50", 50))
+        f.cboRef.SelectedIndex = 0
+        Return f
+    End Function
+
+    ' Presses OK while a timer reads and closes the boxes it shows (as in the first case).
+    Private Shared Function OkBoxes(f As frmNoEndreRefusjon) As List(Of String)
+        Dim shown As New List(Of String)
+        Using t As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each o In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
+                                       shown.Add(String.Join(" ", o.GetType().GetFields(Flags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(o)))))
+                                       o.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            GetType(frmNoEndreRefusjon).GetMethod("OKPB_Click", Flags).Invoke(f, {f, EventArgs.Empty})
+        End Using
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub OkWithACoverageButNoTariffNumberWarnsAndSavesNothing()
+        ' The warning stops the save: no update (and so no audit box after it), the line keeps its fee.
+        Dim journal As New DataTable("Journal")
+        Dim f = Editor(journal, "")
+        f.tBel.Text = "800"
+        Assert.Contains("Off. takstnummer må angis", Assert.Single(OkBoxes(f)))
+        Assert.Equal(500.0, journal.Rows(0)("Hon"))
+    End Sub
+
 End Class
