@@ -17,11 +17,11 @@ Partial Friend Class frmNoEndreRefusjon
 
     Private Sub SettDeb()
         ' Blank or zero amount, or non-numeric or zero minutes, clears the rate.
-        If Val(tBel.Text) <> 0 And IsNumeric(txtMin.Text) And Val(txtMin.Text) <> 0 Then
+        If BNum(tBel.Text) <> 0 And IsNumeric(txtMin.Text) And Val(txtMin.Text) <> 0 Then
 
             ' Hourly rate is amount times 60 over minutes, rounded to a whole number, e.g. 450 for
             ' 30 minutes gives 450 * 60 / 30 = 900.
-            lblPriceType(0).Text = VB6.Format(Val(tBel.Text) * 60 / Val(txtMin.Text), "####0")
+            lblPriceType(0).Text = VB6.Format(BNum(tBel.Text) * 60 / Val(txtMin.Text), "####0")
 
         Else
             lblPriceType(0).Text = ""

@@ -159,9 +159,9 @@ Partial Friend Class frmNoEndreRefusjon
         ' The stored fee is the unit price times the quantity, e.g. 450 × 3 = 1350. A blank or
         ' non-numeric quantity stores the unit price alone.
         If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then
-            objJr.rs.Fields("Hon").Value = CDbl(Val(tBel.Text) * Val(cboAntall.Text))
+            objJr.rs.Fields("Hon").Value = BNum(tBel.Text) * CDbl(cboAntall.Text)
         Else
-            objJr.rs.Fields("Hon").Value = Val(tBel.Text)
+            objJr.rs.Fields("Hon").Value = BNum(tBel.Text)
         End If
 
         ' While this is True, the change handlers return early, so controls altered by the year
@@ -261,14 +261,14 @@ ErrHandler:
         ' 800 with 950 typed becomes 800.
         If Not IsNumeric(txtDKdanmark.Text) Then
             txtDKdanmark.Text = ""
-        ElseIf Val(txtDKdanmark.Text) > Val(tBel.Text) Then
+        ElseIf CDbl(txtDKdanmark.Text) > BNum(tBel.Text) Then
             txtDKdanmark.Text = tBel.Text
         End If
 
         ' A manual entry sets all four price levels to the same amount. While bSettPriser is set,
         ' the levels are left unchanged.
         If Not bSettPriser Then
-            m_lNoOffHonL = Val(txtDKdanmark.Text)
+            m_lNoOffHonL = BNum(txtDKdanmark.Text)
             m_lNoOffHonM = m_lNoOffHonL
             m_lNoOffHonH = m_lNoOffHonL
             m_lNoOffHonE = m_lNoOffHonL

@@ -154,4 +154,22 @@ Public Class NorskEndreRefusjonTests
         Assert.Equal(500.0, journal.Rows(0)("Hon"))
     End Sub
 
+    <Fact>
+    Public Sub OkSavesAFeeWithADecimalCommaTimesTheCountWithItsDecimals()
+        ' On a Norwegian desktop a fee of 450,50 for 2 is saved as 901, not 900.
+        Dim journal As New DataTable("Journal")
+        Dim f = Editor(journal, "301")
+        f.cboAntall.Items.AddRange({"", "1", "2"})
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nb-NO")
+            f.tBel.Text = "450,50"
+            f.cboAntall.Text = "2"
+            OkBoxes(f)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(901.0, CDbl(journal.Rows(0)("Hon")))
+    End Sub
+
 End Class
