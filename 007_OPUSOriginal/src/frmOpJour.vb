@@ -143,11 +143,11 @@ Friend Class frmOpJour
             _recordSettings(OPUS.Main.RecordSettings.SoskenModeration).Value = chkSoskenMod.Checked
 
             _recordSettings(OPUS.Main.RecordSettings.XrayWarning).Value = chkXrayWarning.Checked
-            ' If the text is empty or not a whole number (for example "2.5", which the Leave check
-            ' accepts), Parse throws and the catch below skips both the group save and the note
-            ' pop-up save. The values already assigned above stay changed in _recordSettings in
-            ' memory only.
-            _recordSettings(OPUS.Main.RecordSettings.XrayWeeks).Value = System.Int32.Parse(txtXrayWeeks.Text)
+            ' An empty box or one that is not a whole number (OK by Enter skips the Leave check) is
+            ' saved as 0 weeks, as the Leave check puts "0" there.
+            Dim weeks As Integer
+            System.Int32.TryParse(txtXrayWeeks.Text, weeks)
+            _recordSettings(OPUS.Main.RecordSettings.XrayWeeks).Value = weeks
 
             _opusSettings.SaveSettingGroup(_recordSettings)
 
@@ -243,8 +243,8 @@ Friend Class frmOpJour
         ' Invalid input is replaced by "0". Valid input is put back below, so a failed parse
         ' always leaves "0" in the box.
         Me.txtXrayWeeks.Text = "0"
-        Dim n As Double
-        If Double.TryParse(value, n) Then
+        Dim n As Integer
+        If Integer.TryParse(value, n) Then
             Me.txtXrayWeeks.Text = value
             ' This is a plain string comparison, so only the exact text "0" triggers the prompt to
             ' choose weeks.

@@ -1,3 +1,4 @@
+Imports System.Data
 Imports System.Drawing
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -69,6 +70,31 @@ Public Class JournalTests
             j.ByEmployeeFilterButton.Checked = False
             Assert.Equal("1250.00", j.lFSum.Text)
         End Using
+    End Sub
+
+    ' The journal options (frmOpJour, opened from the record's start buttons): OK by Enter in an emptied weeks box skips
+    ' the box's Leave check; the weeks are saved as 0 and the save goes on.
+    <Fact>
+    Public Sub JournalOptionsSaveAnEmptyXrayWeeksBoxAsZero()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        ' Its constructor reads the settings from the server, so the window is taken without it and its boxes made here.
+        Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmOpJour)), frmOpJour)
+        For Each p In GetType(frmOpJour).GetProperties(flags Or BindingFlags.DeclaredOnly).Where(Function(x) GetType(CheckBox).IsAssignableFrom(x.PropertyType))
+            p.SetValue(f, Activator.CreateInstance(p.PropertyType))
+        Next
+        f.txtXrayWeeks = New TextBox With {.Text = ""}
+        Dim t As New DataTable("Setting")
+        t.Columns.Add("SettingDataType")
+        t.Columns.Add("DefaultValue")
+        t.Columns.Add("SettingCode", GetType(Byte))
+        Dim group As New OPUS.General.GroupSetting()
+        For Each code As Integer In [Enum].GetValues(GetType(OPUS.Main.RecordSettings)).Cast(Of Integer)().Distinct().Where(Function(c) c > 0)
+            Dim weeks As Boolean = code = OPUS.Main.RecordSettings.XrayWeeks
+            group.Add(New OPUS.General.Setting(t.Rows.Add(If(weeks, "Int32", "Boolean"), If(weeks, "8", "False"), CByte(code))))
+        Next
+        GetType(frmOpJour).GetField("_recordSettings", flags).SetValue(f, group)
+        GetType(frmOpJour).GetMethod("SaveSettings", flags).Invoke(f, Nothing)
+        Assert.Equal(0, group(OPUS.Main.RecordSettings.XrayWeeks).Value)
     End Sub
 
     Private Shared Sub AddRow(dv As DataGridView, status As String, fee As Double, refund As Double, tvr As Double)
