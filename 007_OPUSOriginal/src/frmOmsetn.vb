@@ -245,6 +245,9 @@ Partial Public Class frmOmsetn
                     ' An empty id means no earlier transfer was picked, and the form is left
                     ' unchanged.
                     If msOverforingsId = "" Then Exit Sub
+                    ' The transfer's rows (SExport, as frmOverfor lists them here) and its first and
+                    ' last dates, which the pickers take below.
+                    SwedishHistory(FraDato, TilDato)
 
                     ' Checking per day here also runs chkVisDag_CheckStateChanged, which clears
                     ' and locks the name option.
