@@ -174,7 +174,8 @@ Partial Public Class frmOmsetn
 
 
 	
-	Private Sub SS_DblClick(sender As Object, e As EventArgs) Handles SS.DoubleClick
+	' Not joined to the grid's DoubleClick: SS_DoubleClick below opens the row, once.
+	Private Sub SS_DblClick(sender As Object, e As EventArgs)
         On Error Resume Next
 
         ' Rows in the per-day view are not opened.
