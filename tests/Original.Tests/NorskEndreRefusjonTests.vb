@@ -81,21 +81,7 @@ Public Class NorskEndreRefusjonTests
     Public Sub AnAmountWithADecimalCommaIsSavedWithItsDecimals()
         ' A 2007 line (LagreNorsk) on a Norwegian desktop: the refund typed as 250,50 is stored as 250.5, not 250.
         Dim journal As New DataTable("Journal")
-        For Each c As String In "ID InsuranceSystem TakstIDRef Fordeling Refusjon Debitering ForhojdErs AdditionalCharge FKHon FKHon1 FKHon2 TidsDebTid".Split(" "c)
-            journal.Columns.Add(c, GetType(Object))
-        Next
-        journal.Rows.Add(7)
-        Dim rs As New ADODB.Recordset()
-        GetType(ADODB.Recordset).GetMethod("OpenFromTable", Flags).Invoke(rs, {journal, Nothing, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, "Journal"})
-        MainOpus.objJr = New Jr With {.rs = rs}
-        Dim f As New frmNoEndreRefusjon With {.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2007}
-        GetType(frmNoEndreRefusjon).GetField("bSettPriser", Flags).SetValue(f, True)
-        GetType(frmNoEndreRefusjon).GetField("bStartup", Flags).SetValue(f, True)
-        Norsk.FillcboNODekning(f.cboDekning, f.InsuranceSystem)
-        f.cboDekning.SelectedIndex = 1
-        f.lblRefTakstVerdi.Text = "301"
-        f.cboRef.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem("50", 50))
-        f.cboRef.SelectedIndex = 0
+        Dim f = Editor(journal, "301")
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Try
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nb-NO")
